@@ -1,0 +1,4 @@
+Partial Class PrintSamples
+    Inherits MIVOTOR.ParamDlg
+
+End Class

@@ -1,0 +1,52 @@
+Partial Class SaleChallanForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents flx_ItemList As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents txt_GrdEditor As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Previous As System.Windows.Forms.Button
+    Friend WithEvents btn_Next As System.Windows.Forms.Button
+    Friend WithEvents gpBx_Entry As System.Windows.Forms.Panel
+    Friend WithEvents gpBx_AddLess As System.Windows.Forms.Panel
+    Friend WithEvents lbl_NetAmount As System.Windows.Forms.Label
+    Friend WithEvents gbBx_Misc As System.Windows.Forms.Panel
+    Friend WithEvents flx_Misc_Defalt As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents MiscGridPanel As System.Windows.Forms.Panel
+    Friend WithEvents flx_Misc As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents txt_delivery As System.Windows.Forms.TextBox
+    Friend WithEvents OrderListPanel As System.Windows.Forms.Panel
+    Friend WithEvents btn_o_ok As System.Windows.Forms.Button
+    Friend WithEvents btn_o_close As System.Windows.Forms.Button
+    Friend WithEvents pnl_title As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents flx_purbills As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents flx_taka_Entry As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents lnklbl_msg As System.Windows.Forms.LinkLabel
+    Friend WithEvents cmb_team As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_team As System.Windows.Forms.Label
+    Friend WithEvents CompanyComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents CompanyLabel As System.Windows.Forms.Label
+    Friend WithEvents pnl_acinfo As System.Windows.Forms.Panel
+    Friend WithEvents lbl_phone As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents lbl_trans As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents TinLabel As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents PanLabel As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents LBL_BROKER As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents LBL_CODE As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents LBL_ADDRESS As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lbl_party As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txt_pslipno As System.Windows.Forms.TextBox
+    Friend WithEvents PackingSlipLabel As System.Windows.Forms.Label
+    Friend WithEvents TXT_ALIAS As System.Windows.Forms.TextBox
+    Friend WithEvents CategoryComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents CategoryLabel As System.Windows.Forms.Label
+    Friend WithEvents cmbCat_Type As System.Windows.Forms.ComboBox
+    Friend WithEvents lblCat_Type As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,1161 @@
+Partial Class salereturnfrm
+    Inherits System.Windows.Forms.Form
+
+    'REQUIRED BY THE WINDOWS FORM DESIGNER
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(salereturnfrm))
+        Me.btn_Print = New System.Windows.Forms.Button()
+        Me.btn_Save = New System.Windows.Forms.Button()
+        Me.btn_Close = New System.Windows.Forms.Button()
+        Me.ItemGridPanel = New System.Windows.Forms.Panel()
+        Me.flx_AddLess = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.cntxtAddLessmnu = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.mitm_InsertLast = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mitm_Inserthere = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mitm_Removerow = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.RecalculateWithDefaultvaluesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripSeparator()
+        Me.RefreshALDescriptionListToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.pnl_ALTotl = New System.Windows.Forms.Panel()
+        Me.flx_AlTotal = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.flx_Entry = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.pnl_flxTotal = New System.Windows.Forms.Panel()
+        Me.flx_ETotals = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.gpBx_Head_1 = New System.Windows.Forms.GroupBox()
+        Me.cmb_invtype = New System.Windows.Forms.ComboBox()
+        Me.lbl_invtype = New System.Windows.Forms.Label()
+        Me.TXT_TARIF = New System.Windows.Forms.TextBox()
+        Me.LBL_TARIFNO = New System.Windows.Forms.Label()
+        Me.TXT_ORG_DT = New System.Windows.Forms.MaskedTextBox()
+        Me.OrgDateLabel = New System.Windows.Forms.Label()
+        Me.RcmCheckBox = New System.Windows.Forms.CheckBox()
+        Me.TXT_REFDT = New System.Windows.Forms.MaskedTextBox()
+        Me.LBL_REFDT = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.CMB_COMPANY = New System.Windows.Forms.ComboBox()
+        Me.txt_totrg = New System.Windows.Forms.TextBox()
+        Me.lbl_totrg = New System.Windows.Forms.Label()
+        Me.txt_sbill = New System.Windows.Forms.TextBox()
+        Me.lbl_sbill = New System.Windows.Forms.Label()
+        Me.txt_MainAc = New System.Windows.Forms.TextBox()
+        Me.lbl_PurcseAc = New System.Windows.Forms.Label()
+        Me.txt_VucherNo = New System.Windows.Forms.TextBox()
+        Me.txtmsk_Date = New System.Windows.Forms.MaskedTextBox()
+        Me.txt_Challan = New System.Windows.Forms.TextBox()
+        Me.lbl_Date = New System.Windows.Forms.Label()
+        Me.txt_Bill = New System.Windows.Forms.TextBox()
+        Me.txt_Account = New System.Windows.Forms.TextBox()
+        Me.lbl_Challan = New System.Windows.Forms.Label()
+        Me.lbl_Voucher = New System.Windows.Forms.Label()
+        Me.lbl_BillNo = New System.Windows.Forms.Label()
+        Me.lbl_AcName = New System.Windows.Forms.Label()
+        Me.btn_Refresh = New System.Windows.Forms.Button()
+        Me.pnl_MainProcess = New System.Windows.Forms.Panel()
+        Me.lbl_ProText = New System.Windows.Forms.Label()
+        Me.PictureBox2 = New System.Windows.Forms.PictureBox()
+        Me.ErrProvdr = New System.Windows.Forms.ErrorProvider(Me.components)
+        Me.txtmsk_LRdt = New System.Windows.Forms.MaskedTextBox()
+        Me.hlpProvdr = New System.Windows.Forms.HelpProvider()
+        Me.flx_ItemList = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.flx_Misc_Defalt = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.flx_Misc = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.MCalendar = New System.Windows.Forms.MonthCalendar()
+        Me.pnl_ItemList = New System.Windows.Forms.Panel()
+        Me.txt_GrdEditor = New System.Windows.Forms.TextBox()
+        Me.btn_Previous = New System.Windows.Forms.Button()
+        Me.btn_Next = New System.Windows.Forms.Button()
+        Me.gpBx_Entry = New System.Windows.Forms.Panel()
+        Me.gpBx_AddLess = New System.Windows.Forms.Panel()
+        Me.lbl_NetAmount = New System.Windows.Forms.Label()
+        Me.gbBx_Misc = New System.Windows.Forms.Panel()
+        Me.MiscFlexPanel = New System.Windows.Forms.Panel()
+        Me.pnl_acinfo = New System.Windows.Forms.Panel()
+        Me.lbl_phone = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.lbl_trans = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.lbl_tin = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.lbl_pan = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.LBL_BROKER = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.LBL_CODE = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.LBL_ADDRESS = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.lbl_party = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.LBL_TDSLESSAMT = New System.Windows.Forms.Label()
+        Me.btnEData = New System.Windows.Forms.Button()
+        Me.ItemGridPanel.SuspendLayout()
+        CType(Me.flx_AddLess, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.cntxtAddLessmnu.SuspendLayout()
+        Me.pnl_ALTotl.SuspendLayout()
+        CType(Me.flx_AlTotal, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel2.SuspendLayout()
+        CType(Me.flx_Entry, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnl_flxTotal.SuspendLayout()
+        CType(Me.flx_ETotals, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.gpBx_Head_1.SuspendLayout()
+        Me.pnl_MainProcess.SuspendLayout()
+        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ErrProvdr, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.flx_ItemList, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.flx_Misc_Defalt, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.flx_Misc, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnl_ItemList.SuspendLayout()
+        Me.gpBx_Entry.SuspendLayout()
+        Me.gpBx_AddLess.SuspendLayout()
+        Me.gbBx_Misc.SuspendLayout()
+        Me.MiscFlexPanel.SuspendLayout()
+        Me.pnl_acinfo.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'btn_Print
+        '
+        Me.btn_Print.Enabled = False
+        Me.btn_Print.Location = New System.Drawing.Point(668, 498)
+        Me.btn_Print.Name = "btn_Print"
+        Me.btn_Print.Size = New System.Drawing.Size(88, 28)
+        Me.btn_Print.TabIndex = 6
+        Me.btn_Print.Text = "&Print [Ctrl+P]"
+        Me.btn_Print.UseVisualStyleBackColor = True
+        '
+        'btn_Save
+        '
+        Me.btn_Save.Location = New System.Drawing.Point(756, 498)
+        Me.btn_Save.Name = "btn_Save"
+        Me.btn_Save.Size = New System.Drawing.Size(103, 28)
+        Me.btn_Save.TabIndex = 5
+        Me.btn_Save.Text = "&Save [Ctrl+S]"
+        Me.btn_Save.UseVisualStyleBackColor = True
+        '
+        'btn_Close
+        '
+        Me.hlpProvdr.SetHelpNavigator(Me.btn_Close, System.Windows.Forms.HelpNavigator.Topic)
+        Me.hlpProvdr.SetHelpString(Me.btn_Close, "Press Ctrl+Q to Close")
+        Me.btn_Close.Location = New System.Drawing.Point(844, 498)
+        Me.btn_Close.Name = "btn_Close"
+        Me.hlpProvdr.SetShowHelp(Me.btn_Close, True)
+        Me.btn_Close.Size = New System.Drawing.Size(88, 28)
+        Me.btn_Close.TabIndex = 10
+        Me.btn_Close.Text = "&Close [F9]"
+        Me.btn_Close.UseVisualStyleBackColor = True
+        '
+        'ItemGridPanel
+        '
+        Me.ItemGridPanel.Controls.Add(Me.flx_AddLess)
+        Me.ItemGridPanel.Dock = System.Windows.Forms.DockStyle.Top
+        Me.ItemGridPanel.Location = New System.Drawing.Point(0, 0)
+        Me.ItemGridPanel.Name = "ItemGridPanel"
+        Me.ItemGridPanel.Size = New System.Drawing.Size(200, 73)
+        Me.ItemGridPanel.TabIndex = 16
+        '
+        'flx_AddLess
+        '
+        Me.flx_AddLess.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.flx_AddLess.ColumnInfo = "10,1,0,0,0,100,Columns:"
+        Me.flx_AddLess.ContextMenuStrip = Me.cntxtAddLessmnu
+        Me.flx_AddLess.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.flx_AddLess.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.hlpProvdr.SetHelpNavigator(Me.flx_AddLess, System.Windows.Forms.HelpNavigator.Topic)
+        Me.flx_AddLess.Location = New System.Drawing.Point(0, 0)
+        Me.flx_AddLess.Name = "flx_AddLess"
+        Me.flx_AddLess.Rows.DefaultSize = 20
+        Me.hlpProvdr.SetShowHelp(Me.flx_AddLess, True)
+        Me.flx_AddLess.Size = New System.Drawing.Size(200, 73)
+        Me.flx_AddLess.StyleInfo = resources.GetString("flx_AddLess.StyleInfo")
+        Me.flx_AddLess.TabIndex = 0
+        '
+        'cntxtAddLessmnu
+        '
+        Me.cntxtAddLessmnu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mitm_InsertLast, Me.mitm_Inserthere, Me.ToolStripSeparator1, Me.mitm_Removerow, Me.ToolStripMenuItem3, Me.RecalculateWithDefaultvaluesToolStripMenuItem, Me.ToolStripMenuItem4, Me.RefreshALDescriptionListToolStripMenuItem})
+        Me.cntxtAddLessmnu.Name = "cntxtMnuSrp"
+        Me.cntxtAddLessmnu.Size = New System.Drawing.Size(259, 132)
+        '
+        'mitm_InsertLast
+        '
+        Me.mitm_InsertLast.Image = My.Resources.Resources.table_align_columns_16x16
+        Me.mitm_InsertLast.Name = "mitm_InsertLast"
+        Me.mitm_InsertLast.ShortcutKeyDisplayString = ""
+        Me.mitm_InsertLast.ShortcutKeys = System.Windows.Forms.Keys.Insert
+        Me.mitm_InsertLast.Size = New System.Drawing.Size(258, 22)
+        Me.mitm_InsertLast.Text = "Insert Row at &Last"
+        Me.mitm_InsertLast.ToolTipText = "Inserts a new Row as last row"
+        '
+        'mitm_Inserthere
+        '
+        Me.mitm_Inserthere.Image = My.Resources.Resources.table_align_rows_16x16
+        Me.mitm_Inserthere.Name = "mitm_Inserthere"
+        Me.mitm_Inserthere.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Insert), System.Windows.Forms.Keys)
+        Me.mitm_Inserthere.Size = New System.Drawing.Size(258, 22)
+        Me.mitm_Inserthere.Text = "Insert Row at &here"
+        Me.mitm_Inserthere.ToolTipText = "Inserts a new Row at Current Position"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(255, 6)
+        '
+        'mitm_Removerow
+        '
+        Me.mitm_Removerow.Image = My.Resources.Resources.delete_16x16
+        Me.mitm_Removerow.Name = "mitm_Removerow"
+        Me.mitm_Removerow.ShortcutKeyDisplayString = ""
+        Me.mitm_Removerow.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Delete), System.Windows.Forms.Keys)
+        Me.mitm_Removerow.Size = New System.Drawing.Size(258, 22)
+        Me.mitm_Removerow.Text = "&Remove selected Row(s)"
+        Me.mitm_Removerow.ToolTipText = "Removes selected Row(s)"
+        '
+        'ToolStripMenuItem3
+        '
+        Me.ToolStripMenuItem3.Name = "ToolStripMenuItem3"
+        Me.ToolStripMenuItem3.Size = New System.Drawing.Size(255, 6)
+        '
+        'RecalculateWithDefaultvaluesToolStripMenuItem
+        '
+        Me.RecalculateWithDefaultvaluesToolStripMenuItem.Image = My.Resources.Resources.support1__edit__16x16
+        Me.RecalculateWithDefaultvaluesToolStripMenuItem.Name = "RecalculateWithDefaultvaluesToolStripMenuItem"
+        Me.RecalculateWithDefaultvaluesToolStripMenuItem.Size = New System.Drawing.Size(258, 22)
+        Me.RecalculateWithDefaultvaluesToolStripMenuItem.Text = "Re-calculate with default &values"
+        Me.RecalculateWithDefaultvaluesToolStripMenuItem.ToolTipText = "Recalculate Add/Less values with default"
+        '
+        'ToolStripMenuItem4
+        '
+        Me.ToolStripMenuItem4.Name = "ToolStripMenuItem4"
+        Me.ToolStripMenuItem4.Size = New System.Drawing.Size(255, 6)
+        '
+        'RefreshALDescriptionListToolStripMenuItem
+        '
+        Me.RefreshALDescriptionListToolStripMenuItem.Image = My.Resources.Resources.refresh_16x16
+        Me.RefreshALDescriptionListToolStripMenuItem.Name = "RefreshALDescriptionListToolStripMenuItem"
+        Me.RefreshALDescriptionListToolStripMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F5
+        Me.RefreshALDescriptionListToolStripMenuItem.Size = New System.Drawing.Size(258, 22)
+        Me.RefreshALDescriptionListToolStripMenuItem.Text = "Re&fresh AL Description List"
+        Me.RefreshALDescriptionListToolStripMenuItem.ToolTipText = "Refreshes Add/Less Description Lister"
+        '
+        'pnl_ALTotl
+        '
+        Me.pnl_ALTotl.BackColor = System.Drawing.SystemColors.Control
+        Me.pnl_ALTotl.Controls.Add(Me.flx_AlTotal)
+        Me.pnl_ALTotl.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.pnl_ALTotl.Location = New System.Drawing.Point(0, 79)
+        Me.pnl_ALTotl.Name = "pnl_ALTotl"
+        Me.pnl_ALTotl.Size = New System.Drawing.Size(200, 21)
+        Me.pnl_ALTotl.TabIndex = 1
+        '
+        'flx_AlTotal
+        '
+        Me.flx_AlTotal.ColumnInfo = "10,1,0,0,0,100,Columns:7{Width:134;}" & Global.Microsoft.VisualBasic.ChrW(9)
+        Me.flx_AlTotal.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.flx_AlTotal.Enabled = False
+        Me.flx_AlTotal.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.hlpProvdr.SetHelpString(Me.flx_AlTotal, "")
+        Me.flx_AlTotal.Location = New System.Drawing.Point(0, 0)
+        Me.flx_AlTotal.Name = "flx_AlTotal"
+        Me.flx_AlTotal.Rows.DefaultSize = 20
+        Me.hlpProvdr.SetShowHelp(Me.flx_AlTotal, True)
+        Me.flx_AlTotal.Size = New System.Drawing.Size(200, 21)
+        Me.flx_AlTotal.StyleInfo = resources.GetString("flx_AlTotal.StyleInfo")
+        Me.flx_AlTotal.TabIndex = 1
+        Me.flx_AlTotal.TabStop = False
+        '
+        'Panel2
+        '
+        Me.Panel2.Controls.Add(Me.flx_Entry)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel2.Location = New System.Drawing.Point(0, 0)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(842, 178)
+        Me.Panel2.TabIndex = 6
+        '
+        'flx_Entry
+        '
+        Me.flx_Entry.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.flx_Entry.ColumnInfo = "10,1,0,0,0,100,Columns:"
+        Me.flx_Entry.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.flx_Entry.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.hlpProvdr.SetHelpNavigator(Me.flx_Entry, System.Windows.Forms.HelpNavigator.Topic)
+        Me.flx_Entry.KeyActionEnter = C1.Win.C1FlexGrid.KeyActionEnum.None
+        Me.flx_Entry.Location = New System.Drawing.Point(0, 0)
+        Me.flx_Entry.Name = "flx_Entry"
+        Me.flx_Entry.Rows.DefaultSize = 20
+        Me.flx_Entry.ScrollOptions = C1.Win.C1FlexGrid.ScrollFlags.AlwaysVisible
+        Me.hlpProvdr.SetShowHelp(Me.flx_Entry, True)
+        Me.flx_Entry.Size = New System.Drawing.Size(842, 178)
+        Me.flx_Entry.StyleInfo = resources.GetString("flx_Entry.StyleInfo")
+        Me.flx_Entry.TabIndex = 1
+        '
+        'pnl_flxTotal
+        '
+        Me.pnl_flxTotal.Controls.Add(Me.flx_ETotals)
+        Me.pnl_flxTotal.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.pnl_flxTotal.Location = New System.Drawing.Point(0, 142)
+        Me.pnl_flxTotal.Name = "pnl_flxTotal"
+        Me.pnl_flxTotal.Size = New System.Drawing.Size(842, 20)
+        Me.pnl_flxTotal.TabIndex = 4
+        '
+        'flx_ETotals
+        '
+        Me.flx_ETotals.ColumnInfo = "10,1,0,0,0,100,Columns:"
+        Me.flx_ETotals.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.flx_ETotals.Enabled = False
+        Me.flx_ETotals.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.flx_ETotals.Location = New System.Drawing.Point(0, 0)
+        Me.flx_ETotals.Name = "flx_ETotals"
+        Me.flx_ETotals.Rows.DefaultSize = 20
+        Me.flx_ETotals.Size = New System.Drawing.Size(842, 20)
+        Me.flx_ETotals.StyleInfo = resources.GetString("flx_ETotals.StyleInfo")
+        Me.flx_ETotals.TabIndex = 1
+        Me.flx_ETotals.TabStop = False
+        '
+        'gpBx_Head_1
+        '
+        Me.gpBx_Head_1.Controls.Add(Me.cmb_invtype)
+        Me.gpBx_Head_1.Controls.Add(Me.lbl_invtype)
+        Me.gpBx_Head_1.Controls.Add(Me.TXT_TARIF)
+        Me.gpBx_Head_1.Controls.Add(Me.LBL_TARIFNO)
+        Me.gpBx_Head_1.Controls.Add(Me.TXT_ORG_DT)
+        Me.gpBx_Head_1.Controls.Add(Me.OrgDateLabel)
+        Me.gpBx_Head_1.Controls.Add(Me.RcmCheckBox)
+        Me.gpBx_Head_1.Controls.Add(Me.TXT_REFDT)
+        Me.gpBx_Head_1.Controls.Add(Me.LBL_REFDT)
+        Me.gpBx_Head_1.Controls.Add(Me.Label1)
+        Me.gpBx_Head_1.Controls.Add(Me.CMB_COMPANY)
+        Me.gpBx_Head_1.Controls.Add(Me.txt_totrg)
+        Me.gpBx_Head_1.Controls.Add(Me.lbl_totrg)
+        Me.gpBx_Head_1.Controls.Add(Me.txt_sbill)
+        Me.gpBx_Head_1.Controls.Add(Me.lbl_sbill)
+        Me.gpBx_Head_1.Controls.Add(Me.txt_MainAc)
+        Me.gpBx_Head_1.Controls.Add(Me.lbl_PurcseAc)
+        Me.gpBx_Head_1.Controls.Add(Me.txt_VucherNo)
+        Me.gpBx_Head_1.Controls.Add(Me.txtmsk_Date)
+        Me.gpBx_Head_1.Controls.Add(Me.txt_Challan)
+        Me.gpBx_Head_1.Controls.Add(Me.lbl_Date)
+        Me.gpBx_Head_1.Controls.Add(Me.txt_Bill)
+        Me.gpBx_Head_1.Controls.Add(Me.txt_Account)
+        Me.gpBx_Head_1.Controls.Add(Me.lbl_Challan)
+        Me.gpBx_Head_1.Controls.Add(Me.lbl_Voucher)
+        Me.gpBx_Head_1.Controls.Add(Me.lbl_BillNo)
+        Me.gpBx_Head_1.Controls.Add(Me.lbl_AcName)
+        Me.gpBx_Head_1.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.gpBx_Head_1.ForeColor = System.Drawing.Color.Red
+        Me.gpBx_Head_1.Location = New System.Drawing.Point(12, 12)
+        Me.gpBx_Head_1.Name = "gpBx_Head_1"
+        Me.gpBx_Head_1.Size = New System.Drawing.Size(1017, 90)
+        Me.gpBx_Head_1.TabIndex = 0
+        Me.gpBx_Head_1.TabStop = False
+        Me.gpBx_Head_1.Text = "Bill Info [Press Ctrl+R to make Purchase Return | Shift+F12 - Item with this Part" & _
+    "y | Ctrl+Shift+F12 Item with all parties]"
+        '
+        'cmb_invtype
+        '
+        Me.cmb_invtype.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
+        Me.cmb_invtype.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.ListItems
+        Me.cmb_invtype.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmb_invtype.FormattingEnabled = True
+        Me.cmb_invtype.Items.AddRange(New Object() {"Regular B2B", "Deemed Exp", "SEZ supplies with payment", "SEZ supplies without payment", "Intra-State supplies attracting IGST", "Regular", "Export with payment", "Export without payment"})
+        Me.cmb_invtype.Location = New System.Drawing.Point(306, 66)
+        Me.cmb_invtype.MaxLength = 20
+        Me.cmb_invtype.Name = "cmb_invtype"
+        Me.cmb_invtype.Size = New System.Drawing.Size(139, 22)
+        Me.cmb_invtype.TabIndex = 75
+        '
+        'lbl_invtype
+        '
+        Me.lbl_invtype.AutoSize = True
+        Me.lbl_invtype.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_invtype.ForeColor = System.Drawing.Color.Black
+        Me.lbl_invtype.Location = New System.Drawing.Point(246, 69)
+        Me.lbl_invtype.Name = "lbl_invtype"
+        Me.lbl_invtype.Size = New System.Drawing.Size(58, 13)
+        Me.lbl_invtype.TabIndex = 74
+        Me.lbl_invtype.Text = "Inv. Type:"
+        Me.lbl_invtype.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'TXT_TARIF
+        '
+        Me.TXT_TARIF.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TXT_TARIF.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TXT_TARIF.Location = New System.Drawing.Point(735, 66)
+        Me.TXT_TARIF.MaxLength = 20
+        Me.TXT_TARIF.Name = "TXT_TARIF"
+        Me.TXT_TARIF.Size = New System.Drawing.Size(109, 21)
+        Me.TXT_TARIF.TabIndex = 7
+        '
+        'LBL_TARIFNO
+        '
+        Me.LBL_TARIFNO.AutoSize = True
+        Me.LBL_TARIFNO.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_TARIFNO.ForeColor = System.Drawing.Color.Black
+        Me.LBL_TARIFNO.Location = New System.Drawing.Point(686, 69)
+        Me.LBL_TARIFNO.Name = "LBL_TARIFNO"
+        Me.LBL_TARIFNO.Size = New System.Drawing.Size(49, 13)
+        Me.LBL_TARIFNO.TabIndex = 73
+        Me.LBL_TARIFNO.Text = "Tarif No:"
+        '
+        'TXT_ORG_DT
+        '
+        Me.TXT_ORG_DT.BeepOnError = True
+        Me.TXT_ORG_DT.Enabled = False
+        Me.TXT_ORG_DT.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hlpProvdr.SetHelpNavigator(Me.TXT_ORG_DT, System.Windows.Forms.HelpNavigator.Topic)
+        Me.hlpProvdr.SetHelpString(Me.TXT_ORG_DT, "Press Ctrl+Enter to View Calendar")
+        Me.ErrProvdr.SetIconPadding(Me.TXT_ORG_DT, 4)
+        Me.TXT_ORG_DT.Location = New System.Drawing.Point(903, 41)
+        Me.TXT_ORG_DT.Mask = "00/00/0000"
+        Me.TXT_ORG_DT.Name = "TXT_ORG_DT"
+        Me.TXT_ORG_DT.PromptChar = Global.Microsoft.VisualBasic.ChrW(32)
+        Me.hlpProvdr.SetShowHelp(Me.TXT_ORG_DT, True)
+        Me.TXT_ORG_DT.Size = New System.Drawing.Size(105, 21)
+        Me.TXT_ORG_DT.TabIndex = 9
+        Me.TXT_ORG_DT.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.TXT_ORG_DT.ValidatingType = GetType(Date)
+        '
+        'OrgDateLabel
+        '
+        Me.OrgDateLabel.AutoSize = True
+        Me.OrgDateLabel.Enabled = False
+        Me.OrgDateLabel.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.OrgDateLabel.ForeColor = System.Drawing.Color.Black
+        Me.OrgDateLabel.Location = New System.Drawing.Point(850, 44)
+        Me.OrgDateLabel.Name = "OrgDateLabel"
+        Me.OrgDateLabel.Size = New System.Drawing.Size(49, 13)
+        Me.OrgDateLabel.TabIndex = 71
+        Me.OrgDateLabel.Text = "Org. DT:"
+        '
+        'RcmCheckBox
+        '
+        Me.RcmCheckBox.AutoSize = True
+        Me.RcmCheckBox.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.RcmCheckBox.ForeColor = System.Drawing.Color.Red
+        Me.RcmCheckBox.Location = New System.Drawing.Point(397, 39)
+        Me.RcmCheckBox.Name = "RcmCheckBox"
+        Me.RcmCheckBox.Size = New System.Drawing.Size(121, 18)
+        Me.RcmCheckBox.TabIndex = 69
+        Me.RcmCheckBox.TabStop = False
+        Me.RcmCheckBox.Text = "Reverse Charge"
+        Me.RcmCheckBox.UseVisualStyleBackColor = True
+        '
+        'TXT_REFDT
+        '
+        Me.TXT_REFDT.BeepOnError = True
+        Me.TXT_REFDT.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hlpProvdr.SetHelpNavigator(Me.TXT_REFDT, System.Windows.Forms.HelpNavigator.Topic)
+        Me.hlpProvdr.SetHelpString(Me.TXT_REFDT, "Press Ctrl+Enter to View Calendar")
+        Me.ErrProvdr.SetIconPadding(Me.TXT_REFDT, 4)
+        Me.TXT_REFDT.Location = New System.Drawing.Point(735, 43)
+        Me.TXT_REFDT.Mask = "00/00/0000"
+        Me.TXT_REFDT.Name = "TXT_REFDT"
+        Me.TXT_REFDT.PromptChar = Global.Microsoft.VisualBasic.ChrW(32)
+        Me.hlpProvdr.SetShowHelp(Me.TXT_REFDT, True)
+        Me.TXT_REFDT.Size = New System.Drawing.Size(109, 21)
+        Me.TXT_REFDT.TabIndex = 6
+        Me.TXT_REFDT.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.TXT_REFDT.ValidatingType = GetType(Date)
+        '
+        'LBL_REFDT
+        '
+        Me.LBL_REFDT.AutoSize = True
+        Me.LBL_REFDT.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_REFDT.ForeColor = System.Drawing.Color.Black
+        Me.LBL_REFDT.Location = New System.Drawing.Point(686, 46)
+        Me.LBL_REFDT.Name = "LBL_REFDT"
+        Me.LBL_REFDT.Size = New System.Drawing.Size(48, 13)
+        Me.LBL_REFDT.TabIndex = 17
+        Me.LBL_REFDT.Text = "Ref. DT:"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.ForeColor = System.Drawing.Color.Black
+        Me.Label1.Location = New System.Drawing.Point(8, 67)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(56, 13)
+        Me.Label1.TabIndex = 16
+        Me.Label1.Text = "Company:"
+        '
+        'CMB_COMPANY
+        '
+        Me.CMB_COMPANY.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CMB_COMPANY.FormattingEnabled = True
+        Me.CMB_COMPANY.Location = New System.Drawing.Point(106, 63)
+        Me.CMB_COMPANY.Name = "CMB_COMPANY"
+        Me.CMB_COMPANY.Size = New System.Drawing.Size(132, 22)
+        Me.CMB_COMPANY.TabIndex = 15
+        Me.CMB_COMPANY.TabStop = False
+        '
+        'txt_totrg
+        '
+        Me.txt_totrg.BackColor = System.Drawing.Color.White
+        Me.txt_totrg.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_totrg.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_totrg.ForeColor = System.Drawing.Color.Blue
+        Me.txt_totrg.Location = New System.Drawing.Point(903, 62)
+        Me.txt_totrg.MaxLength = 15
+        Me.txt_totrg.Name = "txt_totrg"
+        Me.txt_totrg.ReadOnly = True
+        Me.txt_totrg.Size = New System.Drawing.Size(105, 21)
+        Me.txt_totrg.TabIndex = 10
+        Me.txt_totrg.TabStop = False
+        Me.txt_totrg.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'lbl_totrg
+        '
+        Me.lbl_totrg.AutoSize = True
+        Me.lbl_totrg.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_totrg.ForeColor = System.Drawing.Color.Black
+        Me.lbl_totrg.Location = New System.Drawing.Point(850, 65)
+        Me.lbl_totrg.Name = "lbl_totrg"
+        Me.lbl_totrg.Size = New System.Drawing.Size(52, 13)
+        Me.lbl_totrg.TabIndex = 14
+        Me.lbl_totrg.Text = "Total RG:"
+        '
+        'txt_sbill
+        '
+        Me.txt_sbill.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_sbill.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_sbill.Location = New System.Drawing.Point(903, 20)
+        Me.txt_sbill.MaxLength = 15
+        Me.txt_sbill.Name = "txt_sbill"
+        Me.txt_sbill.Size = New System.Drawing.Size(105, 21)
+        Me.txt_sbill.TabIndex = 8
+        Me.txt_sbill.Tag = "0"
+        '
+        'lbl_sbill
+        '
+        Me.lbl_sbill.AutoSize = True
+        Me.lbl_sbill.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_sbill.ForeColor = System.Drawing.Color.Black
+        Me.lbl_sbill.Location = New System.Drawing.Point(850, 23)
+        Me.lbl_sbill.Name = "lbl_sbill"
+        Me.lbl_sbill.Size = New System.Drawing.Size(46, 13)
+        Me.lbl_sbill.TabIndex = 12
+        Me.lbl_sbill.Text = "Sale Bill:"
+        '
+        'txt_MainAc
+        '
+        Me.txt_MainAc.BackColor = System.Drawing.Color.White
+        Me.txt_MainAc.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_MainAc.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hlpProvdr.SetHelpString(Me.txt_MainAc, "")
+        Me.txt_MainAc.Location = New System.Drawing.Point(107, 20)
+        Me.txt_MainAc.MaxLength = 40
+        Me.txt_MainAc.Name = "txt_MainAc"
+        Me.txt_MainAc.ReadOnly = True
+        Me.hlpProvdr.SetShowHelp(Me.txt_MainAc, True)
+        Me.txt_MainAc.Size = New System.Drawing.Size(226, 21)
+        Me.txt_MainAc.TabIndex = 0
+        '
+        'lbl_PurcseAc
+        '
+        Me.lbl_PurcseAc.AutoSize = True
+        Me.lbl_PurcseAc.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_PurcseAc.ForeColor = System.Drawing.Color.Black
+        Me.lbl_PurcseAc.Location = New System.Drawing.Point(8, 23)
+        Me.lbl_PurcseAc.Name = "lbl_PurcseAc"
+        Me.lbl_PurcseAc.Size = New System.Drawing.Size(73, 13)
+        Me.lbl_PurcseAc.TabIndex = 10
+        Me.lbl_PurcseAc.Text = "Sale Account:"
+        '
+        'txt_VucherNo
+        '
+        Me.txt_VucherNo.BackColor = System.Drawing.Color.White
+        Me.txt_VucherNo.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_VucherNo.ForeColor = System.Drawing.Color.Red
+        Me.txt_VucherNo.Location = New System.Drawing.Point(586, 20)
+        Me.txt_VucherNo.MaxLength = 8
+        Me.txt_VucherNo.Name = "txt_VucherNo"
+        Me.txt_VucherNo.Size = New System.Drawing.Size(94, 21)
+        Me.txt_VucherNo.TabIndex = 2
+        Me.txt_VucherNo.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'txtmsk_Date
+        '
+        Me.txtmsk_Date.BeepOnError = True
+        Me.txtmsk_Date.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hlpProvdr.SetHelpNavigator(Me.txtmsk_Date, System.Windows.Forms.HelpNavigator.Topic)
+        Me.hlpProvdr.SetHelpString(Me.txtmsk_Date, "Press Ctrl+Enter to View Calendar")
+        Me.ErrProvdr.SetIconPadding(Me.txtmsk_Date, 4)
+        Me.txtmsk_Date.Location = New System.Drawing.Point(586, 66)
+        Me.txtmsk_Date.Mask = "00/00/0000"
+        Me.txtmsk_Date.Name = "txtmsk_Date"
+        Me.txtmsk_Date.PromptChar = Global.Microsoft.VisualBasic.ChrW(32)
+        Me.hlpProvdr.SetShowHelp(Me.txtmsk_Date, True)
+        Me.txtmsk_Date.Size = New System.Drawing.Size(94, 21)
+        Me.txtmsk_Date.TabIndex = 4
+        Me.txtmsk_Date.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.txtmsk_Date.ValidatingType = GetType(Date)
+        '
+        'txt_Challan
+        '
+        Me.txt_Challan.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_Challan.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_Challan.Location = New System.Drawing.Point(735, 20)
+        Me.txt_Challan.MaxLength = 20
+        Me.txt_Challan.Name = "txt_Challan"
+        Me.txt_Challan.Size = New System.Drawing.Size(109, 21)
+        Me.txt_Challan.TabIndex = 5
+        '
+        'lbl_Date
+        '
+        Me.lbl_Date.AutoSize = True
+        Me.lbl_Date.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_Date.ForeColor = System.Drawing.Color.Black
+        Me.lbl_Date.Location = New System.Drawing.Point(531, 67)
+        Me.lbl_Date.Name = "lbl_Date"
+        Me.lbl_Date.Size = New System.Drawing.Size(34, 13)
+        Me.lbl_Date.TabIndex = 8
+        Me.lbl_Date.Text = "Date:"
+        '
+        'txt_Bill
+        '
+        Me.txt_Bill.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_Bill.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_Bill.Location = New System.Drawing.Point(586, 43)
+        Me.txt_Bill.MaxLength = 20
+        Me.txt_Bill.Name = "txt_Bill"
+        Me.txt_Bill.Size = New System.Drawing.Size(94, 21)
+        Me.txt_Bill.TabIndex = 3
+        '
+        'txt_Account
+        '
+        Me.txt_Account.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_Account.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hlpProvdr.SetHelpNavigator(Me.txt_Account, System.Windows.Forms.HelpNavigator.Topic)
+        Me.hlpProvdr.SetHelpString(Me.txt_Account, "Press F5 to refresh Account List")
+        Me.txt_Account.Location = New System.Drawing.Point(107, 43)
+        Me.txt_Account.MaxLength = 40
+        Me.txt_Account.Name = "txt_Account"
+        Me.hlpProvdr.SetShowHelp(Me.txt_Account, True)
+        Me.txt_Account.Size = New System.Drawing.Size(226, 21)
+        Me.txt_Account.TabIndex = 1
+        '
+        'lbl_Challan
+        '
+        Me.lbl_Challan.AutoSize = True
+        Me.lbl_Challan.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_Challan.ForeColor = System.Drawing.Color.Black
+        Me.lbl_Challan.Location = New System.Drawing.Point(686, 23)
+        Me.lbl_Challan.Name = "lbl_Challan"
+        Me.lbl_Challan.Size = New System.Drawing.Size(48, 13)
+        Me.lbl_Challan.TabIndex = 6
+        Me.lbl_Challan.Text = "Ref. No:"
+        '
+        'lbl_Voucher
+        '
+        Me.lbl_Voucher.AutoSize = True
+        Me.lbl_Voucher.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_Voucher.ForeColor = System.Drawing.Color.Black
+        Me.lbl_Voucher.Location = New System.Drawing.Point(510, 23)
+        Me.lbl_Voucher.Name = "lbl_Voucher"
+        Me.lbl_Voucher.Size = New System.Drawing.Size(70, 13)
+        Me.lbl_Voucher.TabIndex = 2
+        Me.lbl_Voucher.Text = "Voucher No.:"
+        '
+        'lbl_BillNo
+        '
+        Me.lbl_BillNo.AutoSize = True
+        Me.lbl_BillNo.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_BillNo.ForeColor = System.Drawing.Color.Black
+        Me.lbl_BillNo.Location = New System.Drawing.Point(557, 46)
+        Me.lbl_BillNo.Name = "lbl_BillNo"
+        Me.lbl_BillNo.Size = New System.Drawing.Size(23, 13)
+        Me.lbl_BillNo.TabIndex = 4
+        Me.lbl_BillNo.Text = "Bill:"
+        '
+        'lbl_AcName
+        '
+        Me.lbl_AcName.AutoSize = True
+        Me.lbl_AcName.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_AcName.ForeColor = System.Drawing.Color.Black
+        Me.lbl_AcName.Location = New System.Drawing.Point(8, 46)
+        Me.lbl_AcName.Name = "lbl_AcName"
+        Me.lbl_AcName.Size = New System.Drawing.Size(79, 13)
+        Me.lbl_AcName.TabIndex = 0
+        Me.lbl_AcName.Text = "Party Account:"
+        '
+        'btn_Refresh
+        '
+        Me.btn_Refresh.Location = New System.Drawing.Point(580, 498)
+        Me.btn_Refresh.Name = "btn_Refresh"
+        Me.btn_Refresh.Size = New System.Drawing.Size(88, 28)
+        Me.btn_Refresh.TabIndex = 7
+        Me.btn_Refresh.TabStop = False
+        Me.btn_Refresh.Text = "Re&fresh [F5]"
+        Me.btn_Refresh.UseVisualStyleBackColor = True
+        '
+        'pnl_MainProcess
+        '
+        Me.pnl_MainProcess.Controls.Add(Me.lbl_ProText)
+        Me.pnl_MainProcess.Controls.Add(Me.PictureBox2)
+        Me.pnl_MainProcess.Location = New System.Drawing.Point(4, 473)
+        Me.pnl_MainProcess.Name = "pnl_MainProcess"
+        Me.pnl_MainProcess.Size = New System.Drawing.Size(246, 34)
+        Me.pnl_MainProcess.TabIndex = 40
+        '
+        'lbl_ProText
+        '
+        Me.lbl_ProText.AutoSize = True
+        Me.lbl_ProText.Location = New System.Drawing.Point(41, 11)
+        Me.lbl_ProText.Name = "lbl_ProText"
+        Me.lbl_ProText.Size = New System.Drawing.Size(38, 13)
+        Me.lbl_ProText.TabIndex = 1
+        Me.lbl_ProText.Text = "Label8"
+        '
+        'PictureBox2
+        '
+        Me.PictureBox2.Image = My.Resources.Resources.i_animated_loading_32_2
+        Me.PictureBox2.Location = New System.Drawing.Point(1, 1)
+        Me.PictureBox2.Name = "PictureBox2"
+        Me.PictureBox2.Size = New System.Drawing.Size(32, 32)
+        Me.PictureBox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
+        Me.PictureBox2.TabIndex = 0
+        Me.PictureBox2.TabStop = False
+        '
+        'ErrProvdr
+        '
+        Me.ErrProvdr.BlinkStyle = System.Windows.Forms.ErrorBlinkStyle.AlwaysBlink
+        Me.ErrProvdr.ContainerControl = Me
+        Me.ErrProvdr.RightToLeft = True
+        '
+        'txtmsk_LRdt
+        '
+        Me.txtmsk_LRdt.BeepOnError = True
+        Me.hlpProvdr.SetHelpString(Me.txtmsk_LRdt, "")
+        Me.ErrProvdr.SetIconPadding(Me.txtmsk_LRdt, 4)
+        Me.txtmsk_LRdt.InsertKeyMode = System.Windows.Forms.InsertKeyMode.Overwrite
+        Me.txtmsk_LRdt.Location = New System.Drawing.Point(118, 448)
+        Me.txtmsk_LRdt.Mask = "00/00/0000"
+        Me.txtmsk_LRdt.Name = "txtmsk_LRdt"
+        Me.txtmsk_LRdt.PromptChar = Global.Microsoft.VisualBasic.ChrW(32)
+        Me.hlpProvdr.SetShowHelp(Me.txtmsk_LRdt, True)
+        Me.txtmsk_LRdt.Size = New System.Drawing.Size(94, 21)
+        Me.txtmsk_LRdt.TabIndex = 62
+        Me.txtmsk_LRdt.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.txtmsk_LRdt.ValidatingType = GetType(Date)
+        Me.txtmsk_LRdt.Visible = False
+        '
+        'flx_ItemList
+        '
+        Me.flx_ItemList.AllowEditing = False
+        Me.flx_ItemList.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.flx_ItemList.ColumnInfo = "10,1,0,0,0,100,Columns:"
+        Me.flx_ItemList.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.flx_ItemList.Enabled = False
+        Me.flx_ItemList.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.hlpProvdr.SetHelpNavigator(Me.flx_ItemList, System.Windows.Forms.HelpNavigator.Topic)
+        Me.hlpProvdr.SetHelpString(Me.flx_ItemList, "Press F3 to go Filter Row. Press Enter in Filter Row to Filter Data with Filter St" & _
+        "ring. Press Enter in a Data Row to select that Account. Press Esc to cancel.")
+        Me.flx_ItemList.Location = New System.Drawing.Point(0, 0)
+        Me.flx_ItemList.Name = "flx_ItemList"
+        Me.flx_ItemList.Rows.DefaultSize = 20
+        Me.hlpProvdr.SetShowHelp(Me.flx_ItemList, True)
+        Me.flx_ItemList.Size = New System.Drawing.Size(480, 112)
+        Me.flx_ItemList.StyleInfo = resources.GetString("flx_ItemList.StyleInfo")
+        Me.flx_ItemList.TabIndex = 0
+        Me.flx_ItemList.TabStop = False
+        Me.flx_ItemList.VisualStyle = C1.Win.C1FlexGrid.VisualStyle.System
+        '
+        'flx_Misc_Defalt
+        '
+        Me.flx_Misc_Defalt.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.flx_Misc_Defalt.ColumnInfo = "10,1,0,0,0,100,Columns:"
+        Me.flx_Misc_Defalt.ContextMenuStrip = Me.cntxtAddLessmnu
+        Me.flx_Misc_Defalt.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.flx_Misc_Defalt.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.hlpProvdr.SetHelpNavigator(Me.flx_Misc_Defalt, System.Windows.Forms.HelpNavigator.Topic)
+        Me.flx_Misc_Defalt.Location = New System.Drawing.Point(0, 0)
+        Me.flx_Misc_Defalt.Name = "flx_Misc_Defalt"
+        Me.flx_Misc_Defalt.Rows.DefaultSize = 20
+        Me.hlpProvdr.SetShowHelp(Me.flx_Misc_Defalt, True)
+        Me.flx_Misc_Defalt.Size = New System.Drawing.Size(200, 100)
+        Me.flx_Misc_Defalt.StyleInfo = resources.GetString("flx_Misc_Defalt.StyleInfo")
+        Me.flx_Misc_Defalt.TabIndex = 0
+        '
+        'flx_Misc
+        '
+        Me.flx_Misc.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.flx_Misc.ColumnInfo = "10,1,0,0,0,100,Columns:"
+        Me.flx_Misc.ContextMenuStrip = Me.cntxtAddLessmnu
+        Me.flx_Misc.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.flx_Misc.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.hlpProvdr.SetHelpNavigator(Me.flx_Misc, System.Windows.Forms.HelpNavigator.Topic)
+        Me.flx_Misc.Location = New System.Drawing.Point(0, 0)
+        Me.flx_Misc.Name = "flx_Misc"
+        Me.flx_Misc.Rows.DefaultSize = 20
+        Me.hlpProvdr.SetShowHelp(Me.flx_Misc, True)
+        Me.flx_Misc.Size = New System.Drawing.Size(200, 100)
+        Me.flx_Misc.StyleInfo = resources.GetString("flx_Misc.StyleInfo")
+        Me.flx_Misc.TabIndex = 0
+        '
+        'MCalendar
+        '
+        Me.MCalendar.BackColor = System.Drawing.Color.NavajoWhite
+        Me.MCalendar.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.MCalendar.Location = New System.Drawing.Point(373, 187)
+        Me.MCalendar.Name = "MCalendar"
+        Me.MCalendar.TabIndex = 8
+        Me.MCalendar.TabStop = False
+        Me.MCalendar.TitleBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        '
+        'pnl_ItemList
+        '
+        Me.pnl_ItemList.Controls.Add(Me.flx_ItemList)
+        Me.pnl_ItemList.Location = New System.Drawing.Point(510, 354)
+        Me.pnl_ItemList.Name = "pnl_ItemList"
+        Me.pnl_ItemList.Size = New System.Drawing.Size(480, 112)
+        Me.pnl_ItemList.TabIndex = 42
+        Me.pnl_ItemList.TabStop = True
+        '
+        'txt_GrdEditor
+        '
+        Me.txt_GrdEditor.Location = New System.Drawing.Point(668, 471)
+        Me.txt_GrdEditor.Name = "txt_GrdEditor"
+        Me.txt_GrdEditor.Size = New System.Drawing.Size(100, 21)
+        Me.txt_GrdEditor.TabIndex = 43
+        Me.txt_GrdEditor.Visible = False
+        '
+        'btn_Previous
+        '
+        Me.btn_Previous.Location = New System.Drawing.Point(282, 498)
+        Me.btn_Previous.Name = "btn_Previous"
+        Me.btn_Previous.Size = New System.Drawing.Size(121, 28)
+        Me.btn_Previous.TabIndex = 9
+        Me.btn_Previous.Text = "&Previous [Ctrl+PgDn]"
+        Me.btn_Previous.UseVisualStyleBackColor = True
+        '
+        'btn_Next
+        '
+        Me.btn_Next.Location = New System.Drawing.Point(409, 498)
+        Me.btn_Next.Name = "btn_Next"
+        Me.btn_Next.Size = New System.Drawing.Size(121, 28)
+        Me.btn_Next.TabIndex = 8
+        Me.btn_Next.Text = "&Next [Ctrl+PgUp]"
+        Me.btn_Next.UseVisualStyleBackColor = True
+        '
+        'gpBx_Entry
+        '
+        Me.gpBx_Entry.Controls.Add(Me.pnl_flxTotal)
+        Me.gpBx_Entry.Controls.Add(Me.Panel2)
+        Me.gpBx_Entry.Location = New System.Drawing.Point(12, 105)
+        Me.gpBx_Entry.Name = "gpBx_Entry"
+        Me.gpBx_Entry.Size = New System.Drawing.Size(842, 162)
+        Me.gpBx_Entry.TabIndex = 1
+        '
+        'gpBx_AddLess
+        '
+        Me.gpBx_AddLess.Controls.Add(Me.ItemGridPanel)
+        Me.gpBx_AddLess.Controls.Add(Me.pnl_ALTotl)
+        Me.gpBx_AddLess.Location = New System.Drawing.Point(12, 273)
+        Me.gpBx_AddLess.Name = "gpBx_AddLess"
+        Me.gpBx_AddLess.Size = New System.Drawing.Size(200, 100)
+        Me.gpBx_AddLess.TabIndex = 2
+        '
+        'lbl_NetAmount
+        '
+        Me.lbl_NetAmount.AutoSize = True
+        Me.lbl_NetAmount.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_NetAmount.ForeColor = System.Drawing.Color.Red
+        Me.lbl_NetAmount.Location = New System.Drawing.Point(76, 390)
+        Me.lbl_NetAmount.Name = "lbl_NetAmount"
+        Me.lbl_NetAmount.Size = New System.Drawing.Size(114, 19)
+        Me.lbl_NetAmount.TabIndex = 50
+        Me.lbl_NetAmount.Text = "Amount : 0.00"
+        '
+        'gbBx_Misc
+        '
+        Me.gbBx_Misc.Controls.Add(Me.flx_Misc_Defalt)
+        Me.gbBx_Misc.Location = New System.Drawing.Point(275, 351)
+        Me.gbBx_Misc.Name = "gbBx_Misc"
+        Me.gbBx_Misc.Size = New System.Drawing.Size(200, 100)
+        Me.gbBx_Misc.TabIndex = 3
+        '
+        'MiscFlexPanel
+        '
+        Me.MiscFlexPanel.Controls.Add(Me.flx_Misc)
+        Me.MiscFlexPanel.Location = New System.Drawing.Point(638, 326)
+        Me.MiscFlexPanel.Name = "MiscFlexPanel"
+        Me.MiscFlexPanel.Size = New System.Drawing.Size(200, 100)
+        Me.MiscFlexPanel.TabIndex = 4
+        '
+        'pnl_acinfo
+        '
+        Me.pnl_acinfo.BackColor = System.Drawing.Color.Ivory
+        Me.pnl_acinfo.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pnl_acinfo.Controls.Add(Me.lbl_phone)
+        Me.pnl_acinfo.Controls.Add(Me.Label11)
+        Me.pnl_acinfo.Controls.Add(Me.lbl_trans)
+        Me.pnl_acinfo.Controls.Add(Me.Label9)
+        Me.pnl_acinfo.Controls.Add(Me.lbl_tin)
+        Me.pnl_acinfo.Controls.Add(Me.Label6)
+        Me.pnl_acinfo.Controls.Add(Me.lbl_pan)
+        Me.pnl_acinfo.Controls.Add(Me.Label4)
+        Me.pnl_acinfo.Controls.Add(Me.LBL_BROKER)
+        Me.pnl_acinfo.Controls.Add(Me.Label7)
+        Me.pnl_acinfo.Controls.Add(Me.LBL_CODE)
+        Me.pnl_acinfo.Controls.Add(Me.Label5)
+        Me.pnl_acinfo.Controls.Add(Me.LBL_ADDRESS)
+        Me.pnl_acinfo.Controls.Add(Me.Label3)
+        Me.pnl_acinfo.Controls.Add(Me.lbl_party)
+        Me.pnl_acinfo.Controls.Add(Me.Label8)
+        Me.pnl_acinfo.Location = New System.Drawing.Point(255, 185)
+        Me.pnl_acinfo.Name = "pnl_acinfo"
+        Me.pnl_acinfo.Size = New System.Drawing.Size(391, 167)
+        Me.pnl_acinfo.TabIndex = 61
+        '
+        'lbl_phone
+        '
+        Me.lbl_phone.AutoSize = True
+        Me.lbl_phone.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_phone.ForeColor = System.Drawing.Color.Black
+        Me.lbl_phone.Location = New System.Drawing.Point(74, 146)
+        Me.lbl_phone.Name = "lbl_phone"
+        Me.lbl_phone.Size = New System.Drawing.Size(88, 13)
+        Me.lbl_phone.TabIndex = 31
+        Me.lbl_phone.Text = "Account Name"
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.Location = New System.Drawing.Point(4, 146)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(41, 13)
+        Me.Label11.TabIndex = 30
+        Me.Label11.Text = "Phone:"
+        '
+        'lbl_trans
+        '
+        Me.lbl_trans.AutoSize = True
+        Me.lbl_trans.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_trans.ForeColor = System.Drawing.Color.Black
+        Me.lbl_trans.Location = New System.Drawing.Point(74, 127)
+        Me.lbl_trans.Name = "lbl_trans"
+        Me.lbl_trans.Size = New System.Drawing.Size(88, 13)
+        Me.lbl_trans.TabIndex = 29
+        Me.lbl_trans.Text = "Account Name"
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(4, 127)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(68, 13)
+        Me.Label9.TabIndex = 28
+        Me.Label9.Text = "Transporter:"
+        '
+        'lbl_tin
+        '
+        Me.lbl_tin.AutoSize = True
+        Me.lbl_tin.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_tin.ForeColor = System.Drawing.Color.Black
+        Me.lbl_tin.Location = New System.Drawing.Point(287, 92)
+        Me.lbl_tin.Name = "lbl_tin"
+        Me.lbl_tin.Size = New System.Drawing.Size(79, 13)
+        Me.lbl_tin.TabIndex = 27
+        Me.lbl_tin.Text = "AAAAA0000A"
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Location = New System.Drawing.Point(260, 92)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(28, 13)
+        Me.Label6.TabIndex = 26
+        Me.Label6.Text = "TIN:"
+        '
+        'lbl_pan
+        '
+        Me.lbl_pan.AutoSize = True
+        Me.lbl_pan.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_pan.ForeColor = System.Drawing.Color.Black
+        Me.lbl_pan.Location = New System.Drawing.Point(175, 92)
+        Me.lbl_pan.Name = "lbl_pan"
+        Me.lbl_pan.Size = New System.Drawing.Size(79, 13)
+        Me.lbl_pan.TabIndex = 25
+        Me.lbl_pan.Text = "AAAAA0000A"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(131, 92)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(46, 13)
+        Me.Label4.TabIndex = 24
+        Me.Label4.Text = "PA NO.:"
+        '
+        'LBL_BROKER
+        '
+        Me.LBL_BROKER.AutoSize = True
+        Me.LBL_BROKER.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_BROKER.ForeColor = System.Drawing.Color.Black
+        Me.LBL_BROKER.Location = New System.Drawing.Point(74, 110)
+        Me.LBL_BROKER.Name = "LBL_BROKER"
+        Me.LBL_BROKER.Size = New System.Drawing.Size(88, 13)
+        Me.LBL_BROKER.TabIndex = 23
+        Me.LBL_BROKER.Text = "Account Name"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Location = New System.Drawing.Point(4, 110)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(42, 13)
+        Me.Label7.TabIndex = 22
+        Me.Label7.Text = "Broker:"
+        '
+        'LBL_CODE
+        '
+        Me.LBL_CODE.AutoSize = True
+        Me.LBL_CODE.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_CODE.ForeColor = System.Drawing.Color.Black
+        Me.LBL_CODE.Location = New System.Drawing.Point(74, 92)
+        Me.LBL_CODE.Name = "LBL_CODE"
+        Me.LBL_CODE.Size = New System.Drawing.Size(51, 13)
+        Me.LBL_CODE.TabIndex = 21
+        Me.LBL_CODE.Text = "DA0001"
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Location = New System.Drawing.Point(4, 92)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(36, 13)
+        Me.Label5.TabIndex = 20
+        Me.Label5.Text = "Code:"
+        '
+        'LBL_ADDRESS
+        '
+        Me.LBL_ADDRESS.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_ADDRESS.ForeColor = System.Drawing.Color.Black
+        Me.LBL_ADDRESS.Location = New System.Drawing.Point(59, 24)
+        Me.LBL_ADDRESS.Name = "LBL_ADDRESS"
+        Me.LBL_ADDRESS.Size = New System.Drawing.Size(327, 61)
+        Me.LBL_ADDRESS.TabIndex = 19
+        Me.LBL_ADDRESS.Text = "Account Name"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(4, 25)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(50, 13)
+        Me.Label3.TabIndex = 18
+        Me.Label3.Text = "Address:"
+        '
+        'lbl_party
+        '
+        Me.lbl_party.AutoSize = True
+        Me.lbl_party.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_party.ForeColor = System.Drawing.Color.Black
+        Me.lbl_party.Location = New System.Drawing.Point(59, 4)
+        Me.lbl_party.Name = "lbl_party"
+        Me.lbl_party.Size = New System.Drawing.Size(88, 13)
+        Me.lbl_party.TabIndex = 17
+        Me.lbl_party.Text = "Account Name"
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.Location = New System.Drawing.Point(4, 5)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(50, 13)
+        Me.Label8.TabIndex = 16
+        Me.Label8.Text = "Account:"
+        '
+        'LBL_TDSLESSAMT
+        '
+        Me.LBL_TDSLESSAMT.AutoSize = True
+        Me.LBL_TDSLESSAMT.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_TDSLESSAMT.ForeColor = System.Drawing.Color.Red
+        Me.LBL_TDSLESSAMT.Location = New System.Drawing.Point(21, 409)
+        Me.LBL_TDSLESSAMT.Name = "LBL_TDSLESSAMT"
+        Me.LBL_TDSLESSAMT.Size = New System.Drawing.Size(191, 19)
+        Me.LBL_TDSLESSAMT.TabIndex = 63
+        Me.LBL_TDSLESSAMT.Text = "TDS Less Amount : 0.00"
+        '
+        'btnEData
+        '
+        Me.btnEData.Location = New System.Drawing.Point(275, 466)
+        Me.btnEData.Name = "btnEData"
+        Me.btnEData.Size = New System.Drawing.Size(105, 28)
+        Me.btnEData.TabIndex = 69
+        Me.btnEData.TabStop = False
+        Me.btnEData.Text = "E-Data [Ctrl+F3]"
+        Me.btnEData.UseVisualStyleBackColor = True
+        '
+        'salereturnfrm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1041, 536)
+        Me.Controls.Add(Me.btnEData)
+        Me.Controls.Add(Me.LBL_TDSLESSAMT)
+        Me.Controls.Add(Me.txtmsk_LRdt)
+        Me.Controls.Add(Me.pnl_acinfo)
+        Me.Controls.Add(Me.MiscFlexPanel)
+        Me.Controls.Add(Me.gbBx_Misc)
+        Me.Controls.Add(Me.gpBx_AddLess)
+        Me.Controls.Add(Me.gpBx_Entry)
+        Me.Controls.Add(Me.lbl_NetAmount)
+        Me.Controls.Add(Me.txt_GrdEditor)
+        Me.Controls.Add(Me.MCalendar)
+        Me.Controls.Add(Me.pnl_ItemList)
+        Me.Controls.Add(Me.pnl_MainProcess)
+        Me.Controls.Add(Me.btn_Refresh)
+        Me.Controls.Add(Me.btn_Next)
+        Me.Controls.Add(Me.btn_Print)
+        Me.Controls.Add(Me.btn_Previous)
+        Me.Controls.Add(Me.btn_Save)
+        Me.Controls.Add(Me.btn_Close)
+        Me.Controls.Add(Me.gpBx_Head_1)
+        Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.HelpButton = True
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "salereturnfrm"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "SaleIxvezoBasicFrm"
+        Me.ItemGridPanel.ResumeLayout(False)
+        CType(Me.flx_AddLess, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.cntxtAddLessmnu.ResumeLayout(False)
+        Me.pnl_ALTotl.ResumeLayout(False)
+        CType(Me.flx_AlTotal, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel2.ResumeLayout(False)
+        CType(Me.flx_Entry, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.pnl_flxTotal.ResumeLayout(False)
+        CType(Me.flx_ETotals, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.gpBx_Head_1.ResumeLayout(False)
+        Me.gpBx_Head_1.PerformLayout()
+        Me.pnl_MainProcess.ResumeLayout(False)
+        Me.pnl_MainProcess.PerformLayout()
+        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ErrProvdr, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.flx_ItemList, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.flx_Misc_Defalt, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.flx_Misc, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.pnl_ItemList.ResumeLayout(False)
+        Me.gpBx_Entry.ResumeLayout(False)
+        Me.gpBx_AddLess.ResumeLayout(False)
+        Me.gbBx_Misc.ResumeLayout(False)
+        Me.MiscFlexPanel.ResumeLayout(False)
+        Me.pnl_acinfo.ResumeLayout(False)
+        Me.pnl_acinfo.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+End Class

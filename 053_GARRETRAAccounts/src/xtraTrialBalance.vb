@@ -1,0 +1,6 @@
+''' <summary>
+''' Code half of the form; controls are created in InitializeComponent.
+''' </summary>
+Class xtraTrialBalance
+
+End Class

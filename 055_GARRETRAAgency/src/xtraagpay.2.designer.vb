@@ -1,0 +1,55 @@
+Partial Class xtraagpay
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents LayoutControl1 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents GroupControl1 As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents LayoutControlGroup1 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControl2 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents gpbx_main As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents TXT_CUSTOMER As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlItem2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_SUPPLIER As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlItem3 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents txt_slip As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlItem5 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LAYOTITM_VOUCHER As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents txt_grp_name As System.Windows.Forms.Label
+    Friend WithEvents CcoItem As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents txt_sgp As System.Windows.Forms.Label
+    Friend WithEvents LayoutControlItem8 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents flx_entry As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents LayoutControlItem9 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents flxe_tot As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents LayoutControlItem10 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem11 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents flx_binf_tot As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents LayoutControlItem12 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents btn_Close As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btn_save As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btn_refresh As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btn_print As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents TextEdit1 As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents flx_bills As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents LayoutControlItem17 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents lbl_COMM_PERC As System.Windows.Forms.Label
+    Friend WithEvents LOUTIEM_COMM As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_DATE As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents LayoutControlItem7 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_DD_AMT As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LOUTIEM_DDAMT As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_DD_BAL As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LOUTIEM_DDBAL As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents PROBAR As DevExpress.XtraEditors.ProgressBarControl
+    Friend WithEvents TXT_BROK_PERC As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents TXT_BROK_ON_AMT As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents TXT_BROK_RECD_AMT As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents TXT_BROK_RECD_DT As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents TXT_BROK_DEDUCT As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlGroup3 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem24 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem22 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem21 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem23 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem25 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_REMARKS_MEMO As DevExpress.XtraEditors.MemoEdit
+End Class

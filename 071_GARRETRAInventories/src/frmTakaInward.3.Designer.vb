@@ -1,0 +1,53 @@
+Partial Class frmTakaInward
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MCalendar As System.Windows.Forms.MonthCalendar
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RefreshALDescriptionListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RefreshItemQualityListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnl_ItemList As System.Windows.Forms.Panel
+    Friend WithEvents flx_ItemList As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents txt_GrdEditor As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Previous As System.Windows.Forms.Button
+    Friend WithEvents btn_Next As System.Windows.Forms.Button
+    Friend WithEvents gpBx_Entry As System.Windows.Forms.Panel
+    Friend WithEvents gpBx_AddLess As System.Windows.Forms.Panel
+    Friend WithEvents lbl_NetAmount As System.Windows.Forms.Label
+    Friend WithEvents gbBx_Misc As System.Windows.Forms.Panel
+    Friend WithEvents flx_Misc_Defalt As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents pnl_flxMic As System.Windows.Forms.Panel
+    Friend WithEvents flx_Misc As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents txt_delivery As System.Windows.Forms.TextBox
+    Friend WithEvents txt_remarks As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Remarks As System.Windows.Forms.Label
+    Friend WithEvents pnl_odr_lst As System.Windows.Forms.Panel
+    Friend WithEvents flx_taka_total As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents flx_taka_Entry As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents btn_o_ok As System.Windows.Forms.Button
+    Friend WithEvents btn_o_close As System.Windows.Forms.Button
+    Friend WithEvents pnl_title As System.Windows.Forms.Panel
+    Friend WithEvents lbl_taka As System.Windows.Forms.Label
+    Friend WithEvents flx_lots As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txt_search As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_msg As System.Windows.Forms.Label
+    Friend WithEvents pnl_acinfo As System.Windows.Forms.Panel
+    Friend WithEvents lbl_phone As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents lbl_trans As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents lbl_tin As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents lbl_pan As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents LBL_BROKER As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents LBL_CODE As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents LBL_ADDRESS As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lbl_party As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents lbl_TDS_msg As System.Windows.Forms.Label
+End Class

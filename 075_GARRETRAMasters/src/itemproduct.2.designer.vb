@@ -1,0 +1,51 @@
+Partial Class itemproduct
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtDescptn As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents NumEdtRate As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents NumEdtVATPerc As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents chkBxRateIncVAT As System.Windows.Forms.CheckBox
+    Friend WithEvents btn_save As System.Windows.Forms.Button
+    Friend WithEvents btn_Close As System.Windows.Forms.Button
+    Friend WithEvents ErrProvdr As System.Windows.Forms.ErrorProvider
+    Friend WithEvents btn_Refresh As System.Windows.Forms.Button
+    Friend WithEvents NumEdtSPrice As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cmb_PER As System.Windows.Forms.ComboBox
+    Friend WithEvents NumEditCut As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents cmb_IT_GpName As System.Windows.Forms.ComboBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Items As System.Windows.Forms.ComboBox
+    Friend WithEvents txt_Code As System.Windows.Forms.TextBox
+    Friend WithEvents NumEdtPack As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents lbl_pack As System.Windows.Forms.Label
+    Friend WithEvents txt_bathno As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As Label
+    Friend WithEvents txt_hsncode As TextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents cmb_al_desc As ComboBox
+    Friend WithEvents Label16 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents chkbx_EnbleVat As CheckBox
+    Friend WithEvents gpItems As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents btn_delete As Button
+    Friend WithEvents chkStock As CheckBox
+    Friend WithEvents cmb_subgroup As ComboBox
+    Friend WithEvents lbl_subgrp As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents numRetail As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents Label19 As Label
+    Friend WithEvents R_05 As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents Label18 As Label
+    Friend WithEvents R_04 As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents Label17 As Label
+    Friend WithEvents R_03 As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents Label12 As Label
+End Class

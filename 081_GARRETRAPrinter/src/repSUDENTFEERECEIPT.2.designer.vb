@@ -1,0 +1,69 @@
+Imports DevExpress.XtraReports.UI
+
+Partial Class repSUDENTFEERECEIPT
+    Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Friend WithEvents XrLine16 As XRLine
+    Friend WithEvents XrLabel53 As XRLabel
+    Friend WithEvents XrLabel52 As XRLabel
+    Friend WithEvents XrLine17 As XRLine
+    Friend WithEvents XrLine18 As XRLine
+    Friend WithEvents XrLabel54 As XRLabel
+    Friend WithEvents XrLine23 As XRLine
+    Friend WithEvents XrLabel62 As XRLabel
+    Friend WithEvents XrLabel61 As XRLabel
+    Friend WithEvents XrLine22 As XRLine
+    Friend WithEvents XrLine21 As XRLine
+    Friend WithEvents XrLabel60 As XRLabel
+    Friend WithEvents XrLabel59 As XRLabel
+    Friend WithEvents XrLine20 As XRLine
+    Friend WithEvents XrLabel58 As XRLabel
+    Friend WithEvents XrLabel57 As XRLabel
+    Friend WithEvents XrLine19 As XRLine
+    Friend WithEvents XrLabel56 As XRLabel
+    Friend WithEvents XrLabel55 As XRLabel
+    Friend WithEvents XrLine24 As XRLine
+    Friend WithEvents XrLabel65 As XRLabel
+    Friend WithEvents XrLabel64 As XRLabel
+    Friend WithEvents XrLabel63 As XRLabel
+    Friend WithEvents XrLabel68 As XRLabel
+    Friend WithEvents XrLabel67 As XRLabel
+    Friend WithEvents XrLine26 As XRLine
+    Friend WithEvents XrLabel66 As XRLabel
+    Friend WithEvents XrLine25 As XRLine
+    Friend WithEvents XrLabel80 As XRLabel
+    Friend WithEvents XrLabel79 As XRLabel
+    Friend WithEvents XrLabel78 As XRLabel
+    Friend WithEvents XrLabel77 As XRLabel
+    Friend WithEvents XrLabel76 As XRLabel
+    Friend WithEvents XrLabel75 As XRLabel
+    Friend WithEvents XrLabel74 As XRLabel
+    Friend WithEvents XrLabel73 As XRLabel
+    Friend WithEvents XrLabel72 As XRLabel
+    Friend WithEvents XrLine27 As XRLine
+    Friend WithEvents XrLabel71 As XRLabel
+    Friend WithEvents XrLabel70 As XRLabel
+    Friend WithEvents XrLabel69 As XRLabel
+    Friend WithEvents XrLabel84 As XRLabel
+    Friend WithEvents XrLabel83 As XRLabel
+    Friend WithEvents XrLine29 As XRLine
+    Friend WithEvents XrLabel82 As XRLabel
+    Friend WithEvents XrLabel81 As XRLabel
+    Friend WithEvents XrLine28 As XRLine
+    Friend WithEvents XrLine31 As XRLine
+    Friend WithEvents XrLabel85 As XRLabel
+    Friend WithEvents XrLine30 As XRLine
+    Friend WithEvents XrLine32 As XRLine
+    Friend WithEvents XrLabel87 As XRLabel
+    Friend WithEvents XrLabel86 As XRLabel
+    Friend WithEvents XrLine34 As XRLine
+    Friend WithEvents XrLabel91 As XRLabel
+    Friend WithEvents XrLabel90 As XRLabel
+    Friend WithEvents XrLine33 As XRLine
+    Friend WithEvents XrLabel89 As XRLabel
+    Friend WithEvents XrLabel88 As XRLabel
+    Friend WithEvents XrLabel92 As XRLabel
+    Friend WithEvents XrLine35 As XRLine
+    Friend WithEvents XrLabel93 As XRLabel
+    Friend WithEvents XrLine36 As XRLine
+End Class

@@ -1,0 +1,60 @@
+Partial Class xtraPartyPendlst
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents styctrl As DevExpress.XtraEditors.StyleController
+    Friend WithEvents layoutMainCtrl As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControlGroup1 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents btnShow As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem4 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents btnClose As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem6 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_LAY_OUT As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents SimpleSeparator1 As DevExpress.XtraLayout.SimpleSeparator
+    Friend WithEvents EmptySpaceItem2 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents cmbchkParty As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents cmbchkSalesMan As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents cmbchkCity As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents cmbchkAgent As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents cmbchkArea As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents txtDaysFrom As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents txtDaysTo As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents CKD_CMB_COMP As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents cmbchkAccount As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents cmbchkState As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents TXT_REP_TITLE As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents CMB_COND_FLDS1 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents CMB_COND_TYPE1 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents TXT_COND_TEXT1 As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents CMB_COND_OPERATR As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents CMB_COND_FLDS2 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents CMB_COND_TYPE2 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents TXT_COND_TEXT2 As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents CMB_FILTER As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents CMB_COMM_MODE As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents CMB_COMM_WPAY As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents CMB_DOC_BY As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents CMB_AC_GROUPS As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents TXT_SIDEDAYS As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents TXT_INT_PERC As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents CMB_HASTE As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents CMB_MENUS As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents CHK_DELIVRYTO As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem20 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem21 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem22 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem23 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem24 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem25 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem26 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem28 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem11 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LAYITM_COMM_WPAY As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem7 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem34 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem35 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem16 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem30 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem15 As DevExpress.XtraLayout.LayoutControlItem
+
+End Class

@@ -1,0 +1,790 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class xtraStudentFeeList
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(xtraStudentFeeList))
+        Me.TABCTRL = New DevExpress.XtraTab.XtraTabControl()
+        Me.XtraTabPage1 = New DevExpress.XtraTab.XtraTabPage()
+        Me.layoutMainCtrl = New DevExpress.XtraLayout.LayoutControl()
+        Me.CMB_REC_MENU = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CMB_BOOK = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.PBAR = New DevExpress.XtraEditors.ProgressBarControl()
+        Me.CMB_DIVSION = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CMB_STANDARD = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CMB_STUDENT = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CMB_FITER = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.BTN_PREVIEW = New DevExpress.XtraEditors.SimpleButton()
+        Me.BTN_CLOSE = New DevExpress.XtraEditors.SimpleButton()
+        Me.TXT_REP_TITLE = New DevExpress.XtraEditors.TextEdit()
+        Me.CMB_LAYOUT = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.CMB_COMPANY = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.TXT_DT_TO = New C1.Win.C1Input.C1DateEdit()
+        Me.TXT_DT_FROM = New C1.Win.C1Input.C1DateEdit()
+        Me.LayoutControlGroup1 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.LayoutControlItem1 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem2 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem12 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.EmptySpaceItem1 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.LayoutControlItem13 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.EmptySpaceItem2 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.LayoutControlItem9 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem8 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem7 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem3 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem15 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem16 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem6 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem4 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem5 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem17 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.STYLECTRL = New DevExpress.XtraEditors.StyleController(Me.components)
+        Me.XtraTabPage2 = New DevExpress.XtraTab.XtraTabPage()
+        Me.LayoutControl3 = New DevExpress.XtraLayout.LayoutControl()
+        Me.BTN_BACK = New DevExpress.XtraEditors.SimpleButton()
+        Me.SASPREVIEW = New GARRETRA.Printer.GARRETRAPreviewCtrl()
+        Me.LayoutControlGroup3 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.LayoutControlItem11 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem14 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.EmptySpaceItem3 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.LayoutControl2 = New DevExpress.XtraLayout.LayoutControl()
+        Me.LayoutControlGroup2 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.LayoutControlItem10 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.TXT_BASCAMT = New DevExpress.XtraEditors.TextEdit()
+        Me.LayoutControlItem18 = New DevExpress.XtraLayout.LayoutControlItem()
+        CType(Me.TABCTRL, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TABCTRL.SuspendLayout()
+        Me.XtraTabPage1.SuspendLayout()
+        CType(Me.layoutMainCtrl, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.layoutMainCtrl.SuspendLayout()
+        CType(Me.CMB_REC_MENU.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_BOOK.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PBAR.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_DIVSION.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_STANDARD.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_STUDENT.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_FITER.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_REP_TITLE.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_LAYOUT.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_COMPANY.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_DT_TO, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_DT_FROM, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlGroup1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem12, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem13, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem9, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem8, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem7, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem15, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem16, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem17, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.STYLECTRL, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.XtraTabPage2.SuspendLayout()
+        CType(Me.LayoutControl3, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.LayoutControl3.SuspendLayout()
+        CType(Me.LayoutControlGroup3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem11, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem14, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControl2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.LayoutControl2.SuspendLayout()
+        CType(Me.LayoutControlGroup2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem10, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_BASCAMT.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem18, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'TABCTRL
+        '
+        Me.TABCTRL.Location = New System.Drawing.Point(3, 3)
+        Me.TABCTRL.Name = "TABCTRL"
+        Me.TABCTRL.SelectedTabPage = Me.XtraTabPage1
+        Me.TABCTRL.Size = New System.Drawing.Size(1042, 443)
+        Me.TABCTRL.TabIndex = 0
+        Me.TABCTRL.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.XtraTabPage1, Me.XtraTabPage2})
+        '
+        'XtraTabPage1
+        '
+        Me.XtraTabPage1.Controls.Add(Me.layoutMainCtrl)
+        Me.XtraTabPage1.Name = "XtraTabPage1"
+        Me.XtraTabPage1.Size = New System.Drawing.Size(1040, 418)
+        Me.XtraTabPage1.Text = "XtraTabPage1"
+        '
+        'layoutMainCtrl
+        '
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_BASCAMT)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_REC_MENU)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_BOOK)
+        Me.layoutMainCtrl.Controls.Add(Me.PBAR)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_DIVSION)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_STANDARD)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_STUDENT)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_FITER)
+        Me.layoutMainCtrl.Controls.Add(Me.BTN_PREVIEW)
+        Me.layoutMainCtrl.Controls.Add(Me.BTN_CLOSE)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_REP_TITLE)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_LAYOUT)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_COMPANY)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_DT_TO)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_DT_FROM)
+        Me.layoutMainCtrl.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.layoutMainCtrl.Location = New System.Drawing.Point(0, 0)
+        Me.layoutMainCtrl.Name = "layoutMainCtrl"
+        Me.layoutMainCtrl.Root = Me.LayoutControlGroup1
+        Me.layoutMainCtrl.Size = New System.Drawing.Size(1040, 418)
+        Me.layoutMainCtrl.StyleController = Me.STYLECTRL
+        Me.layoutMainCtrl.TabIndex = 0
+        Me.layoutMainCtrl.Text = "LayoutControl1"
+        '
+        'CMB_REC_MENU
+        '
+        Me.CMB_REC_MENU.EnterMoveNextControl = True
+        Me.CMB_REC_MENU.Location = New System.Drawing.Point(855, 7)
+        Me.CMB_REC_MENU.Name = "CMB_REC_MENU"
+        Me.CMB_REC_MENU.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_REC_MENU.Size = New System.Drawing.Size(178, 22)
+        Me.CMB_REC_MENU.StyleController = Me.layoutMainCtrl
+        Me.CMB_REC_MENU.TabIndex = 27
+        '
+        'CMB_BOOK
+        '
+        Me.CMB_BOOK.EnterMoveNextControl = True
+        Me.CMB_BOOK.Location = New System.Drawing.Point(534, 33)
+        Me.CMB_BOOK.Name = "CMB_BOOK"
+        Me.CMB_BOOK.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_BOOK.Size = New System.Drawing.Size(499, 22)
+        Me.CMB_BOOK.StyleController = Me.layoutMainCtrl
+        Me.CMB_BOOK.TabIndex = 28
+        '
+        'PBAR
+        '
+        Me.PBAR.Location = New System.Drawing.Point(7, 372)
+        Me.PBAR.Name = "PBAR"
+        Me.PBAR.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
+        Me.PBAR.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
+        Me.PBAR.Properties.ProgressViewStyle = DevExpress.XtraEditors.Controls.ProgressViewStyle.Broken
+        Me.PBAR.Size = New System.Drawing.Size(1026, 12)
+        Me.PBAR.StyleController = Me.layoutMainCtrl
+        Me.PBAR.TabIndex = 31
+        '
+        'CMB_DIVSION
+        '
+        Me.CMB_DIVSION.EnterMoveNextControl = True
+        Me.CMB_DIVSION.Location = New System.Drawing.Point(341, 59)
+        Me.CMB_DIVSION.Name = "CMB_DIVSION"
+        Me.CMB_DIVSION.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_DIVSION.Size = New System.Drawing.Size(82, 22)
+        Me.CMB_DIVSION.StyleController = Me.layoutMainCtrl
+        Me.CMB_DIVSION.TabIndex = 29
+        '
+        'CMB_STANDARD
+        '
+        Me.CMB_STANDARD.EnterMoveNextControl = True
+        Me.CMB_STANDARD.Location = New System.Drawing.Point(114, 59)
+        Me.CMB_STANDARD.Name = "CMB_STANDARD"
+        Me.CMB_STANDARD.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_STANDARD.Size = New System.Drawing.Size(116, 22)
+        Me.CMB_STANDARD.StyleController = Me.layoutMainCtrl
+        Me.CMB_STANDARD.TabIndex = 28
+        '
+        'CMB_STUDENT
+        '
+        Me.CMB_STUDENT.EnterMoveNextControl = True
+        Me.CMB_STUDENT.Location = New System.Drawing.Point(534, 59)
+        Me.CMB_STUDENT.Name = "CMB_STUDENT"
+        Me.CMB_STUDENT.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_STUDENT.Size = New System.Drawing.Size(499, 22)
+        Me.CMB_STUDENT.StyleController = Me.layoutMainCtrl
+        Me.CMB_STUDENT.TabIndex = 27
+        '
+        'CMB_FITER
+        '
+        Me.CMB_FITER.EnterMoveNextControl = True
+        Me.CMB_FITER.Location = New System.Drawing.Point(534, 7)
+        Me.CMB_FITER.Name = "CMB_FITER"
+        Me.CMB_FITER.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_FITER.Properties.Items.AddRange(New Object() {"PENDING", "PAID", "ALL"})
+        Me.CMB_FITER.Properties.TextEditStyle = CType(2, DevExpress.XtraEditors.Controls.TextEditStyles)
+        Me.CMB_FITER.Size = New System.Drawing.Size(210, 22)
+        Me.CMB_FITER.StyleController = Me.layoutMainCtrl
+        Me.CMB_FITER.TabIndex = 28
+        '
+        'BTN_PREVIEW
+        '
+        Me.BTN_PREVIEW.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_PREVIEW.Appearance.Options.UseFont = True
+        Me.BTN_PREVIEW.Location = New System.Drawing.Point(706, 388)
+        Me.BTN_PREVIEW.Name = "BTN_PREVIEW"
+        Me.BTN_PREVIEW.Size = New System.Drawing.Size(162, 23)
+        Me.BTN_PREVIEW.StyleController = Me.layoutMainCtrl
+        Me.BTN_PREVIEW.TabIndex = 30
+        Me.BTN_PREVIEW.Text = "Preview [F5]"
+        '
+        'BTN_CLOSE
+        '
+        Me.BTN_CLOSE.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_CLOSE.Appearance.Options.UseFont = True
+        Me.BTN_CLOSE.Location = New System.Drawing.Point(872, 388)
+        Me.BTN_CLOSE.Name = "BTN_CLOSE"
+        Me.BTN_CLOSE.Size = New System.Drawing.Size(161, 23)
+        Me.BTN_CLOSE.StyleController = Me.layoutMainCtrl
+        Me.BTN_CLOSE.TabIndex = 29
+        Me.BTN_CLOSE.Text = "Close [F9]"
+        '
+        'TXT_REP_TITLE
+        '
+        Me.TXT_REP_TITLE.EnterMoveNextControl = True
+        Me.TXT_REP_TITLE.Location = New System.Drawing.Point(114, 85)
+        Me.TXT_REP_TITLE.Name = "TXT_REP_TITLE"
+        Me.TXT_REP_TITLE.Size = New System.Drawing.Size(309, 22)
+        Me.TXT_REP_TITLE.StyleController = Me.layoutMainCtrl
+        Me.TXT_REP_TITLE.TabIndex = 28
+        '
+        'CMB_LAYOUT
+        '
+        Me.CMB_LAYOUT.EnterMoveNextControl = True
+        Me.CMB_LAYOUT.Location = New System.Drawing.Point(744, 85)
+        Me.CMB_LAYOUT.Name = "CMB_LAYOUT"
+        Me.CMB_LAYOUT.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_LAYOUT.Properties.TextEditStyle = CType(2, DevExpress.XtraEditors.Controls.TextEditStyles)
+        Me.CMB_LAYOUT.Size = New System.Drawing.Size(289, 22)
+        Me.CMB_LAYOUT.StyleController = Me.layoutMainCtrl
+        Me.CMB_LAYOUT.TabIndex = 27
+        '
+        'CMB_COMPANY
+        '
+        Me.CMB_COMPANY.EnterMoveNextControl = True
+        Me.CMB_COMPANY.Location = New System.Drawing.Point(114, 33)
+        Me.CMB_COMPANY.Name = "CMB_COMPANY"
+        Me.CMB_COMPANY.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_COMPANY.Size = New System.Drawing.Size(309, 22)
+        Me.CMB_COMPANY.StyleController = Me.layoutMainCtrl
+        Me.CMB_COMPANY.TabIndex = 26
+        '
+        'TXT_DT_TO
+        '
+        Me.TXT_DT_TO.AllowSpinLoop = False
+        Me.TXT_DT_TO.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TXT_DT_TO.Calendar.DayNameLength = 1
+        Me.TXT_DT_TO.DisplayFormat.FormatType = CType(18, C1.Win.C1Input.FormatTypeEnum)
+        Me.TXT_DT_TO.DisplayFormat.Inherit = CType(220, C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_TO.EditFormat.FormatType = CType(18, C1.Win.C1Input.FormatTypeEnum)
+        Me.TXT_DT_TO.EditFormat.Inherit = CType(220, C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_TO.ImagePadding = New System.Windows.Forms.Padding(0, 0, 0, 0)
+        Me.TXT_DT_TO.Location = New System.Drawing.Point(330, 7)
+        Me.TXT_DT_TO.Name = "TXT_DT_TO"
+        Me.TXT_DT_TO.Size = New System.Drawing.Size(93, 19)
+        Me.TXT_DT_TO.TabIndex = 22
+        Me.TXT_DT_TO.Tag = Nothing
+        Me.TXT_DT_TO.Value = New Date(2013, 7, 27, 0, 50, 21, 0)
+        Me.TXT_DT_TO.VisibleButtons = CType(2, C1.Win.C1Input.DropDownControlButtonFlags)
+        '
+        'TXT_DT_FROM
+        '
+        Me.TXT_DT_FROM.AllowSpinLoop = False
+        Me.TXT_DT_FROM.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TXT_DT_FROM.Calendar.DayNameLength = 1
+        Me.TXT_DT_FROM.DisplayFormat.FormatType = CType(18, C1.Win.C1Input.FormatTypeEnum)
+        Me.TXT_DT_FROM.DisplayFormat.Inherit = CType(220, C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_FROM.EditFormat.FormatType = CType(18, C1.Win.C1Input.FormatTypeEnum)
+        Me.TXT_DT_FROM.EditFormat.Inherit = CType(220, C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_FROM.ImagePadding = New System.Windows.Forms.Padding(0, 0, 0, 0)
+        Me.TXT_DT_FROM.Location = New System.Drawing.Point(114, 7)
+        Me.TXT_DT_FROM.Name = "TXT_DT_FROM"
+        Me.TXT_DT_FROM.Size = New System.Drawing.Size(105, 19)
+        Me.TXT_DT_FROM.TabIndex = 21
+        Me.TXT_DT_FROM.Tag = Nothing
+        Me.TXT_DT_FROM.Value = New Date(2013, 7, 27, 0, 50, 28, 0)
+        Me.TXT_DT_FROM.VisibleButtons = CType(2, C1.Win.C1Input.DropDownControlButtonFlags)
+        '
+        'LayoutControlGroup1
+        '
+        Me.LayoutControlGroup1.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlGroup1.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlGroup1.CustomizationFormText = "LayoutControlGroup1"
+        Me.LayoutControlGroup1.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.LayoutControlGroup1.GroupBordersVisible = False
+        Me.LayoutControlGroup1.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem1, Me.LayoutControlItem2, Me.LayoutControlItem12, Me.EmptySpaceItem1, Me.LayoutControlItem13, Me.EmptySpaceItem2, Me.LayoutControlItem9, Me.LayoutControlItem8, Me.LayoutControlItem7, Me.LayoutControlItem3, Me.LayoutControlItem15, Me.LayoutControlItem16, Me.LayoutControlItem6, Me.LayoutControlItem4, Me.LayoutControlItem5, Me.LayoutControlItem17, Me.LayoutControlItem18})
+        Me.LayoutControlGroup1.Name = "LayoutControlGroup1"
+        Me.LayoutControlGroup1.Padding = New DevExpress.XtraLayout.Utils.Padding(5, 5, 5, 5)
+        Me.LayoutControlGroup1.Size = New System.Drawing.Size(1040, 418)
+        Me.LayoutControlGroup1.TextVisible = False
+        '
+        'LayoutControlItem1
+        '
+        Me.LayoutControlItem1.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem1.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem1.Control = Me.TXT_DT_FROM
+        Me.LayoutControlItem1.CustomizationFormText = "Date From:"
+        Me.LayoutControlItem1.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlItem1.Name = "LayoutControlItem1"
+        Me.LayoutControlItem1.Size = New System.Drawing.Size(216, 26)
+        Me.LayoutControlItem1.Text = "From Date:"
+        Me.LayoutControlItem1.TextSize = New System.Drawing.Size(104, 16)
+        '
+        'LayoutControlItem2
+        '
+        Me.LayoutControlItem2.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem2.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem2.Control = Me.TXT_DT_TO
+        Me.LayoutControlItem2.CustomizationFormText = "To:"
+        Me.LayoutControlItem2.Location = New System.Drawing.Point(216, 0)
+        Me.LayoutControlItem2.Name = "LayoutControlItem2"
+        Me.LayoutControlItem2.Size = New System.Drawing.Size(204, 26)
+        Me.LayoutControlItem2.Text = "To Date:"
+        Me.LayoutControlItem2.TextSize = New System.Drawing.Size(104, 16)
+        '
+        'LayoutControlItem12
+        '
+        Me.LayoutControlItem12.Control = Me.BTN_CLOSE
+        Me.LayoutControlItem12.CustomizationFormText = "LayoutControlItem12"
+        Me.LayoutControlItem12.Location = New System.Drawing.Point(865, 381)
+        Me.LayoutControlItem12.MaxSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem12.MinSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem12.Name = "LayoutControlItem12"
+        Me.LayoutControlItem12.Size = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem12.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem12.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem12.TextVisible = False
+        '
+        'EmptySpaceItem1
+        '
+        Me.EmptySpaceItem1.AllowHotTrack = False
+        Me.EmptySpaceItem1.CustomizationFormText = "EmptySpaceItem1"
+        Me.EmptySpaceItem1.Location = New System.Drawing.Point(0, 104)
+        Me.EmptySpaceItem1.Name = "EmptySpaceItem1"
+        Me.EmptySpaceItem1.Size = New System.Drawing.Size(1030, 261)
+        Me.EmptySpaceItem1.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'LayoutControlItem13
+        '
+        Me.LayoutControlItem13.Control = Me.BTN_PREVIEW
+        Me.LayoutControlItem13.CustomizationFormText = "LayoutControlItem13"
+        Me.LayoutControlItem13.Location = New System.Drawing.Point(699, 381)
+        Me.LayoutControlItem13.MaxSize = New System.Drawing.Size(166, 27)
+        Me.LayoutControlItem13.MinSize = New System.Drawing.Size(166, 27)
+        Me.LayoutControlItem13.Name = "LayoutControlItem13"
+        Me.LayoutControlItem13.Size = New System.Drawing.Size(166, 27)
+        Me.LayoutControlItem13.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem13.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem13.TextVisible = False
+        '
+        'EmptySpaceItem2
+        '
+        Me.EmptySpaceItem2.AllowHotTrack = False
+        Me.EmptySpaceItem2.CustomizationFormText = "EmptySpaceItem2"
+        Me.EmptySpaceItem2.Location = New System.Drawing.Point(0, 381)
+        Me.EmptySpaceItem2.Name = "EmptySpaceItem2"
+        Me.EmptySpaceItem2.Size = New System.Drawing.Size(699, 27)
+        Me.EmptySpaceItem2.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'LayoutControlItem9
+        '
+        Me.LayoutControlItem9.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem9.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem9.Control = Me.TXT_REP_TITLE
+        Me.LayoutControlItem9.CustomizationFormText = "Title:"
+        Me.LayoutControlItem9.Location = New System.Drawing.Point(0, 78)
+        Me.LayoutControlItem9.Name = "LayoutControlItem9"
+        Me.LayoutControlItem9.Size = New System.Drawing.Size(420, 26)
+        Me.LayoutControlItem9.Text = "Title:"
+        Me.LayoutControlItem9.TextSize = New System.Drawing.Size(104, 16)
+        '
+        'LayoutControlItem8
+        '
+        Me.LayoutControlItem8.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem8.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem8.Control = Me.CMB_LAYOUT
+        Me.LayoutControlItem8.CustomizationFormText = "Layout:"
+        Me.LayoutControlItem8.Location = New System.Drawing.Point(630, 78)
+        Me.LayoutControlItem8.Name = "LayoutControlItem8"
+        Me.LayoutControlItem8.Size = New System.Drawing.Size(400, 26)
+        Me.LayoutControlItem8.Text = "Layout:"
+        Me.LayoutControlItem8.TextSize = New System.Drawing.Size(104, 16)
+        '
+        'LayoutControlItem7
+        '
+        Me.LayoutControlItem7.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!)
+        Me.LayoutControlItem7.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem7.Control = Me.CMB_FITER
+        Me.LayoutControlItem7.CustomizationFormText = "Filter:"
+        Me.LayoutControlItem7.Location = New System.Drawing.Point(420, 0)
+        Me.LayoutControlItem7.Name = "LayoutControlItem7"
+        Me.LayoutControlItem7.Size = New System.Drawing.Size(321, 26)
+        Me.LayoutControlItem7.Text = "Fees Filter:"
+        Me.LayoutControlItem7.TextSize = New System.Drawing.Size(104, 16)
+        '
+        'LayoutControlItem3
+        '
+        Me.LayoutControlItem3.Control = Me.CMB_STUDENT
+        Me.LayoutControlItem3.CustomizationFormText = "Student:"
+        Me.LayoutControlItem3.Location = New System.Drawing.Point(420, 52)
+        Me.LayoutControlItem3.Name = "LayoutControlItem3"
+        Me.LayoutControlItem3.Size = New System.Drawing.Size(610, 26)
+        Me.LayoutControlItem3.Text = "Student:"
+        Me.LayoutControlItem3.TextSize = New System.Drawing.Size(104, 16)
+        '
+        'LayoutControlItem15
+        '
+        Me.LayoutControlItem15.Control = Me.PBAR
+        Me.LayoutControlItem15.CustomizationFormText = "LayoutControlItem15"
+        Me.LayoutControlItem15.Location = New System.Drawing.Point(0, 365)
+        Me.LayoutControlItem15.MaxSize = New System.Drawing.Size(0, 16)
+        Me.LayoutControlItem15.MinSize = New System.Drawing.Size(54, 16)
+        Me.LayoutControlItem15.Name = "LayoutControlItem15"
+        Me.LayoutControlItem15.Size = New System.Drawing.Size(1030, 16)
+        Me.LayoutControlItem15.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem15.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem15.TextVisible = False
+        '
+        'LayoutControlItem16
+        '
+        Me.LayoutControlItem16.Control = Me.CMB_BOOK
+        Me.LayoutControlItem16.CustomizationFormText = "Book:"
+        Me.LayoutControlItem16.Location = New System.Drawing.Point(420, 26)
+        Me.LayoutControlItem16.Name = "LayoutControlItem16"
+        Me.LayoutControlItem16.Size = New System.Drawing.Size(610, 26)
+        Me.LayoutControlItem16.Text = "Book:"
+        Me.LayoutControlItem16.TextSize = New System.Drawing.Size(104, 16)
+        '
+        'LayoutControlItem6
+        '
+        Me.LayoutControlItem6.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem6.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem6.Control = Me.CMB_COMPANY
+        Me.LayoutControlItem6.ControlAlignment = System.Drawing.ContentAlignment.MiddleLeft
+        Me.LayoutControlItem6.CustomizationFormText = "Company:"
+        Me.LayoutControlItem6.Location = New System.Drawing.Point(0, 26)
+        Me.LayoutControlItem6.Name = "LayoutControlItem6"
+        Me.LayoutControlItem6.Size = New System.Drawing.Size(420, 26)
+        Me.LayoutControlItem6.Text = "School:"
+        Me.LayoutControlItem6.TextSize = New System.Drawing.Size(104, 16)
+        Me.LayoutControlItem6.TrimClientAreaToControl = False
+        '
+        'LayoutControlItem4
+        '
+        Me.LayoutControlItem4.Control = Me.CMB_STANDARD
+        Me.LayoutControlItem4.CustomizationFormText = "Current Standard:"
+        Me.LayoutControlItem4.Location = New System.Drawing.Point(0, 52)
+        Me.LayoutControlItem4.Name = "LayoutControlItem4"
+        Me.LayoutControlItem4.Size = New System.Drawing.Size(227, 26)
+        Me.LayoutControlItem4.Text = "Current Standard:"
+        Me.LayoutControlItem4.TextSize = New System.Drawing.Size(104, 16)
+        '
+        'LayoutControlItem5
+        '
+        Me.LayoutControlItem5.Control = Me.CMB_DIVSION
+        Me.LayoutControlItem5.CustomizationFormText = "Division:"
+        Me.LayoutControlItem5.Location = New System.Drawing.Point(227, 52)
+        Me.LayoutControlItem5.Name = "LayoutControlItem5"
+        Me.LayoutControlItem5.Size = New System.Drawing.Size(193, 26)
+        Me.LayoutControlItem5.Text = "Division:"
+        Me.LayoutControlItem5.TextSize = New System.Drawing.Size(104, 16)
+        '
+        'LayoutControlItem17
+        '
+        Me.LayoutControlItem17.Control = Me.CMB_REC_MENU
+        Me.LayoutControlItem17.CustomizationFormText = "Receipt Menu:"
+        Me.LayoutControlItem17.Location = New System.Drawing.Point(741, 0)
+        Me.LayoutControlItem17.Name = "LayoutControlItem17"
+        Me.LayoutControlItem17.Size = New System.Drawing.Size(289, 26)
+        Me.LayoutControlItem17.Text = "Receipt Menu:"
+        Me.LayoutControlItem17.TextSize = New System.Drawing.Size(104, 16)
+        '
+        'STYLECTRL
+        '
+        Me.STYLECTRL.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.Appearance.Options.UseFont = True
+        Me.STYLECTRL.AppearanceDisabled.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.AppearanceDisabled.Options.UseFont = True
+        Me.STYLECTRL.AppearanceDropDown.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.AppearanceDropDown.Options.UseFont = True
+        Me.STYLECTRL.AppearanceDropDownHeader.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.AppearanceDropDownHeader.Options.UseFont = True
+        Me.STYLECTRL.AppearanceFocused.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.AppearanceFocused.Options.UseFont = True
+        Me.STYLECTRL.AppearanceReadOnly.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.AppearanceReadOnly.Options.UseFont = True
+        '
+        'XtraTabPage2
+        '
+        Me.XtraTabPage2.Controls.Add(Me.LayoutControl3)
+        Me.XtraTabPage2.Name = "XtraTabPage2"
+        Me.XtraTabPage2.Size = New System.Drawing.Size(1040, 418)
+        Me.XtraTabPage2.Text = "XtraTabPage2"
+        '
+        'LayoutControl3
+        '
+        Me.LayoutControl3.Controls.Add(Me.BTN_BACK)
+        Me.LayoutControl3.Controls.Add(Me.SASPREVIEW)
+        Me.LayoutControl3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LayoutControl3.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControl3.Name = "LayoutControl3"
+        Me.LayoutControl3.Root = Me.LayoutControlGroup3
+        Me.LayoutControl3.Size = New System.Drawing.Size(1040, 418)
+        Me.LayoutControl3.TabIndex = 0
+        Me.LayoutControl3.Text = "LayoutControl3"
+        '
+        'BTN_BACK
+        '
+        Me.BTN_BACK.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_BACK.Appearance.Options.UseFont = True
+        Me.BTN_BACK.Location = New System.Drawing.Point(876, 392)
+        Me.BTN_BACK.Name = "BTN_BACK"
+        Me.BTN_BACK.Size = New System.Drawing.Size(161, 23)
+        Me.BTN_BACK.StyleController = Me.LayoutControl3
+        Me.BTN_BACK.TabIndex = 31
+        Me.BTN_BACK.Text = "Back [Esc]"
+        '
+        'SASPREVIEW
+        '
+        Me.SASPREVIEW.Location = New System.Drawing.Point(3, 3)
+        Me.SASPREVIEW.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.SASPREVIEW.Name = "SASPREVIEW"
+        Me.SASPREVIEW.Size = New System.Drawing.Size(1034, 385)
+        Me.SASPREVIEW.TabIndex = 4
+        '
+        'LayoutControlGroup3
+        '
+        Me.LayoutControlGroup3.CustomizationFormText = "LayoutControlGroup3"
+        Me.LayoutControlGroup3.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.LayoutControlGroup3.GroupBordersVisible = False
+        Me.LayoutControlGroup3.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem11, Me.LayoutControlItem14, Me.EmptySpaceItem3})
+        Me.LayoutControlGroup3.Name = "LayoutControlGroup3"
+        Me.LayoutControlGroup3.Padding = New DevExpress.XtraLayout.Utils.Padding(1, 1, 1, 1)
+        Me.LayoutControlGroup3.Size = New System.Drawing.Size(1040, 418)
+        Me.LayoutControlGroup3.TextVisible = False
+        '
+        'LayoutControlItem11
+        '
+        Me.LayoutControlItem11.Control = Me.SASPREVIEW
+        Me.LayoutControlItem11.CustomizationFormText = "LayoutControlItem11"
+        Me.LayoutControlItem11.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlItem11.Name = "LayoutControlItem11"
+        Me.LayoutControlItem11.Size = New System.Drawing.Size(1038, 389)
+        Me.LayoutControlItem11.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem11.TextVisible = False
+        '
+        'LayoutControlItem14
+        '
+        Me.LayoutControlItem14.Control = Me.BTN_BACK
+        Me.LayoutControlItem14.CustomizationFormText = "LayoutControlItem14"
+        Me.LayoutControlItem14.Location = New System.Drawing.Point(873, 389)
+        Me.LayoutControlItem14.MaxSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem14.MinSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem14.Name = "LayoutControlItem14"
+        Me.LayoutControlItem14.Size = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem14.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem14.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem14.TextVisible = False
+        '
+        'EmptySpaceItem3
+        '
+        Me.EmptySpaceItem3.AllowHotTrack = False
+        Me.EmptySpaceItem3.CustomizationFormText = "EmptySpaceItem3"
+        Me.EmptySpaceItem3.Location = New System.Drawing.Point(0, 389)
+        Me.EmptySpaceItem3.Name = "EmptySpaceItem3"
+        Me.EmptySpaceItem3.Size = New System.Drawing.Size(873, 27)
+        Me.EmptySpaceItem3.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'LayoutControl2
+        '
+        Me.LayoutControl2.Controls.Add(Me.TABCTRL)
+        Me.LayoutControl2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LayoutControl2.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControl2.Name = "LayoutControl2"
+        Me.LayoutControl2.Root = Me.LayoutControlGroup2
+        Me.LayoutControl2.Size = New System.Drawing.Size(1048, 449)
+        Me.LayoutControl2.TabIndex = 1
+        Me.LayoutControl2.Text = "LayoutControl2"
+        '
+        'LayoutControlGroup2
+        '
+        Me.LayoutControlGroup2.CustomizationFormText = "LayoutControlGroup2"
+        Me.LayoutControlGroup2.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.LayoutControlGroup2.GroupBordersVisible = False
+        Me.LayoutControlGroup2.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem10})
+        Me.LayoutControlGroup2.Name = "LayoutControlGroup2"
+        Me.LayoutControlGroup2.Padding = New DevExpress.XtraLayout.Utils.Padding(1, 1, 1, 1)
+        Me.LayoutControlGroup2.Size = New System.Drawing.Size(1048, 449)
+        Me.LayoutControlGroup2.TextVisible = False
+        '
+        'LayoutControlItem10
+        '
+        Me.LayoutControlItem10.Control = Me.TABCTRL
+        Me.LayoutControlItem10.CustomizationFormText = "LayoutControlItem10"
+        Me.LayoutControlItem10.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlItem10.Name = "LayoutControlItem10"
+        Me.LayoutControlItem10.Size = New System.Drawing.Size(1046, 447)
+        Me.LayoutControlItem10.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem10.TextVisible = False
+        '
+        'TXT_BASCAMT
+        '
+        Me.TXT_BASCAMT.EditValue = "0"
+        Me.TXT_BASCAMT.EnterMoveNextControl = True
+        Me.TXT_BASCAMT.Location = New System.Drawing.Point(534, 85)
+        Me.TXT_BASCAMT.Name = "TXT_BASCAMT"
+        Me.TXT_BASCAMT.Properties.Appearance.Options.UseTextOptions = True
+        Me.TXT_BASCAMT.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
+        Me.TXT_BASCAMT.Properties.AppearanceDisabled.Options.UseTextOptions = True
+        Me.TXT_BASCAMT.Properties.AppearanceDisabled.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
+        Me.TXT_BASCAMT.Properties.AppearanceFocused.Options.UseTextOptions = True
+        Me.TXT_BASCAMT.Properties.AppearanceFocused.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
+        Me.TXT_BASCAMT.Properties.AppearanceReadOnly.Options.UseTextOptions = True
+        Me.TXT_BASCAMT.Properties.AppearanceReadOnly.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
+        Me.TXT_BASCAMT.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
+        Me.TXT_BASCAMT.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Numeric
+        Me.TXT_BASCAMT.Properties.Mask.EditMask = "f2"
+        Me.TXT_BASCAMT.Properties.Mask.MaskType = DevExpress.XtraEditors.Mask.MaskType.Numeric
+        Me.TXT_BASCAMT.Properties.Mask.UseMaskAsDisplayFormat = True
+        Me.TXT_BASCAMT.Size = New System.Drawing.Size(99, 22)
+        Me.TXT_BASCAMT.StyleController = Me.layoutMainCtrl
+        Me.TXT_BASCAMT.TabIndex = 29
+        '
+        'LayoutControlItem18
+        '
+        Me.LayoutControlItem18.Control = Me.TXT_BASCAMT
+        Me.LayoutControlItem18.Location = New System.Drawing.Point(420, 78)
+        Me.LayoutControlItem18.Name = "LayoutControlItem18"
+        Me.LayoutControlItem18.Size = New System.Drawing.Size(210, 26)
+        Me.LayoutControlItem18.Text = "Basic Amount:"
+        Me.LayoutControlItem18.TextSize = New System.Drawing.Size(104, 16)
+        '
+        'xtraStudentFeeList
+        '
+        Me.Appearance.Options.UseFont = True
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 16.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1048, 449)
+        Me.Controls.Add(Me.LayoutControl2)
+        Me.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.IconOptions.Icon = CType(resources.GetObject("xtraStudentFeeList.IconOptions.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Name = "xtraStudentFeeList"
+        Me.Text = "Scholl Fees List"
+        CType(Me.TABCTRL, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TABCTRL.ResumeLayout(False)
+        Me.XtraTabPage1.ResumeLayout(False)
+        CType(Me.layoutMainCtrl, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.layoutMainCtrl.ResumeLayout(False)
+        CType(Me.CMB_REC_MENU.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_BOOK.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PBAR.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_DIVSION.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_STANDARD.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_STUDENT.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_FITER.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_REP_TITLE.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_LAYOUT.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_COMPANY.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_DT_TO, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_DT_FROM, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlGroup1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem12, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem13, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem9, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem8, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem7, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem15, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem16, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem6, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem17, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.STYLECTRL, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.XtraTabPage2.ResumeLayout(False)
+        CType(Me.LayoutControl3, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.LayoutControl3.ResumeLayout(False)
+        CType(Me.LayoutControlGroup3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem11, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem14, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControl2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.LayoutControl2.ResumeLayout(False)
+        CType(Me.LayoutControlGroup2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem10, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_BASCAMT.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem18, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents TABCTRL As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents XtraTabPage1 As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents XtraTabPage2 As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents layoutMainCtrl As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControlGroup1 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents STYLECTRL As DevExpress.XtraEditors.StyleController
+    Friend WithEvents TXT_DT_FROM As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents LayoutControlItem1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_DT_TO As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents LayoutControlItem2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_COMPANY As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem6 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_LAYOUT As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem8 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_REP_TITLE As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlItem9 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControl2 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControlGroup2 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem10 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControl3 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents SASPREVIEW As GARRETRA.Printer.GARRETRAPreviewCtrl
+    Friend WithEvents LayoutControlGroup3 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem11 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents BTN_CLOSE As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem12 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem1 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents BTN_PREVIEW As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem13 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem2 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents BTN_BACK As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem14 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem3 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents CMB_FITER As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem7 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_STUDENT As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem3 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_DIVSION As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents CMB_STANDARD As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem4 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem5 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents PBAR As DevExpress.XtraEditors.ProgressBarControl
+    Friend WithEvents LayoutControlItem15 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_BOOK As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem16 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_REC_MENU As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem17 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_BASCAMT As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlItem18 As DevExpress.XtraLayout.LayoutControlItem
+End Class

@@ -1,0 +1,4 @@
+Partial Class xtraProRegbills
+    Inherits DevExpress.XtraEditors.XtraForm
+
+End Class

@@ -1,0 +1,1006 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class xtraTDSRegister
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(xtraTDSRegister))
+        Me.TABCTRL = New DevExpress.XtraTab.XtraTabControl()
+        Me.XtraTabPage1 = New DevExpress.XtraTab.XtraTabPage()
+        Me.layoutMainCtrl = New DevExpress.XtraLayout.LayoutControl()
+        Me.CMB_AREA = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CMB_ACCOUNT = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CHK_FIRM_AS_COM = New DevExpress.XtraEditors.CheckEdit()
+        Me.CMB_MONTHS = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.TXT_FILTER_STR_2 = New DevExpress.XtraEditors.TextEdit()
+        Me.CMB_FILTER_2 = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.CMB_COND_2 = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.CMB_OPERATOR = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.TXT_FILTER_STR_1 = New DevExpress.XtraEditors.TextEdit()
+        Me.CMB_FILTER_1 = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.CMB_COND_1 = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.CMB_TDSAC = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.BTN_PREVIEW = New DevExpress.XtraEditors.SimpleButton()
+        Me.BTN_CLOSE = New DevExpress.XtraEditors.SimpleButton()
+        Me.TXT_REP_TITLE = New DevExpress.XtraEditors.TextEdit()
+        Me.CMB_LAYOUT = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.CMB_COMPANY = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CMB_PARTY_AC = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.TXT_DT_TO = New C1.Win.C1Input.C1DateEdit()
+        Me.TXT_DT_FROM = New C1.Win.C1Input.C1DateEdit()
+        Me.PBAR_CTRL = New DevExpress.XtraEditors.ProgressBarControl()
+        Me.LayoutControlGroup1 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.LayoutControlItem12 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.EmptySpaceItem1 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.LayoutControlItem13 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.EmptySpaceItem2 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.LayoutControlItem1 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem2 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem3 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem5 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem21 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem4 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem7 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem15 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem16 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem18 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem19 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem20 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem9 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem8 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem6 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem17 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem22 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem24 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem23 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.STYLECTRL = New DevExpress.XtraEditors.StyleController(Me.components)
+        Me.XtraTabPage2 = New DevExpress.XtraTab.XtraTabPage()
+        Me.LayoutControl3 = New DevExpress.XtraLayout.LayoutControl()
+        Me.BTN_BACK = New DevExpress.XtraEditors.SimpleButton()
+        Me.SASPREVIEW = New GARRETRA.Printer.GARRETRAPreviewCtrl()
+        Me.LayoutControlGroup3 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.LayoutControlItem11 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem14 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.EmptySpaceItem3 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.LayoutControl2 = New DevExpress.XtraLayout.LayoutControl()
+        Me.LayoutControlGroup2 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.LayoutControlItem10 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CMB_TYPE = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.LayoutControlItem25 = New DevExpress.XtraLayout.LayoutControlItem()
+        CType(Me.TABCTRL, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TABCTRL.SuspendLayout()
+        Me.XtraTabPage1.SuspendLayout()
+        CType(Me.layoutMainCtrl, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.layoutMainCtrl.SuspendLayout()
+        CType(Me.CMB_AREA.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_ACCOUNT.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CHK_FIRM_AS_COM.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_MONTHS.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_FILTER_STR_2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_FILTER_2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_COND_2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_OPERATOR.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_FILTER_STR_1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_FILTER_1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_COND_1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_TDSAC.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_REP_TITLE.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_LAYOUT.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_COMPANY.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_PARTY_AC.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_DT_TO, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_DT_FROM, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PBAR_CTRL.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlGroup1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem12, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem13, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem21, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem7, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem15, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem16, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem18, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem19, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem20, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem9, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem8, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem17, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem22, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem24, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem23, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.STYLECTRL, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.XtraTabPage2.SuspendLayout()
+        CType(Me.LayoutControl3, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.LayoutControl3.SuspendLayout()
+        CType(Me.LayoutControlGroup3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem11, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem14, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControl2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.LayoutControl2.SuspendLayout()
+        CType(Me.LayoutControlGroup2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem10, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_TYPE.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem25, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'TABCTRL
+        '
+        Me.TABCTRL.Location = New System.Drawing.Point(3, 3)
+        Me.TABCTRL.Name = "TABCTRL"
+        Me.TABCTRL.SelectedTabPage = Me.XtraTabPage1
+        Me.TABCTRL.Size = New System.Drawing.Size(1042, 443)
+        Me.TABCTRL.TabIndex = 0
+        Me.TABCTRL.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.XtraTabPage1, Me.XtraTabPage2})
+        '
+        'XtraTabPage1
+        '
+        Me.XtraTabPage1.Controls.Add(Me.layoutMainCtrl)
+        Me.XtraTabPage1.Name = "XtraTabPage1"
+        Me.XtraTabPage1.Size = New System.Drawing.Size(1040, 418)
+        Me.XtraTabPage1.Text = "XtraTabPage1"
+        '
+        'layoutMainCtrl
+        '
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_TYPE)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_AREA)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_ACCOUNT)
+        Me.layoutMainCtrl.Controls.Add(Me.CHK_FIRM_AS_COM)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_MONTHS)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_FILTER_STR_2)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_FILTER_2)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_2)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_OPERATOR)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_FILTER_STR_1)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_FILTER_1)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_1)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_TDSAC)
+        Me.layoutMainCtrl.Controls.Add(Me.BTN_PREVIEW)
+        Me.layoutMainCtrl.Controls.Add(Me.BTN_CLOSE)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_REP_TITLE)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_LAYOUT)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_COMPANY)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_PARTY_AC)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_DT_TO)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_DT_FROM)
+        Me.layoutMainCtrl.Controls.Add(Me.PBAR_CTRL)
+        Me.layoutMainCtrl.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.layoutMainCtrl.Location = New System.Drawing.Point(0, 0)
+        Me.layoutMainCtrl.Name = "layoutMainCtrl"
+        Me.layoutMainCtrl.Root = Me.LayoutControlGroup1
+        Me.layoutMainCtrl.Size = New System.Drawing.Size(1040, 418)
+        Me.layoutMainCtrl.StyleController = Me.STYLECTRL
+        Me.layoutMainCtrl.TabIndex = 0
+        Me.layoutMainCtrl.Text = "LayoutControl1"
+        '
+        'CMB_AREA
+        '
+        Me.CMB_AREA.EnterMoveNextControl = True
+        Me.CMB_AREA.Location = New System.Drawing.Point(744, 59)
+        Me.CMB_AREA.Name = "CMB_AREA"
+        Me.CMB_AREA.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_AREA.Size = New System.Drawing.Size(289, 22)
+        Me.CMB_AREA.StyleController = Me.layoutMainCtrl
+        Me.CMB_AREA.TabIndex = 27
+        '
+        'CMB_ACCOUNT
+        '
+        Me.CMB_ACCOUNT.EnterMoveNextControl = True
+        Me.CMB_ACCOUNT.Location = New System.Drawing.Point(117, 59)
+        Me.CMB_ACCOUNT.Name = "CMB_ACCOUNT"
+        Me.CMB_ACCOUNT.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_ACCOUNT.Size = New System.Drawing.Size(513, 22)
+        Me.CMB_ACCOUNT.StyleController = Me.layoutMainCtrl
+        Me.CMB_ACCOUNT.TabIndex = 27
+        '
+        'CHK_FIRM_AS_COM
+        '
+        Me.CHK_FIRM_AS_COM.Location = New System.Drawing.Point(847, 137)
+        Me.CHK_FIRM_AS_COM.Name = "CHK_FIRM_AS_COM"
+        Me.CHK_FIRM_AS_COM.Properties.Caption = "Consider FIRM as COMPANY"
+        Me.CHK_FIRM_AS_COM.Size = New System.Drawing.Size(186, 20)
+        Me.CHK_FIRM_AS_COM.StyleController = Me.layoutMainCtrl
+        Me.CHK_FIRM_AS_COM.TabIndex = 37
+        '
+        'CMB_MONTHS
+        '
+        Me.CMB_MONTHS.EnterMoveNextControl = True
+        Me.CMB_MONTHS.Location = New System.Drawing.Point(529, 7)
+        Me.CMB_MONTHS.Name = "CMB_MONTHS"
+        Me.CMB_MONTHS.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_MONTHS.Size = New System.Drawing.Size(101, 22)
+        Me.CMB_MONTHS.StyleController = Me.layoutMainCtrl
+        Me.CMB_MONTHS.TabIndex = 27
+        '
+        'TXT_FILTER_STR_2
+        '
+        Me.TXT_FILTER_STR_2.Location = New System.Drawing.Point(433, 111)
+        Me.TXT_FILTER_STR_2.Name = "TXT_FILTER_STR_2"
+        Me.TXT_FILTER_STR_2.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TXT_FILTER_STR_2.Properties.Appearance.Options.UseFont = True
+        Me.TXT_FILTER_STR_2.Size = New System.Drawing.Size(600, 22)
+        Me.TXT_FILTER_STR_2.StyleController = Me.layoutMainCtrl
+        Me.TXT_FILTER_STR_2.TabIndex = 36
+        '
+        'CMB_FILTER_2
+        '
+        Me.CMB_FILTER_2.EnterMoveNextControl = True
+        Me.CMB_FILTER_2.Location = New System.Drawing.Point(265, 111)
+        Me.CMB_FILTER_2.Name = "CMB_FILTER_2"
+        Me.CMB_FILTER_2.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_FILTER_2.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
+        Me.CMB_FILTER_2.Size = New System.Drawing.Size(164, 22)
+        Me.CMB_FILTER_2.StyleController = Me.layoutMainCtrl
+        Me.CMB_FILTER_2.TabIndex = 30
+        '
+        'CMB_COND_2
+        '
+        Me.CMB_COND_2.EnterMoveNextControl = True
+        Me.CMB_COND_2.Location = New System.Drawing.Point(117, 111)
+        Me.CMB_COND_2.Name = "CMB_COND_2"
+        Me.CMB_COND_2.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_COND_2.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
+        Me.CMB_COND_2.Size = New System.Drawing.Size(144, 22)
+        Me.CMB_COND_2.StyleController = Me.layoutMainCtrl
+        Me.CMB_COND_2.TabIndex = 29
+        '
+        'CMB_OPERATOR
+        '
+        Me.CMB_OPERATOR.EnterMoveNextControl = True
+        Me.CMB_OPERATOR.Location = New System.Drawing.Point(877, 85)
+        Me.CMB_OPERATOR.Name = "CMB_OPERATOR"
+        Me.CMB_OPERATOR.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_OPERATOR.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
+        Me.CMB_OPERATOR.Size = New System.Drawing.Size(156, 22)
+        Me.CMB_OPERATOR.StyleController = Me.layoutMainCtrl
+        Me.CMB_OPERATOR.TabIndex = 29
+        '
+        'TXT_FILTER_STR_1
+        '
+        Me.TXT_FILTER_STR_1.Location = New System.Drawing.Point(433, 85)
+        Me.TXT_FILTER_STR_1.Name = "TXT_FILTER_STR_1"
+        Me.TXT_FILTER_STR_1.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TXT_FILTER_STR_1.Properties.Appearance.Options.UseFont = True
+        Me.TXT_FILTER_STR_1.Size = New System.Drawing.Size(440, 22)
+        Me.TXT_FILTER_STR_1.StyleController = Me.layoutMainCtrl
+        Me.TXT_FILTER_STR_1.TabIndex = 35
+        '
+        'CMB_FILTER_1
+        '
+        Me.CMB_FILTER_1.EnterMoveNextControl = True
+        Me.CMB_FILTER_1.Location = New System.Drawing.Point(265, 85)
+        Me.CMB_FILTER_1.Name = "CMB_FILTER_1"
+        Me.CMB_FILTER_1.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_FILTER_1.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
+        Me.CMB_FILTER_1.Size = New System.Drawing.Size(164, 22)
+        Me.CMB_FILTER_1.StyleController = Me.layoutMainCtrl
+        Me.CMB_FILTER_1.TabIndex = 29
+        '
+        'CMB_COND_1
+        '
+        Me.CMB_COND_1.EnterMoveNextControl = True
+        Me.CMB_COND_1.Location = New System.Drawing.Point(117, 85)
+        Me.CMB_COND_1.Name = "CMB_COND_1"
+        Me.CMB_COND_1.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_COND_1.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
+        Me.CMB_COND_1.Size = New System.Drawing.Size(144, 22)
+        Me.CMB_COND_1.StyleController = Me.layoutMainCtrl
+        Me.CMB_COND_1.TabIndex = 28
+        '
+        'CMB_TDSAC
+        '
+        Me.CMB_TDSAC.EnterMoveNextControl = True
+        Me.CMB_TDSAC.Location = New System.Drawing.Point(319, 33)
+        Me.CMB_TDSAC.Name = "CMB_TDSAC"
+        Me.CMB_TDSAC.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_TDSAC.Size = New System.Drawing.Size(311, 22)
+        Me.CMB_TDSAC.StyleController = Me.layoutMainCtrl
+        Me.CMB_TDSAC.TabIndex = 26
+        '
+        'BTN_PREVIEW
+        '
+        Me.BTN_PREVIEW.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_PREVIEW.Appearance.Options.UseFont = True
+        Me.BTN_PREVIEW.Location = New System.Drawing.Point(706, 388)
+        Me.BTN_PREVIEW.Name = "BTN_PREVIEW"
+        Me.BTN_PREVIEW.Size = New System.Drawing.Size(162, 23)
+        Me.BTN_PREVIEW.StyleController = Me.layoutMainCtrl
+        Me.BTN_PREVIEW.TabIndex = 30
+        Me.BTN_PREVIEW.Text = "Preview [F5]"
+        '
+        'BTN_CLOSE
+        '
+        Me.BTN_CLOSE.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_CLOSE.Appearance.Options.UseFont = True
+        Me.BTN_CLOSE.Location = New System.Drawing.Point(872, 388)
+        Me.BTN_CLOSE.Name = "BTN_CLOSE"
+        Me.BTN_CLOSE.Size = New System.Drawing.Size(161, 23)
+        Me.BTN_CLOSE.StyleController = Me.layoutMainCtrl
+        Me.BTN_CLOSE.TabIndex = 29
+        Me.BTN_CLOSE.Text = "Close [F9]"
+        '
+        'TXT_REP_TITLE
+        '
+        Me.TXT_REP_TITLE.EnterMoveNextControl = True
+        Me.TXT_REP_TITLE.Location = New System.Drawing.Point(117, 137)
+        Me.TXT_REP_TITLE.Name = "TXT_REP_TITLE"
+        Me.TXT_REP_TITLE.Size = New System.Drawing.Size(312, 22)
+        Me.TXT_REP_TITLE.StyleController = Me.layoutMainCtrl
+        Me.TXT_REP_TITLE.TabIndex = 28
+        '
+        'CMB_LAYOUT
+        '
+        Me.CMB_LAYOUT.EnterMoveNextControl = True
+        Me.CMB_LAYOUT.Location = New System.Drawing.Point(543, 137)
+        Me.CMB_LAYOUT.Name = "CMB_LAYOUT"
+        Me.CMB_LAYOUT.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_LAYOUT.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
+        Me.CMB_LAYOUT.Size = New System.Drawing.Size(300, 22)
+        Me.CMB_LAYOUT.StyleController = Me.layoutMainCtrl
+        Me.CMB_LAYOUT.TabIndex = 27
+        '
+        'CMB_COMPANY
+        '
+        Me.CMB_COMPANY.EnterMoveNextControl = True
+        Me.CMB_COMPANY.Location = New System.Drawing.Point(744, 7)
+        Me.CMB_COMPANY.Name = "CMB_COMPANY"
+        Me.CMB_COMPANY.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_COMPANY.Size = New System.Drawing.Size(289, 22)
+        Me.CMB_COMPANY.StyleController = Me.layoutMainCtrl
+        Me.CMB_COMPANY.TabIndex = 26
+        '
+        'CMB_PARTY_AC
+        '
+        Me.CMB_PARTY_AC.EnterMoveNextControl = True
+        Me.CMB_PARTY_AC.Location = New System.Drawing.Point(744, 33)
+        Me.CMB_PARTY_AC.Name = "CMB_PARTY_AC"
+        Me.CMB_PARTY_AC.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_PARTY_AC.Size = New System.Drawing.Size(289, 22)
+        Me.CMB_PARTY_AC.StyleController = Me.layoutMainCtrl
+        Me.CMB_PARTY_AC.TabIndex = 25
+        '
+        'TXT_DT_TO
+        '
+        Me.TXT_DT_TO.AllowSpinLoop = False
+        Me.TXT_DT_TO.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TXT_DT_TO.Calendar.DayNameLength = 1
+        Me.TXT_DT_TO.DisplayFormat.FormatType = C1.Win.C1Input.FormatTypeEnum.LongDate
+        Me.TXT_DT_TO.DisplayFormat.Inherit = CType(((((C1.Win.C1Input.FormatInfoInheritFlags.CustomFormat Or C1.Win.C1Input.FormatInfoInheritFlags.NullText) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.EmptyAsNull) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.TrimStart) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.TrimEnd), C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_TO.EditFormat.FormatType = C1.Win.C1Input.FormatTypeEnum.LongDate
+        Me.TXT_DT_TO.EditFormat.Inherit = CType(((((C1.Win.C1Input.FormatInfoInheritFlags.CustomFormat Or C1.Win.C1Input.FormatInfoInheritFlags.NullText) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.EmptyAsNull) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.TrimStart) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.TrimEnd), C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_TO.ImagePadding = New System.Windows.Forms.Padding(0, 0, 0, 0)
+        Me.TXT_DT_TO.Location = New System.Drawing.Point(319, 7)
+        Me.TXT_DT_TO.Name = "TXT_DT_TO"
+        Me.TXT_DT_TO.Size = New System.Drawing.Size(96, 19)
+        Me.TXT_DT_TO.TabIndex = 22
+        Me.TXT_DT_TO.Tag = Nothing
+        Me.TXT_DT_TO.Value = New Date(2013, 7, 27, 0, 50, 21, 0)
+        Me.TXT_DT_TO.VisibleButtons = C1.Win.C1Input.DropDownControlButtonFlags.DropDown
+        '
+        'TXT_DT_FROM
+        '
+        Me.TXT_DT_FROM.AllowSpinLoop = False
+        Me.TXT_DT_FROM.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TXT_DT_FROM.Calendar.DayNameLength = 1
+        Me.TXT_DT_FROM.DisplayFormat.FormatType = C1.Win.C1Input.FormatTypeEnum.LongDate
+        Me.TXT_DT_FROM.DisplayFormat.Inherit = CType(((((C1.Win.C1Input.FormatInfoInheritFlags.CustomFormat Or C1.Win.C1Input.FormatInfoInheritFlags.NullText) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.EmptyAsNull) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.TrimStart) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.TrimEnd), C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_FROM.EditFormat.FormatType = C1.Win.C1Input.FormatTypeEnum.LongDate
+        Me.TXT_DT_FROM.EditFormat.Inherit = CType(((((C1.Win.C1Input.FormatInfoInheritFlags.CustomFormat Or C1.Win.C1Input.FormatInfoInheritFlags.NullText) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.EmptyAsNull) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.TrimStart) _
+            Or C1.Win.C1Input.FormatInfoInheritFlags.TrimEnd), C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_FROM.ImagePadding = New System.Windows.Forms.Padding(0, 0, 0, 0)
+        Me.TXT_DT_FROM.Location = New System.Drawing.Point(117, 7)
+        Me.TXT_DT_FROM.Name = "TXT_DT_FROM"
+        Me.TXT_DT_FROM.Size = New System.Drawing.Size(88, 19)
+        Me.TXT_DT_FROM.TabIndex = 21
+        Me.TXT_DT_FROM.Tag = Nothing
+        Me.TXT_DT_FROM.Value = New Date(2013, 7, 27, 0, 50, 28, 0)
+        Me.TXT_DT_FROM.VisibleButtons = C1.Win.C1Input.DropDownControlButtonFlags.DropDown
+        '
+        'PBAR_CTRL
+        '
+        Me.PBAR_CTRL.Location = New System.Drawing.Point(7, 372)
+        Me.PBAR_CTRL.Name = "PBAR_CTRL"
+        Me.PBAR_CTRL.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
+        Me.PBAR_CTRL.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
+        Me.PBAR_CTRL.Properties.ProgressViewStyle = DevExpress.XtraEditors.Controls.ProgressViewStyle.Solid
+        Me.PBAR_CTRL.Size = New System.Drawing.Size(1026, 12)
+        Me.PBAR_CTRL.StyleController = Me.layoutMainCtrl
+        Me.PBAR_CTRL.TabIndex = 34
+        '
+        'LayoutControlGroup1
+        '
+        Me.LayoutControlGroup1.CustomizationFormText = "LayoutControlGroup1"
+        Me.LayoutControlGroup1.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.LayoutControlGroup1.GroupBordersVisible = False
+        Me.LayoutControlGroup1.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem12, Me.EmptySpaceItem1, Me.LayoutControlItem13, Me.EmptySpaceItem2, Me.LayoutControlItem1, Me.LayoutControlItem2, Me.LayoutControlItem3, Me.LayoutControlItem5, Me.LayoutControlItem21, Me.LayoutControlItem4, Me.LayoutControlItem7, Me.LayoutControlItem15, Me.LayoutControlItem16, Me.LayoutControlItem18, Me.LayoutControlItem19, Me.LayoutControlItem20, Me.LayoutControlItem9, Me.LayoutControlItem8, Me.LayoutControlItem6, Me.LayoutControlItem17, Me.LayoutControlItem22, Me.LayoutControlItem24, Me.LayoutControlItem23, Me.LayoutControlItem25})
+        Me.LayoutControlGroup1.Name = "LayoutControlGroup1"
+        Me.LayoutControlGroup1.Padding = New DevExpress.XtraLayout.Utils.Padding(5, 5, 5, 5)
+        Me.LayoutControlGroup1.Size = New System.Drawing.Size(1040, 418)
+        Me.LayoutControlGroup1.TextVisible = False
+        '
+        'LayoutControlItem12
+        '
+        Me.LayoutControlItem12.Control = Me.BTN_CLOSE
+        Me.LayoutControlItem12.CustomizationFormText = "LayoutControlItem12"
+        Me.LayoutControlItem12.Location = New System.Drawing.Point(865, 381)
+        Me.LayoutControlItem12.MaxSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem12.MinSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem12.Name = "LayoutControlItem12"
+        Me.LayoutControlItem12.Size = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem12.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem12.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem12.TextVisible = False
+        '
+        'EmptySpaceItem1
+        '
+        Me.EmptySpaceItem1.AllowHotTrack = False
+        Me.EmptySpaceItem1.CustomizationFormText = "EmptySpaceItem1"
+        Me.EmptySpaceItem1.Location = New System.Drawing.Point(0, 156)
+        Me.EmptySpaceItem1.Name = "EmptySpaceItem1"
+        Me.EmptySpaceItem1.Size = New System.Drawing.Size(1030, 209)
+        Me.EmptySpaceItem1.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'LayoutControlItem13
+        '
+        Me.LayoutControlItem13.Control = Me.BTN_PREVIEW
+        Me.LayoutControlItem13.CustomizationFormText = "LayoutControlItem13"
+        Me.LayoutControlItem13.Location = New System.Drawing.Point(699, 381)
+        Me.LayoutControlItem13.MaxSize = New System.Drawing.Size(166, 27)
+        Me.LayoutControlItem13.MinSize = New System.Drawing.Size(166, 27)
+        Me.LayoutControlItem13.Name = "LayoutControlItem13"
+        Me.LayoutControlItem13.Size = New System.Drawing.Size(166, 27)
+        Me.LayoutControlItem13.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem13.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem13.TextVisible = False
+        '
+        'EmptySpaceItem2
+        '
+        Me.EmptySpaceItem2.AllowHotTrack = False
+        Me.EmptySpaceItem2.CustomizationFormText = "EmptySpaceItem2"
+        Me.EmptySpaceItem2.Location = New System.Drawing.Point(0, 381)
+        Me.EmptySpaceItem2.Name = "EmptySpaceItem2"
+        Me.EmptySpaceItem2.Size = New System.Drawing.Size(699, 27)
+        Me.EmptySpaceItem2.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'LayoutControlItem1
+        '
+        Me.LayoutControlItem1.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem1.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem1.Control = Me.TXT_DT_FROM
+        Me.LayoutControlItem1.CustomizationFormText = "Date From:"
+        Me.LayoutControlItem1.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlItem1.Name = "LayoutControlItem1"
+        Me.LayoutControlItem1.Size = New System.Drawing.Size(202, 26)
+        Me.LayoutControlItem1.Text = "From Date:"
+        Me.LayoutControlItem1.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'LayoutControlItem2
+        '
+        Me.LayoutControlItem2.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem2.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem2.Control = Me.TXT_DT_TO
+        Me.LayoutControlItem2.CustomizationFormText = "To:"
+        Me.LayoutControlItem2.Location = New System.Drawing.Point(202, 0)
+        Me.LayoutControlItem2.Name = "LayoutControlItem2"
+        Me.LayoutControlItem2.Size = New System.Drawing.Size(210, 26)
+        Me.LayoutControlItem2.Text = "To Date:"
+        Me.LayoutControlItem2.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'LayoutControlItem3
+        '
+        Me.LayoutControlItem3.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem3.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem3.Control = Me.CMB_TDSAC
+        Me.LayoutControlItem3.CustomizationFormText = "Customer:"
+        Me.LayoutControlItem3.Location = New System.Drawing.Point(202, 26)
+        Me.LayoutControlItem3.Name = "LayoutControlItem3"
+        Me.LayoutControlItem3.Size = New System.Drawing.Size(425, 26)
+        Me.LayoutControlItem3.Text = "TDS/TCS Account:"
+        Me.LayoutControlItem3.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'LayoutControlItem5
+        '
+        Me.LayoutControlItem5.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem5.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem5.Control = Me.CMB_PARTY_AC
+        Me.LayoutControlItem5.CustomizationFormText = "Supplier:"
+        Me.LayoutControlItem5.Location = New System.Drawing.Point(627, 26)
+        Me.LayoutControlItem5.Name = "LayoutControlItem5"
+        Me.LayoutControlItem5.Size = New System.Drawing.Size(403, 26)
+        Me.LayoutControlItem5.Text = "Party Account:"
+        Me.LayoutControlItem5.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'LayoutControlItem21
+        '
+        Me.LayoutControlItem21.Control = Me.PBAR_CTRL
+        Me.LayoutControlItem21.CustomizationFormText = "LayoutControlItem21"
+        Me.LayoutControlItem21.Location = New System.Drawing.Point(0, 365)
+        Me.LayoutControlItem21.MaxSize = New System.Drawing.Size(0, 16)
+        Me.LayoutControlItem21.MinSize = New System.Drawing.Size(54, 16)
+        Me.LayoutControlItem21.Name = "LayoutControlItem21"
+        Me.LayoutControlItem21.Size = New System.Drawing.Size(1030, 16)
+        Me.LayoutControlItem21.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem21.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem21.TextVisible = False
+        '
+        'LayoutControlItem4
+        '
+        Me.LayoutControlItem4.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem4.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem4.Control = Me.CMB_COND_1
+        Me.LayoutControlItem4.CustomizationFormText = "Condition 1:"
+        Me.LayoutControlItem4.Location = New System.Drawing.Point(0, 78)
+        Me.LayoutControlItem4.Name = "LayoutControlItem4"
+        Me.LayoutControlItem4.Size = New System.Drawing.Size(258, 26)
+        Me.LayoutControlItem4.Text = "Condition 1:"
+        Me.LayoutControlItem4.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'LayoutControlItem7
+        '
+        Me.LayoutControlItem7.Control = Me.CMB_FILTER_1
+        Me.LayoutControlItem7.CustomizationFormText = "LayoutControlItem7"
+        Me.LayoutControlItem7.Location = New System.Drawing.Point(258, 78)
+        Me.LayoutControlItem7.Name = "LayoutControlItem7"
+        Me.LayoutControlItem7.Size = New System.Drawing.Size(168, 26)
+        Me.LayoutControlItem7.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem7.TextVisible = False
+        '
+        'LayoutControlItem15
+        '
+        Me.LayoutControlItem15.Control = Me.TXT_FILTER_STR_1
+        Me.LayoutControlItem15.CustomizationFormText = "LayoutControlItem15"
+        Me.LayoutControlItem15.Location = New System.Drawing.Point(426, 78)
+        Me.LayoutControlItem15.Name = "LayoutControlItem15"
+        Me.LayoutControlItem15.Size = New System.Drawing.Size(444, 26)
+        Me.LayoutControlItem15.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem15.TextVisible = False
+        '
+        'LayoutControlItem16
+        '
+        Me.LayoutControlItem16.Control = Me.CMB_OPERATOR
+        Me.LayoutControlItem16.CustomizationFormText = "LayoutControlItem16"
+        Me.LayoutControlItem16.Location = New System.Drawing.Point(870, 78)
+        Me.LayoutControlItem16.Name = "LayoutControlItem16"
+        Me.LayoutControlItem16.Size = New System.Drawing.Size(160, 26)
+        Me.LayoutControlItem16.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem16.TextVisible = False
+        '
+        'LayoutControlItem18
+        '
+        Me.LayoutControlItem18.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem18.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem18.Control = Me.CMB_COND_2
+        Me.LayoutControlItem18.CustomizationFormText = "Condition 2:"
+        Me.LayoutControlItem18.Location = New System.Drawing.Point(0, 104)
+        Me.LayoutControlItem18.Name = "LayoutControlItem18"
+        Me.LayoutControlItem18.Size = New System.Drawing.Size(258, 26)
+        Me.LayoutControlItem18.Text = "Condition 2:"
+        Me.LayoutControlItem18.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'LayoutControlItem19
+        '
+        Me.LayoutControlItem19.Control = Me.CMB_FILTER_2
+        Me.LayoutControlItem19.CustomizationFormText = "LayoutControlItem19"
+        Me.LayoutControlItem19.Location = New System.Drawing.Point(258, 104)
+        Me.LayoutControlItem19.Name = "LayoutControlItem19"
+        Me.LayoutControlItem19.Size = New System.Drawing.Size(168, 26)
+        Me.LayoutControlItem19.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem19.TextVisible = False
+        '
+        'LayoutControlItem20
+        '
+        Me.LayoutControlItem20.Control = Me.TXT_FILTER_STR_2
+        Me.LayoutControlItem20.CustomizationFormText = "LayoutControlItem20"
+        Me.LayoutControlItem20.Location = New System.Drawing.Point(426, 104)
+        Me.LayoutControlItem20.Name = "LayoutControlItem20"
+        Me.LayoutControlItem20.Size = New System.Drawing.Size(604, 26)
+        Me.LayoutControlItem20.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem20.TextVisible = False
+        '
+        'LayoutControlItem9
+        '
+        Me.LayoutControlItem9.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem9.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem9.Control = Me.TXT_REP_TITLE
+        Me.LayoutControlItem9.CustomizationFormText = "Title:"
+        Me.LayoutControlItem9.Location = New System.Drawing.Point(0, 130)
+        Me.LayoutControlItem9.Name = "LayoutControlItem9"
+        Me.LayoutControlItem9.Size = New System.Drawing.Size(426, 26)
+        Me.LayoutControlItem9.Text = "Title:"
+        Me.LayoutControlItem9.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'LayoutControlItem8
+        '
+        Me.LayoutControlItem8.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem8.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem8.Control = Me.CMB_LAYOUT
+        Me.LayoutControlItem8.CustomizationFormText = "Layout:"
+        Me.LayoutControlItem8.Location = New System.Drawing.Point(426, 130)
+        Me.LayoutControlItem8.Name = "LayoutControlItem8"
+        Me.LayoutControlItem8.Size = New System.Drawing.Size(414, 26)
+        Me.LayoutControlItem8.Text = "Layout:"
+        Me.LayoutControlItem8.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'LayoutControlItem6
+        '
+        Me.LayoutControlItem6.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem6.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem6.Control = Me.CMB_COMPANY
+        Me.LayoutControlItem6.CustomizationFormText = "Company:"
+        Me.LayoutControlItem6.Location = New System.Drawing.Point(627, 0)
+        Me.LayoutControlItem6.Name = "LayoutControlItem6"
+        Me.LayoutControlItem6.Size = New System.Drawing.Size(403, 26)
+        Me.LayoutControlItem6.Text = "Company:"
+        Me.LayoutControlItem6.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'LayoutControlItem17
+        '
+        Me.LayoutControlItem17.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem17.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem17.Control = Me.CMB_MONTHS
+        Me.LayoutControlItem17.CustomizationFormText = "Month:"
+        Me.LayoutControlItem17.Location = New System.Drawing.Point(412, 0)
+        Me.LayoutControlItem17.Name = "LayoutControlItem17"
+        Me.LayoutControlItem17.Size = New System.Drawing.Size(215, 26)
+        Me.LayoutControlItem17.Text = "Month:"
+        Me.LayoutControlItem17.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'LayoutControlItem22
+        '
+        Me.LayoutControlItem22.Control = Me.CHK_FIRM_AS_COM
+        Me.LayoutControlItem22.CustomizationFormText = "LayoutControlItem22"
+        Me.LayoutControlItem22.Location = New System.Drawing.Point(840, 130)
+        Me.LayoutControlItem22.Name = "LayoutControlItem22"
+        Me.LayoutControlItem22.Size = New System.Drawing.Size(190, 26)
+        Me.LayoutControlItem22.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem22.TextVisible = False
+        '
+        'LayoutControlItem24
+        '
+        Me.LayoutControlItem24.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem24.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem24.Control = Me.CMB_AREA
+        Me.LayoutControlItem24.CustomizationFormText = "Area:"
+        Me.LayoutControlItem24.Location = New System.Drawing.Point(627, 52)
+        Me.LayoutControlItem24.Name = "LayoutControlItem24"
+        Me.LayoutControlItem24.Size = New System.Drawing.Size(403, 26)
+        Me.LayoutControlItem24.Text = "Area:"
+        Me.LayoutControlItem24.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'LayoutControlItem23
+        '
+        Me.LayoutControlItem23.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem23.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem23.Control = Me.CMB_ACCOUNT
+        Me.LayoutControlItem23.CustomizationFormText = "Menu:"
+        Me.LayoutControlItem23.Location = New System.Drawing.Point(0, 52)
+        Me.LayoutControlItem23.Name = "LayoutControlItem23"
+        Me.LayoutControlItem23.Size = New System.Drawing.Size(627, 26)
+        Me.LayoutControlItem23.Text = "Book:"
+        Me.LayoutControlItem23.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'STYLECTRL
+        '
+        Me.STYLECTRL.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.Appearance.Options.UseFont = True
+        Me.STYLECTRL.AppearanceDisabled.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.AppearanceDisabled.Options.UseFont = True
+        Me.STYLECTRL.AppearanceDropDown.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.AppearanceDropDown.Options.UseFont = True
+        Me.STYLECTRL.AppearanceDropDownHeader.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.AppearanceDropDownHeader.Options.UseFont = True
+        Me.STYLECTRL.AppearanceFocused.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.AppearanceFocused.Options.UseFont = True
+        Me.STYLECTRL.AppearanceReadOnly.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.AppearanceReadOnly.Options.UseFont = True
+        '
+        'XtraTabPage2
+        '
+        Me.XtraTabPage2.Controls.Add(Me.LayoutControl3)
+        Me.XtraTabPage2.Name = "XtraTabPage2"
+        Me.XtraTabPage2.Size = New System.Drawing.Size(1040, 418)
+        Me.XtraTabPage2.Text = "XtraTabPage2"
+        '
+        'LayoutControl3
+        '
+        Me.LayoutControl3.Controls.Add(Me.BTN_BACK)
+        Me.LayoutControl3.Controls.Add(Me.SASPREVIEW)
+        Me.LayoutControl3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LayoutControl3.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControl3.Name = "LayoutControl3"
+        Me.LayoutControl3.Root = Me.LayoutControlGroup3
+        Me.LayoutControl3.Size = New System.Drawing.Size(1040, 418)
+        Me.LayoutControl3.TabIndex = 0
+        Me.LayoutControl3.Text = "LayoutControl3"
+        '
+        'BTN_BACK
+        '
+        Me.BTN_BACK.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_BACK.Appearance.Options.UseFont = True
+        Me.BTN_BACK.Location = New System.Drawing.Point(876, 392)
+        Me.BTN_BACK.Name = "BTN_BACK"
+        Me.BTN_BACK.Size = New System.Drawing.Size(161, 23)
+        Me.BTN_BACK.StyleController = Me.LayoutControl3
+        Me.BTN_BACK.TabIndex = 31
+        Me.BTN_BACK.Text = "Back [Esc]"
+        '
+        'SASPREVIEW
+        '
+        Me.SASPREVIEW.Location = New System.Drawing.Point(3, 3)
+        Me.SASPREVIEW.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.SASPREVIEW.Name = "SASPREVIEW"
+        Me.SASPREVIEW.Size = New System.Drawing.Size(1034, 385)
+        Me.SASPREVIEW.TabIndex = 4
+        '
+        'LayoutControlGroup3
+        '
+        Me.LayoutControlGroup3.CustomizationFormText = "LayoutControlGroup3"
+        Me.LayoutControlGroup3.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.LayoutControlGroup3.GroupBordersVisible = False
+        Me.LayoutControlGroup3.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem11, Me.LayoutControlItem14, Me.EmptySpaceItem3})
+        Me.LayoutControlGroup3.Name = "LayoutControlGroup3"
+        Me.LayoutControlGroup3.Padding = New DevExpress.XtraLayout.Utils.Padding(1, 1, 1, 1)
+        Me.LayoutControlGroup3.Size = New System.Drawing.Size(1040, 418)
+        Me.LayoutControlGroup3.TextVisible = False
+        '
+        'LayoutControlItem11
+        '
+        Me.LayoutControlItem11.Control = Me.SASPREVIEW
+        Me.LayoutControlItem11.CustomizationFormText = "LayoutControlItem11"
+        Me.LayoutControlItem11.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlItem11.Name = "LayoutControlItem11"
+        Me.LayoutControlItem11.Size = New System.Drawing.Size(1038, 389)
+        Me.LayoutControlItem11.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem11.TextVisible = False
+        '
+        'LayoutControlItem14
+        '
+        Me.LayoutControlItem14.Control = Me.BTN_BACK
+        Me.LayoutControlItem14.CustomizationFormText = "LayoutControlItem14"
+        Me.LayoutControlItem14.Location = New System.Drawing.Point(873, 389)
+        Me.LayoutControlItem14.MaxSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem14.MinSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem14.Name = "LayoutControlItem14"
+        Me.LayoutControlItem14.Size = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem14.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem14.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem14.TextVisible = False
+        '
+        'EmptySpaceItem3
+        '
+        Me.EmptySpaceItem3.AllowHotTrack = False
+        Me.EmptySpaceItem3.CustomizationFormText = "EmptySpaceItem3"
+        Me.EmptySpaceItem3.Location = New System.Drawing.Point(0, 389)
+        Me.EmptySpaceItem3.Name = "EmptySpaceItem3"
+        Me.EmptySpaceItem3.Size = New System.Drawing.Size(873, 27)
+        Me.EmptySpaceItem3.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'LayoutControl2
+        '
+        Me.LayoutControl2.Controls.Add(Me.TABCTRL)
+        Me.LayoutControl2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LayoutControl2.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControl2.Name = "LayoutControl2"
+        Me.LayoutControl2.Root = Me.LayoutControlGroup2
+        Me.LayoutControl2.Size = New System.Drawing.Size(1048, 449)
+        Me.LayoutControl2.TabIndex = 1
+        Me.LayoutControl2.Text = "LayoutControl2"
+        '
+        'LayoutControlGroup2
+        '
+        Me.LayoutControlGroup2.CustomizationFormText = "LayoutControlGroup2"
+        Me.LayoutControlGroup2.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.LayoutControlGroup2.GroupBordersVisible = False
+        Me.LayoutControlGroup2.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem10})
+        Me.LayoutControlGroup2.Name = "LayoutControlGroup2"
+        Me.LayoutControlGroup2.Padding = New DevExpress.XtraLayout.Utils.Padding(1, 1, 1, 1)
+        Me.LayoutControlGroup2.Size = New System.Drawing.Size(1048, 449)
+        Me.LayoutControlGroup2.TextVisible = False
+        '
+        'LayoutControlItem10
+        '
+        Me.LayoutControlItem10.Control = Me.TABCTRL
+        Me.LayoutControlItem10.CustomizationFormText = "LayoutControlItem10"
+        Me.LayoutControlItem10.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlItem10.Name = "LayoutControlItem10"
+        Me.LayoutControlItem10.Size = New System.Drawing.Size(1046, 447)
+        Me.LayoutControlItem10.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem10.TextVisible = False
+        '
+        'CMB_TYPE
+        '
+        Me.CMB_TYPE.EnterMoveNextControl = True
+        Me.CMB_TYPE.Location = New System.Drawing.Point(117, 33)
+        Me.CMB_TYPE.Name = "CMB_TYPE"
+        Me.CMB_TYPE.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_TYPE.Properties.Items.AddRange(New Object() {"TDS", "TCS"})
+        Me.CMB_TYPE.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
+        Me.CMB_TYPE.Size = New System.Drawing.Size(88, 22)
+        Me.CMB_TYPE.StyleController = Me.layoutMainCtrl
+        Me.CMB_TYPE.TabIndex = 30
+        '
+        'LayoutControlItem25
+        '
+        Me.LayoutControlItem25.AppearanceItemCaption.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LayoutControlItem25.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem25.Control = Me.CMB_TYPE
+        Me.LayoutControlItem25.Location = New System.Drawing.Point(0, 26)
+        Me.LayoutControlItem25.Name = "LayoutControlItem25"
+        Me.LayoutControlItem25.Size = New System.Drawing.Size(202, 26)
+        Me.LayoutControlItem25.Text = "Type:"
+        Me.LayoutControlItem25.TextSize = New System.Drawing.Size(107, 16)
+        '
+        'xtraTDSRegister
+        '
+        Me.Appearance.Options.UseFont = True
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 16.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1048, 449)
+        Me.Controls.Add(Me.LayoutControl2)
+        Me.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.IconOptions.Icon = CType(resources.GetObject("xtraTDSRegister.IconOptions.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Name = "xtraTDSRegister"
+        Me.Text = "TDS Register"
+        CType(Me.TABCTRL, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TABCTRL.ResumeLayout(False)
+        Me.XtraTabPage1.ResumeLayout(False)
+        CType(Me.layoutMainCtrl, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.layoutMainCtrl.ResumeLayout(False)
+        CType(Me.CMB_AREA.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_ACCOUNT.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CHK_FIRM_AS_COM.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_MONTHS.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_FILTER_STR_2.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_FILTER_2.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_COND_2.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_OPERATOR.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_FILTER_STR_1.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_FILTER_1.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_COND_1.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_TDSAC.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_REP_TITLE.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_LAYOUT.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_COMPANY.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_PARTY_AC.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_DT_TO, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_DT_FROM, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PBAR_CTRL.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlGroup1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem12, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem13, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem21, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem7, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem15, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem16, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem18, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem19, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem20, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem9, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem8, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem6, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem17, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem22, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem24, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem23, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.STYLECTRL, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.XtraTabPage2.ResumeLayout(False)
+        CType(Me.LayoutControl3, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.LayoutControl3.ResumeLayout(False)
+        CType(Me.LayoutControlGroup3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem11, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem14, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControl2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.LayoutControl2.ResumeLayout(False)
+        CType(Me.LayoutControlGroup2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem10, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_TYPE.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem25, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents TABCTRL As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents XtraTabPage1 As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents XtraTabPage2 As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents layoutMainCtrl As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControlGroup1 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents STYLECTRL As DevExpress.XtraEditors.StyleController
+    Friend WithEvents TXT_DT_FROM As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents LayoutControlItem1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_DT_TO As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents LayoutControlItem2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_PARTY_AC As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem5 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_COMPANY As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem6 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_LAYOUT As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem8 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_REP_TITLE As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlItem9 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControl2 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControlGroup2 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem10 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControl3 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents SASPREVIEW As GARRETRA.Printer.GARRETRAPreviewCtrl
+    Friend WithEvents LayoutControlGroup3 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem11 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents BTN_CLOSE As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem12 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem1 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents BTN_PREVIEW As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem13 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem2 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents BTN_BACK As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem14 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem3 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents CMB_TDSAC As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem3 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents PBAR_CTRL As DevExpress.XtraEditors.ProgressBarControl
+    Friend WithEvents LayoutControlItem21 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_COND_2 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents CMB_OPERATOR As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents TXT_FILTER_STR_1 As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents CMB_FILTER_1 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents CMB_COND_1 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem4 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem7 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem15 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem16 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem18 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_FILTER_STR_2 As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents CMB_FILTER_2 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem19 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem20 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_MONTHS As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem17 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CHK_FIRM_AS_COM As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents LayoutControlItem22 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_ACCOUNT As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem23 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_AREA As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem24 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_TYPE As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem25 As DevExpress.XtraLayout.LayoutControlItem
+End Class

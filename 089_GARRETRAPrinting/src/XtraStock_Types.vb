@@ -1,0 +1,7 @@
+''' <summary>
+''' Holds no code; its designer part sets only window appearance.
+''' </summary>
+Public Class XtraStock_Types
+
+
+End Class

@@ -1,0 +1,879 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+    Partial Class xtraInterestCalulation
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(xtraInterestCalulation))
+        Me.TABCTRL = New DevExpress.XtraTab.XtraTabControl()
+        Me.XtraTabPage1 = New DevExpress.XtraTab.XtraTabPage()
+        Me.layoutMainCtrl = New DevExpress.XtraLayout.LayoutControl()
+        Me.CMB_YEAR = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.CMB_MENU = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CMB_STATE = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CMB_BOOK = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CMB_MONTHS = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CMB_GSTAC = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.BTN_PREVIEW = New DevExpress.XtraEditors.SimpleButton()
+        Me.BTN_CLOSE = New DevExpress.XtraEditors.SimpleButton()
+        Me.TXT_REP_TITLE = New DevExpress.XtraEditors.TextEdit()
+        Me.CMB_LAYOUT = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.CMB_COMPANY = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.CMB_PARTY = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.TXT_DT_TO = New C1.Win.C1Input.C1DateEdit()
+        Me.TXT_DT_FROM = New C1.Win.C1Input.C1DateEdit()
+        Me.CMB_FILTER = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.CMB_INOUT = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.LayoutControlGroup1 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.LayoutControlItem12 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.EmptySpaceItem1 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.LayoutControlItem13 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.EmptySpaceItem2 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.LayoutControlItem1 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem2 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem9 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem6 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem17 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem8 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.EmptySpaceItem4 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.LayoutControlItem3 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem24 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem4 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem7 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem23 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem5 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.EmptySpaceItem5 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.LayoutControlItem15 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem16 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.STYLECTRL = New DevExpress.XtraEditors.StyleController(Me.components)
+        Me.XtraTabPage2 = New DevExpress.XtraTab.XtraTabPage()
+        Me.LayoutControl3 = New DevExpress.XtraLayout.LayoutControl()
+        Me.BTN_BACK = New DevExpress.XtraEditors.SimpleButton()
+        Me.SASPREVIEW = New GARRETRA.Printer.GARRETRAPreviewCtrl()
+        Me.LayoutControlGroup3 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.LayoutControlItem11 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem14 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.EmptySpaceItem3 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.LayoutControl2 = New DevExpress.XtraLayout.LayoutControl()
+        Me.LayoutControlGroup2 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.LayoutControlItem10 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.PBAR_CTRL = New DevExpress.XtraEditors.ProgressBarControl()
+        CType(Me.TABCTRL, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TABCTRL.SuspendLayout()
+        Me.XtraTabPage1.SuspendLayout()
+        CType(Me.layoutMainCtrl, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.layoutMainCtrl.SuspendLayout()
+        CType(Me.CMB_YEAR.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_MENU.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_STATE.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_BOOK.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_MONTHS.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_GSTAC.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_REP_TITLE.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_LAYOUT.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_COMPANY.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_PARTY.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_DT_TO, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TXT_DT_FROM, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_FILTER.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CMB_INOUT.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlGroup1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem12, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem13, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem9, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem17, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem8, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem24, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem7, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem23, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem15, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem16, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.STYLECTRL, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.XtraTabPage2.SuspendLayout()
+        CType(Me.LayoutControl3, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.LayoutControl3.SuspendLayout()
+        CType(Me.LayoutControlGroup3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem11, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem14, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControl2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.LayoutControl2.SuspendLayout()
+        CType(Me.LayoutControlGroup2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem10, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PBAR_CTRL.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'TABCTRL
+        '
+        Me.TABCTRL.Location = New System.Drawing.Point(3, 3)
+        Me.TABCTRL.Name = "TABCTRL"
+        Me.TABCTRL.SelectedTabPage = Me.XtraTabPage1
+        Me.TABCTRL.Size = New System.Drawing.Size(1042, 439)
+        Me.TABCTRL.TabIndex = 0
+        Me.TABCTRL.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.XtraTabPage1, Me.XtraTabPage2})
+        '
+        'XtraTabPage1
+        '
+        Me.XtraTabPage1.Controls.Add(Me.layoutMainCtrl)
+        Me.XtraTabPage1.Name = "XtraTabPage1"
+        Me.XtraTabPage1.Size = New System.Drawing.Size(1040, 414)
+        Me.XtraTabPage1.Text = "XtraTabPage1"
+        '
+        'layoutMainCtrl
+        '
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_YEAR)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_MENU)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_STATE)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_BOOK)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_MONTHS)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_GSTAC)
+        Me.layoutMainCtrl.Controls.Add(Me.BTN_PREVIEW)
+        Me.layoutMainCtrl.Controls.Add(Me.BTN_CLOSE)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_REP_TITLE)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_LAYOUT)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_COMPANY)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_PARTY)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_DT_TO)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_DT_FROM)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_FILTER)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_INOUT)
+        Me.layoutMainCtrl.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.layoutMainCtrl.Location = New System.Drawing.Point(0, 0)
+        Me.layoutMainCtrl.Name = "layoutMainCtrl"
+        Me.layoutMainCtrl.Root = Me.LayoutControlGroup1
+        Me.layoutMainCtrl.Size = New System.Drawing.Size(1040, 414)
+        Me.layoutMainCtrl.StyleController = Me.STYLECTRL
+        Me.layoutMainCtrl.TabIndex = 0
+        Me.layoutMainCtrl.Text = "LayoutControl1"
+        '
+        'CMB_YEAR
+        '
+        Me.CMB_YEAR.EnterMoveNextControl = True
+        Me.CMB_YEAR.Location = New System.Drawing.Point(637, 119)
+        Me.CMB_YEAR.Name = "CMB_YEAR"
+        Me.CMB_YEAR.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_YEAR.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
+        Me.CMB_YEAR.Size = New System.Drawing.Size(138, 24)
+        Me.CMB_YEAR.StyleController = Me.layoutMainCtrl
+        Me.CMB_YEAR.TabIndex = 30
+        '
+        'CMB_MENU
+        '
+        Me.CMB_MENU.EnterMoveNextControl = True
+        Me.CMB_MENU.Location = New System.Drawing.Point(349, 63)
+        Me.CMB_MENU.Name = "CMB_MENU"
+        Me.CMB_MENU.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_MENU.Size = New System.Drawing.Size(169, 24)
+        Me.CMB_MENU.StyleController = Me.layoutMainCtrl
+        Me.CMB_MENU.TabIndex = 28
+        '
+        'CMB_STATE
+        '
+        Me.CMB_STATE.EnterMoveNextControl = True
+        Me.CMB_STATE.Location = New System.Drawing.Point(122, 119)
+        Me.CMB_STATE.Name = "CMB_STATE"
+        Me.CMB_STATE.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_STATE.Size = New System.Drawing.Size(396, 24)
+        Me.CMB_STATE.StyleController = Me.layoutMainCtrl
+        Me.CMB_STATE.TabIndex = 27
+        '
+        'CMB_BOOK
+        '
+        Me.CMB_BOOK.EnterMoveNextControl = True
+        Me.CMB_BOOK.Location = New System.Drawing.Point(637, 63)
+        Me.CMB_BOOK.Name = "CMB_BOOK"
+        Me.CMB_BOOK.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_BOOK.Size = New System.Drawing.Size(396, 24)
+        Me.CMB_BOOK.StyleController = Me.layoutMainCtrl
+        Me.CMB_BOOK.TabIndex = 27
+        '
+        'CMB_MONTHS
+        '
+        Me.CMB_MONTHS.EnterMoveNextControl = True
+        Me.CMB_MONTHS.Location = New System.Drawing.Point(122, 35)
+        Me.CMB_MONTHS.Name = "CMB_MONTHS"
+        Me.CMB_MONTHS.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_MONTHS.Size = New System.Drawing.Size(396, 24)
+        Me.CMB_MONTHS.StyleController = Me.layoutMainCtrl
+        Me.CMB_MONTHS.TabIndex = 27
+        '
+        'CMB_GSTAC
+        '
+        Me.CMB_GSTAC.EnterMoveNextControl = True
+        Me.CMB_GSTAC.Location = New System.Drawing.Point(122, 91)
+        Me.CMB_GSTAC.Name = "CMB_GSTAC"
+        Me.CMB_GSTAC.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_GSTAC.Size = New System.Drawing.Size(396, 24)
+        Me.CMB_GSTAC.StyleController = Me.layoutMainCtrl
+        Me.CMB_GSTAC.TabIndex = 26
+        '
+        'BTN_PREVIEW
+        '
+        Me.BTN_PREVIEW.Appearance.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.BTN_PREVIEW.Appearance.Options.UseFont = True
+        Me.BTN_PREVIEW.Location = New System.Drawing.Point(706, 384)
+        Me.BTN_PREVIEW.Name = "BTN_PREVIEW"
+        Me.BTN_PREVIEW.ShowFocusRectangle = DevExpress.Utils.DefaultBoolean.[False]
+        Me.BTN_PREVIEW.Size = New System.Drawing.Size(162, 23)
+        Me.BTN_PREVIEW.StyleController = Me.layoutMainCtrl
+        Me.BTN_PREVIEW.TabIndex = 30
+        Me.BTN_PREVIEW.Text = "Preview [F5]"
+        '
+        'BTN_CLOSE
+        '
+        Me.BTN_CLOSE.Appearance.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.BTN_CLOSE.Appearance.Options.UseFont = True
+        Me.BTN_CLOSE.Location = New System.Drawing.Point(872, 384)
+        Me.BTN_CLOSE.Name = "BTN_CLOSE"
+        Me.BTN_CLOSE.ShowFocusRectangle = DevExpress.Utils.DefaultBoolean.[False]
+        Me.BTN_CLOSE.Size = New System.Drawing.Size(161, 23)
+        Me.BTN_CLOSE.StyleController = Me.layoutMainCtrl
+        Me.BTN_CLOSE.TabIndex = 29
+        Me.BTN_CLOSE.Text = "Close [F9]"
+        '
+        'TXT_REP_TITLE
+        '
+        Me.TXT_REP_TITLE.EnterMoveNextControl = True
+        Me.TXT_REP_TITLE.Location = New System.Drawing.Point(122, 147)
+        Me.TXT_REP_TITLE.Name = "TXT_REP_TITLE"
+        Me.TXT_REP_TITLE.Size = New System.Drawing.Size(396, 24)
+        Me.TXT_REP_TITLE.StyleController = Me.layoutMainCtrl
+        Me.TXT_REP_TITLE.TabIndex = 28
+        '
+        'CMB_LAYOUT
+        '
+        Me.CMB_LAYOUT.EnterMoveNextControl = True
+        Me.CMB_LAYOUT.Location = New System.Drawing.Point(637, 147)
+        Me.CMB_LAYOUT.Name = "CMB_LAYOUT"
+        Me.CMB_LAYOUT.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_LAYOUT.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
+        Me.CMB_LAYOUT.Size = New System.Drawing.Size(396, 24)
+        Me.CMB_LAYOUT.StyleController = Me.layoutMainCtrl
+        Me.CMB_LAYOUT.TabIndex = 27
+        '
+        'CMB_COMPANY
+        '
+        Me.CMB_COMPANY.EnterMoveNextControl = True
+        Me.CMB_COMPANY.Location = New System.Drawing.Point(637, 7)
+        Me.CMB_COMPANY.Name = "CMB_COMPANY"
+        Me.CMB_COMPANY.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_COMPANY.Size = New System.Drawing.Size(396, 24)
+        Me.CMB_COMPANY.StyleController = Me.layoutMainCtrl
+        Me.CMB_COMPANY.TabIndex = 26
+        '
+        'CMB_PARTY
+        '
+        Me.CMB_PARTY.EnterMoveNextControl = True
+        Me.CMB_PARTY.Location = New System.Drawing.Point(637, 91)
+        Me.CMB_PARTY.Name = "CMB_PARTY"
+        Me.CMB_PARTY.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_PARTY.Size = New System.Drawing.Size(396, 24)
+        Me.CMB_PARTY.StyleController = Me.layoutMainCtrl
+        Me.CMB_PARTY.TabIndex = 25
+        '
+        'TXT_DT_TO
+        '
+        Me.TXT_DT_TO.AllowSpinLoop = False
+        Me.TXT_DT_TO.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TXT_DT_TO.Calendar.DayNameLength = 1
+        Me.TXT_DT_TO.Calendar.DayNamesFont = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.TXT_DT_TO.Calendar.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.TXT_DT_TO.Calendar.TitleFont = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.TXT_DT_TO.DisplayFormat.FormatType = CType(18, C1.Win.C1Input.FormatTypeEnum)
+        Me.TXT_DT_TO.DisplayFormat.Inherit = CType(220, C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_TO.EditFormat.FormatType = CType(18, C1.Win.C1Input.FormatTypeEnum)
+        Me.TXT_DT_TO.EditFormat.Inherit = CType(220, C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_TO.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TXT_DT_TO.ImagePadding = New System.Windows.Forms.Padding(0)
+        Me.TXT_DT_TO.Location = New System.Drawing.Point(349, 7)
+        Me.TXT_DT_TO.Name = "TXT_DT_TO"
+        Me.TXT_DT_TO.Size = New System.Drawing.Size(119, 23)
+        Me.TXT_DT_TO.TabIndex = 22
+        Me.TXT_DT_TO.Tag = Nothing
+        Me.TXT_DT_TO.Value = New Date(2013, 7, 27, 0, 50, 21, 0)
+        Me.TXT_DT_TO.VisibleButtons = C1.Win.C1Input.DropDownControlButtonFlags.DropDown
+        '
+        'TXT_DT_FROM
+        '
+        Me.TXT_DT_FROM.AllowSpinLoop = False
+        Me.TXT_DT_FROM.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TXT_DT_FROM.Calendar.DayNameLength = 1
+        Me.TXT_DT_FROM.Calendar.DayNamesFont = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.TXT_DT_FROM.Calendar.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.TXT_DT_FROM.Calendar.TitleFont = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.TXT_DT_FROM.DisplayFormat.FormatType = CType(18, C1.Win.C1Input.FormatTypeEnum)
+        Me.TXT_DT_FROM.DisplayFormat.Inherit = CType(220, C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_FROM.EditFormat.FormatType = CType(18, C1.Win.C1Input.FormatTypeEnum)
+        Me.TXT_DT_FROM.EditFormat.Inherit = CType(220, C1.Win.C1Input.FormatInfoInheritFlags)
+        Me.TXT_DT_FROM.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TXT_DT_FROM.ImagePadding = New System.Windows.Forms.Padding(0)
+        Me.TXT_DT_FROM.Location = New System.Drawing.Point(122, 7)
+        Me.TXT_DT_FROM.Name = "TXT_DT_FROM"
+        Me.TXT_DT_FROM.Size = New System.Drawing.Size(108, 23)
+        Me.TXT_DT_FROM.TabIndex = 21
+        Me.TXT_DT_FROM.Tag = Nothing
+        Me.TXT_DT_FROM.Value = New Date(2013, 7, 27, 0, 50, 28, 0)
+        Me.TXT_DT_FROM.VisibleButtons = C1.Win.C1Input.DropDownControlButtonFlags.DropDown
+        '
+        'CMB_FILTER
+        '
+        Me.CMB_FILTER.Location = New System.Drawing.Point(637, 35)
+        Me.CMB_FILTER.Name = "CMB_FILTER"
+        Me.CMB_FILTER.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_FILTER.Properties.Items.AddRange(New Object() {"ALL", "REGISTERED", "UNREGISTERED", "REVERSE CHARGE", "COMPOSITION", "GSTR2A-MATCHED", "GSTR2A-UNMATCHED", "GSTR2B-MATCHED", "GSTR2B-UNMATCHED"})
+        Me.CMB_FILTER.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
+        Me.CMB_FILTER.Size = New System.Drawing.Size(396, 24)
+        Me.CMB_FILTER.StyleController = Me.layoutMainCtrl
+        Me.CMB_FILTER.TabIndex = 28
+        '
+        'CMB_INOUT
+        '
+        Me.CMB_INOUT.EditValue = ""
+        Me.CMB_INOUT.Location = New System.Drawing.Point(122, 63)
+        Me.CMB_INOUT.Name = "CMB_INOUT"
+        Me.CMB_INOUT.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.CMB_INOUT.Properties.Items.AddRange(New Object() {"ALL", "INPUTS", "OUTPUTS"})
+        Me.CMB_INOUT.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
+        Me.CMB_INOUT.Size = New System.Drawing.Size(108, 24)
+        Me.CMB_INOUT.StyleController = Me.layoutMainCtrl
+        Me.CMB_INOUT.TabIndex = 28
+        '
+        'LayoutControlGroup1
+        '
+        Me.LayoutControlGroup1.AppearanceGroup.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlGroup1.AppearanceGroup.Options.UseFont = True
+        Me.LayoutControlGroup1.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlGroup1.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlGroup1.CustomizationFormText = "LayoutControlGroup1"
+        Me.LayoutControlGroup1.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.LayoutControlGroup1.GroupBordersVisible = False
+        Me.LayoutControlGroup1.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem12, Me.EmptySpaceItem1, Me.LayoutControlItem13, Me.EmptySpaceItem2, Me.LayoutControlItem1, Me.LayoutControlItem2, Me.LayoutControlItem9, Me.LayoutControlItem6, Me.LayoutControlItem17, Me.LayoutControlItem8, Me.EmptySpaceItem4, Me.LayoutControlItem3, Me.LayoutControlItem24, Me.LayoutControlItem4, Me.LayoutControlItem7, Me.LayoutControlItem23, Me.LayoutControlItem5, Me.EmptySpaceItem5, Me.LayoutControlItem15, Me.LayoutControlItem16})
+        Me.LayoutControlGroup1.Name = "LayoutControlGroup1"
+        Me.LayoutControlGroup1.Padding = New DevExpress.XtraLayout.Utils.Padding(5, 5, 5, 5)
+        Me.LayoutControlGroup1.Size = New System.Drawing.Size(1040, 414)
+        Me.LayoutControlGroup1.TextVisible = False
+        '
+        'LayoutControlItem12
+        '
+        Me.LayoutControlItem12.Control = Me.BTN_CLOSE
+        Me.LayoutControlItem12.CustomizationFormText = "LayoutControlItem12"
+        Me.LayoutControlItem12.Location = New System.Drawing.Point(865, 377)
+        Me.LayoutControlItem12.MaxSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem12.MinSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem12.Name = "LayoutControlItem12"
+        Me.LayoutControlItem12.Size = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem12.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem12.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem12.TextVisible = False
+        '
+        'EmptySpaceItem1
+        '
+        Me.EmptySpaceItem1.AllowHotTrack = False
+        Me.EmptySpaceItem1.CustomizationFormText = "EmptySpaceItem1"
+        Me.EmptySpaceItem1.Location = New System.Drawing.Point(0, 168)
+        Me.EmptySpaceItem1.Name = "EmptySpaceItem1"
+        Me.EmptySpaceItem1.Size = New System.Drawing.Size(1030, 209)
+        Me.EmptySpaceItem1.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'LayoutControlItem13
+        '
+        Me.LayoutControlItem13.Control = Me.BTN_PREVIEW
+        Me.LayoutControlItem13.CustomizationFormText = "LayoutControlItem13"
+        Me.LayoutControlItem13.Location = New System.Drawing.Point(699, 377)
+        Me.LayoutControlItem13.MaxSize = New System.Drawing.Size(166, 27)
+        Me.LayoutControlItem13.MinSize = New System.Drawing.Size(166, 27)
+        Me.LayoutControlItem13.Name = "LayoutControlItem13"
+        Me.LayoutControlItem13.Size = New System.Drawing.Size(166, 27)
+        Me.LayoutControlItem13.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem13.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem13.TextVisible = False
+        '
+        'EmptySpaceItem2
+        '
+        Me.EmptySpaceItem2.AllowHotTrack = False
+        Me.EmptySpaceItem2.CustomizationFormText = "EmptySpaceItem2"
+        Me.EmptySpaceItem2.Location = New System.Drawing.Point(0, 377)
+        Me.EmptySpaceItem2.Name = "EmptySpaceItem2"
+        Me.EmptySpaceItem2.Size = New System.Drawing.Size(699, 27)
+        Me.EmptySpaceItem2.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'LayoutControlItem1
+        '
+        Me.LayoutControlItem1.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem1.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem1.Control = Me.TXT_DT_FROM
+        Me.LayoutControlItem1.CustomizationFormText = "Date From:"
+        Me.LayoutControlItem1.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlItem1.Name = "LayoutControlItem1"
+        Me.LayoutControlItem1.Size = New System.Drawing.Size(227, 28)
+        Me.LayoutControlItem1.Text = "From Date:"
+        Me.LayoutControlItem1.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'LayoutControlItem2
+        '
+        Me.LayoutControlItem2.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem2.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem2.Control = Me.TXT_DT_TO
+        Me.LayoutControlItem2.CustomizationFormText = "To:"
+        Me.LayoutControlItem2.Location = New System.Drawing.Point(227, 0)
+        Me.LayoutControlItem2.Name = "LayoutControlItem2"
+        Me.LayoutControlItem2.Size = New System.Drawing.Size(238, 28)
+        Me.LayoutControlItem2.Text = "To Date:"
+        Me.LayoutControlItem2.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'LayoutControlItem9
+        '
+        Me.LayoutControlItem9.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem9.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem9.Control = Me.TXT_REP_TITLE
+        Me.LayoutControlItem9.CustomizationFormText = "Title:"
+        Me.LayoutControlItem9.Location = New System.Drawing.Point(0, 140)
+        Me.LayoutControlItem9.Name = "LayoutControlItem9"
+        Me.LayoutControlItem9.Size = New System.Drawing.Size(515, 28)
+        Me.LayoutControlItem9.Text = "Title:"
+        Me.LayoutControlItem9.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'LayoutControlItem6
+        '
+        Me.LayoutControlItem6.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem6.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem6.Control = Me.CMB_COMPANY
+        Me.LayoutControlItem6.CustomizationFormText = "Company:"
+        Me.LayoutControlItem6.Location = New System.Drawing.Point(515, 0)
+        Me.LayoutControlItem6.Name = "LayoutControlItem6"
+        Me.LayoutControlItem6.Size = New System.Drawing.Size(515, 28)
+        Me.LayoutControlItem6.Text = "Company:"
+        Me.LayoutControlItem6.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'LayoutControlItem17
+        '
+        Me.LayoutControlItem17.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem17.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem17.Control = Me.CMB_MONTHS
+        Me.LayoutControlItem17.CustomizationFormText = "Month:"
+        Me.LayoutControlItem17.Location = New System.Drawing.Point(0, 28)
+        Me.LayoutControlItem17.Name = "LayoutControlItem17"
+        Me.LayoutControlItem17.Size = New System.Drawing.Size(515, 28)
+        Me.LayoutControlItem17.Text = "Month:"
+        Me.LayoutControlItem17.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'LayoutControlItem8
+        '
+        Me.LayoutControlItem8.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem8.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem8.Control = Me.CMB_LAYOUT
+        Me.LayoutControlItem8.CustomizationFormText = "Layout:"
+        Me.LayoutControlItem8.Location = New System.Drawing.Point(515, 140)
+        Me.LayoutControlItem8.Name = "LayoutControlItem8"
+        Me.LayoutControlItem8.Size = New System.Drawing.Size(515, 28)
+        Me.LayoutControlItem8.Text = "Layout:"
+        Me.LayoutControlItem8.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'EmptySpaceItem4
+        '
+        Me.EmptySpaceItem4.AllowHotTrack = False
+        Me.EmptySpaceItem4.CustomizationFormText = "EmptySpaceItem4"
+        Me.EmptySpaceItem4.Location = New System.Drawing.Point(465, 0)
+        Me.EmptySpaceItem4.Name = "EmptySpaceItem4"
+        Me.EmptySpaceItem4.Size = New System.Drawing.Size(50, 28)
+        Me.EmptySpaceItem4.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'LayoutControlItem3
+        '
+        Me.LayoutControlItem3.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem3.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem3.Control = Me.CMB_GSTAC
+        Me.LayoutControlItem3.CustomizationFormText = "Customer:"
+        Me.LayoutControlItem3.Location = New System.Drawing.Point(0, 84)
+        Me.LayoutControlItem3.Name = "LayoutControlItem3"
+        Me.LayoutControlItem3.Size = New System.Drawing.Size(515, 28)
+        Me.LayoutControlItem3.Text = "GST Account:"
+        Me.LayoutControlItem3.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'LayoutControlItem24
+        '
+        Me.LayoutControlItem24.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem24.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem24.Control = Me.CMB_STATE
+        Me.LayoutControlItem24.CustomizationFormText = "Area:"
+        Me.LayoutControlItem24.Location = New System.Drawing.Point(0, 112)
+        Me.LayoutControlItem24.Name = "LayoutControlItem24"
+        Me.LayoutControlItem24.Size = New System.Drawing.Size(515, 28)
+        Me.LayoutControlItem24.Text = "State:"
+        Me.LayoutControlItem24.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'LayoutControlItem4
+        '
+        Me.LayoutControlItem4.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem4.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem4.Control = Me.CMB_FILTER
+        Me.LayoutControlItem4.CustomizationFormText = "LayoutControlItem4"
+        Me.LayoutControlItem4.Location = New System.Drawing.Point(515, 28)
+        Me.LayoutControlItem4.Name = "LayoutControlItem4"
+        Me.LayoutControlItem4.Size = New System.Drawing.Size(515, 28)
+        Me.LayoutControlItem4.Text = "Filter:"
+        Me.LayoutControlItem4.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'LayoutControlItem7
+        '
+        Me.LayoutControlItem7.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem7.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem7.Control = Me.CMB_INOUT
+        Me.LayoutControlItem7.CustomizationFormText = "Input GST/Output GST:"
+        Me.LayoutControlItem7.Location = New System.Drawing.Point(0, 56)
+        Me.LayoutControlItem7.Name = "LayoutControlItem7"
+        Me.LayoutControlItem7.Size = New System.Drawing.Size(227, 28)
+        Me.LayoutControlItem7.Text = "Input/Output GST:"
+        Me.LayoutControlItem7.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'LayoutControlItem23
+        '
+        Me.LayoutControlItem23.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem23.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem23.Control = Me.CMB_BOOK
+        Me.LayoutControlItem23.CustomizationFormText = "Menu:"
+        Me.LayoutControlItem23.Location = New System.Drawing.Point(515, 56)
+        Me.LayoutControlItem23.Name = "LayoutControlItem23"
+        Me.LayoutControlItem23.Size = New System.Drawing.Size(515, 28)
+        Me.LayoutControlItem23.Text = "Account:"
+        Me.LayoutControlItem23.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'LayoutControlItem5
+        '
+        Me.LayoutControlItem5.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem5.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem5.Control = Me.CMB_PARTY
+        Me.LayoutControlItem5.CustomizationFormText = "Supplier:"
+        Me.LayoutControlItem5.Location = New System.Drawing.Point(515, 84)
+        Me.LayoutControlItem5.Name = "LayoutControlItem5"
+        Me.LayoutControlItem5.Size = New System.Drawing.Size(515, 28)
+        Me.LayoutControlItem5.Text = "Party Account:"
+        Me.LayoutControlItem5.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'EmptySpaceItem5
+        '
+        Me.EmptySpaceItem5.AllowHotTrack = False
+        Me.EmptySpaceItem5.CustomizationFormText = "EmptySpaceItem5"
+        Me.EmptySpaceItem5.Location = New System.Drawing.Point(772, 112)
+        Me.EmptySpaceItem5.Name = "EmptySpaceItem5"
+        Me.EmptySpaceItem5.Size = New System.Drawing.Size(258, 28)
+        Me.EmptySpaceItem5.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'LayoutControlItem15
+        '
+        Me.LayoutControlItem15.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem15.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem15.Control = Me.CMB_MENU
+        Me.LayoutControlItem15.CustomizationFormText = "Menu:"
+        Me.LayoutControlItem15.Location = New System.Drawing.Point(227, 56)
+        Me.LayoutControlItem15.Name = "LayoutControlItem15"
+        Me.LayoutControlItem15.Size = New System.Drawing.Size(288, 28)
+        Me.LayoutControlItem15.Text = "Menu:"
+        Me.LayoutControlItem15.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'LayoutControlItem16
+        '
+        Me.LayoutControlItem16.AppearanceItemCaption.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.LayoutControlItem16.AppearanceItemCaption.Options.UseFont = True
+        Me.LayoutControlItem16.Control = Me.CMB_YEAR
+        Me.LayoutControlItem16.Location = New System.Drawing.Point(515, 112)
+        Me.LayoutControlItem16.Name = "LayoutControlItem16"
+        Me.LayoutControlItem16.Size = New System.Drawing.Size(257, 28)
+        Me.LayoutControlItem16.Text = "Year:"
+        Me.LayoutControlItem16.TextSize = New System.Drawing.Size(112, 17)
+        '
+        'STYLECTRL
+        '
+        Me.STYLECTRL.Appearance.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.STYLECTRL.Appearance.Options.UseFont = True
+        Me.STYLECTRL.AppearanceDisabled.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.STYLECTRL.AppearanceDisabled.Options.UseFont = True
+        Me.STYLECTRL.AppearanceDropDown.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.STYLECTRL.AppearanceDropDown.Options.UseFont = True
+        Me.STYLECTRL.AppearanceDropDownHeader.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.STYLECTRL.AppearanceDropDownHeader.Options.UseFont = True
+        Me.STYLECTRL.AppearanceFocused.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.STYLECTRL.AppearanceFocused.Options.UseFont = True
+        Me.STYLECTRL.AppearanceReadOnly.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.STYLECTRL.AppearanceReadOnly.Options.UseFont = True
+        '
+        'XtraTabPage2
+        '
+        Me.XtraTabPage2.Controls.Add(Me.LayoutControl3)
+        Me.XtraTabPage2.Name = "XtraTabPage2"
+        Me.XtraTabPage2.Size = New System.Drawing.Size(1040, 414)
+        Me.XtraTabPage2.Text = "XtraTabPage2"
+        '
+        'LayoutControl3
+        '
+        Me.LayoutControl3.Controls.Add(Me.BTN_BACK)
+        Me.LayoutControl3.Controls.Add(Me.SASPREVIEW)
+        Me.LayoutControl3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LayoutControl3.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControl3.Name = "LayoutControl3"
+        Me.LayoutControl3.Root = Me.LayoutControlGroup3
+        Me.LayoutControl3.Size = New System.Drawing.Size(1040, 414)
+        Me.LayoutControl3.TabIndex = 0
+        Me.LayoutControl3.Text = "LayoutControl3"
+        '
+        'BTN_BACK
+        '
+        Me.BTN_BACK.Appearance.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.BTN_BACK.Appearance.Options.UseFont = True
+        Me.BTN_BACK.Location = New System.Drawing.Point(876, 388)
+        Me.BTN_BACK.Name = "BTN_BACK"
+        Me.BTN_BACK.Size = New System.Drawing.Size(161, 23)
+        Me.BTN_BACK.StyleController = Me.LayoutControl3
+        Me.BTN_BACK.TabIndex = 31
+        Me.BTN_BACK.Text = "Back [Esc]"
+        '
+        'SASPREVIEW
+        '
+        Me.SASPREVIEW.Location = New System.Drawing.Point(3, 3)
+        Me.SASPREVIEW.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.SASPREVIEW.Name = "SASPREVIEW"
+        Me.SASPREVIEW.Size = New System.Drawing.Size(1034, 381)
+        Me.SASPREVIEW.TabIndex = 4
+        '
+        'LayoutControlGroup3
+        '
+        Me.LayoutControlGroup3.CustomizationFormText = "LayoutControlGroup3"
+        Me.LayoutControlGroup3.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.LayoutControlGroup3.GroupBordersVisible = False
+        Me.LayoutControlGroup3.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem11, Me.LayoutControlItem14, Me.EmptySpaceItem3})
+        Me.LayoutControlGroup3.Name = "LayoutControlGroup3"
+        Me.LayoutControlGroup3.Padding = New DevExpress.XtraLayout.Utils.Padding(1, 1, 1, 1)
+        Me.LayoutControlGroup3.Size = New System.Drawing.Size(1040, 414)
+        Me.LayoutControlGroup3.TextVisible = False
+        '
+        'LayoutControlItem11
+        '
+        Me.LayoutControlItem11.Control = Me.SASPREVIEW
+        Me.LayoutControlItem11.CustomizationFormText = "LayoutControlItem11"
+        Me.LayoutControlItem11.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlItem11.Name = "LayoutControlItem11"
+        Me.LayoutControlItem11.Size = New System.Drawing.Size(1038, 385)
+        Me.LayoutControlItem11.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem11.TextVisible = False
+        '
+        'LayoutControlItem14
+        '
+        Me.LayoutControlItem14.Control = Me.BTN_BACK
+        Me.LayoutControlItem14.CustomizationFormText = "LayoutControlItem14"
+        Me.LayoutControlItem14.Location = New System.Drawing.Point(873, 385)
+        Me.LayoutControlItem14.MaxSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem14.MinSize = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem14.Name = "LayoutControlItem14"
+        Me.LayoutControlItem14.Size = New System.Drawing.Size(165, 27)
+        Me.LayoutControlItem14.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem14.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem14.TextVisible = False
+        '
+        'EmptySpaceItem3
+        '
+        Me.EmptySpaceItem3.AllowHotTrack = False
+        Me.EmptySpaceItem3.CustomizationFormText = "EmptySpaceItem3"
+        Me.EmptySpaceItem3.Location = New System.Drawing.Point(0, 385)
+        Me.EmptySpaceItem3.Name = "EmptySpaceItem3"
+        Me.EmptySpaceItem3.Size = New System.Drawing.Size(873, 27)
+        Me.EmptySpaceItem3.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'LayoutControl2
+        '
+        Me.LayoutControl2.Controls.Add(Me.TABCTRL)
+        Me.LayoutControl2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LayoutControl2.Location = New System.Drawing.Point(0, 4)
+        Me.LayoutControl2.Name = "LayoutControl2"
+        Me.LayoutControl2.Root = Me.LayoutControlGroup2
+        Me.LayoutControl2.Size = New System.Drawing.Size(1048, 445)
+        Me.LayoutControl2.TabIndex = 1
+        Me.LayoutControl2.Text = "LayoutControl2"
+        '
+        'LayoutControlGroup2
+        '
+        Me.LayoutControlGroup2.CustomizationFormText = "LayoutControlGroup2"
+        Me.LayoutControlGroup2.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.LayoutControlGroup2.GroupBordersVisible = False
+        Me.LayoutControlGroup2.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem10})
+        Me.LayoutControlGroup2.Name = "LayoutControlGroup2"
+        Me.LayoutControlGroup2.Padding = New DevExpress.XtraLayout.Utils.Padding(1, 1, 1, 1)
+        Me.LayoutControlGroup2.Size = New System.Drawing.Size(1048, 445)
+        Me.LayoutControlGroup2.TextVisible = False
+        '
+        'LayoutControlItem10
+        '
+        Me.LayoutControlItem10.Control = Me.TABCTRL
+        Me.LayoutControlItem10.CustomizationFormText = "LayoutControlItem10"
+        Me.LayoutControlItem10.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlItem10.Name = "LayoutControlItem10"
+        Me.LayoutControlItem10.Size = New System.Drawing.Size(1046, 443)
+        Me.LayoutControlItem10.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem10.TextVisible = False
+        '
+        'PBAR_CTRL
+        '
+        Me.PBAR_CTRL.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PBAR_CTRL.EditValue = "50"
+        Me.PBAR_CTRL.Location = New System.Drawing.Point(0, 0)
+        Me.PBAR_CTRL.Name = "PBAR_CTRL"
+        Me.PBAR_CTRL.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
+        Me.PBAR_CTRL.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
+        Me.PBAR_CTRL.Properties.EndColor = System.Drawing.Color.Crimson
+        Me.PBAR_CTRL.Properties.LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.UltraFlat
+        Me.PBAR_CTRL.Properties.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.PBAR_CTRL.Properties.ProgressViewStyle = DevExpress.XtraEditors.Controls.ProgressViewStyle.Solid
+        Me.PBAR_CTRL.Properties.StartColor = System.Drawing.Color.Crimson
+        Me.PBAR_CTRL.Properties.Step = 1
+        Me.PBAR_CTRL.Size = New System.Drawing.Size(1048, 4)
+        Me.PBAR_CTRL.TabIndex = 2
+        '
+        'xtraGSTRegister
+        '
+        Me.Appearance.Options.UseFont = True
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 16.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1048, 449)
+        Me.Controls.Add(Me.LayoutControl2)
+        Me.Controls.Add(Me.PBAR_CTRL)
+        Me.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.IconOptions.Icon = CType(resources.GetObject("xtraGSTRegister.IconOptions.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Name = "xtraGSTRegister"
+        Me.Text = "GST Register"
+        CType(Me.TABCTRL, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TABCTRL.ResumeLayout(False)
+        Me.XtraTabPage1.ResumeLayout(False)
+        CType(Me.layoutMainCtrl, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.layoutMainCtrl.ResumeLayout(False)
+        CType(Me.CMB_YEAR.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_MENU.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_STATE.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_BOOK.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_MONTHS.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_GSTAC.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_REP_TITLE.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_LAYOUT.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_COMPANY.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_PARTY.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_DT_TO, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TXT_DT_FROM, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_FILTER.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CMB_INOUT.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlGroup1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem12, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem13, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem9, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem6, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem17, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem8, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem24, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem7, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem23, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem15, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem16, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.STYLECTRL, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.XtraTabPage2.ResumeLayout(False)
+        CType(Me.LayoutControl3, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.LayoutControl3.ResumeLayout(False)
+        CType(Me.LayoutControlGroup3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem11, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem14, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControl2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.LayoutControl2.ResumeLayout(False)
+        CType(Me.LayoutControlGroup2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem10, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PBAR_CTRL.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents TABCTRL As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents XtraTabPage1 As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents XtraTabPage2 As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents layoutMainCtrl As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControlGroup1 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents STYLECTRL As DevExpress.XtraEditors.StyleController
+    Friend WithEvents TXT_DT_FROM As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents LayoutControlItem1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_DT_TO As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents LayoutControlItem2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_PARTY As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem5 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_COMPANY As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem6 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_LAYOUT As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem8 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents TXT_REP_TITLE As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlItem9 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControl2 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControlGroup2 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem10 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControl3 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents SASPREVIEW As GARRETRA.Printer.GARRETRAPreviewCtrl
+    Friend WithEvents LayoutControlGroup3 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem11 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents BTN_CLOSE As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem12 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem1 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents BTN_PREVIEW As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem13 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem2 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents BTN_BACK As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem14 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem3 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents CMB_GSTAC As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem3 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_MONTHS As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem17 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_BOOK As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem23 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_STATE As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem24 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents PBAR_CTRL As DevExpress.XtraEditors.ProgressBarControl
+    Friend WithEvents LayoutControlItem4 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem4 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents CMB_FILTER As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem7 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem5 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents CMB_INOUT As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents CMB_MENU As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents LayoutControlItem15 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents CMB_YEAR As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem16 As DevExpress.XtraLayout.LayoutControlItem
+End Class

@@ -1,0 +1,50 @@
+Partial Class purchasefrm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RecalculateWithDefaultvaluesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ErrProvdr As System.Windows.Forms.ErrorProvider
+    Friend WithEvents hlpProvdr As System.Windows.Forms.HelpProvider
+    Friend WithEvents MCalendar As System.Windows.Forms.MonthCalendar
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RefreshALDescriptionListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents pnl_ItemList As System.Windows.Forms.Panel
+    Friend WithEvents flx_ItemList As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents txt_GrdEditor As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Previous As System.Windows.Forms.Button
+    Friend WithEvents btn_Next As System.Windows.Forms.Button
+    Friend WithEvents gpBx_Entry As System.Windows.Forms.Panel
+    Friend WithEvents gpBx_AddLess As System.Windows.Forms.Panel
+    Friend WithEvents lbl_NetAmount As System.Windows.Forms.Label
+    Friend WithEvents gbBx_Misc As System.Windows.Forms.Panel
+    Friend WithEvents flx_Misc_Defalt As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents pnl_flxMic As System.Windows.Forms.Panel
+    Friend WithEvents flx_Misc As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents txt_delivery As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_invtype As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_taxtype As System.Windows.Forms.ComboBox
+    Friend WithEvents btn_copybill As System.Windows.Forms.Button
+    Friend WithEvents btn_dhara_list As System.Windows.Forms.Button
+    Friend WithEvents pnl_dhara_list As System.Windows.Forms.Panel
+    Friend WithEvents flx_dharalst As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents btn_dl_ok As System.Windows.Forms.Button
+    Friend WithEvents btn_dl_close As System.Windows.Forms.Button
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents tmr_dhara As System.Windows.Forms.Timer
+    Friend WithEvents txt_dhara As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents lbl_dhara As System.Windows.Forms.Label
+    Friend WithEvents txt_pckperc As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents lbl_pakperc As System.Windows.Forms.Label
+    Friend WithEvents txt_packing As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents lbl_packig As System.Windows.Forms.Label
+    Friend WithEvents lbl_TDS_msg As System.Windows.Forms.Label
+    Friend WithEvents gp_copyopt As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents btn_cop_copy As System.Windows.Forms.Button
+    Friend WithEvents btn_cop_cancel As System.Windows.Forms.Button
+    Friend WithEvents rb_cop_items As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_cop_menu As System.Windows.Forms.RadioButton
+    Friend WithEvents pnl_cop As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmb_cop_menu As System.Windows.Forms.ComboBox
+End Class

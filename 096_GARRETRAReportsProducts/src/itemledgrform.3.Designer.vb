@@ -1,0 +1,2 @@
+Partial Class itemledgrform
+End Class

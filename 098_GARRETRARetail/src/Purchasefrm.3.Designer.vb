@@ -1,0 +1,4 @@
+Partial Class Purchasefrm
+    Inherits DevExpress.XtraEditors.XtraForm
+
+End Class

@@ -1,0 +1,50 @@
+Partial Class PaymentVoucherForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_mainac As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txt_Slip As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Slip As System.Windows.Forms.Label
+    Friend WithEvents flx_main As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents btn_Print As System.Windows.Forms.Button
+    Friend WithEvents btn_Save As System.Windows.Forms.Button
+    Friend WithEvents btn_Close As System.Windows.Forms.Button
+    Friend WithEvents ErrProvdr As System.Windows.Forms.ErrorProvider
+    Friend WithEvents flx_bills_entries As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents DateMaskedTextBox As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents flx_old_recipts As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents flx_pay_entry As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents lbl_bills As System.Windows.Forms.Label
+    Friend WithEvents lbl_previous As System.Windows.Forms.Label
+    Friend WithEvents lbl_receips As System.Windows.Forms.Label
+    Friend WithEvents pnl_chbill As System.Windows.Forms.Panel
+    Friend WithEvents PanelHeaderLabel As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txt_billno As System.Windows.Forms.TextBox
+    Friend WithEvents txt_cparty As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txt_newparty As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents btn_ok As System.Windows.Forms.Button
+    Friend WithEvents btn_cancel As System.Windows.Forms.Button
+    Friend WithEvents txt_pcode As System.Windows.Forms.TextBox
+    Friend WithEvents txt_newpartycode As System.Windows.Forms.TextBox
+    Friend WithEvents DateMaskedTextBox2 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents VoucherDateLabel As System.Windows.Forms.Label
+    Friend WithEvents txt_vno As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents gp_cheque As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents lbl_chq_msg As System.Windows.Forms.Label
+    Friend WithEvents ll_open As System.Windows.Forms.LinkLabel
+    Friend WithEvents ll_cancel As System.Windows.Forms.LinkLabel
+    Friend WithEvents ll_regent As System.Windows.Forms.LinkLabel
+    Friend WithEvents CommentLabel As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents lbl_vher As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents lbl_party As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents AmountLabel As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+End Class

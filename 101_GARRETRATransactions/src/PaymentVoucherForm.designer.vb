@@ -1,0 +1,1412 @@
+Partial Class PaymentVoucherForm
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(PaymentVoucherForm))
+        Dim Appearance1 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+        Dim Appearance2 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+        Dim Appearance3 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.txt_bal = New System.Windows.Forms.TextBox()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.txt_vno = New System.Windows.Forms.TextBox()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.VoucherDateLabel = New System.Windows.Forms.Label()
+        Me.DateMaskedTextBox2 = New System.Windows.Forms.MaskedTextBox()
+        Me.txt_Slip = New System.Windows.Forms.TextBox()
+        Me.lbl_Slip = New System.Windows.Forms.Label()
+        Me.txt_mainac = New System.Windows.Forms.TextBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.flx_main = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.btn_Print = New System.Windows.Forms.Button()
+        Me.btn_Save = New System.Windows.Forms.Button()
+        Me.btn_Close = New System.Windows.Forms.Button()
+        Me.ErrProvdr = New System.Windows.Forms.ErrorProvider(Me.components)
+        Me.flx_bills_entries = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.DateMaskedTextBox = New System.Windows.Forms.MaskedTextBox()
+        Me.flx_old_recipts = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.flx_pay_entry = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.lbl_bills = New System.Windows.Forms.Label()
+        Me.lbl_previous = New System.Windows.Forms.Label()
+        Me.lbl_receips = New System.Windows.Forms.Label()
+        Me.pnl_chbill = New System.Windows.Forms.Panel()
+        Me.txt_newpartycode = New System.Windows.Forms.TextBox()
+        Me.txt_pcode = New System.Windows.Forms.TextBox()
+        Me.btn_ok = New System.Windows.Forms.Button()
+        Me.btn_cancel = New System.Windows.Forms.Button()
+        Me.txt_newparty = New System.Windows.Forms.TextBox()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.txt_cparty = New System.Windows.Forms.TextBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.txt_billno = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.PanelHeaderLabel = New System.Windows.Forms.Label()
+        Me.gp_cheque = New Infragistics.Win.Misc.UltraGroupBox()
+        Me.AmountLabel = New System.Windows.Forms.Label()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.lbl_vher = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.lbl_party = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.CommentLabel = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.ll_cancel = New System.Windows.Forms.LinkLabel()
+        Me.ll_regent = New System.Windows.Forms.LinkLabel()
+        Me.ll_open = New System.Windows.Forms.LinkLabel()
+        Me.lbl_chq_msg = New System.Windows.Forms.Label()
+        Me.chk_movparty = New System.Windows.Forms.CheckBox()
+        Me.btn_prev = New System.Windows.Forms.Button()
+        Me.btn_next = New System.Windows.Forms.Button()
+        Me.pnl_acinfo = New System.Windows.Forms.Panel()
+        Me.LBL_CHEQ_DAYS = New System.Windows.Forms.Label()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.lbl_INF_dhara = New System.Windows.Forms.Label()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.lbl_intrate = New System.Windows.Forms.Label()
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.lbl_remarks = New System.Windows.Forms.Label()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.lbl_phone = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.lbl_trans = New System.Windows.Forms.Label()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.TinLabel = New System.Windows.Forms.Label()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.PanLabel = New System.Windows.Forms.Label()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.LBL_BROKER = New System.Windows.Forms.Label()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.LBL_CODE = New System.Windows.Forms.Label()
+        Me.Label16 = New System.Windows.Forms.Label()
+        Me.LBL_ADDRESS = New System.Windows.Forms.Label()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.LBL_PARTY_INFO = New System.Windows.Forms.Label()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.gb_bill_info = New Infragistics.Win.Misc.UltraGroupBox()
+        Me.lbl_party_rmk = New System.Windows.Forms.Label()
+        Me.Label35 = New System.Windows.Forms.Label()
+        Me.LBL_INT_TOTAL = New System.Windows.Forms.Label()
+        Me.Label32 = New System.Windows.Forms.Label()
+        Me.LBL_PACKING = New System.Windows.Forms.Label()
+        Me.Label34 = New System.Windows.Forms.Label()
+        Me.lblIntMonths = New System.Windows.Forms.Label()
+        Me.Label33 = New System.Windows.Forms.Label()
+        Me.BillDateLabel = New System.Windows.Forms.Label()
+        Me.Label31 = New System.Windows.Forms.Label()
+        Me.InterestAmountLabel = New System.Windows.Forms.Label()
+        Me.Label30 = New System.Windows.Forms.Label()
+        Me.lblIntDays = New System.Windows.Forms.Label()
+        Me.Label29 = New System.Windows.Forms.Label()
+        Me.lblSDays = New System.Windows.Forms.Label()
+        Me.Label27 = New System.Windows.Forms.Label()
+        Me.lblDhara = New System.Windows.Forms.Label()
+        Me.Label28 = New System.Windows.Forms.Label()
+        Me.lblIntRate = New System.Windows.Forms.Label()
+        Me.Label26 = New System.Windows.Forms.Label()
+        Me.lbl_binf_delto = New System.Windows.Forms.Label()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.lbl_binf_remarks = New System.Windows.Forms.Label()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.lbl_binf_broker = New System.Windows.Forms.Label()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.GP_RG_DATA = New Infragistics.Win.Misc.UltraGroupBox()
+        Me.RgGrid = New C1.Win.C1FlexGrid.C1FlexGrid()
+        Me.lblTotalTDS = New System.Windows.Forms.Label()
+        Me.GroupBox1.SuspendLayout()
+        CType(Me.flx_main, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ErrProvdr, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.flx_bills_entries, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.flx_old_recipts, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.flx_pay_entry, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnl_chbill.SuspendLayout()
+        CType(Me.gp_cheque, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.gp_cheque.SuspendLayout()
+        Me.pnl_acinfo.SuspendLayout()
+        CType(Me.gb_bill_info, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.gb_bill_info.SuspendLayout()
+        CType(Me.GP_RG_DATA, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GP_RG_DATA.SuspendLayout()
+        CType(Me.RgGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.txt_bal)
+        Me.GroupBox1.Controls.Add(Me.Label7)
+        Me.GroupBox1.Controls.Add(Me.txt_vno)
+        Me.GroupBox1.Controls.Add(Me.Label5)
+        Me.GroupBox1.Controls.Add(Me.VoucherDateLabel)
+        Me.GroupBox1.Controls.Add(Me.DateMaskedTextBox2)
+        Me.GroupBox1.Controls.Add(Me.txt_Slip)
+        Me.GroupBox1.Controls.Add(Me.lbl_Slip)
+        Me.GroupBox1.Controls.Add(Me.txt_mainac)
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GroupBox1.ForeColor = System.Drawing.Color.Red
+        Me.GroupBox1.Location = New System.Drawing.Point(4, 1)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(916, 49)
+        Me.GroupBox1.TabIndex = 0
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Payments"
+        '
+        'txt_bal
+        '
+        Me.txt_bal.BackColor = System.Drawing.Color.White
+        Me.txt_bal.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_bal.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_bal.ForeColor = System.Drawing.Color.Blue
+        Me.txt_bal.Location = New System.Drawing.Point(796, 18)
+        Me.txt_bal.MaxLength = 15
+        Me.txt_bal.Name = "txt_bal"
+        Me.txt_bal.ReadOnly = True
+        Me.txt_bal.Size = New System.Drawing.Size(110, 22)
+        Me.txt_bal.TabIndex = 14
+        Me.txt_bal.TabStop = False
+        Me.txt_bal.Text = "0.00"
+        Me.txt_bal.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Location = New System.Drawing.Point(749, 21)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(48, 13)
+        Me.Label7.TabIndex = 15
+        Me.Label7.Text = "Balance:"
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'txt_vno
+        '
+        Me.txt_vno.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_vno.Location = New System.Drawing.Point(653, 18)
+        Me.txt_vno.MaxLength = 15
+        Me.txt_vno.Name = "txt_vno"
+        Me.txt_vno.Size = New System.Drawing.Size(93, 21)
+        Me.txt_vno.TabIndex = 3
+        Me.txt_vno.TabStop = False
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Location = New System.Drawing.Point(610, 21)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(41, 13)
+        Me.Label5.TabIndex = 13
+        Me.Label5.Text = "V. No.:"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'VoucherDateLabel
+        '
+        Me.VoucherDateLabel.AutoSize = True
+        Me.VoucherDateLabel.Location = New System.Drawing.Point(493, 21)
+        Me.VoucherDateLabel.Name = "VoucherDateLabel"
+        Me.VoucherDateLabel.Size = New System.Drawing.Size(34, 13)
+        Me.VoucherDateLabel.TabIndex = 9
+        Me.VoucherDateLabel.Text = "Date:"
+        Me.VoucherDateLabel.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'DateMaskedTextBox2
+        '
+        Me.DateMaskedTextBox2.InsertKeyMode = System.Windows.Forms.InsertKeyMode.Overwrite
+        Me.DateMaskedTextBox2.Location = New System.Drawing.Point(532, 18)
+        Me.DateMaskedTextBox2.Mask = "00/00/0000"
+        Me.DateMaskedTextBox2.Name = "DateMaskedTextBox2"
+        Me.DateMaskedTextBox2.Size = New System.Drawing.Size(70, 21)
+        Me.DateMaskedTextBox2.TabIndex = 2
+        Me.DateMaskedTextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.DateMaskedTextBox2.ValidatingType = GetType(Date)
+        '
+        'txt_Slip
+        '
+        Me.txt_Slip.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_Slip.Location = New System.Drawing.Point(404, 18)
+        Me.txt_Slip.MaxLength = 15
+        Me.txt_Slip.Name = "txt_Slip"
+        Me.txt_Slip.Size = New System.Drawing.Size(83, 21)
+        Me.txt_Slip.TabIndex = 1
+        '
+        'lbl_Slip
+        '
+        Me.lbl_Slip.AutoSize = True
+        Me.lbl_Slip.Location = New System.Drawing.Point(371, 21)
+        Me.lbl_Slip.Name = "lbl_Slip"
+        Me.lbl_Slip.Size = New System.Drawing.Size(27, 13)
+        Me.lbl_Slip.TabIndex = 7
+        Me.lbl_Slip.Text = "Slip:"
+        Me.lbl_Slip.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'txt_mainac
+        '
+        Me.txt_mainac.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_mainac.Location = New System.Drawing.Point(62, 18)
+        Me.txt_mainac.Name = "txt_mainac"
+        Me.txt_mainac.Size = New System.Drawing.Size(305, 21)
+        Me.txt_mainac.TabIndex = 0
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(6, 21)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(50, 13)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Account:"
+        '
+        'flx_main
+        '
+        Me.flx_main.BackColor = System.Drawing.Color.White
+        Me.flx_main.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.flx_main.ColumnInfo = "10,1,0,0,0,100,Columns:3{Caption:""`"";}" & Global.Microsoft.VisualBasic.ChrW(9)
+        Me.flx_main.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.flx_main.ForeColor = System.Drawing.Color.Black
+        Me.flx_main.KeyActionEnter = C1.Win.C1FlexGrid.KeyActionEnum.None
+        Me.flx_main.Location = New System.Drawing.Point(4, 53)
+        Me.flx_main.Name = "flx_main"
+        Me.flx_main.Rows.DefaultSize = 20
+        Me.flx_main.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Row
+        Me.flx_main.Size = New System.Drawing.Size(789, 136)
+        Me.flx_main.StyleInfo = resources.GetString("flx_main.StyleInfo")
+        Me.flx_main.TabIndex = 1
+        Me.flx_main.VisualStyle = C1.Win.C1FlexGrid.VisualStyle.Office2007Blue
+        '
+        'btn_Print
+        '
+        Me.btn_Print.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btn_Print.Location = New System.Drawing.Point(536, 441)
+        Me.btn_Print.Name = "btn_Print"
+        Me.btn_Print.Size = New System.Drawing.Size(103, 28)
+        Me.btn_Print.TabIndex = 8
+        Me.btn_Print.Text = "&Print [Ctrl+P]"
+        Me.btn_Print.UseVisualStyleBackColor = True
+        '
+        'btn_Save
+        '
+        Me.btn_Save.Location = New System.Drawing.Point(666, 437)
+        Me.btn_Save.Name = "btn_Save"
+        Me.btn_Save.Size = New System.Drawing.Size(103, 28)
+        Me.btn_Save.TabIndex = 6
+        Me.btn_Save.Text = "&Save [Ctrl+S]"
+        Me.btn_Save.UseVisualStyleBackColor = True
+        '
+        'btn_Close
+        '
+        Me.btn_Close.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btn_Close.Location = New System.Drawing.Point(786, 437)
+        Me.btn_Close.Name = "btn_Close"
+        Me.btn_Close.Size = New System.Drawing.Size(103, 28)
+        Me.btn_Close.TabIndex = 7
+        Me.btn_Close.Text = "&Close [F9]"
+        Me.btn_Close.UseVisualStyleBackColor = True
+        '
+        'ErrProvdr
+        '
+        Me.ErrProvdr.BlinkStyle = System.Windows.Forms.ErrorBlinkStyle.AlwaysBlink
+        Me.ErrProvdr.ContainerControl = Me
+        Me.ErrProvdr.RightToLeft = True
+        '
+        'flx_bills_entries
+        '
+        Me.flx_bills_entries.BackColor = System.Drawing.Color.White
+        Me.flx_bills_entries.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.flx_bills_entries.ColumnInfo = "10,1,0,0,0,100,Columns:3{Caption:""`"";}" & Global.Microsoft.VisualBasic.ChrW(9)
+        Me.flx_bills_entries.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.flx_bills_entries.ForeColor = System.Drawing.Color.Black
+        Me.flx_bills_entries.KeyActionEnter = C1.Win.C1FlexGrid.KeyActionEnum.None
+        Me.flx_bills_entries.Location = New System.Drawing.Point(4, 191)
+        Me.flx_bills_entries.Name = "flx_bills_entries"
+        Me.flx_bills_entries.Rows.DefaultSize = 20
+        Me.flx_bills_entries.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Row
+        Me.flx_bills_entries.Size = New System.Drawing.Size(628, 160)
+        Me.flx_bills_entries.StyleInfo = resources.GetString("flx_bills_entries.StyleInfo")
+        Me.flx_bills_entries.TabIndex = 2
+        Me.flx_bills_entries.VisualStyle = C1.Win.C1FlexGrid.VisualStyle.Office2007Blue
+        '
+        'DateMaskedTextBox
+        '
+        Me.DateMaskedTextBox.InsertKeyMode = System.Windows.Forms.InsertKeyMode.Overwrite
+        Me.DateMaskedTextBox.Location = New System.Drawing.Point(4, 442)
+        Me.DateMaskedTextBox.Mask = "00/00/0000"
+        Me.DateMaskedTextBox.Name = "DateMaskedTextBox"
+        Me.DateMaskedTextBox.Size = New System.Drawing.Size(70, 21)
+        Me.DateMaskedTextBox.TabIndex = 7
+        Me.DateMaskedTextBox.ValidatingType = GetType(Date)
+        Me.DateMaskedTextBox.Visible = False
+        '
+        'flx_old_recipts
+        '
+        Me.flx_old_recipts.AllowEditing = False
+        Me.flx_old_recipts.BackColor = System.Drawing.Color.White
+        Me.flx_old_recipts.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.flx_old_recipts.ColumnInfo = "10,1,0,0,0,100,Columns:3{Caption:""`"";}" & Global.Microsoft.VisualBasic.ChrW(9)
+        Me.flx_old_recipts.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.flx_old_recipts.ForeColor = System.Drawing.Color.Black
+        Me.flx_old_recipts.KeyActionEnter = C1.Win.C1FlexGrid.KeyActionEnum.None
+        Me.flx_old_recipts.Location = New System.Drawing.Point(271, 357)
+        Me.flx_old_recipts.Name = "flx_old_recipts"
+        Me.flx_old_recipts.Rows.DefaultSize = 20
+        Me.flx_old_recipts.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.ListBox
+        Me.flx_old_recipts.Size = New System.Drawing.Size(261, 110)
+        Me.flx_old_recipts.StyleInfo = resources.GetString("flx_old_recipts.StyleInfo")
+        Me.flx_old_recipts.TabIndex = 4
+        Me.flx_old_recipts.TabStop = False
+        Me.flx_old_recipts.VisualStyle = C1.Win.C1FlexGrid.VisualStyle.Office2007Blue
+        '
+        'flx_pay_entry
+        '
+        Me.flx_pay_entry.BackColor = System.Drawing.Color.White
+        Me.flx_pay_entry.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.flx_pay_entry.ColumnInfo = "10,1,0,0,0,100,Columns:3{Caption:""`"";}" & Global.Microsoft.VisualBasic.ChrW(9)
+        Me.flx_pay_entry.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.flx_pay_entry.ForeColor = System.Drawing.Color.Black
+        Me.flx_pay_entry.KeyActionEnter = C1.Win.C1FlexGrid.KeyActionEnum.None
+        Me.flx_pay_entry.Location = New System.Drawing.Point(4, 357)
+        Me.flx_pay_entry.Name = "flx_pay_entry"
+        Me.flx_pay_entry.Rows.DefaultSize = 20
+        Me.flx_pay_entry.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.ListBox
+        Me.flx_pay_entry.Size = New System.Drawing.Size(261, 88)
+        Me.flx_pay_entry.StyleInfo = resources.GetString("flx_pay_entry.StyleInfo")
+        Me.flx_pay_entry.TabIndex = 3
+        Me.flx_pay_entry.VisualStyle = C1.Win.C1FlexGrid.VisualStyle.Office2007Blue
+        '
+        'lbl_bills
+        '
+        Me.lbl_bills.AutoSize = True
+        Me.lbl_bills.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_bills.Location = New System.Drawing.Point(308, 411)
+        Me.lbl_bills.Name = "lbl_bills"
+        Me.lbl_bills.Size = New System.Drawing.Size(102, 13)
+        Me.lbl_bills.TabIndex = 11
+        Me.lbl_bills.Text = "Bills for Payment"
+        '
+        'lbl_previous
+        '
+        Me.lbl_previous.AutoSize = True
+        Me.lbl_previous.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_previous.ForeColor = System.Drawing.Color.Blue
+        Me.lbl_previous.Location = New System.Drawing.Point(422, 399)
+        Me.lbl_previous.Name = "lbl_previous"
+        Me.lbl_previous.Size = New System.Drawing.Size(116, 13)
+        Me.lbl_previous.TabIndex = 12
+        Me.lbl_previous.Text = "Previous Payments"
+        '
+        'lbl_receips
+        '
+        Me.lbl_receips.AutoSize = True
+        Me.lbl_receips.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_receips.ForeColor = System.Drawing.Color.Red
+        Me.lbl_receips.Location = New System.Drawing.Point(566, 399)
+        Me.lbl_receips.Name = "lbl_receips"
+        Me.lbl_receips.Size = New System.Drawing.Size(100, 13)
+        Me.lbl_receips.TabIndex = 13
+        Me.lbl_receips.Text = "Payment Entries"
+        '
+        'pnl_chbill
+        '
+        Me.pnl_chbill.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pnl_chbill.Controls.Add(Me.txt_newpartycode)
+        Me.pnl_chbill.Controls.Add(Me.txt_pcode)
+        Me.pnl_chbill.Controls.Add(Me.btn_ok)
+        Me.pnl_chbill.Controls.Add(Me.btn_cancel)
+        Me.pnl_chbill.Controls.Add(Me.txt_newparty)
+        Me.pnl_chbill.Controls.Add(Me.Label4)
+        Me.pnl_chbill.Controls.Add(Me.txt_cparty)
+        Me.pnl_chbill.Controls.Add(Me.Label3)
+        Me.pnl_chbill.Controls.Add(Me.txt_billno)
+        Me.pnl_chbill.Controls.Add(Me.Label2)
+        Me.pnl_chbill.Controls.Add(Me.PanelHeaderLabel)
+        Me.pnl_chbill.Location = New System.Drawing.Point(203, 216)
+        Me.pnl_chbill.Name = "pnl_chbill"
+        Me.pnl_chbill.Size = New System.Drawing.Size(459, 133)
+        Me.pnl_chbill.TabIndex = 5
+        '
+        'txt_newpartycode
+        '
+        Me.txt_newpartycode.BackColor = System.Drawing.Color.White
+        Me.txt_newpartycode.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_newpartycode.Location = New System.Drawing.Point(362, 74)
+        Me.txt_newpartycode.Name = "txt_newpartycode"
+        Me.txt_newpartycode.ReadOnly = True
+        Me.txt_newpartycode.Size = New System.Drawing.Size(86, 21)
+        Me.txt_newpartycode.TabIndex = 4
+        Me.txt_newpartycode.TabStop = False
+        '
+        'txt_pcode
+        '
+        Me.txt_pcode.BackColor = System.Drawing.Color.White
+        Me.txt_pcode.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_pcode.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_pcode.ForeColor = System.Drawing.Color.DarkRed
+        Me.txt_pcode.Location = New System.Drawing.Point(362, 51)
+        Me.txt_pcode.Name = "txt_pcode"
+        Me.txt_pcode.ReadOnly = True
+        Me.txt_pcode.Size = New System.Drawing.Size(86, 21)
+        Me.txt_pcode.TabIndex = 2
+        Me.txt_pcode.TabStop = False
+        '
+        'btn_ok
+        '
+        Me.btn_ok.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btn_ok.Location = New System.Drawing.Point(278, 99)
+        Me.btn_ok.Name = "btn_ok"
+        Me.btn_ok.Size = New System.Drawing.Size(82, 28)
+        Me.btn_ok.TabIndex = 5
+        Me.btn_ok.Text = "&OK"
+        Me.btn_ok.UseVisualStyleBackColor = True
+        '
+        'btn_cancel
+        '
+        Me.btn_cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btn_cancel.Location = New System.Drawing.Point(366, 99)
+        Me.btn_cancel.Name = "btn_cancel"
+        Me.btn_cancel.Size = New System.Drawing.Size(82, 28)
+        Me.btn_cancel.TabIndex = 6
+        Me.btn_cancel.Text = "&Hide"
+        Me.btn_cancel.UseVisualStyleBackColor = True
+        '
+        'txt_newparty
+        '
+        Me.txt_newparty.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_newparty.Location = New System.Drawing.Point(79, 74)
+        Me.txt_newparty.Name = "txt_newparty"
+        Me.txt_newparty.Size = New System.Drawing.Size(281, 21)
+        Me.txt_newparty.TabIndex = 3
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(7, 77)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(61, 13)
+        Me.Label4.TabIndex = 5
+        Me.Label4.Text = "New Party:"
+        '
+        'txt_cparty
+        '
+        Me.txt_cparty.BackColor = System.Drawing.Color.White
+        Me.txt_cparty.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txt_cparty.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_cparty.ForeColor = System.Drawing.Color.DarkRed
+        Me.txt_cparty.Location = New System.Drawing.Point(79, 51)
+        Me.txt_cparty.Name = "txt_cparty"
+        Me.txt_cparty.ReadOnly = True
+        Me.txt_cparty.Size = New System.Drawing.Size(281, 21)
+        Me.txt_cparty.TabIndex = 1
+        Me.txt_cparty.TabStop = False
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(7, 54)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(37, 13)
+        Me.Label3.TabIndex = 3
+        Me.Label3.Text = "Party:"
+        '
+        'txt_billno
+        '
+        Me.txt_billno.Location = New System.Drawing.Point(79, 28)
+        Me.txt_billno.Name = "txt_billno"
+        Me.txt_billno.Size = New System.Drawing.Size(88, 21)
+        Me.txt_billno.TabIndex = 0
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(7, 31)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(43, 13)
+        Me.Label2.TabIndex = 1
+        Me.Label2.Text = "Bill No.:"
+        '
+        'PanelHeaderLabel
+        '
+        Me.PanelHeaderLabel.BackColor = System.Drawing.SystemColors.ActiveCaption
+        Me.PanelHeaderLabel.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PanelHeaderLabel.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PanelHeaderLabel.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.PanelHeaderLabel.Location = New System.Drawing.Point(0, 0)
+        Me.PanelHeaderLabel.Name = "PanelHeaderLabel"
+        Me.PanelHeaderLabel.Size = New System.Drawing.Size(457, 23)
+        Me.PanelHeaderLabel.TabIndex = 0
+        Me.PanelHeaderLabel.Text = "Change Pary of a Bill"
+        Me.PanelHeaderLabel.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'gp_cheque
+        '
+        Me.gp_cheque.BorderStyle = Infragistics.Win.Misc.GroupBoxBorderStyle.RoundedSharp
+        Me.gp_cheque.CaptionAlignment = Infragistics.Win.Misc.GroupBoxCaptionAlignment.Near
+        Me.gp_cheque.Controls.Add(Me.AmountLabel)
+        Me.gp_cheque.Controls.Add(Me.Label10)
+        Me.gp_cheque.Controls.Add(Me.lbl_vher)
+        Me.gp_cheque.Controls.Add(Me.Label9)
+        Me.gp_cheque.Controls.Add(Me.lbl_party)
+        Me.gp_cheque.Controls.Add(Me.Label8)
+        Me.gp_cheque.Controls.Add(Me.CommentLabel)
+        Me.gp_cheque.Controls.Add(Me.Label6)
+        Me.gp_cheque.Controls.Add(Me.ll_cancel)
+        Me.gp_cheque.Controls.Add(Me.ll_regent)
+        Me.gp_cheque.Controls.Add(Me.ll_open)
+        Me.gp_cheque.Controls.Add(Me.lbl_chq_msg)
+        Me.gp_cheque.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Appearance1.FontData.BoldAsString = "True"
+        Me.gp_cheque.HeaderAppearance = Appearance1
+        Me.gp_cheque.Location = New System.Drawing.Point(137, 79)
+        Me.gp_cheque.Name = "gp_cheque"
+        Me.gp_cheque.Size = New System.Drawing.Size(518, 206)
+        Me.gp_cheque.TabIndex = 14
+        Me.gp_cheque.Text = "Cheque"
+        Me.gp_cheque.ViewStyle = Infragistics.Win.Misc.GroupBoxViewStyle.Lunarized
+        '
+        'AmountLabel
+        '
+        Me.AmountLabel.AutoSize = True
+        Me.AmountLabel.BackColor = System.Drawing.Color.Transparent
+        Me.AmountLabel.Location = New System.Drawing.Point(76, 144)
+        Me.AmountLabel.Name = "AmountLabel"
+        Me.AmountLabel.Size = New System.Drawing.Size(16, 14)
+        Me.AmountLabel.TabIndex = 12
+        Me.AmountLabel.Text = "#"
+        Me.AmountLabel.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.BackColor = System.Drawing.Color.Transparent
+        Me.Label10.Location = New System.Drawing.Point(9, 144)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(55, 14)
+        Me.Label10.TabIndex = 11
+        Me.Label10.Text = "Amount:"
+        '
+        'lbl_vher
+        '
+        Me.lbl_vher.AutoSize = True
+        Me.lbl_vher.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_vher.Location = New System.Drawing.Point(76, 122)
+        Me.lbl_vher.Name = "lbl_vher"
+        Me.lbl_vher.Size = New System.Drawing.Size(16, 14)
+        Me.lbl_vher.TabIndex = 10
+        Me.lbl_vher.Text = "#"
+        Me.lbl_vher.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.BackColor = System.Drawing.Color.Transparent
+        Me.Label9.Location = New System.Drawing.Point(9, 122)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(57, 14)
+        Me.Label9.TabIndex = 9
+        Me.Label9.Text = "Voucher:"
+        '
+        'lbl_party
+        '
+        Me.lbl_party.AutoSize = True
+        Me.lbl_party.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_party.Location = New System.Drawing.Point(76, 100)
+        Me.lbl_party.Name = "lbl_party"
+        Me.lbl_party.Size = New System.Drawing.Size(16, 14)
+        Me.lbl_party.TabIndex = 8
+        Me.lbl_party.Text = "#"
+        Me.lbl_party.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.BackColor = System.Drawing.Color.Transparent
+        Me.Label8.Location = New System.Drawing.Point(9, 100)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(39, 14)
+        Me.Label8.TabIndex = 7
+        Me.Label8.Text = "Party:"
+        '
+        'CommentLabel
+        '
+        Me.CommentLabel.AutoSize = True
+        Me.CommentLabel.BackColor = System.Drawing.Color.Transparent
+        Me.CommentLabel.Location = New System.Drawing.Point(76, 80)
+        Me.CommentLabel.Name = "CommentLabel"
+        Me.CommentLabel.Size = New System.Drawing.Size(16, 14)
+        Me.CommentLabel.TabIndex = 6
+        Me.CommentLabel.Text = "#"
+        Me.CommentLabel.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Location = New System.Drawing.Point(9, 80)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(61, 14)
+        Me.Label6.TabIndex = 5
+        Me.Label6.Text = "Company:"
+        '
+        'll_cancel
+        '
+        Me.ll_cancel.AutoSize = True
+        Me.ll_cancel.BackColor = System.Drawing.Color.Transparent
+        Me.ll_cancel.Location = New System.Drawing.Point(437, 183)
+        Me.ll_cancel.Name = "ll_cancel"
+        Me.ll_cancel.Size = New System.Drawing.Size(74, 14)
+        Me.ll_cancel.TabIndex = 0
+        Me.ll_cancel.TabStop = True
+        Me.ll_cancel.Text = "Cancel [Esc]"
+        '
+        'll_regent
+        '
+        Me.ll_regent.AutoSize = True
+        Me.ll_regent.BackColor = System.Drawing.Color.Transparent
+        Me.ll_regent.Location = New System.Drawing.Point(296, 183)
+        Me.ll_regent.Name = "ll_regent"
+        Me.ll_regent.Size = New System.Drawing.Size(135, 14)
+        Me.ll_regent.TabIndex = 2
+        Me.ll_regent.TabStop = True
+        Me.ll_regent.Text = "Generate New [Ctrl+G]"
+        '
+        'll_open
+        '
+        Me.ll_open.AutoSize = True
+        Me.ll_open.BackColor = System.Drawing.Color.Transparent
+        Me.ll_open.Location = New System.Drawing.Point(204, 183)
+        Me.ll_open.Name = "ll_open"
+        Me.ll_open.Size = New System.Drawing.Size(86, 14)
+        Me.ll_open.TabIndex = 3
+        Me.ll_open.TabStop = True
+        Me.ll_open.Text = "Open [Ctrl+O]"
+        '
+        'lbl_chq_msg
+        '
+        Me.lbl_chq_msg.AutoSize = True
+        Me.lbl_chq_msg.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_chq_msg.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_chq_msg.ForeColor = System.Drawing.Color.DarkBlue
+        Me.lbl_chq_msg.Location = New System.Drawing.Point(9, 32)
+        Me.lbl_chq_msg.Name = "lbl_chq_msg"
+        Me.lbl_chq_msg.Size = New System.Drawing.Size(16, 14)
+        Me.lbl_chq_msg.TabIndex = 0
+        Me.lbl_chq_msg.Text = "#"
+        '
+        'chk_movparty
+        '
+        Me.chk_movparty.AutoSize = True
+        Me.chk_movparty.Location = New System.Drawing.Point(801, 134)
+        Me.chk_movparty.Name = "chk_movparty"
+        Me.chk_movparty.Size = New System.Drawing.Size(189, 17)
+        Me.chk_movparty.TabIndex = 23
+        Me.chk_movparty.Text = "&Move only current Party Vouchers"
+        Me.chk_movparty.UseVisualStyleBackColor = True
+        '
+        'btn_prev
+        '
+        Me.btn_prev.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btn_prev.ForeColor = System.Drawing.Color.Black
+        Me.btn_prev.Location = New System.Drawing.Point(801, 99)
+        Me.btn_prev.Name = "btn_prev"
+        Me.btn_prev.Size = New System.Drawing.Size(125, 28)
+        Me.btn_prev.TabIndex = 22
+        Me.btn_prev.Text = "Pre&vious [Ctrl+PgDn]"
+        Me.btn_prev.UseVisualStyleBackColor = True
+        '
+        'btn_next
+        '
+        Me.btn_next.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btn_next.Enabled = False
+        Me.btn_next.ForeColor = System.Drawing.Color.Black
+        Me.btn_next.Location = New System.Drawing.Point(800, 65)
+        Me.btn_next.Name = "btn_next"
+        Me.btn_next.Size = New System.Drawing.Size(125, 28)
+        Me.btn_next.TabIndex = 21
+        Me.btn_next.Text = "&Next Ctrl+PgUp"
+        Me.btn_next.UseVisualStyleBackColor = True
+        '
+        'pnl_acinfo
+        '
+        Me.pnl_acinfo.BackColor = System.Drawing.Color.Ivory
+        Me.pnl_acinfo.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pnl_acinfo.Controls.Add(Me.LBL_CHEQ_DAYS)
+        Me.pnl_acinfo.Controls.Add(Me.Label20)
+        Me.pnl_acinfo.Controls.Add(Me.lbl_INF_dhara)
+        Me.pnl_acinfo.Controls.Add(Me.Label25)
+        Me.pnl_acinfo.Controls.Add(Me.lbl_intrate)
+        Me.pnl_acinfo.Controls.Add(Me.Label23)
+        Me.pnl_acinfo.Controls.Add(Me.lbl_remarks)
+        Me.pnl_acinfo.Controls.Add(Me.Label22)
+        Me.pnl_acinfo.Controls.Add(Me.lbl_phone)
+        Me.pnl_acinfo.Controls.Add(Me.Label11)
+        Me.pnl_acinfo.Controls.Add(Me.lbl_trans)
+        Me.pnl_acinfo.Controls.Add(Me.Label12)
+        Me.pnl_acinfo.Controls.Add(Me.TinLabel)
+        Me.pnl_acinfo.Controls.Add(Me.Label13)
+        Me.pnl_acinfo.Controls.Add(Me.PanLabel)
+        Me.pnl_acinfo.Controls.Add(Me.Label14)
+        Me.pnl_acinfo.Controls.Add(Me.LBL_BROKER)
+        Me.pnl_acinfo.Controls.Add(Me.Label15)
+        Me.pnl_acinfo.Controls.Add(Me.LBL_CODE)
+        Me.pnl_acinfo.Controls.Add(Me.Label16)
+        Me.pnl_acinfo.Controls.Add(Me.LBL_ADDRESS)
+        Me.pnl_acinfo.Controls.Add(Me.Label17)
+        Me.pnl_acinfo.Controls.Add(Me.LBL_PARTY_INFO)
+        Me.pnl_acinfo.Controls.Add(Me.Label19)
+        Me.pnl_acinfo.Location = New System.Drawing.Point(932, 12)
+        Me.pnl_acinfo.Name = "pnl_acinfo"
+        Me.pnl_acinfo.Size = New System.Drawing.Size(541, 236)
+        Me.pnl_acinfo.TabIndex = 58
+        '
+        'LBL_CHEQ_DAYS
+        '
+        Me.LBL_CHEQ_DAYS.AutoSize = True
+        Me.LBL_CHEQ_DAYS.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_CHEQ_DAYS.ForeColor = System.Drawing.Color.Black
+        Me.LBL_CHEQ_DAYS.Location = New System.Drawing.Point(410, 212)
+        Me.LBL_CHEQ_DAYS.Name = "LBL_CHEQ_DAYS"
+        Me.LBL_CHEQ_DAYS.Size = New System.Drawing.Size(31, 13)
+        Me.LBL_CHEQ_DAYS.TabIndex = 39
+        Me.LBL_CHEQ_DAYS.Text = "0.00"
+        '
+        'Label20
+        '
+        Me.Label20.AutoSize = True
+        Me.Label20.Location = New System.Drawing.Point(305, 212)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(99, 13)
+        Me.Label20.TabIndex = 38
+        Me.Label20.Text = "Cheque/Side Days:"
+        '
+        'lbl_INF_dhara
+        '
+        Me.lbl_INF_dhara.AutoSize = True
+        Me.lbl_INF_dhara.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_INF_dhara.ForeColor = System.Drawing.Color.Black
+        Me.lbl_INF_dhara.Location = New System.Drawing.Point(214, 212)
+        Me.lbl_INF_dhara.Name = "lbl_INF_dhara"
+        Me.lbl_INF_dhara.Size = New System.Drawing.Size(31, 13)
+        Me.lbl_INF_dhara.TabIndex = 37
+        Me.lbl_INF_dhara.Text = "0.00"
+        '
+        'Label25
+        '
+        Me.Label25.AutoSize = True
+        Me.Label25.Location = New System.Drawing.Point(175, 212)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(40, 13)
+        Me.Label25.TabIndex = 36
+        Me.Label25.Text = "Dhara:"
+        '
+        'lbl_intrate
+        '
+        Me.lbl_intrate.AutoSize = True
+        Me.lbl_intrate.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_intrate.ForeColor = System.Drawing.Color.Black
+        Me.lbl_intrate.Location = New System.Drawing.Point(74, 212)
+        Me.lbl_intrate.Name = "lbl_intrate"
+        Me.lbl_intrate.Size = New System.Drawing.Size(31, 13)
+        Me.lbl_intrate.TabIndex = 35
+        Me.lbl_intrate.Text = "0.00"
+        '
+        'Label23
+        '
+        Me.Label23.AutoSize = True
+        Me.Label23.Location = New System.Drawing.Point(4, 212)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(55, 13)
+        Me.Label23.TabIndex = 34
+        Me.Label23.Text = "Int. Rate:"
+        '
+        'lbl_remarks
+        '
+        Me.lbl_remarks.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_remarks.ForeColor = System.Drawing.Color.Black
+        Me.lbl_remarks.Location = New System.Drawing.Point(74, 167)
+        Me.lbl_remarks.Name = "lbl_remarks"
+        Me.lbl_remarks.Size = New System.Drawing.Size(454, 43)
+        Me.lbl_remarks.TabIndex = 33
+        Me.lbl_remarks.Text = "#"
+        '
+        'Label22
+        '
+        Me.Label22.AutoSize = True
+        Me.Label22.Location = New System.Drawing.Point(5, 167)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(40, 13)
+        Me.Label22.TabIndex = 32
+        Me.Label22.Text = "Terms:"
+        '
+        'lbl_phone
+        '
+        Me.lbl_phone.AutoSize = True
+        Me.lbl_phone.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_phone.ForeColor = System.Drawing.Color.Black
+        Me.lbl_phone.Location = New System.Drawing.Point(74, 146)
+        Me.lbl_phone.Name = "lbl_phone"
+        Me.lbl_phone.Size = New System.Drawing.Size(88, 13)
+        Me.lbl_phone.TabIndex = 31
+        Me.lbl_phone.Text = "Account Name"
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.Location = New System.Drawing.Point(4, 146)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(41, 13)
+        Me.Label11.TabIndex = 30
+        Me.Label11.Text = "Phone:"
+        '
+        'lbl_trans
+        '
+        Me.lbl_trans.AutoSize = True
+        Me.lbl_trans.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_trans.ForeColor = System.Drawing.Color.Black
+        Me.lbl_trans.Location = New System.Drawing.Point(74, 127)
+        Me.lbl_trans.Name = "lbl_trans"
+        Me.lbl_trans.Size = New System.Drawing.Size(88, 13)
+        Me.lbl_trans.TabIndex = 29
+        Me.lbl_trans.Text = "Account Name"
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.Location = New System.Drawing.Point(4, 127)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(68, 13)
+        Me.Label12.TabIndex = 28
+        Me.Label12.Text = "Transporter:"
+        '
+        'TinLabel
+        '
+        Me.TinLabel.AutoSize = True
+        Me.TinLabel.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TinLabel.ForeColor = System.Drawing.Color.Black
+        Me.TinLabel.Location = New System.Drawing.Point(287, 92)
+        Me.TinLabel.Name = "TinLabel"
+        Me.TinLabel.Size = New System.Drawing.Size(79, 13)
+        Me.TinLabel.TabIndex = 27
+        Me.TinLabel.Text = "ABCDE1234F"
+        '
+        'Label13
+        '
+        Me.Label13.AutoSize = True
+        Me.Label13.Location = New System.Drawing.Point(260, 92)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(28, 13)
+        Me.Label13.TabIndex = 26
+        Me.Label13.Text = "TIN:"
+        '
+        'PanLabel
+        '
+        Me.PanLabel.AutoSize = True
+        Me.PanLabel.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PanLabel.ForeColor = System.Drawing.Color.Black
+        Me.PanLabel.Location = New System.Drawing.Point(175, 92)
+        Me.PanLabel.Name = "PanLabel"
+        Me.PanLabel.Size = New System.Drawing.Size(79, 13)
+        Me.PanLabel.TabIndex = 25
+        Me.PanLabel.Text = "ABCDE1234F"
+        '
+        'Label14
+        '
+        Me.Label14.AutoSize = True
+        Me.Label14.Location = New System.Drawing.Point(131, 92)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(46, 13)
+        Me.Label14.TabIndex = 24
+        Me.Label14.Text = "PA NO.:"
+        '
+        'LBL_BROKER
+        '
+        Me.LBL_BROKER.AutoSize = True
+        Me.LBL_BROKER.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_BROKER.ForeColor = System.Drawing.Color.Black
+        Me.LBL_BROKER.Location = New System.Drawing.Point(74, 110)
+        Me.LBL_BROKER.Name = "LBL_BROKER"
+        Me.LBL_BROKER.Size = New System.Drawing.Size(88, 13)
+        Me.LBL_BROKER.TabIndex = 23
+        Me.LBL_BROKER.Text = "Account Name"
+        '
+        'Label15
+        '
+        Me.Label15.AutoSize = True
+        Me.Label15.Location = New System.Drawing.Point(4, 110)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(42, 13)
+        Me.Label15.TabIndex = 22
+        Me.Label15.Text = "Broker:"
+        '
+        'LBL_CODE
+        '
+        Me.LBL_CODE.AutoSize = True
+        Me.LBL_CODE.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_CODE.ForeColor = System.Drawing.Color.Black
+        Me.LBL_CODE.Location = New System.Drawing.Point(74, 92)
+        Me.LBL_CODE.Name = "LBL_CODE"
+        Me.LBL_CODE.Size = New System.Drawing.Size(51, 13)
+        Me.LBL_CODE.TabIndex = 21
+        Me.LBL_CODE.Text = "DA0001"
+        '
+        'Label16
+        '
+        Me.Label16.AutoSize = True
+        Me.Label16.Location = New System.Drawing.Point(4, 92)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(36, 13)
+        Me.Label16.TabIndex = 20
+        Me.Label16.Text = "Code:"
+        '
+        'LBL_ADDRESS
+        '
+        Me.LBL_ADDRESS.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_ADDRESS.ForeColor = System.Drawing.Color.Black
+        Me.LBL_ADDRESS.Location = New System.Drawing.Point(59, 24)
+        Me.LBL_ADDRESS.Name = "LBL_ADDRESS"
+        Me.LBL_ADDRESS.Size = New System.Drawing.Size(327, 61)
+        Me.LBL_ADDRESS.TabIndex = 19
+        Me.LBL_ADDRESS.Text = "Account Name"
+        '
+        'Label17
+        '
+        Me.Label17.AutoSize = True
+        Me.Label17.Location = New System.Drawing.Point(4, 25)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(50, 13)
+        Me.Label17.TabIndex = 18
+        Me.Label17.Text = "Address:"
+        '
+        'LBL_PARTY_INFO
+        '
+        Me.LBL_PARTY_INFO.AutoSize = True
+        Me.LBL_PARTY_INFO.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_PARTY_INFO.ForeColor = System.Drawing.Color.Black
+        Me.LBL_PARTY_INFO.Location = New System.Drawing.Point(59, 4)
+        Me.LBL_PARTY_INFO.Name = "LBL_PARTY_INFO"
+        Me.LBL_PARTY_INFO.Size = New System.Drawing.Size(88, 13)
+        Me.LBL_PARTY_INFO.TabIndex = 17
+        Me.LBL_PARTY_INFO.Text = "Account Name"
+        '
+        'Label19
+        '
+        Me.Label19.AutoSize = True
+        Me.Label19.Location = New System.Drawing.Point(4, 5)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(50, 13)
+        Me.Label19.TabIndex = 16
+        Me.Label19.Text = "Account:"
+        '
+        'gb_bill_info
+        '
+        Me.gb_bill_info.BorderStyle = Infragistics.Win.Misc.GroupBoxBorderStyle.RoundedSharp
+        Me.gb_bill_info.CaptionAlignment = Infragistics.Win.Misc.GroupBoxCaptionAlignment.Near
+        Me.gb_bill_info.Controls.Add(Me.lbl_party_rmk)
+        Me.gb_bill_info.Controls.Add(Me.Label35)
+        Me.gb_bill_info.Controls.Add(Me.LBL_INT_TOTAL)
+        Me.gb_bill_info.Controls.Add(Me.Label32)
+        Me.gb_bill_info.Controls.Add(Me.LBL_PACKING)
+        Me.gb_bill_info.Controls.Add(Me.Label34)
+        Me.gb_bill_info.Controls.Add(Me.lblIntMonths)
+        Me.gb_bill_info.Controls.Add(Me.Label33)
+        Me.gb_bill_info.Controls.Add(Me.BillDateLabel)
+        Me.gb_bill_info.Controls.Add(Me.Label31)
+        Me.gb_bill_info.Controls.Add(Me.InterestAmountLabel)
+        Me.gb_bill_info.Controls.Add(Me.Label30)
+        Me.gb_bill_info.Controls.Add(Me.lblIntDays)
+        Me.gb_bill_info.Controls.Add(Me.Label29)
+        Me.gb_bill_info.Controls.Add(Me.lblSDays)
+        Me.gb_bill_info.Controls.Add(Me.Label27)
+        Me.gb_bill_info.Controls.Add(Me.lblDhara)
+        Me.gb_bill_info.Controls.Add(Me.Label28)
+        Me.gb_bill_info.Controls.Add(Me.lblIntRate)
+        Me.gb_bill_info.Controls.Add(Me.Label26)
+        Me.gb_bill_info.Controls.Add(Me.lbl_binf_delto)
+        Me.gb_bill_info.Controls.Add(Me.Label21)
+        Me.gb_bill_info.Controls.Add(Me.lbl_binf_remarks)
+        Me.gb_bill_info.Controls.Add(Me.Label24)
+        Me.gb_bill_info.Controls.Add(Me.lbl_binf_broker)
+        Me.gb_bill_info.Controls.Add(Me.Label18)
+        Me.gb_bill_info.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Appearance2.FontData.BoldAsString = "True"
+        Me.gb_bill_info.HeaderAppearance = Appearance2
+        Me.gb_bill_info.Location = New System.Drawing.Point(95, 55)
+        Me.gb_bill_info.Name = "gb_bill_info"
+        Me.gb_bill_info.Size = New System.Drawing.Size(700, 138)
+        Me.gb_bill_info.TabIndex = 59
+        Me.gb_bill_info.Text = "Bill Info"
+        Me.gb_bill_info.ViewStyle = Infragistics.Win.Misc.GroupBoxViewStyle.Lunarized
+        '
+        'lbl_party_rmk
+        '
+        Me.lbl_party_rmk.AutoSize = True
+        Me.lbl_party_rmk.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_party_rmk.ForeColor = System.Drawing.Color.Red
+        Me.lbl_party_rmk.Location = New System.Drawing.Point(84, 107)
+        Me.lbl_party_rmk.Name = "lbl_party_rmk"
+        Me.lbl_party_rmk.Size = New System.Drawing.Size(16, 14)
+        Me.lbl_party_rmk.TabIndex = 31
+        Me.lbl_party_rmk.Text = "#"
+        '
+        'Label35
+        '
+        Me.Label35.AutoSize = True
+        Me.Label35.BackColor = System.Drawing.Color.Transparent
+        Me.Label35.Location = New System.Drawing.Point(6, 107)
+        Me.Label35.Name = "Label35"
+        Me.Label35.Size = New System.Drawing.Size(66, 14)
+        Me.Label35.TabIndex = 30
+        Me.Label35.Text = "Party Rmk:"
+        '
+        'LBL_INT_TOTAL
+        '
+        Me.LBL_INT_TOTAL.AutoSize = True
+        Me.LBL_INT_TOTAL.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_INT_TOTAL.Font = New System.Drawing.Font("Tahoma", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBL_INT_TOTAL.Location = New System.Drawing.Point(646, 85)
+        Me.LBL_INT_TOTAL.Name = "LBL_INT_TOTAL"
+        Me.LBL_INT_TOTAL.Size = New System.Drawing.Size(20, 18)
+        Me.LBL_INT_TOTAL.TabIndex = 29
+        Me.LBL_INT_TOTAL.Text = "#"
+        '
+        'Label32
+        '
+        Me.Label32.AutoSize = True
+        Me.Label32.BackColor = System.Drawing.Color.Transparent
+        Me.Label32.Location = New System.Drawing.Point(584, 87)
+        Me.Label32.Name = "Label32"
+        Me.Label32.Size = New System.Drawing.Size(58, 14)
+        Me.Label32.TabIndex = 28
+        Me.Label32.Text = "Int. Amt:"
+        '
+        'LBL_PACKING
+        '
+        Me.LBL_PACKING.AutoSize = True
+        Me.LBL_PACKING.BackColor = System.Drawing.Color.Transparent
+        Me.LBL_PACKING.Location = New System.Drawing.Point(503, 66)
+        Me.LBL_PACKING.Name = "LBL_PACKING"
+        Me.LBL_PACKING.Size = New System.Drawing.Size(16, 14)
+        Me.LBL_PACKING.TabIndex = 27
+        Me.LBL_PACKING.Text = "#"
+        '
+        'Label34
+        '
+        Me.Label34.AutoSize = True
+        Me.Label34.BackColor = System.Drawing.Color.Transparent
+        Me.Label34.Location = New System.Drawing.Point(447, 67)
+        Me.Label34.Name = "Label34"
+        Me.Label34.Size = New System.Drawing.Size(52, 14)
+        Me.Label34.TabIndex = 26
+        Me.Label34.Text = "Packing:"
+        '
+        'lblIntMonths
+        '
+        Me.lblIntMonths.AutoSize = True
+        Me.lblIntMonths.BackColor = System.Drawing.Color.Transparent
+        Me.lblIntMonths.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblIntMonths.Location = New System.Drawing.Point(503, 87)
+        Me.lblIntMonths.Name = "lblIntMonths"
+        Me.lblIntMonths.Size = New System.Drawing.Size(17, 16)
+        Me.lblIntMonths.TabIndex = 25
+        Me.lblIntMonths.Text = "#"
+        '
+        'Label33
+        '
+        Me.Label33.AutoSize = True
+        Me.Label33.BackColor = System.Drawing.Color.Transparent
+        Me.Label33.Location = New System.Drawing.Point(447, 87)
+        Me.Label33.Name = "Label33"
+        Me.Label33.Size = New System.Drawing.Size(51, 14)
+        Me.Label33.TabIndex = 24
+        Me.Label33.Text = "Months:"
+        '
+        'BillDateLabel
+        '
+        Me.BillDateLabel.AutoSize = True
+        Me.BillDateLabel.BackColor = System.Drawing.Color.Transparent
+        Me.BillDateLabel.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BillDateLabel.Location = New System.Drawing.Point(357, 88)
+        Me.BillDateLabel.Name = "BillDateLabel"
+        Me.BillDateLabel.Size = New System.Drawing.Size(16, 14)
+        Me.BillDateLabel.TabIndex = 23
+        Me.BillDateLabel.Text = "#"
+        '
+        'Label31
+        '
+        Me.Label31.AutoSize = True
+        Me.Label31.BackColor = System.Drawing.Color.Transparent
+        Me.Label31.Location = New System.Drawing.Point(294, 88)
+        Me.Label31.Name = "Label31"
+        Me.Label31.Size = New System.Drawing.Size(45, 14)
+        Me.Label31.TabIndex = 22
+        Me.Label31.Text = "Bill Dt.:"
+        '
+        'InterestAmountLabel
+        '
+        Me.InterestAmountLabel.AutoSize = True
+        Me.InterestAmountLabel.BackColor = System.Drawing.Color.Transparent
+        Me.InterestAmountLabel.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.InterestAmountLabel.Location = New System.Drawing.Point(225, 87)
+        Me.InterestAmountLabel.Name = "InterestAmountLabel"
+        Me.InterestAmountLabel.Size = New System.Drawing.Size(17, 16)
+        Me.InterestAmountLabel.TabIndex = 21
+        Me.InterestAmountLabel.Text = "#"
+        Me.InterestAmountLabel.Visible = False
+        '
+        'Label30
+        '
+        Me.Label30.AutoSize = True
+        Me.Label30.BackColor = System.Drawing.Color.Transparent
+        Me.Label30.Location = New System.Drawing.Point(138, 87)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(77, 14)
+        Me.Label30.TabIndex = 20
+        Me.Label30.Text = "Int. Per Day:"
+        Me.Label30.Visible = False
+        '
+        'lblIntDays
+        '
+        Me.lblIntDays.AutoSize = True
+        Me.lblIntDays.BackColor = System.Drawing.Color.Transparent
+        Me.lblIntDays.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblIntDays.Location = New System.Drawing.Point(84, 87)
+        Me.lblIntDays.Name = "lblIntDays"
+        Me.lblIntDays.Size = New System.Drawing.Size(17, 16)
+        Me.lblIntDays.TabIndex = 19
+        Me.lblIntDays.Text = "#"
+        '
+        'Label29
+        '
+        Me.Label29.AutoSize = True
+        Me.Label29.BackColor = System.Drawing.Color.Transparent
+        Me.Label29.Location = New System.Drawing.Point(6, 88)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(60, 14)
+        Me.Label29.TabIndex = 18
+        Me.Label29.Text = "Int. Days:"
+        '
+        'lblSDays
+        '
+        Me.lblSDays.AutoSize = True
+        Me.lblSDays.BackColor = System.Drawing.Color.Transparent
+        Me.lblSDays.Location = New System.Drawing.Point(357, 67)
+        Me.lblSDays.Name = "lblSDays"
+        Me.lblSDays.Size = New System.Drawing.Size(16, 14)
+        Me.lblSDays.TabIndex = 17
+        Me.lblSDays.Text = "#"
+        '
+        'Label27
+        '
+        Me.Label27.AutoSize = True
+        Me.Label27.BackColor = System.Drawing.Color.Transparent
+        Me.Label27.Location = New System.Drawing.Point(294, 67)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(51, 14)
+        Me.Label27.TabIndex = 16
+        Me.Label27.Text = "S. Days:"
+        '
+        'lblDhara
+        '
+        Me.lblDhara.AutoSize = True
+        Me.lblDhara.BackColor = System.Drawing.Color.Transparent
+        Me.lblDhara.Location = New System.Drawing.Point(225, 66)
+        Me.lblDhara.Name = "lblDhara"
+        Me.lblDhara.Size = New System.Drawing.Size(16, 14)
+        Me.lblDhara.TabIndex = 15
+        Me.lblDhara.Text = "#"
+        '
+        'Label28
+        '
+        Me.Label28.AutoSize = True
+        Me.Label28.BackColor = System.Drawing.Color.Transparent
+        Me.Label28.Location = New System.Drawing.Point(161, 67)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(42, 14)
+        Me.Label28.TabIndex = 14
+        Me.Label28.Text = "Dhara:"
+        '
+        'lblIntRate
+        '
+        Me.lblIntRate.AutoSize = True
+        Me.lblIntRate.BackColor = System.Drawing.Color.Transparent
+        Me.lblIntRate.Location = New System.Drawing.Point(84, 67)
+        Me.lblIntRate.Name = "lblIntRate"
+        Me.lblIntRate.Size = New System.Drawing.Size(16, 14)
+        Me.lblIntRate.TabIndex = 13
+        Me.lblIntRate.Text = "#"
+        '
+        'Label26
+        '
+        Me.Label26.AutoSize = True
+        Me.Label26.BackColor = System.Drawing.Color.Transparent
+        Me.Label26.Location = New System.Drawing.Point(6, 67)
+        Me.Label26.Name = "Label26"
+        Me.Label26.Size = New System.Drawing.Size(60, 14)
+        Me.Label26.TabIndex = 12
+        Me.Label26.Text = "Int. Rate:"
+        '
+        'lbl_binf_delto
+        '
+        Me.lbl_binf_delto.AutoSize = True
+        Me.lbl_binf_delto.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_binf_delto.Location = New System.Drawing.Point(450, 27)
+        Me.lbl_binf_delto.Name = "lbl_binf_delto"
+        Me.lbl_binf_delto.Size = New System.Drawing.Size(16, 14)
+        Me.lbl_binf_delto.TabIndex = 11
+        Me.lbl_binf_delto.Text = "#"
+        '
+        'Label21
+        '
+        Me.Label21.AutoSize = True
+        Me.Label21.BackColor = System.Drawing.Color.Transparent
+        Me.Label21.Location = New System.Drawing.Point(375, 27)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(69, 14)
+        Me.Label21.TabIndex = 10
+        Me.Label21.Text = "Delivery to:"
+        '
+        'lbl_binf_remarks
+        '
+        Me.lbl_binf_remarks.AutoSize = True
+        Me.lbl_binf_remarks.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_binf_remarks.Location = New System.Drawing.Point(84, 48)
+        Me.lbl_binf_remarks.Name = "lbl_binf_remarks"
+        Me.lbl_binf_remarks.Size = New System.Drawing.Size(16, 14)
+        Me.lbl_binf_remarks.TabIndex = 9
+        Me.lbl_binf_remarks.Text = "#"
+        '
+        'Label24
+        '
+        Me.Label24.AutoSize = True
+        Me.Label24.BackColor = System.Drawing.Color.Transparent
+        Me.Label24.Location = New System.Drawing.Point(6, 48)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(56, 14)
+        Me.Label24.TabIndex = 8
+        Me.Label24.Text = "Remarks:"
+        '
+        'lbl_binf_broker
+        '
+        Me.lbl_binf_broker.AutoSize = True
+        Me.lbl_binf_broker.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_binf_broker.Location = New System.Drawing.Point(84, 26)
+        Me.lbl_binf_broker.Name = "lbl_binf_broker"
+        Me.lbl_binf_broker.Size = New System.Drawing.Size(16, 14)
+        Me.lbl_binf_broker.TabIndex = 7
+        Me.lbl_binf_broker.Text = "#"
+        '
+        'Label18
+        '
+        Me.Label18.AutoSize = True
+        Me.Label18.BackColor = System.Drawing.Color.Transparent
+        Me.Label18.Location = New System.Drawing.Point(6, 27)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(46, 14)
+        Me.Label18.TabIndex = 6
+        Me.Label18.Text = "Broker:"
+        '
+        'GP_RG_DATA
+        '
+        Me.GP_RG_DATA.BorderStyle = Infragistics.Win.Misc.GroupBoxBorderStyle.RoundedSharp
+        Me.GP_RG_DATA.CaptionAlignment = Infragistics.Win.Misc.GroupBoxCaptionAlignment.Near
+        Me.GP_RG_DATA.Controls.Add(Me.RgGrid)
+        Me.GP_RG_DATA.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Appearance3.FontData.BoldAsString = "True"
+        Me.GP_RG_DATA.HeaderAppearance = Appearance3
+        Me.GP_RG_DATA.Location = New System.Drawing.Point(552, 260)
+        Me.GP_RG_DATA.Name = "GP_RG_DATA"
+        Me.GP_RG_DATA.Size = New System.Drawing.Size(558, 171)
+        Me.GP_RG_DATA.TabIndex = 60
+        Me.GP_RG_DATA.Text = "Party Group RG entries [Press Esc to close]"
+        Me.GP_RG_DATA.ViewStyle = Infragistics.Win.Misc.GroupBoxViewStyle.Lunarized
+        '
+        'RgGrid
+        '
+        Me.RgGrid.BackColor = System.Drawing.Color.White
+        Me.RgGrid.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.RgGrid.ColumnInfo = "10,1,0,0,0,105,Columns:3{Caption:""`"";}" & Global.Microsoft.VisualBasic.ChrW(9)
+        Me.RgGrid.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.RgGrid.Font = New System.Drawing.Font("Tahoma", 9.0!)
+        Me.RgGrid.ForeColor = System.Drawing.Color.Black
+        Me.RgGrid.KeyActionEnter = C1.Win.C1FlexGrid.KeyActionEnum.None
+        Me.RgGrid.Location = New System.Drawing.Point(3, 20)
+        Me.RgGrid.Name = "RgGrid"
+        Me.RgGrid.Rows.DefaultSize = 21
+        Me.RgGrid.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Row
+        Me.RgGrid.Size = New System.Drawing.Size(552, 148)
+        Me.RgGrid.StyleInfo = resources.GetString("flx_grprgs.StyleInfo")
+        Me.RgGrid.TabIndex = 3
+        Me.RgGrid.VisualStyle = C1.Win.C1FlexGrid.VisualStyle.Office2007Blue
+        '
+        'lblTotalTDS
+        '
+        Me.lblTotalTDS.AutoSize = True
+        Me.lblTotalTDS.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblTotalTDS.ForeColor = System.Drawing.Color.Red
+        Me.lblTotalTDS.Location = New System.Drawing.Point(783, 202)
+        Me.lblTotalTDS.Name = "lblTotalTDS"
+        Me.lblTotalTDS.Size = New System.Drawing.Size(132, 16)
+        Me.lblTotalTDS.TabIndex = 61
+        Me.lblTotalTDS.Text = "Previous Payments"
+        '
+        'PaymentVoucherForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1121, 469)
+        Me.Controls.Add(Me.lblTotalTDS)
+        Me.Controls.Add(Me.gb_bill_info)
+        Me.Controls.Add(Me.gp_cheque)
+        Me.Controls.Add(Me.GP_RG_DATA)
+        Me.Controls.Add(Me.pnl_acinfo)
+        Me.Controls.Add(Me.chk_movparty)
+        Me.Controls.Add(Me.btn_prev)
+        Me.Controls.Add(Me.btn_next)
+        Me.Controls.Add(Me.pnl_chbill)
+        Me.Controls.Add(Me.lbl_receips)
+        Me.Controls.Add(Me.lbl_previous)
+        Me.Controls.Add(Me.lbl_bills)
+        Me.Controls.Add(Me.flx_pay_entry)
+        Me.Controls.Add(Me.flx_old_recipts)
+        Me.Controls.Add(Me.DateMaskedTextBox)
+        Me.Controls.Add(Me.flx_bills_entries)
+        Me.Controls.Add(Me.btn_Print)
+        Me.Controls.Add(Me.btn_Save)
+        Me.Controls.Add(Me.btn_Close)
+        Me.Controls.Add(Me.flx_main)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "PaymentVoucherForm"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "payshrtfrm"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        CType(Me.flx_main, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ErrProvdr, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.flx_bills_entries, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.flx_old_recipts, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.flx_pay_entry, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.pnl_chbill.ResumeLayout(False)
+        Me.pnl_chbill.PerformLayout()
+        CType(Me.gp_cheque, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.gp_cheque.ResumeLayout(False)
+        Me.gp_cheque.PerformLayout()
+        Me.pnl_acinfo.ResumeLayout(False)
+        Me.pnl_acinfo.PerformLayout()
+        CType(Me.gb_bill_info, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.gb_bill_info.ResumeLayout(False)
+        Me.gb_bill_info.PerformLayout()
+        CType(Me.GP_RG_DATA, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GP_RG_DATA.ResumeLayout(False)
+        CType(Me.RgGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+End Class

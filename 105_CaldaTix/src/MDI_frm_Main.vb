@@ -1,0 +1,3 @@
+Partial Public Class MDI_frm_Main
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,4 @@
+Partial Class XtraMainUI
+    Inherits DevExpress.XtraEditors.XtraForm
+
+End Class

@@ -1,0 +1,6 @@
+Module Inword
+  ''' <summary>
+  ''' Kept between fills; FillListView only sets it while empty.
+  ''' </summary>
+  Public sSelected As String = ""
+End Module
