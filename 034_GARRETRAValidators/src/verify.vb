@@ -303,7 +303,7 @@ Public Class verify
         Dim p_Dt As Date = currentdate
         Dim dRows() As DataRow
         Try
-            If currentdate.DayOfWeek = SkipDay Then
+            If currentdate.DayOfWeek = GetDayOfWeek(SkipDay.ToString) Then
                 p_Dt = DateAdd(DateInterval.Day, 1, p_Dt)
             End If
             ' Holidays match on day and month only, so each row recurs every year. The values are

@@ -48,7 +48,7 @@ Partial Public Class Fetch
                                      Optional mysqlConn As MySqlConnection = Nothing) As String
         Dim ReturningString As String = ""
         Dim mysqlReader As MySqlDataReader = Nothing
-        Dim QueryText As String = "SELECT MAX (" & fieldName & ") AS FIELDMAX FROM " & tableName & ";"
+        Dim QueryText As String = "SELECT MAX(" & fieldName & ") AS FIELDMAX FROM " & tableName & ";"
 
         Try
             'Fix to Resolve Deadlock

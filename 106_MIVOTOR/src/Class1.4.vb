@@ -206,8 +206,9 @@ Partial Public Class Class1
         Words = ""
         DecStr = ""
         On Error Resume Next
-        ' Convert MyNumber to a string, trimming extra spaces.
-        MyNumber = Trim(Str(MyNumber, 14, 0))
+        ' Convert MyNumber to a string, trimming extra spaces. VB's own Str keeps the decimals
+        ' (Class1.Str with no decimals would round 1234.5 up to 1235 and lose the paise).
+        MyNumber = Trim(Microsoft.VisualBasic.Str(MyNumber))
         ' Find decimal place.
         DecimalPlace = InStr(MyNumber, ".")
 

@@ -323,7 +323,7 @@ DimensionsFound:
                     Next
 
                     .SetCaption("Backup Database.....")
-                    Dim objZip As New Xceed.Zip.Zip(odSave.FileName, AppPath() & "\Backup\*.Bak")
+                    Dim objZip As New Zip(odSave.FileName, AppPath() & "\Backup\*.Bak")
 
                     cString = " Select * From Company Where Status = 0 "
                     oCursor = odSystem.SqlCursor(cString)

@@ -1,0 +1,163 @@
+' Stand-in for Infragistics (Infragistics.Win.UltraWinTabbedMdi): the tabbed-MDI manager, written on
+' System.Windows.Forms. It shows one tab per MDI child of its MdiParent, activates the child whose
+' tab is clicked and raises TabActivated whenever a child's tab becomes the active one.
+Imports System.ComponentModel
+
+Namespace Infragistics.Win.UltraWinTabbedMdi
+
+    ''' <summary>The tab that stands for one MDI child form.</summary>
+    Public Class MdiTab
+        Private ReadOnly mForm As Form
+        Friend ReadOnly Page As TabPage
+
+        Friend Sub New(ByVal f As Form, ByVal p As TabPage)
+            mForm = f
+            Page = p
+        End Sub
+
+        Public ReadOnly Property Form As Form
+            Get
+                Return mForm
+            End Get
+        End Property
+
+        Public ReadOnly Property Text As String
+            Get
+                Return mForm.Text
+            End Get
+        End Property
+    End Class
+
+    Public Class MdiTabEventArgs
+        Inherits EventArgs
+        Private ReadOnly mTab As MdiTab
+
+        Public Sub New(ByVal tab As MdiTab)
+            mTab = tab
+        End Sub
+
+        Public ReadOnly Property Tab As MdiTab
+            Get
+                Return mTab
+            End Get
+        End Property
+    End Class
+
+    Public Class UltraTabbedMdiManager
+        Inherits Component
+
+        Public Event TabActivated(ByVal sender As Object, ByVal e As MdiTabEventArgs)
+
+        Private mParent As Form
+        Private ReadOnly mStrip As New TabControl()
+        Private ReadOnly mTabs As New List(Of MdiTab)
+        Private mSyncing As Boolean
+
+        Public Sub New()
+            mStrip.Dock = DockStyle.Top
+            mStrip.Height = 22
+            mStrip.Visible = False
+            AddHandler mStrip.SelectedIndexChanged, AddressOf Strip_SelectedIndexChanged
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+
+        ''' <summary>The MDI container whose children get tabs; setting it joins the manager to the form.</summary>
+        Public Property MdiParent As Form
+            Get
+                Return mParent
+            End Get
+            Set(ByVal value As Form)
+                If mParent Is value Then Return
+                If mParent IsNot Nothing Then
+                    RemoveHandler mParent.MdiChildActivate, AddressOf Parent_MdiChildActivate
+                    mParent.Controls.Remove(mStrip)
+                End If
+                mParent = value
+                If mParent IsNot Nothing Then
+                    AddHandler mParent.MdiChildActivate, AddressOf Parent_MdiChildActivate
+                    mParent.Controls.Add(mStrip)
+                End If
+            End Set
+        End Property
+
+        ''' <summary>The tabs in the order their forms were first activated.</summary>
+        Public ReadOnly Property Tabs As IList(Of MdiTab)
+            Get
+                Return mTabs.AsReadOnly()
+            End Get
+        End Property
+
+        Public ReadOnly Property ActiveTab As MdiTab
+            Get
+                If mParent Is Nothing OrElse mParent.ActiveMdiChild Is Nothing Then Return Nothing
+                Return FindTab(mParent.ActiveMdiChild)
+            End Get
+        End Property
+
+        Private Function FindTab(ByVal f As Form) As MdiTab
+            For Each t As MdiTab In mTabs
+                If t.Form Is f Then Return t
+            Next
+            Return Nothing
+        End Function
+
+        Private Sub Parent_MdiChildActivate(ByVal sender As Object, ByVal e As EventArgs)
+            Dim child As Form = mParent.ActiveMdiChild
+            If child Is Nothing Then Return
+            Dim tab As MdiTab = FindTab(child)
+            If tab Is Nothing Then
+                Dim page As New TabPage(child.Text)
+                tab = New MdiTab(child, page)
+                mTabs.Add(tab)
+                AddHandler child.TextChanged, AddressOf Child_TextChanged
+                AddHandler child.FormClosed, AddressOf Child_FormClosed
+                mSyncing = True
+                mStrip.TabPages.Add(page)
+                mSyncing = False
+            End If
+            mStrip.Visible = True
+            mSyncing = True
+            mStrip.SelectedTab = tab.Page
+            mSyncing = False
+            RaiseEvent TabActivated(Me, New MdiTabEventArgs(tab))
+        End Sub
+
+        Private Sub Child_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+            Dim tab As MdiTab = FindTab(DirectCast(sender, Form))
+            If tab IsNot Nothing Then tab.Page.Text = tab.Form.Text
+        End Sub
+
+        Private Sub Child_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+            Dim f As Form = DirectCast(sender, Form)
+            Dim tab As MdiTab = FindTab(f)
+            RemoveHandler f.TextChanged, AddressOf Child_TextChanged
+            RemoveHandler f.FormClosed, AddressOf Child_FormClosed
+            If tab Is Nothing Then Return
+            mTabs.Remove(tab)
+            mSyncing = True
+            mStrip.TabPages.Remove(tab.Page)
+            mSyncing = False
+            mStrip.Visible = mTabs.Count > 0
+        End Sub
+
+        Private Sub Strip_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+            If mSyncing OrElse mStrip.SelectedTab Is Nothing Then Return
+            For Each t As MdiTab In mTabs
+                If t.Page Is mStrip.SelectedTab Then
+                    t.Form.Activate()
+                    Exit For
+                End If
+            Next
+        End Sub
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then MdiParent = Nothing
+            MyBase.Dispose(disposing)
+        End Sub
+    End Class
+
+End Namespace

@@ -1,0 +1,73 @@
+Imports GARRETRA.Core
+Imports MySql.Data.MySqlClient
+Imports RaldaDor.Services
+Imports Xunit
+
+''' <summary>
+''' RaldaDor.Services.Fetch: the connection it builds from the program's server settings
+''' (server.garretra beside GARRETRACore.dll) and its queries against MariaDB on 127.0.0.1:3310.
+''' </summary>
+Public Class RaldaDorTests
+
+    <Fact>
+    Public Sub Fetch_TakesServerPortUserAndDecryptedKeyFromSettings()
+        Dim f As New Fetch("defaultsas")
+        Assert.Equal("127.0.0.1", f.GetServer)
+        Assert.Equal("3310", f.GetPort)
+        Assert.Equal("root", f.GetUser)
+        Assert.Equal("", f.Password)
+        Assert.Equal("defaultsas", f.GetConnectedDatabaseName)
+    End Sub
+
+    <Fact>
+    Public Sub GetConnectionStatus_TrueOnServer_FalseOnWrongPort()
+        Dim f As New Fetch("defaultsas")
+        Assert.True(f.GetConnectionStatus(True))
+        f.GetPort = "1"
+        Assert.False(f.GetConnectionStatus(True))
+    End Sub
+
+    <Fact>
+    Public Sub GetTableMaxValue_ReturnsMaximumOrEmptyForNoRows()
+        Dim f As New Fetch("defaultsas")
+        Using conn As New MySqlConnection(f.GetConnectionString)
+            conn.Open()
+            Using cmd As New MySqlCommand("CREATE TEMPORARY TABLE tmp_maxvalue (v INT);", conn)
+                cmd.ExecuteNonQuery()
+            End Using
+            Assert.Equal("", f.GetTableMaxValue("tmp_maxvalue", "v", conn))
+            Using cmd As New MySqlCommand("INSERT INTO tmp_maxvalue VALUES (3), (7), (5);", conn)
+                cmd.ExecuteNonQuery()
+            End Using
+            Assert.Equal("7", f.GetTableMaxValue("tmp_maxvalue", "v", conn))
+        End Using
+    End Sub
+
+End Class
+
+<CollectionDefinition("ServerSettingsFile", DisableParallelization:=True)>
+Public Class ServerSettingsFileCollection
+End Class
+
+''' <summary>
+''' Changes the shared settings file for a moment, so it runs alone.
+''' </summary>
+<Collection("ServerSettingsFile")>
+Public Class RaldaDorPrefixTests
+
+    <Fact>
+    Public Sub Fetch_PutsTheDatabasePrefixOnceBeforeTheName()
+        Using cfg As New serverconfiguration
+            Dim oldPrefix As String = cfg(serverconfiguration.xmlTag.server_dbprefix)
+            Try
+                cfg.ReplaceElementValue(serverconfiguration.xmlTag.server_dbprefix, "zz_")
+                Assert.Equal("zz_defaultsas", New Fetch("defaultsas").GetConnectedDatabaseName)
+                Assert.Equal("zz_defaultsas", New Fetch("zz_defaultsas").GetConnectedDatabaseName)
+            Finally
+                cfg.ReplaceElementValue(serverconfiguration.xmlTag.server_dbprefix, oldPrefix)
+            End Try
+        End Using
+    End Sub
+
+End Class
+
