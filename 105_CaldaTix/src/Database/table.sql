@@ -1,0 +1,3018 @@
+-- Year database garretra<YYYY><YYYY+1> (schema of issue 20): every table the code's SQL uses there,
+-- with the keys the code relies on, the views it reads and the rows a new company's year needs.
+-- Loaded into the new year database by table.bat (mysql <db> < table.sql); no CREATE DATABASE/USE.
+
+
+CREATE TABLE IF NOT EXISTS `billmaster` (
+  `accode` VARCHAR(20) NOT NULL DEFAULT '',
+  `account` VARCHAR(255) NULL,
+  `act_recamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `actrnasid` INT NOT NULL DEFAULT 0,
+  `actualnetamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `addamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `alias` VARCHAR(150) NOT NULL DEFAULT '',
+  `alias_add` VARCHAR(150) NOT NULL DEFAULT '',
+  `alias_mobile` VARCHAR(150) NOT NULL DEFAULT '',
+  `auto_post` VARCHAR(150) NOT NULL DEFAULT '',
+  `bardan` VARCHAR(255) NULL,
+  `bethan` VARCHAR(255) NULL,
+  `bill` VARCHAR(150) NOT NULL DEFAULT '',
+  `bill_id` INT NOT NULL DEFAULT 0,
+  `billdate` DATE NULL,
+  `billid` INT NOT NULL DEFAULT 0,
+  `billno` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `billtransid` INT NOT NULL DEFAULT 0,
+  `bremark` VARCHAR(150) NOT NULL DEFAULT '',
+  `brkchlnid` INT NOT NULL DEFAULT 0,
+  `brokercode` INT NOT NULL DEFAULT 0,
+  `caseno` VARCHAR(150) NOT NULL DEFAULT '',
+  `cat_pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cat_qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `catid` VARCHAR(150) NOT NULL DEFAULT '',
+  `catype` VARCHAR(150) NOT NULL DEFAULT '',
+  `ce1form` VARCHAR(255) NULL,
+  `cgst_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cgst_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `challn` VARCHAR(150) NOT NULL DEFAULT '',
+  `chattai` VARCHAR(255) NULL,
+  `chdt` DATE NULL,
+  `checkdt` DATE NULL,
+  `checker` VARCHAR(150) NOT NULL DEFAULT '',
+  `chksum` VARCHAR(150) NOT NULL DEFAULT '',
+  `chq_ret` VARCHAR(150) NOT NULL DEFAULT '',
+  `coid` INT NOT NULL DEFAULT 0,
+  `comment` VARCHAR(150) NOT NULL DEFAULT '',
+  `companyid` INT NOT NULL DEFAULT 0,
+  `conpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `conqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `createdon` DATETIME NULL,
+  `db` VARCHAR(255) NULL,
+  `dcnote` VARCHAR(150) NOT NULL DEFAULT '',
+  `delivery` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `destination` VARCHAR(150) NOT NULL DEFAULT '',
+  `detach_flg` VARCHAR(150) NOT NULL DEFAULT '',
+  `dhara` VARCHAR(255) NULL,
+  `disc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `discper` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dos_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `duedate` DATE NULL,
+  `eptid` INT NOT NULL DEFAULT 0,
+  `esrno` VARCHAR(150) NOT NULL DEFAULT '',
+  `eway_gen` VARCHAR(150) NOT NULL DEFAULT '',
+  `ex_al_total` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `excng_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `excng_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `exp_info` VARCHAR(150) NOT NULL DEFAULT '',
+  `freight` VARCHAR(150) NOT NULL DEFAULT '',
+  `g2b_flg` VARCHAR(150) NOT NULL DEFAULT '',
+  `gamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `godown` VARCHAR(150) NOT NULL DEFAULT '',
+  `gst_cess` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `hamali` VARCHAR(255) NULL,
+  `hastecode` VARCHAR(20) NOT NULL DEFAULT '',
+  `igst_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `igst_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `inv_type` VARCHAR(150) NOT NULL DEFAULT '',
+  `irn` VARCHAR(255) NULL,
+  `lotno` VARCHAR(150) NOT NULL DEFAULT '',
+  `lr_recd_dt` VARCHAR(150) NOT NULL DEFAULT '',
+  `lrdate` DATE NULL,
+  `lrnumber` VARCHAR(150) NOT NULL DEFAULT '',
+  `lrupddt` VARCHAR(150) NOT NULL DEFAULT '',
+  `menutype` INT NOT NULL DEFAULT 0,
+  `mnuactransid` INT NOT NULL DEFAULT 0,
+  `mnutype` VARCHAR(20) NOT NULL DEFAULT '',
+  `mukadami` VARCHAR(255) NULL,
+  `netamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `noofcases` VARCHAR(150) NOT NULL DEFAULT '',
+  `old_billid` INT NOT NULL DEFAULT 0,
+  `old_year` VARCHAR(255) NULL,
+  `orderdate` DATE NULL,
+  `orderno` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `ortime` DATETIME NULL,
+  `others` VARCHAR(255) NULL,
+  `packing` VARCHAR(255) NULL,
+  `packrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `patti` VARCHAR(255) NULL,
+  `paydays` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `plastic` VARCHAR(255) NULL,
+  `postage` VARCHAR(255) NULL,
+  `printed` VARCHAR(150) NOT NULL DEFAULT '',
+  `py_menu` INT NOT NULL DEFAULT 0,
+  `py_recd_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rate_lvl` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rcm` VARCHAR(255) NULL,
+  `recd_amt_div` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `recd_chq` VARCHAR(150) NOT NULL DEFAULT '',
+  `recd_dt` DATE NULL,
+  `recd_vh` VARCHAR(255) NULL,
+  `recpayamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `refacid` INT NOT NULL DEFAULT 0,
+  `remarks` VARCHAR(150) NOT NULL DEFAULT '',
+  `remv_flg` VARCHAR(150) NOT NULL DEFAULT '',
+  `rg_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rg_billno` VARCHAR(150) NOT NULL DEFAULT '',
+  `rg_paid` INT NOT NULL DEFAULT 0,
+  `rgbillids` VARCHAR(150) NOT NULL DEFAULT '',
+  `rgmstid` INT NOT NULL DEFAULT 0,
+  `rmvtime` DATETIME NULL,
+  `salesman` VARCHAR(150) NOT NULL DEFAULT '',
+  `scode` VARCHAR(20) NOT NULL DEFAULT '',
+  `sgst_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sgst_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `shfted` INT NOT NULL DEFAULT 0,
+  `signrecd` VARCHAR(20) NOT NULL DEFAULT '',
+  `slipvoucher` INT NOT NULL DEFAULT 0,
+  `sms` VARCHAR(150) NOT NULL DEFAULT '',
+  `state_id` INT NOT NULL DEFAULT 0,
+  `sync_id` INT NOT NULL DEFAULT 0,
+  `takacleared` VARCHAR(150) NOT NULL DEFAULT '',
+  `tarifno` VARCHAR(150) NOT NULL DEFAULT '',
+  `tax_type` VARCHAR(150) NOT NULL DEFAULT '',
+  `taxble_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `taxperc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `terms` VARCHAR(150) NOT NULL DEFAULT '',
+  `tot_al` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tot_pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tot_qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tranportrcode` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `upd` VARCHAR(150) NOT NULL DEFAULT '',
+  `updatedon` DATETIME NULL,
+  `updateduser` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  `voucherno` VARCHAR(150) NOT NULL DEFAULT '',
+  `weight` VARCHAR(150) NOT NULL DEFAULT '',
+  `withbox` VARCHAR(150) NOT NULL DEFAULT '',
+  `woff_jv_entry` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `accountmaster` (
+  `aadhaar` VARCHAR(150) NOT NULL DEFAULT '',
+  `ac_tr_type` VARCHAR(150) NOT NULL DEFAULT '',
+  `acalias` VARCHAR(150) NOT NULL DEFAULT '',
+  `acbrokercode` VARCHAR(150) NOT NULL DEFAULT '',
+  `accode` VARCHAR(150) NOT NULL DEFAULT '',
+  `accramt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `accsttin` VARCHAR(150) NOT NULL DEFAULT '',
+  `acd_num` VARCHAR(255) NULL,
+  `acdays` VARCHAR(150) NOT NULL DEFAULT '',
+  `acdhara` VARCHAR(150) NOT NULL DEFAULT '',
+  `acdramt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `acemail` VARCHAR(150) NOT NULL DEFAULT '',
+  `acexiseno` VARCHAR(150) NOT NULL DEFAULT '',
+  `acfax` VARCHAR(150) NOT NULL DEFAULT '',
+  `acflatno` VARCHAR(150) NOT NULL DEFAULT '',
+  `acgpname` VARCHAR(150) NOT NULL DEFAULT '',
+  `acgptype` VARCHAR(150) NOT NULL DEFAULT '',
+  `acgrpid` INT NOT NULL DEFAULT 0,
+  `acgsttin` VARCHAR(150) NOT NULL DEFAULT '',
+  `aclimit` VARCHAR(150) NOT NULL DEFAULT '',
+  `aclpage` INT NOT NULL DEFAULT 0,
+  `acname` VARCHAR(150) NOT NULL DEFAULT '',
+  `acno` VARCHAR(150) NOT NULL DEFAULT '',
+  `acno2` VARCHAR(150) NOT NULL DEFAULT '',
+  `acothers` VARCHAR(150) NOT NULL DEFAULT '',
+  `acpan` VARCHAR(150) NOT NULL DEFAULT '',
+  `acperson` VARCHAR(150) NOT NULL DEFAULT '',
+  `acphone` VARCHAR(150) NOT NULL DEFAULT '',
+  `acpin` VARCHAR(150) NOT NULL DEFAULT '',
+  `acsdays` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `acstate` VARCHAR(150) NOT NULL DEFAULT '',
+  `acstreetrd` VARCHAR(150) NOT NULL DEFAULT '',
+  `actan` VARCHAR(150) NOT NULL DEFAULT '',
+  `actds` VARCHAR(150) NOT NULL DEFAULT '',
+  `acterms` VARCHAR(150) NOT NULL DEFAULT '',
+  `actype` INT NOT NULL DEFAULT 0,
+  `actypegrpid` INT NOT NULL DEFAULT 0,
+  `acupd` VARCHAR(150) NOT NULL DEFAULT '',
+  `ag_comm_on` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `areacode` VARCHAR(150) NOT NULL DEFAULT '',
+  `balance` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bank` VARCHAR(150) NOT NULL DEFAULT '',
+  `bank2` VARCHAR(150) NOT NULL DEFAULT '',
+  `box_less` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `broker` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bus_mode` VARCHAR(150) NOT NULL DEFAULT '',
+  `business_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `citycode` VARCHAR(150) NOT NULL DEFAULT '',
+  `cityname` VARCHAR(150) NOT NULL DEFAULT '',
+  `coid_agncy` VARCHAR(150) NOT NULL DEFAULT '',
+  `com_mode` VARCHAR(150) NOT NULL DEFAULT '',
+  `comm` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `courier` VARCHAR(150) NOT NULL DEFAULT '',
+  `createdon` DATETIME NULL,
+  `cust_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `destination` VARCHAR(150) NOT NULL DEFAULT '',
+  `dhara` VARCHAR(150) NOT NULL DEFAULT '',
+  `district` VARCHAR(150) NOT NULL DEFAULT '',
+  `dlmit` VARCHAR(150) NOT NULL DEFAULT '',
+  `doc_by` VARCHAR(150) NOT NULL DEFAULT '',
+  `dos_ac_code` VARCHAR(150) NOT NULL DEFAULT '',
+  `ecomerce` VARCHAR(255) NULL,
+  `exp_comm_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `foldrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `grper` VARCHAR(150) NOT NULL DEFAULT '',
+  `gst_compo` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `hastecode` VARCHAR(150) NOT NULL DEFAULT '',
+  `ifccode` VARCHAR(150) NOT NULL DEFAULT '',
+  `ifccode2` VARCHAR(150) NOT NULL DEFAULT '',
+  `incstax` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `int_perc` VARCHAR(150) NOT NULL DEFAULT '',
+  `inv_layout` VARCHAR(150) NOT NULL DEFAULT '',
+  `item` VARCHAR(150) NOT NULL DEFAULT '',
+  `levels` VARCHAR(150) NOT NULL DEFAULT '',
+  `locked` VARCHAR(255) NULL,
+  `menu_type` INT NOT NULL DEFAULT 0,
+  `mobile` VARCHAR(150) NOT NULL DEFAULT '',
+  `msme_dt` DATE NULL,
+  `msme_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `msme_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `nat_trade` VARCHAR(150) NOT NULL DEFAULT '',
+  `obal_acid` INT NOT NULL DEFAULT 0,
+  `opening` VARCHAR(255) NULL,
+  `owner_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `packrate` VARCHAR(150) NOT NULL DEFAULT '',
+  `pdisc` VARCHAR(150) NOT NULL DEFAULT '',
+  `percentage` VARCHAR(150) NOT NULL DEFAULT '',
+  `persn_ag` VARCHAR(150) NOT NULL DEFAULT '',
+  `pstatus` VARCHAR(150) NOT NULL DEFAULT '',
+  `rd_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `reference` VARCHAR(150) NOT NULL DEFAULT '',
+  `remark` VARCHAR(150) NOT NULL DEFAULT '',
+  `resi_add` VARCHAR(150) NOT NULL DEFAULT '',
+  `retailtype` VARCHAR(20) NOT NULL DEFAULT '',
+  `setlmnt_dt` DATE NULL,
+  `setlmnt_perc` VARCHAR(150) NOT NULL DEFAULT '',
+  `sms` VARCHAR(255) NULL,
+  `smsdays` VARCHAR(150) NOT NULL DEFAULT '',
+  `sp_disc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `stk_cal_mod` VARCHAR(150) NOT NULL DEFAULT '',
+  `stktype` VARCHAR(150) NOT NULL DEFAULT '',
+  `studnt_id` INT NOT NULL DEFAULT 0,
+  `tcs_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tran` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `trnsprtrcode` VARCHAR(150) NOT NULL DEFAULT '',
+  `userid` INT NOT NULL DEFAULT 0,
+  `wappmob` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `btrans` (
+  `acc_value` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `acc_value_hsn` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `acitemrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `barcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `batchno` VARCHAR(150) NOT NULL DEFAULT '',
+  `bil_header` VARCHAR(255) NULL,
+  `billdt` VARCHAR(150) NOT NULL DEFAULT '',
+  `billid` INT NOT NULL DEFAULT 0,
+  `billtransid` INT NOT NULL DEFAULT 0,
+  `bpcs_1` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bqty_1` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bundle` VARCHAR(255) NULL,
+  `cat` VARCHAR(255) NULL,
+  `catid` INT NOT NULL DEFAULT 0,
+  `ccd` VARCHAR(20) NOT NULL DEFAULT '',
+  `cgst_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cgst_amt_hsn` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cgst_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cgst_rate_hsn` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cha` VARCHAR(255) NULL,
+  `color` VARCHAR(255) NULL,
+  `colorno` VARCHAR(150) NOT NULL DEFAULT '',
+  `companyid` INT NOT NULL DEFAULT 0,
+  `conpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `conqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cut` VARCHAR(255) NULL,
+  `dat` VARCHAR(255) NULL,
+  `dcd` VARCHAR(20) NOT NULL DEFAULT '',
+  `desc1` VARCHAR(150) NOT NULL DEFAULT '',
+  `desc2` VARCHAR(150) NOT NULL DEFAULT '',
+  `desg` VARCHAR(150) NOT NULL DEFAULT '',
+  `desg_type` VARCHAR(150) NOT NULL DEFAULT '',
+  `design_id` INT NOT NULL DEFAULT 0,
+  `design_img` VARCHAR(255) NULL,
+  `detach_flg` VARCHAR(150) NOT NULL DEFAULT '',
+  `disper` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dou` VARCHAR(255) NULL,
+  `dpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `full` VARCHAR(255) NULL,
+  `godown` VARCHAR(150) NOT NULL DEFAULT '',
+  `grossamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `grpname` VARCHAR(150) NOT NULL DEFAULT '',
+  `gst_cess` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gst_cess_hsn` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gst_cess_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gst_cess_rate_hsn` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gst_percentage` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gst_sgr` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `hsn_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `hsncode` VARCHAR(150) NOT NULL DEFAULT '',
+  `igst_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `igst_amt_hsn` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `igst_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `igst_rate_hsn` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `in_bill_id` INT NOT NULL DEFAULT 0,
+  `in_itm_uid` INT NOT NULL DEFAULT 0,
+  `inw_itm_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `itcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `item` VARCHAR(255) NULL,
+  `item_print_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `item_screen_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `itemcode` INT NOT NULL DEFAULT 0,
+  `itemsalerate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itemvatper` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itm_amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itm_batchno` VARCHAR(150) NOT NULL DEFAULT '',
+  `itm_desg` VARCHAR(255) NULL,
+  `itm_grossamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itm_grpname` VARCHAR(150) NOT NULL DEFAULT '',
+  `itm_hsncode` VARCHAR(20) NOT NULL DEFAULT '',
+  `itm_lotno` VARCHAR(150) NOT NULL DEFAULT '',
+  `itm_pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itm_per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itm_qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itm_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itm_rshort` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itm_shrt_per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itm_sub_grp` VARCHAR(255) NULL,
+  `itm_vatamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itm_vatpercentage` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itmdisc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itmnetamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `jcl` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `jfresh` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `jobchno` VARCHAR(150) NOT NULL DEFAULT '',
+  `jplain` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `jrange` VARCHAR(255) NULL,
+  `jrf` VARCHAR(255) NULL,
+  `jrremark` VARCHAR(150) NOT NULL DEFAULT '',
+  `jsecond` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `jtype` VARCHAR(20) NOT NULL DEFAULT '',
+  `jwork` VARCHAR(255) NULL,
+  `kfc_acid` INT NOT NULL DEFAULT 0,
+  `kgdiff` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `kind` VARCHAR(255) NULL,
+  `lotno` VARCHAR(150) NOT NULL DEFAULT '',
+  `machineno` VARCHAR(150) NOT NULL DEFAULT '',
+  `menu_type` INT NOT NULL DEFAULT 0,
+  `month_header` VARCHAR(255) NULL,
+  `months` VARCHAR(255) NULL,
+  `move_next` VARCHAR(255) NULL,
+  `move_previous` VARCHAR(255) NULL,
+  `mrp` VARCHAR(255) NULL,
+  `netrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `out_bill_id` INT NOT NULL DEFAULT 0,
+  `p` VARCHAR(255) NULL,
+  `pack` VARCHAR(255) NULL,
+  `party` VARCHAR(255) NULL,
+  `party_ch` VARCHAR(255) NULL,
+  `party_id` INT NOT NULL DEFAULT 0,
+  `pbill_id` INT NOT NULL DEFAULT 0,
+  `pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pdt` VARCHAR(255) NULL,
+  `per` VARCHAR(150) NOT NULL DEFAULT '',
+  `ppcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `prate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pur_bill_id` INT NOT NULL DEFAULT 0,
+  `pur_voucher` VARCHAR(255) NULL,
+  `qcd` VARCHAR(20) NOT NULL DEFAULT '',
+  `qgr` VARCHAR(255) NULL,
+  `qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rateincvat` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `recuniq` VARCHAR(255) NULL,
+  `remark` VARCHAR(150) NOT NULL DEFAULT '',
+  `rg_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rg_paid` INT NOT NULL DEFAULT 0,
+  `rpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rshort` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sano` VARCHAR(150) NOT NULL DEFAULT '',
+  `sbno` VARCHAR(150) NOT NULL DEFAULT '',
+  `sgst_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sgst_amt_hsn` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sgst_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sgst_rate_hsn` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `short` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `shrt_per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sizes` VARCHAR(255) NULL,
+  `sman` VARCHAR(255) NULL,
+  `smancode` VARCHAR(20) NOT NULL DEFAULT '',
+  `spcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `srate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `srno` INT NOT NULL DEFAULT 0,
+  `stdbarcd` VARCHAR(150) NOT NULL DEFAULT '',
+  `stock` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `suit` VARCHAR(255) NULL,
+  `taka` VARCHAR(255) NULL,
+  `takatransid` INT NOT NULL DEFAULT 0,
+  `tin` VARCHAR(255) NULL,
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
+  `ubar` VARCHAR(255) NULL,
+  `uid` VARCHAR(150) NOT NULL DEFAULT '',
+  `var` VARCHAR(255) NULL,
+  `vatamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `vatpercentage` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `voucher` VARCHAR(255) NULL,
+  `waste` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `wrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `wtshrt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `companymaster` (
+  `a` VARCHAR(255) NULL,
+  `accode` VARCHAR(150) NOT NULL DEFAULT '',
+  `auto_pretn` VARCHAR(255) NULL,
+  `b` VARCHAR(255) NULL,
+  `bnk_detail1` VARCHAR(150) NOT NULL DEFAULT '',
+  `bnk_detail2` VARCHAR(150) NOT NULL DEFAULT '',
+  `ca_mob` VARCHAR(255) NULL,
+  `caladat` VARCHAR(255) NULL,
+  `cin` VARCHAR(150) NOT NULL DEFAULT '',
+  `cityname` VARCHAR(150) NOT NULL DEFAULT '',
+  `closed` VARCHAR(150) NOT NULL DEFAULT '',
+  `coayear` VARCHAR(150) NOT NULL DEFAULT '',
+  `cocentraltin` VARCHAR(150) NOT NULL DEFAULT '',
+  `cocitycode` VARCHAR(20) NOT NULL DEFAULT '',
+  `coemail` VARCHAR(150) NOT NULL DEFAULT '',
+  `coexciseno` VARCHAR(150) NOT NULL DEFAULT '',
+  `cofactadd` VARCHAR(150) NOT NULL DEFAULT '',
+  `comobile` VARCHAR(150) NOT NULL DEFAULT '',
+  `coname` VARCHAR(150) NOT NULL DEFAULT '',
+  `conaturebuss` INT NOT NULL DEFAULT 0,
+  `coothers` VARCHAR(150) NOT NULL DEFAULT '',
+  `copan` VARCHAR(150) NOT NULL DEFAULT '',
+  `coperson` VARCHAR(150) NOT NULL DEFAULT '',
+  `cophone` VARCHAR(150) NOT NULL DEFAULT '',
+  `copin` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `coshopno` VARCHAR(150) NOT NULL DEFAULT '',
+  `coshtname` VARCHAR(150) NOT NULL DEFAULT '',
+  `costate` VARCHAR(150) NOT NULL DEFAULT '',
+  `costatetin` VARCHAR(150) NOT NULL DEFAULT '',
+  `costreetrd` VARCHAR(150) NOT NULL DEFAULT '',
+  `cotan` VARCHAR(150) NOT NULL DEFAULT '',
+  `cotype` VARCHAR(20) NOT NULL DEFAULT '',
+  `createdon` DATETIME NULL,
+  `decimals` VARCHAR(150) NOT NULL DEFAULT '',
+  `destination` VARCHAR(150) NOT NULL DEFAULT '',
+  `fromdt` DATE NULL,
+  `groupname` VARCHAR(150) NOT NULL DEFAULT '',
+  `hindex` VARCHAR(150) NOT NULL DEFAULT '',
+  `mastercoid` INT NOT NULL DEFAULT 0,
+  `msme_dt` VARCHAR(150) NOT NULL DEFAULT '',
+  `msme_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `msme_type` VARCHAR(150) NOT NULL DEFAULT '',
+  `owner_mob` VARCHAR(255) NULL,
+  `py_sale` VARCHAR(255) NULL,
+  `showasmasterco` VARCHAR(150) NOT NULL DEFAULT '',
+  `sms_key` VARCHAR(150) NOT NULL DEFAULT '',
+  `sms_sdr_id` VARCHAR(150) NOT NULL DEFAULT '',
+  `sms_uid` VARCHAR(150) NOT NULL DEFAULT '',
+  `stax` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `todate` DATE NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  `visible` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `itemmaster` (
+  `addless_ac_id` INT NOT NULL DEFAULT 0,
+  `addless_desc` VARCHAR(150) NOT NULL DEFAULT '',
+  `addless_id` INT NOT NULL DEFAULT 0,
+  `albehavior` VARCHAR(255) NULL,
+  `aldescptn` VARCHAR(150) NOT NULL DEFAULT '',
+  `batchno` VARCHAR(150) NOT NULL DEFAULT '',
+  `brand` VARCHAR(150) NOT NULL DEFAULT '',
+  `cal_bill_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cdnum` VARCHAR(255) NULL,
+  `colname` VARCHAR(150) NOT NULL DEFAULT '',
+  `colour` VARCHAR(150) NOT NULL DEFAULT '',
+  `companyid` INT NOT NULL DEFAULT 0,
+  `cut` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `desg` VARCHAR(150) NOT NULL DEFAULT '',
+  `enable_vat` VARCHAR(150) NOT NULL DEFAULT '',
+  `gces_alid` INT NOT NULL DEFAULT 0,
+  `gpname` VARCHAR(150) NOT NULL DEFAULT '',
+  `gst_sgr` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `hsncode` VARCHAR(150) NOT NULL DEFAULT '',
+  `image` VARCHAR(150) NOT NULL DEFAULT '',
+  `itcode` VARCHAR(150) NOT NULL DEFAULT '',
+  `itemdesc` VARCHAR(150) NOT NULL DEFAULT '',
+  `itemgpid` VARCHAR(150) NOT NULL DEFAULT '',
+  `itemname` VARCHAR(150) NOT NULL DEFAULT '',
+  `itemrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itemsalerate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itemvatper` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `kfc_alid` INT NOT NULL DEFAULT 0,
+  `kind` VARCHAR(255) NULL,
+  `lengths` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `mtrdtail` VARCHAR(150) NOT NULL DEFAULT '',
+  `pack` INT NOT NULL DEFAULT 0,
+  `per` VARCHAR(150) NOT NULL DEFAULT '',
+  `post` VARCHAR(150) NOT NULL DEFAULT '',
+  `qname` VARCHAR(150) NOT NULL DEFAULT '',
+  `rateincofvat` VARCHAR(150) NOT NULL DEFAULT '',
+  `retail_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rl_01` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rl_02` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rl_03` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rl_04` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rl_05` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rl_scrn1` VARCHAR(255) NULL,
+  `rl_scrn2` VARCHAR(255) NULL,
+  `rl_scrn3` VARCHAR(255) NULL,
+  `rl_scrn4` VARCHAR(255) NULL,
+  `rl_scrn5` VARCHAR(255) NULL,
+  `rlperc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sel` VARCHAR(255) NULL,
+  `sizes` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `stock` INT NOT NULL DEFAULT 0,
+  `subgrpid` INT NOT NULL DEFAULT 0,
+  `subitm_id` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `use_batch` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `vatpercentage` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `width` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `menumaster` (
+  `actrnasid` INT NOT NULL DEFAULT 0,
+  `catlgorder` VARCHAR(255) NULL,
+  `chkacp` VARCHAR(255) NULL,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `designwise` VARCHAR(255) NULL,
+  `ewaygen` VARCHAR(150) NOT NULL DEFAULT '',
+  `menu_for` VARCHAR(150) NOT NULL DEFAULT '',
+  `menudesc` VARCHAR(150) NOT NULL DEFAULT '',
+  `menutype` INT NOT NULL DEFAULT 0,
+  `mtype` VARCHAR(20) NOT NULL DEFAULT '',
+  `out_after_purch` VARCHAR(255) NULL,
+  `parantmenu` VARCHAR(150) NOT NULL DEFAULT '',
+  `ref_account` INT NOT NULL DEFAULT 0,
+  `shortentry` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `showasmenu` VARCHAR(255) NULL,
+  `stktypes` VARCHAR(255) NULL,
+  `sw_gstr1` VARCHAR(150) NOT NULL DEFAULT '',
+  `taka_wise` VARCHAR(255) NULL,
+  `templateid` INT NOT NULL DEFAULT 0,
+  `trans_type` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `tultip` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `garretra` (
+  `accheck` INT NOT NULL DEFAULT 0,
+  `acdate` DATE NULL,
+  `actrnasid` INT NOT NULL DEFAULT 0,
+  `acyear` VARCHAR(255) NULL,
+  `al_type` VARCHAR(150) NOT NULL DEFAULT '',
+  `alcode` INT NOT NULL DEFAULT 0,
+  `alonamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `alrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bcd` VARCHAR(20) NOT NULL DEFAULT '',
+  `bill` VARCHAR(150) NOT NULL DEFAULT '',
+  `billid` INT NOT NULL DEFAULT 0,
+  `chequedate` DATE NULL,
+  `chequeno` VARCHAR(150) NOT NULL DEFAULT '',
+  `clearingdate` DATE NULL,
+  `colname` VARCHAR(150) NOT NULL DEFAULT '',
+  `companyid` INT NOT NULL DEFAULT 0,
+  `cramount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dd` VARCHAR(255) NULL,
+  `dramount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `eptid` INT NOT NULL DEFAULT 0,
+  `gcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `lessqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `menutype` INT NOT NULL DEFAULT 0,
+  `mm` VARCHAR(255) NULL,
+  `partystatus` VARCHAR(150) NOT NULL DEFAULT '',
+  `paydays` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `postingdate` DATE NULL,
+  `rectype` INT NOT NULL DEFAULT 0,
+  `refactrnasid` INT NOT NULL DEFAULT 0,
+  `refgcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `remarks` VARCHAR(150) NOT NULL DEFAULT '',
+  `rpbills` VARCHAR(255) NULL,
+  `slip_rmk` VARCHAR(255) NULL,
+  `slips` VARCHAR(150) NOT NULL DEFAULT '',
+  `studnt_id` INT NOT NULL DEFAULT 0,
+  `tallied` VARCHAR(150) NOT NULL DEFAULT '',
+  `tdschaldt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tdschalno` VARCHAR(150) NOT NULL DEFAULT '',
+  `totalpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `totalqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  `voucherno` VARCHAR(150) NOT NULL DEFAULT '',
+  `yyyy` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `recdtrn` (
+  `acalias` VARCHAR(150) NOT NULL DEFAULT '',
+  `actransid` INT NOT NULL DEFAULT 0,
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `auto_post` VARCHAR(150) NOT NULL DEFAULT '',
+  `bank` VARCHAR(150) NOT NULL DEFAULT '',
+  `bno` VARCHAR(150) NOT NULL DEFAULT '',
+  `chq_dt` DATE NULL,
+  `chq_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `chq_ret` VARCHAR(150) NOT NULL DEFAULT '',
+  `chqret_vhid` INT NOT NULL DEFAULT 0,
+  `clg_dt` DATE NULL,
+  `coid` INT NOT NULL DEFAULT 0,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `createdon` DATETIME NULL,
+  `fees_frm` VARCHAR(255) NULL,
+  `fees_to` VARCHAR(255) NULL,
+  `gcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `instdate` VARCHAR(150) NOT NULL DEFAULT '',
+  `mnuactransid` INT NOT NULL DEFAULT 0,
+  `mnutype` VARCHAR(20) NOT NULL DEFAULT '',
+  `old_trn_id` INT NOT NULL DEFAULT 0,
+  `org_vhno` VARCHAR(150) NOT NULL DEFAULT '',
+  `partentry` VARCHAR(150) NOT NULL DEFAULT '',
+  `pr_std` VARCHAR(255) NULL,
+  `qtr` VARCHAR(255) NULL,
+  `remarks` VARCHAR(150) NOT NULL DEFAULT '',
+  `row_id` INT NOT NULL DEFAULT 0,
+  `slip` VARCHAR(255) NULL,
+  `slipno` VARCHAR(150) NOT NULL DEFAULT '',
+  `studnt_id` INT NOT NULL DEFAULT 0,
+  `transdate` DATE NULL,
+  `transid` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `txntype` VARCHAR(150) NOT NULL DEFAULT '',
+  `upd` VARCHAR(150) NOT NULL DEFAULT '',
+  `userid` INT NOT NULL DEFAULT 0,
+  `voucherno` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `acgroupmaster` (
+  `show` VARCHAR(20) NOT NULL DEFAULT '',
+  `accd` VARCHAR(20) NOT NULL DEFAULT '',
+  `acgpname` VARCHAR(150) NOT NULL DEFAULT '',
+  `acgptype` INT NOT NULL DEFAULT 0,
+  `colname` VARCHAR(150) NOT NULL DEFAULT '',
+  `grpcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `obal_acid` INT NOT NULL DEFAULT 0,
+  `p_id` INT NOT NULL DEFAULT 0,
+  `party` VARCHAR(255) NULL,
+  `schedule` VARCHAR(255) NULL,
+  `showsumery` VARCHAR(255) NULL,
+  `transporter` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `statemaster` (
+  `st_code` VARCHAR(20) NOT NULL DEFAULT '',
+  `stcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `stname` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `bill_add_less_trans` (
+  `actransid` INT NOT NULL DEFAULT 0,
+  `aloutput` VARCHAR(255) NULL,
+  `altransid` INT NOT NULL DEFAULT 0,
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `behavior` VARCHAR(150) NOT NULL DEFAULT '',
+  `billtransid` INT NOT NULL DEFAULT 0,
+  `calwithbill` VARCHAR(255) NULL,
+  `colname` VARCHAR(150) NOT NULL DEFAULT '',
+  `companyid` INT NOT NULL DEFAULT 0,
+  `cyadj` VARCHAR(150) NOT NULL DEFAULT '',
+  `description` VARCHAR(150) NOT NULL DEFAULT '',
+  `expression` VARCHAR(255) NULL,
+  `gst_cess` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `onamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `outputamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `postinaccount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rateamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `recpay_id` INT NOT NULL DEFAULT 0,
+  `remark` VARCHAR(150) NOT NULL DEFAULT '',
+  `rg_id` INT NOT NULL DEFAULT 0,
+  `sourcevalue` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `srno` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `ttype` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `recdtrn_trans` (
+  `alaccid` INT NOT NULL DEFAULT 0,
+  `alamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `albehavior` VARCHAR(150) NOT NULL DEFAULT '',
+  `alexpression` VARCHAR(150) NOT NULL DEFAULT '',
+  `alkind` VARCHAR(150) NOT NULL DEFAULT '',
+  `aloutput` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `altransid` INT NOT NULL DEFAULT 0,
+  `amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `balance` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bankname` VARCHAR(150) NOT NULL DEFAULT '',
+  `bcd` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `billid` INT NOT NULL DEFAULT 0,
+  `billno` VARCHAR(150) NOT NULL DEFAULT '',
+  `billorcheqno` VARCHAR(150) NOT NULL DEFAULT '',
+  `billorchqdate` DATE NULL,
+  `bremark` VARCHAR(150) NOT NULL DEFAULT '',
+  `broker` VARCHAR(150) NOT NULL DEFAULT '',
+  `comision` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cramount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dcnote` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dharadays` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dramount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `intdisamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `intperoronamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `menutype` INT NOT NULL DEFAULT 0,
+  `oldslipno` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `recd_chq` VARCHAR(255) NULL,
+  `recd_dt` DATE NULL,
+  `recd_vh` VARCHAR(255) NULL,
+  `recdtrnid` INT NOT NULL DEFAULT 0,
+  `remarks` VARCHAR(150) NOT NULL DEFAULT '',
+  `sdorrateamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `slip` VARCHAR(150) NOT NULL DEFAULT '',
+  `slipid` VARCHAR(150) NOT NULL DEFAULT '',
+  `srno` INT NOT NULL DEFAULT 0,
+  `tdsamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `totaldays` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `totalpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `totalqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `typeid` INT NOT NULL DEFAULT 0,
+  `typeitem` VARCHAR(150) NOT NULL DEFAULT '',
+  `voucherno` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `transportermaster` (
+  `gstin` VARCHAR(150) NOT NULL DEFAULT '',
+  `tcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `trnsname` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnsphone` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `garretra_agency` (
+  `slipno` INT NOT NULL DEFAULT 0,
+  `upd` VARCHAR(20) NOT NULL DEFAULT '',
+  `acdate` DATE NULL,
+  `actrnasid` INT NOT NULL DEFAULT 0,
+  `acyear` VARCHAR(150) NOT NULL DEFAULT '',
+  `alcode` INT NOT NULL DEFAULT 0,
+  `alonamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `alrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bcd` VARCHAR(20) NOT NULL DEFAULT '',
+  `bill` VARCHAR(150) NOT NULL DEFAULT '',
+  `billid` INT NOT NULL DEFAULT 0,
+  `chequedate` DATE NULL,
+  `chequeno` VARCHAR(150) NOT NULL DEFAULT '',
+  `clearingdate` DATE NULL,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `cramount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `createdon` DATETIME NULL,
+  `detach_flg` VARCHAR(150) NOT NULL DEFAULT '',
+  `dramount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `eptid` INT NOT NULL DEFAULT 0,
+  `gcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `lessqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `lrno` VARCHAR(150) NOT NULL DEFAULT '',
+  `menutype` INT NOT NULL DEFAULT 0,
+  `old_billid` INT NOT NULL DEFAULT 0,
+  `partystatus` VARCHAR(150) NOT NULL DEFAULT '',
+  `paydays` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `postingdate` DATE NULL,
+  `py_menu` VARCHAR(255) NULL,
+  `rectype` INT NOT NULL DEFAULT 0,
+  `refactrnasid` INT NOT NULL DEFAULT 0,
+  `refgcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `remarks` VARCHAR(150) NOT NULL DEFAULT '',
+  `rpbills` VARCHAR(255) NULL,
+  `slip` VARCHAR(255) NULL,
+  `slipid` INT NOT NULL DEFAULT 0,
+  `slips` VARCHAR(150) NOT NULL DEFAULT '',
+  `tallied` VARCHAR(150) NOT NULL DEFAULT '',
+  `totalpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `totalqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  `voucherno` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `citymaster` (
+  `cityname` VARCHAR(150) NOT NULL DEFAULT '',
+  `createdon` VARCHAR(150) NOT NULL DEFAULT '',
+  `distance` VARCHAR(255) NULL,
+  `name` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `ctrans` (
+  `acitemrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bal` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `billdt` VARCHAR(255) NULL,
+  `billtransid` VARCHAR(150) NOT NULL DEFAULT '',
+  `bpcs_1` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bqty_1` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cartno` VARCHAR(150) NOT NULL DEFAULT '',
+  `carton_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `cat` VARCHAR(255) NULL,
+  `catid` INT NOT NULL DEFAULT 0,
+  `cha` VARCHAR(255) NULL,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `cqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cut` VARCHAR(255) NULL,
+  `dat` VARCHAR(255) NULL,
+  `desc1` VARCHAR(150) NOT NULL DEFAULT '',
+  `desc2` VARCHAR(150) NOT NULL DEFAULT '',
+  `desg` VARCHAR(255) NULL,
+  `desg_type` VARCHAR(150) NOT NULL DEFAULT '',
+  `disper` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dou` VARCHAR(255) NULL,
+  `dsublst` VARCHAR(255) NULL,
+  `godown` VARCHAR(255) NULL,
+  `gqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gst_cess` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `hsncode` VARCHAR(20) NOT NULL DEFAULT '',
+  `in_bill_id` INT NOT NULL DEFAULT 0,
+  `itcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `item_dsgnno_id` INT NOT NULL DEFAULT 0,
+  `item_print_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `item_screen_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `itemcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `kfc_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `kfc_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `lotno` VARCHAR(150) NOT NULL DEFAULT '',
+  `menu_type` INT NOT NULL DEFAULT 0,
+  `mrp` VARCHAR(255) NULL,
+  `party` VARCHAR(255) NULL,
+  `party_ch` VARCHAR(255) NULL,
+  `party_disc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `party_id` INT NOT NULL DEFAULT 0,
+  `pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `ppcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `prate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pur_bill_id` INT NOT NULL DEFAULT 0,
+  `qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `scs` VARCHAR(255) NULL,
+  `short` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `size_m` VARCHAR(255) NULL,
+  `sizedesc` VARCHAR(150) NOT NULL DEFAULT '',
+  `sman` VARCHAR(255) NULL,
+  `smancode` VARCHAR(20) NOT NULL DEFAULT '',
+  `spcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `srate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `srno` INT NOT NULL DEFAULT 0,
+  `stock` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `taka` VARCHAR(255) NULL,
+  `tin` VARCHAR(255) NULL,
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
+  `uid` VARCHAR(150) NOT NULL DEFAULT '',
+  `var` VARCHAR(255) NULL,
+  `vatpercentage` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `wrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `addless_master` (
+  `actrnasid` INT NOT NULL DEFAULT 0,
+  `alacposting` VARCHAR(150) NOT NULL DEFAULT '',
+  `albehavior` VARCHAR(150) NOT NULL DEFAULT '',
+  `alcalwithbillamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `aldescptn` VARCHAR(150) NOT NULL DEFAULT '',
+  `alformula` VARCHAR(150) NOT NULL DEFAULT '',
+  `aloutput` VARCHAR(150) NOT NULL DEFAULT '',
+  `alremark` VARCHAR(150) NOT NULL DEFAULT '',
+  `alsourceval` VARCHAR(150) NOT NULL DEFAULT '',
+  `companyid` INT NOT NULL DEFAULT 0,
+  `rateamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rmddesml` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rndmode` VARCHAR(150) NOT NULL DEFAULT '',
+  `showorder` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `recdtrn_trans_ag` (
+  `alaccid` INT NOT NULL DEFAULT 0,
+  `alamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `albehavior` VARCHAR(150) NOT NULL DEFAULT '',
+  `alcalwithbillamt` VARCHAR(150) NOT NULL DEFAULT '',
+  `alexpression` VARCHAR(150) NOT NULL DEFAULT '',
+  `alkind` VARCHAR(150) NOT NULL DEFAULT '',
+  `aloutput` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `altransid` INT NOT NULL DEFAULT 0,
+  `balance` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bankid` INT NOT NULL DEFAULT 0,
+  `billid` INT NOT NULL DEFAULT 0,
+  `billno` VARCHAR(150) NOT NULL DEFAULT '',
+  `billorcheqno` VARCHAR(150) NOT NULL DEFAULT '',
+  `billorchqdate` DATE NULL,
+  `broker` VARCHAR(150) NOT NULL DEFAULT '',
+  `chq_issued` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `chq_srno` INT NOT NULL DEFAULT 0,
+  `cramount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `detach_flg` VARCHAR(150) NOT NULL DEFAULT '',
+  `dharadays` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dramount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `esrno` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `expayupd` VARCHAR(150) NOT NULL DEFAULT '',
+  `intdisamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `intperoronamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `lrno` VARCHAR(150) NOT NULL DEFAULT '',
+  `old_trnsid` INT NOT NULL DEFAULT 0,
+  `oldslipno` VARCHAR(150) NOT NULL DEFAULT '',
+  `recd_amt_div` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `remarks` VARCHAR(150) NOT NULL DEFAULT '',
+  `rg_issued` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rgdispid` INT NOT NULL DEFAULT 0,
+  `rgpvhid` INT NOT NULL DEFAULT 0,
+  `sdorrateamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `slipid` INT NOT NULL DEFAULT 0,
+  `srno` INT NOT NULL DEFAULT 0,
+  `tdsamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `totaldays` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `totalpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `totalqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `transprt` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `trnspid` INT NOT NULL DEFAULT 0,
+  `typeid` INT NOT NULL DEFAULT 0,
+  `typeitem` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `recdtrn_ag` (
+  `actransid` INT NOT NULL DEFAULT 0,
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `auto_post` VARCHAR(255) NULL,
+  `avgdays` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `balance` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `brkchlnid` INT NOT NULL DEFAULT 0,
+  `brkdate` DATE NULL,
+  `brok` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `brok_remk` VARCHAR(150) NOT NULL DEFAULT '',
+  `brokamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `brokcomp` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `brokper` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `comm_frm_cust` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `comm_mode` VARCHAR(150) NOT NULL DEFAULT '',
+  `companycode` VARCHAR(20) NOT NULL DEFAULT '',
+  `companyid` INT NOT NULL DEFAULT 0,
+  `createdon` DATETIME NULL,
+  `ddadjamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `ddamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `ddbalamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dddate` DATE NULL,
+  `ddno` VARCHAR(150) NOT NULL DEFAULT '',
+  `deducted` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `detach_flg` VARCHAR(150) NOT NULL DEFAULT '',
+  `discamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `fullpaid` VARCHAR(150) NOT NULL DEFAULT '',
+  `gcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `gst_perc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gstamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `mnuactransid` INT NOT NULL DEFAULT 0,
+  `mnutype` INT NOT NULL DEFAULT 0,
+  `old_billid` INT NOT NULL DEFAULT 0,
+  `old_trnsid` INT NOT NULL DEFAULT 0,
+  `other_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `partentry` VARCHAR(255) NULL,
+  `paytime` DATETIME NULL,
+  `person` VARCHAR(255) NULL,
+  `py_menu` VARCHAR(255) NULL,
+  `recived` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `remarks` VARCHAR(150) NOT NULL DEFAULT '',
+  `rgadv_voucher` VARCHAR(255) NULL,
+  `rgdisp_id` INT NOT NULL DEFAULT 0,
+  `selectedbillno` VARCHAR(150) NOT NULL DEFAULT '',
+  `slip` VARCHAR(255) NULL,
+  `slipno` VARCHAR(150) NOT NULL DEFAULT '',
+  `transdate` DATE NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  `voucherno` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `designmaster` (
+  `acid` INT NOT NULL DEFAULT 0,
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `balance` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `barctag` VARCHAR(150) NOT NULL DEFAULT '',
+  `btmcolr` VARCHAR(150) NOT NULL DEFAULT '',
+  `cattype` VARCHAR(150) NOT NULL DEFAULT '',
+  `costrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cut` VARCHAR(150) NOT NULL DEFAULT '',
+  `description` VARCHAR(150) NOT NULL DEFAULT '',
+  `design` VARCHAR(150) NOT NULL DEFAULT '',
+  `dptacolr` VARCHAR(150) NOT NULL DEFAULT '',
+  `dtype` VARCHAR(150) NOT NULL DEFAULT '',
+  `dwork` VARCHAR(150) NOT NULL DEFAULT '',
+  `fbrc_type` VARCHAR(150) NOT NULL DEFAULT '',
+  `hndwk_cost` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `image` VARCHAR(150) NOT NULL DEFAULT '',
+  `inward` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itmrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `lrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `margin` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `misc_cost` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `opbal` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `outward` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pack` VARCHAR(150) NOT NULL DEFAULT '',
+  `per` VARCHAR(150) NOT NULL DEFAULT '',
+  `quality` VARCHAR(150) NOT NULL DEFAULT '',
+  `qualityid` VARCHAR(150) NOT NULL DEFAULT '',
+  `rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sel` VARCHAR(255) NULL,
+  `stich_cst` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `stock` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tpcolr` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `subitemgrp` (
+  `add1` VARCHAR(255) NULL,
+  `add1p` VARCHAR(255) NULL,
+  `add2p` VARCHAR(255) NULL,
+  `add3p` VARCHAR(255) NULL,
+  `gcode` VARCHAR(150) NOT NULL DEFAULT '',
+  `gname` VARCHAR(150) NOT NULL DEFAULT '',
+  `gpname` VARCHAR(150) NOT NULL DEFAULT '',
+  `itemname` VARCHAR(150) NOT NULL DEFAULT '',
+  `les1` VARCHAR(255) NULL,
+  `les1p` VARCHAR(255) NULL,
+  `les2p` VARCHAR(255) NULL,
+  `les3p` VARCHAR(255) NULL,
+  `size` VARCHAR(255) NULL,
+  `subgpname` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `hastemaster` (
+  `hastedesc` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `takas` (
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `billid` VARCHAR(150) NOT NULL DEFAULT '',
+  `billtransid` INT NOT NULL DEFAULT 0,
+  `bsrno` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `btran_unique_id` INT NOT NULL DEFAULT 0,
+  `chkkg` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `chkmtrs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `contakarow` VARCHAR(150) NOT NULL DEFAULT '',
+  `cpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itemcode` VARCHAR(150) NOT NULL DEFAULT '',
+  `itmcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `kgdiff` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `lotno` VARCHAR(150) NOT NULL DEFAULT '',
+  `machineid` VARCHAR(150) NOT NULL DEFAULT '',
+  `mtrsdiff` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pchaln` VARCHAR(150) NOT NULL DEFAULT '',
+  `pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `ppcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `purtrid` INT NOT NULL DEFAULT 0,
+  `qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rowno` INT NOT NULL DEFAULT 0,
+  `short` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `shrt_per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `spcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `taka` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `takano` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `takarow` VARCHAR(255) NULL,
+  `tp` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tp_desc` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `trtype` VARCHAR(150) NOT NULL DEFAULT '',
+  `ubillid` INT NOT NULL DEFAULT 0,
+  `uid` INT NOT NULL DEFAULT 0,
+  `waste` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `wtshrt` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `journaltrn` (
+  `acgrpid` INT NOT NULL DEFAULT 0,
+  `amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `auto_post` VARCHAR(150) NOT NULL DEFAULT '',
+  `billcheq` VARCHAR(255) NULL,
+  `colname` VARCHAR(150) NOT NULL DEFAULT '',
+  `companyid` VARCHAR(150) NOT NULL DEFAULT '',
+  `mnutype` INT NOT NULL DEFAULT 0,
+  `rmk` VARCHAR(255) NULL,
+  `slip` VARCHAR(150) NOT NULL DEFAULT '',
+  `slipno` VARCHAR(150) NOT NULL DEFAULT '',
+  `transdate` DATE NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  `voucherno` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `journaltrn_trans` (
+  `alcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `alonamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `alrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bbalance` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `billid` INT NOT NULL DEFAULT 0,
+  `chqno` VARCHAR(150) NOT NULL DEFAULT '',
+  `colname` VARCHAR(150) NOT NULL DEFAULT '',
+  `crremark` VARCHAR(150) NOT NULL DEFAULT '',
+  `debit` VARCHAR(150) NOT NULL DEFAULT '',
+  `mac` VARCHAR(255) NULL,
+  `macamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `macdc` VARCHAR(255) NULL,
+  `mainacid` INT NOT NULL DEFAULT 0,
+  `mastertransid` INT NOT NULL DEFAULT 0,
+  `partyacid` INT NOT NULL DEFAULT 0,
+  `remarks` VARCHAR(150) NOT NULL DEFAULT '',
+  `rowid` INT NOT NULL DEFAULT 0,
+  `srno` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `student` (
+  `actypegrpid` INT NOT NULL DEFAULT 0,
+  `add1` VARCHAR(255) NULL,
+  `add2` VARCHAR(255) NULL,
+  `admn_strd` VARCHAR(255) NULL,
+  `caste` VARCHAR(255) NULL,
+  `city` VARCHAR(150) NOT NULL DEFAULT '',
+  `code` VARCHAR(20) NOT NULL DEFAULT '',
+  `com` VARCHAR(255) NULL,
+  `com_date` VARCHAR(150) NOT NULL DEFAULT '',
+  `date_o_adm` DATE NULL,
+  `date_o_brt` DATE NULL,
+  `division` VARCHAR(255) NULL,
+  `dos_code` VARCHAR(20) NOT NULL DEFAULT '',
+  `email` VARCHAR(150) NOT NULL DEFAULT '',
+  `fathr_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `fees_date` VARCHAR(150) NOT NULL DEFAULT '',
+  `fr_occuptn` VARCHAR(255) NULL,
+  `fr_qualfcn` VARCHAR(255) NULL,
+  `gender` VARCHAR(255) NULL,
+  `gr_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `gurdn_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `img_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `lst_schl` VARCHAR(255) NULL,
+  `lst_slp_dt` VARCHAR(150) NOT NULL DEFAULT '',
+  `mob` VARCHAR(255) NULL,
+  `mothr_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `mothr_tng` VARCHAR(255) NULL,
+  `mtr_occuptn` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `mtr_qualfc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `phone` VARCHAR(150) NOT NULL DEFAULT '',
+  `place_brth` VARCHAR(255) NULL,
+  `pr_std` VARCHAR(150) NOT NULL DEFAULT '',
+  `relation` VARCHAR(255) NULL,
+  `religion` VARCHAR(255) NULL,
+  `roll_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `st_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `sub_caste` VARCHAR(255) NULL,
+  `surname` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `van` VARCHAR(255) NULL,
+  `van_date` VARCHAR(150) NOT NULL DEFAULT '',
+  `vh_type` VARCHAR(20) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `takatrans` (
+  `companyid` INT NOT NULL DEFAULT 0,
+  `conpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `conqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `in_billid` INT NOT NULL DEFAULT 0,
+  `in_millid` INT NOT NULL DEFAULT 0,
+  `in_recev_mtrs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `in_recev_pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itemcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `mtrs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `ok` VARCHAR(150) NOT NULL DEFAULT '',
+  `out_bal_mtrs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `out_bal_pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `out_billid` INT NOT NULL DEFAULT 0,
+  `out_direct` VARCHAR(150) NOT NULL DEFAULT '',
+  `out_millid` INT NOT NULL DEFAULT 0,
+  `out_mtrs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `out_pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `out_taka_trans_id` INT NOT NULL DEFAULT 0,
+  `out_utn` VARCHAR(255) NULL,
+  `pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pur_balmtrs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pur_balpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pur_billid` INT NOT NULL DEFAULT 0,
+  `pur_taka_trans_id` INT NOT NULL DEFAULT 0,
+  `short` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `weaverid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `catlog` (
+  `cat` VARCHAR(150) NOT NULL DEFAULT '',
+  `catype` VARCHAR(150) NOT NULL DEFAULT '',
+  `disgid` INT NOT NULL DEFAULT 0,
+  `itmwise` VARCHAR(150) NOT NULL DEFAULT '',
+  `sel` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `areamaster` (
+  `areaname` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `productionmst` (
+  `actransid` INT NOT NULL DEFAULT 0,
+  `billchldetid` INT NOT NULL DEFAULT 0,
+  `billchlid` INT NOT NULL DEFAULT 0,
+  `boxno` VARCHAR(150) NOT NULL DEFAULT '',
+  `colorid` INT NOT NULL DEFAULT 0,
+  `colorno` VARCHAR(150) NOT NULL DEFAULT '',
+  `colour` VARCHAR(150) NOT NULL DEFAULT '',
+  `crtwght` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `denier` VARCHAR(150) NOT NULL DEFAULT '',
+  `entrydate` DATE NULL,
+  `grosswt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itemid` INT NOT NULL DEFAULT 0,
+  `lotno` VARCHAR(150) NOT NULL DEFAULT '',
+  `netwt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `party` VARCHAR(150) NOT NULL DEFAULT '',
+  `prodid` INT NOT NULL DEFAULT 0,
+  `provhno` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tareperc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tarewt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
+  `twist` VARCHAR(150) NOT NULL DEFAULT '',
+  `units` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `upd` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `stktype` (
+  `acids` VARCHAR(255) NULL,
+  `module` VARCHAR(150) NOT NULL DEFAULT '',
+  `p_id` INT NOT NULL DEFAULT 0,
+  `party` VARCHAR(255) NULL,
+  `stktypes` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `colormst` (
+  `color` VARCHAR(150) NOT NULL DEFAULT '',
+  `colorno` VARCHAR(150) NOT NULL DEFAULT '',
+  `rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `inputdesign_master` (
+  `companyid` INT NOT NULL DEFAULT 0,
+  `menutype` INT NOT NULL DEFAULT 0,
+  `naturecode` VARCHAR(20) NOT NULL DEFAULT '',
+  `no` VARCHAR(150) NOT NULL DEFAULT '',
+  `padname` VARCHAR(150) NOT NULL DEFAULT '',
+  `pvalue` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `singlepost` VARCHAR(255) NULL,
+  `sourcetransmenuname` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `yes` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `barcodes` (
+  `barcode` VARCHAR(150) NOT NULL DEFAULT '',
+  `bcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `billdt` VARCHAR(255) NULL,
+  `billtransid` INT NOT NULL DEFAULT 0,
+  `bilno` VARCHAR(150) NOT NULL DEFAULT '',
+  `brand` VARCHAR(150) NOT NULL DEFAULT '',
+  `catlog` VARCHAR(150) NOT NULL DEFAULT '',
+  `colour` VARCHAR(150) NOT NULL DEFAULT '',
+  `companyid` INT NOT NULL DEFAULT 0,
+  `cut` VARCHAR(255) NULL,
+  `desc1` VARCHAR(150) NOT NULL DEFAULT '',
+  `desc2` VARCHAR(150) NOT NULL DEFAULT '',
+  `desg` VARCHAR(150) NOT NULL DEFAULT '',
+  `grpname` VARCHAR(150) NOT NULL DEFAULT '',
+  `itemid` INT NOT NULL DEFAULT 0,
+  `jrnlreg` VARCHAR(255) NULL,
+  `mrp` VARCHAR(255) NULL,
+  `mtrdtail` VARCHAR(150) NOT NULL DEFAULT '',
+  `party` VARCHAR(255) NULL,
+  `prate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `qcode` VARCHAR(150) NOT NULL DEFAULT '',
+  `qname` VARCHAR(150) NOT NULL DEFAULT '',
+  `rsymbl` VARCHAR(150) NOT NULL DEFAULT '',
+  `sale_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `srate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `stud_recpt` VARCHAR(255) NULL,
+  `student_mst` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `ubar` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `eway` (
+  `ackdt` VARCHAR(255) NULL,
+  `ackno` VARCHAR(150) NOT NULL DEFAULT '',
+  `airway_dt` VARCHAR(150) NOT NULL DEFAULT '',
+  `airway_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `billid` INT NOT NULL DEFAULT 0,
+  `distance` VARCHAR(255) NULL,
+  `doc_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `eway_dt` VARCHAR(150) NOT NULL DEFAULT '',
+  `eway_mode` VARCHAR(150) NOT NULL DEFAULT '',
+  `eway_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `eway_vlid_dt` VARCHAR(150) NOT NULL DEFAULT '',
+  `hsn_codes` VARCHAR(255) NULL,
+  `irn` VARCHAR(255) NULL,
+  `signedqrcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `sub_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `sup_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `transtype` VARCHAR(20) NOT NULL DEFAULT '',
+  `vheclno` VARCHAR(150) NOT NULL DEFAULT '',
+  `vhecltyp` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `gstslbmst` (
+  `slab` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `settings` (
+  -- print settings per menu; frmPrefSettings reads by position: 0 Trnasid, 2 menu_descr,
+  -- 3 Print (format names, comma list), 4 CompanyId, 5 Type (comma list)
+  `Trnasid` INT NOT NULL DEFAULT 0,
+  `menutype` INT NOT NULL DEFAULT 0,
+  `menu_descr` VARCHAR(150) NOT NULL DEFAULT '',
+  `Print` VARCHAR(255) NOT NULL DEFAULT '',
+  `CompanyId` INT NOT NULL DEFAULT 0,
+  `Type` VARCHAR(255) NOT NULL DEFAULT '',
+  PRIMARY KEY (`Trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `brokerage` (
+  `billid` INT NOT NULL DEFAULT 0,
+  `brok_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `brok_dt` DATE NULL,
+  `brok_on` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `brok_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `page` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `salesman` (
+  `scode` VARCHAR(20) NOT NULL DEFAULT '',
+  `sname` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `yarnproduction` (
+  `chease` VARCHAR(255) NULL,
+  `colname` VARCHAR(150) NOT NULL DEFAULT '',
+  `colorid` INT NOT NULL DEFAULT 0,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `danierid` INT NOT NULL DEFAULT 0,
+  `edate` DATE NULL,
+  `machine` VARCHAR(255) NULL,
+  `netwt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `partyid` INT NOT NULL DEFAULT 0,
+  `shadeno` VARCHAR(150) NOT NULL DEFAULT '',
+  `srno` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `upd` VARCHAR(150) NOT NULL DEFAULT '',
+  `voucher` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `bankmst` (
+  `bank` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `catlogtrans` (
+  `catid` INT NOT NULL DEFAULT 0,
+  `costrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `disgid` INT NOT NULL DEFAULT 0,
+  `rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sel` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `sizemst` (
+  `add1` VARCHAR(255) NULL,
+  `add1p` VARCHAR(255) NULL,
+  `add2p` VARCHAR(255) NULL,
+  `add3p` VARCHAR(255) NULL,
+  `gpid` INT NOT NULL DEFAULT 0,
+  `les1` VARCHAR(255) NULL,
+  `les1p` VARCHAR(255) NULL,
+  `les2p` VARCHAR(255) NULL,
+  `les3p` VARCHAR(255) NULL,
+  `size` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `btransub` (
+  `billid` INT NOT NULL DEFAULT 0,
+  `coid` INT NOT NULL DEFAULT 0,
+  `desgid` INT NOT NULL DEFAULT 0,
+  `item_row` VARCHAR(255) NULL,
+  `itmsrno` VARCHAR(150) NOT NULL DEFAULT '',
+  `menutype` INT NOT NULL DEFAULT 0,
+  `pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `ppcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `spcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `srno` INT NOT NULL DEFAULT 0,
+  `taka` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `vhdt` VARCHAR(255) NULL,
+  `vhno` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `cutting` (
+  `bilid` INT NOT NULL DEFAULT 0,
+  `bookid` INT NOT NULL DEFAULT 0,
+  `box` VARCHAR(255) NULL,
+  `cardno` VARCHAR(150) NOT NULL DEFAULT '',
+  `coid` INT NOT NULL DEFAULT 0,
+  `cst_basic` VARCHAR(255) NULL,
+  `cst_rate_mtr` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cst_rate_pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cut` VARCHAR(255) NULL,
+  `cut_chrge` VARCHAR(255) NULL,
+  `cutchrg` VARCHAR(255) NULL,
+  `cutshrt` VARCHAR(255) NULL,
+  `dates` DATE NULL,
+  `design` VARCHAR(255) NULL,
+  `dhara` VARCHAR(255) NULL,
+  `flg` INT NOT NULL DEFAULT 0,
+  `gdisc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `greyitmid` INT NOT NULL DEFAULT 0,
+  `greyqual` VARCHAR(255) NULL,
+  `gry_disc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gry_gamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gry_mtr` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gry_netamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gry_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `interest` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itmid` INT NOT NULL DEFAULT 0,
+  `lotno` VARCHAR(150) NOT NULL DEFAULT '',
+  `menutype` INT NOT NULL DEFAULT 0,
+  `mrgin` VARCHAR(255) NULL,
+  `net_income` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `packing` VARCHAR(255) NULL,
+  `partyid` INT NOT NULL DEFAULT 0,
+  `pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pdisc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pro_disc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pro_gamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pro_mtr` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pro_netamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pro_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sale_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `screen` VARCHAR(255) NULL,
+  `secd_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `secd_pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `secd_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sndrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `vhno` VARCHAR(150) NOT NULL DEFAULT '',
+  `weaverid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `ddretmst_ag` (
+  `bank` VARCHAR(255) NULL,
+  `bilid` INT NOT NULL DEFAULT 0,
+  `bno` VARCHAR(150) NOT NULL DEFAULT '',
+  `clear` VARCHAR(150) NOT NULL DEFAULT '',
+  `coid` INT NOT NULL DEFAULT 0,
+  `colname` VARCHAR(150) NOT NULL DEFAULT '',
+  `com_paid_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `commpaid` INT NOT NULL DEFAULT 0,
+  `custid` INT NOT NULL DEFAULT 0,
+  `ddamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dddt` VARCHAR(255) NULL,
+  `ddno` VARCHAR(150) NOT NULL DEFAULT '',
+  `ddtoparty` VARCHAR(255) NULL,
+  `etype` VARCHAR(20) NOT NULL DEFAULT '',
+  `payrecd_id` INT NOT NULL DEFAULT 0,
+  `payvhid` INT NOT NULL DEFAULT 0,
+  `payvhno` VARCHAR(150) NOT NULL DEFAULT '',
+  `reason` VARCHAR(255) NULL,
+  `remark` VARCHAR(150) NOT NULL DEFAULT '',
+  `smanac` VARCHAR(255) NULL,
+  `suppid` INT NOT NULL DEFAULT 0,
+  `tdate` DATE NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `upd` VARCHAR(255) NULL,
+  `user_id` INT NOT NULL DEFAULT 0,
+  `vhno` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `inputdesign_child` (
+  `colcombo` VARCHAR(255) NULL,
+  `coldatatype` VARCHAR(20) NOT NULL DEFAULT '',
+  `coldbfield` VARCHAR(255) NULL,
+  `colformula` VARCHAR(255) NULL,
+  `colorder` VARCHAR(255) NULL,
+  `coltext` VARCHAR(150) NOT NULL DEFAULT '',
+  `coltype` VARCHAR(150) NOT NULL DEFAULT '',
+  `colwidth_800` VARCHAR(255) NULL,
+  `colwidth_other` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `decimals` VARCHAR(255) NULL,
+  `editable` VARCHAR(255) NULL,
+  `mastertransid` INT NOT NULL DEFAULT 0,
+  `showinbill` VARCHAR(255) NULL,
+  `showingformula` VARCHAR(255) NULL,
+  `showsum` VARCHAR(255) NULL,
+  `skip` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `logs` (
+  `actdttime` DATETIME NULL,
+  `actiondt` VARCHAR(255) NULL,
+  `actiontype` VARCHAR(150) NOT NULL DEFAULT '',
+  `coid` INT NOT NULL DEFAULT 0,
+  `coname` VARCHAR(150) NOT NULL DEFAULT '',
+  `docdt` VARCHAR(255) NULL,
+  `menuname` VARCHAR(150) NOT NULL DEFAULT '',
+  `menutype` INT NOT NULL DEFAULT 0,
+  `parentmenu` VARCHAR(255) NULL,
+  `pcname` VARCHAR(150) NOT NULL DEFAULT '',
+  `reason` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  `username` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `postreg` (
+  `bank` VARCHAR(255) NULL,
+  `bno` VARCHAR(150) NOT NULL DEFAULT '',
+  `chqamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `chqdt` VARCHAR(255) NULL,
+  `chqno` VARCHAR(150) NOT NULL DEFAULT '',
+  `courier` VARCHAR(255) NULL,
+  `courierno` VARCHAR(150) NOT NULL DEFAULT '',
+  `edate` VARCHAR(150) NOT NULL DEFAULT '',
+  `partyid` INT NOT NULL DEFAULT 0,
+  `paybookno` VARCHAR(150) NOT NULL DEFAULT '',
+  `payid` INT NOT NULL DEFAULT 0,
+  `remark` VARCHAR(150) NOT NULL DEFAULT '',
+  `supplierid` INT NOT NULL DEFAULT 0,
+  `tags` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `dyeingmstr` (
+  `mname` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `final` (
+  `cap_acid` INT NOT NULL DEFAULT 0,
+  `cl_acid` INT NOT NULL DEFAULT 0,
+  `co_id` INT NOT NULL DEFAULT 0,
+  `pl_acid` INT NOT NULL DEFAULT 0,
+  `stock` VARCHAR(255) NULL,
+  `tm_acid` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `itemopeningmst` (
+  `acdate` VARCHAR(150) NOT NULL DEFAULT '',
+  `acyear` VARCHAR(150) NOT NULL DEFAULT '',
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `itemid` INT NOT NULL DEFAULT 0,
+  `opmeters` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `oppieces` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `openingmst` (
+  `account` VARCHAR(255) NULL,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `finish` VARCHAR(255) NULL,
+  `grey` VARCHAR(255) NULL,
+  `mill` VARCHAR(255) NULL,
+  `opamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `opening` VARCHAR(255) NULL,
+  `opmeters` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `oppcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `quality` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `party_item_trans` (
+  `acgrpid` INT NOT NULL DEFAULT 0,
+  `acid` INT NOT NULL DEFAULT 0,
+  `colname` VARCHAR(150) NOT NULL DEFAULT '',
+  `companyid` INT NOT NULL DEFAULT 0,
+  `cut` VARCHAR(255) NULL,
+  `dis_perc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `itcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `itemcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `itemname` VARCHAR(150) NOT NULL DEFAULT '',
+  `per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rates` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `purchermst` (
+  `perc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pname` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `billrg` (
+  `companyid` INT NOT NULL DEFAULT 0,
+  `billid` INT NOT NULL DEFAULT 0,
+  `billno` VARCHAR(150) NOT NULL DEFAULT '',
+  `caption` VARCHAR(255) NULL,
+  `rg_paid` INT NOT NULL DEFAULT 0,
+  `rgp_dt` DATE NULL,
+  `rgvhid` INT NOT NULL DEFAULT 0,
+  `text` VARCHAR(150) NOT NULL DEFAULT '',
+  `tr_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `item_sub_entry` (
+  `billtransid` INT NOT NULL DEFAULT 0,
+  `color` VARCHAR(255) NULL,
+  `color_id` INT NOT NULL DEFAULT 0,
+  `design` VARCHAR(150) NOT NULL DEFAULT '',
+  `itemcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `ppcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `spcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `srno` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `purcher_trans` (
+  `acid` INT NOT NULL DEFAULT 0,
+  `flg` VARCHAR(150) NOT NULL DEFAULT '',
+  `frmdt` VARCHAR(255) NULL,
+  `pusrmstid` INT NOT NULL DEFAULT 0,
+  `todt` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `reportsetting` (
+  `colname` VARCHAR(150) NOT NULL DEFAULT '',
+  `letterfooter` VARCHAR(255) NULL,
+  `letterheader` VARCHAR(255) NULL,
+  `rptcaption` VARCHAR(150) NOT NULL DEFAULT '',
+  `srno` INT NOT NULL DEFAULT 0,
+  `title` VARCHAR(150) NOT NULL DEFAULT '',
+  `visible` VARCHAR(255) NULL,
+  `width` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `rg_dispatch` (
+  `adjrg` VARCHAR(150) NOT NULL DEFAULT '',
+  `balpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `coid` INT NOT NULL DEFAULT 0,
+  `custid` INT NOT NULL DEFAULT 0,
+  `dlr_bilid` INT NOT NULL DEFAULT 0,
+  `dlr_lrdt` VARCHAR(255) NULL,
+  `dlr_lrno` VARCHAR(150) NOT NULL DEFAULT '',
+  `dlr_trnsp_id` INT NOT NULL DEFAULT 0,
+  `expamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `extramt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `remark` VARCHAR(150) NOT NULL DEFAULT '',
+  `rgamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rgbillid` INT NOT NULL DEFAULT 0,
+  `rgpaid` INT NOT NULL DEFAULT 0,
+  `rgvhid` INT NOT NULL DEFAULT 0,
+  `suppid` INT NOT NULL DEFAULT 0,
+  `title` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `upd` VARCHAR(255) NULL,
+  `userid` INT NOT NULL DEFAULT 0,
+  `vhdt` VARCHAR(255) NULL,
+  `vhno` VARCHAR(150) NOT NULL DEFAULT '',
+  `vtype` VARCHAR(20) NOT NULL DEFAULT '',
+  `wofexrta` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `notepad` (
+  `coid` INT NOT NULL DEFAULT 0,
+  `header` VARCHAR(255) NULL,
+  `letter` VARCHAR(255) NULL,
+  `partyid` INT NOT NULL DEFAULT 0,
+  `tdate` DATE NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `vhno` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `printmaster` (
+  `company` VARCHAR(255) NULL,
+  `companyaddr` VARCHAR(150) NOT NULL DEFAULT '',
+  `doubleprint` VARCHAR(255) NULL,
+  `imagehorz` VARCHAR(255) NULL,
+  `imagepath` VARCHAR(150) NOT NULL DEFAULT '',
+  `imagevert` VARCHAR(255) NULL,
+  `itemprint` VARCHAR(255) NULL,
+  `itemprinthoriz` VARCHAR(255) NULL,
+  `landspace` VARCHAR(255) NULL,
+  `leaveitemspace` VARCHAR(255) NULL,
+  `pageeject` VARCHAR(255) NULL,
+  `print` VARCHAR(255) NULL,
+  `printaddless0` VARCHAR(255) NULL,
+  `printname` VARCHAR(150) NOT NULL DEFAULT '',
+  `richtext` VARCHAR(150) NOT NULL DEFAULT '',
+  `size` VARCHAR(255) NULL,
+  `subitemprinthorz` VARCHAR(255) NULL,
+  `subitemprintvert` VARCHAR(255) NULL,
+  `sumaftereachaddless` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `terms_ag` (
+  `cust_id` INT NOT NULL DEFAULT 0,
+  `sup_id` INT NOT NULL DEFAULT 0,
+  `terms` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `billreservation` (
+  `billid` INT NOT NULL DEFAULT 0,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `drvserial` VARCHAR(150) NOT NULL DEFAULT '',
+  `mnutype` VARCHAR(20) NOT NULL DEFAULT '',
+  `pcname` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `chequemaster` (
+  `accountno` VARCHAR(150) NOT NULL DEFAULT '',
+  `bankacid` INT NOT NULL DEFAULT 0,
+  `cheqmax` VARCHAR(255) NULL,
+  `chq_serial_ends` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `chq_serial_starts` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `current_chq_no` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `getvourcherno` (
+  `billno` VARCHAR(150) NOT NULL DEFAULT '',
+  `coid` INT NOT NULL DEFAULT 0,
+  `drvserial` VARCHAR(150) NOT NULL DEFAULT '',
+  `menutype` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `vouchrno` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `godown` (
+  `godown` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `gstr2b_xl` (
+  `b2_dt` DATE NULL,
+  `b2doc_dt` DATE NULL,
+  `b2doc_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `b2taxbleval` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `b2taxval` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cess` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `cgst` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `co_gstin` VARCHAR(150) NOT NULL DEFAULT '',
+  `coid` INT NOT NULL DEFAULT 0,
+  `db` VARCHAR(255) NULL,
+  `doc_dt` DATE NULL,
+  `doc_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `doc_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `fdate` DATE NULL,
+  `flg` VARCHAR(150) NOT NULL DEFAULT '',
+  `gstin` VARCHAR(150) NOT NULL DEFAULT '',
+  `igst` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `lname` VARCHAR(150) NOT NULL DEFAULT '',
+  `menutype` INT NOT NULL DEFAULT 0,
+  `mnth` VARCHAR(255) NULL,
+  `mnthno` VARCHAR(150) NOT NULL DEFAULT '',
+  `sgst` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sheet` VARCHAR(255) NULL,
+  `taxbleval` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `taxperiod` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `taxval` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_employi` (
+  `catog` VARCHAR(255) NULL,
+  `catog_id` INT NOT NULL DEFAULT 0,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `depart_id` INT NOT NULL DEFAULT 0,
+  `desig_id` INT NOT NULL DEFAULT 0,
+  `dt_join` DATE NULL,
+  `dt_leave` DATE NULL,
+  `ecode` VARCHAR(20) NOT NULL DEFAULT '',
+  `email` VARCHAR(150) NOT NULL DEFAULT '',
+  `experiance` VARCHAR(255) NULL,
+  `img_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `pf_code` VARCHAR(20) NOT NULL DEFAULT '',
+  `prem_ad` VARCHAR(255) NULL,
+  `prem_cell` VARCHAR(255) NULL,
+  `prem_city` VARCHAR(150) NOT NULL DEFAULT '',
+  `prem_ph` VARCHAR(255) NULL,
+  `prem_state_id` INT NOT NULL DEFAULT 0,
+  `pres_ad` VARCHAR(255) NULL,
+  `pres_cell` VARCHAR(255) NULL,
+  `pres_city` VARCHAR(150) NOT NULL DEFAULT '',
+  `pres_ph` VARCHAR(255) NULL,
+  `pres_state_id` INT NOT NULL DEFAULT 0,
+  `reject` VARCHAR(255) NULL,
+  `sname` VARCHAR(150) NOT NULL DEFAULT '',
+  `sname2` VARCHAR(150) NOT NULL DEFAULT '',
+  `sname3` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `use_padd_mail` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `sms` (
+  `mobno` VARCHAR(150) NOT NULL DEFAULT '',
+  `modemname` VARCHAR(150) NOT NULL DEFAULT '',
+  `msg` VARCHAR(150) NOT NULL DEFAULT '',
+  `ok` VARCHAR(150) NOT NULL DEFAULT '',
+  `port` VARCHAR(150) NOT NULL DEFAULT '',
+  `sndtoid` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `cutting_trans` (
+  `bilid` INT NOT NULL DEFAULT 0,
+  `contakarow` VARCHAR(255) NULL,
+  `cut` VARCHAR(255) NULL,
+  `cutpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `fmtrs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `fold` VARCHAR(255) NULL,
+  `fpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `gpid` INT NOT NULL DEFAULT 0,
+  `mshort` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `outcut` VARCHAR(255) NULL,
+  `outid` INT NOT NULL DEFAULT 0,
+  `pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `seconds` VARCHAR(255) NULL,
+  `shrt_per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `srno` INT NOT NULL DEFAULT 0,
+  `takarow` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `item_rlvl` (
+  `itemcode` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `mrp` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rlevel` VARCHAR(150) NOT NULL DEFAULT '',
+  `screen` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `item_stran` (
+  `balance` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `clo_stock` VARCHAR(255) NULL,
+  `co_id` INT NOT NULL DEFAULT 0,
+  `itemcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `ope_stock` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `machine_master` (
+  `balance_beam` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `balance_weft` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `beam_in_prod` VARCHAR(255) NULL,
+  `beam_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `beam_qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `design_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `efficacy` VARCHAR(255) NULL,
+  `input_date` DATE NULL,
+  `machine_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `master_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `operator1` VARCHAR(255) NULL,
+  `operator2` VARCHAR(255) NULL,
+  `operator3` VARCHAR(255) NULL,
+  `output_date` DATE NULL,
+  `pick` VARCHAR(255) NULL,
+  `prod_qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `quality` VARCHAR(255) NULL,
+  `shift_prod` VARCHAR(255) NULL,
+  `total_shift_prod` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
+  `wastage` VARCHAR(255) NULL,
+  `weft_matching` VARCHAR(255) NULL,
+  `weft_qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `ppfab_pro_trans` (
+  `amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `batch` VARCHAR(255) NULL,
+  `con_row_id` INT NOT NULL DEFAULT 0,
+  `etype` INT NOT NULL DEFAULT 0,
+  `item_id` INT NOT NULL DEFAULT 0,
+  `parent_item_id` INT NOT NULL DEFAULT 0,
+  `parent_row_id` INT NOT NULL DEFAULT 0,
+  `parent_trnasid` INT NOT NULL DEFAULT 0,
+  `per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pkg` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pro_mst_id` INT NOT NULL DEFAULT 0,
+  `pro_row_id` INT NOT NULL DEFAULT 0,
+  `rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rmks` VARCHAR(255) NULL,
+  `skg` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `sqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `srno` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_desig` (
+  `banks` VARCHAR(255) NULL,
+  `branches` VARCHAR(255) NULL,
+  `catog_id` INT NOT NULL DEFAULT 0,
+  `desig` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `messaging` (
+  `billmailing` VARCHAR(255) NULL,
+  `coid` INT NOT NULL DEFAULT 0,
+  `coname` VARCHAR(150) NOT NULL DEFAULT '',
+  `cophone` VARCHAR(150) NOT NULL DEFAULT '',
+  `defcredntial` VARCHAR(255) NULL,
+  `elssl` VARCHAR(255) NULL,
+  `email` VARCHAR(150) NOT NULL DEFAULT '',
+  `emailenbl` VARCHAR(150) NOT NULL DEFAULT '',
+  `inmailserver` VARCHAR(150) NOT NULL DEFAULT '',
+  `inmsport` VARCHAR(150) NOT NULL DEFAULT '',
+  `outmailserver` VARCHAR(150) NOT NULL DEFAULT '',
+  `outmsport` VARCHAR(150) NOT NULL DEFAULT '',
+  `outmstype` VARCHAR(150) NOT NULL DEFAULT '',
+  `passw` VARCHAR(150) NOT NULL DEFAULT '',
+  `smsenbl` VARCHAR(255) NULL,
+  `smtprescheck` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `username` VARCHAR(150) NOT NULL DEFAULT '',
+  `yrname` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `pcktrans` (
+  `billdt` VARCHAR(255) NULL,
+  `billtransid` INT NOT NULL DEFAULT 0,
+  `colorcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `companyid` INT NOT NULL DEFAULT 0,
+  `cut` VARCHAR(255) NULL,
+  `desc1` VARCHAR(150) NOT NULL DEFAULT '',
+  `itemcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `menu_type` INT NOT NULL DEFAULT 0,
+  `party_id` INT NOT NULL DEFAULT 0,
+  `pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `uid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `reservevh_agency` (
+  `drvserial` VARCHAR(150) NOT NULL DEFAULT '',
+  `menutype` INT NOT NULL DEFAULT 0,
+  `pcname` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  `vhdate` DATE NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `smsfrm` (
+  `colname` VARCHAR(150) NOT NULL DEFAULT '',
+  `dcol` VARCHAR(255) NULL,
+  `dtype` VARCHAR(150) NOT NULL DEFAULT '',
+  `lfeed` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `text1` VARCHAR(150) NOT NULL DEFAULT '',
+  `text2` VARCHAR(150) NOT NULL DEFAULT '',
+  `yes` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `tdslimit` (
+  `actrid` INT NOT NULL DEFAULT 0,
+  `certno` VARCHAR(150) NOT NULL DEFAULT '',
+  `companyid` INT NOT NULL DEFAULT 0,
+  `tdamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tdfromdate` DATE NULL,
+  `tdrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tdtodate` DATE NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `unitmst` (
+  `actrnasid` INT NOT NULL DEFAULT 0,
+  `maxnum` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `unit` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `acmst_sub` (
+  `acid` INT NOT NULL DEFAULT 0,
+  `ddefa` VARCHAR(255) NULL,
+  `drate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pdefa` VARCHAR(255) NULL,
+  `prate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `billsub` (
+  `billid` INT NOT NULL DEFAULT 0,
+  `vhrbillid` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `hsnmst` (
+  `desc1` VARCHAR(150) NOT NULL DEFAULT '',
+  `hsn` VARCHAR(150) NOT NULL DEFAULT '',
+  `hsndesc` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `uqc` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `imp_acctrans` (
+  `accid` INT NOT NULL DEFAULT 0,
+  `companyid` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `item_sub` (
+  `companyid` INT NOT NULL DEFAULT 0,
+  `item_id` INT NOT NULL DEFAULT 0,
+  `itemname` VARCHAR(150) NOT NULL DEFAULT '',
+  `itemrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `parent_itm_id` INT NOT NULL DEFAULT 0,
+  `pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `user_id` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `lables` (
+  `desc1` VARCHAR(150) NOT NULL DEFAULT '',
+  `desc2` VARCHAR(150) NOT NULL DEFAULT '',
+  `desc3` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `ppfab_pro_mst` (
+  `coid` INT NOT NULL DEFAULT 0,
+  `con_acid` INT NOT NULL DEFAULT 0,
+  `menutype` INT NOT NULL DEFAULT 0,
+  `pro_acid` INT NOT NULL DEFAULT 0,
+  `refno` VARCHAR(150) NOT NULL DEFAULT '',
+  `rmks` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `vhdt` VARCHAR(255) NULL,
+  `vhno` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `ppfab_pro_rolls` (
+  `avg_gram` VARCHAR(255) NULL,
+  `avg_kg` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `batch` VARCHAR(255) NULL,
+  `coid` INT NOT NULL DEFAULT 0,
+  `con_row_id` INT NOT NULL DEFAULT 0,
+  `gr_weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `item` VARCHAR(255) NULL,
+  `item_id` INT NOT NULL DEFAULT 0,
+  `kg` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `loom_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `net_weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pro_mst_id` INT NOT NULL DEFAULT 0,
+  `pro_row_id` INT NOT NULL DEFAULT 0,
+  `qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rmks` VARCHAR(255) NULL,
+  `roll` VARCHAR(255) NULL,
+  `rollno` VARCHAR(150) NOT NULL DEFAULT '',
+  `sizes` VARCHAR(255) NULL,
+  `srno` INT NOT NULL DEFAULT 0,
+  `tr_weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `unit` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_payments` (
+  `basic` VARCHAR(255) NULL,
+  `emp_id` INT NOT NULL DEFAULT 0,
+  `pf_id` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `slabs` (
+  `acid` INT NOT NULL DEFAULT 0,
+  `coid` INT NOT NULL DEFAULT 0,
+  `fgram` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tgram` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `stktype_trans` (
+  `companyid` INT NOT NULL DEFAULT 0,
+  `op_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `op_pcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `op_qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `stkt_id` INT NOT NULL DEFAULT 0,
+  `stockdata` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `sync` (
+  `coid` INT NOT NULL DEFAULT 0,
+  `emode` VARCHAR(150) NOT NULL DEFAULT '',
+  `menutype` INT NOT NULL DEFAULT 0,
+  `sync_id` INT NOT NULL DEFAULT 0,
+  `tble` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `vhno` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `billrgmast` (
+  `companyid` INT NOT NULL DEFAULT 0,
+  `btrid` INT NOT NULL DEFAULT 0,
+  `tr_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `design_stran` (
+  `balance` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `clo_stock` VARCHAR(255) NULL,
+  `co_id` INT NOT NULL DEFAULT 0,
+  `design` VARCHAR(255) NULL,
+  `ope_stock` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `lables_tran` (
+  `desc1` VARCHAR(150) NOT NULL DEFAULT '',
+  `desc2` VARCHAR(150) NOT NULL DEFAULT '',
+  `desc3` VARCHAR(150) NOT NULL DEFAULT '',
+  `dsgmenustk` VARCHAR(255) NULL,
+  `imagefile` VARCHAR(255) NULL,
+  `prodyarn` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `party_gwht` (
+  `acid` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `ppfab_con_rolls` (
+  `avg_gram` VARCHAR(255) NULL,
+  `avg_kg` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `coid` INT NOT NULL DEFAULT 0,
+  `con_row_id` INT NOT NULL DEFAULT 0,
+  `gr_weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `item_id` INT NOT NULL DEFAULT 0,
+  `loom_no` VARCHAR(150) NOT NULL DEFAULT '',
+  `net_weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `parent_item_id` INT NOT NULL DEFAULT 0,
+  `parent_trnasid` INT NOT NULL DEFAULT 0,
+  `pro_mst_id` INT NOT NULL DEFAULT 0,
+  `pro_row_id` INT NOT NULL DEFAULT 0,
+  `qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rmks` VARCHAR(255) NULL,
+  `roll` VARCHAR(255) NULL,
+  `rollno` VARCHAR(150) NOT NULL DEFAULT '',
+  `sizes` VARCHAR(255) NULL,
+  `srno` INT NOT NULL DEFAULT 0,
+  `tr_weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `unit` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_others` (
+  `bank` VARCHAR(150) NOT NULL DEFAULT '',
+  `branch` VARCHAR(150) NOT NULL DEFAULT '',
+  `emp_ac_id` INT NOT NULL DEFAULT 0,
+  `emp_id` INT NOT NULL DEFAULT 0,
+  `sub_con_id` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `repdesgnr_master` (
+  `bottommargin` VARCHAR(255) NULL,
+  `header` VARCHAR(255) NULL,
+  `landscape` VARCHAR(255) NULL,
+  `leftmargin` VARCHAR(255) NULL,
+  `reporttype` VARCHAR(20) NOT NULL DEFAULT '',
+  `reptitle` VARCHAR(150) NOT NULL DEFAULT '',
+  `rightmargin` VARCHAR(255) NULL,
+  `templname` VARCHAR(150) NOT NULL DEFAULT '',
+  `topmargin` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `sub_transactions` (
+  `actrnasid` INT NOT NULL DEFAULT 0,
+  `balance` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `crbal` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `drbal` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `openingbalance` DECIMAL(15,3) NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `xlimpstruc` (
+  `hdrow` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `iheader` VARCHAR(150) NOT NULL DEFAULT '',
+  `itable` VARCHAR(255) NULL,
+  `myfield` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `xlfield` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `accgrpmst` (
+  `ac_grpname` VARCHAR(150) NOT NULL DEFAULT ''
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `accmst` (
+  `ac_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `custgrpaccmst` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `config` (
+  `coid` INT NOT NULL DEFAULT 0,
+  `tagid` INT NOT NULL DEFAULT 0,
+  `tagvalue` VARCHAR(255) NOT NULL DEFAULT '',
+  `module` VARCHAR(150) NOT NULL DEFAULT ''
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `diag_items` (
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dcd` VARCHAR(20) NOT NULL DEFAULT '',
+  `diag` VARCHAR(255) NULL,
+  `disgnoid` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `diagnosis` (
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bookid` INT NOT NULL DEFAULT 0,
+  `cancel` VARCHAR(255) NULL,
+  `coid` INT NOT NULL DEFAULT 0,
+  `crdid` INT NOT NULL DEFAULT 0,
+  `disgnoid` INT NOT NULL DEFAULT 0,
+  `foc` VARCHAR(255) NULL,
+  `slipdt` VARCHAR(255) NULL,
+  `slipno` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `diagtrans` (
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `diagid` INT NOT NULL DEFAULT 0,
+  `diagslpid` INT NOT NULL DEFAULT 0,
+  `disgnoid` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `estmst` (
+  `id` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `gstrates` (
+  `cdate` DATE NULL,
+  `nrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `orate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `masters` (
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `menu_run` (
+  -- column order matters: frmPrefSettings reads Item(0) as the id and Item(2) as the caption;
+  -- the report designer (046 Designer.LoadReportTypes) lists q_desc/Rep_Id of rows 4002-4098
+  `TrnasID` INT NOT NULL DEFAULT 0,
+  `menu_parent` INT NOT NULL DEFAULT 0,
+  `menu_descr` VARCHAR(150) NOT NULL DEFAULT '',
+  `q_desc` VARCHAR(150) NOT NULL DEFAULT '',
+  `Rep_Id` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`TrnasID`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `mncs` (
+  `circle` VARCHAR(255) NULL,
+  `mcc` VARCHAR(150) NOT NULL DEFAULT '',
+  `mnc` VARCHAR(150) NOT NULL DEFAULT '',
+  `operator` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `pcard` (
+  `add1` VARCHAR(255) NULL,
+  `age` VARCHAR(255) NULL,
+  `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `bookid` INT NOT NULL DEFAULT 0,
+  `cancel` VARCHAR(255) NULL,
+  `cddt` VARCHAR(255) NULL,
+  `cdno` VARCHAR(150) NOT NULL DEFAULT '',
+  `coid` INT NOT NULL DEFAULT 0,
+  `docid` INT NOT NULL DEFAULT 0,
+  `etypes` VARCHAR(255) NULL,
+  `foc` VARCHAR(255) NULL,
+  `gender` VARCHAR(255) NULL,
+  `mobile` VARCHAR(150) NOT NULL DEFAULT '',
+  `patient` VARCHAR(255) NULL,
+  `pcaseno` VARCHAR(150) NOT NULL DEFAULT '',
+  `pcdaycnt` VARCHAR(255) NULL,
+  `pcdt` VARCHAR(255) NULL,
+  `psrno` VARCHAR(150) NOT NULL DEFAULT '',
+  `self_doc` VARCHAR(255) NULL,
+  `todate` DATE NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `userid` INT NOT NULL DEFAULT 0,
+  `valdays` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `pdf_merge` (
+  `fname` VARCHAR(150) NOT NULL DEFAULT ''
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_allowance` (
+  `allowance` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_attendace` (
+  `adate` DATE NULL,
+  `coid` INT NOT NULL DEFAULT 0,
+  `emp_id` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_catog` (
+  `catog` VARCHAR(255) NULL,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `recd_alias` (
+  `acalias` VARCHAR(150) NOT NULL DEFAULT '',
+  `acid` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `reconciliation` (
+  `acid` INT NOT NULL DEFAULT 0,
+  `coid` INT NOT NULL DEFAULT 0,
+  `cramt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `dramt` DECIMAL(15,3) NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `repdesgnr_child` (
+  `colhead` VARCHAR(255) NULL,
+  `colorder` VARCHAR(255) NULL,
+  `colwidth` VARCHAR(255) NULL,
+  `db_expression` VARCHAR(255) NULL,
+  `dbfieldname` VARCHAR(150) NOT NULL DEFAULT '',
+  `expression` VARCHAR(255) NULL,
+  `mastertrnasid` INT NOT NULL DEFAULT 0,
+  `showtotal` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `textalign` VARCHAR(150) NOT NULL DEFAULT ''
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `unicodetxt` (
+  `etypr` VARCHAR(255) NULL,
+  `id` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  `txt` VARCHAR(255) NULL,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `accountlister` (
+  `groupname` VARCHAR(150) NOT NULL DEFAULT '',
+  `reference` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `acmst_trans` (
+  `acid` INT NOT NULL DEFAULT 0,
+  `coid` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `addlessmst` (
+  `billid` VARCHAR(150) NOT NULL DEFAULT ''
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `bprt` (
+  -- no columns seen in code (SELECT * only or dynamic)
+  `TrnasID` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`TrnasID`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `brokermaster` (
+  `TrnasID` INT NOT NULL DEFAULT 0,
+  `hastedesc` VARCHAR(150) NOT NULL DEFAULT ''
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `btransaddless` (
+  `billid` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `companymst` (
+  `companyname` VARCHAR(150) NOT NULL DEFAULT ''
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `custgrpaccmst` (
+  `ac_name` VARCHAR(150) NOT NULL DEFAULT '',
+  `accmst` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `eng_manpower` (
+  -- no columns seen in code (SELECT * only or dynamic)
+  `TrnasID` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`TrnasID`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `garretra_opt` (
+  `companyid` INT NOT NULL DEFAULT 0,
+  `iscomp` VARCHAR(255) NULL,
+  `optdesc` VARCHAR(150) NOT NULL DEFAULT '',
+  `optname` VARCHAR(150) NOT NULL DEFAULT '',
+  `optval` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `holidays` (
+  -- 034 verify matches hday/hmonth (unpadded day and month) and shows hdesc
+  `TrnasID` INT NOT NULL DEFAULT 0,
+  `hday` INT NOT NULL DEFAULT 0,
+  `hmonth` INT NOT NULL DEFAULT 0,
+  `hdesc` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`TrnasID`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `imp_addlesstrans` (
+  `addlessid` INT NOT NULL DEFAULT 0,
+  `companyid` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `import_excel_master` (
+  `menutypeid` INT NOT NULL DEFAULT 0,
+  `menu` VARCHAR(255) NULL,
+  `menutype` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `ims_biltrans` (
+  `itemcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `ppcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `spcs` DECIMAL(15,3) NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `jourdet` (
+  `mastertransid` INT NOT NULL DEFAULT 0,
+  `srno` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `opbaltmp` (
+  `drvserial` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `fromdt` DATE NULL,
+  `ldgruniqid` VARCHAR(150) NOT NULL DEFAULT '',
+  `startyear` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `pgrgsub` (
+  -- no columns seen in code (SELECT * only or dynamic)
+  `TrnasID` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`TrnasID`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_allowance_trans` (
+  `allowance_id` INT NOT NULL DEFAULT 0,
+  `emp_id` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_children` (
+  `age` VARCHAR(255) NULL,
+  `emp_id` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_dependants` (
+  `dname` VARCHAR(150) NOT NULL DEFAULT '',
+  `emp_id` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_personal` (
+  `emp_id` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_physcal` (
+  `emp_id` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_quali_ac` (
+  `emp_id` INT NOT NULL DEFAULT 0,
+  `passyr` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_quali_tech` (
+  `emp_id` INT NOT NULL DEFAULT 0,
+  `passyr` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `prol_remarks` (
+  `emp_id` INT NOT NULL DEFAULT 0,
+  `rem_date` DATE NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `quality_subtransaction` (
+  `closingstock` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `companyid` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `recpaymst` (
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `sasoptions` (
+  -- no columns seen in code (SELECT * only or dynamic)
+  `TrnasID` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`TrnasID`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `sysdef` (
+  `ato_backup_dir` VARCHAR(255) NULL,
+  `lst_backup_dir` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `takadetails` (
+  `itemcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `pur_billid` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `tax_addless` (
+  `trnasid` INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (`trnasid`)
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+CREATE TABLE IF NOT EXISTS `tdsdetail` (
+  `companyid` INT NOT NULL DEFAULT 0
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
+
+-- ======================= keys the code relies on =======================
+-- 025 SyncSchema.CreateIndex (year database)
+ALTER TABLE `accountmaster` ADD INDEX IF NOT EXISTS `gstin` (`acexiseno`);
+ALTER TABLE `billmaster` ADD INDEX IF NOT EXISTS `chksum` (`chksum`);
+ALTER TABLE `itemmaster` ADD INDEX IF NOT EXISTS `itemname` (`itemname`);
+ALTER TABLE `garretra` ADD INDEX IF NOT EXISTS `fledger` (`billid`,`actrnasid`,`companyid`);
+ALTER TABLE `logs` ADD INDEX IF NOT EXISTS `coid` (`coid`), ADD INDEX IF NOT EXISTS `menutype` (`menutype`),
+  ADD INDEX IF NOT EXISTS `userid` (`userid`), ADD INDEX IF NOT EXISTS `actiondt` (`actiondt`),
+  ADD INDEX IF NOT EXISTS `actiontype` (`actiontype`);
+-- the joins the code makes most (bill lines to bills, bills to parties)
+ALTER TABLE `btrans` ADD INDEX IF NOT EXISTS `billtransid` (`billtransid`), ADD INDEX IF NOT EXISTS `itemcode` (`itemcode`);
+ALTER TABLE `billmaster` ADD INDEX IF NOT EXISTS `actrnasid` (`actrnasid`), ADD INDEX IF NOT EXISTS `menutype` (`menutype`);
+ALTER TABLE `garretra` ADD INDEX IF NOT EXISTS `refactrnasid` (`refactrnasid`), ADD INDEX IF NOT EXISTS `acdate` (`acdate`);
+ALTER TABLE `takatrans` ADD INDEX IF NOT EXISTS `pur_billid` (`pur_billid`), ADD INDEX IF NOT EXISTS `out_billid` (`out_billid`),
+  ADD INDEX IF NOT EXISTS `in_billid` (`in_billid`);
+
+-- ======================= views =======================
+-- Read with SELECT * by the report designer (104 Fetch.GetReportTypeSchema, report types 4015-4040),
+-- whose where clauses and layouts name the columns. They follow the designer's convention:
+-- `@XX_NAME` for a shown name and XX_CODE for its id (AG = party, AC = book/account, IT = item,
+-- CO = company, TR = transporter, SM = salesman), as the Rpt_AccountStage query reads billtrans_view.
+
+-- bill lines with party (AG), book (AC) and item (IT)
+CREATE OR REPLACE VIEW `billtrans_view` AS
+SELECT b.`TrnasID` AS `TRANS_ID`, b.`MenuType` AS `MENU_TYPE`, b.`VoucherNo` AS `VOUCHERNO`, b.`BillNo` AS `BILLNO`,
+  b.`BillDate` AS `BILLDATE`, b.`CoID` AS `CO_CODE`,
+  p.`AcName` AS `@AG_REFNAME`, b.`AcTrnasID` AS `AG_CODE`, k.`AcName` AS `@AC_NAME`, b.`MnuAcTransID` AS `AC_CODE`,
+  i.`ItemName` AS `@IT_ITEMNAME`, t.`ItemCode` AS `IT_CODE`, t.`Pcs` AS `PCS`, t.`Qty` AS `QTY`, t.`Rate` AS `RATE`,
+  t.`Amount` AS `AMOUNT`, b.`NetAmount` AS `NETAMOUNT`, b.`Challn` AS `CHALLAN`, b.`Remarks` AS `REMARKS`
+FROM `billmaster` b
+JOIN `btrans` t ON t.`BillTransID` = b.`TrnasID`
+LEFT JOIN `accountmaster` p ON p.`TrnasID` = b.`AcTrnasID`
+LEFT JOIN `accountmaster` k ON k.`TrnasID` = b.`MnuAcTransID`
+LEFT JOIN `itemmaster` i ON i.`TrnasID` = t.`ItemCode`;
+
+CREATE OR REPLACE VIEW `challantrans_view` AS
+SELECT * FROM `billtrans_view` WHERE `CHALLAN` <> '';
+
+CREATE OR REPLACE VIEW `jobwork_view` AS
+SELECT v.*, t.`JobChNo` AS `JOBCHNO`, t.`JWork` AS `JWORK`, t.`JType` AS `JTYPE`
+FROM `billtrans_view` v JOIN `btrans` t ON t.`BillTransID` = v.`TRANS_ID` AND t.`ItemCode` = v.`IT_CODE`
+WHERE t.`JobChNo` <> '';
+
+-- party x item totals
+CREATE OR REPLACE VIEW `dealing_view` AS
+SELECT `@AG_REFNAME`, `AG_CODE`, `@IT_ITEMNAME`, `IT_CODE`, `MENU_TYPE`, SUM(`PCS`) AS `PCS`, SUM(`QTY`) AS `QTY`,
+  SUM(`AMOUNT`) AS `AMOUNT`
+FROM `billtrans_view` GROUP BY `@AG_REFNAME`, `AG_CODE`, `@IT_ITEMNAME`, `IT_CODE`, `MENU_TYPE`;
+
+-- bills not yet fully received/paid
+CREATE OR REPLACE VIEW `newpendinglist_view` AS
+SELECT b.`TrnasID` AS `TRANS_ID`, b.`MenuType` AS `MENU_TYPE`, b.`BillNo` AS `BILLNO`, b.`BillDate` AS `BILLDATE`,
+  b.`DueDate` AS `DUEDATE`, p.`AcName` AS `@AG_REFNAME`, b.`AcTrnasID` AS `AG_CODE`, br.`AcName` AS `@BR_BROKERNAME`,
+  b.`BrokerCode` AS `BR_CODE`, b.`NetAmount` AS `NETAMOUNT`, b.`RecPayAmount` AS `RECPAYAMOUNT`,
+  b.`NetAmount` - b.`RecPayAmount` AS `PENDING`, DATEDIFF(CURDATE(), b.`BillDate`) AS `DAYS`
+FROM `billmaster` b
+LEFT JOIN `accountmaster` p ON p.`TrnasID` = b.`AcTrnasID`
+LEFT JOIN `accountmaster` br ON br.`TrnasID` = b.`BrokerCode`
+WHERE b.`NetAmount` - b.`RecPayAmount` <> 0;
+
+CREATE OR REPLACE VIEW `agencypendinglist_view` AS
+SELECT * FROM `newpendinglist_view` WHERE `BR_CODE` <> 0;
+
+CREATE OR REPLACE VIEW `transporter_view` AS
+SELECT b.`TrnasID` AS `TRANS_ID`, b.`MenuType` AS `MENU_TYPE`, b.`BillNo` AS `BILLNO`, b.`BillDate` AS `BILLDATE`,
+  p.`AcName` AS `@AG_REFNAME`, b.`AcTrnasID` AS `AG_CODE`, tr.`TrnsName` AS `@TR_TRANSPORTER`, b.`TranportrCode` AS `TR_CODE`,
+  b.`LRNumber` AS `LRNUMBER`, b.`LRDate` AS `LRDATE`, b.`NoOfCases` AS `NOOFCASES`, b.`Weight` AS `WEIGHT`,
+  b.`Freight` AS `FREIGHT`, b.`NetAmount` AS `NETAMOUNT`
+FROM `billmaster` b
+LEFT JOIN `accountmaster` p ON p.`TrnasID` = b.`AcTrnasID`
+LEFT JOIN `transportermaster` tr ON tr.`TrnasID` = b.`TranportrCode`;
+
+CREATE OR REPLACE VIEW `team_view` AS
+SELECT b.`MenuType` AS `MENU_TYPE`, s.`SName` AS `@SM_SALESMAN`, b.`Salesman` AS `SM_CODE`, COUNT(*) AS `BILLS`,
+  SUM(b.`Tot_Pcs`) AS `PCS`, SUM(b.`Tot_Qty`) AS `QTY`, SUM(b.`NetAmount`) AS `NETAMOUNT`
+FROM `billmaster` b LEFT JOIN `salesman` s ON s.`TrnasID` = b.`Salesman`
+GROUP BY b.`MenuType`, s.`SName`, b.`Salesman`;
+
+CREATE OR REPLACE VIEW `accountmaster_view` AS
+SELECT a.`TrnasID` AS `AC_CODE`, a.`AcName` AS `@AC_NAME`, g.`AcGpName` AS `@GR_GROUP`, a.`AcGrpID` AS `GR_CODE`,
+  a.`AcFlatNo` AS `ACFLATNO`, a.`AcStreetRd` AS `ACSTREETRD`, c.`CityName` AS `@CT_CITY`, a.`CityCode` AS `CT_CODE`,
+  s.`StName` AS `@ST_STATE`, a.`AcState` AS `ST_CODE`, a.`AcPin` AS `ACPIN`, a.`AcPhone` AS `ACPHONE`, a.`Mobile` AS `MOBILE`,
+  a.`AcEmail` AS `ACEMAIL`, a.`AcGSTTin` AS `ACGSTTIN`, a.`AcPAN` AS `ACPAN`, a.`Opening` AS `OPENING`
+FROM `accountmaster` a
+LEFT JOIN `acgroupmaster` g ON g.`TrnasID` = a.`AcGrpID`
+LEFT JOIN `citymaster` c ON c.`TrnasID` = a.`CityCode`
+LEFT JOIN `statemaster` s ON s.`TrnasID` = a.`AcState`;
+
+-- ledger postings with the account (AC) and the other side (AG)
+CREATE OR REPLACE VIEW `cash_view` AS
+SELECT g.`TrnasID` AS `TRANS_ID`, g.`MenuType` AS `MENU_TYPE`, g.`VoucherNo` AS `VOUCHERNO`, g.`AcDate` AS `ACDATE`,
+  a.`AcName` AS `@AC_NAME`, g.`AcTrnasID` AS `AC_CODE`, r.`AcName` AS `@AG_REFNAME`, g.`RefAcTrnasID` AS `AG_CODE`,
+  g.`DrAmount` AS `DRAMOUNT`, g.`CrAmount` AS `CRAMOUNT`, g.`ChequeNo` AS `CHEQUENO`, g.`ChequeDate` AS `CHEQUEDATE`,
+  g.`RecType` AS `RECTYPE`, g.`Remarks` AS `REMARKS`, g.`CompanyID` AS `CO_CODE`
+FROM `garretra` g
+LEFT JOIN `accountmaster` a ON a.`TrnasID` = g.`AcTrnasID`
+LEFT JOIN `accountmaster` r ON r.`TrnasID` = g.`RefAcTrnasID`;
+
+CREATE OR REPLACE VIEW `dailypayment_view` AS
+SELECT `ACDATE`, `@AC_NAME`, `AC_CODE`, `MENU_TYPE`, SUM(`DRAMOUNT`) AS `DRAMOUNT`, SUM(`CRAMOUNT`) AS `CRAMOUNT`
+FROM `cash_view` GROUP BY `ACDATE`, `@AC_NAME`, `AC_CODE`, `MENU_TYPE`;
+
+CREATE OR REPLACE VIEW `totalpayment_view` AS
+SELECT `@AG_REFNAME`, `AG_CODE`, `MENU_TYPE`, SUM(`DRAMOUNT`) AS `DRAMOUNT`, SUM(`CRAMOUNT`) AS `CRAMOUNT`
+FROM `cash_view` GROUP BY `@AG_REFNAME`, `AG_CODE`, `MENU_TYPE`;
+
+CREATE OR REPLACE VIEW `trail_view` AS
+SELECT r.`AcName` AS `@AC_NAME`, g.`RefAcTrnasID` AS `AC_CODE`, gp.`AcGpName` AS `@GR_GROUP`, r.`AcGrpID` AS `GR_CODE`,
+  SUM(g.`DrAmount`) AS `DRAMOUNT`, SUM(g.`CrAmount`) AS `CRAMOUNT`, SUM(g.`DrAmount`) - SUM(g.`CrAmount`) AS `BALANCE`
+FROM `garretra` g
+LEFT JOIN `accountmaster` r ON r.`TrnasID` = g.`RefAcTrnasID`
+LEFT JOIN `acgroupmaster` gp ON gp.`TrnasID` = r.`AcGrpID`
+GROUP BY r.`AcName`, g.`RefAcTrnasID`, gp.`AcGpName`, r.`AcGrpID`;
+
+CREATE OR REPLACE VIEW `accountanaylsis_view` AS
+SELECT `@AG_REFNAME`, `AG_CODE`, `@AC_NAME`, `AC_CODE`, `ACDATE`, `VOUCHERNO`, `DRAMOUNT`, `CRAMOUNT`,
+  DATEDIFF(CURDATE(), `ACDATE`) AS `DAYS`
+FROM `cash_view`;
+
+CREATE OR REPLACE VIEW `tdsregister_view` AS
+SELECT * FROM `cash_view` c WHERE EXISTS (SELECT 1 FROM `garretra` g WHERE g.`TrnasID` = c.`TRANS_ID` AND g.`TdsChalNo` <> '');
+
+-- taka (grey piece) movements: bought (pur_billid), sent to mill (out_billid), received (in_billid)
+CREATE OR REPLACE VIEW `greypurview` AS
+SELECT b.`TrnasID` AS `TRANS_ID`, b.`BillNo` AS `BILLNO`, b.`BillDate` AS `BILLDATE`, p.`AcName` AS `@AG_REFNAME`,
+  b.`AcTrnasID` AS `AG_CODE`, i.`ItemName` AS `@IT_ITEMNAME`, t.`ItemCode` AS `IT_CODE`, t.`Pcs` AS `PCS`, t.`Mtrs` AS `MTRS`,
+  t.`Pur_BalPcs` AS `BAL_PCS`, t.`Pur_BalMtrs` AS `BAL_MTRS`
+FROM `takatrans` t JOIN `billmaster` b ON b.`TrnasID` = t.`Pur_BillID`
+LEFT JOIN `accountmaster` p ON p.`TrnasID` = b.`AcTrnasID`
+LEFT JOIN `itemmaster` i ON i.`TrnasID` = t.`ItemCode`;
+
+CREATE OR REPLACE VIEW `milloutwarddetailview` AS
+SELECT b.`TrnasID` AS `TRANS_ID`, b.`BillNo` AS `BILLNO`, b.`BillDate` AS `BILLDATE`, p.`AcName` AS `@AG_REFNAME`,
+  t.`Out_MillID` AS `AG_CODE`, i.`ItemName` AS `@IT_ITEMNAME`, t.`ItemCode` AS `IT_CODE`, t.`Out_Pcs` AS `PCS`,
+  t.`Out_Mtrs` AS `MTRS`, t.`Out_Bal_Pcs` AS `BAL_PCS`, t.`Out_Bal_Mtrs` AS `BAL_MTRS`,
+  DATEDIFF(CURDATE(), b.`BillDate`) AS `DAYS`
+FROM `takatrans` t JOIN `billmaster` b ON b.`TrnasID` = t.`Out_BillID`
+LEFT JOIN `accountmaster` p ON p.`TrnasID` = t.`Out_MillID`
+LEFT JOIN `itemmaster` i ON i.`TrnasID` = t.`ItemCode`;
+
+CREATE OR REPLACE VIEW `millinwarddetailview` AS
+SELECT b.`TrnasID` AS `TRANS_ID`, b.`BillNo` AS `BILLNO`, b.`BillDate` AS `BILLDATE`, p.`AcName` AS `@AG_REFNAME`,
+  t.`In_MillID` AS `AG_CODE`, i.`ItemName` AS `@IT_ITEMNAME`, t.`ItemCode` AS `IT_CODE`, t.`ConPcs` AS `PCS`,
+  t.`ConQty` AS `MTRS`, t.`Short` AS `SHORT`
+FROM `takatrans` t JOIN `billmaster` b ON b.`TrnasID` = t.`In_BillID`
+LEFT JOIN `accountmaster` p ON p.`TrnasID` = t.`In_MillID`
+LEFT JOIN `itemmaster` i ON i.`TrnasID` = t.`ItemCode`;
+
+CREATE OR REPLACE VIEW `milltaka_view` AS
+SELECT * FROM `milloutwarddetailview` WHERE `BAL_PCS` <> 0 OR `BAL_MTRS` <> 0;
+
+CREATE OR REPLACE VIEW `agening_view` AS
+SELECT * FROM `milltaka_view`;
+
+CREATE OR REPLACE VIEW `summilltaka_view` AS
+SELECT `@AG_REFNAME`, `AG_CODE`, `@IT_ITEMNAME`, `IT_CODE`, SUM(`PCS`) AS `PCS`, SUM(`MTRS`) AS `MTRS`,
+  SUM(`BAL_PCS`) AS `BAL_PCS`, SUM(`BAL_MTRS`) AS `BAL_MTRS`
+FROM `milloutwarddetailview` GROUP BY `@AG_REFNAME`, `AG_CODE`, `@IT_ITEMNAME`, `IT_CODE`;
+
+CREATE OR REPLACE VIEW `greystock_view` AS
+SELECT `@IT_ITEMNAME`, `IT_CODE`, SUM(`BAL_PCS`) AS `PCS`, SUM(`BAL_MTRS`) AS `MTRS`
+FROM `greypurview` GROUP BY `@IT_ITEMNAME`, `IT_CODE`;
+
+CREATE OR REPLACE VIEW `finishstk_view` AS
+SELECT `@IT_ITEMNAME`, `IT_CODE`, SUM(`PCS`) AS `PCS`, SUM(`MTRS`) AS `MTRS`, SUM(`SHORT`) AS `SHORT`
+FROM `millinwarddetailview` GROUP BY `@IT_ITEMNAME`, `IT_CODE`;
+
+-- Day books and registers of the report designer (report types 4003, 4011, 4013, 4004, 4023) and
+-- the T-shape ledger (046 RptTShapeLedger): one row per posting, account as AG, contra as AC,
+-- plus one 'OP' row per account with its opening balance.
+CREATE OR REPLACE VIEW `register` AS
+SELECT g.`VoucherNo` AS `VOUCHER_NO`, g.`Bill` AS `BILLS`, g.`AcDate` AS `BILLDATE`, r.`AcName` AS `@AC_NAME`,
+  g.`RefAcTrnasID` AS `AC_CODE`, a.`AcName` AS `@AG_REFNAME`, g.`AcTrnasID` AS `AG_CODE`, g.`CrAmount` AS `CR_AMT`,
+  g.`DrAmount` AS `DR_AMT`, CAST(g.`MenuType` AS CHAR) AS `MENU_TYPE`, g.`CompanyID` AS `CO_CODE`, g.`Remarks` AS `REMARKS`
+FROM `garretra` g
+LEFT JOIN `accountmaster` a ON a.`TrnasID` = g.`AcTrnasID`
+LEFT JOIN `accountmaster` r ON r.`TrnasID` = g.`RefAcTrnasID`
+UNION ALL
+SELECT 0, '', NULL, '', 0, a.`AcName`, a.`TrnasID`, a.`AcCrAmt`, a.`AcDrAmt`, 'OP', a.`CompanyID`, ''
+FROM `accountmaster` a;
+
+CREATE OR REPLACE VIEW `agencyregister` AS
+SELECT g.`VoucherNo` AS `VOUCHER_NO`, g.`Bill` AS `BILLS`, g.`AcDate` AS `BILLDATE`, r.`AcName` AS `@AC_NAME`,
+  g.`RefAcTrnasID` AS `AC_CODE`, a.`AcName` AS `@AG_REFNAME`, g.`AcTrnasID` AS `AG_CODE`, g.`CrAmount` AS `CR_AMT`,
+  g.`DrAmount` AS `DR_AMT`, CAST(g.`MenuType` AS CHAR) AS `MENU_TYPE`, g.`CompanyID` AS `CO_CODE`, g.`Remarks` AS `REMARKS`
+FROM `garretra_agency` g
+LEFT JOIN `accountmaster` a ON a.`TrnasID` = g.`AcTrnasID`
+LEFT JOIN `accountmaster` r ON r.`TrnasID` = g.`RefAcTrnasID`;
+
+CREATE OR REPLACE VIEW `vatregister` AS
+SELECT b.`TrnasID` AS `TRANS_ID`, b.`MenuType` AS `MENU_TYPE`, b.`BillNo` AS `BILLNO`, b.`BillDate` AS `BILLDATE`,
+  p.`AcName` AS `@AG_REFNAME`, b.`AcTrnasID` AS `AG_CODE`, p.`AcGSTTin` AS `GSTIN`, b.`Taxble_Amt` AS `TAXABLE_AMT`,
+  b.`CGST_Amt` AS `CGST_AMT`, b.`SGST_Amt` AS `SGST_AMT`, b.`IGST_Amt` AS `IGST_AMT`, b.`NetAmount` AS `NETAMOUNT`
+FROM `billmaster` b LEFT JOIN `accountmaster` p ON p.`TrnasID` = b.`AcTrnasID`;
+
+CREATE OR REPLACE VIEW `pendinglist` AS SELECT * FROM `newpendinglist_view`;
+CREATE OR REPLACE VIEW `agencypendinglist` AS SELECT * FROM `agencypendinglist_view`;
+
+-- Month-wise bill totals per party (AG) and book (AC): report type 4012 (Register Summary).
+CREATE OR REPLACE VIEW `monthlyamtrpt1` AS
+SELECT p.`AcName` AS `@AG_REFNAME`, b.`AcTrnasID` AS `AG_Code`, k.`AcName` AS `@AC_NAME`, b.`MnuAcTransID` AS `AC_CODE`,
+  b.`MenuType` AS `MENU_TYPE`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 4 THEN b.`NetAmount` ELSE 0 END) AS `AprlAmt`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 5 THEN b.`NetAmount` ELSE 0 END) AS `MayAmt`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 6 THEN b.`NetAmount` ELSE 0 END) AS `JunAmt`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 7 THEN b.`NetAmount` ELSE 0 END) AS `JulAmt`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 8 THEN b.`NetAmount` ELSE 0 END) AS `AugAmt`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 9 THEN b.`NetAmount` ELSE 0 END) AS `SepAmt`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 10 THEN b.`NetAmount` ELSE 0 END) AS `OctAmt`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 11 THEN b.`NetAmount` ELSE 0 END) AS `NovAmt`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 12 THEN b.`NetAmount` ELSE 0 END) AS `DecAmt`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 1 THEN b.`NetAmount` ELSE 0 END) AS `JanAmt`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 2 THEN b.`NetAmount` ELSE 0 END) AS `FebAmt`,
+  SUM(CASE WHEN MONTH(b.`BillDate`) = 3 THEN b.`NetAmount` ELSE 0 END) AS `MarAmt`
+FROM `billmaster` b
+LEFT JOIN `accountmaster` p ON p.`TrnasID` = b.`AcTrnasID`
+LEFT JOIN `accountmaster` k ON k.`TrnasID` = b.`MnuAcTransID`
+GROUP BY p.`AcName`, b.`AcTrnasID`, k.`AcName`, b.`MnuAcTransID`, b.`MenuType`;
+
+-- Field lists of the DOS print-format designer (044 PrintSamples reads their columns through
+-- Fetch.GetSchema): taka inward/outward lines, receipt/payment lines, bill item summary.
+CREATE OR REPLACE VIEW `takainwarddet_view` AS
+SELECT t.`TrnasID` AS `SRNO`, t.`In_BillID` AS `BILLID`, b.`BillNo` AS `BILLNO`, b.`BillDate` AS `BILLDATE`,
+  i.`ItemName` AS `ITEMNAME`, t.`ConPcs` AS `PCS`, t.`ConQty` AS `MTRS`, t.`Short` AS `SHORT`, t.`Pcs` AS `GREY_PCS`,
+  t.`Mtrs` AS `GREY_MTRS`
+FROM `takatrans` t JOIN `billmaster` b ON b.`TrnasID` = t.`In_BillID`
+LEFT JOIN `itemmaster` i ON i.`TrnasID` = t.`ItemCode`;
+
+CREATE OR REPLACE VIEW `takaoutwarddet_view` AS
+SELECT t.`TrnasID` AS `SRNO`, t.`Out_BillID` AS `BILLID`, b.`BillNo` AS `BILLNO`, b.`BillDate` AS `BILLDATE`,
+  i.`ItemName` AS `ITEMNAME`, t.`Out_Pcs` AS `PCS`, t.`Out_Mtrs` AS `MTRS`, t.`Pcs` AS `GREY_PCS`, t.`Mtrs` AS `GREY_MTRS`
+FROM `takatrans` t JOIN `billmaster` b ON b.`TrnasID` = t.`Out_BillID`
+LEFT JOIN `itemmaster` i ON i.`TrnasID` = t.`ItemCode`;
+
+CREATE OR REPLACE VIEW `recdtrn_trans_view` AS
+SELECT rt.`SlipID` AS `SLIPID`, rt.`SrNo` AS `SRNO`, rt.`BillNo` AS `BILLNO`, rt.`BillOrChqDate` AS `BILLORCHQDATE`,
+  rt.`BillOrCheqNo` AS `BILLORCHEQNO`, rt.`BankName` AS `BANKNAME`, rt.`DrAmount` AS `DRAMOUNT`, rt.`CrAmount` AS `CRAMOUNT`,
+  rt.`TdsAmount` AS `TDSAMOUNT`, rt.`Remarks` AS `REMARKS`, r.`VoucherNo` AS `VOUCHERNO`, r.`TransDate` AS `TRANSDATE`,
+  a.`AcName` AS `PARTY`
+FROM `recdtrn_trans` rt
+LEFT JOIN `recdtrn` r ON r.`TrnasID` = rt.`SlipID`
+LEFT JOIN `accountmaster` a ON a.`TrnasID` = r.`AcTransID`;
+
+CREATE OR REPLACE VIEW `salepurchsumdet` AS
+SELECT t.`BillTransID` AS `BILLID`, i.`ItemName` AS `ITEMNAME`, i.`HSNCode` AS `HSNCODE`, SUM(t.`Pcs`) AS `PCS`,
+  SUM(t.`Qty`) AS `QTY`, t.`Rate` AS `RATE`, SUM(t.`Amount`) AS `AMOUNT`
+FROM `btrans` t LEFT JOIN `itemmaster` i ON i.`TrnasID` = t.`ItemCode`
+GROUP BY t.`BillTransID`, i.`ItemName`, i.`HSNCode`, t.`Rate`;
+
+-- ======================= rows a new company's year database holds =======================
+-- States with their GST state codes (st_code is compared between company and party state in
+-- the GST reports; the company form only accepts a listed state).
+INSERT IGNORE INTO `statemaster` (`TrnasID`,`StName`,`ST_CODE`,`STCODE`) VALUES
+  (1,'JAMMU AND KASHMIR','01','01'),
+  (2,'HIMACHAL PRADESH','02','02'),
+  (3,'PUNJAB','03','03'),
+  (4,'CHANDIGARH','04','04'),
+  (5,'UTTARAKHAND','05','05'),
+  (6,'HARYANA','06','06'),
+  (7,'DELHI','07','07'),
+  (8,'RAJASTHAN','08','08'),
+  (9,'UTTAR PRADESH','09','09'),
+  (10,'BIHAR','10','10'),
+  (11,'SIKKIM','11','11'),
+  (12,'ARUNACHAL PRADESH','12','12'),
+  (13,'NAGALAND','13','13'),
+  (14,'MANIPUR','14','14'),
+  (15,'MIZORAM','15','15'),
+  (16,'TRIPURA','16','16'),
+  (17,'MEGHALAYA','17','17'),
+  (18,'ASSAM','18','18'),
+  (19,'WEST BENGAL','19','19'),
+  (20,'JHARKHAND','20','20'),
+  (21,'ODISHA','21','21'),
+  (22,'CHHATTISGARH','22','22'),
+  (23,'MADHYA PRADESH','23','23'),
+  (24,'GUJARAT','24','24'),
+  (25,'DADRA AND NAGAR HAVELI AND DAMAN AND DIU','26','26'),
+  (26,'MAHARASHTRA','27','27'),
+  (27,'KARNATAKA','29','29'),
+  (28,'GOA','30','30'),
+  (29,'LAKSHADWEEP','31','31'),
+  (30,'KERALA','32','32'),
+  (31,'TAMIL NADU','33','33'),
+  (32,'PUDUCHERRY','34','34'),
+  (33,'ANDAMAN AND NICOBAR ISLANDS','35','35'),
+  (34,'TELANGANA','36','36'),
+  (35,'ANDHRA PRADESH','37','37'),
+  (36,'LADAKH','38','38'),
+  (37,'OTHER TERRITORY','97','97');
+
+-- Default city and units, as 063 ucCleanData leaves a cleaned year database.
+INSERT IGNORE INTO `citymaster` (`TrnasID`,`CityName`,`UserID`,`CreatedOn`) VALUES (1,'SURAT',0,CURDATE());
+INSERT IGNORE INTO `unitmst` (`TrnasID`,`UNIT`) VALUES (1,'PCS'),(2,'MTS'),(3,'KGS');
+
+-- Menu heads for the preference settings tree (frmPrefSettings: menu_parent 0, '&Transaction' /
+-- '&Inventory'), and the report types of the report designer: the ids and names of the cases in
+-- 104 Fetch.GetReportTypeSchema.
+INSERT IGNORE INTO `menu_run` (`TrnasID`,`menu_parent`,`menu_descr`,`q_desc`,`Rep_Id`) VALUES
+  (1,0,'&Transaction','',0),
+  (2,0,'&Inventory','',0),
+  (4002,4000,'ACCOUNTS','ACCOUNTS',4002),
+  (4003,4000,'DAY BOOK','DAY BOOK',4003),
+  (4004,4000,'PENDING LIST','PENDING LIST',4004),
+  (4011,4000,'VAT REGISTER','VAT REGISTER',4011),
+  (4012,4000,'REGISTER SUMMARY','REGISTER SUMMARY',4012),
+  (4013,4000,'AGENCY DAY BOOK','AGENCY DAY BOOK',4013),
+  (4015,4000,'GREY PURCHASE DETAIL','GREY PURCHASE DETAIL',4015),
+  (4016,4000,'MILL OUTWARD DETAIL','MILL OUTWARD DETAIL',4016),
+  (4017,4000,'MILL INWARD DETAIL','MILL INWARD DETAIL',4017),
+  (4018,4000,'ACCOUNT STAGE','ACCOUNT STAGE',4018),
+  (4019,4000,'CHALLAN','CHALLAN',4019),
+  (4020,4000,'MILL TAKA','MILL TAKA',4020),
+  (4021,4000,'ACCOUNT MASTER','ACCOUNT MASTER',4021),
+  (4022,4000,'DAILY PAYMENT','DAILY PAYMENT',4022),
+  (4023,4000,'AGENCY PENDING LIST','AGENCY PENDING LIST',4023),
+  (4024,4000,'BILL TRANSACTIONS','BILL TRANSACTIONS',4024),
+  (4025,4000,'STATEMENT OF ACCOUNTS','STATEMENT OF ACCOUNTS',4025),
+  (4026,4000,'TDS REGISTER','TDS REGISTER',4026),
+  (4027,4000,'MILL TAKA SUMMARY','MILL TAKA SUMMARY',4027),
+  (4028,4000,'FINISH STOCK','FINISH STOCK',4028),
+  (4029,4000,'GREY STOCK','GREY STOCK',4029),
+  (4030,4000,'PROCESSING AGEING ANALYSIS','PROCESSING AGEING ANALYSIS',4030),
+  (4031,4000,'CASH','CASH',4031),
+  (4032,4000,'TRIAL','TRIAL',4032),
+  (4033,4000,'JOB WORK CHALLAN','JOB WORK CHALLAN',4033),
+  (4034,4000,'AGEING ANALYSIS','AGEING ANALYSIS',4034),
+  (4035,4000,'TOTAL CHALLAN','TOTAL CHALLAN',4035),
+  (4036,4000,'DEALING','DEALING',4036),
+  (4037,4000,'PENDING LIST (NEW)','PENDING LIST (NEW)',4037),
+  (4038,4000,'TRANSPORTER','TRANSPORTER',4038),
+  (4039,4000,'TEAM','TEAM',4039),
+  (4040,4000,'AGENCY PENDING LIST (NEW)','AGENCY PENDING LIST (NEW)',4040);
