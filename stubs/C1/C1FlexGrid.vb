@@ -33,6 +33,7 @@ Namespace C1.Win.C1FlexGrid
 
     Public Class C1FlexGridBase
         Inherits Util.BaseControls.ScrollableControl
+        Implements ISupportInitialize
 
         Private ReadOnly _rows As RowCollection
         Private ReadOnly _cols As ColumnCollection
@@ -224,6 +225,14 @@ Namespace C1.Win.C1FlexGrid
         Public Sub EndUpdate()
             _updateDepth = Math.Max(0, _updateDepth - 1)
             If _updateDepth = 0 Then Redraw = True
+        End Sub
+
+        ''' <summary>The designer's BeginInit/EndInit: drawing waits until the settings are in.</summary>
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+            BeginUpdate()
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+            EndUpdate()
         End Sub
 
         Public Sub ResetVisualStyle()
@@ -771,6 +780,10 @@ Namespace C1.Win.C1FlexGrid
         End Sub
         Public Sub Clear(flags As ClearFlags, row As Integer, col As Integer)
             ClearCell(row, col, flags)
+            RefreshDisplay()
+        End Sub
+        Public Sub Clear(flags As ClearFlags, r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer)
+            GetCellRange(r1, c1, r2, c2).Clear(flags)
             RefreshDisplay()
         End Sub
         Public Sub Clear(flags As ClearFlags, rg As CellRange)
@@ -1443,7 +1456,7 @@ Namespace C1.Win.C1FlexGrid
             End If
 Borders:
             ' cell button
-            If isCursor AndAlso Not fixedCell AndAlso HasCellButton(row, col) Then
+            If (isCursor OrElse ShowButtons = ShowButtonsEnum.Always) AndAlso Not fixedCell AndAlso HasCellButton(row, col) Then
                 Dim btn = New Rectangle(rc.Right - 16, rc.Y + 1, 15, rc.Height - 2)
                 ControlPaint.DrawButton(g, btn, ButtonState.Normal)
                 TextRenderer.DrawText(g, If(IsEllipsisList(CStr(If(MergedValue(row, col, "ComboList"), ""))), "...", "v"), Font, btn, SystemColors.ControlText,

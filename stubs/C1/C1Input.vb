@@ -66,16 +66,22 @@ Namespace C1.Win.C1Input
         Right = 2
     End Enum
 
-    Public Enum VisualStyle
-        Custom = 0
-        System = 1
-        Office2007Blue = 2
-        Office2007Silver = 3
-        Office2007Black = 4
-        Office2010Blue = 5
-        Office2010Silver = 6
-        Office2010Black = 7
-    End Enum
+    ''' <summary>Holds C1Input's VisualStyle. Being a module member, it is reached as C1.Win.C1Input.VisualStyle,
+    ''' while a file that imports both C1.Win.C1FlexGrid and C1.Win.C1Input reads a bare VisualStyle as
+    ''' the grid's, as the callers expect.</summary>
+    <HideModuleName>
+    Public Module InputStyles
+        Public Enum VisualStyle
+            Custom = 0
+            System = 1
+            Office2007Blue = 2
+            Office2007Silver = 3
+            Office2007Black = 4
+            Office2010Blue = 5
+            Office2010Silver = 6
+            Office2010Black = 7
+        End Enum
+    End Module
 
     Public Enum InitialSelectionEnum
         SelectAll = 0
@@ -161,6 +167,7 @@ Namespace C1.Win.C1Input
     ''' <summary>A text box holding a typed Value.</summary>
     Public Class C1TextBox
         Inherits TextBox
+        Implements ISupportInitialize
         Private _value As Object = DBNull.Value
         Private _dataType As Type
         Private _settingText As Boolean
@@ -175,6 +182,12 @@ Namespace C1.Win.C1Input
         Public Sub New()
             _displayFormat = New FormatInfo(Me)
             _editFormat = New FormatInfo(Me)
+        End Sub
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+            RefreshText()
         End Sub
 
         Protected Overridable ReadOnly Property DefaultDataType As Type
@@ -606,6 +619,34 @@ Namespace C1.Win.C1Input
             If ch = nf.NumberDecimalSeparator AndAlso Not Text.Contains(nf.NumberDecimalSeparator) Then Return
             If ch = nf.NegativeSign AndAlso SelectionStart = 0 AndAlso Not Text.Contains(nf.NegativeSign) Then Return
             e.Handled = True
+        End Sub
+
+        ''' <summary>The drop-down calculator: a line where a sum like 12*3+4 is typed; Enter puts its result in Value.</summary>
+        Public Overrides Sub OpenDropDown()
+            Dim line As New TextBox() With {.Width = Math.Max(120, Width), .TextAlign = HorizontalAlignment.Right}
+            If _calculator.Font IsNot Nothing Then line.Font = _calculator.Font
+            Dim v = Value
+            line.Text = If(TypeOf v Is DBNull, "", Convert.ToString(v, CultureInfo.InvariantCulture))
+            Dim host As New ToolStripControlHost(line) With {.Margin = Padding.Empty, .Padding = Padding.Empty, .AutoSize = False, .Size = line.Size}
+            Dim dd As New ToolStripDropDown() With {.Padding = Padding.Empty}
+            dd.Items.Add(host)
+            AddHandler line.KeyDown, Sub(s, e)
+                                         If e.KeyCode = Keys.Enter Then
+                                             Try
+                                                 Dim result = New DataTable().Compute(line.Text, "")
+                                                 If result IsNot Nothing AndAlso Not TypeOf result Is DBNull Then Value = Convert.ChangeType(result, DataType, CultureInfo.InvariantCulture)
+                                                 dd.Close()
+                                                 Focus()
+                                             Catch ex As Exception
+                                                 Media.SystemSounds.Beep.Play()
+                                             End Try
+                                             e.SuppressKeyPress = True
+                                         ElseIf e.KeyCode = Keys.Escape Then
+                                             dd.Close()
+                                         End If
+                                     End Sub
+            dd.Show(Me, DropDownLocation(line.Width))
+            line.Focus()
         End Sub
 
         Protected Overrides Sub UpDownClick(direction As Integer)

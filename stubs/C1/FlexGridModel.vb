@@ -784,6 +784,17 @@ Namespace C1.Win.C1FlexGrid
             Return r
         End Function
 
+        ''' <summary>Adds <paramref name="count"/> rows at the end and returns the last one.</summary>
+        Public Function Add(count As Integer) As Row
+            Dim r As Row = Nothing
+            For i = 1 To count
+                r = NewRow()
+                List.Add(r)
+            Next
+            Grid.RowsChanged()
+            Return r
+        End Function
+
         Public Function Insert(index As Integer) As Row
             Dim r = NewRow()
             List.Insert(Math.Min(Math.Max(index, 0), List.Count), r)

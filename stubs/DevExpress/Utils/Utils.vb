@@ -487,6 +487,11 @@ Namespace DevExpress.Utils.Drawing
         Stretch = 2
         ZoomInside = 3
     End Enum
+    Public Enum GlyphTextSymbolCount
+        [Default] = 0
+        [Single] = 1
+        Two = 2
+    End Enum
     Public Enum GlyphColorMode
         [Default] = 0
         InvertAllColors = 1

@@ -366,24 +366,63 @@ Namespace DevExpress.XtraBars.Docking
                 End Select
             End Set
         End Property
+        Private _home As AutoHideContainer
+        Public Sub New()
+            Padding = New Padding(2, 22, 2, 2)
+            SetStyle(ControlStyles.ResizeRedraw, True)
+        End Sub
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            Dim r As New Rectangle(0, 0, ClientSize.Width, 20)
+            e.Graphics.FillRectangle(SystemBrushes.ControlLight, r)
+            TextRenderer.DrawText(e.Graphics, Text, Font, New Rectangle(4, 0, r.Width - 8, r.Height), ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left Or TextFormatFlags.EndEllipsis)
+        End Sub
+        Protected Overrides Sub OnTextChanged(e As EventArgs)
+            MyBase.OnTextChanged(e)
+            Invalidate()
+            Parent?.Invalidate()
+        End Sub
+        ''' <summary>Visible docks it; Hidden hides it; AutoHide keeps it in its AutoHideContainer until slid out.</summary>
         Public Property Visibility As DockVisibility
             Get
                 Return _visibility
             End Get
             Set(value As DockVisibility)
+                If _visibility = DockVisibility.AutoHide AndAlso value <> DockVisibility.AutoHide AndAlso _home IsNot Nothing AndAlso Parent Is _home Then
+                    Dim host = _home.Parent
+                    If host IsNot Nothing Then host.Controls.Add(Me)
+                End If
                 _visibility = value
-                Visible = value <> DockVisibility.Hidden
+                Visible = value = DockVisibility.Visible
             End Set
         End Property
+        Protected Overrides Sub OnParentChanged(e As EventArgs)
+            MyBase.OnParentChanged(e)
+            If TypeOf Parent Is AutoHideContainer Then _home = DirectCast(Parent, AutoHideContainer)
+        End Sub
         Public Shadows Sub Show()
-            Visibility = DockVisibility.Visible
+            If _visibility = DockVisibility.AutoHide Then
+                ShowSliding()
+            Else
+                Visibility = DockVisibility.Visible
+                BringToFront()
+            End If
+        End Sub
+        ''' <summary>Slides an auto-hidden panel out: shows it docked on its side of the form.</summary>
+        Public Sub ShowSliding()
+            If _home IsNot Nothing AndAlso _home.Parent IsNot Nothing AndAlso Parent Is _home Then
+                _home.Parent.Controls.Add(Me)
+                Dock = _dock
+                If OriginalSize.Width > 0 AndAlso Width < 50 Then Width = OriginalSize.Width
+            End If
+            Visible = True
             BringToFront()
         End Sub
+        ''' <summary>Slides an auto-hidden panel back into its container.</summary>
         Public Sub HideSliding()
-            If _visibility = DockVisibility.AutoHide Then Visible = False
-        End Sub
-        Public Sub ShowSliding()
-            Visible = True
+            If _visibility <> DockVisibility.AutoHide Then Return
+            If _home IsNot Nothing AndAlso Parent IsNot _home Then _home.Controls.Add(Me)
+            Visible = False
         End Sub
         Public Shadows Sub Close()
             Visibility = DockVisibility.Hidden
@@ -402,8 +441,28 @@ Namespace DevExpress.XtraBars.Docking
         End Sub
     End Class
 
+    ''' <summary>The strip at a form edge naming its auto-hidden panels; clicking raises Click.</summary>
     Public Class AutoHideContainer
         Inherits Panel
+        Public Sub New()
+            SetStyle(ControlStyles.ResizeRedraw, True)
+        End Sub
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            Dim captions = String.Join("   ", Controls.OfType(Of DockPanel)().Select(Function(p) p.Text))
+            If Width < Height Then
+                Using sf As New StringFormat(StringFormatFlags.DirectionVertical), b As New SolidBrush(ForeColor)
+                    e.Graphics.DrawString(captions, Font, b, New RectangleF(0, 4, Width, Height - 8), sf)
+                End Using
+            Else
+                TextRenderer.DrawText(e.Graphics, captions, Font, ClientRectangle, ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+            End If
+        End Sub
+        Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
+            MyBase.OnControlAdded(e)
+            e.Control.Visible = False
+            Invalidate()
+        End Sub
     End Class
 
 End Namespace

@@ -136,11 +136,38 @@ Namespace DevExpress.XtraEditors.Controls
 
     ''' <summary>A button shown inside a ButtonEdit.</summary>
     Public Class EditorButton
+        Private _caption As String = ""
+        Private _visible As Boolean = True
+        Private _enabled As Boolean = True
         Public Property Kind As ButtonPredefines = ButtonPredefines.Ellipsis
-        Public Property Caption As String = ""
         Public Property Tag As Object
-        Public Property Visible As Boolean = True
-        Public Property Enabled As Boolean = True
+        Public Property Caption As String
+            Get
+                Return _caption
+            End Get
+            Set(value As String)
+                _caption = If(value, "")
+                Collection?.Touch()
+            End Set
+        End Property
+        Public Property Visible As Boolean
+            Get
+                Return _visible
+            End Get
+            Set(value As Boolean)
+                _visible = value
+                Collection?.Touch()
+            End Set
+        End Property
+        Public Property Enabled As Boolean
+            Get
+                Return _enabled
+            End Get
+            Set(value As Boolean)
+                _enabled = value
+                Collection?.Touch()
+            End Set
+        End Property
         Public Property IsLeft As Boolean
         Public Property Width As Integer = -1
         Public Property ToolTip As String = ""
@@ -224,6 +251,10 @@ Namespace DevExpress.XtraEditors.Controls
         Protected Overrides Sub SetItem(index As Integer, item As EditorButton)
             item.Collection = Me
             MyBase.SetItem(index, item)
+            RaiseEvent CollectionChanged(Me, EventArgs.Empty)
+        End Sub
+        ''' <summary>Tells the owner that a button changed (caption, visibility, enabled).</summary>
+        Friend Sub Touch()
             RaiseEvent CollectionChanged(Me, EventArgs.Empty)
         End Sub
         Public ReadOnly Property VisibleCount As Integer
@@ -544,10 +575,29 @@ Namespace DevExpress.XtraEditors.Controls
     End Class
 
     Public Class RadioGroupItem
+        Friend Owner As RadioGroupItemCollection
+        Private _enabled As Boolean = True
+        Private _description As String = ""
         Public Property Value As Object
-        Public Property Description As String = ""
-        Public Property Enabled As Boolean = True
         Public Property Tag As Object
+        Public Property Description As String
+            Get
+                Return _description
+            End Get
+            Set(value As String)
+                _description = If(value, "")
+                Owner?.OnItemChanged()
+            End Set
+        End Property
+        Public Property Enabled As Boolean
+            Get
+                Return _enabled
+            End Get
+            Set(value As Boolean)
+                _enabled = value
+                Owner?.OnItemChanged()
+            End Set
+        End Property
         Public Sub New()
         End Sub
         Public Sub New(value As Object, description As String)
@@ -573,7 +623,11 @@ Namespace DevExpress.XtraEditors.Controls
             Next
         End Sub
         Protected Overrides Sub InsertItem(index As Integer, item As RadioGroupItem)
+            item.Owner = Me
             MyBase.InsertItem(index, item)
+            RaiseEvent CollectionChanged(Me, EventArgs.Empty)
+        End Sub
+        Friend Sub OnItemChanged()
             RaiseEvent CollectionChanged(Me, EventArgs.Empty)
         End Sub
         Protected Overrides Sub RemoveItem(index As Integer)
@@ -822,7 +876,7 @@ Namespace DevExpress.XtraEditors.Mask
             Select Case _type
                 Case MaskType.Numeric
                     Dim d As Decimal
-                    If TypeOf value Is IFormattable AndAlso Decimal.TryParse(Convert.ToString(value, Culture_), Globalization.NumberStyles.Any, Culture_, d) Then
+                    If Decimal.TryParse(Convert.ToString(value, Culture_), Globalization.NumberStyles.Any, Culture_, d) Then
                         If _mask = "" Then Return d.ToString(Culture_)
                         Try
                             Return d.ToString(NumericFormat(), Culture_)

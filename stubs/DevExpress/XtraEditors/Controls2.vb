@@ -305,27 +305,110 @@ Namespace DevExpress.XtraEditors
         Public Property SvgImageSize As Size
     End Class
 
-    ''' <summary>A push button.</summary>
+    ''' <summary>A push button: a WinForms Button inside a BaseStyleControl; Click, DialogResult and AcceptButton work as usual.</summary>
     Public Class SimpleButton
-        Inherits Button
+        Inherits BaseStyleControl
+        Implements IButtonControl
+        Private ReadOnly _button As Button
+        Private _dialogResult As DialogResult
         Public Sub New()
-            ImageOptions = New SimpleButtonImageOptions(Me)
+            _button = New Button() With {.Dock = DockStyle.Fill, .UseVisualStyleBackColor = True}
+            SetStyle(ControlStyles.Selectable, False)
+            Controls.Add(_button)
+            ImageOptions = New SimpleButtonImageOptions(_button)
+            AddHandler _button.Click, Sub(s, e) OnClick(e)
+            AddHandler _button.KeyDown, Sub(s, e) OnKeyDown(e)
+            AddHandler _button.KeyPress, Sub(s, e) OnKeyPress(e)
+            AddHandler _button.KeyUp, Sub(s, e) OnKeyUp(e)
+            AddHandler _button.MouseDown, Sub(s, e) OnMouseDown(e)
+            AddHandler _button.MouseUp, Sub(s, e) OnMouseUp(e)
+            AddHandler _button.MouseMove, Sub(s, e) OnMouseMove(e)
+            AddHandler _button.GotFocus, Sub(s, e) OnGotFocus(e)
+            AddHandler _button.LostFocus, Sub(s, e) OnLostFocus(e)
+            Size = New Size(75, 23)
         End Sub
+        Protected ReadOnly Property InnerButton As Button
+            Get
+                Return _button
+            End Get
+        End Property
         Public ReadOnly Property ImageOptions As SimpleButtonImageOptions
-        Public Property Appearance As New AppearanceObject()
         Public Property AppearanceDisabled As New AppearanceObject()
         Public Property AppearanceHovered As New AppearanceObject()
         Public Property AppearancePressed As New AppearanceObject()
-        Public Property StyleController As IStyleController
-        Public Property LookAndFeel As New UserLookAndFeel()
         Public Property ButtonStyle As BorderStyles
         Public Property ShowFocusRectangle As DefaultBoolean
         Public Property AllowFocus As Boolean = True
         Public Property AutoWidthInLayoutControl As Boolean
         Public Property PaintStyle As Integer
-        Public Property ToolTip As String = ""
-        Public Property SuperTip As SuperToolTip
         Public Property AllowHtmlDraw As DefaultBoolean
+        Public Property Image As Image
+            Get
+                Return ImageOptions.Image
+            End Get
+            Set(value As Image)
+                ImageOptions.Image = value
+            End Set
+        End Property
+        Public Overrides Property Text As String
+            Get
+                If _button Is Nothing Then Return MyBase.Text
+                Return _button.Text
+            End Get
+            Set(value As String)
+                MyBase.Text = value
+                If _button IsNot Nothing Then _button.Text = value
+            End Set
+        End Property
+        Public Property DialogResult As DialogResult Implements IButtonControl.DialogResult
+            Get
+                Return _dialogResult
+            End Get
+            Set(value As DialogResult)
+                _dialogResult = value
+            End Set
+        End Property
+        Public Sub NotifyDefault(value As Boolean) Implements IButtonControl.NotifyDefault
+            _button.NotifyDefault(value)
+        End Sub
+        Public Sub PerformClick() Implements IButtonControl.PerformClick
+            _button.PerformClick()
+        End Sub
+        ''' <summary>Like a WinForms Button: the form takes DialogResult first, then Click is raised.</summary>
+        Protected Overrides Sub OnClick(e As EventArgs)
+            If _dialogResult <> DialogResult.None Then
+                Dim f = FindForm()
+                If f IsNot Nothing Then f.DialogResult = _dialogResult
+            End If
+            MyBase.OnClick(e)
+        End Sub
+        Public Shadows Function Focus() As Boolean
+            Return _button.Focus()
+        End Function
+        Protected Overrides Sub OnGotFocus(e As EventArgs)
+            If _button IsNot Nothing AndAlso Not _button.Focused AndAlso _button.CanFocus Then
+                _button.Focus()
+                Return
+            End If
+            MyBase.OnGotFocus(e)
+        End Sub
+        Protected Overrides Sub [Select](directed As Boolean, forward As Boolean)
+            _button.Select()
+        End Sub
+        Public Overrides ReadOnly Property Focused As Boolean
+            Get
+                Return MyBase.Focused OrElse (_button IsNot Nothing AndAlso _button.Focused)
+            End Get
+        End Property
+        Public Shadows Property TabStop As Boolean
+            Get
+                Return MyBase.TabStop
+            End Get
+            Set(value As Boolean)
+                MyBase.TabStop = value
+                If _button IsNot Nothing Then _button.TabStop = value
+            End Set
+        End Property
     End Class
 
     Public Class DropDownButton
@@ -344,7 +427,7 @@ Namespace DevExpress.XtraEditors
             Set(value As Boolean)
                 If _checked = value Then Return
                 _checked = value
-                FlatStyle = If(value, FlatStyle.Flat, FlatStyle.Standard)
+                InnerButton.FlatStyle = If(value, FlatStyle.Flat, FlatStyle.Standard)
                 RaiseEvent CheckedChanged(Me, EventArgs.Empty)
             End Set
         End Property

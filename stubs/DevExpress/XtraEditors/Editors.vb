@@ -304,6 +304,13 @@ Namespace DevExpress.XtraEditors
             AddHandler Inner.TextChanged, AddressOf InnerTextChanged
             AddHandler Inner.KeyPress, AddressOf InnerKeyPressMask
             AddHandler Inner.Leave, Sub(s, e) ShowValueAfterEdit()
+            AddHandler Inner.KeyDown, Sub(s, e)
+                                          If Combo IsNot Nothing AndAlso (e.KeyCode = Keys.Delete) AndAlso (IsTextLocked() OrElse Properties.ReadOnly) Then e.Handled = True : e.SuppressKeyPress = True
+                                      End Sub
+            AddHandler Inner.MouseDown, Sub(s, e)
+                                            Dim cb = Combo
+                                            If cb IsNot Nothing AndAlso e.Button = MouseButtons.Left AndAlso IsTextLocked() AndAlso Not Properties.ReadOnly AndAlso Not cb.DroppedDown Then cb.DroppedDown = True
+                                        End Sub
             Size = New Size(100, 20)
             OnPropertiesChanged()
         End Sub
@@ -395,13 +402,39 @@ Namespace DevExpress.XtraEditors
 
         Private Sub InnerKeyPressMask(sender As Object, e As KeyPressEventArgs)
             If e.Handled Then Return
+            If Combo IsNot Nothing AndAlso (IsTextLocked() OrElse Properties.ReadOnly) Then
+                ' The list's text box takes no typing when the text editor is disabled.
+                If e.KeyChar <> ControlChars.Tab AndAlso e.KeyChar <> ControlChars.Cr AndAlso e.KeyChar <> ChrW(27) Then e.Handled = True
+                Return
+            End If
             If Combo IsNot Nothing Then
                 Select Case Properties.CharacterCasing
                     Case CharacterCasing.Upper : e.KeyChar = Char.ToUpper(e.KeyChar)
                     Case CharacterCasing.Lower : e.KeyChar = Char.ToLower(e.KeyChar)
                 End Select
             End If
-            If Not Properties.Mask.AcceptsChar(e.KeyChar) Then e.Handled = True
+            If Not Properties.Mask.AcceptsChar(e.KeyChar) Then
+                e.Handled = True
+                Return
+            End If
+            If Properties.Mask.MaskType = MaskType.Simple AndAlso Box IsNot Nothing AndAlso Not Char.IsControl(e.KeyChar) Then TypeIntoSimpleMask(e)
+        End Sub
+
+        ''' <summary>Simple masks ("99/99/9999"): literals are put in as the user types, and input stops at the mask's length.</summary>
+        Private Sub TypeIntoSimpleMask(e As KeyPressEventArgs)
+            Dim mask = Properties.Mask.EditMask
+            If String.IsNullOrEmpty(mask) Then Return
+            Const placeholders As String = "09#LlAaCc&?"
+            Dim pos = Box.SelectionStart
+            If Box.SelectionLength = 0 AndAlso Box.TextLength >= mask.Length Then
+                e.Handled = True
+                Return
+            End If
+            Dim literal = ""
+            While pos + literal.Length < mask.Length AndAlso placeholders.IndexOf(mask(pos + literal.Length)) < 0 AndAlso mask(pos + literal.Length) <> e.KeyChar
+                literal &= mask(pos + literal.Length)
+            End While
+            If literal <> "" Then Box.SelectedText = literal
         End Sub
 
         Protected Friend Overrides Sub OnPropertiesChanged()
@@ -469,7 +502,7 @@ Namespace DevExpress.XtraEditors
                 If Combo IsNot Nothing Then Combo.SelectedText = value
             End Set
         End Property
-        Public Sub [Select](start As Integer, length As Integer)
+        Public Overloads Sub [Select](start As Integer, length As Integer)
             If Box IsNot Nothing Then Box.Select(start, length)
             If Combo IsNot Nothing Then Combo.Select(start, length)
         End Sub
@@ -496,6 +529,7 @@ Namespace DevExpress.XtraEditors
     Public Class ButtonEdit
         Inherits TextEdit
         Private ReadOnly _buttonControls As New List(Of Control)
+        Private _builtVersion As Integer
         Public Event ButtonClick As ButtonPressedEventHandler
         Public Event ButtonPressed As ButtonPressedEventHandler
 
@@ -523,11 +557,8 @@ Namespace DevExpress.XtraEditors
             MyBase.OnPropertiesChanged()
             Dim p = TryCast(MyBase.Properties, RepositoryItemButtonEdit)
             If p Is Nothing OrElse Inner Is Nothing OrElse _buttonControls Is Nothing Then Return
-            Dim cb = TryCast(Inner, ComboBox)
-            If cb IsNot Nothing Then
-                Dim style = If(p.TextEditStyle = TextEditStyles.Standard, ComboBoxStyle.DropDown, ComboBoxStyle.DropDownList)
-                If cb.DropDownStyle <> style Then Quietly(Sub() cb.DropDownStyle = style)
-            End If
+            If p.ButtonsVersion = _builtVersion Then Return
+            _builtVersion = p.ButtonsVersion
             SuspendLayout()
             For Each c In _buttonControls
                 Controls.Remove(c)
@@ -745,16 +776,22 @@ Namespace DevExpress.XtraEditors
             Dim p = TryCast(MyBase.Properties, RepositoryItemComboBox)
             Dim cb = Combo
             If p IsNot Nothing AndAlso cb IsNot Nothing Then
-                Quietly(Sub()
-                            cb.BeginUpdate()
-                            cb.Items.Clear()
-                            For Each it In p.Items
-                                cb.Items.Add(If(it, ""))
-                            Next
-                            cb.Sorted = p.Sorted
-                            cb.MaxDropDownItems = Math.Max(1, p.DropDownRows)
-                            cb.EndUpdate()
-                        End Sub)
+                Dim n = p.Items.Count
+                If Not p.Sorted AndAlso n > 1 AndAlso cb.Items.Count = n - 1 AndAlso Object.Equals(cb.Items(n - 2), If(p.Items(n - 2), "")) Then
+                    ' One item added at the end (the usual fill loop): append it rather than refill the list.
+                    Quietly(Sub() cb.Items.Add(If(p.Items(n - 1), "")))
+                Else
+                    Quietly(Sub()
+                                cb.BeginUpdate()
+                                cb.Items.Clear()
+                                For Each it In p.Items
+                                    cb.Items.Add(If(it, ""))
+                                Next
+                                cb.Sorted = p.Sorted
+                                cb.EndUpdate()
+                            End Sub)
+                End If
+                cb.MaxDropDownItems = Math.Max(1, p.DropDownRows)
             End If
             MyBase.OnPropertiesChanged()
             CheckIndexChanged()
@@ -766,21 +803,24 @@ Namespace DevExpress.XtraEditors
             Dim idx = IndexOfValue(EditValue)
             Quietly(Sub()
                         If idx >= 0 AndAlso idx < cb.Items.Count Then
-                            cb.SelectedIndex = idx
+                            If cb.SelectedIndex <> idx Then cb.SelectedIndex = idx
                         Else
-                            cb.SelectedIndex = -1
-                            If cb.DropDownStyle <> ComboBoxStyle.DropDownList Then cb.Text = DisplayTextOf(EditValue)
+                            If cb.SelectedIndex <> -1 Then cb.SelectedIndex = -1
+                            Dim shown = DisplayTextOf(EditValue)
+                            If cb.DropDownStyle <> ComboBoxStyle.DropDownList AndAlso cb.Text <> shown Then cb.Text = shown
                         End If
                     End Sub)
         End Sub
 
         Private Sub ComboIndexChanged(sender As Object, e As EventArgs)
             If IsUpdating Then Return
+            If Properties.ReadOnly Then UpdateDisplay() : Return
             Dim idx = Combo.SelectedIndex
             If idx >= 0 AndAlso idx < Properties.Items.Count Then SetEditValueCore(ItemValue(Properties.Items(idx)), False)
         End Sub
 
         Protected Overrides Sub OnTextTyped(text As String)
+            If Properties.ReadOnly Then UpdateDisplay() : Return
             If Combo.SelectedIndex >= 0 AndAlso Combo.SelectedIndex < Properties.Items.Count AndAlso Convert.ToString(Properties.Items(Combo.SelectedIndex)) = text Then Return
             SetEditValueCore(ValueForText(text), False)
         End Sub
@@ -990,6 +1030,7 @@ Namespace DevExpress.XtraEditors
         Protected Overrides Function CreatePopupControl() As Control
             Dim list As New CheckedListBox() With {.CheckOnClick = True, .IntegralHeight = False, .BorderStyle = System.Windows.Forms.BorderStyle.None}
             Dim p = Properties
+            If p.DataSource IsNot Nothing Then p.FillFromDataSource()
             If p.SelectAllItemVisible AndAlso p.Items.Count > 0 Then list.Items.Add(p.SelectAllItemCaption, p.Items.All(Function(i) i.CheckState = CheckState.Checked))
             For Each it In p.Items
                 list.Items.Add(it, it.CheckState)
@@ -1123,16 +1164,17 @@ Namespace DevExpress.XtraEditors
             IsDisplayTextValid = True
             Quietly(Sub()
                         If idx >= 0 AndAlso idx < cb.Items.Count Then
-                            cb.SelectedIndex = idx
+                            If cb.SelectedIndex <> idx Then cb.SelectedIndex = idx
                         Else
-                            cb.SelectedIndex = -1
-                            If cb.DropDownStyle <> ComboBoxStyle.DropDownList Then cb.Text = ""
+                            If cb.SelectedIndex <> -1 Then cb.SelectedIndex = -1
+                            If cb.DropDownStyle <> ComboBoxStyle.DropDownList AndAlso cb.Text <> "" Then cb.Text = ""
                         End If
                     End Sub)
         End Sub
 
         Private Sub ComboIndexChanged(sender As Object, e As EventArgs)
             If IsUpdating Then Return
+            If Properties.ReadOnly Then UpdateDisplay() : Return
             Dim idx = Combo.SelectedIndex
             If idx >= 0 AndAlso idx < _rows.Count Then
                 IsDisplayTextValid = True
@@ -1141,6 +1183,7 @@ Namespace DevExpress.XtraEditors
         End Sub
 
         Protected Overrides Sub OnTextTyped(text As String)
+            If Properties.ReadOnly Then UpdateDisplay() : Return
             For i = 0 To _rows.Count - 1
                 If String.Equals(Convert.ToString(FieldOf(_rows(i), Properties.DisplayField)), text, StringComparison.CurrentCultureIgnoreCase) Then
                     IsDisplayTextValid = True
@@ -1196,9 +1239,9 @@ Namespace DevExpress.XtraEditors
                 Return DirectCast(MyBase.Properties, RepositoryItemGridLookUpEditBase)
             End Get
         End Property
-        ''' <summary>The form of the open popup (the editor's form while the list is dropped down).</summary>
+        ''' <summary>The form that holds the drop-down list (the stand-in drops its list from the editor's own form).</summary>
         Public Function GetPopupEditForm() As Form
-            Return If(IsPopupOpen, FindForm(), Nothing)
+            Return FindForm()
         End Function
     End Class
 

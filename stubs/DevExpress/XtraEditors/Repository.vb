@@ -169,8 +169,13 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property ButtonsStyle As BorderStyles
         Public Event ButtonClick As ButtonPressedEventHandler
         Public Event ButtonPressed As ButtonPressedEventHandler
+        ' Counts changes of the button list, so that editors rebuild their buttons only when it changed.
+        Friend ButtonsVersion As Integer = 1
         Public Sub New()
-            AddHandler Buttons.CollectionChanged, Sub(s, e) OnChanged()
+            AddHandler Buttons.CollectionChanged, Sub(s, e)
+                                                      ButtonsVersion += 1
+                                                      OnChanged()
+                                                  End Sub
         End Sub
         Public Property TextEditStyle As TextEditStyles
             Get

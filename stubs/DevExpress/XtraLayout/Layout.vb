@@ -190,7 +190,7 @@ Namespace DevExpress.XtraLayout
 
     Public Class OptionsItemText
         Public Property TextAlignMode As TextAlignModeGroup
-        Public Property TextToControlDistance As Integer = 5
+        Public Property TextToControlDistance As Integer = 3
     End Class
 
     Public Class OptionsCustomization
@@ -226,7 +226,7 @@ Namespace DevExpress.XtraLayout
         Public Property MaxSize As Size
         Public Property SizeConstraintsType As SizeConstraintsType
         Public Property TextSize As Size
-        Public Property TextToControlDistance As Integer = 5
+        Public Property TextToControlDistance As Integer = 3
         Public Property TextAlignMode As TextAlignModeItem
         Public Property TextLocation As Locations
         Public Property AllowHotTrack As Boolean
@@ -493,7 +493,7 @@ Namespace DevExpress.XtraLayout
         ''' <summary>Offset of the group's content from its top-left corner.</summary>
         Friend Overridable Function ContentOffset() As Point
             If GroupBordersVisible AndAlso Parent IsNot Nothing Then
-                Return New Point(Padding.Left + 2, If(TextVisible, 22, 2) + Padding.Top)
+                Return New Point(Padding.Left + 1, If(TextVisible, 24, 1) + Padding.Top)
             End If
             Return New Point(Padding.Left, Padding.Top)
         End Function
@@ -758,7 +758,7 @@ Namespace DevExpress.XtraLayout
             End Try
         End Sub
 
-        Private Function Scale(r As Rectangle, fx As Double, fy As Double) As Rectangle
+        Private Function ScaleRect(r As Rectangle, fx As Double, fy As Double) As Rectangle
             Dim x = CInt(r.X * fx), y = CInt(r.Y * fy)
             Return New Rectangle(x, y, CInt((r.X + r.Width) * fx) - x, CInt((r.Y + r.Height) * fy) - y)
         End Function
@@ -787,7 +787,7 @@ Namespace DevExpress.XtraLayout
                     r = New Rectangle(content.X, content.Y + flowY, Math.Max(pref.Width, ClientSize.Width - content.X * 2), pref.Height)
                     If itShown Then flowY += pref.Height
                 Else
-                    r = Scale(New Rectangle(it.Location, it.Size), fx, fy)
+                    r = ScaleRect(New Rectangle(it.Location, it.Size), fx, fy)
                     r.Offset(content)
                     If tg IsNot Nothing AndAlso tg.TabPages.Contains(it) Then r = New Rectangle(content.X, content.Y, Math.Max(r.Width, 1), Math.Max(r.Height, 1))
                 End If
