@@ -469,7 +469,7 @@ Namespace DevExpress.XtraEditors.Repository
     Public Class RepositoryItemGridLookUpEditBase
         Inherits RepositoryItemLookUpEditBase
         ''' <summary>The grid view shown in the popup (a stand-in grid view object).</summary>
-        Public Property View As Object
+        Public Property View As Object = New DevExpress.XtraGrid.Views.Grid.GridView()
         Public Property PopupView As Object
             Get
                 Return View
