@@ -8,12 +8,16 @@ dotnet build CaldaTix.slnx -nologo -v q -clp:ErrorsOnly
 RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 export MONO_IOMAP=all
 set +e
+rm -f bin/TestResults.xml
 xvfb-run -a mono "$RUNNER" bin/CaldaTix.Tests.dll -noshadow -xml bin/TestResults.xml
-rc=$?
+echo "test runner exit code: $?"
 set -e
+# The results file decides: Mono may crash in native GUI code while the runner exits, after
+# every result has been written.
 python3 - <<'PY'
-import xml.etree.ElementTree as ET
+import sys, xml.etree.ElementTree as ET
 a = ET.parse('bin/TestResults.xml').getroot().find('assembly')
-print('%s passed, %s failed' % (a.get('passed'), int(a.get('failed')) + int(a.get('errors'))))
+failed = int(a.get('failed')) + int(a.get('errors'))
+print('%s passed, %s failed' % (a.get('passed'), failed))
+sys.exit(1 if failed or int(a.get('total')) == 0 else 0)
 PY
-exit $rc
