@@ -19,7 +19,9 @@ Public Class Formats
                 Num = Format(Numbers, "0." & strFraction)
             Else
                 ' Truncation path: 3.14159 with 2 decimals becomes "3" & "." & 14, parsed to 3.14.
-                strFraction = varInt.ToString & "." & GetFraction(Numbers, Decimals)
+                ' GetFraction returns the digits as a number, so leading zeros are put back: 3.057 with 2
+                ' decimals keeps "05", not "5".
+                strFraction = varInt.ToString & "." & GetFraction(Numbers, Decimals).ToString.PadLeft(Math.Min(Decimals, Len(Numbers.ToString) - InStr(Numbers.ToString, ".")), "0"c)
                 Num = Double.Parse(strFraction)
             End If
         Catch ex As Exception
