@@ -9,9 +9,10 @@ RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tool
 export MONO_IOMAP=all
 set +e
 rm -f bin/TestResults.xml
-xvfb-run -a mono "$RUNNER" bin/CaldaTix.Tests.dll -noshadow -xml bin/TestResults.xml
+xvfb-run -a mono "$RUNNER" bin/CaldaTix.Tests.dll -noshadow -parallel none -xml bin/TestResults.xml
 echo "test runner exit code: $?"
 set -e
+# Tests run one at a time: libgdiplus and fontconfig under Mono are not thread-safe.
 # The results file decides: Mono may crash in native GUI code while the runner exits, after
 # every result has been written.
 python3 - <<'PY'
