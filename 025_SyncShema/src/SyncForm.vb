@@ -333,7 +333,7 @@ Public Class syncform
                 For Each r As DataRow In live_core.GetData("show databases;", CONN).Rows
                     ' The staging databases schemasas and schemadsas match neither prefix, so they
                     ' never appear in the grid. The prefix match ignores case.
-                    If (Mid(r("database").ToString, 1, 3).ToUpper = "GARRETRA") Then
+                    If (Mid(r("database").ToString, 1, 8).ToUpper = "GARRETRA") Then
 
                         ridx = .Rows.Add().Index
                         ' Row 0 is the header, so the first database is numbered "01".
@@ -341,7 +341,7 @@ Public Class syncform
                         .SetCellCheck(ridx, grdcol.sel, CheckEnum.Checked)
                         ' Mid is 1-based: "garretra20232024" gives "2023-2024". Shorter names give
                         ' shorter or empty parts without raising an error.
-                        dyear = Mid(r("database").ToString, 4, 4) & "-" & Mid(r("database").ToString, 8, 4)
+                        dyear = Mid(r("database").ToString, 9, 4) & "-" & Mid(r("database").ToString, 13, 4)
                         .Item(ridx, grdcol.dyear) = dyear
                         .Item(ridx, grdcol.dbname) = r("database")
                     ElseIf (Mid(r("database").ToString, 1, 3).ToUpper = "DEF") Then

@@ -427,7 +427,7 @@ Public Class SyncSchema
 
     ''' <summary>
     ''' Picks the index set from the first three letters of the destination database name,
-    ''' lower-cased: "def" or "garretra". Any other name adds nothing. Each index is added only when no
+    ''' lower-cased: "def" or "gar". Any other name adds nothing. Each index is added only when no
     ''' index with that key name exists, so repeated runs do not duplicate them.
     ''' </summary>
     Private Function CreateIndex() As Boolean
@@ -451,7 +451,7 @@ Public Class SyncSchema
                         ExecuteQry(sQry)
                     End If
 
-                Case "garretra" 'garretra2
+                Case "gar" 'garretra2
                     If Not IsIndexExists("accountmaster", "gstin") Then
                         ' The existence check goes by key name only: an index named gstin counts
                         ' as present whatever it covers, and this one covers acexiseno.

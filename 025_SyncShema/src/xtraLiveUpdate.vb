@@ -300,7 +300,7 @@ Public Class xtraLiveUpdate
             Btn_Cancel.Enabled = False
             ShowHideMainProcess(True, "Stopping Data Server " + Lbl_DataService.Text + "...", False)
             win_service.SetMySqlServiceName = Lbl_DataService.Text
-            win_service.ManageService(MysqlWinServices.ServiceActionType.Stop)
+            win_service.ManageService(MysqlWinServices.ServiceActionType.StopService)
 
             While True
                 Application.DoEvents()
@@ -352,7 +352,7 @@ Public Class xtraLiveUpdate
             Btn_Cancel.Enabled = False
             ShowHideMainProcess(True, "Starting Data Server " + Lbl_DataService.Text + "...", False)
             win_service.SetMySqlServiceName = Lbl_DataService.Text
-            win_service.ManageService(MysqlWinServices.ServiceActionType.Start)
+            win_service.ManageService(MysqlWinServices.ServiceActionType.StartService)
 
             While True
                 Application.DoEvents()

@@ -221,7 +221,7 @@ Partial Public Class Fetch
     ''' styled too. cell_back_color is only set when at least one grid is found. Otherwise it
     ''' keeps the caller's value.
     ''' </summary>
-    Public Sub SetFlexGridAppearance(ctrlContainer As Control, ByRef cell_back_color As Color, Optional ByVal FixedRowHeight As Int32 = 0, Optional ByVal FixedRowTextAlign As C1.Win.C1FlexGrid.TextAlignEnum = TextAlignEnum.CenterCenter, Optional ByVal Corporate As Boolean = False)
+    Public Sub SetFlexGridAppearance(ctrlContainer As Control, Optional ByRef cell_back_color As Color = Nothing, Optional ByVal FixedRowHeight As Int32 = 0, Optional ByVal FixedRowTextAlign As C1.Win.C1FlexGrid.TextAlignEnum = TextAlignEnum.CenterCenter, Optional ByVal Corporate As Boolean = False)
         Try
             For Each ctl As Control In ctrlContainer.Controls
                 If TypeOf ctl Is C1FlexGrid Then

@@ -40,6 +40,14 @@ Namespace DevExpress.XtraEditors
             IconOptions = New FormIconOptions(Me)
         End Sub
         Public Property Appearance As New AppearanceObject()
+        Public Property CloseBox As Boolean
+            Get
+                Return ControlBox
+            End Get
+            Set(value As Boolean)
+                ControlBox = value
+            End Set
+        End Property
         Public ReadOnly Property IconOptions As FormIconOptions
         Public Property LookAndFeel As New UserLookAndFeel()
         Public Property FormBorderEffect As Integer
