@@ -327,12 +327,12 @@ Partial Public Class Fetch
             mCMD.Parameters.AddWithValue("pCompanyID", mCompanyID)
             ' The o-prefixed parameters are read back after execution; their starting values are
             ' the defaults held above.
-            mCMD.Parameters.AddWithValue("oOpening", mOpening)
-            mCMD.Parameters.AddWithValue("oCompanyName", mCompanyName)
-            mCMD.Parameters.AddWithValue("oCompanyShrt", mCompanyShrt)
-            mCMD.Parameters.AddWithValue("oTallied", mTallied)
-            mCMD.Parameters.AddWithValue("oStatus", mStatus)
-            mCMD.Parameters.AddWithValue("oTransID", mTransID)
+            mCMD.Parameters.AddWithValue("oOpening", mOpening).Direction = ParameterDirection.InputOutput
+            mCMD.Parameters.AddWithValue("oCompanyName", mCompanyName).Direction = ParameterDirection.InputOutput
+            mCMD.Parameters.AddWithValue("oCompanyShrt", mCompanyShrt).Direction = ParameterDirection.InputOutput
+            mCMD.Parameters.AddWithValue("oTallied", mTallied).Direction = ParameterDirection.InputOutput
+            mCMD.Parameters.AddWithValue("oStatus", mStatus).Direction = ParameterDirection.InputOutput
+            mCMD.Parameters.AddWithValue("oTransID", mTransID).Direction = ParameterDirection.InputOutput
             mCMD.ExecuteNonQuery()
             mOpening = mCMD.Parameters("oOpening").Value
             mCompanyName = mCMD.Parameters("oCompanyName").Value

@@ -46,10 +46,10 @@ Partial Public Class Fetch
             mysqlCmd.Parameters.AddWithValue("pStartYr", mStartingYear)
             mysqlCmd.Parameters.AddWithValue("pCompanyID", mCompanyID)
 
-            mysqlCmd.Parameters.AddWithValue("oOpening", mOpening)
-            mysqlCmd.Parameters.AddWithValue("oCompanyName", mCompanyName)
-            mysqlCmd.Parameters.AddWithValue("oCompanyShrt", mCoShrtName)
-            mysqlCmd.Parameters.AddWithValue("oTransID", mTRansID)
+            mysqlCmd.Parameters.AddWithValue("oOpening", mOpening).Direction = ParameterDirection.InputOutput
+            mysqlCmd.Parameters.AddWithValue("oCompanyName", mCompanyName).Direction = ParameterDirection.InputOutput
+            mysqlCmd.Parameters.AddWithValue("oCompanyShrt", mCoShrtName).Direction = ParameterDirection.InputOutput
+            mysqlCmd.Parameters.AddWithValue("oTransID", mTRansID).Direction = ParameterDirection.InputOutput
 
             mysqlCmd.ExecuteNonQuery()
 

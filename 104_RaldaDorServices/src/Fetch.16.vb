@@ -259,7 +259,7 @@ Partial Public Class Fetch
                     mycommand.Parameters.AddWithValue("pSlips", mSlip)
                     ' oTransID starts at 0, and the value read back after the call becomes the
                     ' result.
-                    mycommand.Parameters.AddWithValue("oTransID", retID)
+                    mycommand.Parameters.AddWithValue("oTransID", retID).Direction = ParameterDirection.InputOutput
                     mycommand.ExecuteNonQuery()
                     ' The value read back is converted to Integer implicitly. If that
                     ' conversion fails, the exception is reported and 0 is returned, so 0

@@ -265,6 +265,26 @@ CREATE TABLE IF NOT EXISTS `conature` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `repdsg_master` (
+  `rep_id` INT NOT NULL DEFAULT 0,
+  `rep_tip` VARCHAR(255) NOT NULL DEFAULT '',
+  `pg_mrg_top` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pg_mrg_bot` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pg_mrg_lft` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pg_mrg_rgt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pg_pap_name` VARCHAR(255) NOT NULL DEFAULT '',
+  `pg_pap_ht` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pg_pap_wd` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pg_ornt` VARCHAR(255) NOT NULL DEFAULT '',
+  `opt_src_fltr` VARCHAR(255) NOT NULL DEFAULT '',
+  `opt_pr_1` VARCHAR(255) NOT NULL DEFAULT '',
+  `opt_sp_2` VARCHAR(255) NOT NULL DEFAULT '',
+  `opt_hs_3` VARCHAR(255) NOT NULL DEFAULT '',
+  `opt_hc_4` VARCHAR(255) NOT NULL DEFAULT '',
+  `opt_sn_5` VARCHAR(255) NOT NULL DEFAULT '',
+  `opt_co_6` VARCHAR(255) NOT NULL DEFAULT '',
+  `opt_sa_7` VARCHAR(255) NOT NULL DEFAULT '',
+  `ac_font` VARCHAR(255) NOT NULL DEFAULT '',
+  `ac_alignment` VARCHAR(255) NOT NULL DEFAULT '',
   `body_font` VARCHAR(255) NULL,
   `co_alignment` VARCHAR(255) NULL,
   `co_font` VARCHAR(255) NULL,
@@ -332,6 +352,10 @@ CREATE TABLE IF NOT EXISTS `sqlq` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `repdsg_child` (
+  `trnid` INT NOT NULL DEFAULT 0,
+  `txt_align` VARCHAR(255) NOT NULL DEFAULT '',
+  `expr_id` INT NOT NULL DEFAULT 0,
+  `showcol` VARCHAR(255) NOT NULL DEFAULT '',
   `acgrp` VARCHAR(255) NULL,
   `col_head` VARCHAR(255) NULL,
   `col_position` VARCHAR(255) NULL,
@@ -606,3 +630,268 @@ INSERT IGNORE INTO `statemaster` (`TrnasID`,`StName`,`ST_CODE`,`STCODE`) VALUES
   (35,'ANDHRA PRADESH','37','37'),
   (36,'LADAKH','38','38'),
   (37,'OTHER TERRITORY','97','97');
+
+
+-- Stored procedures that the entry screens call by name (CommandType.StoredProcedure), issue 21.
+-- Parameters are named as the callers add them; an Insert_/Update_ procedure writes the column
+-- that its parameter names. Routines keep the program's sql-mode less STRICT_TRANS_TABLES: the
+-- screens send '' for empty numeric cells and fixed placeholder dates, which go in as 0/the date.
+SET @OLD_SQL_MODE = @@SQL_MODE;
+SET SQL_MODE = 'NO_AUTO_CREATE_USER,NO_ENGINE_SUBSTITUTION';
+DELIMITER $$
+
+DROP PROCEDURE IF EXISTS `Insert_City`$$
+CREATE PROCEDURE `Insert_City`(IN pTrnasID INT,
+  IN pCityName VARCHAR(150),
+  IN pUserID INT,
+  IN pCreatedOn DATE)
+BEGIN
+  INSERT INTO `citymaster` (`trnasid`, `cityname`, `userid`, `createdon`)
+  VALUES (pTrnasID, pCityName, pUserID, pCreatedOn);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_CompanyType`$$
+CREATE PROCEDURE `Insert_CompanyType`(IN pTrnasID INT,
+  IN pCoTypeName VARCHAR(150),
+  IN pTypeDescptn VARCHAR(150),
+  IN pUserID INT,
+  IN pCreatedOn DATE)
+BEGIN
+  INSERT INTO `comapnytypemaster` (`trnasid`, `cotypename`, `typedescptn`, `userid`, `createdon`)
+  VALUES (pTrnasID, pCoTypeName, pTypeDescptn, pUserID, pCreatedOn);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_ExistedCompanies`$$
+CREATE PROCEDURE `Insert_ExistedCompanies`(IN pTrnasID INT,
+  IN pCoName VARCHAR(150),
+  IN pCoShtName VARCHAR(150),
+  IN pCoID INT,
+  IN pCoAYear VARCHAR(150),
+  IN pDatabaseNme VARCHAR(150),
+  IN pPANNo VARCHAR(150),
+  IN pCompanyNature VARCHAR(255))
+BEGIN
+  INSERT INTO `existedcompanyinfo` (`trnasid`, `coname`, `coshtname`, `coid`, `coayear`, `databasenme`, `panno`, `companynature`)
+  VALUES (pTrnasID, pCoName, pCoShtName, pCoID, pCoAYear, pDatabaseNme, pPANNo, pCompanyNature);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_messaging`$$
+CREATE PROCEDURE `Insert_messaging`(IN pTrnasID INT,
+  IN pyrname VARCHAR(150),
+  IN pemail VARCHAR(150),
+  IN pinmailserver VARCHAR(150),
+  IN pinmsport VARCHAR(150),
+  IN poutmailserver VARCHAR(150),
+  IN poutmsport VARCHAR(150),
+  IN pusername VARCHAR(150),
+  IN ppassw VARCHAR(150),
+  IN pelssl VARCHAR(255),
+  IN pdefcredntial VARCHAR(255),
+  IN pcoid INT,
+  IN pconame VARCHAR(150),
+  IN pcophone VARCHAR(150),
+  IN pemailenbl VARCHAR(150),
+  IN pSMTPRescheck VARCHAR(255),
+  IN psmsenbl VARCHAR(255),
+  IN poutmstype VARCHAR(150),
+  IN pbillmailing VARCHAR(255))
+BEGIN
+  INSERT INTO `messaging` (`trnasid`, `yrname`, `email`, `inmailserver`, `inmsport`, `outmailserver`, `outmsport`, `username`, `passw`, `elssl`, `defcredntial`, `coid`, `coname`, `cophone`, `emailenbl`, `smtprescheck`, `smsenbl`, `outmstype`, `billmailing`)
+  VALUES (pTrnasID, pyrname, pemail, pinmailserver, pinmsport, poutmailserver, poutmsport, pusername, ppassw, pelssl, pdefcredntial, pcoid, pconame, pcophone, pemailenbl, pSMTPRescheck, psmsenbl, poutmstype, pbillmailing);
+END$$
+
+DROP PROCEDURE IF EXISTS `insert_rep_dsg`$$
+CREATE PROCEDURE `insert_rep_dsg`(IN prep_id INT,
+  IN prep_name VARCHAR(150),
+  IN prep_tag VARCHAR(150),
+  IN prep_tip VARCHAR(255),
+  IN ppg_mrg_top DECIMAL(15,3),
+  IN ppg_mrg_bot DECIMAL(15,3),
+  IN ppg_mrg_lft DECIMAL(15,3),
+  IN ppg_mrg_rgt DECIMAL(15,3),
+  IN ppg_pap_name VARCHAR(255),
+  IN ppg_pap_ht DECIMAL(15,3),
+  IN ppg_pap_wd DECIMAL(15,3),
+  IN ppg_ornt VARCHAR(255),
+  IN popt_src_fltr VARCHAR(255),
+  IN popt_pr_1 VARCHAR(255),
+  IN popt_sp_2 VARCHAR(255),
+  IN popt_hs_3 VARCHAR(255),
+  IN popt_hc_4 VARCHAR(255),
+  IN popt_sn_5 VARCHAR(255),
+  IN popt_co_6 VARCHAR(255),
+  IN popt_sa_7 VARCHAR(255),
+  IN pco_font VARCHAR(255),
+  IN pco_alignment VARCHAR(255),
+  IN pac_font VARCHAR(255),
+  IN pac_alignment VARCHAR(255),
+  IN preptype_font VARCHAR(255),
+  IN preptype_alignment VARCHAR(255),
+  IN preptype_text VARCHAR(150),
+  IN pbody_font VARCHAR(255),
+  IN pheader_font VARCHAR(255),
+  IN pheader_alignment VARCHAR(255),
+  IN pheader_text VARCHAR(150),
+  IN prep_DetailSumm VARCHAR(255),
+  IN pPrintCompAddr VARCHAR(150),
+  IN pPrintMstComp VARCHAR(255),
+  IN pPrintSubComp VARCHAR(255),
+  IN pLetterFormat VARCHAR(255),
+  IN pCurrComp VARCHAR(255),
+  IN pGroup1 VARCHAR(255),
+  IN pGroup2 VARCHAR(255),
+  IN pHeight VARCHAR(255),
+  IN pGroupChar VARCHAR(255),
+  IN pPrintLineGrp1 VARCHAR(255),
+  IN pPrintGrp1Type VARCHAR(20),
+  IN pPrintGrp2Type VARCHAR(20),
+  IN pOrderBy VARCHAR(255),
+  IN pWhereClause VARCHAR(255),
+  IN pLetterHeader VARCHAR(255),
+  IN pLetterFooter VARCHAR(255))
+BEGIN
+  INSERT INTO `repdsg_master` (`rep_id`, `rep_name`, `rep_tag`, `rep_tip`, `pg_mrg_top`, `pg_mrg_bot`, `pg_mrg_lft`, `pg_mrg_rgt`, `pg_pap_name`, `pg_pap_ht`, `pg_pap_wd`, `pg_ornt`, `opt_src_fltr`, `opt_pr_1`, `opt_sp_2`, `opt_hs_3`, `opt_hc_4`, `opt_sn_5`, `opt_co_6`, `opt_sa_7`, `co_font`, `co_alignment`, `ac_font`, `ac_alignment`, `reptype_font`, `reptype_alignment`, `reptype_text`, `body_font`, `header_font`, `header_alignment`, `header_text`, `rep_detailsumm`, `printcompaddr`, `printmstcomp`, `printsubcomp`, `letterformat`, `currcomp`, `group1`, `group2`, `height`, `groupchar`, `printlinegrp1`, `printgrp1type`, `printgrp2type`, `orderby`, `whereclause`, `letterheader`, `letterfooter`)
+  VALUES (prep_id, prep_name, prep_tag, prep_tip, ppg_mrg_top, ppg_mrg_bot, ppg_mrg_lft, ppg_mrg_rgt, ppg_pap_name, ppg_pap_ht, ppg_pap_wd, ppg_ornt, popt_src_fltr, popt_pr_1, popt_sp_2, popt_hs_3, popt_hc_4, popt_sn_5, popt_co_6, popt_sa_7, pco_font, pco_alignment, pac_font, pac_alignment, preptype_font, preptype_alignment, preptype_text, pbody_font, pheader_font, pheader_alignment, pheader_text, prep_DetailSumm, pPrintCompAddr, pPrintMstComp, pPrintSubComp, pLetterFormat, pCurrComp, pGroup1, pGroup2, pHeight, pGroupChar, pPrintLineGrp1, pPrintGrp1Type, pPrintGrp2Type, pOrderBy, pWhereClause, pLetterHeader, pLetterFooter);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_rep_dsg_child`$$
+CREATE PROCEDURE `Insert_rep_dsg_child`(IN ptrnid INT,
+  IN prep_id INT,
+  IN pfld_name VARCHAR(150),
+  IN pcol_head VARCHAR(255),
+  IN pcol_wdth VARCHAR(255),
+  IN pshow_sum VARCHAR(255),
+  IN ptxt_align VARCHAR(255),
+  IN pcol_position VARCHAR(255),
+  IN pdb_fldname VARCHAR(150),
+  IN pdb_expr VARCHAR(255),
+  IN pdbfldtype VARCHAR(20),
+  IN pexpr_id INT,
+  IN pquries VARCHAR(255),
+  IN pgroups VARCHAR(255),
+  IN pmasters VARCHAR(255),
+  IN psuppress1 VARCHAR(255),
+  IN psuppress2 VARCHAR(255),
+  IN psummary VARCHAR(255),
+  IN pRepParam VARCHAR(255),
+  IN pShowCol VARCHAR(255),
+  IN pVisible VARCHAR(255),
+  IN pContSum VARCHAR(255),
+  IN pAcGrp VARCHAR(255),
+  IN pSelected VARCHAR(255),
+  IN pOrgField VARCHAR(255),
+  IN pMenuId INT)
+BEGIN
+  INSERT INTO `repdsg_child` (`trnid`, `rep_id`, `fld_name`, `col_head`, `col_wdth`, `show_sum`, `txt_align`, `col_position`, `db_fldname`, `db_expr`, `dbfldtype`, `expr_id`, `quries`, `groups`, `masters`, `suppress1`, `suppress2`, `summary`, `repparam`, `showcol`, `visible`, `contsum`, `acgrp`, `selected`, `orgfield`, `menuid`)
+  VALUES (ptrnid, prep_id, pfld_name, pcol_head, pcol_wdth, pshow_sum, ptxt_align, pcol_position, pdb_fldname, pdb_expr, pdbfldtype, pexpr_id, pquries, pgroups, pmasters, psuppress1, psuppress2, psummary, pRepParam, pShowCol, pVisible, pContSum, pAcGrp, pSelected, pOrgField, pMenuId);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_rep_master`$$
+CREATE PROCEDURE `Insert_rep_master`(IN pTrnasID INT,
+  IN prep_id INT,
+  IN prep_name VARCHAR(150),
+  IN pBOOK VARCHAR(150),
+  IN pGROUP_1 VARCHAR(255),
+  IN pGROUP_2 VARCHAR(255),
+  IN pGROUP_3 VARCHAR(255),
+  IN pSUMMARY VARCHAR(255),
+  IN pREC_TYPE VARCHAR(20))
+BEGIN
+  INSERT INTO `rep_master` (`trnasid`, `rep_id`, `rep_name`, `book`, `group_1`, `group_2`, `group_3`, `summary`, `rec_type`)
+  VALUES (pTrnasID, prep_id, prep_name, pBOOK, pGROUP_1, pGROUP_2, pGROUP_3, pSUMMARY, pREC_TYPE);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_rep_setup`$$
+CREATE PROCEDURE `Insert_rep_setup`(IN prep_id INT,
+  IN prep_frm_id INT,
+  IN prep_name VARCHAR(150),
+  IN pcol_name VARCHAR(150),
+  IN pcol_caption VARCHAR(255),
+  IN pcol_visible VARCHAR(255),
+  IN pcol_summ VARCHAR(255),
+  IN pcol_dtype VARCHAR(20),
+  IN pcol_index VARCHAR(255),
+  IN pcol_width VARCHAR(255),
+  IN pcol_formula VARCHAR(255),
+  IN pcol_exp_index INT,
+  IN pcol_formula_f VARCHAR(255),
+  IN pcol_omit_flag VARCHAR(150),
+  IN pcol_repeat VARCHAR(150))
+BEGIN
+  INSERT INTO `rep_setup` (`rep_id`, `rep_frm_id`, `rep_name`, `col_name`, `col_caption`, `col_visible`, `col_summ`, `col_dtype`, `col_index`, `col_width`, `col_formula`, `col_exp_index`, `col_formula_f`, `col_omit_flag`, `col_repeat`)
+  VALUES (prep_id, prep_frm_id, prep_name, pcol_name, pcol_caption, pcol_visible, pcol_summ, pcol_dtype, pcol_index, pcol_width, pcol_formula, pcol_exp_index, pcol_formula_f, pcol_omit_flag, pcol_repeat);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_smssend`$$
+CREATE PROCEDURE `Insert_smssend`(IN pTrnasID INT,
+  IN puserid INT,
+  IN pacyear VARCHAR(255),
+  IN pcoid INT,
+  IN pid INT,
+  IN pmenutype INT,
+  IN pmobile VARCHAR(150),
+  IN pmsg VARCHAR(150),
+  IN pacid INT,
+  IN pacname VARCHAR(150),
+  IN pfstamp DATETIME,
+  IN pmstat VARCHAR(150),
+  IN pemail VARCHAR(150),
+  IN ptrtype VARCHAR(150))
+BEGIN
+  INSERT INTO `smssend` (`trnasid`, `userid`, `acyear`, `coid`, `id`, `menutype`, `mobile`, `msg`, `acid`, `acname`, `fstamp`, `mstat`, `email`, `trtype`)
+  VALUES (pTrnasID, puserid, pacyear, pcoid, pid, pmenutype, pmobile, pmsg, pacid, pacname, pfstamp, pmstat, pemail, ptrtype);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_sysparam`$$
+CREATE PROCEDURE `Insert_sysparam`(IN pparname VARCHAR(150),
+  IN pparvalue VARCHAR(150),
+  IN ppardesc VARCHAR(150))
+BEGIN
+  INSERT INTO `sysparam` (`parname`, `parvalue`, `pardesc`)
+  VALUES (pparname, pparvalue, ppardesc);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_usermster`$$
+CREATE PROCEDURE `Insert_usermster`(IN puid INT,
+  IN puname VARCHAR(150),
+  IN pulogname VARCHAR(150),
+  IN pulogpass VARCHAR(150),
+  IN puimage VARCHAR(150),
+  IN putype VARCHAR(150),
+  IN psysuser VARCHAR(150))
+BEGIN
+  INSERT INTO `usermster` (`uid`, `uname`, `ulogname`, `ulogpass`, `uimage`, `utype`, `sysuser`)
+  VALUES (puid, puname, pulogname, pulogpass, puimage, putype, psysuser);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_usersub`$$
+CREATE PROCEDURE `Insert_usersub`(IN pTrnasID INT,
+  IN puid INT,
+  IN pkeyid INT,
+  IN paddnew DECIMAL(15,3),
+  IN pedit DECIMAL(15,3),
+  IN premove DECIMAL(15,3),
+  IN ptrtype VARCHAR(150))
+BEGIN
+  INSERT INTO `usersub` (`trnasid`, `uid`, `keyid`, `addnew`, `edit`, `remove`, `trtype`)
+  VALUES (pTrnasID, puid, pkeyid, paddnew, pedit, premove, ptrtype);
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_usermster`$$
+CREATE PROCEDURE `Update_usermster`(IN puid INT,
+  IN puname VARCHAR(150),
+  IN pulogname VARCHAR(150),
+  IN pulogpass VARCHAR(150),
+  IN puimage VARCHAR(150),
+  IN putype VARCHAR(150))
+BEGIN
+  UPDATE `usermster` SET `uname` = puname,
+      `ulogname` = pulogname,
+      `ulogpass` = pulogpass,
+      `uimage` = puimage,
+      `utype` = putype
+  WHERE `uid` = puid;
+END$$
+
+DELIMITER ;
+SET SQL_MODE = @OLD_SQL_MODE;

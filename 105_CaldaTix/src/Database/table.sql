@@ -4,6 +4,8 @@
 
 
 CREATE TABLE IF NOT EXISTS `billmaster` (
+  `slips` VARCHAR(150) NOT NULL DEFAULT '',
+  `tallied` VARCHAR(150) NOT NULL DEFAULT '',
   `accode` VARCHAR(20) NOT NULL DEFAULT '',
   `account` VARCHAR(255) NULL,
   `act_recamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
@@ -265,6 +267,7 @@ CREATE TABLE IF NOT EXISTS `accountmaster` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `btrans` (
+  `bcd` VARCHAR(255) NOT NULL DEFAULT '',
   `acc_value` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `acc_value_hsn` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `acitemrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
@@ -581,6 +584,7 @@ CREATE TABLE IF NOT EXISTS `menumaster` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `garretra` (
+  `godown` VARCHAR(150) NOT NULL DEFAULT '',
   `accheck` INT NOT NULL DEFAULT 0,
   `acdate` DATE NULL,
   `actrnasid` INT NOT NULL DEFAULT 0,
@@ -762,7 +766,7 @@ CREATE TABLE IF NOT EXISTS `recdtrn_trans` (
   `totaldays` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `totalpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `totalqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `trnasid` INT NOT NULL DEFAULT 0,
+  `trnasid` VARCHAR(20) NOT NULL DEFAULT '',
   `typeid` INT NOT NULL DEFAULT 0,
   `typeitem` VARCHAR(150) NOT NULL DEFAULT '',
   `voucherno` VARCHAR(150) NOT NULL DEFAULT '',
@@ -770,6 +774,8 @@ CREATE TABLE IF NOT EXISTS `recdtrn_trans` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `transportermaster` (
+  `userid` INT NOT NULL DEFAULT 0,
+  `createdon` DATE NULL,
   `gstin` VARCHAR(150) NOT NULL DEFAULT '',
   `tcode` VARCHAR(20) NOT NULL DEFAULT '',
   `trnasid` INT NOT NULL DEFAULT 0,
@@ -1131,7 +1137,7 @@ CREATE TABLE IF NOT EXISTS `takas` (
   `trnasid` INT NOT NULL DEFAULT 0,
   `trtype` VARCHAR(150) NOT NULL DEFAULT '',
   `ubillid` INT NOT NULL DEFAULT 0,
-  `uid` INT NOT NULL DEFAULT 0,
+  `uid` VARCHAR(20) NOT NULL DEFAULT '',
   `waste` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `wtshrt` VARCHAR(255) NULL,
@@ -1227,6 +1233,22 @@ CREATE TABLE IF NOT EXISTS `student` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `takatrans` (
+  `out_millcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `out_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `out_date` DATE NULL,
+  `pur_utn` INT NOT NULL DEFAULT 0,
+  `pur_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pur_date` DATE NULL,
+  `pur_direct` VARCHAR(10) NOT NULL DEFAULT '',
+  `trn_rowno` INT NOT NULL DEFAULT 0,
+  `chkmtrs` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `mtrsdiff` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `chkkg` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `kgdiff` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pur_shortage` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pur_shortage_perc` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `weavercode` VARCHAR(20) NOT NULL DEFAULT '',
   `companyid` INT NOT NULL DEFAULT 0,
   `conpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `conqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
@@ -2595,7 +2617,7 @@ CREATE TABLE IF NOT EXISTS `jourdet` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `opbaltmp` (
-  `drvserial` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `drvserial` VARCHAR(150) NOT NULL DEFAULT '',
   `fromdt` DATE NULL,
   `ldgruniqid` VARCHAR(150) NOT NULL DEFAULT '',
   `startyear` VARCHAR(255) NULL
@@ -3016,3 +3038,2106 @@ INSERT IGNORE INTO `menu_run` (`TrnasID`,`menu_parent`,`menu_descr`,`q_desc`,`Re
   (4038,4000,'TRANSPORTER','TRANSPORTER',4038),
   (4039,4000,'TEAM','TEAM',4039),
   (4040,4000,'AGENCY PENDING LIST (NEW)','AGENCY PENDING LIST (NEW)',4040);
+
+
+-- Stored procedures that the entry screens call by name (CommandType.StoredProcedure), issue 21.
+-- Parameters are named as the callers add them; an Insert_/Update_ procedure writes the column
+-- that its parameter names. Routines keep the program's sql-mode less STRICT_TRANS_TABLES: the
+-- screens send '' for empty numeric cells and fixed placeholder dates, which go in as 0/the date.
+SET @OLD_SQL_MODE = @@SQL_MODE;
+SET SQL_MODE = 'NO_AUTO_CREATE_USER,NO_ENGINE_SUBSTITUTION';
+DELIMITER $$
+
+DROP PROCEDURE IF EXISTS `Delete_Bill_Reservation`$$
+CREATE PROCEDURE `Delete_Bill_Reservation`(IN pTrnasID INT,
+  IN pdrvSerial VARCHAR(150),
+  IN pmnuType VARCHAR(20))
+BEGIN
+  DELETE FROM `billreservation` WHERE `billid` = pTrnasID AND `drvserial` = pdrvSerial AND `mnutype` = pmnuType;
+END$$
+
+DROP PROCEDURE IF EXISTS `Delete_VoucherReservation`$$
+CREATE PROCEDURE `Delete_VoucherReservation`(IN pTrnasID INT,
+  IN pdrvSerial VARCHAR(150))
+BEGIN
+  DELETE FROM `getvourcherno` WHERE `trnasid` = pTrnasID AND `drvserial` = pdrvSerial;
+END$$
+
+DROP PROCEDURE IF EXISTS `edit_accountmaster`$$
+CREATE PROCEDURE `edit_accountmaster`(IN ptrnasid INT,
+  IN pacgrpid INT,
+  IN pactypegrpid INT,
+  IN pactype INT,
+  IN pacname VARCHAR(150),
+  IN pacflatno VARCHAR(150),
+  IN pacstreetrd VARCHAR(150),
+  IN pacothers VARCHAR(150),
+  IN pcitycode VARCHAR(150),
+  IN pacstate VARCHAR(150),
+  IN pacpin VARCHAR(150),
+  IN pacphone VARCHAR(150),
+  IN pacbrokercode VARCHAR(150),
+  IN pacdramt DECIMAL(15,3),
+  IN paccramt DECIMAL(15,3),
+  IN paclimit VARCHAR(150),
+  IN pacdays VARCHAR(150),
+  IN pactds VARCHAR(150),
+  IN pacsdays DECIMAL(15,3),
+  IN pacupd VARCHAR(150),
+  IN pacperson VARCHAR(150),
+  IN pacemail VARCHAR(150),
+  IN pacfax VARCHAR(150),
+  IN pacgsttin VARCHAR(150),
+  IN paccsttin VARCHAR(150),
+  IN pacpan VARCHAR(150),
+  IN pactan VARCHAR(150),
+  IN pacexiseno VARCHAR(150),
+  IN pareacode VARCHAR(150),
+  IN ptrnsprtrcode VARCHAR(150),
+  IN phastecode VARCHAR(150),
+  IN pcompanyid INT,
+  IN puserid INT,
+  IN pcreatedon DATETIME,
+  IN pacdhara VARCHAR(150),
+  IN ppercentage VARCHAR(150),
+  IN pacgpname VARCHAR(150),
+  IN pacgptype VARCHAR(150),
+  IN pmobile VARCHAR(150),
+  IN ppackrate VARCHAR(150),
+  IN pdhara VARCHAR(150),
+  IN plocked VARCHAR(255),
+  IN paccode VARCHAR(150),
+  IN ppstatus VARCHAR(150),
+  IN pcoid_agncy VARCHAR(150),
+  IN pcityname VARCHAR(150),
+  IN pac_tr_type VARCHAR(150),
+  IN pdos_ac_code VARCHAR(150),
+  IN plevels VARCHAR(150),
+  IN psms VARCHAR(255),
+  IN pacd_num VARCHAR(255),
+  IN pcourier VARCHAR(150),
+  IN pdoc_by VARCHAR(150),
+  IN pint_perc VARCHAR(150),
+  IN pamt DECIMAL(15,3),
+  IN pcomm DECIMAL(15,3),
+  IN pcom_mode VARCHAR(150),
+  IN psetlmnt_perc VARCHAR(150),
+  IN psetlmnt_dt DATE,
+  IN pdistrict VARCHAR(150),
+  IN pincstax DECIMAL(15,3),
+  IN pstktype VARCHAR(150),
+  IN pstk_cal_mod VARCHAR(150),
+  IN pacalias VARCHAR(150),
+  IN ppdisc VARCHAR(150),
+  IN pdlmit VARCHAR(150),
+  IN ppersn_ag VARCHAR(150),
+  IN pag_comm_on DECIMAL(15,3),
+  IN pgrper VARCHAR(150),
+  IN psmsdays VARCHAR(150),
+  IN paadhaar VARCHAR(150),
+  IN presi_add VARCHAR(150),
+  IN pbus_mode VARCHAR(150),
+  IN pnat_trade VARCHAR(150),
+  IN pifccode VARCHAR(150),
+  IN pifccode2 VARCHAR(150),
+  IN pbank VARCHAR(150),
+  IN pbank2 VARCHAR(150),
+  IN pacno VARCHAR(150),
+  IN pacno2 VARCHAR(150),
+  IN pacterms VARCHAR(150),
+  IN premark VARCHAR(150),
+  IN preference VARCHAR(150),
+  IN pitem VARCHAR(150),
+  IN pgst_compo DECIMAL(15,3),
+  IN prd_amt DECIMAL(15,3),
+  IN psp_disc DECIMAL(15,3),
+  IN powner_name VARCHAR(150),
+  IN pecomerce VARCHAR(255),
+  IN pfoldrate DECIMAL(15,3),
+  IN pinv_layout VARCHAR(150),
+  IN pmsme_no VARCHAR(150),
+  IN pmsme_dt DATE,
+  IN pbox_less DECIMAL(15,3),
+  IN ptcs_rate DECIMAL(15,3),
+  IN pwappmob VARCHAR(150),
+  IN pdestination VARCHAR(150),
+  IN pretailtype VARCHAR(20),
+  IN pmsme_type VARCHAR(20),
+  IN pbusiness_type VARCHAR(20),
+  IN pcust_type VARCHAR(20),
+  IN pexp_comm_rate DECIMAL(15,3))
+BEGIN
+  UPDATE `accountmaster` SET `acgrpid` = pacgrpid,
+      `actypegrpid` = pactypegrpid,
+      `actype` = pactype,
+      `acname` = pacname,
+      `acflatno` = pacflatno,
+      `acstreetrd` = pacstreetrd,
+      `acothers` = pacothers,
+      `citycode` = pcitycode,
+      `acstate` = pacstate,
+      `acpin` = pacpin,
+      `acphone` = pacphone,
+      `acbrokercode` = pacbrokercode,
+      `acdramt` = pacdramt,
+      `accramt` = paccramt,
+      `aclimit` = paclimit,
+      `acdays` = pacdays,
+      `actds` = pactds,
+      `acsdays` = pacsdays,
+      `acupd` = pacupd,
+      `acperson` = pacperson,
+      `acemail` = pacemail,
+      `acfax` = pacfax,
+      `acgsttin` = pacgsttin,
+      `accsttin` = paccsttin,
+      `acpan` = pacpan,
+      `actan` = pactan,
+      `acexiseno` = pacexiseno,
+      `areacode` = pareacode,
+      `trnsprtrcode` = ptrnsprtrcode,
+      `hastecode` = phastecode,
+      `companyid` = pcompanyid,
+      `userid` = puserid,
+      `createdon` = pcreatedon,
+      `acdhara` = pacdhara,
+      `percentage` = ppercentage,
+      `acgpname` = pacgpname,
+      `acgptype` = pacgptype,
+      `mobile` = pmobile,
+      `packrate` = ppackrate,
+      `dhara` = pdhara,
+      `locked` = plocked,
+      `accode` = paccode,
+      `pstatus` = ppstatus,
+      `coid_agncy` = pcoid_agncy,
+      `cityname` = pcityname,
+      `ac_tr_type` = pac_tr_type,
+      `dos_ac_code` = pdos_ac_code,
+      `levels` = plevels,
+      `sms` = psms,
+      `acd_num` = pacd_num,
+      `courier` = pcourier,
+      `doc_by` = pdoc_by,
+      `int_perc` = pint_perc,
+      `amt` = pamt,
+      `comm` = pcomm,
+      `com_mode` = pcom_mode,
+      `setlmnt_perc` = psetlmnt_perc,
+      `setlmnt_dt` = psetlmnt_dt,
+      `district` = pdistrict,
+      `incstax` = pincstax,
+      `stktype` = pstktype,
+      `stk_cal_mod` = pstk_cal_mod,
+      `acalias` = pacalias,
+      `pdisc` = ppdisc,
+      `dlmit` = pdlmit,
+      `persn_ag` = ppersn_ag,
+      `ag_comm_on` = pag_comm_on,
+      `grper` = pgrper,
+      `smsdays` = psmsdays,
+      `aadhaar` = paadhaar,
+      `resi_add` = presi_add,
+      `bus_mode` = pbus_mode,
+      `nat_trade` = pnat_trade,
+      `ifccode` = pifccode,
+      `ifccode2` = pifccode2,
+      `bank` = pbank,
+      `bank2` = pbank2,
+      `acno` = pacno,
+      `acno2` = pacno2,
+      `acterms` = pacterms,
+      `remark` = premark,
+      `reference` = preference,
+      `item` = pitem,
+      `gst_compo` = pgst_compo,
+      `rd_amt` = prd_amt,
+      `sp_disc` = psp_disc,
+      `owner_name` = powner_name,
+      `ecomerce` = pecomerce,
+      `foldrate` = pfoldrate,
+      `inv_layout` = pinv_layout,
+      `msme_no` = pmsme_no,
+      `msme_dt` = pmsme_dt,
+      `box_less` = pbox_less,
+      `tcs_rate` = ptcs_rate,
+      `wappmob` = pwappmob,
+      `destination` = pdestination,
+      `retailtype` = pretailtype,
+      `msme_type` = pmsme_type,
+      `business_type` = pbusiness_type,
+      `cust_type` = pcust_type,
+      `exp_comm_rate` = pexp_comm_rate
+  WHERE `trnasid` = ptrnasid;
+END$$
+
+DROP PROCEDURE IF EXISTS `insert_account_grop`$$
+CREATE PROCEDURE `insert_account_grop`(IN ptrnasid INT,
+  IN pacgptype INT,
+  IN pacgpname VARCHAR(150),
+  IN paccd VARCHAR(20))
+BEGIN
+  INSERT INTO `acgroupmaster` (`trnasid`, `acgptype`, `acgpname`, `accd`)
+  VALUES (ptrnasid, pacgptype, pacgpname, paccd);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_addless_master`$$
+CREATE PROCEDURE `Insert_addless_master`(IN pTrnasID INT,
+  IN pALDescptn VARCHAR(150),
+  IN pRateAmount DECIMAL(15,3),
+  IN pALOutput VARCHAR(150),
+  IN pALBehavior VARCHAR(150),
+  IN pAcTrnasID INT,
+  IN pALRemark VARCHAR(150),
+  IN pALAcPosting VARCHAR(150),
+  IN pALCalWithBillAmt DECIMAL(15,3),
+  IN pALFormula VARCHAR(150),
+  IN pALSourceVal VARCHAR(150),
+  IN pShowOrder VARCHAR(255),
+  IN pCompanyID INT,
+  IN prndmode VARCHAR(150),
+  IN prmddesml DECIMAL(15,3))
+BEGIN
+  INSERT INTO `addless_master` (`trnasid`, `aldescptn`, `rateamount`, `aloutput`, `albehavior`, `actrnasid`, `alremark`, `alacposting`, `alcalwithbillamt`, `alformula`, `alsourceval`, `showorder`, `companyid`, `rndmode`, `rmddesml`)
+  VALUES (pTrnasID, pALDescptn, pRateAmount, pALOutput, pALBehavior, pAcTrnasID, pALRemark, pALAcPosting, pALCalWithBillAmt, pALFormula, pALSourceVal, pShowOrder, pCompanyID, prndmode, prmddesml);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_bill_add_less_trans`$$
+CREATE PROCEDURE `Insert_bill_add_less_trans`(IN pTrnasID INT,
+  IN pBillTransID INT,
+  IN pSrNo INT,
+  IN pDescription VARCHAR(150),
+  IN pRateAmount DECIMAL(15,3),
+  IN pOnAmount DECIMAL(15,3),
+  IN pAmount DECIMAL(15,3),
+  IN pRemark VARCHAR(150),
+  IN pOutPutAmount DECIMAL(15,3),
+  IN pALTransID INT,
+  IN pACTransID INT,
+  IN pExpression VARCHAR(255),
+  IN pBehavior VARCHAR(150),
+  IN pCalWithBill VARCHAR(255),
+  IN pSourceValue DECIMAL(15,3),
+  IN pALOutPut VARCHAR(255),
+  IN pCompanyID INT,
+  IN pPostInAccount DECIMAL(15,3),
+  IN pTTYPE VARCHAR(150),
+  IN precpay_id INT)
+BEGIN
+  INSERT INTO `bill_add_less_trans` (`trnasid`, `billtransid`, `srno`, `description`, `rateamount`, `onamount`, `amount`, `remark`, `outputamount`, `altransid`, `actransid`, `expression`, `behavior`, `calwithbill`, `sourcevalue`, `aloutput`, `companyid`, `postinaccount`, `ttype`, `recpay_id`)
+  VALUES (pTrnasID, pBillTransID, pSrNo, pDescription, pRateAmount, pOnAmount, pAmount, pRemark, pOutPutAmount, pALTransID, pACTransID, pExpression, pBehavior, pCalWithBill, pSourceValue, pALOutPut, pCompanyID, pPostInAccount, pTTYPE, precpay_id);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_Bill_Master`$$
+CREATE PROCEDURE `Insert_Bill_Master`(IN pTrnasID INT,
+  IN pVoucherNo VARCHAR(150),
+  IN pCoID INT,
+  IN pMenuType INT,
+  IN pAcTrnasID INT,
+  IN pGCODE VARCHAR(20),
+  IN pmnuAcTransID INT,
+  IN pBill VARCHAR(150),
+  IN pChalln VARCHAR(150),
+  IN pBillDate DATE,
+  IN pBrokerCode INT,
+  IN pTranportrCode VARCHAR(150),
+  IN pHasteCode VARCHAR(20),
+  IN pLRNumber VARCHAR(150),
+  IN pLRDate DATE,
+  IN pCaseNo VARCHAR(150),
+  IN pNoOfCases VARCHAR(150),
+  IN pWeight VARCHAR(150),
+  IN pFreight VARCHAR(150),
+  IN pDhara VARCHAR(255),
+  IN pPayDays DECIMAL(15,3),
+  IN pRemarks VARCHAR(150),
+  IN pNetAmount DECIMAL(15,3),
+  IN pActualNetAmount DECIMAL(15,3),
+  IN pOrderNo DECIMAL(15,3),
+  IN pOrderDate DATE,
+  IN pRecPayAmount DECIMAL(15,3),
+  IN pUserID INT,
+  IN pUpdatedUser INT,
+  IN pCreatedOn DATETIME,
+  IN pUpdatedOn DATETIME,
+  IN pSlipVoucher INT,
+  IN pUpd VARCHAR(150),
+  IN pEPTID INT,
+  IN pGAmt DECIMAL(15,3),
+  IN pDelivery DECIMAL(15,3),
+  IN pDestination VARCHAR(150),
+  IN pduedate DATE,
+  IN pbillno DECIMAL(15,3),
+  IN pchecker VARCHAR(150),
+  IN pchdt DATE,
+  IN pcheckdt DATE,
+  IN pgodown VARCHAR(150),
+  IN plotno VARCHAR(150),
+  IN pterms VARCHAR(150),
+  IN ptot_pcs DECIMAL(15,3),
+  IN ptot_qty DECIMAL(15,3),
+  IN pEXCNG_AMT DECIMAL(15,3),
+  IN pEXCNG_RATE DECIMAL(15,3),
+  IN pTAX_TYPE VARCHAR(150),
+  IN pINV_TYPE VARCHAR(150),
+  IN pact_recamt DECIMAL(15,3))
+BEGIN
+  INSERT INTO `billmaster` (`trnasid`, `voucherno`, `coid`, `menutype`, `actrnasid`, `gcode`, `mnuactransid`, `bill`, `challn`, `billdate`, `brokercode`, `tranportrcode`, `hastecode`, `lrnumber`, `lrdate`, `caseno`, `noofcases`, `weight`, `freight`, `dhara`, `paydays`, `remarks`, `netamount`, `actualnetamount`, `orderno`, `orderdate`, `recpayamount`, `userid`, `updateduser`, `createdon`, `updatedon`, `slipvoucher`, `upd`, `eptid`, `gamt`, `delivery`, `destination`, `duedate`, `billno`, `checker`, `chdt`, `checkdt`, `godown`, `lotno`, `terms`, `tot_pcs`, `tot_qty`, `excng_amt`, `excng_rate`, `tax_type`, `inv_type`, `act_recamt`)
+  VALUES (pTrnasID, pVoucherNo, pCoID, pMenuType, pAcTrnasID, pGCODE, pmnuAcTransID, pBill, pChalln, pBillDate, pBrokerCode, pTranportrCode, pHasteCode, pLRNumber, pLRDate, pCaseNo, pNoOfCases, pWeight, pFreight, pDhara, pPayDays, pRemarks, pNetAmount, pActualNetAmount, pOrderNo, pOrderDate, pRecPayAmount, pUserID, pUpdatedUser, pCreatedOn, pUpdatedOn, pSlipVoucher, pUpd, pEPTID, pGAmt, pDelivery, pDestination, pduedate, pbillno, pchecker, pchdt, pcheckdt, pgodown, plotno, pterms, ptot_pcs, ptot_qty, pEXCNG_AMT, pEXCNG_RATE, pTAX_TYPE, pINV_TYPE, pact_recamt);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_Bill_Reservation`$$
+CREATE PROCEDURE `Insert_Bill_Reservation`(IN pTrnasID INT,
+  IN pBillID INT,
+  IN pPCName VARCHAR(150),
+  IN pdrvSerial VARCHAR(150),
+  IN pUserID INT,
+  IN pmnuType VARCHAR(20),
+  IN pCompanyID INT)
+BEGIN
+  INSERT INTO `billreservation` (`trnasid`, `billid`, `pcname`, `drvserial`, `userid`, `mnutype`, `companyid`)
+  VALUES (pTrnasID, pBillID, pPCName, pdrvSerial, pUserID, pmnuType, pCompanyID);
+END$$
+
+DROP PROCEDURE IF EXISTS `INSERT_BILL_TRANSFER`$$
+CREATE PROCEDURE `INSERT_BILL_TRANSFER`(IN pTrnasID INT,
+  IN pVoucherNo VARCHAR(150),
+  IN pCoID INT,
+  IN pMenuType INT,
+  IN pmnuAcTransID INT,
+  IN pAcTrnasID INT,
+  IN pBill VARCHAR(150),
+  IN pChalln VARCHAR(150),
+  IN pchdt DATE,
+  IN pBillDate DATE,
+  IN pRemarks VARCHAR(150),
+  IN pNetAmount DECIMAL(15,3),
+  IN pActualNetAmount DECIMAL(15,3),
+  IN pUserID INT,
+  IN pCreatedOn DATETIME,
+  IN pSlipVoucher INT,
+  IN pEPTID INT,
+  IN pGAmt DECIMAL(15,3),
+  IN pbillno DECIMAL(15,3),
+  IN pEXCNG_RATE DECIMAL(15,3))
+BEGIN
+  INSERT INTO `billmaster` (`trnasid`, `voucherno`, `coid`, `menutype`, `mnuactransid`, `actrnasid`, `bill`, `challn`, `chdt`, `billdate`, `remarks`, `netamount`, `actualnetamount`, `userid`, `createdon`, `slipvoucher`, `eptid`, `gamt`, `billno`, `excng_rate`)
+  VALUES (pTrnasID, pVoucherNo, pCoID, pMenuType, pmnuAcTransID, pAcTrnasID, pBill, pChalln, pchdt, pBillDate, pRemarks, pNetAmount, pActualNetAmount, pUserID, pCreatedOn, pSlipVoucher, pEPTID, pGAmt, pbillno, pEXCNG_RATE);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_btransub`$$
+CREATE PROCEDURE `Insert_btransub`(IN pTRNASID INT,
+  IN pBILLID INT,
+  IN pITEM_ROW VARCHAR(255),
+  IN pSRNO INT,
+  IN pPCS DECIMAL(15,3),
+  IN pQTY DECIMAL(15,3))
+BEGIN
+  INSERT INTO `btransub` (`trnasid`, `billid`, `item_row`, `srno`, `pcs`, `qty`)
+  VALUES (pTRNASID, pBILLID, pITEM_ROW, pSRNO, pPCS, pQTY);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_ChequeMaster`$$
+CREATE PROCEDURE `Insert_ChequeMaster`(IN pTrnasID INT,
+  IN pBankAcID INT,
+  IN pAccountNo VARCHAR(150),
+  IN pChq_Serial_Starts DECIMAL(15,3),
+  IN pChq_Serial_Ends DECIMAL(15,3),
+  IN pCurrent_Chq_No DECIMAL(15,3),
+  IN pCompanyID INT)
+BEGIN
+  INSERT INTO `chequemaster` (`trnasid`, `bankacid`, `accountno`, `chq_serial_starts`, `chq_serial_ends`, `current_chq_no`, `companyid`)
+  VALUES (pTrnasID, pBankAcID, pAccountNo, pChq_Serial_Starts, pChq_Serial_Ends, pCurrent_Chq_No, pCompanyID);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_City`$$
+CREATE PROCEDURE `Insert_City`(IN pTrnasID INT,
+  IN pCityName VARCHAR(150),
+  IN pUserID INT,
+  IN pCreatedOn VARCHAR(150))
+BEGIN
+  INSERT INTO `citymaster` (`trnasid`, `cityname`, `userid`, `createdon`)
+  VALUES (pTrnasID, pCityName, pUserID, pCreatedOn);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_CompanyMaster`$$
+CREATE PROCEDURE `Insert_CompanyMaster`(IN pTrnasID INT,
+  IN pCoShtName VARCHAR(150),
+  IN pCoName VARCHAR(150),
+  IN pCoType VARCHAR(20),
+  IN pCoShopNo VARCHAR(150),
+  IN pCoStreetRd VARCHAR(150),
+  IN pCoOthers VARCHAR(150),
+  IN pCoCityCode VARCHAR(20),
+  IN pCoState VARCHAR(150),
+  IN pCoPhone VARCHAR(150),
+  IN pCoNatureBuss INT,
+  IN pCoPAN VARCHAR(150),
+  IN pCoTAN VARCHAR(150),
+  IN pCoStateTIN VARCHAR(150),
+  IN pCoCentralTIN VARCHAR(150),
+  IN pCoExciseNo VARCHAR(150),
+  IN pCoAYear VARCHAR(150),
+  IN pUserID INT,
+  IN pCreatedOn DATETIME,
+  IN pMasterCoID INT,
+  IN pShowAsMasterCo VARCHAR(150),
+  IN pCoPerson VARCHAR(150),
+  IN pCoMobile VARCHAR(150),
+  IN pCoEmail VARCHAR(150),
+  IN pCoFactAdd VARCHAR(150),
+  IN pdestination VARCHAR(150),
+  IN pdecimals VARCHAR(150),
+  IN paccode VARCHAR(150),
+  IN pfromdt DATE,
+  IN ptodate DATE,
+  IN pCITYNAME VARCHAR(150),
+  IN pGROUPNAME VARCHAR(150),
+  IN pCIN VARCHAR(150),
+  IN pBNK_DETAIL1 VARCHAR(150),
+  IN pBNK_DETAIL2 VARCHAR(150),
+  IN pSTAX DECIMAL(15,3),
+  IN pCALADAT VARCHAR(255),
+  IN pAUTO_PRETN VARCHAR(255),
+  IN pCoPin DECIMAL(15,3),
+  IN pSMS_UID VARCHAR(150),
+  IN pSMS_SDR_ID VARCHAR(150),
+  IN pSMS_KEY VARCHAR(150))
+BEGIN
+  INSERT INTO `companymaster` (`trnasid`, `coshtname`, `coname`, `cotype`, `coshopno`, `costreetrd`, `coothers`, `cocitycode`, `costate`, `cophone`, `conaturebuss`, `copan`, `cotan`, `costatetin`, `cocentraltin`, `coexciseno`, `coayear`, `userid`, `createdon`, `mastercoid`, `showasmasterco`, `coperson`, `comobile`, `coemail`, `cofactadd`, `destination`, `decimals`, `accode`, `fromdt`, `todate`, `cityname`, `groupname`, `cin`, `bnk_detail1`, `bnk_detail2`, `stax`, `caladat`, `auto_pretn`, `copin`, `sms_uid`, `sms_sdr_id`, `sms_key`)
+  VALUES (pTrnasID, pCoShtName, pCoName, pCoType, pCoShopNo, pCoStreetRd, pCoOthers, pCoCityCode, pCoState, pCoPhone, pCoNatureBuss, pCoPAN, pCoTAN, pCoStateTIN, pCoCentralTIN, pCoExciseNo, pCoAYear, pUserID, pCreatedOn, pMasterCoID, pShowAsMasterCo, pCoPerson, pCoMobile, pCoEmail, pCoFactAdd, pdestination, pdecimals, paccode, pfromdt, ptodate, pCITYNAME, pGROUPNAME, pCIN, pBNK_DETAIL1, pBNK_DETAIL2, pSTAX, pCALADAT, pAUTO_PRETN, pCoPin, pSMS_UID, pSMS_SDR_ID, pSMS_KEY);
+END$$
+
+DROP PROCEDURE IF EXISTS `insert_designmaster`$$
+CREATE PROCEDURE `insert_designmaster`(IN pTRNASID INT,
+  IN pCATTYPE VARCHAR(150),
+  IN pDESIGN VARCHAR(150),
+  IN pCUT VARCHAR(150),
+  IN pQUALITYID VARCHAR(150),
+  IN pQUALITY VARCHAR(150),
+  IN pPER VARCHAR(150),
+  IN pDESCRIPTION VARCHAR(150),
+  IN pRATE DECIMAL(15,3),
+  IN pCOSTRATE DECIMAL(15,3),
+  IN pPACK VARCHAR(150),
+  IN pIMAGE VARCHAR(150),
+  IN pBARCTAG VARCHAR(150),
+  IN pLRATE DECIMAL(15,3),
+  IN pOPBAL DECIMAL(15,3),
+  IN pINWARD DECIMAL(15,3),
+  IN pOUTWARD DECIMAL(15,3),
+  IN pBALANCE DECIMAL(15,3),
+  IN pAMOUNT DECIMAL(15,3),
+  IN pdtype VARCHAR(150),
+  IN pdwork VARCHAR(150),
+  IN pTPCOLR VARCHAR(150),
+  IN pBTMCOLR VARCHAR(150),
+  IN pDPTACOLR VARCHAR(150),
+  IN pACID INT,
+  IN pITMRATE DECIMAL(15,3),
+  IN pMARGIN DECIMAL(15,3),
+  IN pSTICH_CST DECIMAL(15,3),
+  IN pMISC_COST DECIMAL(15,3),
+  IN pHNDWK_COST DECIMAL(15,3),
+  IN pFBRC_TYPE VARCHAR(150),
+  IN pSTOCK DECIMAL(15,3))
+BEGIN
+  INSERT INTO `designmaster` (`trnasid`, `cattype`, `design`, `cut`, `qualityid`, `quality`, `per`, `description`, `rate`, `costrate`, `pack`, `image`, `barctag`, `lrate`, `opbal`, `inward`, `outward`, `balance`, `amount`, `dtype`, `dwork`, `tpcolr`, `btmcolr`, `dptacolr`, `acid`, `itmrate`, `margin`, `stich_cst`, `misc_cost`, `hndwk_cost`, `fbrc_type`, `stock`)
+  VALUES (pTRNASID, pCATTYPE, pDESIGN, pCUT, pQUALITYID, pQUALITY, pPER, pDESCRIPTION, pRATE, pCOSTRATE, pPACK, pIMAGE, pBARCTAG, pLRATE, pOPBAL, pINWARD, pOUTWARD, pBALANCE, pAMOUNT, pdtype, pdwork, pTPCOLR, pBTMCOLR, pDPTACOLR, pACID, pITMRATE, pMARGIN, pSTICH_CST, pMISC_COST, pHNDWK_COST, pFBRC_TYPE, pSTOCK);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_garretra`$$
+CREATE PROCEDURE `Insert_garretra`(IN pTrnasID INT,
+  IN pRecType INT,
+  IN pVoucherNo VARCHAR(150),
+  IN pBillID INT,
+  IN pBill VARCHAR(150),
+  IN pCompanyID INT,
+  IN pAcDate DATE,
+  IN pMenuType INT,
+  IN pAcTrnasID INT,
+  IN pRefAcTrnasID INT,
+  IN pGCODE VARCHAR(20),
+  IN pRefGCODE VARCHAR(20),
+  IN pDrAmount DECIMAL(15,3),
+  IN pCrAmount DECIMAL(15,3),
+  IN pRemarks VARCHAR(150),
+  IN pTallied VARCHAR(150),
+  IN pClearingDate DATE,
+  IN pSlips VARCHAR(150),
+  IN pPayDays DECIMAL(15,3),
+  IN pChequeNo VARCHAR(150),
+  IN pChequeDate DATE,
+  IN pTotalPcs DECIMAL(15,3),
+  IN pTotalQty DECIMAL(15,3),
+  IN pLessQty DECIMAL(15,3),
+  IN pUserID INT,
+  IN pPostingDate DATE,
+  IN pPartyStatus VARCHAR(150),
+  IN pALCode INT,
+  IN pALRate DECIMAL(15,3),
+  IN pALOnAmount DECIMAL(15,3),
+  IN pbcd VARCHAR(20),
+  IN pEPTID INT,
+  IN pAcYear VARCHAR(255),
+  IN prpbills VARCHAR(255),
+  IN pAL_TYPE VARCHAR(150),
+  IN pGODOWN VARCHAR(150))
+BEGIN
+  INSERT INTO `garretra` (`trnasid`, `rectype`, `voucherno`, `billid`, `bill`, `companyid`, `acdate`, `menutype`, `actrnasid`, `refactrnasid`, `gcode`, `refgcode`, `dramount`, `cramount`, `remarks`, `tallied`, `clearingdate`, `slips`, `paydays`, `chequeno`, `chequedate`, `totalpcs`, `totalqty`, `lessqty`, `userid`, `postingdate`, `partystatus`, `alcode`, `alrate`, `alonamount`, `bcd`, `eptid`, `acyear`, `rpbills`, `al_type`, `godown`)
+  VALUES (pTrnasID, pRecType, pVoucherNo, pBillID, pBill, pCompanyID, pAcDate, pMenuType, pAcTrnasID, pRefAcTrnasID, pGCODE, pRefGCODE, pDrAmount, pCrAmount, pRemarks, pTallied, pClearingDate, pSlips, pPayDays, pChequeNo, pChequeDate, pTotalPcs, pTotalQty, pLessQty, pUserID, pPostingDate, pPartyStatus, pALCode, pALRate, pALOnAmount, pbcd, pEPTID, pAcYear, prpbills, pAL_TYPE, pGODOWN);
+END$$
+
+DROP PROCEDURE IF EXISTS `insert_garretra_agency`$$
+CREATE PROCEDURE `insert_garretra_agency`(IN pTrnasID INT,
+  IN pRecType INT,
+  IN pVoucherNo VARCHAR(150),
+  IN pBillID INT,
+  IN pBill VARCHAR(150),
+  IN pCompanyID INT,
+  IN pAcDate DATE,
+  IN pMenuType INT,
+  IN pAcTrnasID INT,
+  IN pRefAcTrnasID INT,
+  IN pGCODE VARCHAR(20),
+  IN pRefGCODE VARCHAR(20),
+  IN pDrAmount DECIMAL(15,3),
+  IN pCrAmount DECIMAL(15,3),
+  IN pPayDays DECIMAL(15,3),
+  IN pChequeNo VARCHAR(150),
+  IN pChequeDate DATE,
+  IN pClearingDate DATE,
+  IN pTotalPcs DECIMAL(15,3),
+  IN pTotalQty DECIMAL(15,3),
+  IN pLessQty DECIMAL(15,3),
+  IN pRemarks VARCHAR(150),
+  IN pTallied VARCHAR(150),
+  IN pUserID INT,
+  IN pPostingDate DATE,
+  IN pSlips VARCHAR(150),
+  IN pPartyStatus VARCHAR(150),
+  IN pALCode INT,
+  IN pALRate DECIMAL(15,3),
+  IN pALOnAmount DECIMAL(15,3),
+  IN pbcd VARCHAR(20),
+  IN pEPTID INT,
+  IN pAcYear VARCHAR(150),
+  IN prpbills VARCHAR(255),
+  IN pslipid INT)
+BEGIN
+  INSERT INTO `garretra_agency` (`trnasid`, `rectype`, `voucherno`, `billid`, `bill`, `companyid`, `acdate`, `menutype`, `actrnasid`, `refactrnasid`, `gcode`, `refgcode`, `dramount`, `cramount`, `paydays`, `chequeno`, `chequedate`, `clearingdate`, `totalpcs`, `totalqty`, `lessqty`, `remarks`, `tallied`, `userid`, `postingdate`, `slips`, `partystatus`, `alcode`, `alrate`, `alonamount`, `bcd`, `eptid`, `acyear`, `rpbills`, `slipid`)
+  VALUES (pTrnasID, pRecType, pVoucherNo, pBillID, pBill, pCompanyID, pAcDate, pMenuType, pAcTrnasID, pRefAcTrnasID, pGCODE, pRefGCODE, pDrAmount, pCrAmount, pPayDays, pChequeNo, pChequeDate, pClearingDate, pTotalPcs, pTotalQty, pLessQty, pRemarks, pTallied, pUserID, pPostingDate, pSlips, pPartyStatus, pALCode, pALRate, pALOnAmount, pbcd, pEPTID, pAcYear, prpbills, pslipid);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_garretra_opt`$$
+CREATE PROCEDURE `Insert_garretra_opt`(IN poptname VARCHAR(150),
+  IN poptval VARCHAR(255),
+  IN poptdesc VARCHAR(150),
+  IN piscomp VARCHAR(255),
+  IN pcompanyid INT)
+BEGIN
+  INSERT INTO `garretra_opt` (`optname`, `optval`, `optdesc`, `iscomp`, `companyid`)
+  VALUES (poptname, poptval, poptdesc, piscomp, pcompanyid);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_getvourcherno`$$
+CREATE PROCEDURE `Insert_getvourcherno`(IN pTrnasID INT,
+  IN pdrvSerial VARCHAR(150),
+  IN pVouchrNo VARCHAR(150),
+  IN pBillNo VARCHAR(150),
+  IN pMenuType INT,
+  IN pCoID INT)
+BEGIN
+  INSERT INTO `getvourcherno` (`trnasid`, `drvserial`, `vouchrno`, `billno`, `menutype`, `coid`)
+  VALUES (pTrnasID, pdrvSerial, pVouchrNo, pBillNo, pMenuType, pCoID);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_Haste`$$
+CREATE PROCEDURE `Insert_Haste`(IN pTrnasID INT,
+  IN pHasteDesc VARCHAR(150))
+BEGIN
+  INSERT INTO `hastemaster` (`trnasid`, `hastedesc`)
+  VALUES (pTrnasID, pHasteDesc);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_inputdesign_child`$$
+CREATE PROCEDURE `Insert_inputdesign_child`(IN pTrnasID INT,
+  IN pMasterTransID INT,
+  IN pColText VARCHAR(150),
+  IN pColWidth_800 VARCHAR(255),
+  IN pColWidth_Other DECIMAL(15,3),
+  IN pShowSum VARCHAR(255),
+  IN pColDBField VARCHAR(255),
+  IN pColFormula VARCHAR(255),
+  IN pEditable VARCHAR(255),
+  IN pskip VARCHAR(255),
+  IN pColDataType VARCHAR(20),
+  IN pColOrder VARCHAR(255),
+  IN pShowingFormula VARCHAR(255),
+  IN pShowInBill VARCHAR(255),
+  IN pdecimals VARCHAR(255),
+  IN pcolcombo VARCHAR(255),
+  IN pcolType VARCHAR(150))
+BEGIN
+  INSERT INTO `inputdesign_child` (`trnasid`, `mastertransid`, `coltext`, `colwidth_800`, `colwidth_other`, `showsum`, `coldbfield`, `colformula`, `editable`, `skip`, `coldatatype`, `colorder`, `showingformula`, `showinbill`, `decimals`, `colcombo`, `coltype`)
+  VALUES (pTrnasID, pMasterTransID, pColText, pColWidth_800, pColWidth_Other, pShowSum, pColDBField, pColFormula, pEditable, pskip, pColDataType, pColOrder, pShowingFormula, pShowInBill, pdecimals, pcolcombo, pcolType);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_inputdesign_master`$$
+CREATE PROCEDURE `Insert_inputdesign_master`(IN pTrnasID INT,
+  IN pCompanyID INT,
+  IN pPadName VARCHAR(150),
+  IN pSourceTransMenuName VARCHAR(150),
+  IN pnaturecode VARCHAR(20))
+BEGIN
+  INSERT INTO `inputdesign_master` (`trnasid`, `companyid`, `padname`, `sourcetransmenuname`, `naturecode`)
+  VALUES (pTrnasID, pCompanyID, pPadName, pSourceTransMenuName, pnaturecode);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_item_rlvl`$$
+CREATE PROCEDURE `Insert_item_rlvl`(IN pTRNASID INT,
+  IN pITEMCODE DECIMAL(15,3),
+  IN pSCREEN VARCHAR(150),
+  IN pPER DECIMAL(15,3),
+  IN pRATE DECIMAL(15,3),
+  IN pMRP DECIMAL(15,3),
+  IN pRLEVEL VARCHAR(150))
+BEGIN
+  INSERT INTO `item_rlvl` (`trnasid`, `itemcode`, `screen`, `per`, `rate`, `mrp`, `rlevel`)
+  VALUES (pTRNASID, pITEMCODE, pSCREEN, pPER, pRATE, pMRP, pRLEVEL);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_item_sub`$$
+CREATE PROCEDURE `Insert_item_sub`(IN pTRNASID INT,
+  IN pPARENT_ITM_ID INT,
+  IN pITEM_ID INT,
+  IN pITEMNAME VARCHAR(150),
+  IN pCOMPANYID INT,
+  IN pPCS DECIMAL(15,3),
+  IN pQTY DECIMAL(15,3),
+  IN pPER DECIMAL(15,3),
+  IN pITEMRATE DECIMAL(15,3),
+  IN pUSER_ID INT)
+BEGIN
+  INSERT INTO `item_sub` (`trnasid`, `parent_itm_id`, `item_id`, `itemname`, `companyid`, `pcs`, `qty`, `per`, `itemrate`, `user_id`)
+  VALUES (pTRNASID, pPARENT_ITM_ID, pITEM_ID, pITEMNAME, pCOMPANYID, pPCS, pQTY, pPER, pITEMRATE, pUSER_ID);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_ItemMaster`$$
+CREATE PROCEDURE `Insert_ItemMaster`(IN pTRNASID INT,
+  IN pITEMNAME VARCHAR(150),
+  IN pITEMDESC VARCHAR(150),
+  IN pITEMRATE DECIMAL(15,3),
+  IN pITEMSALERATE DECIMAL(15,3),
+  IN pRETAIL_RATE DECIMAL(15,3),
+  IN pGPNAME VARCHAR(150),
+  IN pCOMPANYID INT,
+  IN pCUT DECIMAL(15,3),
+  IN pPER VARCHAR(150),
+  IN pITCODE VARCHAR(150),
+  IN pPACK INT,
+  IN pBATCHNO VARCHAR(150),
+  IN pHSNCODE VARCHAR(150),
+  IN pSTOCK INT,
+  IN pSUBGRPID INT,
+  IN pENABLE_VAT VARCHAR(150),
+  IN pADDLESS_ID INT,
+  IN pADDLESS_AC_ID INT,
+  IN pADDLESS_DESC VARCHAR(150),
+  IN pKIND VARCHAR(255),
+  IN pCAL_BILL_AMT DECIMAL(15,3),
+  IN pPOST VARCHAR(150),
+  IN pITEMVATPER DECIMAL(15,3),
+  IN pRATEINCOFVAT VARCHAR(150),
+  IN pRL_01 DECIMAL(15,3),
+  IN pRL_02 DECIMAL(15,3),
+  IN pRL_03 DECIMAL(15,3),
+  IN pRL_04 DECIMAL(15,3),
+  IN pRL_05 DECIMAL(15,3),
+  IN pWIDTH DECIMAL(15,3),
+  IN pLENGTHS DECIMAL(15,3),
+  IN pSIZES DECIMAL(15,3),
+  IN pCOLOUR VARCHAR(150),
+  IN pBRAND VARCHAR(150),
+  IN pMTRDTAIL VARCHAR(150),
+  IN pGST_SGR DECIMAL(15,3),
+  IN pGCES_ALID INT)
+BEGIN
+  INSERT INTO `itemmaster` (`trnasid`, `itemname`, `itemdesc`, `itemrate`, `itemsalerate`, `retail_rate`, `gpname`, `companyid`, `cut`, `per`, `itcode`, `pack`, `batchno`, `hsncode`, `stock`, `subgrpid`, `enable_vat`, `addless_id`, `addless_ac_id`, `addless_desc`, `kind`, `cal_bill_amt`, `post`, `itemvatper`, `rateincofvat`, `rl_01`, `rl_02`, `rl_03`, `rl_04`, `rl_05`, `width`, `lengths`, `sizes`, `colour`, `brand`, `mtrdtail`, `gst_sgr`, `gces_alid`)
+  VALUES (pTRNASID, pITEMNAME, pITEMDESC, pITEMRATE, pITEMSALERATE, pRETAIL_RATE, pGPNAME, pCOMPANYID, pCUT, pPER, pITCODE, pPACK, pBATCHNO, pHSNCODE, pSTOCK, pSUBGRPID, pENABLE_VAT, pADDLESS_ID, pADDLESS_AC_ID, pADDLESS_DESC, pKIND, pCAL_BILL_AMT, pPOST, pITEMVATPER, pRATEINCOFVAT, pRL_01, pRL_02, pRL_03, pRL_04, pRL_05, pWIDTH, pLENGTHS, pSIZES, pCOLOUR, pBRAND, pMTRDTAIL, pGST_SGR, pGCES_ALID);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_journaltrn`$$
+CREATE PROCEDURE `Insert_journaltrn`(IN pTrnasID INT,
+  IN pVoucherNo VARCHAR(150),
+  IN pSlipNo VARCHAR(150),
+  IN pmnuType INT,
+  IN pCompanyID VARCHAR(150),
+  IN pTransDate DATE,
+  IN pUserID INT,
+  IN pslip VARCHAR(150),
+  IN pbillcheq VARCHAR(255),
+  IN pAUTO_POST VARCHAR(150))
+BEGIN
+  INSERT INTO `journaltrn` (`trnasid`, `voucherno`, `slipno`, `mnutype`, `companyid`, `transdate`, `userid`, `slip`, `billcheq`, `auto_post`)
+  VALUES (pTrnasID, pVoucherNo, pSlipNo, pmnuType, pCompanyID, pTransDate, pUserID, pslip, pbillcheq, pAUTO_POST);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_journaltrn_trans`$$
+CREATE PROCEDURE `Insert_journaltrn_trans`(IN pTrnasID INT,
+  IN pMasterTransID INT,
+  IN pRemarks VARCHAR(150),
+  IN pMainAcID INT,
+  IN pPartyAcID INT,
+  IN pDebit VARCHAR(150),
+  IN pAmount DECIMAL(15,3),
+  IN pSrNo INT,
+  IN pbillid INT,
+  IN palcode VARCHAR(20),
+  IN palrate DECIMAL(15,3),
+  IN palonamount DECIMAL(15,3),
+  IN pbbalance DECIMAL(15,3),
+  IN pcrremark VARCHAR(150))
+BEGIN
+  INSERT INTO `journaltrn_trans` (`trnasid`, `mastertransid`, `remarks`, `mainacid`, `partyacid`, `debit`, `amount`, `srno`, `billid`, `alcode`, `alrate`, `alonamount`, `bbalance`, `crremark`)
+  VALUES (pTrnasID, pMasterTransID, pRemarks, pMainAcID, pPartyAcID, pDebit, pAmount, pSrNo, pbillid, palcode, palrate, palonamount, pbbalance, pcrremark);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_messaging`$$
+CREATE PROCEDURE `Insert_messaging`(IN pTrnasID INT,
+  IN pyrname VARCHAR(150),
+  IN pemail VARCHAR(150),
+  IN pinmailserver VARCHAR(150),
+  IN pinmsport VARCHAR(150),
+  IN poutmailserver VARCHAR(150),
+  IN poutmsport VARCHAR(150),
+  IN pusername VARCHAR(150),
+  IN ppassw VARCHAR(150),
+  IN pelssl VARCHAR(255),
+  IN pdefcredntial VARCHAR(255),
+  IN pcoid INT,
+  IN pconame VARCHAR(150),
+  IN pcophone VARCHAR(150),
+  IN pemailenbl VARCHAR(150),
+  IN pSMTPRescheck VARCHAR(255),
+  IN psmsenbl VARCHAR(255),
+  IN poutmstype VARCHAR(150),
+  IN pbillmailing VARCHAR(255))
+BEGIN
+  INSERT INTO `messaging` (`trnasid`, `yrname`, `email`, `inmailserver`, `inmsport`, `outmailserver`, `outmsport`, `username`, `passw`, `elssl`, `defcredntial`, `coid`, `coname`, `cophone`, `emailenbl`, `smtprescheck`, `smsenbl`, `outmstype`, `billmailing`)
+  VALUES (pTrnasID, pyrname, pemail, pinmailserver, pinmsport, poutmailserver, poutmsport, pusername, ppassw, pelssl, pdefcredntial, pcoid, pconame, pcophone, pemailenbl, pSMTPRescheck, psmsenbl, poutmstype, pbillmailing);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_MnuMaster`$$
+CREATE PROCEDURE `Insert_MnuMaster`(IN pTrnasID INT,
+  IN pshortentry DECIMAL(15,3),
+  IN pdesignwise VARCHAR(255),
+  IN pMenuDesc VARCHAR(150),
+  IN pMenuType INT,
+  IN pAcTrnasID INT,
+  IN pCompanyID INT,
+  IN pShowAsMenu VARCHAR(255),
+  IN pTemplateID INT,
+  IN pmenu_for VARCHAR(150),
+  IN ptultip VARCHAR(255),
+  IN pref_account INT,
+  IN ptaka_wise VARCHAR(255),
+  IN pParantMenu VARCHAR(150),
+  IN ptrans_type VARCHAR(150),
+  IN pout_after_purch VARCHAR(255),
+  IN pstktypes VARCHAR(255),
+  IN pmtype VARCHAR(20),
+  IN pewaygen VARCHAR(150),
+  IN psw_gstr1 VARCHAR(150),
+  IN pcatlgorder VARCHAR(255),
+  IN pchkacp VARCHAR(255))
+BEGIN
+  INSERT INTO `menumaster` (`trnasid`, `shortentry`, `designwise`, `menudesc`, `menutype`, `actrnasid`, `companyid`, `showasmenu`, `templateid`, `menu_for`, `tultip`, `ref_account`, `taka_wise`, `parantmenu`, `trans_type`, `out_after_purch`, `stktypes`, `mtype`, `ewaygen`, `sw_gstr1`, `catlgorder`, `chkacp`)
+  VALUES (pTrnasID, pshortentry, pdesignwise, pMenuDesc, pMenuType, pAcTrnasID, pCompanyID, pShowAsMenu, pTemplateID, pmenu_for, ptultip, pref_account, ptaka_wise, pParantMenu, ptrans_type, pout_after_purch, pstktypes, pmtype, pewaygen, psw_gstr1, pcatlgorder, pchkacp);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_opbaltmp`$$
+CREATE PROCEDURE `Insert_opbaltmp`(IN pldgrUniqid VARCHAR(150),
+  IN pdrvserial VARCHAR(150),
+  IN pfromdt DATE,
+  IN pstartyear VARCHAR(255))
+BEGIN
+  INSERT INTO `opbaltmp` (`ldgruniqid`, `drvserial`, `fromdt`, `startyear`)
+  VALUES (pldgrUniqid, pdrvserial, pfromdt, pstartyear);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_ProductionMst`$$
+CREATE PROCEDURE `Insert_ProductionMst`(IN pTrnasid VARCHAR(150),
+  IN pEntryDate DATE,
+  IN pItemId INT,
+  IN pColour VARCHAR(150),
+  IN pUnits DECIMAL(15,3),
+  IN pBoxNo VARCHAR(150),
+  IN pGrossWt DECIMAL(15,3),
+  IN pLotNo VARCHAR(150),
+  IN pTareWt DECIMAL(15,3),
+  IN pTwist VARCHAR(150),
+  IN pNetWt DECIMAL(15,3),
+  IN pCrtWght DECIMAL(15,3),
+  IN pTarePerc DECIMAL(15,3),
+  IN pparty VARCHAR(150),
+  IN pDenier VARCHAR(150),
+  IN pcolorno VARCHAR(150),
+  IN pAcTransId INT,
+  IN pcolorid INT,
+  IN pUpd VARCHAR(150),
+  IN pPROVHNO DECIMAL(15,3),
+  IN pprodid INT)
+BEGIN
+  INSERT INTO `productionmst` (`trnasid`, `entrydate`, `itemid`, `colour`, `units`, `boxno`, `grosswt`, `lotno`, `tarewt`, `twist`, `netwt`, `crtwght`, `tareperc`, `party`, `denier`, `colorno`, `actransid`, `colorid`, `upd`, `provhno`, `prodid`)
+  VALUES (pTrnasid, pEntryDate, pItemId, pColour, pUnits, pBoxNo, pGrossWt, pLotNo, pTareWt, pTwist, pNetWt, pCrtWght, pTarePerc, pparty, pDenier, pcolorno, pAcTransId, pcolorid, pUpd, pPROVHNO, pprodid);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_recdtrn`$$
+CREATE PROCEDURE `Insert_recdtrn`(IN pTrnasID INT,
+  IN pVoucherNo VARCHAR(150),
+  IN pmnuType VARCHAR(20),
+  IN pmnuAcTransID INT,
+  IN pAcTransID INT,
+  IN pGCODE VARCHAR(20),
+  IN pCompanyID INT,
+  IN pSlipNo VARCHAR(150),
+  IN pTransDate DATE,
+  IN pPartEntry VARCHAR(150),
+  IN pUserID INT,
+  IN pCreatedOn DATETIME,
+  IN pAmount DECIMAL(15,3),
+  IN pRemarks VARCHAR(150),
+  IN pslip VARCHAR(255),
+  IN pBANK VARCHAR(150),
+  IN pBNO VARCHAR(150),
+  IN pCHQ_NO VARCHAR(150),
+  IN pCHQ_DT DATE,
+  IN pCLG_DT DATE,
+  IN pROW_ID INT,
+  IN pACALIAS VARCHAR(150),
+  IN pAUTO_POST VARCHAR(150),
+  IN pCHQ_RET VARCHAR(150),
+  IN pCHQRET_VHID INT)
+BEGIN
+  INSERT INTO `recdtrn` (`trnasid`, `voucherno`, `mnutype`, `mnuactransid`, `actransid`, `gcode`, `companyid`, `slipno`, `transdate`, `partentry`, `userid`, `createdon`, `amount`, `remarks`, `slip`, `bank`, `bno`, `chq_no`, `chq_dt`, `clg_dt`, `row_id`, `acalias`, `auto_post`, `chq_ret`, `chqret_vhid`)
+  VALUES (pTrnasID, pVoucherNo, pmnuType, pmnuAcTransID, pAcTransID, pGCODE, pCompanyID, pSlipNo, pTransDate, pPartEntry, pUserID, pCreatedOn, pAmount, pRemarks, pslip, pBANK, pBNO, pCHQ_NO, pCHQ_DT, pCLG_DT, pROW_ID, pACALIAS, pAUTO_POST, pCHQ_RET, pCHQRET_VHID);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_recdtrn_ag`$$
+CREATE PROCEDURE `Insert_recdtrn_ag`(IN pTrnasID INT,
+  IN pVoucherNo VARCHAR(150),
+  IN pmnuType INT,
+  IN pmnuAcTransID INT,
+  IN pAcTransID INT,
+  IN pGCODE VARCHAR(20),
+  IN pCompanyID INT,
+  IN pSlipNo VARCHAR(150),
+  IN pTransDate DATE,
+  IN pPartEntry VARCHAR(255),
+  IN pUserID INT,
+  IN pCreatedOn DATETIME,
+  IN pAmount DECIMAL(15,3),
+  IN pRemarks VARCHAR(150),
+  IN pslip VARCHAR(255),
+  IN pselectedbillno VARCHAR(150),
+  IN pBrokPer DECIMAL(15,3),
+  IN pBrokAmt DECIMAL(15,3),
+  IN pbrok DECIMAL(15,3),
+  IN pRecived DECIMAL(15,3),
+  IN pDeducted DECIMAL(15,3),
+  IN pBrkDate DATE,
+  IN pDiscAmt DECIMAL(15,3),
+  IN pBalance DECIMAL(15,3),
+  IN pFullPaid VARCHAR(150),
+  IN pDDNO VARCHAR(150),
+  IN pDDAMT DECIMAL(15,3),
+  IN pDDADJAMT DECIMAL(15,3),
+  IN pDDBALAMT DECIMAL(15,3),
+  IN pDDDATE DATE,
+  IN pbrokcomp DECIMAL(15,3),
+  IN pBRKCHLNID INT,
+  IN pCOMM_FRM_CUST DECIMAL(15,3),
+  IN ppaytime DATETIME,
+  IN pRGDISP_ID INT,
+  IN pPERSON VARCHAR(255),
+  IN pGSTAMT DECIMAL(15,3),
+  IN pCOMM_MODE VARCHAR(150),
+  IN pgst_perc DECIMAL(15,3),
+  IN prgadv_voucher VARCHAR(255),
+  IN pavgdays DECIMAL(15,3))
+BEGIN
+  INSERT INTO `recdtrn_ag` (`trnasid`, `voucherno`, `mnutype`, `mnuactransid`, `actransid`, `gcode`, `companyid`, `slipno`, `transdate`, `partentry`, `userid`, `createdon`, `amount`, `remarks`, `slip`, `selectedbillno`, `brokper`, `brokamt`, `brok`, `recived`, `deducted`, `brkdate`, `discamt`, `balance`, `fullpaid`, `ddno`, `ddamt`, `ddadjamt`, `ddbalamt`, `dddate`, `brokcomp`, `brkchlnid`, `comm_frm_cust`, `paytime`, `rgdisp_id`, `person`, `gstamt`, `comm_mode`, `gst_perc`, `rgadv_voucher`, `avgdays`)
+  VALUES (pTrnasID, pVoucherNo, pmnuType, pmnuAcTransID, pAcTransID, pGCODE, pCompanyID, pSlipNo, pTransDate, pPartEntry, pUserID, pCreatedOn, pAmount, pRemarks, pslip, pselectedbillno, pBrokPer, pBrokAmt, pbrok, pRecived, pDeducted, pBrkDate, pDiscAmt, pBalance, pFullPaid, pDDNO, pDDAMT, pDDADJAMT, pDDBALAMT, pDDDATE, pbrokcomp, pBRKCHLNID, pCOMM_FRM_CUST, ppaytime, pRGDISP_ID, pPERSON, pGSTAMT, pCOMM_MODE, pgst_perc, prgadv_voucher, pavgdays);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_recdtrn_trans`$$
+CREATE PROCEDURE `Insert_recdtrn_trans`(IN pTrnasID VARCHAR(20),
+  IN pSlipID VARCHAR(150),
+  IN pSrNo INT,
+  IN pBillID INT,
+  IN pBillOrChqDate DATE,
+  IN pBillOrCheqNo VARCHAR(150),
+  IN pTypeItem VARCHAR(150),
+  IN pTypeID INT,
+  IN pRemarks VARCHAR(150),
+  IN pSDorRateAmt DECIMAL(15,3),
+  IN pIntPerOrOnAmt DECIMAL(15,3),
+  IN pBalance DECIMAL(15,3),
+  IN pALTransID INT,
+  IN pALExpression VARCHAR(150),
+  IN pALAmount DECIMAL(15,3),
+  IN pALOutPut DECIMAL(15,3),
+  IN pALBehavior VARCHAR(150),
+  IN pALKind VARCHAR(150),
+  IN pALAccID INT,
+  IN pDrAmount DECIMAL(15,3),
+  IN pCrAmount DECIMAL(15,3),
+  IN pOldSlipNo DECIMAL(15,3),
+  IN pBroker VARCHAR(150),
+  IN pBillNo VARCHAR(150),
+  IN pTDSAmount DECIMAL(15,3),
+  IN pTotalPcs DECIMAL(15,3),
+  IN pTotalQty DECIMAL(15,3),
+  IN pTotalDays DECIMAL(15,3),
+  IN pDharaDays DECIMAL(15,3),
+  IN pIntDisAmount DECIMAL(15,3),
+  IN pbankname VARCHAR(150),
+  IN pcomision DECIMAL(15,3),
+  IN pSLIP VARCHAR(150),
+  IN pbcd DECIMAL(15,3),
+  IN pbremark VARCHAR(150),
+  IN pdcnote DECIMAL(15,3))
+BEGIN
+  INSERT INTO `recdtrn_trans` (`trnasid`, `slipid`, `srno`, `billid`, `billorchqdate`, `billorcheqno`, `typeitem`, `typeid`, `remarks`, `sdorrateamt`, `intperoronamt`, `balance`, `altransid`, `alexpression`, `alamount`, `aloutput`, `albehavior`, `alkind`, `alaccid`, `dramount`, `cramount`, `oldslipno`, `broker`, `billno`, `tdsamount`, `totalpcs`, `totalqty`, `totaldays`, `dharadays`, `intdisamount`, `bankname`, `comision`, `slip`, `bcd`, `bremark`, `dcnote`)
+  VALUES (pTrnasID, pSlipID, pSrNo, pBillID, pBillOrChqDate, pBillOrCheqNo, pTypeItem, pTypeID, pRemarks, pSDorRateAmt, pIntPerOrOnAmt, pBalance, pALTransID, pALExpression, pALAmount, pALOutPut, pALBehavior, pALKind, pALAccID, pDrAmount, pCrAmount, pOldSlipNo, pBroker, pBillNo, pTDSAmount, pTotalPcs, pTotalQty, pTotalDays, pDharaDays, pIntDisAmount, pbankname, pcomision, pSLIP, pbcd, pbremark, pdcnote);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_recdtrn_trans_ag`$$
+CREATE PROCEDURE `Insert_recdtrn_trans_ag`(IN pTrnasID INT,
+  IN pSlipID INT,
+  IN pSrNo INT,
+  IN pBillID INT,
+  IN pBillOrChqDate DATE,
+  IN pBillOrCheqNo VARCHAR(150),
+  IN pTypeItem VARCHAR(255),
+  IN pTypeID INT,
+  IN pRemarks VARCHAR(150),
+  IN pSDorRateAmt DECIMAL(15,3),
+  IN pIntPerOrOnAmt DECIMAL(15,3),
+  IN pDrAmount DECIMAL(15,3),
+  IN pCrAmount DECIMAL(15,3),
+  IN pBalance DECIMAL(15,3),
+  IN pALTransID INT,
+  IN pALExpression VARCHAR(150),
+  IN pALAmount DECIMAL(15,3),
+  IN pALOutPut DECIMAL(15,3),
+  IN pALBehavior VARCHAR(150),
+  IN pALKind VARCHAR(150),
+  IN pALAccID INT,
+  IN pBroker VARCHAR(150),
+  IN pBillNo VARCHAR(150),
+  IN pTDSAmount DECIMAL(15,3),
+  IN pTotalPcs DECIMAL(15,3),
+  IN pTotalQty DECIMAL(15,3),
+  IN pTotalDays DECIMAL(15,3),
+  IN pDharaDays DECIMAL(15,3),
+  IN pIntDisAmount DECIMAL(15,3),
+  IN poldslipno VARCHAR(150),
+  IN pALCalWithBillAmt VARCHAR(150),
+  IN pbankid INT,
+  IN pCHQ_ISSUED DECIMAL(15,3),
+  IN pCHQ_SRNO INT,
+  IN pRG_ISSUED DECIMAL(15,3),
+  IN pESRNO DECIMAL(15,3),
+  IN pRGPVHID INT,
+  IN pLRNO VARCHAR(150),
+  IN pTRANSPRT VARCHAR(150),
+  IN pTRNSPID INT,
+  IN pEXPAYUPD VARCHAR(150),
+  IN pRGDISPID INT,
+  IN precd_amt_div DECIMAL(15,3))
+BEGIN
+  INSERT INTO `recdtrn_trans_ag` (`trnasid`, `slipid`, `srno`, `billid`, `billorchqdate`, `billorcheqno`, `typeitem`, `typeid`, `remarks`, `sdorrateamt`, `intperoronamt`, `dramount`, `cramount`, `balance`, `altransid`, `alexpression`, `alamount`, `aloutput`, `albehavior`, `alkind`, `alaccid`, `broker`, `billno`, `tdsamount`, `totalpcs`, `totalqty`, `totaldays`, `dharadays`, `intdisamount`, `oldslipno`, `alcalwithbillamt`, `bankid`, `chq_issued`, `chq_srno`, `rg_issued`, `esrno`, `rgpvhid`, `lrno`, `transprt`, `trnspid`, `expayupd`, `rgdispid`, `recd_amt_div`)
+  VALUES (pTrnasID, pSlipID, pSrNo, pBillID, pBillOrChqDate, pBillOrCheqNo, pTypeItem, pTypeID, pRemarks, pSDorRateAmt, pIntPerOrOnAmt, pDrAmount, pCrAmount, pBalance, pALTransID, pALExpression, pALAmount, pALOutPut, pALBehavior, pALKind, pALAccID, pBroker, pBillNo, pTDSAmount, pTotalPcs, pTotalQty, pTotalDays, pDharaDays, pIntDisAmount, poldslipno, pALCalWithBillAmt, pbankid, pCHQ_ISSUED, pCHQ_SRNO, pRG_ISSUED, pESRNO, pRGPVHID, pLRNO, pTRANSPRT, pTRNSPID, pEXPAYUPD, pRGDISPID, precd_amt_div);
+END$$
+
+DROP PROCEDURE IF EXISTS `insert_reservevh_agency`$$
+CREATE PROCEDURE `insert_reservevh_agency`(IN pTrnasID INT,
+  IN pdrvserial VARCHAR(150),
+  IN ppcname VARCHAR(150),
+  IN puserid INT,
+  IN pvhdate DATE,
+  IN pmenutype INT)
+BEGIN
+  INSERT INTO `reservevh_agency` (`trnasid`, `drvserial`, `pcname`, `userid`, `vhdate`, `menutype`)
+  VALUES (pTrnasID, pdrvserial, ppcname, puserid, pvhdate, pmenutype);
+END$$
+
+DROP PROCEDURE IF EXISTS `insert_takas`$$
+CREATE PROCEDURE `insert_takas`(IN ptrnasid INT,
+  IN ptakarow VARCHAR(255),
+  IN puid VARCHAR(20),
+  IN ptrtype VARCHAR(150),
+  IN pbillid VARCHAR(150),
+  IN plotno VARCHAR(150),
+  IN pdpcs DECIMAL(15,3),
+  IN pdqty DECIMAL(15,3),
+  IN pcpcs DECIMAL(15,3),
+  IN pcqty DECIMAL(15,3),
+  IN pppcs DECIMAL(15,3),
+  IN ppqty DECIMAL(15,3),
+  IN pspcs DECIMAL(15,3),
+  IN psqty DECIMAL(15,3),
+  IN ppcs DECIMAL(15,3),
+  IN pqty DECIMAL(15,3),
+  IN pSHORT DECIMAL(15,3),
+  IN pSHRT_PER DECIMAL(15,3),
+  IN pcontakarow VARCHAR(150),
+  IN ptaka DECIMAL(15,3),
+  IN pitemcode VARCHAR(150),
+  IN prate DECIMAL(15,3),
+  IN pamount DECIMAL(15,3),
+  IN ptp DECIMAL(15,3),
+  IN pWEIGHT DECIMAL(15,3),
+  IN pCHKMTRS DECIMAL(15,3),
+  IN pCHKKG DECIMAL(15,3),
+  IN pMTRSDIFF DECIMAL(15,3),
+  IN pKGDIFF DECIMAL(15,3),
+  IN pWASTE DECIMAL(15,3),
+  IN pubillid INT,
+  IN pTAKANO DECIMAL(15,3),
+  IN pTP_DESC VARCHAR(150),
+  IN pPCHALN VARCHAR(150),
+  IN pBSRNO DECIMAL(15,3))
+BEGIN
+  INSERT INTO `takas` (`trnasid`, `takarow`, `uid`, `trtype`, `billid`, `lotno`, `dpcs`, `dqty`, `cpcs`, `cqty`, `ppcs`, `pqty`, `spcs`, `sqty`, `pcs`, `qty`, `short`, `shrt_per`, `contakarow`, `taka`, `itemcode`, `rate`, `amount`, `tp`, `weight`, `chkmtrs`, `chkkg`, `mtrsdiff`, `kgdiff`, `waste`, `ubillid`, `takano`, `tp_desc`, `pchaln`, `bsrno`)
+  VALUES (ptrnasid, ptakarow, puid, ptrtype, pbillid, plotno, pdpcs, pdqty, pcpcs, pcqty, pppcs, ppqty, pspcs, psqty, ppcs, pqty, pSHORT, pSHRT_PER, pcontakarow, ptaka, pitemcode, prate, pamount, ptp, pWEIGHT, pCHKMTRS, pCHKKG, pMTRSDIFF, pKGDIFF, pWASTE, pubillid, pTAKANO, pTP_DESC, pPCHALN, pBSRNO);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_TdsLimit`$$
+CREATE PROCEDURE `Insert_TdsLimit`(IN pTrnasID INT,
+  IN pCompanyID INT,
+  IN pUserID INT,
+  IN pAcTrID INT,
+  IN pCertNo VARCHAR(150),
+  IN pTdAmount DECIMAL(15,3),
+  IN pTdRate DECIMAL(15,3),
+  IN pTdFromDate DATE,
+  IN pTdToDate DATE)
+BEGIN
+  INSERT INTO `tdslimit` (`trnasid`, `companyid`, `userid`, `actrid`, `certno`, `tdamount`, `tdrate`, `tdfromdate`, `tdtodate`)
+  VALUES (pTrnasID, pCompanyID, pUserID, pAcTrID, pCertNo, pTdAmount, pTdRate, pTdFromDate, pTdToDate);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_Transporter`$$
+CREATE PROCEDURE `Insert_Transporter`(IN pTrnasID INT,
+  IN pTrnsName VARCHAR(150),
+  IN pTrnsPhone VARCHAR(150),
+  IN pUserID INT,
+  IN pCreatedOn DATE)
+BEGIN
+  INSERT INTO `transportermaster` (`trnasid`, `trnsname`, `trnsphone`, `userid`, `createdon`)
+  VALUES (pTrnasID, pTrnsName, pTrnsPhone, pUserID, pCreatedOn);
+END$$
+
+DROP PROCEDURE IF EXISTS `Instert_btrans_agency`$$
+CREATE PROCEDURE `Instert_btrans_agency`(IN pTrnasID VARCHAR(150),
+  IN pBillTransID INT,
+  IN pBcd VARCHAR(255),
+  IN pQty DECIMAL(15,3),
+  IN pPQty DECIMAL(15,3),
+  IN pAmount DECIMAL(15,3),
+  IN pRemark VARCHAR(150),
+  IN pCompanyID INT,
+  IN pbillDt VARCHAR(150))
+BEGIN
+  INSERT INTO `btrans` (`trnasid`, `billtransid`, `bcd`, `qty`, `pqty`, `amount`, `remark`, `companyid`, `billdt`)
+  VALUES (pTrnasID, pBillTransID, pBcd, pQty, pPQty, pAmount, pRemark, pCompanyID, pbillDt);
+END$$
+
+DROP PROCEDURE IF EXISTS `save_accountmaster`$$
+CREATE PROCEDURE `save_accountmaster`(IN ptrnasid INT,
+  IN pacgrpid INT,
+  IN pactypegrpid INT,
+  IN pactype INT,
+  IN pacname VARCHAR(150),
+  IN pacflatno VARCHAR(150),
+  IN pacstreetrd VARCHAR(150),
+  IN pacothers VARCHAR(150),
+  IN pcitycode VARCHAR(150),
+  IN pacstate VARCHAR(150),
+  IN pacpin VARCHAR(150),
+  IN pacphone VARCHAR(150),
+  IN pacbrokercode VARCHAR(150),
+  IN pacdramt DECIMAL(15,3),
+  IN paccramt DECIMAL(15,3),
+  IN paclimit VARCHAR(150),
+  IN pacdays VARCHAR(150),
+  IN pactds VARCHAR(150),
+  IN pacsdays DECIMAL(15,3),
+  IN pacupd VARCHAR(150),
+  IN pacperson VARCHAR(150),
+  IN pacemail VARCHAR(150),
+  IN pacfax VARCHAR(150),
+  IN pacgsttin VARCHAR(150),
+  IN paccsttin VARCHAR(150),
+  IN pacpan VARCHAR(150),
+  IN pactan VARCHAR(150),
+  IN pacexiseno VARCHAR(150),
+  IN pareacode VARCHAR(150),
+  IN ptrnsprtrcode VARCHAR(150),
+  IN phastecode VARCHAR(150),
+  IN pcompanyid INT,
+  IN puserid INT,
+  IN pcreatedon DATETIME,
+  IN pacdhara VARCHAR(150),
+  IN ppercentage VARCHAR(150),
+  IN pacgpname VARCHAR(150),
+  IN pacgptype VARCHAR(150),
+  IN pmobile VARCHAR(150),
+  IN ppackrate VARCHAR(150),
+  IN pdhara VARCHAR(150),
+  IN plocked VARCHAR(255),
+  IN paccode VARCHAR(150),
+  IN ppstatus VARCHAR(150),
+  IN pcoid_agncy VARCHAR(150),
+  IN pcityname VARCHAR(150),
+  IN pac_tr_type VARCHAR(150),
+  IN pdos_ac_code VARCHAR(150),
+  IN plevels VARCHAR(150),
+  IN psms VARCHAR(255),
+  IN pacd_num VARCHAR(255),
+  IN pcourier VARCHAR(150),
+  IN pdoc_by VARCHAR(150),
+  IN pint_perc VARCHAR(150),
+  IN pamt DECIMAL(15,3),
+  IN pcomm DECIMAL(15,3),
+  IN pcom_mode VARCHAR(150),
+  IN psetlmnt_perc VARCHAR(150),
+  IN psetlmnt_dt DATE,
+  IN pdistrict VARCHAR(150),
+  IN pincstax DECIMAL(15,3),
+  IN pstktype VARCHAR(150),
+  IN pstk_cal_mod VARCHAR(150),
+  IN pacalias VARCHAR(150),
+  IN ppdisc VARCHAR(150),
+  IN pdlmit VARCHAR(150),
+  IN ppersn_ag VARCHAR(150),
+  IN pag_comm_on DECIMAL(15,3),
+  IN pgrper VARCHAR(150),
+  IN psmsdays VARCHAR(150),
+  IN paadhaar VARCHAR(150),
+  IN presi_add VARCHAR(150),
+  IN pbus_mode VARCHAR(150),
+  IN pnat_trade VARCHAR(150),
+  IN pifccode VARCHAR(150),
+  IN pifccode2 VARCHAR(150),
+  IN pbank VARCHAR(150),
+  IN pbank2 VARCHAR(150),
+  IN pacno VARCHAR(150),
+  IN pacno2 VARCHAR(150),
+  IN pacterms VARCHAR(150),
+  IN premark VARCHAR(150),
+  IN preference VARCHAR(150),
+  IN pitem VARCHAR(150),
+  IN pgst_compo DECIMAL(15,3),
+  IN prd_amt DECIMAL(15,3),
+  IN psp_disc DECIMAL(15,3),
+  IN powner_name VARCHAR(150),
+  IN pecomerce VARCHAR(255),
+  IN pfoldrate DECIMAL(15,3),
+  IN pinv_layout VARCHAR(150),
+  IN pmsme_no VARCHAR(150),
+  IN pmsme_dt DATE,
+  IN pbox_less DECIMAL(15,3),
+  IN ptcs_rate DECIMAL(15,3),
+  IN pwappmob VARCHAR(150),
+  IN pdestination VARCHAR(150),
+  IN pobal_acid INT,
+  IN pretailtype VARCHAR(20),
+  IN pmsme_type VARCHAR(20),
+  IN pbusiness_type VARCHAR(20),
+  IN pcust_type VARCHAR(20),
+  IN pexp_comm_rate DECIMAL(15,3))
+BEGIN
+  INSERT INTO `accountmaster` (`trnasid`, `acgrpid`, `actypegrpid`, `actype`, `acname`, `acflatno`, `acstreetrd`, `acothers`, `citycode`, `acstate`, `acpin`, `acphone`, `acbrokercode`, `acdramt`, `accramt`, `aclimit`, `acdays`, `actds`, `acsdays`, `acupd`, `acperson`, `acemail`, `acfax`, `acgsttin`, `accsttin`, `acpan`, `actan`, `acexiseno`, `areacode`, `trnsprtrcode`, `hastecode`, `companyid`, `userid`, `createdon`, `acdhara`, `percentage`, `acgpname`, `acgptype`, `mobile`, `packrate`, `dhara`, `locked`, `accode`, `pstatus`, `coid_agncy`, `cityname`, `ac_tr_type`, `dos_ac_code`, `levels`, `sms`, `acd_num`, `courier`, `doc_by`, `int_perc`, `amt`, `comm`, `com_mode`, `setlmnt_perc`, `setlmnt_dt`, `district`, `incstax`, `stktype`, `stk_cal_mod`, `acalias`, `pdisc`, `dlmit`, `persn_ag`, `ag_comm_on`, `grper`, `smsdays`, `aadhaar`, `resi_add`, `bus_mode`, `nat_trade`, `ifccode`, `ifccode2`, `bank`, `bank2`, `acno`, `acno2`, `acterms`, `remark`, `reference`, `item`, `gst_compo`, `rd_amt`, `sp_disc`, `owner_name`, `ecomerce`, `foldrate`, `inv_layout`, `msme_no`, `msme_dt`, `box_less`, `tcs_rate`, `wappmob`, `destination`, `obal_acid`, `retailtype`, `msme_type`, `business_type`, `cust_type`, `exp_comm_rate`)
+  VALUES (ptrnasid, pacgrpid, pactypegrpid, pactype, pacname, pacflatno, pacstreetrd, pacothers, pcitycode, pacstate, pacpin, pacphone, pacbrokercode, pacdramt, paccramt, paclimit, pacdays, pactds, pacsdays, pacupd, pacperson, pacemail, pacfax, pacgsttin, paccsttin, pacpan, pactan, pacexiseno, pareacode, ptrnsprtrcode, phastecode, pcompanyid, puserid, pcreatedon, pacdhara, ppercentage, pacgpname, pacgptype, pmobile, ppackrate, pdhara, plocked, paccode, ppstatus, pcoid_agncy, pcityname, pac_tr_type, pdos_ac_code, plevels, psms, pacd_num, pcourier, pdoc_by, pint_perc, pamt, pcomm, pcom_mode, psetlmnt_perc, psetlmnt_dt, pdistrict, pincstax, pstktype, pstk_cal_mod, pacalias, ppdisc, pdlmit, ppersn_ag, pag_comm_on, pgrper, psmsdays, paadhaar, presi_add, pbus_mode, pnat_trade, pifccode, pifccode2, pbank, pbank2, pacno, pacno2, pacterms, premark, preference, pitem, pgst_compo, prd_amt, psp_disc, powner_name, pecomerce, pfoldrate, pinv_layout, pmsme_no, pmsme_dt, pbox_less, ptcs_rate, pwappmob, pdestination, pobal_acid, pretailtype, pmsme_type, pbusiness_type, pcust_type, pexp_comm_rate);
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_AccountMaster_Group`$$
+CREATE PROCEDURE `Update_AccountMaster_Group`(IN pTrnasID INT,
+  IN pAcGrpID INT)
+BEGIN
+  UPDATE `accountmaster` SET `acgrpid` = pAcGrpID
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_acmaster_ag_co`$$
+CREATE PROCEDURE `Update_acmaster_ag_co`(IN pTrnasID INT,
+  IN pcoid_agncy VARCHAR(150),
+  IN pitem VARCHAR(150),
+  IN premark VARCHAR(150))
+BEGIN
+  UPDATE `accountmaster` SET `coid_agncy` = pcoid_agncy,
+      `item` = pitem,
+      `remark` = premark
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_addless_master`$$
+CREATE PROCEDURE `Update_addless_master`(IN pTrnasID INT,
+  IN pALDescptn VARCHAR(150),
+  IN pRateAmount DECIMAL(15,3),
+  IN pALOutput VARCHAR(150),
+  IN pALBehavior VARCHAR(150),
+  IN pAcTrnasID INT,
+  IN pALRemark VARCHAR(150),
+  IN pALAcPosting VARCHAR(150),
+  IN pALCalWithBillAmt DECIMAL(15,3),
+  IN pALFormula VARCHAR(150),
+  IN pALSourceVal VARCHAR(150),
+  IN prndmode VARCHAR(150),
+  IN prmddesml DECIMAL(15,3))
+BEGIN
+  UPDATE `addless_master` SET `aldescptn` = pALDescptn,
+      `rateamount` = pRateAmount,
+      `aloutput` = pALOutput,
+      `albehavior` = pALBehavior,
+      `actrnasid` = pAcTrnasID,
+      `alremark` = pALRemark,
+      `alacposting` = pALAcPosting,
+      `alcalwithbillamt` = pALCalWithBillAmt,
+      `alformula` = pALFormula,
+      `alsourceval` = pALSourceVal,
+      `rndmode` = prndmode,
+      `rmddesml` = prmddesml
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_AddLess_ShowOrder`$$
+CREATE PROCEDURE `Update_AddLess_ShowOrder`(IN pTrnasID INT,
+  IN pShowOrder VARCHAR(255))
+BEGIN
+  UPDATE `addless_master` SET `showorder` = pShowOrder
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_Bill_Master`$$
+CREATE PROCEDURE `Update_Bill_Master`(IN pTrnasID INT,
+  IN pVoucherNo VARCHAR(150),
+  IN pAcTrnasID INT,
+  IN pBill VARCHAR(150),
+  IN pChalln VARCHAR(150),
+  IN pBillDate DATE,
+  IN pBrokerCode INT,
+  IN pTranportrCode VARCHAR(150),
+  IN pHasteCode VARCHAR(20),
+  IN pLRNumber VARCHAR(150),
+  IN pLRDate DATE,
+  IN pCaseNo VARCHAR(150),
+  IN pNoOfCases VARCHAR(150),
+  IN pWeight VARCHAR(150),
+  IN pFreight VARCHAR(150),
+  IN pDhara VARCHAR(255),
+  IN pPayDays DECIMAL(15,3),
+  IN pRemarks VARCHAR(150),
+  IN pNetAmount DECIMAL(15,3),
+  IN pActualNetAmount DECIMAL(15,3),
+  IN pOrderNo DECIMAL(15,3),
+  IN pOrderDate DATE,
+  IN pUpdatedUser INT,
+  IN pUpdatedOn DATETIME,
+  IN pmnuAcTransID INT,
+  IN pGCODE VARCHAR(20),
+  IN pEPTID INT,
+  IN pGAmt DECIMAL(15,3),
+  IN pDelivery DECIMAL(15,3),
+  IN pDestination VARCHAR(150),
+  IN pduedate DATE,
+  IN pbillno DECIMAL(15,3),
+  IN pchecker VARCHAR(150),
+  IN pchdt DATE,
+  IN pcheckdt DATE,
+  IN pgodown VARCHAR(150),
+  IN plotno VARCHAR(150),
+  IN pterms VARCHAR(150),
+  IN ptot_pcs DECIMAL(15,3),
+  IN ptot_qty DECIMAL(15,3),
+  IN pEXCNG_AMT DECIMAL(15,3),
+  IN pEXCNG_RATE DECIMAL(15,3),
+  IN pTAX_TYPE VARCHAR(150),
+  IN pINV_TYPE VARCHAR(150),
+  IN pact_recamt DECIMAL(15,3))
+BEGIN
+  UPDATE `billmaster` SET `voucherno` = pVoucherNo,
+      `actrnasid` = pAcTrnasID,
+      `bill` = pBill,
+      `challn` = pChalln,
+      `billdate` = pBillDate,
+      `brokercode` = pBrokerCode,
+      `tranportrcode` = pTranportrCode,
+      `hastecode` = pHasteCode,
+      `lrnumber` = pLRNumber,
+      `lrdate` = pLRDate,
+      `caseno` = pCaseNo,
+      `noofcases` = pNoOfCases,
+      `weight` = pWeight,
+      `freight` = pFreight,
+      `dhara` = pDhara,
+      `paydays` = pPayDays,
+      `remarks` = pRemarks,
+      `netamount` = pNetAmount,
+      `actualnetamount` = pActualNetAmount,
+      `orderno` = pOrderNo,
+      `orderdate` = pOrderDate,
+      `updateduser` = pUpdatedUser,
+      `updatedon` = pUpdatedOn,
+      `mnuactransid` = pmnuAcTransID,
+      `gcode` = pGCODE,
+      `eptid` = pEPTID,
+      `gamt` = pGAmt,
+      `delivery` = pDelivery,
+      `destination` = pDestination,
+      `duedate` = pduedate,
+      `billno` = pbillno,
+      `checker` = pchecker,
+      `chdt` = pchdt,
+      `checkdt` = pcheckdt,
+      `godown` = pgodown,
+      `lotno` = plotno,
+      `terms` = pterms,
+      `tot_pcs` = ptot_pcs,
+      `tot_qty` = ptot_qty,
+      `excng_amt` = pEXCNG_AMT,
+      `excng_rate` = pEXCNG_RATE,
+      `tax_type` = pTAX_TYPE,
+      `inv_type` = pINV_TYPE,
+      `act_recamt` = pact_recamt
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_Bill_Master_upd_Ledger_Tallied`$$
+CREATE PROCEDURE `Update_Bill_Master_upd_Ledger_Tallied`(IN pVoucherNo VARCHAR(150),
+  IN pMenuType INT,
+  IN pCoID INT,
+  IN pUpd VARCHAR(150))
+BEGIN
+  UPDATE `billmaster` SET `upd` = pUpd
+  WHERE `voucherno` = pVoucherNo AND `menutype` = pMenuType AND `coid` = pCoID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_bill_pending`$$
+CREATE PROCEDURE `Update_bill_pending`(IN pRecPayAmount DECIMAL(15,3),
+  IN pTOT_AL DECIMAL(15,3),
+  IN pUpd VARCHAR(150),
+  IN pTrnasID INT,
+  IN pRG_AMT DECIMAL(15,3))
+BEGIN
+  UPDATE `billmaster` SET `recpayamount` = pRecPayAmount,
+      `tot_al` = pTOT_AL,
+      `upd` = pUpd,
+      `rg_amt` = pRG_AMT
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_btrans_taka_transid`$$
+CREATE PROCEDURE `Update_btrans_taka_transid`(IN pTrnasID VARCHAR(150),
+  IN ptakatransid INT)
+BEGIN
+  UPDATE `btrans` SET `takatransid` = ptakatransid
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_ChequeMaster`$$
+CREATE PROCEDURE `Update_ChequeMaster`(IN pBankAcID INT,
+  IN pAccountNo VARCHAR(150),
+  IN pChq_Serial_Starts DECIMAL(15,3),
+  IN pChq_Serial_Ends DECIMAL(15,3),
+  IN pCurrent_Chq_No DECIMAL(15,3),
+  IN pTrnasID INT)
+BEGIN
+  UPDATE `chequemaster` SET `bankacid` = pBankAcID,
+      `accountno` = pAccountNo,
+      `chq_serial_starts` = pChq_Serial_Starts,
+      `chq_serial_ends` = pChq_Serial_Ends,
+      `current_chq_no` = pCurrent_Chq_No
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_ClearingDate_in_GARRETRA`$$
+CREATE PROCEDURE `Update_ClearingDate_in_GARRETRA`(IN pTrnasID INT,
+  IN pClearingDate DATE)
+BEGIN
+  UPDATE `garretra` SET `clearingdate` = pClearingDate
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_CompanyMaster_For_Group_Entry`$$
+CREATE PROCEDURE `Update_CompanyMaster_For_Group_Entry`(IN pTrnasID INT,
+  IN pShowAsMasterCo VARCHAR(150))
+BEGIN
+  UPDATE `companymaster` SET `showasmasterco` = pShowAsMasterCo
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_designmaster`$$
+CREATE PROCEDURE `Update_designmaster`(IN pTRNASID INT,
+  IN pCATTYPE VARCHAR(150),
+  IN pDESIGN VARCHAR(150),
+  IN pCUT VARCHAR(150),
+  IN pQUALITYID VARCHAR(150),
+  IN pQUALITY VARCHAR(150),
+  IN pPER VARCHAR(150),
+  IN pDESCRIPTION VARCHAR(150),
+  IN pRATE DECIMAL(15,3),
+  IN pCOSTRATE DECIMAL(15,3),
+  IN pPACK VARCHAR(150),
+  IN pIMAGE VARCHAR(150),
+  IN pBARCTAG VARCHAR(150),
+  IN pdtype VARCHAR(150),
+  IN pdwork VARCHAR(150),
+  IN pTPCOLR VARCHAR(150),
+  IN pBTMCOLR VARCHAR(150),
+  IN pDPTACOLR VARCHAR(150),
+  IN pACID INT,
+  IN pITMRATE DECIMAL(15,3),
+  IN pMARGIN DECIMAL(15,3),
+  IN pSTICH_CST DECIMAL(15,3),
+  IN pMISC_COST DECIMAL(15,3),
+  IN pHNDWK_COST DECIMAL(15,3),
+  IN pFBRC_TYPE VARCHAR(150),
+  IN pSTOCK DECIMAL(15,3))
+BEGIN
+  UPDATE `designmaster` SET `cattype` = pCATTYPE,
+      `design` = pDESIGN,
+      `cut` = pCUT,
+      `qualityid` = pQUALITYID,
+      `quality` = pQUALITY,
+      `per` = pPER,
+      `description` = pDESCRIPTION,
+      `rate` = pRATE,
+      `costrate` = pCOSTRATE,
+      `pack` = pPACK,
+      `image` = pIMAGE,
+      `barctag` = pBARCTAG,
+      `dtype` = pdtype,
+      `dwork` = pdwork,
+      `tpcolr` = pTPCOLR,
+      `btmcolr` = pBTMCOLR,
+      `dptacolr` = pDPTACOLR,
+      `acid` = pACID,
+      `itmrate` = pITMRATE,
+      `margin` = pMARGIN,
+      `stich_cst` = pSTICH_CST,
+      `misc_cost` = pMISC_COST,
+      `hndwk_cost` = pHNDWK_COST,
+      `fbrc_type` = pFBRC_TYPE,
+      `stock` = pSTOCK
+  WHERE `trnasid` = pTRNASID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_inputdesign_master`$$
+CREATE PROCEDURE `Update_inputdesign_master`(IN pTrnasID INT,
+  IN pPadName VARCHAR(150),
+  IN pSourceTransMenuName VARCHAR(150),
+  IN pnaturecode VARCHAR(20))
+BEGIN
+  UPDATE `inputdesign_master` SET `padname` = pPadName,
+      `sourcetransmenuname` = pSourceTransMenuName,
+      `naturecode` = pnaturecode
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `UPDATE_ITEM_AL_DATA`$$
+CREATE PROCEDURE `UPDATE_ITEM_AL_DATA`(IN pTRNASID INT,
+  IN pADDLESS_AC_ID INT,
+  IN pADDLESS_DESC VARCHAR(150),
+  IN pITEMVATPER DECIMAL(15,3),
+  IN pENABLE_VAT VARCHAR(150),
+  IN pKIND VARCHAR(255),
+  IN pCAL_BILL_AMT DECIMAL(15,3))
+BEGIN
+  UPDATE `itemmaster` SET `addless_ac_id` = pADDLESS_AC_ID,
+      `addless_desc` = pADDLESS_DESC,
+      `itemvatper` = pITEMVATPER,
+      `enable_vat` = pENABLE_VAT,
+      `kind` = pKIND,
+      `cal_bill_amt` = pCAL_BILL_AMT
+  WHERE `trnasid` = pTRNASID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_ItemMaster`$$
+CREATE PROCEDURE `Update_ItemMaster`(IN pTRNASID INT,
+  IN pITEMNAME VARCHAR(150),
+  IN pITEMDESC VARCHAR(150),
+  IN pITEMRATE DECIMAL(15,3),
+  IN pITEMSALERATE DECIMAL(15,3),
+  IN pRETAIL_RATE DECIMAL(15,3),
+  IN pGPNAME VARCHAR(150),
+  IN pCOMPANYID INT,
+  IN pCUT DECIMAL(15,3),
+  IN pPER VARCHAR(150),
+  IN pITCODE VARCHAR(150),
+  IN pPACK INT,
+  IN pBATCHNO VARCHAR(150),
+  IN pHSNCODE VARCHAR(150),
+  IN pSTOCK INT,
+  IN pSUBGRPID INT,
+  IN pENABLE_VAT VARCHAR(150),
+  IN pADDLESS_ID INT,
+  IN pADDLESS_AC_ID INT,
+  IN pADDLESS_DESC VARCHAR(150),
+  IN pKIND VARCHAR(255),
+  IN pCAL_BILL_AMT DECIMAL(15,3),
+  IN pPOST VARCHAR(150),
+  IN pITEMVATPER DECIMAL(15,3),
+  IN pRATEINCOFVAT VARCHAR(150),
+  IN pVATPERCENTAGE DECIMAL(15,3),
+  IN pRL_01 DECIMAL(15,3),
+  IN pRL_02 DECIMAL(15,3),
+  IN pRL_03 DECIMAL(15,3),
+  IN pRL_04 DECIMAL(15,3),
+  IN pRL_05 DECIMAL(15,3),
+  IN pWIDTH DECIMAL(15,3),
+  IN pLENGTHS DECIMAL(15,3),
+  IN pSIZES DECIMAL(15,3),
+  IN pCOLOUR VARCHAR(150),
+  IN pBRAND VARCHAR(150),
+  IN pMTRDTAIL VARCHAR(150),
+  IN pGST_SGR DECIMAL(15,3),
+  IN pGCES_ALID INT)
+BEGIN
+  UPDATE `itemmaster` SET `itemname` = pITEMNAME,
+      `itemdesc` = pITEMDESC,
+      `itemrate` = pITEMRATE,
+      `itemsalerate` = pITEMSALERATE,
+      `retail_rate` = pRETAIL_RATE,
+      `gpname` = pGPNAME,
+      `companyid` = pCOMPANYID,
+      `cut` = pCUT,
+      `per` = pPER,
+      `itcode` = pITCODE,
+      `pack` = pPACK,
+      `batchno` = pBATCHNO,
+      `hsncode` = pHSNCODE,
+      `stock` = pSTOCK,
+      `subgrpid` = pSUBGRPID,
+      `enable_vat` = pENABLE_VAT,
+      `addless_id` = pADDLESS_ID,
+      `addless_ac_id` = pADDLESS_AC_ID,
+      `addless_desc` = pADDLESS_DESC,
+      `kind` = pKIND,
+      `cal_bill_amt` = pCAL_BILL_AMT,
+      `post` = pPOST,
+      `itemvatper` = pITEMVATPER,
+      `rateincofvat` = pRATEINCOFVAT,
+      `vatpercentage` = pVATPERCENTAGE,
+      `rl_01` = pRL_01,
+      `rl_02` = pRL_02,
+      `rl_03` = pRL_03,
+      `rl_04` = pRL_04,
+      `rl_05` = pRL_05,
+      `width` = pWIDTH,
+      `lengths` = pLENGTHS,
+      `sizes` = pSIZES,
+      `colour` = pCOLOUR,
+      `brand` = pBRAND,
+      `mtrdtail` = pMTRDTAIL,
+      `gst_sgr` = pGST_SGR,
+      `gces_alid` = pGCES_ALID
+  WHERE `trnasid` = pTRNASID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_opbaltmp`$$
+CREATE PROCEDURE `Update_opbaltmp`(IN pldgrUniqid VARCHAR(150),
+  IN pdrvserial VARCHAR(150),
+  IN pfromdt DATE,
+  IN pstartyear VARCHAR(255))
+BEGIN
+  UPDATE `opbaltmp` SET `drvserial` = pdrvserial,
+      `fromdt` = pfromdt,
+      `startyear` = pstartyear
+  WHERE `ldgruniqid` = pldgrUniqid;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_out_taka_trans`$$
+CREATE PROCEDURE `Update_out_taka_trans`(IN pTrnasID INT,
+  IN pout_utn VARCHAR(255),
+  IN pout_millid INT,
+  IN pout_millcode VARCHAR(20),
+  IN pout_billid INT,
+  IN pout_rate DECIMAL(15,3),
+  IN pout_date DATE)
+BEGIN
+  UPDATE `takatrans` SET `out_utn` = pout_utn,
+      `out_millid` = pout_millid,
+      `out_millcode` = pout_millcode,
+      `out_billid` = pout_billid,
+      `out_rate` = pout_rate,
+      `out_date` = pout_date
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_ProductionMst`$$
+CREATE PROCEDURE `Update_ProductionMst`(IN pTRNASID VARCHAR(150),
+  IN pEntryDate DATE,
+  IN pItemId INT,
+  IN pColour VARCHAR(150),
+  IN pUnits DECIMAL(15,3),
+  IN pBoxNo VARCHAR(150),
+  IN pGrossWt DECIMAL(15,3),
+  IN pLotNo VARCHAR(150),
+  IN pTareWt DECIMAL(15,3),
+  IN pTwist VARCHAR(150),
+  IN pNetWt DECIMAL(15,3),
+  IN pCrtWght DECIMAL(15,3),
+  IN pTarePerc DECIMAL(15,3),
+  IN pparty VARCHAR(150),
+  IN pDenier VARCHAR(150),
+  IN pcolorno VARCHAR(150),
+  IN pAcTransId INT,
+  IN pcolorid INT,
+  IN pupd VARCHAR(150),
+  IN pPROVHNO DECIMAL(15,3),
+  IN pprodid INT)
+BEGIN
+  UPDATE `productionmst` SET `entrydate` = pEntryDate,
+      `itemid` = pItemId,
+      `colour` = pColour,
+      `units` = pUnits,
+      `boxno` = pBoxNo,
+      `grosswt` = pGrossWt,
+      `lotno` = pLotNo,
+      `tarewt` = pTareWt,
+      `twist` = pTwist,
+      `netwt` = pNetWt,
+      `crtwght` = pCrtWght,
+      `tareperc` = pTarePerc,
+      `party` = pparty,
+      `denier` = pDenier,
+      `colorno` = pcolorno,
+      `actransid` = pAcTransId,
+      `colorid` = pcolorid,
+      `upd` = pupd,
+      `provhno` = pPROVHNO,
+      `prodid` = pprodid
+  WHERE `trnasid` = pTRNASID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_Slips_In_Bills`$$
+CREATE PROCEDURE `Update_Slips_In_Bills`(IN pBillID INT,
+  IN pBill VARCHAR(150),
+  IN pCompanyID INT,
+  IN pSlips VARCHAR(150),
+  IN pTallied VARCHAR(150))
+BEGIN
+  UPDATE `billmaster` SET `slips` = pSlips,
+      `tallied` = pTallied
+  WHERE `trnasid` = pBillID AND `bill` = pBill AND `coid` = pCompanyID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_Slips_in_GARRETRA`$$
+CREATE PROCEDURE `Update_Slips_in_GARRETRA`(IN pTrnasID INT,
+  IN pSlips VARCHAR(150))
+BEGIN
+  UPDATE `garretra` SET `slips` = pSlips
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_Slips_In_GARRETRA_Agency`$$
+CREATE PROCEDURE `Update_Slips_In_GARRETRA_Agency`(IN pBillID INT,
+  IN pBill VARCHAR(150),
+  IN pCompanyID INT,
+  IN pSlips VARCHAR(150),
+  IN pTallied VARCHAR(150))
+BEGIN
+  UPDATE `garretra_agency` SET `slips` = pSlips,
+      `tallied` = pTallied
+  WHERE `billid` = pBillID AND `bill` = pBill AND `companyid` = pCompanyID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_Status_in_GARRETRA`$$
+CREATE PROCEDURE `Update_Status_in_GARRETRA`(IN pTrnasID INT,
+  IN pPartyStatus VARCHAR(150))
+BEGIN
+  UPDATE `garretra` SET `partystatus` = pPartyStatus
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_taka_trans_Purchase`$$
+CREATE PROCEDURE `Update_taka_trans_Purchase`(IN pTrnasID INT,
+  IN ppur_billid INT,
+  IN ppur_utn INT,
+  IN ppur_rate DECIMAL(15,3),
+  IN ppur_date DATE,
+  IN ppur_direct VARCHAR(10),
+  IN ptrn_rowno INT,
+  IN pitemcode VARCHAR(20),
+  IN pPcs DECIMAL(15,3),
+  IN pMtrs DECIMAL(15,3),
+  IN pchkmtrs DECIMAL(15,3),
+  IN pmtrsdiff DECIMAL(15,3),
+  IN pweight DECIMAL(15,3),
+  IN pchkkg DECIMAL(15,3),
+  IN pkgdiff DECIMAL(15,3),
+  IN ppur_shortage DECIMAL(15,3),
+  IN ppur_shortage_perc DECIMAL(15,3),
+  IN pweaverid INT,
+  IN pweavercode VARCHAR(20),
+  IN ppur_balpcs DECIMAL(15,3),
+  IN ppur_balmtrs DECIMAL(15,3))
+BEGIN
+  UPDATE `takatrans` SET `pur_billid` = ppur_billid,
+      `pur_utn` = ppur_utn,
+      `pur_rate` = ppur_rate,
+      `pur_date` = ppur_date,
+      `pur_direct` = ppur_direct,
+      `trn_rowno` = ptrn_rowno,
+      `itemcode` = pitemcode,
+      `pcs` = pPcs,
+      `mtrs` = pMtrs,
+      `chkmtrs` = pchkmtrs,
+      `mtrsdiff` = pmtrsdiff,
+      `weight` = pweight,
+      `chkkg` = pchkkg,
+      `kgdiff` = pkgdiff,
+      `pur_shortage` = ppur_shortage,
+      `pur_shortage_perc` = ppur_shortage_perc,
+      `weaverid` = pweaverid,
+      `weavercode` = pweavercode,
+      `pur_balpcs` = ppur_balpcs,
+      `pur_balmtrs` = ppur_balmtrs
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_Tallied_in_GARRETRA`$$
+CREATE PROCEDURE `Update_Tallied_in_GARRETRA`(IN pTrnasID INT,
+  IN pTallied VARCHAR(150))
+BEGIN
+  UPDATE `garretra` SET `tallied` = pTallied
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_Tallied_in_GARRETRA_AG`$$
+CREATE PROCEDURE `Update_Tallied_in_GARRETRA_AG`(IN pTrnasID INT,
+  IN pTallied VARCHAR(150))
+BEGIN
+  UPDATE `garretra_agency` SET `tallied` = pTallied
+  WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_BillTransaction`$$
+-- one parameter per column of btrans: the callers add "p" & every column name (grid columns,
+-- then the rest of the table's columns read from information_schema)
+CREATE PROCEDURE `Insert_BillTransaction`(IN pACC_VALUE DECIMAL(15,3),
+  IN pACC_VALUE_HSN DECIMAL(15,3),
+  IN pACITEMRATE DECIMAL(15,3),
+  IN pAMOUNT DECIMAL(15,3),
+  IN pBARCODE VARCHAR(20),
+  IN pBATCHNO VARCHAR(150),
+  IN pBIL_HEADER VARCHAR(255),
+  IN pBILLDT VARCHAR(150),
+  IN pBILLID INT,
+  IN pBILLTRANSID INT,
+  IN pBPCS_1 DECIMAL(15,3),
+  IN pBQTY_1 DECIMAL(15,3),
+  IN pBUNDLE VARCHAR(255),
+  IN pCAT VARCHAR(255),
+  IN pCATID INT,
+  IN pCCD VARCHAR(20),
+  IN pCGST_AMT DECIMAL(15,3),
+  IN pCGST_AMT_HSN DECIMAL(15,3),
+  IN pCGST_RATE DECIMAL(15,3),
+  IN pCGST_RATE_HSN DECIMAL(15,3),
+  IN pCHA VARCHAR(255),
+  IN pCOLOR VARCHAR(255),
+  IN pCOLORNO VARCHAR(150),
+  IN pCOMPANYID INT,
+  IN pCONPCS DECIMAL(15,3),
+  IN pCONQTY DECIMAL(15,3),
+  IN pCPCS DECIMAL(15,3),
+  IN pCQTY DECIMAL(15,3),
+  IN pCUT VARCHAR(255),
+  IN pDAT VARCHAR(255),
+  IN pDCD VARCHAR(20),
+  IN pDESC1 VARCHAR(150),
+  IN pDESC2 VARCHAR(150),
+  IN pDESG VARCHAR(150),
+  IN pDESG_TYPE VARCHAR(150),
+  IN pDESIGN_ID INT,
+  IN pDESIGN_IMG VARCHAR(255),
+  IN pDETACH_FLG VARCHAR(150),
+  IN pDISPER DECIMAL(15,3),
+  IN pDOU VARCHAR(255),
+  IN pDPCS DECIMAL(15,3),
+  IN pDQTY DECIMAL(15,3),
+  IN pFULL VARCHAR(255),
+  IN pGODOWN VARCHAR(150),
+  IN pGROSSAMT DECIMAL(15,3),
+  IN pGRPNAME VARCHAR(150),
+  IN pGST_CESS DECIMAL(15,3),
+  IN pGST_CESS_HSN DECIMAL(15,3),
+  IN pGST_CESS_RATE DECIMAL(15,3),
+  IN pGST_CESS_RATE_HSN DECIMAL(15,3),
+  IN pGST_PERCENTAGE DECIMAL(15,3),
+  IN pGST_SGR DECIMAL(15,3),
+  IN pHSN_TYPE VARCHAR(20),
+  IN pHSNCODE VARCHAR(150),
+  IN pIGST_AMT DECIMAL(15,3),
+  IN pIGST_AMT_HSN DECIMAL(15,3),
+  IN pIGST_RATE DECIMAL(15,3),
+  IN pIGST_RATE_HSN DECIMAL(15,3),
+  IN pIN_BILL_ID INT,
+  IN pIN_ITM_UID INT,
+  IN pINW_ITM_NAME VARCHAR(150),
+  IN pITCODE VARCHAR(20),
+  IN pITEM VARCHAR(255),
+  IN pITEM_PRINT_NAME VARCHAR(150),
+  IN pITEM_SCREEN_NAME VARCHAR(150),
+  IN pITEMCODE INT,
+  IN pITEMSALERATE DECIMAL(15,3),
+  IN pITEMVATPER DECIMAL(15,3),
+  IN pITM_AMOUNT DECIMAL(15,3),
+  IN pITM_BATCHNO VARCHAR(150),
+  IN pITM_DESG VARCHAR(255),
+  IN pITM_GROSSAMT DECIMAL(15,3),
+  IN pITM_GRPNAME VARCHAR(150),
+  IN pITM_HSNCODE VARCHAR(20),
+  IN pITM_LOTNO VARCHAR(150),
+  IN pITM_PCS DECIMAL(15,3),
+  IN pITM_PER DECIMAL(15,3),
+  IN pITM_QTY DECIMAL(15,3),
+  IN pITM_RATE DECIMAL(15,3),
+  IN pITM_RSHORT DECIMAL(15,3),
+  IN pITM_SHRT_PER DECIMAL(15,3),
+  IN pITM_SUB_GRP VARCHAR(255),
+  IN pITM_VATAMT DECIMAL(15,3),
+  IN pITM_VATPERCENTAGE DECIMAL(15,3),
+  IN pITMDISC DECIMAL(15,3),
+  IN pITMNETAMT DECIMAL(15,3),
+  IN pJCL DECIMAL(15,3),
+  IN pJFRESH DECIMAL(15,3),
+  IN pJOBCHNO VARCHAR(150),
+  IN pJPLAIN DECIMAL(15,3),
+  IN pJRANGE VARCHAR(255),
+  IN pJRF VARCHAR(255),
+  IN pJRREMARK VARCHAR(150),
+  IN pJSECOND DECIMAL(15,3),
+  IN pJTYPE VARCHAR(20),
+  IN pJWORK VARCHAR(255),
+  IN pKFC_ACID INT,
+  IN pKGDIFF DECIMAL(15,3),
+  IN pKIND VARCHAR(255),
+  IN pLOTNO VARCHAR(150),
+  IN pMACHINENO VARCHAR(150),
+  IN pMENU_TYPE INT,
+  IN pMONTH_HEADER VARCHAR(255),
+  IN pMONTHS VARCHAR(255),
+  IN pMOVE_NEXT VARCHAR(255),
+  IN pMOVE_PREVIOUS VARCHAR(255),
+  IN pMRP VARCHAR(255),
+  IN pNETRATE DECIMAL(15,3),
+  IN pOUT_BILL_ID INT,
+  IN pP VARCHAR(255),
+  IN pPACK VARCHAR(255),
+  IN pPARTY VARCHAR(255),
+  IN pPARTY_CH VARCHAR(255),
+  IN pPARTY_ID INT,
+  IN pPBILL_ID INT,
+  IN pPCS DECIMAL(15,3),
+  IN pPDT VARCHAR(255),
+  IN pPER VARCHAR(150),
+  IN pPPCS DECIMAL(15,3),
+  IN pPQTY DECIMAL(15,3),
+  IN pPRATE DECIMAL(15,3),
+  IN pPUR_BILL_ID INT,
+  IN pPUR_VOUCHER VARCHAR(255),
+  IN pQCD VARCHAR(20),
+  IN pQGR VARCHAR(255),
+  IN pQTY DECIMAL(15,3),
+  IN pRATE DECIMAL(15,3),
+  IN pRATEINCVAT DECIMAL(15,3),
+  IN pRECUNIQ VARCHAR(255),
+  IN pREMARK VARCHAR(150),
+  IN pRG_AMT DECIMAL(15,3),
+  IN pRG_PAID INT,
+  IN pRPCS DECIMAL(15,3),
+  IN pRQTY DECIMAL(15,3),
+  IN pRRATE DECIMAL(15,3),
+  IN pRSHORT DECIMAL(15,3),
+  IN pSANO VARCHAR(150),
+  IN pSBNO VARCHAR(150),
+  IN pSGST_AMT DECIMAL(15,3),
+  IN pSGST_AMT_HSN DECIMAL(15,3),
+  IN pSGST_RATE DECIMAL(15,3),
+  IN pSGST_RATE_HSN DECIMAL(15,3),
+  IN pSHORT DECIMAL(15,3),
+  IN pSHRT_PER DECIMAL(15,3),
+  IN pSIZES VARCHAR(255),
+  IN pSMAN VARCHAR(255),
+  IN pSMANCODE VARCHAR(20),
+  IN pSPCS DECIMAL(15,3),
+  IN pSQTY DECIMAL(15,3),
+  IN pSRATE DECIMAL(15,3),
+  IN pSRNO INT,
+  IN pSTDBARCD VARCHAR(150),
+  IN pSTOCK DECIMAL(15,3),
+  IN pSUIT VARCHAR(255),
+  IN pTAKA VARCHAR(255),
+  IN pTAKATRANSID INT,
+  IN pTIN VARCHAR(255),
+  IN pTRNASID VARCHAR(150),
+  IN pUBAR VARCHAR(255),
+  IN pUID VARCHAR(150),
+  IN pVAR VARCHAR(255),
+  IN pVATAMT DECIMAL(15,3),
+  IN pVATPERCENTAGE DECIMAL(15,3),
+  IN pVOUCHER VARCHAR(255),
+  IN pWASTE DECIMAL(15,3),
+  IN pWEIGHT DECIMAL(15,3),
+  IN pWRATE DECIMAL(15,3),
+  IN pWTSHRT DECIMAL(15,3),
+  IN pBCD VARCHAR(255))
+BEGIN
+  INSERT INTO `btrans` (`acc_value`, `acc_value_hsn`, `acitemrate`, `amount`, `barcode`, `batchno`, `bil_header`, `billdt`, `billid`, `billtransid`, `bpcs_1`, `bqty_1`, `bundle`, `cat`, `catid`, `ccd`, `cgst_amt`, `cgst_amt_hsn`, `cgst_rate`, `cgst_rate_hsn`, `cha`, `color`, `colorno`, `companyid`, `conpcs`, `conqty`, `cpcs`, `cqty`, `cut`, `dat`, `dcd`, `desc1`, `desc2`, `desg`, `desg_type`, `design_id`, `design_img`, `detach_flg`, `disper`, `dou`, `dpcs`, `dqty`, `full`, `godown`, `grossamt`, `grpname`, `gst_cess`, `gst_cess_hsn`, `gst_cess_rate`, `gst_cess_rate_hsn`, `gst_percentage`, `gst_sgr`, `hsn_type`, `hsncode`, `igst_amt`, `igst_amt_hsn`, `igst_rate`, `igst_rate_hsn`, `in_bill_id`, `in_itm_uid`, `inw_itm_name`, `itcode`, `item`, `item_print_name`, `item_screen_name`, `itemcode`, `itemsalerate`, `itemvatper`, `itm_amount`, `itm_batchno`, `itm_desg`, `itm_grossamt`, `itm_grpname`, `itm_hsncode`, `itm_lotno`, `itm_pcs`, `itm_per`, `itm_qty`, `itm_rate`, `itm_rshort`, `itm_shrt_per`, `itm_sub_grp`, `itm_vatamt`, `itm_vatpercentage`, `itmdisc`, `itmnetamt`, `jcl`, `jfresh`, `jobchno`, `jplain`, `jrange`, `jrf`, `jrremark`, `jsecond`, `jtype`, `jwork`, `kfc_acid`, `kgdiff`, `kind`, `lotno`, `machineno`, `menu_type`, `month_header`, `months`, `move_next`, `move_previous`, `mrp`, `netrate`, `out_bill_id`, `p`, `pack`, `party`, `party_ch`, `party_id`, `pbill_id`, `pcs`, `pdt`, `per`, `ppcs`, `pqty`, `prate`, `pur_bill_id`, `pur_voucher`, `qcd`, `qgr`, `qty`, `rate`, `rateincvat`, `recuniq`, `remark`, `rg_amt`, `rg_paid`, `rpcs`, `rqty`, `rrate`, `rshort`, `sano`, `sbno`, `sgst_amt`, `sgst_amt_hsn`, `sgst_rate`, `sgst_rate_hsn`, `short`, `shrt_per`, `sizes`, `sman`, `smancode`, `spcs`, `sqty`, `srate`, `srno`, `stdbarcd`, `stock`, `suit`, `taka`, `takatransid`, `tin`, `trnasid`, `ubar`, `uid`, `var`, `vatamt`, `vatpercentage`, `voucher`, `waste`, `weight`, `wrate`, `wtshrt`, `bcd`)
+  VALUES (pACC_VALUE, pACC_VALUE_HSN, pACITEMRATE, pAMOUNT, pBARCODE, pBATCHNO, pBIL_HEADER, pBILLDT, pBILLID, pBILLTRANSID, pBPCS_1, pBQTY_1, pBUNDLE, pCAT, pCATID, pCCD, pCGST_AMT, pCGST_AMT_HSN, pCGST_RATE, pCGST_RATE_HSN, pCHA, pCOLOR, pCOLORNO, pCOMPANYID, pCONPCS, pCONQTY, pCPCS, pCQTY, pCUT, pDAT, pDCD, pDESC1, pDESC2, pDESG, pDESG_TYPE, pDESIGN_ID, pDESIGN_IMG, pDETACH_FLG, pDISPER, pDOU, pDPCS, pDQTY, pFULL, pGODOWN, pGROSSAMT, pGRPNAME, pGST_CESS, pGST_CESS_HSN, pGST_CESS_RATE, pGST_CESS_RATE_HSN, pGST_PERCENTAGE, pGST_SGR, pHSN_TYPE, pHSNCODE, pIGST_AMT, pIGST_AMT_HSN, pIGST_RATE, pIGST_RATE_HSN, pIN_BILL_ID, pIN_ITM_UID, pINW_ITM_NAME, pITCODE, pITEM, pITEM_PRINT_NAME, pITEM_SCREEN_NAME, pITEMCODE, pITEMSALERATE, pITEMVATPER, pITM_AMOUNT, pITM_BATCHNO, pITM_DESG, pITM_GROSSAMT, pITM_GRPNAME, pITM_HSNCODE, pITM_LOTNO, pITM_PCS, pITM_PER, pITM_QTY, pITM_RATE, pITM_RSHORT, pITM_SHRT_PER, pITM_SUB_GRP, pITM_VATAMT, pITM_VATPERCENTAGE, pITMDISC, pITMNETAMT, pJCL, pJFRESH, pJOBCHNO, pJPLAIN, pJRANGE, pJRF, pJRREMARK, pJSECOND, pJTYPE, pJWORK, pKFC_ACID, pKGDIFF, pKIND, pLOTNO, pMACHINENO, pMENU_TYPE, pMONTH_HEADER, pMONTHS, pMOVE_NEXT, pMOVE_PREVIOUS, pMRP, pNETRATE, pOUT_BILL_ID, pP, pPACK, pPARTY, pPARTY_CH, pPARTY_ID, pPBILL_ID, pPCS, pPDT, pPER, pPPCS, pPQTY, pPRATE, pPUR_BILL_ID, pPUR_VOUCHER, pQCD, pQGR, pQTY, pRATE, pRATEINCVAT, pRECUNIQ, pREMARK, pRG_AMT, pRG_PAID, pRPCS, pRQTY, pRRATE, pRSHORT, pSANO, pSBNO, pSGST_AMT, pSGST_AMT_HSN, pSGST_RATE, pSGST_RATE_HSN, pSHORT, pSHRT_PER, pSIZES, pSMAN, pSMANCODE, pSPCS, pSQTY, pSRATE, pSRNO, pSTDBARCD, pSTOCK, pSUIT, pTAKA, pTAKATRANSID, pTIN, pTRNASID, pUBAR, pUID, pVAR, pVATAMT, pVATPERCENTAGE, pVOUCHER, pWASTE, pWEIGHT, pWRATE, pWTSHRT, pBCD);
+END$$
+
+DROP PROCEDURE IF EXISTS `Insert_ctrans`$$
+-- one parameter per column of ctrans: the callers add "p" & every column name (grid columns,
+-- then the rest of the table's columns read from information_schema)
+CREATE PROCEDURE `Insert_ctrans`(IN pACITEMRATE DECIMAL(15,3),
+  IN pAMOUNT DECIMAL(15,3),
+  IN pBAL DECIMAL(15,3),
+  IN pBILLDT VARCHAR(255),
+  IN pBILLTRANSID VARCHAR(150),
+  IN pBPCS_1 DECIMAL(15,3),
+  IN pBQTY_1 DECIMAL(15,3),
+  IN pCARTNO VARCHAR(150),
+  IN pCARTON_NO VARCHAR(150),
+  IN pCAT VARCHAR(255),
+  IN pCATID INT,
+  IN pCHA VARCHAR(255),
+  IN pCOMPANYID INT,
+  IN pCQTY DECIMAL(15,3),
+  IN pCUT VARCHAR(255),
+  IN pDAT VARCHAR(255),
+  IN pDESC1 VARCHAR(150),
+  IN pDESC2 VARCHAR(150),
+  IN pDESG VARCHAR(255),
+  IN pDESG_TYPE VARCHAR(150),
+  IN pDISPER DECIMAL(15,3),
+  IN pDOU VARCHAR(255),
+  IN pDSUBLST VARCHAR(255),
+  IN pGODOWN VARCHAR(255),
+  IN pGQTY DECIMAL(15,3),
+  IN pGST_CESS DECIMAL(15,3),
+  IN pHSNCODE VARCHAR(20),
+  IN pIN_BILL_ID INT,
+  IN pITCODE VARCHAR(20),
+  IN pITEM_DSGNNO_ID INT,
+  IN pITEM_PRINT_NAME VARCHAR(150),
+  IN pITEM_SCREEN_NAME VARCHAR(150),
+  IN pITEMCODE VARCHAR(20),
+  IN pKFC_AMT DECIMAL(15,3),
+  IN pKFC_RATE DECIMAL(15,3),
+  IN pLOTNO VARCHAR(150),
+  IN pMENU_TYPE INT,
+  IN pMRP VARCHAR(255),
+  IN pPARTY VARCHAR(255),
+  IN pPARTY_CH VARCHAR(255),
+  IN pPARTY_DISC DECIMAL(15,3),
+  IN pPARTY_ID INT,
+  IN pPCS DECIMAL(15,3),
+  IN pPER DECIMAL(15,3),
+  IN pPPCS DECIMAL(15,3),
+  IN pPQTY DECIMAL(15,3),
+  IN pPRATE DECIMAL(15,3),
+  IN pPUR_BILL_ID INT,
+  IN pQTY DECIMAL(15,3),
+  IN pRATE DECIMAL(15,3),
+  IN pRRATE DECIMAL(15,3),
+  IN pSCS VARCHAR(255),
+  IN pSHORT DECIMAL(15,3),
+  IN pSIZE_M VARCHAR(255),
+  IN pSIZEDESC VARCHAR(150),
+  IN pSMAN VARCHAR(255),
+  IN pSMANCODE VARCHAR(20),
+  IN pSPCS DECIMAL(15,3),
+  IN pSQTY DECIMAL(15,3),
+  IN pSRATE DECIMAL(15,3),
+  IN pSRNO INT,
+  IN pSTOCK DECIMAL(15,3),
+  IN pTAKA VARCHAR(255),
+  IN pTIN VARCHAR(255),
+  IN pTRNASID VARCHAR(150),
+  IN pUID VARCHAR(150),
+  IN pVAR VARCHAR(255),
+  IN pVATPERCENTAGE DECIMAL(15,3),
+  IN pWEIGHT DECIMAL(15,3),
+  IN pWRATE DECIMAL(15,3))
+BEGIN
+  INSERT INTO `ctrans` (`acitemrate`, `amount`, `bal`, `billdt`, `billtransid`, `bpcs_1`, `bqty_1`, `cartno`, `carton_no`, `cat`, `catid`, `cha`, `companyid`, `cqty`, `cut`, `dat`, `desc1`, `desc2`, `desg`, `desg_type`, `disper`, `dou`, `dsublst`, `godown`, `gqty`, `gst_cess`, `hsncode`, `in_bill_id`, `itcode`, `item_dsgnno_id`, `item_print_name`, `item_screen_name`, `itemcode`, `kfc_amt`, `kfc_rate`, `lotno`, `menu_type`, `mrp`, `party`, `party_ch`, `party_disc`, `party_id`, `pcs`, `per`, `ppcs`, `pqty`, `prate`, `pur_bill_id`, `qty`, `rate`, `rrate`, `scs`, `short`, `size_m`, `sizedesc`, `sman`, `smancode`, `spcs`, `sqty`, `srate`, `srno`, `stock`, `taka`, `tin`, `trnasid`, `uid`, `var`, `vatpercentage`, `weight`, `wrate`)
+  VALUES (pACITEMRATE, pAMOUNT, pBAL, pBILLDT, pBILLTRANSID, pBPCS_1, pBQTY_1, pCARTNO, pCARTON_NO, pCAT, pCATID, pCHA, pCOMPANYID, pCQTY, pCUT, pDAT, pDESC1, pDESC2, pDESG, pDESG_TYPE, pDISPER, pDOU, pDSUBLST, pGODOWN, pGQTY, pGST_CESS, pHSNCODE, pIN_BILL_ID, pITCODE, pITEM_DSGNNO_ID, pITEM_PRINT_NAME, pITEM_SCREEN_NAME, pITEMCODE, pKFC_AMT, pKFC_RATE, pLOTNO, pMENU_TYPE, pMRP, pPARTY, pPARTY_CH, pPARTY_DISC, pPARTY_ID, pPCS, pPER, pPPCS, pPQTY, pPRATE, pPUR_BILL_ID, pQTY, pRATE, pRRATE, pSCS, pSHORT, pSIZE_M, pSIZEDESC, pSMAN, pSMANCODE, pSPCS, pSQTY, pSRATE, pSRNO, pSTOCK, pTAKA, pTIN, pTRNASID, pUID, pVAR, pVATPERCENTAGE, pWEIGHT, pWRATE);
+END$$
+
+DROP PROCEDURE IF EXISTS `Delete_Templates`$$
+CREATE PROCEDURE `Delete_Templates`(IN pTrnasID INT)
+BEGIN
+  DELETE FROM `repdesgnr_child` WHERE `mastertrnasid` = pTrnasID;
+  DELETE FROM `repdesgnr_master` WHERE `trnasid` = pTrnasID;
+END$$
+
+DROP PROCEDURE IF EXISTS `Update_inputdesign_child_ColWidths`$$
+-- pScreenW 800 keeps the width for 800-pixel screens, any other value for the rest
+CREATE PROCEDURE `Update_inputdesign_child_ColWidths`(IN pScreenW INT, IN pTrnasID INT, IN pMasterTransID INT, IN pColWidth INT)
+BEGIN
+  IF pScreenW = 800 THEN
+    UPDATE `inputdesign_child` SET `colwidth_800` = pColWidth WHERE `trnasid` = pTrnasID AND `mastertransid` = pMasterTransID;
+  ELSE
+    UPDATE `inputdesign_child` SET `colwidth_other` = pColWidth WHERE `trnasid` = pTrnasID AND `mastertransid` = pMasterTransID;
+  END IF;
+END$$
+
+DROP PROCEDURE IF EXISTS `Get_Garretra_Removed_TransactionID`$$
+-- removes the ledger line that matches the voucher and hands back its TrnasID (0: none found)
+CREATE PROCEDURE `Get_Garretra_Removed_TransactionID`(IN pVoucherNo VARCHAR(150), IN pBillID INT, IN pAcTrnasID INT,
+  IN pRefAcTrnasID INT, IN pCompanyID INT, IN pMenuType INT, IN pAcDate DATE, IN pSlips VARCHAR(150), OUT oTransID INT)
+BEGIN
+  SET oTransID = 0;
+  SELECT `trnasid` INTO oTransID FROM `garretra`
+   WHERE `voucherno` = pVoucherNo AND `billid` = pBillID AND `actrnasid` = pAcTrnasID AND `refactrnasid` = pRefAcTrnasID
+     AND `companyid` = pCompanyID AND `menutype` = pMenuType AND `acdate` = pAcDate AND `slips` = pSlips
+   LIMIT 1;
+  DELETE FROM `garretra` WHERE `trnasid` = oTransID;
+END$$
+
+DROP PROCEDURE IF EXISTS `GetOpeningBalance`$$
+-- the account's opening (accountmaster.opening) plus its ledger lines dated before pFromDate
+CREATE PROCEDURE `GetOpeningBalance`(IN pFromDate DATE, IN pAcTrnasID INT, IN pStartYr INT, IN pCompanyID INT,
+  OUT oOpening DECIMAL(15,3), OUT oCompanyName VARCHAR(150), OUT oCompanyShrt VARCHAR(150), OUT oTallied VARCHAR(150),
+  OUT oStatus VARCHAR(150), OUT oTransID INT)
+BEGIN
+  SELECT IFNULL(SUM(`dramount` - `cramount`), 0) INTO oOpening FROM `garretra`
+   WHERE `actrnasid` = pAcTrnasID AND `companyid` = pCompanyID AND `acdate` < pFromDate;
+  SELECT oOpening + IFNULL(MAX(CAST(`opening` AS DECIMAL(15,3))), 0), IFNULL(MAX(`pstatus`), ''), IFNULL(MAX(`trnasid`), 0)
+    INTO oOpening, oStatus, oTransID FROM `accountmaster` WHERE `trnasid` = pAcTrnasID;
+  SELECT IFNULL(MAX(`coname`), ''), IFNULL(MAX(`coshtname`), '') INTO oCompanyName, oCompanyShrt
+    FROM `companymaster` WHERE `trnasid` = pCompanyID;
+  SET oTallied = '0';
+END$$
+
+DROP PROCEDURE IF EXISTS `Get_Item_OpeningBalance`$$
+-- the item's opening stock (itemopeningmst) of the company up to pFromDate
+CREATE PROCEDURE `Get_Item_OpeningBalance`(IN pFromDate DATE, IN pItemID INT, IN pStartYr INT, IN pCompanyID INT,
+  OUT oOpening DECIMAL(15,3), OUT oCompanyName VARCHAR(150), OUT oCompanyShrt VARCHAR(150), OUT oTransID INT)
+BEGIN
+  SELECT IFNULL(SUM(`opmeters`), 0), IFNULL(MAX(`trnasid`), 0) INTO oOpening, oTransID FROM `itemopeningmst`
+   WHERE `itemid` = pItemID AND `companyid` = pCompanyID AND (`acdate` IS NULL OR `acdate` <= pFromDate);
+  SELECT IFNULL(MAX(`coname`), ''), IFNULL(MAX(`coshtname`), '') INTO oCompanyName, oCompanyShrt
+    FROM `companymaster` WHERE `trnasid` = pCompanyID;
+END$$
+
+DELIMITER ;
+SET SQL_MODE = @OLD_SQL_MODE;
