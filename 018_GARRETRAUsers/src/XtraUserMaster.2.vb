@@ -123,7 +123,7 @@ Partial Public Class XtraUserMaster
         Dim sqlquery As String = ""
         Dim res As DataTable = New DataTable
         Try
-            If usermanage.IsUserGarretra(current_user_id, mysqlConn) Then
+            If usermanage.IsUserAdministrator(current_user_id, mysqlConn) Then
                 sqlquery = "select * from (" &
                         "select uid,upper(uname) as uname,ulogname," &
                         "concat(utype,'\r\n',case when uloggedin='1' then concat('logged on ',upcname) else 'offline' end) as utype_disp," &
@@ -246,7 +246,7 @@ Partial Public Class XtraUserMaster
                     RbUserType.Properties.Items(1).Enabled = False
                     RbUserType.Properties.Items(2).Enabled = False
                     HLinkUserPermision.Enabled = False
-                ElseIf usermanage.IsUserGarretra(userid, mysqlConn) Then
+                ElseIf usermanage.IsUserAdministrator(userid, mysqlConn) Then
                     RbUserType.SelectedIndex = 1
                     RbUserType.Properties.Items(0).Enabled = False
                     RbUserType.Properties.Items(1).Enabled = True
@@ -259,10 +259,10 @@ Partial Public Class XtraUserMaster
                     RbUserType.Properties.Items(2).Enabled = True
                     HLinkUserPermision.Enabled = True
                 End If
-            ElseIf usermanage.IsUserGarretra(current_user_id, mysqlConn) Then
+            ElseIf usermanage.IsUserAdministrator(current_user_id, mysqlConn) Then
                 BtnNew.Enabled = True
                 BtnDelete.Enabled = True
-                If usermanage.IsUserGarretra(userid, mysqlConn) Then
+                If usermanage.IsUserAdministrator(userid, mysqlConn) Then
                     RbUserType.SelectedIndex = 1
                     RbUserType.Properties.Items(0).Enabled = False
                     RbUserType.Properties.Items(1).Enabled = True

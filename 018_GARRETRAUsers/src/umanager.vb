@@ -277,7 +277,7 @@ Partial Public Class umanager
 
     Private Sub InitializeGrds()
         Try
-            Me.Services.SetFlexGridAppearance(Me)
+            Me.Services.SetFlexGridAppearance(Me, Nothing)
             With Me.grdcomps
                 .sel = 0
                 .name = 1

@@ -54,9 +54,7 @@ Public Class frmImport
 
 
         dgvEport.Rows.Clear()
-        ' Column 0 holds the hidden template number and column 1 holds the visible name. Other
-        ' code also looks columns up as "trnasid", which works because DataGridView column-name
-        ' lookup ignores case.
+        ' Column 0 holds the hidden template number and column 1 holds the visible name.
         dgvEport.Columns.Add("Trnasid", "Trnasid")
         dgvEport.Columns.Add("PrintName", "PrintName")
         dgvEport.Columns(1).Width = 200
@@ -131,11 +129,11 @@ Public Class frmImport
                         For i As Integer = 0 To dgvImport.RowCount - 1
                             ' The grid keeps a blank new-row placeholder at the end. Its value is
                             ' Nothing, so this check skips it.
-                            If dgvImport.Item("trnasid", i).Value IsNot Nothing Then
+                            If dgvImport.Item("Trnasid", i).Value IsNot Nothing Then
                                 ' Each template is copied from the staging table under a number
                                 ' fetched anew from GetMaxNo. The fetch happens per row, after the
                                 ' previous insert has run.
-                                sInsert = ("insert into `printmaster` (`TrnasId`, `Print`, `Company`, `CompanyAddr`, `DoublePrint`, `Size`, `PrintName`, `RichText`, `ItemPrint`, `SubItemPrintVert`, `SubItemPrintHorz`, `ImagePath`, `ImageVert`, `ImageHorz`, `PrintAddLess0`, `LeaveItemSpace`, `SumAfterEachAddless`, `pageeject`, `LandSpace`, `ItemPrintHoriz`) select " & Services.GetMaxNo("printmaster", "trnasid", "", Nothing) & ", `Print`, `Company`, `CompanyAddr`, `DoublePrint`, `Size`, `PrintName`, `RichText`, `ItemPrint`, `SubItemPrintVert`, `SubItemPrintHorz`, `ImagePath`, `ImageVert`, `ImageHorz`, `PrintAddLess0`, `LeaveItemSpace`, `SumAfterEachAddless`, `pageeject`, `LandSpace`, `ItemPrintHoriz` from temp_printmaster where trnasid in ('" & MySqlHelper.EscapeString(dgvImport.Item("trnasid", i).Value.ToString) & "')")
+                                sInsert = ("insert into `printmaster` (`TrnasId`, `Print`, `Company`, `CompanyAddr`, `DoublePrint`, `Size`, `PrintName`, `RichText`, `ItemPrint`, `SubItemPrintVert`, `SubItemPrintHorz`, `ImagePath`, `ImageVert`, `ImageHorz`, `PrintAddLess0`, `LeaveItemSpace`, `SumAfterEachAddless`, `pageeject`, `LandSpace`, `ItemPrintHoriz`) select " & Services.GetMaxNo("printmaster", "trnasid", "", Nothing) & ", `Print`, `Company`, `CompanyAddr`, `DoublePrint`, `Size`, `PrintName`, `RichText`, `ItemPrint`, `SubItemPrintVert`, `SubItemPrintHorz`, `ImagePath`, `ImageVert`, `ImageHorz`, `PrintAddLess0`, `LeaveItemSpace`, `SumAfterEachAddless`, `pageeject`, `LandSpace`, `ItemPrintHoriz` from temp_printmaster where trnasid in ('" & MySqlHelper.EscapeString(dgvImport.Item("Trnasid", i).Value.ToString) & "')")
                                 Services.ExecuteQuery(sInsert, True, Nothing)
                             End If
 
@@ -146,14 +144,14 @@ Public Class frmImport
 
 
                             For i As Integer = 0 To dgvImport.RowCount - 1
-                                If dgvImport.Item("trnasid", i).Value IsNot Nothing Then
+                                If dgvImport.Item("Trnasid", i).Value IsNot Nothing Then
                                     ' Builds a quoted, comma-separated list. A comma is added only
                                     ' when the next row has a value, so the trailing placeholder
                                     ' leaves no dangling comma. For example, ids 3 and 7 give
                                     ' '3','7'.
-                                    sTransIdArr &= "'" & MySqlHelper.EscapeString(dgvImport.Item("trnasid", i).Value.ToString) & "'"
+                                    sTransIdArr &= "'" & MySqlHelper.EscapeString(dgvImport.Item("Trnasid", i).Value.ToString) & "'"
                                     If i <> dgvImport.RowCount - 1 Then
-                                        If dgvImport.Item("trnasid", i + 1).Value IsNot Nothing Then
+                                        If dgvImport.Item("Trnasid", i + 1).Value IsNot Nothing Then
                                             sTransIdArr &= ","
                                         End If
                                     End If

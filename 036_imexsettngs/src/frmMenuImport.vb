@@ -113,7 +113,7 @@ Public Class frmMenuImport
                         ' Rows whose Trnasid is Nothing are skipped, so an empty row in the grid
                         ' is never copied.
                         For i As Integer = 0 To dgvImport.RowCount - 1
-                            If dgvImport("trnasid", i).Value IsNot Nothing Then
+                            If dgvImport("Trnasid", i).Value IsNot Nothing Then
                                 Dim queryString As String = ""
                                 ' The column list comes from the staging table, which LoadData
                                 ' made as a copy of the live table. Because of that, every staged
@@ -150,7 +150,7 @@ Public Class frmMenuImport
                                 queryString = queryString.Substring(0, queryString.Length - 1)
                                 Pk = Pk.Substring(0, Pk.Length - 1)
                                 queryString += ") select " & Pk & " from temp_inputdesign_master "
-                                queryString += "where trnasid in ('" & MySqlHelper.EscapeString(dgvImport("trnasid", i).Value.ToString) & "')"
+                                queryString += "where trnasid in ('" & MySqlHelper.EscapeString(dgvImport("Trnasid", i).Value.ToString) & "')"
                                 Services.ExecuteQuery(queryString, True, Nothing)
 
                                 queryString = " SELECT `COLUMN_NAME` FROM `INFORMATION_SCHEMA`.`COLUMNS` WHERE  `TABLE_NAME`='temp_inputdesign_child' "
@@ -177,7 +177,7 @@ Public Class frmMenuImport
                                 queryString = queryString.Substring(0, queryString.Length - 1)
                                 Pk = Pk.Substring(0, Pk.Length - 1)
                                 queryString += ") select " & Pk & " from temp_inputdesign_child "
-                                queryString += "where trnasid in ('" & MySqlHelper.EscapeString(dgvImport("trnasid", i).Value.ToString) & "')"
+                                queryString += "where trnasid in ('" & MySqlHelper.EscapeString(dgvImport("Trnasid", i).Value.ToString) & "')"
                                 Services.ExecuteQuery(queryString, True, Nothing)
                             End If
                         Next
@@ -189,10 +189,10 @@ Public Class frmMenuImport
                             ' the next row also has a value, so an empty last row leaves no
                             ' trailing comma.
                             For nCnt = 0 To dgvImport.RowCount - 1
-                                If dgvImport("trnasid", nCnt).Value IsNot Nothing Then
-                                    sFromString += "'" & MySqlHelper.EscapeString(dgvImport("trnasid", nCnt).Value.ToString) & "'"
+                                If dgvImport("Trnasid", nCnt).Value IsNot Nothing Then
+                                    sFromString += "'" & MySqlHelper.EscapeString(dgvImport("Trnasid", nCnt).Value.ToString) & "'"
                                     If nCnt <> dgvImport.RowCount - 1 Then
-                                        If dgvImport("trnasid", nCnt + 1).Value IsNot Nothing Then
+                                        If dgvImport("Trnasid", nCnt + 1).Value IsNot Nothing Then
                                             sFromString += ","
                                         End If
                                     End If

@@ -317,7 +317,7 @@ Partial Public Class PrintSamples
                     If chkLeaveItemDetailsSpace.Checked Then
                         If dtnew.Columns.Contains("ItemCode") Then
                             If dtPrit(0)("RichText").ToString().Split("ô").Length > 7 Then
-                                strSeek = dtPrit(0)("RichText").ToString().Split("ô")(7).Substring(14, dtPrit(0)("RichText").ToString().Split("ô")(7).Length - 15)
+                                strSeek = dtPrit(0)("RichText").ToString().Split("ô")(7).Substring(11, dtPrit(0)("RichText").ToString().Split("ô")(7).Length - 12)
                                 If Not strSeek = "" Then
                                     Dim strPurchase As String = ""
                                     Dim dtisFirstRecord As Boolean = False

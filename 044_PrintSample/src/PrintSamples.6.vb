@@ -153,10 +153,10 @@ Partial Public Class PrintSamples
         Dim k = 0
         WindowsBasedAddLess = 0
         Try
-            ' Takes the tenth "ô"-separated part of the stored layout and drops its first seven
-            ' characters and its last one. A layout with fewer parts throws, and the function
-            ' returns 0.
-            cTemp = dtPrit(0)("RichText").ToString.Split("ô")(9).Substring(7, dtPrit(0)("RichText").ToString.Split("ô")(9).Length - 8)
+            ' Takes the tenth "ô"-separated part of the stored layout and drops its first eight
+            ' characters ("AddLess:", as LoadPrint reads it) and its last one. A layout with fewer
+            ' parts throws, and the function returns 0.
+            cTemp = dtPrit(0)("RichText").ToString.Split("ô")(9).Substring(8, dtPrit(0)("RichText").ToString.Split("ô")(9).Length - 9)
             If cTemp <> "" Then
                 cString = ""
                 Dim nCount As Integer

@@ -26,9 +26,9 @@ Partial Public Class PrintSamples
     Dim dtRecPayDet As New System.Data.DataTable
     Dim dtProduction As New System.Data.DataTable
     Dim dtAccount As New System.Data.DataTable
-    Dim nTransid As Integer = 11
+    Public nTransid As Integer = 11
     Dim copies As Integer = 1
-    Dim dtBetween As New System.Data.DataTable
+    Public dtBetween As New System.Data.DataTable
     Dim cTable As String = ""
 
     Dim lBold As Boolean = False

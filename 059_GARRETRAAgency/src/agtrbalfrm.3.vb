@@ -12,8 +12,8 @@ Partial Public Class agtrbalfrm
         Dim sPrs() As String = Split(sAcYear, "-")
         iAcFromDateYear = CInt(sPrs(0))
         iAcToDateYear = CInt(sPrs(1))
-        txtmak_FromDate.Text = validator.GetCompanyPediodStart(iCompanyID, conn)
-        txtmak_toDate.Text = validator.GetCompanyPediodEnd(iCompanyID, conn)
+        txtmak_FromDate.Text = validator.GetCompanyPediodStart(iCompanyID, conn, 0)
+        txtmak_toDate.Text = validator.GetCompanyPediodEnd(iCompanyID, conn, 0)
     End Sub
 #End Region
 #Region "Initialize Table"

@@ -1,0 +1,19 @@
+Namespace My.Resources
+
+    ''' <summary>
+    ''' The part's resources: the spinner of the trial balance's progress panel. The image did not
+    ''' ship with the part; a picture that is not embedded reads as Nothing, and the panel then shows
+    ''' an empty picture box.
+    ''' </summary>
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module Resources
+
+        Friend ReadOnly Property spinner1() As System.Drawing.Bitmap
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+    End Module
+
+End Namespace
