@@ -107,9 +107,9 @@ Partial Public Class DataSaver
     '******************************************************************************************
     '******************************************************************************************
     Public Function UpdateProductMaster(ByVal TRANSID As Integer,
-                                        ByVal ITEMNAME, ByVal ITEMDESC,
+                                        ByVal ITEMNAME As Object, ByVal ITEMDESC As Object,
                                         ByVal ITEMRATE As Double,
-                                        ByVal ITEMSALERATE, ByVal CUT, ByVal PER,
+                                        ByVal ITEMSALERATE As Object, ByVal CUT As Object, ByVal PER As Object,
                                         ByVal mySqlconn As MySqlConnection,
                                         Optional ByVal QNAME As String = "",
                                         Optional ByVal DESG As String = "",

@@ -171,7 +171,7 @@ Partial Public Class DataSaver
     ''' This overload inserts on every call without looking for an existing name, and returns only
     ''' success or failure. The name and phone are untyped and go through GetValueToSave as given.
     ''' </summary>
-    Public Function SaveTransporterMaster(ByVal TRNSNAME, ByVal TRNSPHONE, ByVal mysqlconn As MySqlConnection) As Boolean
+    Public Function SaveTransporterMaster(ByVal TRNSNAME As Object, ByVal TRNSPHONE As Object, ByVal mysqlconn As MySqlConnection) As Boolean
         Dim willReturn As Boolean = False
         Dim strQuery As String = ""
         Dim sql As String = ""
@@ -226,7 +226,7 @@ Partial Public Class DataSaver
     ''' This overload returns the id of an existing transporter with the same name without
     ''' inserting. Otherwise it inserts with a new id and returns that id, or 0 on failure.
     ''' </summary>
-    Public Function SaveTransporterMaster(ByVal TRNSNAME, ByVal TRNSPHONE, ByVal mysqlconn As MySqlConnection, ByVal TCODE) As Integer
+    Public Function SaveTransporterMaster(ByVal TRNSNAME As Object, ByVal TRNSPHONE As Object, ByVal mysqlconn As MySqlConnection, ByVal TCODE As Object) As Integer
         Dim willReturn As Integer = 0
         Dim strQuery As String = ""
         Dim sql As String = ""
@@ -291,7 +291,7 @@ Partial Public Class DataSaver
     ''' Adds an urgency note with a new id and returns whether the insert succeeded. Nothing is
     ''' checked for duplicates.
     ''' </summary>
-    Public Function SaveHasteMaster(ByVal HASTEDESC, ByVal mysqlconn As MySqlConnection) As Boolean
+    Public Function SaveHasteMaster(ByVal HASTEDESC As Object, ByVal mysqlconn As MySqlConnection) As Boolean
         Dim willReturn As Boolean = False
         Dim strQuery As String = ""
         Dim sql As String = ""

@@ -6,9 +6,9 @@ Imports GARRETRA.Common.Constants
 Imports System.Math
 Partial Public Class DataSaver
     Inherits DtaSaverDispose
-    Public Function SaveShortAccountMaster(ByVal pAcGpName, ByVal pAcTypeGrpID, ByVal pacd_num, ByVal paccode, ByVal pAcType, ByVal pAcName, ByVal pAcGrpID, ByVal pAcFlatNo, ByVal pAcStreetRd, ByVal pAcOthers, ByVal pCityName, ByVal pTranspoter,
-        ByVal pAcState, ByVal preference, ByVal pAcTERMS, ByVal pcoid_agncy, ByVal pAcPhone, ByVal pAC_TR_TYPE,
-        ByVal pCommiPost As Boolean, ByVal pPercentage, ByVal pAcMobile, ByVal AcPAN, ByVal AcTAN, ByVal mysqlconn As MySqlConnection, Optional ByVal DOSTRANSPORT = "", Optional ByVal DOSBROKERCODE = "", Optional ByVal DOSCODE = "", Optional ByVal DOSGCODE = "", Optional ByVal STUDNT_ID As Integer = 0, Optional ByRef TRNASID As Integer = 0, Optional ByVal GSTIN As String = "") As Boolean
+    Public Function SaveShortAccountMaster(ByVal pAcGpName As Object, ByVal pAcTypeGrpID As Object, ByVal pacd_num As Object, ByVal paccode As Object, ByVal pAcType As Object, ByVal pAcName As Object, ByVal pAcGrpID As Object, ByVal pAcFlatNo As Object, ByVal pAcStreetRd As Object, ByVal pAcOthers As Object, ByVal pCityName As Object, ByVal pTranspoter As Object,
+        ByVal pAcState As Object, ByVal preference As Object, ByVal pAcTERMS As Object, ByVal pcoid_agncy As Object, ByVal pAcPhone As Object, ByVal pAC_TR_TYPE As Object,
+        ByVal pCommiPost As Boolean, ByVal pPercentage As Object, ByVal pAcMobile As Object, ByVal AcPAN As Object, ByVal AcTAN As Object, ByVal mysqlconn As MySqlConnection, Optional ByVal DOSTRANSPORT As Object = "", Optional ByVal DOSBROKERCODE As Object = "", Optional ByVal DOSCODE As Object = "", Optional ByVal DOSGCODE As Object = "", Optional ByVal STUDNT_ID As Integer = 0, Optional ByRef TRNASID As Integer = 0, Optional ByVal GSTIN As String = "") As Boolean
         Dim ret As Boolean = False
         Dim strfinmst As String = ""
         Dim strfield As String = ""

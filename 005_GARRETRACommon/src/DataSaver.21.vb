@@ -117,9 +117,9 @@ Partial Public Class DataSaver
         End Try
         Return Resp
     End Function
-    Public Function SaveReceiptPayment(ByVal TRNASID As Integer, ByRef VOUCHERNO As Integer, ByVal SLIPNO, ByVal MNUTYPE As Integer, ByVal mnuAcTransID As Integer,
-                                       ByVal AcTransID As Integer, ByVal GCODE As Integer, ByVal COMPANYID As Integer, ByVal TRANSDATE, ByVal PARTENTRY, ByVal USERID As Integer,
-                                       ByVal AMOUNT As Double, ByVal REMARKS, ByVal SLIP, ByVal BANK, ByVal BNO, ByVal CHQ_NO, ByVal CHQ_DT, ByVal ROW_ID As Integer, ByVal CLG_DT, ByVal ACALIAS, ByVal mysqlconn As MySqlConnection, ByVal IsThisReceipt As Boolean, Optional DeleteInsert As Boolean = False, Optional ByVal GenerateVoucher As Boolean = False) As Long
+    Public Function SaveReceiptPayment(ByVal TRNASID As Integer, ByRef VOUCHERNO As Integer, ByVal SLIPNO As Object, ByVal MNUTYPE As Integer, ByVal mnuAcTransID As Integer,
+                                       ByVal AcTransID As Integer, ByVal GCODE As Integer, ByVal COMPANYID As Integer, ByVal TRANSDATE As Object, ByVal PARTENTRY As Object, ByVal USERID As Integer,
+                                       ByVal AMOUNT As Double, ByVal REMARKS As Object, ByVal SLIP As Object, ByVal BANK As Object, ByVal BNO As Object, ByVal CHQ_NO As Object, ByVal CHQ_DT As Object, ByVal ROW_ID As Integer, ByVal CLG_DT As Object, ByVal ACALIAS As Object, ByVal mysqlconn As MySqlConnection, ByVal IsThisReceipt As Boolean, Optional DeleteInsert As Boolean = False, Optional ByVal GenerateVoucher As Boolean = False) As Long
 
         Dim strQuery As String = ""
         Dim tempdtTrnsSchema As New DataTable 'storres the schema of the table for which insert statement is being generated

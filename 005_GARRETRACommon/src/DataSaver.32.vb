@@ -143,10 +143,7 @@ Partial Public Class DataSaver
         Return returnres
     End Function
 
-    Private Shared Function EscapeSqlText(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(value)
-    End Function
+    ' EscapeSqlText is declared once for the whole partial class, in DataSaver.29.vb.
 
     Public Enum ModuleTypes As Integer
         GRAYPURCHASE = 0

@@ -163,6 +163,8 @@ Public Module Enumerations
         India
         Abu_Dhabi
         Other
+        ' The home zone, where GST applies; the menu manager (sysmanage) names it Main.
+        Main = India
     End Enum
 
 
@@ -191,7 +193,9 @@ Public Module Enumerations
         KEY2
         GUID
         EXT
-        RUNDT
+        ' RDT is the licx column of the running date; Licx and XtraKeyfrm name it RDT or RunningDate.
+        RDT
+        RunningDate = RDT
         CF10
     End Enum
     Public Enum MenuTypeFor

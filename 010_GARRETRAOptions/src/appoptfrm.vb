@@ -661,7 +661,7 @@ Public Class appoptfrm
                 Services.ExecuteQuery(SQLQuery, True, CONN)
             Else
                 SQLQuery = "SELECT * FROM COMPANYMASTER ORDER BY TrnasID;"
-                For Each r As DataRow In Services.ExecuteQuery(SQLQuery, Nothing).Tables(0).Rows()
+                For Each r As DataRow In Services.ExecuteQuery(SQLQuery, CType(Nothing, MySqlConnection)).Tables(0).Rows()
 
                     SQLQuery = "DELETE FROM sasopt WHERE CO_ID=" + r("TrnasID").ToString + " AND AC_YEAR='" & MySqlHelper.EscapeString(AC_YEAR) & "';"
                     If Services.ExecuteQuery(SQLQuery, True, CONN) = False Then Return RetVal

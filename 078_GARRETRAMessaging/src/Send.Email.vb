@@ -227,7 +227,7 @@ Friend Class SendEmail
 
                 ' Only checked attachments are passed, and the From text goes out as built in
                 ' ShowMeNow, name followed by the address in brackets.
-                If mail(txt_from.Text, txt_To.Text, txt_Sub.Text, txt_msg.Text, Nothing, Nothing, GetAttaches()) Then
+                If mail.Send(txt_from.Text, txt_To.Text, txt_Sub.Text, txt_msg.Text, Nothing, Nothing, GetAttaches()) Then
 
                     MessageBox.Show("Message has been send.", My.Application.Info.Title, _
                                     MessageBoxButtons.OK, MessageBoxIcon.Information)

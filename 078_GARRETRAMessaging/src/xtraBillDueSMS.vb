@@ -364,7 +364,7 @@ Public Class xtraBillDueSMS
 
             ' The connection label is updated only when the OSMS.garretra file next to the program
             ' holds more than 50 bytes.
-            If RelFileInfo.Length > 50 Then
+            If RelFileInfo.Exists AndAlso RelFileInfo.Length > 50 Then
                 If CheckForInternetConnection() = True Then
                     Try
                         ' The inner Try keeps a host with fewer than two addresses from failing

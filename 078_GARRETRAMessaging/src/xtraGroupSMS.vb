@@ -855,7 +855,7 @@ Public Class xtraGroupSMS
             fileinfo = New System.IO.FileInfo(_file)
             ' A settings file longer than 50 bytes switches the form to internet mode, which hides
             ' the modem status.
-            If fileinfo.Length > 50 Then
+            If fileinfo.Exists AndAlso fileinfo.Length > 50 Then
                 GRP_INTERNET.Visible = True
                 GRP_MODEM.Visible = False
                 If CheckForInternetConnection() Then

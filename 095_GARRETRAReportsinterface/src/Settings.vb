@@ -1068,7 +1068,7 @@ Public Class Settings
     Public Sub Close()
         Try
             _settingsTable.Dispose()
-            CType(Services, Services.ObjectDisposeClass).Dispose()
+            CType(Services, GARRETRA.Core.ObjectDisposeClass).Dispose()
             Dispose()
         Catch ex As Exception
         Finally

@@ -4,6 +4,608 @@ Partial Class MDI_frm_Main
 
     Private components As System.ComponentModel.IContainer
 
+    'NOTE: The following procedure is required by the Windows Form Designer.
+    'The menu bar is laid out from MenuLayout below, one entry per item: "parent|item|caption|tag|shortcut".
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.munMain = New System.Windows.Forms.MenuStrip()
+        Me.cmnu_rightclck = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.StasStrip = New System.Windows.Forms.StatusStrip()
+        Me.servername = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.stsLbl_RAM = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.AGTMR = New System.Windows.Forms.Timer(Me.components)
+        Me.mdimngr = New Infragistics.Win.UltraWinTabbedMdi.UltraTabbedMdiManager(Me.components)
+        Me.munMain.SuspendLayout()
+        Me.cmnu_rightclck.SuspendLayout()
+        Me.StasStrip.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'munMain
+        '
+        Me.munMain.Location = New System.Drawing.Point(0, 0)
+        Me.munMain.Name = "munMain"
+        Me.munMain.Size = New System.Drawing.Size(1016, 24)
+        Me.munMain.TabIndex = 0
+        Me.munMain.Text = "MenuStrip"
+        Me.munMain.ContextMenuStrip = Me.cmnu_rightclck
+        AddMenuItems(MenuLayout)
+        '
+        'cmnu_rightclck
+        '
+        Me.cmnu_rightclck.Name = "cmnu_rightclck"
+        Me.cmnu_rightclck.Size = New System.Drawing.Size(153, 26)
+        '
+        'StasStrip
+        '
+        Me.StasStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.servername, Me.stsLbl_RAM})
+        Me.StasStrip.Location = New System.Drawing.Point(0, 712)
+        Me.StasStrip.Name = "StasStrip"
+        Me.StasStrip.Size = New System.Drawing.Size(1016, 22)
+        Me.StasStrip.TabIndex = 1
+        '
+        'servername
+        '
+        Me.servername.Name = "servername"
+        Me.servername.Size = New System.Drawing.Size(900, 17)
+        Me.servername.Spring = True
+        Me.servername.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'stsLbl_RAM
+        '
+        Me.stsLbl_RAM.Name = "stsLbl_RAM"
+        Me.stsLbl_RAM.Size = New System.Drawing.Size(100, 17)
+        '
+        'AGTMR
+        '
+        Me.AGTMR.Interval = 500
+        '
+        'mdimngr
+        '
+        Me.mdimngr.MdiParent = Me
+        '
+        'MDI_frm_Main
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1016, 734)
+        Me.Controls.Add(Me.StasStrip)
+        Me.Controls.Add(Me.munMain)
+        Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.IsMdiContainer = True
+        Me.KeyPreview = True
+        Me.MainMenuStrip = Me.munMain
+        Me.Name = "MDI_frm_Main"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = My.Application.Info.Title
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.munMain.ResumeLayout(False)
+        Me.munMain.PerformLayout()
+        Me.cmnu_rightclck.ResumeLayout(False)
+        Me.StasStrip.ResumeLayout(False)
+        Me.StasStrip.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    ''' <summary>
+    ''' Creates each item of the layout through its WithEvents property, so that the Handles
+    ''' clauses join it, and adds it under its parent: munMain and cmnu_rightclck take their items
+    ''' directly, any other parent is a menu item taking them as drop-down items. The Tag is the
+    ''' report group or report category that the run-time menu builders read.
+    ''' </summary>
+    Private Sub AddMenuItems(ByVal layout() As String)
+        Dim flags As System.Reflection.BindingFlags = System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.NonPublic
+        For Each entry As String In layout
+            Dim f() As String = entry.Split("|"c)
+            Dim prop As System.Reflection.PropertyInfo = Me.GetType().GetProperty(f(1), flags)
+            Dim item As System.Windows.Forms.ToolStripItem = CType(System.Activator.CreateInstance(prop.PropertyType), System.Windows.Forms.ToolStripItem)
+            item.Name = f(1)
+            If f.Length > 2 Then item.Text = f(2)
+            If f.Length > 3 AndAlso f(3).Length > 0 Then item.Tag = f(3)
+            If f.Length > 4 AndAlso f(4).Length > 0 Then CType(item, System.Windows.Forms.ToolStripMenuItem).ShortcutKeys = CType(New System.Windows.Forms.KeysConverter().ConvertFromInvariantString(f(4)), System.Windows.Forms.Keys)
+            prop.SetValue(Me, item, Nothing)
+            Dim parent As Object = Me.GetType().GetProperty(f(0), flags).GetValue(Me, Nothing)
+            If TypeOf parent Is System.Windows.Forms.ToolStripMenuItem Then
+                CType(parent, System.Windows.Forms.ToolStripMenuItem).DropDownItems.Add(item)
+            Else
+                CType(parent, System.Windows.Forms.ToolStrip).Items.Add(item)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The menu bar in menu order: parent|item|caption|tag|shortcut.
+    ''' </summary>
+    Private Shared ReadOnly MenuLayout() As String = { _
+        "munMain|mnuMaster|&Masters", _
+        "mnuMaster|Master_Co|&Company", _
+        "Master_Co|m_CoNew|&New/Open Company", _
+        "Master_Co|ToolStripMenuItem12", _
+        "Master_Co|m_CoGp|Company &Group", _
+        "mnuMaster|ToolStripSeparator5", _
+        "mnuMaster|Master_Menu|Create &Menus", _
+        "mnuMaster|AccountMasterToolStripMenuItem", _
+        "mnuMaster|Master_Acont|&Accounts", _
+        "Master_Acont|Ac_AddAc|&Account", _
+        "Master_Acont|AccountMasterOptionalItemsToolStripMenuItem|Optional Data", _
+        "Master_Acont|ttsmBrowse|&Browse", _
+        "Master_Acont|ToolStripSeparator1", _
+        "Master_Acont|Ac_OpeningBal|&Opening Balance", _
+        "Master_Acont|OpeningBalanceDetailToolStripMenuItem|Opening Balance Detail", _
+        "Master_Acont|TDSLimitToolStripMenuItem|TDS Limit", _
+        "Master_Acont|ToolStripMenuItem86", _
+        "Master_Acont|TSMI_PURCMST|Purchaser", _
+        "Master_Acont|TSMI_SET_PURCHR|Set Purchaser", _
+        "Master_Acont|TSMI_PURDTLS|Change Purchaser", _
+        "Master_Acont|ToolStripMenuItem90", _
+        "Master_Acont|AccountMasterListToolStripMenuItem|Print Master", _
+        "mnuMaster|Master_Group|Account &Group", _
+        "Master_Group|GroupsToolStripMenuItem|&Group", _
+        "Master_Group|ToolStripMenuItem11", _
+        "Master_Group|GroupSchedulerToolStripMenuItem|Group &Scheduler", _
+        "mnuMaster|TSMI_MST_ITEM|&Products", _
+        "TSMI_MST_ITEM|NewToolStripMenuItem|&New", _
+        "TSMI_MST_ITEM|DetailMasterToolStripMenuItem|Detail Master", _
+        "TSMI_MST_ITEM|ttsmBroseItemData|&Browse", _
+        "TSMI_MST_ITEM|ToolStripMenuItem75", _
+        "TSMI_MST_ITEM|ttsm_ratelvls|Rate Level", _
+        "TSMI_MST_ITEM|ToolStripMenuItem62", _
+        "TSMI_MST_ITEM|ttsm_iSubGrps|Sub Groups", _
+        "TSMI_MST_ITEM|ToolStripMenuItem78", _
+        "TSMI_MST_ITEM|SetItemGroupsToolStripMenuItem|Change Groups", _
+        "TSMI_MST_ITEM|ToolStripMenuItem100", _
+        "TSMI_MST_ITEM|ttmi_item_ingredient|Ingredients", _
+        "TSMI_MST_ITEM|ToolStripMenuItem34", _
+        "TSMI_MST_ITEM|OpeningEntryToolStripMenuItem|Opening Balance", _
+        "TSMI_MST_ITEM|DetailedStockEntryToolStripMenuItem|Detail Stock Entry", _
+        "TSMI_MST_ITEM|ToolStripMenuItem99", _
+        "TSMI_MST_ITEM|PRINT_ITM_MST|Print Master|-100001", _
+        "mnuMaster|Master_TaxAddLess|Add/&Less Items", _
+        "Master_TaxAddLess|AlDesc_TtpItm|&New", _
+        "Master_TaxAddLess|DetailMasterToolStripMenuItem1|Detail", _
+        "Master_TaxAddLess|ToolStripMenuItem13", _
+        "Master_TaxAddLess|PrioritySettingToolStripMenuItem|Priority Setting", _
+        "mnuMaster|TSMI_MST_DESIGN|&Design", _
+        "TSMI_MST_DESIGN|DesignToolStripMenuItem|&New", _
+        "TSMI_MST_DESIGN|ToolStripMenuItem97", _
+        "TSMI_MST_DESIGN|PRINT_MST|Print Master/Stock|-100000", _
+        "mnuMaster|ChequeDetailsToolStripMenuItem|&Bank", _
+        "ChequeDetailsToolStripMenuItem|BankToolStripMenuItem1|&New", _
+        "ChequeDetailsToolStripMenuItem|ChequeBookToolStripMenuItem|Cheque Book", _
+        "ChequeDetailsToolStripMenuItem|ToolStripMenuItem77", _
+        "ChequeDetailsToolStripMenuItem|OpeningToolStripMenuItem|Opening Reconciliation", _
+        "ChequeDetailsToolStripMenuItem|ReconciliationToolStripMenuItem|Reconciliation", _
+        "mnuMaster|OtherMasterToolStripMenuItem|&Others", _
+        "OtherMasterToolStripMenuItem|TSMI_HSNMST|HSN/SAC", _
+        "OtherMasterToolStripMenuItem|Master_Transporter|Transporter", _
+        "OtherMasterToolStripMenuItem|HasteToolStripMenuItem|Haste", _
+        "OtherMasterToolStripMenuItem|SalesManToolStripMenuItem|Sales Man", _
+        "OtherMasterToolStripMenuItem|ColoursToolStripMenuItem|Colours", _
+        "OtherMasterToolStripMenuItem|GodownToolStripMenuItem|Godown", _
+        "OtherMasterToolStripMenuItem|AreaToolStripMenuItem1|Area", _
+        "OtherMasterToolStripMenuItem|DyeingMasterToolStripMenuItem|Dyeing Master", _
+        "OtherMasterToolStripMenuItem|PartyRateSlabsToolStripMenuItem|Party Rate Slabs", _
+        "mnuMaster|ProductionLoomsToolStripMenuItem|Production Looms", _
+        "ProductionLoomsToolStripMenuItem|BeamMasterToolStripMenuItem|Beam Master", _
+        "ProductionLoomsToolStripMenuItem|ProductionEntryToolStripMenuItem|Production Entry", _
+        "mnuMaster|PriceListerToolStripMenuItem|Price Lister", _
+        "PriceListerToolStripMenuItem|PriceListerToolStripMenuItem1|Price Lister", _
+        "PriceListerToolStripMenuItem|PrintPriceListToolStripMenuItem|Print Price List", _
+        "mnuMaster|ttsm_sizeMaster|Sizes", _
+        "mnuMaster|PartyGroupToolStripMenuItem|Party Group", _
+        "mnuMaster|ttsmCatalogue|Catalogues", _
+        "mnuMaster|ToolStripSeparator14", _
+        "mnuMaster|DesignerToolStripMenuItem|Designer", _
+        "mnuMaster|ToolStripMenuItem21|Bill Designer", _
+        "mnuMaster|ToolStripMenuItem22", _
+        "mnuMaster|Master_Exit|E&xit", _
+        "munMain|TTSM_SCHOOL|&School", _
+        "TTSM_SCHOOL|STDMST_TSMI|Student Master", _
+        "TTSM_SCHOOL|TSMI_STUNT_PROMO|Student Promotion", _
+        "TTSM_SCHOOL|TSMI_IMP_FEES|Import Pending Fees", _
+        "TTSM_SCHOOL|ToolStripMenuItem19", _
+        "TTSM_SCHOOL|TSMI_SCH_FEES_PEDNG|Fees List|265791", _
+        "munMain|mnu_Agency|A&gency", _
+        "mnu_Agency|TSMI_PURORDER|Purchase Orders", _
+        "TSMI_PURORDER|TSMI_PURCORDER|Purchase Orders", _
+        "TSMI_PURORDER|ToolStripMenuItem24", _
+        "TSMI_PURORDER|TSMI_PORDER_REPO|Reports|-70010", _
+        "mnu_Agency|PurchaseAGToolt|&Purchase", _
+        "PurchaseAGToolt|ShortEntryToolStripMenuItem|Short Entry", _
+        "PurchaseAGToolt|DetailEntryToolStripMenuItem|Detail Entry", _
+        "mnu_Agency|ToolStripMenuItem2", _
+        "mnu_Agency|TSMI_RTNGOODS|Return Goods", _
+        "TSMI_RTNGOODS|PurchaseReturnToolStripMenuItem|Purchase Return", _
+        "TSMI_RTNGOODS|RGDispatchToolStripMenuItem|RG Dispatch", _
+        "TSMI_RTNGOODS|ToolStripMenuItem95", _
+        "TSMI_RTNGOODS|TSMI_WXTRA_AG_RGDPENDING|RG Report|-1", _
+        "TSMI_RTNGOODS|TSMI_WXTRA_AG_RGPAIDPENDING|RG/Dispatch Paid Report|-2", _
+        "mnu_Agency|MultipleTermsToolStripMenuItem|Multiple Terms", _
+        "mnu_Agency|TSMI_AG_PYMENT|Pa&yment", _
+        "mnu_Agency|ToolStripMenuItem93|DD/RG Issue", _
+        "ToolStripMenuItem93|DDOrRGIssueToolStripMenuItem|DD/RG Issue", _
+        "ToolStripMenuItem93|IssueReportToolStripMenuItem|DD/RG Issue Report", _
+        "mnu_Agency|DDReturnToolStripMenuItem|DD/LR Return", _
+        "mnu_Agency|ToolStripMenuItem79", _
+        "mnu_Agency|TTMI_REC_COMM|Receive Commission", _
+        "mnu_Agency|TTSM_CHNGE_COMRATE|Change Commission Rate", _
+        "mnu_Agency|TTSM_COMM_DERRORS|Check Commission Data Errors", _
+        "mnu_Agency|CheckChallanWithAgencyPaymentToolStripMenuItem|Check Challan with Agency Payment", _
+        "mnu_Agency|ToolStripMenuItem108", _
+        "mnu_Agency|TSMI_WXTRA_AG_LEDGR|Ledger of Accounts|-1000", _
+        "mnu_Agency|ToolStripSeparator7", _
+        "mnu_Agency|TSMI_WXTRA_AG_REGISTER|Register of Accounts|-1007", _
+        "mnu_Agency|TSMI_WXTRA_AG_CHKLIST|Check List of Accounts|-1009", _
+        "mnu_Agency|ttsm_trailbal|Trial Balance", _
+        "mnu_Agency|AgencyLedgerToolStripMenuItem|Agency Ledger", _
+        "mnu_Agency|AgencyRegisterOfAccountToolStripMenuItem|Agency Register of Account|4013", _
+        "mnu_Agency|ToolStripMenuItem1|Agency Pending List|4040", _
+        "mnu_Agency|ToolStripMenuItem67", _
+        "mnu_Agency|LRRegisterToolStripMenuItem|Post Register", _
+        "mnu_Agency|ToolStripSeparator19", _
+        "mnu_Agency|TSMI_WXTRA_AG_PSTREG|Post Register Report|-1006", _
+        "mnu_Agency|TSMI_WXTRA_AG_DISPREPO|Dispatch Report|-1003", _
+        "mnu_Agency|TSMI_WXTRA_AG_PAYLIST|Payment List|-1001", _
+        "mnu_Agency|TSMI_WXTRA_AG_COMMLIST|Commission List|-1002", _
+        "mnu_Agency|TSMI_WXTRA_AG_PENDING|Outstanding List|-1010", _
+        "mnu_Agency|TSMI_WXTRA_AG_DDR|DD/LR Return Report|-1004", _
+        "mnu_Agency|TSMI_WXTRA_AG_DEALING|Dealing Report|-1008", _
+        "mnu_Agency|TSMI_WXTRA_AG_FINAL|Total Transactions|-1005", _
+        "mnu_Agency|ToolStripMenuItem91", _
+        "mnu_Agency|ttsm_pendingbills|Import Pending Vouchers", _
+        "mnu_Agency|ttsm_ag_config|Configuration", _
+        "munMain|mnu_Trans|&Transactions", _
+        "mnu_Trans|Purchase_Trns|&Purchases", _
+        "mnu_Trans|Sales_Trns|&Sales", _
+        "mnu_Trans|ToolStripMenuItem7", _
+        "mnu_Trans|Receipt_Trans|&Receipts", _
+        "mnu_Trans|Payment_Trans|Pa&yments", _
+        "mnu_Trans|ToolStripMenuItem8", _
+        "mnu_Trans|Journal_trans|&Journal", _
+        "mnu_Trans|MultipleAccountJournalToolStripMenuItem|Multiple Account Journal||Alt+F6", _
+        "mnu_Trans|ToolStripMenuItem9", _
+        "mnu_Trans|PurchaseReturn_trans|Purchase Re&turns", _
+        "mnu_Trans|SalesReturn_trans|Sales Ret&urns", _
+        "mnu_Trans|ToolStripMenuItem10", _
+        "mnu_Trans|DebitNote_trans|&Debit Note", _
+        "mnu_Trans|CreditNote_Trans|&Credit Note", _
+        "mnu_Trans|ToolStripMenuItem25", _
+        "mnu_Trans|PurchaseOrderTS|Purchase &Order", _
+        "mnu_Trans|SaleOrderTS|Sale O&rder", _
+        "mnu_Trans|pckslipmnu|Pac&king Slip", _
+        "mnu_Trans|ToolStripMenuItem83", _
+        "mnu_Trans|ChequeReturnToolStripMenuItem|Cheque Return", _
+        "mnu_Trans|LREntryToolStripMenuItem|LR Entry", _
+        "mnu_Trans|TSMI_PAY_BROK|Brokerage Entry", _
+        "mnu_Trans|TSMI_TDS_CHALLAN|TDS Challan", _
+        "mnu_Trans|PAY_TRANSFER|Payment Transfer", _
+        "mnu_Trans|AutoClosingToolStripMenuItem|Auto Closing", _
+        "mnu_Trans|ToolStripMenuItem64", _
+        "mnu_Trans|AllTransactionEntriesToolStripMenuItem|All Transaction Entries", _
+        "munMain|mnu_Inventory|&Inventories", _
+        "mnu_Inventory|tsm_inv_Purchase|&Purchase", _
+        "mnu_Inventory|tsm_inv_Sales|Sale &Challan", _
+        "mnu_Inventory|ToolStripMenuItem15", _
+        "mnu_Inventory|inv_mill_out_TS|Mill O&utward", _
+        "mnu_Inventory|inv_mill_in_TS|Mill I&nward", _
+        "mnu_Inventory|tsm_inv_cutingcrd|Cutting Challan", _
+        "mnu_Inventory|inv_handwork_out_TS|&Handwork Outward", _
+        "mnu_Inventory|inv_handwork_in_TS|Handwork In&ward", _
+        "mnu_Inventory|ToolStripMenuItem16", _
+        "mnu_Inventory|tsm_inv_Outward|&Outward", _
+        "mnu_Inventory|tsm_inv_Inward|&Inward", _
+        "mnu_Inventory|ToolStripMenuItem17", _
+        "mnu_Inventory|tsm_inv_Production|P&roduction", _
+        "mnu_Inventory|tsm_inv_Consumption|Co&nsumption", _
+        "mnu_Inventory|ProductionYarnToolStripMenuItem|Yarn Production", _
+        "mnu_Inventory|ttsm_carton|Yarn Carton Entry", _
+        "mnu_Inventory|TSMI_WXTRA_PRODREPORT|Production Report|-2222", _
+        "mnu_Inventory|ToolStripMenuItem56", _
+        "mnu_Inventory|ttsm_emb_out|Embroidery Outward", _
+        "mnu_Inventory|ttsm_emb_in|Embroidery Inward", _
+        "mnu_Inventory|ttsm_emb_plst|Embroidery Pending List", _
+        "mnu_Inventory|ToolStripSeparator6", _
+        "mnu_Inventory|tsm_inv_Transfer|&Transfer", _
+        "mnu_Inventory|StockTransferToolStripMenuItem|Product Stock Transfer", _
+        "mnu_Inventory|ProductStockWithJobberDetailToolStripMenuItem|Product Stock with Jobber Details", _
+        "mnu_Inventory|LOTNumberEntryTSM|Mill LOT Number Entry", _
+        "mnu_Inventory|MillInwardScannerToolStripMenuItem|Mill Inward Scanner", _
+        "MillInwardScannerToolStripMenuItem|MillInwardScanerToolStripMenuItem|Mill Inward Scanner", _
+        "mnu_Inventory|RemoveOldMillOutwardToolStripMenuItem|Remove Old Mill Outward", _
+        "mnu_Inventory|TSMI_DESG_INWARD|Design Inward", _
+        "munMain|InventoryReportMenu|Inventory &Reports", _
+        "InventoryReportMenu|GreyReportsToolStripMenuItem|Grey Reports|4015", _
+        "InventoryReportMenu|ttmsGreyReports|Grey Reports (Windows)", _
+        "InventoryReportMenu|ToolStripMenuItem85", _
+        "InventoryReportMenu|MillOutwardReportsToolStripMenuItem|Mill Outward Reports|4016", _
+        "InventoryReportMenu|MillInwardReportsToolStripMenuItem|Mill Inward Reports|4017", _
+        "InventoryReportMenu|MillTakawiseDetailsToolStripMenuItem|Mill Taka-wise Details|4020", _
+        "InventoryReportMenu|MillOutstandingToolStripMenuItem|Mill Pending List", _
+        "InventoryReportMenu|MillReportToolStripMenuItem|Mill Report", _
+        "InventoryReportMenu|ToolStripMenuItem103", _
+        "InventoryReportMenu|FinishStockToolStripMenuItem|Finish Stock|4028", _
+        "InventoryReportMenu|GreyStockToolStripMenuItem|Grey Stock|4029", _
+        "InventoryReportMenu|JobworkPendingToolStripMenuItem|Jobwork Pending|4033", _
+        "InventoryReportMenu|ToolStripMenuItem107", _
+        "InventoryReportMenu|InwardOutwardRegisterToolStripMenuItem|Inward Outward Register", _
+        "InventoryReportMenu|ToolStripSeparator16", _
+        "InventoryReportMenu|OrdersChallansToolStripMenuItem|Orders/Challans", _
+        "OrdersChallansToolStripMenuItem|PackingSlipReportsToolStripMenuItem|Packing Slip Reports", _
+        "OrdersChallansToolStripMenuItem|ChallanReportsToolStripMenuItem|Challan Reports", _
+        "OrdersChallansToolStripMenuItem|ChallanOtherReportsToolStripMenuItem|Challan Other Reports", _
+        "munMain|TSMI_GST|&GST", _
+        "TSMI_GST|TSMI_GSTDASHBRD|GSTR-3B", _
+        "TSMI_GST|ToolStripMenuItem81", _
+        "TSMI_GST|MatchGSTR2ToolStripMenuItem|GSTR-2A", _
+        "TSMI_GST|GSTR2BToolStripMenuItem|GSTR-2B", _
+        "TSMI_GST|ToolStripMenuItem110", _
+        "TSMI_GST|TSMI_GSTR1_v17|GSTR-1 [v1.7]", _
+        "TSMI_GST|ToolStripMenuItem115", _
+        "TSMI_GST|TMI_GSTR2|GSTR-2", _
+        "TSMI_GST|TMI_ITC04|ITC-04", _
+        "TSMI_GST|TSMI_GSTR9|GSTR-9 [Utility v1.1]", _
+        "TSMI_GST|TSMI_STATMENT_1A|Statement 1A [v1.3]", _
+        "TSMI_GST|ToolStripMenuItem111", _
+        "TSMI_GST|TSMI_EW_OFFLINE|e-Way Bill [Offline]", _
+        "TSMI_GST|TSMI_EW_ONLINE|e-Way Bill [Online]", _
+        "TSMI_GST|TSMI_EINVOICE|e-Invoicing", _
+        "TSMI_EINVOICE|OfflineToolStripMenuItem|Offline [e-Invoice Utility]", _
+        "TSMI_EINVOICE|ToolStripMenuItem116", _
+        "TSMI_EINVOICE|OnlineToolStripMenuItem|Online Invoice", _
+        "TSMI_GST|ToolStripMenuItem113", _
+        "TSMI_GST|TSMI_GSTREG|GST Register|-987654", _
+        "munMain|ttsm_winrepo|&Reports", _
+        "ttsm_winrepo|TSMI_WXTRA_LEDGR_WITH_TRANS|Ledger with Transactions|-3", _
+        "ttsm_winrepo|ToolStripMenuItem87", _
+        "ttsm_winrepo|TSMI_WXTRA_REGISTER|Register of Accounts|-1", _
+        "ttsm_winrepo|TSMI_WXTRA_INV_REG|Invoice Register|-18", _
+        "ttsm_winrepo|TSMI_WXTRA_TDSREG|TDS/TCS Register|-4", _
+        "ttsm_winrepo|TSMI_WXTRA_PAY_REG|Payment Register|-2", _
+        "ttsm_winrepo|TSMI_WXTRA_PAY_DETAILS|Payment with Invoice Details|-7", _
+        "ttsm_winrepo|TSMI_WXTRA_TKAREG|Taka Register|-5", _
+        "ttsm_winrepo|ToolStripMenuItem72", _
+        "ttsm_winrepo|TSMI_WXTRA_OUTSTNDG|Party Pending List|-6", _
+        "ttsm_winrepo|TSMI_WXTRA_HANDWRK_PENDING|Handwork Pending List|-30", _
+        "ttsm_winrepo|TSMI_WXTRA_INW_OUT_PENDING|Outward-Inward Pending List|-50", _
+        "ttsm_winrepo|TSMI_WXTRA_PURCH_ORDER_STK|Purchase Order Stock|-9898", _
+        "ttsm_winrepo|TSMI_WXTRA_SALES_ORDER_STK|Sales Order/Packing Slip Stock|-9899", _
+        "ttsm_winrepo|ToolStripMenuItem73", _
+        "ttsm_winrepo|TSMI_WXTRA_PRO_LEDGR|Product Ledger|-14", _
+        "ttsm_winrepo|ToolStripMenuItem88", _
+        "ttsm_winrepo|TSMI_WXTRA_PRO_REG_BILS|Product Register|-15", _
+        "ttsm_winrepo|TSMI_WXTRA_STK_PROD|Product Stock|-17", _
+        "ttsm_winrepo|TSMI_WXTRA_STK_DETL_PROD|Product Detailed Stock|-12", _
+        "ttsm_winrepo|TSMI_WXTRA_STK_PARTYITM|Barcode-wise Party Product Stock|-34", _
+        "ttsm_winrepo|TSMI_WXTRA_STK_DESG_MENU|Design-wise Menu Stock|-19", _
+        "ttsm_winrepo|TSMI_WXTRA_STK_DESG_STK|Design/LOT Stock|-13", _
+        "ttsm_winrepo|TSMI_WXTRA_CARTON|Carton Report|-24", _
+        "ttsm_winrepo|TSMI_WXTRA_CHALN_REPO|Challan Report|-60", _
+        "ttsm_winrepo|ToolStripMenuItem74", _
+        "ttsm_winrepo|TSMI_WXTRA_AC_ANL_MNU_HEAD|Transaction Analysis|-20", _
+        "ttsm_winrepo|TSMI_WXTRA_DAYBOOK|Day Book|-21", _
+        "ttsm_winrepo|TSMI_WXTRA_TODYSBAL|Today's Balance|-23", _
+        "ttsm_winrepo|ToolStripMenuItem80", _
+        "ttsm_winrepo|TSMI_WXTRA_COPPCS|Compare Purchase Pieces with Sale", _
+        "ttsm_winrepo|TSMI_WXTRA_ENVLP_PRNT|Envelop Printing", _
+        "ttsm_winrepo|TSMI_WXTRA_V2V_PRNT|Voucher to Voucher Print", _
+        "ttsm_winrepo|ttsm_Envelope|Envelope", _
+        "ttsm_winrepo|TSMI_INT_CAL|Interest Calculation", _
+        "ttsm_winrepo|VATFORMS|VAT Forms", _
+        "VATFORMS|TSMI_WXTRA_FM201|Form 201|-6601", _
+        "VATFORMS|OldFormsToolStripMenuItem|Old Forms", _
+        "VATFORMS|ttsm_vat_sum|VAT Summary", _
+        "munMain|MasterReports|&Final Reports", _
+        "MasterReports|RepLedger|Account &Ledger|4002", _
+        "MasterReports|ttsm_finalac|Final Accounts", _
+        "MasterReports|ToolStripMenuItem58|Finalize Accounts", _
+        "MasterReports|FinalLedgerToolStripMenuItem|Final Ledger", _
+        "MasterReports|ConfirmationLedgerToolStripMenuItem|Confirmation Ledger", _
+        "MasterReports|BillHistoryVToolStripMenuItem|Bill History View", _
+        "MasterReports|ToolStripMenuItem30", _
+        "MasterReports|TrialBalanceToolStripMenuItem|&Trial Balance", _
+        "TrialBalanceToolStripMenuItem|TrialBalanceToolStripMenuItem1|Trial Balance", _
+        "TrialBalanceToolStripMenuItem|ttm_trailfixed|Trial Balance (Fixed)", _
+        "TrialBalanceToolStripMenuItem|ttsm_itmtrialbal|Item Trial Balance", _
+        "MasterReports|ttsm_checklist|Check List", _
+        "MasterReports|ttsm_payregiser|Payment Register", _
+        "MasterReports|ttsm_itmreg|Item Register", _
+        "MasterReports|tsmi_itmledger|Item Ledger", _
+        "MasterReports|ToolStripMenuItem68", _
+        "MasterReports|ttsm_RG23D|RG23D", _
+        "MasterReports|ToolStripMenuItem42", _
+        "MasterReports|ttm_intrep|Interest Report", _
+        "MasterReports|tsmi_intrep2Side|Interest 2-Side", _
+        "MasterReports|ToolStripMenuItem69", _
+        "MasterReports|TSMI_WXTRA_ACN_YRWISE|Year-wise Account Analysis", _
+        "MasterReports|ToolStripMenuItem76|Product Analysis", _
+        "MasterReports|ToolStripSeparator4", _
+        "MasterReports|StockCusumptionReportToolStripMenuItem|Stock Consumption Report", _
+        "MasterReports|TSMI_WXTRA_STKREP_AC|Stock Report from Accounts (Windows)", _
+        "MasterReports|TSMI_WXTRA_RTL_PRFIREP|Profit Report for Retailers", _
+        "MasterReports|ToolStripMenuItem28", _
+        "MasterReports|ToolStripMenuItem45|Ageing Report from Accounts (DOS)", _
+        "ToolStripMenuItem45|DefaultToolStripMenuItem|Default", _
+        "ToolStripMenuItem45|FixedDaysToolStripMenuItem|Fixed Days", _
+        "ToolStripMenuItem45|ToolStripMenuItem112", _
+        "ToolStripMenuItem45|DaysToolStripMenuItem|Fixed 120 Days", _
+        "ToolStripMenuItem45|CompanyFixedDaysToolStripMenuItem|Company Fixed Days", _
+        "MasterReports|StockFromAccountsToolStripMenuItem|Stock Report from Accounts (DOS)", _
+        "MasterReports|AccountAnylasisToolStripMenuItem|Account Analysis (DOS)", _
+        "AccountAnylasisToolStripMenuItem|ttm_mthlyalysis|Monthly Analysis", _
+        "MasterReports|ttsm_monlysales|Monthly Sales (DOS)", _
+        "MasterReports|ToolStripMenuItem57", _
+        "MasterReports|ttsm_vv_print|Voucher to Voucher Print (DOS)", _
+        "MasterReports|ToolStripMenuItem70", _
+        "MasterReports|PendingListToolStripMenuItem|Pending List|4004", _
+        "MasterReports|ToolStripMenuItem29|Day Book|4003", _
+        "MasterReports|ToolStripMenuItem31|Daily Payment|4022", _
+        "MasterReports|ToolStripMenuItem33|Bill Transactions|4024", _
+        "MasterReports|ToolStripMenuItem35|Statement of Accounts|4025", _
+        "MasterReports|ToolStripMenuItem36|VAT Register|4011", _
+        "MasterReports|ToolStripMenuItem43", _
+        "MasterReports|ToolStripMenuItem89|Processing Ageing Analysis|4030", _
+        "MasterReports|TDSRegisterToolStripMenuItem|TDS Register|4026", _
+        "MasterReports|CashReportToolStripMenuItem|Cash Report|4031", _
+        "MasterReports|ClosingReportsToolStripMenuItem|Closing Reports", _
+        "MasterReports|ttsm_ac_chklst|Account Check List", _
+        "MasterReports|ttsmCrtonrep|Carton Report", _
+        "MasterReports|ttm_stok_rep|Stock Report", _
+        "MasterReports|FinalReportsToolStripMenuItem|Lists", _
+        "FinalReportsToolStripMenuItem|AccountMasterToolStripMenuItem2|Account Master", _
+        "FinalReportsToolStripMenuItem|ToolStripMenuItem26", _
+        "FinalReportsToolStripMenuItem|ItemListToolStripMenuItem|Item List", _
+        "FinalReportsToolStripMenuItem|AddLessMasterListToolStripMenuItem|Add/Less Master List", _
+        "FinalReportsToolStripMenuItem|ToolStripMenuItem44", _
+        "FinalReportsToolStripMenuItem|HasteListerToolStripMenuItem|Haste List", _
+        "FinalReportsToolStripMenuItem|ToolStripMenuItem27", _
+        "FinalReportsToolStripMenuItem|TransporterListToolStripMenuItem|Transporter List", _
+        "FinalReportsToolStripMenuItem|ToolStripMenuItem46", _
+        "FinalReportsToolStripMenuItem|ScheduleGroupToolStripMenuItem|Schedule Group", _
+        "FinalReportsToolStripMenuItem|ItemQualityDetailsToolStripMenuItem|Item Quality Details", _
+        "MasterReports|AccountMasterToolStripMenuItem1|Account Master|4021", _
+        "munMain|ttmi_data|&Data", _
+        "ttmi_data|ttmi_backup|&Backup", _
+        "ttmi_data|ttmi_restore|&Restore", _
+        "ttmi_data|ttsm_Detach|Detach", _
+        "ttmi_data|ToolStripMenuItem54", _
+        "ttmi_data|CheckDataErrorsToolStripMenuItem|Check Data Errors", _
+        "CheckDataErrorsToolStripMenuItem|ttsm_acdifference|Account Differences", _
+        "CheckDataErrorsToolStripMenuItem|ttms_missingpost|Missing Posting", _
+        "CheckDataErrorsToolStripMenuItem|DataErrorCheckingToolStripMenuItem|GST Data Errors", _
+        "ttmi_data|MissingVouchersToolStripMenuItem|Missing Vouchers", _
+        "ttmi_data|ttm_sync_sep", _
+        "ttmi_data|ttm_sync|Export Schema", _
+        "ttmi_data|ttm_upd_schema|Update Schema", _
+        "ttmi_data|ttsm_sqlsrc|SQL Editor", _
+        "ttmi_data|ttm_dmanager|Data Manager", _
+        "ttmi_data|ttm_data_sep", _
+        "ttmi_data|ttm_impdos|Import DOS Version Data", _
+        "ttm_impdos|MastersToolStripMenuItem|Masters", _
+        "ttm_impdos|ttm_updmst|Update Masters", _
+        "ttm_impdos|ToolStripMenuItem52", _
+        "ttm_impdos|OpeningBalanceToolStripMenuItem|Opening Balance", _
+        "ttm_impdos|ToolStripMenuItem3", _
+        "ttm_impdos|PendingBillsToolStripMenuItem|Pending List", _
+        "ttm_impdos|ToolStripMenuItem18", _
+        "ttm_impdos|TransferDOSDataToolStripMenuItem|Transfer DOS Data", _
+        "TransferDOSDataToolStripMenuItem|TransferDOSDataToolStripMenuItem1|Transfer Entries", _
+        "ttmi_data|ttm_impwin|Import from Previous Year", _
+        "ttm_impwin|ttmi_win_acbal|Opening Balance", _
+        "ttm_impwin|ToolStripMenuItem53", _
+        "ttm_impwin|ttmi_win_pending|Pending List", _
+        "ttm_impwin|ImportPendingDetailToolStripMenuItem|Handwork Pending", _
+        "ttm_impwin|ProductStockToolStripMenuItem|Product Stock", _
+        "ttmi_data|ToolStripMenuItem92", _
+        "ttmi_data|ImportAccountMasterFromExcelToolStripMenuItem|Import Masters from Excel", _
+        "ttmi_data|ToolStripMenuItem101", _
+        "ttmi_data|ImportFromExcelSheetToolStripMenuItem|Import from Excel Sheet", _
+        "ttmi_data|ImportOpBalanceXL|Import Opening Balance", _
+        "ttmi_data|ImportSalesInvoicesFromMicrosoftExcelToolStripMenuItem|Import Sales Invoices from Microsoft Excel", _
+        "ImportSalesInvoicesFromMicrosoftExcelToolStripMenuItem|TSMI_XL_SALESINV|Import Sale Invoices from Excel", _
+        "ImportSalesInvoicesFromMicrosoftExcelToolStripMenuItem|ImportReceiptFromMicrosoftExcelToolStripMenuItem|Import Receipt from Excel", _
+        "ImportSalesInvoicesFromMicrosoftExcelToolStripMenuItem|ImportSalesReturnFromMicrosoftExcelToolStripMenuItem|Import Sales Return from Excel", _
+        "ImportSalesInvoicesFromMicrosoftExcelToolStripMenuItem|ToolStripMenuItem20", _
+        "ImportSalesInvoicesFromMicrosoftExcelToolStripMenuItem|ImportPurchaseTransactionFromExcelToolStripMenuItem|Import Purchase Transaction from Excel", _
+        "ttmi_data|ExportPendingListTransferDataOnlyToolStripMenuItem|Export Pending List Transfer Data Only", _
+        "ttmi_data|TallyAccountDataWithToolStripMenuItem|Tally Account Data With", _
+        "ttmi_data|ToolStripMenuItem32", _
+        "ttmi_data|TSMIBARCD_AUTO|Barcode Stock", _
+        "ttmi_data|TSMIBARCD_MANUL|Barcode Stock Manual", _
+        "ttmi_data|BarcodeStockObnoraToolStripMenuItem|Barcode Stock Obnora", _
+        "ttmi_data|ToolStripMenuItem37", _
+        "ttmi_data|ResetCityMasterToolStripMenuItem|Rebuild City Master", _
+        "ttmi_data|DeleteToolStripMenuItem|Remove Transactions", _
+        "ttmi_data|RemoveUnusedMastersToolStripMenuItem|Remove Unused Masters", _
+        "ttmi_data|RemoveSaleChallanToolStripMenuItem|Manage Sales Challan", _
+        "ttmi_data|TSMI_ManageDocs|Manage Docs", _
+        "ttmi_data|RearrangeCompanyDataToolStripMenuItem|Rearrange Company Data", _
+        "ttmi_data|InwardOutwardToolStripMenuItem|Inward Outward", _
+        "ttmi_data|UpdateAddLessToBillToolStripMenuItem|Update Add/Less to Bill", _
+        "ttmi_data|UpdateHSNCodeToolStripMenuItem|Update HSN Code", _
+        "ttmi_data|ttm_upd_bbro_cd|Update Bill Broker Code", _
+        "ttmi_data|ChangeBillBrokerToolStripMenuItem|Change Bill Broker", _
+        "ttmi_data|ComparePendingListAndPartyBalanceToolStripMenuItem|Compare Pending List with Ledger Balance", _
+        "ttmi_data|MergeAccountToolStripMenuItem|Merge", _
+        "MergeAccountToolStripMenuItem|AccountToolStripMenuItem|Account", _
+        "MergeAccountToolStripMenuItem|CityToolStripMenuItem|City", _
+        "MergeAccountToolStripMenuItem|StateToolStripMenuItem|State", _
+        "MergeAccountToolStripMenuItem|ttsm_mrgqual|Quality", _
+        "ttmi_data|ToolStripMenuItem50", _
+        "ttmi_data|ttsm_reminder|Reminder", _
+        "ttmi_data|SchedulerToolStripMenuItem|Scheduler", _
+        "munMain|mnu_Tools|T&ools", _
+        "mnu_Tools|stmi_userm|User Management", _
+        "mnu_Tools|SetMasterPasswordToolStripMenuItem|Set Master Password", _
+        "mnu_Tools|ToolStripMenuItem40", _
+        "mnu_Tools|MessagingToolStripMenuItem|Messaging", _
+        "MessagingToolStripMenuItem|ttsm_smsdta|SMS Invoice Details", _
+        "MessagingToolStripMenuItem|SMSBillDueDetailsToolStripMenuItem|SMS Invoice Due Details", _
+        "MessagingToolStripMenuItem|SMSBillDetailsAgencyToolStripMenuItem|SMS for Agencies", _
+        "MessagingToolStripMenuItem|ToolStripMenuItem106", _
+        "MessagingToolStripMenuItem|GroupSMSToolStripMenuItem|Group SMS", _
+        "MessagingToolStripMenuItem|SendSMSToolStripMenuItem|Send SMS", _
+        "mnu_Tools|TSMI_EMAIL_EXPORT|E-Mail/Export Invoices", _
+        "mnu_Tools|ExportBillsToolStripMenuItem|Export Bills", _
+        "mnu_Tools|mnuchgbst|Change Invoice Status", _
+        "mnu_Tools|ToolStripMenuItem38", _
+        "mnu_Tools|WriteOffChallanStockToolStripMenuItem|Write-Off Challan/Stock", _
+        "mnu_Tools|ToolStripMenuItem41", _
+        "mnu_Tools|Tools_RelaseServices|&Maintenance", _
+        "mnu_Tools|ttm_calc|&Calculator", _
+        "mnu_Tools|mitm_PadDesigner|Entry Pad Designer", _
+        "mnu_Tools|ttsmGenBarcode|Generate Barcode", _
+        "mnu_Tools|ToolStripMenuItem4", _
+        "mnu_Tools|PrintLabelsToolStripMenuItem|Print Labels", _
+        "mnu_Tools|ToolStripMenuItem98", _
+        "mnu_Tools|TTSM_RATE_SYMBOL|Rate Symbols", _
+        "mnu_Tools|ToolStripSeparator3", _
+        "mnu_Tools|tsm_cheqpnt|Cheque Print", _
+        "mnu_Tools|ToolStripMenuItem61", _
+        "mnu_Tools|ttsm_multijornl|Multiple Journal", _
+        "mnu_Tools|ttsm_ojournal|Online Journal", _
+        "mnu_Tools|ToolStripMenuItem47", _
+        "mnu_Tools|NotepadToolStripMenuItem|Note Pad", _
+        "mnu_Tools|NotepadReportToolStripMenuItem|Note Pad Report", _
+        "mnu_Tools|ToolStripMenuItem48", _
+        "mnu_Tools|ExportMenuToolStripMenuItem|Export Menu", _
+        "mnu_Tools|ImportMenuToolStripMenuItem|Import Menu", _
+        "mnu_Tools|ClientCustomizationsToolStripMenuItem|Client Customizations", _
+        "ClientCustomizationsToolStripMenuItem|ManageOrderFromXLSheetsToolStripMenuItem|Manage Order from XL Sheets", _
+        "mnu_Tools|ConfigurationsToolStripMenuItem|Retail Configuration", _
+        "mnu_Tools|PrefrenceToolStripMenuItem|Preference", _
+        "PrefrenceToolStripMenuItem|NewToolStripMenuItem2|New", _
+        "PrefrenceToolStripMenuItem|ToolStripMenuItem49", _
+        "PrefrenceToolStripMenuItem|ExportSettingsToolStripMenuItem|Export Settings", _
+        "PrefrenceToolStripMenuItem|ImportSettingsToolStripMenuItem|Import Settings", _
+        "PrefrenceToolStripMenuItem|ExportAndImportSettingsToolStripMenuItem|Export and Import Settings", _
+        "mnu_Tools|OptionsToolStripMenuItem|&Options", _
+        "munMain|mstmaudt|&Audit", _
+        "mstmaudt|tsm_admintls|Admin Tools", _
+        "mstmaudt|AFormToolStripMenuItem|A Form", _
+        "mstmaudt|TSMI_USERLOG|User Log", _
+        "munMain|PayrollToolStripMenuItem|&Payroll", _
+        "munMain|mnuWindoList|&Window", _
+        "mnuWindoList|mnuWind_Closeall|Close &All", _
+        "mnuWindoList|ToolStripSeparator13", _
+        "mnuWindoList|MiscToolStripMenuItem|Misc", _
+        "mnuWindoList|InventoriesToolStripMenuItem|Inventories", _
+        "munMain|main_HlpSuport|&Help", _
+        "main_HlpSuport|HlpSupport|Help and &Support", _
+        "main_HlpSuport|ToolStripSeparator2", _
+        "main_HlpSuport|HlpSup_Register|&Register Product", _
+        "main_HlpSuport|ActivateProductToolStripMenuItem|Activate Product", _
+        "main_HlpSuport|TSMI_CKUPD|Check for Updates", _
+        "main_HlpSuport|ChangesToolStripMenuItem|Release Notes", _
+        "main_HlpSuport|ToolStripMenuItem6", _
+        "main_HlpSuport|TSMI_AMMYY|Ammyy", _
+        "main_HlpSuport|TSMI_ANYDESK|Connect AnyDesk", _
+        "main_HlpSuport|ToolStripMenuItem104", _
+        "main_HlpSuport|AboutSoftware|&About", _
+        "cmnu_rightclck|tsp_Property|&Property" _
+    }
+
 #Region "Local Variables"
 
     Friend WithEvents StasStrip As System.Windows.Forms.StatusStrip

@@ -102,7 +102,7 @@ Public NotInheritable Class SpScreen
     Private Sub worker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles Worker.DoWork
 
         Try
-            Dim sys_info As Object = New sysmanage.SystemInfo
+            Dim sys_info As Object = New Utilities.SystemInfo
             InitializeApp.service_fetch = New RaldaDor.Services.Fetch("defaultsas")
             InitializeApp.WindowsName = CStr(sys_info.OSName)
             InitializeApp.WindowsVersion = CStr(sys_info.OSVersion)

@@ -229,6 +229,7 @@ Namespace DevExpress.XtraBars.FluentDesignSystem
         Inherits DevExpress.XtraEditors.XtraForm
         Public Property FluentDesignFormControl As FluentDesignFormControl
         Public Property NavigationControl As Object
+        Public Property ControlContainer As FluentDesignFormContainer
     End Class
 
     ''' <summary>The content area of a fluent form.</summary>
