@@ -11,7 +11,7 @@ Imports DevExpress.XtraSplashScreen
 ''' service and its my.ini, combo and grid lookups. Unless a member says otherwise, an error is
 ''' shown in a message box tagged with the member name and the member returns its empty value.
 ''' </summary>
-Public Class comfunc
+Partial Public Class comfunc
 
     Sub New()
 
@@ -348,10 +348,10 @@ Public Class comfunc
     Public Function GenerateItemCode(ByVal pItemName As Object, ByRef pIsNew As Integer, ByVal mySqlConn As MySqlConnection) As String
         pIsNew = 0
         Try
-            Dim code As Object = GetScalar("select itemcode from itemmaster where (itemname=@p0) limit 1;", mySqlConn, "" & pItemName)
+            Dim code As Object = GetScalar("select itcode from itemmaster where (itemname=@p0) limit 1;", mySqlConn, "" & pItemName)
             If Not IsNothing(code) AndAlso code.ToString.Trim.Length > 0 Then Return code.ToString.Trim
             pIsNew = 1
-            Return GetMaxNo("itemmaster", "cast(itemcode as unsigned)", mySqlConn, "(itemcode regexp '^[0-9]+$')").ToString
+            Return GetMaxNo("itemmaster", "cast(itcode as unsigned)", mySqlConn, "(itcode regexp '^[0-9]+$')").ToString
         Catch ex As Exception
             ShowError("GenerateItemCode", ex)
         End Try
