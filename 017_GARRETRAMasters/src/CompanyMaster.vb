@@ -342,7 +342,7 @@ Public Class ItemData3
         End Set
     End Property
 
-    Public Property b() As Integer
+    Public Property Ky() As Integer
         Get
             Return i3ID
         End Get
