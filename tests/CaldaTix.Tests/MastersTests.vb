@@ -91,6 +91,41 @@ Public Class MastersTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The godown window as a user works it, through the stand-ins: the search box (DevExpress
+    ''' TextEdit) filters the grid on EditValueChanged, and a cell typed into the grid's editor
+    ''' (ComponentOne C1FlexGrid) is stored and then saved by the form's AfterEdit handler.
+    ''' </summary>
+    <Fact>
+    Public Sub Godown_SearchBoxFiltersTheGrid_CellEditIsSavedByAfterEdit()
+        Const db As String = "mst_godown_ui_test"
+        Exec("DROP DATABASE IF EXISTS " & db & "; CREATE DATABASE " & db & ";" &
+             "CREATE TABLE " & db & ".godown (TrnasID INT, godown VARCHAR(50));" &
+             "INSERT INTO " & db & ".godown VALUES (5,'MAIN'),(7,'YARD');")
+        Try
+            Using CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.frmGodown(db)
+                    f.Show()
+                    Run(f, "InitializeCtrls")
+                    Dim flx As C1FlexGrid = CType(Member(f, "FLX"), C1FlexGrid)
+                    Dim search As DevExpress.XtraEditors.TextEdit = CType(Member(f, "TXT_SEARCH"), DevExpress.XtraEditors.TextEdit)
+                    search.EditValue = "YA"
+                    Assert.Equal("YA", search.EditValue)
+                    ' YARD and the blank entry row under the header.
+                    Assert.Equal(3, flx.Rows.Count)
+                    Assert.Equal("YARD", flx.GetDataDisplay(1, 1))
+                    Dim blank As Integer = flx.Rows.Count - 1
+                    Assert.True(flx.StartEditing(blank, 1))
+                    flx.Editor.Text = "dock"
+                    flx.FinishEditing()
+                    Assert.Equal("DOCK", Table("SELECT godown FROM " & db & ".godown WHERE TrnasID=8").Rows(0)(0))
+                End Using
+            End Using
+        Finally
+            Exec("DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Catalogue_SavesOnlyTickedRows_LoadRestoresThem_ResaveKeepsItsId()
         Const db As String = "mst_catlog_test"
