@@ -126,6 +126,36 @@ Public Class MastersTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Print on the price list (043) writes the grid to ItemPriceList.xls beside the program
+    ''' (ComponentOne SaveExcel); the workbook is read back with C1XLBook. Opening the file in a
+    ''' spreadsheet program afterwards has no program to go to here.
+    ''' </summary>
+    <Fact>
+    Public Sub PriceList_PrintWritesTheGridToAWorkbook()
+        Dim rows As New DataTable
+        For Each c As String In {"ItemName", "ItemDesc", "Rates", "dis_perc"}
+            rows.Columns.Add(c)
+        Next
+        rows.Rows.Add("COTTON 40S", " plain ", 12.5, 2)
+        Using f As New PriceLister.PriceListPrintfrm("defaultsas")
+            Run(f, "InitializeGrd")
+            Run(f, "LoadAccounts", rows)
+            Dim file As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(PriceLister.PriceListPrintfrm).Assembly.Location), "ItemPriceList.xls")
+            IO.File.Delete(file)
+            Try
+                Run(f, "btn_Print_Click", f, EventArgs.Empty)
+            Catch ex As TargetInvocationException When TypeOf ex.InnerException Is ComponentModel.Win32Exception
+            End Try
+            Dim book As New C1.C1Excel.C1XLBook
+            book.Load(file)
+            Assert.Equal("Item/Quality", book.Sheets(0)(0, 1).Value)
+            Assert.Equal("COTTON 40S", book.Sheets(0)(1, 1).Value)
+            Assert.Equal("plain", book.Sheets(0)(1, 2).Value)
+            Assert.Equal(12.5, CDbl(book.Sheets(0)(1, 3).Value))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Catalogue_SavesOnlyTickedRows_LoadRestoresThem_ResaveKeepsItsId()
         Const db As String = "mst_catlog_test"
