@@ -37,11 +37,16 @@ Public Module Enumerations
         DirectEmailStatic
         Export
         ExportAndEmail
+        DesignPage
+        DirectPrint
+        Email
+        PrintDialog
     End Enum
     Public Enum ExportDocTo
         PDF
         IMAGE
         PDF_MERGE
+        Local
     End Enum
     ''' <summary>
     ''' ALL is zero, so an unassigned variable of this type is ALL.
@@ -244,11 +249,15 @@ Public Module Enumerations
         CUSTOMERS
         AGENTS
         THIS_REPORT
+        Agent
+        Branch
+        Member
     End Enum
     Public Enum MessageOption
         EXPORT_TEXT
         EXPORT_ONLY
         TEXT_ONLY
+        None
     End Enum
     Public Enum MessageReportSendTo
         NORMAL
@@ -256,6 +265,8 @@ Public Module Enumerations
         COMPANY_OWNER
         COMPANY_CA
         SALES_MAN
+        Alternative1
+        Registered
     End Enum
 
     ''' <summary>
@@ -369,6 +380,166 @@ Public Module Enumerations
         DIAGNOSISREG
         TDSCHALLAN
         USERACTIONLOG
+        ACCOUNTS_ANALYSIS_YEARWISE
+        ACGROUPLEDGER
+        AGCHKLST
+        AGCOMLIST
+        AGDDLRETURN
+        AGDDLRISS
+        AGDEALING
+        AGENCYDEALING
+        AGENCYDISPATCH
+        AGENCYREGISTER
+        AGENCY_CHECKLIST
+        AGENCY_CHECK_LIST
+        AGENCY_PENDING_LIST
+        AGENCY_REGISTER
+        AGFINAL
+        AGPAYLIST
+        AGPAYMENTLIST
+        AGPAYVH
+        AGPEND
+        AGPOPEND
+        AGPVHB2B
+        AGRDISP_VH_PRINT
+        AGREGISTR
+        AGRGDISPATCH
+        AGRGDISPVH
+        AGRGPAIDPEND
+        AG_DISP
+        AG_PEND_LIST
+        AG_RG_DISP
+        AG_RG_PPEND
+        ALIKE_BALANCE_AMT_DESC_REPORT
+        ANLYSIS_YEAR
+        AVAILABLE_TODAY
+        BALANCE_SHEET
+        BARCODE_CHST
+        BROKENREP
+        BSHEET
+        CARTON_MASTER
+        CARTON_PENDING_REPORT
+        CHALNREP
+        CHEQUE_ADVICE_REPORT
+        COMMISSION_LIST
+        CONFRMAC
+        CONF_LEDGER_REPT
+        Cash_Pymt
+        Cash_Rcpt
+        DATACHECKREPORT
+        DATA_ERROR_REPORT
+        DAYBOOK
+        DAY_BOOK
+        DDRETURN
+        DDR_REPO
+        DESGMSTR
+        DESIGN_LOTWISE_STOCK
+        DESIGN_LOT_STOCK
+        DESIGN_MASTER
+        DESIGN_MENU_REPORT
+        DESIGN_MENU_TO_MENU_STOCK
+        DIAGNOSIS_REGISTER
+        DIANOSIS_REPORT
+        DSGSTCK
+        DSHTCK
+        EWAYBILL
+        GREYPUNCHIT
+        GST2BRECONLIST
+        GST2BRECONPRINT
+        GST2RCLVH
+        GSTR1
+        GSTR1SUM
+        GSTR1_REPORT
+        GSTREG
+        GetAgencyBillReport
+        HANDWORK_PENDING
+        HORIZONTAL_VOUCHER_REGISTER
+        INVOICE_WISE_ORDER_AND_MATERIAL_DETAILS_WITH_BALANCE
+        INVOICE_WISE_ORDER_AND_MATERIAL_DETAILS_WITH_BALANCE_WITH_PO_COL
+        INVOICE_WISE_ORDER_AND_MATERIAL_DETAILS_WITH_BOOKING_AND_INVOICE_SYTAVIA
+        INWARD_OUTWARD_LIST
+        INWOUTPEND
+        ITEMMASTER_REPORT
+        ITEMMASTR
+        ITEMMSTRPRINT
+        ITEM_MST_BARCODE
+        ITMCDBARCD
+        ITRACK_STUDENT_LIST
+        JOBINV
+        JOBPENDING
+        JOB_WORK_PENDING
+        JOURNAL_REGISTER_FORMAT_2
+        JOURNAL_REGISTER_REPORT
+        JRNLREGISTR
+        Job_Chln
+        LABLS
+        LEDGER_REPORT
+        LEDGER_WITH_TOTAL_AND_BALANCE
+        MILL_Chalan
+        MILL_INWRD
+        MLTIJRNLVH
+        MONTHITEMSTOK
+        MivoNex_INVOICE_REPORT_WITHOLD_REMARK_NOCOING
+        NOTEPADREGIREPO
+        NOTEPADREGISTER
+        NOTEPADREPOTPRINT
+        ORDER_STATUS_MULTIPLE_ITEM_ALROMEX
+        ORDER_STATUS_REPORT_MELDEREX
+        PARTYCARD
+        PARTYITMSTOC
+        PARTY_ITEMWISE_STOCK
+        PATIENT_CARDREGISTER_REPORT
+        PAYMENTBILLDETAILS
+        PAY_BILL_DETAIL
+        PAY_SLIP
+        PCARD_REGISTER
+        POSTREGISTER
+        PRODYARN
+        PROD_YARN_PRODUCTION
+        PROLOSS
+        PROLOSSAC
+        PURCHASEORDERSTOCK_REPORT
+        PURCHASERDER
+        PURCHASE_BILL_WITH_SHADE_CARD
+        PURCHASE_REGISTER_A4_SOLMETIX
+        Payment_BillDetails
+        Pur_Ord
+        Purchase_Return
+        RECEIPT_REGISTER_WITH_BILL_DETAILS
+        REP_BROKEN_ENTRY
+        SALESORDER
+        SALESORDERSTOCK_REPORT
+        SELLALIX_PURCHASE_REGISTER_WITH_SERVICE_TAX_AND_TOTAL
+        SEPARATE_TDS_REGISTAR
+        SMLNEW_LEDGER_WITH_BILLWISE_AMT_DISTRIBUTION
+        STOCKREPOT
+        STOCK_ACCOUNTS
+        STOCK_PURCHAE_ORDER
+        STOCK_SALES_ORDER
+        STUDENTFEELIST
+        STUDENTFEERECEIPT
+        STUDENTMASTER
+        STUDENTMSTR
+        STUDENTRECEIPT
+        SUNDRY_CREDITOR_DEBTOR_OUTSTANDING_WITH_AVARAGE_DAYS
+        Sale_Chln
+        Sale_Inv
+        Sale_Ord
+        Sale_Return
+        TDS_CALC
+        TDS_CHALAN
+        TDS_CHALLAN
+        TIME_SHEET_REMARK_YARN_CYDAVIK
+        TODAYSBALANCE
+        TRADING
+        USERLOG
+        USER_LOG
+        VAT201
+        VAT_201_FORM_REPORT
+        YARN_PRODUCTION_REPORT
+        YARN_PROD_REPORT
+        YEARWISE_AC_ANALYSIS
+        YRNPRODREPO
     End Enum
 
     Public Enum CostMethod
@@ -505,6 +676,7 @@ Public Module Enumerations
         CONTACT_WEDINGDAY_CAPTION
         AG_CUSTMRGRPWISE_PAY
         AG_RSET_BIL_PAY_DEL
+        SERVICE_TAX_RATE
     End Enum
     Public Enum ProductManageMode
         NORMAL

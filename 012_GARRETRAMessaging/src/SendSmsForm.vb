@@ -319,17 +319,17 @@ Public Class SendSmsForm
                             ' Update Message is sent even though it was never saved to the queue
                             ' table.
                             Select Case smssndr.SendSMS(.GetDataDisplay(r, grdcol.mobile), .GetDataDisplay(r, grdcol.msg), smsid, Me.CONN, "")
-                                Case SMS.SMSStatus.MessageNotexist
+                                Case SMS.SMSStatus.EMPTYMSG
                                     .Item(r, grdcol.status) = "Message Empty"
-                                Case SMS.SMSStatus.MobileNotExist
+                                Case SMS.SMSStatus.MOBNOMISSING
                                     .Item(r, grdcol.status) = "Mobile No. Missing"
                                 Case SMS.SMSStatus.PortError
                                     .Item(r, grdcol.status) = "Port Error"
-                                Case SMS.SMSStatus.SendingError
+                                Case SMS.SMSStatus.SMSERROR
                                     .Item(r, grdcol.status) = "Sending Error"
-                                Case SMS.SMSStatus.Failed
+                                Case SMS.SMSStatus.SMSUNSEND, SMS.SMSStatus.SMSKEYERROR
                                     .Item(r, grdcol.status) = "Failed"
-                                Case SMS.SMSStatus.Success
+                                Case SMS.SMSStatus.SMSSEND
                                     ' Only a Success result marks the queue row 'SD'. Every other
                                     ' result leaves it 'US', so it is listed again by the reload
                                     ' below. If the status update itself fails, the error is

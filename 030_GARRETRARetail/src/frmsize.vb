@@ -194,6 +194,7 @@ Public Class frmsize
     Private Sub cmbSize_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbSize.SelectedIndexChanged
         If cmbSize.SelectedIndex <> -1 Then
             Dim x As ItemData2 = DirectCast(cmbSize.Properties.Items.Item(cmbSize.SelectedIndex), ItemData2)
+            LoadSize(x.Value)
         End If
     End Sub
 

@@ -645,13 +645,13 @@ Public Class verify
         Return bClosed
     End Function
 
-    Public ReadOnly Property GetCompanyPediodStart(ByVal pCOID As Integer, ByVal pCONN As MySql.Data.MySqlClient.MySqlConnection, ByVal pMenuType As Integer, Optional ByVal database_name As String = "") As Date
+    Public ReadOnly Property GetCompanyPediodStart(ByVal pCOID As Integer, ByVal pCONN As MySql.Data.MySqlClient.MySqlConnection, Optional ByVal pMenuType As Integer = 0, Optional ByVal database_name As String = "") As Date
         Get
             Return GetPediod(True, pCOID, pCONN, pMenuType, database_name)
         End Get
     End Property
 
-    Public ReadOnly Property GetCompanyPediodEnd(ByVal pCOID As Integer, ByVal pCONN As MySql.Data.MySqlClient.MySqlConnection, ByVal pMenuType As Integer, Optional ByVal database_name As String = "") As Date
+    Public ReadOnly Property GetCompanyPediodEnd(ByVal pCOID As Integer, ByVal pCONN As MySql.Data.MySqlClient.MySqlConnection, Optional ByVal pMenuType As Integer = 0, Optional ByVal database_name As String = "") As Date
         Get
             Return GetPediod(False, pCOID, pCONN, pMenuType, database_name)
         End Get

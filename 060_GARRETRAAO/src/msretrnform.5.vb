@@ -312,7 +312,7 @@ Partial Public Class msretrnform
         Dim Data As String()
         Try
             Data = Services.GetGARRETRAClearingData(billid, COMPANY_ID, CONN, MENU_TYPE).Split(";")
-            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.BillID, billid, MENU_TYPE, COMPANY_ID, 0, 0, CONN)
+            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.SaleReturnEntry, billid, MENU_TYPE, COMPANY_ID, 0, 0, CONN)
             With flx_entry
                 Success = Services.SaveGARRETRATransaction(billvhno, billid, _
                                                       .GetDataDisplay(mrow, "DESIGN_IMG"), _

@@ -285,7 +285,7 @@ Partial Public Class msform
         Try
             CLEARINGGL = Services.GetGARRETRAClearingData(billid, COMPANY_ID, CONN, MENU_TYPE).Split(";"c)
 
-            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.Voucher, billid, MENU_TYPE, COMPANY_ID, 0, 0, CONN)
+            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.SaleBill, billid, MENU_TYPE, COMPANY_ID, 0, 0, CONN)
 
 
             If ACCOUNT_POST Then

@@ -120,7 +120,7 @@ Partial Public Class msform
                             ' so a failure part way keeps the row on screen.
                             If Services.ExecuteQuery("DELETE FROM billmaster WHERE TrnasID=" + Val(.GetDataDisplay(mrow, "BILLTRANSID")).ToString + ";", True, CONN) Then
                                 If Services.ExecuteQuery("DELETE FROM btrans WHERE BILLTRANSID=" + Val(.GetDataDisplay(mrow, "BILLTRANSID")).ToString + ";", True, CONN) Then
-                                    If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.RFX_BILL, Val(.GetDataDisplay(mrow, "BILLTRANSID")).ToString, MENU_TYPE, COMPANY_ID, 0, 0, CONN) Then
+                                    If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.SaleBill, Val(.GetDataDisplay(mrow, "BILLTRANSID")).ToString, MENU_TYPE, COMPANY_ID, 0, 0, CONN) Then
                                         ShowACTips(False, 0, 0, 0)
                                         .RemoveItem(mrow)
                                         isReg = True

@@ -33,7 +33,7 @@ Public Class xtraRetailConfig
         CMB_DEV_SALE.SelectedIndex = 1
         CHK_TARE.Enabled = False
         ' With no saved configuration, the defaults stay: Barcode as the device and tare disabled.
-        If _READER.IsConfigurationExists(Common.Enumerations.SASMODULES.RETAILER_SALES, _CONN, 0) Then
+        If _READER.IsConfigurationExists(Enumerations.SASMODULES.RETAILER_SALES, _CONN, 0) Then
             LoadTags()
         End If
 
@@ -79,39 +79,39 @@ Public Class xtraRetailConfig
     Private Function SaveTags() As Boolean
         Dim _RET As Boolean = False
         Dim sSQL As String = ""
-        Dim _Tags() As Integer = [Enum].GetValues(GetType(Common.Enumerations.ConfigTags))
+        Dim _Tags() As Integer = [Enum].GetValues(GetType(Enumerations.ConfigTags))
         Try
             ' All config rows for this module are deleted before the tags are rewritten. If a
             ' SaveValue throws partway, the tags not yet written stay missing and the method
             ' returns False.
-            sSQL = "delete from config where (MODULE like '" & Common.Enumerations.SASMODULES.RETAILER_SALES.ToString & "');"
+            sSQL = "delete from config where (MODULE like '" & Enumerations.SASMODULES.RETAILER_SALES.ToString & "');"
             If _Services.ExecuteQuery(sSQL, True, _CONN) Then
                 ' Every ConfigTags value is visited, but only the nine cases below are written for
                 ' this module. Any other tag is skipped.
                 For Each _Tag As Integer In _Tags
                     Select Case _Tag
-                        Case Common.Enumerations.ConfigTags.DEV_SALE
-                            _READER.SaveValue(Common.Enumerations.ConfigTags.DEV_SALE, CMB_DEV_SALE.Text, Common.Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
-                        Case Common.Enumerations.ConfigTags.PACKTARE
+                        Case Enumerations.ConfigTags.DEV_SALE
+                            _READER.SaveValue(Enumerations.ConfigTags.DEV_SALE, CMB_DEV_SALE.Text, Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
+                        Case Enumerations.ConfigTags.PACKTARE
                             ' Flags are stored as the strings "1" and "0", the form LoadTags reads
                             ' back into Checked.
-                            _READER.SaveValue(Common.Enumerations.ConfigTags.PACKTARE, IIf(CHK_TARE.Checked, "1", "0"), Common.Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
-                        Case Common.Enumerations.ConfigTags.SALE_CASHID
+                            _READER.SaveValue(Enumerations.ConfigTags.PACKTARE, IIf(CHK_TARE.Checked, "1", "0"), Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
+                        Case Enumerations.ConfigTags.SALE_CASHID
                             ' Val keeps only the leading number, so "12AB" is saved as 12 and
                             ' empty or non-numeric text as 0.
-                            _READER.SaveValue(Common.Enumerations.ConfigTags.SALE_CASHID, Val(TXT_PARTYID.Text), Common.Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
-                        Case Common.Enumerations.ConfigTags.PRNTRON_UPD
-                            _READER.SaveValue(Common.Enumerations.ConfigTags.PRNTRON_UPD, IIf(CHK_PRNT_UPD.Checked, "1", "0"), Common.Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
-                        Case Common.Enumerations.ConfigTags.SALE_RNDOF2_5
-                            _READER.SaveValue(Common.Enumerations.ConfigTags.SALE_RNDOF2_5, IIf(CHK_RNDON5.Checked, "1", "0"), Common.Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
-                        Case Common.Enumerations.ConfigTags.UNICODE_SORDR
-                            _READER.SaveValue(Common.Enumerations.ConfigTags.UNICODE_SORDR, IIf(CHK_UCODE_SORDR.Checked, "1", "0"), Common.Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
-                        Case Common.Enumerations.ConfigTags.BLK_SALE_UPD
-                            _READER.SaveValue(Common.Enumerations.ConfigTags.BLK_SALE_UPD, IIf(CHK_BLK_SALE_UPD.Checked, "1", "0"), Common.Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
-                        Case Common.Enumerations.ConfigTags.BLK_SR_UPD
-                            _READER.SaveValue(Common.Enumerations.ConfigTags.BLK_SR_UPD, IIf(CHK_BLK_SR_UPD.Checked, "1", "0"), Common.Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
-                        Case Common.Enumerations.ConfigTags.BLK_STK_SALE
-                            _READER.SaveValue(Common.Enumerations.ConfigTags.BLK_STK_SALE, IIf(CHK_BLK_STK_SALE.Checked, "1", "0"), Common.Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
+                            _READER.SaveValue(Enumerations.ConfigTags.SALE_CASHID, Val(TXT_PARTYID.Text), Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
+                        Case Enumerations.ConfigTags.PRNTRON_UPD
+                            _READER.SaveValue(Enumerations.ConfigTags.PRNTRON_UPD, IIf(CHK_PRNT_UPD.Checked, "1", "0"), Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
+                        Case Enumerations.ConfigTags.SALE_RNDOF2_5
+                            _READER.SaveValue(Enumerations.ConfigTags.SALE_RNDOF2_5, IIf(CHK_RNDON5.Checked, "1", "0"), Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
+                        Case Enumerations.ConfigTags.UNICODE_SORDR
+                            _READER.SaveValue(Enumerations.ConfigTags.UNICODE_SORDR, IIf(CHK_UCODE_SORDR.Checked, "1", "0"), Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
+                        Case Enumerations.ConfigTags.BLK_SALE_UPD
+                            _READER.SaveValue(Enumerations.ConfigTags.BLK_SALE_UPD, IIf(CHK_BLK_SALE_UPD.Checked, "1", "0"), Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
+                        Case Enumerations.ConfigTags.BLK_SR_UPD
+                            _READER.SaveValue(Enumerations.ConfigTags.BLK_SR_UPD, IIf(CHK_BLK_SR_UPD.Checked, "1", "0"), Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
+                        Case Enumerations.ConfigTags.BLK_STK_SALE
+                            _READER.SaveValue(Enumerations.ConfigTags.BLK_STK_SALE, IIf(CHK_BLK_STK_SALE.Checked, "1", "0"), Enumerations.SASMODULES.RETAILER_SALES, "", _CONN, 0)
                     End Select
                 Next
 
@@ -130,15 +130,15 @@ Public Class xtraRetailConfig
         Try
             ' The device is read before tare so that tare's enabled state already matches the
             ' loaded device when its stored value is applied.
-            CMB_DEV_SALE.Text = _READER(Common.Enumerations.ConfigTags.DEV_SALE, _CONN, 0)
-            CHK_TARE.Checked = _READER(Common.Enumerations.ConfigTags.PACKTARE, _CONN, 0)
-            TXT_PARTYID.Text = _READER(Common.Enumerations.ConfigTags.SALE_CASHID, _CONN, 0)
-            CHK_PRNT_UPD.Checked = _READER(Common.Enumerations.ConfigTags.PRNTRON_UPD, _CONN, 0)
-            CHK_RNDON5.Checked = _READER(Common.Enumerations.ConfigTags.SALE_RNDOF2_5, _CONN, 0)
-            CHK_UCODE_SORDR.Checked = _READER(Common.Enumerations.ConfigTags.UNICODE_SORDR, _CONN, 0)
-            CHK_BLK_SALE_UPD.Checked = _READER(Common.Enumerations.ConfigTags.BLK_SALE_UPD, _CONN, 0)
-            CHK_BLK_SR_UPD.Checked = _READER(Common.Enumerations.ConfigTags.BLK_SR_UPD, _CONN, 0)
-            CHK_BLK_STK_SALE.Checked = _READER(Common.Enumerations.ConfigTags.BLK_STK_SALE, _CONN, 0)
+            CMB_DEV_SALE.Text = _READER(Enumerations.ConfigTags.DEV_SALE, _CONN, 0)
+            CHK_TARE.Checked = _READER(Enumerations.ConfigTags.PACKTARE, _CONN, 0)
+            TXT_PARTYID.Text = _READER(Enumerations.ConfigTags.SALE_CASHID, _CONN, 0)
+            CHK_PRNT_UPD.Checked = _READER(Enumerations.ConfigTags.PRNTRON_UPD, _CONN, 0)
+            CHK_RNDON5.Checked = _READER(Enumerations.ConfigTags.SALE_RNDOF2_5, _CONN, 0)
+            CHK_UCODE_SORDR.Checked = _READER(Enumerations.ConfigTags.UNICODE_SORDR, _CONN, 0)
+            CHK_BLK_SALE_UPD.Checked = _READER(Enumerations.ConfigTags.BLK_SALE_UPD, _CONN, 0)
+            CHK_BLK_SR_UPD.Checked = _READER(Enumerations.ConfigTags.BLK_SR_UPD, _CONN, 0)
+            CHK_BLK_STK_SALE.Checked = _READER(Enumerations.ConfigTags.BLK_STK_SALE, _CONN, 0)
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("[LoadTags]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK)
         End Try

@@ -1195,7 +1195,7 @@ Public Class pendingtransform
                                                     ' digits, a dot, then the piece index padded to 3.
                                                     ' For example, bill 1234 piece 2 gives
                                                     ' "000000000001234.002".
-                                                    pSrno = Format(pOldBillID, Replace(Space(15), " ", "0")) & "." & Format(pSrIndex, Replace(Space(3), " ", "0"))
+                                                    pSrno = Strings.Format(pOldBillID, Replace(Space(15), " ", "0")) & "." & Strings.Format(pSrIndex, Replace(Space(3), " ", "0"))
                                                     pitemCode = Services.EntryExist("itemmaster", "ITCODE='" & MySqlHelper.EscapeString(.GetDataDisplay(r, "QCD")) & "'", CONN, False)
                                                     ' IIf evaluates both branches. A null PCS or mts
                                                     ' fails the Integer/Double conversion, and the inner
@@ -1252,7 +1252,7 @@ Public Class pendingtransform
         Dim sSql As String = ""
         ' The btrans key is the bill id padded to 12 digits plus ".001". For example, bill 1234
         ' gives "000000001234.001". There is always exactly one btrans line per bill.
-        Dim pBTSrno As String = Format(pbillid, Replace(Space(12), " ", "0")) & "." & Format(1, Replace(Space(3), " ", "0"))
+        Dim pBTSrno As String = Strings.Format(pbillid, Replace(Space(12), " ", "0")) & "." & Strings.Format(1, Replace(Space(3), " ", "0"))
         Dim pitemCode As Integer = 0
         Dim pDpcs As Integer = 0
         Dim pDMtrs As Double = 0

@@ -9,9 +9,7 @@ Imports GARRETRA.Common.Common
 Partial Public Class Printer
 #Region "Variables"
 
-    'REPORT PARAMETERS
-    Dim _ReportParamWhere, _ReportParamHaving, _ReportParamOrderby, _
-        _ReportParamPeriod, _ReportParamTitle, _ReportParamConditionColumn As String 'VARIABLES
+    'REPORT PARAMETERS: declared (with their starting values) in Printer.vb
 
 #End Region
 

@@ -109,7 +109,7 @@ Partial Public Class xtraTrialBal
             _COMNCTRL.SetCompanyCheckedCmbList(cmbCompany, _CompanyID, _CONN, _USERID)
             _COMNCTRL.SetAccountGroupCheckedCmbList(cmbAcGroups, _CONN)
             _COMNCTRL.SetCityCheckedComboList(CMB_CITY, _CONN)
-            _COMNCTRL.SetAccountCheckedCmbList(CMB_ACCOUNT, _CONN)
+            _COMNCTRL.SetAccountCheckedCmbList(CMB_ACCOUNT, _CONN, Enumerations.ACCOUNTTYPES.ALL)
 
             ' The column names of this table become the filter and sort choices below.
             _ReportTable = GetTrialData(True)

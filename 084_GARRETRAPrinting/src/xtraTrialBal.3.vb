@@ -445,9 +445,9 @@ Partial Public Class xtraTrialBal
 
     Private Sub cmbAcGroups_Leave(sender As Object, e As EventArgs) Handles cmbAcGroups.Leave
         If cmbAcGroups.Text.Trim.Length > 0 Then
-            _COMNCTRL.SetAccountCheckedCmbList(CMB_ACCOUNT, _CONN, ACCOUNTTYPES.NONE, " where AcTypeGrpID in (" & cmbAcGroups.EditValue & ")")
+            _COMNCTRL.SetAccountCheckedCmbList(CMB_ACCOUNT, _CONN, ACCOUNTTYPES.ALL, " where AcTypeGrpID in (" & cmbAcGroups.EditValue & ")")
         Else
-            _COMNCTRL.SetAccountCheckedCmbList(CMB_ACCOUNT, _CONN, ACCOUNTTYPES.NONE, "")
+            _COMNCTRL.SetAccountCheckedCmbList(CMB_ACCOUNT, _CONN, ACCOUNTTYPES.ALL, "")
         End If
     End Sub
 

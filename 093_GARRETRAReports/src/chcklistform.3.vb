@@ -279,7 +279,7 @@ Partial Public Class chcklistform
         txt_frm_dt.Text = validator.GetCompanyPediodStart(COMPANY_ID, CONN, 0, "")
         txt_to_dt.Text = validator.GetCompanyPediodEnd(COMPANY_ID, CONN, 0, "")
         common.SetCompanyCheckedCmbList(cmb_comp, COMPANY_ID, CONN, _USERID, "", False, True, "")
-        common.SetMenuCheckedCmbList(txt_menu, CONN, GARRETRA.Common.Enumerations.MENUTYPES.Accounts, _USERID, False, False)
+        common.SetMenuCheckedCmbList(txt_menu, CONN, GARRETRA.Common.Enumerations.MENUTYPES.ALL, _USERID, False, False)
         common.SetUserCheckedCmbList(cmb_user, CONN, Services.GetDBPrefix)
         common.SetAccountGroupCheckedCmbList(cmb_ac_groups, CONN)
     End Sub
@@ -297,7 +297,7 @@ Partial Public Class chcklistform
         Select Case cmb_account.Text.ToUpper
             Case "ACCOUNT", "A/C WITH ADD"
                 txt_account.Properties.NullValuePrompt = "Select Account here"
-                common.SetAccountLookUp(txt_account, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Account, COMPANY_ID, CONN)
+                common.SetAccountLookUp(txt_account, GARRETRA.Common.Enumerations.ACCOUNTTYPES.ALL, COMPANY_ID, CONN)
             Case "PARTY GROUP"
                 txt_account.Properties.NullValuePrompt = "Select Party Group here"
                 common.SetPartyGroupLookUp(txt_account, CONN)

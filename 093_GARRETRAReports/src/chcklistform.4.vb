@@ -280,14 +280,14 @@ Partial Public Class chcklistform
         Dim colmnumm_vals As Boolean
         Try
             'Get the paramter value from settings table in database.
-            rep_m_vals = Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.REPORT_MENU)
-            rep_acc_vals = Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.REPORT_BY)
-            gp1_vals = Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.REPORT_GRP1_BY)
-            gp2_vals = Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.REPORT_GRP2_BY)
+            rep_m_vals = Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.BOOK)
+            rep_acc_vals = Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.GROUP1)
+            gp1_vals = Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.GROUP2)
+            gp2_vals = Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.GROUP3)
             ' Only the saved text "1" turns column summaries on. Any other value, including empty,
             ' turns them off.
-            colmnumm_vals = IIf(Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.REPORT_COL_SUMM) = "1", True, False)
-            rec_disp_vals = Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.REPORT_RECORDS)
+            colmnumm_vals = IIf(Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.SUMMARY) = "1", True, False)
+            rec_disp_vals = Me.common.GetSavedValues(Me._REP_FRM_ID, Me.CONN, GARRETRA.Common.Enumerations.SAVEDITEMS.REC_TYPE)
 
             If rep_m_vals.Trim.Length > 0 Then
                 Me.txt_menu.SetEditValue(rep_m_vals)

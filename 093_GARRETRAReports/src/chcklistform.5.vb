@@ -399,7 +399,7 @@ Partial Public Class chcklistform
                 For mX = 0 To mFieldAry.GetUpperBound(0)
                     pExpformatted = pExpformatted & mFieldAry(mX) & ";"
                     pExpNormal &= mFieldAry(mX)
-                    For mY = mX To mMathOperatorAry.GetUpperBound(0)
+                    For mY As Integer = mX To mMathOperatorAry.GetUpperBound(0)
                         pExpformatted = pExpformatted & mMathOperatorAry(mY) & ";"
                         pExpNormal &= mMathOperatorAry(mY)
                         Exit For

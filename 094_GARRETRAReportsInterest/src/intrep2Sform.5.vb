@@ -398,7 +398,7 @@ Partial Public Class intrep2Sform
                 ' Visible columns other than dr_bno and cr_cqno are summed. The two excluded
                 ' columns then split what is left of the grid width, less 20 pixels.
                 If .Cols.Count <= 0 Then Exit Sub
-                For X = 0 To .Cols.Count - 1
+                For X As Integer = 0 To .Cols.Count - 1
                     If .Cols(X).Visible Then
                         If X <> grdcol.cr_cqno Then
                             If X <> grdcol.dr_bno Then

@@ -201,7 +201,7 @@ Partial Public Class intrep2Sform
                     End If
                     ' The rounded value is written back to _TDS_AMT. SaveGARRETRATransaction, which
                     ' runs after this, then stores the same amount as the journal line.
-                    _TDS_AMT = _ComnFunc.GetRoundedValue(RndMode.R_ROUND, 0, _TDS_AMT, "0.000")
+                    _TDS_AMT = _ComnFunc.GetRoundedValue(RndMode.ROUNDOFF, 0, _TDS_AMT, "0.000")
                     cmd.Parameters.AddWithValue("pAmount", Math.Abs(_TDS_AMT))
                 End If
 
@@ -233,7 +233,7 @@ Partial Public Class intrep2Sform
             ' Any clearing rows already recorded under this voucher number are removed before the
             ' new one is saved. Nothing new is saved if the removal fails.
             garretraRecs = Services.GetGARRETRAClearingData(vhno, _MENU_TYPE, COMPANY_ID, CONN).Split(";")
-            Retval = Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.vno, vhno, _MENU_TYPE, COMPANY_ID, 0, 0, CONN)
+            Retval = Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.JournalEntry, vhno, _MENU_TYPE, COMPANY_ID, 0, 0, CONN)
 
             If Retval = True Then
 

@@ -78,7 +78,7 @@ Partial Public Class itemledgrform
 
     Private Function GetGROUPBY() As String
 
-        Dim myGROUPClause As String = " GROUP BY (TR_TBLE.BILLID,TR_TBLE.MENU_TYPE) "
+        Dim myGROUPClause As String = " GROUP BY TR_TBLE.BILLID,TR_TBLE.MENU_TYPE,TR_TBLE.ITEM_ID "
 
         Dim myString As String = ""
 
@@ -107,7 +107,7 @@ Partial Public Class itemledgrform
 
 
     Private Function GetORDERBY() As String
-        Dim mySHORTClause As String = " order by (TR_TBLE.TR_DATE,TR_TBLE.VOUCHER) "
+        Dim mySHORTClause As String = " order by TR_TBLE.TR_DATE,TR_TBLE.VOUCHER "
 
         Dim myString As String = ""
 

@@ -108,11 +108,11 @@ Partial Public Class itemledgrform
         cmb_operator.SelectedIndex = 0
 
 
-        txt_frm_dt.Text = validator.GetCompanyPediodStart(COMPANY_ID, CONN)
-        txt_to_dt.Text = validator.GetCompanyPediodEnd(COMPANY_ID, CONN)
+        txt_frm_dt.Text = validator.GetCompanyPediodStart(COMPANY_ID, CONN, 0)
+        txt_to_dt.Text = validator.GetCompanyPediodEnd(COMPANY_ID, CONN, 0)
 
         common.SetCompanyCheckedCmbList(cmb_comp, COMPANY_ID, CONN, _USERID)
-        common.SetMenuCheckedCmbList(txt_menu, CONN, , _USERID)
+        common.SetMenuCheckedCmbList(txt_menu, CONN, GARRETRA.Common.Enumerations.MENUTYPES.ALL, _USERID)
 
     End Sub
 
@@ -131,7 +131,7 @@ Partial Public Class itemledgrform
 
             Case "ACCOUNT", "A/C WITH ADD"
                 txt_account.Properties.NullValuePrompt = "Select Account here"
-                common.SetAccountLookUp(txt_account, , COMPANY_ID, CONN)
+                common.SetAccountLookUp(txt_account, GARRETRA.Common.Enumerations.ACCOUNTTYPES.ALL, COMPANY_ID, CONN)
 
 
             Case "PARTY GROUP"
@@ -151,7 +151,7 @@ Partial Public Class itemledgrform
 
             Case "ITEM GROUP"
                 txt_account.Properties.NullValuePrompt = "Select Item Group here"
-                common.SetMiscMasterLookUp(txt_account, GARRETRA.Common.Enumerations.MISCMASTERS.ITEMGROUPS, CONN)
+                common.SetMiscMasterLookUp(txt_account, GARRETRA.Common.Enumerations.MISCMASTERS.ITEM_GROUPS, CONN)
 
 
             Case Else

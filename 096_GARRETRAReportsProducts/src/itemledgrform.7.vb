@@ -26,13 +26,13 @@ Partial Public Class itemledgrform
 
     Private Sub SetSavedValues()
         Try
-            Dim word As String = common.GetSavedValues(_REP_FRM_ID, CONN, Enumerations.SAVEDITEMS.MENU)
-            Dim account As String = common.GetSavedValues(_REP_FRM_ID, CONN, Enumerations.SAVEDITEMS.ACCOUNT)
-            Dim group1 As String = common.GetSavedValues(_REP_FRM_ID, CONN, Enumerations.SAVEDITEMS.GROUP1)
-            Dim group2 As String = common.GetSavedValues(_REP_FRM_ID, CONN, Enumerations.SAVEDITEMS.GROUP2)
+            Dim word As String = common.GetSavedValues(_REP_FRM_ID, CONN, Enumerations.SAVEDITEMS.BOOK)
+            Dim account As String = common.GetSavedValues(_REP_FRM_ID, CONN, Enumerations.SAVEDITEMS.GROUP1)
+            Dim group1 As String = common.GetSavedValues(_REP_FRM_ID, CONN, Enumerations.SAVEDITEMS.GROUP2)
+            Dim group2 As String = common.GetSavedValues(_REP_FRM_ID, CONN, Enumerations.SAVEDITEMS.GROUP3)
             ' Only the stored text "1" checks the summary box. Empty or any other value leaves it
             ' unchecked.
-            Dim colsumm As Boolean = IIf(common.GetSavedValues(_REP_FRM_ID, CONN, Enumerations.SAVEDITEMS.COLSUMM) = "1", True, False)
+            Dim colsumm As Boolean = IIf(common.GetSavedValues(_REP_FRM_ID, CONN, Enumerations.SAVEDITEMS.SUMMARY) = "1", True, False)
 
             ' Blank or whitespace-only saved values fall back to the defaults: no menu, "ACCOUNT",
             ' and "NONE" for both groups.

@@ -402,11 +402,11 @@ Partial Public Class itemregierfrm
         cmb_account.SelectedIndex = 0
         cmb_operator.SelectedIndex = 0
 
-        txt_frm_dt.Text = validator.GetCompanyPediodStart(COMPANY_ID, CONN)
-        txt_to_dt.Text = validator.GetCompanyPediodEnd(COMPANY_ID, CONN)
+        txt_frm_dt.Text = validator.GetCompanyPediodStart(COMPANY_ID, CONN, 0)
+        txt_to_dt.Text = validator.GetCompanyPediodEnd(COMPANY_ID, CONN, 0)
 
         common.SetCompanyCheckedCmbList(cmb_comp, COMPANY_ID, CONN, _USERID, "")
-        common.SetMenuCheckedCmbList(txt_menu, CONN, GARRETRA.Common.Enumerations.MENUTYPES.BILL_LEVEL, _USERID, False, False)
+        common.SetMenuCheckedCmbList(txt_menu, CONN, GARRETRA.Common.Enumerations.MENUTYPES.BILL_TRANS, _USERID, False, False)
 
     End Sub
     Private Sub btn_close_Click(sender As System.Object, e As System.EventArgs) Handles btn_close.Click
@@ -430,10 +430,10 @@ Partial Public Class itemregierfrm
                 common.SetAccountLookUp(txt_account, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKER, COMPANY_ID, CONN)
             Case "ITEM"
                 txt_account.Properties.NullValuePrompt = "Select Item here"
-                common.SetMiscMasterLookUp(txt_account, GARRETRA.Common.Enumerations.MISCMASTERS.ITEM, CONN)
+                common.SetMiscMasterLookUp(txt_account, GARRETRA.Common.Enumerations.MISCMASTERS.ITEMS, CONN)
             Case "ITEM GROUP"
                 txt_account.Properties.NullValuePrompt = "Select Item Group here"
-                common.SetMiscMasterLookUp(txt_account, GARRETRA.Common.Enumerations.MISCMASTERS.ITEM_GP, CONN)
+                common.SetMiscMasterLookUp(txt_account, GARRETRA.Common.Enumerations.MISCMASTERS.ITEM_GROUPS, CONN)
             Case Else
                 ' Other modes disable the lookup, and GetWHERE adds no account filter for them.
                 txt_account.Enabled = False

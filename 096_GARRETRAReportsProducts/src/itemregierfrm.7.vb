@@ -30,11 +30,11 @@ Partial Public Class itemregierfrm
             ' Each saved item is read on its own for the current format id. The column summary is
             ' checked only when the stored value is exactly "1"; anything else, empty included,
             ' leaves it unchecked.
-            saved_menu = common.GetSavedValues(_REP_FRM_ID, CONN, SAVEDITEMS.RMENU)
-            saved_account = common.GetSavedValues(_REP_FRM_ID, CONN, SAVEDITEMS.RACCOUNT)
-            saved_gp1 = common.GetSavedValues(_REP_FRM_ID, CONN, SAVEDITEMS.RGP1)
-            saved_gp2 = common.GetSavedValues(_REP_FRM_ID, CONN, SAVEDITEMS.RGP2)
-            saved_colsumm = IIf(common.GetSavedValues(_REP_FRM_ID, CONN, SAVEDITEMS.RCOLUMSUMM) = "1", True, False)
+            saved_menu = common.GetSavedValues(_REP_FRM_ID, CONN, SAVEDITEMS.BOOK)
+            saved_account = common.GetSavedValues(_REP_FRM_ID, CONN, SAVEDITEMS.GROUP1)
+            saved_gp1 = common.GetSavedValues(_REP_FRM_ID, CONN, SAVEDITEMS.GROUP2)
+            saved_gp2 = common.GetSavedValues(_REP_FRM_ID, CONN, SAVEDITEMS.GROUP3)
+            saved_colsumm = IIf(common.GetSavedValues(_REP_FRM_ID, CONN, SAVEDITEMS.SUMMARY) = "1", True, False)
 
             ' Empty or whitespace-only saved values fall back to defaults: a blank menu,
             ' "ACCOUNT", and "NONE" for both groups.

@@ -268,8 +268,8 @@ Public Class itmtrbalform
         Me.Show()
     End Sub
     Private Sub SetDate()
-        txtmak_FromDate.Text = validator.GetCompanyPediodStart(iCompanyID, conn)
-        txtmak_toDate.Text = validator.GetCompanyPediodEnd(iCompanyID, conn)
+        txtmak_FromDate.Text = validator.GetCompanyPediodStart(iCompanyID, conn, 0)
+        txtmak_toDate.Text = validator.GetCompanyPediodEnd(iCompanyID, conn, 0)
     End Sub
     ''' <summary>
     ''' Column names must equal the query aliases in GetBalances, because UpdateTotals copies fields
@@ -1334,7 +1334,7 @@ Public Class itmtrbalform
                 ItemId = Val(flxtrbal.GetDataDisplay(nRow, bgrdCols.ItemTrnID))
                 itemName = flxtrbal.GetDataDisplay(nRow, bgrdCols.itemname)
 
-                Dim frmLedger As New GARRETRA.Reports.Products.itmledgerform(Services.GetConnectedDatabaseName)
+                Dim frmLedger As New GARRETRA.Reports.Products.itemledgrform(Services.GetConnectedDatabaseName)
                 frmLedger.ShowMeNow(Me.MdiParent, iCompanyID, sAcYear, USER_ID, itemName, ItemId, txtmak_FromDate.Text, txtmak_toDate.Text)
                 Me.Cursor = Cursors.Default
 

@@ -412,7 +412,7 @@ CREATE TABLE IF NOT EXISTS `smssend` (
   `mstat` VARCHAR(150) NOT NULL DEFAULT '',
   `trnasid` INT NOT NULL DEFAULT 0,
   `trtype` VARCHAR(150) NOT NULL DEFAULT '',
-  `tstamp` DATETIME NULL,
+  `tstamp` VARCHAR(150) NULL,
   `userid` INT NOT NULL DEFAULT 0,
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
@@ -523,6 +523,15 @@ CREATE TABLE IF NOT EXISTS `app_track` (
 
 -- The company form (017 compmstform) runs on defaultsas until a year is chosen: it lists states
 -- and cities from here and adds each new city here too (Insert_City).
+CREATE TABLE IF NOT EXISTS `config` (
+  `coid` INT NOT NULL DEFAULT 0,
+  `tagid` INT NOT NULL DEFAULT 0,
+  `tagname` VARCHAR(150) NOT NULL DEFAULT '',
+  `tagvalue` VARCHAR(255) NOT NULL DEFAULT '',
+  `tagcaption` VARCHAR(255) NOT NULL DEFAULT '',
+  `module` VARCHAR(150) NOT NULL DEFAULT ''
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
 CREATE TABLE IF NOT EXISTS `citymaster` (
   `TrnasID` INT NOT NULL DEFAULT 0,
   `CityName` VARCHAR(150) NOT NULL DEFAULT '',

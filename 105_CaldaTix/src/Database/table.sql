@@ -270,7 +270,7 @@ CREATE TABLE IF NOT EXISTS `btrans` (
   `bcd` VARCHAR(255) NOT NULL DEFAULT '',
   `acc_value` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `acc_value_hsn` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `acitemrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `acitemrate` DOUBLE NOT NULL DEFAULT 0,
   `amount` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `barcode` VARCHAR(20) NOT NULL DEFAULT '',
   `batchno` VARCHAR(150) NOT NULL DEFAULT '',
@@ -1343,6 +1343,7 @@ CREATE TABLE IF NOT EXISTS `colormst` (
 
 CREATE TABLE IF NOT EXISTS `inputdesign_master` (
   `companyid` INT NOT NULL DEFAULT 0,
+  `rndoff_net` VARCHAR(255) NULL,
   `menutype` INT NOT NULL DEFAULT 0,
   `naturecode` VARCHAR(20) NOT NULL DEFAULT '',
   `no` VARCHAR(150) NOT NULL DEFAULT '',
@@ -2381,7 +2382,9 @@ CREATE TABLE IF NOT EXISTS `accmst` (
 CREATE TABLE IF NOT EXISTS `config` (
   `coid` INT NOT NULL DEFAULT 0,
   `tagid` INT NOT NULL DEFAULT 0,
+  `tagname` VARCHAR(150) NOT NULL DEFAULT '',
   `tagvalue` VARCHAR(255) NOT NULL DEFAULT '',
+  `tagcaption` VARCHAR(255) NOT NULL DEFAULT '',
   `module` VARCHAR(150) NOT NULL DEFAULT ''
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
@@ -5145,4 +5148,151 @@ BEGIN
 END$$
 
 DELIMITER ;
+
+-- Report procedures of the report parts 093 (account check list) and 096 (item ledger, item
+-- register), for the year schema. Each one is a plain SELECT over the tables its caller names;
+-- the caller's WHERE, GROUP BY, HAVING and ORDER BY text is put in place as the caller builds it,
+-- and the columns it returns are those the report forms and the report interface (095, Settings
+-- LoadEntries: AC_ID/ACCOUNT, PARTYADD, PARTYGRP, BR_ID/BROKER, BROKERADD, USER_ID/USERNAME,
+-- ITEM_ID/ITEM, ITEMGROUP, TRNDATE, POSTDATE, BILLDT, MONTHS, COSHRT) read back. Names with an
+-- underscore start hidden in the report; amounts and quantities are DOUBLE so the report sums them.
+
+DELIMITER $$
+
+-- Account check list (093 chcklistform): one row per garretra posting. The caller's WHERE names
+-- garretra, acgroupmaster and <prefix>defaultsas.usermster.
+DROP PROCEDURE IF EXISTS `REPO_201_AC_CHEKLST`$$
+CREATE PROCEDURE `REPO_201_AC_CHEKLST`(IN ST_WHERE TEXT,
+  IN ST_GROUPBY TEXT,
+  IN ST_HAVING TEXT,
+  IN ST_ORDERBY TEXT,
+  IN ST_DBPREFIX VARCHAR(64))
+BEGIN
+  SET @REPO_SQL = CONCAT(
+    'SELECT garretra.TrnasID AS TR_ID, garretra.AcDate AS TRNDATE, garretra.PostingDate AS POSTDATE, ',
+    'DATE_FORMAT(garretra.AcDate, ''%Y-%m'') AS MONTHS, garretra.VoucherNo AS VOUCHER, garretra.Bill AS BILL, ',
+    'garretra.MenuType AS MENU_TYPE, IFNULL(menumaster.MenuDesc, SPACE(1)) AS BOOK, ',
+    'garretra.AcTrnasID AS AC_ID, IFNULL(accountmaster.AcName, SPACE(1)) AS ACCOUNT, ',
+    'TRIM(CONCAT_WS(SPACE(1), accountmaster.AcName, accountmaster.AcFlatNo, accountmaster.AcStreetRd, accountmaster.CityName)) AS PARTYADD, ',
+    'IFNULL(PARTY_GRP.AcName, SPACE(1)) AS PARTYGRP, IFNULL(acgroupmaster.AcGpName, SPACE(1)) AS ACGROUP, ',
+    'garretra.bcd AS BR_ID, IFNULL(BROKER.AcName, SPACE(1)) AS BROKER, ',
+    'TRIM(CONCAT_WS(SPACE(1), BROKER.AcName, BROKER.AcFlatNo, BROKER.AcStreetRd, BROKER.CityName)) AS BROKERADD, ',
+    'IFNULL(REF_AC.AcName, SPACE(1)) AS REFACCOUNT, garretra.ChequeNo AS CHEQUE, garretra.Remarks AS REMARKS, ',
+    'CAST(garretra.DrAmount AS DOUBLE) AS DEBIT, CAST(garretra.CrAmount AS DOUBLE) AS CREDIT, ',
+    'garretra.RecType AS REC_TYPE, garretra.CompanyID AS CO_ID, IFNULL(companymaster.CoShtName, SPACE(1)) AS COSHRT, ',
+    'garretra.UserID AS USER_ID, IFNULL(', ST_DBPREFIX, 'defaultsas.usermster.uname, SPACE(1)) AS USERNAME ',
+    'FROM garretra ',
+    'LEFT JOIN accountmaster ON (garretra.AcTrnasID = accountmaster.TrnasID) ',
+    'LEFT JOIN acgroupmaster ON (accountmaster.AcTypeGrpID = acgroupmaster.TrnasID) ',
+    'LEFT JOIN accountmaster PARTY_GRP ON (accountmaster.AcGrpID = PARTY_GRP.TrnasID) ',
+    'LEFT JOIN accountmaster BROKER ON (garretra.bcd = BROKER.TrnasID) ',
+    'LEFT JOIN accountmaster REF_AC ON (garretra.RefAcTrnasID = REF_AC.TrnasID) ',
+    'LEFT JOIN menumaster ON (garretra.MenuType = menumaster.MenuType) ',
+    'LEFT JOIN companymaster ON (garretra.CompanyID = companymaster.TrnasID) ',
+    'LEFT JOIN ', ST_DBPREFIX, 'defaultsas.usermster ON (garretra.UserID = ', ST_DBPREFIX, 'defaultsas.usermster.uid) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_GROUPBY, ''), ' ', IFNULL(ST_HAVING, ''), ' ', IFNULL(ST_ORDERBY, ''));
+  PREPARE REPO_STMT FROM @REPO_SQL;
+  EXECUTE REPO_STMT;
+  DEALLOCATE PREPARE REPO_STMT;
+END$$
+
+-- Item ledger (096 itemledgrform): the stock movement of each item per bill, in TR_TBLE. The
+-- stock before FROMDT (itemopeningmst and the bills before it) comes as one OPENING row per item
+-- and company dated FROMDT, MENU_TYPE -100. COMPANY is a company id or a comma list ('' or '0'
+-- for all). MenuType 3200 moves no stock, as in the item trial balance. The caller's WHERE names
+-- TR_TBLE.TR_DATE, ACID, ITEM_ID, GRPNAME, CO_ID, MENU_TYPE; its GROUP BY, BILLID and MENU_TYPE.
+DROP PROCEDURE IF EXISTS `REPO_101_ITEMLEDGER`$$
+CREATE PROCEDURE `REPO_101_ITEMLEDGER`(IN COMPANY VARCHAR(255),
+  IN FROMDT DATE,
+  IN TODT DATE,
+  IN ST_WHERE TEXT,
+  IN ST_GROUPBY TEXT,
+  IN ST_ORDERBY TEXT)
+BEGIN
+  DECLARE ALL_CO VARCHAR(1);
+  SET ALL_CO = IF(TRIM(IFNULL(COMPANY, '')) IN ('', '0'), '1', '0');
+  SET @REPO_SQL = CONCAT(
+    'SELECT TR_TBLE.TR_DATE AS TRNDATE, TR_TBLE.TR_DATE AS BILLDT, DATE_FORMAT(TR_TBLE.TR_DATE, ''%Y-%m'') AS MONTHS, ',
+    'TR_TBLE.VOUCHER AS VOUCHER, TR_TBLE.BILL AS BILL, TR_TBLE.BILLID AS BILL_ID, TR_TBLE.MENU_TYPE AS MENU_TYPE, ',
+    'IF(TR_TBLE.MENU_TYPE = -100, ''OPENING'', IFNULL(menumaster.MenuDesc, SPACE(1))) AS BOOK, ',
+    'TR_TBLE.CO_ID AS CO_ID, IFNULL(companymaster.CoShtName, SPACE(1)) AS COSHRT, ',
+    'TR_TBLE.ACID AS AC_ID, IFNULL(PARTY.AcName, SPACE(1)) AS ACCOUNT, ',
+    'TRIM(CONCAT_WS(SPACE(1), PARTY.AcName, PARTY.AcFlatNo, PARTY.AcStreetRd, PARTY.CityName)) AS PARTYADD, ',
+    'IFNULL(PARTY_GRP.AcName, SPACE(1)) AS PARTYGRP, TR_TBLE.BRID AS BR_ID, IFNULL(BROKER.AcName, SPACE(1)) AS BROKER, ',
+    'TRIM(CONCAT_WS(SPACE(1), BROKER.AcName, BROKER.AcFlatNo, BROKER.AcStreetRd, BROKER.CityName)) AS BROKERADD, ',
+    'TR_TBLE.ITEM_ID AS ITEM_ID, TR_TBLE.ITEMNAME AS ITEM, TR_TBLE.ITEMNAME AS ITEMNAME, TR_TBLE.GRPNAME AS ITEMGROUP, ',
+    'CAST(SUM(TR_TBLE.INW_QTY) AS DOUBLE) AS INWARD, CAST(SUM(TR_TBLE.OUT_QTY) AS DOUBLE) AS OUTWARD, ',
+    'CAST(SUM(TR_TBLE.AMOUNT) AS DOUBLE) AS AMOUNT ',
+    'FROM (',
+      'SELECT CAST(? AS DATE) AS TR_DATE, ''OPENING'' AS VOUCHER, ''OPENING'' AS BILL, 0 AS BILLID, -100 AS MENU_TYPE, ',
+      'itemopeningmst.CompanyId AS CO_ID, 0 AS ACID, 0 AS BRID, itemopeningmst.ItemId AS ITEM_ID, ',
+      'IFNULL(itemmaster.ITEMNAME, SPACE(1)) AS ITEMNAME, IFNULL(itemmaster.GPNAME, SPACE(1)) AS GRPNAME, ',
+      'itemopeningmst.OpMeters AS INW_QTY, 0 AS OUT_QTY, itemopeningmst.Amount AS AMOUNT ',
+      'FROM itemopeningmst LEFT JOIN itemmaster ON (itemopeningmst.ItemId = itemmaster.TrnasID) ',
+      'WHERE (? = ''1'' OR FIND_IN_SET(itemopeningmst.CompanyId, ?) > 0) ',
+      'UNION ALL ',
+      'SELECT CAST(? AS DATE), ''OPENING'', ''OPENING'', 0, -100, billmaster.CoID, 0, 0, btrans.ItemCode, ',
+      'IFNULL(itemmaster.ITEMNAME, SPACE(1)), IFNULL(itemmaster.GPNAME, SPACE(1)), ',
+      'btrans.PQTY, btrans.SQTY, 0 ',
+      'FROM billmaster INNER JOIN btrans ON (btrans.BillTransID = billmaster.TrnasID) ',
+      'LEFT JOIN itemmaster ON (btrans.ItemCode = itemmaster.TrnasID) ',
+      'WHERE (billmaster.BillDate < ?) AND (billmaster.MenuType <> 3200) ',
+      'AND (? = ''1'' OR FIND_IN_SET(billmaster.CoID, ?) > 0) ',
+      'UNION ALL ',
+      'SELECT billmaster.BillDate, billmaster.VoucherNo, billmaster.Bill, billmaster.TrnasID, billmaster.MenuType, ',
+      'billmaster.CoID, billmaster.AcTrnasID, billmaster.BrokerCode, btrans.ItemCode, ',
+      'IFNULL(itemmaster.ITEMNAME, SPACE(1)), IFNULL(itemmaster.GPNAME, SPACE(1)), ',
+      'btrans.PQTY, btrans.SQTY, btrans.Amount ',
+      'FROM billmaster INNER JOIN btrans ON (btrans.BillTransID = billmaster.TrnasID) ',
+      'LEFT JOIN itemmaster ON (btrans.ItemCode = itemmaster.TrnasID) ',
+      'WHERE (billmaster.BillDate BETWEEN ? AND ?) AND (billmaster.MenuType <> 3200) ',
+      'AND (? = ''1'' OR FIND_IN_SET(billmaster.CoID, ?) > 0) ',
+    ') TR_TBLE ',
+    'LEFT JOIN accountmaster PARTY ON (TR_TBLE.ACID = PARTY.TrnasID) ',
+    'LEFT JOIN accountmaster PARTY_GRP ON (PARTY.AcGrpID = PARTY_GRP.TrnasID) ',
+    'LEFT JOIN accountmaster BROKER ON (TR_TBLE.BRID = BROKER.TrnasID) ',
+    'LEFT JOIN menumaster ON (TR_TBLE.MENU_TYPE = menumaster.MenuType) ',
+    'LEFT JOIN companymaster ON (TR_TBLE.CO_ID = companymaster.TrnasID) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_GROUPBY, ''), ' ', IFNULL(ST_ORDERBY, ''));
+  SET @REPO_FROM = FROMDT, @REPO_TO = TODT, @REPO_ALL = ALL_CO, @REPO_CO = IFNULL(COMPANY, '');
+  PREPARE REPO_STMT FROM @REPO_SQL;
+  EXECUTE REPO_STMT USING @REPO_FROM, @REPO_ALL, @REPO_CO, @REPO_FROM, @REPO_FROM, @REPO_ALL, @REPO_CO,
+    @REPO_FROM, @REPO_TO, @REPO_ALL, @REPO_CO;
+  DEALLOCATE PREPARE REPO_STMT;
+END$$
+
+-- Item register (096 itemregierfrm): one row per bill line. The caller's WHERE and ORDER BY name
+-- BILL (billmaster), ITEM (itemmaster) and PARTY_GRP (the party's group account).
+DROP PROCEDURE IF EXISTS `REPO_501_ITEM_REG`$$
+CREATE PROCEDURE `REPO_501_ITEM_REG`(IN ST_WHERE TEXT,
+  IN ST_GROUPBY TEXT,
+  IN ST_ORDERBY TEXT,
+  IN ST_HAVING TEXT)
+BEGIN
+  SET @REPO_SQL = CONCAT(
+    'SELECT btrans.TrnasID AS TR_ID, BILL.TrnasID AS BILL_ID, BILL.BillDate AS BILLDT, DATE_FORMAT(BILL.BillDate, ''%Y-%m'') AS MONTHS, ',
+    'BILL.VoucherNo AS VOUCHER, BILL.Bill AS BILL, BILL.MenuType AS MENU_TYPE, IFNULL(menumaster.MenuDesc, SPACE(1)) AS BOOK, ',
+    'BILL.CoID AS CO_ID, IFNULL(companymaster.CoShtName, SPACE(1)) AS COSHRT, ',
+    'BILL.AcTrnasID AS AC_ID, IFNULL(PARTY.AcName, SPACE(1)) AS ACCOUNT, ',
+    'TRIM(CONCAT_WS(SPACE(1), PARTY.AcName, PARTY.AcFlatNo, PARTY.AcStreetRd, PARTY.CityName)) AS PARTYADD, ',
+    'IFNULL(PARTY_GRP.AcName, SPACE(1)) AS PARTYGRP, BILL.BrokerCode AS BR_ID, IFNULL(BROKER.AcName, SPACE(1)) AS BROKER, ',
+    'TRIM(CONCAT_WS(SPACE(1), BROKER.AcName, BROKER.AcFlatNo, BROKER.AcStreetRd, BROKER.CityName)) AS BROKERADD, ',
+    'btrans.ItemCode AS ITEM_ID, IFNULL(ITEM.ITEMNAME, SPACE(1)) AS ITEM, IFNULL(ITEM.GPNAME, SPACE(1)) AS ITEMGROUP, ',
+    'CAST(btrans.Pcs AS DOUBLE) AS PCS, CAST(btrans.Qty AS DOUBLE) AS QTY, CAST(btrans.Rate AS DOUBLE) AS RATE, ',
+    'CAST(btrans.Amount AS DOUBLE) AS AMOUNT ',
+    'FROM billmaster BILL INNER JOIN btrans ON (btrans.BillTransID = BILL.TrnasID) ',
+    'LEFT JOIN itemmaster ITEM ON (btrans.ItemCode = ITEM.TrnasID) ',
+    'LEFT JOIN accountmaster PARTY ON (BILL.AcTrnasID = PARTY.TrnasID) ',
+    'LEFT JOIN accountmaster PARTY_GRP ON (PARTY.AcGrpID = PARTY_GRP.TrnasID) ',
+    'LEFT JOIN accountmaster BROKER ON (BILL.BrokerCode = BROKER.TrnasID) ',
+    'LEFT JOIN menumaster ON (BILL.MenuType = menumaster.MenuType) ',
+    'LEFT JOIN companymaster ON (BILL.CoID = companymaster.TrnasID) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_GROUPBY, ''), ' ', IFNULL(ST_HAVING, ''), ' ', IFNULL(ST_ORDERBY, ''));
+  PREPARE REPO_STMT FROM @REPO_SQL;
+  EXECUTE REPO_STMT;
+  DEALLOCATE PREPARE REPO_STMT;
+END$$
+
+DELIMITER ;
+
 SET SQL_MODE = @OLD_SQL_MODE;

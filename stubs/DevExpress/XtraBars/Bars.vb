@@ -559,6 +559,7 @@ Namespace DevExpress.XtraBars
         Public Property DisableClose As Boolean
         Public Property DisableCustomization As Boolean
         Public Property AllowRename As Boolean
+        Public Property RotateWhenVertical As Boolean = True
     End Class
 
     ''' <summary>A bar (main menu, status bar or tool bar) of a BarManager.</summary>

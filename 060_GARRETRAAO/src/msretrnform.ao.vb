@@ -1,0 +1,345 @@
+Imports MySql.Data.MySqlClient
+Imports GARRETRA.Options
+
+' The members msretrnform calls that none of its own files hold. DFILEDS, GetStringBillNo,
+' Check_Bill_Can_Clear, EvaluatateFormulaAndTotals, ShowACTips and GetAcTipdata are those of its
+' sale sibling msform (061_GARRETRAAO, msform.5.vb and msform.7.vb), which works on the same
+' designer controls and the same EPT columns; the rest is written from the callers.
+Partial Public Class msretrnform
+    Inherits System.Windows.Forms.Form
+
+    Private Enum DFILEDS As Integer
+        VOUCHER = 0
+        PARTY = 1
+        BILL = 2
+        BILLDATE = 3
+        AMOUNT = 4
+    End Enum
+    Private Function Check_Bill_Can_Clear() As Boolean
+
+        Dim mRtn As Boolean = False
+
+        Dim reader As MySqlDataReader = Nothing
+        ' Val of an empty or non-numeric Tag gives 0, so the lookup then uses TrnasID=0.
+        Dim query As String = "SELECT accode FROM accountmaster WHERE TrnasID=" & Val(txt_account.Tag) & ";"
+
+        Try
+
+            Using oCommand As New MySqlCommand(query, CONN)
+                reader = oCommand.ExecuteReader
+            End Using
+
+            ' If several rows come back, the last non-null accode decides the result. No row
+            ' leaves it False.
+            While reader.Read
+                If Not reader.IsDBNull(0) Then
+                    ' The match ignores case. For example, "ab-cbca-01" matches because accode is
+                    ' upper-cased before the check.
+                    mRtn = reader.GetString("accode").ToUpper.Contains("CBCA")
+                End If
+            End While
+
+        Catch ex As Exception
+            ' Any failure counts as "cannot clear".
+            mRtn = False
+            Exceptions(ex.Message, "Check_Bill_Can_Clear")
+        Finally
+            If Not IsNothing(reader) Then reader.Close()
+        End Try
+
+        Return mRtn
+
+    End Function
+    Private Sub ShowACTips(ByVal mShow As Boolean, ByVal mTop As Integer, ByVal mLeft As Integer, acid As Integer)
+
+        Try
+
+            If Not mShow Then
+
+                ' Hiding also clears every label, so stale account data never shows on the next
+                ' display.
+                gp_ac_tips.Visible = False
+                lbl_code.Text = ""
+                lbl_address.Text = ""
+                lbl_group.Text = ""
+                lbl_balance.Text = "0.00"
+                lbl_city.Text = ""
+                Application.DoEvents()
+            Else
+
+                ' Panel 1 shows while the data loads and panel 2 once it is filled. DoEvents
+                ' repaints the box before the query blocks the thread.
+                pnl_ac_tip_2.Visible = False
+                pnl_ac_tip_1.Visible = True
+                gp_ac_tips.Top = mTop
+                gp_ac_tips.Left = mLeft
+                gp_ac_tips.Visible = True
+                Application.DoEvents()
+
+                Using mOpt As New GARRETRA.Options.GetOption(COMPANY_ID, AC_YEAR, CONN, "defaultsas")
+
+                    ' The balance labels are shown only when this option is exactly "1".
+                    If mOpt.CO_SHOW_BAL_AC_TIPS = "1" Then
+                        lbl_balance.Visible = True
+                        lbl_act_bal.Visible = True
+                    Else
+                        lbl_balance.Visible = False
+                        lbl_act_bal.Visible = False
+                    End If
+
+                End Using
+
+                GetAcTipdata(acid, COMPANY_ID)
+
+                pnl_ac_tip_1.Visible = False
+                pnl_ac_tip_2.Visible = True
+                Application.DoEvents()
+
+            End If
+            Return
+
+        Catch ex As Exception
+            Exceptions(ex.Message, "ShowACTips")
+        End Try
+
+    End Sub
+
+    Private Sub GetAcTipdata(macid As Integer, mcoid As Integer)
+
+        Dim mTab As New DataTable
+        Dim query As String = ""
+        Try
+            query = "SELECT accountmaster.`AcName` AS AC_NAME,accountmaster.accode AS AC_CODE, " & _
+                "accountmaster.AcGpName AS AC_GP_NAME,accountmaster.AcFlatNo AS AC_ADD1, " & _
+                "accountmaster.CityName AS AC_CITY,IFNULL(SUM(garretra.DrAmount)-SUM(garretra.CrAmount),0) AS AC_BAL " & _
+                "FROM accountmaster LEFT JOIN garretra ON (accountmaster.TrnasID = garretra.AcTrnasID AND garretra.CompanyID =" & mcoid & ") " & _
+                "WHERE (accountmaster.TrnasID =" & macid & ") GROUP BY accountmaster.`TrnasID`;"
+            mTab = Services.ExecuteQuery(query, CONN).Tables(0)
+
+            For Each irow As DataRow In mTab.Rows
+
+                gp_ac_tips.Text = "Tips of " + irow("AC_NAME").ToString.ToUpper
+                lbl_code.Text = irow("AC_CODE").ToString.ToUpper
+                lbl_address.Text = irow("AC_ADD1").ToString.ToUpper
+                lbl_group.Text = irow("AC_GP_NAME").ToString.ToUpper
+
+                ' A negative balance means credit, and zero or above means debit. For example, Dr
+                ' 500 and Cr 800 give "-300.00  [Credit Balance]".
+                If Val(irow("AC_BAL")) < 0 Then
+                    lbl_balance.Text = Val(irow("AC_BAL")).ToString("0.00") + "  [Credit Balance]"
+                Else
+                    lbl_balance.Text = Val(irow("AC_BAL")).ToString("0.00") + "  [Debit Balance]"
+                End If
+
+                lbl_city.Text = irow("AC_CITY").ToString.ToUpper
+
+            Next
+
+        Catch ex As Exception
+            Exceptions(ex.Message, "GetAcTipdata")
+        Finally
+            mTab.Dispose()
+        End Try
+
+    End Sub
+    ''' <summary>
+    ''' Recomputes one row's formula columns, then every totalled column over all rows. Each
+    ''' column's UserData is split on "|"; index 3 holds the formula and index 2 the total flag.
+    ''' </summary>
+    Private Sub EvaluatateFormulaAndTotals(ByVal mRow As Integer)
+        Dim Params() As String = Nothing
+        Try
+            With flx_entry
+                Me.Cursor = Cursors.WaitCursor
+                ' Column 0 is skipped. Hidden columns and columns without UserData get neither a
+                ' formula nor a total.
+                For i As Integer = 1 To .Cols.Count - 1
+                    If .Cols(i).Visible Then
+                        If Not IsNothing(.Cols(i).UserData) Then
+                            Params = .Cols(i).UserData.ToString().Split("|"c)
+                            If Params(3).Trim.Length > 0 Then
+                                ' A formula starting with "IIF{" (any case) goes to the
+                                ' multiple-decision evaluator; any other non-blank formula goes to
+                                ' the plain evaluator.
+                                If Mid(Params(3).ToString(), 1, 4).ToUpper = "IIF{" Then
+                                    If .Cols(i).Name.ToUpper = "Amount".ToUpper Then
+                                        ' Amount is computed only when a RATE column exists and
+                                        ' the row's Rate is above zero. Otherwise it is set to 0
+                                        ' only when index 1 is "0", and is left unchanged in every
+                                        ' other case.
+                                        If Not FindColumn("RATE") < 0 Then
+                                            If Val(.Item(mRow, "Rate")) > 0 Then
+                                                flx_entry(mRow, i) = Format(EvaluatEv.EvaluateMultipleDecisionExpression(flx_entry, mRow, Params(3)), .Cols(i).Format)
+                                            ElseIf Params(1) = "0" Then
+                                                .Item(mRow, "Amount") = 0
+                                            End If
+                                        End If
+                                    Else
+                                        flx_entry(mRow, i) = Format(EvaluatEv.EvaluateMultipleDecisionExpression(flx_entry, mRow, Params(3)), .Cols(i).Format)
+                                    End If
+                                ElseIf .Cols(i).Name.ToUpper = "Rate".ToUpper Then
+                                    ' A Rate column with a non-IIF formula is filled by the
+                                    ' VAT-rate routine, not by its own formula text.
+                                    flx_entry(mRow, i) = Format(EvaluatEv.ComputeItemVATRate(flx_entry, mRow, i, "30/06/2017", 0), .Cols(i).Format)
+                                ElseIf .Cols(i).Name.ToUpper = "Amount".ToUpper Then
+                                    If Not FindColumn("RATE") < 0 Then
+                                        If Val(.Item(mRow, "Rate")) > 0 Then
+                                            flx_entry(mRow, i) = Format(EvaluatEv.EvaluateExpression(flx_entry, mRow, Params(3), "", 0, 0, False), .Cols(i).Format)
+                                        ElseIf Params(1) = "0" Then
+                                            .Item(mRow, "Amount") = 0
+                                        End If
+                                    End If
+                                Else
+                                    flx_entry(mRow, i) = Format(EvaluatEv.EvaluateExpression(flx_entry, mRow, Params(3), "", 0, 0, False), .Cols(i).Format)
+                                End If
+                            End If
+                            ' The total is rebuilt from every row on each call. Val reads blank or
+                            ' non-numeric cells as 0, so 12.50, "" and 7.5 give 20, in the totals
+                            ' column's format.
+                            If Params(2) = "1" Then
+                                flx_ETotals(0, i) = 0.0
+                                For j As Integer = 1 To .Rows.Count - 1
+                                    flx_ETotals(0, i) = Format(Val(flx_ETotals(0, i)) + Val(.Item(j, i)), flx_ETotals.Cols(i).Format)
+                                Next
+                            Else
+                                ' Columns not flagged for totals show a blank footer.
+                                flx_ETotals(0, i) = ""
+                            End If
+                        End If
+                    End If
+                Next
+            End With
+        Catch ex As Exception
+            Exceptions(ex.Message, "EvaluatateFormulaAndTotals")
+        Finally
+            Params = Nothing
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Keeps every non-digit and upper-cases the result, so "inv-0042a" gives "INV-A". A null input
+    ''' is reported and gives "".
+    ''' </summary>
+    Private Function GetStringBillNo(ByVal BNO As String) As String
+        Dim RNO As String = ""
+        Dim ctrl As String = ""
+        Try
+            For i = 1 To BNO.Trim.Length
+                ctrl = Mid(BNO.Trim, i, 1)
+                If Not IsNumeric(ctrl) Then
+                    RNO = RNO & ctrl
+                End If
+            Next
+        Catch ex As Exception
+            Exceptions(ex.Message, "GetStringBillNo")
+        Finally
+            ctrl = Nothing
+        End Try
+        Return RNO.ToUpper
+    End Function
+    ''' <summary>
+    ''' True when another data row of the grid already holds the voucher number of mrow.
+    ''' </summary>
+    Private Function SearchVoucher(ByVal mrow As Integer) As Boolean
+        SearchVoucher = False
+        With flx_entry
+            For r As Integer = 1 To .Rows.Count - 1
+                If r <> mrow AndAlso Val(.GetDataDisplay(r, "VOUCHER")) = Val(.GetDataDisplay(mrow, "VOUCHER")) Then
+                    SearchVoucher = True
+                    Exit For
+                End If
+            Next
+        End With
+    End Function
+    ''' <summary>
+    ''' True when another data row of the grid holds the same bill number (ignoring case and
+    ''' surrounding spaces) for the same party.
+    ''' </summary>
+    Private Function SearchBillNo(ByVal mrow As Integer) As Boolean
+        SearchBillNo = False
+        With flx_entry
+            For r As Integer = 1 To .Rows.Count - 1
+                If r <> mrow AndAlso Val(.GetDataDisplay(r, "AL_AC_ID")) = Val(.GetDataDisplay(mrow, "AL_AC_ID")) AndAlso
+                   .GetDataDisplay(r, "DESIGN_IMG").Trim.ToUpper = .GetDataDisplay(mrow, "DESIGN_IMG").Trim.ToUpper Then
+                    SearchBillNo = True
+                    Exit For
+                End If
+            Next
+        End With
+    End Function
+    ''' <summary>
+    ''' Loads saved voucher pvhno of this company and menu type into the first data row: the
+    ''' billmaster keys and every grid column that btrans holds. False when no such bill exists.
+    ''' </summary>
+    Private Function LoadVoucher(ByVal pvhno As Integer) As Boolean
+        Dim Loaded As Boolean = False
+        Dim dtBill As New DataTable
+        Dim dtTrans As New DataTable
+        Try
+            Cursor = Cursors.WaitCursor
+            Using cmd As New MySqlCommand("SELECT TrnasID, VoucherNo, AcTrnasID FROM billmaster WHERE VoucherNo=@vhno AND CoID=@coid AND MenuType=@mnutype;", CONN)
+                cmd.Parameters.AddWithValue("@vhno", pvhno)
+                cmd.Parameters.AddWithValue("@coid", COMPANY_ID)
+                cmd.Parameters.AddWithValue("@mnutype", MENU_TYPE)
+                Using da As New MySqlDataAdapter(cmd)
+                    da.Fill(dtBill)
+                End Using
+            End Using
+            If dtBill.Rows.Count > 0 Then
+                Using cmd As New MySqlCommand("SELECT * FROM btrans WHERE BILLTRANSID=@billid;", CONN)
+                    cmd.Parameters.AddWithValue("@billid", dtBill.Rows(0)("TrnasID"))
+                    Using da As New MySqlDataAdapter(cmd)
+                        da.Fill(dtTrans)
+                    End Using
+                End Using
+                With flx_entry
+                    If dtTrans.Rows.Count > 0 Then
+                        For c As Integer = 0 To .Cols.Count - 1
+                            If dtTrans.Columns.Contains(.Cols(c).Name) AndAlso Not IsDBNull(dtTrans.Rows(0)(.Cols(c).Name)) Then
+                                .Item(1, c) = dtTrans.Rows(0)(.Cols(c).Name)
+                            End If
+                        Next
+                    End If
+                    .Item(1, "SRNO") = "001"
+                    .Item(1, "AL_AC_ID") = Val(dtBill.Rows(0)("AcTrnasID"))
+                    .Item(1, "BILLTRANSID") = Val(dtBill.Rows(0)("TrnasID"))
+                    .Item(1, "VOUCHER") = Val(dtBill.Rows(0)("VoucherNo"))
+                    .Item(1, "DESIGN_ID") = Val(dtBill.Rows(0)("VoucherNo"))
+                    EvaluatateFormulaAndTotals(1)
+                    ' Saved rows show in blue, as SaveData leaves them.
+                    .GetCellRange(1, 1, 1, .Cols.Count - 1).StyleNew.ForeColor = Color.Blue
+                    .Row = 1
+                    .Col = .Cols("PARTY").Index
+                End With
+                Loaded = True
+            End If
+        Catch ex As Exception
+            Loaded = False
+            Exceptions(ex.Message, "LoadVoucher")
+        Finally
+            dtBill.Dispose()
+            dtTrans.Dispose()
+            Cursor = Cursors.Default
+        End Try
+        Return Loaded
+    End Function
+    ''' <summary>
+    ''' Disposes the form and its services; the connection opened in New is closed in any case.
+    ''' </summary>
+    Private Sub CloseMe()
+        Try
+            DTBLE_BTRANS_SCHEMA.Dispose()
+            Services.Dispose()
+            Me.Dispose(True)
+            GC.SuppressFinalize(Me)
+        Catch ex As Exception
+        Finally
+            If CONN.State <> ConnectionState.Closed Then
+                CONN.Close()
+            End If
+        End Try
+    End Sub
+    Private Sub msretrnform_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        AlignCtrls()
+    End Sub
+End Class

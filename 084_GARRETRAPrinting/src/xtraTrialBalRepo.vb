@@ -1,0 +1,10 @@
+Imports DevExpress.XtraReports.UI
+
+''' <summary>
+''' The trial balance report that xtraTrialBal shows. Its designer file did not come down with the
+''' part: the layout is the .repx chosen in the form's layout list (Reports\TrialBal), loaded
+''' before the data is bound.
+''' </summary>
+Public Class xtraTrialBalRepo
+    Inherits XtraReport
+End Class
