@@ -295,6 +295,13 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                     .Parameters.AddWithValue("pgodown", "")
                     .Parameters.AddWithValue("plotno", "")
                     .Parameters.AddWithValue("pterms", "")
+                    .Parameters.AddWithValue("ptot_pcs", GetTotalPcs())
+                    .Parameters.AddWithValue("ptot_qty", GetTotalQty())
+                    .Parameters.AddWithValue("pEXCNG_AMT", 0)
+                    .Parameters.AddWithValue("pEXCNG_RATE", 0)
+                    .Parameters.AddWithValue("pTAX_TYPE", "")
+                    .Parameters.AddWithValue("pINV_TYPE", "")
+                    .Parameters.AddWithValue("pact_recamt", NET_AMOUNT)
                     .ExecuteNonQuery()
                 End With
             End Using

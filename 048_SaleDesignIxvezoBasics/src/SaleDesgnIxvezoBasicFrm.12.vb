@@ -16,7 +16,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
             Me.Cursor = Cursors.WaitCursor
             ' Existing lines of this bill are deleted first, so saving again replaces them instead
             ' of adding duplicates.
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.DeleteTransactionsOfBill, NewBillMasterTransID, _CompanyID, conn, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_bill, NewBillMasterTransID, _CompanyID, conn, 0)
 
             '***********save bill transaction code*****************
 
@@ -141,7 +141,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
 
             ' Existing add/less lines of this bill are deleted first, so saving again replaces
             ' them.
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.DeleteAddLessOfBill, NewBillMasterTransID, _CompanyID, conn, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessDescriptions, NewBillMasterTransID, _CompanyID, conn, 0)
 
             '***************bill add less code***********
             Using CmdTransInsert As New MySql.Data.MySqlClient.MySqlCommand("Insert_bill_add_less_trans", conn)
@@ -182,6 +182,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                     .Parameters.AddWithValue("pPostInAccount", "-1")
                             End Select
                             .Parameters.AddWithValue("pTTYPE", "BILL")
+                            .Parameters.AddWithValue("precpay_id", 0)
                             CmdTransInsert.ExecuteNonQuery()
                             SaveBillAddLessTransactions = True
                             CmdTransInsert.Parameters.Clear()
@@ -221,7 +222,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
             ' at least three parts, and part 0 must parse as a date. Otherwise the save fails
             ' through the Catch.
             MAllAmounts = Services.GetGARRETRAClearingData(mBillMasterID, _CompanyID, conn, _mnuType).Split(Chr(59))
-            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.RemoveBillEntryFromGARRETRA, mBillMasterID, _mnuType, _CompanyID, 0, 0, conn)
+            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.SaleBill, mBillMasterID, _mnuType, _CompanyID, 0, 0, conn)
 
             ' Without item-wise VAT, the full ACTUAL_NET_AMOUNT is posted. NET_AMOUNT is passed
             ' only when SINGLE_ACCOUNT_POSTING is set, and 0 is passed otherwise.

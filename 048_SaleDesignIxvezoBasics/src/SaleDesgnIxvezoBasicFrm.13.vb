@@ -279,6 +279,14 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                     .Parameters.AddWithValue("pcheckdt", Format(Date.Parse(txtmsk_Date.Text), "yyyy/MM/dd"))
                     .Parameters.AddWithValue("pgodown", "")
                     .Parameters.AddWithValue("plotno", "")
+                    .Parameters.AddWithValue("pterms", "")
+                    .Parameters.AddWithValue("ptot_pcs", GetTotalPcs())
+                    .Parameters.AddWithValue("ptot_qty", GetTotalQty())
+                    .Parameters.AddWithValue("pEXCNG_AMT", 0)
+                    .Parameters.AddWithValue("pEXCNG_RATE", 0)
+                    .Parameters.AddWithValue("pTAX_TYPE", "")
+                    .Parameters.AddWithValue("pINV_TYPE", "")
+                    .Parameters.AddWithValue("pact_recamt", NET_AMOUNT)
                     cmd.ExecuteNonQuery()
                     ' Set only after ExecuteNonQuery finishes, so True means the procedure ran
                     ' without raising.

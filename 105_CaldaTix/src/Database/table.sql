@@ -1344,6 +1344,12 @@ CREATE TABLE IF NOT EXISTS `colormst` (
 CREATE TABLE IF NOT EXISTS `inputdesign_master` (
   `companyid` INT NOT NULL DEFAULT 0,
   `rndoff_net` VARCHAR(255) NULL,
+  `desp` VARCHAR(20) NOT NULL DEFAULT '0',
+  `barcode` VARCHAR(20) NOT NULL DEFAULT '0',
+  `mergerow` VARCHAR(20) NOT NULL DEFAULT '0',
+  `partywise_item` VARCHAR(20) NOT NULL DEFAULT '0',
+  `autocating` VARCHAR(20) NOT NULL DEFAULT '0',
+  `rep_party_ac` VARCHAR(20) NOT NULL DEFAULT '0',
   `menutype` INT NOT NULL DEFAULT 0,
   `naturecode` VARCHAR(20) NOT NULL DEFAULT '',
   `no` VARCHAR(150) NOT NULL DEFAULT '',

@@ -1,0 +1,140 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports MySql.Data.MySqlClient
+Imports Xunit
+
+''' <summary>
+''' The basic sale screen (048, SaleDesgnIxvezoBasicFrm): a new bill is saved and then updated
+''' through Insert_Bill_Master / Update_Bill_Master and its add/less line through
+''' Insert_bill_add_less_trans, against a scratch year database loaded from table.sql. Needs
+''' MariaDB on 127.0.0.1:3310 and the mysql client.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class SaleDesignTests
+
+    Private Const ScratchDb As String = "garretra_saletest"
+    Private Const ServerText As String = "server=127.0.0.1;port=3310;user id=root;password=;SslMode=none;"
+
+    Private Shared Function DatabaseFile(ByVal name As String) As String
+        Dim dir As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While dir IsNot Nothing
+            Dim f As String = IO.Path.Combine(dir.FullName, "105_CaldaTix", "src", "Database", name)
+            If IO.File.Exists(f) Then Return f
+            dir = dir.Parent
+        End While
+        Throw New IO.FileNotFoundException(name)
+    End Function
+
+    Private Shared Function NewYearDatabase() As MySqlConnection
+        Using c As New MySqlConnection(ServerText)
+            c.Open()
+            Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb & "; CREATE DATABASE " & ScratchDb & ";", c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & ScratchDb)
+        psi.UseShellExecute = False
+        psi.RedirectStandardInput = True
+        psi.RedirectStandardError = True
+        Using p As Process = Process.Start(psi)
+            p.StandardInput.Write(IO.File.ReadAllText(DatabaseFile("table.sql")))
+            p.StandardInput.Close()
+            Dim err As String = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            Assert.True(p.ExitCode = 0, "table.sql does not load: " & err)
+        End Using
+        Dim conn As New MySqlConnection(ServerText & "database=" & ScratchDb)
+        conn.Open()
+        Return conn
+    End Function
+
+    ''' <summary>The screen reports a failing step in a modal box: closed here so the test goes on and fails.</summary>
+    Private Shared Function CloseDialogsSoon() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal Then f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function Member(ByVal frm As Object, ByVal name As String) As Object
+        Dim t As Type = frm.GetType()
+        Dim fi As FieldInfo = t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        If fi IsNot Nothing Then Return fi.GetValue(frm)
+        Return t.GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(frm)
+    End Function
+
+    Private Shared Sub SetField(ByVal frm As Object, ByVal name As String, ByVal value As Object)
+        frm.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, value)
+    End Sub
+
+    Private Shared Function CallPrivate(ByVal frm As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return frm.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)
+    End Function
+
+    Private Shared Function Scalar(ByVal conn As MySqlConnection, ByVal sql As String) As Object
+        Using cmd As New MySqlCommand(sql, conn)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub SaleBillIsSavedUpdatedAndItsAddLessLineKept()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                Dim frm As New SaleDesignIxvezoBasics.SaleDesgnIxvezoBasicFrm(Nothing, ScratchDb, 1, "2024-2025", 1, 0)
+                CType(Member(frm, "txtmsk_Date"), MaskedTextBox).Text = "06/05/2024"
+                CType(Member(frm, "txtmsk_chDate"), MaskedTextBox).Text = "06/05/2024"
+                Assert.True(CBool(CallPrivate(frm, "InitilizeGrd")))
+                ' The LR date starts as the bill date.
+                Assert.True(CBool(CallPrivate(frm, "SetMiscInfoGrd")))
+                Assert.True(CBool(CallPrivate(frm, "SetMisc_DefaultGrd")))
+                ' One item line of 3 pieces, 12.5 metres.
+                Dim entry = CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                entry.Cols.Count = 4 : entry.Rows.Count = 2
+                entry.Cols(1).Name = "ITEMCODE" : entry.Cols(2).Name = "pcs" : entry.Cols(3).Name = "qty"
+                entry(1, 1) = 11 : entry(1, 2) = 3 : entry(1, 3) = 12.5
+                CType(Member(frm, "txt_VucherNo"), TextBox).Text = "5"
+                CType(Member(frm, "txt_Bill"), TextBox).Text = "S-5"
+                CType(Member(frm, "txt_Account"), TextBox).Tag = 7
+                SetField(frm, "NET_AMOUNT", 1050.0)
+                SetField(frm, "ACTUAL_NET_AMOUNT", 1050.0)
+
+                Dim billID As Integer = CInt(CallPrivate(frm, "SaveInBillMaster", 7, 0))
+                Assert.True(billID > 0)
+                Assert.Equal(3D, CDec(Scalar(conn, "SELECT tot_pcs FROM billmaster WHERE trnasid=" & billID)))
+                Assert.Equal(12.5D, CDec(Scalar(conn, "SELECT tot_qty FROM billmaster WHERE trnasid=" & billID)))
+                Assert.Equal(1050D, CDec(Scalar(conn, "SELECT act_recamt FROM billmaster WHERE trnasid=" & billID)))
+
+                ' The bill is corrected to 2 pieces and 1100 and saved again over the same row.
+                entry(1, 2) = 2
+                SetField(frm, "NET_AMOUNT", 1100.0)
+                Assert.True(CBool(CallPrivate(frm, "UpdateBillMaster", billID)))
+                Assert.Equal(2D, CDec(Scalar(conn, "SELECT tot_pcs FROM billmaster WHERE trnasid=" & billID)))
+                Assert.Equal(1100D, CDec(Scalar(conn, "SELECT netamount FROM billmaster WHERE trnasid=" & billID)))
+
+                ' A 5% add/less line on 1000; a row without a TransID is not saved.
+                Dim al = CType(Member(frm, "flx_AddLess"), C1.Win.C1FlexGrid.C1FlexGrid)
+                al.Rows.Count = 3
+                al(1, "SrNo") = 1 : al(1, "Description") = "VAT 5%" : al(1, "RateAmount") = 5 : al(1, "OnAmount") = 1000
+                al(1, "Amount") = 50 : al(1, "OutPutAmount") = 1050 : al(1, "ALTransID") = 4 : al(1, "ACTransID") = 9
+                al(1, "Expression") = "" : al(1, "Behavior") = "ADD" : al(1, "CalWithBill") = "1" : al(1, "ALOutput") = "ADD" : al(1, "SourceValue") = 0
+                Assert.True(CBool(CallPrivate(frm, "SaveBillAddLessTransactions", billID)))
+                Assert.Equal(1L, CLng(Scalar(conn, "SELECT COUNT(*) FROM bill_add_less_trans WHERE billtransid=" & billID)))
+                Assert.Equal(50D, CDec(Scalar(conn, "SELECT amount FROM bill_add_less_trans WHERE billtransid=" & billID)))
+                frm.Dispose()
+            Finally
+                Using c As New MySqlConnection(ServerText)
+                    c.Open()
+                    Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb & ";", c)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                End Using
+            End Try
+        End Using
+    End Sub
+
+End Class
