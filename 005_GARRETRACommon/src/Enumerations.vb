@@ -129,6 +129,32 @@ Public Module Enumerations
         BILL_BOOKS
         BALANCESHEET_TRADING
         TCS
+        Customer
+        Debtor
+        Creditor
+        DecRecType
+        BSGAc
+        TDGAc
+        PLGAc
+        Student
+        SALESPARTY
+        PURCHASEPARTY
+        TRADE_PARTY_ACCOUNTS
+        CASH_BANK
+        LOAN_ACCOUNT
+        SUPPLIRES_ACCOUNT
+        PDC_ACCOUNT
+        TRANSPORTER
+        BUFCANB_NO
+        SUNDRIES_DEBTORS
+        SUNDRIES_CREDITORS
+        TRADING
+        BALANCESHEET
+        OTHER_DEBTORS
+        PURC_SALE_EXPENSE
+        LEDGER
+        LEDGERISSUE
+        Sales
     End Enum
 
 
@@ -146,10 +172,14 @@ Public Module Enumerations
         BILL_TO_CHALLAN
         CHALLAN_TO_CHALLAN
         CHALLAN_TO_BILL
+        STK
+        SR
     End Enum
     Public Enum LSTCHECKINGCOLUMN
         TRNASID_TO_UID
         BILLTRANSID_TO_PUR_BILL_ID
+        COUNT
+        DPCS
     End Enum
 
     Public Enum Units
@@ -168,6 +198,7 @@ Public Module Enumerations
         India
         Abu_Dhabi
         Other
+        ENTER_ROUTED_COMPANY_CONTEXT
         ' The home zone, where GST applies; the menu manager (sysmanage) names it Main.
         Main = India
     End Enum
@@ -178,6 +209,9 @@ Public Module Enumerations
         PURCHASES
         RETAIL
         SEMI_RETAIL
+        SALE
+        PURCHASE
+        COST
     End Enum
 
     ''' <summary>
@@ -682,6 +716,9 @@ Public Module Enumerations
         NORMAL
         PARTYWISE
         ADD_IF_NOT_EXISTS
+        [short]
+        MASTER
+        PARTY_GRP_WISE
     End Enum
     Public Enum MISCMASTERS
         HASTE

@@ -16,13 +16,13 @@ Partial Public Class ppfab_production
             TabCtrl.ShowHeaderFocus = DevExpress.Utils.DefaultBoolean.False
             TabCtrl.ShowTabHeader = DevExpress.Utils.DefaultBoolean.False
             Tvcol_pro_location.FieldName = "location"
-            SearchLukup_Prod.Properties.DataSource = comn_func.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.STORE, company_id, mysql_conn, False)
+            SearchLukup_Prod.Properties.DataSource = comn_func.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.LOCATION, company_id, mysql_conn, False)
             SearchLukup_Prod.Properties.DisplayMember = "location"
             ' The value member must match the column name returned by GetSearchLookUpAccountData
             ' exactly, spelling included.
             SearchLukup_Prod.Properties.ValueMember = "trnasid"
             Tvcol_con_location.FieldName = "location"
-            SearchLukup_Consum.Properties.DataSource = comn_func.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.STORE, company_id, mysql_conn, False)
+            SearchLukup_Consum.Properties.DataSource = comn_func.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.LOCATION, company_id, mysql_conn, False)
             SearchLukup_Consum.Properties.DisplayMember = "location"
             SearchLukup_Consum.Properties.ValueMember = "trnasid"
 

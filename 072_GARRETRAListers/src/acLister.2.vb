@@ -119,7 +119,7 @@ Partial Public Class acLister
                 .REMK = 8
             End With
             With flxLedger
-                .Styles.Normal.Border.Color = Drawing.Color.LightGray
+                .Styles.Normal.Border.Color = System.Drawing.Color.LightGray
                 ' With one row that is also fixed, only the header remains and any earlier data
                 ' rows are dropped.
                 .Rows.Count = 1

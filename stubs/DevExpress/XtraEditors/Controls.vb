@@ -345,6 +345,10 @@ Namespace DevExpress.XtraEditors.Controls
     ''' <summary>The list of a combo box; tells its owner when it changes.</summary>
     Public Class ComboBoxItemCollection
         Inherits System.Collections.ObjectModel.Collection(Of Object)
+        Public Shadows Function Add(item As Object) As Integer
+            MyBase.Add(item)
+            Return Count - 1
+        End Function
         Private _lock As Integer
         Public Event CollectionChanged As EventHandler
         Public Sub BeginUpdate()
