@@ -751,7 +751,7 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public Overridable Sub BestFitColumns()
             If Dgv IsNot Nothing AndAlso IsShown Then
                 Dgv.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
-                For Each dc As DataGridViewColumn In Dgv.Columns
+                For Each dc As DataGridViewColumn In Dgv.Columns.Cast(Of DataGridViewColumn)().ToList()
                     Dim gc = TryCast(dc.Tag, GridColumn)
                     If gc IsNot Nothing Then gc.Width = dc.Width
                 Next
