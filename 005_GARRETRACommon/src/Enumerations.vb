@@ -155,6 +155,17 @@ Public Module Enumerations
         LEDGER
         LEDGERISSUE
         Sales
+        SUPPLIER
+        SALESMAN
+        PGRP
+        PRTY
+        PRTYBROKER
+        BRKR
+        PURCHASE
+        Customers
+        DebtorsAndCreditors
+        SaleMen
+        Suppliers
     End Enum
 
 
@@ -711,6 +722,8 @@ Public Module Enumerations
         AG_CUSTMRGRPWISE_PAY
         AG_RSET_BIL_PAY_DEL
         SERVICE_TAX_RATE
+        EnableGroupApplicableCustomer
+        AD_AgenecyAdj
     End Enum
     Public Enum ProductManageMode
         NORMAL

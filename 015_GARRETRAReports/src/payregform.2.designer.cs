@@ -254,6 +254,7 @@ namespace GARRETRA.Reports
 			FormClosing += repselectionform_FormClosing;
 			KeyDown += repselectionform_KeyDown;
 			InitializeComponent();
+			JoinEvents();
 			_USERID = 0;
 			_DATABASENAME = databasename;
 			PARTY_ADDRESS = "";
@@ -438,7 +439,7 @@ namespace GARRETRA.Reports
 			txt_frm_dt.Text = Conversions.ToString(validator.get_GetCompanyPediodStart(COMPANY_ID, CONN, 0, ""));
 			txt_to_dt.Text = Conversions.ToString(validator.get_GetCompanyPediodEnd(COMPANY_ID, CONN, 0, ""));
 			common.SetCompanyCheckedCmbList(cmb_comp, COMPANY_ID, CONN, _USERID);
-			common.SetMenuCheckedCmbList(txt_menu, CONN, GARRETRA.Common.Enumerations.MENUTYPES.Sales, _USERID, false);
+			common.SetMenuCheckedCmbList(txt_menu, CONN, GARRETRA.Common.Enumerations.MENUTYPES.SALESONLY, _USERID, false);
 		}
 
 		private void btn_close_Click(object sender, EventArgs e)
@@ -459,7 +460,7 @@ namespace GARRETRA.Reports
 			{
 			case "BROKER":
 				txt_account.Properties.NullValuePrompt = "Select Broker here";
-				common.SetAccountLookUp(txt_account, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Brokers, COMPANY_ID, CONN);
+				common.SetAccountLookUp(txt_account, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKER, COMPANY_ID, CONN);
 				return;
 			case "CITY":
 				txt_account.Properties.NullValuePrompt = "Select City here";
@@ -468,7 +469,7 @@ namespace GARRETRA.Reports
 			case "A/C WITH ADD":
 			case "ACCOUNT":
 				txt_account.Properties.NullValuePrompt = "Select Account here";
-				common.SetAccountLookUp(txt_account, GARRETRA.Common.Enumerations.ACCOUNTTYPES.All, COMPANY_ID, CONN);
+				common.SetAccountLookUp(txt_account, GARRETRA.Common.Enumerations.ACCOUNTTYPES.ALL, COMPANY_ID, CONN);
 				return;
 			case "AREA":
 				txt_account.Properties.NullValuePrompt = "Select Area here";

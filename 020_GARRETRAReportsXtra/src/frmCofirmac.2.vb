@@ -67,7 +67,7 @@ Partial Public Class frmCofirmac
             txtTo.Text = _Validator.GetCompanyPediodEnd(_CompanyID, _CONN)
 
             'get all accounts 
-            _Common.SetAccountLookUp(lupAccount, GARRETRA.Common.Enumerations.ACCOUNTTYPES._ALL, _CompanyID, _CONN)
+            _Common.SetAccountLookUp(lupAccount, GARRETRA.Common.Enumerations.ACCOUNTTYPES.ALL, _CompanyID, _CONN)
 
             '' add groups 
             _Common.SetAccountGroupCheckedCmbList(cmbGroups, _CONN)
@@ -149,7 +149,7 @@ Partial Public Class frmCofirmac
     Private Sub CloseMe()
         Try
             _confledger.Dispose()
-            am.Dispose()
+            If Not IsNothing(_xr_LIndex) Then _xr_LIndex.Dispose()
             DTBLE_LEDGER.Dispose()
             _Common = Nothing
             _Services = Nothing

@@ -59,7 +59,7 @@ Partial Public Class frmFinalLedger
             CMB_PARTY_TYPE.SelectedIndex = 0
             Me.txtFrom.Text = _Validator.GetCompanyPediodStart(_CompanyID, _CONN)
             Me.txtTo.Text = _Validator.GetCompanyPediodEnd(_CompanyID, _CONN)
-            Call _Common.SetAccountLookUp(Me.lupAccount, , _CompanyID, _CONN)
+            Call _Common.SetAccountLookUp(Me.lupAccount, Enumerations.ACCOUNTTYPES.ALL, _CompanyID, _CONN)
             Call _Common.SetAccountGroupCheckedCmbList(Me.cmbGroups, _CONN)
             Call _Common.SetCompanyCheckedCmbList(Me.cmbCompany, _CompanyID, _CONN, _UserID)
             ' The account lookup and the index button start disabled whatever the lookups loaded.

@@ -743,15 +743,15 @@ Public Class xtra_transfer
                 str_Sql = "select * from billmaster where (trnasid=" + running_billid.ToString + " or trnasid=" + (running_billid * -1).ToString + ") and (bill='" + MySqlHelper.EscapeString(running_billno) + "');"
                 dt = comn_func.GetData(str_Sql, mysql_conn_new, False)
                 If dt.Rows.Count > 0 Then
-                    chk_sum = GenerateChkSum(dt(0).Item("coid"), dt(0).Item("mnuactransid"), dt(0).Item("menutype"), dt(0).Item("billdate"), dt(0).Item("bill"))
+                    chk_sum = GenerateChkSum(dt.Rows(0).Item("coid"), dt.Rows(0).Item("mnuactransid"), dt.Rows(0).Item("menutype"), dt.Rows(0).Item("billdate"), dt.Rows(0).Item("bill"))
 
                     ' The id is re-read as stored, because the copied row may carry either sign
                     ' and the update below must match it exactly.
-                    running_billid = dt(0).Item("trnasid")
-                    new_voucherno = dt(0).Item("voucherno")
-                    new_billno = dt(0).Item("bill")
-                    new_challanno = dt(0).Item("challn")
-                    menu_type = dt(0).Item("MenuType")
+                    running_billid = dt.Rows(0).Item("trnasid")
+                    new_voucherno = dt.Rows(0).Item("voucherno")
+                    new_billno = dt.Rows(0).Item("bill")
+                    new_challanno = dt.Rows(0).Item("challn")
+                    menu_type = dt.Rows(0).Item("MenuType")
 
                     If new_voucherno > 0 Then new_voucherno = new_voucherno * -1
 
@@ -839,8 +839,8 @@ Public Class xtra_transfer
                     For Each dr As DataRow In dt.Rows
                         ' voucherno and bill are read from the first row and applied to every row,
                         ' so all ledger rows of the invoice get the same values.
-                        new_voucherno = dt(0).Item("voucherno")
-                        new_billno = dt(0).Item("bill")
+                        new_voucherno = dt.Rows(0).Item("voucherno")
+                        new_billno = dt.Rows(0).Item("bill")
 
                         If new_voucherno > 0 Then new_voucherno = new_voucherno * -1
 
@@ -897,7 +897,7 @@ Public Class xtra_transfer
     ''' Posts an invoice to the ledger as two balanced rows. Rectype 1 credits netamount to
     ''' mnuactransid against actrnasid. Rectype 2 debits the same amount to actrnasid against
     ''' mnuactransid. Example: netamount 5000 gives one 5000 credit row and one 5000 debit row. With
-    ''' menu_type 0 the bill is read by id alone. When the bill is missing, dt(0) throws and the
+    ''' menu_type 0 the bill is read by id alone. When the bill is missing, dt.Rows(0) throws and the
     ''' function returns False.
     ''' </summary>
     Private Function AddMissingInvoiceDataInAccount(ByVal new_billid As Long, Optional ByVal slip_no As String = "", Optional ByVal menu_type As Integer = 0) As Boolean
@@ -925,36 +925,36 @@ Public Class xtra_transfer
 
                     new_id = GetNewID("garretra_agency")
                     mysql_cmd.Parameters.AddWithValue("@trnasid", new_id)
-                    mysql_cmd.Parameters.AddWithValue("@menutype", dt(0).Item("menutype"))
-                    mysql_cmd.Parameters.AddWithValue("@voucherno", dt(0).Item("voucherno"))
+                    mysql_cmd.Parameters.AddWithValue("@menutype", dt.Rows(0).Item("menutype"))
+                    mysql_cmd.Parameters.AddWithValue("@voucherno", dt.Rows(0).Item("voucherno"))
                     mysql_cmd.Parameters.AddWithValue("@billid", new_billid)
-                    mysql_cmd.Parameters.AddWithValue("@bill", dt(0).Item("bill"))
+                    mysql_cmd.Parameters.AddWithValue("@bill", dt.Rows(0).Item("bill"))
                     mysql_cmd.Parameters.AddWithValue("@rectype", i)
                     If i = 1 Then
-                        mysql_cmd.Parameters.AddWithValue("@actrnasid", dt(0).Item("mnuactransid"))
-                        mysql_cmd.Parameters.AddWithValue("@refactrnasid", dt(0).Item("actrnasid"))
+                        mysql_cmd.Parameters.AddWithValue("@actrnasid", dt.Rows(0).Item("mnuactransid"))
+                        mysql_cmd.Parameters.AddWithValue("@refactrnasid", dt.Rows(0).Item("actrnasid"))
                         mysql_cmd.Parameters.AddWithValue("@dramount", 0)
-                        mysql_cmd.Parameters.AddWithValue("@cramount", dt(0).Item("netamount"))
+                        mysql_cmd.Parameters.AddWithValue("@cramount", dt.Rows(0).Item("netamount"))
                     Else
 
-                        mysql_cmd.Parameters.AddWithValue("@actrnasid", dt(0).Item("actrnasid"))
-                        mysql_cmd.Parameters.AddWithValue("@refactrnasid", dt(0).Item("mnuactransid"))
-                        mysql_cmd.Parameters.AddWithValue("@dramount", dt(0).Item("netamount"))
+                        mysql_cmd.Parameters.AddWithValue("@actrnasid", dt.Rows(0).Item("actrnasid"))
+                        mysql_cmd.Parameters.AddWithValue("@refactrnasid", dt.Rows(0).Item("mnuactransid"))
+                        mysql_cmd.Parameters.AddWithValue("@dramount", dt.Rows(0).Item("netamount"))
                         mysql_cmd.Parameters.AddWithValue("@cramount", 0)
                     End If
 
-                    mysql_cmd.Parameters.AddWithValue("@companyid", dt(0).Item("coid"))
-                    mysql_cmd.Parameters.AddWithValue("@acdate", dt(0).Item("billdate"))
-                    mysql_cmd.Parameters.AddWithValue("@totalpcs", dt(0).Item("tot_pcs"))
-                    mysql_cmd.Parameters.AddWithValue("@totalqty", dt(0).Item("tot_qty"))
-                    mysql_cmd.Parameters.AddWithValue("@remarks", dt(0).Item("remarks"))
+                    mysql_cmd.Parameters.AddWithValue("@companyid", dt.Rows(0).Item("coid"))
+                    mysql_cmd.Parameters.AddWithValue("@acdate", dt.Rows(0).Item("billdate"))
+                    mysql_cmd.Parameters.AddWithValue("@totalpcs", dt.Rows(0).Item("tot_pcs"))
+                    mysql_cmd.Parameters.AddWithValue("@totalqty", dt.Rows(0).Item("tot_qty"))
+                    mysql_cmd.Parameters.AddWithValue("@remarks", dt.Rows(0).Item("remarks"))
                     mysql_cmd.Parameters.AddWithValue("@slips", slip_no)
-                    mysql_cmd.Parameters.AddWithValue("@userid", dt(0).Item("userid"))
-                    mysql_cmd.Parameters.AddWithValue("@eptid", dt(0).Item("eptid"))
-                    mysql_cmd.Parameters.AddWithValue("@createdon", dt(0).Item("createdon"))
+                    mysql_cmd.Parameters.AddWithValue("@userid", dt.Rows(0).Item("userid"))
+                    mysql_cmd.Parameters.AddWithValue("@eptid", dt.Rows(0).Item("eptid"))
+                    mysql_cmd.Parameters.AddWithValue("@createdon", dt.Rows(0).Item("createdon"))
 
-                    mysql_cmd.Parameters.AddWithValue("@old_billid", dt(0).Item("old_billid"))
-                    mysql_cmd.Parameters.AddWithValue("@py_menu", dt(0).Item("py_menu"))
+                    mysql_cmd.Parameters.AddWithValue("@old_billid", dt.Rows(0).Item("old_billid"))
+                    mysql_cmd.Parameters.AddWithValue("@py_menu", dt.Rows(0).Item("py_menu"))
                     mysql_cmd.ExecuteNonQuery()
                     ' Cleared so the next pass can add the same parameter names again.
                     mysql_cmd.Parameters.Clear()
@@ -1043,9 +1043,9 @@ Public Class xtra_transfer
                 dt = comn_func.GetData(str_Sql, mysql_conn_new, False)
 
                 If dt.Rows.Count > 0 Then
-                    actual_slip_id = dt(0).Item("trnasid")
-                    new_voucherno = dt(0).Item("voucherno")
-                    menu_type = dt(0).Item("mnutype")
+                    actual_slip_id = dt.Rows(0).Item("trnasid")
+                    new_voucherno = dt.Rows(0).Item("voucherno")
+                    menu_type = dt.Rows(0).Item("mnutype")
 
                     If new_voucherno > 0 Then new_voucherno = new_voucherno * -1
 
@@ -1793,13 +1793,13 @@ Public Class xtra_transfer
                 str_Sql = "select * from billmaster where (trnasid=" + running_billid.ToString + ") and (menutype=" + menu_type.ToString + ");"
                 dt = comn_func.GetData(str_Sql, mysql_conn_new, False)
                 If dt.Rows.Count > 0 Then
-                    chk_sum = GenerateChkSum(dt(0).Item("coid"), dt(0).Item("mnuactransid"), dt(0).Item("menutype"), dt(0).Item("billdate"), dt(0).Item("bill"))
+                    chk_sum = GenerateChkSum(dt.Rows(0).Item("coid"), dt.Rows(0).Item("mnuactransid"), dt.Rows(0).Item("menutype"), dt.Rows(0).Item("billdate"), dt.Rows(0).Item("bill"))
 
-                    running_billid = dt(0).Item("trnasid")
-                    new_voucherno = dt(0).Item("voucherno")
-                    new_billno = dt(0).Item("bill")
-                    new_challanno = dt(0).Item("challn")
-                    actual_brkchlnid = dt(0).Item("brkchlnid")
+                    running_billid = dt.Rows(0).Item("trnasid")
+                    new_voucherno = dt.Rows(0).Item("voucherno")
+                    new_billno = dt.Rows(0).Item("bill")
+                    new_challanno = dt.Rows(0).Item("challn")
+                    actual_brkchlnid = dt.Rows(0).Item("brkchlnid")
 
                     If new_voucherno > 0 Then new_voucherno = new_voucherno * -1
                     If actual_brkchlnid > 0 Then actual_brkchlnid = actual_brkchlnid * -1

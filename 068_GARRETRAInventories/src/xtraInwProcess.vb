@@ -932,7 +932,7 @@ NoSave:
             Case 65 To 90 'A - Z
                 e.Handled = True
                 Dim rolelister As New listerfrm
-                dTable = rolelister.LoadLister(Me.MdiParent, 0, txtPartyAc.Text, "0", _COID, _CONN, 0, Val(txtMenuAc.Tag), 0, "", 0, False, , , True)
+                dTable = rolelister.LoadLister(Me.MdiParent, 0, txtPartyAc.Text, "0", _COID, _CONN, 0, Val(txtMenuAc.Tag), 0, "", 0, False, , , False)
                 If dTable.Rows.Count > 0 Then
                     Me.txtPartyAc.Tag = dTable.Rows(0)("TrnasID")
                     Me.txtPartyAc.Text = dTable.Rows(0)("Account")
@@ -944,7 +944,7 @@ NoSave:
             Case 32 '[SPACE]
                 e.Handled = True
                 Dim rolelister As New listerfrm
-                dTable = rolelister.LoadLister(Me.MdiParent, 0, txtPartyAc.Text, "0", _COID, _CONN, 0, Val(txtMenuAc.Tag), 0, "", 0, False, , , True)
+                dTable = rolelister.LoadLister(Me.MdiParent, 0, txtPartyAc.Text, "0", _COID, _CONN, 0, Val(txtMenuAc.Tag), 0, "", 0, False, , , False)
                 If dTable.Rows.Count > 0 Then
                     Me.txtPartyAc.Tag = dTable.Rows(0)("TrnasID")
                     Me.txtPartyAc.Text = dTable.Rows(0)("Account")
@@ -958,7 +958,7 @@ NoSave:
                 If Val(txtPartyAc.Tag) = 0 Then
                     e.Handled = True
                     Dim rolelister As New listerfrm
-                    dTable = rolelister.LoadLister(Me.MdiParent, 0, txtPartyAc.Text, "0", _COID, _CONN, 0, Val(txtMenuAc.Tag), 0, "", 0, False, , , True)
+                    dTable = rolelister.LoadLister(Me.MdiParent, 0, txtPartyAc.Text, "0", _COID, _CONN, 0, Val(txtMenuAc.Tag), 0, "", 0, False, , , False)
                     If dTable.Rows.Count > 0 Then
                         Me.txtPartyAc.Tag = dTable.Rows(0)("TrnasID")
                         Me.txtPartyAc.Text = dTable.Rows(0)("Account")
