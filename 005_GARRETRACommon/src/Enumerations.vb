@@ -41,6 +41,12 @@ Public Module Enumerations
         DirectPrint
         Email
         PrintDialog
+        PrintLayout = PrintPreview
+        Preview_Document = PrintPreview
+        PRINT_PREVIEW = PrintPreview
+        ToPreview = PrintPreview
+        PrintPriview = PrintPreview
+        DirectPrintingWithoutDesign = DirectPrint
     End Enum
     Public Enum ExportDocTo
         PDF
@@ -83,6 +89,8 @@ Public Module Enumerations
         EWAY_ENABLED
         PAY_TRANS
         EINVOICE
+        Registers = BILL_TRANS
+        TRANS_ENTRY_MENUS = BILL_TRANS
     End Enum
     Public Enum AC_TR_TYPES
         PURC
@@ -155,7 +163,6 @@ Public Module Enumerations
         LEDGER
         LEDGERISSUE
         Sales
-        SUPPLIER
         SALESMAN
         PGRP
         PRTY
@@ -166,6 +173,15 @@ Public Module Enumerations
         DebtorsAndCreditors
         SaleMen
         Suppliers
+        BROKERS = BROKER
+        BANKACCOUNTS = BANK
+        SUPPLIER = CREDITORS
+        AllAccounts = ALL
+        PARTY = TRADE_PARTY_ACCOUNTS
+        Parties = TRADE_PARTY_ACCOUNTS
+        GSTAccounts = VAT
+        TDSONSALE = TDS
+        TCSONSALE = TCS
     End Enum
 
 
@@ -283,6 +299,13 @@ Public Module Enumerations
         TRANSPORTER
         TRANSACTED_BOOKS
         PARTYGROUPS
+        Account = ALL
+        PARTY = PARTIES
+        Agent = BROKER
+        Transport = TRANSPORTER
+        BOOK = BOOKS
+        PartyAccount = PARTIES
+        ReceiveOrPayment = BOOKS
     End Enum
     Public Enum PARTYLISTERMODES
         NONE
@@ -585,6 +608,13 @@ Public Module Enumerations
         YARN_PROD_REPORT
         YEARWISE_AC_ANALYSIS
         YRNPRODREPO
+        ActivityLogPrint
+        TDSREGISTER_STATEMENT
+        VATFORM201
+        XTRA_STOCK_REPORT
+        stockmonthwise_kolkata
+        PrintGstInputOutput
+        PaymentDetails
     End Enum
 
     Public Enum CostMethod

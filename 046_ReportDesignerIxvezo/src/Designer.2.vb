@@ -58,7 +58,7 @@ Partial Public Class Designer
     ''' <summary>
     ''' Each form instance gets its own DataTable, created before the constructor body runs.
     ''' </summary>
-    Dim dTable As New DataTable
+    Friend dTable As New DataTable
     ''' <summary>
     ''' Holds an empty string until the constructor copies in the name passed to New.
     ''' </summary>

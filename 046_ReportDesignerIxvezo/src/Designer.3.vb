@@ -75,11 +75,11 @@ Partial Public Class Designer
         ' An empty first element skips preloading. Otherwise element 0 is the rep_id and element 1
         ' is the template name.
         If aRepCall(0) <> "" Then
-            cmb_Rep_Type.Text = Services.ExecuteQuery("select a.`Q_DESC` from " & Services.GetDBPrefix & "defaultsas.sqlq a where a.rep_id = '" & MySqlHelper.EscapeString(aRepCall(0).ToString) & "'", Nothing).Tables(0).Rows(0).Item(0)
+            cmb_Rep_Type.Text = Services.ExecuteQuery("select a.`Q_DESC` from " & Services.GetDBPrefix & "defaultsas.sqlq a where a.rep_id = '" & MySqlHelper.EscapeString(aRepCall(0).ToString) & "'").Tables(0).Rows(0).Item(0)
             cmb_Rep_Type.Tag = aRepCall(0)
             cmb_Rep_Names.Text = aRepCall(1)
             ' The Ctrl+Delete handler reads Val of this Tag to pick the template to delete.
-            cmb_Rep_Names.Tag = Services.ExecuteQuery("select trnasid from " & Services.GetDBPrefix & "defaultsas.repdsg_master where rep_name = '" & MySqlHelper.EscapeString("" & aRepCall(1)) & "'", Nothing)
+            cmb_Rep_Names.Tag = Services.ExecuteQuery("select trnasid from " & Services.GetDBPrefix & "defaultsas.repdsg_master where rep_name = '" & MySqlHelper.EscapeString("" & aRepCall(1)) & "'")
 
             LoadReportNames(aRepCall(0))
             LoadReport(aRepCall(1))

@@ -14,6 +14,11 @@ Partial Public Class Designer
         ReportType
         Body
         Header
+        TopHedMaster
+        TopHedtxt
+        RepType
+        TopHeadFoot
+        Footer
     End Enum
 #End Region
 

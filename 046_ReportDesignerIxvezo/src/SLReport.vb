@@ -1402,7 +1402,7 @@ Public Class SlReport
 
             For Each column As Xceed.Grid.Column In grid.Columns
                 Dim cell As New iTextSharp.text.pdf.PdfPCell(New iTextSharp.text.Phrase(column.Title))
-                cell.BackgroundColor = iTextSharp.text.BaseColor.LIGHT_GRAY
+                cell.BackgroundColor = iTextSharp.text.BaseColor.LightGray
                 pdfTable.AddCell(cell)
             Next
 

@@ -312,7 +312,7 @@ Public Class frmAgening15Rpt
             strsqlTypeI &= "insert into temp select * from garretra; commit;"
             strsqlTypeI &= "insert into temp select * from " & newdbname & ".garretra where (billid<>-100); commit;"
 
-            functionReturnValue = Services.ExecuteQuery(strsqlTypeI, True, Nothing)
+            functionReturnValue = Services.ExecuteQuery(strsqlTypeI, True)
         Catch ex As Exception
             MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

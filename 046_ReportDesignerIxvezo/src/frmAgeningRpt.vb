@@ -54,7 +54,7 @@ Public Class frmAgeningRpt
             txtToDate.Text = Now.Date.Date.ToString("dd-MM-yyyy")
             ' Rows(0) throws when the company id has no row. The empty Catch swallows that, and
             ' because hasPrivilege is already True the form is still shown.
-            lblCompany.Text = CStr(Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid, Nothing).Tables(0).Rows(0)(0))
+            lblCompany.Text = CStr(Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0)(0))
             ' The default company filter is stored in the same "( id )" shape that the selection
             ' lists use. LoadReport appends it straight after "in".
             strComp = "( " & pCompanyid & " )"
@@ -269,7 +269,7 @@ Public Class frmAgeningRpt
             ' The other database's garretra table is named with a schema prefix, so both databases must
             ' be on the server this connection reaches.
             strSql = strSql & "insert into temp select * from " & newdbname & ".garretra where (billid<>-100); commit;"
-            GenerateTempTable = Services.ExecuteQuery(strSql, True, Nothing)
+            GenerateTempTable = Services.ExecuteQuery(strSql, True)
         Catch ex As Exception
             MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

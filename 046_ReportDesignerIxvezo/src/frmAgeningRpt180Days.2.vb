@@ -54,7 +54,7 @@ Partial Public Class frmAgeningRpt180Days
             ' GolbalDate.
             txtFromDate.Text = Date.Parse("01-04-" + _GolbalDate.Substring(0, 4)).ToString("dd-MM-yyyy")
             txtToDate.Text = Now.Date.Date.ToString("dd-MM-yyyy")
-            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid, Nothing).Tables(0).Rows(0).Item(0)
+            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0).Item(0)
             ' Stored in the same "( id )" shape the selection handlers strip. This makes the
             ' logged-in company the default selection.
             strComp = "( " & pCompanyid & " )"
@@ -337,7 +337,7 @@ Partial Public Class frmAgeningRpt180Days
                 ' Only the next year's rows with billid = -100 are left out. All rows of the
                 ' current year's garretra table are copied.
                 strQuery = strQuery + "insert into temp select * from " + newdbname + ".garretra where (billid<>-100); commit;"
-                GenerateTempTable = Services.ExecuteQuery(strQuery, True, Nothing)
+                GenerateTempTable = Services.ExecuteQuery(strQuery, True)
             End If
 
         Catch ex As Exception

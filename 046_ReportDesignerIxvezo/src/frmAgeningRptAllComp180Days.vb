@@ -64,7 +64,7 @@ Public Class frmAgeningRptAllComp180Days
             txtFromDate.Text = Date.Parse("01-04-" & _GolbalDate.Substring(0, 4)).ToString("dd-MM-yyyy")
             txtToDate.Text = Now.Date.Date.ToString("dd-MM-yyyy")
 
-            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid, Nothing).Tables(0).Rows(0)(0)
+            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0)(0)
             ' Filter strings use the form "( id )". Substring(2, Length - 4) in the picker
             ' handlers relies on that two-character wrapper: "( 5 )" gives "5" and "( 3,7 )" gives
             ' "3,7".
@@ -364,7 +364,7 @@ Public Class frmAgeningRptAllComp180Days
 
                 '' To call new year data.
                 strSQL = strSQL & "insert into temp select * from " & newdbname & ".garretra where (billid<>-100); commit;"
-                GenerateTempTable = Services.ExecuteQuery(strSQL, True, Nothing)
+                GenerateTempTable = Services.ExecuteQuery(strSQL, True)
             End If
 
             Exit Function

@@ -11,9 +11,6 @@ Partial Public Class frmAgeningRptAllComp90Days
 
     Dim MySqlDataAdapter As MySqlDataAdapter
     Dim Conn As MySqlConnection
-    Dim strComp As String
-    Dim strAcGrpType As String
-    Dim dtname As String
     Dim coDecimalFormat As String
     Dim Services As RaldaDor.Services.Fetch
     Dim iCompanyid As Integer

@@ -327,17 +327,17 @@ Public Class frmAgeningRptFixedDays
         Dim sql$ = ""
         Try
             sql = "drop table if exists temp; commit;"
-            If Services.ExecuteQuery(sql, True, Nothing) = True Then
+            If Services.ExecuteQuery(sql, True) = True Then
                 sql = "create table temp like garretra; "
                 ' create table like copies the primary key. Dropping it lets rows from both years
                 ' share key values without an insert failing.
                 sql = sql + "drop index `primary` on temp;"
-                If Services.ExecuteQuery(sql, True, Nothing) = True Then
+                If Services.ExecuteQuery(sql, True) = True Then
                     sql = "insert into temp select * from garretra; commit;"
-                    If Services.ExecuteQuery(sql, True, Nothing) = True Then
+                    If Services.ExecuteQuery(sql, True) = True Then
                         ' Rows with billid -100 in next year's table are left out of the merge.
                         sql = "insert into temp select * from " & newdbname & ".garretra where (billid<>-100); commit;"
-                        GenerateTempTable = Services.ExecuteQuery(sql, True, Nothing)
+                        GenerateTempTable = Services.ExecuteQuery(sql, True)
                     End If
                 End If
             End If

@@ -40,7 +40,7 @@ Public Class frmBrokerwiseLedger
         txtFrom.Text = Date.Parse("01-04-" & _GolbalDate.Substring(0, 4)).ToString("dd-MM-yyyy")
         txtTo.Text = Date.Now().Date().ToString("dd-MM-yyyy")
         ' Throws if no company row has this id, since Rows(0) is read directly.
-        Me.lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & nCompanyid, Nothing).Tables(0).Rows(0)(0)
+        Me.lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & nCompanyid).Tables(0).Rows(0)(0)
         ' The default company uses the same "( id )" form as grid selections, so OK works without
         ' opening the company list.
         strComp = "( " & nCompanyid & " )"

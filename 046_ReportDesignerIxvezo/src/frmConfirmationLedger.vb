@@ -66,7 +66,7 @@ Public Class frmConfirmationLedger
             txtToDate.Text = Now.Date.Date.ToString("dd-MM-yyyy")
             ' Rows(0) throws when no company matches. The empty Catch then skips the rest of
             ' setup, including the letter settings.
-            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid, Nothing).Tables(0).Rows(0).Item(0)
+            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0).Item(0)
             ' Selections are kept as "( id, id )" text. Later code strips two characters from each
             ' end, so "( 5 )" becomes "5". This default limits the report to the current company
             ' until the company picker changes it.

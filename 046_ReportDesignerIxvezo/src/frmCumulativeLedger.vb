@@ -52,7 +52,7 @@ Public Class frmCumulativeLedger
             ' GolbalDate, so GolbalDate must start with a four-digit year.
             txtFromDate.Text = Date.Parse("01-04-" & _GolbalDate.Substring(0, 4)).ToString("dd-MM-yyyy")
             txtToDate.Text = Now.Date.Date.ToString("dd-MM-yyyy")
-            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid, Nothing).Tables(0).Rows(0)(0)
+            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0)(0)
             ' Selections are kept as "( id,id )" strings, which are pasted straight after "in" in
             ' SQL. Substring(2, Length - 4) strips the "( " and " )". For example, "( 3,7 )"
             ' becomes "3,7". The report starts filtered to the current company.

@@ -89,7 +89,7 @@ Public Class frmCustomerLedger
             txtFromDate.Text = Date.Parse("01-04-" & _GolbalDate.Substring(0, 4)).ToString("dd-MM-yyyy")
             txtToDate.Text = Now.Date.Date.ToString("dd-MM-yyyy")
             ' Throws if the company id has no row. The empty Catch below then hides it.
-            lblCompany.Text = (Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid, Nothing).Tables(0).Rows(0).Item(0))
+            lblCompany.Text = (Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0).Item(0))
             ' Starts the company filter in the same "( id )" form that ArrayToStrList values are
             ' later stripped from.
             strComp = "( " & pCompanyid & " )"
@@ -219,7 +219,7 @@ Public Class frmCustomerLedger
         Dim NetAmount As Decimal = 0
         Dim drcr As Boolean = True
         Dim dbtotal As Decimal = 0
-        Dim crtotal As Decimal = 0
+        Dim crtotal0 As Decimal = 0
         Dim dbtotal1 As Decimal = 0
         Dim crtotal1 As Decimal = 0
 
@@ -331,7 +331,7 @@ Public Class frmCustomerLedger
                             If garretra3 <> IIf(.Rows(i).Item("Account") Is DBNull.Value, "", .Rows(i).Item("Account")) Then
                                 garretra3 = IIf(.Rows(i).Item("Account") Is DBNull.Value, "", .Rows(i).Item("Account"))
                                 RepObj.AutoWord("Account : " & garretra3, "Autoword", 1)
-                                dbtotal = 0 : crtotal = 0 : dbtotal1 = 0 : crtotal1 = 0 : garretra1 = 0 : garretra2 = 0 : garretra = 0
+                                dbtotal = 0 : crtotal0 = 0 : dbtotal1 = 0 : crtotal1 = 0 : garretra1 = 0 : garretra2 = 0 : garretra = 0
                             End If
                             RepObj.InsertRow()
                             pBar.PerformStep()

@@ -74,7 +74,7 @@ Public Class frmDoubleSidedLedger
             txtToDate.Text = Now.Date.Date.ToString("dd-MM-yyyy")
             ' The company row must exist for this pkCompanyid lookup. Otherwise Rows(0) raises
             ' inside the Try, and the remaining setup below is skipped.
-            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid, Nothing).Tables(0).Rows(0)(0)
+            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0)(0)
             ' Selection strings have a two-character wrapper on each side, e.g. " ( 5 )". They go
             ' straight into SQL as "in ( 5 )". Substring(2, Length - 4) removes the wrapper,
             ' leaving " 5".

@@ -59,7 +59,7 @@ Public Class frmFanalizeDoubleSidedLedger
             txtToDate.Text = Now.Date.Date.ToString("dd-MM-yyyy")
             ' This throws if pCompanyid has no CompanyMaster row. The error is absorbed by the
             ' empty Catch.
-            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid, Nothing).Tables(0).Rows(0)(0)
+            lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0)(0)
             ' The company filter starts as the caller's company, in the same wrapped form the
             ' Substring(2, Length - 4) calls strip. For example, "( 5 )" becomes "5".
             strComp = "( " & pCompanyid & " )"

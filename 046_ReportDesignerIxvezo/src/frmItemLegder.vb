@@ -39,7 +39,7 @@ Public Class frmItemLegder
         txtFrom.Text = Date.Parse("01-04-" + _GolbalDate.Substring(0, 4)).ToString("dd-MM-yyyy")
         txtTo.Text = Now.Date.Date.ToString("dd-MM-yyyy")
         ' Rows(0) requires the company id to exist in CompanyMaster.
-        lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & nCompanyid, Nothing).Tables(0).Rows(0)(0)
+        lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & nCompanyid).Tables(0).Rows(0)(0)
         ' Selection lists are kept in the form "( 1,2,3 )". The parentheses let them drop straight
         ' into SQL IN clauses, and Substring(2, Length - 4) strips "( " and " )" to leave the bare
         ' ids. Any list coming from the grid must keep this wrapping.

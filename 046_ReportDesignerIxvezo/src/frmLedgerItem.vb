@@ -35,7 +35,7 @@ Public Class frmLedgerItem
         txtTo.Text = Now.Date.Date.ToString("dd-MM-yyyy")
         ' This expects a CompanyMaster row for the id. With no row, Rows(0) throws here in the
         ' constructor.
-        lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & iCompanyid, Nothing).Tables(0).Rows(0)(0)
+        lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & iCompanyid).Tables(0).Rows(0)(0)
         ' The default company filter uses the "( id )" shape, so it can go straight into an SQL
         ' "in" clause and be trimmed by Substring(2, Length - 4). For example, "( 5 )" trims to
         ' "5".

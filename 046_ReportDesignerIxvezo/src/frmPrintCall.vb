@@ -135,7 +135,7 @@ Public Class frmPrintCall
                             ' trnasid with no menumaster row makes Rows(0) throw, and the outer
                             ' handler reports it.
                             oJVSlip.ShowMe(Format.ToString.Split("(")(1).Substring(0, Format.ToString.Split("(")(1).Length - 1), Format.ToString.Split("(")(0),
-                            CStr(Services.ExecuteQuery("select menutype from menumaster where trnasid = '" & cmbModule.Tag.ToString & "'", Nothing).Tables(0).Rows(0)(0)), CInt(_CompanyID), 1, True)
+                            CStr(Services.ExecuteQuery("select menutype from menumaster where trnasid = '" & cmbModule.Tag.ToString & "'").Tables(0).Rows(0)(0)), CInt(_CompanyID), 1, True)
                         End If
                         oJVSlip.Dispose()
                     Next

@@ -261,7 +261,7 @@ Public Class frmRG23DRpt
             mDs = Services.ExecuteQuery(" select * from billmaster where menutype in ( select menutype from menumaster where trnasid in " + strMenu & _
                 " )  and billdate between '" & CDate(txtFromDate.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).ToString("yyyy-MM-dd") & "'" & _
                 IIf(strAccount <> "", " and actrnasid in " & strAccount, "") & _
-                IIf(strComp <> "", " and coid in " & strComp, ""), Nothing)
+                IIf(strComp <> "", " and coid in " & strComp, ""))
             Dim mdt As DataTable = mDs.Tables(0)
 
             ' The progress bar range starts at 1, so it is only set up when at least one bill was

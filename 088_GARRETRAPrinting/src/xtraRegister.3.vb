@@ -82,7 +82,7 @@ Partial Public Class xtraRegister
             _COMNFUNC.LoadLayouts(CMB_LAY_OUT, _REPX_PATH, _REPX_FILE, False, False, 0, Nothing, False)
 
             _COMMN.SetCompanyCheckedCmbList(cmbCompany, _CompanyID, _CONN, _USERID, "", False, True, "")
-            _COMMN.SetMenuCheckedCmbList(CMB_MENUS, _CONN, , _USERID, False, False)
+            _COMMN.SetMenuCheckedCmbList(CMB_MENUS, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.ALL, _USERID, False, False)
 
             _COMMN.SetLedgerAccountCheckedComboList(CMB_BOOK, GARRETRA.Common.Enumerations.ACCOUNTHEAD.Account, _CONN)
             _COMMN.SetLedgerAccountCheckedComboList(CMB_PARTY, GARRETRA.Common.Enumerations.ACCOUNTHEAD.Account, _CONN)

@@ -101,7 +101,7 @@ Public Class xtraTDSRegister
                 ' account list.
                 CMB_TYPE.SelectedIndex = 0
 
-                _CTRLBNDING.SetAccountCheckedCmbList(CMB_PARTY_AC, _CONN)
+                _CTRLBNDING.SetAccountCheckedCmbList(CMB_PARTY_AC, _CONN, Enumerations.ACCOUNTTYPES.ALL)
                 _CTRLBNDING.SetAccountCheckedCmbList(CMB_ACCOUNT, _CONN, Enumerations.ACCOUNTTYPES.BANKACCOUNTS)
 
                 _CTRLBNDING.SetAreaCheckedComboList(CMB_AREA, _CONN)

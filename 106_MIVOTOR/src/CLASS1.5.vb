@@ -120,6 +120,11 @@ Partial Public Class Class1
         SUM = 1
         COUNT = 2
         AVG = 3
+        None = 0
+        Summation = 1
+        Average = 3
+        SubTotal = 4
+        TotalSum = 5
     End Enum
     Public Enum FooterType
         NONE = 1

@@ -260,4 +260,14 @@ Public Class SLGrid
         MyBase.OnScroll(e)
         If oFooter IsNot Nothing AndAlso e.ScrollOrientation = ScrollOrientation.HorizontalScroll Then oFooter.HorizontalScrollingOffset = HorizontalScrollingOffset
     End Sub
+
+    ''' <summary>Cell of the current row in the column of that name (as Item); the report designer reads and sets it as fields(...).</summary>
+    Public Property fields(ByVal cColumn As String) As Object
+        Get
+            Return Me(cColumn)
+        End Get
+        Set(ByVal value As Object)
+            Me(cColumn) = value
+        End Set
+    End Property
 End Class

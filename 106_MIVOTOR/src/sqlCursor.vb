@@ -192,6 +192,11 @@ Public Class sqlCursor
         nPos = 0
     End Sub
 
+    ''' <summary>Value of a column in the current row, as Item.</summary>
+    Public Function fields(ByVal oColumn As Object) As Object
+        Return Me(oColumn)
+    End Function
+
 End Class
 
 ''' <summary>A cursor whose rows are bound to grid controls through DataTable.</summary>

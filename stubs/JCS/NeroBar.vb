@@ -12,6 +12,7 @@ Namespace JCS.Components
             None = 0
             Full = 1
             Edges = 2
+            Wide = 3
         End Enum
 
         Public Enum NeroBarPercentageCalculationModes
@@ -19,6 +20,7 @@ Namespace JCS.Components
             Start = 1
             Middle = 2
             [End] = 3
+            SizeAlignmentProgress = 4
         End Enum
 
         Private mValue As Integer = 0

@@ -5300,4 +5300,98 @@ END$$
 
 DELIMITER ;
 
+
+-- Report procedures that the printing parts 088-090 call and table.sql lacks (p88); to be merged
+-- into table.sql. Each returns the columns its caller reads back.
+
+DELIMITER $$
+
+-- The product ledger (089 xtraProdLedger): every bill line of the period, per item, with the
+-- pieces and quantity it brought in (purchases: ppcs/pqty) or took out (sales: spcs/sqty).
+-- pWHERE is the caller's condition on btrans (" where (0=0) and ... "); pHAVING, pGROUPBY and
+-- pORDERBY follow it as given. BALANCE is 0: the window runs the balance itself. The nine text
+-- columns come first: the window writes an item's name across columns 0 to 8 of its header row.
+DROP PROCEDURE IF EXISTS `REP_PRO_LEDGER`$$
+CREATE PROCEDURE `REP_PRO_LEDGER`(IN pREPTILE VARCHAR(255),
+  IN pPERIOD VARCHAR(255),
+  IN pWHERE TEXT,
+  IN pHAVING TEXT,
+  IN pGROUPBY TEXT,
+  IN pORDERBY TEXT,
+  IN pFROMDT DATE,
+  IN pTODT DATE)
+BEGIN
+  SET @rep_title = pREPTILE, @rep_period = pPERIOD, @rep_from = pFROMDT, @rep_to = pTODT;
+  SET @rep_sql = CONCAT(
+    'SELECT IFNULL(companymaster.coshtname, '''') AS COM_SHRT, billmaster.billdate AS BDT, ',
+    'CAST(billmaster.voucherno AS SIGNED) AS VHNO, billmaster.bill AS BNO, billmaster.menutype AS MENU_TYPE, ',
+    'IFNULL(accountmaster.acname, '''') AS PARTY_NAME, @rep_title AS REP_TITLE, @rep_period AS REP_PERIOD, ',
+    'IFNULL(itemmaster.itemname, '''') AS ITEM, ',
+    'btrans.ppcs AS INW_PCS, btrans.spcs AS OUT_PCS, btrans.pqty AS INW_QTY, btrans.sqty AS OUT_QTY, ',
+    '0 AS BALANCE, btrans.billtransid AS BILL_ID ',
+    'FROM btrans ',
+    'INNER JOIN billmaster ON (billmaster.trnasid = btrans.billtransid) ',
+    'LEFT JOIN itemmaster ON (itemmaster.trnasid = btrans.itemcode) ',
+    'LEFT JOIN accountmaster ON (accountmaster.trnasid = billmaster.actrnasid) ',
+    'LEFT JOIN companymaster ON (companymaster.trnasid = billmaster.coid) ',
+    IFNULL(pWHERE, ' where (0=0) '),
+    ' AND (billmaster.billdate BETWEEN @rep_from AND @rep_to) ',
+    IFNULL(pGROUPBY, ''), ' ', IFNULL(pHAVING, ''), ' ', IFNULL(pORDERBY, ''));
+  PREPARE rep_stmt FROM @rep_sql;
+  EXECUTE rep_stmt;
+  DEALLOCATE PREPARE rep_stmt;
+END$$
+
+-- The month-wise stock of each item (089 xtraStkRepKLKTA): one row per item and month of the
+-- period with what came in (purchases 101-199 PU, sale returns 701-799 SR, job and mill inwards
+-- 4101-4199 / 6101-6199 JI) and went out (sales 201-299 SA, purchase returns 601-699 PR, job and
+-- mill outwards 3201-3299 / 5201-5299 JO), in pieces (pSTKONPCS 0) or quantity, with the
+-- amounts (*_AMT). OP_VALUE is the item's stock before pFROMDT: its opening of the year
+-- (itemopeningmst, of every company) and the bills from pCOFRMDT up to pFROMDT that pWHERE
+-- keeps; the window carries it from month to month and works out CL_VALUE itself. pWHERE is the caller's condition on btrans ("and ...").
+DROP PROCEDURE IF EXISTS `REP_STOK_MTHWISE_KOL`$$
+CREATE PROCEDURE `REP_STOK_MTHWISE_KOL`(IN pCOFRMDT VARCHAR(20),
+  IN pFROMDT VARCHAR(20),
+  IN pTODATE VARCHAR(20),
+  IN pWHERE TEXT,
+  IN pREP_PERIOD VARCHAR(255),
+  IN pSTKONPCS INT)
+BEGIN
+  SET @stk_cofrm = pCOFRMDT, @stk_from = pFROMDT, @stk_to = pTODATE, @stk_period = pREP_PERIOD;
+  SET @stk_in = IF(pSTKONPCS = 0, 'btrans.ppcs', 'btrans.pqty');
+  SET @stk_out = IF(pSTKONPCS = 0, 'btrans.spcs', 'btrans.sqty');
+  SET @stk_op = IF(pSTKONPCS = 0, 'oppieces', 'opmeters');
+  SET @stk_sql = CONCAT(
+    'SELECT @stk_period AS REP_PERIOD, ',
+    'CAST(CONCAT(itemmaster.itemname, ''_'', LPAD(itemmaster.trnasid, 10, ''0'')) AS CHAR) AS ITEM_HEADER, itemmaster.itemname AS ITEMNAME, ',
+    'UPPER(CAST(MONTHNAME(billmaster.billdate) AS CHAR)) AS MONTHS, CAST(DATE_FORMAT(billmaster.billdate, ''%Y%m'') AS CHAR) AS MONTH_HEADER, ',
+    'MONTH(billmaster.billdate) AS MTH_VAL, ',
+    '(IFNULL((SELECT SUM(o.', @stk_op, ') FROM itemopeningmst o WHERE o.itemid = itemmaster.trnasid), 0) + ',
+    ' IFNULL((SELECT SUM(', REPLACE(@stk_in, 'btrans.', 'b2.'), ' - ', REPLACE(@stk_out, 'btrans.', 'b2.'), ') FROM btrans b2 ',
+    '  INNER JOIN billmaster m2 ON (m2.trnasid = b2.billtransid) WHERE b2.itemcode = itemmaster.trnasid ',
+    '  AND m2.billdate >= @stk_cofrm AND m2.billdate < @stk_from ', REPLACE(IFNULL(pWHERE, ''), 'btrans.', 'b2.'), '), 0)) AS OP_VALUE, 0 AS OP_AMT, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 101 AND 199 THEN ', @stk_in, ' ELSE 0 END) AS PU_VALUE, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 101 AND 199 THEN btrans.amount ELSE 0 END) AS PU_AMT, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 701 AND 799 THEN ', @stk_in, ' ELSE 0 END) AS SR_VALUE, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 701 AND 799 THEN btrans.amount ELSE 0 END) AS SR_AMT, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 4101 AND 4199 OR billmaster.menutype BETWEEN 6101 AND 6199 THEN ', @stk_in, ' ELSE 0 END) AS JI_VALUE, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 4101 AND 4199 OR billmaster.menutype BETWEEN 6101 AND 6199 THEN btrans.amount ELSE 0 END) AS JI_AMT, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 201 AND 299 THEN ', @stk_out, ' ELSE 0 END) AS SA_VALUE, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 201 AND 299 THEN btrans.amount ELSE 0 END) AS SA_AMT, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 601 AND 699 THEN ', @stk_out, ' ELSE 0 END) AS PR_VALUE, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 601 AND 699 THEN btrans.amount ELSE 0 END) AS PR_AMT, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 3201 AND 3299 OR billmaster.menutype BETWEEN 5201 AND 5299 THEN ', @stk_out, ' ELSE 0 END) AS JO_VALUE, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 3201 AND 3299 OR billmaster.menutype BETWEEN 5201 AND 5299 THEN btrans.amount ELSE 0 END) AS JO_AMT, ',
+    '0 AS CL_VALUE, 0 AS CL_AMT ',
+    'FROM btrans INNER JOIN billmaster ON (billmaster.trnasid = btrans.billtransid) ',
+    'INNER JOIN itemmaster ON (itemmaster.trnasid = btrans.itemcode) ',
+    'WHERE (billmaster.billdate BETWEEN @stk_from AND @stk_to) ', IFNULL(pWHERE, ''), ' ',
+    'GROUP BY itemmaster.trnasid, DATE_FORMAT(billmaster.billdate, ''%Y%m'') ORDER BY itemmaster.itemname, DATE_FORMAT(billmaster.billdate, ''%Y%m'');');
+  PREPARE stk_stmt FROM @stk_sql;
+  EXECUTE stk_stmt;
+  DEALLOCATE PREPARE stk_stmt;
+END$$
+
+DELIMITER ;
+
 SET SQL_MODE = @OLD_SQL_MODE;

@@ -1,0 +1,476 @@
+' The designer part of xtraInvoiceReg: its controls are declared in the form's files, but the body that
+' builds and places them did not come down with the part; this one builds each declared control,
+' sets each editor in a layout item of the main layout control and joins the preview bar.
+Partial Public Class xtraInvoiceReg
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl()
+        Me.PrintPreviewBarCheckItem1 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem2 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem3 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem4 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem5 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem6 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem7 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem8 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem9 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem10 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem11 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem12 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem13 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem14 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem15 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem16 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.PrintPreviewBarCheckItem17 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarCheckItem()
+        Me.cmbchkParty = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.LayoutControlItem1 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.cmbchkAgent = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.LayoutControlItem9 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem15 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CKD_CMB_COMP = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.LayoutControlItem16 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.rbFilters = New DevExpress.XtraEditors.RadioGroup()
+        Me.LayoutControlItem17 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.cmbchkAccount = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.loutGrpFilers = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.pCtrls = New DevExpress.XtraPrinting.Control.PrintControl()
+        Me.LayoutControlItem8 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.TXT_REP_TITLE = New DevExpress.XtraEditors.TextEdit()
+        Me.LayoutControlItem18 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CMB_COND_FLDS1 = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.LayoutControlItem20 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CMB_COND_TYPE1 = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.LayoutControlItem21 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.TXT_COND_TEXT1 = New DevExpress.XtraEditors.TextEdit()
+        Me.LayoutControlItem22 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CMB_COND_OPERATR = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.LayoutControlItem23 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CMB_COND_FLDS2 = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.LayoutControlItem24 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CMB_COND_TYPE2 = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.LayoutControlItem25 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.TXT_COND_TEXT2 = New DevExpress.XtraEditors.TextEdit()
+        Me.LayoutControlItem26 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.btnPrint = New DevExpress.XtraEditors.SimpleButton()
+        Me.LayoutControlItem27 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.BarButtonItem2 = New DevExpress.XtraBars.BarButtonItem()
+        Me.TXT_BRK_PERC = New DevExpress.XtraEditors.TextEdit()
+        Me.LayoutControlItem10 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CHK_RECD_DTW = New DevExpress.XtraEditors.CheckEdit()
+        Me.LayoutControlItem11 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CHK_INC_ITEM = New DevExpress.XtraEditors.CheckEdit()
+        Me.LayoutControlItem5 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CMB_HASTE = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.LayoutControlItem12 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CMB_MENUS = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.LayoutControlItem14 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.styctrl = New DevExpress.XtraEditors.StyleController()
+        Me.layoutMainCtrl = New DevExpress.XtraLayout.LayoutControl()
+        Me.LayoutControlGroup1 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.TXT_TO_DT = New MaskedTextBox()
+        Me.TXT_FRM_DT = New MaskedTextBox()
+        Me.LayoutControlItem2 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.LayoutControlItem3 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.btnShow = New DevExpress.XtraEditors.SimpleButton()
+        Me.LayoutControlItem4 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.btnClose = New DevExpress.XtraEditors.SimpleButton()
+        Me.LayoutControlItem6 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CMB_LAY_OUT = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.LayoutControlItem7 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.SimpleSeparator1 = New DevExpress.XtraLayout.SimpleSeparator()
+        Me.EmptySpaceItem2 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.pbManger = New DevExpress.XtraPrinting.Preview.PrintBarManager()
+        Me.PreviewBar1 = New DevExpress.XtraPrinting.Preview.PreviewBar()
+        Me.PrintPreviewBarItem2 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem3 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem4 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem5 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem6 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem7 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem8 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem9 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem10 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem11 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem12 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem13 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem14 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem15 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.ZoomBarEditItem1 = New DevExpress.XtraPrinting.Preview.ZoomBarEditItem()
+        Me.PrintPreviewRepositoryItemComboBox1 = New DevExpress.XtraPrinting.Preview.PrintPreviewRepositoryItemComboBox()
+        Me.PrintPreviewBarItem16 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem17 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem18 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem19 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem20 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem21 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem22 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem23 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem24 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem25 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem26 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PreviewBar2 = New DevExpress.XtraPrinting.Preview.PreviewBar()
+        Me.PrintPreviewStaticItem1 = New DevExpress.XtraPrinting.Preview.PrintPreviewStaticItem()
+        Me.BarStaticItem1 = New DevExpress.XtraBars.BarStaticItem()
+        Me.ProgressBarEditItem1 = New DevExpress.XtraPrinting.Preview.ProgressBarEditItem()
+        Me.RepositoryItemProgressBar1 = New DevExpress.XtraEditors.Repository.RepositoryItemProgressBar()
+        Me.PrintPreviewBarItem1 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.BarButtonItem1 = New DevExpress.XtraBars.BarButtonItem()
+        Me.PrintPreviewStaticItem2 = New DevExpress.XtraPrinting.Preview.PrintPreviewStaticItem()
+        Me.ZoomTrackBarEditItem1 = New DevExpress.XtraPrinting.Preview.ZoomTrackBarEditItem()
+        Me.RepositoryItemZoomTrackBar1 = New DevExpress.XtraEditors.Repository.RepositoryItemZoomTrackBar()
+        Me.PreviewBar3 = New DevExpress.XtraPrinting.Preview.PreviewBar()
+        Me.PrintPreviewSubItem1 = New DevExpress.XtraPrinting.Preview.PrintPreviewSubItem()
+        Me.PrintPreviewSubItem2 = New DevExpress.XtraPrinting.Preview.PrintPreviewSubItem()
+        Me.PrintPreviewSubItem4 = New DevExpress.XtraPrinting.Preview.PrintPreviewSubItem()
+        Me.PrintPreviewBarItem27 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.PrintPreviewBarItem28 = New DevExpress.XtraPrinting.Preview.PrintPreviewBarItem()
+        Me.BarToolbarsListItem1 = New DevExpress.XtraBars.BarToolbarsListItem()
+        Me.PrintPreviewSubItem3 = New DevExpress.XtraPrinting.Preview.PrintPreviewSubItem()
+        Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl()
+        Me.EmptySpaceItem1 = New DevExpress.XtraLayout.EmptySpaceItem()
+        Me.CMB_ENTRY_TYPES = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.LayoutControlItem13 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.chkTransport = New DevExpress.XtraEditors.CheckedComboBoxEdit()
+        Me.LayoutControlItem19 = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.CMB_PATYTYPE = New DevExpress.XtraEditors.ComboBoxEdit()
+        Me.LayoutControlItem28 = New DevExpress.XtraLayout.LayoutControlItem()
+        CType(Me.layoutMainCtrl, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.layoutMainCtrl.SuspendLayout()
+        Me.SuspendLayout()
+        Me.LayoutControlItem1.Control = Me.cmbchkParty
+        Me.LayoutControlItem1.Text = "Chkparty"
+        Me.LayoutControlItem1.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlItem1.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.cmbchkParty)
+        Me.cmbchkParty.Name = "cmbchkParty"
+        Me.LayoutControlItem9.Control = Me.cmbchkAgent
+        Me.LayoutControlItem9.Text = "Chkagent"
+        Me.LayoutControlItem9.Location = New System.Drawing.Point(400, 0)
+        Me.LayoutControlItem9.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.cmbchkAgent)
+        Me.cmbchkAgent.Name = "cmbchkAgent"
+        Me.LayoutControlItem15.Control = Me.CKD_CMB_COMP
+        Me.LayoutControlItem15.Text = "Ckd Cmb Comp"
+        Me.LayoutControlItem15.Location = New System.Drawing.Point(0, 24)
+        Me.LayoutControlItem15.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CKD_CMB_COMP)
+        Me.CKD_CMB_COMP.Name = "CKD_CMB_COMP"
+        Me.LayoutControlItem16.Control = Me.rbFilters
+        Me.LayoutControlItem16.Text = "Rbfilters"
+        Me.LayoutControlItem16.Location = New System.Drawing.Point(400, 24)
+        Me.LayoutControlItem16.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.rbFilters)
+        Me.rbFilters.Name = "rbFilters"
+        Me.LayoutControlItem17.Control = Me.cmbchkAccount
+        Me.LayoutControlItem17.Text = "Chkaccount"
+        Me.LayoutControlItem17.Location = New System.Drawing.Point(0, 48)
+        Me.LayoutControlItem17.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.cmbchkAccount)
+        Me.cmbchkAccount.Name = "cmbchkAccount"
+        Me.LayoutControlItem8.Control = Me.TXT_REP_TITLE
+        Me.LayoutControlItem8.Text = "Rep Title"
+        Me.LayoutControlItem8.Location = New System.Drawing.Point(400, 48)
+        Me.LayoutControlItem8.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_REP_TITLE)
+        Me.TXT_REP_TITLE.Name = "TXT_REP_TITLE"
+        Me.LayoutControlItem18.Control = Me.CMB_COND_FLDS1
+        Me.LayoutControlItem18.Text = "Cond Flds1"
+        Me.LayoutControlItem18.Location = New System.Drawing.Point(0, 72)
+        Me.LayoutControlItem18.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_FLDS1)
+        Me.CMB_COND_FLDS1.Name = "CMB_COND_FLDS1"
+        Me.LayoutControlItem20.Control = Me.CMB_COND_TYPE1
+        Me.LayoutControlItem20.Text = "Cond Type1"
+        Me.LayoutControlItem20.Location = New System.Drawing.Point(400, 72)
+        Me.LayoutControlItem20.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_TYPE1)
+        Me.CMB_COND_TYPE1.Name = "CMB_COND_TYPE1"
+        Me.LayoutControlItem21.Control = Me.TXT_COND_TEXT1
+        Me.LayoutControlItem21.Text = "Cond Text1"
+        Me.LayoutControlItem21.Location = New System.Drawing.Point(0, 96)
+        Me.LayoutControlItem21.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_COND_TEXT1)
+        Me.TXT_COND_TEXT1.Name = "TXT_COND_TEXT1"
+        Me.LayoutControlItem22.Control = Me.CMB_COND_OPERATR
+        Me.LayoutControlItem22.Text = "Cond Operatr"
+        Me.LayoutControlItem22.Location = New System.Drawing.Point(400, 96)
+        Me.LayoutControlItem22.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_OPERATR)
+        Me.CMB_COND_OPERATR.Name = "CMB_COND_OPERATR"
+        Me.LayoutControlItem23.Control = Me.CMB_COND_FLDS2
+        Me.LayoutControlItem23.Text = "Cond Flds2"
+        Me.LayoutControlItem23.Location = New System.Drawing.Point(0, 120)
+        Me.LayoutControlItem23.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_FLDS2)
+        Me.CMB_COND_FLDS2.Name = "CMB_COND_FLDS2"
+        Me.LayoutControlItem24.Control = Me.CMB_COND_TYPE2
+        Me.LayoutControlItem24.Text = "Cond Type2"
+        Me.LayoutControlItem24.Location = New System.Drawing.Point(400, 120)
+        Me.LayoutControlItem24.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_TYPE2)
+        Me.CMB_COND_TYPE2.Name = "CMB_COND_TYPE2"
+        Me.LayoutControlItem25.Control = Me.TXT_COND_TEXT2
+        Me.LayoutControlItem25.Text = "Cond Text2"
+        Me.LayoutControlItem25.Location = New System.Drawing.Point(0, 144)
+        Me.LayoutControlItem25.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_COND_TEXT2)
+        Me.TXT_COND_TEXT2.Name = "TXT_COND_TEXT2"
+        Me.LayoutControlItem26.Control = Me.btnPrint
+        Me.LayoutControlItem26.TextVisible = False
+        Me.LayoutControlItem26.Location = New System.Drawing.Point(400, 144)
+        Me.LayoutControlItem26.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.btnPrint)
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnPrint.Text = "Print"
+        Me.LayoutControlItem27.Control = Me.TXT_BRK_PERC
+        Me.LayoutControlItem27.Text = "Brk Perc"
+        Me.LayoutControlItem27.Location = New System.Drawing.Point(0, 168)
+        Me.LayoutControlItem27.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_BRK_PERC)
+        Me.TXT_BRK_PERC.Name = "TXT_BRK_PERC"
+        Me.LayoutControlItem10.Control = Me.CHK_RECD_DTW
+        Me.LayoutControlItem10.TextVisible = False
+        Me.LayoutControlItem10.Location = New System.Drawing.Point(400, 168)
+        Me.LayoutControlItem10.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CHK_RECD_DTW)
+        Me.CHK_RECD_DTW.Name = "CHK_RECD_DTW"
+        Me.CHK_RECD_DTW.Properties.Caption = "Recd Dtw"
+        Me.LayoutControlItem11.Control = Me.CHK_INC_ITEM
+        Me.LayoutControlItem11.TextVisible = False
+        Me.LayoutControlItem11.Location = New System.Drawing.Point(0, 192)
+        Me.LayoutControlItem11.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CHK_INC_ITEM)
+        Me.CHK_INC_ITEM.Name = "CHK_INC_ITEM"
+        Me.CHK_INC_ITEM.Properties.Caption = "Inc Item"
+        Me.LayoutControlItem5.Control = Me.CMB_HASTE
+        Me.LayoutControlItem5.Text = "Haste"
+        Me.LayoutControlItem5.Location = New System.Drawing.Point(400, 192)
+        Me.LayoutControlItem5.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_HASTE)
+        Me.CMB_HASTE.Name = "CMB_HASTE"
+        Me.LayoutControlItem12.Control = Me.CMB_MENUS
+        Me.LayoutControlItem12.Text = "Menus"
+        Me.LayoutControlItem12.Location = New System.Drawing.Point(0, 216)
+        Me.LayoutControlItem12.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_MENUS)
+        Me.CMB_MENUS.Name = "CMB_MENUS"
+        Me.LayoutControlItem14.Control = Me.TXT_TO_DT
+        Me.LayoutControlItem14.Text = "To Dt"
+        Me.LayoutControlItem14.Location = New System.Drawing.Point(400, 216)
+        Me.LayoutControlItem14.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_TO_DT)
+        Me.TXT_TO_DT.Name = "TXT_TO_DT"
+        Me.TXT_TO_DT.Mask = "00/00/0000"
+        Me.LayoutControlItem2.Control = Me.TXT_FRM_DT
+        Me.LayoutControlItem2.Text = "Frm Dt"
+        Me.LayoutControlItem2.Location = New System.Drawing.Point(0, 240)
+        Me.LayoutControlItem2.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.TXT_FRM_DT)
+        Me.TXT_FRM_DT.Name = "TXT_FRM_DT"
+        Me.TXT_FRM_DT.Mask = "00/00/0000"
+        Me.LayoutControlItem3.Control = Me.btnShow
+        Me.LayoutControlItem3.TextVisible = False
+        Me.LayoutControlItem3.Location = New System.Drawing.Point(400, 240)
+        Me.LayoutControlItem3.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.btnShow)
+        Me.btnShow.Name = "btnShow"
+        Me.btnShow.Text = "Show"
+        Me.LayoutControlItem4.Control = Me.btnClose
+        Me.LayoutControlItem4.TextVisible = False
+        Me.LayoutControlItem4.Location = New System.Drawing.Point(0, 264)
+        Me.LayoutControlItem4.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.btnClose)
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Text = "Close"
+        Me.LayoutControlItem6.Control = Me.CMB_LAY_OUT
+        Me.LayoutControlItem6.Text = "Lay Out"
+        Me.LayoutControlItem6.Location = New System.Drawing.Point(400, 264)
+        Me.LayoutControlItem6.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_LAY_OUT)
+        Me.CMB_LAY_OUT.Name = "CMB_LAY_OUT"
+        Me.LayoutControlItem7.Control = Me.CMB_ENTRY_TYPES
+        Me.LayoutControlItem7.Text = "Entry Types"
+        Me.LayoutControlItem7.Location = New System.Drawing.Point(0, 288)
+        Me.LayoutControlItem7.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_ENTRY_TYPES)
+        Me.CMB_ENTRY_TYPES.Name = "CMB_ENTRY_TYPES"
+        Me.LayoutControlItem13.Control = Me.chkTransport
+        Me.LayoutControlItem13.Text = "Transport"
+        Me.LayoutControlItem13.Location = New System.Drawing.Point(400, 288)
+        Me.LayoutControlItem13.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.chkTransport)
+        Me.chkTransport.Name = "chkTransport"
+        Me.LayoutControlItem19.Control = Me.CMB_PATYTYPE
+        Me.LayoutControlItem19.Text = "Patytype"
+        Me.LayoutControlItem19.Location = New System.Drawing.Point(0, 312)
+        Me.LayoutControlItem19.Size = New System.Drawing.Size(400, 24)
+        Me.layoutMainCtrl.Controls.Add(Me.CMB_PATYTYPE)
+        Me.CMB_PATYTYPE.Name = "CMB_PATYTYPE"
+        Me.LayoutControlItem28.Control = Me.pCtrls
+        Me.LayoutControlItem28.TextVisible = False
+        Me.LayoutControlItem28.Location = New System.Drawing.Point(0, 336)
+        Me.LayoutControlItem28.Size = New System.Drawing.Size(800, 400)
+        Me.layoutMainCtrl.Controls.Add(Me.pCtrls)
+        Me.pCtrls.Name = "pCtrls"
+        Me.loutGrpFilers.TextVisible = False
+        Me.loutGrpFilers.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem1, Me.LayoutControlItem9, Me.LayoutControlItem15, Me.LayoutControlItem16, Me.LayoutControlItem17, Me.LayoutControlItem8, Me.LayoutControlItem18, Me.LayoutControlItem20, Me.LayoutControlItem21, Me.LayoutControlItem22, Me.LayoutControlItem23, Me.LayoutControlItem24, Me.LayoutControlItem25, Me.LayoutControlItem26, Me.LayoutControlItem27, Me.LayoutControlItem10, Me.LayoutControlItem11, Me.LayoutControlItem5, Me.LayoutControlItem12, Me.LayoutControlItem14, Me.LayoutControlItem2, Me.LayoutControlItem3, Me.LayoutControlItem4, Me.LayoutControlItem6, Me.LayoutControlItem7, Me.LayoutControlItem13, Me.LayoutControlItem19, Me.LayoutControlItem28})
+        Me.loutGrpFilers.Items.Add(Me.LayoutControlGroup1)
+        Me.layoutMainCtrl.Root = Me.loutGrpFilers
+        Me.layoutMainCtrl.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pbManger.Form = Me
+        Me.pbManger.PrintControl = Me.pCtrls
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem1)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem2)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem3)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem4)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem5)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem6)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem7)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem8)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem9)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem10)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem11)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem12)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem13)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem14)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem15)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem16)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarCheckItem17)
+        Me.pbManger.Items.Add(Me.BarButtonItem2)
+        Me.BarButtonItem2.Caption = "Change Layout"
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem2)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem3)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem4)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem5)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem6)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem7)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem8)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem9)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem10)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem11)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem12)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem13)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem14)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem15)
+        Me.pbManger.Items.Add(Me.ZoomBarEditItem1)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem16)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem17)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem18)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem19)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem20)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem21)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem22)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem23)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem24)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem25)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem26)
+        Me.pbManger.Items.Add(Me.PrintPreviewStaticItem1)
+        Me.pbManger.Items.Add(Me.BarStaticItem1)
+        Me.pbManger.Items.Add(Me.ProgressBarEditItem1)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem1)
+        Me.pbManger.Items.Add(Me.BarButtonItem1)
+        Me.BarButtonItem1.Caption = "Change Layout"
+        Me.pbManger.Items.Add(Me.PrintPreviewStaticItem2)
+        Me.pbManger.Items.Add(Me.ZoomTrackBarEditItem1)
+        Me.pbManger.Items.Add(Me.PrintPreviewSubItem1)
+        Me.pbManger.Items.Add(Me.PrintPreviewSubItem2)
+        Me.pbManger.Items.Add(Me.PrintPreviewSubItem4)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem27)
+        Me.pbManger.Items.Add(Me.PrintPreviewBarItem28)
+        Me.pbManger.Items.Add(Me.BarToolbarsListItem1)
+        Me.pbManger.Items.Add(Me.PrintPreviewSubItem3)
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem1))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem2))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem3))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem4))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem5))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem6))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem7))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem8))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem9))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem10))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem11))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem12))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem13))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem14))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem15))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem16))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarCheckItem17))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem2))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem2))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem3))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem4))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem5))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem6))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem7))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem8))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem9))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem10))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem11))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem12))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem13))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem14))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem15))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.ZoomBarEditItem1))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem16))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem17))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem18))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem19))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem20))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem21))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem22))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem23))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem24))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem25))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem26))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewStaticItem1))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.BarStaticItem1))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.ProgressBarEditItem1))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem1))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem1))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewStaticItem2))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.ZoomTrackBarEditItem1))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewSubItem1))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewSubItem2))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewSubItem4))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem27))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewBarItem28))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.BarToolbarsListItem1))
+        Me.PreviewBar1.LinksPersistInfo.Add(New DevExpress.XtraBars.LinkPersistInfo(Me.PrintPreviewSubItem3))
+        Me.pbManger.Bars.Add(Me.PreviewBar1)
+        Me.pbManger.Bars.Add(Me.PreviewBar2)
+        Me.pbManger.Bars.Add(Me.PreviewBar3)
+        Me.pbManger.DockControls.Add(Me.barDockControlRight)
+        Me.pbManger.DockControls.Add(Me.barDockControlTop)
+        Me.pbManger.DockControls.Add(Me.barDockControlBottom)
+        Me.pbManger.DockControls.Add(Me.barDockControlLeft)
+        Me.barDockControlRight.Dock = System.Windows.Forms.DockStyle.Top
+        ' The choices the form's code reads by position.
+        Me.CMB_ENTRY_TYPES.Properties.Items.AddRange(New Object() {"ALL", "PURCHASES", "SALES", "PURCHASE RETURNS", "SALE RETURNS", "DEBIT NOTES (INWARD)", "DEBIT NOTES (OUTWARD)", "CREDIT NOTES (INWARD)", "CREDIT NOTES (OUTWARD)"})
+        Me.CMB_PATYTYPE.Properties.Items.AddRange(New Object() {"ALL PARTIES", "GST REGISTERED", "UNREGISTERED"})
+        Me.rbFilters.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(0, "NOT UPDATED"), New DevExpress.XtraEditors.Controls.RadioGroupItem(1, "ACCOUNTED BILLS ONLY"), New DevExpress.XtraEditors.Controls.RadioGroupItem(2, "UPDATED ONES ONLY"), New DevExpress.XtraEditors.Controls.RadioGroupItem(3, "ALL")})
+        Me.CMB_COND_OPERATR.Properties.Items.AddRange(New Object() {"AND", "OR"})
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(800, 640)
+        Me.Controls.Add(Me.layoutMainCtrl)
+        Me.Controls.Add(Me.barDockControlRight)
+        Me.KeyPreview = True
+        Me.Name = "xtraInvoiceReg"
+        CType(Me.layoutMainCtrl, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.layoutMainCtrl.ResumeLayout(False)
+        Me.ResumeLayout(False)
+    End Sub
+End Class

@@ -1,0 +1,137 @@
+Imports System.Globalization
+Imports System.Threading
+Imports MySql.Data.MySqlClient
+Imports C1.Win.C1FlexGrid
+Imports Xunit
+
+''' <summary>
+''' A scratch year database for the printing parts 088-090: table.sql, with its report procedures,
+''' piped into the mysql client on MariaDB 127.0.0.1:3310 (db.sh), with company 1
+''' (year 2024-2025) and the rows a test adds; dropped by Dispose.
+''' </summary>
+Friend NotInheritable Class P88YearDb
+    Implements IDisposable
+
+    Private Const ServerText As String = "server=127.0.0.1;port=3310;user id=root;password=;SslMode=none;"
+    Public ReadOnly Name As String
+
+    Public Sub New(ByVal dbName As String)
+        Name = dbName
+        Exec("DROP DATABASE IF EXISTS " & Name & "; CREATE DATABASE " & Name & ";")
+        For Each f As String In {"table.sql"}
+            Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & Name)
+            psi.UseShellExecute = False
+            psi.RedirectStandardInput = True
+            psi.RedirectStandardError = True
+            Using p As Process = Process.Start(psi)
+                p.StandardInput.Write(IO.File.ReadAllText(ReportYearDb.DatabaseFile(f)))
+                p.StandardInput.Close()
+                Dim err As String = p.StandardError.ReadToEnd()
+                p.WaitForExit()
+                Assert.True(p.ExitCode = 0, f & " does not load: " & err)
+            End Using
+        Next
+        Exec("INSERT INTO companymaster (trnasid,coname,coshtname,fromdt,todate,visible) VALUES (1,'TEST TRADERS','TT','2024-04-01','2025-03-31',1);")
+    End Sub
+
+    Public Sub Exec(ByVal sql As String)
+        Using conn As New MySqlConnection(ServerText & If(Name Is Nothing OrElse sql.StartsWith("DROP DATABASE"), "", "database=" & Name & ";"))
+            conn.Open()
+            Using cmd As New MySqlCommand(sql, conn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Exec("DROP DATABASE IF EXISTS " & Name)
+    End Sub
+End Class
+
+''' <summary>
+''' The stock reports of 089: the product ledger (xtraProdLedger), the bill lines of REP_PRO_LEDGER
+''' laid out per item with a running balance, the bill kind and an item total; and the month-wise
+''' stock (xtraStkRepKLKTA) of REP_STOK_MTHWISE_KOL.
+''' </summary>
+Public Class Printing089Tests
+
+    <Fact>
+    Public Sub ProductLedger_RunsTheBalancePerItem_NamesTheBillKind_AndTotalsEachItem()
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Using db As New P88YearDb("p88_prodledger_test")
+            Try
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+                ' COTTON: 10 pieces bought, 3 sold, 4 returned by a customer (701); SILK: 2 sold.
+                ' A purchase of another company stays out.
+                db.Exec("INSERT INTO itemmaster (trnasid,itemname) VALUES (1,'COTTON'),(2,'SILK');" &
+                        "INSERT INTO accountmaster (trnasid,acname) VALUES (5,'SUPPLIER'),(6,'CUSTOMER');" &
+                        "INSERT INTO billmaster (trnasid,coid,menutype,billdate,voucherno,bill,actrnasid) VALUES " &
+                        "(1,1,101,'2024-04-10','1','P1',5),(2,1,201,'2024-05-02','2','S1',6),(3,1,701,'2024-06-01','3','R1',6),(4,2,101,'2024-06-05','4','X1',5);" &
+                        "INSERT INTO btrans (trnasid,billtransid,itemcode,companyid,ppcs,spcs,pqty,sqty) VALUES " &
+                        "(1,1,1,1,10,0,100,0),(2,2,1,1,0,3,0,30),(3,2,2,1,0,2,0,20),(4,3,1,1,4,0,40,0),(5,4,1,2,50,0,500,0);")
+                Using ReportYearDb.CloseDialogsSoon()
+                    Using f As New GARRETRA.Printing.xtraProdLedger(db.Name)
+                        ReportYearDb.SetField(f, "_COMPANYID", 1)
+                        Assert.True(CBool(ReportYearDb.Run(f, "InitializeCtrls", False)))
+                        CType(ReportYearDb.Member(f, "TXT_DT_FROM"), Control).Text = "01/04/2024"
+                        CType(ReportYearDb.Member(f, "TXT_DT_TO"), Control).Text = "31/03/2025"
+                        ReportYearDb.Run(f, "GenerateReport")
+
+                        Dim g As C1FlexGrid = CType(ReportYearDb.Member(f, "FLX_LEDGR"), C1FlexGrid)
+                        Dim rows As New List(Of String)
+                        For r As Integer = 1 To g.Rows.Count - 1
+                            rows.Add(g.GetDataDisplay(r, "ETYPE") & ":" & g.GetDataDisplay(r, "MENU_TYPE") & ":" & g.GetDataDisplay(r, "BALANCE"))
+                        Next
+                        ' Item header, its lines (purchase, sale, sale return) with the running
+                        ' balance 10, 7, 11, then the total row; SILK runs on its own from 0.
+                        Assert.Equal({":COTTON:", "D:PU:10", "D:SA:7", "D:SR:11", "T::11", ":SILK:", "D:SA:-2", "T::-2"}, rows.ToArray())
+                        Dim total As Integer = rows.IndexOf("T::11") + 1
+                        Assert.Equal(14.0, Val(g.GetDataDisplay(total, "INW_PCS")))
+                        Assert.Equal(3.0, Val(g.GetDataDisplay(total, "OUT_PCS")))
+                    End Using
+                End Using
+            Finally
+                Thread.CurrentThread.CurrentCulture = oldCulture
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MonthWiseStock_CarriesEachMonthsClosingIntoTheNext_FromTheStockBeforeThePeriod()
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Using db As New P88YearDb("p88_stkmonth_test")
+            Try
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+                ' COTTON: 5 opening and 10 bought in April make 15 before May; May sells 3 and
+                ' takes 1 back, June buys 7. A purchase of company 2 stays out.
+                db.Exec("INSERT INTO itemmaster (trnasid,itemname) VALUES (1,'COTTON');" &
+                        "INSERT INTO itemopeningmst (trnasid,itemid,companyid,oppieces) VALUES (1,1,1,5);" &
+                        "INSERT INTO billmaster (trnasid,coid,menutype,billdate) VALUES (1,1,101,'2024-04-10'),(2,1,201,'2024-05-02'),(3,1,701,'2024-05-20'),(4,1,101,'2024-06-01'),(5,2,101,'2024-06-02');" &
+                        "INSERT INTO btrans (trnasid,billtransid,itemcode,companyid,ppcs,spcs) VALUES (1,1,1,1,10,0),(2,2,1,1,0,3),(3,3,1,1,1,0),(4,4,1,1,7,0),(5,5,1,2,50,0);")
+                Using ReportYearDb.CloseDialogsSoon()
+                    Using f As New GARRETRA.Printing.xtraStkRepKLKTA(db.Name)
+                        ReportYearDb.SetField(f, "_COMPANYID", 1)
+                        Assert.True(CBool(ReportYearDb.Run(f, "InitializeCtrls")))
+                        CType(ReportYearDb.Member(f, "TXT_DT_FROM"), Control).Text = "01/05/2024"
+                        CType(ReportYearDb.Member(f, "TXT_DT_TO"), Control).Text = "31/03/2025"
+                        Assert.True(CBool(ReportYearDb.Run(f, "GenerateReport")))
+
+                        Dim g As C1FlexGrid = CType(ReportYearDb.Member(f, "FLX_MONTH"), C1FlexGrid)
+                        Dim rows As New List(Of String)
+                        For r As Integer = g.Rows.Fixed To g.Rows.Count - 1
+                            If g.GetDataDisplay(r, "ETYPE") = "H" Then Continue For
+                            If g.GetDataDisplay(r, "MONTHS").Trim.Length = 0 Then Continue For
+                            rows.Add(g.GetDataDisplay(r, "MONTHS").Trim & ":" & Val(g.GetDataDisplay(r, "OP_VALUE")) & ":" & Val(g.GetDataDisplay(r, "CL_VALUE")))
+                        Next
+                        ' Each month opens with the one before's closing; the total runs from the
+                        ' stock before the period to the last closing.
+                        Assert.Equal({"MAY:15:13", "JUNE:13:20", "TOTAL:15:20"}, rows.ToArray())
+                    End Using
+                End Using
+            Finally
+                Thread.CurrentThread.CurrentCulture = oldCulture
+            End Try
+        End Using
+    End Sub
+
+End Class
