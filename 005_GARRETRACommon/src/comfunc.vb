@@ -255,11 +255,11 @@ Partial Public Class comfunc
     End Function
 
     ''' <summary>
-    ''' True when a master password is stored in comapnytypemaster.
+    ''' True when a master password is stored in defaultsas.comapnytypemaster.
     ''' </summary>
     Public Function IsMasterPasswordSet(ByVal mySqlConn As MySqlConnection) As Boolean
         Try
-            Return ("" & GetScalar("select mstpass from comapnytypemaster where (ifnull(mstpass,'')<>'') limit 1;", mySqlConn)).Length > 0
+            Return ("" & GetScalar("select mstpass from defaultsas.comapnytypemaster where (ifnull(mstpass,'')<>'') limit 1;", mySqlConn)).Length > 0
         Catch ex As Exception
             ShowError("IsMasterPasswordSet", ex)
         End Try
@@ -271,7 +271,7 @@ Partial Public Class comfunc
     ''' </summary>
     Public Function ValidateMasterPassword(ByVal pPassword As String, ByVal mySqlConn As MySqlConnection) As Boolean
         Try
-            Return Not IsNothing(GetScalar("select mstpass from comapnytypemaster where (mstpass=binary @p0) limit 1;", mySqlConn, If(pPassword, "")))
+            Return Not IsNothing(GetScalar("select mstpass from defaultsas.comapnytypemaster where (mstpass=binary @p0) limit 1;", mySqlConn, If(pPassword, "")))
         Catch ex As Exception
             ShowError("ValidateMasterPassword", ex)
         End Try

@@ -206,12 +206,12 @@ Partial Public Class xtraMaster
                             ' Sales accounts get one more confirmation, and Purchase accounts are
                             ' updated without asking. For any other type the built query is never
                             ' run.
-                            If _Services.GetAccountTransactionType(acMasterid, _CONN) = RaldaDor.Services.ACCOUNTTRTYPES.Sales Then
+                            If _Services.GetAccountTransactionType(acMasterid, _CONN) = RaldaDor.Services.ACCOUNTTRTYPES.DEBTORS Then
                                 If MessageBox.Show("Do you want to change group address details?", My.Application.Info.Title,
                               MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                                     _Services.ExecuteQuery(mQry, True, _CONN)
                                 End If
-                            ElseIf _Services.GetAccountTransactionType(acMasterid, _CONN) = RaldaDor.Services.ACCOUNTTRTYPES.Purchase Then
+                            ElseIf _Services.GetAccountTransactionType(acMasterid, _CONN) = RaldaDor.Services.ACCOUNTTRTYPES.CREDITORS Then
                                 _Services.ExecuteQuery(mQry, True, _CONN)
                             End If
                         End If
@@ -475,13 +475,13 @@ Partial Public Class xtraMaster
         ' leave the controls as they are.
         If Mid(_CONATURE, 1, 3) = "AGE" Then
             Select Case _COMN.GetAccountTransactionType(CMB_AC_TYPES.Text)
-                Case GARRETRA.Common.Enumerations.AC_TR_TYPES.Sales
+                Case GARRETRA.Common.Enumerations.AC_TR_TYPES.SALE
                     LabelControl87.Enabled = True
                     cmbCustomerType.SelectedIndex = 0
                     cmbCustomerType.Enabled = True
                     txtExortCommRate.EditValue = 0
                     txtExortCommRate.Enabled = False
-                Case GARRETRA.Common.Enumerations.AC_TR_TYPES.Purchase
+                Case GARRETRA.Common.Enumerations.AC_TR_TYPES.PURC
                     LabelControl87.Enabled = False
                     cmbCustomerType.SelectedIndex = 0
                     cmbCustomerType.Enabled = False

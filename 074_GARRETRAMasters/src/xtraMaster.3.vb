@@ -423,7 +423,7 @@ Partial Public Class xtraMaster
             If _ADD_NEW_AGENT = True Then
                 LabelControl2.Text = "Agent:"
                 _COMN.SetComboSelectedIndex(CMB_ACGRP, "BROKER", True)
-                _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, AC_TR_TYPES.AG)
+                _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, AC_TR_TYPES.BRKR)
                 BTN_CLOSE.Text = "Cancel [Esc]"
             Else
                 LabelControl2.Text = "Account:"

@@ -218,7 +218,7 @@ Partial Public Class xtraMaster
         Dim sTemp As String = CMB_ACGRP.Text.Trim.ToUpper
         Try
             If sTemp.Contains("CREDITOR") Then
-                _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.PURCHASE_CREDITOR)
+                _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.PURC)
                 ' This applies only when the company nature starts with "AGE". It defaults the
                 ' percentage to 2 when the box is 0 or blank, because Val("") is 0, and never
                 ' overwrites a non-zero value.
@@ -232,29 +232,29 @@ Partial Public Class xtraMaster
                     If Mid(_CONATURE, 1, 3) = "AGE" Then TXT_SDAYS_PERC.Text = 0
                 End If
                 If sTemp.Contains("DEBTOR") Then
-                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.SALES_DEBTOR)
+                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.SALE)
                 ElseIf sTemp.Contains("CREDIT") Then
-                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.PURCHASE_CREDITOR)
+                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.PURC)
                 ElseIf sTemp.Contains("CASH") Then
-                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.CASH_BOOK)
+                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.CASH)
                 ElseIf sTemp.Contains("BANK") Then
                     _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.BANK)
                 ElseIf sTemp.Contains("BROKER") Then
-                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.BROKER)
+                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.BRKR)
                 ElseIf sTemp.Contains("TDS") Then
-                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.TDS)
+                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.TDSA)
                 ElseIf sTemp.Contains("DUTIES") Then
-                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.DUTIES_AND_TAXES)
+                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.VATA)
                 ElseIf sTemp.Contains("GST") Then
-                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.DUTIES_AND_TAXES)
+                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.VATA)
                 ElseIf sTemp.Contains("LOAN") Then
-                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.LOANS_AND_ADVANCES)
+                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.LADV)
                 ElseIf sTemp.Contains("ADVANCE") Then
-                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.LOANS_AND_ADVANCES)
+                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.LADV)
                 ElseIf sTemp.Contains("JOB") Then
-                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.JOB_WORK)
+                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.JOBR)
                 Else
-                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.NONE)
+                    _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, GARRETRA.Common.Enumerations.AC_TR_TYPES.OTHR)
                 End If
             End If
         Catch ex As Exception

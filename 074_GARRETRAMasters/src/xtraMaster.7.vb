@@ -349,7 +349,7 @@ Partial Public Class xtraMaster
 
             ' When the form is opened to add an agent, the account type is preset to Agent.
             If _ADD_NEW_AGENT = True Then
-                _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, AC_TR_TYPES.Agent)
+                _COMN.SetAccountTypeComboIndex(CMB_AC_TYPES, AC_TR_TYPES.BRKR)
                 BTN_CLOSE.Text = "Cancel [Esc]"
             Else
                 ' Locking an account needs authentication, so the option is enabled only when a

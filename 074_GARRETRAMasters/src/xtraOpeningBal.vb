@@ -359,7 +359,7 @@ Public Class xtraOpeningBal
                     Try
                         ' The typed text and the row's group are passed to the account lister as
                         ' its starting filter.
-                        dt = _lAc.xShow(Me.MdiParent, .GetDataDisplay(e.Row, e.Col), GARRETRA.Common.Enumerations.ACCOUNTTYPES.ALL_TERMINAL_LEDGERS, 0, _COMPANYID, True, 0, .GetDataDisplay(e.Row, _fols.GRPNAME))
+                        dt = _lAc.xShow(Me.MdiParent, .GetDataDisplay(e.Row, e.Col), GARRETRA.Common.Enumerations.ACCOUNTTYPES.ALL, 0, _COMPANYID, True, 0, .GetDataDisplay(e.Row, _fols.GRPNAME))
                         If Not IsNothing(dt) Then
                             For Each dR As DataRow In dt.Rows
                                 ' An account already used on another row is refused, and this

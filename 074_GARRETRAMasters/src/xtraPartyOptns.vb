@@ -124,7 +124,7 @@ Public Class xtraPartyOptns
             Case 65 To 90
                 e.Handled = True
                 frm = New Listers.acLister(_CONN)
-                Tmp = frm.xShow(Me.MdiParent, e.KeyChar, Enumerations.ACCOUNTTYPES.NONE, 0, _CompanyID,False,0,"")
+                Tmp = frm.xShow(Me.MdiParent, e.KeyChar, Enumerations.ACCOUNTTYPES.ALL, 0, _CompanyID,False,0,"")
                 If Not IsNothing(Tmp) Then
                     Me.TXT_PARTY.Text = Tmp.Rows(0).Item("PARTY")
                     Me.TXT_PARTY.Tag = Tmp.Rows(0).Item("P_ID")
@@ -135,7 +135,7 @@ Public Class xtraPartyOptns
             Case 32
                 e.Handled = True
                 frm = New Listers.acLister(_CONN)
-                Tmp = frm.xShow(Me.MdiParent, Me.TXT_PARTY.Text, Enumerations.ACCOUNTTYPES.NONE, 0, _CompanyID,False,0,"")
+                Tmp = frm.xShow(Me.MdiParent, Me.TXT_PARTY.Text, Enumerations.ACCOUNTTYPES.ALL, 0, _CompanyID,False,0,"")
                 If Not IsNothing(Tmp) Then
                     Me.TXT_PARTY.Text = Tmp.Rows(0).Item("PARTY")
                     Me.TXT_PARTY.Tag = Tmp.Rows(0).Item("P_ID")
@@ -147,7 +147,7 @@ Public Class xtraPartyOptns
                 If Val(Me.TXT_PARTY.Tag)=0 Then
                     e.Handled = True
                     frm = New Listers.acLister(_CONN)
-                    Tmp = frm.xShow(Me.MdiParent, Me.TXT_PARTY.Text, Enumerations.ACCOUNTTYPES.NONE, 0, _CompanyID,False,0,"")
+                    Tmp = frm.xShow(Me.MdiParent, Me.TXT_PARTY.Text, Enumerations.ACCOUNTTYPES.ALL, 0, _CompanyID,False,0,"")
                     If Not IsNothing(Tmp) Then
                         Me.TXT_PARTY.Text = Tmp.Rows(0).Item("PARTY")
                         Me.TXT_PARTY.Tag = Tmp.Rows(0).Item("P_ID")

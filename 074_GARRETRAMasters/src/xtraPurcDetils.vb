@@ -131,7 +131,7 @@ Public Class xtraPurcDetils
 
             Dim _DLG As New GARRETRA.Listers.acLister(_CONN)
 
-            Dim _DT As DataTable = _DLG.xShow(Me.MdiParent, e.KeyChar, GARRETRA.Common.Enumerations.ACCOUNTTYPES.PARTY, 0, _CompanyID, False, 0, "")
+            Dim _DT As DataTable = _DLG.xShow(Me.MdiParent, e.KeyChar, GARRETRA.Common.Enumerations.ACCOUNTTYPES.TRADE_PARTY_ACCOUNTS, 0, _CompanyID, False, 0, "")
 
             If IsNothing(_DT) = False Then
                 TXT_PARTY.Text = _DT.Rows(0)("PARTY")
@@ -155,7 +155,7 @@ Public Class xtraPurcDetils
 
             Dim _DLG As New GARRETRA.Listers.acLister(_CONN)
 
-            Dim _DT As DataTable = _DLG.xShow(Me.MdiParent, TXT_PARTY.Text, GARRETRA.Common.Enumerations.ACCOUNTTYPES.PARTY, 0, _CompanyID, False, 0, "")
+            Dim _DT As DataTable = _DLG.xShow(Me.MdiParent, TXT_PARTY.Text, GARRETRA.Common.Enumerations.ACCOUNTTYPES.TRADE_PARTY_ACCOUNTS, 0, _CompanyID, False, 0, "")
 
             If IsNothing(_DT) = False Then
                 TXT_PARTY.Text = _DT.Rows(0)("PARTY")
@@ -178,7 +178,7 @@ Public Class xtraPurcDetils
 
                 Dim _DLG As New GARRETRA.Listers.acLister(_CONN)
 
-                Dim _DT As DataTable = _DLG.xShow(Me.MdiParent, TXT_PARTY.Text, GARRETRA.Common.Enumerations.ACCOUNTTYPES.PARTY, 0, _CompanyID, False, 0, "")
+                Dim _DT As DataTable = _DLG.xShow(Me.MdiParent, TXT_PARTY.Text, GARRETRA.Common.Enumerations.ACCOUNTTYPES.TRADE_PARTY_ACCOUNTS, 0, _CompanyID, False, 0, "")
 
                 If IsNothing(_DT) = False Then
                     TXT_PARTY.Text = _DT.Rows(0)("PARTY")

@@ -555,10 +555,10 @@ Public Class xtraItemShort
         With FLX
             Select Case e.Col
                 Case _fols.ITEMNAME
-                    Dim I As New GARRETRA.Listers.xtraProductLister(_CONN, ProductManageMode.All)
+                    Dim I As New GARRETRA.Listers.xtraProLister(_CONN, ProductManageMode.MASTER)
                     Dim iTable As DataTable = New DataTable
                     Try
-                        iTable = I.xShow(Me.MdiParent, .GetDataDisplay(e.Row, _fols.ITEMNAME), _COMPANYID, 0, 0, RateType.SaleRate)
+                        iTable = I.xShow(Me.MdiParent, .GetDataDisplay(e.Row, _fols.ITEMNAME), _COMPANYID, 0, 0, RateType.SALE, "")
                         If Not IsNothing(iTable) Then
                             If iTable.Rows.Count > 0 Then
                                 ' Picking an existing product name clears the code and trnasid.
@@ -982,10 +982,10 @@ Public Class xtraItemShort
             ' shown.
             If TC_MAIN.SelectedTabPageIndex = 0 Then
                 If SaveBarcode() Then
-                    _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.BarCode, 0, 0, _COMPANYID)
+                    _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.ITEM_MST_BARCODE, 0, 0, _COMPANYID)
                     _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
                     _Printer.ReportLayoutRepxFileName = CMB_LAYOUT.Text
-                    If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.ReportPrint, SASPREV, True, 1) Then
+                    If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREV, True, 1) Then
                         TC_MAIN.SelectedTabPageIndex = 1
                         SASPREV.Focus()
                     End If

@@ -48,7 +48,7 @@ Partial Public Class xtraProductMst
             & "itemmaster.itemsalerate,ifnull(gstslbmst.slab,concat('GST ',cast(itemmaster.itemvatper as decimal(5,0)),'%')) as gstslab,itemmaster.pack " _
            & "from itemmaster left join gstslbmst on (gstslbmst.trnasid=itemmaster.gst_sgr) " & find_term
 
-            dt_c1 = GetData(Sql, mysql_conn, False)
+            dt_c1 = comon_fuctn.GetData(Sql, mysql_conn, False)
 
             cnt = dt_c1.Rows.Count
             ' Zero or one result both show the singular "Item".
@@ -119,7 +119,7 @@ Partial Public Class xtraProductMst
         Try
 
             calsql = "select itemname from itemmaster order by itemname;"
-            dt_c1 = GetData(calsql, mysql_conn, False)
+            dt_c1 = comon_fuctn.GetData(calsql, mysql_conn, False)
             With CMB_SUBITEM
                 .Properties.BeginUpdate()
                 .Properties.Items.Clear()
@@ -306,10 +306,10 @@ Partial Public Class xtraProductMst
             ' (after trimming), or nothing opens. IsEntryExist returning 0 counts as no match.
             If gridcall = False Then
                 If manage_uniq_product = 1 Then
-                    tid = IsEntryExist("itemmaster", "trnasid", "itemname='" & MySqlHelper.EscapeString(TXT_PRODCT.Text.Trim) & "'", mysql_conn)
+                    tid = comon_fuctn.IsEntryExist("itemmaster", "trnasid", "itemname='" & MySqlHelper.EscapeString(TXT_PRODCT.Text.Trim) & "'", mysql_conn)
                     If tid = 0 Then Return
                 Else
-                    tid = IsEntryExist("itemmaster", "trnasid", "itcode='" & MySqlHelper.EscapeString(TXT_CODE.Text.Trim) & "'", mysql_conn)
+                    tid = comon_fuctn.IsEntryExist("itemmaster", "trnasid", "itcode='" & MySqlHelper.EscapeString(TXT_CODE.Text.Trim) & "'", mysql_conn)
                     If tid = 0 Then Return
 
 
@@ -333,7 +333,7 @@ Partial Public Class xtraProductMst
                 & "left join companymaster on (companymaster.trnasid=itemmaster.companyid) " _
                 & "where (itemmaster.trnasid=" & tid & ") ;"
 
-            dt_edit = GetData(Sql, mysql_conn, False)
+            dt_edit = comon_fuctn.GetData(Sql, mysql_conn, False)
 
             ' If the item no longer exists, the form stays in browse mode.
             If dt_edit.Rows.Count > 0 Then
@@ -370,7 +370,7 @@ Partial Public Class xtraProductMst
                     ' These boxes are checked only when the stored value is exactly 1.
                     CHK_INCL_TAX.Checked = (Val(d_row.Item("rateincofvat")) = 1)
                     CHK_SHW_STK.Checked = (Val(d_row.Item("stock")) = 1)
-                    PIC_ITEM.Image = GetImage(d_row.Item("image"), image_path, False)
+                    PIC_ITEM.Image = comon_fuctn.GetImage(d_row.Item("image"), image_path, False)
                     ' This join also relies on image_path ending with a separator, e.g. "D:\img\"
                     ' & "a.jpg".
                     PIC_ITEM.Tag = image_path & d_row.Item("image")
@@ -384,7 +384,7 @@ Partial Public Class xtraProductMst
                     ' Tag holds the sub item id, and the shown text is its name looked up from
                     ' that id.
                     CMB_SUBITEM.Tag = d_row.Item("subitm_id")
-                    CMB_SUBITEM.Text = IsEntryExist("itemmaster", "itemname", "trnasid", CMB_SUBITEM.Tag, mysql_conn, "")
+                    CMB_SUBITEM.Text = comon_fuctn.IsEntryExist("itemmaster", "itemname", "trnasid", CMB_SUBITEM.Tag, mysql_conn, "")
 
                 Next
 

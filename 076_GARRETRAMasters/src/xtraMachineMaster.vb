@@ -158,7 +158,7 @@ Public Class xtraMachineMaster
         If ck1 >= 65 And ck1 <= 90 Then
             e.Handled = True
             Dim _ACLISTER As acLister = New acLister(_CONN)
-            Dim _ACLDATA As DataTable = _ACLISTER.xShow(Me.MdiParent, e.KeyChar, ACCOUNTTYPES.Supplier, 0, _CompanyID, False, 0, "")
+            Dim _ACLDATA As DataTable = _ACLISTER.xShow(Me.MdiParent, e.KeyChar, ACCOUNTTYPES.SUPPLIRES_ACCOUNT, 0, _CompanyID, False, 0, "")
             If Not IsNothing(_ACLDATA) Then
                 CType(sender, TextEdit).Text = _ACLDATA.Rows(0).Item("PARTY")
                 CType(sender, TextEdit).Tag = _ACLDATA.Rows(0).Item("P_ID")
@@ -174,7 +174,7 @@ Public Class xtraMachineMaster
         ElseIf ck1 = 32 Then
             e.Handled = True
             Dim _ACLISTER As acLister = New acLister(_CONN)
-            Dim _ACLDATA As DataTable = _ACLISTER.xShow(Me.MdiParent, CType(sender, TextEdit).Text, ACCOUNTTYPES.Supplier, 0, _CompanyID, False, 0, "")
+            Dim _ACLDATA As DataTable = _ACLISTER.xShow(Me.MdiParent, CType(sender, TextEdit).Text, ACCOUNTTYPES.SUPPLIRES_ACCOUNT, 0, _CompanyID, False, 0, "")
             If Not IsNothing(_ACLDATA) Then
                 CType(sender, TextEdit).Text = _ACLDATA.Rows(0).Item("PARTY")
                 CType(sender, TextEdit).Tag = _ACLDATA.Rows(0).Item("P_ID")
@@ -188,7 +188,7 @@ Public Class xtraMachineMaster
             If Val(CType(sender, TextEdit).Tag) = 0 Then
                 e.Handled = True
                 Dim _ACLISTER As acLister = New acLister(_CONN)
-                Dim _ACLDATA As DataTable = _ACLISTER.xShow(Me.MdiParent, CType(sender, TextEdit).Text, ACCOUNTTYPES.Supplier, 0, _CompanyID, False, 0, "")
+                Dim _ACLDATA As DataTable = _ACLISTER.xShow(Me.MdiParent, CType(sender, TextEdit).Text, ACCOUNTTYPES.SUPPLIRES_ACCOUNT, 0, _CompanyID, False, 0, "")
                 If Not IsNothing(_ACLDATA) Then
                     CType(sender, TextEdit).Text = _ACLDATA.Rows(0).Item("PARTY")
                     CType(sender, TextEdit).Tag = _ACLDATA.Rows(0).Item("P_ID")

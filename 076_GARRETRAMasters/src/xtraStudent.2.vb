@@ -64,7 +64,7 @@ Partial Public Class xtraStudent
             CMB_VH_TYPE.SelectedIndex = 0
             TXT_DATE_O_BRT.Value = Now.Date
             TXT_DATE_O_ADM.Value = Now.Date
-            _COMMN.LoadRepxLayouts(CMB_LAYOUT, Nothing, PRINTMODEL.STDCARD, -3636, _COMPANYID, _CONN, CType(-1, PRINTOPTION), "", True, False)
+            _COMMN.LoadRepxLayouts(CMB_LAYOUT, Nothing, PRINTMODEL.STUDENTMSTR, -3636, _COMPANYID, _CONN, CType(-1, PRINTOPTION), "", True, False)
 
             LoadDistinctList()
 
@@ -159,7 +159,7 @@ Partial Public Class xtraStudent
             TXT_TUI_FEE.Text = ""
             CMB_GENDER.SelectedIndex = 0
 
-            SetImage(Nothing)
+            SetImage()
             LoadDistinctList()
 
             ' BTN_CLOSE_Click compares against this exact caption, so change both together.

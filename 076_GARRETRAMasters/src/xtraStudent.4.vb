@@ -105,7 +105,7 @@ Partial Public Class xtraStudent
         Dim _PRINT As GARRETRA.Printer.Printer = Nothing
         Try
             Me.Cursor = Cursors.WaitCursor
-            _PRINT = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.STUDENT, 0, 0, _COMPANYID)
+            _PRINT = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.STUDENTMSTR, 0, 0, _COMPANYID)
             _PRINT.ReportLayoutComboboxEdit = CMB_LAYOUT
             _PRINT.ReportLayoutRepxFileName = CMB_LAYOUT.Text
             _PRINT.ReportParamSelectedCompanies = _COMPANYID
@@ -113,7 +113,7 @@ Partial Public Class xtraStudent
             ' The report is filtered to the student id held in TXT_GR_NO.Tag.
             _PRINT.ReportParamWhere = " where (student.trnasid=" & Val(TXT_GR_NO.Tag) & ")"
 
-            If _PRINT.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PREVIEW, SASPREVIEW, True, 1) Then
+            If _PRINT.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 ' The chosen layout is stored as the default only after the preview succeeds.
                 _COMMN.SetDefaultPrintFormat(-3636, _COMPANYID, CMB_LAYOUT.Text, _CONN, "WIN", -1)
                 TAB_CTRL.SelectedTabPageIndex = 1

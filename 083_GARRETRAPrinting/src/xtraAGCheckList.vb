@@ -77,8 +77,8 @@ Public Class xtraAGCheckList
             TXT_DT_FROM.Value = Now.Date.ToString("dd/MM/yyyy")
             TXT_DT_TO.Value = Now.Date.ToString("dd/MM/yyyy")
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", True, True, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, Enumerations.ACCOUNTTYPES.SUPPLIER, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, Enumerations.ACCOUNTTYPES.CUSTOMER, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, Enumerations.ACCOUNTTYPES.CREDITORS, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, Enumerations.ACCOUNTTYPES.DEBTORS, "")
             _CTRLBNDING.SetUserCheckedCmbList(CMB_USER, _CONN, _Services.GetDBPrefix)
             InitializeCtrls = True
         Catch ex As Exception
@@ -124,7 +124,7 @@ Public Class xtraAGCheckList
 
     Private Sub BTN_PREVIEW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_PREVIEW.Click
         If TABCTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, Enumerations.PRINTMODEL.CheckList_Agency, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, Enumerations.PRINTMODEL.AGENCY_CHECK_LIST, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = " "
             _Printer.ReportEmailSubject = "Agency Check List"
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -134,7 +134,7 @@ Public Class xtraAGCheckList
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
             _Printer.ReportParamPeriod = GetPeriod()
             _Printer.ReportParamWhere = GetWhere()
-            If _Printer.ReportPrint(Me.MdiParent, Enumerations.PrintMethod.PrintAndPreview, SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(Me.MdiParent, Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 ' Selections are saved only when printing succeeds, so a failed run keeps the
                 ' previous ones.
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)

@@ -96,14 +96,14 @@ Public Class xtraAGCommList
             ''BIND COMP
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", True, True, "")
             ''BIND SUPPLIER
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Supplier, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CREDITORS, "")
             '''BIND CUSTOMER
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Customer, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.DEBTORS, "")
             ''Bind City and State
             _CTRLBNDING.SetCityCheckedComboList(CMB_SUPP_CITY, _CONN)
             _CTRLBNDING.SetStateCheckedComboList(CMB_STATE, _CONN, False)
             ''SUB-BROKER
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUBBROK, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.SubBroker, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUBBROK, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKER, "")
 
             Return True
 
@@ -157,7 +157,7 @@ Public Class xtraAGCommList
         ' Preview runs only from the filter tab, so F5 on the preview tab does nothing.
         If TABCTRL.SelectedTabPageIndex = 0 Then
 
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.PRN_AG_MODEL, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.COMMISSION_LIST, 0, 0, _CompanyID)
 
             _Printer.ReportEmailBody = "We are sending Brokerage List for your kind verification."
             _Printer.ReportEmailSubject = "Brokerage List"
@@ -173,7 +173,7 @@ Public Class xtraAGCommList
 
             ' Saving the control values and switching to the preview tab happen only when
             ' ReportPrint returns True.
-            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.Preview, SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
 
                 ' This uses the same tag as GetWinRepCtrlData in xShow, so the next opening
                 ' restores these values.

@@ -79,10 +79,10 @@ Public Class xtraAGDDLRIssue
             TXT_DT_TO.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN)
 
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID)
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Supplier)
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Customer)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CREDITORS)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.DEBTORS)
 
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_PERSON, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Adjustment)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_PERSON, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.ALL)
 
             '' City Initialization
             _CTRLBNDING.SetStateCheckedComboList(CMB_SUPP_STATE, _CONN)
@@ -143,7 +143,7 @@ Public Class xtraAGDDLRIssue
     Private Sub BTN_PREVIEW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_PREVIEW.Click
         ' Works only from the filter page, so F5 pressed on the preview page does nothing.
         If TABCTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.AG_DEBITNOTE_CREDITNOTE_LRISSUE, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.AGDDLRETURN, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = " "
             _Printer.ReportEmailSubject = "DD or LR Issue Report"
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -157,7 +157,7 @@ Public Class xtraAGDDLRIssue
 
             ' Filters are saved only after the preview succeeds, so a failed or cancelled run
             ' leaves the remembered choices from the last good run in place.
-            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PreView, SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1
                 SASPREVIEW.Focus()

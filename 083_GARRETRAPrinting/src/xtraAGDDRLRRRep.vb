@@ -82,8 +82,8 @@ Public Class xtraAGDDRLRRRep
             TXT_DT_TO.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN)
 
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID)
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.AGENT)
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CUSTOMER)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKER)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.DEBTORS)
 
             _CTRLBNDING.SetStateCheckedComboList(CMB_SUPP_STATE, _CONN, False)
             _CTRLBNDING.SetStateCheckedComboList(CMB_CUST_STATE, _CONN, False)
@@ -143,7 +143,7 @@ Public Class xtraAGDDRLRRRep
     Private Sub BTN_PREVIEW_Click(sender As System.Object, e As System.EventArgs) Handles BTN_PREVIEW.Click
         ' Preview runs only from the filter tab, so F5 on the preview tab does nothing.
         If TABCTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.AGDDR, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.DDRETURN, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = "We are sending DD Return List for your kind verification."
             _Printer.ReportEmailSubject = "DD Retrun List"
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -154,7 +154,7 @@ Public Class xtraAGDDRLRRRep
             _Printer.ReportParamWhere = GetWhere()
             _Printer.ReportParamHaving = " "
             ' Settings are saved and the preview tab is shown only when ReportPrint returns True.
-            If _Printer.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.SASPREVIEW, SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 ' Stores the current filter values under this menu tag and user. GetWinRepCtrlData
                 ' reloads them when the form next opens.
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)

@@ -87,9 +87,9 @@ Public Class xtraAGDealing
       TXT_DT_TO.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN, 0, "")
       '
       _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", True, True, "")
-      _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.SUPPLIERS, "")
-      _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CUSTOMER, "")
-      _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROKER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.SUBBROKER, "")
+      _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CREDITORS, "")
+      _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.DEBTORS, "")
+      _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROKER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKER, "")
       _CTRLBNDING.SetStateCheckedComboList(CMB_SUPP_STATE, _CONN, False)
       _CTRLBNDING.SetStateCheckedComboList(CMB_CUST_STATE, _CONN, False)
       _CTRLBNDING.SetCityCheckedComboList(CMB_SUPP_CITY, _CONN)
@@ -153,7 +153,7 @@ Public Class xtraAGDealing
     '
     If TABCTRL.SelectedTabPageIndex = 0 Then
       ' A new Printer is built on each preview, so settings from the last run are not reused.
-      _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.AG_DEALING_DETAILS, 0, 0, _CompanyID)
+      _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.AGENCYDEALING, 0, 0, _CompanyID)
       _Printer.ReportEmailBody = " "
       _Printer.ReportEmailSubject = "Dealing Report"
       _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -167,7 +167,7 @@ Public Class xtraAGDealing
       _Printer.ReportParamPeriod = GetPeriod()
       _Printer.ReportParamWhere = GetWhere()
       '
-      If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.TOPREVIEW, SASPREVIEW, True, 1) Then
+      If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
         ' The layout choice is saved, and the view switches to the preview tab, only when printing
         ' succeeded.
         _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)

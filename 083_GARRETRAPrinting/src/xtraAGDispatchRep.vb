@@ -137,8 +137,8 @@ Public Class xtraAGDispatchRep
             Me._CTRLBNDING.SetCompanyCheckedCmbList(Me.CMB_COMPANY, Me._CompanyID, Me._CONN, Me._UserID, "", True, True, "")
 
             '' initializing the account list combo
-            Me._CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_CUSTOMER, Me._CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Customers, "")
-            Me._CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_SUPPLIER, Me._CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Suppliers, "")
+            Me._CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_CUSTOMER, Me._CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.DEBTORS, "")
+            Me._CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_SUPPLIER, Me._CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CREDITORS, "")
 
             '' setting Transporter list
             Me._CTRLBNDING.SetTransporterCheckedComboList(Me.CMB_TRANSPORT, Me._CONN)
@@ -150,7 +150,7 @@ Public Class xtraAGDispatchRep
             Me._CTRLBNDING.SetStateCheckedComboList(Me.CMB_SUPP_STATE, Me._CONN, False)
 
             '' loading broker list...
-            Me._CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_BROKER, Me._CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Sub_Brokers, "")
+            Me._CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_BROKER, Me._CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKER, "")
 
             ' The Document By options are loaded from the doc_by column of accountmaster.
             Me._CTRLBNDING.SetSingleColumnUniqueValueComboList(Me.CMB_DOCBY, "accountmaster", "doc_by", Me._CONN, "")
@@ -225,7 +225,7 @@ Public Class xtraAGDispatchRep
         If (Me.TABCTRL.SelectedTabPageIndex = 0) Then
 
             '' init the printer class
-            Me._Printer = New GARRETRA.Printer.Printer(Me._CONN, GARRETRA.Common.Enumerations.PRINTMODEL.Report_Disptch_Rep, 0, 0, Me._CompanyID)
+            Me._Printer = New GARRETRA.Printer.Printer(Me._CONN, GARRETRA.Common.Enumerations.PRINTMODEL.AGENCYDISPATCH, 0, 0, Me._CompanyID)
 
             '' setting up the required properites
             Me._Printer.ReportEmailBody = "We are sending Dispatch report for your kind verification."
@@ -243,7 +243,7 @@ Public Class xtraAGDispatchRep
             Me._Printer.ReportParamPeriod = GetReportPeriod()
 
             '' method call to preview report
-            If (Me._Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.ToScreen, Me.SASPREVIEW, True, 1) = True) Then
+            If (Me._Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, Me.SASPREVIEW, True, 1) = True) Then
 
                 '' --- save the control object data ---- ''
                 Me._COMNFUNC.SetWinRepCtrlData(Me.layoutMainCtrl, Me._REPTAG, Me.CMB_LAYOUT.Text, Me._UserID, Me._CONN, False)

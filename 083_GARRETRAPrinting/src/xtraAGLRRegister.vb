@@ -91,8 +91,8 @@ Public Class xtraAGLRRegister
             Me.TXT_DT_TO.Value = CType(_VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN), Date)
 
             _CTRLBNDING.SetCompanyCheckedCmbList(Me.CMB_COMPANY, _CompanyID, _CONN, _UserID)
-            _CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.AGENCY)
-            _CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CUSTOMER)
+            _CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKER)
+            _CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.DEBTORS)
             _CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_SUB_BROKER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKER)
 
             Me._CTRLBNDING.SetStateCheckedComboList(Me.CMB_SUPP_STATE, _CONN)
@@ -155,7 +155,7 @@ Public Class xtraAGLRRegister
     Private Sub BTN_PREVIEW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_PREVIEW.Click
         ' Acts only from the filter tab, so F5 pressed on the preview tab does nothing.
         If Me.TABCTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL._RP_AG_PAYMENT_LIST, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.AGPAYMENTLIST, 0, 0, _CompanyID)
 
             _Printer.ReportEmailBody = "We are sending Payment List for your kind verification."
             _Printer.ReportEmailSubject = "Payment List"
@@ -173,7 +173,7 @@ Public Class xtraAGLRRegister
 
             ' Filter values are saved and the preview tab shown only when printing succeeds.
             ' GetWinRepCtrlData restores the saved values in xShow.
-            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.REPOSITORY, Me.SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, Me.SASPREVIEW, True, 1) Then
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, Me.CMB_LAYOUT.Text, _UserID, _CONN, False)
                 Me.TABCTRL.SelectedTabPageIndex = 1
                 Me.SASPREVIEW.Focus()

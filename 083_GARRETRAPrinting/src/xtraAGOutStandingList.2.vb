@@ -77,13 +77,13 @@ Partial Public Class xtraAGOutStandingList
             Me.TXT_TO_DT.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN, 0, "")
 
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", True, True, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, ACCOUNTTYPES.SUPPLIER, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, ACCOUNTTYPES.CUSTOMER, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, ACCOUNTTYPES.CREDITORS, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, ACCOUNTTYPES.DEBTORS, "")
             _CTRLBNDING.SetCityCheckedComboList(CMB_SUPP_CITY, _CONN)
             _CTRLBNDING.SetCityCheckedComboList(CMB_CUST_CITY, _CONN)
             _CTRLBNDING.SetStateCheckedComboList(CMB_SUPP_STATE, _CONN, False)
             _CTRLBNDING.SetStateCheckedComboList(CMB_CUST_STATE, _CONN, False)
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROKER, _CONN, ACCOUNTTYPES.AGENT, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROKER, _CONN, ACCOUNTTYPES.BROKER, "")
             _CTRLBNDING.SetSingleColumnUniqueValueComboList(CMB_DOCBY, "accountmaster", "doc_by", _CONN, "")
             ' This needs at least five items in the list, or it throws and setup fails.
             CMB_COMM_MODE.SelectedIndex = 4
@@ -92,7 +92,7 @@ Partial Public Class xtraAGOutStandingList
             ' The printer and the condition lists are only set up when the form starts on the
             ' settings tab.
             If TABCTRL.SelectedTabPageIndex = 0 Then
-                _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.AG_OUTSTANDING_LIST, 0, 0, _CompanyID)
+                _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.AG_PEND_LIST, 0, 0, _CompanyID)
                 _Printer.ReportEmailBody = "We are sending Outstanding List for your kind verification."
                 _Printer.ReportEmailSubject = "Outstanding List"
                 _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -164,7 +164,7 @@ Partial Public Class xtraAGOutStandingList
         If TABCTRL.SelectedTabPageIndex = 0 Then
             ' A new printer is built on each preview so every parameter reflects the current
             ' controls.
-            _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.AG_OUTSTANDING_LIST, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.AG_PEND_LIST, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = "We are sending Outstanding List for your kind verification."
             _Printer.ReportEmailSubject = "Outstanding List"
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -192,7 +192,7 @@ Partial Public Class xtraAGOutStandingList
 
             ' Settings are saved only after a successful preview, under the layout name now
             ' chosen, before switching to the preview tab.
-            If _Printer.ReportPrint(Me.MdiParent, PrintMethod.PRINT_PREVIEW, SASPREVIEW, True, 1) = True Then
+            If _Printer.ReportPrint(Me.MdiParent, PrintMethod.PrintPreview, SASPREVIEW, True, 1) = True Then
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1
                 SASPREVIEW.Select()

@@ -142,7 +142,7 @@ Partial Public Class xtraAGOutStandingList
         Try
             If _COMNFUNC.IsUserIsAuditor(_UserID, _CONN) = True Then
                 _ConfigReader = New ConfigReader
-                vDays = CStr(_ConfigReader.GetTagValue(Enumerations.ConfigTags.APPLY_AUDIT_CONDITION_ON_DAY, _CONN, 0))
+                vDays = CStr(_ConfigReader.GetTagValue(Enumerations.ConfigTags.AG_LIMIT_DAYS, _CONN, 0))
                 MystrSql = " and (recd_amt<>0 or days<=" & vDays & ")"
             End If
         Catch ex As Exception

@@ -51,9 +51,9 @@ Public Class xtraAGPaymentList
             TABCTRL.TabStop = False : TABCTRL.ShowHeaderFocus = 1 : TABCTRL.ShowTabHeader = 1
             TXT_DT_FROM.Value = Now.Date.ToString("dd/MM/yyyy") : TXT_DT_TO.Value = Now.Date.ToString("dd/MM/yyyy")
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", True, True, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Supplier, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.agency, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROKER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.subbroker, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CREDITORS, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKER, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROKER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKER, "")
             _CTRLBNDING.SetStateCheckedComboList(CMB_SUPP_STATE, _CONN, False) : _CTRLBNDING.SetStateCheckedComboList(CMB_CUST_STATE, _CONN, False)
             _CTRLBNDING.SetCityCheckedComboList(CMB_SUPP_CITY, _CONN) : _CTRLBNDING.SetCityCheckedComboList(CMB_CUST_CITY, _CONN)
 
@@ -92,7 +92,7 @@ Public Class xtraAGPaymentList
         ' Runs only from the filter tab, so F5 on the preview tab does nothing.
         If TABCTRL.SelectedTabPageIndex = 0 Then
             ' A new printer is built for every preview.
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.AG_PAYMENTLIST, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.AGPAYMENTLIST, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = "We are sending Payment List for your kind verification." : _Printer.ReportEmailSubject = "Payment List"
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT : _Printer.ReportLayoutRepxFileName = CMB_LAYOUT.Text
             _Printer.ReportParamSelectedCompanies = CMB_COMPANY.EditValue : _Printer.ReportParamTitle = TXT_REP_TITLE.Text : _Printer.ReportParamPeriod = GetPeriod() : _Printer.ReportParamWhere = GetWhere()
@@ -121,7 +121,7 @@ Public Class xtraAGPaymentList
             End Select
             ' Layout and control values are saved only after a successful preview. The preview tab
             ' is shown only then.
-            If _Printer.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.Preview, SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1 : SASPREVIEW.Focus()
             End If

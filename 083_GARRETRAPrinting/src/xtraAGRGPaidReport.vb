@@ -71,7 +71,7 @@ Public Class xtraAGRGPaidReport
 
             ' When the tag is 1, the filter offers PENDING, PAID and ALL on billmaster. Otherwise
             ' it offers five options on rg_dispatch. These replace the items set in the designer.
-            If _CNFREADER.GetTagValue(Enumerations.ConfigTags.AGRG_DIRECT_GETS_PAID, _CONN, 0) = 1 Then
+            If _CNFREADER.GetTagValue(Enumerations.ConfigTags.AG_CONECT_RG_RGP_PAY, _CONN, 0) = 1 Then
 
                 CMB_FILTER.Properties.Items.Add("PENDING")
                 CMB_FILTER.Properties.Items.Add("PAID")
@@ -96,8 +96,8 @@ Public Class xtraAGRGPaidReport
             TXT_DT_FROM.Value = _VALIDATOR.GetCompanyPediodStart(_CompanyID, _CONN, 0, "")
             TXT_DT_TO.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN, 0, "")
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", True, True, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, Enumerations.ACCOUNTTYPES.Supplier, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, Enumerations.ACCOUNTTYPES.Customer, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, Enumerations.ACCOUNTTYPES.CREDITORS, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, Enumerations.ACCOUNTTYPES.DEBTORS, "")
             _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROKER, _CONN, Enumerations.ACCOUNTTYPES.Broker, "")
 
             _CTRLBNDING.SetStateCheckedComboList(CMB_SUPP_STATE, _CONN, False)
@@ -153,7 +153,7 @@ Public Class xtraAGRGPaidReport
     Private Sub BTN_PREVIEW_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_PREVIEW.Click
         ' Runs only from the filter page, so F5 on the preview page does nothing.
         If TABCTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.RGAGPAIDP, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.AGRGPAIDPEND, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = " "
             _Printer.ReportEmailSubject = "RG Pending to Paid Report"
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -164,13 +164,13 @@ Public Class xtraAGRGPaidReport
             _Printer.ReportParamPeriod = GetPeriod()
             _Printer.ReportParamWhere = GetWhere()
 
-            If _CNFREADER.GetTagValue(Enumerations.ConfigTags.AGRG_DIRECT_GETS_PAID, _CONN, 0) = 1 Then
+            If _CNFREADER.GetTagValue(Enumerations.ConfigTags.AG_CONECT_RG_RGP_PAY, _CONN, 0) = 1 Then
                 _Printer.ReportParamAGRGDirectPaid = True
             Else
                 _Printer.ReportParamAGRGDirectPaid = False
             End If
 
-            If _Printer.ReportPrint(Me.MdiParent, PrintMethod.Preview, SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(Me.MdiParent, PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 ' Control values are saved only when the report printed successfully.
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1
@@ -191,7 +191,7 @@ Public Class xtraAGRGPaidReport
 
             ' The tag is read again here rather than cached. A change after the form loaded would
             ' make SelectedIndex refer to the other list.
-            If _CNFREADER.GetTagValue(Enumerations.ConfigTags.AGRG_DIRECT_GETS_PAID, _CONN, 0) = 1 Then
+            If _CNFREADER.GetTagValue(Enumerations.ConfigTags.AG_CONECT_RG_RGP_PAY, _CONN, 0) = 1 Then
 
                 ' The dates are parsed from the editors' text and written as yyyy/MM/dd literals.
                 ' If parsing fails, the Catch shows a message and an empty string is returned.

@@ -79,8 +79,8 @@ Public Class xtraAGRGReport
             TXT_DT_TO.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN)
 
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID)
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, Enumerations.ACCOUNTTYPES.Supplier)
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, Common.Enumerations.ACCOUNTTYPES.Customer)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, Enumerations.ACCOUNTTYPES.CREDITORS)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, Common.Enumerations.ACCOUNTTYPES.DEBTORS)
             _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROKER, _CONN, Common.Enumerations.ACCOUNTTYPES.Broker)
             _CTRLBNDING.SetStateCheckedComboList(CMB_SUPP_STATE, _CONN)
             _CTRLBNDING.SetStateCheckedComboList(CMB_CUST_STATE, _CONN)
@@ -133,7 +133,7 @@ Public Class xtraAGRGReport
     Private Sub BTN_PREVIEW_Click(sender As Object, e As EventArgs) Handles BTN_PREVIEW.Click
         'SHOW REPORT IN SASPREVIEW CTRL
         If TABCTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.RGAG, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.AGRGDISPATCH, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = " "
             _Printer.ReportEmailSubject = "RG Dispatch Report"
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -143,7 +143,7 @@ Public Class xtraAGRGReport
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
             _Printer.ReportParamPeriod = GetPeriod()
             _Printer.ReportParamWhere = GetWhere()
-            If _Printer.ReportPrint(Me.MdiParent, Common.Enumerations.PrintMethod.Preview, SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(Me.MdiParent, Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 'SAVE CONTROLS VALUES AFTER SUCCESSFULL PRINT
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
 

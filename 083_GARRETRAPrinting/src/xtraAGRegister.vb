@@ -72,16 +72,16 @@ Public Class xtraAGRegister
             CMB_REC_TYPE.SelectedIndex = 2
 
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", True, True, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, Common.Enumerations.ACCOUNTTYPES.CUSTOMER, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, Common.Enumerations.ACCOUNTTYPES.SUPPLIER, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROKER, _CONN, Common.Enumerations.ACCOUNTTYPES.SUB_BROKER, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, Common.Enumerations.ACCOUNTTYPES.DEBTORS, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, Common.Enumerations.ACCOUNTTYPES.CREDITORS, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROKER, _CONN, Common.Enumerations.ACCOUNTTYPES.BROKER, "")
             _CTRLBNDING.SetStateCheckedComboList(CMB_SUPP_STATE, _CONN, False)
             _CTRLBNDING.SetStateCheckedComboList(CMB_CUST_STATE, _CONN, False)
             _CTRLBNDING.SetCityCheckedComboList(CMB_SUPP_CITY, _CONN)
             _CTRLBNDING.SetCityCheckedComboList(CMB_CUST_CITY, _CONN)
             _CTRLBNDING.SetUserCheckedCmbList(CMB_USER, _CONN, _Services.GetDBPrefix)
 
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.REGISTER_OF_ACCOUNTS, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.AGENCY_REGISTER, 0, 0, _CompanyID)
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
             _Printer.ReportParamPeriod = GetPeriod()
             _Printer.ReportParamWhere = " WHERE (1=-1) "
@@ -142,7 +142,7 @@ Public Class xtraAGRegister
     Private Sub BTN_PREVIEW_Click(sender As Object, e As EventArgs) Handles BTN_PREVIEW.Click
         If TABCTRL.SelectedTabPageIndex = 0 Then
 
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.REGISTER_OF_ACCOUNTS, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.AGENCYREGISTER, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = "We are sending Register of Accounts for your kind verification."
             _Printer.ReportEmailSubject = "Register of Accounts"
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -156,7 +156,7 @@ Public Class xtraAGRegister
             _Printer.ReportParamReportType = CMB_TYPE.SelectedIndex
             _Printer.ReportParamHaving = _COMNFUNC.GenerateHavingCondition(CMB_COND_1, CMB_COND_2, CMB_OPERATOR, CMB_FILTER_1, CMB_FILTER_2, TXT_FILTER_STR_1, TXT_FILTER_STR_2, _REPORT_SCHEMA)
 
-            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.Preview, SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 _COMNFUNC.SetWinRepCtrlData(Me.layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1
                 SASPREVIEW.Focus()

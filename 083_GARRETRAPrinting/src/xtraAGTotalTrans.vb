@@ -56,9 +56,9 @@ Public Class xtraAGTotalTrans
             TXT_DT_FROM.Value = _VALIDATOR.GetCompanyPediodStart(_CompanyID, _CONN)
             TXT_DT_TO.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN)
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID)
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.ORDER_BOOKING)
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CUSTOMERS)
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROK, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKERS)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUPPLIER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CREDITORS)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_CUSTOMER, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.DEBTORS)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_SUB_BROK, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BROKER)
 
             _CTRLBNDING.SetStateCheckedComboList(CMB_SUPP_STATE, _CONN, False)
             _CTRLBNDING.SetStateCheckedComboList(CMB_CUST_STATE, _CONN, False)
@@ -110,7 +110,7 @@ Public Class xtraAGTotalTrans
 
     Private Sub BTN_PREVIEW_Click(sender As Object, e As EventArgs) Handles BTN_PREVIEW.Click
         If TABCTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.TotalTrans, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.GetAgencyBillReport, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = "We are sending Final (Total Transactions) List for your kind verification."
             _Printer.ReportEmailSubject = "Final Report"
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -124,7 +124,7 @@ Public Class xtraAGTotalTrans
             _Printer.ReportProgressBar = Me.PBAR_CTRL
             _Printer.ReportParamSelectedCompanies = CMB_COMPANY.EditValue.ToString
             _Printer.ReportParamEntryDateWise = IIf(CHK_ENTRY_DT.Checked, True, False)
-            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.Preview, Me.SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, Me.SASPREVIEW, True, 1) Then
                 _COMNFUNC.SetWinRepCtrlData(Me.layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1
                 SASPREVIEW.Focus()

@@ -115,14 +115,14 @@ Public Class xtraHandWorkPending
             TXT_DT_TO.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN)
 
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID)
-            _CTRLBNDING.SetAccountCheckedCmbList(CHK_BOOKAC, _CONN, Common.Enumerations.ACCOUNTTYPES.Books)
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_PARTY, _CONN, Common.Enumerations.ACCOUNTTYPES.Customers)
-            _CTRLBNDING.SetMenuCheckedCmbList(CMB_MENU, _CONN, Common.Enumerations.MENUTYPES.Outward, _UserID)
+            _CTRLBNDING.SetAccountCheckedCmbList(CHK_BOOKAC, _CONN, Common.Enumerations.ACCOUNTTYPES.BILL_BOOKS)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_PARTY, _CONN, Common.Enumerations.ACCOUNTTYPES.DEBTORS)
+            _CTRLBNDING.SetMenuCheckedCmbList(CMB_MENU, _CONN, Common.Enumerations.MENUTYPES.HANDWRK_OUT, _UserID)
             _CTRLBNDING.SetItemCheckedCmbList(CMB_PRODUCT, _CONN)
             _CTRLBNDING.SetDistinctColumn(CMB_DESIGN, "btrans", "desg", _CONN, "menu_type between 5200 and 5299")
 
             ' This printer exists only to fetch the schema and is released in Finally.
-            p = New Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.Hand_Work_Pendings_List_DB, 0, 0, _CompanyID)
+            p = New Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.HANDWORK_PENDING, 0, 0, _CompanyID)
             p.ReportParamTitle = Me.TXT_REP_TITLE.Text
             p.ReportParamSelectedCompanies = CMB_COMPANY.EditValue.ToString
             p.ReportParamPeriod = ""
@@ -212,7 +212,7 @@ Public Class xtraHandWorkPending
 
         ' A preview is built only from the filter tab, so F5 on the preview tab does nothing.
         If TABCTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.Hand_Work_Pendings_List_DB, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.JOB_WORK_PENDING, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = "We are sending Pending List for your kind verification."
             _Printer.ReportEmailSubject = "Handwork Pending List"
 
@@ -245,7 +245,7 @@ Public Class xtraHandWorkPending
 
             ' Control values are saved, and the view moves to the preview tab, only when printing
             ' reports success.
-            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.DirectPreview, SASPREVIEW, True, 1) = True Then
+            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) = True Then
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
 
                 TABCTRL.SelectedTabPageIndex = 1

@@ -79,8 +79,8 @@ Public Class xtraInwOutPending
             TXT_DT_FROM.Value = _VALIDATOR.GetCompanyPediodStart(_CompanyID, _CONN, 0, "")
             TXT_DT_TO.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN, 0, "")
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", False, True, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_PARTY, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.SUPPLIER, "")
-            _CTRLBNDING.SetMenuCheckedCmbList(CMB_MENU, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.GREIGE_INJOB, _UserID, False, False)
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_PARTY, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CREDITORS, "")
+            _CTRLBNDING.SetMenuCheckedCmbList(CMB_MENU, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.INWARD_JOB, _UserID, False, False)
 
             bOK = True
         Catch ex As Exception
@@ -139,7 +139,7 @@ Public Class xtraInwOutPending
         ' The report is built only from the settings tab, so F5 on the preview tab does
         ' nothing.
         If (TABCTRL.SelectedTabPageIndex = 0) Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.ST_PENDING, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.INWARD_OUTWARD_LIST, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = "We are sending Pending List for your kind verification."
             _Printer.ReportEmailSubject = "Job Inward Outward Pending List"
 
@@ -158,7 +158,7 @@ Public Class xtraInwOutPending
             _Printer.ReportParamConditionColumn = ""
             ' Settings are saved, and the preview tab shown, only when ReportPrint returns
             ' True.
-            If _Printer.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.DirectShow, SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1
                 SASPREVIEW.Focus()

@@ -51,14 +51,14 @@ Partial Public Class xtraPartyPendlst
             _COMN_FUNC.LoadLayouts(CMB_LAY_OUT, _REPX_PATH, _REPX_FILE, False, False, 0, Nothing, False)
 
             _COMN_CTRLS.SetCompanyCheckedCmbList(CKD_CMB_COMP, _COMPANYID, _CONN, _USERID, "", False, True, "")
-            _COMN_CTRLS.SetMenuCheckedCmbList(CMB_MENUS, _CONN, MENUTYPES.UITYPE, _USERID, False, False)
+            _COMN_CTRLS.SetMenuCheckedCmbList(CMB_MENUS, _CONN, MENUTYPES.BILL_TRANS, _USERID, False, False)
             _COMN_CTRLS.SetAcYearCmbBox(CMB_YEAR, _AccountYear, _CONN, False)
 
-            _COMN_CTRLS.SetBillMasterAccountCheckedComboList(cmbchkAccount, ACCOUNTHEAD.ACBOOK, _CONN)
-            _COMN_CTRLS.SetBillMasterAccountCheckedComboList(cmbchkParty, ACCOUNTHEAD.PARTY, _CONN)
-            _COMN_CTRLS.SetBillMasterAccountCheckedComboList(cmbchkPartyGroup, ACCOUNTHEAD.PARTYGROUP, _CONN)
-            _COMN_CTRLS.SetBillMasterAccountCheckedComboList(cmbchkAgent, ACCOUNTHEAD.AGENT, _CONN)
-            _COMN_CTRLS.SetBillMasterAccountCheckedComboList(CHK_DELIVRYTO, ACCOUNTHEAD.DELVRYTO, _CONN)
+            _COMN_CTRLS.SetBillMasterAccountCheckedComboList(cmbchkAccount, ACCOUNTHEAD.BOOKS, _CONN)
+            _COMN_CTRLS.SetBillMasterAccountCheckedComboList(cmbchkParty, ACCOUNTHEAD.PARTIES, _CONN)
+            _COMN_CTRLS.SetBillMasterAccountCheckedComboList(cmbchkPartyGroup, ACCOUNTHEAD.PARTYGROUPS, _CONN)
+            _COMN_CTRLS.SetBillMasterAccountCheckedComboList(cmbchkAgent, ACCOUNTHEAD.BROKER, _CONN)
+            _COMN_CTRLS.SetBillMasterAccountCheckedComboList(CHK_DELIVRYTO, ACCOUNTHEAD.DELIVERY_TO, _CONN)
 
 
             _COMN_CTRLS.SetStateCheckedComboList(cmbchkState, _CONN, False)

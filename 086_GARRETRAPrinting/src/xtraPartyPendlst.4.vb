@@ -196,9 +196,9 @@ Partial Public Class xtraPartyPendlst
                     Case 1
                         ' Index 1 restricts to sale menu types and 2 to purchase. Any other index
                         ' adds no menu-type limit.
-                        _ST_UNAD_WHERE = _ST_UNAD_WHERE & " and (bill.menutype in (" & _COMN_FUNC.GetMenusTypes(Enumerations.MenuTypeFor.SALE, Me.CKD_CMB_COMP.EditValue, _CONN, "") & ")) "
+                        _ST_UNAD_WHERE = _ST_UNAD_WHERE & " and (bill.menutype in (" & _COMN_FUNC.GetMenusTypes(Enumerations.MenuTypeFor.RECEIVABLE, Me.CKD_CMB_COMP.EditValue, _CONN, "") & ")) "
                     Case 2
-                        _ST_UNAD_WHERE = _ST_UNAD_WHERE & " and (bill.menutype in (" & _COMN_FUNC.GetMenusTypes(Enumerations.MenuTypeFor.PURCHASE, Me.CKD_CMB_COMP.EditValue, _CONN, "") & ")) "
+                        _ST_UNAD_WHERE = _ST_UNAD_WHERE & " and (bill.menutype in (" & _COMN_FUNC.GetMenusTypes(Enumerations.MenuTypeFor.PAYABLE, Me.CKD_CMB_COMP.EditValue, _CONN, "") & ")) "
                 End Select
 
                 ' Index 6 adds no bill filter. Indexes 7 and 8 reset the receipt side to match

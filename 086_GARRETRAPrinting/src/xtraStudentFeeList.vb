@@ -73,7 +73,7 @@ Public Class xtraStudentFeeList
             _CTRLBNDING.GetDistinctCheckedCombo("PR_STD", CMB_STANDARD, _CONN, "student", "")
             _CTRLBNDING.GetDistinctCheckedCombo("DIVISION", CMB_DIVSION, _CONN, "student", "")
 
-            _CTRLBNDING.SetMenuCheckedCmbList(CMB_REC_MENU, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.STUDENTRECIPT, _UserID, False, False)
+            _CTRLBNDING.SetMenuCheckedCmbList(CMB_REC_MENU, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.REC_TRANS, _UserID, False, False)
             InitializeCtrls = True
         Catch ex As Exception
             InitializeCtrls = False
@@ -125,7 +125,7 @@ Public Class xtraStudentFeeList
     Private Sub BTN_PREVIEW_Click(sender As System.Object, e As System.EventArgs) Handles BTN_PREVIEW.Click
         ' Preview works only from the settings page, so F5 on the preview page does nothing.
         If TABCTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.STUDENTFEESLIST, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.STUDENT_FEE_LIST, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = "We are sending Fees List of Students for your kind verification."
             _Printer.ReportEmailSubject = "Sudents Fees List"
 
@@ -141,7 +141,7 @@ Public Class xtraStudentFeeList
             ' Val reads the leading number and gives 0 for text that is not numeric, e.g. "12.50"
             ' gives 12.5.
             _Printer.ReportParamBasicAmount = Val(TXT_BASCAMT.Text)
-            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.XtraPreview, SASPREVIEW, True, 1) = True Then
+            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) = True Then
                 'SET LAST USED PRINT PARAM
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
 

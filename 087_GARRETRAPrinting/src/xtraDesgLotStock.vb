@@ -77,11 +77,11 @@ Public Class xtraDesgLotStock
             TXT_DT_TO.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN, 0, "")
 
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", False, True, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_BOOK, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BOOK, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_ACCOUNT, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.PARTY, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_BOOK, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BILL_BOOKS, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_ACCOUNT, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.ALL, "")
 
 
-            MyPrinter = New GARRETRA.Printer.Printer(_CONN, Common.Enumerations.PRINTMODEL.DOCSTOCKLOT, 0, 0, _CompanyID)
+            MyPrinter = New GARRETRA.Printer.Printer(_CONN, Common.Enumerations.PRINTMODEL.DESIGN_LOTWISE_STOCK, 0, 0, _CompanyID)
             MyPrinter.ReportParamTitle = TXT_REP_TITLE.Text
             MyPrinter.ReportParamPeriod = GetPeriod()
             MyPrinter.ReportParamWhere = " WHERE (1=-1) "
@@ -143,7 +143,7 @@ Public Class xtraDesgLotStock
 
     Private Sub BTN_PREVIEW_Click(sender As Object, e As EventArgs) Handles BTN_PREVIEW.Click
         If TABCTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, Common.Enumerations.PRINTMODEL.DOCSTOCKLOT, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, Common.Enumerations.PRINTMODEL.DESIGN_LOTWISE_STOCK, 0, 0, _CompanyID)
 
             _Printer.ReportEmailBody = " "
             _Printer.ReportEmailSubject = " "
@@ -181,7 +181,7 @@ Public Class xtraDesgLotStock
             _Printer.ReportParamSelectedCompanies = CMB_COMPANY.EditValue.ToString
             _Printer.ReportParamEntryDateWise = False
 
-            If _Printer.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.xPreviewer, SASPREVIEW, True, 1) = True Then
+            If _Printer.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) = True Then
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1
                 SASPREVIEW.Focus()

@@ -68,11 +68,11 @@ Public Class xtraMenuStock
             TXT_DT_FROM.Value = _VALIDATOR.GetCompanyPediodStart(_CompanyID, _CONN, 0, "")
             TXT_DT_TO.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN, 0, "")
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", False, True, "")
-            _CTRLBNDING.SetMenuCheckedCmbList(CMB_PMENU, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.NONE, _UserID, False, False)
-            _CTRLBNDING.SetMenuCheckedCmbList(CMB_CMENU, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.NONE, _UserID, False, False)
+            _CTRLBNDING.SetMenuCheckedCmbList(CMB_PMENU, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.ALL, _UserID, False, False)
+            _CTRLBNDING.SetMenuCheckedCmbList(CMB_CMENU, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.ALL, _UserID, False, False)
             _CTRLBNDING.SetItemCheckedCmbList(CMB_PRODUCTS, _CONN, "")
             _CTRLBNDING.SetDesignCheckedCmbList(CMB_DESIGN, _CONN, False)
-            _PRINOBJCT = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.STOCK_ON_MENU, 0, 0, _CompanyID)
+            _PRINOBJCT = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.DESIGN_MENU_TO_MENU_STOCK, 0, 0, _CompanyID)
             _PRINOBJCT.ReportParamTitle = TXT_REP_TITLE.Text
             _PRINOBJCT.ReportParamPeriod = GetPeriod()
             _PRINOBJCT.ReportParamWhere = " WHERE (1=-1) "
@@ -143,7 +143,7 @@ Public Class xtraMenuStock
                 Exit Sub
             End If
 
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.STOCK_ON_MENU, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.DESIGN_MENU_TO_MENU_STOCK, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = " "
             _Printer.ReportEmailSubject = " "
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -184,7 +184,7 @@ Public Class xtraMenuStock
             _Printer.ReportParamEntryDateWise = False
             _Printer.ReportParamSearchDesignSubList = CHK_DESG_SUBLIST.Checked
             _Printer.ReportParamFileName = ""
-            If _Printer.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PREVIEW_NON_THREAD, SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1
                 SASPREVIEW.Focus()

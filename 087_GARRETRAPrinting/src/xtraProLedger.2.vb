@@ -58,8 +58,8 @@ Partial Public Class xtraProLedger
             TXT_TO_DT.EditValue = _validator.GetCompanyPediodEnd(_COMPANYID, _CONN)
 
             _COMN_CTRLS.SetCompanyCheckedCmbList(CKD_CMB_COMP, _COMPANYID, _CONN, _USERID, , False)
-            _COMN_CTRLS.SetAccountCheckedCmbList(CKD_CMB_PARTY, _CONN)
-            _COMN_CTRLS.SetMenuCheckedCmbList(CKD_CMB_MENU, _CONN)
+            _COMN_CTRLS.SetAccountCheckedCmbList(CKD_CMB_PARTY, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.ALL)
+            _COMN_CTRLS.SetMenuCheckedCmbList(CKD_CMB_MENU, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.ALL, _USERID)
 
             _COMN_FUNC.LoadLayouts(CMB_LAY_OUT, _REPX_PATH, _REPX_FILE, False)
 

@@ -11,7 +11,6 @@ Imports RaldaDor.Services
 Partial Public Class xtraProRegchaln
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private Property scrnMnger As SplashScreenManager
 
     ''' <summary>
     ''' Fills every filter list and returns False if any step throws. _reportTble must be set before

@@ -39,23 +39,23 @@ Partial Public Class xtraProStock
         Try
             Select Case cmbValMethod.SelectedIndex
                 Case 0 '-work out method
-                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.F, GARRETRA.Common.Enumerations.CostOf.Purchase, mItemID, cmbComapny.EditValue, _CONN, "", "btrans")
+                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.AVERAGE_COST, GARRETRA.Common.Enumerations.CostOf.PURCHSE, mItemID, cmbComapny.EditValue, _CONN, "", "btrans")
                 Case 1
-                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.L, GARRETRA.Common.Enumerations.CostOf.Purchase, mItemID, cmbComapny.EditValue, _CONN, "", "btrans")
+                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.LIFO, GARRETRA.Common.Enumerations.CostOf.PURCHSE, mItemID, cmbComapny.EditValue, _CONN, "", "btrans")
                 Case 2
-                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.H, GARRETRA.Common.Enumerations.CostOf.Purchase, mItemID, cmbComapny.EditValue, _CONN, "", "btrans")
+                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.FIFO, GARRETRA.Common.Enumerations.CostOf.PURCHSE, mItemID, cmbComapny.EditValue, _CONN, "", "btrans")
                 Case 3
-                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.A, GARRETRA.Common.Enumerations.CostOf.Purchase, mItemID, cmbComapny.EditValue, _CONN, "", "btrans")
+                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.LOWER_COST, GARRETRA.Common.Enumerations.CostOf.PURCHSE, mItemID, cmbComapny.EditValue, _CONN, "", "btrans")
                 ' Only cases 4 and 6 pass the source menus and switch between ctrans and btrans
                 ' via CHK_CHALLAN. The other cases always use btrans with an empty source.
                 Case 4 '-sales/op stock
-                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.I, GARRETRA.Common.Enumerations.CostOf.Purchase, mItemID, cmbComapny.EditValue, _CONN, CMB_SORCE_MNU.EditValue, IIf(CHK_CHALLAN.Checked, "ctrans", "btrans"))
-                ' Cases 5 and 6 use the same cost method and differ only in source menus and
-                ' table.
+                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.HIGHER_COST, GARRETRA.Common.Enumerations.CostOf.PURCHSE, mItemID, cmbComapny.EditValue, _CONN, CMB_SORCE_MNU.EditValue, IIf(CHK_CHALLAN.Checked, "ctrans", "btrans"))
+                ' Each case takes the method at its place in cmbValMethod's list (AVERAGE COST, LIFO,
+                ' FIFO, LOWER COST, HIGHER COST, MASTER COST, LAST COST).
                 Case 5
-                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.N, GARRETRA.Common.Enumerations.CostOf.Purchase, mItemID, cmbComapny.EditValue, _CONN, "", "btrans")
+                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.MASTER_COST, GARRETRA.Common.Enumerations.CostOf.PURCHSE, mItemID, cmbComapny.EditValue, _CONN, "", "btrans")
                 Case 6
-                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.N, GARRETRA.Common.Enumerations.CostOf.Purchase, mItemID, cmbComapny.EditValue, _CONN, CMB_SORCE_MNU.EditValue, IIf(CHK_CHALLAN.Checked, "ctrans", "btrans"))
+                    GetRate = _COMN_FUNC.GetProductCost(GARRETRA.Common.Enumerations.CostMethod.LAST_COST, GARRETRA.Common.Enumerations.CostOf.PURCHSE, mItemID, cmbComapny.EditValue, _CONN, CMB_SORCE_MNU.EditValue, IIf(CHK_CHALLAN.Checked, "ctrans", "btrans"))
             End Select
         Catch ex As Exception
             ' After the message, a failed lookup values the item at 0.

@@ -18,27 +18,27 @@ Partial Public Class xtraProStockDetail
         InitializeComponent()
 
         ' These are placeholder values until xShow supplies the real company, tag, user and path.
-        COMPANYID = 0
-        REP_TAG = 0
-        USERID = 0
-        REPX_PATH = ""
-        LOADSAVEDCTRLDATA = False
+        _COMPANYID = 0
+        _REP_TAG = 0
+        _USERID = 0
+        _REPX_PATH = ""
+        _LOADSAVEDCTRLDATA = False
         ' The table starts empty rather than Nothing.
-        reportTble = New DataTable
+        _reportTble = New DataTable
 
-        COMN_CTRLS = New GARRETRA.Common.ControlBindings
-        COMN_FUNC = New GARRETRA.Common.comfunc()
-        validator = New GARRETRA.Validators.verify
+        _COMN_CTRLS = New GARRETRA.Common.ControlBindings
+        _COMN_FUNC = New GARRETRA.Common.comfunc()
+        _validator = New GARRETRA.Validators.verify
         ' databasename only selects which database the Fetch service builds the connection string
         ' for.
-        Services = New RaldaDor.Services.Fetch(databasename)
+        _Services = New RaldaDor.Services.Fetch(databasename)
 
-        CONN = New MySql.Data.MySqlClient.MySqlConnection(Services.GetConnectionString)
+        _CONN = New MySql.Data.MySqlClient.MySqlConnection(_Services.GetConnectionString)
 
         ' The connection is opened here and stays open for the form's lifetime, because xShow uses
         ' CONN to restore the saved choices. If it cannot be opened, the constructor throws and no
         ' form is created.
-        Me.CONN.Open()
+        Me._CONN.Open()
 
     End Sub
 
@@ -53,11 +53,11 @@ Partial Public Class xtraProStockDetail
 
         ' WinForms throws an ArgumentException if parant is not an MDI container.
         Me.MdiParent = parant
-        REPX_PATH = pRepFilePath
-        COMPANYID = pCompanyID
-        REPX_FILE = pFormatFile
-        REP_TAG = MenuTag
-        Me.USERID = userid
+        _REPX_PATH = pRepFilePath
+        _COMPANYID = pCompanyID
+        _REPX_FILE = pFormatFile
+        _REP_TAG = MenuTag
+        Me._USERID = userid
 
         ' A blank or whitespace-only format name falls back to the plain title. For example,
         ' "Summary" gives "Detailed Stock - Summary". Passing Nothing would throw at Trim.
@@ -72,13 +72,13 @@ Partial Public Class xtraProStockDetail
 
         ' The flag is True only while the controls are set up and the saved choices are restored,
         ' and it is reset before the form is shown.
-        LOADSAVEDCTRLDATA = True
+        _LOADSAVEDCTRLDATA = True
         Call SetCtrls()
         ' This relies on REP_TAG, REPX_FILE and USERID assigned above, so those assignments must
         ' come first. SetCtrls runs before it, so the saved choices apply to the controls as
         ' SetCtrls leaves them.
-        COMN_FUNC.GetWinRepCtrlData(layoutMainCtrl, REP_TAG, REPX_FILE, CONN, Me.USERID)
-        LOADSAVEDCTRLDATA = False
+        _COMN_FUNC.GetWinRepCtrlData(layoutMainCtrl, _REP_TAG, _REPX_FILE, _CONN, Me._USERID)
+        _LOADSAVEDCTRLDATA = False
         ' Showing only after the restore means the form first appears with the saved filters
         ' already in place.
         Me.Show()

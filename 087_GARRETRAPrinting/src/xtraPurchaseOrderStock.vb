@@ -78,12 +78,12 @@ Public Class xtraPurchaseOrderStock
             TXT_DT_FROM.Value = _VALIDATOR.GetCompanyPediodStart(_CompanyID, _CONN, 0, "")
             TXT_DT_TO.Value = _VALIDATOR.GetCompanyPediodEnd(_CompanyID, _CONN, 0, "")
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", False, True, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_BOOK, _CONN, ACCOUNTTYPES.PURCHASEORDER, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_ACCOUNT, _CONN, ACCOUNTTYPES.SUNDRY, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_BOOK, _CONN, ACCOUNTTYPES.BILL_BOOKS, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_ACCOUNT, _CONN, ACCOUNTTYPES.ALL, "")
             Me._CTRLBNDING.SetItemCheckedCmbList(Me.CMB_ITEMS, Me._CONN, "")
 
             'Create Printer object
-            _OBJPRINT = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.XTRAPURCHASEORDERSTOCK, 0, 0, _CompanyID)
+            _OBJPRINT = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.PURCHASEORDERSTOCK_REPORT, 0, 0, _CompanyID)
             'Apply Initial Variables
             _OBJPRINT.ReportParamTitle = TXT_REP_TITLE.Text
             _OBJPRINT.ReportParamSelectedCompanies = CMB_COMPANY.EditValue.ToString
@@ -141,7 +141,7 @@ Public Class xtraPurchaseOrderStock
     Private Sub BTN_PREVIEW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_PREVIEW.Click
         If TABCTRL.SelectedTabPageIndex = 0 Then
 
-            _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.XTRAPURCHASEORDERSTOCK, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.STOCK_PURCHAE_ORDER, 0, 0, _CompanyID)
             'Reset Email Subject & Body
             _Printer.ReportEmailBody = " "
             _Printer.ReportEmailSubject = " "
@@ -159,7 +159,7 @@ Public Class xtraPurchaseOrderStock
             _Printer.ReportParamSelectedCompanies = CMB_COMPANY.EditValue.ToString
             _Printer.ReportParamEntryDateWise = False
             _Printer.ReportParamChildTable = IIf(CHK_COMP_CHLN.Checked, "ctrans", "btrans")
-            If _Printer.ReportPrint(Me.MdiParent, PrintMethod.DXPREVIEW, SASPREVIEW, True, 1) Then
+            If _Printer.ReportPrint(Me.MdiParent, PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 _COMNFUNC.SetWinRepCtrlData(layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1
                 SASPREVIEW.Focus()

@@ -79,9 +79,9 @@ Public Class xtraRetailPartyItemStock
             _CTRLBNDING.SetAccountCheckedCmbList(Me.CMB_PARTY, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.OTHERS, "")
             _CTRLBNDING.SetCityCheckedComboList(Me.CMB_CITY, _CONN)
             _CTRLBNDING.SetItemCheckedCmbList(Me.CMB_PRODUCTS, _CONN, "")
-            _CTRLBNDING.SetMenuCheckedCmbList(Me.CMB_MENUS, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.INVOICE, _UserID, False, False)
+            _CTRLBNDING.SetMenuCheckedCmbList(Me.CMB_MENUS, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.SALESONLY, _UserID, False, False)
 
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.PARTYITEMSTOCK_BARCODE, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.PARTY_ITEMWISE_STOCK, 0, 0, _CompanyID)
 
             _Printer.ReportParamTitle = Me.TXT_REP_TITLE.Text
             _Printer.ReportParamPeriod = GetPeriod()
@@ -143,7 +143,7 @@ Public Class xtraRetailPartyItemStock
     Private Sub BTN_PREVIEW_Click(sender As Object, e As EventArgs) Handles BTN_PREVIEW.Click
         If TABCTRL.SelectedTabPageIndex = 0 Then
 
-            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.PARTYITEMSTOCK_BARCODE, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.PARTYITMSTOC, 0, 0, _CompanyID)
 
             _Printer.ReportEmailBody = " "
             _Printer.ReportEmailSubject = " "
@@ -183,7 +183,7 @@ Public Class xtraRetailPartyItemStock
 
             _Printer.ReportParamSelectedCompanies = Me.CMB_COMPANY.EditValue.ToString
 
-            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.LOAD_DATA_AND_PREVIEW_IN_WINDOW, Me.SASPREVIEW, True, 1) = True Then
+            If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, Me.SASPREVIEW, True, 1) = True Then
 
                 _COMNFUNC.SetWinRepCtrlData(Me.layoutMainCtrl, _REPTAG, Me.CMB_LAYOUT.Text, _UserID, _CONN, False)
 

@@ -92,7 +92,7 @@ Public Class xtraSalesOrderStock
             _CTRLBNDING.SetAccountCheckedCmbList(CMB_ACCOUNT, _CONN, ACCOUNTTYPES.ALL, "")
             _CTRLBNDING.SetItemCheckedCmbList(CMB_ITEMS, _CONN, "")
             _CTRLBNDING.SetMenuCheckedComboList(CKCMB_MENU, _CONN)
-            _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.SALESORDERTOCK, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.SALESORDERSTOCK_REPORT, 0, 0, _CompanyID)
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
             ' Read only after SetCompanyCheckedCmbList has filled the list. The schema must be
             ' loaded before SetConditionComboboxes and before any condition change handler runs.
@@ -163,7 +163,7 @@ Public Class xtraSalesOrderStock
     Private Sub BTN_PREVIEW_Click(sender As Object, e As EventArgs) Handles BTN_PREVIEW.Click
         ' F5 on the preview page is ignored.
         If (TABCTRL.SelectedTabPageIndex = 0) Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.SALESORDERTOCK, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.STOCK_SALES_ORDER, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = " "
             _Printer.ReportEmailSubject = " "
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -180,7 +180,7 @@ Public Class xtraSalesOrderStock
             _Printer.ReportParamEntryDateWise = False
             ' Control values are saved and the preview tab is shown only when printing succeeds.
             ' On failure the user stays on the criteria page.
-            If (_Printer.ReportPrint(Me.MdiParent, PrintMethod.DIRECT_DESIGNED_PRINT, SASPREVIEW, True, 1)) Then
+            If (_Printer.ReportPrint(Me.MdiParent, PrintMethod.PrintPreview, SASPREVIEW, True, 1)) Then
                 _COMNFUNC.SetWinRepCtrlData(Me.layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1
                 SASPREVIEW.Focus()

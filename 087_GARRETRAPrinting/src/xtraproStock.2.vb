@@ -86,9 +86,9 @@ Partial Public Class xtraProStock
 
             _COMN_CTRLS.SetItemCheckedCmbList(cmbProduct, _CONN)
             _COMN_CTRLS.SetCompanyCheckedCmbList(cmbComapny, Me._COMPANYID, _CONN, _USERID)
-            _COMN_CTRLS.SetMenuCheckedCmbList(cmbMenus, _CONN, MENUTYPES.Sales, _USERID)
-            _COMN_CTRLS.SetMenuCheckedCmbList(CMB_SORCE_MNU, _CONN, MENUTYPES.Purchases, _USERID)
-            _COMN_CTRLS.SetAccountCheckedCmbList(cmbBook, _CONN, ACCOUNTTYPES.InventoryAsset)
+            _COMN_CTRLS.SetMenuCheckedCmbList(cmbMenus, _CONN, MENUTYPES.SALESONLY, _USERID)
+            _COMN_CTRLS.SetMenuCheckedCmbList(CMB_SORCE_MNU, _CONN, MENUTYPES.PURCHASEONLY, _USERID)
+            _COMN_CTRLS.SetAccountCheckedCmbList(cmbBook, _CONN, ACCOUNTTYPES.BILL_BOOKS)
             _COMN_CTRLS.SetItemSubGroupCheckedCombo(Me.cmbItmGrp, _CONN)
             _COMN_CTRLS.SetItemDescriptionCheckedCmbList(CHK_DESC2, _CONN)
             'set layout combols

@@ -253,7 +253,7 @@ Namespace DevExpress.XtraEditors.Repository
     End Class
 
     Public Class RepositoryItemCheckedComboBoxEdit
-        Inherits RepositoryItemPopupBase
+        Inherits RepositoryItemPopupContainerEdit
         Private _ds As Object
         Private _display As String = ""
         Private _value As String = ""

@@ -1,0 +1,165 @@
+Imports System.Reflection
+Imports MySql.Data.MySqlClient
+Imports Xunit
+
+''' <summary>
+''' The account master (074 GARRETRA.Masters.xtraMaster, Masters > Accounts > Account): an account
+''' saved through the form's own SaveMaster (save_accountmaster / edit_accountmaster of table.sql)
+''' into a scratch year database loaded from table.sql, reloaded into the form and changed; and the
+''' entry rules of ValidateEntry. MariaDB 127.0.0.1:3310 (db.sh) and the mysql client are needed;
+''' message boxes are closed by a timer.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class Masters074Tests
+
+    Private Const ServerText As String = "server=127.0.0.1;port=3310;user id=root;password=;SslMode=none;"
+    Private Const Db As String = "garretra_m74acmaster"
+
+    Private Shared Function DatabaseFile(ByVal name As String) As String
+        Dim dir As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While dir IsNot Nothing
+            Dim f As String = IO.Path.Combine(dir.FullName, "105_CaldaTix", "src", "Database", name)
+            If IO.File.Exists(f) Then Return f
+            dir = dir.Parent
+        End While
+        Throw New IO.FileNotFoundException(name)
+    End Function
+
+    Friend Shared Sub Exec(ByVal sql As String)
+        Using c As New MySqlConnection(ServerText)
+            c.Open()
+            Using cmd As New MySqlCommand(sql, c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Friend Shared Function Table(ByVal sql As String, Optional ByVal database As String = Db) As DataTable
+        Dim dt As New DataTable
+        Using da As New MySqlDataAdapter(sql, ServerText & "database=" & database)
+            da.Fill(dt)
+        End Using
+        Return dt
+    End Function
+
+    ''' <summary>A year database made from table.sql the way table.bat loads it.</summary>
+    Friend Shared Sub NewYearDatabase(Optional ByVal database As String = Db)
+        Exec("DROP DATABASE IF EXISTS " & database & "; CREATE DATABASE " & database & ";")
+        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & database)
+        psi.UseShellExecute = False
+        psi.RedirectStandardInput = True
+        psi.RedirectStandardError = True
+        Using p As Process = Process.Start(psi)
+            p.StandardInput.Write(IO.File.ReadAllText(DatabaseFile("table.sql")))
+            p.StandardInput.Close()
+            Dim err As String = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            Assert.True(p.ExitCode = 0, "table.sql does not load: " & err)
+        End Using
+        Exec("INSERT INTO " & database & ".acgroupmaster (trnasid,acgpname,acgptype) VALUES (1,'SUNDRY DEBTORS',3);")
+    End Sub
+
+    Friend Shared Function CloseDialogsSoon() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal Then f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Friend Shared Function Member(ByVal o As Object, ByVal name As String) As Object
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Dim p As PropertyInfo = o.GetType.GetProperty(name, flags)
+        If p IsNot Nothing Then Return p.GetValue(o)
+        Return o.GetType.GetField(name, flags).GetValue(o)
+    End Function
+
+    Friend Shared Function Run(ByVal o As Object, ByVal name As String, ParamArray args As Object()) As Object
+        Return o.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(o, args)
+    End Function
+
+    Private Shared Function Save(ByVal f As GARRETRA.Masters.xtraMaster, ByRef id As Integer) As Boolean
+        Dim args As Object() = {0}
+        Dim ok As Boolean = CBool(Run(f, "SaveMaster", args))
+        id = CInt(args(0))
+        Return ok
+    End Function
+
+    <Fact>
+    Public Sub AccountIsSavedReloadedAndChangedThroughTheAccountMaster()
+        NewYearDatabase()
+        Try
+            Using CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.xtraMaster(Db)
+                    f.ShowGUI(Nothing, 1, 1, "TRADERS", "2024-2025")
+                    Dim name As DevExpress.XtraEditors.TextEdit = CType(Member(f, "TXT_ACCOUNT"), DevExpress.XtraEditors.TextEdit)
+                    Dim grp As DevExpress.XtraEditors.ComboBoxEdit = CType(Member(f, "CMB_ACGRP"), DevExpress.XtraEditors.ComboBoxEdit)
+                    Dim types As DevExpress.XtraEditors.ComboBoxEdit = CType(Member(f, "CMB_AC_TYPES"), DevExpress.XtraEditors.ComboBoxEdit)
+                    name.Text = "Ram Traders"
+                    grp.Text = "SUNDRY DEBTORS"
+                    CType(Member(f, "CMB_STATE"), DevExpress.XtraEditors.ComboBoxEdit).Text = "GUJARAT"
+                    types.SelectedIndex = types.Properties.Items.IndexOf("SALES [SALE]")
+                    Assert.True(CBool(Run(f, "ValidateEntry")))
+
+                    Dim id As Integer
+                    Assert.True(Save(f, id))
+                    Assert.True(id > 0)
+                    Dim row As DataRow = Table("select acname,ac_tr_type,acstate,actypegrpid from accountmaster where trnasid=" & id).Rows(0)
+                    Assert.Equal("RAM TRADERS", row("acname").ToString.ToUpper)
+                    Assert.Equal("SALE", row("ac_tr_type").ToString)
+                    Assert.Equal(24, CInt(row("acstate")))
+                    Assert.Equal(1, CInt(row("actypegrpid")))
+
+                    ' Reloaded into a cleared form, then changed: the same row is edited, no new one.
+                    Run(f, "ClearCtrls")
+                    Assert.True(CBool(Run(f, "LoadAccountMasterData", id)))
+                    Assert.Equal("RAM TRADERS", name.Text.ToUpper)
+                    Assert.Equal("SALES [SALE]", types.Text)
+                    name.Text = "RAM TRADERS SURAT"
+                    Dim sameID As Integer
+                    Assert.True(Save(f, sameID))
+                    Assert.Equal(id, sameID)
+                    Dim rows As DataTable = Table("select acname from accountmaster")
+                    Assert.Equal(1, rows.Rows.Count)
+                    Assert.Equal("RAM TRADERS SURAT", rows.Rows(0)("acname").ToString.ToUpper)
+                End Using
+            End Using
+        Finally
+            Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EntryIsRefusedWithoutAKnownGroupOrForADebtorWithoutState()
+        NewYearDatabase()
+        Try
+            Using CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.xtraMaster(Db)
+                    f.ShowGUI(Nothing, 1, 1, "TRADERS", "2024-2025")
+                    Dim grp As DevExpress.XtraEditors.ComboBoxEdit = CType(Member(f, "CMB_ACGRP"), DevExpress.XtraEditors.ComboBoxEdit)
+                    Dim types As DevExpress.XtraEditors.ComboBoxEdit = CType(Member(f, "CMB_AC_TYPES"), DevExpress.XtraEditors.ComboBoxEdit)
+                    Dim state As DevExpress.XtraEditors.ComboBoxEdit = CType(Member(f, "CMB_STATE"), DevExpress.XtraEditors.ComboBoxEdit)
+                    CType(Member(f, "TXT_ACCOUNT"), DevExpress.XtraEditors.TextEdit).Text = "SHYAM"
+                    grp.Text = "NO SUCH GROUP"
+                    state.Text = "GUJARAT"
+                    Assert.False(CBool(Run(f, "ValidateEntry")))
+                    ' A group typed that is not in acgroupmaster is not added by the check.
+                    Assert.Equal(0, Table("select * from acgroupmaster where acgpname='NO SUCH GROUP'").Rows.Count)
+
+                    grp.Text = "SUNDRY DEBTORS"
+                    types.SelectedIndex = types.Properties.Items.IndexOf("SALES [SALE]")
+                    state.Text = ""
+                    Assert.False(CBool(Run(f, "ValidateEntry")))
+                    ' Other types (here OTHERS) need no state.
+                    types.SelectedIndex = types.Properties.Items.IndexOf("OTHERS [OTHR]")
+                    Assert.True(CBool(Run(f, "ValidateEntry")))
+                End Using
+            End Using
+        Finally
+            Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+End Class

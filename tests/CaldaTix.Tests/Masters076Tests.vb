@@ -1,0 +1,65 @@
+Imports System.Reflection
+Imports C1.Win.C1FlexGrid
+Imports Xunit
+Imports H = CaldaTix.Tests.Masters074Tests
+
+''' <summary>
+''' The area master (076 GARRETRA.Masters.xtraAreaMst, Masters > Others > Area): areas typed into
+''' the grid are saved on AfterEdit and renamed in place, a name already in the grid is refused,
+''' and merging areas moves their accounts to the first one and drops the others. Scratch year
+''' database from table.sql as in Masters074Tests.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class Masters076Tests
+
+    Private Const Db As String = "garretra_m76area"
+
+    Private Shared Function Col(ByVal f As Object, ByVal cols As String, ByVal name As String) As Integer
+        Dim s As Object = H.Member(f, cols)
+        Return CInt(s.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(s))
+    End Function
+
+    Private Shared Sub Enter(ByVal f As Object, ByVal grid As C1FlexGrid, ByVal row As Integer, ByVal area As Integer, ByVal text As String)
+        grid(row, area) = text
+        H.Run(f, "FLX_AfterEdit", grid, New RowColEventArgs(row, area))
+    End Sub
+
+    <Fact>
+    Public Sub AreasAreSavedFromTheGrid_DuplicateRefused_MergeMovesAccounts()
+        H.NewYearDatabase(Db)
+        Try
+            Using H.CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.xtraAreaMst(Db)
+                    f.XShow(Nothing)
+                    Dim grid As C1FlexGrid = CType(H.Member(f, "FLX"), C1FlexGrid)
+                    Dim area As Integer = Col(f, "_FlxCol", "area")
+                    Enter(f, grid, 1, area, "ring road")
+                    Enter(f, grid, 2, area, "Varachha")
+                    Enter(f, grid, 3, area, "RING ROAD")
+                    Assert.Equal(New String() {"RING ROAD", "VARACHHA"},
+                                 H.Table("select areaname from areamaster order by trnasid", Db).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
+                    ' Renaming row 2 updates its row, no new one.
+                    Enter(f, grid, 2, area, "Varachha Road")
+                    Assert.Equal(2, H.Table("select * from areamaster", Db).Rows.Count)
+                    Assert.Equal("VARACHHA ROAD", H.Table("select areaname from areamaster where trnasid=2", Db).Rows(0)(0).ToString)
+
+                    H.Exec("INSERT INTO " & Db & ".accountmaster (trnasid,acname,areacode) VALUES (1,'A',1),(2,'B',2);")
+                    H.Run(f, "LoadAreaMaster", "")
+                    Dim mer As C1FlexGrid = CType(H.Member(f, "FLX_MER_GRD"), C1FlexGrid)
+                    Dim sel As Integer = Col(f, "_flxmCol", "sel")
+                    mer.SetCellCheck(1, sel, CheckEnum.Checked)
+                    mer.SetCellCheck(2, sel, CheckEnum.Checked)
+                    CType(H.Member(f, "TXT_AREA_NAME"), DevExpress.XtraEditors.TextEdit).Text = "city"
+                    Assert.True(CBool(H.Run(f, "MergeArea")))
+                    Dim areas As DataTable = H.Table("select trnasid,areaname from areamaster", Db)
+                    Assert.Equal(1, areas.Rows.Count)
+                    Assert.Equal("CITY", areas.Rows(0)("areaname").ToString)
+                    Dim kept As Integer = CInt(areas.Rows(0)("trnasid"))
+                    Assert.Equal(2, H.Table("select * from accountmaster where areacode=" & kept, Db).Rows.Count)
+                End Using
+            End Using
+        Finally
+            H.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+End Class
