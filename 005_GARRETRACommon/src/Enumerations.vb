@@ -91,6 +91,8 @@ Public Module Enumerations
         EINVOICE
         Registers = BILL_TRANS
         TRANS_ENTRY_MENUS = BILL_TRANS
+        ' The mill pending list (082) names the mill outward menus so.
+        OUTWARD = MILL_OUTWARDS
     End Enum
     Public Enum AC_TR_TYPES
         PURC
@@ -182,6 +184,14 @@ Public Module Enumerations
         GSTAccounts = VAT
         TDSONSALE = TDS
         TCSONSALE = TCS
+        ' The names that the printing part (082) gives these account types.
+        AC_TYP_SUPP = CREDITORS
+        AC_TYP_CUST = DEBTORS
+        AC_TYP_SUB_BR = BROKER
+        AGENT = BROKER
+        AP = BROKER
+        debitcreditmemo = BILL_BOOKS
+        locals = ALL
     End Enum
 
 
@@ -347,6 +357,18 @@ Public Module Enumerations
         BANKSLIP
         VOUCHER
         CHEQUE
+        ' The names that the printing part (082) gives these options: the print dialog's choices are
+        ' 0 bank slip, 1 voucher, 2 cheque.
+        BANKSLIP_116MM = BANKSLIP
+        PAYMENTBANKSLIP = BANKSLIP
+        RECEIPTS = BANKSLIP
+        CASHCHEQUEVOUCHER = VOUCHER
+        RECVOUCHER = VOUCHER
+        PAYMENTVOUCHER = CHEQUE
+        PAYMENTCHEQUE = CHEQUE
+        UNDETERMINED = NONE
+        [Nothing] = NONE
+        PO_DEFAULT = NONE
     End Enum
     ''' <summary>
     ''' This list is long and purely positional: INVOICE is 0, SALECHALLAN 1, and so on to
@@ -615,6 +637,68 @@ Public Module Enumerations
         stockmonthwise_kolkata
         PrintGstInputOutput
         PaymentDetails
+        ' The names that the printing part (082: frmPreview, printddialogfrm, GetData) gives the models
+        ' above; each stands for the same model, so a caller's number (e.g. 8 for a mill inward
+        ' challan) reaches the same print.
+        SALE_INVOICE = INVOICE
+        SALESINVOICE = INVOICE
+        PATIENT_CARD = PATIENTCARD
+        DIAGNOSISSLIP = DIAGNOSIS
+        JOBWORKCHLN_INWD = JOBCHALLAN
+        JOBWORKCHLN_OUTWD = JOBINWARD
+        JOBINWARDCHALLAN = JOBINWARD
+        REGULAR_CHALLAN = SALECHALLAN
+        SALECHALAN = SALECHALLAN
+        SALE_CHALLAN = SALECHALLAN
+        Sales_Challan = SALECHALLAN
+        CHALLAN = SALECHALLAN
+        CashPayment = PAYMENTPRNT
+        PAYMENT = PAYMENTPRNT
+        CASH_RECEIPT = RECEIPTPRNT
+        REVCEIPTS = RECEIPTPRNT
+        LEDGER_STATEMENT = LEDGER
+        PACKING_SLIP = PACKINGSLIP
+        SalesRetrun = SALESRETURN
+        sReturn = SALESRETURN
+        PurchaseRetrun = PURCHASERETURN
+        pReturn = PURCHASERETURN
+        Miil_Inward_Challan = MILLINWARD
+        Miil_Outward_Challan = MILLCHALLAN
+        MillOutward = MILLCHALLAN
+        MILKCHALAN = MILLCHALLAN
+        Sales_Challan_Taka = SALECHALLAN_TAKA
+        SMChalan = SALECHALLAN_TAKA
+        RETAILER_BARCODE = RETAIL_BARCODE
+        BARCODE = RETAIL_BARCODE
+        AgainstPaymentVher = AG_PAY_VHER
+        AGPAYVHER = AG_PAY_VHER
+        ag_payvher = AG_PAY_VHER
+        CashPaymentWithPart = PAYMENTPRNT_WITHPART
+        PAYVHWITHPART = PAYMENTPRNT_WITHPART
+        CashReceiptWithPart = RECEIPTPRNT_WITHPART
+        PURCHASE_ORDER = PURCHASEORDER
+        PORDERS = PURCHASEORDER
+        SALES_ORDER = SALEORDER
+        SALE_ORDER = SALEORDER
+        ORDERS = SALEORDER
+        AgainstPaymentVher_SINGLESIDE = AG_PAY_VHER_SINGLE_SIDE
+        AG_SNGLSIDE = AG_PAY_VHER_SINGLE_SIDE
+        ag_payvher_sngl_side = AG_PAY_VHER_SINGLE_SIDE
+        PURCHASE_GREY_INVOICE = GREYPBILL
+        GREYPURCHASEBIL = GREYPBILL
+        CUTTING_VOUCHER = CUTTING
+        CUTTINGEVOUCHER = CUTTING
+        MULTIJOURNAL = MULTI_JRNL_VH
+        PURCHASE_GREY_RETURN = GREYPRETURN
+        JOBWORKINVOICE = JOBINVOICE
+        ' Models of 082 with no model above (after the last numbered model, so no number moves).
+        REGULAR_SERVICE_CHALLAN = PaymentDetails + 1
+        REGULAR_ROUTE_CHALLAN
+        PROFORMA_INVOICE
+        PURCHASEINVOICE
+        PURCHASECHALAN
+        HOLDCHALAN
+        JOBCARD
     End Enum
 
     Public Enum CostMethod
@@ -754,6 +838,8 @@ Public Module Enumerations
         SERVICE_TAX_RATE
         EnableGroupApplicableCustomer
         AD_AgenecyAdj
+        AgPendlstDays
+        IsExternalStudentDB
     End Enum
     Public Enum ProductManageMode
         NORMAL

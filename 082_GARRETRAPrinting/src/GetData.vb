@@ -523,7 +523,7 @@ Public Class GetData
         End Try
     End Sub
 
-    Public Sub GetReceiptPaymentVoucherData(ByRef pdSet As DataSet, ByVal pvhid As Integer, myCONN As MySqlConnection, ByRef xmlPath As String)
+    Public Sub GetReceiptPaymentVoucherData(ByRef pdSet As DataSet, ByVal pvhid As Integer, myCONN As MySqlConnection, Optional ByRef xmlPath As String = "")
         Dim crvdstbl As DataTable = New DataTable("RECPAYVOHER")
         Try
             xmlPath = _INV_XML_PATH

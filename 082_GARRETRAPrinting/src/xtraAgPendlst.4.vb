@@ -84,8 +84,8 @@ Partial Public Class xtraAgPendlst
                 End If
 
                 If cmbCustmrGrp.Text.Trim.Length > 0 Then
-                    ST_SELQRY = ST_SELQRY & " AND (CUST.TrnasID IN (" & GetPartyGroupIDs(cmbCustmrGrp.EditValue, _CONN) & ")) "
-                    ST_FRDCHQSELQRY = ST_FRDCHQSELQRY & " AND (CUST.TrnasID IN (" & GetPartyGroupIDs(cmbCustmrGrp.EditValue, _CONN) & ")) "
+                    ST_SELQRY = ST_SELQRY & " AND (CUST.TrnasID IN (" & common.GetPartyGroupIDs(cmbCustmrGrp.EditValue, _CONN) & ")) "
+                    ST_FRDCHQSELQRY = ST_FRDCHQSELQRY & " AND (CUST.TrnasID IN (" & common.GetPartyGroupIDs(cmbCustmrGrp.EditValue, _CONN) & ")) "
                 End If
                 If CMB_CUST_CITY.Text.Trim.Length > 0 Then
                     ST_SELQRY = ST_SELQRY & " AND (CUST.CityCode IN (" & CMB_CUST_CITY.EditValue & ")) "
@@ -105,8 +105,8 @@ Partial Public Class xtraAgPendlst
                 End If
 
                 If cmbSupplrGrp.Text.Trim.Length > 0 Then
-                    ST_SELQRY = ST_SELQRY & " AND (SUPP.TrnasID IN (" & GetPartyGroupIDs(cmbSupplrGrp.EditValue, _CONN) & ")) "
-                    ST_FRDCHQSELQRY = ST_FRDCHQSELQRY & " AND (SUPP.TrnasID IN (" & GetPartyGroupIDs(cmbSupplrGrp.EditValue, _CONN) & ")) "
+                    ST_SELQRY = ST_SELQRY & " AND (SUPP.TrnasID IN (" & common.GetPartyGroupIDs(cmbSupplrGrp.EditValue, _CONN) & ")) "
+                    ST_FRDCHQSELQRY = ST_FRDCHQSELQRY & " AND (SUPP.TrnasID IN (" & common.GetPartyGroupIDs(cmbSupplrGrp.EditValue, _CONN) & ")) "
                 End If
 
                 If CMB_SUPP_CITY.Text.Trim.Length > 0 Then

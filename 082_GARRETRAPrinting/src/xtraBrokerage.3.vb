@@ -23,7 +23,7 @@ Partial Public Class xtraBrokerage
     ''' </summary>
     Private Function PropulatePendingReport() As DataTable
         PropulatePendingReport = New DataTable("BROKLIST")
-        Dim SQL As New GetData(AddressOf _Services.GetDBPrefix)
+        Dim SQL As New GetData(_Services.GetDBPrefix)
         Dim dst As New DataTable
         Dim dstForm As New DataTable
         Dim drow As DataRow

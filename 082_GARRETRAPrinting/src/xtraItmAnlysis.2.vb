@@ -12,7 +12,7 @@ Partial Public Class xtraItmAnlysis
 
     Private Function PropulatePendingReport() As DataTable
         Dim dtMain As New DataTable("ITMALYSIS")
-        Dim GetD As GetData = New GetData(AddressOf _Services.GetDBPrefix)
+        Dim GetD As GetData = New GetData(_Services.GetDBPrefix)
         Dim dt As DataTable = New DataTable()
         Dim dtHeader As DataTable = New DataTable()
         Dim drNew As DataRow

@@ -18,17 +18,17 @@ Partial Public Class xtraMillPendlst
             ' dd/MM/yyyy, the form GetInwardDetails parses.
             Me.mskfrmDt.Text = Me.validator.GetCompanyPediodStart(Me._COMPANYID, Me._CONN, 0)
             Me.mskTodt.Text = Now.Date.ToString("dd/MM/yyyy")
-            Me.common.SetMenuCheckedCmbList(Me.CMB_MENU, Me._CONN, MENUTYPES.OUTWARD, Me._USERID, strVGrp:="MILL")
+            Me.common.SetMenuCheckedCmbList(Me.CMB_MENU, Me._CONN, MENUTYPES.OUTWARD, Me._USERID)
             Me.common.SetAccountCheckedCmbList(Me.CMB_BOOK, Me._CONN, ACCOUNTTYPES.debitcreditmemo)
             Me.common.SetAccountCheckedComboList(Me.cmbAccounts, ACCOUNTTYPES.locals, Me._COMPANYID, Me._CONN)
-            Me.common.SetCompanyCheckedCmbList(Me.cmbCompany, Me._COMPANYID, Me._CONN, Me._USERID, showAll:=True)
+            Me.common.SetCompanyCheckedCmbList(Me.cmbCompany, Me._COMPANYID, Me._CONN, Me._USERID, SelectAll:=True)
             Me.common.SetDyeingMasterCheckedComboList(Me.CMB_MASTER, Me._CONN)
             Me.common.SetItemCheckedCmbList(Me.CMB_ITEM, Me._CONN)
             'get data table
             Me._ReportTable = New DataTable
             ' This call only supplies column names for the condition lists. Columns containing
             ' "_HEADER" are left out.
-            Me._ReportTable = Me.GetMillData
+            Me._ReportTable = Me.GetMillData(True)
             Me.cmbCondCols1.Properties.BeginUpdate()
             Me.cmbCondCols1.Properties.Items.Clear()
             Me.cmbCondCols2.Properties.BeginUpdate()

@@ -204,7 +204,7 @@ Partial Public Class xtraReconciliation
     Private Sub cmbbnkac_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbbnkac.SelectedIndexChanged
         If Not cmbbnkac.SelectedIndex < 0 Then
             Dim _selItem As ItemData2 = cmbbnkac.SelectedItem
-            cmbbnkac.Tag = _selItem.b
+            cmbbnkac.Tag = _selItem.a
         Else : cmbbnkac.Tag = CInt(0)
         End If
     End Sub
