@@ -271,7 +271,7 @@ Partial Public Class pReturnTaka
 
                                     Call SetVoucherClearance(repeatBillID)
 
-                                    Call _ComnFunc.WriteActionLog(Me.MdiParent, _CompanyID, _UserID, repeatBillID, _mnuType, GARRETRA.Common.Enumerations.LogActions.CreateNew, conn)
+                                    Call _ComnFunc.WriteActionLog(Me.MdiParent, _CompanyID, _UserID, repeatBillID, _mnuType, GARRETRA.Common.Enumerations.LogActions.ADD, conn)
                                     Call PrintCall(repeatBillID, True)
                                     Call RefreshAllData(EumRefresh.ItemList)
                                     Call RefreshExistedBills()

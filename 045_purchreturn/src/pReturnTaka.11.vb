@@ -118,7 +118,7 @@ Partial Public Class pReturnTaka
             Me.Cursor = Cursors.WaitCursor
             ' Existing add/less lines are removed first, so saving again replaces them instead of
             ' adding duplicates.
-            Services.RemoveItemsFromBill(Fetch.RemoveWhatFromBill.addLess, NewBillMasterTransID, _CompanyID, conn, 0)
+            Services.RemoveItemsFromBill(Fetch.RemoveWhatFromBill.AddLessDescriptions, NewBillMasterTransID, _CompanyID, conn, 0)
             Addcmd = conn.CreateCommand
             With Addcmd
                 .CommandTimeout = conn.ConnectionTimeout

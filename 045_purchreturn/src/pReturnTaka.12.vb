@@ -14,7 +14,7 @@ Partial Public Class pReturnTaka
             ShowProcess(True, "Saving Non-Purchase Taka..")
             Application.DoEvents()
             If EditMode Then
-                Services.RemoveItemsFromBill(Fetch.RemoveWhatFromBill.TakaFromBill, pbillid, 0, conn, 0)
+                Services.RemoveItemsFromBill(Fetch.RemoveWhatFromBill.TakaEntries, pbillid, 0, conn, 0)
             End If
 
             Using cmd As New MySqlCommand("insert_takas", conn)

@@ -34,7 +34,7 @@ Partial Public Class pReturnTaka
             ACCOUNT_AUTO_CASTING = IIf(dr.Item("autocating") = "1", True, False)
             REPEAT_PARTY_ACCOUNT = IIf(dr.Item("rep_party_ac") = "1", True, False)
             ROUNDOFF_NET_AMT = IIf(dr.Item("rndoff_net") = "1", True, False)
-            AC_POSTING = validator.get_AccountPostingMode(dr, _mnuType)
+            AC_POSTING = validator.AccountPostingMode(dr, _mnuType)
         Next
 
         ' Display Entry for Template 
