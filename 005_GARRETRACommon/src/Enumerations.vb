@@ -4,6 +4,10 @@
 ''' the end.
 ''' </summary>
 Public Module Enumerations
+    ''' <summary>The menus that the cheque return posts its journal under: 501 is the journal menu.</summary>
+    Public Enum _Menus
+        Journal = 501
+    End Enum
     Public Enum SASMODULES
         ''' <summary>
         ''' for Agency
@@ -369,6 +373,7 @@ Public Module Enumerations
         UNDETERMINED = NONE
         [Nothing] = NONE
         PO_DEFAULT = NONE
+        Duplicate = 3
     End Enum
     ''' <summary>
     ''' This list is long and purely positional: INVOICE is 0, SALECHALLAN 1, and so on to
@@ -699,6 +704,7 @@ Public Module Enumerations
         PURCHASECHALAN
         HOLDCHALAN
         JOBCARD
+        OTRN_OJournal
     End Enum
 
     Public Enum CostMethod

@@ -50,7 +50,7 @@ Public Class XtraALMaster
         Dim dTable As New DataTable
         Dim sqlQry As String = ""
         Try
-            ctrlBinding.SetAccountComboBox(cmbAccounts, ACCOUNTTYPES.none, TextEditStyles.DisableTextEditor, mysqlConn)
+            ctrlBinding.SetAccountComboBox(cmbAccounts, ACCOUNTTYPES.ALL, TextEditStyles.DisableTextEditor, mysqlConn)
             sqlQry = "select * from addless_master order by showorder;"
             dTable = garretraCommon.GetData(sqlQry, mysqlConn, False)
             With cmbSource

@@ -907,13 +907,13 @@ Public Class mnumaster
                             ' 2.
                             Select Case _HEADERID
                                 Case 9
-                                    _mtype = Services.GenerateMenuType(h_inv_outward, RaldaDor.Services.Fetch.MenuForEnum.Trans, CONN)
+                                    _mtype = Services.GenerateMenuType(h_inv_outward, RaldaDor.Services.Fetch.MenuForEnum.Transactions, CONN)
                                 Case 10
-                                    _mtype = Services.GenerateMenuType(h_inv_inward, RaldaDor.Services.Fetch.MenuForEnum.Trans, CONN)
+                                    _mtype = Services.GenerateMenuType(h_inv_inward, RaldaDor.Services.Fetch.MenuForEnum.Transactions, CONN)
                                 Case 11
-                                    _mtype = Services.GenerateMenuType(h_inv_adjmt, RaldaDor.Services.Fetch.MenuForEnum.Trans, CONN)
+                                    _mtype = Services.GenerateMenuType(h_inv_adjmt, RaldaDor.Services.Fetch.MenuForEnum.Transactions, CONN)
                                 Case Else
-                                    _mtype = Services.GenerateMenuType(_HEADERID + 1, RaldaDor.Services.Fetch.MenuForEnum.Trans, CONN)
+                                    _mtype = Services.GenerateMenuType(_HEADERID + 1, RaldaDor.Services.Fetch.MenuForEnum.Transactions, CONN)
                             End Select
                         Else
                             ' Old Menu Point
@@ -941,7 +941,7 @@ Public Class mnumaster
                                     ' NEW MENU POINT
                                     _cmd.Parameters.AddWithValue("pTrnasID", Services.GetMaxNo("menumaster", "TrnasID", "", CONN))
 
-                                    _mtype = Services.GenerateMenuType(CInt(_mcode), RaldaDor.Services.Fetch.MenuForEnum.Inventory, CONN)
+                                    _mtype = Services.GenerateMenuType(CInt(_mcode), RaldaDor.Services.Fetch.MenuForEnum.Inventories, CONN)
                                 Else
                                     ' OLD MENU POINT
                                     _cmd.Parameters.AddWithValue("pTrnasID", PointID)
@@ -952,7 +952,7 @@ Public Class mnumaster
                                     If cmb_TranType.SelectedIndex + 1 = Integer.Parse(Mid(cmb_TranType.Tag.ToString, cmb_TranType.Tag.ToString.Length - 1, 3)) Then
                                         _mtype = CInt(cmb_TranType.Tag)
                                     Else
-                                        _mtype = Services.GenerateMenuType(CInt(_mcode), RaldaDor.Services.Fetch.MenuForEnum.Inventory, CONN)
+                                        _mtype = Services.GenerateMenuType(CInt(_mcode), RaldaDor.Services.Fetch.MenuForEnum.Inventories, CONN)
                                     End If
                                 End If
 
@@ -965,14 +965,14 @@ Public Class mnumaster
                                     ' NEW MENU POINT
                                     _cmd.Parameters.AddWithValue("pTrnasID", Services.GetMaxNo("menumaster", "TrnasID", "", CONN))
 
-                                    _mtype = Services.GenerateMenuType(CInt(_mcode), RaldaDor.Services.Fetch.MenuForEnum.Inventory, CONN)
+                                    _mtype = Services.GenerateMenuType(CInt(_mcode), RaldaDor.Services.Fetch.MenuForEnum.Inventories, CONN)
                                 Else
                                     ' OLD MENU POINT
                                     _cmd.Parameters.AddWithValue("pTrnasID", PointID)
                                     If cmb_TranType.SelectedIndex + 1 = Integer.Parse(Mid(cmb_TranType.Tag.ToString, cmb_TranType.Tag.ToString.Length - 1, 3)) Then
                                         _mtype = CInt(cmb_TranType.Tag)
                                     Else
-                                        _mtype = Services.GenerateMenuType(CInt(_mcode), RaldaDor.Services.Fetch.MenuForEnum.Inventory, CONN)
+                                        _mtype = Services.GenerateMenuType(CInt(_mcode), RaldaDor.Services.Fetch.MenuForEnum.Inventories, CONN)
                                     End If
                                 End If
 
@@ -987,7 +987,7 @@ Public Class mnumaster
                                     ' NEW MENU POINT
                                     _cmd.Parameters.AddWithValue("pTrnasID", Services.GetMaxNo("menumaster", "TrnasID", "", CONN))
 
-                                    _mtype = Services.GenerateMenuType(CInt(_mcode), RaldaDor.Services.Fetch.MenuForEnum.Inventory, CONN)
+                                    _mtype = Services.GenerateMenuType(CInt(_mcode), RaldaDor.Services.Fetch.MenuForEnum.Inventories, CONN)
                                 Else
                                     ' OLD MENU POINT
                                     _cmd.Parameters.AddWithValue("pTrnasID", PointID)

@@ -34,7 +34,7 @@ Partial Public Class xtraCutting
     Private Sub AutoGenerations()
         ' The service returns one semicolon-separated string: voucher number, card number, then an
         ' integer id kept in Me.Tag. Integer.Parse throws if the third part is not a whole number.
-        Dim RTN() As String = _Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.Cutting, _DSERIAL, _MENU_TYPE, _COMPANYID, _CONN, 0).Split(";")
+        Dim RTN() As String = _Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.CuttingReport, _DSERIAL, _MENU_TYPE, _COMPANYID, _CONN, 0).Split(";")
         If RTN.Length > 0 Then
             TXT_VHNO.Text = RTN(0)
             TXT_CARDNO.Text = RTN(1)

@@ -20,7 +20,7 @@ Partial Public Class xtraCutting
             End If
             Me.Cursor = Cursors.WaitCursor
 
-            Using objPrintings As New GARRETRA.Printing.printddialogfrm(Common.Enumerations.PRINTMODEL.CUTTING_REPORT, "")
+            Using objPrintings As New GARRETRA.Printing.printddialogfrm(Common.Enumerations.PRINTMODEL.CUTTING, "")
                 objPrintings.ShowMeNow(Me.MdiParent, _MENU_TYPE, _COMPANYID, _AC_YEAR, Nothing)
                 ' The preview form is built only when the print dialog was not cancelled. Layout,
                 ' copies and printer come from that dialog.
@@ -33,7 +33,7 @@ Partial Public Class xtraCutting
                     frm.ReportLayout = objPrintings.ReportLayOut
                     frm.Copies = objPrintings.Copies
                     frm.PrinterName = objPrintings.PrinterName
-                    If frm.Print(Me.MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.CUTTING_REPORT, Common.Enumerations.PRINTOPTION.MULTIPLE, _CONN, Nothing, "", 0, 0, 0, False, "btrans", False) Then
+                    If frm.Print(Me.MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.CUTTING, Common.Enumerations.PRINTOPTION.MULTIPLE, _CONN, Nothing, "", 0, 0, 0, False, "btrans", False) Then
 
                     End If
                 End If

@@ -110,7 +110,7 @@ Partial Public Class XtraGenerateChallan
             driveSerial = sysmanage.DriveInformation.GetDriveSerialNumber("C"c)
             ' The service returns a semicolon-separated string holding the numeric voucher number,
             ' the challan number text and the reservation ID, in that order.
-            giParams = garretraServices.GenerateVoucherNumber(Services.VoucherFor.Master, driveSerial, menuType, company_id, mysqlConn, 0).Split(";"c)
+            giParams = garretraServices.GenerateVoucherNumber(Services.VoucherFor.Bill, driveSerial, menuType, company_id, mysqlConn, 0).Split(";"c)
             giVoucherNo = CInt(giParams(0))
             challanno = giParams(1)
             ' The third field is a reservation ID kept in the form's Tag. The Finally block
@@ -483,7 +483,7 @@ Partial Public Class XtraGenerateChallan
             garretraPrinter.TransactionID = challanid
             garretraPrinter.ChallanNumbers = " "
 
-            If Not garretraPrinter.Print(MdiParent, Enumerations.PRINTMODEL.WEAVER_CHALLAN, -1, mysqlConn, Nothing, "", 0, 0, 0, False, "btrans", False) Then Exit Sub
+            If Not garretraPrinter.Print(MdiParent, Enumerations.PRINTMODEL.MILLCHALLAN, -1, mysqlConn, Nothing, "", 0, 0, 0, False, "btrans", False) Then Exit Sub
         Catch ex As Exception
             XtraMessageBox.Show("[PrintChallan]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

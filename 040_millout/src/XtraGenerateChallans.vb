@@ -170,7 +170,7 @@ Partial Public Class XtraGenerateChallan
         tvcol_party_phone.FieldName = "phone"
         tvcol_party_balance.FieldName = "balance"
         ' Only sundry creditor accounts are offered as receiving parties.
-        LookupSendTo.Properties.DataSource = garretraComon.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.SUNDRYCREDITOR, company_id, mysqlConn, True)
+        LookupSendTo.Properties.DataSource = garretraComon.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.CREDITORS, company_id, mysqlConn, True)
         LookupSendTo.Properties.DisplayMember = "acname"
         ' The selected value is the "trnasid" column, not the account name.
         LookupSendTo.Properties.ValueMember = "trnasid"
@@ -228,7 +228,7 @@ Partial Public Class XtraGenerateChallan
                 challanEptId = CInt(rows("ept_id"))
                 ' Layouts depend on the menu type just read from this row, so they are reloaded
                 ' each time the menu changes.
-                garretraComon.LoadRepxLayouts(CmbLayout, Nothing, Enumerations.PRINTMODEL.DIRECT_CHALLAN_OS_FEET, CInt(CmbOutwardMenu.Tag), company_id, mysqlConn, Enumerations.PRINTOPTION.NONE, "", True, False)
+                garretraComon.LoadRepxLayouts(CmbLayout, Nothing, Enumerations.PRINTMODEL.MILLCHALLAN, CInt(CmbOutwardMenu.Tag), company_id, mysqlConn, Enumerations.PRINTOPTION.NONE, "", True, False)
                 SetOutwardMenuData = True
             Next
 

@@ -111,7 +111,7 @@ Partial Public Class hndwinwardform
                     ' The delete action is logged here, before any row is removed, so the log
                     ' entry exists whatever the outcome of the queries below.
                     _COMN.WriteActionLog(Me.MdiParent, COMPANY_ID, USER_ID, txt_bill.Tag, MENU_TYPE, _
-                                         Common.Enumerations.LogActions.DeleteAction, CONN, "")
+                                         Common.Enumerations.LogActions.DELETE, CONN, "")
                     ' The delete runs as a chain: the bill master row goes first, then the item
                     ' rows, then the add/less rows, then the inward challan records. Each step
                     ' runs only if the one before it returned True. A failure at a later step does
@@ -119,16 +119,16 @@ Partial Public Class hndwinwardform
                     If Services.ExecuteQuery("DELETE FROM billmaster WHERE TrnasID=" & txt_bill.Tag & " AND CoID=" & COMPANY_ID & " AND MenuType=" & MENU_TYPE, True, CONN) Then
                         ' When the write table is "BTRANS", items are removed as a common bill;
                         ' any other table removes them as an inward challan.
-                        Dim sRef As Services.Fetch.RemoveWhatFromBill = IIf(_WRITE_TABLE = "BTRANS",
-                                                                            Services.Fetch.RemoveWhatFromBill.CommonBill,
-                                                                            Services.Fetch.RemoveWhatFromBill.InwardChallan)
+                        Dim sRef As RaldaDor.Services.Fetch.RemoveWhatFromBill = IIf(_WRITE_TABLE = "BTRANS",
+                                                                            RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_bill,
+                                                                            RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_challan)
                         If Services.RemoveItemsFromBill(sRef,
                                                         txt_bill.Tag,
                                                         COMPANY_ID, CONN, 0) Then
-                            If Services.RemoveItemsFromBill(Services.Fetch.RemoveWhatFromBill.AddLessEntries,
+                            If Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessDescriptions,
                                                             txt_bill.Tag,
                                                             COMPANY_ID, CONN, 0) Then
-                                If Services.RemoveFromGARRETRA(Services.Fetch.RemoveWhat.InwardChallan,
+                                If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PurchaseBill,
                                                             txt_bill.Tag,
                                                             MENU_TYPE, COMPANY_ID, 0, 0, CONN) Then
                                     SetVoucherClearance()
@@ -269,7 +269,7 @@ Partial Public Class hndwinwardform
     Private Sub AutoGenerations()
         ' The generated string has the form "voucher;bill;reservation id". The reservation id is
         ' kept in Me.Tag and released later by CloseMe and PrepareToNewBill.
-        Dim VPARTS() As String = Services.GenerateVoucherNumber(Services.VoucherFor.Inward, _DSERIAL, MENU_TYPE, COMPANY_ID, CONN, 0).Split(";")
+        Dim VPARTS() As String = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.Bill, _DSERIAL, MENU_TYPE, COMPANY_ID, CONN, 0).Split(";")
         If VPARTS.Length > 0 Then
             GENERATEDBILL = VPARTS(1)
             txt_VucherNo.Text = VPARTS(0)

@@ -63,11 +63,11 @@ Partial Public Class hndwinwardform
                 Select Case e.Col
                     Case flx_Entry.Cols.Item("INW_ITM_NAME").Index
 
-                        Dim slViewer As New xtraProductLister(CONN, ProductManageMode.Master_Add)
+                        Dim slViewer As New xtraProLister(CONN, ProductManageMode.MASTER)
                         Dim sTable As New DataTable
                         Try
 
-                            sTable = slViewer.xShow(Me.MdiParent, flx_Entry.GetDataDisplay(e.Row, e.Col), COMPANY_ID, 0, 0, RateType.None)
+                            sTable = slViewer.xShow(Me.MdiParent, flx_Entry.GetDataDisplay(e.Row, e.Col), COMPANY_ID, 0, 0, RateType.PURCHASES, "")
 
                             ' If the lister returns several rows, the last one wins; if it returns
                             ' none, the typed text stays.

@@ -1,6 +1,7 @@
 Imports System.ComponentModel
 Imports C1.Win.C1FlexGrid
 Imports RaldaDor
+Imports RaldaDor.Services
 Imports GARRETRA.Validators
 
 Imports GARRETRA.Validators.verify
@@ -215,10 +216,10 @@ Partial Public Class hndwinwardform
             If _WRITE_TABLE = "BTRANS" Then
                 ' The old items are removed on CONN before BeginTransaction runs below, so the
                 ' removal is not part of that transaction.
-                RemoveItemsFromBill(Fetch.RemoveWhatFromBill.AccountItems, NewBillMasterTransID, COMPANY_ID, CONN, 0)
+                RemoveItemsFromBill(Fetch.RemoveWhatFromBill.QualityItems_bill, NewBillMasterTransID, COMPANY_ID, CONN, 0)
                 CHILD_PROC_NAME = "Insert_BillTransaction"
             Else
-                RemoveItemsFromBill(Fetch.RemoveWhatFromBill.CustomItems, NewBillMasterTransID, COMPANY_ID, CONN, 0)
+                RemoveItemsFromBill(Fetch.RemoveWhatFromBill.QualityItems_challan, NewBillMasterTransID, COMPANY_ID, CONN, 0)
                 CHILD_PROC_NAME = "Insert_ctrans"
             End If
 

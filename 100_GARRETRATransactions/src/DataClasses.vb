@@ -104,6 +104,14 @@ Public Class ItemData2
             i2ID = value
         End Set
     End Property
+    ''' <summary>
+    ''' The menu lists read the stored ID under this name; it is the same value as b.
+    ''' </summary>
+    Public ReadOnly Property ID As Integer
+        Get
+            Return i2ID
+        End Get
+    End Property
     Public Overrides Function ToString() As String
         Return s2Name
 

@@ -177,9 +177,9 @@ Partial Public Class formOJournal
                     If SaveTransactionData(PreSaveCheck) Then
                         If SaveGARRETRATransaction(PreSaveCheck, Val(txtVoucher.Text)) Then
                             If Not EditMode Then
-                                _COMN_FNC.WriteActionLog(Me.MdiParent, COMPANYID, USER_ID, PreSaveCheck, _MNU_TYPE, Common.Enumerations.LogActions.Create, CONN)
+                                _COMN_FNC.WriteActionLog(Me.MdiParent, COMPANYID, USER_ID, PreSaveCheck, _MNU_TYPE, GARRETRA.Common.Enumerations.LogActions.ADD, CONN)
                             Else
-                                _COMN_FNC.WriteActionLog(Me.MdiParent, COMPANYID, USER_ID, PreSaveCheck, _MNU_TYPE, Common.Enumerations.LogActions.Edit, CONN)
+                                _COMN_FNC.WriteActionLog(Me.MdiParent, COMPANYID, USER_ID, PreSaveCheck, _MNU_TYPE, GARRETRA.Common.Enumerations.LogActions.UPDATE, CONN)
                             End If
                             SetRecordsMove()
                             txtDate.Focus()
@@ -351,10 +351,10 @@ Partial Public Class formOJournal
                 If XtraMessageBox.Show("Are you sure you want to delete this journal voucher?", My.Application.Info.Title & " - Confirm delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                     ' The log is written before anything is removed, so it is recorded even when a
                     ' later step fails.
-                    _COMN_FNC.WriteActionLog(Me.MdiParent, COMPANYID, USER_ID, txtVoucher.Tag, _MNU_TYPE, Common.Enumerations.LogActions.Create, CONN)
+                    _COMN_FNC.WriteActionLog(Me.MdiParent, COMPANYID, USER_ID, txtVoucher.Tag, _MNU_TYPE, GARRETRA.Common.Enumerations.LogActions.DELETE, CONN)
                     ' Removal order is ledger posting, then line rows, then master. Each step runs
                     ' only when the one before it returned True.
-                    If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.Voucher, txtVoucher.Text, _MNU_TYPE, COMPANYID, 0, 0, CONN) Then
+                    If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.JournalEntry, txtVoucher.Text, _MNU_TYPE, COMPANYID, 0, 0, CONN) Then
                         If Services.ExecuteQuery("delete from journaltrn_trans where (MasterTransID=" & txtVoucher.Tag & ");commit;", True, CONN) Then
                             If Services.ExecuteQuery("delete from journaltrn where (TrnasID=" & txtVoucher.Tag & ");commit;", True, CONN) Then
                                 SetRecordsMove()

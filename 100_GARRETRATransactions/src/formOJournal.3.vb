@@ -364,7 +364,7 @@ Partial Public Class formOJournal
                     ' Handled keeps the typed letter out of the box. The letter only seeds the
                     ' lookup search.
                     e.Handled = True
-                    Dim dt As DataTable = acLst.xShow(MdiParent, e.KeyChar, ACCOUNTTYPES.None, accounttype, COMPANYID, True, 0, "")
+                    Dim dt As DataTable = acLst.xShow(MdiParent, e.KeyChar, ACCOUNTTYPES.ALL, accounttype, COMPANYID, True, 0, "")
                     ' If the lookup returns nothing, the field keeps its previous text and Tag.
                     ' Otherwise only the first row is taken.
                     If Not IsNothing(dt) Then
@@ -375,7 +375,7 @@ Partial Public Class formOJournal
                     SendKeys.Send("{TAB}")
                 Case 32 'SPACE
                     e.Handled = True
-                    Dim dt As DataTable = acLst.xShow(MdiParent, ctrl.Text, ACCOUNTTYPES.None, accounttype, COMPANYID, True, 0, "")
+                    Dim dt As DataTable = acLst.xShow(MdiParent, ctrl.Text, ACCOUNTTYPES.ALL, accounttype, COMPANYID, True, 0, "")
                     If Not IsNothing(dt) Then
                         ctrl.Text = CStr(dt.Rows(0)("PARTY"))
                         ctrl.Tag = dt.Rows(0)("P_ID")
@@ -387,7 +387,7 @@ Partial Public Class formOJournal
                     ' moves on.
                     If Val(ctrl.Tag) = 0 Then
                         e.Handled = True
-                        Dim dt As DataTable = acLst.xShow(MdiParent, ctrl.Text, ACCOUNTTYPES.None, accounttype, COMPANYID, True, 0, "")
+                        Dim dt As DataTable = acLst.xShow(MdiParent, ctrl.Text, ACCOUNTTYPES.ALL, accounttype, COMPANYID, True, 0, "")
                         If Not IsNothing(dt) Then
                             ctrl.Text = CStr(dt.Rows(0)("PARTY"))
                             ctrl.Tag = dt.Rows(0)("P_ID")
@@ -439,13 +439,13 @@ Partial Public Class formOJournal
                     If preview Then
                         ' The preview renders into SASPREVIEW, and the view switches to it only
                         ' when ReportPrint returns True.
-                        If rptr.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PRINT_DIRECT_PREVIEW, SASPREVIEW, True, 1) Then
+                        If rptr.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                             TabCtrl.SelectedTabPageIndex = 1
                             SASPREVIEW.Select()
                             SASPREVIEW.Focus()
                         End If
                     Else
-                        If rptr.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PRINT_DIRECT, Nothing, True, 1) Then
+                        If rptr.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.DirectPrint, Nothing, True, 1) Then
                             ' After a successful direct print, the form moves on to a new voucher.
                             Me.PrepareToNewVoucher()
                             txtDate.Focus()

@@ -14,31 +14,10 @@ Partial Public Class formOJournal
 
     Friend WithEvents EmptySpaceItem4 As DevExpress.XtraLayout.EmptySpaceItem
 
-    Private USER_ID As Integer
     Private _COMN_FNC As comfunc
     Private validator As verify
-    Private AC_YEAR As String
-    Private BILL_MOVE_SELECTED_ACTION As String
-    Private EDIT_MODE As Boolean
-    ''' <summary>
-    ''' Dim at class level gives Private access, the same as the fields around it.
-    ''' </summary>
-    Dim _MNU_TYPE As Integer
-    Private _billid As Integer
-    Private _alcode As Integer
-    Private _alrate As Double
-    Private _alonamount As Double
-    Private _bbalance As Integer
-    Private _autopost As String
-    Private _REC1CLDT As String
-    Private _REC2TICK As String
-    Private _REC2CLDT As String
-    Private _RECSLIP As String
-    ''' <summary>
-    ''' VB names ignore case, so EditMode and EDIT_MODE are still two separate flags because of the
-    ''' underscore; setting one leaves the other unchanged.
-    ''' </summary>
-    Private EditMode As Boolean
+    ' The other form fields (USER_ID, AC_YEAR, EDIT_MODE, EditMode, _MNU_TYPE, _billid, ...) are
+    ' declared with their starting values in formOJournal.2.vb.
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

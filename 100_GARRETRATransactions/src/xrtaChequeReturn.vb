@@ -190,7 +190,7 @@ Public Class xrtaChequeReturn
             Case Keys.A To Keys.Z
                 e.Handled = True
                 Dim bnkLister As New GARRETRA.Listers.acLister(_CONN)
-                Dim _dt As DataTable = bnkLister.xShow(Me.MdiParent, e.KeyChar, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BANKCASH, 0, _COMPANYID, False, 0, "")
+                Dim _dt As DataTable = bnkLister.xShow(Me.MdiParent, e.KeyChar, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CASHBANK, 0, _COMPANYID, False, 0, "")
                 If Not IsNothing(_dt) Then
                     TXT_BNK_CHRG_AC.Text = _dt.Rows(0)("PARTY")
                     TXT_BNK_CHRG_AC.Tag = _dt.Rows(0)("P_ID")
@@ -200,7 +200,7 @@ Public Class xrtaChequeReturn
             Case Keys.Space
                 e.Handled = True
                 Dim bnkLister As New GARRETRA.Listers.acLister(_CONN)
-                Dim _dt As DataTable = bnkLister.xShow(Me.MdiParent, TXT_BNK_CHRG_AC.Text, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BANKCASH, 0, _COMPANYID, False, 0, "")
+                Dim _dt As DataTable = bnkLister.xShow(Me.MdiParent, TXT_BNK_CHRG_AC.Text, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CASHBANK, 0, _COMPANYID, False, 0, "")
                 If Not IsNothing(_dt) Then
                     TXT_BNK_CHRG_AC.Text = _dt.Rows(0)("PARTY")
                     TXT_BNK_CHRG_AC.Tag = _dt.Rows(0)("P_ID")
@@ -211,7 +211,7 @@ Public Class xrtaChequeReturn
                 If Val(TXT_BNK_CHRG_AC.Tag) = 0 Then
                     e.Handled = True
                     Dim bnkLister As New GARRETRA.Listers.acLister(_CONN)
-                    Dim _dt As DataTable = bnkLister.xShow(Me.MdiParent, TXT_BNK_CHRG_AC.Text, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BANKCASH, 0, _COMPANYID, False, 0, "")
+                    Dim _dt As DataTable = bnkLister.xShow(Me.MdiParent, TXT_BNK_CHRG_AC.Text, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CASHBANK, 0, _COMPANYID, False, 0, "")
                     If Not IsNothing(_dt) Then
                         TXT_BNK_CHRG_AC.Text = _dt.Rows(0)("PARTY")
                         TXT_BNK_CHRG_AC.Tag = _dt.Rows(0)("P_ID")

@@ -60,7 +60,7 @@ Partial Public Class xtraAutoEntries
             Me.DTBLE_JOURNAL_TRANS_SCHEMA.Dispose()
             CType(Me._comondatasaver, DtaSaverDispose).Dispose()
             CType(Me._COMN_CTRLS, CtrlBindDispose).Dispose()
-            CType(Me._COMN_FUNC, FunctionDispose).Dispose()
+            CType(Me._COMN_FUNC, IDisposable).Dispose()
             Me.Validator = Nothing
             Me.Services = Nothing
 

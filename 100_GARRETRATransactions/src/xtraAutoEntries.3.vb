@@ -16,7 +16,7 @@ Partial Public Class xtraAutoEntries
         txtFrom.Text = Validator.GetCompanyPediodStart(COMPANY_ID, CONN, 0, "")
         txtTo.Text = Validator.GetCompanyPediodEnd(COMPANY_ID, CONN, 0, "")
 
-        _COMN_CTRLS.SetAccountCheckedComboList(CHK_CMB_COMP_AC, GARRETRA.Common.Enumerations.ACCOUNTTYPES.EXPENSE, COMPANY_ID, CONN, True)
+        _COMN_CTRLS.SetAccountCheckedComboList(CHK_CMB_COMP_AC, GARRETRA.Common.Enumerations.ACCOUNTTYPES.PURC_SALE_EXPENSE, COMPANY_ID, CONN, True)
 
 
 

@@ -177,15 +177,15 @@ Partial Public Class xtraAutoEntries
         rbDayFilters.Enabled = True
         TXT_ENTRY_CNT.Enabled = False
         Select Case Validator.GetInterval(cmbPerid.Text)
-            Case verify.GARRETRA_DATEINTERVAL.GARRETRA_DLY
+            Case verify.GARRETRA_DATEINTERVAL.DAILY
                 rbDayFilters.Enabled = False
                 spinCustDay.Enabled = False
-            Case verify.GARRETRA_DATEINTERVAL.GARRETRA_MLY
+            Case verify.GARRETRA_DATEINTERVAL.MONTHLY
                 rbDayFilters.Enabled = True
                 spinCustDay.Enabled = False
             ' The entry count is editable only for the count interval. It was disabled above for
             ' every other interval.
-            Case verify.GARRETRA_DATEINTERVAL.GARRETRA_CNT
+            Case verify.GARRETRA_DATEINTERVAL.LIMITED
                 TXT_ENTRY_CNT.Enabled = True
             ' Any other interval uses the custom day directly and leaves the day filters off.
             Case Else

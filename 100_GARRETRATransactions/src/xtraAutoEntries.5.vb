@@ -183,7 +183,7 @@ Partial Public Class xtraAutoEntries
 
                 CurDate = Date.Parse(txtFrom.Text)
                 Select Case Validator.GetInterval(cmbPerid.Text)
-                    Case verify.GARRETRA_DATEINTERVAL.GARRETRA_MONTH
+                    Case verify.GARRETRA_DATEINTERVAL.MONTHLY
                         If rbDayFilters.SelectedIndex = 0 Then
                             'First date of month
                             CurDate = Validator.GetFirstDayOfMonth(CurDate)
@@ -241,7 +241,7 @@ Partial Public Class xtraAutoEntries
                         .Item(RowIndx, "rem") = [rem]
                         'Set next date
                         Select Case Validator.GetInterval(cmbPerid.Text)
-                            Case verify.GARRETRA_DATEINTERVAL.GARRETRA_MONTH
+                            Case verify.GARRETRA_DATEINTERVAL.MONTHLY
                                 'If Last Date of Month increments next month inc by one day
                                 CurDate = CurDate.AddMonths(1)
                                 If rbDayFilters.SelectedIndex = 0 Then
@@ -254,7 +254,7 @@ Partial Public Class xtraAutoEntries
                                     'Select custom day of month()
                                     CurDate = Date.Parse(spinCustDay.Text & "/" & CurDate.Month & "/" & CurDate.Year)
                                 End If
-                            Case verify.GARRETRA_DATEINTERVAL.GARRETRA_QUATER
+                            Case verify.GARRETRA_DATEINTERVAL.QUARTERLY
                                 CurDate = CurDate.AddMonths(3)
                                 ' The quarterly step always reapplies the custom day, whatever the
                                 ' day filter.

@@ -114,9 +114,9 @@ endOfLogic:
             ' Anything other than "ROUND-UP", including a blank mode, rounds to the closer value.
             Select Case placeValue.ToUpper
                 Case "ROUND-UP"
-                    EvaluateExpression = _COMN_FUNC.GetRoundedValue(RndMode.placevalue_round_up, rndDemcl, EvaluateExpression, COMPANY_DESIMALS_FORMAT)
+                    EvaluateExpression = _COMN_FUNC.GetRoundedValue(RndMode.ROUNDUP, rndDemcl, EvaluateExpression, COMPANY_DESIMALS_FORMAT)
                 Case Else
-                    EvaluateExpression = _COMN_FUNC.GetRoundedValue(RndMode.placevalue_round_closer, rndDemcl, EvaluateExpression, COMPANY_DESIMALS_FORMAT)
+                    EvaluateExpression = _COMN_FUNC.GetRoundedValue(RndMode.ROUNDOFF, rndDemcl, EvaluateExpression, COMPANY_DESIMALS_FORMAT)
             End Select
 
         Catch ex As Exception

@@ -197,7 +197,7 @@ Public Class xtraMultiJournal
     ''' text.
     ''' </summary>
     Private Sub TXT_PARENTAC_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TXT_PARENTAC.KeyPress
-        _MANAGEACLISTER.SelectAccount(e, Me, GARRETRA.Common.Enumerations.ACCOUNTTYPES.None, TXT_PARENTAC, e.KeyChar, 0, _COID, _CONN, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, _EDITMODE, Nothing, Nothing)
+        _MANAGEACLISTER.SelectAccount(e, Me, GARRETRA.Common.Enumerations.ACCOUNTTYPES.ALL, TXT_PARENTAC, e.KeyChar, 0, _COID, _CONN, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, _EDITMODE, Nothing, Nothing)
     End Sub
     Private Sub BTN_CLOSE_Click(sender As Object, e As EventArgs) Handles BTN_CLOSE.Click
         Me.Close()
@@ -214,7 +214,7 @@ Public Class xtraMultiJournal
                 Dim _TABLE As New DataTable
                 Try
                     With FLXENTRY
-                        _TABLE = _tmplister.xShow(Me, .GetDataDisplay(e.Row, e.Col), GARRETRA.Common.Enumerations.ACCOUNTTYPES.None, 0, _COID, False, 0, "")
+                        _TABLE = _tmplister.xShow(Me, .GetDataDisplay(e.Row, e.Col), GARRETRA.Common.Enumerations.ACCOUNTTYPES.ALL, 0, _COID, False, 0, "")
                         If IsNothing(_TABLE) = False Then
                             If _TABLE.Rows.Count > 0 Then
                                 ' The scan includes this row, so re-choosing the account the row

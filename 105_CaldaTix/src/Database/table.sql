@@ -1624,7 +1624,7 @@ CREATE TABLE IF NOT EXISTS `inputdesign_child` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `logs` (
-  `actdttime` DATETIME NULL,
+  `actdttime` VARCHAR(255) NULL,
   `actiondt` VARCHAR(255) NULL,
   `actiontype` VARCHAR(150) NOT NULL DEFAULT '',
   `coid` INT NOT NULL DEFAULT 0,

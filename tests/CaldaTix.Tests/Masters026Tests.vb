@@ -1,0 +1,51 @@
+Imports DevExpress.XtraEditors
+Imports Xunit
+Imports H = CaldaTix.Tests.Masters074Tests
+
+''' <summary>
+''' The tax and discount (add/less) master (026 GARRETRA.Masters.XtraALMaster): a GST entry is
+''' refused without its ledger account, saved with the account picked from the account list and
+''' its formula into a scratch year database made from table.sql, and a second entry of the same
+''' name is refused. Helpers and database set-up as in Masters074Tests; message boxes are closed by
+''' a timer.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class Masters026Tests
+
+    Private Const Db As String = "garretra_m26addless"
+
+    <Fact>
+    Public Sub GstEntryNeedsItsLedgerAccount_IsSavedWithAccountAndFormula_SameNameIsRefused()
+        H.NewYearDatabase(Db)
+        Try
+            H.Exec("INSERT INTO " & Db & ".accountmaster (trnasid,acname,accode) VALUES (7,'OUTPUT SGST','SG9');")
+            Using H.CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.XtraALMaster(Db)
+                    f.ShowMeNow(Nothing)
+                    CType(H.Member(f, "txtDescription"), TextEdit).Text = "SGST 9%"
+                    CType(H.Member(f, "cmbBehavior"), ComboBoxEdit).SelectedItem = "SGST"
+                    CType(H.Member(f, "cmbOutput"), ComboBoxEdit).SelectedItem = "PERCENTAGE"
+                    CType(H.Member(f, "txtRate"), TextEdit).EditValue = 9
+                    ' GST without a ledger account is refused.
+                    Assert.False(CBool(H.Run(f, "ValidateData")))
+
+                    CType(H.Member(f, "chkAccountPost"), CheckEdit).Checked = True
+                    Dim accounts As ComboBoxEdit = CType(H.Member(f, "cmbAccounts"), ComboBoxEdit)
+                    accounts.SelectedIndex = 0
+                    Assert.Equal("OUTPUT SGST [SG9]", accounts.Text)
+                    Assert.True(CBool(H.Run(f, "ValidateData")))
+                    Assert.True(CBool(H.Run(f, "SaveMasterData")))
+                    Dim row As DataRow = H.Table("select actrnasid,alacposting,alformula,albehavior from addless_master", Db).Rows(0)
+                    Assert.Equal(7, CInt(row("actrnasid")))
+                    Assert.Equal("1", row("alacposting").ToString)
+                    Assert.Equal("onamount;*;rateamount;/;100", row("alformula").ToString)
+
+                    ' The same description again is a duplicate.
+                    Assert.False(CBool(H.Run(f, "ValidateData")))
+                End Using
+            End Using
+        Finally
+            H.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+End Class
