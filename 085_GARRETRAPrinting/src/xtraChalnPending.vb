@@ -157,7 +157,7 @@ Public Class xtraChalnPending
             _Printer.ReportParamPeriod = GetPeriod()
             _Printer.ReportParamWhere = GetWhere()
             _Printer.ReportParamHaving = GetHaving()
-            If _Printer.ReportPrint(MdiParent, PrintMethod.Preview, SASPREVIEW, True, 1) = True Then
+            If _Printer.ReportPrint(MdiParent, PrintMethod.PrintPreview, SASPREVIEW, True, 1) = True Then
                 ' Filter choices are saved only after a successful preview.
                 _COMNFUNC.SetWinRepCtrlData(Me.layoutMainCtrl, _REPTAG, CMB_LAYOUT.Text, _UserID, _CONN, False)
                 TABCTRL.SelectedTabPageIndex = 1

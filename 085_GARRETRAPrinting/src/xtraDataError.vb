@@ -78,7 +78,7 @@ Public Class xtraDataError
 
             _CTRLBNDING.SetCompanyCheckedCmbList(CMB_COMPANY, _CompanyID, _CONN, _UserID, "", False, True, "")
 
-            _CTRLBNDING.SetMenuCheckedCmbList(CMB_MENUS, _CONN, MENUTYPES.ALLTRANSACTIONS, _UserID, False, False)
+            _CTRLBNDING.SetMenuCheckedCmbList(CMB_MENUS, _CONN, MENUTYPES.ALL, _UserID, False, False)
             _CTRLBNDING.SetAccountCheckedCmbList(CMB_BOOKS, _CONN, ACCOUNTTYPES.ALLACCOUNTS, "")
             _CTRLBNDING.SetMonthNameCheckedCombo(CMB_MONTH, False, False)
             
@@ -176,7 +176,7 @@ Public Class xtraDataError
         If Me.CMB_MONTH.Text.Trim.Length > 0 Then
             ' Preview runs only from the filter page, so F5 on the preview page does nothing.
             If Me.TABCTRL.SelectedTabPageIndex = 0 Then
-                _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.DATAERROR, 0, 0, _CompanyID)
+                _Printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.DATAERRORREP, 0, 0, _CompanyID)
 
                 _Printer.ReportEmailBody = " "
                 _Printer.ReportEmailSubject = " "

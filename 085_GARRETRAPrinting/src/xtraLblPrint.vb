@@ -168,13 +168,13 @@ Public Class xtraLblPrint
         Dim pRINT As Printer.Printer
 
         Try
-            pRINT = New Printer.Printer(_CONN, Enumerations.PRINTMODEL.LABELS, 0, 0, 0)
+            pRINT = New Printer.Printer(_CONN, Enumerations.PRINTMODEL.LABELPRINT, 0, 0, 0)
             pRINT.ReportEmailBody = ""
             pRINT.ReportEmailSubject = ""
             pRINT.ReportLayoutComboboxEdit = CMB_LAYOUT
             pRINT.ReportLayoutRepxFileName = Me.CMB_LAYOUT.Text
 
-            If pRINT.ReportPrint(Me.MdiParent, Enumerations.PrintMethod.NORMALPRN, SASPREVIEW, True, 1) Then
+            If pRINT.ReportPrint(Me.MdiParent, Enumerations.PrintMethod.Print, SASPREVIEW, True, 1) Then
                 SASPREVIEW.Focus()
             End If
 

@@ -215,7 +215,7 @@ Public Class xtraNotePad
 #End Region
     Private Sub PrintCall(ByVal letterid As Integer)
         Try
-            Dim pRINTER As New GARRETRA.Printer.Printer(_CONN, Enumerations.PRINTMODEL.PRINT_NOTEPAD, letterid, _MNUTYPE, _COMPNAYID)
+            Dim pRINTER As New GARRETRA.Printer.Printer(_CONN, Enumerations.PRINTMODEL.NOTEPAD, letterid, _MNUTYPE, _COMPNAYID)
             pRINTER.ReportParamGroupby = " "
             pRINTER.ReportParamHaving = " "
             pRINTER.ReportParamOrderby = " "
@@ -227,7 +227,7 @@ Public Class xtraNotePad
             ' this letter.
             pRINTER.ReportParamWhere = " where notepad.trnasid=" & letterid & " "
             pRINTER.ReportParamSelectedCompanies = _COMPNAYID
-            pRINTER.ReportPrint(Me.MdiParent, Enumerations.PrintMethod.ExportBeforePrint, GARRETRA_PREVIEW, True, 1)
+            pRINTER.ReportPrint(Me.MdiParent, Enumerations.PrintMethod.Export, GARRETRA_PREVIEW, True, 1)
             ' The layout is remembered only after ReportPrint returns without error.
             _COMNFNC.SetDefaultPrintFormat(_MNUTYPE, 1, CMB_LAYOUT.Text, _CONN, "", -1)
             If TAB_CTRL.SelectedTabPageIndex = 0 Then TAB_CTRL.SelectedTabPageIndex = 1

@@ -129,7 +129,7 @@ Public Class xtraNotepadReport
     Private Sub PrintCall()
         Dim MYREPORT As Printer.Printer
         Try
-            MYREPORT = New Printer.Printer(_CONN, PRINTMODEL.NotepadReportPrint, 0, 0, 0)
+            MYREPORT = New Printer.Printer(_CONN, PRINTMODEL.NOTEPAD_REPORT, 0, 0, 0)
             MYREPORT.ReportEmailBody = ""
             MYREPORT.ReportEmailSubject = ""
             MYREPORT.ReportLayoutComboboxEdit = CMB_LAYOUT
@@ -142,7 +142,7 @@ Public Class xtraNotepadReport
             MYREPORT.ReportParamWhere = GetWhere()
 
             ' Focus moves to the preview only when ReportPrint reports success.
-            If (MYREPORT.ReportPrint(MdiParent, PrintMethod.Preview, SASPREVIEW, True, 1)) Then
+            If (MYREPORT.ReportPrint(MdiParent, PrintMethod.PrintPreview, SASPREVIEW, True, 1)) Then
                 SASPREVIEW.Focus()
             End If
 

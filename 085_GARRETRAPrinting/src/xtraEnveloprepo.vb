@@ -1,0 +1,9 @@
+Imports DevExpress.XtraReports.UI
+
+''' <summary>
+''' The report that xtraEnvlopPrint previews. Its designer file did not come down with the part: the
+''' layout is the .repx chosen in the form's layout list (_REPX_PATH), loaded before the data is bound.
+''' </summary>
+Public Class xtraEnveloprepo
+    Inherits XtraReport
+End Class
