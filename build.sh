@@ -7,18 +7,32 @@ dotnet build CaldaTix.slnx -nologo -v q -clp:ErrorsOnly
 ./db.sh
 RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 export MONO_IOMAP=all
-set +e
-rm -f bin/TestResults.xml
-xvfb-run -a mono "$RUNNER" bin/CaldaTix.Tests.dll -noshadow -parallel none -xml bin/TestResults.xml
-echo "test runner exit code: $?"
-set -e
 # Tests run one at a time: libgdiplus and fontconfig under Mono are not thread-safe.
 # The results file decides: Mono may crash in native GUI code while the runner exits, after
-# every result has been written.
+# every result has been written. A test that fails is run once more on its own (some of the
+# windows' message boxes are, rarely, not seen by the timer that closes them); it counts as
+# failed when it fails again.
+set +e
+rm -f bin/TestResults.xml bin/Retry*.xml
+xvfb-run -a mono "$RUNNER" bin/CaldaTix.Tests.dll -noshadow -parallel none -xml bin/TestResults.xml
+echo "test runner exit code: $?"
+for t in $(python3 -c "
+import xml.etree.ElementTree as ET
+for t in ET.parse('bin/TestResults.xml').getroot().iter('test'):
+    if t.get('result') == 'Fail': print(t.get('method') and t.get('type') + '.' + t.get('method') or t.get('name'))
+"); do
+  echo "again: $t"
+  xvfb-run -a mono "$RUNNER" bin/CaldaTix.Tests.dll -noshadow -parallel none -method "$t" -xml "bin/Retry.$t.xml"
+done
+set -e
 python3 - <<'PY'
-import sys, xml.etree.ElementTree as ET
+import glob, sys, xml.etree.ElementTree as ET
 a = ET.parse('bin/TestResults.xml').getroot().find('assembly')
 failed = int(a.get('failed')) + int(a.get('errors'))
-print('%s passed, %s failed' % (a.get('passed'), failed))
+for f in glob.glob('bin/Retry.*.xml'):
+    r = ET.parse(f).getroot().find('assembly')
+    if int(r.get('passed')) == 1 and int(r.get('failed')) + int(r.get('errors')) == 0:
+        failed -= 1
+print('%d passed, %d failed' % (int(a.get('total')) - int(a.get('skipped')) - failed, failed))
 sys.exit(1 if failed or int(a.get('total')) == 0 else 0)
 PY

@@ -179,6 +179,7 @@ Public Module Enumerations
         DebtorsAndCreditors
         SaleMen
         Suppliers
+        WorkerOrParty
         BROKERS = BROKER
         BANKACCOUNTS = BANK
         SUPPLIER = CREDITORS

@@ -271,7 +271,7 @@ Partial Public Class salereturnfrm
 
                     'Programmers Added 16/02/2011
                     'Old Records Delete from Billtrans and BillAddLess
-                    Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.enmItem, BillTransID, _CompanyID, conn, 0)
+                    Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AL_ITEM_DEC, BillTransID, _CompanyID, conn, 0)
 
                     'Save Bill Transactions in BillTrans
                     'Save in BillAddLess 
@@ -304,7 +304,7 @@ Partial Public Class salereturnfrm
                                     'Delete retuned items
                                     _ComnFunc.ManageReturnAndNotes(txt_sbill.Tag, txt_sbill.Text, BillTransID, txtmsk_Date.Text, _mnuType, NET_AMOUNT, conn, Me.MdiParent, _CompanyID)
 
-                                    _ComnFunc.WriteActionLog(Me.MdiParent, _CompanyID, _UserID, BillTransID, _mnuType, LogActions.Added, conn, "")
+                                    _ComnFunc.WriteActionLog(Me.MdiParent, _CompanyID, _UserID, BillTransID, _mnuType, LogActions.ADD, conn, "")
 
                                     'Printing voucher 
                                     PrintCall(BillTransID, True)
@@ -360,7 +360,7 @@ Partial Public Class salereturnfrm
 
                     'Programmers Added 16/02/2011
                     'Old Records Delete from Billtrans and BillAddLess
-                    Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.enmItem, txt_Bill.Tag, _CompanyID, conn, 0)
+                    Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AL_ITEM_DEC, txt_Bill.Tag, _CompanyID, conn, 0)
 
                     'Save Bill Transactions in BillTrans
                     'Save in BillAddLess 
@@ -387,7 +387,7 @@ Partial Public Class salereturnfrm
                                     'Delete retuned items
                                     _ComnFunc.ManageReturnAndNotes(txt_sbill.Tag, txt_sbill.Text, txt_Bill.Tag, txtmsk_Date.Text, _mnuType, NET_AMOUNT, conn, Me.MdiParent, _CompanyID)
 
-                                    _ComnFunc.WriteActionLog(Me.MdiParent, _CompanyID, _UserID, txt_Bill.Tag, _mnuType, LogActions.Updated, conn, "")
+                                    _ComnFunc.WriteActionLog(Me.MdiParent, _CompanyID, _UserID, txt_Bill.Tag, _mnuType, LogActions.UPDATE, conn, "")
 
                                     RefreshAllData(EumRefresh.ItemList)
                                     Services.ReleaseVoucherReservation(Me.Tag, _DSerial, conn)

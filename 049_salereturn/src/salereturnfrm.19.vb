@@ -40,7 +40,7 @@ Partial Public Class salereturnfrm
             strSQL = "Insert_BillTransaction"
 
             'Remove bill item details
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.remove_ItemsTrans, NewBillMasterTransID, 0, conn, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_bill, NewBillMasterTransID, 0, conn, 0)
 
             'if copy bill process is execute then don't check the table's structure of current company but fetch details from the copy comapny 
             'against the selected bill  
@@ -240,7 +240,7 @@ Partial Public Class salereturnfrm
             Me.Cursor = Cursors.WaitCursor
 
             'Remove add less of bill
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.remove_AddLess, NewBillMasterTransID, _CompanyID, conn, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessDescriptions, NewBillMasterTransID, _CompanyID, conn, 0)
 
             sqlComm = conn.CreateCommand()
             sqlTran = conn.BeginTransaction
@@ -345,7 +345,7 @@ Partial Public Class salereturnfrm
             _arrInfo = Services.GetGARRETRAClearingData(mBillMasterID, _CompanyID, conn, _mnuType).Split(";")
 
             'Remove other data if any from 
-            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.remove_MasterTrans, mBillMasterID, _mnuType, _CompanyID, 0, 0, conn)
+            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.SaleReturnEntry, mBillMasterID, _mnuType, _CompanyID, 0, 0, conn)
 
             ' With AC_POSTING "NO", the earlier postings are still removed above, and nothing new
             ' is posted. The method then returns True.

@@ -91,7 +91,7 @@ Partial Public Class salereturnfrm
         'Do NOT move this initilization
         Dim Othr_Loaded As Boolean = False
         ' Val yields 0 when the stored value is not numeric.
-        state_code = Val(_ComnFunc.GetStateCode(_CompanyID, GARRETRA.Common.comfunc.STATECODEENUM.GARRETRA_APP_COMPYDETL_STATUS_INT_VALUE, conn))
+        state_code = Val(_ComnFunc.GetStateCode(_CompanyID, GARRETRA.Common.comfunc.STATECODEENUM.COMPANY, conn))
         'Other Initializations
         Me.MCalendar.MinDate = validator.GetCompanyPediodStart(Me._CompanyID, Me.conn, _mnuType, "")
         ' Errors from these MonthCalendar assignments are not caught here.

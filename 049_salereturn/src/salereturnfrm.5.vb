@@ -37,7 +37,7 @@ Partial Public Class salereturnfrm
             ACCOUNT_AUTO_CASTING = IIf(drow.Item("autocating") = "1", True, False)
             REPEAT_PARTY_ACCOUNT = IIf(drow.Item("rep_party_ac") = "1", True, False)
             ROUNDOFF_NET_AMT = IIf(drow.Item("rndoff_net") = "1", True, False)
-            AC_POSTING = validator.get_AccountPostingMode(drow, _mnuType)
+            AC_POSTING = validator.AccountPostingMode(drow, _mnuType)
             LISTERTYPE = drow.Item("itmlistertype").ToString.Trim
             ENTRY_STYLE = drow.Item("style").ToString.Trim
             ITEMWISE_VAT = IIf(drow.Item("itmwisevat") = "1", True, False)

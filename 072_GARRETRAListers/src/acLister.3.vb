@@ -166,9 +166,9 @@ Partial Public Class acLister
                                                             "left join `accountmaster` broker on (broker.`trnasid` = accountmaster.`acbrokercode`) left join `hastemaster` on (hastemaster.trnasid = `accountmaster`.`hastecode`) left join " &
                                                             "`statemaster` on (accountmaster.acstate = `statemaster`.trnasid) left join `transportermaster` on (transportermaster.trnasid = `accountmaster`.trnsprtrcode)" &
                                                             " where (1=1) " & IIf(CompanyIDs.Trim.Length = 0, "", " and (accountmaster.companyid in (" & CompanyIDs & "))") & " and (accountmaster.trnasid<>" & _skipacid & ") " & " and (`accountmaster`.ac_tr_type like 'brkr') " & WHERE & " order by party;"
-                Case ACCOUNTTYPES.JOBBER
+                Case ACCOUNTTYPES.JOBBER, ACCOUNTTYPES.WorkerOrParty
                     ' p_brok_phone has no ifnull here either, so it is NULL when no broker row
-                    ' joins. The type condition matches the code 'jobr'.
+                    ' joins. The type condition matches 'jobr' (WorkerOrParty also 'purc' and 'sale').
                     strSQL = "select accountmaster.acgpname as grpname,concat(`accountmaster`.acname,' [' ,accountmaster.accode,']') as party,accountmaster.cityname as p_city," &
                                                          " trim(concat(accountmaster.acflatno,space(1),accountmaster.acstreetrd,space(1),accountmaster.acothers,space(1),accountmaster.`cityname`,space(1),upper(cast(ifnull(`statemaster`.stname,space(1)) as char))))" &
                                                          " as p_add,accountmaster.`acpan` as p_pan,accountmaster.`tran` as p_tan,accountmaster.`percentage` as p_per,accountmaster.`int_perc` as p_int_perc,accountmaster.`locked` as p_locked," &
@@ -180,7 +180,7 @@ Partial Public Class acLister
                                                          "accountmaster.acgrpid as pgrpid,ifnull(transportermaster.trnasid,0) as p_trnsp_id,ifnull(broker.trnasid,0) as p_brok_id, accountmaster.`acexiseno` as ctin,accountmaster.`acgsttin` as stin,accountmaster.actds,accountmaster.pdisc,accountmaster.obal_acid from `accountmaster` left join `accountmaster` acgrp on (`accountmaster`.acgrpid = acgrp.trnasid) " &
                                                          "left join `accountmaster` broker on (broker.`trnasid` = accountmaster.`acbrokercode`) left join `hastemaster` on (hastemaster.trnasid = `accountmaster`.`hastecode`) left join " &
                                                          "`statemaster` on (accountmaster.acstate = `statemaster`.trnasid) left join `transportermaster` on (transportermaster.trnasid = `accountmaster`.trnsprtrcode)" &
-                                                         " where (1=1) " & IIf(CompanyIDs.Trim.Length = 0, "", " and (accountmaster.companyid in (" & CompanyIDs & "))") & " and (accountmaster.trnasid<>" & _skipacid & ") " & " and (`accountmaster`.ac_tr_type like 'jobr') " & WHERE & " order by party;"
+                                                         " where (1=1) " & IIf(CompanyIDs.Trim.Length = 0, "", " and (accountmaster.companyid in (" & CompanyIDs & "))") & " and (accountmaster.trnasid<>" & _skipacid & ") " & IIf(_AccountTypes = ACCOUNTTYPES.WorkerOrParty, " and ((accountmaster.ac_tr_type like 'jobr') or (accountmaster.ac_tr_type like 'purc') or (accountmaster.ac_tr_type like 'sale')) ", " and (`accountmaster`.ac_tr_type like 'jobr') ") & WHERE & " order by party;"
                 ' The bracketed OR takes both 'cash' and 'bank' codes without escaping the company
                 ' and skip conditions.
                 Case ACCOUNTTYPES.CASH_BANK

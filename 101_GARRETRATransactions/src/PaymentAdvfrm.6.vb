@@ -210,7 +210,7 @@ Partial Public Class PaymentAdvfrm
                     Next
                 End With
                 ' Logged while the slip id in txt_Slip.Tag still refers to rows that exist.
-                comnFunc.WriteActionLog(Me.MdiParent, _CompanyID, _UserID, txt_Slip.Tag, _mnuType, Enumerations.LogActions.DeletePrint, conn, "")
+                comnFunc.WriteActionLog(Me.MdiParent, _CompanyID, _UserID, txt_Slip.Tag, _mnuType, Enumerations.LogActions.DELETE, conn, "")
                 Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & CInt(txt_Slip.Tag) & " AND mnuType=" & _mnuType & " AND CompanyID=" & _CompanyID, True, Nothing)
                 Services.ExecuteQuery("DELETE FROM recdtrn_trans WHERE SlipID=" & CInt(txt_Slip.Tag) & ";", True, Nothing)
 

@@ -378,7 +378,7 @@ Partial Public Class PaymentVoucherForm
     ''' every bill under rowid is removed. With vhdelete, GetBillPayDetals is called with "0" for
     ''' each bill before its row is dropped.
     ''' </summary>
-    Private Sub RemoveBillTableRows(ByVal billid As Integer, ByVal rowid As Integer, ByVal vhdelete As Boolean, ByVal removefrombill As Boolean)
+    Private Sub RemoveBillTableRows(ByVal billid As Integer, ByVal rowid As Integer, Optional ByVal vhdelete As Boolean = False, Optional ByVal removefrombill As Boolean = False)
         Dim dr() As DataRow
         If removefrombill Then
             dr = DTABLE_BILLS.Select("billid='" & billid & "' AND rowid='" & rowid & "'")
@@ -413,7 +413,7 @@ Partial Public Class PaymentVoucherForm
         Return billrecamt
     End Function
 
-    Private Sub RemoveRecTableRows(ByVal billid As Integer, ByVal rowid As Integer, ByVal removefrombill As Boolean)
+    Private Sub RemoveRecTableRows(ByVal billid As Integer, ByVal rowid As Integer, Optional ByVal removefrombill As Boolean = False)
         Dim dr() As DataRow
         If removefrombill Then
             dr = DTBLE_PAYMENTS.Select("billid='" & billid & "' AND rowid='" & rowid & "'")

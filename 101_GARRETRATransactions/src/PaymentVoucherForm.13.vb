@@ -74,7 +74,7 @@ Partial Public Class PaymentVoucherForm
                                 ' grid row below is removed either way.
                                 If Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn) = True Then
                                     If Services.ExecuteQuery("DELETE FROM recdtrn_trans WHERE SlipID=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn) = True Then
-                                        If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.rpRecPay, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
+                                        If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PaymentEntry, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
                                             If Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) > 0 Then
                                                 Services.ExecuteQuery("DELETE FROM bill_add_less_trans WHERE recpay_id=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) _
                                                                       & "; commit;", True, conn)
@@ -265,7 +265,7 @@ Partial Public Class PaymentVoucherForm
                 btn_ok.Leave, btn_cancel.Leave
         ChangeBtnColorOnLeave(sender)
     End Sub
-    Private Sub msk_sdt_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msk_dt.GotFocus, msk_sdt.GotFocus
+    Private Sub msk_sdt_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateMaskedTextBox.GotFocus, DateMaskedTextBox2.GotFocus
         ' This is a late-bound call, so both controls must expose SelectAll.
         sender.SelectAll()
     End Sub

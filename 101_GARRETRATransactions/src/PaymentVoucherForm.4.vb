@@ -144,7 +144,7 @@ Partial Public Class PaymentVoucherForm
     End Sub
 #End Region
 
-    Private Sub txt_mainac_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_mainac.KeyPress, msk_sdt.KeyPress
+    Private Sub txt_mainac_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_mainac.KeyPress, DateMaskedTextBox2.KeyPress
         ' Keys.Enter is 13, the code of the Enter character, so Enter moves focus on like Tab.
         If Asc(e.KeyChar) = Keys.Enter Then SendKeys.Send("{TAB}")
     End Sub

@@ -120,7 +120,7 @@ Partial Public Class PaymentVoucherForm
                         showGroupBills = GetOption.CO_SHWALL_GRPCO_BILLS = "1"
                         showHinwAgnstBillBalanceAmount = GetOption.CO_PAY_SHOW_HINW_BIL = "1"
                     End Using
-                    dt = Services.SearchBill(flx_main.GetDataDisplay(flx_main.Row, fcolMain.BillNo), RaldaDor.Services.Fetch.BillTypes.SUNDRY_CREDITOR, _coid, conn,
+                    dt = Services.SearchBill(flx_main.GetDataDisplay(flx_main.Row, fcolMain.BillNo), RaldaDor.Services.Fetch.BillTypes.PurchaseBill, _coid, conn,
                                              showGroupBills, showHinwAgnstBillBalanceAmount, 0, True, False).Tables(0)
                     If dt.Rows.Count = 0 Then
                         MessageBox.Show("Referred Bill, " & flx_main.GetDataDisplay(flx_main.Row, fcolMain.BillNo) & " does not exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)

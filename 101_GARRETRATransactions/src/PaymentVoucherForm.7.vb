@@ -50,7 +50,7 @@ Partial Public Class PaymentVoucherForm
             garretra_tallied1 = ledgerDataArr(5)
             ' Runs after the clearing data above has been captured, and still uses the old voucher
             ' number. That number is replaced in the grid only on the next line.
-            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.LsrOnly, flx_main.GetDataDisplay(mRow, fcolMain.oldVoucher), _mnuType, _coid, 0, 0, conn)
+            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PaymentEntry, flx_main.GetDataDisplay(mRow, fcolMain.oldVoucher), _mnuType, _coid, 0, 0, conn)
             flx_main(mRow, fcolMain.oldVoucher) = pVoucher
             With MySQLCmd
                 .Connection = conn

@@ -350,7 +350,7 @@ Partial Public Class PaymentVoucherForm
                 If getopt.CO_CHQ_PNT_MODE.ToUpper = "WINDOWS" Then
                     Cursor = Cursors.WaitCursor
 
-                    Dim printDlg As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.General, "")
+                    Dim printDlg As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.PAYMENTPRNT, "")
                     printDlg.ShowMeNow(MdiParent, _mnuType, _coid, _AcYear, Nothing)
 
                     If printDlg.Cancelled = False Then
@@ -363,7 +363,7 @@ Partial Public Class PaymentVoucherForm
                         End If
 
                         Select Case printDlg.PrintOptionIndex
-                            Case GARRETRA.Common.Enumerations.PRINTOPTION.CurrentVoucher
+                            Case GARRETRA.Common.Enumerations.PRINTOPTION.VOUCHER
                                 printFrm.TransactionID = pbillid
                                 printFrm.NetAmount = CheckqueAmount
                             Case Else
@@ -377,7 +377,7 @@ Partial Public Class PaymentVoucherForm
                         printFrm.ReportLayout = printDlg.ReportLayOut
                         printFrm.Copies = printDlg.Copies
                         printFrm.PrinterName = printDlg.PrinterName
-                        If printFrm.Print(MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.General,
+                        If printFrm.Print(MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.PAYMENTPRNT,
                                             printDlg.PrintOption, conn, Nothing, txt_Slip.Text,
                                             _mnuType, 0, 0, False, "btrans", False) Then
                         End If

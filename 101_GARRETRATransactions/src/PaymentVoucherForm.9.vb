@@ -9,7 +9,6 @@ Imports GARRETRA.Transactions.GARRETRAProcedures
 Imports GARRETRA.Transactions.ValueToWord
 Imports Infragistics.Win.UltraWinMaskedEdit
 Imports Infragistics.Win
-Imports GARRETRA.Transactions.PaymentVoucherForm.fchild
 
 Partial Public Class PaymentVoucherForm
     Inherits Form
@@ -55,7 +54,7 @@ Partial Public Class PaymentVoucherForm
                         ' Zero rows means the bill is unknown or already paid. More than one
                         ' row means the user picks from a lister. Exactly one row is copied
                         ' straight into the grid.
-                        dt = Services.SearchBill(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno), RaldaDor.Services.Fetch.BillTypes.PURCHASE_BILL, _coid, conn, ShowBILL_NET_AMOUNT, ShowRefPayHints, Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.partyid)), True, False).Tables(0)
+                        dt = Services.SearchBill(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno), RaldaDor.Services.Fetch.BillTypes.PurchaseBill, _coid, conn, ShowBILL_NET_AMOUNT, ShowRefPayHints, Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.partyid)), True, False).Tables(0)
                         If dt.Rows.Count = 0 Then
                             MessageBox.Show("Bill number doesn't exist or that may be paid.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         ElseIf dt.Rows.Count > 1 Then

@@ -81,7 +81,7 @@ Partial Public Class paymentnftc
                                         ''Remove Transaction Node
                                         If Services.ExecuteQuery("DELETE FROM recdtrn_trans WHERE SlipID=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn) Then
                                             ''Remove Ledger Node
-                                            If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.GLEntries, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
+                                            If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PaymentEntry, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
                                                 If Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) > 0 Then
                                                     Services.ExecuteQuery("DELETE FROM bill_add_less_trans WHERE recpay_id=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & "; commit;", True, conn)
                                                 End If
@@ -297,7 +297,7 @@ Partial Public Class paymentnftc
     ''' <summary>
     ''' sender is late-bound, so both masked boxes select all their text on entry.
     ''' </summary>
-    Private Sub msk_sdt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles msk_dt.GotFocus, msk_sdt.GotFocus
+    Private Sub msk_sdt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateMaskedTextBox.GotFocus, DateMaskedTextBox2.GotFocus
         sender.SelectAll()
     End Sub
 

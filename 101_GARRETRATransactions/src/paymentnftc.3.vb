@@ -55,7 +55,7 @@ Partial Public Class paymentnftc
                         flgHideInw = (gOpt.CO_PAY_SHOW_HINW_BIL = "1")
                     End Using
 
-                    dtSch = Services.SearchBill(flx_main.GetDataDisplay(flx_main.Row, fcolMain.BillNo), RaldaDor.Services.Fetch.BillTypes.DEALER, _coid, conn, flgGrpBill, flgHideInw, 0, True, False).Tables(0)
+                    dtSch = Services.SearchBill(flx_main.GetDataDisplay(flx_main.Row, fcolMain.BillNo), RaldaDor.Services.Fetch.BillTypes.PurchaseBill, _coid, conn, flgGrpBill, flgHideInw, 0, True, False).Tables(0)
 
                     ' No match clears the party, alias and bill. BillNo is reset to "0", the value
                     ' treated as "no bill".

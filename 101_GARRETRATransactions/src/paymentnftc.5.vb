@@ -49,7 +49,7 @@ Partial Public Class paymentnftc
             garretra_tallied1 = mDateActionFlag(5)
             ' The previous voucher's clearing data is read above before this removal, because
             ' afterwards it could no longer be read.
-            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.Transaction, flx_main.GetDataDisplay(mRow, fcolMain.oldVoucher), _mnuType, _coid, 0, 0, conn)
+            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PaymentEntry, flx_main.GetDataDisplay(mRow, fcolMain.oldVoucher), _mnuType, _coid, 0, 0, conn)
 
             ' The row now points at the new voucher, so a later save of this row removes pVoucher
             ' instead of the old one.

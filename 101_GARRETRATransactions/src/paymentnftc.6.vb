@@ -338,7 +338,7 @@ Partial Public Class paymentnftc
                 ' other value uses the formats stored in the settings table.
                 If UCase(sasoptions.CO_CHQ_PNT_MODE) = "WINDOWS" Then
                     Me.Cursor = Cursors.WaitCursor
-                    Using printpop As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.CHEQUE, "")
+                    Using printpop As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.PAYMENTPRNT, "")
                         printpop.ShowMeNow(MdiParent, _mnuType, _coid, _AcYear, Nothing)
                         If Not printpop.Cancelled Then
                             Dim previewForm As New GARRETRA.Printing.frmPreview(Services.GetDBPrefix)
@@ -362,7 +362,7 @@ Partial Public Class paymentnftc
 
                                 ' The slip print uses the slip number from txt_Slip and the slip
                                 ' total, not the selected voucher's amount.
-                                Case Common.Enumerations.PRINTOPTION.SLIP
+                                Case Common.Enumerations.PRINTOPTION.BANKSLIP
                                     previewForm.TransactionID = Val(txt_Slip.Text)
                                     previewForm.NetAmount = GetSlipTotal()
 
@@ -376,7 +376,7 @@ Partial Public Class paymentnftc
                             previewForm.ReportLayout = printpop.ReportLayOut
                             previewForm.Copies = printpop.Copies
                             previewForm.PrinterName = printpop.PrinterName
-                            If previewForm.Print(Me.MdiParent, Common.Enumerations.PRINTMODEL.CHEQUE, printpop.PrintOptionIndex, conn, Nothing, txt_Slip.Text, _mnuType, 0, 0, False, "btrans", False) Then
+                            If previewForm.Print(Me.MdiParent, Common.Enumerations.PRINTMODEL.PAYMENTPRNT, printpop.PrintOptionIndex, conn, Nothing, txt_Slip.Text, _mnuType, 0, 0, False, "btrans", False) Then
                             End If
                         End If
                     End Using

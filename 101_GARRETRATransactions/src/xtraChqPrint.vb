@@ -485,7 +485,7 @@ Public Class xtraChqPrint
                     .Copies = 1
                     .PrinterName = ""
                     .NetAmount = netAmount
-                    If .Print(Me.MdiParent, Common.Enumerations.PRINTMODEL.TRANSACTIONS, Common.Enumerations.PRINTOPTION.PREVIEW, _CONN, Nothing, "", 0, 0, 0, False, "btrans", False) Then
+                    If .Print(Me.MdiParent, Common.Enumerations.PRINTMODEL.PAYMENTPRNT, Common.Enumerations.PRINTOPTION.CHEQUE, _CONN, Nothing, "", 0, 0, 0, False, "btrans", False) Then
                     End If
                 End With
             End If
