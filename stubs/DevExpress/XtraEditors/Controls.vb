@@ -567,6 +567,9 @@ Namespace DevExpress.XtraEditors.Controls
             item.Owner = Me
             MyBase.InsertItem(index, item)
             RaiseChanged()
+            ' An item added already checked counts as a check, so an owner that keeps its value in
+            ' step with the checked items (CheckedComboBoxEdit) sees it.
+            If item.CheckState = CheckState.Checked Then OnItemCheckChanged(item)
         End Sub
         Protected Overrides Sub RemoveItem(index As Integer)
             MyBase.RemoveItem(index)
