@@ -283,7 +283,7 @@ Partial Public Class Printer
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\MLTIJRNLVH"
                 Case PRINTMODEL.MONTHITEMSTOK
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\MONTHITEMSTOK"
-                Case PRINTMODEL.STUDENTMASTER
+                Case PRINTMODEL.STUDENTMASTER, PRINTMODEL.STUDENTMSTR
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\STUDENT_MST"
                 Case PRINTMODEL.STUDENTRECEIPT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\STUD_RECPT"
