@@ -51,12 +51,19 @@ Public Module Enumerations
         ToPreview = PrintPreview
         PrintPriview = PrintPreview
         DirectPrintingWithoutDesign = DirectPrint
+        ' The agency's names (055, 058): printing through the print path, and the preview.
+        Printing = PrintDialog
+        Preview = PrintPreview
     End Enum
     Public Enum ExportDocTo
         PDF
         IMAGE
         PDF_MERGE
         Local
+        EXCEL
+        ' The e-mail export writes a PDF that is queued for merging; JPG is the image export.
+        EMail = PDF_MERGE
+        JPG = IMAGE
     End Enum
     ''' <summary>
     ''' ALL is zero, so an unassigned variable of this type is ALL.
@@ -97,6 +104,11 @@ Public Module Enumerations
         TRANS_ENTRY_MENUS = BILL_TRANS
         ' The mill pending list (082) names the mill outward menus so.
         OUTWARD = MILL_OUTWARDS
+        ' The data tools' names (063): the sale menus, and the bill menus whose ledger and add/less
+        ' postings they redo.
+        SALES = SALESONLY
+        LEDGER = BILL_TRANS
+        GeneralVoucher = BILL_TRANS
     End Enum
     Public Enum AC_TR_TYPES
         PURC
@@ -197,6 +209,22 @@ Public Module Enumerations
         AP = BROKER
         debitcreditmemo = BILL_BOOKS
         locals = ALL
+        ' The agency's names (055) for the lister's types: customers (sale parties), suppliers
+        ' of the chosen customer (purchase parties) and the sales man.
+        CUSTOMER_EXPORTER_SELLER = PRTY
+        SUPPLIER_DEPARTMENT = PURCHASE
+        AC = SaleMen
+        ' The agency purchase's names (057) for the lister's suppliers and its customers with
+        ' suppliers.
+        SUNDRYCREDITORS = Suppliers
+        Sundry_Debtors_Creditors = DebtorsAndCreditors
+        ' Handwork outward (067) and yarn production (024): no account type chosen lists every
+        ' account; the carton entry's buyer (024) is a sale party.
+        NONE = ALL
+        BUYER = SALESPARTY
+        ' The data tools' names (063): the fee receipts' cash/bank accounts and the sale parties.
+        STANDARD = CASHBANK
+        SUNDRYDEBTORS = SUNDRIES_DEBTORS
     End Enum
 
 
@@ -254,6 +282,8 @@ Public Module Enumerations
         SALE
         PURCHASE
         COST
+        ' The agency purchase's name (057) for the purchase rate.
+        Purchase_Rate = PURCHASE
     End Enum
 
     ''' <summary>
@@ -288,6 +318,11 @@ Public Module Enumerations
         ORDERS
         CHALLAN
         SALECHALLAN
+        CashBankFromPrevYear
+        StockFromPrevYear
+        OrderFromPrevYear
+        SaleChallanFromPrevYear
+        InwardChallanFromPrevYear
     End Enum
     Public Enum LogActions
 
@@ -341,6 +376,9 @@ Public Module Enumerations
         EXPORT_ONLY
         TEXT_ONLY
         None
+        WHATSAPP
+        BILL_NOTIFY
+        PAYMENT_SUPPLIER
     End Enum
     Public Enum MessageReportSendTo
         NORMAL
@@ -350,6 +388,7 @@ Public Module Enumerations
         SALES_MAN
         Alternative1
         Registered
+        CONSIGNEE
     End Enum
 
     ''' <summary>
@@ -375,6 +414,15 @@ Public Module Enumerations
         [Nothing] = NONE
         PO_DEFAULT = NONE
         Duplicate = 3
+        INDIVIDUAL
+        All
+        LivePrint
+        PRVW_NORMAL
+        ReportView
+        ' The cutting voucher's print (031): every copy of the voucher.
+        MULTIPLE = All
+        ' The general outward's (069) print: all its copies.
+        PRINT = All
     End Enum
     ''' <summary>
     ''' This list is long and purely positional: INVOICE is 0, SALECHALLAN 1, and so on to
@@ -706,6 +754,31 @@ Public Module Enumerations
         HOLDCHALAN
         JOBCARD
         OTRN_OJournal
+        SAGRETAIL
+        SUNDAYAGENCY
+        TM_TRANSACTION
+        TM_TRANSACTION_SGST
+        SUNDAYJOB
+        KANPURAGENCY
+        AUTOMOBILES
+        TDS
+        PAY_TAG
+        AGPAY_VIEW
+        VoucherPrint
+        AGENCY_LORRY_RECEIPT_AG
+        AGENCY_LORRY_PAYMENT_AG
+        NORMAL
+        BundleBarcodes
+        PURCHASE_INVOICE = PURCHASEINVOICE
+        ' The agency's names (055, 058) for the DD return report and the RG dispatch voucher above.
+        AG_DDR_REPO = DDRETURN
+        RgDispatch = AGRDISP_VH_PRINT
+        ' The handwork outward challan's (067) layout: the job challan.
+        BILLLAYOUTSII = JOBCHALLAN
+        ' The purchase form's name (092) for its bill's print.
+        Bill = PURCHASEINVOICE
+        ' The general outward's (069) challan: the job (outward) challan layout.
+        FIXEDREPORT = JOBCHALLAN
     End Enum
 
     Public Enum CostMethod
@@ -847,6 +920,89 @@ Public Module Enumerations
         AD_AgenecyAdj
         AgPendlstDays
         IsExternalStudentDB
+        GST_PERCENTAGE
+        DD_ADJUSTMENT_IN_GARRETRA_AGENCY
+        DAYSCAL
+        revisionPrinting
+        salesagencyprintlayout
+        SET_DEFAULT_PARAMETERS_FROM_LAST_VOUCHER
+        SHIFT_BILL_AMOUNT_INTO_CHQ_DD_AMOUNT
+        BillAdjustempNov22
+        DEFAULT_PAY_MODE
+        COMPANY_WISE_TRANSACTION
+        MultiCompany
+        PUR_FIFO
+        blcq_frmpur
+        LORRY_PAY_RECD_PRINT_FROM_PAYMENT_FORM
+        CUST_COMPANY_RECD
+        DEF_ADDLESS
+        AdvPost_MTCDA
+        PostVoucherClear
+        C1BROKCOM_COMMENT
+        PrintAfterPost
+        AUTOGENERATE_COMMISSION_INPAYMENT
+        DIFFERENTIATE_PHARMA_ELECT_BOOK
+        DisplayEntryDays
+        ' The agency ledger (004) opens a purchase in the detail entry when the agency purchase
+        ' detail switch is on.
+        bSpecietax = AG_PURCH_DETAIL
+        ' The agency payment's names for tags above (055): the service-tax rate, the commission posting
+        ' switch, the voucher-number switch of payments and the RG-to-RGP-paid link that the agency
+        ' configuration (062) writes.
+        ST_RATE = SERVICE_TAX_PERC
+        COMMISSIONPOST = AG_COMM_POSTING
+        VOUCHERENABLE = AG_SHOW_VHNO_IN_PAYMENT
+        RGPVH_TO_RGPAID = AG_CONECT_RG_RGP_PAY
+        ' The agency purchase's names (057) for the agency tags above: the purchase grid's column
+        ' switches, the dispatch fields of a bill, the entry pad, dhara and its days, the supplier-
+        ' customer terms, the company from the customer and the tag column of the post register.
+        EnableVoucher = AG_SHOW_VHNO
+        EnablePiece = AG_SHOW_PCS
+        EnableMeter = AG_SHOW_QTY
+        EnableGST = AG_SHOW_GRAMT_GST
+        EnableRD_DISC = AG_SHOW_RDDIS
+        TransportOnCustomer = AG_COM_WISE_CUSTOMR
+        PickSupplierTerms = AG_ENBL_MULTI_TERMS
+        LOAD_CUSTOMER_TERMS = AG_ENBL_MULTI_TERMS
+        CHECK_TAG_SELECTION_POSTTAB = AG_SHOW_TAG_PSTREG
+        ENTRYPAD_FOR_CASH_BANK_OTHER_LEDGERS = AG_EPT_ID
+        SALES_DAYS = AG_DHRA_DAYS
+        Due_days = AG_DHRA_DAYS
+        APPLY_PARTY_WISE_ROUND_OFF = AG_DHARA
+        Due_date_days = AG_DHARA
+        SHOW_VHNO_IN_BILL = AG_SHOW_VHNO
+        SHOW_LRNO_IN_BILL = AG_ENBL_LRNO
+        EnterTPTXictNo = AG_ENBL_LRNO
+        SHOW_LRDT_IN_BILL = AG_ENBL_LRDT
+        EnterTPDtaeDate = AG_ENBL_LRDT
+        SHOW_TRANSPORTER_IN_BILL = AG_ENBL_TRNSPO
+        EnterTPTrnsNam = AG_ENBL_TRNSPO
+        SHOW_CASES_IN_BILL = AG_CASES
+        EnterTPCases = AG_CASES
+        SHOW_ITEMS_IN_BILL = AG_ITEMS
+        IN_ITEMS = AG_ITEMS
+        SHOW_DESTINATION_IN_BILL = AG_ENBL_DESTI
+        EnterTPDistination = AG_ENBL_DESTI
+        SHOW_TERMCONDITION_IN_BILL = AG_ENBL_TERMS
+        EnterTPTerms = AG_ENBL_TERMS
+        SHOW_REMARKS_IN_BILL = AG_ENBL_REMRK
+        EnterTPRemarks = AG_ENBL_REMRK
+        SIGN_RECD = AG_SIGN_RECD_CONRIM
+        ORDER_LISTER = AG_ENBL_PUR_ORDER
+        ' The agency purchase return's names (056) for the same tags: its entry pad, dhara and its
+        ' days, the dispatch fields and numbering by the customer's company.
+        EPARTYID = AG_EPT_ID
+        DUEDAYS = AG_DHRA_DAYS
+        MANDATORYDUEDAYSST = AG_DHARA
+        LRNO = AG_ENBL_LRNO
+        LRDATE = AG_ENBL_LRDT
+        TRANSPORT = AG_ENBL_TRNSPO
+        IDCASES = AG_CASES
+        ITEMNUMBER = AG_ITEMS
+        DESTINATION = AG_ENBL_DESTI
+        TERMSCONDITIONS = AG_ENBL_TERMS
+        REMARKS = AG_ENBL_REMRK
+        BILL_NO_COMPANYWISE = AG_COM_WISE_CUSTOMR
     End Enum
     Public Enum ProductManageMode
         NORMAL
@@ -855,6 +1011,14 @@ Public Module Enumerations
         [short]
         MASTER
         PARTY_GRP_WISE
+        Selected
+        ' The agency purchase's names (057): no mode yet, and the lister's party-group-wise and
+        ' master lists.
+        _None = NORMAL
+        Party_Wise = PARTY_GRP_WISE
+        PARTYWISE_ITEMS = PARTY_GRP_WISE
+        PARTYLESS_ITEMS = MASTER
+        NONE = NORMAL
     End Enum
     Public Enum MISCMASTERS
         HASTE

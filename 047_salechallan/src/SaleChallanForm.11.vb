@@ -283,7 +283,7 @@ Partial Public Class SaleChallanForm
             With _ComnFunc
 
                 Call .MoveBetweenVouchers(Nothing, _
-                                         GARRETRA.Common.comfunc.MoveTo.CURRENT_VOUCHER, _
+                                         GARRETRA.Common.comfunc.MoveTo.VouchNo, _
                                          CInt(txt_VucherNo.Text), _
                                          _mnuType,
                                          _CompanyID,

@@ -98,7 +98,7 @@ Partial Public Class SaleChallanForm
             If CATLOG_ENBL = True Then
                Dim dtCT As New DataTable
                ' A null CATID is looked up as 0.
-               dtCT = Services.ExecuteQuery("select TrnasID,CAT,CATYPE from catlog where (TrnasID=" & Val(IIf(IsDBNull(dr.Item("CATID")), 0, dr.Item("CATID"))) & ");", Nothing).Tables(0)
+               dtCT = Services.ExecuteQuery("select TrnasID,CAT,CATYPE from catlog where (TrnasID=" & Val(IIf(IsDBNull(dr.Item("CATID")), 0, dr.Item("CATID"))) & ");", conn).Tables(0)
                If dtCT.Rows.Count > 0 Then
                   cmbCat_Type.Text = dtCT.Rows(0).Item("CATYPE")
                   CategoryComboBox.Text = dtCT.Rows(0).Item("CAT")

@@ -355,7 +355,7 @@ Partial Public Class SaleChallanForm
         Return vRate
     End Function
 
-    Private Sub cmb_co_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cmb_co.KeyPress
+    Private Sub cmb_co_KeyPress(sender As Object, e As KeyPressEventArgs) Handles CompanyComboBox.KeyPress
         ' Character code 13 is Enter; Tab moves focus to the next control in tab order.
         If Asc(e.KeyChar) = 13 Then
             SendKeys.Send("{TAB}")
@@ -406,7 +406,7 @@ Partial Public Class SaleChallanForm
             dtbl.Dispose()
         End Try
     End Sub
-    Private Sub cmb_co_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_co.SelectedIndexChanged
+    Private Sub cmb_co_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CompanyComboBox.SelectedIndexChanged
     End Sub
     Private Sub txtmsk_Date_Enter(sender As Object, e As EventArgs) Handles txtmsk_Date.Enter
         ' Home puts the caret at the start of the masked date so typing fills it from the first

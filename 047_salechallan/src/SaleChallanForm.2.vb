@@ -234,7 +234,7 @@ Partial Public Class SaleChallanForm
     ''' integer for CInt, and Gen(2) must parse for Integer.Parse.
     ''' </summary>
     Private Sub AutoGenerations()
-        Dim Gen() As String = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.Sale, _DSerial, _mnuType, _CompanyID, conn, _parantMenu).Split(";"c)
+        Dim Gen() As String = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.Bill, _DSerial, _mnuType, _CompanyID, conn, _parantMenu).Split(";"c)
         If Gen.Length > 0 Then
             GeneratedBill = Gen(1)
             txt_VucherNo.Text = Gen(0)

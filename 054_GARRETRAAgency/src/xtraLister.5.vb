@@ -113,6 +113,7 @@ Partial Public Class xtraLister
                 SDA.SelectCommand.Parameters.AddWithValue("pTITLE", "")
                 SDA.SelectCommand.Parameters.AddWithValue("pWHERE", mWhere)
                 SDA.SelectCommand.Parameters.AddWithValue("pORDERBY", mORDERBY)
+                SDA.SelectCommand.Parameters.AddWithValue("pREFAC", 0)
                 SDA.Fill(MT)
             End Using
             If MT.Rows.Count > 0 Then

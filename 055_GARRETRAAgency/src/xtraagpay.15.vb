@@ -33,7 +33,7 @@ Partial Public Class xtraagpay
                     newprinter.ReportLayoutRepxFileName = CMB_LAYOUT.Text
                     newprinter.ReportAllTrasactionIDs = GetSlipIDs(True, Val(TXT_DATE.Tag))
                     newprinter.ReportOldTrasactionIDs = GetSlipIDs(False, Val(TXT_DATE.Tag))
-                    newprinter.ReportPrint(Me.MdiParent)
+                    newprinter.ReportPrint(Me.MdiParent, Enumerations.PrintMethod.PrintDialog)
                 End If
 
             Else

@@ -333,7 +333,7 @@ Partial Public Class xtraagpay
 
     Private Sub LoadCustomerLister()
         Try
-            Dim lst As New xtraLister(_CONN), dt As DataTable
+            Dim lst As New xtraLister(_CONN, False), dt As DataTable
             dt = lst.xShow(MdiParent, TXT_CUSTOMER.Text.Trim, GARRETRA.Common.Enumerations.ACCOUNTTYPES.CUSTOMER_EXPORTER_SELLER, 0, COMPANY_ID)
             If IsNothing(dt) = False Then
                 TXT_CUSTOMER.Text = dt.Rows(0).Item("PARTY")

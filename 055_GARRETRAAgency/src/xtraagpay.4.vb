@@ -34,7 +34,7 @@ Partial Public Class xtraagpay
             _RGPVH_TO_RGPAID = Val(_CNFGREADER.GetTagValue(ConfigTags.RGPVH_TO_RGPAID, _CONN, 0)) = 1
 
             ' As above, only a tag value of exactly 1 turns this flag on.
-            _CUSTMR_GRPWISE_PAY = Val(_CNFGREADER.GetTagValue(ConfigTags.Default_Transporter_in_Lorry_Pay_Receipt, _CONN, 0)) = 1
+            _CUSTMR_GRPWISE_PAY = Val(_CNFGREADER.GetTagValue(ConfigTags.AG_CUSTMRGRPWISE_PAY, _CONN, 0)) = 1
 
             btn_preview.Enabled = False
             btn_remove_adj.Enabled = False

@@ -176,7 +176,6 @@ Partial Public Class xtraagpay
         Dim pCoID As Integer = 0
         Dim pDisDate As DateTime
         Dim pUser As Integer = 0
-        Dim pAcYear As String = ""
         Dim pTransptr As String = ""
         Dim pPcs As Integer = 0
         Try

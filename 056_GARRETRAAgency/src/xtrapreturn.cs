@@ -32,7 +32,7 @@ namespace GARRETRA.Agency
 					if (Operators.CompareString(this.PRINTMODE, "WINDOWS", false) == 0)
 					{
 						this.Cursor = Cursors.WaitCursor;
-						using (printddialogfrm printddialogfrm = new printddialogfrm(Enumerations.PRINTMODEL.MDIWISE, ""))
+						using (printddialogfrm printddialogfrm = new printddialogfrm(Enumerations.PRINTMODEL.PURCHASERETURN, ""))
 						{
 							printddialogfrm.ShowMeNow(this.MdiParent, this._MENUTYPE, this._COMPANYID, this._ACYEAR, null);
 							if (!printddialogfrm.Cancelled)
@@ -50,7 +50,7 @@ namespace GARRETRA.Agency
 								frmPreview.Copies = printddialogfrm.Copies;
 								frmPreview.InvoiceCaption = "PURCHASE RETRUN";
 								frmPreview.PrinterName = printddialogfrm.PrinterName;
-								frmPreview.get_Print(this.MdiParent, Enumerations.PRINTMODEL.MDIWISE, Enumerations.PRINTOPTION.PREVIEW, this._CONN, null, "", 0, 0, 0, false, "btrans", false);
+								frmPreview.get_Print(this.MdiParent, Enumerations.PRINTMODEL.PURCHASERETURN, Enumerations.PRINTOPTION.PRVW_NORMAL, this._CONN, null, "", 0, 0, 0, false, "btrans", false);
 							}
 							this.Cursor = Cursors.Default;
 						}
@@ -69,8 +69,8 @@ namespace GARRETRA.Agency
 							using (dialogfrm dialogfrm = new dialogfrm())
 							{
 								dialogfrm.ShowPrintDialog(this.MdiParent, this._MENUTYPE, this._COMPANYID, ds);
-								copies = dialogfrm.GetCopies;
-								strFormat = dialogfrm.GetFormat;
+								copies = dialogfrm.GetCopies();
+								strFormat = dialogfrm.GetFormat();
 								// When copies is 0, nothing prints and no message is shown.
 								if (copies > 0)
 								{

@@ -342,7 +342,7 @@ Partial Public Class xtraPurchOrder
 
 #Region "FLX BUTTONS AND AUTHENTICATIONS"
 
-    Private Sub xtraPurchdetails_Resize(sender As Object, e As EventArgs)
+    Private Sub xtraPurchdetails_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         AlignGrdCols()
     End Sub
 

@@ -362,7 +362,7 @@ Partial Public Class xtraPurchOrder
         End If
     End Sub
 
-    Private Sub BTN_PRINT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTN_PRINT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_PRINT.Click
         ' For a new, unsaved bill Val gives 0 here.
         PrintCall(Val(TXT_BILNO.Tag))
     End Sub

@@ -32,7 +32,7 @@ Partial Public Class xtraPurchOrder
             ' An ID of 0 has nothing to print, so the dialog never opens.
             If pbillid = 0 Then Return
             Cursor = Cursors.WaitCursor
-            Using frm As New GARRETRA.Printing.printddialogfrm(Enumerations.PRINTMODEL.REPORT, "")
+            Using frm As New GARRETRA.Printing.printddialogfrm(Enumerations.PRINTMODEL.PURCHASEORDER, "")
                 frm.ShowMeNow(Me.MdiParent, _MENUTYPE, _COMPANYID, _ACYEAR, Nothing)
                 If frm.Cancelled = False Then
                     Dim frmprv As New GARRETRA.Printing.frmPreview(_Services.GetDBPrefix)
@@ -45,7 +45,7 @@ Partial Public Class xtraPurchOrder
                     frmprv.Copies = frm.Copies
                     frmprv.InvoiceCaption = "RETAIL INVOICE"
                     frmprv.PrinterName = frm.PrinterName
-                    If frmprv.Print(Me.MdiParent, Enumerations.PRINTMODEL.REPORT, Enumerations.PRINTOPTION.NONE, _CONN, Nothing, "", 0, 0, 0, False, "btrans", False) Then
+                    If frmprv.Print(Me.MdiParent, Enumerations.PRINTMODEL.PURCHASEORDER, Enumerations.PRINTOPTION.NONE, _CONN, Nothing, "", 0, 0, 0, False, "btrans", False) Then
 
                     End If
                 End If
@@ -67,7 +67,7 @@ Partial Public Class xtraPurchOrder
             Return
         End If
     End Sub
-    Private Sub TXT_BROKER_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TXT_BROKER_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TXT_BROKER.KeyPress
         Dim Lister As New xtraLister(_CONN, True)
         ' Upper-casing first lets lower-case letters fall into the 65-90 range below.
         Dim KeyAscii As Integer = Asc(e.KeyChar.ToString.ToUpper)

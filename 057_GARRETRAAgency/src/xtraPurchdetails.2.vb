@@ -137,7 +137,7 @@ Partial Public Class xtraPurchdetails
             ROUNDOFF_NET_AMT = False
             ' The format gets one zero per company decimal, so 3 decimals gives Space(3) -> "000"
             ' -> "0.000". With 0 decimals the result is "0.".
-            COMPANY_DESIMALS_FORMAT = "0." & Replace(Space(_Services.GetCoDesimalsUsed(_COMPANYID, _CONN)), " ", "0")
+            COMPANY_DESIMALS_FORMAT = "0." & Strings.Replace(Space(_Services.GetCoDesimalsUsed(_COMPANYID, _CONN)), " ", "0")
             TXT_SUPPLIER.Tag = 0
             LAYOUT_ITM_SUPP.Tag = 0
             TXT_CUSTOMER.Tag = 0

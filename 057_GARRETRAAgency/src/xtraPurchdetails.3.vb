@@ -19,7 +19,7 @@ Partial Public Class xtraPurchdetails
                 If Val(drw("Partywise_item")) = 1 Then
                     _PARTYWISE_ITEMS = ProductManageMode.Party_Wise
                 Else
-                    _PARTYWISE_ITEMS = ProductManageMode.Normal
+                    _PARTYWISE_ITEMS = ProductManageMode.MASTER
                 End If
 
                 ROUNDOFF_NET_AMT = IIf(drw("rndoff_net") = "1", True, False)

@@ -23,7 +23,7 @@ Partial Public Class xtraPurchdetails
                 Exit Sub
             End If
             Cursor = Cursors.WaitCursor
-            Using ob As New printddialogfrm(Enumerations.PRINTMODEL.DocumentPrinting, "")
+            Using ob As New printddialogfrm(Enumerations.PRINTMODEL.PURCHASEINVOICE, "")
                 ob.ShowMeNow(MdiParent, _MENUTYPE, _COMPANYID, _ACYEAR, Nothing)
                 If ob.Cancelled = False Then
                     Dim PRINTFRM As New GARRETRA.Printing.frmPreview(_Services.GetDBPrefix)
@@ -39,7 +39,7 @@ Partial Public Class xtraPurchdetails
                     PRINTFRM.InvoiceCaption = "INVOICE"
                     PRINTFRM.PrinterName = ob.PrinterName
                     PRINTFRM.ChallanNumbers = " "
-                    If PRINTFRM.Print(MdiParent, Enumerations.PRINTMODEL.DocumentPrinting, -1, _CONN, Nothing, "", 0, 0, 0, False, "btrans", False) Then
+                    If PRINTFRM.Print(MdiParent, Enumerations.PRINTMODEL.PURCHASEINVOICE, -1, _CONN, Nothing, "", 0, 0, 0, False, "btrans", False) Then
 
                     End If
                 End If

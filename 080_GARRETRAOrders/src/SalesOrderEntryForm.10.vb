@@ -58,7 +58,7 @@ Partial Public Class SalesOrderEntryForm
         End If
     End Sub
 
-    Private Sub btnListOK_Click(sender As Object, e As EventArgs)
+    Private Sub btnListOK_Click(sender As Object, e As EventArgs) Handles btnListOK.Click
         ' The lister is hidden before its data is written back to the main line.
         ShowSubItemLister(False, 0)
         SetSubItemData()
@@ -223,7 +223,7 @@ Partial Public Class SalesOrderEntryForm
         SetGrdSrNos(flxsubItem)
     End Sub
 
-    Private Sub btnListCancel_Click(sender As Object, e As EventArgs)
+    Private Sub btnListCancel_Click(sender As Object, e As EventArgs) Handles btnListCancel.Click
         ShowSubItemLister(False, 0)
     End Sub
 

@@ -39,7 +39,7 @@ Partial Public Class SalesOrderEntryForm
                     TRANSACTION_DETAILS_SHOW = IIf(ROW!showtrans = "1", True, False)
                     AUTO_CASTING = IIf(ROW!autocating = "1", True, False)
                     ADDLESS_ENABLE = IIf(ROW!enbleaddless = "1", True, False)
-                    AC_POSTING = VALIDATOR.get_AccountPostingMode(ROW, MENU_TYPE)
+                    AC_POSTING = VALIDATOR.AccountPostingMode(ROW, MENU_TYPE)
                     ' Print mode is kept upper-cased and trimmed.
                     PRINTMODE = ROW("PRNMODE").ToString.ToUpper.Trim()
                 Next

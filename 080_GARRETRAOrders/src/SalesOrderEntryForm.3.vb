@@ -128,7 +128,7 @@ Partial Public Class SalesOrderEntryForm
         ' bill number, and part 2 is an integer kept in Tag. For example, "12;B12;345" gives
         ' voucher 12, bill B12 and Tag 345. Integer.Parse throws if part 2 is missing or not
         ' numeric.
-        Dim Nos() As String = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.vTransaction, _DSERIAL, MENU_TYPE, COMPANY_ID, CONN, 0).Split(";")
+        Dim Nos() As String = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.Bill, _DSERIAL, MENU_TYPE, COMPANY_ID, CONN, 0).Split(";")
         If Nos.Length > 0 Then
             GENERATEDBILL = Nos(1) : txt_VucherNo.Text = Nos(0)
             txt_bill.Text = GENERATEDBILL
@@ -276,11 +276,11 @@ Partial Public Class SalesOrderEntryForm
         End Try
     End Sub
 
-    Private Sub prodcform_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub prodcform_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         CloseMe()
     End Sub
 
-    Private Sub prodcform_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub prodcform_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If Not e.Control And Not e.Shift And Not e.Alt And e.KeyCode = Keys.F9 Then btn_Close.PerformClick() 'F9
         If Not e.Control And Not e.Shift And Not e.Alt And e.KeyCode = Keys.Escape Then
             ' Escape acts only while the lister is visible.
@@ -302,7 +302,7 @@ Partial Public Class SalesOrderEntryForm
         ' depends only on the result for the last column saved.
         If Not e.Control And e.Shift And Not e.Alt And e.KeyCode = Keys.Pause Then
             Dim chIDS() As String = Nothing : Dim isResized As Boolean = False
-            For X = 1 To flx_Entry.Cols.Count - 1
+            For X As Integer = 1 To flx_Entry.Cols.Count - 1
                 If flx_Entry.Cols(X).Visible Then
                     If Not IsNothing(flx_Entry.Cols(X).UserData) Then
                         chIDS = flx_Entry.Cols(X).UserData.ToString.Split("|") ''-----[EPT_Patch01]

@@ -362,14 +362,14 @@ Partial Public Class SalesOrderEntryForm
                 co.CommandTimeout = CONN.ConnectionTimeout
                 co.CommandType = CommandType.StoredProcedure
                 ' The same number is used as the inserted key and as the return value.
-                SaveInBillMaster = GetMaxNo("billmaster", "TrnasID",, CONN)
+                SaveInBillMaster = Services.GetMaxNo("billmaster", "TrnasID",, CONN)
                 co.Parameters.AddWithValue("pTrnasID", SaveInBillMaster)
                 co.Parameters.AddWithValue("pVoucherNo", txt_VucherNo.Text)
                 co.Parameters.AddWithValue("pCoID", COMPANY_ID)
                 co.Parameters.AddWithValue("pMenuType", MENU_TYPE)
 
                 co.Parameters.AddWithValue("pAcTrnasID", Val(txt_Account.Tag))
-                co.Parameters.AddWithValue("pGCODE", GetAccountPartyGroupID(Val(txt_Account.Tag), CONN))
+                co.Parameters.AddWithValue("pGCODE", Services.GetAccountPartyGroupID(Val(txt_Account.Tag), CONN))
                 co.Parameters.AddWithValue("pmnuAcTransID", Val(txt_MainAc.Tag))
                 co.Parameters.AddWithValue("pBill", txt_bill.Text.Trim.ToUpper)
                 co.Parameters.AddWithValue("pChalln", txt_challan.Text.Trim.ToUpper)

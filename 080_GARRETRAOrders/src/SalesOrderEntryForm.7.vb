@@ -28,13 +28,13 @@ Partial Public Class SalesOrderEntryForm
                     oComm.Parameters.AddWithValue("pBill", txt_bill.Text.ToUpper)
                     oComm.Parameters.AddWithValue("pChalln", txt_bill.Text.ToUpper)
 
-                    oComm.Parameters.AddWithValue("pBillDate", VALIDATOR.GetValidFormattedDate(txtmsk_Date.Text, verify.GARRETRA_RETRUN_DATES.VB6_FORMAT_DATE))
+                    oComm.Parameters.AddWithValue("pBillDate", VALIDATOR.GetValidFormattedDate(txtmsk_Date.Text, verify.GARRETRA_RETRUN_DATES.FillingDate))
                     oComm.Parameters.AddWithValue("pBrokerCode", Val(txt_broker.Tag))
                     oComm.Parameters.AddWithValue("pTranportrCode", Val(cmb_transport.Tag))
                     oComm.Parameters.AddWithValue("pHasteCode", Val(cmb_haste.Tag))
 
                     oComm.Parameters.AddWithValue("pLRNumber", VALIDATOR.GetStringToSave(txt_lrno.Text, 20, True))
-                    oComm.Parameters.AddWithValue("pLRDate", VALIDATOR.GetValidFormattedDate(txt_msk_lrdate.Text, verify.GARRETRA_RETRUN_DATES.VB6_FORMAT_DATE))
+                    oComm.Parameters.AddWithValue("pLRDate", VALIDATOR.GetValidFormattedDate(txt_msk_lrdate.Text, verify.GARRETRA_RETRUN_DATES.FillingDate))
                     oComm.Parameters.AddWithValue("pCaseNo", VALIDATOR.GetStringToSave(txt_case_no.Text, 20, True))
                     oComm.Parameters.AddWithValue("pNoOfCases", VALIDATOR.GetStringToSave(txt_cases.Text, 10, True))
                     oComm.Parameters.AddWithValue("pWeight", Val(txt_weight.Text))
@@ -117,7 +117,7 @@ Partial Public Class SalesOrderEntryForm
             ' The delete runs first so that re-saving an edited bill replaces its lines instead of
             ' adding more. It runs even when no grid row qualifies, which leaves the bill with no
             ' lines.
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.ALL_ITEMS_AND_NOT_BILL_MASTER, NewBillMasterTransID, COMPANY_ID, CONN, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_challan, NewBillMasterTransID, COMPANY_ID, CONN, 0)
 
             Using oComm As New MySqlCommand("Insert_ctrans", CONN)
 

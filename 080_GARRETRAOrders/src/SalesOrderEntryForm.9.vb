@@ -255,13 +255,13 @@ Partial Public Class SalesOrderEntryForm
         Return mRetSTr
     End Function
 
-    Private Sub txt_lrno_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_lrno_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_lrno.KeyPress, txt_case_no.KeyPress, txt_cases.KeyPress, txt_weight.KeyPress, txt_freight.KeyPress, txt_desti.KeyPress, txt_dhara.KeyPress, txt_pdays.KeyPress, txt_remarks.KeyPress, txt_delivto.KeyPress, txt_broker.KeyPress
         ' Enter is turned into Tab so focus moves to the next control.
         If Asc(e.KeyChar) = Keys.Enter Then
             System.Windows.Forms.SendKeys.Send("{TAB}")
         End If
     End Sub
-    Private Sub txt_msk_lrdate_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_msk_lrdate_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_msk_lrdate.Enter
         ' Puts the caret at the start of the masked date.
         SendKeys.Send("{HOME}")
     End Sub
@@ -324,7 +324,7 @@ Partial Public Class SalesOrderEntryForm
                     End If
 
                 Case "WINDOWS"
-                    Using frmP As New GARRETRA.Printing.printddialogfrm
+                    Using frmP As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.SALEORDER)
                         frmP.ShowMeNow(Me.MdiParent, MENU_TYPE, COMPANY_ID, AC_YEAR)
                         If frmP.Cancelled = False Then
                             Dim obj As New GARRETRA.Printing.frmPreview(Services.GetDBPrefix)

@@ -74,7 +74,7 @@ Partial Public Class porderform
         ' The service returns a ";"-separated string. Part 0 is the voucher number, part 1 the
         ' bill number, and part 2 the integer id kept in Me.Tag. Fewer than three parts counts as
         ' failure, and the form is left unchanged.
-        Dim Genes() As String = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.ptEntry, _DSERIAL, MENU_TYPE, COMPANY_ID, CONN, 0).Split(";"c)
+        Dim Genes() As String = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.Bill, _DSERIAL, MENU_TYPE, COMPANY_ID, CONN, 0).Split(";"c)
         If Genes.Length > 2 Then
             GENERATEDBILL = Genes(1)
             txt_VucherNo.Text = Genes(0)
@@ -302,12 +302,12 @@ Partial Public Class porderform
         End If
 
         ' DATA_GET_TABLE is read on every key press, so it must be set before the form gets any
-        ' key; otherwise ToUpper throws. A value of "CTRANS" removes rwPMTRANS rows, and any other
-        ' value removes rwEntries rows.
+        ' key; otherwise ToUpper throws. A value of "CTRANS" removes the ctrans lines, and any other
+        ' value removes the btrans lines.
         Dim mRemoveWhat As RaldaDor.Services.Fetch.RemoveWhatFromBill
-        mRemoveWhat = RaldaDor.Services.Fetch.RemoveWhatFromBill.rwEntries
+        mRemoveWhat = RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_bill
         If DATA_GET_TABLE.ToUpper = "CTRANS" Then
-            mRemoveWhat = RaldaDor.Services.Fetch.RemoveWhatFromBill.rwPMTRANS
+            mRemoveWhat = RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_challan
         End If
 
         ' Alt+Shift+Delete removes only a saved order: txt_bill.Tag is 0 for a new one. The steps
@@ -320,8 +320,8 @@ Partial Public Class porderform
 
                     If Services.ExecuteQuery("DELETE FROM billmaster WHERE TrnasID=" & txt_bill.Tag & " AND CoID=" & COMPANY_ID & " AND MenuType=" & MENU_TYPE, True, CONN) Then
                         If Services.RemoveItemsFromBill(mRemoveWhat, CInt(txt_bill.Tag), COMPANY_ID, CONN, 0) Then
-                            If Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.rwAddLess, CInt(txt_bill.Tag), COMPANY_ID, CONN, 0) Then
-                                If Services.RemoveFromGARRETRA((RaldaDor.Services.Fetch.RemoveWhat.rwBill), txt_bill.Tag, MENU_TYPE, COMPANY_ID, 0, 0, CONN) Then
+                            If Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessDescriptions, CInt(txt_bill.Tag), COMPANY_ID, CONN, 0) Then
+                                If Services.RemoveFromGARRETRA((RaldaDor.Services.Fetch.RemoveWhat.PurchaseBill), txt_bill.Tag, MENU_TYPE, COMPANY_ID, 0, 0, CONN) Then
                                     SetVoucherClearance()
                                     MessageBox.Show("Purchase Order [" & txt_bill.Text & "] has been removed successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     RefreshData()

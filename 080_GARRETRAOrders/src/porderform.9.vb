@@ -29,7 +29,7 @@ Partial Public Class porderform
 
             ' Existing lines and sub entries for this bill are deleted before the transaction
             ' begins, so each save rewrites the whole grid.
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.Remove_All, NewBillMasterTransID, COMPANY_ID, CONN, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_challan, NewBillMasterTransID, COMPANY_ID, CONN, 0)
 
             q = "delete from item_sub_entry where (billtransid=" & NewBillMasterTransID & "); commit;"
             garretraComon.ExecuteQry(q, CONN)

@@ -52,8 +52,8 @@ Partial Public Class porderform
     ''' Dim at class level means Private. These fields are shared by every part of this partial
     ''' class but are not visible outside it.
     ''' </summary>
-    Dim grdcol As GridColumns
-    Dim flxALCols As AddLessCols
+    Dim grdcol As SalesOrderEntryForm.LotGridRow
+    Dim flxALCols As SalesOrderEntryForm.AddLessCols
     Dim _mousedown As Boolean
     Dim _mousepos As Point
     Dim Services As RaldaDor.Services.Fetch

@@ -269,7 +269,7 @@ Partial Public Class saleordercatlog
                             If SaveBillAddLessTransactions(_NewTransID) Then
                                 ' Lines and charges must be saved before this call, and itemwise
                                 ' charges and the alias are written after it.
-                                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.RemoveAllItems, _NewTransID, _CompanyID, conn, 0)
+                                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AL_ITEM_DEC, _NewTransID, _CompanyID, conn, 0)
                                 If ITEMWISE_VAT_POSTING Then SaveItemwise_AL(_NewTransID)
                             UpdateAlias(_NewTransID)
                             CheckChallanClrearance()
@@ -319,7 +319,7 @@ Partial Public Class saleordercatlog
 
                     If SaveBillTransactions(CInt(txt_Bill.Tag)) Then
                             If SaveBillAddLessTransactions(CInt(txt_Bill.Tag)) Then
-                                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.RemoveAllItems, CInt(txt_Bill.Tag), _CompanyID, conn, 0)
+                                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AL_ITEM_DEC, CInt(txt_Bill.Tag), _CompanyID, conn, 0)
                                 If ITEMWISE_VAT_POSTING Then SaveItemwise_AL(CInt(txt_Bill.Tag))
                             UpdateAlias(CInt(txt_Bill.Tag))
                             CheckChallanClrearance()

@@ -46,7 +46,7 @@ Partial Public Class saleordercatlog
             strSQL = "Insert_ctrans"
             ' Removes the bill's existing lines first, so saving again replaces them instead of
             ' adding duplicates. This runs before the transaction begins.
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.Cloth, NewBillMasterTransID, _CompanyID, conn, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_challan, NewBillMasterTransID, _CompanyID, conn, 0)
             myCMD = conn.CreateCommand
             myTransaction = conn.BeginTransaction()
             myCMD.CommandTimeout = conn.ConnectionTimeout

@@ -159,7 +159,7 @@ Partial Public Class saleordercatlog
                 ' Barcodes are saved before the print dialog opens, so the report finds them.
                 If _Save.SaveNormalBarcode(txt_Bill.Text, BILLID, flx_Entry,
                                            Val(txt_Account.Tag), _CompanyID, _AcYear, conn, True, True, True) = True Then
-                    Using _Print As New printddialogfrm(Global.GARRETRA.Common.Enumerations.PRINTMODEL.ITEMBARCODE, "")
+                    Using _Print As New printddialogfrm(Global.GARRETRA.Common.Enumerations.PRINTMODEL.BARCODE, "")
                         _Print.ShowMeNow(MdiParent, _mnuType, _CompanyID, _AcYear)
                         If _Print.Cancelled = False Then
                             Dim _PrintPreview As New frmPreview(Services.GetDBPrefix)
@@ -170,7 +170,7 @@ Partial Public Class saleordercatlog
                             _PrintPreview.ReportLayout = _Print.ReportLayOut
                             _PrintPreview.Copies = _Print.Copies
                             _PrintPreview.PrinterName = _Print.PrinterName
-                            If _PrintPreview.Print(MdiParent, PRINTMODEL.ITEMBARCODE, PRINTOPTION.POBILLPRINT, conn, Nothing, "", , BILLID, , , "btrans") = True Then
+                            If _PrintPreview.Print(MdiParent, PRINTMODEL.BARCODE, PRINTOPTION.NONE, conn, Nothing, "", , BILLID, , , "btrans") = True Then
                             End If
                         End If
                         Me.Cursor = Cursors.Default

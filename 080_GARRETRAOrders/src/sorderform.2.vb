@@ -3,7 +3,6 @@ Partial Public Class sorderform
     Inherits System.Windows.Forms.Form
 #Region "Variable"
 
-    Friend WithEvents _categoryGroupBox As Infragistics.Win.Misc.UltraGroupBox
 #End Region
 #Region "Exceptions"
     ''' <summary>
@@ -141,12 +140,12 @@ Partial Public Class sorderform
 
             If COMPANY_ID > 0 Then
                 If Val(APPOPTION.CO_SORDER_CAT) = 1 Then
-                    _categoryGroupBox.Visible = True
+                    UGP_CAT.Visible = True
                 Else
-                    _categoryGroupBox.Visible = False
+                    UGP_CAT.Visible = False
                     ' Setting the width to zero lets the salesman box move to the right edge when
                     ' the category box is hidden.
-                    _categoryGroupBox.Width = 0
+                    UGP_CAT.Width = 0
                 End If
                 RATE_LEVEL_TYPE = APPOPTION.CO_ITEM_RATE_LEVEL.ToUpper
                 ' NONE hides the rate level list and ITEMWISE shows it. Any other value shows the
@@ -161,11 +160,11 @@ Partial Public Class sorderform
                 End If
                 ' The group boxes are laid out from the right edge leftwards, each placed against
                 ' the Left of the one already positioned, so this order must be kept.
-                _categoryGroupBox.Top = gp_pro.Top
-                _categoryGroupBox.Left = Me.Width - _categoryGroupBox.Width - 2
+                UGP_CAT.Top = gp_pro.Top
+                UGP_CAT.Left = Me.Width - UGP_CAT.Width - 2
 
                 gp_salesman.Top = gp_pro.Top
-                gp_salesman.Left = _categoryGroupBox.Left - gp_salesman.Width - 2
+                gp_salesman.Left = UGP_CAT.Left - gp_salesman.Width - 2
 
                 gp_rlevels.Top = gp_pro.Top
                 gp_rlevels.Left = gp_salesman.Left - gp_rlevels.Width - 2

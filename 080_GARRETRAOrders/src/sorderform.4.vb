@@ -358,7 +358,7 @@ Partial Public Class sorderform
                         ' succeed.
                         If (Services.ExecuteQuery("DELETE FROM billmaster WHERE TrnasID=" & Val(txt_bill.Tag) & " AND CoID=" & COMPANY_ID & " AND MenuType=" & MENU_TYPE, True, CONN) = True) Then
                             '---------------- bill removal initiate here ------------
-                            If Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.Record, txt_bill.Tag, COMPANY_ID, CONN, 0) = True Then
+                            If Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_challan, txt_bill.Tag, COMPANY_ID, CONN, 0) = True Then
                                 MessageBox.Show("Consumption Challan [" & txt_bill.Text & "] has been removed successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 'writing code here to take action when previous bill will scroll
                                 Select Case BILL_MOVE_SELECTED_ACTION

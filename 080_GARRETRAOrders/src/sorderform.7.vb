@@ -232,7 +232,7 @@ Partial Public Class sorderform
                             Dim clsS As New manageProductLister
                             ' CInt of a Boolean gives -1 for True and 0 for False, so a nonzero
                             ' bill tag passes -1.
-                            If clsS.GetItemCodeData(Me.MdiParent, flx_Entry, flx_Entry.GetDataDisplay(e.Row, e.Col), COMPANY_ID, 0, 0, 0, CONN, ProductManageMode.ENTRY, cmb_ratelvl.Text, CInt(Val(txt_bill.Tag) <> 0), False, 0, False) Then
+                            If clsS.GetItemCodeData(Me.MdiParent, flx_Entry, flx_Entry.GetDataDisplay(e.Row, e.Col), COMPANY_ID, 0, 0, 0, CONN, ProductManageMode.NORMAL, cmb_ratelvl.Text, CInt(Val(txt_bill.Tag) <> 0), False, 0, False) Then
                                 PCODE = flx_Entry.GetDataDisplay(flx_Entry.Row, "DESIGN_IMG")
                                 LoadImages(PCODE)
                                 _COMFNC.MoveEntryEditorNextColumn(flx_Entry, "itcode", True)

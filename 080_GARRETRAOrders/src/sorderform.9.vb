@@ -205,7 +205,7 @@ Partial Public Class sorderform
             TableName = "Insert_ctrans"
             ' Saving rewrites the lines. Existing detail and sub-entry rows for this bill are
             ' deleted first, so the same call serves both a new bill and an edited bill.
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.BILL_TRANS_DESIGN_SIZE_FROM_BILL  _
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_challan  _
             , NewBillMasterTransID, COMPANY_ID, CONN, 0)
             DeletionQRY = "delete from item_sub_entry where (billtransid=" & NewBillMasterTransID & "); commit;"
             _COMFNC.ExecuteQry(DeletionQRY, CONN)

@@ -36,7 +36,7 @@ Partial Public Class sorderform
     Friend WithEvents LBL_BILLPARTY As System.Windows.Forms.Label
     Friend WithEvents rb_type As DevExpress.XtraEditors.RadioGroup
     Friend WithEvents CHK_CLR_ITMS As System.Windows.Forms.CheckBox
-    Friend WithEvents categoryGroupBox As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents UGP_CAT As Infragistics.Win.Misc.UltraGroupBox
     Friend WithEvents CMB_CATLOG As DevExpress.XtraEditors.CheckedComboBoxEdit
     Friend WithEvents BTN_CAT_LOAD As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents BTN_BARCOD As System.Windows.Forms.Button

@@ -28,7 +28,7 @@ Partial Public Class Printer
         ' Read before the Try, so a failure converting the configured rate reaches the caller
         ' instead of the message box. Only the service-tax register uses it, and the tag's default
         ' is 0.
-        Dim serviceTaxRate As Double = CDbl(_READER.GetTagValue(ConfigTags.SERVICE_TAX_RATE, _CONN, 0))
+        Dim serviceTaxRate As Double = CDbl(_READER.GetTagValue(ConfigTags.SERVICE_TAX_PERC, _CONN, 0))
         Dim prevBillId As Integer = 0
         Dim prevCheqRowAmt As Double = 0.0
 

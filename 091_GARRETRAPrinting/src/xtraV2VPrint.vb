@@ -181,7 +181,7 @@ Public Class xtrav2vPrint
     ''' </summary>
     Private Sub CMB_MENU_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CMB_MENU.SelectedIndexChanged
         Dim _ID1 As ItemData2 = CMB_MENU.Properties.Items(CMB_MENU.SelectedIndex)
-        CMB_MENU.Tag = _ID1.Id
+        CMB_MENU.Tag = _ID1.a
         Select Case Val(CMB_MENU.Tag)
             Case 301 To 399
                 RB_PRINT_OPTN.Properties.Items(0).Enabled = False
@@ -207,52 +207,54 @@ Public Class xtrav2vPrint
 
     ''' <summary>
     ''' Index 0 is Default and maps to -1, meaning no specific print option. Indexes 1 to 3 map to
-    ''' ORIGINAL, DUPLICATE and TRIPLICATE in that order.
+    ''' BANKSLIP, VOUCHER and CHEQUE in that order (the Bank Slip, Voucher and Cheque Print
+    ''' choices).
     ''' </summary>
     Private Sub RB_PRINT_OPTN_SelectedIndexChanged(sender As Object, e As EventArgs) Handles RB_PRINT_OPTN.SelectedIndexChanged
         Select Case RB_PRINT_OPTN.SelectedIndex
             Case 0
                 _PRINTOPTION = -1
             Case 1
-                _PRINTOPTION = Enumerations.PRINTOPTION.ORIGINAL
+                _PRINTOPTION = Enumerations.PRINTOPTION.BANKSLIP
             Case 2
-                _PRINTOPTION = Enumerations.PRINTOPTION.DUPLICATE
+                _PRINTOPTION = Enumerations.PRINTOPTION.VOUCHER
             Case 3
-                _PRINTOPTION = Enumerations.PRINTOPTION.TRIPLICATE
+                _PRINTOPTION = Enumerations.PRINTOPTION.CHEQUE
         End Select
     End Sub
 
     ''' <summary>
     ''' Maps the menu id to a print model by range. Ids outside every range, such as the agency
-    ''' purchase entry 10001, get model 0. Example: 415 gives BANKSLIP and 3002 gives AGENCYPAYMENT.
+    ''' purchase entry 10001, get model 0. Example: a receipt menu 415 gives RECEIPTPRNT and 3002
+    ''' gives AG_PAY_VHER.
     ''' </summary>
     Private Sub LoadLayouts()
         Dim _PRINTTYPE As Integer = Val(CMB_MENU.Tag)
         Select Case _PRINTTYPE
             Case 301 To 399
-                _PRINTMODEL = Enumerations.PRINTMODEL.VOUCHER
+                _PRINTMODEL = Enumerations.PRINTMODEL.PAYMENTPRNT
             Case 401 To 499
-                _PRINTMODEL = Enumerations.PRINTMODEL.BANKSLIP
+                _PRINTMODEL = Enumerations.PRINTMODEL.RECEIPTPRNT
             Case 501 To 599
-                _PRINTMODEL = Enumerations.PRINTMODEL.CHARGESLIP
+                _PRINTMODEL = Enumerations.PRINTMODEL.MULTI_JRNL_VH
             Case 601 To 699, 801 To 899
-                _PRINTMODEL = Enumerations.PRINTMODEL.CHEQUEPRINT
+                _PRINTMODEL = Enumerations.PRINTMODEL.PURCHASERETURN
             Case 701 To 799, 901 To 999
-                _PRINTMODEL = Enumerations.PRINTMODEL.RECEIPT
+                _PRINTMODEL = Enumerations.PRINTMODEL.SALESRETURN
             Case 2201 To 2299
-                _PRINTMODEL = Enumerations.PRINTMODEL.PURCHASEMEMO
+                _PRINTMODEL = Enumerations.PRINTMODEL.PURCHASEINVOICE
             Case 3201 To 3299
-                _PRINTMODEL = Enumerations.PRINTMODEL.SALESMEMO
+                _PRINTMODEL = Enumerations.PRINTMODEL.INVOICE
             Case 4101 To 4199
-                _PRINTMODEL = Enumerations.PRINTMODEL.JOURNALVOUCHER
+                _PRINTMODEL = Enumerations.PRINTMODEL.MULTI_JRNL_VH
             Case 5201 To 5299
-                _PRINTMODEL = Enumerations.PRINTMODEL.CREDITMEMO
+                _PRINTMODEL = Enumerations.PRINTMODEL.SALESRETURN
             Case 6101 To 6199
-                _PRINTMODEL = Enumerations.PRINTMODEL.DEBITMEMO
+                _PRINTMODEL = Enumerations.PRINTMODEL.PURCHASERETURN
             Case 200001 To 200099
-                _PRINTMODEL = Enumerations.PRINTMODEL.DELIVERYNOTE
+                _PRINTMODEL = Enumerations.PRINTMODEL.SALEORDER
             Case 3002
-                _PRINTMODEL = Enumerations.PRINTMODEL.AGENCYPAYMENT
+                _PRINTMODEL = Enumerations.PRINTMODEL.AG_PAY_VHER
             Case Else
                 _PRINTMODEL = 0
         End Select

@@ -115,7 +115,7 @@ Partial Public Class pretrnfrm
 
             ' Existing lines of this bill are deleted before inserting, so saving again replaces
             ' the lines instead of appending them.
-            _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.BillMaster, NewBillMasterTransID, _COMPANYID, _CONN, 0)
+            _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_bill, NewBillMasterTransID, _COMPANYID, _CONN, 0)
 
             ' Column names and types of btrans, used to fill columns the grid does not carry.
             oDT = _Services.GetSchema("btrans", _Services.GetConnectedDatabaseName, _CONN).Tables(0)
@@ -282,7 +282,7 @@ Partial Public Class pretrnfrm
         Dim mRet As Boolean = True
         Try
             Me.Cursor = Cursors.WaitCursor
-            _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.BillAddLess, NewBillMasterTransID, _COMPANYID, _CONN, 0)
+            _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessDescriptions, NewBillMasterTransID, _COMPANYID, _CONN, 0)
 
             Using Cmd As New MySqlCommand("Insert_bill_add_less_trans", _CONN)
                 Cmd.CommandTimeout = _CONN.ConnectionTimeout

@@ -22,7 +22,7 @@ Partial Public Class pretrnfrm
             ' again. The clearing data is read on the line above first, so it must stay before
             ' this removal. With AC_POSTING "NO" the voucher ends up with no ledger entries at
             ' all.
-            _Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.ThisVoucherOnly, mBillMasterID, _MENU_TYPE, _COMPANYID, 0, 0, _CONN)
+            _Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PurchaseReturnEntry, mBillMasterID, _MENU_TYPE, _COMPANYID, 0, 0, _CONN)
 
             ' "@" is the default meaning the caller gave no value, so the stored clearing value is
             ' used instead.

@@ -286,11 +286,11 @@ Partial Public Class pretrnfrm
                     ' continue to remove
                     If _Services.ExecuteQuery("DELETE FROM billmaster WHERE TrnasID=" & bill_ref_key & " AND CoID=" & _COMPANYID & " AND MenuType=" & _MENU_TYPE, True, _CONN) Then
                         ' if successfully deleted the billmaster
-                        If _Services.RemoveItemsFromBill(Fetch.RemoveWhatFromBill.FullBill, bill_ref_key, _COMPANYID, _CONN, 0) Then
+                        If _Services.RemoveItemsFromBill(Fetch.RemoveWhatFromBill.QualityItems_bill, bill_ref_key, _COMPANYID, _CONN, 0) Then
                             ' if successfully deleted the items
-                            If _Services.RemoveItemsFromBill(Fetch.RemoveWhatFromBill.AddLess, bill_ref_key, _COMPANYID, _CONN, 0) Then
+                            If _Services.RemoveItemsFromBill(Fetch.RemoveWhatFromBill.AddLessDescriptions, bill_ref_key, _COMPANYID, _CONN, 0) Then
                                 ' if successfully deleted the addless
-                                If _Services.RemoveFromGARRETRA(Fetch.RemoveWhat.ViaBill, bill_ref_key, _MENU_TYPE, _COMPANYID, 0, 0, _CONN) Then
+                                If _Services.RemoveFromGARRETRA(Fetch.RemoveWhat.PurchaseReturnEntry, bill_ref_key, _MENU_TYPE, _COMPANYID, 0, 0, _CONN) Then
                                     ' Reached only when the header, item line, charge and ledger
                                     ' deletions each reported success, in that order. Each step
                                     ' runs only after the one before it succeeds.

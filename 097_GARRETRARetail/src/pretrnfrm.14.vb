@@ -119,7 +119,7 @@ Partial Public Class pretrnfrm
                     fp.Copies = pDialog.Copies
                     fp.InvoiceCaption = "INVOICE"
                     fp.PrinterName = pDialog.PrinterName
-                    If fp.Print(Me.MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.INVOICE,, Me._CONN, Nothing, "", 0, 0, 0, False, "btrans") Then
+                    If fp.Print(Me.MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.INVOICE, GARRETRA.Common.Enumerations.PRINTOPTION.NONE, Me._CONN, Nothing, "", 0, 0, 0, False, "btrans") Then
                     End If
                 End If
             End Using

@@ -90,7 +90,7 @@ Partial Public Class pretrnfrm
             Me.COMPANY_DESIMALS_FORMAT = "0." & Replace(Space(Me._Services.GetCoDesimalsUsed(Me._COMPANYID, Me._CONN)), " ", "0")
             'SET THE PARTY AND ACCOUNT LOOKUP
 
-            Me._common.SetAccountLookUp(Me.lueAccount, GARRETRA.Common.Enumerations.ACCOUNTTYPES.ItemWiseAc, Me._COMPANYID, Me._CONN)
+            Me._common.SetAccountLookUp(Me.lueAccount, GARRETRA.Common.Enumerations.ACCOUNTTYPES.PURCHASE_SALES, Me._COMPANYID, Me._CONN)
             Me._common.SetAccountLookUp(Me.lueParty, GARRETRA.Common.Enumerations.ACCOUNTTYPES.Party, Me._COMPANYID, Me._CONN)
             Me.lueAccount.EditValue = Me._MENUACID
 

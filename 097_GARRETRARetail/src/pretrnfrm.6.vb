@@ -1,7 +1,6 @@
 Imports C1.Win.C1FlexGrid
 Imports DevExpress.XtraEditors
 Imports System.Drawing.Drawing2D
-Imports System.Windows.Forms.Keys
 Imports Garretra.Common.CommonValidateLib
 Partial Public Class pretrnfrm
     Inherits DevExpress.XtraEditors.XtraForm
@@ -178,7 +177,7 @@ Partial Public Class pretrnfrm
             XtraMessageBox.Show("[FindColumn]" + vbNewLine + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Function
-    Private Sub chkbxSelMve_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkbxSelMve.CheckedChanged
+    Private Sub chkbxSelMve_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles SelectMoveCheck.CheckedChanged
         ManagePreNextButns()
     End Sub
 

@@ -103,7 +103,7 @@ Partial Public Class Purchasefrm
 
             ' Delete all existing item lines of this bill first, so the grid rows replace the
             ' stored lines rather than merge with them.
-            _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.ItemTransactions, NewBillMasterTransID, _COMPANYID, _CONN, 0)
+            _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_bill, NewBillMasterTransID, _COMPANYID, _CONN, 0)
             copydt = _Services.GetSchema("btrans", _Services.GetConnectedDatabaseName, _CONN).Tables(0)
 
             dcs = copydt.Rows
@@ -301,7 +301,7 @@ Partial Public Class Purchasefrm
 
             ' Delete the bill's existing add/less lines before inserting the grid rows, so the
             ' save replaces them.
-            _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddlessTransactions, NewBillMasterTransID, _COMPANYID, _CONN, 0)
+            _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessDescriptions, NewBillMasterTransID, _COMPANYID, _CONN, 0)
 
             Using _Comm_InsertAddLessTrans As New MySql.Data.MySqlClient.MySqlCommand("Insert_bill_add_less_trans", _CONN)
                 With _Comm_InsertAddLessTrans

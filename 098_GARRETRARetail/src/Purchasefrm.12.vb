@@ -17,7 +17,7 @@ Partial Public Class Purchasefrm
             ' fields throw here or below, which the Catch turns into a False result.
             Dim mParams As String() = masterParameters.Split(";")
             'REMOVE EXISTING GARRETRA TRANSACTION =========================================
-            _Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.BILL, mBillMasterID, _MENU_TYPE, _COMPANYID, , , _CONN)
+            _Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PurchaseBill, mBillMasterID, _MENU_TYPE, _COMPANYID, , , _CONN)
             '================================== ENDS HERE
             If billclear = "@" Then
                 billclear = mParams(2)
@@ -28,12 +28,12 @@ Partial Public Class Purchasefrm
                 ' Posts only the difference, with party and account in the reverse order from the
                 ' full posting. For example, NET_AMOUNT 1180 and ACTUAL_NET_AMOUNT 1000 post 180
                 ' with the flag True. 950 against 1000 posts -50 with the flag False.
-                retFlag = _Services.SaveGARRETRATransaction(Me.txtVHNO.Text, mBillMasterID, Me.txtBNO.Text, CInt(lueAccount.EditValue), CInt(lueParty.EditValue), _COMPANYID, _MENU_TYPE, Date.Parse(Me.txtBDT.Text), Me.NET_AMOUNT - Me.ACTUAL_NET_AMOUNT, 0, "", Date.Parse("26/05/1979"), GetTotalPcs(), GetTotalQty(), 0, remarks, mParams(2), _USERID, mParams(1), Date.Parse(mParams(0)), "0", , 0, 0, luAgent.EditValue, _EPTID, _ACYEAR, IIf(Me.NET_AMOUNT - Me.ACTUAL_NET_AMOUNT > 0, True, False), _CONN, , Me.SINGLE_ACCOUNT_POSTING, 0, False, IIf(Me.SINGLE_ACCOUNT_POSTING, Me.NET_AMOUNT - Me.ACTUAL_NET_AMOUNT, 0))
+                retFlag = _Services.SaveGARRETRATransaction(Me.txtVHNO.Text, mBillMasterID, Me.txtBNO.Text, CInt(lueAccount.EditValue), CInt(lueParty.EditValue), _COMPANYID, _MENU_TYPE, Date.Parse(Me.txtBDT.Text), Me.NET_AMOUNT - Me.ACTUAL_NET_AMOUNT, 0, "", Date.Parse("26/05/1979"), GetTotalPcs(), GetTotalQty(), 0, remarks, mParams(2), _USERID, mParams(1), Date.Parse(mParams(0)), "0", 0, 0, 0, luAgent.EditValue, _EPTID, _ACYEAR, IIf(Me.NET_AMOUNT - Me.ACTUAL_NET_AMOUNT > 0, True, False), _CONN, , Me.SINGLE_ACCOUNT_POSTING, 0, False, IIf(Me.SINGLE_ACCOUNT_POSTING, Me.NET_AMOUNT - Me.ACTUAL_NET_AMOUNT, 0))
                 retFlag = True
             Else
                 ' Full posting of ACTUAL_NET_AMOUNT. Under single-account posting, NET_AMOUNT is
                 ' passed as the last argument, otherwise 0.
-                retFlag = _Services.SaveGARRETRATransaction(Me.txtVHNO.Text, mBillMasterID, Me.txtBNO.Text, CInt(lueParty.EditValue), CInt(lueAccount.EditValue), _COMPANYID, _MENU_TYPE, Date.Parse(Me.txtBDT.Text), Me.ACTUAL_NET_AMOUNT, 0, "", Date.Parse("26/05/1979"), GetTotalPcs(), GetTotalQty(), 0, remarks, mParams(2), _USERID, mParams(1), Date.Parse(mParams(0)), "0", , 0, 0, luAgent.EditValue, _EPTID, _ACYEAR, , _CONN, , , , , IIf(Me.SINGLE_ACCOUNT_POSTING, Me.NET_AMOUNT, 0))
+                retFlag = _Services.SaveGARRETRATransaction(Me.txtVHNO.Text, mBillMasterID, Me.txtBNO.Text, CInt(lueParty.EditValue), CInt(lueAccount.EditValue), _COMPANYID, _MENU_TYPE, Date.Parse(Me.txtBDT.Text), Me.ACTUAL_NET_AMOUNT, 0, "", Date.Parse("26/05/1979"), GetTotalPcs(), GetTotalQty(), 0, remarks, mParams(2), _USERID, mParams(1), Date.Parse(mParams(0)), "0", 0, 0, 0, luAgent.EditValue, _EPTID, _ACYEAR, False, _CONN, , , , , IIf(Me.SINGLE_ACCOUNT_POSTING, Me.NET_AMOUNT, 0))
             End If
         Catch ex As Exception
             retFlag = False
@@ -71,9 +71,9 @@ Partial Public Class Purchasefrm
                                     ' single-account arguments. Other rows pass
                                     ' SINGLE_ACCOUNT_POSTING and 1 or 0.
                                     If .GetDataDisplay(i, Me.flxALCols.CalWithBill) = "0" Then
-                                        retFlag = _Services.SaveGARRETRATransaction(Me.txtVHNO.Text, mBillMasterID, Me.txtBNO.Text, CInt(lueParty.EditValue), .Item(i, Me.flxALCols.ACTransID), _COMPANYID, _MENU_TYPE, Date.Parse(Me.txtBDT.Text), .Item(i, Me.flxALCols.ALAmount), 0, "", Date.Parse("26/05/1979"), 0, 0, 0, "", mParams(2), _USERID, mParams(1), Date.Parse(mParams(0)), "0", .Item(i, Me.flxALCols.TransID), .Item(i, Me.flxALCols.RateAmount), .Item(i, Me.flxALCols.OnAmount), luAgent.EditValue, _EPTID, _ACYEAR, , _CONN)
+                                        retFlag = _Services.SaveGARRETRATransaction(Me.txtVHNO.Text, mBillMasterID, Me.txtBNO.Text, CInt(lueParty.EditValue), .Item(i, Me.flxALCols.ACTransID), _COMPANYID, _MENU_TYPE, Date.Parse(Me.txtBDT.Text), .Item(i, Me.flxALCols.ALAmount), 0, "", Date.Parse("26/05/1979"), 0, 0, 0, "", mParams(2), _USERID, mParams(1), Date.Parse(mParams(0)), "0", .Item(i, Me.flxALCols.TransID), .Item(i, Me.flxALCols.RateAmount), .Item(i, Me.flxALCols.OnAmount), luAgent.EditValue, _EPTID, _ACYEAR, False, _CONN)
                                     Else
-                                        retFlag = _Services.SaveGARRETRATransaction(Me.txtVHNO.Text, mBillMasterID, Me.txtBNO.Text, CInt(lueParty.EditValue), .Item(i, Me.flxALCols.ACTransID), _COMPANYID, _MENU_TYPE, Date.Parse(Me.txtBDT.Text), .Item(i, Me.flxALCols.ALAmount), 0, "", Date.Parse("26/05/1979"), 0, 0, 0, "", mParams(2), _USERID, mParams(1), Date.Parse(mParams(0)), "0", .Item(i, Me.flxALCols.TransID), .Item(i, Me.flxALCols.RateAmount), .Item(i, Me.flxALCols.OnAmount), luAgent.EditValue, _EPTID, _ACYEAR, , _CONN, , Me.SINGLE_ACCOUNT_POSTING, IIf(Me.SINGLE_ACCOUNT_POSTING, 1, 0))
+                                        retFlag = _Services.SaveGARRETRATransaction(Me.txtVHNO.Text, mBillMasterID, Me.txtBNO.Text, CInt(lueParty.EditValue), .Item(i, Me.flxALCols.ACTransID), _COMPANYID, _MENU_TYPE, Date.Parse(Me.txtBDT.Text), .Item(i, Me.flxALCols.ALAmount), 0, "", Date.Parse("26/05/1979"), 0, 0, 0, "", mParams(2), _USERID, mParams(1), Date.Parse(mParams(0)), "0", .Item(i, Me.flxALCols.TransID), .Item(i, Me.flxALCols.RateAmount), .Item(i, Me.flxALCols.OnAmount), luAgent.EditValue, _EPTID, _ACYEAR, False, _CONN, , Me.SINGLE_ACCOUNT_POSTING, IIf(Me.SINGLE_ACCOUNT_POSTING, 1, 0))
                                     End If
                                 Case Else
                                     If .GetDataDisplay(i, Me.flxALCols.CalWithBill) = "0" Then

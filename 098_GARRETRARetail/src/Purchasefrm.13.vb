@@ -296,10 +296,10 @@ Partial Public Class Purchasefrm
                     ' Each removal runs only if the one before returned True. A False result stops
                     ' the chain with no message, and the later records are left in place.
                     If _Services.ExecuteQuery("DELETE FROM billmaster WHERE TrnasID=" & unq & " AND CoID=" & _COMPANYID & " AND MenuType=" & _MENU_TYPE, True, _CONN) = True Then
-                        If _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.Accounts, unq, _COMPANYID, _CONN, 0) = True Then
+                        If _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessDescriptions, unq, _COMPANYID, _CONN, 0) = True Then
 
-                            If _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.Transactions, unq, _COMPANYID, _CONN, 0) = True Then
-                                If _Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.Bill, unq, _MENU_TYPE, _COMPANYID, 0, 0, _CONN) = True Then
+                            If _Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_bill, unq, _COMPANYID, _CONN, 0) = True Then
+                                If _Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PurchaseBill, unq, _MENU_TYPE, _COMPANYID, 0, 0, _CONN) = True Then
                                     ' Barcodes are matched by bill key alone, without company or
                                     ' menu type.
                                     If _Services.ExecuteQuery("DELETE FROM barcodes WHERE BILLTRANSID=" & unq, True, _CONN) = True Then

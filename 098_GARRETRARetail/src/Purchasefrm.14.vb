@@ -137,7 +137,7 @@ Partial Public Class Purchasefrm
                 ' If the save fails, the dialog and the delete are both skipped.
                 If ret = False Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
-                Using pf As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.PURCHASEVOUCHER, "")
+                Using pf As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.PURCHASEINVOICE, "")
                     pf.ShowMeNow(Me.MdiParent, _MENU_TYPE, _COMPANYID, _ACYEAR, Nothing)
                     If Not pf.Cancelled Then
                         Dim pview As New GARRETRA.Printing.frmPreview(_Services.GetDBPrefix) With {
@@ -148,13 +148,13 @@ Partial Public Class Purchasefrm
                             .ReportLayout = pf.ReportLayOut,
                             .Copies = pf.Copies,
                             .PrinterName = pf.PrinterName}
-                        If pview.Print(Me.MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.PURCHASEVOUCHER, GARRETRA.Common.Enumerations.PRINTOPTION.PRINTO, _CONN, Nothing, "", 0, pbillid, 0, False, "btrans", False) = True Then
+                        If pview.Print(Me.MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.PURCHASEINVOICE, GARRETRA.Common.Enumerations.PRINTOPTION.NONE, _CONN, Nothing, "", 0, pbillid, 0, False, "btrans", False) = True Then
 
                         End If
                     End If
                     Me.Cursor = Cursors.Default
                 End Using
-                ret = _DATASERVER.DeleteSavedBarcodes(pbillid, _CONN, False)
+                _DATASERVER.DeleteSavedBarcodes(pbillid, _CONN, False)
             Catch ex As Exception
                 DevExpress.XtraEditors.XtraMessageBox.Show("[PrintCall]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Finally

@@ -117,9 +117,9 @@ Partial Public Class Purchasefrm
             COMPANY_DESIMALS_FORMAT = "0." & Replace(Space(_Services.GetCoDesimalsUsed(_COMPANYID, _CONN)), " ", "0")
 
 
-            _common.SetAccountLookUp(Me.lueAccount, Common.Enumerations.ACCOUNTTYPES.ACTYP_PURCHASE, _COMPANYID, _CONN)
-            _common.SetAccountLookUp(Me.lueParty, Common.Enumerations.ACCOUNTTYPES.ACTYP_TradeDebtors, _COMPANYID, _CONN)
-            _common.SetAccountLookUp(Me.luAgent, Common.Enumerations.ACCOUNTTYPES.ACTYP_TradeAgents, _COMPANYID, _CONN)
+            _common.SetAccountLookUp(Me.lueAccount, Common.Enumerations.ACCOUNTTYPES.PURCHASE_SALES, _COMPANYID, _CONN)
+            _common.SetAccountLookUp(Me.lueParty, Common.Enumerations.ACCOUNTTYPES.TRADE_PARTY_ACCOUNTS, _COMPANYID, _CONN)
+            _common.SetAccountLookUp(Me.luAgent, Common.Enumerations.ACCOUNTTYPES.BROKER, _COMPANYID, _CONN)
 
             ' The account picker starts on the menu's account, so its lookup must already be
             ' filled above.

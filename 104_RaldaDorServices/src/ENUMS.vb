@@ -7,6 +7,14 @@ Public Enum VoucherFor
     Receipts = 3
     Journal = 4
     CuttingReport = 5
+    ' The handwork outward challan (067) is numbered as a bill of billmaster.
+    ItemInOutChallan = Bill
+    ' The data tools' imports (063) number their sale bills, returns and receipts' bills so.
+    Sales = Bill
+    Regular = Bill
+    Invoices = Bill
+    ' The general outward (069) is numbered as a bill of billmaster.
+    OUT_MENU = Bill
 End Enum
 Public Enum BillEnum
     Pending
@@ -31,4 +39,5 @@ Public Enum ACCOUNTTRTYPES
     BSGROUPS
     NONE
     LOCATION
+    LEDGER_ACCOUNTS
 End Enum

@@ -57,7 +57,7 @@ Partial Public Class Fetch
         ' A blank or whitespace-only table name falls back to btrans.
         Dim mtbl As String = IIf(datagettingtble.Trim.Length = 0, "btrans", datagettingtble)
         Try
-            SQLSt = "select " & mtbl & ".* from " & mtbl & " left join billmaster on (billmaster.trnasid=" & mtbl & ".billtransid) where (billtransid=" & BillTransID & ") order by trnasid;"
+            SQLSt = "select " & mtbl & ".* from " & mtbl & " left join billmaster on (billmaster.trnasid=" & mtbl & ".billtransid) where (" & mtbl & ".billtransid=" & BillTransID & ") order by trnasid;"
             Using oAdp As New MySqlDataAdapter(SQLSt, mysqlConn)
                 oAdp.Fill(ds)
             End Using 'oAdp

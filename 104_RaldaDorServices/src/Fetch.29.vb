@@ -362,6 +362,8 @@ Partial Public Class Fetch
         PaymentAddLessEntry = 7
         PurchaseReturnEntry = 8
         SaleReturnEntry = 9
+        ' The general outward's (069) name for the ledger postings of its bill.
+        BANK = SaleBill
     End Enum
     Public Enum RemoveWhatFromBill As Integer
         QualityItems_bill = 1
@@ -372,6 +374,11 @@ Partial Public Class Fetch
         QualityItems_challan = 6
         receiptAddLessDescriptions = 7
         PackingTransctions = 8
+        All = 9
+        Items = 10
+        ' The general outward's (069) names: the bill's item rows and its add/less rows.
+        BILL = QualityItems_bill
+        GARRETRA = AddLessDescriptions
     End Enum
     Public Enum TakaOf As Integer
         Weaver = 0

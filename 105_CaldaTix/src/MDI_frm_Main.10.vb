@@ -332,9 +332,9 @@ Partial Public Class MDI_frm_Main
                 Dim AgPurc As New GARRETRA.Agency.xtraPurchase(service_fetch.GetConnectedDatabaseName)
                 AgPurc.XShow(Me, gblCompanyID, gblUserID, TrType, gblACYear)
             Else
-                ' Detail entry opens only when the BillDetailEntry tag reads exactly "1". Any
+                ' Detail entry opens only when the AG_PURCH_DETAIL tag reads exactly "1". Any
                 ' other value, including an empty one, shows the settings message.
-                If _CONFIG.GetTagValue(GARRETRA.Common.Enumerations.ConfigTags.BillDetailEntry, InitializeApp.mysql_conn) = "1" Then
+                If _CONFIG.GetTagValue(GARRETRA.Common.Enumerations.ConfigTags.AG_PURCH_DETAIL, InitializeApp.mysql_conn) = "1" Then
                     TrType = 10001
                     Dim AgPurc As New GARRETRA.Agency.xtraPurchdetails(service_fetch.GetConnectedDatabaseName)
                     AgPurc.xShow(Me, gblCompanyID, gblUserID, TrType, gblACYear)
@@ -395,7 +395,7 @@ Partial Public Class MDI_frm_Main
 
     Public Sub ShowDesignMaster()
         Me.Cursor = Cursors.WaitCursor
-        Dim LmsgMstr As New Design.mstr(service_fetch.GetConnectedDatabaseName)
+        Dim LmsgMstr As New Design.DesignMasterForm(service_fetch.GetConnectedDatabaseName)
         LmsgMstr.ShowMeNow(Me, gblCompanyID)
         Me.Cursor = Cursors.Default
 

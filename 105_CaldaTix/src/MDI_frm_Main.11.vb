@@ -97,8 +97,8 @@ Partial Public Class MDI_frm_Main
 
     Private Sub ttmi_item_ingredient_Click(sender As Object, e As EventArgs) Handles ttmi_item_ingredient.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim ofrm As New GARRETRA.Masters.ingredientform(GARRETRA.Core.InitializeApp.service_fetch.GetConnectedDatabaseName)
-        ofrm.ShowMeNow(Me, GARRETRA.Core.InitializeApp.gblCompanyID, GARRETRA.Core.InitializeApp.gblUserID, 0)
+        Dim ofrm As New GARRETRA.Masters.ingredientform(InitializeApp.service_fetch.GetConnectedDatabaseName)
+        ofrm.ShowMeNow(Me, InitializeApp.gblCompanyID, InitializeApp.gblUserID, 0)
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -245,8 +245,8 @@ Partial Public Class MDI_frm_Main
 
     Private Sub tsm_cheqpnt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsm_cheqpnt.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim ofrm As New GARRETRA.Transactions.chqpntform(GARRETRA.Core.InitializeApp.service_fetch.GetConnectedDatabaseName)
-        ofrm.ShowMeNow(Me, GARRETRA.Core.InitializeApp.gblCompanyID, GARRETRA.Core.InitializeApp.gblUserID)
+        Dim ofrm As New GARRETRA.Transactions.ChequePrintForm(InitializeApp.service_fetch.GetConnectedDatabaseName)
+        ofrm.ShowMeNow(Me, InitializeApp.gblCompanyID, InitializeApp.gblUserID)
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -359,7 +359,7 @@ Partial Public Class MDI_frm_Main
 
     Private Sub ttsm_smsdta_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ttsm_smsdta.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim ofrm As New GARRETRA.Messaging.sndsmsform(service_fetch.GetConnectedDatabaseName)
+        Dim ofrm As New GARRETRA.Messaging.SendSmsForm(service_fetch.GetConnectedDatabaseName)
         ofrm.ShowMeNow(Me, gblCompanyID)
         Me.Cursor = Cursors.Default
     End Sub
@@ -410,7 +410,7 @@ Partial Public Class MDI_frm_Main
 
     Private Sub ttsm_itmtrialbal_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ttsm_itmtrialbal.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim ofrm As New GARRETRA.Reports.Products.itmtrbalform(GARRETRA.Core.InitializeApp.gblCompanyID, GARRETRA.Core.InitializeApp.gblACYear, service_fetch.GetConnectedDatabaseName, gblUserID)
+        Dim ofrm As New GARRETRA.Reports.Products.itmtrbalform(InitializeApp.gblCompanyID, InitializeApp.gblACYear, service_fetch.GetConnectedDatabaseName, gblUserID)
         ofrm.ShowMeNow(Me)
         Me.Cursor = Cursors.Default
     End Sub
@@ -429,7 +429,7 @@ Partial Public Class MDI_frm_Main
     End Sub
     Private Sub ttsm_trailbal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ttsm_trailbal.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim ofrm As New GARRETRA.Agency.agtrbalfrm(GARRETRA.Core.InitializeApp.gblCompanyID, GARRETRA.Core.InitializeApp.gblACYear, service_fetch.GetConnectedDatabaseName, gblUserID)
+        Dim ofrm As New GARRETRA.Agency.agtrbalfrm(InitializeApp.gblCompanyID, InitializeApp.gblACYear, service_fetch.GetConnectedDatabaseName, gblUserID)
         ofrm.LoadTrialBalance(Me)
         Me.Cursor = Cursors.Default
     End Sub
@@ -457,7 +457,7 @@ Partial Public Class MDI_frm_Main
 
     Private Sub ttsm_ojournal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ttsm_ojournal.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim ofrm As New GARRETRA.Transactions.formOJournal(GARRETRA.Core.InitializeApp.service_fetch.GetConnectedDatabaseName)
+        Dim ofrm As New GARRETRA.Transactions.formOJournal(InitializeApp.service_fetch.GetConnectedDatabaseName)
         ' Holding Shift while clicking opens the journal with SecondCompany set; a plain click
         ' always clears it.
         If My.Computer.Keyboard.ShiftKeyDown Then
@@ -465,7 +465,7 @@ Partial Public Class MDI_frm_Main
         Else
             ofrm.SecondCompany = False
         End If
-        ofrm.ShowMeNow(Me, GARRETRA.Core.InitializeApp.gblCompanyID, GARRETRA.Core.InitializeApp.gblUserID, GARRETRA.Core.InitializeApp.gblACYear, 501, "", 0)
+        ofrm.ShowMeNow(Me, InitializeApp.gblCompanyID, InitializeApp.gblUserID, InitializeApp.gblACYear, 501, "", 0)
         Me.Cursor = Cursors.Default
     End Sub
 

@@ -116,7 +116,7 @@ Partial Public Class MDI_frm_Main
                 If AG_LOCK_COUNT = 2 Then
                     ' Clearing the flag needs the password; nothing changes if the password
                     ' form returns False.
-                    Dim frmL = New GARRETRA.Common.agPass
+                    Dim frmL = New GARRETRA.Common.xtraDynPassCode
                     If frmL.xShow(Me.MdiParent) Then
                         AGTMR.Enabled = service_fetch.ExecuteQuery("update companymaster set hindex='0';commit;", True, mysql_conn)
                         AG_LOCK_COUNT = 0
@@ -132,7 +132,7 @@ Partial Public Class MDI_frm_Main
         If e.Control = True And e.Shift = True And e.Alt = True And e.KeyCode = Keys.F12 Then
 
             If gblUserLimitedAccess = False Then
-                Dim frmL = New GARRETRA.Common.agPass
+                Dim frmL = New GARRETRA.Common.xtraDynPassCode
                 If frmL.xShow(Me) Then
                     DeleteAgencyData()
                 End If

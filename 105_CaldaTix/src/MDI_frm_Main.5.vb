@@ -52,7 +52,7 @@ Partial Public Class MDI_frm_Main
                 Exit Sub
             End If
 
-            dsMenuMaster = InitializeApp.service_fetch.GetMenuMaster(RaldaDor.Services.Fetch.MenuForEnum.Purchase, InitializeApp.mysql_conn)
+            dsMenuMaster = InitializeApp.service_fetch.GetMenuMaster(RaldaDor.Services.Fetch.MenuForEnum.Inventories, InitializeApp.mysql_conn)
             Dt_menu = dsMenuMaster.Tables(0)
 
             If Dt_menu.Rows.Count > 0 Then

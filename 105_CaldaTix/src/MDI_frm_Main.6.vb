@@ -71,7 +71,7 @@ Partial Public Class MDI_frm_Main
                 ' Val turns a blank or non-numeric field 2 into 0 instead of throwing.
                 receiptdtl.xShow(Me, gblCompanyID, CInt(Val(lst_arr(2))), 0)
             Case "1"
-                Dim obj_receipt_form As New GARRETRA.Transactions.recshrtfrm(Me, service_fetch.GetConnectedDatabaseName _
+                Dim obj_receipt_form As New GARRETRA.Transactions.ReceiptShortForm(Me, service_fetch.GetConnectedDatabaseName _
                                                         , gblCompanyID, gblACYear, gblUserID)
                 obj_receipt_form.ShowForNew(Integer.Parse(lst_arr(2)), Integer.Parse(lst_arr(1)), lst_arr(0), lst_arr(3))
             Case "2"
@@ -98,7 +98,7 @@ Partial Public Class MDI_frm_Main
                 ' The NFTC setting read through mysql_conn chooses between the two payment forms.
                 ' Both branches call ShowForNew with the same arguments.
                 If lclsfunc.IsNFTCEnabled(mysql_conn) = False Then
-                    Dim obj_payment_form As New GARRETRA.Transactions.payshrtfrm(Me, service_fetch.GetConnectedDatabaseName _
+                    Dim obj_payment_form As New GARRETRA.Transactions.PaymentAdvfrm(Me, service_fetch.GetConnectedDatabaseName _
                                                         , gblCompanyID, gblACYear, gblUserID)
                     obj_payment_form.ShowForNew(Integer.Parse(lst_arr(2)), Integer.Parse(lst_arr(1)), lst_arr(0), lst_arr(3))
                 Else
@@ -251,7 +251,7 @@ Partial Public Class MDI_frm_Main
         End If
         Select Case lst_arr(5)
             Case "4"
-                Dim obj As New GARRETRA.Orders.sordergrmntform( _
+                Dim obj As New GARRETRA.Orders.SalesOrderEntryForm( _
                   Me, service_fetch.GetConnectedDatabaseName, _
                   gblCompanyID, gblACYear, gblUserID, _
                   CInt(lst_arr(4)), CInt(lst_arr(5)))

@@ -50,7 +50,7 @@ Partial Public Class MDI_frm_Main
         Else
             ' Only this form takes field 7 in its constructor, and it reads field 9 instead of
             ' field 6.
-            Dim chlncalform As New salechallan.salechlnfrm(Me, service_fetch.GetConnectedDatabaseName, gblCompanyID, gblACYear, gblUserID, CType(vTag(4), Integer), CType(vTag(7), Integer))
+            Dim chlncalform As New salechallan.SaleChallanForm(Me, service_fetch.GetConnectedDatabaseName, gblCompanyID, gblACYear, gblUserID, CType(vTag(4), Integer), CType(vTag(7), Integer))
             chlncalform.ShowMeNow(vTag(3), CType(vTag(1), Integer), CType(vTag(2), Integer), vTag(0), CType(vTag(9), Integer))
         End If
         Me.Cursor = Cursors.Default

@@ -92,7 +92,7 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `old_year` VARCHAR(255) NULL,
   `orderdate` DATE NULL,
   `orderno` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `ortime` DATETIME NULL,
+  `ortime` VARCHAR(150) NOT NULL DEFAULT '',
   `others` VARCHAR(255) NULL,
   `packing` VARCHAR(255) NULL,
   `packrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
@@ -1356,6 +1356,16 @@ CREATE TABLE IF NOT EXISTS `inputdesign_master` (
   `pvalue` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `singlepost` VARCHAR(255) NULL,
   `sourcetransmenuname` VARCHAR(150) NOT NULL DEFAULT '',
+  `transtype` VARCHAR(150) NOT NULL DEFAULT '',
+  `trans_get_type` VARCHAR(150) NOT NULL DEFAULT '',
+  `itmlistertype` VARCHAR(50) NOT NULL DEFAULT '',
+  `tr_sale_sublst_mode` VARCHAR(50) NOT NULL DEFAULT '',
+  `tr_sale_sublst_cal_mode` VARCHAR(50) NOT NULL DEFAULT '',
+  `itmwisevat` VARCHAR(10) NOT NULL DEFAULT '0',
+  `rep_itm_row` VARCHAR(10) NOT NULL DEFAULT '0',
+  `co_auto_addless` VARCHAR(10) NOT NULL DEFAULT '0',
+  `rep_items` VARCHAR(10) NOT NULL DEFAULT '0',
+  `item_sum` VARCHAR(10) NOT NULL DEFAULT '0',
   `trnasid` INT NOT NULL DEFAULT 0,
   `yes` VARCHAR(255) NULL,
   PRIMARY KEY (`trnasid`)
@@ -5391,6 +5401,62 @@ BEGIN
   PREPARE stk_stmt FROM @stk_sql;
   EXECUTE stk_stmt;
   DEALLOCATE PREPARE stk_stmt;
+END$$
+
+DELIMITER ;
+
+DELIMITER $$
+
+-- Agency ledger (004 xtraLedger): one row per garretra_agency posting of the period pFRMDT to
+-- pTODT that the caller's WHERE keeps (it names garretra_agency), with the account's header
+-- (AC_HEADER, ACCOUNT, AC_ADD_JOINED), the reference account (REFAC/REFACID), the ids the form
+-- opens the source document by (MNUTYPE, BILID, SLPID, VHNO, COID, USRID, LEDGR_ID), the
+-- bill's received amount and the entry's age in days (RECD_AMT, DAYS: the auditor's limit in
+-- pHAVING), the month (MONTHS, MONTH_HEADER for ordering) and the DD return remark of a
+-- returned cheque (CELNOTE). pHAVING and pORDERBY are the caller's text; pACID, pCOID and
+-- pREFAC are already in pWHERE.
+DROP PROCEDURE IF EXISTS `AG_LEDGER`$$
+CREATE PROCEDURE `AG_LEDGER`(IN pFRMDT VARCHAR(20),
+  IN pTODT VARCHAR(20),
+  IN pACID TEXT,
+  IN pCOID TEXT,
+  IN pHAVING TEXT,
+  IN pPERRIOD VARCHAR(255),
+  IN pTITLE VARCHAR(255),
+  IN pWHERE TEXT,
+  IN pORDERBY TEXT,
+  IN pREFAC INT)
+BEGIN
+  SET @ag_from = pFRMDT, @ag_to = pTODT, @ag_title = pTITLE, @ag_period = pPERRIOD;
+  SET @ag_sql = CONCAT(
+    'SELECT * FROM (SELECT garretra_agency.TrnasID AS LEDGR_ID, garretra_agency.AcTrnasID AS AC_ID, ',
+    'CAST(garretra_agency.AcTrnasID AS CHAR) AS AC_HEADER, ',
+    'IFNULL(CONCAT(AC.AcName, '' ['', AC.accode, '']''), SPACE(1)) AS ACCOUNT, ',
+    'TRIM(CONCAT_WS(SPACE(1), AC.AcFlatNo, AC.AcStreetRd, AC.AcOthers, AC.CityName)) AS AC_ADD_JOINED, ',
+    'IFNULL(companymaster.CoShtName, SPACE(1)) AS COM, IF(garretra_agency.Tallied = ''1'', 1, 0) AS TALLY, ',
+    'garretra_agency.AcDate AS TRN_DT, garretra_agency.VoucherNo AS VHNO, ',
+    'IF(TRIM(garretra_agency.ChequeNo) <> '''', garretra_agency.ChequeNo, garretra_agency.Bill) AS BIL_CHQNO, ',
+    'IFNULL(REF.AcName, SPACE(1)) AS REFAC, CAST(garretra_agency.DrAmount AS DOUBLE) AS DRAMT, ',
+    'CAST(garretra_agency.CrAmount AS DOUBLE) AS CRAMT, garretra_agency.Slips AS SLIPNO, ',
+    'DATE(IFNULL(garretra_agency.CreatedOn, garretra_agency.AcDate)) AS ENRTYDATE, garretra_agency.Remarks AS REMARK, ',
+    'IFNULL((SELECT CONCAT_WS(SPACE(1), d.reason, d.remark) FROM ddretmst_ag d WHERE (d.bilid = garretra_agency.BillID) ',
+    'AND (d.ddno = garretra_agency.ChequeNo) AND (garretra_agency.ChequeNo <> '''') LIMIT 1), '''') AS CELNOTE, ',
+    'garretra_agency.CompanyID AS COID, garretra_agency.UserID AS USRID, garretra_agency.MenuType AS MNUTYPE, ',
+    'garretra_agency.RefAcTrnasID AS REFACID, garretra_agency.BillID AS BILID, garretra_agency.SlipID AS SLPID, ',
+    'DATE_FORMAT(garretra_agency.AcDate, ''%Y-%m'') AS MONTH_HEADER, UPPER(DATE_FORMAT(garretra_agency.AcDate, ''%b-%Y'')) AS MONTHS, ',
+    'CAST(IFNULL(BILL.RecPayAmount, 0) AS DOUBLE) AS RECD_AMT, DATEDIFF(CURDATE(), garretra_agency.AcDate) AS DAYS, ',
+    '@ag_title AS REP_TITLE, @ag_period AS REP_PERIOD ',
+    'FROM garretra_agency ',
+    'LEFT JOIN accountmaster AC ON (garretra_agency.AcTrnasID = AC.TrnasID) ',
+    'LEFT JOIN accountmaster REF ON (garretra_agency.RefAcTrnasID = REF.TrnasID) ',
+    'LEFT JOIN companymaster ON (garretra_agency.CompanyID = companymaster.TrnasID) ',
+    'LEFT JOIN billmaster BILL ON (garretra_agency.BillID = BILL.TrnasID) ',
+    IFNULL(pWHERE, ' where (0=0) '),
+    ' AND (garretra_agency.AcDate BETWEEN @ag_from AND @ag_to)) AG_LDGR ',
+    IFNULL(pHAVING, ''), ' ', IFNULL(pORDERBY, ''));
+  PREPARE ag_stmt FROM @ag_sql;
+  EXECUTE ag_stmt;
+  DEALLOCATE PREPARE ag_stmt;
 END$$
 
 DELIMITER ;

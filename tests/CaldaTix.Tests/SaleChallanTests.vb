@@ -1,0 +1,165 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports MySql.Data.MySqlClient
+Imports Xunit
+
+''' <summary>
+''' The sale challan (047, SaleChallanForm): a first challan of a menu is saved with the voucher
+''' and challan numbers worked out afresh and its totals taken from the item rows, and a row whose
+''' quantity is above the stock is reset. Against a scratch year database loaded from table.sql;
+''' needs MariaDB on 127.0.0.1:3310 and the mysql client.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class SaleChallanTests
+
+    Private Const ScratchDb As String = "garretra_challantest"
+    Private Const ServerText As String = "server=127.0.0.1;port=3310;user id=root;password=;SslMode=none;"
+
+    Private Shared Function DatabaseFile(ByVal name As String) As String
+        Dim dir As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While dir IsNot Nothing
+            Dim f As String = IO.Path.Combine(dir.FullName, "105_CaldaTix", "src", "Database", name)
+            If IO.File.Exists(f) Then Return f
+            dir = dir.Parent
+        End While
+        Throw New IO.FileNotFoundException(name)
+    End Function
+
+    Private Shared Function NewYearDatabase() As MySqlConnection
+        Using c As New MySqlConnection(ServerText)
+            c.Open()
+            Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb & "; CREATE DATABASE " & ScratchDb & ";", c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & ScratchDb)
+        psi.UseShellExecute = False
+        psi.RedirectStandardInput = True
+        psi.RedirectStandardError = True
+        Using p As Process = Process.Start(psi)
+            p.StandardInput.Write(IO.File.ReadAllText(DatabaseFile("table.sql")))
+            p.StandardInput.Close()
+            Dim err As String = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            Assert.True(p.ExitCode = 0, "table.sql does not load: " & err)
+        End Using
+        Dim conn As New MySqlConnection(ServerText & "database=" & ScratchDb)
+        conn.Open()
+        Return conn
+    End Function
+
+    Private Shared Sub DropDatabase()
+        Using c As New MySqlConnection(ServerText)
+            c.Open()
+            Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb & ";", c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>The screen reports a failing step or a stock shortage in a modal box: closed here.</summary>
+    Private Shared Function CloseDialogsSoon() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal Then f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>A field of the form, or a control (WithEvents controls are properties).</summary>
+    Private Shared Function Member(ByVal frm As Object, ByVal name As String) As Object
+        Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Dim fi As FieldInfo = frm.GetType().GetField(name, Flags)
+        If fi IsNot Nothing Then Return fi.GetValue(frm)
+        Return frm.GetType().GetProperty(name, Flags).GetValue(frm)
+    End Function
+
+    Private Shared Sub SetField(ByVal frm As Object, ByVal name As String, ByVal value As Object)
+        frm.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, value)
+    End Sub
+
+    Private Shared Function CallPrivate(ByVal frm As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return frm.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)
+    End Function
+
+    Private Shared Function Scalar(ByVal conn As MySqlConnection, ByVal sql As String) As Object
+        Using cmd As New MySqlCommand(sql, conn)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>A challan form of company 1, menu 301, with an entry grid of the named columns and two rows.</summary>
+    Private Shared Function NewChallan(ByVal ParamArray cols() As String) As salechallan.SaleChallanForm
+        Dim frm As New salechallan.SaleChallanForm(Nothing, ScratchDb, 1, "2024-2025", 1, 0, 0)
+        frm.Tag = 0
+        SetField(frm, "_mnuType", 301)
+        Dim entry = CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+        entry.Cols.Count = cols.Length + 1 : entry.Rows.Count = 3
+        For i As Integer = 0 To cols.Length - 1
+            entry.Cols(i + 1).Name = cols(i)
+        Next
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub FirstChallanOfMenuGetsFreshNumbersAndItemRowTotals()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                Dim frm = NewChallan("itemcode", "desc1", "pcs", "qty")
+                CType(Member(frm, "txtmsk_Date"), MaskedTextBox).Text = "06/05/2024"
+                Assert.True(CBool(CallPrivate(frm, "SetMiscInfoGrd")))
+                Assert.True(CBool(CallPrivate(frm, "SetMisc_DefaultGrd")))
+                Dim entry = CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                ' An item row of 4 pieces / 20.5 metres, and a row without an item that does not count.
+                entry(1, 1) = 11 : entry(1, 2) = "SILK" : entry(1, 3) = 4 : entry(1, 4) = 20.5
+                entry(2, 1) = 0 : entry(2, 2) = "NOTE" : entry(2, 3) = 9 : entry(2, 4) = 9
+                CType(Member(frm, "txt_VucherNo"), TextBox).Text = "77"
+                CType(Member(frm, "txt_Bill"), TextBox).Text = "X-77"
+                ' Against packing slip 12 (billmaster.orderno is numeric).
+                CType(Member(frm, "txt_pslipno"), TextBox).Text = "12"
+
+                Dim billID As Integer = CInt(CallPrivate(frm, "SaveInBillMaster", 7, 0))
+                Assert.True(billID > 0)
+                ' No challan of the menu yet: the typed numbers give way to the first ones.
+                Assert.Equal("1", Scalar(conn, "SELECT voucherno FROM billmaster WHERE trnasid=" & billID).ToString)
+                Assert.Equal("1", Scalar(conn, "SELECT bill FROM billmaster WHERE trnasid=" & billID).ToString)
+                Assert.Equal(4D, CDec(Scalar(conn, "SELECT tot_pcs FROM billmaster WHERE trnasid=" & billID)))
+                Assert.Equal(20.5D, CDec(Scalar(conn, "SELECT tot_qty FROM billmaster WHERE trnasid=" & billID)))
+                frm.Dispose()
+            Finally
+                DropDatabase()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QuantityAboveStockOfMetreItemIsReset()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                ' Item 11 sold by the metre: 10 bought, 4 sold, so 6 in stock for company 1.
+                Using cmd As New MySqlCommand("INSERT INTO itemmaster (trnasid, itemname, per) VALUES (11,'SILK','MTRS');" &
+                                              "INSERT INTO btrans (trnasid, billtransid, itemcode, companyid, pqty, sqty) VALUES ('1.001',1,11,1,10,0),('2.001',2,11,1,0,4);", conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+                Dim frm = NewChallan("itemcode", "desc1", "qty", "rate")
+                Dim entry = CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                entry(1, 1) = 11 : entry(1, 2) = "SILK"
+
+                entry(1, 3) = 8 : entry.Row = 1 : entry.Col = 3
+                CallPrivate(frm, "flx_Entry_AfterEdit", entry, New C1.Win.C1FlexGrid.RowColEventArgs(1, 3))
+                Assert.Equal(0, CInt(Val(entry.GetDataDisplay(1, 3))))
+
+                entry(1, 3) = 6 : entry.Row = 1 : entry.Col = 3
+                CallPrivate(frm, "flx_Entry_AfterEdit", entry, New C1.Win.C1FlexGrid.RowColEventArgs(1, 3))
+                Assert.Equal(6, CInt(Val(entry.GetDataDisplay(1, 3))))
+                frm.Dispose()
+            Finally
+                DropDatabase()
+            End Try
+        End Using
+    End Sub
+
+End Class

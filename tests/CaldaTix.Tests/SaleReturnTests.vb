@@ -1,0 +1,193 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports MySql.Data.MySqlClient
+Imports Xunit
+
+''' <summary>
+''' The sale return and credit note (049, salereturnfrm) and the GST rules its save rests on
+''' (comfunc): which GST kind a party takes, item-wise GST of an entry line, the tax totals kept
+''' with a saved return, the sale bills it refers to, and the purchase return passed on to a
+''' reference account. Against a scratch year database loaded from table.sql; needs MariaDB on
+''' 127.0.0.1:3310 and the mysql client.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class SaleReturnTests
+
+    Private Const ScratchDb As String = "garretra_salereturntest"
+    Private Const ServerText As String = "server=127.0.0.1;port=3310;user id=root;password=;SslMode=none;"
+
+    Private Shared Function DatabaseFile(ByVal name As String) As String
+        Dim dir As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While dir IsNot Nothing
+            Dim f As String = IO.Path.Combine(dir.FullName, "105_CaldaTix", "src", "Database", name)
+            If IO.File.Exists(f) Then Return f
+            dir = dir.Parent
+        End While
+        Throw New IO.FileNotFoundException(name)
+    End Function
+
+    Private Shared Function NewYearDatabase() As MySqlConnection
+        Using c As New MySqlConnection(ServerText)
+            c.Open()
+            Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb & "; CREATE DATABASE " & ScratchDb & ";", c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & ScratchDb)
+        psi.UseShellExecute = False
+        psi.RedirectStandardInput = True
+        psi.RedirectStandardError = True
+        Using p As Process = Process.Start(psi)
+            p.StandardInput.Write(IO.File.ReadAllText(DatabaseFile("table.sql")))
+            p.StandardInput.Close()
+            Dim err As String = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            Assert.True(p.ExitCode = 0, "table.sql does not load: " & err)
+        End Using
+        Dim conn As New MySqlConnection(ServerText & "database=" & ScratchDb)
+        conn.Open()
+        Return conn
+    End Function
+
+    Private Shared Sub DropScratch()
+        Using c As New MySqlConnection(ServerText)
+            c.Open()
+            Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb & ";", c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Sub Exec(ByVal conn As MySqlConnection, ByVal sql As String)
+        Using cmd As New MySqlCommand(sql, conn)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Function Scalar(ByVal conn As MySqlConnection, ByVal sql As String) As Object
+        Using cmd As New MySqlCommand(sql, conn)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>A modal box that a failing step shows is closed, so the test goes on and fails.</summary>
+    Private Shared Function CloseDialogsSoon() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal Then f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>
+    ''' A company in Gujarat (state code 24, as table.sql seeds the states), a party there (7, its state
+    ''' by name) and one in Maharashtra (8, by the state's id), and the GST add/less entries.
+    ''' </summary>
+    Private Shared Sub SeedStates(ByVal conn As MySqlConnection)
+        Exec(conn, "INSERT INTO companymaster (trnasid,coname,costate) VALUES (1,'CO','GUJARAT');")
+        Exec(conn, "INSERT INTO accountmaster (trnasid,acname,acstate) VALUES (7,'LOCAL PARTY','GUJARAT'),(8,'OUTSTATE PARTY','26');")
+        Exec(conn, "INSERT INTO addless_master (trnasid,aldescptn,albehavior,actrnasid,companyid,showorder) VALUES (31,'IGST','IGST',91,1,1),(32,'CGST','CGST',92,1,2),(33,'SGST','SGST',93,1,3);")
+    End Sub
+
+    <Fact>
+    Public Sub GSTKindFollowsThePartysStateAndLineTaxIsWorkedOutFromTheSlab()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                SeedStates(conn)
+                Dim cf As New GARRETRA.Common.comfunc(1, "2024-2025", conn)
+                ' IGST only for a party of another state, CGST/SGST only for one of the company's.
+                Assert.False(cf.ValidateGSTAddLessType("IGST", 1, 7, conn))
+                Assert.True(cf.ValidateGSTAddLessType("CGST", 1, 7, conn))
+                Assert.True(cf.ValidateGSTAddLessType("IGST", 1, 8, conn))
+                Assert.False(cf.ValidateGSTAddLessType("SGST", 1, 8, conn))
+                Assert.True(cf.ValidateGSTAddLessType("ADD", 1, 8, conn))
+
+                ' A line of 1000 at the 12% slab: 120 IGST out of state, 60 + 60 within it.
+                Dim grid As New C1.Win.C1FlexGrid.C1FlexGrid()
+                grid.Rows.Count = 2 : grid.Rows.Fixed = 1
+                Dim names() As String = {"SrNo", "ItemCode", "GST_SGR", "ACC_VALUE", "IGST_RATE", "IGST", "IGST_ALID", "IGST_ACID", "CGST_RATE", "CGST", "CGST_ALID", "CGST_ACID", "SGST_RATE", "SGST", "SGST_ALID", "SGST_ACID", "HSNCODE"}
+                grid.Cols.Count = names.Length
+                For i As Integer = 0 To names.Length - 1 : grid.Cols(i).Name = names(i) : Next
+                grid(1, "ItemCode") = 5 : grid(1, "GST_SGR") = "12" : grid(1, "ACC_VALUE") = 1000 : grid(1, "HSNCODE") = "5208"
+                cf.GSTItemwiseManage(True, "10/08/2024", grid, 1, 1, 8, conn, 5, "", 24)
+                Assert.Equal(12.0, Val(grid(1, "IGST_RATE")))
+                Assert.Equal(120.0, Val(grid(1, "IGST")))
+                Assert.Equal(0.0, Val(grid(1, "CGST")))
+                Assert.Equal(31, CInt(grid(1, "IGST_ALID")))
+                Assert.Equal(91, CInt(grid(1, "IGST_ACID")))
+                cf.GSTItemwiseManage(True, "10/08/2024", grid, 1, 1, 7, conn, 5, "", 24)
+                Assert.Equal(0.0, Val(grid(1, "IGST")))
+                Assert.Equal(60.0, Val(grid(1, "CGST")))
+                Assert.Equal(60.0, Val(grid(1, "SGST")))
+                ' The item-wise postings: one row per GST entry with its base and tax.
+                Dim post As DataTable = cf.GetGSTAddLessData(1, 0, grid, conn, "10/08/2024", True, 24)
+                Assert.Equal(2, post.Rows.Count)
+                Assert.Equal(60.0, CDbl(post.Select("altransid=32")(0)("amount")))
+                Assert.Equal(1000.0, CDbl(post.Select("altransid=33")(0)("onamount")))
+            Finally
+                DropScratch()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SavedReturnKeepsItsTaxTotalsHsnSplitAndTheSaleBillsItRefersTo()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                ' A return of two lines (600 and 400) with 9% CGST/SGST charged on the bill as add/less rows.
+                Exec(conn, "INSERT INTO billmaster (trnasid,menutype,actrnasid,netamount) VALUES (10,701,7,1180);")
+                Exec(conn, "INSERT INTO btrans (trnasid,billid,hsncode,amount) VALUES (1,10,'5208',600),(2,10,'5208',400);")
+                Exec(conn, "INSERT INTO bill_add_less_trans (trnasid,billtransid,behavior,rateamount,amount) VALUES (1,10,'CGST',9,90),(2,10,'SGST',9,90),(3,10,'ADD',0,10);")
+                Dim cf As New GARRETRA.Common.comfunc(1, "2024-2025", conn)
+                cf.UpdateTaxValuesInBillMaster(10, conn, True)
+                Assert.Equal(90D, CDec(Scalar(conn, "SELECT cgst_amt FROM billmaster WHERE trnasid=10")))
+                Assert.Equal(9D, CDec(Scalar(conn, "SELECT sgst_rate FROM billmaster WHERE trnasid=10")))
+                Assert.Equal(0D, CDec(Scalar(conn, "SELECT igst_amt FROM billmaster WHERE trnasid=10")))
+                Assert.Equal(1000D, CDec(Scalar(conn, "SELECT taxble_amt FROM billmaster WHERE trnasid=10")))
+                Assert.Equal("1", CStr(Scalar(conn, "SELECT rcm FROM billmaster WHERE trnasid=10")))
+
+                ' The bill's GST is shared over its lines by amount for the HSN summary.
+                cf.SplitGSTAmountForHSN(10, Nothing, conn, "")
+                Assert.Equal(54D, CDec(Scalar(conn, "SELECT cgst_amt_hsn FROM btrans WHERE trnasid=1")))
+                Assert.Equal(36D, CDec(Scalar(conn, "SELECT sgst_amt_hsn FROM btrans WHERE trnasid=2")))
+
+                cf.ManageReturnAndNotes("3,4", "S-3,S-4", 10, "10/08/2024", 701, 1180, conn, Nothing, 1)
+                Assert.Equal("3,4", CStr(Scalar(conn, "SELECT rgbillids FROM billmaster WHERE trnasid=10")))
+                Assert.Equal("S-3,S-4", CStr(Scalar(conn, "SELECT rg_billno FROM billmaster WHERE trnasid=10")))
+                Assert.Equal(1180D, CDec(Scalar(conn, "SELECT rg_amt FROM billmaster WHERE trnasid=10")))
+            Finally
+                DropScratch()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReturnOfAReferenceAccountMenuIsPassedOnAsItsPurchaseReturn()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                Exec(conn, "INSERT INTO menumaster (trnasid,menutype,actrnasid,menudesc) VALUES (1,601,55,'PURCHASE RETURN');")
+                Exec(conn, "INSERT INTO billmaster (trnasid,menutype,actrnasid,voucherno,bill,netamount) VALUES (10,701,7,'3','SR-3',500);")
+                Exec(conn, "INSERT INTO btrans (trnasid,billid,amount,pcs) VALUES (1,10,300,3),(2,10,200,2);")
+                Dim frm As New salereturn.salereturnfrm(Nothing, ScratchDb, 1, "2024-2025", 1, 0)
+                Dim t As Type = frm.GetType()
+                Dim call_ = Sub() t.GetMethod("GeneratePurchaseReturn", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {10})
+                ' Without a reference account nothing is made.
+                call_()
+                Assert.Equal(1L, CLng(Scalar(conn, "SELECT COUNT(*) FROM billmaster")))
+                t.GetField("REFERENCE_ACCOUNT_ID", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, 55)
+                call_()
+                Assert.Equal(1L, CLng(Scalar(conn, "SELECT COUNT(*) FROM billmaster WHERE menutype=601 AND actrnasid=55 AND old_billid=10")))
+                Dim newID As Integer = CInt(Scalar(conn, "SELECT trnasid FROM billmaster WHERE menutype=601"))
+                Assert.Equal(500D, CDec(Scalar(conn, "SELECT SUM(amount) FROM btrans WHERE billid=" & newID)))
+                Assert.Equal(2L, CLng(Scalar(conn, "SELECT COUNT(*) FROM btrans WHERE billid=10")))
+                frm.Dispose()
+            Finally
+                DropScratch()
+            End Try
+        End Using
+    End Sub
+
+End Class
