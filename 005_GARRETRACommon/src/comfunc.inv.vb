@@ -3,7 +3,10 @@ Imports MySql.Data.MySqlClient
 ''' <summary>
 ''' Members of comfunc that the year-change windows of 103 (GARRETRA.Win: stock, balances and
 ''' pending bills brought from the previous year) call: the accounting year of a year database
-''' and a company's total sales.
+''' and a company's total sales; and those of the inventory parts (067 handwork outward: design
+''' stock; 031 cutting card: a party's lots, a lot's takas, ids in transaction strings) and the
+''' data tools (063: GST state checks, duplicate order numbers, system defaults, GST add/less
+''' recomputation, rounding to a step).
 ''' </summary>
 Partial Public Class comfunc
 

@@ -210,7 +210,7 @@ Public Class xtraProduction
     Private Sub BTN_PREVIEW_Click(sender As Object, e As EventArgs) Handles BTN_PREVIEW.Click
         ' Preview acts only from the entry page, so Ctrl+W on the preview page is ignored.
         If TAB_CTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, Common.Enumerations.PRINTMODEL._10CMINSVC_SQR1_A3, 0, 0, _COMPANYID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, Common.Enumerations.PRINTMODEL.YARN_PROD_REPORT, 0, 0, _COMPANYID)
             _Printer.ReportEmailBody = " "
             _Printer.ReportEmailSubject = "Production Report"
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT

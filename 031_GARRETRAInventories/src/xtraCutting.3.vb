@@ -272,8 +272,8 @@ Partial Public Class xtraCutting
                 TXT_PRODUCT.Tag = 0
             Case 65 To 90 '//alpha
                 e.Handled = True
-                Dim LST As New GARRETRA.Listers.xtraProductLister(_CONN, ProductManageMode.Books)
-                Dim DR As DataTable = LST.xShow(Me.MdiParent, e.KeyChar, _COMPANYID, 0, 0, RateType.NONE)
+                Dim LST As New GARRETRA.Listers.xtraProLister(_CONN, ProductManageMode.MASTER)
+                Dim DR As DataTable = LST.xShow(Me.MdiParent, e.KeyChar, _COMPANYID, 0, 0, RateType.COST, "")
                 If IsNothing(DR) = False Then
                     TXT_PRODUCT.Text = DR.Rows(0).Item("DESC1")
                     TXT_PRODUCT.Tag = DR.Rows(0).Item("ITEMCODE")
@@ -286,8 +286,8 @@ Partial Public Class xtraCutting
                 If Val(TXT_PRODUCT.Tag) > 0 Then Call SendKeys.Send("{TAB}")
             Case 32 'SPACEBAR
                 e.Handled = True
-                Dim LST As New GARRETRA.Listers.xtraProductLister(_CONN, ProductManageMode.Books)
-                Dim DR As DataTable = LST.xShow(Me.MdiParent, TXT_PRODUCT.Text, _COMPANYID, 0, 0, RateType.NONE)
+                Dim LST As New GARRETRA.Listers.xtraProLister(_CONN, ProductManageMode.MASTER)
+                Dim DR As DataTable = LST.xShow(Me.MdiParent, TXT_PRODUCT.Text, _COMPANYID, 0, 0, RateType.COST, "")
                 If IsNothing(DR) = False Then
                     TXT_PRODUCT.Text = DR.Rows(0).Item("DESC1")
                     TXT_PRODUCT.Tag = DR.Rows(0).Item("ITEMCODE")
@@ -298,8 +298,8 @@ Partial Public Class xtraCutting
             Case 13 'ENTER
                 If Val(TXT_PRODUCT.Tag) = 0 Then
                     e.Handled = True
-                    Dim LST As New GARRETRA.Listers.xtraProductLister(_CONN, ProductManageMode.Books)
-                    Dim DR As DataTable = LST.xShow(Me.MdiParent, TXT_PRODUCT.Text, _COMPANYID, 0, 0, RateType.NONE)
+                    Dim LST As New GARRETRA.Listers.xtraProLister(_CONN, ProductManageMode.MASTER)
+                    Dim DR As DataTable = LST.xShow(Me.MdiParent, TXT_PRODUCT.Text, _COMPANYID, 0, 0, RateType.COST, "")
                     If IsNothing(DR) = False Then
                         TXT_PRODUCT.Text = DR.Rows(0).Item("DESC1")
                         TXT_PRODUCT.Tag = DR.Rows(0).Item("ITEMCODE")

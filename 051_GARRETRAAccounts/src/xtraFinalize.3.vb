@@ -151,9 +151,9 @@ Public Sub ShowMeNow(ByVal parent As Form, ByVal coid As Integer, ByVal userd As
 
             ' Each layout list and its default format use the same numeric id, so keep the pairs
             ' together.
-            Call Me.common.LoadRepxLayouts(Me.CMB_TRD_LAYOUT, Nothing, Enumerations.PRINTMODEL.Trading_R, 31031, Me.COMPANY_ID, Me.CONN, PRINTOPTION.WITHPREVIEW)
-            Call Me.common.LoadRepxLayouts(Me.CMB_PL_LAYOUT, Nothing, Enumerations.PRINTMODEL.ProfitAndLoss_R, 31032, Me.COMPANY_ID, Me.CONN, PRINTOPTION.WITHPREVIEW)
-            Call Me.common.LoadRepxLayouts(Me.CMB_BS_LAYOUT, Nothing, Enumerations.PRINTMODEL.BalanceSheet_R, 31033, Me.COMPANY_ID, Me.CONN, PRINTOPTION.WITHPREVIEW)
+            Call Me.common.LoadRepxLayouts(Me.CMB_TRD_LAYOUT, Nothing, Enumerations.PRINTMODEL.TRADINGAC, 31031, Me.COMPANY_ID, Me.CONN, PRINTOPTION.NONE)
+            Call Me.common.LoadRepxLayouts(Me.CMB_PL_LAYOUT, Nothing, Enumerations.PRINTMODEL.PROFITLOSAC, 31032, Me.COMPANY_ID, Me.CONN, PRINTOPTION.NONE)
+            Call Me.common.LoadRepxLayouts(Me.CMB_BS_LAYOUT, Nothing, Enumerations.PRINTMODEL.BALANCE_SHEET, 31033, Me.COMPANY_ID, Me.CONN, PRINTOPTION.NONE)
             ' Only the text before the first ";" is used, or the whole string if there is none.
             Me.CMB_TRD_LAYOUT.Text = common.GetDefaultPrintFormat(31031, 0, Me.CONN).Split(";")(0)
             Me.CMB_PL_LAYOUT.Text = common.GetDefaultPrintFormat(31032, 0, Me.CONN).Split(";")(0)
@@ -263,20 +263,20 @@ Public Sub ShowMeNow(ByVal parent As Form, ByVal coid As Integer, ByVal userd As
                     obj.Text = "" : obj.Tag = 0
                 Case 65 To 90 'A To Z
                     e.Handled = True
-                    Dim dt As DataTable = AC.xShow(Me.MdiParent, e.KeyChar, ACCOUNTTYPES.CapitalAndRSAndPLAccount, , Me.COMPANY_ID)
+                    Dim dt As DataTable = AC.xShow(Me.MdiParent, e.KeyChar, ACCOUNTTYPES.BALANCESHEET, 0, Me.COMPANY_ID)
                     ' If the lister returns Nothing, the text and Tag are left unchanged.
                     If Not IsNothing(dt) Then obj.Text = dt.Rows(0)("PARTY") : obj.Tag = dt.Rows(0)("P_ID")
                     AC.Dispose() : System.Windows.Forms.SendKeys.Send("{TAB}")
                 Case 32 'Blank Space
                     e.Handled = True
-                    Dim dt As DataTable = AC.xShow(Me.MdiParent, obj.Text, ACCOUNTTYPES.CapitalAndRSAndPLAccount, , Me.COMPANY_ID)
+                    Dim dt As DataTable = AC.xShow(Me.MdiParent, obj.Text, ACCOUNTTYPES.BALANCESHEET, 0, Me.COMPANY_ID)
                     If Not IsNothing(dt) Then obj.Text = dt.Rows(0)("PARTY") : obj.Tag = dt.Rows(0)("P_ID")
                     AC.Dispose() : System.Windows.Forms.SendKeys.Send("{TAB}")
                 ' The lookup runs only when no account is chosen yet, but focus always moves on.
                 Case 13 'ENTER
                     If Val(obj.Tag) = 0 Then
                         e.Handled = True
-                        Dim dt As DataTable = AC.xShow(Me.MdiParent, obj.Text, ACCOUNTTYPES.CapitalAndRSAndPLAccount, , Me.COMPANY_ID)
+                        Dim dt As DataTable = AC.xShow(Me.MdiParent, obj.Text, ACCOUNTTYPES.BALANCESHEET, 0, Me.COMPANY_ID)
                         If Not IsNothing(dt) Then obj.Text = dt.Rows(0)("PARTY") : obj.Tag = dt.Rows(0)("P_ID")
                         AC.Dispose()
                     End If

@@ -476,7 +476,7 @@ Partial Public Class xtraFinalize
                     dsReportsData.Tables.Add(dt_EXP)
                     dsReportsData.Tables.Add(dt_INC)
 
-                    _Printer = New Printer.Printer(Me.CONN, Enumerations.PRINTMODEL.MDL_GARRETRA_FINALIZE_TRADING, 0, 0, COMPANY_ID)
+                    _Printer = New Printer.Printer(Me.CONN, Enumerations.PRINTMODEL.TRADINGAC, 0, 0, COMPANY_ID)
                     _Printer.ReportLayoutComboboxEdit = CMB_TRD_LAYOUT
                     _Printer.ReportLayoutRepxFileName = CMB_TRD_LAYOUT.Text
                     _Printer.FinalReportPrint = True
@@ -491,7 +491,7 @@ Partial Public Class xtraFinalize
                     dsReportsData.Tables.Add(dt_PL_EXP)
                     dsReportsData.Tables.Add(dt_PL_INC)
 
-                    _Printer = New Printer.Printer(Me.CONN, Enumerations.PRINTMODEL.MDL_GARRETRA_FINALIZE_PL, 0, 0, COMPANY_ID)
+                    _Printer = New Printer.Printer(Me.CONN, Enumerations.PRINTMODEL.PROFITLOSAC, 0, 0, COMPANY_ID)
                     _Printer.ReportLayoutComboboxEdit = CMB_PL_LAYOUT
                     _Printer.ReportLayoutRepxFileName = CMB_PL_LAYOUT.Text
                     _Printer.FinalReportPrint = True
@@ -505,7 +505,7 @@ Partial Public Class xtraFinalize
                     dsReportsData.Tables.Add(dt_BS_LIA)
                     dsReportsData.Tables.Add(dt_BS_ASS)
 
-                    _Printer = New Printer.Printer(Me.CONN, Enumerations.PRINTMODEL.MDL_GARRETRA_FINALIZE_BALANCESHEET, 0, 0, COMPANY_ID)
+                    _Printer = New Printer.Printer(Me.CONN, Enumerations.PRINTMODEL.BALANCE_SHEET, 0, 0, COMPANY_ID)
                     _Printer.ReportLayoutComboboxEdit = CMB_BS_LAYOUT
                     _Printer.ReportLayoutRepxFileName = CMB_BS_LAYOUT.Text
                     _Printer.FinalReportPrint = True

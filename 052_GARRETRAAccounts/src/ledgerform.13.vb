@@ -343,7 +343,7 @@ Partial Public Class ledgerform
                                 ' Counts from the day after the voucher date. For example, a
                                 ' voucher on the 10th starts the working-day lookup at the 11th.
                                 ' DateTime.Parse reads the display text with the current culture.
-                                .Item(rcnt, grdcol.CL_DATE) = GARRETRA.Validator.validator.GetNextWorkingDate(DateAdd(DateInterval.Day, 1, DateTime.Parse(.GetDataDisplay(rcnt, grdcol.VH_DATE))), CONN, Day.Sunday)
+                                .Item(rcnt, grdcol.CL_DATE) = validator.GetNextWorkingDate(DateAdd(DateInterval.Day, 1, DateTime.Parse(.GetDataDisplay(rcnt, grdcol.VH_DATE))), CONN, Day.Sunday)
                             Else
                                 .Item(rcnt, grdcol.CL_DATE) = txt_cdt.Text
                             End If

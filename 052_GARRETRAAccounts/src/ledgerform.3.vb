@@ -53,7 +53,7 @@ Partial Public Class ledgerform
                 If MENU_CR_SORT_ORDER Then 'for menu defined credit sort order
 
                     'If the ac_id is a SUNDRY type a/c then order by the party id, date and credit
-                    If Services.GetAccountTransactionType(Val(cmb_acc.Tag), CONN) = RaldaDor.Services.ACCOUNTTRTYPES.SUNDRY Then
+                    If {RaldaDor.Services.ACCOUNTTRTYPES.DEBTORS, RaldaDor.Services.ACCOUNTTRTYPES.CREDITORS}.Contains(Services.GetAccountTransactionType(Val(cmb_acc.Tag), CONN)) Then
                         ORDERBY = "order by party_id,date,credit;"
                     Else
                         'Order By Date and debit 

@@ -443,7 +443,7 @@ Public Class updschemaform
                         Application.DoEvents()
 
                         Using CRYPTO As New GARRETRA.Core.CryptFile
-                            CRYPTO.CryptFile(dmpfile, enc_dmpfile, txt_dmp_floc.Text & "\")
+                            CRYPTO.EncryptFile(dmpfile, enc_dmpfile, txt_dmp_floc.Text & "\")
                         End Using
                         ' The plain dump is deleted once the encrypted copy is written, so only
                         ' the encrypted files remain in the chosen folder.
@@ -454,7 +454,7 @@ Public Class updschemaform
                             Application.DoEvents()
 
                             Using CRYPTO As New GARRETRA.Core.CryptFile
-                                CRYPTO.CryptFile(sp_dmpfile, sp_enc_dmpfile, txt_dmp_floc.Text & "\")
+                                CRYPTO.EncryptFile(sp_dmpfile, sp_enc_dmpfile, txt_dmp_floc.Text & "\")
                             End Using
 
                             IO.File.Delete(sp_dmpfile)

@@ -309,7 +309,7 @@ ExitMe:
                 ' port give the same name.
                 outputfile = dbname & "_" & Now.Year.ToString("0000") & Now.Month.ToString("00") & Now.Day.ToString("00") & "_" & _Services.GetPort.ToString & ".sbkup"
                 'encrypt file
-                crypt.CryptFile(barg, outputfile, outputpath)
+                crypt.EncryptFile(barg, outputfile, outputpath)
                 'delete file
                 File.Delete(barg)
                 ' Success is set only after the dump is encrypted into the output folder and the

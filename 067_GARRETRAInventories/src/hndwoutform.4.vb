@@ -30,9 +30,9 @@ Partial Public Class hndwoutform
                 ROUNDOFF_NET_AMT = IIf(DR("rndoff_net") = "1", True, False)
                 _WRITE_TABLE = DR("transtype").ToString.ToUpper.Trim()
                 _READ_TABLE = DR("trans_get_type").ToString.ToUpper.Trim()
-                ' Any non-zero numeric value selects STOCK. Example: Val("2") gives STOCK, while a
-                ' non-numeric value makes Val return 0 and gives NONE.
-                _LISTERACTYPE = IIf(Val(DR("autocating")) = 0, Enumerations.ACCOUNTTYPES.NONE, Enumerations.ACCOUNTTYPES.STOCK)
+                ' Any non-zero numeric value selects the trading party accounts (Val("2") too), while
+                ' a non-numeric value makes Val return 0 and gives NONE (every account).
+                _LISTERACTYPE = IIf(Val(DR("autocating")) = 0, Enumerations.ACCOUNTTYPES.NONE, Enumerations.ACCOUNTTYPES.TRADE_PARTY_ACCOUNTS)
                 listerType = DR("nature").ToString.ToUpper.Trim()
                 ' These two fields are not converted with ToString. A DBNull here throws, the
                 ' Catch handles it, and the function returns False.

@@ -3,7 +3,6 @@ using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using MySql.Data.MySqlClient;
 using GARRETRA.Inventories.My;
-using GARRETRA.Validator.Interface;
 using RaldaDor;
 using RaldaDor.Services;
 using System;

@@ -46,8 +46,8 @@ namespace GARRETRA.Inventories
                                 {
                                     var _withBlock = f1;
                                     _withBlock.ShowPrintDialog(MdiParent, MENU_TYPE, COMPANY_ID, printData);
-                                    pcopy = _withBlock.GetCopies;
-                                    pformat = _withBlock.GetFormat;
+                                    pcopy = _withBlock.GetCopies();
+                                    pformat = _withBlock.GetFormat();
                                     if (pcopy > 0)
                                     {
                                         if (pformat != "")

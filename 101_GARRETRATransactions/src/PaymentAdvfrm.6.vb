@@ -214,8 +214,8 @@ Partial Public Class PaymentAdvfrm
                 Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & CInt(txt_Slip.Tag) & " AND mnuType=" & _mnuType & " AND CompanyID=" & _CompanyID, True, Nothing)
                 Services.ExecuteQuery("DELETE FROM recdtrn_trans WHERE SlipID=" & CInt(txt_Slip.Tag) & ";", True, Nothing)
 
-                Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.Voucher_Master, Val(txt_Voucher.Tag), _mnuType, _CompanyID, 0, 0, Nothing)
-                Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.Voucher_Ledgers, Val(txt_Voucher.Tag), _mnuType, _CompanyID, 0, 0, Nothing)
+                Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PaymentEntry, Val(txt_Voucher.Tag), _mnuType, _CompanyID, 0, 0, Nothing)
+                Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PaymentAddLessEntry, Val(txt_Voucher.Tag), _mnuType, _CompanyID, 0, 0, Nothing)
                 MessageBox.Show("Payment Voucher " & txt_Voucher.Text & " has been removed successfully.", My.Application.Info.Title, _
                    MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
@@ -301,7 +301,7 @@ Partial Public Class PaymentAdvfrm
             ' Expects three ';'-separated parts: voucher number, slip number, then an integer kept
             ' in Me.Tag. Split always yields at least one element, so a reply with fewer than
             ' three parts raises an index error that the Catch reports.
-            Dim mStr() As String = Services.GenerateVoucherNumber(VoucherFor.AdvPayment_Cast_Dr, _DSerial, _mnuType, _CompanyID, Nothing, 0).Split(";")
+            Dim mStr() As String = Services.GenerateVoucherNumber(VoucherFor.Payments, _DSerial, _mnuType, _CompanyID, Nothing, 0).Split(";")
             If mStr.Length > 0 Then
                 txt_Voucher.Text = mStr(0)
                 txt_Slip.Text = mStr(1)

@@ -306,7 +306,7 @@ Partial Public Class PaymentVoucherForm
         Try
             ' An exact match on a sales bill fills the fields directly. No match clears the box,
             ' and several matches open the bill lister.
-            _DT = Services.SearchBill(pbill, RaldaDor.Services.Fetch.BillTypes.SaleBill, RaldaDor.Services.BillEnum.Equals, _coid, conn).Tables(0)
+            _DT = Services.SearchBill(pbill, RaldaDor.Services.Fetch.BillTypes.SaleBill, RaldaDor.Services.BillEnum.Pending, _coid, conn).Tables(0)
             If _DT.Rows.Count = 0 Then
                 MessageBox.Show("Referred Bill, " & pbill & " does not exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 txt_billno.Clear()

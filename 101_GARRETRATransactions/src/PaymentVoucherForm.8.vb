@@ -17,7 +17,7 @@ Partial Public Class PaymentVoucherForm
         Dim sSQLc As String = ""
         Try
             sSQLc = "SELECT AcTrnasID FROM addless_master WHERE (TrnasID=" & alid & ");"
-            For Each drow As DataRow In Services.ExecuteQuery(sSQLc, Nothing).Tables(0).Rows
+            For Each drow As DataRow In Services.ExecuteQuery(sSQLc, CType(Nothing, MySqlConnection)).Tables(0).Rows
                 RETURN_VALUE = Val(drow("AcTrnasID"))
             Next
         Catch ex As Exception

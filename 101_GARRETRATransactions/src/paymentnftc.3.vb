@@ -180,7 +180,7 @@ Partial Public Class paymentnftc
                     ' voucher, so it saves without asking about bills.
                     If Val(flx_main(e.Row, fcolMain.chqret_vhid)) <> 0 Then
                         flx_main(e.Row, fcolMain.adjbill) = "0" : btn_Save.PerformClick()
-                    ElseIf MessageBox.Show("Do you want to adjust this payment with any Bill?", My.Application.Info.Title, MessageBoxButtons.YesNo, vbQuestion, CInt(IIf(flx_main.GetDataDisplay(e.Row, fcolMain.BillNo).Trim.Length > 0, MessageBoxDefaultButton.Button1, MessageBoxDefaultButton.Button2))) = DialogResult.Yes Then
+                    ElseIf MessageBox.Show("Do you want to adjust this payment with any Bill?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, CType(IIf(flx_main.GetDataDisplay(e.Row, fcolMain.BillNo).Trim.Length > 0, MessageBoxDefaultButton.Button1, MessageBoxDefaultButton.Button2), MessageBoxDefaultButton)) = DialogResult.Yes Then
                         flx_main(e.Row, fcolMain.adjbill) = "1" : LoadEntries(flx_main.GetDataDisplay(e.Row, fcolMain.rowid))
                     Else
                         ' Declining still marks the voucher as adjusted if bill entries already
@@ -213,7 +213,7 @@ Partial Public Class paymentnftc
             ' A Sunday date needs confirmation. Declining leaves focus on the date and skips
             ' copying it to DateMaskedTextBox2.
             If Date.Parse(flx_main.GetDataDisplay(e.Row, e.Col)).DayOfWeek = DayOfWeek.Sunday Then
-                If MessageBox.Show("Your selected day of date is Sunday. Are you sure you want to continue?", My.Application.Info.Title, MessageBoxButtons.YesNo, vbQuestion, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
+                If MessageBox.Show("Your selected day of date is Sunday. Are you sure you want to continue?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                     flx_main.Col = e.Col + 1 : flgDateSno = True
                 End If
             Else

@@ -16,7 +16,7 @@ Partial Public Class paymentnftc
         Try
             SQLstr = "SELECT AcTrnasID FROM addless_master WHERE (TrnasID=" & alid & ");"
             ' When several rows match, the last one read wins. No row, or an error, returns 0.
-            For Each dr As DataRow In Services.ExecuteQuery(SQLstr, Nothing).Tables(0).Rows
+            For Each dr As DataRow In Services.ExecuteQuery(SQLstr, CType(Nothing, MySqlConnection)).Tables(0).Rows
                 GetALACID = Val(dr("AcTrnasID"))
             Next
         Catch ex As Exception

@@ -55,7 +55,7 @@ Partial Public Class paymentnftc
                ' id are cleared.
                If Not CheckDuplicateBill(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno), e.Row) Then
                   dt = Services.SearchBill(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno),
-                                           Fetch.BillTypes.PurchaseBill, _coid, conn, ShowAllgrp, showOnlysamebills:=ShowOnlyAllgrpBIll, partyid:=Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.partyid))).Tables(0)
+                                           Fetch.BillTypes.PurchaseBill, _coid, conn, ShowAllgrp, ShowHndInwBills:=ShowOnlyAllgrpBIll, party:=Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.partyid))).Tables(0)
                   ' No match only warns; the row keeps the number the user typed.
                   If dt.Rows.Count = 0 Then
                      MessageBox.Show("Bill number doesn't exist or that may be paid.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)

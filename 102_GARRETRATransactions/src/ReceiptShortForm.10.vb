@@ -262,7 +262,7 @@ Partial Public Class ReceiptShortForm
         Try
             ' No match clears the bill. One match fills the fields directly. Several matches open
             ' the lister so the user can choose.
-            tb = Services.SearchBill(pbill, RaldaDor.Services.Fetch.BillTypes.RecvdBill, RaldaDor.Services.BillEnum.RecBills, _coid, conn).Tables(0)
+            tb = Services.SearchBill(pbill, RaldaDor.Services.Fetch.BillTypes.SaleBill, RaldaDor.Services.BillEnum.Pending, _coid, conn).Tables(0)
             If tb.Rows.Count = 0 Then
                 MessageBox.Show("Referred Bill, " & pbill & " does not exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 txt_billno.Clear()

@@ -78,7 +78,7 @@ Partial Public Class ReceiptShortForm
                                     ' still removed below when a step fails.
                                     If Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn) Then
                                         If Services.ExecuteQuery("DELETE FROM recdtrn_trans WHERE SlipID=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn) Then
-                                            If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.Voucher, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
+                                            If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.ReceiptEntry, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
                                                 If Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) > 0 Then
                                                     Services.ExecuteQuery("delete from bill_add_less_trans WHERE recpay_id=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn)
                                                 End If

@@ -46,7 +46,7 @@ Partial Public Class ReceiptShortForm
 
 
                     dttbl = Services.SearchBill(flx_main.GetDataDisplay(flx_main.Row, fcolMain.BillNo), _
-                                                                 Fetch.BillTypes.SALES, _coid, conn, bln_Grp_Co_Show_All_Bills, False, 0, False, False).Tables(0)
+                                                                 Fetch.BillTypes.SaleBill, _coid, conn, bln_Grp_Co_Show_All_Bills, False, 0, False, False).Tables(0)
 
                     If dttbl.Rows.Count = 0 Then
                         MessageBox.Show("Referred Bill, " & flx_main.GetDataDisplay(flx_main.Row, fcolMain.BillNo) & " does not exist.", _
@@ -165,7 +165,7 @@ Partial Public Class ReceiptShortForm
         ElseIf e.Col = fcolMain.amt Then
             ' Cash-cheque main accounts ask for confirmation above 10000. On No, the amount is
             ' cleared and the handler exits before the date check and the save.
-            If Services.GetAccountTransactionType(Val(txt_mainac.Tag), conn) = ACCOUNTTRTYPES.CASH_CHEQUE Then
+            If Services.GetAccountTransactionType(Val(txt_mainac.Tag), conn) = ACCOUNTTRTYPES.CASH Then
                 If Val(flx_main.GetDataDisplay(e.Row, fcolMain.amt)) > 10000 Then
                     If MessageBox.Show("The amount exceeds 10000/-." & vbNewLine & _
                                "Are you sure you want to continue?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then

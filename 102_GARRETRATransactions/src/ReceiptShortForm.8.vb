@@ -65,7 +65,7 @@ Partial Public Class ReceiptShortForm
             garretra_tallied1 = recs(5)
 
 
-            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.recShbill,
+            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.ReceiptEntry,
            flx_main.GetDataDisplay(mRow, fcolMain.oldVoucher), _mnuType, _coid, 0, 0, conn)
             ' Overwritten only after both calls above have used the old voucher from this cell.
             flx_main(mRow, fcolMain.oldVoucher) = pVoucher
@@ -385,7 +385,7 @@ Partial Public Class ReceiptShortForm
             ' alid is an Integer, so only digits enter the query text.
             AEern = "SELECT AcTrnasID FROM addless_master WHERE (TrnasID=" & alid & ");"
 
-            For Each dr In Services.ExecuteQuery(AEern, Nothing).Tables(0).Rows
+            For Each dr In Services.ExecuteQuery(AEern, CType(Nothing, MySqlConnection)).Tables(0).Rows
                 GetALACID = Val(dr("AcTrnasID"))
             Next
         Catch ex As Exception

@@ -35,14 +35,14 @@ Partial Public Class ReceiptShortForm
                     If CheckDuplicateBill(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno), e.Row) = False Then
                         ' The search is limited to the party id in this row. Val turns a blank or
                         ' non-numeric party into 0.
-                        DT_Bill = Services.SearchBill(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno), RaldaDor.Services.Fetch.BillTypes.Rec, _coid, conn, showAllBills, False, Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.partyid)), True, False).Tables(0)
+                        DT_Bill = Services.SearchBill(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno), RaldaDor.Services.Fetch.BillTypes.SaleBill, _coid, conn, showAllBills, False, Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.partyid)), True, False).Tables(0)
                         If DT_Bill.Rows.Count = 0 Then
                             Dim Dt_BillCancel As New DataTable
                             Try
                                 ' The second search passes 0 as the party id, so it can find the
                                 ' bill under another account and name the owner in the message. It
                                 ' does not fill the row.
-                                Dt_BillCancel = Services.SearchBill(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno), RaldaDor.Services.Fetch.BillTypes.Rec, _coid, conn, showAllBills, Not Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.partyid)) = 0, 0, True, False).Tables(0)
+                                Dt_BillCancel = Services.SearchBill(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno), RaldaDor.Services.Fetch.BillTypes.SaleBill, _coid, conn, showAllBills, Not Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.partyid)) = 0, 0, True, False).Tables(0)
                                 ' Clearing the ids together with the number stops a rejected bill
                                 ' from leaving stale Billid, voucher or menutype values in the
                                 ' row.

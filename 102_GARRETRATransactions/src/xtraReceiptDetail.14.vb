@@ -149,9 +149,9 @@ Partial Public Class xtraReceiptDetail
                         'Round amount
                         Select Case rndModeText
                             Case "ROUND-OFF"
-                                alAmt = _ComnFnc.GetRoundedValue(RndMode.RND_ROUND_OFF, rndDecimals, alAmt, "0.00")
+                                alAmt = _ComnFnc.GetRoundedValue(RndMode.ROUNDOFF, rndDecimals, alAmt, "0.00")
                             Case "ROUND-UP"
-                                alAmt = _ComnFnc.GetRoundedValue(RndMode.RND_ROUND_UP, rndDecimals, alAmt, "0.00")
+                                alAmt = _ComnFnc.GetRoundedValue(RndMode.ROUNDUP, rndDecimals, alAmt, "0.00")
                             ' Without a rounding mode the amount is still rounded to 4 decimals.
                             Case Else
                                 alAmt = Math.Round(alAmt, 4)
@@ -370,7 +370,7 @@ Partial Public Class xtraReceiptDetail
                 XtraMessageBox.Show("Invalid amount.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return
             End If
-            If _ComnFnc.GetAccountType(TXT_BOOK.Tag, _CONN) = ACCOUNTTYPES.CASH_ACCOUNT Then
+            If _ComnFnc.GetAccountType(TXT_BOOK.Tag, _CONN) = ACCOUNTTYPES.CASH Then
                 ' Receipts above 10000 into a cash account are refused and the amount reset to 0.
                 ' Exactly 10000 is accepted.
                 If Val(TXT_CHQ_AMT.Text) > 10000 Then

@@ -131,10 +131,10 @@ Partial Public Class xtraReceiptDetail
             ' TXT_VOUCHER.Tag goes through Val, so a blank or non-numeric tag gives 0 and nothing
             ' is printed.
             If pbillid > 0 Then
-                ' The checkbox chooses the print model. Unchecked prints RECEIPTVOUCHER and
-                ' checked prints OTHERS. The two branches differ only in that model.
+                ' The checkbox chooses the print model. Unchecked prints RECEIPTPRNT and
+                ' checked prints RECEIPTPRNT_WITHPART. The two branches differ only in that model.
                 If CHK_BAL_PAYMT.Checked = False Then
-                    Using _New_PrintDilog As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.RECEIPTVOUCHER, "")
+                    Using _New_PrintDilog As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.RECEIPTPRNT, "")
                         _New_PrintDilog.ShowMeNow(Me.MdiParent, _MENUTYPE, _COMPANYID, _ACYEAR, Nothing)
                         If Not _New_PrintDilog.Cancelled Then
                             Dim _VP As New Printing.frmPreview(_Services.GetDBPrefix)
@@ -148,13 +148,13 @@ Partial Public Class xtraReceiptDetail
                             ' The printed net amount is the cheque amount as typed, with
                             ' non-numeric text giving 0.
                             _VP.NetAmount = Val(TXT_CHQ_AMT.Text)
-                            If _VP.Print(Me.MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.RECEIPTVOUCHER, _New_PrintDilog.PrintOptionIndex, _CONN, Nothing, "", 0, 0, 0, False, gDataBaseName, False) Then
+                            If _VP.Print(Me.MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.RECEIPTPRNT, _New_PrintDilog.PrintOptionIndex, _CONN, Nothing, "", 0, 0, 0, False, gDataBaseName, False) Then
 
                             End If
                         End If
                     End Using
                 Else
-                    Using _New_PrintDilog As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.OTHERS, "")
+                    Using _New_PrintDilog As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.RECEIPTPRNT_WITHPART, "")
                         _New_PrintDilog.ShowMeNow(Me.MdiParent, _MENUTYPE, _COMPANYID, _ACYEAR, Nothing)
                         If Not _New_PrintDilog.Cancelled Then
                             Dim _VP As New Printing.frmPreview(_Services.GetDBPrefix)
@@ -166,7 +166,7 @@ Partial Public Class xtraReceiptDetail
                             _VP.Copies = _New_PrintDilog.Copies
                             _VP.PrinterName = _New_PrintDilog.PrinterName
                             _VP.NetAmount = Val(TXT_CHQ_AMT.Text)
-                            If _VP.Print(Me.MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.OTHERS, _New_PrintDilog.PrintOptionIndex, _CONN, Nothing, "", 0, 0, 0, False, gDataBaseName, False) Then
+                            If _VP.Print(Me.MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.RECEIPTPRNT_WITHPART, _New_PrintDilog.PrintOptionIndex, _CONN, Nothing, "", 0, 0, 0, False, gDataBaseName, False) Then
 
                             End If
                         End If

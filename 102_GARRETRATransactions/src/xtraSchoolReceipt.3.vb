@@ -30,7 +30,7 @@ Partial Public Class xtraSchoolReceipt
             Me.TXT_FEE_FRM_DT.Value = Now.Date.ToString("dd/MM/yyyy")
             Me.TXT_PRE_FES_DETLS.Text = ""
 
-            Call _COMMN.LoadRepxLayouts(Me.CMB_LAYOUT, Nothing, Common.Enumerations.PRINTMODEL.SCHFEES, _MENUTYPE, _COMPANYID, _CONN)
+            Call _COMMN.LoadRepxLayouts(Me.CMB_LAYOUT, Nothing, Common.Enumerations.PRINTMODEL.STUDENT_RECEIPT, _MENUTYPE, _COMPANYID, _CONN)
 
             ' These indexes must run 0 to 11 to match Cols.Count = 12 below. Column 0 (srno) is
             ' the single fixed column.

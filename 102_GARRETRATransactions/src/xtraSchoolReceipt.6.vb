@@ -161,8 +161,8 @@ Partial Public Class xtraSchoolReceipt
                                             ' Any other book type instead deletes all garretra rows
                                             ' with this voucher number, company and menu type.
                                             Select Case _Services.GetAccountTransactionType(studbookid, _CONN)
-                                                Case RaldaDor.Services.ACCOUNTTRTYPES.BANK_BOOK_ACCOUNTS, _
-                                                     RaldaDor.Services.ACCOUNTTRTYPES.CASH_BOOK_ACCOUNTS
+                                                Case RaldaDor.Services.ACCOUNTTRTYPES.BANK, _
+                                                     RaldaDor.Services.ACCOUNTTRTYPES.CASH
                                                     If _DATASAVE.SaveGARRETRA(_voucherid, True, _MENUTYPE, _VCH_ID, "", TXT_CHQNO.Text, studbookid, _AlId, _ATrnsID, totaldays, slipamt, addlessamt, _COMPANYID, VCHDT, 0, 0, Narration, Narration, _USERID, _ACYEAR, _VCH_ID, "1", _CONN, istudentrcpt, True, "", RaldaDor.Services.ACCOUNTTRTYPES.LEDGER_ACCOUNTS, "", studboid, False) = False Then
                                                         ' Leaves result False, so the click handler skips
                                                         ' the clearing, date and print steps. Lines saved

@@ -202,7 +202,7 @@ Partial Public Class xtraSchoolReceipt
         Try
             Me.Cursor = Cursors.WaitCursor
 
-            pr = New GARRETRA.Printer.Printer(Me._CONN, PRINTMODEL.SCHOOLRECEIPT, 0, 0, Me._COMPANYID)
+            pr = New GARRETRA.Printer.Printer(Me._CONN, PRINTMODEL.STUDENT_RECEIPT, 0, 0, Me._COMPANYID)
             pr.ReportLayoutComboboxEdit = Me.CMB_LAYOUT
             pr.ReportLayoutRepxFileName = Me.CMB_LAYOUT.Text
             ' The quarter's position in the combo maps to a month name passed to the report. If
@@ -227,7 +227,7 @@ Partial Public Class xtraSchoolReceipt
 
             If (Print = False) Then
 
-                If (pr.ReportPrint(Me.MdiParent, PrintMethod.ENABLEPREVIEW, Me.SASPREVIEW, True, 1)) Then
+                If (pr.ReportPrint(Me.MdiParent, PrintMethod.PrintPreview, Me.SASPREVIEW, True, 1)) Then
                     Me.TAB_CTRL.SelectedTabPageIndex = 2
                     Me.SASPREVIEW.Focus()
                 End If
@@ -235,13 +235,13 @@ Partial Public Class xtraSchoolReceipt
             Else
 
                 Select Case Me._Services.GetAccountTransactionType(Val(Me.TXT_BOOK.Tag), Me._CONN)
-                    Case ACCOUNTTRTYPES.BANKRECEIPT, ACCOUNTTRTYPES.BANKPAYMENT
+                    Case ACCOUNTTRTYPES.BANK
 
-                        pr.ReportPrint(Me.MdiParent, PrintMethod.NORMALPRINT, Me.SASPREVIEW, False, 1)
+                        pr.ReportPrint(Me.MdiParent, PrintMethod.Print, Me.SASPREVIEW, False, 1)
 
                     Case Else
 
-                        pr.ReportPrint(Me.MdiParent, PrintMethod.NORMALPRINT, Me.SASPREVIEW, False, 1)
+                        pr.ReportPrint(Me.MdiParent, PrintMethod.Print, Me.SASPREVIEW, False, 1)
 
                 End Select
 
@@ -417,7 +417,7 @@ Partial Public Class xtraSchoolReceipt
             ' Books of bank receipt or bank payment type set upd to 1. All other books set it to
             ' 0. The row is found by the record id in Tag.
             Select Case Me._Services.GetAccountTransactionType(_bookid, Me._CONN)
-                Case ACCOUNTTRTYPES.BANKRECEIPT, ACCOUNTTRTYPES.BANKPAYMENT
+                Case ACCOUNTTRTYPES.BANK
 
                     _query = "update recdtrn set upd='1' where (trnasid=" & _vhid & "); commit;"
 

@@ -224,6 +224,11 @@ Partial Public Class Fetch
             Case RemoveWhatFromBill.PackingTransctions
                 qry = "delete from pcktrans where (billtransid=" & BillID & ") and (companyid=" & CompanyID & ");commit;"
 
+            Case RemoveWhatFromBill.All
+                qry = "delete from btrans where billtransid=" & BillID & "; delete from ctrans where billtransid=" & BillID & "; delete from bill_add_less_trans where billtransid=" & BillID & "; delete from takas where billid=" & BillID & "; delete from pcktrans where billtransid=" & BillID & "; commit;"
+
+            Case RemoveWhatFromBill.Items
+                qry = "delete from btrans where billtransid=" & BillID & "; delete from ctrans where billtransid=" & BillID & "; commit;"
 
         End Select
 

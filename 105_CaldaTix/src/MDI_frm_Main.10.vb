@@ -377,7 +377,7 @@ Partial Public Class MDI_frm_Main
 
     Private Sub PriceListerToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles PriceListerToolStripMenuItem1.Click
         Me.Cursor = Cursors.WaitCursor
-        Dim prlisterfrm As New PriceLister.PriceListerfrm(service_fetch.GetConnectedDatabaseName)
+        Dim prlisterfrm As New PriceLister.PriceListPrintfrm(service_fetch.GetConnectedDatabaseName)
         prlisterfrm.ShowMeNow(Me, gblCompanyID)
         Me.Cursor = Cursors.Default
     End Sub

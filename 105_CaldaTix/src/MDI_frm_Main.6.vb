@@ -98,7 +98,7 @@ Partial Public Class MDI_frm_Main
                 ' The NFTC setting read through mysql_conn chooses between the two payment forms.
                 ' Both branches call ShowForNew with the same arguments.
                 If lclsfunc.IsNFTCEnabled(mysql_conn) = False Then
-                    Dim obj_payment_form As New GARRETRA.Transactions.PaymentAdvfrm(Me, service_fetch.GetConnectedDatabaseName _
+                    Dim obj_payment_form As New GARRETRA.Transactions.PaymentVoucherForm(Me, service_fetch.GetConnectedDatabaseName _
                                                         , gblCompanyID, gblACYear, gblUserID)
                     obj_payment_form.ShowForNew(Integer.Parse(lst_arr(2)), Integer.Parse(lst_arr(1)), lst_arr(0), lst_arr(3))
                 Else

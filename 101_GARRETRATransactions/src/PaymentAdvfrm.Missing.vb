@@ -1,0 +1,172 @@
+' Routines of the payment slip that the part did not ship, written from what their callers pass
+' and read. ReceiptAdvFrm (102) is the same slip for receipts and calls the same names.
+Imports C1.Win.C1FlexGrid
+Imports MySql.Data.MySqlClient
+
+Partial Public Class PaymentAdvfrm
+
+    ''' <summary>What RefreshData reloads.</summary>
+    Private Enum EumRefresh
+        All = 1
+        BillList = 2
+        EntryTypes = 3
+        AccountList = 4
+    End Enum
+
+    ''' <summary>
+    ''' Lays out the grids by the column enums of PaymentAdvfrm.Columns.vb: one header row each,
+    ''' the entry grid and its totals strip share entryCols with the working columns hidden;
+    ''' flx_OldBills gets two columns (bill number, bill id) and no header, as
+    ''' PreserveExistedBillInEditMode fills it.
+    ''' </summary>
+    Private Function InitializeGrds() As Boolean
+        Try
+            SetGrdCols(flx_Entry, GetType(entryCols))
+            SetGrdCols(flx_ETotals, GetType(entryCols))
+            For Each c As Integer In New Integer() {entryCols.TypeID, entryCols.Clear, entryCols.Expression, entryCols.OutPut, _
+                                                     entryCols.Bill_AlTransID, entryCols.ALAccountID_Paydays, entryCols.ALAmount, _
+                                                     entryCols.ALBehaviour, entryCols.ALKind}
+                flx_Entry.Cols(c).Visible = False
+                flx_ETotals.Cols(c).Visible = False
+            Next
+            flx_Entry.Cols(entryCols.Clear).DataType = GetType(Boolean)
+            ' The type is chosen in the entry-type combo and dates are keyed in the grid's date box.
+            flx_Entry.Cols(entryCols.Type).Editor = cmb_grd_EtryType
+            flx_Entry.Cols(entryCols.BillOrCheqDate).Editor = txtMsk_GrdDate
+            SetGrdCols(flx_BillList, GetType(BillListCols))
+            flx_BillList.Cols(BillListCols.BillID).Visible = False
+            SetGrdCols(flx_BillDetails, GetType(OtherInfoCols))
+            flx_BillDetails.Cols(OtherInfoCols.BillID).Visible = False
+            flx_OldBills.Rows.Fixed = 0
+            flx_OldBills.Cols.Fixed = 0
+            flx_OldBills.Rows.Count = 0
+            flx_OldBills.Cols.Count = 2
+            flx_AccList.Rows.Fixed = 0
+            flx_AccList.Cols.Fixed = 0
+            flx_AccList.Rows.Count = 0
+            flx_AccList.Cols.Count = 2
+            flx_AccList.Cols(1).Visible = False
+            Return True
+        Catch ex As Exception
+            Exceptions(ex.Message, "InitializeGrds")
+        End Try
+        Return False
+    End Function
+
+    Private Sub SetGrdCols(ByVal Grd As C1FlexGrid, ByVal ColEnum As Type)
+        Dim Names() As String = [Enum].GetNames(ColEnum)
+        Grd.Cols.Fixed = 0
+        Grd.Rows.Fixed = 1
+        Grd.Rows.Count = 1
+        Grd.Cols.Count = Names.Length
+        For Each n As String In Names
+            Grd.Cols(CInt([Enum].Parse(ColEnum, n))).Caption = n
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Reloads the account lister (name, id), the entry types (SELECT BILL, PAYMENT and the
+    ''' add/less descriptions into _DSt_EntryTypes and the type combo) and the pending purchase
+    ''' bills of the party in txt_Source (into _DSt_Bills_OtherInfo and the bill list).
+    ''' </summary>
+    Private Function RefreshData(ByVal What As EumRefresh) As Boolean
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            If What = EumRefresh.All OrElse What = EumRefresh.AccountList Then
+                Dim dt As DataTable = Services.ExecuteQuery("SELECT AcName, TrnasID FROM accountmaster ORDER BY AcName;", conn).Tables(0)
+                With flx_AccList
+                    .Redraw = False
+                    .Rows.Count = 0
+                    For Each r As DataRow In dt.Rows
+                        .AddItem(r("AcName").ToString & vbTab & r("TrnasID").ToString)
+                    Next
+                    .Redraw = True
+                End With
+            End If
+            If What = EumRefresh.All OrElse What = EumRefresh.EntryTypes Then
+                _DSt_EntryTypes = New DataSet
+                Using da As New MySqlDataAdapter("SELECT TrnasID, ALDescptn, ALRemark, RateAmount, ALFormula, ALBehavior, ALOutput, AcTrnasID FROM addless_master ORDER BY ALDescptn;", conn)
+                    da.Fill(_DSt_EntryTypes)
+                End Using
+                cmb_grd_EtryType.Items.Clear()
+                cmb_grd_EtryType.Items.Add(New ItemData3("SELECT BILL", 0))
+                cmb_grd_EtryType.Items.Add(New ItemData3("PAYMENT", -1))
+                For Each r As DataRow In _DSt_EntryTypes.Tables(0).Rows
+                    cmb_grd_EtryType.Items.Add(New ItemData3(r("ALDescptn").ToString, CInt(r("TrnasID"))))
+                Next
+                cmb_grd_EtryType.DisplayMember = "Name"
+            End If
+            If What = EumRefresh.All OrElse What = EumRefresh.BillList Then
+                _DSt_Bills_OtherInfo = New DataSet
+                Using da As New MySqlDataAdapter("SELECT billmaster.TrnasID, billmaster.Bill, DATE_FORMAT(billmaster.BillDate,'%d/%m/%Y') AS BillDate, " & _
+                                                 "billmaster.NetAmount, IFNULL(broker.AcName,'') AS BrokerName, billmaster.TOT_PCS AS TotalPcs, " & _
+                                                 "billmaster.TOT_QTY AS TotalQty, billmaster.OTHERS AS TDSAmount, billmaster.PayDays, billmaster.Remarks " & _
+                                                 "FROM billmaster LEFT JOIN accountmaster broker ON (broker.TrnasID = billmaster.BrokerCode) " & _
+                                                 "WHERE (billmaster.AcTrnasID = @party) AND (billmaster.CoID = @coid) AND (billmaster.Upd = '0') " & _
+                                                 "AND (SUBSTRING(billmaster.MenuType,1,1)='1' OR SUBSTRING(billmaster.MenuType,2,1)='1') " & _
+                                                 "ORDER BY billmaster.BillDate, billmaster.Bill;", conn)
+                    da.SelectCommand.Parameters.AddWithValue("@party", CInt(Val("" & txt_Source.Tag)))
+                    da.SelectCommand.Parameters.AddWithValue("@coid", _CompanyID)
+                    da.Fill(_DSt_Bills_OtherInfo)
+                End Using
+                GetPartyBills()
+                _BillListLoaded = True
+            End If
+            Return True
+        Catch ex As Exception
+            Exceptions(ex.Message, "RefreshData")
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Cheque rows (TypeID -1) are numbered on from the first one: each later cheque row gets
+    ''' the number after the one above it, when the first has a number. mFirstTranId returns the
+    ''' first cheque row (0 when there is none). False when the numbering failed.
+    ''' </summary>
+    Private Function IncrementChequeNo(Optional ByRef mFirstTranId As Integer = 0) As Boolean
+        Dim lastNo As Long = 0
+        mFirstTranId = 0
+        Try
+            With flx_Entry
+                For i As Integer = 1 To .Rows.Count - 1
+                    If Val("" & .Item(i, entryCols.TypeID)) = -1 Then
+                        If mFirstTranId = 0 Then
+                            mFirstTranId = i
+                            lastNo = CLng(Val("" & .Item(i, entryCols.BillOrCheqno)))
+                        ElseIf lastNo > 0 Then
+                            lastNo += 1
+                            .Item(i, entryCols.BillOrCheqno) = lastNo.ToString
+                        End If
+                    End If
+                Next
+            End With
+            Return True
+        Catch ex As Exception
+            Exceptions(ex.Message, "IncrementChequeNo")
+        End Try
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Sets the paid flag (upd) of a bill of the company; with SetAmount its paid amount is set
+    ''' to Amount as well (a removed slip leaves its bills unpaid).
+    ''' </summary>
+    Private Sub UpdateBillMaster_upd(ByVal BillID As Object, ByVal Bill As Object, ByVal CompanyID As Integer, ByVal Upd As Char, ByVal SetAmount As Boolean, ByVal Amount As Double)
+        Try
+            Dim sql As String = "UPDATE billmaster SET Upd=@upd" & If(SetAmount, ", RecPayAmount=@amt", "") & " WHERE (TrnasID=@id) AND (CoID=@coid);"
+            Using cmd As New MySqlCommand(sql, conn)
+                cmd.Parameters.AddWithValue("@upd", Upd.ToString)
+                cmd.Parameters.AddWithValue("@amt", Amount)
+                cmd.Parameters.AddWithValue("@id", CInt(Val("" & BillID)))
+                cmd.Parameters.AddWithValue("@coid", CompanyID)
+                cmd.ExecuteNonQuery()
+            End Using
+        Catch ex As Exception
+            Exceptions(ex.Message, "UpdateBillMaster_upd")
+        End Try
+    End Sub
+
+End Class

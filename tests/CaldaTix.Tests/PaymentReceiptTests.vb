@@ -1,0 +1,181 @@
+Imports System.Globalization
+Imports System.Reflection
+Imports C1.Win.C1FlexGrid
+Imports MySql.Data.MySqlClient
+Imports Xunit
+
+''' <summary>
+''' The payment and receipt vouchers (GARRETRA.Transactions.PaymentVoucherForm, 101, and
+''' ReceiptShortForm, 102) against a scratch year database loaded from table.sql (MariaDB
+''' 127.0.0.1:3310): a cheque row saved through the form's Save is written as the slip head
+''' (recdtrn), its line (recdtrn_trans) and the two ledger lines (garretra) with the party on the
+''' right side; a voucher fixed in the ledger is not saved again. Message boxes are closed by a
+''' timer and their captions kept.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class PaymentReceiptTests
+
+    Private Const ScratchDb As String = "garretra_paymenttest"
+    Private Const ServerText As String = "server=127.0.0.1;port=3310;user id=root;password=;SslMode=none;"
+    Private Const CoID As Integer = 92
+
+    Private Shared Function DatabaseFile(ByVal name As String) As String
+        Dim dir As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While dir IsNot Nothing
+            Dim f As String = IO.Path.Combine(dir.FullName, "105_CaldaTix", "src", "Database", name)
+            If IO.File.Exists(f) Then Return f
+            dir = dir.Parent
+        End While
+        Throw New IO.FileNotFoundException(name)
+    End Function
+
+    Private Shared Sub Exec(ByVal sql As String, Optional ByVal db As String = "")
+        Using c As New MySqlConnection(ServerText & If(db = "", "", "database=" & db))
+            c.Open()
+            Using cmd As New MySqlCommand(sql, c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Rows(ByVal sql As String) As DataTable
+        Dim dt As New DataTable
+        Using da As New MySqlDataAdapter(sql, ServerText & "database=" & ScratchDb)
+            da.Fill(dt)
+        End Using
+        Return dt
+    End Function
+
+    ''' <summary>Year database with a party (3) and a bank account (5) and the company's period
+    ''' 01/04/2026 to 31/03/2027.</summary>
+    Private Shared Sub NewYearDatabase()
+        Exec("DROP DATABASE IF EXISTS " & ScratchDb & "; CREATE DATABASE " & ScratchDb & ";")
+        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & ScratchDb)
+        psi.UseShellExecute = False
+        psi.RedirectStandardInput = True
+        psi.RedirectStandardError = True
+        Using p As Process = Process.Start(psi)
+            p.StandardInput.Write(IO.File.ReadAllText(DatabaseFile("table.sql")))
+            p.StandardInput.Close()
+            Dim err As String = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            Assert.True(p.ExitCode = 0, "table.sql does not load: " & err)
+        End Using
+        Exec("INSERT INTO accountmaster (trnasid, acname, accode, ac_tr_type) VALUES (3,'ASHA TEXTILES','AT-01','PURC'), (5,'CITY BANK','CB-01','BANK');" &
+             "INSERT INTO companymaster (trnasid, coname, fromdt, todate, decimals) VALUES (" & CoID & ",'ASHA CO','2026-04-01','2027-03-31','2');", ScratchDb)
+    End Sub
+
+    Private Shared Function CloseDialogsSoon(ByVal captions As List(Of String)) As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal Then
+                                       captions.Add(f.Text)
+                                       f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function Field(ByVal f As Form, ByVal name As String) As Object
+        Return f.GetType.GetField("_" & name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
+    End Function
+
+    Private Shared Sub InYear(ByVal check As Action(Of Form))
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        Try
+            NewYearDatabase()
+            Using parent As New Form With {.IsMdiContainer = True}
+                parent.Show()
+                Using CloseDialogsSoon(New List(Of String))
+                    check(parent)
+                End Using
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Exec("DROP DATABASE IF EXISTS " & ScratchDb)
+        End Try
+    End Sub
+
+    ''' <summary>Keys the slip's first cheque row: party 3, no bills adjusted.</summary>
+    Private Shared Function KeyChequeRow(ByVal f As Form, ByVal amount As Double) As C1FlexGrid
+        Dim g As C1FlexGrid = CType(Field(f, "flx_main"), C1FlexGrid)
+        ' The slip opens with its first cheque row.
+        Assert.Equal(2, g.Rows.Count)
+        Dim r As Integer = 1
+        g(r, g.Cols("SrNo").Index) = "001"
+        g(r, g.Cols("rowid").Index) = 1
+        g(r, g.Cols("voucher").Index) = 1
+        g(r, g.Cols("oldVoucher").Index) = 1
+        g(r, g.Cols("trid").Index) = 0
+        g(r, g.Cols("adjbill").Index) = "0"
+        g(r, g.Cols("Party").Index) = "ASHA TEXTILES"
+        g(r, g.Cols("partyid").Index) = 3
+        g(r, g.Cols("dates").Index) = "15/05/2026"
+        g(r, g.Cols("chqno").Index) = "000123"
+        g(r, g.Cols("bank").Index) = "CITY BANK"
+        g(r, g.Cols("amt").Index) = amount
+        g(r, g.Cols("remarks").Index) = ""
+        g.Row = r
+        Return g
+    End Function
+
+    <Fact>
+    Public Sub Payment_SavedThroughTheForm_WritesSlipLineAndLedger_PartyDebited_FixedVoucherNotSavedAgain()
+        InYear(Sub(parent)
+                   Dim f As New GARRETRA.Transactions.PaymentVoucherForm(parent, ScratchDb, CoID, "2026-2027", 1)
+                   f.ShowForNew(301, 5, "CITY BANK", "PAYMENT")
+                   Dim g As C1FlexGrid = KeyChequeRow(f, 2500)
+                   CType(Field(f, "btn_Save"), Button).PerformClick()
+
+                   Dim head As DataTable = Rows("SELECT * FROM recdtrn")
+                   Assert.Equal(1, head.Rows.Count)
+                   Assert.Equal({"1", "301", "3", "5", "2500.000"},
+                                {head.Rows(0)("VoucherNo").ToString, head.Rows(0)("mnuType").ToString, head.Rows(0)("AcTransID").ToString,
+                                 head.Rows(0)("mnuAcTransID").ToString, CDec(head.Rows(0)("Amount")).ToString("0.000", CultureInfo.InvariantCulture)})
+                   Dim slipID As String = head.Rows(0)("TrnasID").ToString
+                   Dim line As DataTable = Rows("SELECT * FROM recdtrn_trans WHERE SlipID=" & slipID)
+                   Assert.Equal(1, line.Rows.Count)
+                   Assert.Equal("DP", line.Rows(0)("TypeItem").ToString)
+                   Assert.Equal(2500D, CDec(line.Rows(0)("DrAmount")))
+
+                   Dim ledger As DataTable = Rows("SELECT * FROM garretra WHERE VoucherNo=1 AND MenuType=301 AND CompanyID=" & CoID)
+                   Assert.Equal(2, ledger.Rows.Count)
+                   Assert.Equal("3", ledger.Rows.Cast(Of DataRow).Single(Function(r) CDec(r("DrAmount")) > 0)("AcTrnasID").ToString)
+                   Assert.Equal("5", ledger.Rows.Cast(Of DataRow).Single(Function(r) CDec(r("CrAmount")) > 0)("AcTrnasID").ToString)
+                   Assert.Equal(slipID, g.GetDataDisplay(1, g.Cols("trid").Index))
+
+                   ' Fixed in the ledger: a changed amount is not saved.
+                   Exec("UPDATE garretra SET partystatus='1' WHERE billid=" & slipID, ScratchDb)
+                   g.Row = 1
+                   g(1, g.Cols("amt").Index) = 9999
+                   CType(Field(f, "btn_Save"), Button).PerformClick()
+                   Assert.Equal(2500D, CDec(Rows("SELECT Amount FROM recdtrn").Rows(0)(0)))
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Receipt_SavedThroughTheForm_PostsPartyCredited()
+        InYear(Sub(parent)
+                   Exec("UPDATE accountmaster SET ac_tr_type='SALE' WHERE trnasid=3", ScratchDb)
+                   Dim f As New GARRETRA.Transactions.ReceiptShortForm(parent, ScratchDb, CoID, "2026-2027", 1)
+                   f.ShowForNew(401, 5, "CITY BANK", "RECEIPT")
+                   KeyChequeRow(f, 1800)
+                   CType(Field(f, "btn_Save"), Button).PerformClick()
+
+                   Dim head As DataTable = Rows("SELECT * FROM recdtrn")
+                   Assert.Equal(1, head.Rows.Count)
+                   Assert.Equal(1800D, CDec(head.Rows(0)("Amount")))
+                   Dim ledger As DataTable = Rows("SELECT * FROM garretra WHERE MenuType=401 AND CompanyID=" & CoID)
+                   Assert.Equal(2, ledger.Rows.Count)
+                   Assert.Equal("3", ledger.Rows.Cast(Of DataRow).Single(Function(r) CDec(r("CrAmount")) > 0)("AcTrnasID").ToString)
+                   Assert.Equal("5", ledger.Rows.Cast(Of DataRow).Single(Function(r) CDec(r("DrAmount")) > 0)("AcTrnasID").ToString)
+                   f.Close()
+               End Sub)
+    End Sub
+
+End Class
