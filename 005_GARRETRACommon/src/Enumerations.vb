@@ -76,6 +76,8 @@ Public Module Enumerations
         PURCHASEORDER
         SALEORDER
         PACKINGSLIP
+        ' The agency payment's menu type (055 xtraagpay), which the main window passes to it.
+        AG_Payment = 3002
     End Enum
     ''' <summary>
     ''' As with TRANSACTIONTYPE, ALL is zero and is the default.

@@ -1,0 +1,15 @@
+''' <summary>
+''' Menu types that the main window passes to screens it opens from fixed menu items rather than
+''' from menumaster rows (MDI_frm_Main.19.vb). Each is the first menu type of the range that the
+''' Transactions menu builder gives the same kind of voucher (MDI_frm_Main.4.vb), or the type that
+''' the screen itself reads back.
+''' </summary>
+Public Enum VOUCHER_TYPE As Integer
+    JOURNAL = 500
+    GSTPURRETURN = 601
+End Enum
+
+''' <summary>The agency purchase order's menu type: 057's detail entry reads orders back as billmaster.MenuType=100001.</summary>
+Public Enum GSTRATES2_ENUM As Integer
+    AGPURCHORDER = 100001
+End Enum
