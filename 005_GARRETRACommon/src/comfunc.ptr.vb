@@ -126,20 +126,20 @@ Partial Public Class comfunc
     ''' the settings (wapp_docdir) and a line "mobile|name|file|text" is added to the queue file
     ''' wapp_queue.txt in the sender's folder (wapp_dir), which the sender works through. The
     ''' number is pPhone when the user gave one, else the party's WhatsApp
-    ''' number (accountmaster.wappmob, else mobile). Returns True when queued;
-    ''' pResponse tells why not, and pCancelled is set when WhatsApp is off so that a caller's
+    ''' number (accountmaster.wappmob, else mobile). Returns "Queued" when queued, "Skipped"
+    ''' when WhatsApp is off and "" when it fails; pResponse tells why, and pCancelled is set when WhatsApp is off so that a caller's
     ''' loop stops.
     ''' </summary>
     Public Function SendWhatsApp(ByVal pParent As Form, ByVal pSendTo As Enumerations.MessageReportSendTo, ByVal pBillID As Integer, ByVal pPartyID As Integer,
                                  ByVal pText As String, ByVal pFile As String, ByVal mySqlConn As MySqlConnection,
                                  ByRef pStatus As Object, ByRef pApi As Object, ByRef pTag As Object, ByRef pLink As Object, ByRef pResponse As Object, ByRef pRecipient As Object,
-                                 ByRef pCancelled As Boolean, ByVal pPhone As String, ByVal pName As String, ByVal pOption As Enumerations.MessageOption) As Boolean
+                                 ByRef pCancelled As Boolean, ByVal pPhone As String, ByVal pName As String, ByVal pOption As Enumerations.MessageOption) As String
         Try
             Dim st As DataTable = GetWhatAppSettings(mySqlConn)
             If st Is Nothing OrElse st.Rows.Count = 0 OrElse Val(st.Rows(0)("wapp")) <= 0 Then
                 pResponse = "WhatsApp is not enabled."
                 pCancelled = True
-                Return False
+                Return "Skipped"
             End If
             Dim mobile As String = pPhone
             Dim name As String = pName
@@ -156,7 +156,7 @@ Partial Public Class comfunc
             End If
             If mobile Is Nothing OrElse mobile.Trim.Length = 0 Then
                 pResponse = "No WhatsApp number for the recipient."
-                Return False
+                Return ""
             End If
             Dim docdir As String = st.Rows(0)("wapp_docdir").ToString
             Dim sendDir As String = st.Rows(0)("wapp_dir").ToString
@@ -176,12 +176,12 @@ Partial Public Class comfunc
             pRecipient = pPartyID
             pResponse = "Queued"
             pStatus = 1
-            Return True
+            Return "Queued"
         Catch ex As Exception
             pResponse = ex.Message
             ShowError("SendWhatsApp", ex)
         End Try
-        Return False
+        Return ""
     End Function
 
     ''' <summary>

@@ -457,13 +457,15 @@ Partial Public Class comfunc
     End Sub
 
     ''' <summary>
-    ''' The item's stock in the company from its bill rows (btrans: pieces and quantity in, ppcs and
-    ''' pqty, less those out, spcs and sqty) into pPieces and pQuantity. True when it was read.
+    ''' The item's stock in the company from its bill rows (btrans, whose pcs and qty are kept in
+    ''' ppcs and pqty): what the purchase menus (301-399) brought in less what the sale menus
+    ''' (201-299) took out, into pPieces and pQuantity. True when it was read.
     ''' </summary>
     Public Function GetProductStockForSaleBill(ByRef pPieces As Integer, ByRef pQuantity As Double, ByVal pItemID As Integer, ByVal pCompanyID As Integer,
                                                ByVal mySqlConn As MySqlConnection) As Boolean
         Try
-            Dim dt As DataTable = GetParamTable("select ifnull(sum(ppcs),0)-ifnull(sum(spcs),0) as pcs, ifnull(sum(pqty),0)-ifnull(sum(sqty),0) as qty " &
+            Dim dt As DataTable = GetParamTable("select ifnull(sum(case when menu_type between 301 and 399 then ppcs when menu_type between 201 and 299 then -ppcs else 0 end),0) as pcs, " &
+                                                "ifnull(sum(case when menu_type between 301 and 399 then pqty when menu_type between 201 and 299 then -pqty else 0 end),0) as qty " &
                                                 "from btrans where itemcode=@p0 and companyid=@p1;", mySqlConn, pItemID, pCompanyID)
             If dt.Rows.Count > 0 Then
                 pPieces = CInt(Val(dt.Rows(0)("pcs").ToString))
@@ -556,6 +558,41 @@ Partial Public Class comfunc
             ShowError("GetRateLevelRate", ex)
         End Try
         Return pLastRate
+    End Function
+
+    ''' <summary>The purchase forms' call without an HSN code: every HSN of the bill is split.</summary>
+    Public Sub SplitGSTAmountForHSN(ByVal pBillID As Object, ByVal pEntryGrid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal mySqlConn As MySqlConnection)
+        SplitGSTAmountForHSN(pBillID, pEntryGrid, mySqlConn, "")
+    End Sub
+
+    ''' <summary>The purchase forms' call: rates already in the product master are kept.</summary>
+    Public Sub UpdateGSTRateInProductMaster(ByVal pEntryGrid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal mySqlConn As MySqlConnection)
+        UpdateGSTRateInProductMaster(pEntryGrid, mySqlConn, False)
+    End Sub
+
+    ''' <summary>
+    ''' Section 194Q: TDS applies to purchases from a party once this year's bills of the menu from
+    ''' that party in the company pass 50,00,000; then pTDSPercentage is set to 0.1 and True is
+    ''' returned.
+    ''' </summary>
+    Public Function Is194QApplicable(ByVal pCompanyID As Integer, ByVal pPartyID As Integer, ByVal pMenuType As Integer, ByVal mySqlConn As MySqlConnection,
+                                     ByRef pTDSPercentage As Double) As Boolean
+        Try
+            Dim total As Double = Val("" & GetScalar("select ifnull(sum(netamount),0) from billmaster where coid=@p0 and actrnasid=@p1 and menutype=@p2;",
+                                                     mySqlConn, pCompanyID, pPartyID, pMenuType))
+            If total > 5000000 Then
+                pTDSPercentage = 0.1
+                Return True
+            End If
+        Catch ex As Exception
+            ShowError("Is194QApplicable", ex)
+        End Try
+        Return False
+    End Function
+
+    ''' <summary>A voucher can be changed unless it is locked (IsVoucherLocked, which tells the user why).</summary>
+    Public Function IsThisVoucherCanChange(ByVal pBillID As Integer, ByVal pCompanyID As Integer, ByVal pAcYear As String, ByVal mySqlConn As MySqlConnection) As Boolean
+        Return Not IsVoucherLocked(pBillID, mySqlConn, pCompanyID, pAcYear, True)
     End Function
 
 End Class

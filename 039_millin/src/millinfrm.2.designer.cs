@@ -19,7 +19,7 @@ namespace millin
             {
                 Cursor = Cursors.WaitCursor;
                 Application.DoEvents();
-                if (EditMode) Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.ITEMS, pbillid, 0, conn, 0);
+                if (EditMode) Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.TakaEntries, pbillid, 0, conn, 0);
 
                 using (MySqlCommand cmd = new MySqlCommand("insert_takas", conn))
                 {
@@ -253,7 +253,7 @@ namespace millin
             ArrayList TempAryLst = new ArrayList();
             try {
                 this.Cursor = Cursors.WaitCursor;
-                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.ALL, NewBillMasterTransID, _CompanyID, conn, 0);
+                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_bill, NewBillMasterTransID, _CompanyID, conn, 0);
                 MySqlCommand cmd =  new MySqlCommand("Insert_BillTransaction", conn);
                 try {
                     cmd.CommandTimeout = conn.ConnectionTimeout ;

@@ -110,7 +110,7 @@ namespace millin
                 {
                     using (var per = new GARRETRA.Users.Privileges())
                     {
-                        if (!per.get_GetMenuPrivilege(_UserID, _mnuType, GARRETRA.Users.Privileges.ModeEnum.AddMode, conn))
+                        if (!per.GetMenuPrivilege(_UserID, _mnuType, GARRETRA.Users.Privileges.ModeEnum.Add, conn))
                         {
                             System.Windows.Forms.MessageBox.Show("You don't have any permission to Add New Mill Inward.", My.MyProject.Application.Info.Title + " - UM", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information);
                             return;
@@ -134,7 +134,7 @@ namespace millin
                                         SaveTakas(TAKAWISE_ENTRY, billTransID);
                                         _ComnFunc.UpdateTaxValuesInBillMaster(billTransID, conn, false);
                                         _ComnFunc.SplitGSTAmountForHSN(billTransID, flx_Entry, conn, "");
-                                        _ComnFunc.WriteActionLog(MdiParent, _CompanyID, _UserID, billTransID, _mnuType, GARRETRA.Common.Enumerations.LogActions.Insert, conn, "");
+                                        _ComnFunc.WriteActionLog(MdiParent, _CompanyID, _UserID, billTransID, _mnuType, GARRETRA.Common.Enumerations.LogActions.ADD, conn, "");
                                         PrintCall(billTransID, true);
                                         RefreshAllData(EumRefresh.ItemList);
                                         RefreshExistedBills();
@@ -171,7 +171,7 @@ namespace millin
                 {
                     using (var per = new GARRETRA.Users.Privileges())
                     {
-                        if (!per.get_GetMenuPrivilege(_UserID, _mnuType, GARRETRA.Users.Privileges.ModeEnum.ModifyMode, conn))
+                        if (!per.GetMenuPrivilege(_UserID, _mnuType, GARRETRA.Users.Privileges.ModeEnum.Modify, conn))
                         {
                             System.Windows.Forms.MessageBox.Show("You don't have any permission to Edit Mill Inward.", My.MyProject.Application.Info.Title + " - UM", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information);
                             return;
@@ -195,7 +195,7 @@ namespace millin
                                         SaveTakas(TAKAWISE_ENTRY, Conversions.ToInteger(txt_Bill.Tag));
                                         _ComnFunc.UpdateTaxValuesInBillMaster(Conversions.ToInteger(txt_Bill.Tag), conn, false);
                                         _ComnFunc.SplitGSTAmountForHSN(Conversions.ToInteger(txt_Bill.Tag), flx_Entry, conn, "");
-                                        _ComnFunc.WriteActionLog(MdiParent, _CompanyID, _UserID, Conversions.ToInteger(txt_Bill.Tag), _mnuType, GARRETRA.Common.Enumerations.LogActions.Edit, conn, "");
+                                        _ComnFunc.WriteActionLog(MdiParent, _CompanyID, _UserID, Conversions.ToInteger(txt_Bill.Tag), _mnuType, GARRETRA.Common.Enumerations.LogActions.UPDATE, conn, "");
                                         PrintCall(Conversions.ToInteger(txt_Bill.Tag), true);
                                         RefreshAllData(EumRefresh.ItemList);
                                         RefreshExistedBills();
@@ -391,8 +391,8 @@ namespace millin
                             using (var objdialog = new PrintDialog.dialogfrm())
                             {
                                 objdialog.ShowPrintDialog(MdiParent, _mnuType, _CompanyID, PrintDt);
-                                copies = objdialog.GetCopies;
-                                frmname = objdialog.GetFormat;
+                                copies = objdialog.GetCopies();
+                                frmname = objdialog.GetFormat();
                                 if (copies > 0)
                                 {
                                     if (frmname.CompareTo("") != 0)
@@ -440,7 +440,7 @@ namespace millin
             try
             {
                 Cursor = Cursors.WaitCursor;
-                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLess, NewBillMasterTransID, _CompanyID, conn, 0);
+                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessDescriptions, NewBillMasterTransID, _CompanyID, conn, 0);
                 using (var salAdLessCmd = new MySql.Data.MySqlClient.MySqlCommand("Insert_bill_add_less_trans", conn))
                 {
                     salAdLessCmd.CommandTimeout = conn.ConnectionTimeout;
@@ -519,7 +519,7 @@ namespace millin
             bool functionReturnValue = false;
             try
             {
-                Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.Bill, Conversions.ToString(mBillMasterID), _mnuType, _CompanyID, 0, 0, conn);
+                Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PurchaseBill, Conversions.ToString(mBillMasterID), _mnuType, _CompanyID, 0, 0, conn);
                 if (MILL_WRITE_OFF_ENTRY)
                 {
                     // leaving this only for mill

@@ -32,7 +32,7 @@ namespace packingslip
             {
                 // Existing item lines for this bill are removed first, so re-saving an edited bill
                 // replaces its lines instead of adding duplicates.
-                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.Bill, NewBillMasterTransID, _CompanyID, conn, 0);
+                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_challan, NewBillMasterTransID, _CompanyID, conn, 0);
 
                 this.Cursor = Cursors.WaitCursor;
                 using (var withBlock = new MySqlCommand("Insert_ctrans", conn))
@@ -493,7 +493,7 @@ namespace packingslip
                 // The cursor is reset only inside the using block. If an exception occurs after
                 // the wait cursor is set, the cursor stays as a wait cursor.
                 this.Cursor = Cursors.WaitCursor;
-                using (printddialogfrm obj = new printddialogfrm(Enumerations.PRINTMODEL.CHELLAN_6, ""))
+                using (printddialogfrm obj = new printddialogfrm(Enumerations.PRINTMODEL.SALECHALLAN, ""))
                 {
                     obj.ShowMeNow(MdiParent, _mnuType, _CompanyID, _AcYear, null);
                     if (!obj.Cancelled)
@@ -517,7 +517,7 @@ namespace packingslip
                         withBlock1.Copies = obj.Copies;
                         withBlock1.InvoiceCaption = "";
                         withBlock1.PrinterName = obj.PrinterName;
-                        if (withBlock1.get_Print(MdiParent, Enumerations.PRINTMODEL.CHELLAN_6, Enumerations.PRINTOPTION.Abvinership, conn, null, "", 0, 0, 0, false, "btrans", false) == true)
+                        if (withBlock1.get_Print(MdiParent, Enumerations.PRINTMODEL.SALECHALLAN, Enumerations.PRINTOPTION.NONE, conn, null, "", 0, 0, 0, false, "btrans", false) == true)
                         {
 
                         }

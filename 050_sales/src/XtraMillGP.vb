@@ -113,7 +113,7 @@ Public Class XtraMillGP
         Try
             tvcol_book_acname.FieldName = "acname"
             ' The data source is assigned before EditValue so the book id can resolve to a row.
-            SLOOKUP_BOOK.Properties.DataSource = comn_func.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.SALES,
+            SLOOKUP_BOOK.Properties.DataSource = comn_func.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.DEBTORS,
                                                                                       companyid, mysql_conn, False)
             SLOOKUP_BOOK.Properties.DisplayMember = "acname"
             ' This must match the key column name exactly as the account data spells it.
@@ -128,7 +128,7 @@ Public Class XtraMillGP
             tvcol_party_phone.FieldName = "phone"
             tvcol_party_balance.FieldName = "balance"
 
-            SLOOKUP_PARTY.Properties.DataSource = comn_func.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.LEDGER,
+            SLOOKUP_PARTY.Properties.DataSource = comn_func.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.NONE,
                                                                                        companyid, mysql_conn, False)
             SLOOKUP_PARTY.Properties.DisplayMember = "acname"
             SLOOKUP_PARTY.Properties.ValueMember = "trnasid"
@@ -139,7 +139,7 @@ Public Class XtraMillGP
             tvcol_shipto_city.FieldName = "city"
             tvcol_shipto_phone.FieldName = "phone"
 
-            SLOOKUP_SHIPTO.Properties.DataSource = comn_func.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.LEDGER,
+            SLOOKUP_SHIPTO.Properties.DataSource = comn_func.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.NONE,
                                                                                        companyid, mysql_conn, False)
             SLOOKUP_SHIPTO.Properties.DisplayMember = "acname"
             SLOOKUP_SHIPTO.Properties.ValueMember = "trnasid"

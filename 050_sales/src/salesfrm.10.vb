@@ -176,7 +176,7 @@ ExitThisSub:
         End Try
     End Function
 
-    Private Sub btn_Close_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Close_Click(sender As Object, e As EventArgs) Handles btn_Close.Click
         ' In edit mode a bill opened from elsewhere closes the form; otherwise the screen resets
         ' for a new bill, keeping the party when repeat party is set.
         If EditMode = True Then
@@ -213,15 +213,15 @@ ExitThisSub:
         _SelectedDate = Date.Parse(Format(e.End.Date, "dd/MM/yyyy"))
     End Sub
 
-    Private Sub btn_Close_Enter(sender As Object, e As EventArgs)
+    Private Sub btn_Close_Enter(sender As Object, e As EventArgs) Handles btn_Close.Enter
         ChangeBtnColorOnEnter(sender)
     End Sub
 
-    Private Sub btn_Close_Leave(sender As Object, e As EventArgs)
+    Private Sub btn_Close_Leave(sender As Object, e As EventArgs) Handles btn_Close.Leave
         ChangeBtnColorOnLeave(sender)
     End Sub
 
-    Private Sub txt_Account_Enter(sender As Object, e As EventArgs)
+    Private Sub txt_Account_Enter(sender As Object, e As EventArgs) Handles txt_Account.Enter
         sender.SelectAll()
     End Sub
 
@@ -255,7 +255,7 @@ ExitThisSub:
         End Try
     End Sub
 
-    Private Sub txtmsk_Date_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txtmsk_Date_KeyDown(sender As Object, e As KeyEventArgs) Handles txtmsk_Date.KeyDown
         Select Case e.KeyCode
             ' Up moves to the previous control, Enter and Down to the next.
             Case Keys.Up
@@ -265,7 +265,7 @@ ExitThisSub:
         End Select
     End Sub
 
-    Private Sub flx_Entry_Enter(sender As Object, e As EventArgs)
+    Private Sub flx_Entry_Enter(sender As Object, e As EventArgs) Handles flx_Entry.Enter
         Dim crow As Integer = 0S
         Try
             ' Barcode entry goes straight to the focus column without the column searches.
@@ -283,13 +283,13 @@ ExitThisSub:
 
     End Sub
 
-    Private Sub flx_Entry_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub flx_Entry_MouseDown(sender As Object, e As MouseEventArgs) Handles flx_Entry.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
             SetContextMenu(True)
         End If
     End Sub
 
-    Private Sub txt_Challan_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Challan_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Challan.KeyDown
         ' Tag is 1 while keys are handled here and goes back to 0 only after the taka entry has
         ' been opened.
         Me.txt_Challan.Tag = 1
@@ -310,7 +310,7 @@ ExitThisSub:
         End Select
     End Sub
 
-    Private Sub flx_AddLess_AfterRowColChange(sender As Object, e As C1.Win.C1FlexGrid.RangeEventArgs)
+    Private Sub flx_AddLess_AfterRowColChange(sender As Object, e As C1.Win.C1FlexGrid.RangeEventArgs) Handles flx_AddLess.AfterRowColChange
         If gp_pur_detls.Visible = False Then Exit Sub
         Dim mRow As Integer = 0S
         Try
@@ -337,7 +337,7 @@ ExitThisSub:
     ''' GST rows never allow Rate/Amount or Post In A/C to be edited, and Post In A/C is forced to
     ''' checked.
     ''' </summary>
-    Private Sub flx_AddLess_BeforeEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub flx_AddLess_BeforeEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_AddLess.BeforeEdit
         Try
 
             With flx_AddLess
@@ -384,7 +384,7 @@ ExitThisSub:
 Exit Sub
     End Sub
 
-    Private Sub flx_AddLess_Enter(sender As Object, e As EventArgs)
+    Private Sub flx_AddLess_Enter(sender As Object, e As EventArgs) Handles flx_AddLess.Enter
         Try
             ' Default charges are filled only for a new bill, with auto add/less on and GST not
             ' worked item by item, so an edited bill keeps its saved charges.
@@ -408,7 +408,7 @@ Exit Sub
         End Try
     End Sub
 
-    Private Sub flx_AddLess_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub flx_AddLess_KeyDown(sender As Object, e As KeyEventArgs) Handles flx_AddLess.KeyDown
         Try
             If flx_AddLess.Rows.Count <= 1 Then Exit Sub
             ' Plain Q, without Ctrl or Shift, pastes the clipboard text into the current cell
@@ -452,7 +452,7 @@ Exit Sub
 
     End Sub
 
-    Private Sub flx_AddLess_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub flx_AddLess_MouseDown(sender As Object, e As MouseEventArgs) Handles flx_AddLess.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
             SetContextMenu(False)
         End If

@@ -5,7 +5,7 @@ Partial Public Class salesfrm
     Inherits System.Windows.Forms.Form
 
 #Region "Add Less Grid"
-    Private Sub flx_AddLess_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs)
+    Private Sub flx_AddLess_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flx_AddLess.AfterEdit
         Dim col As Integer
         Try
             With flx_AddLess
@@ -182,7 +182,7 @@ Partial Public Class salesfrm
 
 #End Region
 #Region "Miscel Details"
-    Private Sub flx_Misc_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs)
+    Private Sub flx_Misc_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flx_Misc.AfterEdit
         Try
             With flx_Misc
                 Select Case e.Col
@@ -237,7 +237,7 @@ Partial Public Class salesfrm
             Exceptions(ex.Message, "f_MiscGrd # AE")
         End Try
     End Sub
-    Private Sub flx_Misc_BeforeEdit(ByVal sender As Object, ByVal e As RowColEventArgs)
+    Private Sub flx_Misc_BeforeEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flx_Misc.BeforeEdit
         Try
             With flx_Misc
                 ' Columns painted with _bckColor are the read-only ones, and their edits are
@@ -252,11 +252,11 @@ Partial Public Class salesfrm
             Exceptions(ex.Message, "f_MiscGrd # BE")
         End Try
     End Sub
-    Private Sub flx_Misc_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub flx_Misc_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles flx_Misc.Enter
         flx_Misc.Row = 0
         flx_Misc.Col = 1
     End Sub
-    Private Sub flx_Misc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub flx_Misc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles flx_Misc.KeyDown
         Try
             Me.Cursor = Cursors.WaitCursor
             If e.KeyCode = Keys.Delete Then
@@ -278,7 +278,7 @@ Partial Public Class salesfrm
             Me.Cursor = Cursors.Default
         End Try
     End Sub
-    Private Sub flx_Misc_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub flx_Misc_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles flx_Misc.KeyPress
         Try
             With flx_Misc
                 If Asc(e.KeyChar) = Keys.Enter Then

@@ -11,6 +11,9 @@ Partial Public Class salesfrm
     Inherits System.Windows.Forms.Form
 
 
+    ' AddLessCols stands twice in salesfrm; the build takes salesfrm.27.vb's copy, which holds the
+    ' ALAmount and recpay_id columns the form uses and this one lacks.
+#If False Then
     ''' <summary>
     ''' Each field holds a column index into flx_AddLess and is used as .Item(row, flxALCols.X). All
     ''' fields are 0 until they are assigned.
@@ -42,6 +45,7 @@ Partial Public Class salesfrm
         Public SGST As Integer
         Public IGST As Integer
     End Structure
+#End If
 
 
 #Region "    Grid1 loading of Broker and Haste Details"
@@ -402,7 +406,7 @@ Partial Public Class salesfrm
     End Sub
 
 
-    Private Sub txt_MainAc_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_MainAc_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_MainAc.Validating
 
         ' Tag holds the chosen account key, and 0 means none was picked. Only the error text is
         ' set and e.Cancel is never set, so focus can still leave the field.
@@ -413,7 +417,7 @@ Partial Public Class salesfrm
         End If
     End Sub
 
-    Private Sub txt_Account_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Account_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Account.Validating
 
         If sender.Tag = 0 Then
             ErrProvdr.SetError(sender, "Invalid reference of Account. Account key is empty.")
@@ -530,7 +534,7 @@ Partial Public Class salesfrm
         End Try
     End Sub
 
-    Private Sub txt_Bill_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Bill_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Bill.Validating
         ' The lookup runs before the empty check, so it is called even for a blank bill number. A
         ' positive result is an existing bill that gets loaded, -1 is an invalid number, and 0
         ' means the number is free.

@@ -77,19 +77,19 @@ Partial Public Class salesfrm
 
 
 
-    Private Sub RefreshALDescriptionListToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub RefreshALDescriptionListToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RefreshALDescriptionListToolStripMenuItem.Click
         Me.RefreshAllData(EumRefresh.EntryType)
 
     End Sub
 
-    Private Sub RecalculateWithDefaultvaluesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub RecalculateWithDefaultvaluesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecalculateWithDefaultvaluesToolStripMenuItem.Click
         Me.RefreshAllData(EumRefresh.EntryType)
         ' Entry types are refreshed first, so the recalculation uses the current list.
         CalculateNETAmount(True)
 
     End Sub
 
-    Private Sub btn_Refresh_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Refresh_Click(sender As Object, e As EventArgs) Handles btn_Refresh.Click
         ' Builds a format with one "0" per decimal place the company uses; for example, 2 places
         ' gives "0." plus "00", which is "0.00".
         COMPANY_DESIMALS_FORMAT = "0." & Replace(Space(Services.GetCoDesimalsUsed(Me._CompanyID, conn)), " ", "0")
@@ -98,7 +98,7 @@ Partial Public Class salesfrm
 
     End Sub
 
-    Private Sub flx_ItemList_Leave(sender As Object, e As EventArgs)
+    Private Sub flx_ItemList_Leave(sender As Object, e As EventArgs) Handles flx_ItemList.Leave
         Me.ShowItemLister(False)
     End Sub
 End Class

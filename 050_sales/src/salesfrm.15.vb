@@ -54,7 +54,7 @@ Partial Public Class salesfrm
     End Function
 
 #Region "ItemList"
-    Private Sub txt_GrdEditor_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_GrdEditor_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_GrdEditor.TextChanged
         If _BATCHLIST Then Exit Sub
 
         ' In DEFAULT mode the lister is refreshed on every keystroke, before any search.
@@ -113,12 +113,12 @@ Partial Public Class salesfrm
 
     End Sub
 
-    Private Sub txt_GrdEditor_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_GrdEditor_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_GrdEditor.Leave
         If _BATCHLIST Then Exit Sub
         ShowItemLister(False)
     End Sub
 
-    Private Sub txt_GrdEditor_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_GrdEditor_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_GrdEditor.KeyDown
         If _BATCHLIST Then Exit Sub
         Select Case e.KeyCode
             Case Keys.Up
@@ -153,7 +153,7 @@ Partial Public Class salesfrm
                 ShowItemLister(False)
         End Select
     End Sub
-    Private Sub txt_GrdEditor_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_GrdEditor_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_GrdEditor.Enter
         If _BATCHLIST Then Exit Sub
         ' In DEFAULT mode the lister opens on every focus. Other modes open it only when text is
         ' already present.
@@ -170,7 +170,7 @@ Partial Public Class salesfrm
         End If
     End Sub
 
-    Private Sub txt_GrdEditor_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_GrdEditor_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_GrdEditor.Validating
         ' DEFAULT mode skips the existence check on leaving the editor.
         Select Case LISTERTYPE.ToUpper
             Case "DEFAULT"
@@ -186,7 +186,7 @@ Partial Public Class salesfrm
 
 #End Region
 
-    Private Sub txt_VucherNo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_VucherNo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_VucherNo.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 ' Up moves focus back and Down or Enter moves it forward in tab order. The key
@@ -241,7 +241,7 @@ Partial Public Class salesfrm
         Return ReturnValue
     End Function
 
-    Private Sub txt_Bill_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Bill_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Bill.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 SendKeys.Send("+{TAB}")

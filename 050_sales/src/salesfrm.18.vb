@@ -218,7 +218,7 @@ Partial Public Class salesfrm
             If Not AutoUpdateMode Then AutoGenerations()
             RefreshAllData(EumRefresh.ItemList)
             RefreshList()
-            ShowCurrentBalances(_mnuMasterAcID)
+            ShowCurrentBalances(_mnuMasterAcID, False)
             SetTAXObjects()
             EditMode = False
             btn_Close.Text = "&Close [F9]"

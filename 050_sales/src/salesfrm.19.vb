@@ -208,7 +208,7 @@ Partial Public Class salesfrm
     ''' keystroke. When DISPER exists, Enter in any other column does nothing here. Without DISPER,
     ''' Enter moves by MoveToNextCol: -2 goes to desc1 on the next row, and -1 appends a new row.
     ''' </summary>
-    Private Sub flx_Entry_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub flx_Entry_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles flx_Entry.KeyPress
         With flx_Entry
             If .Col = .Cols("desc1").Index Then
                 If Asc(e.KeyChar) = 13 Or Asc(e.KeyChar) = 32 Then SendKeys.Send("{ENTER}")
@@ -234,7 +234,7 @@ Partial Public Class salesfrm
         RefreshAllData(EumRefresh.ItemList)
     End Sub
 
-    Private Sub btn_Print_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btn_Print_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Print.Click
         PrintCall(txt_Bill.Tag, False)
     End Sub
 

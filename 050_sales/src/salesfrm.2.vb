@@ -88,7 +88,7 @@ Partial Public Class salesfrm
             COPY_GRD = value
         End Set
     End Property
-    Private Sub SaleIxvezoBasicFrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaleIxvezoBasicFrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         FirstRun_for_textChange_AccountList = False
     End Sub
 
@@ -120,7 +120,7 @@ Partial Public Class salesfrm
     Private Function InitializeObjects() As Boolean
         Dim ReturnFlag As Boolean = False
         ' Val turns a non-numeric state code into 0.
-        state_code = Val(_ComnFunc.GetStateCode(_CompanyID, GARRETRA.Common.comfunc.STATECODEENUM.StateCode, conn))
+        state_code = Val(_ComnFunc.GetStateCode(_CompanyID, GARRETRA.Common.comfunc.STATECODEENUM.COMPANY, conn))
         whatsAppEnabled = _ComnFunc.WhatsAppEnabled(conn)
         ' These four calls have no result to check, so they always run, even if a later step
         ' fails.

@@ -73,7 +73,7 @@ Partial Public Class salesfrm
 #End Region
 
 #Region "Misc grid flxMiscDefault"
-    Private Sub flx_Misc_Defalt_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub flx_Misc_Defalt_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_Misc_Defalt.AfterEdit
         With flx_Misc_Defalt
             If e.Row = 0 Then
                 Dim dt As New System.Data.DataTable
@@ -153,7 +153,7 @@ Partial Public Class salesfrm
         End Try
         Return dt
     End Function
-    Private Sub flx_Misc_Defalt_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub flx_Misc_Defalt_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_Misc_Defalt.BeforeEdit
         ' Column 0 is never edited; the edit is cancelled and the cursor moves to the value
         ' column.
         If e.Col = 0 Then
@@ -161,7 +161,7 @@ Partial Public Class salesfrm
             flx_Misc_Defalt.Col = 1
         End If
     End Sub
-    Private Sub flx_Misc_Defalt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub flx_Misc_Defalt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles flx_Misc_Defalt.KeyDown
         With flx_Misc_Defalt
             If e.KeyCode = Keys.Delete Then
                 If .Col = 1 Then
@@ -193,7 +193,7 @@ Partial Public Class salesfrm
 
 #Region "Feture Buttons"
 
-    Private Sub btn_Previous_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Previous_Click(sender As System.Object, e As System.EventArgs) Handles btn_Previous.Click
         Dim tempID As Integer = 0
         Dim ReturnPvNo As Integer = _ComnFunc.MoveBetweenVouchers(tempID, MoveTo.Previous, txt_VucherNo.Text, _mnuType, _CompanyID, Me.Tag, _DSerial, _
                                                            conn, btn_Previous, btn_Next, Nothing, Nothing)
@@ -205,7 +205,7 @@ Partial Public Class salesfrm
             EditMode = PrepareToLoadBill()
         End If
     End Sub
-    Private Sub btn_Next_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Next_Click(sender As System.Object, e As System.EventArgs) Handles btn_Next.Click
         Dim tempID As Integer = 0
         Dim ReturnReceiptNo As Integer = _ComnFunc.MoveBetweenVouchers(tempID, MoveTo.Nextious, txt_VucherNo.Text, _mnuType, _CompanyID, Me.Tag, _DSerial, _
                                                           conn, btn_Previous, btn_Next, Nothing, Nothing)
@@ -219,7 +219,7 @@ Partial Public Class salesfrm
     End Sub
 #End Region
 
-    Private Sub txt_Account_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Account_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Account.KeyPress
         FirstRun_for_textChange_AccountList = False
         ' Enter is turned into Tab so the cursor moves on to the next field.
         If Asc(e.KeyChar) = Keys.Enter Then

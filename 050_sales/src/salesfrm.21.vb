@@ -70,14 +70,14 @@ Partial Public Class salesfrm
         End Try
     End Function
 
-    Private Sub pnl_odr_lst_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub pnl_odr_lst_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pnl_odr_lst.MouseDown
 
         _mousedown = True
         _mousepos = New Point(e.X, e.Y)
 
     End Sub
 
-    Private Sub pnl_odr_lst_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub pnl_odr_lst_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pnl_odr_lst.MouseMove
 
         If _mousedown Then
             ' The grab offset is subtracted in panel coordinates, then taken through screen
@@ -89,7 +89,7 @@ Partial Public Class salesfrm
     End Sub
 
 
-    Private Sub pnl_odr_lst_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub pnl_odr_lst_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pnl_odr_lst.MouseUp
 
         _mousedown = False
 

@@ -97,7 +97,7 @@ Partial Public Class salesfrm
         End Try
     End Sub
 
-    Public Sub txt_Challan_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Public Sub txt_Challan_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Challan.Validating
         If EditMode = False Then
             ' The challan number is copied into the misc grid only for new entries; in edit mode
             ' the stored value is kept.
@@ -105,7 +105,7 @@ Partial Public Class salesfrm
         End If
     End Sub
 
-    Private Sub txtmsk_Date_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtmsk_Date_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtmsk_Date.LostFocus
         Try
             With flx_Misc
                 ' The grid date is replaced from the masked box when it is blank or not a valid
@@ -124,15 +124,15 @@ Partial Public Class salesfrm
         End Try
     End Sub
 
-    Private Sub txt_Account_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Account_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Account.GotFocus
         ShowAccountInf(True, Val(sender.Tag))
     End Sub
 
-    Private Sub txt_Account_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Account_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Account.LostFocus
         ShowAccountInf(False, 0)
     End Sub
 
-    Private Sub flx_subLsts_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub flx_subLsts_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_subLsts.AfterEdit
         If EPT_STYLE_ENUM = EnumEPTStyle.DesignSubList Then
 
             Select Case e.Col
@@ -180,7 +180,7 @@ Partial Public Class salesfrm
         End If
     End Sub
 
-    Private Sub flx_subLsts_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub flx_subLsts_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_subLsts.BeforeEdit
         Select Case EPT_STYLE_ENUM
             Case EnumEPTStyle.DesignSubList
 
@@ -191,13 +191,13 @@ Partial Public Class salesfrm
         End Select
     End Sub
 
-    Private Sub btn_ds_close_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_ds_close_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_ds_close.Click
         ShowDesignSubLister(False, "", 0)
         flx_Entry.Row = flx_Entry.Row
         flx_Entry.Focus()
     End Sub
 
-    Private Sub btn_ds_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_ds_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_ds_OK.Click
         ' The panel Tag holds the taka number. The breakdown must be saved before SetPcsMtrs,
         ' which reads it back from DTBLE_DSUBLIST.
         SaveSubListsTble(CInt(Val(pnl_dsub_title.Tag)))
@@ -299,7 +299,7 @@ Partial Public Class salesfrm
         End Try
     End Sub
 
-    Private Sub flx_subLsts_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub flx_subLsts_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles flx_subLsts.KeyDown
         If e.KeyCode = Keys.Delete And e.Shift Then
             If MsgBox("Are you sure you want to remove the selected Row(s)?", MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
 

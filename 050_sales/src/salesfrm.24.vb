@@ -66,7 +66,7 @@ Partial Public Class salesfrm
 
 #Region "Text Changed Events"
 
-    Private Sub txt_Account_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Account_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Account.TextChanged
         Dim odt As New DataTable
         Try
             If txt_Account.Text.Trim.Length = 0 Then
@@ -172,7 +172,7 @@ Partial Public Class salesfrm
         End Try
     End Sub
 
-    Private Sub txt_MainAc_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_MainAc_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_MainAc.TextChanged
         Dim odt As New DataTable
         Try
             ' Unlike the account box, the text is not trimmed, so a single space also opens the
@@ -208,7 +208,7 @@ Partial Public Class salesfrm
 
 #Region "control events"
 
-    Private Sub cmb_taxtype_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub cmb_taxtype_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmb_taxtype.KeyDown
         ' Enter acts as Tab to move to the next field.
         If e.KeyCode = Windows.Forms.Keys.Enter Then SendKeys.Send("{TAB}") : Exit Sub
     End Sub
@@ -217,11 +217,11 @@ Partial Public Class salesfrm
 
 #Region "Leave Events"
 
-    Private Sub flx_AddLess_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub flx_AddLess_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles flx_AddLess.Leave
         ShowPurDharaList(False)
     End Sub
 
-    Private Sub flx_Entry_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub flx_Entry_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles flx_Entry.Leave
         ' The order panel is hidden on leaving the grid only for BSCHALLAN entries.
         If EPT_NATURE = "BSCHALLAN" Then
             ShowOrderItems(False)
@@ -409,7 +409,7 @@ Partial Public Class salesfrm
             Exceptions(ex.Message, "FindItemCol")
         End Try
     End Function
-    Private Sub flx_Entry_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs)
+    Private Sub flx_Entry_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles flx_Entry.AfterRowColChange
         Try
             ' Only a row change resyncs the order grid, so column moves within a row are ignored.
             If e.NewRange.r1 = e.OldRange.r1 Then Exit Sub
@@ -431,7 +431,7 @@ Partial Public Class salesfrm
 
 #Region "text box validating"
 
-    Private Sub txt_encng_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_encng_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_encng.Validating
         ' Net amount is not recalculated while it is still zero.
         If NET_AMOUNT = 0 Then Exit Sub
         CalculateNETAmount(False)

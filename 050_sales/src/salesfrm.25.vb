@@ -92,7 +92,7 @@ Partial Public Class salesfrm
             dt.Dispose()
         End Try
     End Sub
-    Private Sub btn_cop_copy_Click(sender As Object, e As EventArgs)
+    Private Sub btn_cop_copy_Click(sender As Object, e As EventArgs) Handles btn_cop_copy.Click
         ' The items option opens a new entry holding this form's grid and closes this form, so no
         ' bill is written here.
         If rb_cop_items.Checked Then
@@ -146,10 +146,10 @@ Partial Public Class salesfrm
             Exceptions(ex.Message, "CopyValidation")
         End Try
     End Function
-    Private Sub btn_cop_cancel_Click(sender As Object, e As EventArgs)
+    Private Sub btn_cop_cancel_Click(sender As Object, e As EventArgs) Handles btn_cop_cancel.Click
         ShowCopy(False)
     End Sub
-    Private Sub rb_cop_menu_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rb_cop_menu_CheckedChanged(sender As Object, e As EventArgs) Handles rb_cop_menu.CheckedChanged
         If rb_cop_menu.Checked Then
             pnl_cop.Enabled = True
             SetMenus()
@@ -160,19 +160,19 @@ Partial Public Class salesfrm
             rb_cop_items.Focus()
         End If
     End Sub
-    Private Sub cmb_cop_co_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmb_cop_co_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_cop_co.SelectedIndexChanged
         With cmb_cop_co
             Dim Item As ItemData2 = .Items(.SelectedIndex)
             ' Tag holds the company id that the voucher and bill queries filter on.
-            cmb_cop_co.Tag = Item.Value
+            cmb_cop_co.Tag = Item.b
             Label1.Tag = Item.Name
             SetVoucherBill()
         End With
     End Sub
-    Private Sub cmb_cop_menu_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmb_cop_menu_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_cop_menu.SelectedIndexChanged
         With cmb_cop_menu
             Dim Item As ItemData2 = .Items(.SelectedIndex)
-            cmb_cop_menu.Tag = Item.Value
+            cmb_cop_menu.Tag = Item.b
             Label2.Tag = Item.Name
             SetMenus(cmb_cop_menu.Tag)
             SetVoucherBill()
@@ -235,7 +235,7 @@ Partial Public Class salesfrm
             dt.Dispose()
         End Try
     End Sub
-    Private Sub txt_cop_acc_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_cop_acc_TextChanged(sender As Object, e As EventArgs) Handles txt_cop_acc.TextChanged
         Dim accLister As New accountLister.listerfrm
         Dim dt As New DataTable
         Try
@@ -262,7 +262,7 @@ Partial Public Class salesfrm
             dt.Dispose()
         End Try
     End Sub
-    Private Sub btn_copybill_Click(sender As Object, e As EventArgs)
+    Private Sub btn_copybill_Click(sender As Object, e As EventArgs) Handles btn_copybill.Click
         ShowCopy(True)
     End Sub
 
@@ -286,7 +286,7 @@ Partial Public Class salesfrm
             Exceptions(ex.Message, "ShowProSerialList")
         End Try
     End Sub
-    Private Sub flx_Entry_CellButtonClick(sender As Object, e As RowColEventArgs)
+    Private Sub flx_Entry_CellButtonClick(sender As Object, e As RowColEventArgs) Handles flx_Entry.CellButtonClick
         Try
             With flx_Entry
                 If e.Col = FindColumn("ITEMSRNO") Then
@@ -297,7 +297,7 @@ Partial Public Class salesfrm
             Exceptions(ex.Message, "Click")
         End Try
     End Sub
-    Private Sub btnPSOK_Click(sender As Object, e As EventArgs)
+    Private Sub btnPSOK_Click(sender As Object, e As EventArgs) Handles btnPSOK.Click
         Dim mColi As Integer = FindColumn("ITEMSRNO")
         Dim ProSerials As String = ""
         Try
@@ -366,7 +366,7 @@ Partial Public Class salesfrm
             Erase ProSrno
         End Try
     End Sub
-    Private Sub flxProSrNo_AfterEdit(sender As Object, e As RowColEventArgs)
+    Private Sub flxProSrNo_AfterEdit(sender As Object, e As RowColEventArgs) Handles flxProSrNo.AfterEdit
         If e.Col = 1 Then
             Dim srno As Integer = 0
             ' Leaving a serial blank commits the list and closes the panel.
@@ -387,7 +387,7 @@ Partial Public Class salesfrm
             flxProSrNo.Focus()
         End If
     End Sub
-    Private Sub flxProSrNo_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub flxProSrNo_KeyDown(sender As Object, e As KeyEventArgs) Handles flxProSrNo.KeyDown
         If e.Control = False And e.Shift = False Then
             If e.KeyCode = Keys.Insert Then
                 ' Insert without Ctrl or Shift adds a row only when the grid holds just the
@@ -402,14 +402,14 @@ Partial Public Class salesfrm
             End If
         End If
     End Sub
-    Private Sub txtmsk_Date_Leave(sender As Object, e As EventArgs)
+    Private Sub txtmsk_Date_Leave(sender As Object, e As EventArgs) Handles txtmsk_Date.Leave
         ' For a new entry the second date follows the bill date. When editing, it keeps its own
         ' value.
         If EditMode = False Then
             txtmsk_chDate.Text = txtmsk_Date.Text
         End If
     End Sub
-    Private Sub btn_Print_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub btn_Print_KeyPress(sender As Object, e As KeyPressEventArgs) Handles btn_Print.KeyPress
         ' Asc of the Escape character is 27, which equals Keys.Escape, so Escape sends focus back
         ' to the bill number.
         If Asc(e.KeyChar) = Keys.Escape Then

@@ -283,18 +283,18 @@ Partial Public Class salesfrm
         End Try
     End Function
 
-    Private Sub TXT_PCS_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TXT_PCS_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TXT_PCS.KeyPress
         ' Enter (character 13) moves focus on like Tab.
         If Asc(e.KeyChar) = 13 Then SendKeys.Send("{TAB}")
     End Sub
 
-    Private Sub TXT_PCS_Leave(sender As Object, e As EventArgs)
+    Private Sub TXT_PCS_Leave(sender As Object, e As EventArgs) Handles TXT_PCS.Leave
         ' Leaving the pieces box reapplies the rate level, so empty piece and quantity cells pick
         ' up the new header values.
         SetRateLevel()
     End Sub
 
-    Private Sub CMB_RATE_LVL_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub CMB_RATE_LVL_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CMB_RATE_LVL.SelectedIndexChanged
         SetRateLevel()
     End Sub
 
@@ -395,7 +395,7 @@ Partial Public Class salesfrm
             SetGrdSrNos(flx_Entry)
         End Try
     End Sub
-    Private Sub cmbCat_Closed(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ClosedEventArgs)
+    Private Sub cmbCat_Closed(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ClosedEventArgs) Handles cmbCat.Closed
         LoadCatlogItems()
     End Sub
     Private Function CheckAmount() As Integer
@@ -426,7 +426,7 @@ Partial Public Class salesfrm
             _Dt.Dispose()
         End Try
     End Sub
-    Private Sub flx_purbills_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub flx_purbills_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_purbills.AfterEdit
         ' Only edits in the selection column load or remove bill items.
         If e.Col = grdpbill.sel Then SelectMainVouchers(e.Row, e.Col)
     End Sub

@@ -81,6 +81,7 @@ Partial Public Class salesfrm
         ''' Design Sublist EPT designing Format
         ''' </summary>
         ''' <remarks></remarks>
+        Normal = 0
         DesignSubList = 1
 
         ''' <summary>
@@ -165,7 +166,7 @@ Partial Public Class salesfrm
         End Try
     End Sub
 
-    Private Sub BTN_BILL_ARNGE_Click(sender As Object, e As EventArgs)
+    Private Sub BTN_BILL_ARNGE_Click(sender As Object, e As EventArgs) Handles BTN_BILL_ARNGE.Click
 
         ' Checks run in this order: a bill that was itself auto generated is refused first, then a
         ' bill whose invoices already exist, and only then are invoices generated for the
@@ -234,7 +235,7 @@ Partial Public Class salesfrm
             If Not IsNothing(dtab) Then dtab.Dispose()
         End Try
     End Function
-    Private Sub BTN_EWAY_Click(sender As Object, e As EventArgs)
+    Private Sub BTN_EWAY_Click(sender As Object, e As EventArgs) Handles BTN_EWAY.Click
         ' Val gives 0 when the tag is empty, so SetEWay then opens nothing.
         Dim myid As Integer = Val(txt_Bill.Tag)
         SetEWay(myid)
@@ -393,14 +394,14 @@ Partial Public Class salesfrm
         End Try
     End Sub
 
-    Private Sub btnEData_Click(sender As Object, e As EventArgs)
+    Private Sub btnEData_Click(sender As Object, e As EventArgs) Handles btnEData.Click
         Dim efrmret As New GARRETRA.Common.XtraEData
         efrmret.XShow(Me.MdiParent, txt_Bill.Tag, txt_Bill.Text, _CompanyID, _UserID, _mnuType, conn)
     End Sub
-    Private Sub btnWhatApp_Click(sender As Object, e As EventArgs)
+    Private Sub btnWhatApp_Click(sender As Object, e As EventArgs) Handles btnWhatApp.Click
         Dim whatsapp As New GARRETRA.Messaging.WhatsAppDirect
         whatsapp.Send(MdiParent, txt_Bill.Tag, NET_AMOUNT, txt_Bill.Text, _mnuType,
-                      txt_Account.Text, txt_Account.Tag, _CompanyID, GARRETRA.Messaging.Enumerations.PRINTMODEL.INVOICE, conn, True, GARRETRA.Common.Enumerations.MessageOption.BILL_NOTIFY, True)
+                      txt_Account.Text, txt_Account.Tag, _CompanyID, GARRETRA.Common.Enumerations.PRINTMODEL.INVOICE, conn, True, GARRETRA.Common.Enumerations.MessageOption.BILL_NOTIFY, True)
         whatsapp = Nothing
     End Sub
     ''' <summary>
@@ -413,7 +414,7 @@ Partial Public Class salesfrm
 
             Dim whatsapp As New GARRETRA.Messaging.WhatsAppDirect
             whatsapp.Send(MdiParent, billid, NET_AMOUNT, txt_Bill.Text, _mnuType,
-                          txt_Account.Text, txt_Account.Tag, _CompanyID, GARRETRA.Messaging.Enumerations.PRINTMODEL.INVOICE, conn, True, GARRETRA.Common.Enumerations.MessageOption.PAYMENT_SUPPLIER, False)
+                          txt_Account.Text, txt_Account.Tag, _CompanyID, GARRETRA.Common.Enumerations.PRINTMODEL.INVOICE, conn, True, GARRETRA.Common.Enumerations.MessageOption.PAYMENT_SUPPLIER, False)
             whatsapp = Nothing
         End If
     End Sub

@@ -56,7 +56,7 @@ Partial Public Class salesfrm
                 ' Val reads the leading number in the text. For example, "18" gives 18, and text
                 ' that does not start with a number gives 0.
                 _GST_PERC = Val(eptRow("GST_DEF_PERC"))
-                AC_POSTING = validator.get_AccountPostingMode(eptRow, _mnuType)
+                AC_POSTING = validator.AccountPostingMode(eptRow, _mnuType)
                 ' The print mode is upper-cased and trimmed before later code compares it.
                 PRINTMODE = eptRow("PRNMODE").ToString.ToUpper.Trim
                 _REPEAT_ITM_ROW = Val(eptRow("REP_ITM_ROW"))

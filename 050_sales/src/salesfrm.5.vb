@@ -27,7 +27,7 @@ Partial Public Class salesfrm
     ''' Finally block, so per-field setup, serial numbers, the edited row's formulas and the net
     ''' amount are always refreshed.
     ''' </summary>
-    Private Sub flx_Entry_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub flx_Entry_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_Entry.AfterEdit
         ' Kept because .Row can move during this handler (new rows, GRID_ROW, auto fill). Finally
         ' and MergeRows must still act on the row that was edited.
         Dim olddRow As Integer = e.Row
@@ -153,7 +153,7 @@ TAB_DESC1:
                     Else
                         Dim frmnew As New manageProductLister
                         If frmnew.GetItemCodeData(Me.MdiParent, flx_Entry, .GetDataDisplay(e.Row, e.Col), _CompanyID, 0, _
-                                                  0, RateType.urRate, conn, Nothing, Val(CMB_RATE_LVL.Text).ToString, _
+                                                  0, RateType.SALES, conn, Nothing, Val(CMB_RATE_LVL.Text).ToString, _
                                                   GRID_ROW, Val(txt_Bill.Tag) <> 0, _DISC_PERC, _
                                                   APP_OPTIONS.CO_BARCD_ON_BUNDLE = "1") = True Then
                         End If

@@ -29,7 +29,7 @@ Imports GARRETRA.Reports.Printouts
 Partial Public Class salesfrm
     Inherits System.Windows.Forms.Form
 
-    Private Sub flx_Entry_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub flx_Entry_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles flx_Entry.KeyDown
         Try
             With flx_Entry
                 Select Case e.KeyCode
@@ -338,28 +338,28 @@ Partial Public Class salesfrm
         End Try
     End Sub
 
-    Private Sub CopyRowToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CopyRowToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopyRowToolStripMenuItem.Click
         CopyRow()
     End Sub
 
-    Private Sub PasteRowToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PasteRowToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PasteRowToolStripMenuItem.Click
         PasteRow()
     End Sub
 
-    Private Sub InsertRowAthereToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub InsertRowAthereToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InsertRowAthereToolStripMenuItem.Click
         InsertNewRowAtHere(flx_Entry, flx_Entry.Row)
     End Sub
 
-    Private Sub InsertRowAtLastToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub InsertRowAtLastToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InsertRowAtLastToolStripMenuItem.Click
         InsertNewRowAtLast(flx_Entry)
 
     End Sub
 
-    Private Sub RemoveCurrentRowToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub RemoveCurrentRowToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RemoveCurrentRowToolStripMenuItem.Click
         RemoveSelectedRows(flx_Entry, 0)
     End Sub
 
-    Private Sub ClearCurrentCellDataToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ClearCurrentCellDataToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ClearCurrentCellDataToolStripMenuItem.Click
         ClearCellData(flx_Entry, flx_Entry.Row, flx_Entry.Col)
     End Sub
 

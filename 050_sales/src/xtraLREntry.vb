@@ -101,12 +101,12 @@ Public Class xtraLREntry
             Me.BTN_OPEN.Enabled = False
             Me.BTN_PRINT.Enabled = False
             Me.LBL_MSG.Text = " "
-            _CTRLBIND.SetMenuCheckedCmbList(Me.CMB_MENU, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.SALES, _USERID, False, False)
-            _CTRLBIND.SetAccountCheckedCmbList(Me.CMB_PARTY, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.BOTH, "")
-            If Not GARRETRA.Common.Validators.IsValidDate(Me.TXT_DT_FROM.Value) Then
+            _CTRLBIND.SetMenuCheckedCmbList(Me.CMB_MENU, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.SALESONLY, _USERID, False, False)
+            _CTRLBIND.SetAccountCheckedCmbList(Me.CMB_PARTY, _CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.PURCHASE_SALES, "")
+            If Not IsDate(Me.TXT_DT_FROM.Value) Then
                 Me.TXT_DT_FROM.Value = Now.Date
             End If
-            If Not GARRETRA.Common.Validators.IsValidDate(Me.TXT_DT_TO.Value) Then
+            If Not IsDate(Me.TXT_DT_TO.Value) Then
                 Me.TXT_DT_TO.Value = Now.Date
             End If
             Me.TXT_DATE.Value = Now.Date.ToString("dd/MM/yyyy")

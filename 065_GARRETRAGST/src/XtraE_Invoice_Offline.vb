@@ -103,7 +103,7 @@ Public Class XtraE_Invoice_Offline
             TXT_DT_FROM.Value = Now.Date.ToString("dd/MM/yyyy")
             TXT_DT_TO.Value = Now.Date.ToString("dd/MM/yyyy")
             _CTRLBIND.SetCompanyCmbList(CMB_COMPANY, _CONN, _CompanyID, "")
-            _CTRLBIND.SetMenuCheckedCmbList(CMB_MENUS, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.SALES_INVOICE, 0, False, False)
+            _CTRLBIND.SetMenuCheckedCmbList(CMB_MENUS, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.EINVOICE, 0, False, False)
             CMB_FILTER.SelectedIndex = 0
             BTN_GENXL.Enabled = False
 

@@ -48,7 +48,7 @@ Partial Public Class XtraE_Invoice_Online
             TXT_DT_FROM.Value = DateAdd(DateInterval.Day, -1, Now.Date).ToString("dd/MM/yyyy")
             TXT_DT_TO.Value = Now.Date.ToString("dd/MM/yyyy")
             ctrl_bind.SetCompanyCmbList(CMB_COMPANY, mysql_conn, company_id, "")
-            ctrl_bind.SetMenuCheckedCmbList(CMB_MENUS, mysql_conn, MENUTYPES.TYPE_SALES, 0, False, False)
+            ctrl_bind.SetMenuCheckedCmbList(CMB_MENUS, mysql_conn, MENUTYPES.EINVOICE, 0, False, False)
 
             CMB_FILTER.SelectedIndex = 0
 

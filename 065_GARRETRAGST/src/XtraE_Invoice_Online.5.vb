@@ -220,9 +220,9 @@ Partial Public Class XtraE_Invoice_Online
                         ' list and the print model agree. A menu type outside every range prints
                         ' nothing.
                         Select Case mnutype
-                            Case 201 To 299 : If printObj.Print(Me.MdiParent, Enumerations.PRINTMODEL.VOUCHER_PRINT, Enumerations.PRINTOPTION.NONE, mysql_conn, Nothing, "", 0, 0, 0, False, "btrans", False) = False Then Exit Sub
-                            Case 701 To 799, 901 To 999 : If printObj.Print(Me.MdiParent, Enumerations.PRINTMODEL.SALESRETURN_PRINT, Enumerations.PRINTOPTION.NONE, mysql_conn, Nothing, "", 0, 0, 0, False, "btrans", False) = False Then Exit Sub
-                            Case 602 To 699, 801 To 899 : If printObj.Print(Me.MdiParent, Enumerations.PRINTMODEL.GODOWN_DELIVERY_PRINT, Enumerations.PRINTOPTION.NONE, mysql_conn, Nothing, "", 0, 0, 0, False, "btrans", False) = False Then Exit Sub
+                            Case 201 To 299 : If printObj.Print(Me.MdiParent, Enumerations.PRINTMODEL.SALE_INVOICE, Enumerations.PRINTOPTION.NONE, mysql_conn, Nothing, "", 0, 0, 0, False, "btrans", False) = False Then Exit Sub
+                            Case 701 To 799, 901 To 999 : If printObj.Print(Me.MdiParent, Enumerations.PRINTMODEL.SALE_RETURN, Enumerations.PRINTOPTION.NONE, mysql_conn, Nothing, "", 0, 0, 0, False, "btrans", False) = False Then Exit Sub
+                            Case 602 To 699, 801 To 899 : If printObj.Print(Me.MdiParent, Enumerations.PRINTMODEL.PURCHASE_RETURN, Enumerations.PRINTOPTION.NONE, mysql_conn, Nothing, "", 0, 0, 0, False, "btrans", False) = False Then Exit Sub
                         End Select
 
                     End With
@@ -565,9 +565,9 @@ Partial Public Class XtraE_Invoice_Online
             ' Keep these ranges in step with PrintVoucher. A menu type outside them loads no
             ' layouts, but the default format is still looked up.
             Select Case menutype
-                Case 201 To 299 : comn_func.LoadRepxLayouts(CMB_LAYOUT, Nothing, GARRETRA.Common.Enumerations.PRINTMODEL.VOUCHER_PRINT, menutype, company_id, mysql_conn, GARRETRA.Common.Enumerations.PRINTOPTION.NONE, "", False, False)
-                Case 701 To 799, 901 To 999 : comn_func.LoadRepxLayouts(CMB_LAYOUT, Nothing, GARRETRA.Common.Enumerations.PRINTMODEL.SALESRETURN_PRINT, menutype, company_id, mysql_conn, GARRETRA.Common.Enumerations.PRINTOPTION.NONE, "", False, False)
-                Case 602 To 699, 801 To 899 : comn_func.LoadRepxLayouts(CMB_LAYOUT, Nothing, GARRETRA.Common.Enumerations.PRINTMODEL.GODOWN_DELIVERY_PRINT, menutype, company_id, mysql_conn, GARRETRA.Common.Enumerations.PRINTOPTION.NONE, "", False, False)
+                Case 201 To 299 : comn_func.LoadRepxLayouts(CMB_LAYOUT, Nothing, GARRETRA.Common.Enumerations.PRINTMODEL.INVOICE, menutype, company_id, mysql_conn, GARRETRA.Common.Enumerations.PRINTOPTION.NONE, "", False, False)
+                Case 701 To 799, 901 To 999 : comn_func.LoadRepxLayouts(CMB_LAYOUT, Nothing, GARRETRA.Common.Enumerations.PRINTMODEL.SALESRETURN, menutype, company_id, mysql_conn, GARRETRA.Common.Enumerations.PRINTOPTION.NONE, "", False, False)
+                Case 602 To 699, 801 To 899 : comn_func.LoadRepxLayouts(CMB_LAYOUT, Nothing, GARRETRA.Common.Enumerations.PRINTMODEL.PURCHASERETURN, menutype, company_id, mysql_conn, GARRETRA.Common.Enumerations.PRINTOPTION.NONE, "", False, False)
             End Select
 
             ' The default format is set after the list is loaded, so it can select one of the

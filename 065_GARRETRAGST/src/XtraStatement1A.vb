@@ -67,7 +67,7 @@ Public Class XtraStatement1A
         ' The date range defaults to the company's period start and end.
         TXT_DT_FROM.EditValue = verify.GetCompanyPediodStart(company_id, mysql_conn, 0, "")
         TXT_DT_TO.EditValue = verify.GetCompanyPediodEnd(company_id, mysql_conn, 0, "")
-        ctrl_bind.SetMenuCheckedCmbList(Me.CHK_CMB_JOBMENU, mysql_conn, MENUTYPES.INVOICES, _USERID, False, False)
+        ctrl_bind.SetMenuCheckedCmbList(Me.CHK_CMB_JOBMENU, mysql_conn, MENUTYPES.INWARD_JOB, _USERID, False, False)
         ' All job-work menus are checked by default.
         Me.CHK_CMB_JOBMENU.CheckAll()
         MyBase.ShowDialog(Me.MdiParent)

@@ -120,7 +120,7 @@ Public Class xtraE_Way_Offline
             TXT_DT_FROM.Value = Now.Date.ToString("dd/MM/yyyy")
             TXT_DT_TO.Value = Now.Date.ToString("dd/MM/yyyy")
             _CTRLBIND.SetCompanyCmbList(CMB_COMPANY, _CONN, _CompanyID, "")
-            _CTRLBIND.SetMenuCheckedCmbList(CMB_MENUS, _CONN, MENUTYPES.SALE, 0, False, False)
+            _CTRLBIND.SetMenuCheckedCmbList(CMB_MENUS, _CONN, MENUTYPES.SALES, 0, False, False)
 
             CMB_FILTER.SelectedIndex = 0
 

@@ -101,7 +101,7 @@ Public Class xtraE_Way_Online
             TXT_DT_FROM.Value = Now.Date.ToString("dd/MM/yyyy")
             TXT_DT_TO.Value = Now.Date.ToString("dd/MM/yyyy")
             Call _CTRLBIND.SetCompanyCmbList(CMB_COMPANY, _CONN, _CompanyID, "")
-            Call _CTRLBIND.SetMenuCheckedCmbList(CMB_MENUS, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.TRADING, 0, False, False)
+            Call _CTRLBIND.SetMenuCheckedCmbList(CMB_MENUS, _CONN, GARRETRA.Common.Enumerations.MENUTYPES.EWAY_ENABLED, 0, False, False)
             BTN_GEN_ONLINE.Enabled = False
             TXT_NOS_HIT.Text = _Webservice.GetEwayHitCount(_CONN)
             TXT_MAX_HIT.Text = _Webservice.GetEWAYHitMaxCount(_CONN)
@@ -946,13 +946,13 @@ Public Class xtraE_Way_Online
                                 pfrm_transport.TransactionID = bill_id
                                 pfrm_transport.ChallanNumbers = " "
                                 If Not pfrm_transport.Print(MdiParent,
-                                                            GARRETRA.Common.Enumerations.PRINTMODEL.INVOICE_TAXINV,
-                                                            GARRETRA.Common.Enumerations.PRINTOPTION.PRINT_CALLEDFROM_EWAY, _CONN, Nothing, "", 0, 0, 0, False, "btrans", False) Then
+                                                            GARRETRA.Common.Enumerations.PRINTMODEL.SALE_INVOICE,
+                                                            GARRETRA.Common.Enumerations.PRINTOPTION.NONE, _CONN, Nothing, "", 0, 0, 0, False, "btrans", False) Then
                                     Exit Sub
                                 End If
 
                             Else
-                                Pntr = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.EWAY_1, 0, 0, _CompanyID)
+                                Pntr = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.EWAYBILL, 0, 0, _CompanyID)
                                 Pntr.ReportEmailBody = ""
                                 Pntr.ReportEmailSubject = ""
                                 Pntr.ReportParamSelectedCompanies = _CompanyID
@@ -961,7 +961,7 @@ Public Class xtraE_Way_Online
                                 Pntr.ReportParamPeriod = ""
                                 Pntr.ReportParamWhere = ""
                                 Pntr.ReportParamHaving = ""
-                                Pntr.ReportPrint(MdiParent, Common.Enumerations.PrintMethod.DirectPrintWithoutPreview, Nothing, False, TXT_COPYIES.EditValue)
+                                Pntr.ReportPrint(MdiParent, Common.Enumerations.PrintMethod.PrintDialog, Nothing, False, TXT_COPYIES.EditValue)
                             End If
 
                         Case 1 'Export to PDF

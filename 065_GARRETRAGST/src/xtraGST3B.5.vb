@@ -143,7 +143,7 @@ Partial Public Class xtraGST3B
             ' Printing starts only from the entry tab. After a successful preview the preview tab
             ' is selected.
             If TAB_CTRL.SelectedTabPageIndex = 0 Then
-                prn = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.Gst_3B, 0, 0, _Companyid)
+                prn = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.GSTR3B, 0, 0, _Companyid)
                 prn.ReportEmailBody = ""
                 prn.ReportEmailSubject = ""
                 prn.ReportLayoutComboboxEdit = CMB_LAYOUT

@@ -118,7 +118,7 @@ Partial Public Class xtraGSTR1
         Dim _CO As Integer = _COMON.GetCompanyID(CMB_COMPANY.Text, _CONN, "")
         Dim datestart As Date = _VALIDATOR.GetCompanyPediodStart(_CO, _CONN, 0, "")
         Dim dateend As Date = _VALIDATOR.GetCompanyPediodEnd(_CO, _CONN, 0, "")
-        Dim partystate As String = _COMON.GetStateCode(_CO, , _CONN)
+        Dim partystate As String = _COMON.GetStateCode(_CO, Common.comfunc.STATECODEENUM.COMPANY, _CONN)
         Try
 
             ' An exception in the middle of a case still returns the clauses appended before it.

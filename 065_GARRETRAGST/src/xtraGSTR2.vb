@@ -149,7 +149,7 @@ Public Class xtraGSTR2
                         ' A new Printer is built only when the preview button is pressed on the
                         ' main page. Any other call reuses the previous _Printer, and if there is
                         ' none yet, nothing is shown.
-                        _Printer = New Printer.Printer(_CONN, Common.Enumerations.PRINTMODEL.GSTR2, 0, 0, _CompanyID)
+                        _Printer = New Printer.Printer(_CONN, Common.Enumerations.PRINTMODEL.GSTREG, 0, 0, _CompanyID)
                         _Printer.ReportEmailBody = "We are sending GSTR-2 for your verification"
                         _Printer.ReportEmailSubject = "GSTR-2"
                         ' The company id comes from the text shown in CMB_COMPANY.
@@ -167,7 +167,7 @@ Public Class xtraGSTR2
                 If Not IsNothing(_Printer) Then
                     ' The report page opens only when ReportPrint reports success, so a failed
                     ' preview leaves the user on the main page.
-                    If _Printer.ReportPrint(Me.MdiParent, Common.Enumerations.PrintMethod.Preview_Report, SASPREVIEW, True, 1) = True Then
+                    If _Printer.ReportPrint(Me.MdiParent, Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) = True Then
                         TAB_CTRL.SelectedTabPageIndex = 1
                         SASPREVIEW.Focus()
                     End If

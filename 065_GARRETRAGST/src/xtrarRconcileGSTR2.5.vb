@@ -362,7 +362,7 @@ ExitPoint:
             Me.Cursor = Cursors.WaitCursor
 
             If TAB_CTRL.SelectedTabPageIndex = 0 Then
-                Dim printer As New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.GST_RECONCILE, 0, 0, _COID)
+                Dim printer As New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.GST2RCLVH, 0, 0, _COID)
                 printer.ReportEmailBody = ""
                 printer.ReportEmailSubject = ""
                 printer.ReportLayoutRepxFileName = ""
@@ -374,7 +374,7 @@ ExitPoint:
                 printer.ReportParamHaving = ""
                 ' The preview tab is shown only when the report printed, so a failed print leaves
                 ' the user on the grid tab.
-                If printer.ReportPrint(Me.MdiParent, Common.Enumerations.PrintMethod.ShowPrintPreview, SASPREVIEW, True, 1) Then
+                If printer.ReportPrint(Me.MdiParent, Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                     TAB_CTRL.SelectedTabPageIndex = 1
 
                     SASPREVIEW.Select()

@@ -11,7 +11,7 @@ Partial Public Class frmTakaInward
             ' posted for this bill are left as they are.
             If MILL_WRITE_OFF_ENTRY Then Return True
             'Start with Removing Entries of Bill from Accout Ledger
-            Call Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.ForceBill, mBillMasterID, _mnuType, _CompanyID, , , conn)
+            Call Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PurchaseBill, mBillMasterID, _mnuType, _CompanyID, , , conn)
 
             ' This check comes after the removal on purpose: with posting set to exactly "NO", the
             ' bill's earlier ledger entries are still cleared and nothing new is posted.
@@ -94,7 +94,7 @@ Partial Public Class frmTakaInward
                                                                             CInt(flx_Misc_Defalt.Item(3, 1)), "", Date.Parse("26/05/1979"), 0,
                                                                              0, 0, "Add/Less Entry of Bill " & txt_Bill.Text,
                                                                             "0", _UserID, "", Date.Parse("26/05/1979"), "0",
-                                                                              .Item(I, flxALCols.TransID), .Item(I, flxALCols.RateAmount), .Item(I, flxALCols.OnAmount), _BrokerCode, _EPTemplateID, _AcYear, , conn)
+                                                                              .Item(I, flxALCols.TransID), .Item(I, flxALCols.RateAmount), .Item(I, flxALCols.OnAmount), _BrokerCode, _EPTemplateID, _AcYear, False, conn)
 
                                     Else
                                         rtnBoolean = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
@@ -106,7 +106,7 @@ Partial Public Class frmTakaInward
                                                                             CInt(flx_Misc_Defalt.Item(3, 1)), "", Date.Parse("26/05/1979"), 0,
                                                                              0, 0, "Add/Less Entry of Bill " & txt_Bill.Text,
                                                                             "0", _UserID, "", Date.Parse("26/05/1979"), "0",
-                                                                              .Item(I, flxALCols.TransID), .Item(I, flxALCols.RateAmount), .Item(I, flxALCols.OnAmount), _BrokerCode, _EPTemplateID, _AcYear, , conn, , SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0))
+                                                                              .Item(I, flxALCols.TransID), .Item(I, flxALCols.RateAmount), .Item(I, flxALCols.OnAmount), _BrokerCode, _EPTemplateID, _AcYear, False, conn, , SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0))
                                     End If
                                 ' LESS and TDS share one path. It differs from ADD only by the
                                 ' True passed after _AcYear.

@@ -24,7 +24,7 @@ Partial Public Class frmTakaInward
             ' When editing, all takas already saved for this bill are removed first, so a save
             ' always rewrites the full set instead of merging.
             If EditMode Then
-                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.TAKAS, pbillid, 0, conn, 0)
+                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.TakaEntries, pbillid, 0, conn, 0)
             End If
 
 
@@ -240,7 +240,7 @@ Partial Public Class frmTakaInward
             Me.Cursor = Cursors.WaitCursor
             ' Existing item lines of this bill are removed before reinserting, so every save
             ' writes the whole grid again.
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.BillTransactions, NewBillMasterTransID, _CompanyID, conn, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_bill, NewBillMasterTransID, _CompanyID, conn, 0)
             With Me.flx_Entry
 
 

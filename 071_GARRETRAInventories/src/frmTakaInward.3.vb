@@ -47,7 +47,7 @@ Partial Public Class frmTakaInward
                 Else
                     MILL_WRITE_OFF_ENTRY = False
                 End If
-                AC_POSTING = validator.get_AccountPostingMode(row, _mnuType)
+                AC_POSTING = validator.AccountPostingMode(row, _mnuType)
             Next
             oDtTable.Dispose()
 

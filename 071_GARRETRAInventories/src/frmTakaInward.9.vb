@@ -293,7 +293,7 @@ Partial Public Class frmTakaInward
                     ' Only "WINDOWS" and "DOS" print. Any other mode value prints nothing.
                     If oGo.TR_MIN_PRN_MODE.ToUpper = "WINDOWS" Then
                         Me.Cursor = Cursors.WaitCursor
-                        Using tmpFrm As New printddialogfrm(EbBillChalanInward, "")
+                        Using tmpFrm As New printddialogfrm(Enumerations.PRINTMODEL.MILLINWARD, "")
                             tmpFrm.ShowMeNow(Me.MdiParent, _mnuType, _CompanyID, _AcYear, Nothing)
                             If Not tmpFrm.Cancelled Then
                                 Dim frmPre As New frmPreview(Services.GetDBPrefix)
@@ -312,7 +312,7 @@ Partial Public Class frmTakaInward
                                 frmPre.Copies = tmpFrm.Copies
                                 frmPre.InvoiceCaption = "DISPATCH CHALLAN"
                                 frmPre.PrinterName = tmpFrm.PrinterName
-                                If frmPre.Print(Me.MdiParent, EbBillChalanInward, Enumerations.PRINTOPTION.None, conn, Nothing, "", 0, 0, 0, True, "btrans", False) Then
+                                If frmPre.Print(Me.MdiParent, Enumerations.PRINTMODEL.MILLINWARD, Enumerations.PRINTOPTION.None, conn, Nothing, "", 0, 0, 0, True, "btrans", False) Then
                                 End If
                             End If
 
@@ -373,7 +373,7 @@ Partial Public Class frmTakaInward
             Me.Cursor = Cursors.WaitCursor
             ' Existing add/less lines of this bill are removed first, so saving again replaces
             ' them instead of adding duplicates.
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessItems, NewBillMasterTransID, _CompanyID, conn, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessDescriptions, NewBillMasterTransID, _CompanyID, conn, 0)
             Using NewSAACommand As New MySqlCommand("Insert_bill_add_less_trans", conn)
                 ' The command timeout reuses the connection's timeout value.
                 NewSAACommand.CommandTimeout = conn.ConnectionTimeout

@@ -68,14 +68,14 @@ Public Class WhatsAppDirect
                     frmPrinter.PrinterName = ""
                     frmPrinter.ChallanNumbers = " "
 
-                    ' TextOnly skips building and exporting the report, so the bare file name is
+                    ' TEXT_ONLY skips building and exporting the report, so the bare file name is
                     ' passed on.
-                    If Not (messageOptions = Enumerations.MessageOption.TextOnly) Then
+                    If Not (messageOptions = Enumerations.MessageOption.TEXT_ONLY) Then
                         reportdocument = frmPrinter.GenerateExportableReportDocument(prntmodel, mysqlconn)
                         pdffilename = garretraCommon.ExportDocument(reportdocument, reportType, pdffilename, "") ' export to pdf
                     End If
 
-                    sent = garretraCommon.SendWhatsApp(parentform, Enumerations.MessageReportSendTo.Party, billid, partyid, "", pdffilename, mysqlconn, msgStatus, msgId, partyno, broadCastName, filename1, lrCount, False, "", "", messageOptions)
+                    sent = garretraCommon.SendWhatsApp(parentform, Enumerations.MessageReportSendTo.NORMAL, billid, partyid, "", pdffilename, mysqlconn, msgStatus, msgId, partyno, broadCastName, filename1, lrCount, False, "", "", messageOptions)
 
                     ' An empty result means failure and "Skipped" means skipped. Any other result
                     ' counts as sent, and only then is the bill flagged.

@@ -407,21 +407,21 @@ retend:
             Case 0
                 Select Case menu_type
                     Case 0
-                        SLOOKUP_PARTY.Properties.DataSource = _COMN.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.AGENTS, _COID, _CONN, True)
+                        SLOOKUP_PARTY.Properties.DataSource = _COMN.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.BROKER, _COID, _CONN, True)
                     Case Else
-                        SLOOKUP_PARTY.Properties.DataSource = _COMN.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.SUPPLIERS, _COID, _CONN, True)
+                        SLOOKUP_PARTY.Properties.DataSource = _COMN.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.CREDITORS, _COID, _CONN, True)
                 End Select
 
             Case 1
                 ' This is the same three-character test as in LoadMenus. For a matching nature the
                 ' last argument is False; otherwise it is True.
                 If Mid(comNature, 1, 3).ToLower.Trim = "age" Then
-                    SLOOKUP_PARTY.Properties.DataSource = _COMN.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.AGENTS, _COID, _CONN, False)
+                    SLOOKUP_PARTY.Properties.DataSource = _COMN.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.BROKER, _COID, _CONN, False)
                 Else
-                    SLOOKUP_PARTY.Properties.DataSource = _COMN.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.AGENTS, _COID, _CONN, True)
+                    SLOOKUP_PARTY.Properties.DataSource = _COMN.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.BROKER, _COID, _CONN, True)
                 End If
             Case Else
-                SLOOKUP_PARTY.Properties.DataSource = _COMN.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.ALL, _COID, _CONN, False)
+                SLOOKUP_PARTY.Properties.DataSource = _COMN.GetSearchLookUpAccountData(RaldaDor.Services.ACCOUNTTRTYPES.NONE, _COID, _CONN, False)
         End Select
         SLOOKUP_PARTY.Properties.DisplayMember = "acname"
         ' The value member must match the column name exactly as the returned table spells it.

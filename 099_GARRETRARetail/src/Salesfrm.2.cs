@@ -8,7 +8,7 @@ using Microsoft.VisualBasic.CompilerServices;
 using MySql.Data.MySqlClient;
 using GARRETRA.Printing;
 using GARRETRA.Common;
-using GARRETRA.Common.Enumerations;
+using static GARRETRA.Common.Enumerations;
 using GARRETRA.Options;
 using System;
 using System.Collections.Generic;
@@ -144,7 +144,7 @@ namespace GARRETRA.Retail
                 if (pbillid == 0)
                     return;
                 Cursor = Cursors.WaitCursor;
-                using (var _FRM = new GARRETRA.Printing.printddialogfrm(PRINTMODEL.NORMALPRINT, ""))
+                using (var _FRM = new GARRETRA.Printing.printddialogfrm(PRINTMODEL.SALE_INVOICE, ""))
                 {
                     _FRM.ShowMeNow(MdiParent, _MENU_TYPE, _COMPANYID, _ACYEAR, null);
                     if (!_FRM.Cancelled)
@@ -164,7 +164,7 @@ namespace GARRETRA.Retail
                         _FM.InvoiceCaption = "INVOICE";
                         _FM.PrinterName = _FRM.PrinterName;
                         _FM.ChallanNumbers = "";
-                        if (_FM.get_Print(MdiParent, PRINTMODEL.NORMALPRINT, PRINTOPTION.SINGLEBILL, _CONN, null, "", 0, 0, 0, false, "btrans", false))
+                        if (_FM.get_Print(MdiParent, PRINTMODEL.SALE_INVOICE, PRINTOPTION.INDIVIDUAL, _CONN, null, "", 0, 0, 0, false, "btrans", false))
                         { }
                     }
                     else
@@ -575,8 +575,8 @@ namespace GARRETRA.Retail
             Cursor = Cursors.WaitCursor;
             RefreshAddLess();
             RefreshItemList();
-            _common.SetAccountLookUp(lueAccount, ACCOUNTTYPES.Cash, _COMPANYID, _CONN);
-            _common.SetAccountLookUp(lueParty, ACCOUNTTYPES.All, _COMPANYID, _CONN);
+            _common.SetAccountLookUp(lueAccount, ACCOUNTTYPES.CASH, _COMPANYID, _CONN);
+            _common.SetAccountLookUp(lueParty, ACCOUNTTYPES.ALL, _COMPANYID, _CONN);
             _common.SetSalesManLookUp(lueSalesMan, _CONN);
             Cursor = Cursors.Default;
         }

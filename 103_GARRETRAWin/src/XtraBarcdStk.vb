@@ -63,7 +63,7 @@ Public Class XtraBarcdStk
             If preyeardb.Trim.Length > 0 Then
 
                 lblMessage.Text = "Import stock from " & comFunc.GetAccountingYear(preyeardb) & " to " & comFunc.GetAccountingYear(mysqlConn.Database)
-                ctrlBinding.SetMenuCheckedCmbList(chkBoxPurchase, mysqlConn, MENUTYPES.PURCHASE, 0, False, False)
+                ctrlBinding.SetMenuCheckedCmbList(chkBoxPurchase, mysqlConn, MENUTYPES.PURCHASEONLY, 0, False, False)
                 SetCtrls = True
 
 

@@ -67,7 +67,7 @@ Public Class XtraBarcdStkObnora
                                   comFunc.GetAccountingYear(mysqlConn.Database)
                 ' The list offers only stock-received menus. Their checked ids become the filter
                 ' in GetBarcodeStock.
-                ctrlBinding.SetMenuCheckedCmbList(chkBoxPurchase, mysqlConn, GARRETRA.Common.Enumerations.MENUTYPES.STOCKRECEIVED, 0, False, False)
+                ctrlBinding.SetMenuCheckedCmbList(chkBoxPurchase, mysqlConn, GARRETRA.Common.Enumerations.MENUTYPES.PURCHASEONLY, 0, False, False)
                 result = True
             Else
                 XtraMessageBox.Show("Previous year data doesn't exist.", My.Application.Info.Title, MessageBoxButtons.OK,

@@ -133,7 +133,7 @@ Public Class xtraProdStock
 
         Try
 
-            _CTRLBIND.SetMenuCheckedCmbList(CMB_MENUS, _PRECONN, GARRETRA.Common.Enumerations.MENUTYPES.PROFIT_LOSS, _USERID, False, False)
+            _CTRLBIND.SetMenuCheckedCmbList(CMB_MENUS, _PRECONN, GARRETRA.Common.Enumerations.MENUTYPES.BILL_TRANS_WITH_OPENIG, _USERID, False, False)
             _CTRLBIND.SetItemSubGroupCheckedCombo(CMB_PRODUCTGRP, _PRECONN)
             _CTRLBIND.SetItemCheckedCmbList(CMB_PRODUCT, _PRECONN, "")
 

@@ -15,6 +15,8 @@ Public Enum VoucherFor
     Invoices = Bill
     ' The general outward (069) is numbered as a bill of billmaster.
     OUT_MENU = Bill
+    ' The purchase bills (092) are numbered as bills of billmaster.
+    Purchase = Bill
 End Enum
 Public Enum BillEnum
     Pending

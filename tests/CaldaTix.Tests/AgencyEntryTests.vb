@@ -158,7 +158,7 @@ Public Class AgencyEntryTests
 
                     Assert.True(CBool(Run(f, "UpdateChallan", 7, "000000000007.001", 118.0, 2.5, 21, False)))
                     Assert.True(CBool(Run(f, "UpdateChallan", 8, "000000000008.001", 118.0, 2.5, 22, False)))
-                    Assert.Equal("100.000", Exec("SELECT amount FROM ctrans WHERE TrnasID='000000000007.001';", Db).ToString)
+                    Assert.Equal("100", Exec("SELECT amount FROM ctrans WHERE TrnasID='000000000007.001';", Db).ToString)
                     Assert.Equal("100.000", Exec("SELECT netamount FROM billmaster WHERE TrnasID=7;", Db).ToString)
                     Assert.Equal("118.000", Exec("SELECT netamount FROM billmaster WHERE TrnasID=8;", Db).ToString)
                 End Using

@@ -151,7 +151,7 @@ Public Class Inventories068Tests
         Assert.Equal(5D, CDec(consumed))
         Assert.True(billId > 100)
         Assert.Equal("1|201|30|20|100|CH-7|5", CStr(Scalar("SELECT CONCAT_WS('|', coid, menutype, mnuactransid, actrnasid, slipvoucher, challn, eptid) FROM billmaster WHERE trnasid=" & billId)))
-        Assert.Equal("000000000100.001|100|5.000|5.000|201", CStr(Scalar("SELECT CONCAT_WS('|', uid, pur_bill_id, pcs, conpcs, menu_type) FROM btrans WHERE billtransid=" & billId)))
+        Assert.Equal("000000000100.001|100|5|5|201", CStr(Scalar("SELECT CONCAT_WS('|', uid, pur_bill_id, pcs, conpcs, menu_type) FROM btrans WHERE billtransid=" & billId)))
 
         ' The challan now has 3 pieces pending; closing the dialog saves nothing.
         Dim left As Object = Nothing

@@ -45,11 +45,9 @@ Public Class Printing085Tests
             p.WaitForExit()
             Assert.True(p.ExitCode = 0, "table.sql does not load: " & err)
         End Using
-        ' The party list (ControlBindings.SetAccountLookUp, on choosing the type) calls ACCOUNTLIST,
-        ' which table.sql does not have yet: a stand-in giving the ID and ACCOUNT columns it reads.
+        ' The party list (GARRETRA.Common.SetAccountLookUp with type 2, CREDITORS) lists the PURC accounts.
         Exec("INSERT INTO statemaster (trnasid, stname) VALUES (9001,'Testland');" &
-             "CREATE PROCEDURE IF NOT EXISTS ACCOUNTLIST(IN pWHERE TEXT) SELECT MAINAC.trnasid AS ID, MAINAC.acname AS ACCOUNT FROM accountmaster MAINAC ORDER BY MAINAC.acname;" &
-             "INSERT INTO accountmaster (trnasid, acname, acflatno, cityname, acpin, acstate) VALUES (3,'ASHA TEXTILES','12 RING RD','SURAT','395002',9001),(4,'BINA MILLS','','VAPI','0',9001);", Db)
+             "INSERT INTO accountmaster (trnasid, acname, acflatno, cityname, acpin, acstate, ac_tr_type) VALUES (3,'ASHA TEXTILES','12 RING RD','SURAT','395002',9001,'PURC'),(4,'BINA MILLS','','VAPI','0',9001,'PURC');", Db)
     End Sub
 
     Private Shared Function CloseDialogsSoon(ByVal captions As List(Of String)) As System.Windows.Forms.Timer

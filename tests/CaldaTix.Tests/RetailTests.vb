@@ -78,7 +78,7 @@ Public Class RetailTests
     Private Shared Function SaveAddLessTwice(ByVal frm As Form, ByVal conn As MySqlConnection) As Long
         Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
         Dim colsField As FieldInfo = frm.GetType().GetField("flxALCols", Flags)
-        Dim cols As Object = colsField.GetValue(frm)
+        Dim cols As ValueType = CType(colsField.GetValue(frm), ValueType)
         For i As Integer = 0 To AddLessColumns.Length - 1
             cols.GetType().GetField(AddLessColumns(i), Flags).SetValue(cols, i)
         Next

@@ -409,15 +409,14 @@ Namespace DevExpress.XtraLayout
     End Class
 
     Public Class EmptySpaceItem
-        Inherits BaseLayoutItem
+        Inherits LayoutControlItem
         Public Sub New()
             TextVisible = False
         End Sub
     End Class
 
     Public Class SimpleSeparator
-        Inherits BaseLayoutItem
-        Public Property ControlAlignment As ContentAlignment
+        Inherits EmptySpaceItem
         Public Sub New()
             TextVisible = False
         End Sub
@@ -432,7 +431,10 @@ Namespace DevExpress.XtraLayout
 
     ''' <summary>A caption with no control.</summary>
     Public Class SimpleLabelItem
-        Inherits BaseLayoutItem
+        Inherits EmptySpaceItem
+        Public Sub New()
+            TextVisible = True
+        End Sub
     End Class
 
     Public Class LayoutItemContainer
@@ -826,7 +828,7 @@ Namespace DevExpress.XtraLayout
         Private Sub PlaceItem(it As BaseLayoutItem, r As Rectangle, shown As Boolean)
             Dim ci = TryCast(it, LayoutControlItem)
             Dim inner As New Rectangle(r.X + it.Padding.Left, r.Y + it.Padding.Top, Math.Max(0, r.Width - it.Padding.Width), Math.Max(0, r.Height - it.Padding.Height))
-            Dim hasCaption = it.TextVisible AndAlso Not String.IsNullOrEmpty(it.Text) AndAlso Not TypeOf it Is EmptySpaceItem AndAlso Not TypeOf it Is SimpleSeparator
+            Dim hasCaption = it.TextVisible AndAlso Not String.IsNullOrEmpty(it.Text) AndAlso (Not TypeOf it Is EmptySpaceItem OrElse TypeOf it Is SimpleLabelItem) AndAlso Not TypeOf it Is SimpleSeparator
             Dim ctlRect = inner
             If hasCaption Then
                 Dim f = CaptionFont(it)
