@@ -66,6 +66,7 @@ Partial Public Class hndwinwardform
         txt_MainAc.Text = MENU_AC_NAME
         txt_MainAc.Tag = MenuAcID
         gp_vhlister.Visible = False
+        txtmsk_Date.Text = Now.Date.ToString("dd/MM/yyyy") : txtmsk_chDate.Text = txtmsk_Date.Text
         LOADING = True
         If InitializeObjects() AndAlso RefreshData() Then
             REF_AC_NAME = Services.GetAccountName(REF_ACCOUNT, CONN, True)

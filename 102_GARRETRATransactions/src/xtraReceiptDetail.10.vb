@@ -278,7 +278,7 @@ Partial Public Class xtraReceiptDetail
         ' Enter opens the bill lister filtered by the typed bill number.
         If Asc(e.KeyChar) = Keys.Enter Then
             Dim lst As New xtraBillLister(_CONN)
-            Dim dt As DataTable = lst.xShow(Me.MdiParent, _COMPANYID, xtraBillLister.BILLTYPE.SALES, True, False, True, "", TXT_BILLNO.Text, 0, 0)
+            Dim dt As DataTable = lst.xShow(Me.MdiParent, _COMPANYID, BillSide, True, False, True, "", TXT_BILLNO.Text, 0, 0)
             If dt.Rows.Count > 0 Then
                 ' Only the first returned row is used to fill the party, and its id is kept in the
                 ' tag.

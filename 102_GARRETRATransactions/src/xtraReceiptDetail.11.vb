@@ -56,7 +56,7 @@ Partial Public Class xtraReceiptDetail
                                 ' the typed bill text, the party id and the cheque amount. An
                                 ' empty table shows a message and a Nothing result does not, but
                                 ' both send the cursor back to the type column.
-                                dt = oLister.xShow(Me.MdiParent, _COMPANYID, xtraBillLister.BILLTYPE.SALES, True, True, False, SelectedBillIds(.GetDataDisplay(e.Row, _fcBills.types), e.Row), .GetDataDisplay(e.Row, e.Col), CInt(Val(TXT_PARTY.Tag)), Val(TXT_CHQ_AMT.Text))
+                                dt = oLister.xShow(Me.MdiParent, _COMPANYID, BillSide, True, True, False, SelectedBillIds(.GetDataDisplay(e.Row, _fcBills.types), e.Row), .GetDataDisplay(e.Row, e.Col), CInt(Val(TXT_PARTY.Tag)), Val(TXT_CHQ_AMT.Text))
                                 oLister = Nothing
                                 If Not IsNothing(dt) Then
                                     If dt.Rows.Count > 0 Then
@@ -73,7 +73,7 @@ Partial Public Class xtraReceiptDetail
                                 End If
                             Case "RG"
                                 Dim oLister As New xtraBillLister(_CONN)
-                                dt = oLister.xShow(Me.MdiParent, _COMPANYID, xtraBillLister.BILLTYPE.SALES_RETURN, True, True, False, SelectedBillIds(.GetDataDisplay(e.Row, _fcBills.types), e.Row), .GetDataDisplay(e.Row, e.Col), CInt(Val(TXT_PARTY.Tag)), Val(TXT_CHQ_AMT.Text))
+                                dt = oLister.xShow(Me.MdiParent, _COMPANYID, BillReturnSide, True, True, False, SelectedBillIds(.GetDataDisplay(e.Row, _fcBills.types), e.Row), .GetDataDisplay(e.Row, e.Col), CInt(Val(TXT_PARTY.Tag)), Val(TXT_CHQ_AMT.Text))
                                 oLister = Nothing
                                 If Not IsNothing(dt) Then
                                     If dt.Rows.Count > 0 Then

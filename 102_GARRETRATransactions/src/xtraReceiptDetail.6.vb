@@ -24,9 +24,9 @@ Partial Public Class xtraReceiptDetail
 
         Dim billid As Integer = 0
         Dim bpending As Integer = 0
-        Dim condition1 As String = " (MenuType BETWEEN 200 AND 299) "
-        Dim condition2 As String = " (MenuType BETWEEN 400 AND 499) "
-        Dim condition3 As String = " (MenuType BETWEEN 700 AND 799) "
+        Dim condition1 As String = " (MenuType BETWEEN " & BillRange & ") "
+        Dim condition2 As String = " (MenuType BETWEEN " & PartRange & ") "
+        Dim condition3 As String = " (MenuType BETWEEN " & ReturnRange & ") "
         Dim ncmd As String = ""
         Dim Rs As New DataTable
         Dim bAmt As Double = 0

@@ -11,6 +11,14 @@ Imports DevExpress.XtraBars
 Partial Public Class xtraReceiptDetail
     Inherits DevExpress.XtraEditors.XtraForm
 
+    ' The bills a voucher settles: sale bills (200-299), receipts on account (400-499) and sale
+    ' returns (700-799); the payment voucher (101 xtraPaymentDetail) sets the purchase side.
+    Protected BillSide As GARRETRA.Listers.xtraBillLister.BILLTYPE = GARRETRA.Listers.xtraBillLister.BILLTYPE.SALES
+    Protected BillReturnSide As GARRETRA.Listers.xtraBillLister.BILLTYPE = GARRETRA.Listers.xtraBillLister.BILLTYPE.SALES_RETURN
+    Protected BillRange As String = "200 AND 299"
+    Protected PartRange As String = "400 AND 499"
+    Protected ReturnRange As String = "700 AND 799"
+
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 

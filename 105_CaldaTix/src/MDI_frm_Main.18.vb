@@ -210,8 +210,8 @@ Partial Public Class MDI_frm_Main
         ' The report folder is under the application directory, and this handler does not create
         ' it if it is missing.
         Dim sReportPath As String = (My.Application.Info.DirectoryPath & "\Reports" & "\ConfrmAc")
-        Dim frm As New xtraConfirmLedger(service_fetch.GetConnectedDatabaseName)
-        frm.xShow(Me, gblCompanyID, gblUserID, -36987, sReportPath, "", "")
+        Dim frm As New GARRETRA.Reports.Xtra.frmCofirmac(service_fetch.GetConnectedDatabaseName)
+        frm.XtraShow(Me, gblCompanyID, gblUserID)
         Me.Cursor = Cursors.Default
     End Sub
 

@@ -267,6 +267,7 @@ CREATE TABLE IF NOT EXISTS `accountmaster` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `btrans` (
+  `jchallan` VARCHAR(150) NOT NULL DEFAULT '',
   `bcd` VARCHAR(255) NOT NULL DEFAULT '',
   `acc_value` DOUBLE NOT NULL DEFAULT 0,
   `acc_value_hsn` DOUBLE NOT NULL DEFAULT 0,
@@ -1356,6 +1357,8 @@ CREATE TABLE IF NOT EXISTS `inputdesign_master` (
   `pvalue` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `singlepost` VARCHAR(255) NULL,
   `sourcetransmenuname` VARCHAR(150) NOT NULL DEFAULT '',
+  `showtrans` VARCHAR(20) NOT NULL DEFAULT '0',
+  `enbleaddless` VARCHAR(20) NOT NULL DEFAULT '0',
   `ac_post` VARCHAR(20) NOT NULL DEFAULT '1',
   `gst_def_perc` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `itmgst` VARCHAR(20) NOT NULL DEFAULT '0',

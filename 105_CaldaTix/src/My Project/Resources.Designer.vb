@@ -43,5 +43,22 @@ Namespace My.Resources
                 Return CType(obj, System.Drawing.Bitmap)
             End Get
         End Property
+        ''' <summary>
+        ''' The program's icon (sign-in page and ribbon window); Nothing while the resource file holds no such image.
+        ''' </summary>
+        Friend ReadOnly Property Icons() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Icons", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The sign-in page's picture of a user without one of their own; Nothing while the resource file holds no such image.
+        ''' </summary>
+        Friend ReadOnly Property person_icon() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("person_icon", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
     End Module
 End Namespace
