@@ -21,7 +21,7 @@ Partial Public Class greypfrm
             ' again. Row numbering therefore restarts at 1 and the piece keys are rebuilt, not
             ' kept.
             If EditMode = True Then
-                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.whole_Bill, pbillid, 0, conn, 0)
+                Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.All, pbillid, 0, conn, 0)
             End If
 
             cmd = conn.CreateCommand

@@ -126,7 +126,7 @@ Partial Public Class greypfrm
         ' The result holds three semicolon-separated parts: the voucher number shown to the user,
         ' the bill, and a value kept in Me.Tag. Me.Tag is later passed to
         ' ReleaseVoucherReservation when the form closes or a bill is deleted.
-        Dim Vhvals() As String = Services.GenerateVoucherNumber(Services.VoucherFor.Purchase, _DSerial, _mnuType, _CompanyID, conn, 0).Split(";")
+        Dim Vhvals() As String = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.Purchase, _DSerial, _mnuType, _CompanyID, conn, 0).Split(";")
         If Vhvals.Length > 0 Then
             GeneratedBill = Vhvals(1)
             txt_VucherNo.Text = Vhvals(0)
@@ -183,7 +183,7 @@ Partial Public Class greypfrm
             lbl_TDS_msg.Visible = False
             Call ShowProcess(False)
             Call ShowItemLister(False)
-            Call ShowAccountInf(False)
+            Call ShowAccountInf(False, 0)
             MCalendar.SendToBack()
             MCalendar.Visible = False
             btn_Print.Enabled = False

@@ -433,12 +433,12 @@ Partial Public Class greypfrm
             Services.ExecuteQuery(mqry, True, conn)
 
 
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.CtransNBtrans, txt_Bill.Tag, _CompanyID, conn, 0)
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.CtransTax, txt_Bill.Tag, _CompanyID, conn, 0)
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.CtransGrKtGhatChar_Ext_Others, txt_Bill.Tag, _CompanyID, conn, 0)
-            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.BillMaster, txt_Bill.Tag, _mnuType, _CompanyID, 0, 0, conn)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.Items, txt_Bill.Tag, _CompanyID, conn, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessDescriptions, txt_Bill.Tag, _CompanyID, conn, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.TakaEntries, txt_Bill.Tag, _CompanyID, conn, 0)
+            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PurchaseBill, txt_Bill.Tag, _mnuType, _CompanyID, 0, 0, conn)
 
-            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.GarretraValues, txt_Bill.Tag, 0, conn, 0)
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.All, txt_Bill.Tag, 0, conn, 0)
 
             RemovePurchaseVoucher = True
         Catch ex As Exception

@@ -39,7 +39,7 @@ Partial Public Class greypfrm
             REPEAT_PARTY_ACCOUNT = IIf(_razDr("rep_party_ac") = "1", True, False)
             ROUNDOFF_NET_AMT = IIf(_razDr("rndoff_net") = "1", True, False)
             _GET_DATA_TBLE = _razDr("trans_get_type").ToString.ToUpper
-            AC_POSTING = validator.get_AccountPostingMode(_razDr, _mnuType)
+            AC_POSTING = validator.AccountPostingMode(_razDr, _mnuType)
             PRINTMODE = _razDr("PRNMODE").ToString.ToUpper.Trim
             ' Val gives 0 for text that is not numeric, so only a value of 1 turns auto add/less
             ' on.

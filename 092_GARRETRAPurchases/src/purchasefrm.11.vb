@@ -85,8 +85,8 @@ Partial Public Class purchasefrm
                 SINGLE_ACCOUNT_POSTING = False
             End If
 
-            ' A False result stops the save before anything is written.
-            If Not _ComnFunc.IsCreditLimitExceeded(Me, Val(txt_Account.Tag), _UserID, conn, NET_AMOUNT, False, Val(txt_Bill.Tag), _mnuType) Then Exit Sub
+            ' An exceeded credit limit stops the save before anything is written.
+            If _ComnFunc.IsCreditLimitExceeded(Me, Val(txt_Account.Tag), _UserID, conn, NET_AMOUNT, False, Val(txt_Bill.Tag), _mnuType) Then Exit Sub
             ' The mode is chosen only by this exact caption. Any other caption runs the update
             ' branch, so changing the Save button's text changes which branch runs.
             If btn_Save.Text = "&Save [Ctrl+S]" Then
@@ -122,7 +122,7 @@ Partial Public Class purchasefrm
                             dt = _ComnFunc.GetGSTAddLessData(_CompanyID, lBillID, flx_Entry, conn, txtmsk_Date.Text, True, state_code)
                             If SaveGARRETRABillTransactions(lBillID, sStatus) Then
                                 If SaveGARRETRAAddLessTransactions(lBillID) Then
-                                    _DATASERVER.SaveRoundOff(lBillID, Val(txt_Account.Tag), _mnuType, Val(txt_VucherNo.Text), txt_Bill.Text, mdDifference, _CompanyID, txtmsk_Date.Text, _AcYear, conn, , AC_POSTING = "YES")
+                                    _DATASERVER.SaveRoundOff(lBillID, Val(txt_Account.Tag), _mnuType, Val(txt_VucherNo.Text), txt_Bill.Text, mdDifference, _CompanyID, txtmsk_Date.Text, _AcYear, conn, True, AC_POSTING = "YES")
                                     If ITEMWISE_VAT_POSTING Then ' Need to save ITEMWISE VAT Posting
                                         SaveItemwise_AL(lBillID)
                                         SaveGARRETRAItemwise_AL(lBillID)
@@ -135,7 +135,7 @@ Partial Public Class purchasefrm
                                     _ComnFunc.SplitGSTAmountForHSN(lBillID, flx_Entry, conn)
                                     _ComnFunc.SaveUniqBarcodeTag(lBillID, _CompanyID, conn)
                                     _ComnFunc.UpdateGSTRateInProductMaster(flx_Entry, conn)
-                                    _ComnFunc.WriteActionLog(MdiParent, _CompanyID, _UserID, lBillID, _mnuType, Enumerations.LogActions.Save, conn)
+                                    _ComnFunc.WriteActionLog(MdiParent, _CompanyID, _UserID, lBillID, _mnuType, Enumerations.LogActions.ADD, conn)
                                     SaveSubItemEntries(lBillID)
                                     OrderClearance()
 
@@ -201,7 +201,7 @@ Partial Public Class purchasefrm
                             ' write-off prompt affects only new bills.
                             If SaveGARRETRABillTransactions(Val(txt_Bill.Tag), "@") Then
                                 If SaveGARRETRAAddLessTransactions(Val(txt_Bill.Tag)) Then
-                                    _DATASERVER.SaveRoundOff(Val(txt_Bill.Tag), Val(txt_Account.Tag), _mnuType, Val(txt_VucherNo.Text), txt_Bill.Text, mdDifference, _CompanyID, txtmsk_Date.Text, _AcYear, conn, , AC_POSTING = "YES")
+                                    _DATASERVER.SaveRoundOff(Val(txt_Bill.Tag), Val(txt_Account.Tag), _mnuType, Val(txt_VucherNo.Text), txt_Bill.Text, mdDifference, _CompanyID, txtmsk_Date.Text, _AcYear, conn, True, AC_POSTING = "YES")
 
                                     If ITEMWISE_VAT_POSTING Then ' Need to save ITEMWISE VAT Posting
                                         SaveItemwise_AL(Val(txt_Bill.Tag))
@@ -214,7 +214,7 @@ Partial Public Class purchasefrm
                                     _ComnFunc.SplitGSTAmountForHSN(Val(txt_Bill.Tag), flx_Entry, conn)
                                     _ComnFunc.SaveUniqBarcodeTag(Val(txt_Bill.Tag), _CompanyID, conn)
                                     _ComnFunc.UpdateGSTRateInProductMaster(flx_Entry, conn, False)
-                                    _ComnFunc.WriteActionLog(MdiParent, _CompanyID, _UserID, Val(txt_Bill.Tag), _mnuType, Enumerations.LogActions.Modify, conn)
+                                    _ComnFunc.WriteActionLog(MdiParent, _CompanyID, _UserID, Val(txt_Bill.Tag), _mnuType, Enumerations.LogActions.UPDATE, conn)
                                     SaveSubItemEntries(Val(txt_Bill.Tag))
                                     SetVoucherClearance()
                                     ' During an auto update, printing, list refresh and moving to

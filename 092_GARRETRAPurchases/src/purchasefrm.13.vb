@@ -39,7 +39,7 @@ Partial Public Class purchasefrm
             sasvalues = Services.GetGARRETRAClearingData(mBillMasterID, _CompanyID, conn, _mnuType).Split(";")
             ' Removal runs before the posting-mode check, so in "NO" mode the bill's old
             ' entries are still cleared and nothing new is posted.
-            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.billmsterid_companyid_compantype, CStr(mBillMasterID), _mnuType, _CompanyID, 0, 0, Me.conn)
+            Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PurchaseBill, CStr(mBillMasterID), _mnuType, _CompanyID, 0, 0, Me.conn)
             ' "@" means the caller gave no clearing value, so the stored one is used.
             If billclear = "@" Then billclear = sasvalues(2)
             If AC_POSTING = "NO" Then

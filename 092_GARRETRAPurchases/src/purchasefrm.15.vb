@@ -149,7 +149,7 @@ Partial Public Class purchasefrm
                 _Days_Percentage = 0
             ElseIf (txt_Account.Text.Length = 1) Then
                 Dim frm As New accountLister.listerfrm()
-                DT = frm.LoadLister(Me.MdiParent, Loader_purchasefrm.EnumLister.Account, txt_Account.Text, _CompanyID:=_CompanyID, CN:=conn, _
+                DT = frm.LoadLister(Me.MdiParent, accountLister.listerfrm.ListerEnum.Account, txt_Account.Text, _CompanyID:=_CompanyID, CN:=conn, _
                                     selectedcomid:=Val(txt_MainAc.Tag))
                 If DT.Rows.Count > 0 Then
                     txt_Account.Tag = DT.Rows(0)("TrnasID")
@@ -214,7 +214,7 @@ Partial Public Class purchasefrm
                 txt_MainAc.Tag = 0
             ElseIf (txt_MainAc.Text.Length = 1) Then
                 Dim frm As New accountLister.listerfrm()
-                DT = frm.LoadLister(Me.MdiParent, Loader_purchasefrm.EnumLister.MainAccount, txt_MainAc.Text, _CompanyID:=_CompanyID, CN:=conn, _
+                DT = frm.LoadLister(Me.MdiParent, accountLister.listerfrm.ListerEnum.MainAccount, txt_MainAc.Text, _CompanyID:=_CompanyID, CN:=conn, _
                                     selectedcomid:=Val(txt_Account.Tag))
                 If DT.Rows.Count > 0 Then
                     txt_MainAc.Tag = DT.Rows(0)("TrnasID")

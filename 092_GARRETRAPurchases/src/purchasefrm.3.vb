@@ -175,7 +175,7 @@ Partial Public Class purchasefrm
     Private Function InitializeObjects() As Boolean
 
         InitializeObjects = False
-        state_code = Val(_ComnFunc.GetStateCode(_CompanyID, GARRETRA.Common.comfunc.STATECODEENUM.IFADDINBOTH, conn))
+        state_code = Val(_ComnFunc.GetStateCode(_CompanyID, GARRETRA.Common.comfunc.STATECODEENUM.COMPANY, conn))
         SetTAXObjects()
         SetPartySubList()
         If InitilizeGrd() Then

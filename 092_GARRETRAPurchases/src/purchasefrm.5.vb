@@ -11,7 +11,7 @@ Partial Public Class purchasefrm
     ''' </summary>
     Private Function SetEntryPad(ByVal EPadTemplateID As Integer) As Boolean
         Dim dtblept As New DataTable
-        dtblept = GARRETRA.Services.GetEPTMasterEntries(EPadTemplateID, conn)
+        dtblept = Services.GetEPTMasterEntries(EPadTemplateID, conn)
 
         ' This returns before any flag or grid is touched, so a missing template leaves the form's
         ' previous state as it was.
@@ -35,7 +35,7 @@ Partial Public Class purchasefrm
             _ITEMWISE_GST = IIf(dr("ITMGST") = "1", True, False)
             ' The posting mode depends on both the template row and _mnuType, so the same template
             ' can post differently under different menus.
-            AC_POSTING = validator.get_AccountPostingMode(dr, _mnuType)
+            AC_POSTING = validator.AccountPostingMode(dr, _mnuType)
             LISTERTYPE = dr!itmlistertype.ToString.Trim
             ' Val returns 0 for a blank or non-numeric field, so a bad value here turns row
             ' repetition off rather than throwing.
@@ -55,7 +55,7 @@ Partial Public Class purchasefrm
         Dim DtEPD As DataSet
         Dim row As DataRow
         Dim ColIndex As Integer = 0
-        DtEPD = GARRETRA.Services.GetEPTemplateData(EPadTemplateID, conn)
+        DtEPD = Services.GetEPTemplateData(EPadTemplateID, conn)
         ' The style is added before the column list is checked, so it exists even when loading
         ' fails. Its colours are set only when the template has columns.
         Dim NonEditableStyle As C1.Win.C1FlexGrid.CellStyle = flx_Entry.Styles.Add("NonEditable")

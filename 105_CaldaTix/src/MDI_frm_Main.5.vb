@@ -261,7 +261,7 @@ Partial Public Class MDI_frm_Main
                 Dim cm As New GARRETRA.Retail.Purchasefrm(InitializeApp.service_fetch.GetConnectedDatabaseName, InitializeApp.gblCompanyID, InitializeApp.gblACYear, InitializeApp.gblUserID, ActionTrgArr(4))
                 cm.XShow(Me, ActionTrgArr(3), ActionTrgArr(1), ActionTrgArr(2), ActionTrgArr(0))
             Case "4" 'Grig & Marking Purchase
-                Dim cm As New GARRETRA.Purchases.purchgrmtform(Me, InitializeApp.service_fetch.GetConnectedDatabaseName, InitializeApp.gblCompanyID, InitializeApp.gblACYear, InitializeApp.gblUserID, ActionTrgArr(4), 0)
+                Dim cm As New GARRETRA.Purchases.purchasefrm(Me, InitializeApp.service_fetch.GetConnectedDatabaseName, InitializeApp.gblCompanyID, InitializeApp.gblACYear, InitializeApp.gblUserID, ActionTrgArr(4), 0)
                 cm.ShowMeNow(ActionTrgArr(3), ActionTrgArr(1), ActionTrgArr(2), ActionTrgArr(0))
             Case Else
                 ' The cursor is still restored after this message, because the End Select falls

@@ -1,0 +1,201 @@
+Imports System.Reflection
+Imports C1.Win.C1FlexGrid
+Imports Xunit
+
+''' <summary>
+''' The purchase windows of 092 GARRETRA.Purchases: a purchase bill (purchasefrm) worked out,
+''' saved and loaded again through the form's own code, and a grey purchase (greypfrm) whose takas
+''' are entered in its taka panel, saved with the bill and loaded again. Scratch year database from
+''' table.sql on MariaDB 127.0.0.1:3310 (db.sh), in the program's en-GB (dd/MM/yyyy) culture;
+''' message boxes are closed by a timer.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class PurchasesTests
+
+    Private Const Db As String = "garretra_p92purch"
+
+    Private Shared Sub SetField(ByVal o As Object, ByVal name As String, ByVal value As Object)
+        o.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(o, value)
+    End Sub
+
+    Private Shared Function Grid(ByVal f As Object, ByVal name As String) As C1FlexGrid
+        Return CType(Masters074Tests.Member(f, name), C1FlexGrid)
+    End Function
+
+    ''' <summary>The entry pad columns the forms name; amount = qty x rate and totalled.</summary>
+    Private Shared Sub EntryColumns(ByVal f As Object, ByVal ParamArray extra As String())
+        Dim names As New List(Of String)({"srno", "desc1", "itemcode", "pcs", "qty", "rate", "amount", "xpcs", "xqty", "xrate"})
+        names.AddRange(extra)
+        Dim g As C1FlexGrid = Grid(f, "flx_Entry")
+        g.Cols.Count = names.Count
+        For c As Integer = 0 To names.Count - 1
+            g.Cols(c).Name = names(c)
+        Next
+        g.Cols("qty").UserData = "1|1|1|"
+        ' The totals grid follows the entry columns, as SetEntryPad lays it out.
+        Dim t As C1FlexGrid = Grid(f, "flx_ETotals")
+        t.Cols.Count = names.Count
+        For c As Integer = 0 To names.Count - 1
+            t.Cols(c).Name = names(c)
+        Next
+        g.Cols("amount").UserData = "2|0|1|qty;*;rate"
+    End Sub
+
+    Private Shared Sub Header(ByVal f As Object, ByVal voucher As String, ByVal bill As String, ByVal menuType As Integer)
+        CType(Masters074Tests.Member(f, "txt_VucherNo"), Control).Text = voucher
+        CType(Masters074Tests.Member(f, "txt_Bill"), Control).Text = bill
+        CType(Masters074Tests.Member(f, "txtmsk_Date"), Control).Text = New Date(2024, 5, 6).ToString("d")
+        CType(Masters074Tests.Member(f, "txt_Account"), Control).Tag = 3
+        SetField(f, "_mnuType", menuType)
+        SetField(f, "_mnuMasterAcID", 5)
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseBillIsWorkedOutSavedAndLoadedAgain()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Masters074Tests.NewYearDatabase(Db)
+        Try
+            Dim id As Integer
+            Using Masters074Tests.CloseDialogsSoon()
+                Using f As New GARRETRA.Purchases.purchasefrm(Nothing, Db, 1, "2024-2025", 1, 0, 0)
+                    Assert.True(CBool(Masters074Tests.Run(f, "InitilizeGrd")))
+                    EntryColumns(f)
+                    Assert.True(CBool(Masters074Tests.Run(f, "SetMiscInfoGrd")))
+                    Assert.True(CBool(Masters074Tests.Run(f, "SetMisc_DefaultGrd")))
+                    Header(f, "3", "P-3", 101)
+                    Dim e As C1FlexGrid = Grid(f, "flx_Entry")
+                    e.Rows.Count = 2
+                    e(1, "desc1") = "GREY POPLIN" : e(1, "itemcode") = 11 : e(1, "pcs") = 2 : e(1, "qty") = 25.5 : e(1, "rate") = 40
+                    Masters074Tests.Run(f, "EvaluatateFormulaAndTotals", 1)
+                    Assert.Equal(1020.0, Val(e(1, "amount")))
+                    ' A fixed freight line (no expression) of 30.40 is added; the company rounds the net to whole rupees.
+                    Dim al As C1FlexGrid = Grid(f, "flx_AddLess")
+                    al(1, "Description") = "FREIGHT" : al(1, "ALTransID") = 7 : al(1, "Behavior") = "ADD" : al(1, "Amount") = 30.4 : al(1, "Expression") = Nothing
+                    SetField(f, "ROUNDOFF_NET_AMT", True)
+                    Assert.True(CBool(Masters074Tests.Run(f, "CalculateNETAmount", False)))
+                    Assert.Equal(1050.0, CDbl(Masters074Tests.Member(f, "NET_AMOUNT")))
+                    Assert.Equal(-0.4, Math.Round(CDbl(Masters074Tests.Member(f, "mdDifference")), 2))
+
+                    id = CInt(Masters074Tests.Run(f, "SaveInBillMaster", 3, 5, "0", 0, "", 0, 0, 0, 0))
+                    Assert.True(id > 0)
+                    Assert.True(CBool(Masters074Tests.Run(f, "SaveBillTransactions", id)))
+                    Assert.True(CBool(Masters074Tests.Run(f, "SaveBillAddLessTransactions", id)))
+
+                    ' Then the form is cleared for the next voucher, the party kept, the saved one reachable by Previous.
+                    Masters074Tests.Run(f, "PrepareToNewBill", True, False)
+                    Assert.Equal("4", CType(Masters074Tests.Member(f, "txt_VucherNo"), Control).Text)
+                    Assert.Equal(0, CInt(CType(Masters074Tests.Member(f, "txt_Bill"), Control).Tag))
+                    Assert.Equal(3, CInt(CType(Masters074Tests.Member(f, "txt_Account"), Control).Tag))
+                    Assert.Equal(2, e.Rows.Count)
+                    Assert.Equal(0.0, CDbl(Masters074Tests.Member(f, "NET_AMOUNT")))
+                    Assert.True(CType(Masters074Tests.Member(f, "btn_Previous"), Button).Enabled)
+                End Using
+                Dim master As DataRow = Masters074Tests.Table("select voucherno,bill,menutype,actrnasid,netamount from billmaster where trnasid=" & id, Db).Rows(0)
+                Assert.Equal("P-3", master("bill").ToString)
+                Assert.Equal(1050D, CDec(master("netamount")))
+                Dim item As DataRow = Masters074Tests.Table("select itemcode,qty,ppcs,amount from btrans where billtransid=" & id, Db).Rows(0)
+                Assert.Equal(25.5D, CDec(item("qty")))
+                Assert.Equal(2D, CDec(item("ppcs")))
+                Assert.Equal(1020D, CDec(item("amount")))
+
+                ' Loaded again into a new form: the same line, the same add/less and net amount.
+                Using g As New GARRETRA.Purchases.purchasefrm(Nothing, Db, 1, "2024-2025", 1, 0, 0)
+                    Masters074Tests.Run(g, "InitilizeGrd")
+                    EntryColumns(g)
+                    SetField(g, "ROUNDOFF_NET_AMT", True)
+                    Assert.True(CBool(Masters074Tests.Run(g, "LoadBillTransactions", id)))
+                    Assert.True(CBool(Masters074Tests.Run(g, "LoadBillAddLessTrasactions", id)))
+                    Grid(g, "flx_AddLess")(1, "Expression") = Nothing
+                    Dim e As C1FlexGrid = Grid(g, "flx_Entry")
+                    Assert.Equal("GREY POPLIN", e(1, "desc1").ToString)
+                    Assert.Equal(1020.0, Val(e(1, "amount")))
+                    Assert.True(CBool(Masters074Tests.Run(g, "CalculateNETAmount", False)))
+                    Assert.Equal(1050.0, CDbl(Masters074Tests.Member(g, "NET_AMOUNT")))
+                End Using
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Masters074Tests.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GreyPurchaseTakasAreEnteredSavedAndLoadedAgain()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Masters074Tests.NewYearDatabase(Db)
+        Masters074Tests.Exec("INSERT INTO " & Db & ".accountmaster (trnasid,acname,accode) VALUES (3,'RAJ WEAVERS','RW'),(5,'GREY PURCHASE','GP');")
+        Try
+            Dim id As Integer
+            Using Masters074Tests.CloseDialogsSoon()
+                Using f As New GARRETRA.Purchases.greypfrm(Nothing, Db, 1, "2024-2025", 1, 0)
+                    Masters074Tests.Run(f, "InitilizeGrd")
+                    EntryColumns(f, "taka", "takatransid")
+                    Masters074Tests.Run(f, "SetTakaGrd")
+                    Masters074Tests.Run(f, "SetMiscInfoGrd")
+                    Masters074Tests.Run(f, "SetMisc_DefaultGrd")
+                    Header(f, "4", "G-4", 102)
+                    CType(Masters074Tests.Member(f, "txtmsk_ChlnDate"), Control).Text = New Date(2024, 5, 6).ToString("d")
+                    CType(Masters074Tests.Member(f, "txtmsk_ChkrDate"), Control).Text = New Date(2024, 5, 6).ToString("d")
+                    SetField(f, "TAKAWISE_PURCHASE_ENABLED", True)
+                    Dim e As C1FlexGrid = Grid(f, "flx_Entry")
+                    e.Rows.Count = 2
+                    e(1, "desc1") = "GREY 60X60" : e(1, "itemcode") = 11 : e(1, "taka") = 1 : e(1, "rate") = 20
+
+                    ' Two pieces of 50.5 and 49.5 metres entered in the taka panel of the line.
+                    Masters074Tests.Run(f, "ShowTakaEntry", True, "GREY 60X60", 1, 11)
+                    Dim t As C1FlexGrid = Grid(f, "flx_taka_Entry")
+                    Assert.Equal(2, t.Rows.Count)
+                    t(1, "QTY") = 50.5
+                    Dim r As Integer = t.Rows.Add.Index
+                    t(r, "PCS") = 1 : t(r, "QTY") = 49.5
+                    Masters074Tests.Run(f, "SaveTakaRows", 1)
+                    Assert.Equal(2.0, Val(e(1, "pcs")))
+                    Assert.Equal(100.0, Val(e(1, "qty")))
+                    Assert.Equal(2000.0, Val(e(1, "amount")))
+
+                    CType(Masters074Tests.Member(f, "numedt_we"), C1.Win.C1Input.C1NumericEdit).Value = 12.5
+                    ' Saved by the form's Save button: bill, item line, takas and ledger.
+                    Masters074Tests.Run(f, "btn_Save_Click", Nothing, EventArgs.Empty)
+                End Using
+                id = CInt(Masters074Tests.Table("select trnasid from billmaster where menutype=102 and voucherno='4'", Db).Rows(0)(0))
+                Assert.Equal(2000D, CDec(Masters074Tests.Table("select amount from btrans where billtransid=" & id, Db).Rows(0)(0)))
+                ' The weaver (3) is credited with the bill, the grey purchase account (5) debited.
+                Dim ledger As DataTable = Masters074Tests.Table("select actrnasid,cramount,dramount from garretra where billid=" & id & " order by cramount desc", Db)
+                Assert.Equal(2, ledger.Rows.Count)
+                Assert.Equal(3, CInt(ledger.Rows(0)("actrnasid")))
+                Assert.Equal(2000D, CDec(ledger.Rows(0)("cramount")))
+                Assert.Equal(5, CInt(ledger.Rows(1)("actrnasid")))
+                Assert.Equal(2000D, CDec(ledger.Rows(1)("dramount")))
+                Dim takas As DataTable = Masters074Tests.Table("select taka,itemcode,pcs,qty,trtype from takas where billid='" & id & "' order by takarow", Db)
+                Assert.Equal(2, takas.Rows.Count)
+                Assert.Equal(50.5D, CDec(takas.Rows(0)("qty")))
+                Assert.Equal(49.5D, CDec(takas.Rows(1)("qty")))
+                Assert.Equal("GPUR", takas.Rows(0)("trtype").ToString)
+
+                ' Loaded again: the bill with its ideal weight and line, the panel of the line shows
+                ' both pieces and a new row.
+                Using g As New GARRETRA.Purchases.greypfrm(Nothing, Db, 1, "2024-2025", 1, 0)
+                    EntryColumns(g, "taka", "takatransid")
+                    Masters074Tests.Run(g, "SetTakaGrd")
+                    SetField(g, "_mnuType", 102)
+                    CType(Masters074Tests.Member(g, "txt_Bill"), Control).Tag = id
+                    Assert.True(CBool(Masters074Tests.Run(g, "PrepareToLoadBill")))
+                    Assert.Equal("G-4", CType(Masters074Tests.Member(g, "txt_Bill"), Control).Text)
+                    Assert.Equal(12.5, Val("" & CType(Masters074Tests.Member(g, "numedt_we"), C1.Win.C1Input.C1NumericEdit).Value))
+                    Assert.Equal(100.0, Val(Grid(g, "flx_Entry")(1, "qty")))
+                    Masters074Tests.Run(g, "ShowTakaEntry", True, "GREY 60X60", 1, 11)
+                    Dim t As C1FlexGrid = Grid(g, "flx_taka_Entry")
+                    Assert.Equal(4, t.Rows.Count)
+                    Assert.Equal(50.5, Val(t(1, "QTY")))
+                    Assert.Equal(49.5, Val(t(2, "QTY")))
+                End Using
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Masters074Tests.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+End Class
