@@ -88,7 +88,7 @@ Partial Public Class MDI_frm_Main
     ''' Master_Exit_Click is called with Nothing for both arguments, so that handler must not read
     ''' sender or e.
     ''' </summary>
-    Private Sub mstr_Exit2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mstr_Exit2_Click(sender As System.Object, e As System.EventArgs) Handles mstr_Exit2.Click
         Master_Exit_Click(Nothing, Nothing)
     End Sub
 
@@ -129,6 +129,10 @@ Partial Public Class MDI_frm_Main
         Dim OpBalfrm As New GARRETRA.Masters.XtraOpbal_Single(service_fetch.GetConnectedDatabaseName)
         OpBalfrm.Show_GUI(Me, gblCompanyID, gblACYear)
         Me.Cursor = Cursors.Default
+    End Sub
+
+    Private Sub m_CoNew_Click(sender As System.Object, e As System.EventArgs) Handles m_CoNew.Click
+        ShowNewCo()
     End Sub
 
     ''' <summary>
@@ -306,7 +310,7 @@ Partial Public Class MDI_frm_Main
     ''' Closing a company needs every child window except Home to be shut first. The ID is then set
     ''' to 0 and the name to "".
     ''' </summary>
-    Private Sub CloseCompanyToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CloseCompanyToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CloseCompanyToolStripMenuItem.Click
         If CheckChildFormOpen() = True Then
             MessageBox.Show("Close all forms (Press Ctrl+F12) before closing the Company.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
@@ -356,7 +360,7 @@ Partial Public Class MDI_frm_Main
         AddMenuMaster_Inventories_MenuDropDown()
     End Sub
 
-    Private Sub mitm_Verifier_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mitm_Verifier_Click(sender As System.Object, e As System.EventArgs) Handles mitm_Verifier.Click
         Me.Cursor = Cursors.WaitCursor
         Dim xVerfyFrm As New frmVerfication(service_fetch.GetConnectedDatabaseName, gblCompanyID, gblACYear)
         xVerfyFrm.ShowMeNow(Me)
@@ -436,47 +440,47 @@ Partial Public Class MDI_frm_Main
     ''' ToolStripItem.PerformClick does nothing while the target item is disabled, so the menu's
     ''' access state also governs the button.
     ''' </summary>
-    Private Sub tsb_exit_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsb_exit_Click(sender As System.Object, e As System.EventArgs) Handles tsb_exit.Click
         Master_Exit.PerformClick()
     End Sub
 
-    Private Sub tsb_items_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsb_items_Click(sender As System.Object, e As System.EventArgs) Handles tsb_items.Click
         TSMI_MST_ITEM.PerformClick()
     End Sub
 
-    Private Sub tsb_designs_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsb_designs_Click(sender As System.Object, e As System.EventArgs) Handles tsb_designs.Click
         TSMI_MST_DESIGN.PerformClick()
     End Sub
 
-    Private Sub tsb_addless_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsb_addless_Click(sender As System.Object, e As System.EventArgs) Handles tsb_addless.Click
         AlDesc_TtpItm.PerformClick()
     End Sub
 
-    Private Sub tsb_transporter_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsb_transporter_Click(sender As System.Object, e As System.EventArgs) Handles tsb_transporter.Click
         Master_Transporter.PerformClick()
     End Sub
 
-    Private Sub tsb_menus_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsb_menus_Click(sender As System.Object, e As System.EventArgs) Handles tsb_menus.Click
         Master_Menu.PerformClick()
     End Sub
 
-    Private Sub tsb_ept_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsb_ept_Click(sender As System.Object, e As System.EventArgs) Handles tsb_ept.Click
         mitm_PadDesigner.PerformClick()
     End Sub
 
-    Private Sub tsb_billdsgnr_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsb_billdsgnr_Click(sender As System.Object, e As System.EventArgs) Handles tsb_billdsgnr.Click
         ToolStripMenuItem21.PerformClick()
     End Sub
 
-    Private Sub tsb_repdesg_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsb_repdesg_Click(sender As System.Object, e As System.EventArgs) Handles tsb_repdesg.Click
         DesignerToolStripMenuItem.PerformClick()
     End Sub
 
-    Private Sub tsb_psetng_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsb_psetng_Click(sender As System.Object, e As System.EventArgs) Handles tsb_psetng.Click
         PrefrenceToolStripMenuItem.PerformClick()
     End Sub
 
-    Private Sub tsb_closeall_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsb_closeall_Click(sender As System.Object, e As System.EventArgs) Handles tsb_closeall.Click
         CloseAllForms()
     End Sub
 
@@ -518,7 +522,7 @@ Partial Public Class MDI_frm_Main
         ChangeBillStatus()
     End Sub
 
-    Private Sub BalanceSheetToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub BalanceSheetToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles BalanceSheetToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
         Dim BalnSheet As New ReportDesignerIxvezo.frmBalanceSheet(service_fetch.GetConnectedDatabaseName, gblCompanyID, gblUserID)
         ' MdiParent is assigned before LoadMe so the balance sheet loads as a child of this
@@ -565,7 +569,7 @@ Partial Public Class MDI_frm_Main
         usrmanager.ShowMeNow(Me, gblUserID)
     End Sub
 
-    Private Sub mitm_cls_all_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mitm_cls_all_Click(sender As System.Object, e As System.EventArgs) Handles mitm_cls_all.Click
         CloseAllForms()
     End Sub
 
@@ -646,7 +650,7 @@ Partial Public Class MDI_frm_Main
             ' Cancelling either prompt leaves the data untouched.
             If lfrm.LoadMeNow(Me) Then
                 Me.Cursor = Cursors.WaitCursor
-                Dim impmst As New GARRETRA.DOS.Import.impdosmstfrm(service_fetch.GetConnectedDatabaseName)
+                Dim impmst As New GARRETRA.DOS.Import.ImportMasterForm(service_fetch.GetConnectedDatabaseName)
                 impmst.LoadMeNow(Me, InitializeApp.gblACYear)
                 Me.Cursor = Cursors.Default
             End If

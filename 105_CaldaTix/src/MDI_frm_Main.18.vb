@@ -251,7 +251,7 @@ Partial Public Class MDI_frm_Main
     End Sub
 
 
-    Private Sub tsmFromAccountsFile30Days_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmFromAccountsFile30Days_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmFromAccountsFile30Days.Click
         Me.Cursor = Cursors.WaitCursor
         Dim frm As New ReportDesignerIxvezo.frmAgeningRpt(service_fetch.GetConnectedDatabaseName)
         ' Zero is passed as the third argument, with the current accounting year and user.
@@ -259,7 +259,7 @@ Partial Public Class MDI_frm_Main
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub tsmFromAccountsFile15Days_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmFromAccountsFile15Days_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmFromAccountsFile15Days.Click
         Me.Cursor = Cursors.WaitCursor
         Dim frm As New ReportDesignerIxvezo.frmAgening15Rpt(service_fetch.GetConnectedDatabaseName)
         frm.LoadMe(Me, gblCompanyID, 0, gblACYear, gblUserID)

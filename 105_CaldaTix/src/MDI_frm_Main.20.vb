@@ -124,6 +124,14 @@ Partial Public Class MDI_frm_Main
         Me.Cursor = Cursors.Default
     End Sub
 
+    Private Sub TSMI_GST_STCODE_Click(sender As Object, e As EventArgs) Handles TSMI_GST_STCODE.Click
+        ShowGSTStateCodes()
+    End Sub
+
+    Private Sub TSMI_BROK_REPORT_Click(sender As Object, e As EventArgs) Handles TSMI_BROK_REPORT.Click
+        LoadBrokerageReport()
+    End Sub
+
     Public Sub ShowGSTStateCodes()
         For Each frm As Form In Application.OpenForms
             If frm.Name.ToUpper = "XTRASTCODE" Then
@@ -322,7 +330,7 @@ Partial Public Class MDI_frm_Main
         frmQ.XShow(Me, gblCompanyID, gblUserID)
         Me.Cursor = Cursors.Default
     End Sub
-    Private Sub UpdateLedgerWithBillToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub UpdateLedgerWithBillToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UpdateLedgerWithBillToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
         Dim frmQ As New GARRETRA.Data.UpdateLedger(service_fetch.GetConnectedDatabaseName)
         frmQ.xShow(Me, gblCompanyID, gblUserID)

@@ -10,6 +10,7 @@ Partial Class MDI_frm_Main
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.munMain = New System.Windows.Forms.MenuStrip()
+        Me.tsMain = New System.Windows.Forms.ToolStrip()
         Me.cmnu_rightclck = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.StasStrip = New System.Windows.Forms.StatusStrip()
         Me.servername = New System.Windows.Forms.ToolStripStatusLabel()
@@ -70,6 +71,7 @@ Partial Class MDI_frm_Main
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1016, 734)
         Me.Controls.Add(Me.StasStrip)
+        Me.Controls.Add(Me.tsMain)
         Me.Controls.Add(Me.munMain)
         Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.IsMdiContainer = True
@@ -124,6 +126,7 @@ Partial Class MDI_frm_Main
         "Master_Co|m_CoNew|&New/Open Company", _
         "Master_Co|ToolStripMenuItem12", _
         "Master_Co|m_CoGp|Company &Group", _
+        "Master_Co|CloseCompanyToolStripMenuItem|C&lose Company", _
         "mnuMaster|ToolStripSeparator5", _
         "mnuMaster|Master_Menu|Create &Menus", _
         "mnuMaster|AccountMasterToolStripMenuItem", _
@@ -356,6 +359,7 @@ Partial Class MDI_frm_Main
         "TSMI_EINVOICE|OnlineToolStripMenuItem|Online Invoice", _
         "TSMI_GST|ToolStripMenuItem113", _
         "TSMI_GST|TSMI_GSTREG|GST Register|-987654", _
+        "TSMI_GST|TSMI_GST_STCODE|State Codes", _
         "munMain|ttsm_winrepo|&Reports", _
         "ttsm_winrepo|TSMI_WXTRA_LEDGR_WITH_TRANS|Ledger with Transactions|-3", _
         "ttsm_winrepo|ToolStripMenuItem87", _
@@ -364,6 +368,7 @@ Partial Class MDI_frm_Main
         "ttsm_winrepo|TSMI_WXTRA_TDSREG|TDS/TCS Register|-4", _
         "ttsm_winrepo|TSMI_WXTRA_PAY_REG|Payment Register|-2", _
         "ttsm_winrepo|TSMI_WXTRA_PAY_DETAILS|Payment with Invoice Details|-7", _
+        "ttsm_winrepo|TSMI_BROK_REPORT|Brokerage Report", _
         "ttsm_winrepo|TSMI_WXTRA_TKAREG|Taka Register|-5", _
         "ttsm_winrepo|ToolStripMenuItem72", _
         "ttsm_winrepo|TSMI_WXTRA_OUTSTNDG|Party Pending List|-6", _
@@ -405,6 +410,7 @@ Partial Class MDI_frm_Main
         "MasterReports|BillHistoryVToolStripMenuItem|Bill History View", _
         "MasterReports|ToolStripMenuItem30", _
         "MasterReports|TrialBalanceToolStripMenuItem|&Trial Balance", _
+        "MasterReports|BalanceSheetToolStripMenuItem|&Balance Sheet", _
         "TrialBalanceToolStripMenuItem|TrialBalanceToolStripMenuItem1|Trial Balance", _
         "TrialBalanceToolStripMenuItem|ttm_trailfixed|Trial Balance (Fixed)", _
         "TrialBalanceToolStripMenuItem|ttsm_itmtrialbal|Item Trial Balance", _
@@ -431,6 +437,8 @@ Partial Class MDI_frm_Main
         "ToolStripMenuItem45|ToolStripMenuItem112", _
         "ToolStripMenuItem45|DaysToolStripMenuItem|Fixed 120 Days", _
         "ToolStripMenuItem45|CompanyFixedDaysToolStripMenuItem|Company Fixed Days", _
+        "ToolStripMenuItem45|tsmFromAccountsFile30Days|30 Days", _
+        "ToolStripMenuItem45|tsmFromAccountsFile15Days|15 Days", _
         "MasterReports|StockFromAccountsToolStripMenuItem|Stock Report from Accounts (DOS)", _
         "MasterReports|AccountAnylasisToolStripMenuItem|Account Analysis (DOS)", _
         "AccountAnylasisToolStripMenuItem|ttm_mthlyalysis|Monthly Analysis", _
@@ -524,6 +532,7 @@ Partial Class MDI_frm_Main
         "ttmi_data|InwardOutwardToolStripMenuItem|Inward Outward", _
         "ttmi_data|UpdateAddLessToBillToolStripMenuItem|Update Add/Less to Bill", _
         "ttmi_data|UpdateHSNCodeToolStripMenuItem|Update HSN Code", _
+        "ttmi_data|UpdateLedgerWithBillToolStripMenuItem|Update Ledger with Bill", _
         "ttmi_data|ttm_upd_bbro_cd|Update Bill Broker Code", _
         "ttmi_data|ChangeBillBrokerToolStripMenuItem|Change Bill Broker", _
         "ttmi_data|ComparePendingListAndPartyBalanceToolStripMenuItem|Compare Pending List with Ledger Balance", _
@@ -538,6 +547,7 @@ Partial Class MDI_frm_Main
         "munMain|mnu_Tools|T&ools", _
         "mnu_Tools|stmi_userm|User Management", _
         "mnu_Tools|SetMasterPasswordToolStripMenuItem|Set Master Password", _
+        "mnu_Tools|mitm_Verifier|&Verifier", _
         "mnu_Tools|ToolStripMenuItem40", _
         "mnu_Tools|MessagingToolStripMenuItem|Messaging", _
         "MessagingToolStripMenuItem|ttsm_smsdta|SMS Invoice Details", _
@@ -603,7 +613,20 @@ Partial Class MDI_frm_Main
         "main_HlpSuport|TSMI_ANYDESK|Connect AnyDesk", _
         "main_HlpSuport|ToolStripMenuItem104", _
         "main_HlpSuport|AboutSoftware|&About", _
-        "cmnu_rightclck|tsp_Property|&Property" _
+        "cmnu_rightclck|tsp_Property|&Property", _
+        "cmnu_rightclck|mitm_cls_all|Close &All", _
+        "cmnu_rightclck|mstr_Exit2|E&xit", _
+        "tsMain|tsb_exit|Exit", _
+        "tsMain|tsb_items|Items", _
+        "tsMain|tsb_designs|Designs", _
+        "tsMain|tsb_addless|Add/Less", _
+        "tsMain|tsb_transporter|Transporter", _
+        "tsMain|tsb_menus|Menus", _
+        "tsMain|tsb_ept|Entry Pad", _
+        "tsMain|tsb_billdsgnr|Bill Designer", _
+        "tsMain|tsb_repdesg|Report Designer", _
+        "tsMain|tsb_psetng|Print Setting", _
+        "tsMain|tsb_closeall|Close All" _
     }
 
 #Region "Local Variables"
@@ -686,6 +709,28 @@ Partial Class MDI_frm_Main
     Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents cmnu_rightclck As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents tsp_Property As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CloseCompanyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BalanceSheetToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmFromAccountsFile30Days As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmFromAccountsFile15Days As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UpdateLedgerWithBillToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mitm_Verifier As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_GST_STCODE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_BROK_REPORT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mitm_cls_all As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mstr_Exit2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsMain As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsb_exit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_items As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_designs As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_addless As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_transporter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_menus As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_ept As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_billdsgnr As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_repdesg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_psetng As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_closeall As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TSMI_MST_DESIGN As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
