@@ -210,6 +210,8 @@ Partial Public Class compmstform
                             ' A CoID of 0 means the company was not saved. No message is shown,
                             ' and the form still closes.
                             If CoID <> 0 Then
+                                ' The new company's year is the one chosen here, as registered in existedcompanyinfo.
+                                _AcYear = cmb_coyear.Text & "-" & (Val(cmb_coyear.Text) + 1).ToString
                                 sCoNature = cmb_CoNature.Text & ";" & txtCoName.Text & ";" & _AcYear & ";" & ""
                                 conn.ChangeDatabase(msDatabaseName)
 

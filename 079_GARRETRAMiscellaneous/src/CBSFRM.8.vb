@@ -34,7 +34,7 @@ Partial Public Class cbsfrm
             cmbMenu.Tag = 0
             btnjobWoff.Enabled = False
 
-            dtb = Services.GetMenuChildItems("Handwork Outward", Fetch.MenuForEnum.CHALLAN_INWARD, conn).Tables(0)
+            dtb = Services.GetMenuChildItems("Handwork Outward", Fetch.MenuForEnum.Inventories, conn).Tables(0)
 
             With cmbMenu
                 .Items.Clear()

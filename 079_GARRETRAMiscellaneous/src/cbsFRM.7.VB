@@ -247,7 +247,7 @@ Partial Public Class cbsfrm
         Dim flag As Boolean = False
         Try
             Services.ReleaseVoucherReservation(Me.Tag, _DSerial, conn)
-            Dim v() As String = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.Startup, _
+            Dim v() As String = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.Journal, _
                                                                 _DSerial, 501, COMPANYID, conn, 0).Split(";")
 
             If v.Length > 0 Then

@@ -60,7 +60,7 @@ Partial Public Class cbsfrm
                 billtype = 3
             End If
             lbl_status.Text = ""
-            afterbilldt = SearchBill(txt_bill.Text, billtype, COMPANYID, conn, False, showbill, 0, False, False).Tables(0)
+            afterbilldt = Services.SearchBill(txt_bill.Text, billtype, COMPANYID, conn, False, showbill, 0, False, False).Tables(0)
             ' With exactly one match the form is filled directly. Several matches go through the
             ' lister so the user can pick one. No match shows a message and clears the form.
             If afterbilldt.Rows.Count = 1 Then

@@ -50,7 +50,7 @@ Partial Public Class cbsfrm
             End If
 
         Catch ex As Exception
-            Common.Common.Exceptions(ex.Message, "SaveBrokerage")
+            Exceptions(ex.Message, "SaveBrokerage")
         End Try
     End Sub
 
@@ -76,7 +76,7 @@ Partial Public Class cbsfrm
             End If
 
         Catch ex As Exception
-            Common.Common.Exceptions(ex.Message, "GetHasteID")
+            Exceptions(ex.Message, "GetHasteID")
         Finally
             dt.Dispose()
         End Try
@@ -118,7 +118,7 @@ Partial Public Class cbsfrm
             ret = True
 
         Catch ex As Exception
-            Common.Common.Exceptions(ex.Message, "WriteOffBill")
+            Exceptions(ex.Message, "WriteOffBill")
         End Try
 
         Return ret
@@ -281,7 +281,7 @@ Partial Public Class cbsfrm
             End If
 
         Catch ex As Exception
-            Common.Common.Exceptions(ex.Message, "ManageBill_AL")
+            Exceptions(ex.Message, "ManageBill_AL")
         Finally
             Cursor = Cursors.Default
         End Try
@@ -305,7 +305,7 @@ Partial Public Class cbsfrm
                                         Date.MinValue, False, 0)
 
         Catch ex As Exception
-            Common.Common.Exceptions(ex.Message, "SaveIntoGARRETRA")
+            Exceptions(ex.Message, "SaveIntoGARRETRA")
         End Try
     End Sub
 
@@ -387,7 +387,7 @@ Partial Public Class cbsfrm
             End If
 
         Catch ex As Exception
-            Common.Common.Exceptions(ex.Message, "UpdateNETAMOUNT")
+            Exceptions(ex.Message, "UpdateNETAMOUNT")
         Finally
             If Not IsNothing(rddd) Then rddd.Close()
         End Try
@@ -404,7 +404,7 @@ Partial Public Class cbsfrm
         Try
             btn.ForeColor = Color.Red
         Catch ex As Exception
-            Common.Common.Exceptions(ex.Message, "ChangeBtnColorOnEnter")
+            Exceptions(ex.Message, "ChangeBtnColorOnEnter")
         Finally
         End Try
     End Sub
@@ -413,7 +413,7 @@ Partial Public Class cbsfrm
         Try
             btn.ForeColor = Color.Black
         Catch ex As Exception
-            Common.Common.Exceptions(ex.Message, "ChangeBtnColorOnLeave")
+            Exceptions(ex.Message, "ChangeBtnColorOnLeave")
         Finally
         End Try
     End Sub
@@ -488,7 +488,7 @@ Partial Public Class cbsfrm
             DTBLE_ADDLESS = Services.GetAddLessMaster(conn)
 
         Catch ex As Exception
-            Common.Common.Exceptions(ex.Message, "RefreshAddLess")
+            Exceptions(ex.Message, "RefreshAddLess")
         Finally
             Cursor = Cursors.Default
         End Try
@@ -533,7 +533,7 @@ Partial Public Class cbsfrm
             flxal.Cols(fcolentry.types).ComboList = strlist
 
         Catch ex As Exception
-            Common.Common.Exceptions(ex.Message, "LoadAddLessDesc : Construction 1")
+            Exceptions(ex.Message, "LoadAddLessDesc : Construction 1")
         Finally
             foundRow = Nothing
             Cursor = Cursors.Default

@@ -11,6 +11,8 @@ Public Class checklstform
         NONE = 0
         MISSING_VHRS = 1
         MISSING_CHEQUE = 2
+        ' The main window's Data > Missing Vouchers opens the list of missing vouchers so.
+        RECONCILE = MISSING_VHRS
     End Enum
     ''' <summary>
     ''' Column indexes for the voucher grid, assigned in InitializeGrd. Column 0 (srno) is the fixed

@@ -35,7 +35,7 @@ Public Class frmCityMerging
     Private Sub CityAdding()
         Dim ds As New DataSet
         Dim ctr As Integer = 0
-        ds = Services.ExecuteQuery("select * from CityMaster order by CityName", Nothing)
+        ds = Services.ExecuteQuery("select * from CityMaster order by CityName")
         Dim TempDt As DataTable = ds.Tables(0)
         If TempDt.Rows.Count > 0 Then
             For i As Integer = 0 To TempDt.Rows.Count - 1

@@ -73,7 +73,7 @@ Public Class xtraBrokPayment
 
             _CTRLBNDING.SetAccountCheckedCmbList(CMB_AGENT, _CONN, ACCOUNTTYPES.Broker, "")
             _CTRLBNDING.SetAccountCheckedCmbList(CMB_PARTY, _CONN, ACCOUNTTYPES.Supplier, "")
-            _CTRLBNDING.SetAccountCheckedCmbList(CMB_BOOKS, _CONN, ACCOUNTTYPES.BOOKS, "")
+            _CTRLBNDING.SetAccountCheckedCmbList(CMB_BOOKS, _CONN, ACCOUNTTYPES.BILL_BOOKS, "")
             _COMNFNC.LoadLayouts(CMB_LAYOUT, reportpath, "", True, False, 0, Nothing, False)
             ' The indices follow the designer item order PENDING, PAID, ALL; GenerateData,
             ' LoadInvoices and FLX_ENTRY_AfterEdit test these numbers.
@@ -643,7 +643,7 @@ Public Class xtraBrokPayment
         If Not TAB_CTRL.SelectedTabPageIndex = 0 Then
             Exit Sub
         End If
-        _printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.Simple, 0, MENU_TYPE, _COMPNAYID)
+        _printer = New GARRETRA.Printer.Printer(_CONN, PRINTMODEL.REP_BROKEN_ENTRY, 0, MENU_TYPE, _COMPNAYID)
         With _printer
             .ReportLayoutRepxFileName = CMB_LAYOUT.Text
             .ReportLayoutComboboxEdit = CMB_LAYOUT

@@ -101,7 +101,7 @@ Public Class xtraTDSChallan
             TXT_CHALN_DT.EditValue = Now
             Me._CTRLBNDING.SetMonthNameCheckedCombo(CMB_MONTH, False, False)
             Me._CTRLBNDING.SetCompanyCmbList(CMB_COMPANY, Me._CONN, Me._COMPNAYID, "")
-            Me._CTRLBNDING.SetAccountCheckedCmbList(CMB_TDSAC, Me._CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.TDSACCOUNTS, "")
+            Me._CTRLBNDING.SetAccountCheckedCmbList(CMB_TDSAC, Me._CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.TDS, "")
             Me._CTRLBNDING.SetAccountCheckedCmbList(CMB_PARTY, Me._CONN, GARRETRA.Common.Enumerations.ACCOUNTTYPES.TDS, "")
             Me._COMNFNC.LoadLayouts(Me.CMB_LAYOUT, LayoutPath, "", True, False, 0, Nothing, False)
             ' Stored as yyyy/MM/dd text because they are pasted into the SQL date range. GetPeriod
@@ -531,7 +531,7 @@ Public Class xtraTDSChallan
         ' Preview only runs from the entry page. The preview page is shown only when ReportPrint
         ' returns True.
         If TAB_CTRL.SelectedTabPageIndex = 0 Then
-            Dim RPTL As GARRETRA.Printer.Printer = New GARRETRA.Printer.Printer(Me._CONN, PRINTMODEL.TDSSUMMARY_CHALLAN, 0, Me.MENU_TYPE, Me._COMPNAYID)
+            Dim RPTL As GARRETRA.Printer.Printer = New GARRETRA.Printer.Printer(Me._CONN, PRINTMODEL.TDS_CHALAN, 0, Me.MENU_TYPE, Me._COMPNAYID)
             RPTL.ReportLayoutRepxFileName = CMB_LAYOUT.Text
             RPTL.ReportLayoutComboboxEdit = Me.CMB_LAYOUT
             RPTL.ReportParamSelectedCompanies = Me._COMPNAYID

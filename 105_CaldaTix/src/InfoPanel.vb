@@ -36,7 +36,17 @@ Public Class InfoPanel
         tvMenus.BeginUpdate()
         tvMenus.Nodes.Clear()
         If InitializeApp.gblCompanyID = 0 Then
-            tvMenus.Nodes.Add("OpenCompany", "Open Company")
+            Dim openNode As TreeNode = tvMenus.Nodes.Add("OpenCompany", "Open Company")
+            ' The companies registered in defaultsas, one node each: "NAME [yyyy-yyyy]".
+            Dim companies As New DataTable
+            Using da As New MySql.Data.MySqlClient.MySqlDataAdapter("select coname, coayear from " & InitializeApp.gbl_DB_PREFIX & "defaultsas.existedcompanyinfo order by coayear desc, coname;", InitializeApp.mysql_conn)
+                da.Fill(companies)
+            End Using
+            For Each co As DataRow In companies.Rows
+                Dim node As TreeNode = openNode.Nodes.Add("Company", co("coname").ToString & " [" & co("coayear").ToString & "]")
+                node.Tag = New String() {co("coname").ToString, co("coayear").ToString}
+            Next
+            openNode.Expand()
         End If
         For Each item As ToolStripItem In _mdi.munMain.Items
             AddMenuNode(tvMenus.Nodes, item)
@@ -62,14 +72,20 @@ Public Class InfoPanel
 
     ''' <summary>
     ''' Runs the job of the chosen node: its menu item is clicked, as from the menu bar. "Open
-    ''' Company" calls the main window's company dialog and, when a company was chosen, rebuilds
-    ''' the tree for the menus it shows.
+    ''' Company" calls the main window's company dialog (a new company), one of its companies opens
+    ''' that company; either way the tree is rebuilt for the menus it shows.
     ''' </summary>
     Private Sub RunNode(ByVal node As TreeNode)
         If node Is Nothing Then Exit Sub
         If node.Name = "OpenCompany" Then
             Dim owner As Object = _mdi
             If owner.ShowNewCo() Then RefreshMenus()
+        ElseIf node.Name = "Company" Then
+            Dim co() As String = CType(node.Tag, String())
+            If _mdi.OpenCompany(co(0), co(1)) Then
+                Call New Utilities.MDIForm().SetMenuStrip(True, "")
+                RefreshMenus()
+            End If
         ElseIf TypeOf node.Tag Is ToolStripMenuItem Then
             Dim item As ToolStripMenuItem = CType(node.Tag, ToolStripMenuItem)
             If item.Enabled AndAlso item.DropDownItems.Count = 0 Then item.PerformClick()

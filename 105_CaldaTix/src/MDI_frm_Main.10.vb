@@ -166,6 +166,8 @@ Partial Public Class MDI_frm_Main
                     gblCompanyNatureCode = service_fetch.GetCompanyNatureCode(gblCompanyNature, Nothing)
                     gblACYear = ReturnData(2)
                     gblCompanyName = ReturnData(1)
+                    ' The company is opened: its id and year database, as registered by the dialog.
+                    OpenCompany(gblCompanyName, gblACYear)
                     ' A separate Utilities.MDIForm object is created only to call SetMenuStrip
                     ' with the fourth segment. It is not this form and is released right after.
                     Dim bMdiForm As New Utilities.MDIForm

@@ -18,6 +18,7 @@ Namespace DevExpress.Dialogs.Core.View
     ''' <summary>How a file dialog shows its files (stored by the dialog only).</summary>
     Public Enum ViewMode
         Thumbnails = 0
+        Content = 1
     End Enum
 
 End Namespace

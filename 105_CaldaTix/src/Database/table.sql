@@ -623,7 +623,7 @@ CREATE TABLE IF NOT EXISTS `garretra` (
   `slips` VARCHAR(150) NOT NULL DEFAULT '',
   `studnt_id` INT NOT NULL DEFAULT 0,
   `tallied` VARCHAR(150) NOT NULL DEFAULT '',
-  `tdschaldt` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `tdschaldt` DATE NULL,
   `tdschalno` VARCHAR(150) NOT NULL DEFAULT '',
   `totalpcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `totalqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
@@ -1456,7 +1456,7 @@ CREATE TABLE IF NOT EXISTS `settings` (
 CREATE TABLE IF NOT EXISTS `brokerage` (
   `billid` INT NOT NULL DEFAULT 0,
   `brok_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `brok_dt` DATE NULL,
+  `brok_dt` VARCHAR(20) NULL,
   `brok_on` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `brok_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `page` VARCHAR(255) NULL
