@@ -187,6 +187,15 @@ Partial Public Class PurchaseShort
                 cmd.Parameters.AddWithValue("plotno", "")
                 cmd.Parameters.AddWithValue("pterms", "")
                 cmd.Parameters.AddWithValue("pRemarks", Mid(flxDetails.Item(iflxdetailRow, grdDetals.Remarks), 1, 30).Trim.ToUpper)
+                ' The bill-wide totals and tax fields that Insert_Bill_Master also takes: a short entry
+                ' has one quantity and no pieces, exchange or tax type.
+                cmd.Parameters.AddWithValue("ptot_pcs", 0)
+                cmd.Parameters.AddWithValue("ptot_qty", Val(flx.Item(iflxRow, grd.Quantity)))
+                cmd.Parameters.AddWithValue("pEXCNG_AMT", 0)
+                cmd.Parameters.AddWithValue("pEXCNG_RATE", 0)
+                cmd.Parameters.AddWithValue("pTAX_TYPE", "")
+                cmd.Parameters.AddWithValue("pINV_TYPE", "")
+                cmd.Parameters.AddWithValue("pact_recamt", 0)
                 cmd.ExecuteNonQuery()
             End Using
         Catch ex As Exception

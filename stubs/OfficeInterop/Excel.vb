@@ -1,6 +1,7 @@
 ' Stand-in for Microsoft.Office.Interop.Excel (the Excel automation library), for the members
 ' SLReport's export calls: a workbook of sheets whose cells hold values, bold rows, fill colours
-' and column widths, saved as an XML Spreadsheet (SpreadsheetML) file.
+' and column widths, saved in the kind its file name asks for, as Excel's SaveAs does: an Excel
+' workbook for .xlsx or .xls (written with NPOI), else an XML Spreadsheet (SpreadsheetML) file.
 Imports System.Xml
 
 Namespace Global.Microsoft.Office.Interop.Excel
@@ -86,8 +87,13 @@ Namespace Global.Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        ''' <summary>Writes the cells as an XML Spreadsheet 2003 workbook.</summary>
+        ''' <summary>Writes the cells as an Excel workbook (.xlsx, .xls) or else as an XML Spreadsheet 2003 workbook.</summary>
         Public Sub SaveAs(ByVal Filename As String, ParamArray aRest As Object())
+            Dim cExt = System.IO.Path.GetExtension(Filename).ToLowerInvariant()
+            If cExt = ".xlsx" OrElse cExt = ".xls" Then
+                SaveWorkbook(Filename, cExt = ".xlsx")
+                Return
+            End If
             Const ss As String = "urn:schemas-microsoft-com:office:spreadsheet"
             Using w = XmlWriter.Create(Filename, New XmlWriterSettings With {.Indent = True})
                 w.WriteProcessingInstruction("mso-application", "progid=""Excel.Sheet""")
@@ -151,6 +157,51 @@ Namespace Global.Microsoft.Office.Interop.Excel
                 w.WriteEndElement()
                 w.WriteEndElement()
                 w.WriteEndElement()
+            End Using
+        End Sub
+
+        Private Sub SaveWorkbook(ByVal Filename As String, ByVal lOpenXml As Boolean)
+            Dim oBook As NPOI.SS.UserModel.IWorkbook = If(lOpenXml, CType(New NPOI.XSSF.UserModel.XSSFWorkbook(), NPOI.SS.UserModel.IWorkbook), New NPOI.HSSF.UserModel.HSSFWorkbook())
+            Dim oSheet = oBook.CreateSheet(Name)
+            Dim oStyles As New Dictionary(Of String, NPOI.SS.UserModel.ICellStyle)
+            For Each oKey In Values.Keys
+                Dim oRow = If(oSheet.GetRow(oKey.Y - 1), oSheet.CreateRow(oKey.Y - 1))
+                Dim oCell = oRow.CreateCell(oKey.X - 1)
+                Dim oVal = Values(oKey)
+                If TypeOf oVal Is Decimal OrElse TypeOf oVal Is Double OrElse TypeOf oVal Is Single OrElse TypeOf oVal Is Integer OrElse TypeOf oVal Is Long OrElse TypeOf oVal Is Short Then
+                    oCell.SetCellValue(Convert.ToDouble(oVal))
+                ElseIf oVal IsNot Nothing AndAlso oVal IsNot DBNull.Value Then
+                    oCell.SetCellValue(oVal.ToString())
+                End If
+                Dim cStyle = StyleId(oKey, Nothing)
+                If cStyle = "" Then Continue For
+                If Not oStyles.ContainsKey(cStyle) Then
+                    Dim oStyle = oBook.CreateCellStyle()
+                    Dim a = cStyle.Split("|"c)
+                    If a(0) = "B" Then
+                        Dim oFont = oBook.CreateFont()
+                        oFont.IsBold = True
+                        oStyle.SetFont(oFont)
+                    End If
+                    If a(1) <> "" Then
+                        Dim n = CInt(a(1))
+                        Dim aRgb = New Byte() {CByte(n And &HFF), CByte((n >> 8) And &HFF), CByte((n >> 16) And &HFF)}
+                        If lOpenXml Then
+                            CType(oStyle, NPOI.XSSF.UserModel.XSSFCellStyle).SetFillForegroundColor(New NPOI.XSSF.UserModel.XSSFColor(aRgb))
+                        Else
+                            oStyle.FillForegroundColor = CType(oBook, NPOI.HSSF.UserModel.HSSFWorkbook).GetCustomPalette().FindSimilarColor(aRgb(0), aRgb(1), aRgb(2)).Indexed
+                        End If
+                        oStyle.FillPattern = NPOI.SS.UserModel.FillPattern.SolidForeground
+                    End If
+                    oStyles(cStyle) = oStyle
+                End If
+                oCell.CellStyle = oStyles(cStyle)
+            Next
+            For Each nCol In Widths.Keys
+                oSheet.SetColumnWidth(nCol - 1, CInt(Math.Min(255, Widths(nCol)) * 256))
+            Next
+            Using oFile As New System.IO.FileStream(Filename, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+                oBook.Write(oFile)
             End Using
         End Sub
 
