@@ -23,3 +23,10 @@ for f in 105_CaldaTix/src/Database/defaultsas.sql; do
     $MYSQL "$db" < "$f"
   fi
 done
+# schemasas: the year structure newyearform copies when a company has no previous year
+# (table.sql and its default rows, tabledata.sql).
+if [ -z "$($MYSQL -N -e "show databases like 'schemasas'")" ]; then
+  $MYSQL -e 'create database `schemasas`'
+  $MYSQL schemasas < 105_CaldaTix/src/Database/table.sql
+  $MYSQL schemasas < 105_CaldaTix/src/Database/tabledata.sql
+fi

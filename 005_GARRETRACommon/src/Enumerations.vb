@@ -687,7 +687,6 @@ Public Module Enumerations
         YEARWISE_AC_ANALYSIS
         YRNPRODREPO
         ActivityLogPrint
-        TDSREGISTER_STATEMENT
         VATFORM201
         XTRA_STOCK_REPORT
         stockmonthwise_kolkata
@@ -697,6 +696,7 @@ Public Module Enumerations
         ' above; each stands for the same model, so a caller's number (e.g. 8 for a mill inward
         ' challan) reaches the same print.
         SALE_INVOICE = INVOICE
+        TDSREGISTER_STATEMENT = TDS_REGISTER
         SALESINVOICE = INVOICE
         PATIENT_CARD = PATIENTCARD
         DIAGNOSISSLIP = DIAGNOSIS

@@ -98,8 +98,8 @@ Partial Public Class comfunc
     Public Function IsStockAvailableInChallan(ByVal pItemID As Object, ByVal pUnit As String, ByVal pMenuType As Integer, ByVal pCompanyID As Integer,
                                               ByRef pBalance As Double, ByVal pQty As Double, ByVal mySqlConn As MySqlConnection) As Boolean
         pBalance = 0
-        Dim sql As String = If(pUnit = "P", "SELECT IFNULL(SUM(ppcs),0)-IFNULL(SUM(spcs),0)", "SELECT IFNULL(SUM(pqty),0)-IFNULL(SUM(sqty),0)") &
-                            " FROM btrans WHERE itemcode=@it AND companyid=@co;"
+        Dim unit As String = If(pUnit = "P", "pcs", "qty")
+        Dim sql As String = "SELECT IFNULL(SUM(p" & unit & "),0)-IFNULL(SUM(s" & unit & "),0) FROM btrans WHERE itemcode=@it AND companyid=@co;"
         Using cmd As New MySqlCommand(sql, mySqlConn)
             cmd.Parameters.AddWithValue("@it", Val(pItemID))
             cmd.Parameters.AddWithValue("@co", pCompanyID)

@@ -458,14 +458,14 @@ Partial Public Class comfunc
 
     ''' <summary>
     ''' The item's stock in the company from its bill rows (btrans, whose pcs and qty are kept in
-    ''' ppcs and pqty): what the purchase menus (301-399) brought in less what the sale menus
+    ''' ppcs and pqty): what the purchase menus (100-199, opening stock -100) brought in less what the sale menus
     ''' (201-299) took out, into pPieces and pQuantity. True when it was read.
     ''' </summary>
     Public Function GetProductStockForSaleBill(ByRef pPieces As Integer, ByRef pQuantity As Double, ByVal pItemID As Integer, ByVal pCompanyID As Integer,
                                                ByVal mySqlConn As MySqlConnection) As Boolean
         Try
-            Dim dt As DataTable = GetParamTable("select ifnull(sum(case when menu_type between 301 and 399 then ppcs when menu_type between 201 and 299 then -ppcs else 0 end),0) as pcs, " &
-                                                "ifnull(sum(case when menu_type between 301 and 399 then pqty when menu_type between 201 and 299 then -pqty else 0 end),0) as qty " &
+            Dim dt As DataTable = GetParamTable("select ifnull(sum(case when menu_type between 100 and 199 or menu_type = -100 then ppcs when menu_type between 201 and 299 then -ppcs else 0 end),0) as pcs, " &
+                                                "ifnull(sum(case when menu_type between 100 and 199 or menu_type = -100 then pqty when menu_type between 201 and 299 then -pqty else 0 end),0) as qty " &
                                                 "from btrans where itemcode=@p0 and companyid=@p1;", mySqlConn, pItemID, pCompanyID)
             If dt.Rows.Count > 0 Then
                 pPieces = CInt(Val(dt.Rows(0)("pcs").ToString))

@@ -368,11 +368,12 @@ Public Class XtraEPTDesigner
                             row("pField") = sRow("ColName").ToString.ToUpper
                             row("drpItems") = arrItems(2).Trim.ToUpper
                             ' Defaults map as follows: empty or "0" becomes NO, "1" becomes YES,
-                            ' and anything else is kept uppercased.
-                            Select Case sRow("ColDefault").ToString
+                            ' and anything else is kept uppercased. MariaDB reports a text default
+                            ' quoted ('0'), MySQL bare (0); the quotes are dropped.
+                            Select Case sRow("ColDefault").ToString.Trim("'"c)
                                 Case "", "0" : row("pValue") = "NO"
                                 Case "1" : row("pValue") = "YES"
-                                Case Else : row("pValue") = sRow("ColDefault").ToString.Trim.ToUpper
+                                Case Else : row("pValue") = sRow("ColDefault").ToString.Trim("'"c).Trim.ToUpper
                             End Select
                             .Rows.Add(row)
                         End If
@@ -1152,7 +1153,13 @@ Public Class XtraEPTDesigner
                 sqlComd.Parameters.AddWithValue("pSourceTransMenuName", "")
                 sqlComd.Parameters.AddWithValue("pnaturecode", COMPANY_NATURE_CODE)
                 For Each irow As DataRow In dTbleProperties.Rows
-                    sqlComd.Parameters.AddWithValue("p" & irow("pField").ToString, irow("pValue").ToString)
+                    ' Stored as SaveMasterData stores them: NO/YES as "0"/"1", which the entry
+                    ' windows compare against.
+                    Select Case irow("pValue").ToString.ToUpper
+                        Case "0", "NO" : sqlComd.Parameters.AddWithValue("p" & irow("pField").ToString, "0")
+                        Case "1", "YES" : sqlComd.Parameters.AddWithValue("p" & irow("pField").ToString, "1")
+                        Case Else : sqlComd.Parameters.AddWithValue("p" & irow("pField").ToString, irow("pValue").ToString)
+                    End Select
                 Next
                 sqlComd.ExecuteNonQuery()
             End Using

@@ -36,8 +36,10 @@ Public Class PrioritySet
         Services = New RaldaDor.Services.Fetch(DataBaseName)
         conn = New MySql.Data.MySqlClient.MySqlConnection(Services.GetConnectionString)
         conn.Open()
-        ' The connection stays open for the whole dialog and is closed in FormClosed.
+        ' The connection stays open for the whole dialog and is closed in FormClosed; the form is
+        ' disposed once the dialog has returned (disposing it in FormClosed breaks ShowDialog).
         Me.ShowDialog(ParantFrm)
+        Me.Dispose()
     End Sub
     Private Sub SetpGrd()
         With flxCol
@@ -118,8 +120,6 @@ Public Class PrioritySet
     Private Sub PrioritySet_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
             Services.Dispose()
-            Me.Dispose(True)
-            GC.SuppressFinalize(Me)
         Catch ex As Exception
         Finally
             ' This is in Finally so the connection closes even if disposing Services throws.

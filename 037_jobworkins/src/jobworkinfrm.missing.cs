@@ -352,7 +352,7 @@ namespace jobworkins
                 using (var cmd = new MySqlCommand(isNew ? "Insert_Bill_Master" : "Update_Bill_Master", conn, trn))
                 {
                     cmd.CommandType = CommandType.StoredProcedure;
-                    AddProcedureParameters(cmd, master);
+                    RaldaDor.Services.Fetch.AddProcedureParameters(cmd, master);
                     cmd.ExecuteNonQuery();
                 }
                 foreach (string table in new[] { "btrans", "takas" })
@@ -455,36 +455,6 @@ namespace jobworkins
                     cmd.Parameters.AddWithValue("@id", bill);
                     cmd.ExecuteNonQuery();
                 }
-            }
-        }
-
-        /// <summary>
-        /// Gives the stored procedure of cmd every parameter it declares (read from
-        /// information_schema): the value under the same name, else the empty value of its type.
-        /// </summary>
-        private void AddProcedureParameters(MySqlCommand cmd, Dictionary<string, object> values)
-        {
-            var pars = new DataTable();
-            using (var da = new MySqlDataAdapter("SELECT PARAMETER_NAME, DATA_TYPE FROM information_schema.PARAMETERS WHERE SPECIFIC_SCHEMA=DATABASE() AND SPECIFIC_NAME=@p AND PARAMETER_NAME IS NOT NULL ORDER BY ORDINAL_POSITION", conn))
-            {
-                da.SelectCommand.Transaction = cmd.Transaction;
-                da.SelectCommand.Parameters.AddWithValue("@p", cmd.CommandText);
-                da.Fill(pars);
-            }
-            foreach (DataRow p in pars.Rows)
-            {
-                string name = p["PARAMETER_NAME"].ToString();
-                object v;
-                if (!values.TryGetValue(name, out v))
-                {
-                    switch (p["DATA_TYPE"].ToString().ToLower())
-                    {
-                        case "date": case "datetime": case "timestamp": v = DateTime.Now.Date; break;
-                        case "varchar": case "char": case "text": case "longtext": case "mediumtext": v = ""; break;
-                        default: v = 0; break;
-                    }
-                }
-                cmd.Parameters.AddWithValue(name, v);
             }
         }
         #endregion

@@ -96,6 +96,7 @@ Partial Public Class salereturnfrm
         bits = Nothing
 
         dsBills = New DataSet
+        AddLessDSet = New DataSet
         aListBill = New ArrayList
 
 

@@ -156,10 +156,10 @@ Partial Public Class salesfrm
                                         flx_Entry.Item(mRow, iCol) = Format(EvaluatEv.ComputeItemVATRate(flx_Entry, mRow, iCol, strBillDate, state_code), .Cols(iCol).Format)
                                     End If
                                 Else
-                                    flx_Entry.Item(mRow, iCol) = Format(EvaluatEv.ComputeItemVATRate(flx_Entry, mRow, iCol, strBillDate, state_code), .Cols(iCol).Format)
+                                    flx_Entry.Item(mRow, iCol) = Format(EvaluatEv.EvaluateExpression(flx_Entry, mRow, strFormula(3), "", 0, 0, False), .Cols(iCol).Format)
                                 End If
-                            Else
-                                flx_Entry.Item(mRow, iCol) = Format(EvaluatEv.EvaluateExpression(flx_Entry, mRow, strFormula(3), "", 0, 0, False), .Cols(iCol).Format)
+                            ElseIf .Cols(iCol).Name.ToUpper = "RATE" Then
+                                flx_Entry.Item(mRow, iCol) = Format(EvaluatEv.ComputeItemVATRate(flx_Entry, mRow, iCol, strBillDate, state_code), .Cols(iCol).Format)
                             End If
                         ElseIf .Cols(iCol).Name.ToUpper = "RATE" Then
                             flx_Entry.Item(mRow, iCol) = Format(EvaluatEv.ComputeItemVATRate(flx_Entry, mRow, iCol, strBillDate, state_code), .Cols(iCol).Format)

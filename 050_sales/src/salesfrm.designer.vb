@@ -1476,6 +1476,7 @@ Partial Class salesfrm
         Me.pnl_odr_lst.Controls.Add(Me.pnl_title)
         Me.pnl_odr_lst.Location = New System.Drawing.Point(727, 90)
         Me.pnl_odr_lst.Name = "pnl_odr_lst"
+        Me.pnl_odr_lst.Visible = False
         Me.pnl_odr_lst.Size = New System.Drawing.Size(408, 410)
         Me.pnl_odr_lst.TabIndex = 56
         Me.pnl_odr_lst.TabStop = True
@@ -1586,6 +1587,7 @@ Partial Class salesfrm
         Me.pnl_acinfo.Controls.Add(Me.Label8)
         Me.pnl_acinfo.Location = New System.Drawing.Point(86, 94)
         Me.pnl_acinfo.Name = "pnl_acinfo"
+        Me.pnl_acinfo.Visible = False
         Me.pnl_acinfo.Size = New System.Drawing.Size(541, 236)
         Me.pnl_acinfo.TabIndex = 57
         '
@@ -1817,6 +1819,7 @@ Partial Class salesfrm
         Me.pnl_dsg_sblst.Controls.Add(Me.pnl_dsub_title)
         Me.pnl_dsg_sblst.Location = New System.Drawing.Point(692, 282)
         Me.pnl_dsg_sblst.Name = "pnl_dsg_sblst"
+        Me.pnl_dsg_sblst.Visible = False
         Me.pnl_dsg_sblst.Size = New System.Drawing.Size(321, 215)
         Me.pnl_dsg_sblst.TabIndex = 58
         '
@@ -1923,6 +1926,7 @@ Partial Class salesfrm
         Me.GP_ORDER.TabIndex = 62
         Me.GP_ORDER.Text = "Order Form Items"
         Me.GP_ORDER.ViewStyle = CType(3, Infragistics.Win.Misc.GroupBoxViewStyle)
+        Me.GP_ORDER.Visible = False
         '
         'lbl_order_party
         '
@@ -1997,6 +2001,7 @@ Partial Class salesfrm
         Me.gp_copyopt.HeaderBorderStyle = CType(16, Infragistics.Win.UIElementBorderStyle)
         Me.gp_copyopt.Location = New System.Drawing.Point(305, 88)
         Me.gp_copyopt.Name = "gp_copyopt"
+        Me.gp_copyopt.Visible = False
         Me.gp_copyopt.Size = New System.Drawing.Size(443, 254)
         Me.gp_copyopt.TabIndex = 65
         Me.gp_copyopt.Text = "Copy Options"

@@ -2071,7 +2071,7 @@ Partial Public Class salesfrm
                                 txt_Account.Tag, _
                                 _mnuMasterAcID, _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), AmountValue, Val(flx_Misc_Defalt.Item(3, 1)), "", _
                                 Date.Parse("26/05/1979"), GetTotalPcs, GetTotalQty, 0, strms, _arrInfo(2), _
-                                _UserID, _arrInfo(1), Date.Parse(_arrInfo(0)), "0", 0, 0, 0, _BrokerCode, _EPTemplateID, _AcYear, False, conn, 0, _
+                                _UserID, _arrInfo(1), Date.Parse(_arrInfo(0)), "0", 0, 0, 0, _BrokerCode, _EPTemplateID, _AcYear, True, conn, 0, _
                                 False, 0, False, IIf(SINGLE_ACCOUNT_POSTING = True, NET_AMOUNT, 0), "", "BILL", "", "", "0", Date.MinValue, False, 0)
 
                 ElseIf _ITEMWISE_GST = True Then
@@ -2084,7 +2084,7 @@ Partial Public Class salesfrm
                               txt_Account.Tag, _
                               _mnuMasterAcID, _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), AmountValue, Val(flx_Misc_Defalt.Item(3, 1)), "", _
                               Date.Parse("26/05/1979"), GetTotalPcs, GetTotalQty, 0, strms, _arrInfo(2), _
-                              _UserID, _arrInfo(1), Date.Parse(_arrInfo(0)), "0", 0, 0, 0, _BrokerCode, _EPTemplateID, _AcYear, False, conn, 0, _
+                              _UserID, _arrInfo(1), Date.Parse(_arrInfo(0)), "0", 0, 0, 0, _BrokerCode, _EPTemplateID, _AcYear, True, conn, 0, _
                               False, 0, False, IIf(SINGLE_ACCOUNT_POSTING = True, NET_AMOUNT, 0), "", "BILL", "", "", "0", Date.MinValue, False, 0)
 
                 Else
@@ -2096,7 +2096,7 @@ Partial Public Class salesfrm
                           txt_Account.Tag, _
                           _mnuMasterAcID, _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), ACTUAL_NET_AMOUNT, Val(flx_Misc_Defalt.Item(3, 1)), "", _
                           Date.Parse("26/05/1979"), GetTotalPcs, GetTotalQty, 0, strms, _arrInfo(2), _
-                          _UserID, _arrInfo(1), Date.Parse(_arrInfo(0)), "0", 0, 0, 0, _BrokerCode, _EPTemplateID, _AcYear, False, conn, 0, _
+                          _UserID, _arrInfo(1), Date.Parse(_arrInfo(0)), "0", 0, 0, 0, _BrokerCode, _EPTemplateID, _AcYear, True, conn, 0, _
                           False, 0, False, IIf(SINGLE_ACCOUNT_POSTING = True, NET_AMOUNT, 0), "", "BILL", "", "", "0", Date.MinValue, True, mdDifference)
                 End If
 

@@ -392,7 +392,7 @@ Partial Public Class hndwoutform
                     {"pduedate", VALIDATOR.GetValidFormattedDate(TXT_DUE_DATE.Text)}, {"pbillno", GetNumeralBillNo()},
                     {"pchdt", billDate}, {"pcheckdt", billDate}, {"plotno", CMB_LOT_DESG.Text.Trim},
                     {"ptot_pcs", GetTotalPCS()}, {"ptot_qty", GetTotalQTY()}}
-                AddProcedureParameters(cmd, values)
+                RaldaDor.Services.Fetch.AddProcedureParameters(cmd, values)
                 cmd.ExecuteNonQuery()
             End Using
             Using cmd As New MySqlCommand("UPDATE billmaster SET refacid=@ref, rmvtime=@rt, lotno=@lot WHERE TrnasID=@id", CONN, trn)
@@ -430,7 +430,7 @@ Partial Public Class hndwoutform
                 values("pPARTY_ID") = CInt(Val(txt_Account.Tag))
                 Using cmd As New MySqlCommand(If(table = "ctrans", "Insert_ctrans", "Insert_BillTransaction"), CONN, trn)
                     cmd.CommandType = CommandType.StoredProcedure
-                    AddProcedureParameters(cmd, values)
+                    RaldaDor.Services.Fetch.AddProcedureParameters(cmd, values)
                     cmd.ExecuteNonQuery()
                 End Using
             Next
@@ -447,33 +447,6 @@ Partial Public Class hndwoutform
             Me.Cursor = Cursors.Default
         End Try
     End Function
-
-    ''' <summary>
-    ''' Gives the stored procedure of cmd every parameter it declares (read from
-    ''' information_schema): the value from pValues under the same name, else the empty value of
-    ''' the parameter's type.
-    ''' </summary>
-    Private Sub AddProcedureParameters(ByVal cmd As MySqlCommand, ByVal pValues As Dictionary(Of String, Object))
-        Dim pars As New DataTable
-        Using da As New MySqlDataAdapter("SELECT PARAMETER_NAME, DATA_TYPE FROM information_schema.PARAMETERS WHERE SPECIFIC_SCHEMA=DATABASE() AND SPECIFIC_NAME=@p AND PARAMETER_NAME IS NOT NULL ORDER BY ORDINAL_POSITION", CONN)
-            da.SelectCommand.Transaction = cmd.Transaction
-            da.SelectCommand.Parameters.AddWithValue("@p", cmd.CommandText)
-            da.Fill(pars)
-        End Using
-        For Each p As DataRow In pars.Rows
-            Dim name As String = p("PARAMETER_NAME").ToString
-            Dim v As Object = Nothing
-            If pValues.TryGetValue(name, v) Then
-                cmd.Parameters.AddWithValue(name, v)
-            Else
-                Select Case p("DATA_TYPE").ToString.ToLower
-                    Case "date", "datetime", "timestamp" : cmd.Parameters.AddWithValue(name, Now.Date)
-                    Case "varchar", "char", "text", "longtext", "mediumtext", "tinytext" : cmd.Parameters.AddWithValue(name, "")
-                    Case Else : cmd.Parameters.AddWithValue(name, 0)
-                End Select
-            End If
-        Next
-    End Sub
 #End Region
 
 #Region "Handlers named in EVENTS.md"

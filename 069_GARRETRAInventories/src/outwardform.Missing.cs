@@ -327,7 +327,7 @@ namespace GARRETRA.Inventories
                 using (var cmd = new MySqlCommand(isNew ? "Insert_Bill_Master" : "Update_Bill_Master", CONN, trn))
                 {
                     cmd.CommandType = CommandType.StoredProcedure;
-                    AddProcedureParameters(cmd, head);
+                    RaldaDor.Services.Fetch.AddProcedureParameters(cmd, head);
                     cmd.ExecuteNonQuery();
                 }
                 using (var cmd = new MySqlCommand("DELETE FROM btrans WHERE billtransid=@id", CONN, trn))
@@ -353,7 +353,7 @@ namespace GARRETRA.Inventories
                     using (var cmd = new MySqlCommand("Insert_BillTransaction", CONN, trn))
                     {
                         cmd.CommandType = CommandType.StoredProcedure;
-                        AddProcedureParameters(cmd, line);
+                        RaldaDor.Services.Fetch.AddProcedureParameters(cmd, line);
                         cmd.ExecuteNonQuery();
                     }
                 }
@@ -371,33 +371,6 @@ namespace GARRETRA.Inventories
             finally
             {
                 Cursor = Cursors.Default;
-            }
-        }
-
-        /// <summary>
-        /// Gives the stored procedure of cmd every parameter it declares (from information_schema):
-        /// the value under that name in pValues, else the empty value of the parameter's type.
-        /// </summary>
-        private void AddProcedureParameters(MySqlCommand cmd, Dictionary<string, object> pValues)
-        {
-            var pars = new DataTable();
-            using (var da = new MySqlDataAdapter("SELECT PARAMETER_NAME, DATA_TYPE FROM information_schema.PARAMETERS WHERE SPECIFIC_SCHEMA=DATABASE() AND SPECIFIC_NAME=@p AND PARAMETER_NAME IS NOT NULL ORDER BY ORDINAL_POSITION", CONN))
-            {
-                da.SelectCommand.Transaction = cmd.Transaction;
-                da.SelectCommand.Parameters.AddWithValue("@p", cmd.CommandText);
-                da.Fill(pars);
-            }
-            foreach (DataRow p in pars.Rows)
-            {
-                string name = p["PARAMETER_NAME"].ToString();
-                object v;
-                if (pValues.TryGetValue(name, out v)) { cmd.Parameters.AddWithValue(name, v); continue; }
-                switch (p["DATA_TYPE"].ToString().ToLower())
-                {
-                    case "date": case "datetime": case "timestamp": cmd.Parameters.AddWithValue(name, DateTime.Now.Date); break;
-                    case "varchar": case "char": case "text": case "longtext": case "mediumtext": case "tinytext": cmd.Parameters.AddWithValue(name, ""); break;
-                    default: cmd.Parameters.AddWithValue(name, 0); break;
-                }
             }
         }
         #endregion

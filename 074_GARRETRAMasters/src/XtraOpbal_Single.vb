@@ -185,7 +185,8 @@ Public Class XtraOpbal_Single
         Dim sqls As String = ""
         ' The entry is dated at the start of the company period, formatted yyyy/MM/dd.
         Dim ac_date As String = validator.GetCompanyPediodStart(company_id, mysql_conn, 0, "").ToString("yyyy/MM/dd")
-        Dim clear_date As String = ""
+        ' A new entry is not cleared: 1979/05/26 is the program's no-clearing date (GetGARRETRAClearingData).
+        Dim clear_date As String = "1979/05/26"
         Dim tallied As String = ""
         Dim slips As String = ""
         Dim clearing_data() As String

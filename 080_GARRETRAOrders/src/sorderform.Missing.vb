@@ -253,10 +253,11 @@ Partial Public Class sorderform
     ''' <summary>Another rate level prices the order's lines again.</summary>
     Private Sub cmb_ratelvl_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmb_ratelvl.SelectedIndexChanged
         If LOADING Then Exit Sub
+        Dim priced As Boolean = False
         For r As Integer = 1 To flx_Entry.Rows.Count - 1
-            If Val(flx_Entry.GetDataDisplay(r, "ITEMCODE")) > 0 Then EvaluatateFormulaAndTotals(r)
+            If Val(flx_Entry.GetDataDisplay(r, "ITEMCODE")) > 0 Then EvaluatateFormulaAndTotals(r) : priced = True
         Next
-        CalculateNETAmount()
+        If priced Then CalculateNETAmount()
     End Sub
 
     Private Sub chkbx_moving_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkbx_moving.CheckedChanged

@@ -143,6 +143,8 @@ Partial Public Class Printer
         Try
 
             Select Case _PRINTMODEL
+                Case PRINTMODEL.TDS_REGISTER
+                    _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\TDS"
                 Case PRINTMODEL.Sale_Inv
                     ' MAKING THE INVOICES
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\Invoices"

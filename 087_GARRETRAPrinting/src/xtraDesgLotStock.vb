@@ -143,7 +143,7 @@ Public Class xtraDesgLotStock
 
     Private Sub BTN_PREVIEW_Click(sender As Object, e As EventArgs) Handles BTN_PREVIEW.Click
         If TABCTRL.SelectedTabPageIndex = 0 Then
-            _Printer = New GARRETRA.Printer.Printer(_CONN, Common.Enumerations.PRINTMODEL.DESIGN_LOTWISE_STOCK, 0, 0, _CompanyID)
+            _Printer = New GARRETRA.Printer.Printer(_CONN, Common.Enumerations.PRINTMODEL.DESIGN_LOT_STOCK, 0, 0, _CompanyID)
 
             _Printer.ReportEmailBody = " "
             _Printer.ReportEmailSubject = " "

@@ -195,10 +195,11 @@ Partial Public Class xtraInvoiceReg
                                     payment = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER") & "'"))
                                     lessCommi = payment
                                     total = total - (lessCommi * -1)
+                                ElseIf cc.ColumnName.ToUpper.EndsWith("_ONAMT") Then
+                                    ' The amount an add/less line was worked on is shown, not
+                                    ' added to the balance.
+                                    lessCommi = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER") & "'"))
                                 Else
-                                    ' _ONAMT columns also start with "_" and land in this branch,
-                                    ' so they are added to total and to TOT_ADD or TOT_LESS like
-                                    ' any other adjustment.
                                     If cc.ColumnName.Contains("_T.D") Then
                                         lessCommi = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER") & "'"))
                                     Else

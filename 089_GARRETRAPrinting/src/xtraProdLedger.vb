@@ -176,6 +176,7 @@ Public Class xtraProdLedger
 
                 da.SelectCommand.Parameters.AddWithValue("pFROMDT", Date.Parse(TXT_DT_FROM.Text))
                 da.SelectCommand.Parameters.AddWithValue("pTODT", Date.Parse(TXT_DT_TO.Text))
+                da.SelectCommand.Parameters.AddWithValue("pTABLE", "btrans")
                 da.Fill(DtaTble)
             End Using
             If DtaTble.Rows.Count > 0 Then

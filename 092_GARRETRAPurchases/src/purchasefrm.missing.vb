@@ -45,9 +45,14 @@ Partial Public Class purchasefrm
         End Try
     End Sub
 
-    ''' <summary>Hides the floating panels and sets the boxes the menu options govern.</summary>
+    ''' <summary>
+    ''' Hides the floating panels, sets the boxes the menu options govern and dates the entry today
+    ''' (as the order forms' CommonSettings do), so the item list that RefreshAllData loads next
+    ''' has a date to read.
+    ''' </summary>
     Private Function CommonSettings(ByVal pEditMode As Boolean) As Boolean
         Try
+            txtmsk_Date.Text = Now.Date.ToString("dd/MM/yyyy")
             ShowProcess(False)
             ShowItemLister(False)
             ShowAccountInf(False, 0)

@@ -411,6 +411,15 @@ Partial Public Class MDI_frm_Main
         ShowBillDesigns()
     End Sub
 
+    ''' <summary>
+    ''' Final Reports > Pending List is also the group of the pending-list reports made in the
+    ''' report designer (tag 4004), which fill its drop-down. Without any, the item opens the
+    ''' built-in party pending list.
+    ''' </summary>
+    Private Sub PendingListToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles PendingListToolStripMenuItem.Click
+        If PendingListToolStripMenuItem.DropDownItems.Count = 0 Then ShowPendingList()
+    End Sub
+
     Public Sub ShowPendingList()
         If InitializeApp.gblCompanyName.Trim.Length = 0 Then Exit Sub
         ' Access follows the Enabled state of TSMI_WXTRA_OUTSTNDG. The report folder is built from
@@ -608,6 +617,13 @@ Partial Public Class MDI_frm_Main
         Me.Cursor = Cursors.WaitCursor
         Dim stockfromacfrm As New ReportDesignerIxvezo.frmStockReport(service_fetch.GetConnectedDatabaseName)
         stockfromacfrm.LoadMe(Me, gblCompanyID, 0, gblACYear, gblUserID)
+        Me.Cursor = Cursors.Default
+    End Sub
+
+    Private Sub ttm_stok_rep_Click(sender As System.Object, e As System.EventArgs) Handles ttm_stok_rep.Click
+        Me.Cursor = Cursors.WaitCursor
+        Dim stockrepfrm As New ReportDesignerIxvezo.frmStockReports(service_fetch.GetConnectedDatabaseName)
+        stockrepfrm.LoadMe(Me, gblCompanyID, 0, gblACYear, gblUserID)
         Me.Cursor = Cursors.Default
     End Sub
 

@@ -229,9 +229,12 @@ Partial Public Class MDI_frm_Main
         Dim frm_printing As New ReportDesignerIxvezo.frmPrintCall(str_Company_ID, service_fetch.GetConnectedDatabaseName)
         gblCompanyID = str_Company_ID
         ' The report form is shown as a non-modal MDI child of this window. Show returns at once,
-        ' so the cursor resets before the report is used.
-        frm_printing.MdiParent = Me
-        frm_printing.Show()
+        ' so the cursor resets before the report is used. When menumaster holds no module the
+        ' constructor has already told the user and closed (disposed) the form: nothing to show.
+        If Not frm_printing.IsDisposed Then
+            frm_printing.MdiParent = Me
+            frm_printing.Show()
+        End If
         Me.Cursor = Cursors.Default
     End Sub
 

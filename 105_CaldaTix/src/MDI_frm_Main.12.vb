@@ -115,7 +115,7 @@ Partial Public Class MDI_frm_Main
 #Region ":-LISTS AND OTHER REPORT:-"
 
 
-    Private Sub AccountMasterListToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AccountMasterListToolStripMenuItem.Click
+    Private Sub AccountMasterListToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AccountMasterListToolStripMenuItem.Click, AccountMasterToolStripMenuItem2.Click
         Me.Cursor = Cursors.WaitCursor
 
         Dim frm As New GARRETRA.Printing.xtraMasterList(service_fetch.GetConnectedDatabaseName)

@@ -32,6 +32,10 @@ Partial Public Class MDI_frm_Main
         End If
     End Sub
 
+    Private Sub AgencyLedgerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AgencyLedgerToolStripMenuItem.Click
+        OnKeyUp(New KeyEventArgs(Keys.Shift Or Keys.F4))
+    End Sub
+
 #Region "Windows Explorer Toolbar"
 
     '---------------- ************** ----------------------

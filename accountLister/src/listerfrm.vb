@@ -274,7 +274,7 @@ Public Class listerfrm
             " accountmaster.int_perc AS Int_Perc, accountmaster.acsdays AS SDays, accountmaster.acdays AS AcDays," &
             " accountmaster.aclimit AS AcLimit, accountmaster.pdisc AS PDisc, accountmaster.packrate AS PCK_Rate," &
             " accountmaster.acterms AS AcTerms, accountmaster.pstatus AS PStatus, TRIM(CONCAT(accountmaster.acphone,' ',accountmaster.mobile)) AS AcPhone," &
-            " TRIM(CONCAT(accountmaster.acflatno,' ',accountmaster.acstreetrd,' ',accountmaster.acothers,' ',accountmaster.cityname)) AS AcAddress" &
+            " TRIM(CONCAT(accountmaster.acflatno,' ',accountmaster.acstreetrd,' ',accountmaster.acothers,' ',accountmaster.cityname)) AS AcAddress, accountmaster.sms AS SMS" &
             " FROM accountmaster LEFT JOIN accountmaster broker ON (broker.trnasid = accountmaster.acbrokercode)" &
             where & " ORDER BY accountmaster.acname;"
     End Sub

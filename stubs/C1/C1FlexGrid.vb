@@ -1556,7 +1556,10 @@ Borders:
             _editorExternal = ext IsNot Nothing
             If _editorExternal Then
                 _editor = ext
-                If ext.Parent Is Nothing Then Controls.Add(ext)
+                ' As in ComponentOne, the column's editor becomes the grid's child while it edits (also when the
+                ' designer placed it on the form): focus going back from the editor to the grid stays inside
+                ' the grid, so the grid sees no Leave/Enter.
+                If ext.Parent IsNot Me Then Controls.Add(ext)
                 SetEditorValue(ext, GetData(row, col), text)
                 If key.HasValue Then ext.Text = ""
             ElseIf list <> "" AndAlso Not list.EndsWith("...") Then
@@ -1709,9 +1712,6 @@ Borders:
             Dim rc = GetCellRect(_editRow, _editCol)
             rc.Width -= 1 : rc.Height -= 1
             If HasCellButton(_editRow, _editCol) AndAlso _editor Is _tb Then rc.Width -= 16
-            If _editorExternal AndAlso _editor.Parent IsNot Nothing AndAlso _editor.Parent IsNot Me Then
-                rc = _editor.Parent.RectangleToClient(RectangleToScreen(rc))
-            End If
             If TypeOf _editor Is TextBox AndAlso Not _editorExternal Then
                 _editor.SetBounds(rc.X + 2, rc.Y + Math.Max(0, (rc.Height - _editor.Font.Height) \ 2), rc.Width - 3, Math.Min(rc.Height, _editor.Font.Height + 2))
             ElseIf TypeOf _editor Is ComboBox OrElse TypeOf _editor Is DateTimePicker OrElse _editorExternal Then
@@ -1837,6 +1837,11 @@ Borders:
                     Return KeyActionTab <> KeyActionEnum.None
             End Select
             Return MyBase.IsInputKey(keyData)
+        End Function
+
+        ''' <summary>Every typed character is the grid's (it starts the cell editor), never a button's mnemonic.</summary>
+        Protected Overrides Function IsInputChar(charCode As Char) As Boolean
+            Return True
         End Function
 
         Private _suppressPress As Boolean
@@ -2058,6 +2063,21 @@ Borders:
                CanEdit(_row, _col) AndAlso Not IsCheckCell(_row, _col) Then
                 BeginEdit(_row, _col, Nothing, False)
             End If
+        End Sub
+
+        ''' <summary>Enter is raised when the focus comes into the grid from outside, as in WinForms. Mono raises a
+        ''' control's Enter also when the focus moves from it into one of its own children (the cell editor),
+        ''' which would run the program's grid-Enter code (e.g. the cursor sent back to the first column) in the
+        ''' middle of every edit.</summary>
+        Private _entered As Boolean
+        Protected Overrides Sub OnEnter(e As EventArgs)
+            If _entered Then Return
+            _entered = True
+            MyBase.OnEnter(e)
+        End Sub
+        Protected Overrides Sub OnLeave(e As EventArgs)
+            _entered = False
+            MyBase.OnLeave(e)
         End Sub
 
         Protected Overrides Sub OnGotFocus(e As EventArgs)

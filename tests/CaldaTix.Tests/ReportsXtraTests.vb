@@ -7,8 +7,8 @@ Imports Xunit
 ''' <summary>
 ''' The final ledger (020 frmFinalLedger): the confirmation ledger of the checked groups, with a
 ''' running balance per party and the Dr/Cr side of the party's net balance, in a scratch year
-''' database on MariaDB 127.0.0.1:3310 (db.sh). The year schema has no CONFIR_GROUP_LDGR, so the
-''' test database gets one that returns fixed rows.
+''' database on MariaDB 127.0.0.1:3310 (db.sh). The test database's CONFIR_GROUP_LDGR is replaced by
+''' one that returns fixed rows, so only the window's own layout of them is measured.
 ''' </summary>
 Public Class ReportsXtraTests
 
@@ -71,6 +71,7 @@ Public Class ReportsXtraTests
     Public Sub LedgerRunsABalancePerPartyAndMarksTheSideOfItsNet()
         NewYearDatabase()
         Exec("INSERT INTO companymaster (TrnasID, CoName) VALUES (1, 'AGENCY ONE');" &
+             "DROP PROCEDURE IF EXISTS CONFIR_GROUP_LDGR;" &
              "CREATE PROCEDURE CONFIR_GROUP_LDGR(IN pFROMDT VARCHAR(10), IN pCOMPANIES TEXT, IN pGROUPIDS TEXT, IN pTODT VARCHAR(10), IN pHAVING TEXT) " &
              "SELECT 7 AS PARTY_ID, '2024-05-01' AS TRNDT, 100.0 AS DRAMT, 0.0 AS CRAMT, 100.0 AS TOTAL_DR, 0.0 AS TOTAL_CR UNION ALL " &
              "SELECT 7, '2024-05-02', 0.0, 40.0, 0.0, 40.0 UNION ALL " &

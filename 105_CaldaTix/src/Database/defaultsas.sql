@@ -210,10 +210,10 @@ CREATE TABLE IF NOT EXISTS `webservices` (
   `gst_hit_cnt` INT NOT NULL DEFAULT 0,
   `gst_hit_max` INT NOT NULL DEFAULT 0,
   `wapp` INT NOT NULL DEFAULT 0,
-  `wapp_dir` VARCHAR(255) NULL,
-  `wapp_docdir` VARCHAR(255) NULL,
+  `wapp_dir` VARCHAR(255) NOT NULL DEFAULT '',
+  `wapp_docdir` VARCHAR(255) NOT NULL DEFAULT '',
   `wapp_mobile` VARCHAR(150) NOT NULL DEFAULT '',
-  `wapp_token` VARCHAR(255) NULL,
+  `wapp_token` VARCHAR(255) NOT NULL DEFAULT '',
   `reg_app` INT NOT NULL DEFAULT 0,
   `reg_com_id` INT NOT NULL DEFAULT 0
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
@@ -595,6 +595,24 @@ INSERT IGNORE INTO `conature` (`TrnasID`,`nature`,`descr`,`SALES_TAX`) VALUES
   (5,'ENGINEERING','Modules for engineering','false'),
   (6,'RETAILERS','Modules for retail business','false'),
   (7,'ASSOCIATION','Modules for associations or trusts','false');
+
+-- The field lists of the bill designer (044 PrintSamples): each row's query, run with a false
+-- condition, gives the fields of one data source (master, items, add/less, vouchers...).
+INSERT IGNORE INTO `sqlq` (`id`,`q_1`,`q_2`,`q_3`,`q_4`,`q_desc`,`rep_id`) VALUES
+  (1,'SELECT billmaster.*, accountmaster.AcName AS PARTYNAME, accountmaster.AcFlatNo AS PARTYADD1, accountmaster.AcStreetRd AS PARTYADD2, accountmaster.CityName AS PARTYCITY','FROM billmaster LEFT JOIN accountmaster ON accountmaster.TrnasID = billmaster.actrnasid WHERE 1 = 1','','','Master','0'),
+  (2,'SELECT btrans.*','FROM btrans WHERE 1 = 1','','','btrans','0'),
+  (3,'SELECT ctrans.*','FROM ctrans WHERE 1 = 1','ORDER BY ctrans.srno','','ctrans','0'),
+  (4,'SELECT takadetails.*','FROM takadetails WHERE 1 = 1','','','TakaDetails','0'),
+  (5,'SELECT takainwarddet_view.*','FROM takainwarddet_view WHERE 1 = 1','','','takainwarddet_view','0'),
+  (6,'SELECT takaoutwarddet_view.*','FROM takaoutwarddet_view WHERE 1 = 1','','','TakaOutwardDet_view','0'),
+  (7,'SELECT b.*','FROM bill_add_less_trans b WHERE 1 = 1','ORDER BY b.srno','','AddLessMst','0'),
+  (8,'SELECT journaltrn.*','FROM journaltrn WHERE 1 = 1','','','journaltrn','0'),
+  (9,'SELECT journaltrn_trans.*, accountmaster.AcName AS ACNAME','FROM journaltrn_trans LEFT JOIN accountmaster ON accountmaster.TrnasID = journaltrn_trans.partyacid WHERE 1 = 1','ORDER BY journaltrn_trans.srno','','jourdet','0'),
+  (10,'SELECT recdtrn.*, accountmaster.AcName AS PARTY','FROM recdtrn LEFT JOIN accountmaster ON accountmaster.TrnasID = recdtrn.actransid WHERE 1 = 1','','','RecPayMst','0'),
+  (11,'SELECT recdtrn_trans.*','FROM recdtrn_trans_view AS recdtrn_trans WHERE 1 = 1','ORDER BY recdtrn_trans.SRNO','','recdtrn_trans_view','0'),
+  (12,'SELECT a.*','FROM productionmst a WHERE 1 = 1','','','ProductionMst','0'),
+  (13,'SELECT accountmaster.*','FROM accountmaster WHERE 1 = 1','','','AccountMaster','0'),
+  (14,'SELECT s.*','FROM salepurchsumdet s JOIN billmaster b ON b.TrnasID = s.BILLID WHERE 1 = 1','','','SalePurchSumDet','0');
 
 -- Keys the schema sync adds to defaultsas (025 SyncSchema.CreateIndex).
 ALTER TABLE `gstr1_json` ADD INDEX IF NOT EXISTS `ctin` (`ctin`), ADD INDEX IF NOT EXISTS `idt` (`idt`), ADD INDEX IF NOT EXISTS `chksum` (`chksum`);

@@ -15,6 +15,8 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `addamt` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `alias` VARCHAR(150) NOT NULL DEFAULT '',
   `alias_add` VARCHAR(150) NOT NULL DEFAULT '',
+  `alias_add2` VARCHAR(150) NOT NULL DEFAULT '',
+  `alias_add3` VARCHAR(150) NOT NULL DEFAULT '',
   `alias_mobile` VARCHAR(150) NOT NULL DEFAULT '',
   `auto_post` VARCHAR(150) NOT NULL DEFAULT '',
   `bardan` VARCHAR(255) NULL,
@@ -97,6 +99,7 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `others` VARCHAR(255) NULL,
   `packing` VARCHAR(255) NULL,
   `packrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `pacrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `patti` VARCHAR(255) NULL,
   `paydays` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `plastic` VARCHAR(255) NULL,
@@ -200,23 +203,23 @@ CREATE TABLE IF NOT EXISTS `accountmaster` (
   `box_less` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `broker` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `bus_mode` VARCHAR(150) NOT NULL DEFAULT '',
-  `business_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `business_type` VARCHAR(20) NOT NULL DEFAULT '0',
   `citycode` VARCHAR(150) NOT NULL DEFAULT '',
   `cityname` VARCHAR(150) NOT NULL DEFAULT '',
   `coid_agncy` VARCHAR(150) NOT NULL DEFAULT '',
-  `com_mode` VARCHAR(150) NOT NULL DEFAULT '',
+  `com_mode` VARCHAR(150) NOT NULL DEFAULT '0',
   `comm` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `companyid` INT NOT NULL DEFAULT 0,
   `courier` VARCHAR(150) NOT NULL DEFAULT '',
   `createdon` DATETIME NULL,
-  `cust_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `cust_type` VARCHAR(20) NOT NULL DEFAULT '0',
   `destination` VARCHAR(150) NOT NULL DEFAULT '',
   `dhara` VARCHAR(150) NOT NULL DEFAULT '',
   `district` VARCHAR(150) NOT NULL DEFAULT '',
   `dlmit` VARCHAR(150) NOT NULL DEFAULT '',
   `doc_by` VARCHAR(150) NOT NULL DEFAULT '',
   `dos_ac_code` VARCHAR(150) NOT NULL DEFAULT '',
-  `ecomerce` VARCHAR(255) NULL,
+  `ecomerce` VARCHAR(255) NULL DEFAULT '0',
   `exp_comm_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `foldrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `gcode` VARCHAR(20) NOT NULL DEFAULT '',
@@ -230,12 +233,12 @@ CREATE TABLE IF NOT EXISTS `accountmaster` (
   `inv_layout` VARCHAR(150) NOT NULL DEFAULT '',
   `item` VARCHAR(150) NOT NULL DEFAULT '',
   `levels` VARCHAR(150) NOT NULL DEFAULT '',
-  `locked` VARCHAR(255) NULL,
+  `locked` VARCHAR(255) NULL DEFAULT '0',
   `menu_type` INT NOT NULL DEFAULT 0,
   `mobile` VARCHAR(150) NOT NULL DEFAULT '',
-  `msme_dt` DATE NULL,
+  `msme_dt` DATE NULL DEFAULT '1979-05-26',
   `msme_no` VARCHAR(150) NOT NULL DEFAULT '',
-  `msme_type` VARCHAR(20) NOT NULL DEFAULT '',
+  `msme_type` VARCHAR(20) NOT NULL DEFAULT '0',
   `nat_trade` VARCHAR(150) NOT NULL DEFAULT '',
   `obal_acid` INT NOT NULL DEFAULT 0,
   `opening` VARCHAR(255) NULL,
@@ -249,14 +252,14 @@ CREATE TABLE IF NOT EXISTS `accountmaster` (
   `reference` VARCHAR(150) NOT NULL DEFAULT '',
   `remark` VARCHAR(150) NOT NULL DEFAULT '',
   `resi_add` VARCHAR(150) NOT NULL DEFAULT '',
-  `retailtype` VARCHAR(20) NOT NULL DEFAULT '',
-  `setlmnt_dt` DATE NULL,
+  `retailtype` VARCHAR(20) NOT NULL DEFAULT '0',
+  `setlmnt_dt` DATE NULL DEFAULT '1979-05-26',
   `setlmnt_perc` VARCHAR(150) NOT NULL DEFAULT '',
-  `sms` VARCHAR(255) NULL,
+  `sms` VARCHAR(255) NULL DEFAULT '0',
   `smsdays` VARCHAR(150) NOT NULL DEFAULT '',
   `sp_disc` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `stk_cal_mod` VARCHAR(150) NOT NULL DEFAULT '',
-  `stktype` VARCHAR(150) NOT NULL DEFAULT '',
+  `stktype` VARCHAR(150) NOT NULL DEFAULT '0',
   `studnt_id` INT NOT NULL DEFAULT 0,
   `tcs_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `tran` VARCHAR(255) NULL,
@@ -268,176 +271,176 @@ CREATE TABLE IF NOT EXISTS `accountmaster` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `btrans` (
-  `pcs` DOUBLE NOT NULL DEFAULT 0,
-  `qty` DOUBLE NOT NULL DEFAULT 0,
-  `jchallan` VARCHAR(150) NOT NULL DEFAULT '',
-  `bcd` VARCHAR(255) NOT NULL DEFAULT '',
-  `acc_value` DOUBLE NOT NULL DEFAULT 0,
-  `acc_value_hsn` DOUBLE NOT NULL DEFAULT 0,
-  `acitemrate` DOUBLE NOT NULL DEFAULT 0,
-  `amount` DOUBLE NOT NULL DEFAULT 0,
-  `barcode` VARCHAR(20) NOT NULL DEFAULT '',
-  `batchno` VARCHAR(150) NOT NULL DEFAULT '',
-  `bil_header` VARCHAR(255) NULL,
-  `billdt` VARCHAR(150) NOT NULL DEFAULT '',
-  `billid` INT NOT NULL DEFAULT 0,
-  `billtransid` INT NOT NULL DEFAULT 0,
-  `bpcs_1` DOUBLE NOT NULL DEFAULT 0,
-  `bqty_1` DOUBLE NOT NULL DEFAULT 0,
-  `bundle` VARCHAR(255) NULL,
-  `cat` VARCHAR(255) NULL,
-  `catid` INT NOT NULL DEFAULT 0,
-  `ccd` VARCHAR(20) NOT NULL DEFAULT '',
-  `cgst_amt` DOUBLE NOT NULL DEFAULT 0,
-  `cgst_amt_hsn` DOUBLE NOT NULL DEFAULT 0,
-  `cgst_rate` DOUBLE NOT NULL DEFAULT 0,
-  `cgst_rate_hsn` DOUBLE NOT NULL DEFAULT 0,
-  `cha` VARCHAR(255) NULL,
-  `color` VARCHAR(255) NULL,
-  `colorno` VARCHAR(150) NOT NULL DEFAULT '',
-  `companyid` INT NOT NULL DEFAULT 0,
-  `conpcs` DOUBLE NOT NULL DEFAULT 0,
-  `conqty` DOUBLE NOT NULL DEFAULT 0,
-  `cpcs` DOUBLE NOT NULL DEFAULT 0,
-  `cqty` DOUBLE NOT NULL DEFAULT 0,
-  `cut` VARCHAR(255) NULL,
-  `dat` VARCHAR(255) NULL,
-  `dcd` VARCHAR(20) NOT NULL DEFAULT '',
-  `desc1` VARCHAR(150) NOT NULL DEFAULT '',
-  `desc2` VARCHAR(150) NOT NULL DEFAULT '',
-  `desg` VARCHAR(150) NOT NULL DEFAULT '',
-  `desg_type` VARCHAR(150) NOT NULL DEFAULT '',
-  `design_id` INT NOT NULL DEFAULT 0,
-  `design_img` VARCHAR(255) NULL,
-  `detach_flg` VARCHAR(150) NOT NULL DEFAULT '',
-  `disper` DOUBLE NOT NULL DEFAULT 0,
-  `dou` VARCHAR(255) NULL,
-  `dpcs` DOUBLE NOT NULL DEFAULT 0,
-  `dqty` DOUBLE NOT NULL DEFAULT 0,
-  `full` VARCHAR(255) NULL,
-  `godown` VARCHAR(150) NOT NULL DEFAULT '',
-  `grossamt` DOUBLE NOT NULL DEFAULT 0,
-  `grpname` VARCHAR(150) NOT NULL DEFAULT '',
-  `gst_cess` DOUBLE NOT NULL DEFAULT 0,
-  `gst_cess_hsn` DOUBLE NOT NULL DEFAULT 0,
-  `gst_cess_rate` DOUBLE NOT NULL DEFAULT 0,
-  `gst_cess_rate_hsn` DOUBLE NOT NULL DEFAULT 0,
-  `gst_percentage` DOUBLE NOT NULL DEFAULT 0,
-  `gst_sgr` DOUBLE NOT NULL DEFAULT 0,
-  `hsn_type` VARCHAR(20) NOT NULL DEFAULT '',
-  `hsncode` VARCHAR(150) NOT NULL DEFAULT '',
-  `igst_amt` DOUBLE NOT NULL DEFAULT 0,
-  `igst_amt_hsn` DOUBLE NOT NULL DEFAULT 0,
-  `igst_rate` DOUBLE NOT NULL DEFAULT 0,
-  `igst_rate_hsn` DOUBLE NOT NULL DEFAULT 0,
-  `in_bill_id` INT NOT NULL DEFAULT 0,
-  `in_itm_uid` VARCHAR(150) NOT NULL DEFAULT '',
-  `inw_itm_name` VARCHAR(150) NOT NULL DEFAULT '',
-  `itcode` VARCHAR(20) NOT NULL DEFAULT '',
-  `item` VARCHAR(255) NULL,
-  `item_print_name` VARCHAR(150) NOT NULL DEFAULT '',
-  `item_screen_name` VARCHAR(150) NOT NULL DEFAULT '',
-  `itemcode` INT NOT NULL DEFAULT 0,
-  `itemsalerate` DOUBLE NOT NULL DEFAULT 0,
-  `itemvatper` DOUBLE NOT NULL DEFAULT 0,
-  `itm_amount` DOUBLE NOT NULL DEFAULT 0,
-  `itm_batchno` VARCHAR(150) NOT NULL DEFAULT '',
-  `itm_desg` VARCHAR(255) NULL,
-  `itm_grossamt` DOUBLE NOT NULL DEFAULT 0,
-  `itm_grpname` VARCHAR(150) NOT NULL DEFAULT '',
-  `itm_hsncode` VARCHAR(20) NOT NULL DEFAULT '',
-  `itm_lotno` VARCHAR(150) NOT NULL DEFAULT '',
-  `itm_pcs` DOUBLE NOT NULL DEFAULT 0,
-  `itm_per` DOUBLE NOT NULL DEFAULT 0,
-  `itm_qty` DOUBLE NOT NULL DEFAULT 0,
-  `itm_rate` DOUBLE NOT NULL DEFAULT 0,
-  `itm_rshort` DOUBLE NOT NULL DEFAULT 0,
-  `itm_shrt_per` DOUBLE NOT NULL DEFAULT 0,
-  `itm_sub_grp` VARCHAR(255) NULL,
-  `itm_vatamt` DOUBLE NOT NULL DEFAULT 0,
-  `itm_vatpercentage` DOUBLE NOT NULL DEFAULT 0,
-  `itmdisc` DOUBLE NOT NULL DEFAULT 0,
-  `itmnetamt` DOUBLE NOT NULL DEFAULT 0,
-  `jcl` DOUBLE NOT NULL DEFAULT 0,
-  `jfresh` DOUBLE NOT NULL DEFAULT 0,
-  `jobchno` VARCHAR(150) NOT NULL DEFAULT '',
-  `jplain` DOUBLE NOT NULL DEFAULT 0,
-  `jrange` VARCHAR(255) NULL,
-  `jrf` VARCHAR(255) NULL,
-  `jrremark` VARCHAR(150) NOT NULL DEFAULT '',
-  `jsecond` DOUBLE NOT NULL DEFAULT 0,
-  `jtype` VARCHAR(20) NOT NULL DEFAULT '',
-  `jwork` VARCHAR(255) NULL,
-  `kfc_acid` INT NOT NULL DEFAULT 0,
-  `kgdiff` DOUBLE NOT NULL DEFAULT 0,
-  `kind` VARCHAR(255) NULL,
-  `lotno` VARCHAR(150) NOT NULL DEFAULT '',
-  `machineno` VARCHAR(150) NOT NULL DEFAULT '',
-  `menu_type` INT NOT NULL DEFAULT 0,
-  `month_header` VARCHAR(255) NULL,
-  `months` VARCHAR(255) NULL,
-  `move_next` VARCHAR(255) NULL,
-  `move_previous` VARCHAR(255) NULL,
-  `mrp` VARCHAR(255) NULL,
-  `netrate` DOUBLE NOT NULL DEFAULT 0,
-  `out_bill_id` INT NOT NULL DEFAULT 0,
-  `p` VARCHAR(255) NULL,
-  `pack` VARCHAR(255) NULL,
-  `party` VARCHAR(255) NULL,
-  `party_ch` VARCHAR(255) NULL,
-  `party_id` INT NOT NULL DEFAULT 0,
-  `pbill_id` INT NOT NULL DEFAULT 0,
-  `pdt` VARCHAR(255) NULL,
-  `per` VARCHAR(150) NOT NULL DEFAULT '',
-  `ppcs` DOUBLE NOT NULL DEFAULT 0,
-  `pqty` DOUBLE NOT NULL DEFAULT 0,
-  `prate` DOUBLE NOT NULL DEFAULT 0,
-  `pur_bill_id` INT NOT NULL DEFAULT 0,
-  `pur_voucher` VARCHAR(255) NULL,
-  `qcd` VARCHAR(20) NOT NULL DEFAULT '',
-  `qgr` VARCHAR(255) NULL,
-  `rate` DOUBLE NOT NULL DEFAULT 0,
-  `rateincvat` DOUBLE NOT NULL DEFAULT 0,
-  `recuniq` VARCHAR(255) NULL,
-  `remark` VARCHAR(150) NOT NULL DEFAULT '',
-  `rg_amt` DOUBLE NOT NULL DEFAULT 0,
-  `rg_paid` INT NOT NULL DEFAULT 0,
-  `rpcs` DOUBLE NOT NULL DEFAULT 0,
-  `rqty` DOUBLE NOT NULL DEFAULT 0,
-  `rrate` DOUBLE NOT NULL DEFAULT 0,
-  `rshort` DOUBLE NOT NULL DEFAULT 0,
-  `sano` VARCHAR(150) NOT NULL DEFAULT '',
-  `sbno` VARCHAR(150) NOT NULL DEFAULT '',
-  `sgst_amt` DOUBLE NOT NULL DEFAULT 0,
-  `sgst_amt_hsn` DOUBLE NOT NULL DEFAULT 0,
-  `sgst_rate` DOUBLE NOT NULL DEFAULT 0,
-  `sgst_rate_hsn` DOUBLE NOT NULL DEFAULT 0,
-  `short` DOUBLE NOT NULL DEFAULT 0,
-  `shrt_per` DOUBLE NOT NULL DEFAULT 0,
-  `sizes` VARCHAR(255) NULL,
-  `sman` VARCHAR(255) NULL,
-  `smancode` VARCHAR(20) NOT NULL DEFAULT '',
-  `spcs` DOUBLE NOT NULL DEFAULT 0,
-  `sqty` DOUBLE NOT NULL DEFAULT 0,
-  `srate` DOUBLE NOT NULL DEFAULT 0,
-  `srno` INT NOT NULL DEFAULT 0,
-  `stdbarcd` VARCHAR(150) NOT NULL DEFAULT '',
-  `stock` DOUBLE NOT NULL DEFAULT 0,
-  `suit` VARCHAR(255) NULL,
-  `taka` VARCHAR(255) NULL,
-  `takatransid` INT NOT NULL DEFAULT 0,
-  `tin` VARCHAR(255) NULL,
-  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
-  `ubar` VARCHAR(255) NULL,
-  `uid` VARCHAR(150) NOT NULL DEFAULT '',
-  `var` VARCHAR(255) NULL,
-  `vatamt` DOUBLE NOT NULL DEFAULT 0,
-  `vatpercentage` DOUBLE NOT NULL DEFAULT 0,
-  `voucher` VARCHAR(255) NULL,
-  `waste` DOUBLE NOT NULL DEFAULT 0,
-  `weight` DOUBLE NOT NULL DEFAULT 0,
-  `wrate` DOUBLE NOT NULL DEFAULT 0,
-  `wtshrt` DOUBLE NOT NULL DEFAULT 0,
+  `pcs` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Pcs ',
+  `qty` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Qty ',
+  `jchallan` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Job Challan ',
+  `bcd` VARCHAR(255) NOT NULL DEFAULT '' COMMENT 'B Code ',
+  `acc_value` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Assessable Value ',
+  `acc_value_hsn` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Assessable Value Hsn ',
+  `acitemrate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Account Item Rate ',
+  `amount` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Amount ',
+  `barcode` VARCHAR(20) NOT NULL DEFAULT '' COMMENT 'Barcode ',
+  `batchno` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Batch No ',
+  `bil_header` VARCHAR(255) NULL COMMENT 'Bill Header*',
+  `billdt` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Bill Date*',
+  `billid` INT NOT NULL DEFAULT 0 COMMENT 'Bill Id*',
+  `billtransid` INT NOT NULL DEFAULT 0 COMMENT 'Bill Trans Id*',
+  `bpcs_1` DOUBLE NOT NULL DEFAULT 0 COMMENT 'B Pcs 1 ',
+  `bqty_1` DOUBLE NOT NULL DEFAULT 0 COMMENT 'B Qty 1 ',
+  `bundle` VARCHAR(255) NULL COMMENT 'Bundle ',
+  `cat` VARCHAR(255) NULL COMMENT 'Catalog ',
+  `catid` INT NOT NULL DEFAULT 0 COMMENT 'Catalog Id*',
+  `ccd` VARCHAR(20) NOT NULL DEFAULT '' COMMENT 'C Code ',
+  `cgst_amt` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Cgst Amount ',
+  `cgst_amt_hsn` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Cgst Amount Hsn ',
+  `cgst_rate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Cgst Rate ',
+  `cgst_rate_hsn` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Cgst Rate Hsn ',
+  `cha` VARCHAR(255) NULL COMMENT 'Cha*',
+  `color` VARCHAR(255) NULL COMMENT 'Color ',
+  `colorno` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Color No ',
+  `companyid` INT NOT NULL DEFAULT 0 COMMENT 'Company Id*',
+  `conpcs` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Con Pcs ',
+  `conqty` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Con Qty ',
+  `cpcs` DOUBLE NOT NULL DEFAULT 0 COMMENT 'C Pcs ',
+  `cqty` DOUBLE NOT NULL DEFAULT 0 COMMENT 'C Qty ',
+  `cut` VARCHAR(255) NULL COMMENT 'Cut ',
+  `dat` VARCHAR(255) NULL COMMENT 'Dat*',
+  `dcd` VARCHAR(20) NOT NULL DEFAULT '' COMMENT 'D Code ',
+  `desc1` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Description 1 ',
+  `desc2` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Description 2 ',
+  `desg` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Design ',
+  `desg_type` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Design Type ',
+  `design_id` INT NOT NULL DEFAULT 0 COMMENT 'Design Id*',
+  `design_img` VARCHAR(255) NULL COMMENT 'Design Image ',
+  `detach_flg` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Detach Flag*',
+  `disper` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Discount Percent ',
+  `dou` VARCHAR(255) NULL COMMENT 'Dou*',
+  `dpcs` DOUBLE NOT NULL DEFAULT 0 COMMENT 'D Pcs ',
+  `dqty` DOUBLE NOT NULL DEFAULT 0 COMMENT 'D Qty ',
+  `full` VARCHAR(255) NULL COMMENT 'Full*',
+  `godown` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Godown ',
+  `grossamt` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Gross Amount ',
+  `grpname` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Group Name ',
+  `gst_cess` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Gst Cess ',
+  `gst_cess_hsn` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Gst Cess Hsn ',
+  `gst_cess_rate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Gst Cess Rate ',
+  `gst_cess_rate_hsn` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Gst Cess Rate Hsn ',
+  `gst_percentage` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Gst Percentage ',
+  `gst_sgr` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Gst Sgr ',
+  `hsn_type` VARCHAR(20) NOT NULL DEFAULT '' COMMENT 'Hsn Type ',
+  `hsncode` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Hsn Code ',
+  `igst_amt` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Igst Amount ',
+  `igst_amt_hsn` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Igst Amount Hsn ',
+  `igst_rate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Igst Rate ',
+  `igst_rate_hsn` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Igst Rate Hsn ',
+  `in_bill_id` INT NOT NULL DEFAULT 0 COMMENT 'In Bill Id*',
+  `in_itm_uid` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'In Item Uid*',
+  `inw_itm_name` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Inward Item Name ',
+  `itcode` VARCHAR(20) NOT NULL DEFAULT '' COMMENT 'Item Short Code ',
+  `item` VARCHAR(255) NULL COMMENT 'Item ',
+  `item_print_name` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Item Print Name ',
+  `item_screen_name` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Item Screen Name ',
+  `itemcode` INT NOT NULL DEFAULT 0 COMMENT 'Item Code*',
+  `itemsalerate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Item Sale Rate ',
+  `itemvatper` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Item Vat Percent ',
+  `itm_amount` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Itm Amount ',
+  `itm_batchno` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Itm Batch No ',
+  `itm_desg` VARCHAR(255) NULL COMMENT 'Itm Design ',
+  `itm_grossamt` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Itm Gross Amount ',
+  `itm_grpname` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Itm Group Name ',
+  `itm_hsncode` VARCHAR(20) NOT NULL DEFAULT '' COMMENT 'Itm Hsn Code ',
+  `itm_lotno` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Itm Lot No ',
+  `itm_pcs` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Itm Pcs ',
+  `itm_per` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Itm Per ',
+  `itm_qty` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Itm Qty ',
+  `itm_rate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Itm Rate ',
+  `itm_rshort` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Itm R Short ',
+  `itm_shrt_per` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Itm Short Percent ',
+  `itm_sub_grp` VARCHAR(255) NULL COMMENT 'Itm Sub Group ',
+  `itm_vatamt` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Itm Vat Amount ',
+  `itm_vatpercentage` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Itm Vat Percentage ',
+  `itmdisc` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Item Discount ',
+  `itmnetamt` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Item Net Amount ',
+  `jcl` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Job Cl ',
+  `jfresh` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Job Fresh ',
+  `jobchno` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Job Challan No ',
+  `jplain` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Job Plain ',
+  `jrange` VARCHAR(255) NULL COMMENT 'Job Range ',
+  `jrf` VARCHAR(255) NULL COMMENT 'Job Rf ',
+  `jrremark` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Job Remark ',
+  `jsecond` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Job Second ',
+  `jtype` VARCHAR(20) NOT NULL DEFAULT '' COMMENT 'Job Type ',
+  `jwork` VARCHAR(255) NULL COMMENT 'Job Work ',
+  `kfc_acid` INT NOT NULL DEFAULT 0 COMMENT 'Kfc Account Id*',
+  `kgdiff` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Kg Difference ',
+  `kind` VARCHAR(255) NULL COMMENT 'Kind ',
+  `lotno` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Lot No ',
+  `machineno` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Machine No ',
+  `menu_type` INT NOT NULL DEFAULT 0 COMMENT 'Menu Type*',
+  `month_header` VARCHAR(255) NULL COMMENT 'Month Header*',
+  `months` VARCHAR(255) NULL COMMENT 'Months*',
+  `move_next` VARCHAR(255) NULL COMMENT 'Move Next*',
+  `move_previous` VARCHAR(255) NULL COMMENT 'Move Previous*',
+  `mrp` VARCHAR(255) NULL COMMENT 'Mrp ',
+  `netrate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Net Rate ',
+  `out_bill_id` INT NOT NULL DEFAULT 0 COMMENT 'Out Bill Id*',
+  `p` VARCHAR(255) NULL COMMENT 'P*',
+  `pack` VARCHAR(255) NULL COMMENT 'Pack ',
+  `party` VARCHAR(255) NULL COMMENT 'Party ',
+  `party_ch` VARCHAR(255) NULL COMMENT 'Party Challan ',
+  `party_id` INT NOT NULL DEFAULT 0 COMMENT 'Party Id*',
+  `pbill_id` INT NOT NULL DEFAULT 0 COMMENT 'P Bill Id*',
+  `pdt` VARCHAR(255) NULL COMMENT 'Purchase Date ',
+  `per` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Per ',
+  `ppcs` DOUBLE NOT NULL DEFAULT 0 COMMENT 'P Pcs ',
+  `pqty` DOUBLE NOT NULL DEFAULT 0 COMMENT 'P Qty ',
+  `prate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'P Rate ',
+  `pur_bill_id` INT NOT NULL DEFAULT 0 COMMENT 'Purchase Bill Id*',
+  `pur_voucher` VARCHAR(255) NULL COMMENT 'Purchase Voucher ',
+  `qcd` VARCHAR(20) NOT NULL DEFAULT '' COMMENT 'Q Code ',
+  `qgr` VARCHAR(255) NULL COMMENT 'Qgr ',
+  `rate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Rate ',
+  `rateincvat` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Rate Inc Vat ',
+  `recuniq` VARCHAR(255) NULL COMMENT 'Record Unique*',
+  `remark` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Remark ',
+  `rg_amt` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Rg Amount ',
+  `rg_paid` INT NOT NULL DEFAULT 0 COMMENT 'Rg Paid ',
+  `rpcs` DOUBLE NOT NULL DEFAULT 0 COMMENT 'R Pcs ',
+  `rqty` DOUBLE NOT NULL DEFAULT 0 COMMENT 'R Qty ',
+  `rrate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'R Rate ',
+  `rshort` DOUBLE NOT NULL DEFAULT 0 COMMENT 'R Short ',
+  `sano` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Sa No ',
+  `sbno` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Sb No ',
+  `sgst_amt` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Sgst Amount ',
+  `sgst_amt_hsn` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Sgst Amount Hsn ',
+  `sgst_rate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Sgst Rate ',
+  `sgst_rate_hsn` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Sgst Rate Hsn ',
+  `short` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Short ',
+  `shrt_per` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Short Percent ',
+  `sizes` VARCHAR(255) NULL COMMENT 'Sizes ',
+  `sman` VARCHAR(255) NULL COMMENT 'Salesman ',
+  `smancode` VARCHAR(20) NOT NULL DEFAULT '' COMMENT 'Salesman Code ',
+  `spcs` DOUBLE NOT NULL DEFAULT 0 COMMENT 'S Pcs ',
+  `sqty` DOUBLE NOT NULL DEFAULT 0 COMMENT 'S Qty ',
+  `srate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'S Rate ',
+  `srno` INT NOT NULL DEFAULT 0 COMMENT 'Sr No*',
+  `stdbarcd` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Standard Barcode ',
+  `stock` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Stock ',
+  `suit` VARCHAR(255) NULL COMMENT 'Suit ',
+  `taka` VARCHAR(255) NULL COMMENT 'Taka ',
+  `takatransid` INT NOT NULL DEFAULT 0 COMMENT 'Taka Trans Id*',
+  `tin` VARCHAR(255) NULL COMMENT 'Tin*',
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Trans Id*',
+  `ubar` VARCHAR(255) NULL COMMENT 'U Bar ',
+  `uid` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Uid*',
+  `var` VARCHAR(255) NULL COMMENT 'Var*',
+  `vatamt` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Vat Amount ',
+  `vatpercentage` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Vat Percentage ',
+  `voucher` VARCHAR(255) NULL COMMENT 'Voucher ',
+  `waste` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Waste ',
+  `weight` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Weight ',
+  `wrate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'W Rate ',
+  `wtshrt` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Weight Short ',
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
@@ -494,7 +497,7 @@ CREATE TABLE IF NOT EXISTS `companymaster` (
   `todate` DATE NULL,
   `trnasid` INT NOT NULL DEFAULT 0,
   `userid` INT NOT NULL DEFAULT 0,
-  `visible` INT NOT NULL DEFAULT 0,
+  `visible` INT NOT NULL DEFAULT 1,
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
@@ -573,7 +576,7 @@ CREATE TABLE IF NOT EXISTS `menumaster` (
   `out_after_purch` VARCHAR(255) NULL,
   `parantmenu` VARCHAR(150) NOT NULL DEFAULT '',
   `ref_account` INT NOT NULL DEFAULT 0,
-  `shortentry` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `shortentry` VARCHAR(20) NOT NULL DEFAULT '0',
   `showasmenu` VARCHAR(255) NULL,
   `stktypes` VARCHAR(255) NULL,
   `sw_gstr1` VARCHAR(150) NOT NULL DEFAULT '',
@@ -1344,37 +1347,38 @@ CREATE TABLE IF NOT EXISTS `colormst` (
 
 CREATE TABLE IF NOT EXISTS `inputdesign_master` (
   `companyid` INT NOT NULL DEFAULT 0,
-  `rndoff_net` VARCHAR(255) NULL,
-  `desp` VARCHAR(20) NOT NULL DEFAULT '0',
-  `barcode` VARCHAR(20) NOT NULL DEFAULT '0',
-  `mergerow` VARCHAR(20) NOT NULL DEFAULT '0',
-  `partywise_item` VARCHAR(20) NOT NULL DEFAULT '0',
-  `autocating` VARCHAR(20) NOT NULL DEFAULT '0',
-  `rep_party_ac` VARCHAR(20) NOT NULL DEFAULT '0',
+  `rndoff_net` VARCHAR(255) NULL COMMENT 'Round Off Net Amount:The net amount of a bill is rounded off:YES+NO',
+  `desp` VARCHAR(20) NOT NULL DEFAULT '0' COMMENT 'Despatch Details:Despatch details are asked with the bill:YES+NO',
+  `barcode` VARCHAR(20) NOT NULL DEFAULT '0' COMMENT 'Barcode Entry:Items are entered by their barcode:YES+NO',
+  `mergerow` VARCHAR(20) NOT NULL DEFAULT '0' COMMENT 'Merge Similar Rows:Rows of the same item are merged into one:YES+NO',
+  `partywise_item` VARCHAR(20) NOT NULL DEFAULT '0' COMMENT 'Party Wise Items:Items are listed and kept party wise:YES+NO',
+  `autocating` VARCHAR(20) NOT NULL DEFAULT '0' COMMENT 'Account Auto Casting:Accounts are cast automatically:YES+NO',
+  `rep_party_ac` VARCHAR(20) NOT NULL DEFAULT '0' COMMENT 'Repeat Party Account:The party of the last bill is repeated in the next one:YES+NO',
   `menutype` INT NOT NULL DEFAULT 0,
   `naturecode` VARCHAR(20) NOT NULL DEFAULT '',
   `no` VARCHAR(150) NOT NULL DEFAULT '',
   `padname` VARCHAR(150) NOT NULL DEFAULT '',
   `pvalue` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `singlepost` VARCHAR(255) NULL,
+  `singlepost` VARCHAR(255) NULL COMMENT 'Single Account Posting:The whole bill is posted to one account:YES+NO',
   `sourcetransmenuname` VARCHAR(150) NOT NULL DEFAULT '',
-  `showtrans` VARCHAR(20) NOT NULL DEFAULT '0',
-  `enbleaddless` VARCHAR(20) NOT NULL DEFAULT '0',
-  `ac_post` VARCHAR(20) NOT NULL DEFAULT '1',
-  `gst_def_perc` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `itmgst` VARCHAR(20) NOT NULL DEFAULT '0',
-  `prnmode` VARCHAR(20) NOT NULL DEFAULT 'WINDOWS',
-  `style` VARCHAR(50) NOT NULL DEFAULT 'DEFAULT',
-  `transtype` VARCHAR(150) NOT NULL DEFAULT '',
-  `trans_get_type` VARCHAR(150) NOT NULL DEFAULT '',
-  `itmlistertype` VARCHAR(50) NOT NULL DEFAULT '',
-  `tr_sale_sublst_mode` VARCHAR(50) NOT NULL DEFAULT '',
-  `tr_sale_sublst_cal_mode` VARCHAR(50) NOT NULL DEFAULT '',
-  `itmwisevat` VARCHAR(10) NOT NULL DEFAULT '0',
-  `rep_itm_row` VARCHAR(10) NOT NULL DEFAULT '0',
-  `co_auto_addless` VARCHAR(10) NOT NULL DEFAULT '0',
-  `rep_items` VARCHAR(10) NOT NULL DEFAULT '0',
-  `item_sum` VARCHAR(10) NOT NULL DEFAULT '0',
+  `showtrans` VARCHAR(20) NOT NULL DEFAULT '0' COMMENT 'Show Transaction Details:The details of the transaction are shown:YES+NO',
+  `enbleaddless` VARCHAR(20) NOT NULL DEFAULT '0' COMMENT 'Enable Add Less:Add and less entries are allowed on the bill:YES+NO',
+  `ac_post` VARCHAR(20) NOT NULL DEFAULT '1' COMMENT 'Account Posting:The bill is posted to the accounts:YES+NO',
+  `gst_def_perc` DECIMAL(15,3) NOT NULL DEFAULT 0 COMMENT 'Default Gst Percent:The GST percent taken when an item has none:',
+  `itmgst` VARCHAR(20) NOT NULL DEFAULT '0' COMMENT 'Item Wise Gst:GST is taken item wise:YES+NO',
+  `prnmode` VARCHAR(20) NOT NULL DEFAULT 'WINDOWS' COMMENT 'Print Mode:How the bill is printed:WINDOWS+DOS',
+  `style` VARCHAR(50) NOT NULL DEFAULT 'DEFAULT' COMMENT 'Entry Style:Layout of the entry window:DEFAULT+DESIGN SUBLIST',
+  `transtype` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Saving Table:Table the entries are posted to:BTRANS+CTRANS',
+  `trans_get_type` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Getting Table:Table the saved entries are read from:BTRANS+CTRANS',
+  `itmlistertype` VARCHAR(50) NOT NULL DEFAULT '' COMMENT 'Item Lister:Kind of list offered in the item column:DEFAULT+CODE LIST+ITEM AND DESIGN+CCARD',
+  `tr_sale_sublst_mode` VARCHAR(50) NOT NULL DEFAULT '' COMMENT 'Sub List Detail Style:How the pieces of a line are typed in its sub list (NONE for no sub list):NONE|+|,',
+  `tr_sale_sublst_cal_mode` VARCHAR(50) NOT NULL DEFAULT '' COMMENT 'Sub List Calculation:How each entry of a sub list is counted:NONE+ROUND',
+  `itmwisevat` VARCHAR(10) NOT NULL DEFAULT '0' COMMENT 'Item Wise Vat:VAT is calculated item wise:YES+NO',
+  `rep_itm_row` VARCHAR(10) NOT NULL DEFAULT '0' COMMENT 'Repeat Item Row:The item row above is repeated in a new row:YES+NO',
+  `co_auto_addless` VARCHAR(10) NOT NULL DEFAULT '0' COMMENT 'Auto Add Less:The add and less entries of the company are added by themselves:YES+NO',
+  `rep_items` VARCHAR(10) NOT NULL DEFAULT '0' COMMENT 'Repeat Items:The same item may be entered again in a bill:YES+NO',
+  `item_sum` VARCHAR(10) NOT NULL DEFAULT '0' COMMENT 'Item Sum:Quantities of the same item are summed:YES+NO',
+  `save_stcode` VARCHAR(10) NOT NULL DEFAULT '0' COMMENT 'Save State Code:The state code of the party is saved with the bill:YES+NO',
   `trnasid` INT NOT NULL DEFAULT 0,
   `yes` VARCHAR(255) NULL,
   PRIMARY KEY (`trnasid`)
@@ -3721,10 +3725,36 @@ CREATE PROCEDURE `Insert_inputdesign_master`(IN pTrnasID INT,
   IN pCompanyID INT,
   IN pPadName VARCHAR(150),
   IN pSourceTransMenuName VARCHAR(150),
-  IN pnaturecode VARCHAR(20))
+  IN pnaturecode VARCHAR(20),
+  IN prndoff_net VARCHAR(255),
+  IN pdesp VARCHAR(20),
+  IN pbarcode VARCHAR(20),
+  IN pmergerow VARCHAR(20),
+  IN ppartywise_item VARCHAR(20),
+  IN pautocating VARCHAR(20),
+  IN prep_party_ac VARCHAR(20),
+  IN psinglepost VARCHAR(255),
+  IN pshowtrans VARCHAR(20),
+  IN penbleaddless VARCHAR(20),
+  IN pac_post VARCHAR(20),
+  IN pgst_def_perc DECIMAL(15,3),
+  IN pitmgst VARCHAR(20),
+  IN pprnmode VARCHAR(20),
+  IN pstyle VARCHAR(50),
+  IN ptranstype VARCHAR(150),
+  IN ptrans_get_type VARCHAR(150),
+  IN pitmlistertype VARCHAR(50),
+  IN ptr_sale_sublst_mode VARCHAR(50),
+  IN ptr_sale_sublst_cal_mode VARCHAR(50),
+  IN pitmwisevat VARCHAR(10),
+  IN prep_itm_row VARCHAR(10),
+  IN pco_auto_addless VARCHAR(10),
+  IN prep_items VARCHAR(10),
+  IN pitem_sum VARCHAR(10),
+  IN psave_stcode VARCHAR(10))
 BEGIN
-  INSERT INTO `inputdesign_master` (`trnasid`, `companyid`, `padname`, `sourcetransmenuname`, `naturecode`)
-  VALUES (pTrnasID, pCompanyID, pPadName, pSourceTransMenuName, pnaturecode);
+  INSERT INTO `inputdesign_master` (`trnasid`, `companyid`, `padname`, `sourcetransmenuname`, `naturecode`, `rndoff_net`, `desp`, `barcode`, `mergerow`, `partywise_item`, `autocating`, `rep_party_ac`, `singlepost`, `showtrans`, `enbleaddless`, `ac_post`, `gst_def_perc`, `itmgst`, `prnmode`, `style`, `transtype`, `trans_get_type`, `itmlistertype`, `tr_sale_sublst_mode`, `tr_sale_sublst_cal_mode`, `itmwisevat`, `rep_itm_row`, `co_auto_addless`, `rep_items`, `item_sum`, `save_stcode`)
+  VALUES (pTrnasID, pCompanyID, pPadName, pSourceTransMenuName, pnaturecode, prndoff_net, pdesp, pbarcode, pmergerow, ppartywise_item, pautocating, prep_party_ac, psinglepost, pshowtrans, penbleaddless, pac_post, pgst_def_perc, pitmgst, pprnmode, pstyle, ptranstype, ptrans_get_type, pitmlistertype, ptr_sale_sublst_mode, ptr_sale_sublst_cal_mode, pitmwisevat, prep_itm_row, pco_auto_addless, prep_items, pitem_sum, psave_stcode);
 END$$
 
 DROP PROCEDURE IF EXISTS `Insert_item_rlvl`$$
@@ -3863,7 +3893,7 @@ END$$
 
 DROP PROCEDURE IF EXISTS `Insert_MnuMaster`$$
 CREATE PROCEDURE `Insert_MnuMaster`(IN pTrnasID INT,
-  IN pshortentry DECIMAL(15,3),
+  IN pshortentry VARCHAR(20),
   IN pdesignwise VARCHAR(255),
   IN pMenuDesc VARCHAR(150),
   IN pMenuType INT,
@@ -4574,11 +4604,63 @@ DROP PROCEDURE IF EXISTS `Update_inputdesign_master`$$
 CREATE PROCEDURE `Update_inputdesign_master`(IN pTrnasID INT,
   IN pPadName VARCHAR(150),
   IN pSourceTransMenuName VARCHAR(150),
-  IN pnaturecode VARCHAR(20))
+  IN pnaturecode VARCHAR(20),
+  IN prndoff_net VARCHAR(255),
+  IN pdesp VARCHAR(20),
+  IN pbarcode VARCHAR(20),
+  IN pmergerow VARCHAR(20),
+  IN ppartywise_item VARCHAR(20),
+  IN pautocating VARCHAR(20),
+  IN prep_party_ac VARCHAR(20),
+  IN psinglepost VARCHAR(255),
+  IN pshowtrans VARCHAR(20),
+  IN penbleaddless VARCHAR(20),
+  IN pac_post VARCHAR(20),
+  IN pgst_def_perc DECIMAL(15,3),
+  IN pitmgst VARCHAR(20),
+  IN pprnmode VARCHAR(20),
+  IN pstyle VARCHAR(50),
+  IN ptranstype VARCHAR(150),
+  IN ptrans_get_type VARCHAR(150),
+  IN pitmlistertype VARCHAR(50),
+  IN ptr_sale_sublst_mode VARCHAR(50),
+  IN ptr_sale_sublst_cal_mode VARCHAR(50),
+  IN pitmwisevat VARCHAR(10),
+  IN prep_itm_row VARCHAR(10),
+  IN pco_auto_addless VARCHAR(10),
+  IN prep_items VARCHAR(10),
+  IN pitem_sum VARCHAR(10),
+  IN psave_stcode VARCHAR(10))
 BEGIN
   UPDATE `inputdesign_master` SET `padname` = pPadName,
       `sourcetransmenuname` = pSourceTransMenuName,
-      `naturecode` = pnaturecode
+      `naturecode` = pnaturecode,
+      `rndoff_net` = prndoff_net,
+      `desp` = pdesp,
+      `barcode` = pbarcode,
+      `mergerow` = pmergerow,
+      `partywise_item` = ppartywise_item,
+      `autocating` = pautocating,
+      `rep_party_ac` = prep_party_ac,
+      `singlepost` = psinglepost,
+      `showtrans` = pshowtrans,
+      `enbleaddless` = penbleaddless,
+      `ac_post` = pac_post,
+      `gst_def_perc` = pgst_def_perc,
+      `itmgst` = pitmgst,
+      `prnmode` = pprnmode,
+      `style` = pstyle,
+      `transtype` = ptranstype,
+      `trans_get_type` = ptrans_get_type,
+      `itmlistertype` = pitmlistertype,
+      `tr_sale_sublst_mode` = ptr_sale_sublst_mode,
+      `tr_sale_sublst_cal_mode` = ptr_sale_sublst_cal_mode,
+      `itmwisevat` = pitmwisevat,
+      `rep_itm_row` = prep_itm_row,
+      `co_auto_addless` = pco_auto_addless,
+      `rep_items` = prep_items,
+      `item_sum` = pitem_sum,
+      `save_stcode` = psave_stcode
   WHERE `trnasid` = pTrnasID;
 END$$
 
@@ -5321,46 +5403,10 @@ END$$
 DELIMITER ;
 
 
--- Report procedures that the printing parts 088-090 call and table.sql lacks (p88); to be merged
--- into table.sql. Each returns the columns its caller reads back.
+-- Report procedures that the printing parts 088-090 call. Each returns the columns its caller
+-- reads back.
 
 DELIMITER $$
-
--- The product ledger (089 xtraProdLedger): every bill line of the period, per item, with the
--- pieces and quantity it brought in (purchases: ppcs/pqty) or took out (sales: spcs/sqty).
--- pWHERE is the caller's condition on btrans (" where (0=0) and ... "); pHAVING, pGROUPBY and
--- pORDERBY follow it as given. BALANCE is 0: the window runs the balance itself. The nine text
--- columns come first: the window writes an item's name across columns 0 to 8 of its header row.
-DROP PROCEDURE IF EXISTS `REP_PRO_LEDGER`$$
-CREATE PROCEDURE `REP_PRO_LEDGER`(IN pREPTILE VARCHAR(255),
-  IN pPERIOD VARCHAR(255),
-  IN pWHERE TEXT,
-  IN pHAVING TEXT,
-  IN pGROUPBY TEXT,
-  IN pORDERBY TEXT,
-  IN pFROMDT DATE,
-  IN pTODT DATE)
-BEGIN
-  SET @rep_title = pREPTILE, @rep_period = pPERIOD, @rep_from = pFROMDT, @rep_to = pTODT;
-  SET @rep_sql = CONCAT(
-    'SELECT IFNULL(companymaster.coshtname, '''') AS COM_SHRT, billmaster.billdate AS BDT, ',
-    'CAST(billmaster.voucherno AS SIGNED) AS VHNO, billmaster.bill AS BNO, billmaster.menutype AS MENU_TYPE, ',
-    'IFNULL(accountmaster.acname, '''') AS PARTY_NAME, @rep_title AS REP_TITLE, @rep_period AS REP_PERIOD, ',
-    'IFNULL(itemmaster.itemname, '''') AS ITEM, ',
-    'btrans.ppcs AS INW_PCS, btrans.spcs AS OUT_PCS, btrans.pqty AS INW_QTY, btrans.sqty AS OUT_QTY, ',
-    '0 AS BALANCE, btrans.billtransid AS BILL_ID ',
-    'FROM btrans ',
-    'INNER JOIN billmaster ON (billmaster.trnasid = btrans.billtransid) ',
-    'LEFT JOIN itemmaster ON (itemmaster.trnasid = btrans.itemcode) ',
-    'LEFT JOIN accountmaster ON (accountmaster.trnasid = billmaster.actrnasid) ',
-    'LEFT JOIN companymaster ON (companymaster.trnasid = billmaster.coid) ',
-    IFNULL(pWHERE, ' where (0=0) '),
-    ' AND (billmaster.billdate BETWEEN @rep_from AND @rep_to) ',
-    IFNULL(pGROUPBY, ''), ' ', IFNULL(pHAVING, ''), ' ', IFNULL(pORDERBY, ''));
-  PREPARE rep_stmt FROM @rep_sql;
-  EXECUTE rep_stmt;
-  DEALLOCATE PREPARE rep_stmt;
-END$$
 
 -- The month-wise stock of each item (089 xtraStkRepKLKTA): one row per item and month of the
 -- period with what came in (purchases 101-199 PU, sale returns 701-799 SR, job and mill inwards
@@ -5486,6 +5532,925 @@ BEGIN
   PREPARE al_stmt FROM @al_sql;
   EXECUTE al_stmt;
   DEALLOCATE PREPARE al_stmt;
+END$$
+
+DELIMITER ;
+
+-- Report procedures that the report windows call. Each one is a plain SELECT over the tables its
+-- caller names, with the caller's WHERE / HAVING / ORDER BY text put in place as the caller
+-- builds it (the callers pass them so), and the columns the windows and report layouts read.
+-- Values (dates, titles, periods) go in as statement parameters. Amounts are DOUBLE so that the
+-- reports sum them. Opening balances are the garretra rows with menutype -1 (074 XtraOpbal_Single).
+
+DELIMITER $$
+
+-- Trial balance (084 xtraTrialBal): one row per account of the ledger, its opening (the opening
+-- entries and the postings from the company's start pCO_FRM_DT up to pFRM_DT), the debit and
+-- credit of pFRM_DT to pTO_DT and the closing balance as DRBAL/CRBAL; BAL_TOTAL is the signed
+-- closing balance (debit positive) that the window's HAVING "(BAL_TOTAL<>0)" drops settled
+-- accounts by. pWHERE is the caller's condition without "where" on garretra, accountmaster and
+-- companymaster; pHAVING ("having ...") and pORDERBY ("order by accountmaster.actype,
+-- acgroupmaster.schedule, accountmaster.acname") follow as given.
+DROP PROCEDURE IF EXISTS `TRIAL_BALANCE`$$
+CREATE PROCEDURE `TRIAL_BALANCE`(IN pCO_FRM_DT VARCHAR(20),
+  IN pFRM_DT VARCHAR(20),
+  IN pTO_DT VARCHAR(20),
+  IN pWHERE TEXT,
+  IN pHAVING TEXT,
+  IN pORDERBY TEXT,
+  IN pPERIOD VARCHAR(255))
+BEGIN
+  SET @tb_cofrom = pCO_FRM_DT, @tb_from = pFRM_DT, @tb_to = pTO_DT, @tb_period = pPERIOD;
+  SET @tb_sql = CONCAT(
+    'SELECT accountmaster.TrnasID AS AC_ID, accountmaster.AcName AS ACCOUNT, accountmaster.AcCode AS ACCODE, ',
+    'IFNULL(acgroupmaster.AcGpName, SPACE(1)) AS ACGROUP, IFNULL(acgroupmaster.AcGpName, SPACE(1)) AS GROUP_HEADER, ',
+    'accountmaster.CityName AS CITY, ',
+    'CAST(SUM(IF(garretra.MenuType = -1 OR garretra.AcDate < CAST(? AS DATE), garretra.DrAmount - garretra.CrAmount, 0)) AS DOUBLE) AS OPENING, ',
+    'CAST(SUM(IF(garretra.MenuType = -1 OR garretra.AcDate < CAST(? AS DATE), 0, garretra.DrAmount)) AS DOUBLE) AS DEBIT, ',
+    'CAST(SUM(IF(garretra.MenuType = -1 OR garretra.AcDate < CAST(? AS DATE), 0, garretra.CrAmount)) AS DOUBLE) AS CREDIT, ',
+    'CAST(GREATEST(SUM(garretra.DrAmount - garretra.CrAmount), 0) AS DOUBLE) AS DRBAL, ',
+    'CAST(GREATEST(SUM(garretra.CrAmount - garretra.DrAmount), 0) AS DOUBLE) AS CRBAL, ',
+    'CAST(SUM(garretra.DrAmount - garretra.CrAmount) AS DOUBLE) AS BAL_TOTAL, ? AS REP_PERIOD ',
+    'FROM garretra ',
+    'INNER JOIN accountmaster ON (garretra.AcTrnasID = accountmaster.TrnasID) ',
+    'LEFT JOIN acgroupmaster ON (accountmaster.AcTypeGrpID = acgroupmaster.TrnasID) ',
+    'INNER JOIN companymaster ON (garretra.CompanyID = companymaster.TrnasID) ',
+    'WHERE ', IF(TRIM(IFNULL(pWHERE, '')) = '', '(0=0)', pWHERE),
+    ' AND ((garretra.MenuType = -1) OR (garretra.AcDate BETWEEN CAST(? AS DATE) AND CAST(? AS DATE))) ',
+    'GROUP BY accountmaster.TrnasID ', IFNULL(pHAVING, ''), ' ', IFNULL(pORDERBY, ''));
+  PREPARE tb_stmt FROM @tb_sql;
+  EXECUTE tb_stmt USING @tb_from, @tb_from, @tb_from, @tb_period, @tb_cofrom, @tb_to;
+  DEALLOCATE PREPARE tb_stmt;
+END$$
+
+-- TDS register (081 Printer TDS_REGISTER, 088 xtraTDSRegister) and TDS challan (079
+-- xtraTDSChallan, which calls it as tds_regtr): one row per garretra posting to a TDS/TCS
+-- account that pWHERE keeps ("where ..." on garretra, accountmaster = the TDS account of the
+-- posting, PARTY = the deductee, its reference account). The TDS amount is the posting's
+-- amount, its rate and the amount it is on are the add/less rate and base the bill wrote
+-- (alrate, alonamount), as Printer's GetTDSData reads them. DEDUCTEE is COMPANY when the 4th
+-- letter of the party's PAN is pPAN4COM or pPAN4FIRM (each given in quotes, e.g. 'C' / 'F': a
+-- firm counts as a company when the register is asked so), else NON-COMPANY.
+DROP PROCEDURE IF EXISTS `TDS_REGTR`$$
+CREATE PROCEDURE `TDS_REGTR`(IN pWHERE TEXT,
+  IN pST_PERIOD VARCHAR(255),
+  IN pTITLE VARCHAR(255),
+  IN pPAN4COM VARCHAR(10),
+  IN pPAN4FIRM VARCHAR(10),
+  IN pHAVING TEXT)
+BEGIN
+  SET @tds_period = pST_PERIOD, @tds_title = pTITLE,
+      @tds_com = TRIM(BOTH '''' FROM TRIM(IFNULL(pPAN4COM, ''))), @tds_firm = TRIM(BOTH '''' FROM TRIM(IFNULL(pPAN4FIRM, '')));
+  SET @tds_sql = CONCAT(
+    'SELECT garretra.TrnasID AS TR_ID, garretra.AcTrnasID AS TDSAC_ID, accountmaster.AcName AS TDSAC, ',
+    'CONCAT(accountmaster.AcName, ''_'', LPAD(garretra.AcTrnasID, 10, ''0'')) AS TDSAC_GRHD, ',
+    'garretra.RefAcTrnasID AS PARTY_ID, IFNULL(PARTY.AcName, SPACE(1)) AS PARTY, ',
+    'CONCAT(IFNULL(PARTY.AcName, SPACE(1)), ''_'', LPAD(garretra.RefAcTrnasID, 10, ''0'')) AS PARTY_GRHD, ',
+    'IFNULL(PARTY.AcPan, SPACE(1)) AS PAN, ',
+    'IF(UPPER(SUBSTRING(IFNULL(PARTY.AcPan, ''''), 4, 1)) IN (?, ?), ''COMPANY'', ''NON-COMPANY'') AS DEDUCTEE, ',
+    'garretra.AcDate AS TRNDT, garretra.VoucherNo AS VHNO, garretra.Bill AS BILLNO, garretra.BillID AS BID, ',
+    'garretra.MenuType AS MNUTYPE, garretra.CompanyID AS COMID, IFNULL(companymaster.CoShtName, SPACE(1)) AS COSHRT, ',
+    'CAST(garretra.ALRate AS DOUBLE) AS RATE, CAST(garretra.ALOnAmount AS DOUBLE) AS ONAMT, ',
+    'CAST(ABS(garretra.DrAmount - garretra.CrAmount) AS DOUBLE) AS AMOUNT, CAST(IFNULL(BILL.NetAmount, 0) AS DOUBLE) AS BILL_AMT, ',
+    'garretra.TdsChalNo AS TDS_CHLAN_NO, IFNULL(DATE_FORMAT(garretra.TdsChalDt, ''%d/%m/%Y''), SPACE(1)) AS TDS_CHLAN_DT, ',
+    'garretra.Remarks AS REMARKS, ? AS REP_PERIOD, ? AS REP_TITLE ',
+    'FROM garretra ',
+    'INNER JOIN accountmaster ON (garretra.AcTrnasID = accountmaster.TrnasID) ',
+    'LEFT JOIN accountmaster PARTY ON (garretra.RefAcTrnasID = PARTY.TrnasID) ',
+    'LEFT JOIN companymaster ON (garretra.CompanyID = companymaster.TrnasID) ',
+    'LEFT JOIN billmaster BILL ON (garretra.BillID = BILL.TrnasID) AND (garretra.BillID > 0) ',
+    IFNULL(pWHERE, ''), ' ', IFNULL(pHAVING, ''),
+    ' ORDER BY accountmaster.AcName, garretra.AcDate, garretra.VoucherNo, garretra.TrnasID');
+  PREPARE tds_stmt FROM @tds_sql;
+  EXECUTE tds_stmt USING @tds_com, @tds_firm, @tds_period, @tds_title;
+  DEALLOCATE PREPARE tds_stmt;
+END$$
+
+-- Account ledger (072 acLister LoadLedger, the ledger shown beside the account list): one row
+-- per garretra posting of pFRMDT to pTODT that pWHERE keeps (" where (garretra.AcTrnasID IN
+-- (...)) AND (garretra.CompanyID IN(...)) "), in the columns of AG_LEDGER; the window runs the
+-- balance down the rows. When pFRMDT is after the company's start START_DT, the postings from
+-- START_DT up to pFRMDT (and the opening entries) come first as one OPENING row per account.
+-- pACID and pCOID are already in pWHERE; pHAVING and pORDERBY follow as given.
+DROP PROCEDURE IF EXISTS `AC_LEDGER`$$
+CREATE PROCEDURE `AC_LEDGER`(IN pFRMDT VARCHAR(20),
+  IN pTODT VARCHAR(20),
+  IN pACID TEXT,
+  IN pCOID TEXT,
+  IN pHAVING TEXT,
+  IN pPERRIOD VARCHAR(255),
+  IN pTITLE VARCHAR(255),
+  IN pWHERE TEXT,
+  IN pORDERBY TEXT,
+  IN START_DT VARCHAR(20))
+BEGIN
+  SET @acl_from = pFRMDT, @acl_to = pTODT, @acl_start = START_DT, @acl_title = pTITLE, @acl_period = pPERRIOD;
+  SET @acl_where = IF(TRIM(IFNULL(pWHERE, '')) = '', ' where (0=0) ', pWHERE);
+  SET @acl_cols = CONCAT(
+    'garretra.AcTrnasID AS AC_ID, CAST(garretra.AcTrnasID AS CHAR) AS AC_HEADER, ',
+    'IFNULL(CONCAT(AC.AcName, '' ['', AC.AcCode, '']''), SPACE(1)) AS ACCOUNT, ',
+    'TRIM(CONCAT_WS(SPACE(1), AC.AcFlatNo, AC.AcStreetRd, AC.AcOthers, AC.CityName)) AS AC_ADD_JOINED, ',
+    'IFNULL(companymaster.CoShtName, SPACE(1)) AS COM, ');
+  SET @acl_from_sql = CONCAT(
+    'FROM garretra ',
+    'LEFT JOIN accountmaster AC ON (garretra.AcTrnasID = AC.TrnasID) ',
+    'LEFT JOIN accountmaster REF ON (garretra.RefAcTrnasID = REF.TrnasID) ',
+    'LEFT JOIN companymaster ON (garretra.CompanyID = companymaster.TrnasID) ', @acl_where);
+  SET @acl_sql = CONCAT(
+    'SELECT * FROM (',
+    'SELECT 0 AS LEDGR_ID, ', @acl_cols, '0 AS TALLY, CAST(? AS DATE) AS TRN_DT, SPACE(1) AS VHNO, ''OPENING'' AS BIL_CHQNO, ',
+    'SPACE(1) AS REFAC, CAST(GREATEST(SUM(garretra.DrAmount - garretra.CrAmount), 0) AS DOUBLE) AS DRAMT, ',
+    'CAST(GREATEST(SUM(garretra.CrAmount - garretra.DrAmount), 0) AS DOUBLE) AS CRAMT, SPACE(1) AS SLIPNO, ',
+    'CAST(? AS DATE) AS ENRTYDATE, ''OPENING BALANCE'' AS REMARK, MIN(garretra.CompanyID) AS COID, 0 AS USRID, -1 AS MNUTYPE, ',
+    '0 AS REFACID, -100 AS BILID, 0 AS SLPID, DATE_FORMAT(CAST(? AS DATE), ''%Y-%m'') AS MONTH_HEADER, ',
+    'UPPER(DATE_FORMAT(CAST(? AS DATE), ''%b-%Y'')) AS MONTHS, ? AS REP_TITLE, ? AS REP_PERIOD ',
+    @acl_from_sql, ' AND (CAST(? AS DATE) > CAST(? AS DATE)) ',
+    'AND ((garretra.MenuType = -1) OR (garretra.AcDate BETWEEN CAST(? AS DATE) AND CAST(? AS DATE) - INTERVAL 1 DAY)) ',
+    'GROUP BY garretra.AcTrnasID HAVING (SUM(garretra.DrAmount - garretra.CrAmount) <> 0) ',
+    'UNION ALL ',
+    'SELECT garretra.TrnasID, ', @acl_cols, 'IF(garretra.Tallied = ''1'', 1, 0), garretra.AcDate, garretra.VoucherNo, ',
+    'IF(TRIM(garretra.ChequeNo) <> '''', garretra.ChequeNo, garretra.Bill), IFNULL(REF.AcName, SPACE(1)), ',
+    'CAST(garretra.DrAmount AS DOUBLE), CAST(garretra.CrAmount AS DOUBLE), garretra.Slips, ',
+    'IFNULL(garretra.PostingDate, garretra.AcDate), garretra.Remarks, garretra.CompanyID, garretra.UserID, garretra.MenuType, ',
+    'garretra.RefAcTrnasID, garretra.BillID, 0, DATE_FORMAT(garretra.AcDate, ''%Y-%m''), ',
+    'UPPER(DATE_FORMAT(garretra.AcDate, ''%b-%Y'')), ?, ? ',
+    @acl_from_sql, ' AND (garretra.AcDate BETWEEN CAST(? AS DATE) AND CAST(? AS DATE)) ',
+    'AND NOT ((garretra.MenuType = -1) AND (CAST(? AS DATE) > CAST(? AS DATE)))',
+    ') AC_LDGR ', IFNULL(pHAVING, ''), ' ',
+    IF(TRIM(IFNULL(pORDERBY, '')) = '', 'ORDER BY TRN_DT, VHNO', pORDERBY));
+  PREPARE acl_stmt FROM @acl_sql;
+  EXECUTE acl_stmt USING @acl_from, @acl_from, @acl_from, @acl_from, @acl_title, @acl_period, @acl_from, @acl_start,
+    @acl_start, @acl_from, @acl_title, @acl_period, @acl_from, @acl_to, @acl_from, @acl_start;
+  DEALLOCATE PREPARE acl_stmt;
+END$$
+
+-- Pending list (086 xtraPartyPendlst, the outstanding of bills): one row per bill that ST_WHERE
+-- keeps ("where ..." on the aliases bill = billmaster, party, broker, partycity, area,
+-- partystate, COMPANY), with what it came to (BILL_AMT = net amount, ADD_LESS = tot_al), what
+-- was received on it (RECD_AMT = recpayamount, RG_PAID) and the BALANCE left; then, with the
+-- unadjusted entries asked for, one row per receipt line not set against a bill (ST_UNADJ_WHERE,
+-- "where ..." on recdtrn, recdtrn_trans, garretra, party = account = the receipt's party,
+-- broker, partycity, area, partystate, COMPANY) with its amount as a negative BALANCE. DAYS is
+-- the bill's age at ST_TODT; INT_AMT the interest at ST_INTPERC % a year on the balance for the
+-- days beyond ST_SDAYS. SBIL_REF is 0 on every row (no row stands for a sub-bill). ST_HAVING
+-- ("having ...") and the window's chosen columns act on these names. ST_DAY, the lower age
+-- limit, is already in ST_WHERE.
+DROP PROCEDURE IF EXISTS `PENDINGLIST`$$
+CREATE PROCEDURE `PENDINGLIST`(IN ST_WHERE TEXT,
+  IN ST_HAVING TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REPTITLE VARCHAR(255),
+  IN ST_UNADJ_WHERE TEXT,
+  IN ST_INTPERC DOUBLE,
+  IN ST_SDAYS INT,
+  IN ST_DAY INT,
+  IN ST_TODT VARCHAR(20))
+BEGIN
+  CALL PENDLIST_ASONDT_RUN(ST_WHERE, ST_HAVING, ST_PERIOD, ST_REPTITLE, ST_UNADJ_WHERE, ST_INTPERC, ST_SDAYS, ST_TODT, 0);
+END$$
+
+-- Pending list as on a date (086 xtraPartyPendlst, filter "as on date"): as PENDINGLIST, but
+-- each bill's received amount is the sum of the receipt lines set against it (recdtrn_trans,
+-- TypeID < 0) dated up to ST_TODT, so its BALANCE is the one that stood on that date.
+DROP PROCEDURE IF EXISTS `PENDLIST_ASONDT`$$
+CREATE PROCEDURE `PENDLIST_ASONDT`(IN ST_WHERE TEXT,
+  IN ST_HAVING TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REPTITLE VARCHAR(255),
+  IN ST_UNADJ_WHERE TEXT,
+  IN ST_INTPERC DOUBLE,
+  IN ST_SDAYS INT,
+  IN ST_TODT VARCHAR(20))
+BEGIN
+  CALL PENDLIST_ASONDT_RUN(ST_WHERE, ST_HAVING, ST_PERIOD, ST_REPTITLE, ST_UNADJ_WHERE, ST_INTPERC, ST_SDAYS, ST_TODT, 1);
+END$$
+
+-- The common body of PENDINGLIST and PENDLIST_ASONDT (pASONDT 1: received as on ST_TODT).
+DROP PROCEDURE IF EXISTS `PENDLIST_ASONDT_RUN`$$
+CREATE PROCEDURE `PENDLIST_ASONDT_RUN`(IN ST_WHERE TEXT,
+  IN ST_HAVING TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REPTITLE VARCHAR(255),
+  IN ST_UNADJ_WHERE TEXT,
+  IN ST_INTPERC DOUBLE,
+  IN ST_SDAYS INT,
+  IN ST_TODT VARCHAR(20),
+  IN pASONDT INT)
+BEGIN
+  SET @pl_to = ST_TODT, @pl_int = IFNULL(ST_INTPERC, 0), @pl_sdays = IFNULL(ST_SDAYS, 0),
+      @pl_period = ST_PERIOD, @pl_title = ST_REPTITLE;
+  SET @pl_recd = IF(pASONDT = 1,
+    'IFNULL((SELECT SUM(ABS(rt.DrAmount - rt.CrAmount)) FROM recdtrn_trans rt WHERE (rt.BillID = bill.TrnasID) AND (rt.TypeID < 0) AND (rt.BillOrChqDate <= CAST(? AS DATE))), 0)',
+    '(bill.RecPayAmount + 0 * LENGTH(?))');
+  SET @pl_party = CONCAT(
+    'IFNULL(party.AcName, SPACE(1)) AS PARTY, CONCAT(IFNULL(party.AcName, SPACE(1)), ''_'', LPAD(IFNULL(party.TrnasID, 0), 10, ''0'')) AS PARTY_HEADER, ',
+    'TRIM(CONCAT_WS(SPACE(1), party.AcFlatNo, party.AcStreetRd, party.AcOthers)) AS PARTY_ADD, IFNULL(partycity.CityName, SPACE(1)) AS CITY, ',
+    'IFNULL(area.AreaName, SPACE(1)) AS AREA, IFNULL(partystate.StName, SPACE(1)) AS STATE, IFNULL(party.Mobile, SPACE(1)) AS MOBILE, ',
+    'IFNULL(broker.TrnasID, 0) AS BROKER_ID, IFNULL(broker.AcName, SPACE(1)) AS BROKER, ');
+  SET @pl_joins = CONCAT(
+    'LEFT JOIN accountmaster broker ON (broker.TrnasID = PL_BROKER) ',
+    'LEFT JOIN citymaster partycity ON (partycity.TrnasID = party.CityCode) ',
+    'LEFT JOIN areamaster area ON (area.TrnasID = party.AreaCode) ',
+    'LEFT JOIN statemaster partystate ON (partystate.TrnasID = party.AcState) ');
+  SET @pl_sql = CONCAT(
+    'SELECT * FROM (',
+    'SELECT bill.CoID AS CO_ID, IFNULL(COMPANY.CoShtName, SPACE(1)) AS CO_SHRT, bill.TrnasID AS BIL_ID, bill.MenuType AS MENU_TYPE, ',
+    'IFNULL(menumaster.MenuDesc, SPACE(1)) AS BOOK, bill.VoucherNo AS VHNO, bill.Bill AS BNO, bill.BillDate AS BILL_DT, bill.DueDate AS DUE_DT, ',
+    'DATEDIFF(CAST(? AS DATE), bill.BillDate) AS DAYS, bill.AcTrnasID AS PARTY_ID, ', @pl_party,
+    'bill.SalesMan AS SALESMAN, CAST(bill.NetAmount AS DOUBLE) AS BILL_AMT, CAST(bill.Tot_AL AS DOUBLE) AS ADD_LESS, ',
+    'CAST(bill.RG_Amt AS DOUBLE) AS RG_AMT, CAST(bill.RG_Paid AS DOUBLE) AS RG_PAID, CAST(', @pl_recd, ' AS DOUBLE) AS RECD_AMT, ',
+    'bill.Recd_Dt AS RECD_DT, IFNULL(bill.Recd_Chq, SPACE(1)) AS RECD_CHQ, CAST(IFNULL(NULLIF(TRIM(bill.Recd_Vh), ''''), ''0'') AS SIGNED) AS RECD_VH, ',
+    'CAST(0 AS DOUBLE) AS BALANCE, CAST(0 AS DOUBLE) AS INT_AMT, 0 AS SBIL_REF, ? AS REP_PERIOD, ? AS REP_TITLE ',
+    'FROM billmaster bill ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = bill.AcTrnasID) ',
+    'LEFT JOIN companymaster COMPANY ON (COMPANY.TrnasID = bill.CoID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = bill.MenuType) ',
+    REPLACE(@pl_joins, 'PL_BROKER', 'bill.BrokerCode'),
+    IFNULL(ST_WHERE, ' where (1=-1) '),
+    ' UNION ALL ',
+    'SELECT recdtrn.CompanyID, IFNULL(COMPANY.CoShtName, SPACE(1)), 0, CAST(recdtrn.MnuType AS SIGNED), ',
+    'IFNULL(menumaster.MenuDesc, SPACE(1)), recdtrn.VoucherNo, recdtrn_trans.BillOrCheqNo, recdtrn.TransDate, recdtrn.TransDate, ',
+    'DATEDIFF(CAST(? AS DATE), recdtrn.TransDate), recdtrn.ActransID, ', REPLACE(@pl_party, ' AS ', ' AS U_'),
+    'SPACE(1), 0, 0, 0, 0, CAST(ABS(recdtrn_trans.DrAmount - recdtrn_trans.CrAmount) AS DOUBLE), ',
+    'recdtrn.TransDate, recdtrn_trans.BillOrCheqNo, CAST(IFNULL(NULLIF(TRIM(recdtrn.VoucherNo), ''''), ''0'') AS SIGNED), ',
+    'CAST(-ABS(recdtrn_trans.DrAmount - recdtrn_trans.CrAmount) AS DOUBLE), 0, 0, ?, ? ',
+    'FROM recdtrn INNER JOIN recdtrn_trans ON (recdtrn_trans.SlipID = recdtrn.TrnasID) ',
+    'LEFT JOIN garretra ON (garretra.BillID = recdtrn.TrnasID) AND (garretra.MenuType = recdtrn.MnuType) AND (garretra.AcTrnasID = recdtrn.ActransID) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = recdtrn.ActransID) ',
+    'LEFT JOIN accountmaster account ON (account.TrnasID = recdtrn.ActransID) ',
+    'LEFT JOIN companymaster COMPANY ON (COMPANY.TrnasID = recdtrn.CompanyID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = recdtrn.MnuType) ',
+    REPLACE(@pl_joins, 'PL_BROKER', 'recdtrn_trans.bcd'),
+    IFNULL(ST_UNADJ_WHERE, ' where (1=-1) '),
+    ') PL_ROWS');
+  -- BALANCE and INT_AMT of the bill rows follow from the amounts above.
+  SET @pl_sql = CONCAT('SELECT CO_ID, CO_SHRT, BIL_ID, MENU_TYPE, BOOK, VHNO, BNO, BILL_DT, DUE_DT, DAYS, PARTY_ID, PARTY, PARTY_HEADER, ',
+    'PARTY_ADD, CITY, AREA, STATE, MOBILE, BROKER_ID, BROKER, SALESMAN, BILL_AMT, ADD_LESS, RG_AMT, RG_PAID, RECD_AMT, RECD_DT, RECD_CHQ, RECD_VH, ',
+    'CAST(IF(BIL_ID = 0, BALANCE, BILL_AMT + ADD_LESS - RECD_AMT - RG_PAID) AS DOUBLE) AS BALANCE, ',
+    'CAST(ROUND(IF(BIL_ID = 0, 0, (BILL_AMT + ADD_LESS - RECD_AMT - RG_PAID) * ? / 100 * GREATEST(DAYS - ?, 0) / 365), 2) AS DOUBLE) AS INT_AMT, ',
+    'SBIL_REF, REP_PERIOD, REP_TITLE FROM (', @pl_sql, ') PL ',
+    IFNULL(ST_HAVING, ''), ' ORDER BY CO_SHRT, PARTY, BILL_DT, LPAD(BNO, 20, ''0'')');
+  PREPARE pl_stmt FROM @pl_sql;
+  EXECUTE pl_stmt USING @pl_int, @pl_sdays, @pl_to, @pl_to, @pl_period, @pl_title, @pl_to, @pl_period, @pl_title;
+  DEALLOCATE PREPARE pl_stmt;
+END$$
+
+-- Party list of the final / confirmation ledger (020 frmFinalLedger, frmCofirmac): ID and
+-- AC_CODE_ADD1_CITY (name, code, address, city) of each account that pWHERE keeps (" where ..."
+-- on mainac = accountmaster and garretra, its postings), with its opening (OP_BALANCE, the
+-- opening entries) and its BALANCE (all its postings that pWHERE keeps), which pHAVING
+-- ("having (OP_BALANCE<>0)" / "having (BALANCE<>0)") may test.
+DROP PROCEDURE IF EXISTS `ACCOUNT_LIST`$$
+CREATE PROCEDURE `ACCOUNT_LIST`(IN pWHERE TEXT,
+  IN pHAVING TEXT)
+BEGIN
+  SET @acl2_sql = CONCAT(
+    'SELECT mainac.TrnasID AS ID, mainac.AcName AS ACCOUNT, ',
+    'TRIM(CONCAT(mainac.AcName, IF(TRIM(mainac.AcCode) <> '''', CONCAT('' ['', mainac.AcCode, '']''), ''''), SPACE(2), ',
+    'CONCAT_WS(SPACE(1), mainac.AcFlatNo, mainac.CityName))) AS AC_CODE_ADD1_CITY, ',
+    'CAST(IFNULL(SUM(IF(garretra.MenuType = -1, garretra.DrAmount - garretra.CrAmount, 0)), 0) AS DOUBLE) AS OP_BALANCE, ',
+    'CAST(IFNULL(SUM(garretra.DrAmount - garretra.CrAmount), 0) AS DOUBLE) AS BALANCE ',
+    'FROM accountmaster mainac LEFT JOIN garretra ON (garretra.AcTrnasID = mainac.TrnasID) ',
+    IFNULL(pWHERE, ''), ' GROUP BY mainac.TrnasID ', IFNULL(pHAVING, ''), ' ORDER BY mainac.AcName');
+  PREPARE acl2_stmt FROM @acl2_sql;
+  EXECUTE acl2_stmt;
+  DEALLOCATE PREPARE acl2_stmt;
+END$$
+
+-- Final (confirmation) ledger of accounts (020 frmFinalLedger, frmCofirmac): for each account of
+-- pACID (a comma list of ids), the postings of the companies pCOMPANIES (a comma list; empty:
+-- every company) from pFROMDT to pTODT, after one OPENING row with the balance brought forward
+-- (the opening entries and the postings before pFROMDT). The rows of an account come together,
+-- by date: the window runs the balance per PARTY_ID and takes the account's net from the sums of
+-- TOTAL_DR and TOTAL_CR (each row's debit and credit). pHAVING follows as given.
+DROP PROCEDURE IF EXISTS `CONFIR_AC_LDGR`$$
+CREATE PROCEDURE `CONFIR_AC_LDGR`(IN pFROMDT VARCHAR(20),
+  IN pCOMPANIES TEXT,
+  IN pACID TEXT,
+  IN pTODT VARCHAR(20),
+  IN pHAVING TEXT)
+BEGIN
+  CALL CONFIR_LDGR_RUN(pFROMDT, pCOMPANIES, pACID, '', pTODT, pHAVING);
+END$$
+
+-- Final ledger of account groups (020 frmFinalLedger): as CONFIR_AC_LDGR for every account whose
+-- group (accountmaster.actypegrpid) is in pGROUPIDS (a comma list).
+DROP PROCEDURE IF EXISTS `CONFIR_GROUP_LDGR`$$
+CREATE PROCEDURE `CONFIR_GROUP_LDGR`(IN pFROMDT VARCHAR(20),
+  IN pCOMPANIES TEXT,
+  IN pGROUPIDS TEXT,
+  IN pTODT VARCHAR(20),
+  IN pHAVING TEXT)
+BEGIN
+  CALL CONFIR_LDGR_RUN(pFROMDT, pCOMPANIES, '', pGROUPIDS, pTODT, pHAVING);
+END$$
+
+-- The common body of CONFIR_AC_LDGR and CONFIR_GROUP_LDGR: accounts by id list or by group list.
+DROP PROCEDURE IF EXISTS `CONFIR_LDGR_RUN`$$
+CREATE PROCEDURE `CONFIR_LDGR_RUN`(IN pFROMDT VARCHAR(20),
+  IN pCOMPANIES TEXT,
+  IN pACID TEXT,
+  IN pGROUPIDS TEXT,
+  IN pTODT VARCHAR(20),
+  IN pHAVING TEXT)
+BEGIN
+  SET @cf_from = pFROMDT, @cf_to = pTODT,
+      @cf_co = REPLACE(IFNULL(pCOMPANIES, ''), ' ', ''), @cf_ac = REPLACE(IFNULL(pACID, ''), ' ', ''),
+      @cf_grp = REPLACE(IFNULL(pGROUPIDS, ''), ' ', '');
+  SET @cf_keep = CONCAT(
+    '((? = '''') OR FIND_IN_SET(garretra.CompanyID, ?) > 0) ',
+    'AND (FIND_IN_SET(garretra.AcTrnasID, ?) > 0 OR FIND_IN_SET(PARTY.AcTypeGrpID, ?) > 0) ');
+  SET @cf_cols = CONCAT(
+    'garretra.AcTrnasID AS PARTY_ID, PARTY.AcName AS PARTY, PARTY.AcCode AS PARTY_CODE, ',
+    'TRIM(CONCAT_WS(SPACE(1), PARTY.AcFlatNo, PARTY.AcStreetRd, PARTY.AcOthers)) AS PARTY_ADD, PARTY.CityName AS PARTY_CITY, ',
+    'IFNULL(acgroupmaster.AcGpName, SPACE(1)) AS AC_GROUP, ');
+  SET @cf_from_sql = CONCAT(
+    'FROM garretra INNER JOIN accountmaster PARTY ON (PARTY.TrnasID = garretra.AcTrnasID) ',
+    'LEFT JOIN acgroupmaster ON (acgroupmaster.TrnasID = PARTY.AcTypeGrpID) ',
+    'LEFT JOIN accountmaster REF ON (REF.TrnasID = garretra.RefAcTrnasID) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = garretra.CompanyID) ');
+  SET @cf_sql = CONCAT(
+    'SELECT * FROM (',
+    'SELECT ', @cf_cols, '0 AS SRNO, CAST(? AS DATE) AS TRNDT, SPACE(1) AS COSHRT, SPACE(1) AS VHNO, ''OPENING'' AS BILL, ',
+    '''OPENING BALANCE'' AS PARTICULAR, SPACE(1) AS REMARKS, ',
+    'CAST(GREATEST(SUM(garretra.DrAmount - garretra.CrAmount), 0) AS DOUBLE) AS DRAMT, ',
+    'CAST(GREATEST(SUM(garretra.CrAmount - garretra.DrAmount), 0) AS DOUBLE) AS CRAMT, ',
+    'CAST(GREATEST(SUM(garretra.DrAmount - garretra.CrAmount), 0) AS DOUBLE) AS TOTAL_DR, ',
+    'CAST(GREATEST(SUM(garretra.CrAmount - garretra.DrAmount), 0) AS DOUBLE) AS TOTAL_CR ',
+    @cf_from_sql, 'WHERE ', @cf_keep, 'AND ((garretra.MenuType = -1) OR (garretra.AcDate < CAST(? AS DATE))) ',
+    'GROUP BY garretra.AcTrnasID HAVING (SUM(garretra.DrAmount - garretra.CrAmount) <> 0) ',
+    'UNION ALL ',
+    'SELECT ', @cf_cols, 'garretra.TrnasID, garretra.AcDate, IFNULL(companymaster.CoShtName, SPACE(1)), garretra.VoucherNo, ',
+    'IF(TRIM(garretra.ChequeNo) <> '''', garretra.ChequeNo, garretra.Bill), IFNULL(REF.AcName, SPACE(1)), garretra.Remarks, ',
+    'CAST(garretra.DrAmount AS DOUBLE), CAST(garretra.CrAmount AS DOUBLE), CAST(garretra.DrAmount AS DOUBLE), CAST(garretra.CrAmount AS DOUBLE) ',
+    @cf_from_sql, 'WHERE ', @cf_keep, 'AND (garretra.MenuType <> -1) AND (garretra.AcDate BETWEEN CAST(? AS DATE) AND CAST(? AS DATE)) ',
+    ') CF ', IFNULL(pHAVING, ''), ' ORDER BY PARTY, PARTY_ID, TRNDT, SRNO');
+  PREPARE cf_stmt FROM @cf_sql;
+  EXECUTE cf_stmt USING @cf_from, @cf_co, @cf_co, @cf_ac, @cf_grp, @cf_from, @cf_co, @cf_co, @cf_ac, @cf_grp, @cf_from, @cf_to;
+  DEALLOCATE PREPARE cf_stmt;
+END$$
+
+-- Taka register (088 xtraTakaReg): one row per taka (takatrans) of each bill that pWHERE keeps
+-- (" WHERE ..." on billmaster): the takas a purchase bill brought in (pur_billid: pieces, metres,
+-- what is still in stock as BAL_PCS / BAL_QTY), sent out on a mill outward (out_billid: the
+-- balance still at the mill) or received back on a mill inward (in_billid: nothing left). The
+-- window's "pending" filter is pHAVING "having (BAL_QTY<>0)".
+DROP PROCEDURE IF EXISTS `REP_TAKA_REG`$$
+CREATE PROCEDURE `REP_TAKA_REG`(IN pWHERE TEXT,
+  IN pHAVING TEXT,
+  IN pPERDIOD VARCHAR(255),
+  IN pTITLE VARCHAR(255))
+BEGIN
+  SET @tk_period = pPERDIOD, @tk_title = pTITLE;
+  SET @tk_sql = CONCAT(
+    'SELECT billmaster.TrnasID AS BILL_ID, billmaster.BillDate AS BILL_DT, billmaster.VoucherNo AS VHNO, billmaster.Bill AS BNO, ',
+    'billmaster.MenuType AS MENU_TYPE, IFNULL(menumaster.MenuDesc, SPACE(1)) AS BOOK, billmaster.CoID AS CO_ID, ',
+    'IFNULL(companymaster.CoShtName, SPACE(1)) AS CO_SHRT, billmaster.AcTrnasID AS PARTY_ID, IFNULL(PARTY.AcName, SPACE(1)) AS PARTY, ',
+    'CONCAT(IFNULL(PARTY.AcName, SPACE(1)), ''_'', LPAD(billmaster.AcTrnasID, 10, ''0'')) AS PARTY_HEADER, ',
+    'takatrans.ItemCode AS ITEM_ID, IFNULL(itemmaster.ItemName, SPACE(1)) AS ITEM, takatrans.TrnasID AS TAKA_ID, ',
+    'CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN takatrans.Pur_UTN WHEN takatrans.Out_BillID = billmaster.TrnasID THEN takatrans.Out_UTN ',
+    'ELSE takatrans.Pur_UTN END AS TAKA_NO, ',
+    'CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN ''PURCHASE'' WHEN takatrans.Out_BillID = billmaster.TrnasID THEN ''OUTWARD'' ',
+    'ELSE ''INWARD'' END AS ENTRY_TYPE, ',
+    'CAST(CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN takatrans.Pcs WHEN takatrans.Out_BillID = billmaster.TrnasID THEN takatrans.Out_Pcs ',
+    'ELSE takatrans.ConPcs END AS DOUBLE) AS PCS, ',
+    'CAST(CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN takatrans.Mtrs WHEN takatrans.Out_BillID = billmaster.TrnasID THEN takatrans.Out_Mtrs ',
+    'ELSE takatrans.ConQty END AS DOUBLE) AS QTY, ',
+    'CAST(CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN takatrans.Pur_BalPcs WHEN takatrans.Out_BillID = billmaster.TrnasID THEN takatrans.Out_Bal_Pcs ',
+    'ELSE 0 END AS DOUBLE) AS BAL_PCS, ',
+    'CAST(CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN takatrans.Pur_BalMtrs WHEN takatrans.Out_BillID = billmaster.TrnasID THEN takatrans.Out_Bal_Mtrs ',
+    'ELSE 0 END AS DOUBLE) AS BAL_QTY, ',
+    'CAST(takatrans.Short AS DOUBLE) AS SHORT, CAST(takatrans.Pur_Rate AS DOUBLE) AS RATE, takatrans.Weight AS WEIGHT, ',
+    '? AS REP_PERIOD, ? AS REP_TITLE ',
+    'FROM billmaster INNER JOIN takatrans ON (takatrans.Pur_BillID = billmaster.TrnasID OR takatrans.Out_BillID = billmaster.TrnasID ',
+    'OR takatrans.In_BillID = billmaster.TrnasID) ',
+    'LEFT JOIN accountmaster PARTY ON (PARTY.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = takatrans.ItemCode) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    IFNULL(pWHERE, ''), ' ', IFNULL(pHAVING, ''), ' ORDER BY billmaster.BillDate, billmaster.VoucherNo, billmaster.TrnasID, takatrans.TrnasID');
+  PREPARE tk_stmt FROM @tk_sql;
+  EXECUTE tk_stmt USING @tk_period, @tk_title;
+  DEALLOCATE PREPARE tk_stmt;
+END$$
+
+-- Invoice / payment register (088 xtraInvoiceReg, xtraPaymntReg): for each bill, one row per
+-- entry that makes up its account, ENTRY_TYPE naming the register column it goes to: _BILLAMT
+-- (the bill before its own add/less lines), one row per add/less line (bill_add_less_trans,
+-- "_" + its description in capitals with "_" for spaces, as the window names the add/less
+-- columns; AL_ONAMT the amount it was worked on), and _PAYMENT for each receipt line set against
+-- the bill (recdtrn_trans, TypeID < 0, under ST_REC_WHERE on recdtrn and BILL) and each journal
+-- line on it (journaltrn_trans.BillID, under ST_JRL_WHERE on journaltrn and BILL), negative.
+-- The bill rows are the bills ST_BIL_WHERE keeps (" where ..." on BILL = billmaster, party,
+-- menumaster); ST_JOIN INNER keeps only bills with a receipt or journal line under those
+-- conditions (the receipt-date-wise register), LEFT every bill. The window sums the rows of a
+-- BIL_HEADER into its register line. BRK_PERC is the brokerage rate ST_BR_PRC; ST_GST_TYPE comes
+-- back as GST_TYPE. ST_BAL_WHERE (balance rows) adds no rows here: the balance is the sum.
+DROP PROCEDURE IF EXISTS `REP_PAY_REG`$$
+CREATE PROCEDURE `REP_PAY_REG`(IN ST_PERIOD VARCHAR(255),
+  IN ST_BR_PRC DOUBLE,
+  IN ST_REP_TITLE VARCHAR(255),
+  IN ST_JOIN VARCHAR(10),
+  IN ST_BIL_WHERE TEXT,
+  IN ST_REC_WHERE TEXT,
+  IN ST_JRL_WHERE TEXT,
+  IN ST_BAL_WHERE TEXT,
+  IN ST_HAVING TEXT,
+  IN ST_GST_TYPE VARCHAR(150))
+BEGIN
+  SET @pr_period = ST_PERIOD, @pr_title = ST_REP_TITLE, @pr_brk = IFNULL(ST_BR_PRC, 0), @pr_gst = IFNULL(ST_GST_TYPE, '');
+  SET @pr_bill_cols = CONCAT(
+    'CONCAT(DATE_FORMAT(BILL.BillDate, ''%Y%m%d''), ''_'', LPAD(BILL.TrnasID, 10, ''0'')) AS BIL_HEADER, BILL.TrnasID AS BILID, ',
+    'BILL.BillDate AS BILLDT, BILL.VoucherNo AS VHNO, BILL.Bill AS BNO, BILL.MenuType AS MENU_TYPE, IFNULL(menumaster.MenuDesc, SPACE(1)) AS BOOK, ',
+    'BILL.CoID AS CO_ID, IFNULL(companymaster.CoShtName, SPACE(1)) AS CO_SHRT, BILL.AcTrnasID AS PARTY_ID, IFNULL(party.AcName, SPACE(1)) AS PARTY, ',
+    'IFNULL(party.AcExiseNo, SPACE(1)) AS GSTIN, IFNULL(party.CityName, SPACE(1)) AS CITY, BILL.BrokerCode AS BROKER_ID, ',
+    'IFNULL(broker.AcName, SPACE(1)) AS BROKER, BILL.LRNumber AS LRNO, BILL.RECD_DT AS RECD_DT, BILL.RECD_CHQ AS RECD_CHQ, ',
+    'CAST(BILL.RG_Paid AS DOUBLE) AS RG_PAID, CAST(BILL.Taxble_Amt AS DOUBLE) AS TAXABLE, CAST(BILL.NetAmount AS DOUBLE) AS NETAMT, ',
+    'CAST(DATE_FORMAT(BILL.BillDate, ''%Y%m'') AS SIGNED) AS MONTH_HEADER, UPPER(DATE_FORMAT(BILL.BillDate, ''%b-%Y'')) AS MONTHS, ');
+  SET @pr_bill_joins = CONCAT(
+    'LEFT JOIN accountmaster party ON (party.TrnasID = BILL.AcTrnasID) ',
+    'LEFT JOIN accountmaster broker ON (broker.TrnasID = BILL.BrokerCode) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = BILL.MenuType) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = BILL.CoID) ');
+  SET @pr_rec = CONCAT(
+    'SELECT BILL.TrnasID AS RB_ID, recdtrn.TransDate AS RB_DT, recdtrn.VoucherNo AS RB_VH, ',
+    '-ABS(recdtrn_trans.DrAmount - recdtrn_trans.CrAmount) AS RB_AMT ',
+    'FROM recdtrn_trans INNER JOIN recdtrn ON (recdtrn.TrnasID = recdtrn_trans.SlipID) ',
+    'INNER JOIN billmaster BILL ON (BILL.TrnasID = recdtrn_trans.BillID) ', @pr_bill_joins,
+    IF(TRIM(IFNULL(ST_REC_WHERE, '')) = '', ' WHERE (0=0) ', ST_REC_WHERE), ' AND (recdtrn_trans.TypeID < 0) ',
+    'UNION ALL ',
+    'SELECT BILL.TrnasID, journaltrn.TransDate, journaltrn.VoucherNo, -ABS(journaltrn_trans.Amount) ',
+    'FROM journaltrn_trans INNER JOIN journaltrn ON (journaltrn.TrnasID = journaltrn_trans.MasterTransID) ',
+    'INNER JOIN billmaster BILL ON (BILL.TrnasID = journaltrn_trans.BillID) ', @pr_bill_joins,
+    IF(TRIM(IFNULL(ST_JRL_WHERE, '')) = '', ' WHERE (0=0) ', ST_JRL_WHERE), ' AND (journaltrn_trans.BillID > 0) ');
+  SET @pr_bills = CONCAT(
+    'FROM billmaster BILL ', @pr_bill_joins,
+    IF(UPPER(TRIM(IFNULL(ST_JOIN, ''))) = 'INNER', 'INNER', 'LEFT'),
+    ' JOIN (SELECT DISTINCT RB_ID FROM (', @pr_rec, ') RB0) RB ON (RB.RB_ID = BILL.TrnasID) ',
+    IF(TRIM(IFNULL(ST_BIL_WHERE, '')) = '', ' WHERE (0=0) ', ST_BIL_WHERE));
+  SET @pr_sql = CONCAT(
+    'SELECT * FROM (',
+    'SELECT ', @pr_bill_cols, '''_BILLAMT'' AS ENTRY_TYPE, ',
+    'CAST(BILL.NetAmount - IFNULL((SELECT SUM(al.Amount) FROM bill_add_less_trans al WHERE (al.BillTransID = BILL.TrnasID) AND (al.Recpay_ID = 0)), 0) AS DOUBLE) AS AMOUNT, ',
+    'CAST(0 AS DOUBLE) AS AL_ONAMT, ? AS BRK_PERC, ? AS GST_TYPE, ? AS REP_PERIOD, ? AS REP_TITLE ', @pr_bills,
+    ' UNION ALL ',
+    'SELECT ', @pr_bill_cols, 'CONCAT(''_'', REPLACE(UPPER(TRIM(IFNULL(addless_master.ALDescptn, al.Description))), '' '', ''_'')), ',
+    'CAST(al.Amount AS DOUBLE), CAST(al.OnAmount AS DOUBLE), ?, ?, ?, ? ', REPLACE(@pr_bills, 'FROM billmaster BILL ',
+      'FROM billmaster BILL INNER JOIN bill_add_less_trans al ON (al.BillTransID = BILL.TrnasID) LEFT JOIN addless_master ON (addless_master.TrnasID = al.ALTransID) '),
+    ' UNION ALL ',
+    'SELECT ', @pr_bill_cols, '''_PAYMENT'', CAST(RP.RB_AMT AS DOUBLE), 0, ?, ?, ?, ? ',
+    'FROM (', @pr_rec, ') RP INNER JOIN billmaster BILL ON (BILL.TrnasID = RP.RB_ID) ', @pr_bill_joins,
+    'WHERE BILL.TrnasID IN (SELECT BILL.TrnasID ', @pr_bills, ')',
+    ') PR ', IFNULL(ST_HAVING, ''), ' ORDER BY BIL_HEADER, ENTRY_TYPE');
+  PREPARE pr_stmt FROM @pr_sql;
+  EXECUTE pr_stmt USING @pr_brk, @pr_gst, @pr_period, @pr_title, @pr_brk, @pr_gst, @pr_period, @pr_title,
+    @pr_brk, @pr_gst, @pr_period, @pr_title;
+  DEALLOCATE PREPARE pr_stmt;
+END$$
+
+-- Product stock in detail (087 xtraProStockDetail): per item (pGROUP_BY, a column of TBLE such
+-- as TBLE.ITEM_ID, ordered by pORDER_BY, e.g. TBLE.DESC1) its stock before pFROM_DT (OPENING:
+-- the item's opening stock and the bills before the period), what came in (INWARD: ppcs/pqty)
+-- and went out (OUTWARD: spcs/sqty) from pFROM_DT to pTO_DT and the CLOSING stock, in quantity
+-- (pONQTY 1) or pieces, with the amounts (INW_AMT / OUT_AMT). pCOMPANYID is a comma list of
+-- companies ('' for all). Bills of menus of the stock types pSTKTYPE (a comma list of stktype
+-- ids; '', 0 (NONE) or -1 for every menu) count; MenuType 3200 moves no stock. pPARAMS is the caller's
+-- conditions (" and ...") on btrans (itemcode, SIZES, ccd, COMPANYID) and subitemgrp; they apply
+-- to the opening stock too, whose rows stand as btrans. pHAVING is the caller's condition text
+-- without "having".
+DROP PROCEDURE IF EXISTS `REP_STOK_DETAIL`$$
+CREATE PROCEDURE `REP_STOK_DETAIL`(IN pCOMPANYID TEXT,
+  IN pFROM_DT VARCHAR(20),
+  IN pTO_DT VARCHAR(20),
+  IN pORDER_BY VARCHAR(150),
+  IN pGROUP_BY VARCHAR(150),
+  IN pREP_PERIOD VARCHAR(255),
+  IN pHAVING TEXT,
+  IN pONQTY INT,
+  IN pSTKTYPE TEXT,
+  IN pREP_TITLE VARCHAR(255),
+  IN pPARAMS TEXT)
+BEGIN
+  SET @sd_from = pFROM_DT, @sd_to = pTO_DT, @sd_period = pREP_PERIOD, @sd_title = pREP_TITLE,
+      @sd_co = REPLACE(IFNULL(pCOMPANYID, ''), ' ', ''), @sd_stk = REPLACE(IFNULL(pSTKTYPE, ''), ' ', '');
+  SET @sd_in = IF(pONQTY = 1, 'btrans.pqty', 'btrans.ppcs'), @sd_out = IF(pONQTY = 1, 'btrans.sqty', 'btrans.spcs'),
+      @sd_op = IF(pONQTY = 1, 'io.opmeters', 'io.oppieces');
+  SET @sd_sql = CONCAT(
+    'SELECT TBLE.ITEM_ID AS ITEM_ID, TBLE.DESC1 AS DESC1, TBLE.ITEM_GROUP AS ITEM_GROUP, TBLE.SIZES AS SIZES, ',
+    'CAST(SUM(TBLE.OPENING) AS DOUBLE) AS OPENING, CAST(SUM(TBLE.INWARD) AS DOUBLE) AS INWARD, ',
+    'CAST(SUM(TBLE.OUTWARD) AS DOUBLE) AS OUTWARD, CAST(SUM(TBLE.OPENING + TBLE.INWARD - TBLE.OUTWARD) AS DOUBLE) AS CLOSING, ',
+    'CAST(SUM(TBLE.INW_AMT) AS DOUBLE) AS INW_AMT, CAST(SUM(TBLE.OUT_AMT) AS DOUBLE) AS OUT_AMT, ',
+    '? AS REP_PERIOD, ? AS REP_TITLE FROM (',
+    'SELECT btrans.itemcode AS ITEM_ID, IFNULL(itemmaster.ItemName, SPACE(1)) AS DESC1, IFNULL(subitemgrp.GName, SPACE(1)) AS ITEM_GROUP, ',
+    'IFNULL(btrans.SIZES, SPACE(1)) AS SIZES, ',
+    'IF(billmaster.BillDate < CAST(? AS DATE), ', @sd_in, ' - ', @sd_out, ', 0) AS OPENING, ',
+    'IF(billmaster.BillDate < CAST(? AS DATE), 0, ', @sd_in, ') AS INWARD, IF(billmaster.BillDate < CAST(? AS DATE), 0, ', @sd_out, ') AS OUTWARD, ',
+    'IF(billmaster.BillDate < CAST(? AS DATE) OR ', @sd_in, ' = 0, 0, btrans.amount) AS INW_AMT, ',
+    'IF(billmaster.BillDate < CAST(? AS DATE) OR ', @sd_out, ' = 0, 0, btrans.amount) AS OUT_AMT ',
+    'FROM btrans INNER JOIN billmaster ON (billmaster.TrnasID = btrans.BillTransID) ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = btrans.itemcode) LEFT JOIN subitemgrp ON (subitemgrp.TrnasID = itemmaster.SubGrpID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'WHERE (billmaster.BillDate <= CAST(? AS DATE)) AND (billmaster.MenuType <> 3200) ',
+    'AND ((? = '''') OR FIND_IN_SET(billmaster.CoID, ?) > 0) ',
+    'AND ((? IN ('''', ''-1'', ''0'')) OR FIND_IN_SET(menumaster.stktypes, ?) > 0) ', IFNULL(pPARAMS, ''), ' ',
+    'UNION ALL ',
+    'SELECT btrans.itemcode, IFNULL(itemmaster.ItemName, SPACE(1)), IFNULL(subitemgrp.GName, SPACE(1)), IFNULL(btrans.SIZES, SPACE(1)), ',
+    'btrans.op, 0, 0, 0, 0 ',
+    'FROM (SELECT io.ItemId AS itemcode, io.CompanyId AS COMPANYID, io.CompanyId AS coid, itemmaster.Sizes AS SIZES, '''' AS ccd, ', @sd_op, ' AS op ',
+    'FROM itemopeningmst io LEFT JOIN itemmaster ON (itemmaster.TrnasID = io.ItemId)) btrans ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = btrans.itemcode) LEFT JOIN subitemgrp ON (subitemgrp.TrnasID = itemmaster.SubGrpID) ',
+    'WHERE ((? = '''') OR FIND_IN_SET(btrans.coid, ?) > 0) ', IFNULL(pPARAMS, ''),
+    ') TBLE GROUP BY ', IF(TRIM(IFNULL(pGROUP_BY, '')) = '', 'TBLE.ITEM_ID', pGROUP_BY),
+    IF(TRIM(IFNULL(pHAVING, '')) = '', '', CONCAT(' HAVING ', pHAVING)),
+    ' ORDER BY ', IF(TRIM(IFNULL(pORDER_BY, '')) = '', 'TBLE.DESC1', pORDER_BY));
+  PREPARE sd_stmt FROM @sd_sql;
+  EXECUTE sd_stmt USING @sd_period, @sd_title, @sd_from, @sd_from, @sd_from, @sd_from, @sd_from, @sd_to,
+    @sd_co, @sd_co, @sd_stk, @sd_stk, @sd_co, @sd_co;
+  DEALLOCATE PREPARE sd_stmt;
+END$$
+
+-- Stock report from accounts (089 XtraStock_Report): for one stock module (grey, mill, finish)
+-- the pieces and quantity that came in (inward_*), went out (outward_*) and came back as goods
+-- returns (goods_return_*: purchase and sale returns, menus 601-799) on the bills ST_WHERE keeps
+-- (the caller's conditions on billmaster, without "where": period, company, the module's book
+-- accounts), per period: month by month (ST_REP_TYPE 0) or day by day (1); stock_period_uniq
+-- orders the periods. ST_GROUP_BY is stock_period_uniq, or "1" for a single row over every
+-- bill kept (the opening stock). MenuType 3200 moves no stock.
+DROP PROCEDURE IF EXISTS `stock_from_accounts`$$
+CREATE PROCEDURE `stock_from_accounts`(IN ST_PERIOD VARCHAR(255),
+  IN ST_REP_TYPE INT,
+  IN ST_WHERE TEXT,
+  IN ST_STOCK_ON VARCHAR(50),
+  IN ST_GROUP_BY VARCHAR(50))
+BEGIN
+  SET @sa_period = ST_PERIOD, @sa_on = ST_STOCK_ON;
+  SET @sa_fmt_uniq = IF(ST_REP_TYPE = 1, '%Y%m%d', '%Y%m'), @sa_fmt_period = IF(ST_REP_TYPE = 1, '%d/%m/%Y', '%b-%Y');
+  SET @sa_sql = CONCAT(
+    'SELECT CAST(DATE_FORMAT(MIN(billmaster.BillDate), ?) AS SIGNED) AS stock_period_uniq, ',
+    'UPPER(DATE_FORMAT(MIN(billmaster.BillDate), ?)) AS stock_period, UPPER(DATE_FORMAT(MIN(billmaster.BillDate), ''%b-%Y'')) AS month_head, ',
+    '? AS stock_on, ? AS rep_period, ',
+    'CAST(IFNULL(SUM(IF(billmaster.MenuType BETWEEN 601 AND 799, 0, btrans.ppcs)), 0) AS DOUBLE) AS inward_pcs, ',
+    'CAST(IFNULL(SUM(IF(billmaster.MenuType BETWEEN 601 AND 799, 0, btrans.pqty)), 0) AS DOUBLE) AS inward_qty, ',
+    'CAST(IFNULL(SUM(IF(billmaster.MenuType BETWEEN 601 AND 799, 0, btrans.spcs)), 0) AS DOUBLE) AS outward_pcs, ',
+    'CAST(IFNULL(SUM(IF(billmaster.MenuType BETWEEN 601 AND 799, 0, btrans.sqty)), 0) AS DOUBLE) AS outward_qty, ',
+    'CAST(IFNULL(SUM(IF(billmaster.MenuType BETWEEN 601 AND 799, btrans.ppcs + btrans.spcs, 0)), 0) AS DOUBLE) AS goods_return_pcs, ',
+    'CAST(IFNULL(SUM(IF(billmaster.MenuType BETWEEN 601 AND 799, btrans.pqty + btrans.sqty, 0)), 0) AS DOUBLE) AS goods_return_qty ',
+    'FROM billmaster INNER JOIN btrans ON (btrans.BillTransID = billmaster.TrnasID) ',
+    'WHERE (billmaster.MenuType <> 3200) AND ', IF(TRIM(IFNULL(ST_WHERE, '')) = '', '(0=0)', ST_WHERE),
+    IF(TRIM(IFNULL(ST_GROUP_BY, '')) = '1', '', ' GROUP BY DATE_FORMAT(billmaster.BillDate, ? ) ORDER BY stock_period_uniq'));
+  PREPARE sa_stmt FROM @sa_sql;
+  IF TRIM(IFNULL(ST_GROUP_BY, '')) = '1' THEN
+    EXECUTE sa_stmt USING @sa_fmt_uniq, @sa_fmt_period, @sa_on, @sa_period;
+  ELSE
+    EXECUTE sa_stmt USING @sa_fmt_uniq, @sa_fmt_period, @sa_on, @sa_period, @sa_fmt_uniq;
+  END IF;
+  DEALLOCATE PREPARE sa_stmt;
+END$$
+
+DELIMITER ;
+
+-- More report procedures of the report windows reached from the main menu.
+DELIMITER $$
+
+-- Product ledger (087 xtraProLedger, 089 xtraProdLedger): one row per bill line of the item
+-- table pTABLE (btrans, the bills, or ctrans, the challans; anything else is btrans), taken
+-- under the name btrans as the callers' conditions name it, with its bill, party and item, for
+-- bills from pFROMDT to pTODT that pWHERE keeps (" where ..." on billmaster, btrans, itemmaster).
+-- The rows come as the derived table TBL, so pGROUPBY, pHAVING (" having ..." on its columns)
+-- and pORDERBY (e.g. " ORDER BY TBL.BDT,TBL.VHNO") work on the column names. ITEM_HEADER groups
+-- the lines per item, ITCODE / BILLID are the item and bill ids (BILL_ID as 089 reads it).
+DROP PROCEDURE IF EXISTS `REP_PRO_LEDGER`$$
+CREATE PROCEDURE `REP_PRO_LEDGER`(IN pREPTILE VARCHAR(255),
+  IN pPERIOD VARCHAR(255),
+  IN pWHERE TEXT,
+  IN pGROUPBY TEXT,
+  IN pHAVING TEXT,
+  IN pORDERBY TEXT,
+  IN pFROMDT DATE,
+  IN pTODT DATE,
+  IN pTABLE VARCHAR(20))
+BEGIN
+  SET @rep_title = pREPTILE, @rep_period = pPERIOD, @rep_from = pFROMDT, @rep_to = pTODT;
+  SET @rep_sql = CONCAT(
+    'SELECT TBL.* FROM (',
+    'SELECT IFNULL(companymaster.coshtname, '''') AS COM_SHRT, billmaster.billdate AS BDT, ',
+    'CAST(billmaster.voucherno AS SIGNED) AS VHNO, billmaster.bill AS BNO, billmaster.menutype AS MENU_TYPE, ',
+    'IFNULL(accountmaster.acname, '''') AS PARTY_NAME, ? AS REP_TITLE, ? AS REP_PERIOD, ',
+    'IFNULL(itemmaster.itemname, '''') AS ITEM, ',
+    'CAST(btrans.ppcs AS DOUBLE) AS INW_PCS, CAST(btrans.spcs AS DOUBLE) AS OUT_PCS, ',
+    'CAST(btrans.pqty AS DOUBLE) AS INW_QTY, CAST(btrans.sqty AS DOUBLE) AS OUT_QTY, ',
+    '0 AS BALANCE, billmaster.trnasid AS BILL_ID, billmaster.trnasid AS BILLID, ',
+    'CAST(btrans.itemcode AS SIGNED) AS ITCODE, ',
+    'CONCAT(IFNULL(itemmaster.itemname, ''''), ''_'', LPAD(btrans.itemcode, 10, ''0'')) AS ITEM_HEADER ',
+    'FROM ', IF(LOWER(TRIM(IFNULL(pTABLE, ''))) = 'ctrans', 'ctrans', 'btrans'), ' btrans ',
+    'INNER JOIN billmaster ON (billmaster.trnasid = btrans.billtransid) ',
+    'LEFT JOIN itemmaster ON (itemmaster.trnasid = btrans.itemcode) ',
+    'LEFT JOIN accountmaster ON (accountmaster.trnasid = billmaster.actrnasid) ',
+    'LEFT JOIN companymaster ON (companymaster.trnasid = billmaster.coid) ',
+    IF(TRIM(IFNULL(pWHERE, '')) = '', ' WHERE (0=0) ', pWHERE),
+    ' AND (billmaster.billdate BETWEEN ? AND ?) ) TBL ',
+    IFNULL(pGROUPBY, ''), ' ', IFNULL(pHAVING, ''), ' ', IFNULL(pORDERBY, ''));
+  PREPARE rep_stmt FROM @rep_sql;
+  EXECUTE rep_stmt USING @rep_title, @rep_period, @rep_from, @rep_to;
+  DEALLOCATE PREPARE rep_stmt;
+END$$
+
+-- Order stock (087 xtraPurchaseOrderStock, xtraSalesOrderStock through the 081 Printer): one row
+-- per order (a bill whose lines stand in ctrans, as the sale window reads an order) and item,
+-- with what was ordered (ORD_PCS / ORD_QTY), what has come against it (DLV_PCS / DLV_QTY: the
+-- lines of pDLV_TBLE, ctrans the challans or btrans the bills, of the same party's bills whose
+-- orderno is the order's number) and the balance (BALPCS / BALQTY). The order lines go by the
+-- name pLINE_ALIAS, the name the caller's ST_WHERE gives them (" WHERE ..." on BILLMASTER and
+-- it); ST_HAVING (" having ...") works on the column names.
+DROP PROCEDURE IF EXISTS `REP_ORDER_STOCK_RUN`$$
+CREATE PROCEDURE `REP_ORDER_STOCK_RUN`(IN ST_WHERE TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REP_TITLE VARCHAR(255),
+  IN ST_HAVING TEXT,
+  IN pLINE_ALIAS VARCHAR(20),
+  IN pDLV_TBLE VARCHAR(20))
+BEGIN
+  SET @os_period = ST_PERIOD, @os_title = ST_REP_TITLE;
+  SET @os_l = IF(LOWER(TRIM(IFNULL(pLINE_ALIAS, ''))) = 'btrans', 'btrans', 'ctrans');
+  SET @os_sql = CONCAT(
+    'SELECT BILLMASTER.TrnasID AS BILL_ID, BILLMASTER.BillDate AS ORDER_DT, BILLMASTER.Bill AS ORDER_NO, ',
+    'BILLMASTER.VoucherNo AS VHNO, BILLMASTER.MenuType AS MENU_TYPE, IFNULL(menumaster.MenuDesc, SPACE(1)) AS BOOK, ',
+    'BILLMASTER.CoID AS CO_ID, IFNULL(companymaster.CoShtName, SPACE(1)) AS CO_SHRT, BILLMASTER.AcTrnasID AS PARTY_ID, ',
+    'IFNULL(PARTY.AcName, SPACE(1)) AS PARTY, CONCAT(IFNULL(PARTY.AcName, SPACE(1)), ''_'', LPAD(BILLMASTER.AcTrnasID, 10, ''0'')) AS PARTY_HEADER, ',
+    'CAST(', @os_l, '.itemcode AS SIGNED) AS ITEM_ID, IFNULL(itemmaster.ItemName, SPACE(1)) AS ITEM, CAST(MAX(', @os_l, '.rate) AS DOUBLE) AS RATE, ',
+    'CAST(SUM(', @os_l, '.pcs) AS DOUBLE) AS ORD_PCS, CAST(SUM(', @os_l, '.qty) AS DOUBLE) AS ORD_QTY, ',
+    'CAST(IFNULL(MAX(DLV.PCS), 0) AS DOUBLE) AS DLV_PCS, CAST(IFNULL(MAX(DLV.QTY), 0) AS DOUBLE) AS DLV_QTY, ',
+    'CAST(SUM(', @os_l, '.pcs) - IFNULL(MAX(DLV.PCS), 0) AS DOUBLE) AS BALPCS, CAST(SUM(', @os_l, '.qty) - IFNULL(MAX(DLV.QTY), 0) AS DOUBLE) AS BALQTY, ',
+    '? AS REP_PERIOD, ? AS REP_TITLE ',
+    'FROM billmaster BILLMASTER INNER JOIN ctrans ', @os_l, ' ON (', @os_l, '.billtransid = BILLMASTER.TrnasID) ',
+    'LEFT JOIN accountmaster PARTY ON (PARTY.TrnasID = BILLMASTER.AcTrnasID) ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = ', @os_l, '.itemcode) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = BILLMASTER.MenuType) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = BILLMASTER.CoID) ',
+    'LEFT JOIN (SELECT D.AcTrnasID AS D_PARTY, D.OrderNo AS D_ORDNO, T.itemcode AS D_ITEM, SUM(T.pcs) AS PCS, SUM(T.qty) AS QTY ',
+    'FROM billmaster D INNER JOIN ', IF(LOWER(TRIM(IFNULL(pDLV_TBLE, ''))) = 'btrans', 'btrans', 'ctrans'), ' T ON (T.billtransid = D.TrnasID) ',
+    'WHERE (D.OrderNo <> 0) GROUP BY D.AcTrnasID, D.OrderNo, T.itemcode) DLV ',
+    'ON (DLV.D_PARTY = BILLMASTER.AcTrnasID) AND (DLV.D_ORDNO = BILLMASTER.Bill) AND (DLV.D_ITEM = ', @os_l, '.itemcode) ',
+    IF(TRIM(IFNULL(ST_WHERE, '')) = '', ' WHERE (0=0) ', ST_WHERE),
+    ' GROUP BY BILLMASTER.TrnasID, ', @os_l, '.itemcode ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY BILLMASTER.BillDate, BILLMASTER.VoucherNo, BILLMASTER.TrnasID, ITEM');
+  PREPARE os_stmt FROM @os_sql;
+  EXECUTE os_stmt USING @os_period, @os_title;
+  DEALLOCATE PREPARE os_stmt;
+END$$
+
+-- Purchase order stock: the orders' lines go by ctrans (the window's item filter names
+-- ctrans.ITEMCODE), the goods received come from CHLD_TBLE.
+DROP PROCEDURE IF EXISTS `REP_PURCHASE_ORDER`$$
+CREATE PROCEDURE `REP_PURCHASE_ORDER`(IN ST_WHERE TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REP_TITLE VARCHAR(255),
+  IN ST_HAVING TEXT,
+  IN CHLD_TBLE VARCHAR(20))
+BEGIN
+  CALL REP_ORDER_STOCK_RUN(ST_WHERE, ST_PERIOD, ST_REP_TITLE, ST_HAVING, 'ctrans', CHLD_TBLE);
+END$$
+
+-- Sales order stock: ST_CHILD_TBLE (btrans when set against the sale bills, else ctrans, the
+-- challans) is where the goods sent come from and the name the window's item filter gives the
+-- order lines.
+DROP PROCEDURE IF EXISTS `REP_SALES_ORDER`$$
+CREATE PROCEDURE `REP_SALES_ORDER`(IN ST_WHERE TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REP_TITLE VARCHAR(255),
+  IN ST_HAVING TEXT,
+  IN ST_CHILD_TBLE VARCHAR(20))
+BEGIN
+  CALL REP_ORDER_STOCK_RUN(ST_WHERE, ST_PERIOD, ST_REP_TITLE, ST_HAVING, ST_CHILD_TBLE, ST_CHILD_TBLE);
+END$$
+
+-- Party item stock of a retail shop (087 xtraRetailPartyItemStock through the 081 Printer, and
+-- 103 XtraBarcdStk, which carries it into the next year): one row per bought line (btrans of the
+-- bills pWHERE keeps: " WHERE ..." on BILLMASTER, btrans, itemmaster and the party as
+-- accountmaster) with what is left of it (BQTY): its quantity less what the lines of other bills
+-- with the same barcode (ubar) took out (sqty) and brought back (pqty), counting only the
+-- companies pCOIDS (a comma list, '' for all). pHAVING (" having ...") works on the columns.
+DROP PROCEDURE IF EXISTS `RETAIL_PARTY_ITM_STOCK`$$
+CREATE PROCEDURE `RETAIL_PARTY_ITM_STOCK`(IN pWHERE TEXT,
+  IN pPERIOD VARCHAR(255),
+  IN pREP_TITLE VARCHAR(255),
+  IN pCOIDS TEXT,
+  IN pHAVING TEXT)
+BEGIN
+  SET @rp_period = pPERIOD, @rp_title = pREP_TITLE, @rp_co = REPLACE(IFNULL(pCOIDS, ''), ' ', '');
+  SET @rp_sql = CONCAT(
+    'SELECT BILLMASTER.TrnasID AS BILLID, BILLMASTER.Bill AS BNO, BILLMASTER.BillDate AS BDT, BILLMASTER.VoucherNo AS VHNO, ',
+    'BILLMASTER.mnuAcTransID AS BOOKID, BILLMASTER.AcTrnasID AS PARTYID, BILLMASTER.EPTID AS EPTID, BILLMASTER.MenuType AS MENUTYPE, ',
+    'BILLMASTER.CoID AS CO_ID, IFNULL(accountmaster.AcName, SPACE(1)) AS PARTY, IFNULL(accountmaster.CityName, SPACE(1)) AS CITY, ',
+    'btrans.trnasid AS UID, btrans.itemcode AS ITEMCODE, IF(btrans.desc1 = '''', IFNULL(itemmaster.ItemName, SPACE(1)), btrans.desc1) AS ITEM, ',
+    'btrans.desc2 AS ITEM_DESC, IFNULL(btrans.ubar, '''') AS BARCODE_NO, IFNULL(btrans.recuniq, '''') AS RECUNIQ, ',
+    'CAST(btrans.rate AS DOUBLE) AS RATE, CAST(btrans.srate AS DOUBLE) AS SRATE, CAST(btrans.netrate AS DOUBLE) AS NETRATE, ',
+    'CAST(btrans.gst_sgr AS DOUBLE) AS GST_SGR, CAST(btrans.weight AS DOUBLE) AS WEIGHT, CAST(btrans.kgdiff AS DOUBLE) AS KGDIFF, ',
+    'CAST(btrans.pqty AS DOUBLE) AS PQTY, CAST(IFNULL(MV.S_OUT - (MV.S_IN - btrans.pqty), 0) AS DOUBLE) AS OUT_QTY, ',
+    'CAST(btrans.pqty - IFNULL(MV.S_OUT - (MV.S_IN - btrans.pqty), 0) AS DOUBLE) AS BQTY, ? AS REP_PERIOD, ? AS REP_TITLE ',
+    'FROM billmaster BILLMASTER INNER JOIN btrans ON (btrans.billtransid = BILLMASTER.TrnasID) ',
+    'LEFT JOIN accountmaster ON (accountmaster.TrnasID = BILLMASTER.AcTrnasID) ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = btrans.itemcode) ',
+    'LEFT JOIN (SELECT M.ubar AS M_BAR, SUM(M.sqty) AS S_OUT, SUM(M.pqty) AS S_IN FROM btrans M ',
+    'INNER JOIN billmaster MB ON (MB.TrnasID = M.billtransid) ',
+    'WHERE (IFNULL(M.ubar, '''') <> '''') AND ((? = '''') OR FIND_IN_SET(MB.CoID, ?) > 0) GROUP BY M.ubar) MV ',
+    'ON (MV.M_BAR = btrans.ubar) ',
+    IF(TRIM(IFNULL(pWHERE, '')) = '', ' WHERE (0=0) ', pWHERE), ' AND (btrans.pqty > 0) ',
+    IFNULL(pHAVING, ''), ' ORDER BY PARTY, BDT, VHNO, UID');
+  PREPARE rp_stmt FROM @rp_sql;
+  EXECUTE rp_stmt USING @rp_period, @rp_title, @rp_co, @rp_co;
+  DEALLOCATE PREPARE rp_stmt;
+END$$
+
+-- Design lot-wise stock (087 xtraDesgLotStock through the 081 Printer): per design and lot of
+-- the bill lines that make suits (btrans.suit, on the bills ST_WHERE keeps: " WHERE ..." on
+-- BILLMASTER), the suits the lot makes (SUIT) and the pieces of that design and lot brought in
+-- on any line without suits, of any bill (RECD_PCS: ppcs); BAL_PCS = SUIT - RECD_PCS. ST_HAVING
+-- (" having ...") works on the columns, e.g. " having ((SUIT-RECD_PCS)>0) " for the pending lots.
+DROP PROCEDURE IF EXISTS `DESG_LOT_STOCK`$$
+CREATE PROCEDURE `DESG_LOT_STOCK`(IN ST_WHERE TEXT,
+  IN ST_HAVING TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REPTITLE VARCHAR(255))
+BEGIN
+  SET @dl_period = ST_PERIOD, @dl_title = ST_REPTITLE;
+  SET @dl_sql = CONCAT(
+    'SELECT btrans.desg AS DESIGN, btrans.lotno AS LOTNO, CONCAT(btrans.desg, ''_'', btrans.lotno) AS LOT_HEADER, ',
+    'MIN(BILLMASTER.BillDate) AS LOT_DT, MIN(BILLMASTER.VoucherNo) AS VHNO, MIN(BILLMASTER.Bill) AS BNO, ',
+    'MIN(IFNULL(PARTY.AcName, SPACE(1))) AS PARTY, MIN(IFNULL(itemmaster.ItemName, SPACE(1))) AS ITEM, ',
+    'CAST(SUM(IFNULL(btrans.suit, 0) + 0) AS DOUBLE) AS SUIT, CAST(IFNULL(MAX(RC.PCS), 0) AS DOUBLE) AS RECD_PCS, ',
+    'CAST(SUM(IFNULL(btrans.suit, 0) + 0) - IFNULL(MAX(RC.PCS), 0) AS DOUBLE) AS BAL_PCS, ? AS REP_PERIOD, ? AS REP_TITLE ',
+    'FROM billmaster BILLMASTER INNER JOIN btrans ON (btrans.billtransid = BILLMASTER.TrnasID) ',
+    'LEFT JOIN accountmaster PARTY ON (PARTY.TrnasID = BILLMASTER.AcTrnasID) ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = btrans.itemcode) ',
+    'LEFT JOIN (SELECT R.desg AS R_DESG, R.lotno AS R_LOT, SUM(R.ppcs) AS PCS FROM btrans R WHERE (IFNULL(R.suit, 0) + 0 = 0) AND (R.lotno <> '''') ',
+    'GROUP BY R.desg, R.lotno) RC ON (RC.R_DESG = btrans.desg) AND (RC.R_LOT = btrans.lotno) ',
+    IF(TRIM(IFNULL(ST_WHERE, '')) = '', ' WHERE (0=0) ', ST_WHERE), ' AND (IFNULL(btrans.suit, 0) + 0 <> 0) ',
+    'GROUP BY btrans.desg, btrans.lotno ', IFNULL(ST_HAVING, ''), ' ORDER BY DESIGN, LOTNO');
+  PREPARE dl_stmt FROM @dl_sql;
+  EXECUTE dl_stmt USING @dl_period, @dl_title;
+  DEALLOCATE PREPARE dl_stmt;
+END$$
+
+-- Job (handwork) pending list (086 xtraHandWorkPending through the 081 Printer): one row per
+-- line sent out for work (PARNT: the lines of ST_PRNT_TBLE, btrans or ctrans) with what came
+-- back against it (CHLD: the lines of ST_CHLD_TBLE whose uid is the line sent and that carry its
+-- item; ST_PSRK_01 is more condition on CHLD, e.g. " and CHLD.BILLDT <= '...' "; INWARD is the
+-- bill CHLD stands in). OUT_PCS/OUT_QTY are what was sent (spcs/sqty), RECD_PCS/RECD_QTY what
+-- came back (ppcs/pqty), BALPCS/BALQTY the rest; CHALN_BALPCS is the same in pcs for challans.
+-- ST_WHERE (" where ...") names billmaster (the bill sent out), book (its book account), PARNT,
+-- itemmaster and INWARD; ST_HAVING (" having ...") works on the columns. ST_PSRK_02 repeats the
+-- condition of ST_PSRK_01 for the caller and adds nothing here.
+DROP PROCEDURE IF EXISTS `JOBPENDING`$$
+CREATE PROCEDURE `JOBPENDING`(IN ST_WHERE TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REP_TITLE VARCHAR(255),
+  IN ST_HAVING TEXT,
+  IN ST_PRNT_TBLE VARCHAR(20),
+  IN ST_CHLD_TBLE VARCHAR(20),
+  IN ST_PSRK_01 TEXT,
+  IN ST_PSRK_02 TEXT)
+BEGIN
+  SET @jp_period = ST_PERIOD, @jp_title = ST_REP_TITLE;
+  SET @jp_sql = CONCAT(
+    'SELECT billmaster.TrnasID AS BILL_ID, billmaster.BillDate AS BILL_DT, billmaster.VoucherNo AS VHNO, billmaster.Bill AS BNO, ',
+    'billmaster.MenuType AS MENU_TYPE, IFNULL(book.AcName, SPACE(1)) AS BOOK, billmaster.CoID AS CO_ID, ',
+    'IFNULL(companymaster.CoShtName, SPACE(1)) AS CO_SHRT, billmaster.AcTrnasID AS PARTY_ID, IFNULL(party.AcName, SPACE(1)) AS PARTY, ',
+    'CONCAT(IFNULL(party.AcName, SPACE(1)), ''_'', LPAD(billmaster.AcTrnasID, 10, ''0'')) AS PARTY_HEADER, ',
+    'PARNT.trnasid AS UID, PARNT.srno AS SRNO, PARNT.itemcode AS ITEM_ID, IFNULL(itemmaster.ItemName, SPACE(1)) AS ITEM, ',
+    'IFNULL(PARNT.desg, SPACE(1)) AS DESIGN, PARNT.lotno AS LOTNO, CAST(PARNT.rate AS DOUBLE) AS RATE, ',
+    'CAST(PARNT.spcs AS DOUBLE) AS OUT_PCS, CAST(PARNT.sqty AS DOUBLE) AS OUT_QTY, ',
+    'CAST(IFNULL(SUM(CHLD.ppcs), 0) AS DOUBLE) AS RECD_PCS, CAST(IFNULL(SUM(CHLD.pqty), 0) AS DOUBLE) AS RECD_QTY, ',
+    'CAST(PARNT.spcs - IFNULL(SUM(CHLD.ppcs), 0) AS DOUBLE) AS BALPCS, CAST(PARNT.sqty - IFNULL(SUM(CHLD.pqty), 0) AS DOUBLE) AS BALQTY, ',
+    'CAST(PARNT.pcs - IFNULL(SUM(CHLD.pcs), 0) AS DOUBLE) AS CHALN_BALPCS, ',
+    'MAX(INWARD.BillDate) AS INW_DT, ? AS REP_PERIOD, ? AS REP_TITLE ',
+    'FROM billmaster INNER JOIN ', IF(LOWER(TRIM(IFNULL(ST_PRNT_TBLE, ''))) = 'ctrans', 'ctrans', 'btrans'), ' PARNT ',
+    'ON (PARNT.billtransid = billmaster.TrnasID) ',
+    'LEFT JOIN ', IF(LOWER(TRIM(IFNULL(ST_CHLD_TBLE, ''))) = 'ctrans', 'ctrans', 'btrans'), ' CHLD ',
+    'ON (CHLD.uid = PARNT.trnasid) AND (CHLD.itemcode = PARNT.itemcode) AND (CHLD.billtransid <> PARNT.billtransid) ', IFNULL(ST_PSRK_01, ''), ' ',
+    'LEFT JOIN billmaster INWARD ON (INWARD.TrnasID = CHLD.billtransid) ',
+    'LEFT JOIN accountmaster book ON (book.TrnasID = billmaster.mnuAcTransID) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = PARNT.itemcode) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    IF(TRIM(IFNULL(ST_WHERE, '')) = '', ' WHERE (0=0) ', ST_WHERE),
+    ' GROUP BY PARNT.trnasid ', IFNULL(ST_HAVING, ''), ' ORDER BY BILL_DT, VHNO, BILL_ID, SRNO');
+  PREPARE jp_stmt FROM @jp_sql;
+  EXECUTE jp_stmt USING @jp_period, @jp_title;
+  DEALLOCATE PREPARE jp_stmt;
+END$$
+
+-- GSTR-1 summary (065 xtraGSTR1, GenerateSummary): for one sheet and month the bills ST_WHERE
+-- keeps ("where ..." on billmaster, the party as accountmaster, its state as statemaster, the
+-- company's state as co_state, menumaster) add up to five rows, TAX_TYPE AV (taxable value),
+-- IGST, CGST, SGST and CESS, with their AMOUNT, in that order.
+DROP PROCEDURE IF EXISTS `GSTR1_SUMARY`$$
+CREATE PROCEDURE `GSTR1_SUMARY`(IN ST_WHERE TEXT)
+BEGIN
+  SET @g1_sql = CONCAT(
+    'SELECT T.TAX_TYPE AS TAX_TYPE, CAST(CASE T.ID WHEN 1 THEN S.AV WHEN 2 THEN S.IGST WHEN 3 THEN S.CGST ',
+    'WHEN 4 THEN S.SGST ELSE S.CESS END AS DOUBLE) AS AMOUNT FROM (',
+    'SELECT IFNULL(SUM(billmaster.taxble_amt), 0) AS AV, IFNULL(SUM(billmaster.igst_amt), 0) AS IGST, ',
+    'IFNULL(SUM(billmaster.cgst_amt), 0) AS CGST, IFNULL(SUM(billmaster.sgst_amt), 0) AS SGST, IFNULL(SUM(billmaster.gst_cess), 0) AS CESS ',
+    'FROM billmaster LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = accountmaster.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    IF(TRIM(IFNULL(ST_WHERE, '')) = '', ' WHERE (0=0) ', ST_WHERE), ') S ',
+    'CROSS JOIN (SELECT 1 AS ID, ''AV'' AS TAX_TYPE UNION ALL SELECT 2, ''IGST'' UNION ALL SELECT 3, ''CGST'' ',
+    'UNION ALL SELECT 4, ''SGST'' UNION ALL SELECT 5, ''CESS'') T ORDER BY T.ID');
+  PREPARE g1_stmt FROM @g1_sql;
+  EXECUTE g1_stmt;
+  DEALLOCATE PREPARE g1_stmt;
+END$$
+
+-- GSTR-1 HSN summary (065 xtraGSTR1, GenerateSummary for the HSN sheets): one row with the
+-- assessable value (ACC_VALUE) and the IGST, CGST, SGST and CESS of the bill lines (btrans) that
+-- ST_WHERE keeps ("where ..." on billmaster, btrans, the party as party, menumaster).
+DROP PROCEDURE IF EXISTS `GSTR1_HSN_SUMARY`$$
+CREATE PROCEDURE `GSTR1_HSN_SUMARY`(IN ST_WHERE TEXT)
+BEGIN
+  SET @g1h_sql = CONCAT(
+    'SELECT CAST(IFNULL(SUM(btrans.acc_value), 0) AS DOUBLE) AS ACC_VALUE, CAST(IFNULL(SUM(btrans.igst_amt), 0) AS DOUBLE) AS IGST, ',
+    'CAST(IFNULL(SUM(btrans.cgst_amt), 0) AS DOUBLE) AS CGST, CAST(IFNULL(SUM(btrans.sgst_amt), 0) AS DOUBLE) AS SGST, ',
+    'CAST(IFNULL(SUM(btrans.gst_cess), 0) AS DOUBLE) AS CESS ',
+    'FROM btrans INNER JOIN billmaster ON (billmaster.TrnasID = btrans.billtransid) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    IF(TRIM(IFNULL(ST_WHERE, '')) = '', ' WHERE (0=0) ', ST_WHERE));
+  PREPARE g1h_stmt FROM @g1h_sql;
+  EXECUTE g1h_stmt;
+  DEALLOCATE PREPARE g1h_stmt;
+END$$
+
+-- GSTR-3B grid (065 xtraGST3B, Load3BData): for the bills that have a posting (garretra) that
+-- ST_WHERE keeps (its condition without "where" on garretra, the bill as billmaster and
+-- menumaster: period, company, menus, the GST accounts chosen, rcm), one row per book (ID: the
+-- bill book account, BOOK its name, MENU_TYPE) and, when ST_SHW_RATE is '1', per GST rate
+-- (GST_RATE: IGST + CGST + SGST rate of the bill; 0 otherwise), with the bills' taxable value
+-- (GST_ONAMT), IGST, CGST, SGST, CESS and their sum (GST_AMT); the company's name, GSTIN
+-- (costatetin) and person, ST_YEAR as ACYEAR and ST_PERIOD as PERIOD.
+DROP PROCEDURE IF EXISTS `GST_3B_GRID`$$
+CREATE PROCEDURE `GST_3B_GRID`(IN ST_WHERE TEXT,
+  IN ST_YEAR VARCHAR(50),
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_SHW_RATE VARCHAR(5))
+BEGIN
+  SET @g3_year = ST_YEAR, @g3_period = ST_PERIOD, @g3_rate = TRIM(IFNULL(ST_SHW_RATE, '0'));
+  SET @g3_sql = CONCAT(
+    'SELECT billmaster.mnuAcTransID AS ID, IFNULL(book.AcName, IFNULL(menumaster.MenuDesc, SPACE(1))) AS BOOK, billmaster.MenuType AS MENU_TYPE, ',
+    'CAST(IF(? = ''1'', billmaster.igst_rate + billmaster.cgst_rate + billmaster.sgst_rate, 0) AS DOUBLE) AS GST_RATE, ',
+    'CAST(SUM(billmaster.taxble_amt) AS DOUBLE) AS GST_ONAMT, CAST(SUM(billmaster.igst_amt) AS DOUBLE) AS IGST, ',
+    'CAST(SUM(billmaster.cgst_amt) AS DOUBLE) AS CGST, CAST(SUM(billmaster.sgst_amt) AS DOUBLE) AS SGST, CAST(SUM(billmaster.gst_cess) AS DOUBLE) AS CESS, ',
+    'CAST(SUM(billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt + billmaster.gst_cess) AS DOUBLE) AS GST_AMT, ',
+    'IFNULL(companymaster.costatetin, SPACE(1)) AS COM_GSTIN, IFNULL(companymaster.coperson, SPACE(1)) AS COM_PERSON, ',
+    'IFNULL(companymaster.coname, SPACE(1)) AS COM_NAME, ? AS ACYEAR, ? AS PERIOD ',
+    'FROM billmaster LEFT JOIN accountmaster book ON (book.TrnasID = billmaster.mnuAcTransID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'WHERE billmaster.TrnasID IN (SELECT garretra.billid FROM garretra INNER JOIN billmaster ON (billmaster.TrnasID = garretra.billid) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = garretra.menutype) WHERE ',
+    IF(TRIM(IFNULL(ST_WHERE, '')) = '', '(0=0)', ST_WHERE), ') ',
+    'GROUP BY billmaster.mnuAcTransID, billmaster.MenuType, GST_RATE ORDER BY MENU_TYPE, BOOK, GST_RATE');
+  PREPARE g3_stmt FROM @g3_sql;
+  EXECUTE g3_stmt USING @g3_rate, @g3_year, @g3_period;
+  DEALLOCATE PREPARE g3_stmt;
+END$$
+
+-- GSTR-3B charts (065 xtraGST3B, GetGSTInputData / GetGSTOutputData): one row with the IGST,
+-- CGST and SGST (IGST_AMT, CGST_AMT, SGST_AMT; rcm 0) and the reverse-charge GST (RCM_AMT;
+-- rcm 1) of the bills of the menus pMENUS (a condition on billmaster and menumaster) that have a
+-- posting ST_WHERE keeps ("and ..." on garretra: period, company); the IGST, CGST, SGST and
+-- RCM columns carry the names the chart shows.
+DROP PROCEDURE IF EXISTS `GST_CHART_RUN`$$
+CREATE PROCEDURE `GST_CHART_RUN`(IN ST_WHERE TEXT,
+  IN pMENUS TEXT)
+BEGIN
+  SET @gc_sql = CONCAT(
+    'SELECT ''IGST'' AS IGST, CAST(IFNULL(SUM(IF(billmaster.rcm = ''1'', 0, billmaster.igst_amt)), 0) AS DOUBLE) AS IGST_AMT, ',
+    '''CGST'' AS CGST, CAST(IFNULL(SUM(IF(billmaster.rcm = ''1'', 0, billmaster.cgst_amt)), 0) AS DOUBLE) AS CGST_AMT, ',
+    '''SGST'' AS SGST, CAST(IFNULL(SUM(IF(billmaster.rcm = ''1'', 0, billmaster.sgst_amt)), 0) AS DOUBLE) AS SGST_AMT, ',
+    '''RCM'' AS RCM, CAST(IFNULL(SUM(IF(billmaster.rcm = ''1'', billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt, 0)), 0) AS DOUBLE) AS RCM_AMT ',
+    'FROM billmaster LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'WHERE (', pMENUS, ') AND billmaster.TrnasID IN (SELECT garretra.billid FROM garretra WHERE (0=0) ', IFNULL(ST_WHERE, ''), ')');
+  PREPARE gc_stmt FROM @gc_sql;
+  EXECUTE gc_stmt;
+  DEALLOCATE PREPARE gc_stmt;
+END$$
+
+-- Input: the purchase-side menus of the 3B input block.
+DROP PROCEDURE IF EXISTS `GST_INP_CHART`$$
+CREATE PROCEDURE `GST_INP_CHART`(IN ST_WHERE TEXT)
+BEGIN
+  CALL GST_CHART_RUN(ST_WHERE, '(billmaster.MenuType BETWEEN 101 AND 199) OR (billmaster.MenuType BETWEEN 1101 AND 1199) OR (billmaster.MenuType BETWEEN 4101 AND 4199) OR (billmaster.MenuType BETWEEN 6101 AND 6199) OR (billmaster.MenuType BETWEEN 601 AND 699)');
+END$$
+
+-- Output: the sales-side menus of the 3B output block.
+DROP PROCEDURE IF EXISTS `GST_OUT_CHART`$$
+CREATE PROCEDURE `GST_OUT_CHART`(IN ST_WHERE TEXT)
+BEGIN
+  CALL GST_CHART_RUN(ST_WHERE, '(billmaster.MenuType BETWEEN 201 AND 299) OR (billmaster.MenuType BETWEEN 701 AND 799) OR ((billmaster.MenuType BETWEEN 901 AND 999) AND (menumaster.sw_gstr1 = ''1''))');
 END$$
 
 DELIMITER ;

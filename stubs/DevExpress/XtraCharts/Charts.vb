@@ -305,6 +305,7 @@ Namespace DevExpress.XtraCharts
 
         Public Sub New()
             Series.Owner = Me
+            SetStyle(ControlStyles.SupportsTransparentBackColor, True)
             DoubleBuffered = True
             BackColor = Color.White
             Size = New Size(300, 200)

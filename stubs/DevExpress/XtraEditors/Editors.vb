@@ -801,6 +801,8 @@ Namespace DevExpress.XtraEditors
             Dim cb = Combo
             If cb Is Nothing Then Return
             Dim idx = IndexOfValue(EditValue)
+            ' A sorted list shows the items in another order than Properties.Items holds them.
+            If idx >= 0 AndAlso cb.Sorted Then idx = cb.Items.IndexOf(If(Properties.Items(idx), ""))
             Quietly(Sub()
                         If idx >= 0 AndAlso idx < cb.Items.Count Then
                             If cb.SelectedIndex <> idx Then cb.SelectedIndex = idx
@@ -816,6 +818,7 @@ Namespace DevExpress.XtraEditors
             If IsUpdating Then Return
             If Properties.ReadOnly Then UpdateDisplay() : Return
             Dim idx = Combo.SelectedIndex
+            If idx >= 0 AndAlso Combo.Sorted Then idx = Properties.Items.IndexOf(Combo.SelectedItem)
             If idx >= 0 AndAlso idx < Properties.Items.Count Then SetEditValueCore(ItemValue(Properties.Items(idx)), False)
         End Sub
 

@@ -205,6 +205,14 @@ Namespace DevExpress.XtraTab
                 Dim wanted = _pages.Where(Function(p) p.PageVisible).ToList()
                 Dim current = MyBase.TabPages.Cast(Of TabPage)().ToList()
                 If Not wanted.Cast(Of TabPage)().SequenceEqual(current) Then
+                    ' Mono hides the selected page when it is removed and never shows the one it
+                    ' selects instead: a page that stays is selected before the others go.
+                    Dim selBase = TryCast(MyBase.SelectedTab, XtraTabPage)
+                    If selBase IsNot Nothing AndAlso Not wanted.Contains(selBase) AndAlso wanted.Count > 0 Then
+                        Dim keep = If(sel IsNot Nothing AndAlso wanted.Contains(sel), sel, wanted(0))
+                        If Not MyBase.TabPages.Contains(keep) Then MyBase.TabPages.Insert(0, keep)
+                        MyBase.SelectedTab = keep
+                    End If
                     For Each p In current
                         If Not wanted.Contains(TryCast(p, XtraTabPage)) Then MyBase.TabPages.Remove(p)
                     Next
@@ -229,6 +237,13 @@ Namespace DevExpress.XtraTab
             End Get
             Set(value As XtraTabPage)
                 If value Is Nothing OrElse Not value.PageVisible Then Return
+                ' A page put into the slot that is already selected stays hidden under Mono until
+                ' the selection moves: leave the slot first so that the page is shown.
+                If MyBase.SelectedTab Is value AndAlso Not value.Visible AndAlso IsHandleCreated Then
+                    _syncing = True
+                    MyBase.SelectedIndex = -1
+                    _syncing = False
+                End If
                 MyBase.SelectedTab = value
             End Set
         End Property

@@ -2,11 +2,11 @@ Imports MySql.Data.MySqlClient
 Imports C1.Win.C1FlexGrid
 
 ''' <summary>
-''' Item code entry of the invoice grid: finds the product by the code typed into the current row
-''' and fills that row's columns from it. No part of the checkout declares this lister, so the sales
-''' invoice keeps its own copy (as the sale challan 047 and the orders 080 do) with what it uses.
+''' Item code (barcode) entry of the entry grids of the sales invoice (050), the sale challan (047)
+''' and the orders (080): finds the product by the code typed or scanned into the current row and
+''' fills that row's columns from it.
 ''' </summary>
-Friend Class manageProductLister
+Public Class manageProductLister
 
     ''' <summary>
     ''' Fills the grid's current row from the item whose code is pCode: the item columns the grid
@@ -16,9 +16,11 @@ Friend Class manageProductLister
     ''' pRateType, pMode, pEditMode and pOnBundle are not needed for a code lookup.
     ''' </summary>
     Public Function GetItemCodeData(ByVal pParent As Form, ByVal pGrid As C1FlexGrid, ByVal pCode As String, ByVal pCompanyID As Integer,
-                                    ByVal pPartyID As Integer, ByVal pGroupID As Integer, ByVal pRateType As Integer,
-                                    ByVal mysqlConn As MySqlConnection, ByVal pMode As Object, ByVal pRateLevel As String, ByRef pGridRow As Integer,
-                                    ByVal pEditMode As Boolean, ByVal pDiscount As Double, ByVal pOnBundle As Boolean) As Boolean
+                                    Optional ByVal pPartyID As Integer = 0, Optional ByVal pGroupID As Integer = 0, Optional ByVal pRateType As Integer = 0,
+                                    Optional ByVal mysqlConn As MySqlConnection = Nothing,
+                                    Optional ByVal pMode As GARRETRA.Common.Enumerations.ProductManageMode = GARRETRA.Common.Enumerations.ProductManageMode.NORMAL,
+                                    Optional ByVal pRateLevel As String = "", Optional ByRef pGridRow As Integer = 0, Optional ByVal pEditMode As Boolean = False,
+                                    Optional ByVal pDiscount As Double = 0, Optional ByVal pOnBundle As Boolean = False) As Boolean
         pGridRow = 0
         If pCode Is Nothing OrElse pCode.Trim.Length = 0 Then
             MessageBox.Show("Product Code not valid.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -1,0 +1,23 @@
+' The form's own KeyDown, which no piece of it declared (the form has KeyPreview on and its buttons
+' name their keys): written as the sibling entry pad greypfrm (092) handles the same buttons.
+Partial Public Class salesfrm
+
+    ''' <summary>The buttons' keys: F9 closes, Ctrl+PgDn and Ctrl+PgUp go to the previous and next bill,
+    ''' F5 refreshes, Ctrl+S saves and Ctrl+P prints.</summary>
+    Private Sub salesfrm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.F9 Then
+            Me.Close()
+        ElseIf e.KeyCode = Keys.Next And e.Control Then
+            btn_Previous.PerformClick()
+        ElseIf e.KeyCode = Keys.Prior And e.Control Then
+            btn_Next.PerformClick()
+        ElseIf e.KeyCode = Keys.F5 Then
+            btn_Refresh.PerformClick()
+        ElseIf e.KeyCode = Keys.S And e.Control Then
+            btn_Save.PerformClick()
+        ElseIf e.KeyCode = Keys.P And e.Control Then
+            btn_Print.PerformClick()
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,223 @@
+Imports System.Globalization
+Imports System.Windows.Forms
+Imports MySql.Data.MySqlClient
+Imports RaldaDor.Services
+Imports Xunit
+
+''' <summary>
+''' A new company's year database as table.bat loads it (table.sql, then the default rows of
+''' tabledata.sql): opened in the main window (105 MDI_frm_Main), its Transactions and Inventories
+''' menus hold the default entries and each opens its window without an error box; and a sales bill
+''' typed into the default Sales pad (050 sales.salesfrm) is saved by its Save button, found again
+''' by the pad's Previous button, changed and saved again, with its bill, item and ledger rows.
+''' MariaDB 127.0.0.1:3310 (db.sh) and the mysql client are needed.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class DefaultRowsTests
+
+    Private Const YearDb As String = "garretra_defrows_20612062"
+
+    ''' <summary>Runs table.bat beside the program as compmstform does (no password word).</summary>
+    Private Shared Sub LoadByTableBat()
+        Exec("", "DROP DATABASE IF EXISTS " & YearDb & "; CREATE DATABASE " & YearDb & ";")
+        Dim dir As String = IO.Path.GetDirectoryName(GetType(MDI_frm_Main).Assembly.Location)
+        Dim psi As New ProcessStartInfo("sh", """" & IO.Path.Combine(dir, "table.bat") & """ mysql 127.0.0.1 3310 root " & YearDb & " """ & IO.Path.Combine(dir, "table.sql") & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardError = True
+        Using p As Process = Process.Start(psi)
+            Dim err As String = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            Assert.True(p.ExitCode = 0, "table.bat fails: " & err)
+        End Using
+    End Sub
+
+    ''' <summary>Opens the company in the main window; the caller's Finally runs CloseCompany.</summary>
+    Private Shared Function OpenCompany() As MDI_frm_Main
+        Exec("defaultsas", "DELETE FROM existedcompanyinfo WHERE databasenme='" & YearDb & "';" &
+             "INSERT INTO existedcompanyinfo (trnasid, coname, coshtname, coid, coayear, databasenme, companynature) VALUES (90612,'DEFROWS TEXTILES','DT',1,'2061-2062','" & YearDb & "','TRADERS');")
+        Exec(YearDb, "INSERT INTO companymaster (trnasid, coname, fromdt, todate, decimals, conaturebuss) VALUES (1,'DEFROWS TEXTILES','2061-04-01','2062-03-31','2',3);")
+        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        InitializeApp.gblUserID = 2 ' ADMIN of defaultsas.usermster
+        InitializeApp.service_fetch = New Fetch("defaultsas")
+        InitializeApp.mysql_conn = New MySqlConnection(InitializeApp.service_fetch.GetConnectionString)
+        InitializeApp.mysql_conn.Open()
+        ' Shown, so that its MDI children get their windows.
+        Dim main As MDI_frm_Main = Global.CaldaTix.My.MyProject.Forms.MDI_frm_Main
+        main.Show()
+        Assert.True(main.OpenCompany("defrows textiles", "2061-2062"))
+        Call New Utilities.MDIForm().SetMenuStrip(True, "")
+        Return main
+    End Function
+
+    Private Shared Sub CloseCompany(ByVal oldFetch As Fetch, ByVal oldConn As MySqlConnection, ByVal oldCulture As CultureInfo)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not TypeOf f Is MDI_frm_Main Then f.Close()
+        Next
+        Global.CaldaTix.My.MyProject.Forms.MDI_frm_Main.Hide()
+        Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+        If InitializeApp.mysql_conn IsNot Nothing Then InitializeApp.mysql_conn.Close()
+        InitializeApp.service_fetch = oldFetch
+        InitializeApp.mysql_conn = oldConn
+        InitializeApp.gblCompanyID = 0
+        InitializeApp.gblUserID = 0
+        InitializeApp.gblCompanyName = ""
+        Exec("defaultsas", "DELETE FROM existedcompanyinfo WHERE databasenme='" & YearDb & "';")
+        MySqlConnection.ClearAllPools()
+        Exec("", "DROP DATABASE IF EXISTS " & YearDb)
+    End Sub
+
+    ''' <summary>Closes modal boxes, noting their text.</summary>
+    Private Shared Function BoxCloser(ByVal shown As List(Of String)) As Timer
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal Then
+                                       shown.Add(f.Text & ": " & BoxText(f))
+                                       f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>The message of a box: Mono's MessageBox form keeps it in a field, not in a control.</summary>
+    Private Shared Function BoxText(ByVal f As Form) As String
+        Dim texts As New List(Of String)
+        For Each fi As Reflection.FieldInfo In f.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            If fi.FieldType Is GetType(String) AndAlso fi.GetValue(f) IsNot Nothing Then texts.Add(CStr(fi.GetValue(f)))
+        Next
+        texts.AddRange(f.Controls.Cast(Of Control).Select(Function(c) c.Text))
+        Return String.Join(" ", texts)
+    End Function
+
+    <Fact>
+    Public Sub NewYearDatabaseFillsTheMenusAndEachDefaultEntryOpensItsWindow()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Dim faults As New List(Of String)
+        LoadByTableBat()
+        Try
+            Using BoxCloser(shown)
+                Dim main As MDI_frm_Main = OpenCompany()
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                main.AddMenuMaster_Inventories_MenuDropDown()
+                Dim menus As ToolStripMenuItem() = {main.Purchase_Trns, main.Sales_Trns, main.Payment_Trans, main.Receipt_Trans, main.Journal_trans,
+                    main.PurchaseReturn_trans, main.SalesReturn_trans, main.DebitNote_trans, main.CreditNote_Trans, main.PurchaseOrderTS, main.SaleOrderTS,
+                    main.tsm_inv_Purchase, main.tsm_inv_Sales, main.tsm_inv_Inward, main.tsm_inv_Outward,
+                    main.inv_mill_out_TS, main.inv_mill_in_TS, main.inv_handwork_out_TS, main.inv_handwork_in_TS,
+                    main.tsm_inv_Production, main.tsm_inv_Consumption, main.tsm_inv_cutingcrd}
+                For Each m As ToolStripMenuItem In menus
+                    Assert.True(m.DropDownItems.Count > 0, m.Text & " is empty")
+                    For Each item As ToolStripItem In m.DropDownItems.Cast(Of ToolStripItem).ToList()
+                        Dim before As New List(Of Form)(Application.OpenForms.Cast(Of Form).Concat(main.MdiChildren))
+                        Dim boxes As Integer = shown.Count
+                        item.PerformClick()
+                        Application.DoEvents()
+                        Dim opened As List(Of Form) = Application.OpenForms.Cast(Of Form).Concat(main.MdiChildren).Distinct().Where(Function(f) Not before.Contains(f)).ToList()
+                        If opened.Count = 0 OrElse shown.Count > boxes Then faults.Add(m.Text & " > " & item.Text & " (" & opened.Count & " windows): " & String.Join(" | ", shown.Skip(boxes)))
+                        For Each f As Form In opened
+                            f.Close()
+                            f.Dispose()
+                        Next
+                    Next
+                Next
+                Assert.True(faults.Count = 0, String.Join(vbLf, faults))
+            End Using
+        Finally
+            CloseCompany(oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>A value typed into a cell of the pad: stored, then the grid's AfterEdit as when its editor closes.</summary>
+    Private Shared Sub Type(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As String, ByVal text As String)
+        grid.Select(row, grid.Cols(col).Index)
+        grid(row, grid.Cols(col).Index) = text
+        Run(grid, "OnAfterEdit", New C1.Win.C1FlexGrid.RowColEventArgs(row, grid.Cols(col).Index))
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Balance(ByVal ledger As DataTable, ByVal account As Integer) As Double
+        Return ledger.Rows.Cast(Of DataRow).Where(Function(r) CInt(r("actrnasid")) = account).Sum(Function(r) CDbl(r("dramount")) - CDbl(r("cramount")))
+    End Function
+
+    <Fact>
+    Public Sub SalesBillIsSavedReopenedChangedAndPostedThroughTheDefaultSalesPad()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        LoadByTableBat()
+        Exec(YearDb, "INSERT INTO accountmaster (trnasid, acname, accode, acgpname, acgptype, actype, actypegrpid, companyid) VALUES (20,'ZEN FABRICS','SD1','SUNDRY DEBTORS','BALANCE SHEET',3,9,1);" &
+                     "INSERT INTO itemmaster (trnasid, itemname, companyid) VALUES (30,'COTTON',1);")
+        Try
+            Using BoxCloser(shown)
+                Dim main As MDI_frm_Main = OpenCompany()
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim entry As ToolStripItem = main.Sales_Trns.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "&Sales")
+                entry.PerformClick()
+                Dim f As sales.salesfrm = main.MdiChildren.OfType(Of sales.salesfrm).Single()
+                Dim account As Control = CType(Member(f, "txt_Account"), Control)
+                account.Text = "Z"
+                Assert.Equal("ZEN FABRICS", account.Text)
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                grid.Select(1, grid.Cols("DESC1").Index)
+                Assert.True(grid.StartEditing(1, grid.Cols("DESC1").Index))
+                grid.Editor.Text = "COTTON"
+                Run(f, "txt_GrdEditor_KeyDown", grid.Editor, New KeyEventArgs(Keys.Enter))
+                grid.FinishEditing()
+                Type(grid, 1, "PCS", "2")
+                Type(grid, 1, "QTY", "10")
+                Type(grid, 1, "RATE", "50")
+                Assert.Equal(500.0, Val(grid.GetDataDisplay(1, "AMOUNT")))
+                CType(Member(f, "btn_Save"), Button).PerformClick()
+                Dim bill As DataTable = Rows(YearDb, "SELECT trnasid, voucherno, netamount, actrnasid FROM billmaster WHERE menutype=201")
+                Assert.Equal(1, bill.Rows.Count)
+                Dim billId As Integer = CInt(bill.Rows(0)("trnasid"))
+                Assert.Equal(20, CInt(bill.Rows(0)("actrnasid")))
+                Assert.Equal(500.0, CDbl(bill.Rows(0)("netamount")))
+                Dim items As DataTable = Rows(YearDb, "SELECT itemcode, pcs, qty, rate, amount FROM btrans WHERE billtransid=" & billId)
+                Assert.Equal(1, items.Rows.Count)
+                Assert.Equal(30, CInt(items.Rows(0)("itemcode")))
+                Assert.Equal(500.0, CDbl(items.Rows(0)("amount")))
+                ' The ledger: the party debited and the sales account credited with the bill amount.
+                Dim ledger As String = "SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=" & billId & " AND menutype=201 ORDER BY actrnasid"
+                Dim posted As DataTable = Rows(YearDb, ledger)
+                Assert.Equal(500.0, Balance(posted, 20))
+                Assert.Equal(-500.0, Balance(posted, 3))
+                f.Close()
+
+                ' Reopened from the menu, the bill is found by the pad's Previous button, its rate
+                ' changed and saved again: the same bill, item row and ledger rows, with the new amount.
+                entry.PerformClick()
+                f = main.MdiChildren.OfType(Of sales.salesfrm).Single()
+                grid = CType(Member(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                CType(Member(f, "btn_Previous"), Button).PerformClick()
+                Assert.Equal(billId, CInt(Val(CType(Member(f, "txt_Bill"), Control).Tag)))
+                Assert.Equal("COTTON", grid.GetDataDisplay(1, "DESC1"))
+                Assert.Equal("ZEN FABRICS", CType(Member(f, "txt_Account"), Control).Text)
+                Type(grid, 1, "RATE", "60")
+                Assert.Equal(600.0, Val(grid.GetDataDisplay(1, "AMOUNT")))
+                CType(Member(f, "btn_Save"), Button).PerformClick()
+                bill = Rows(YearDb, "SELECT trnasid, netamount FROM billmaster WHERE menutype=201")
+                Assert.Equal(1, bill.Rows.Count)
+                Assert.Equal(600.0, CDbl(bill.Rows(0)("netamount")))
+                items = Rows(YearDb, "SELECT amount FROM btrans WHERE billtransid=" & billId)
+                Assert.Equal(1, items.Rows.Count)
+                Assert.Equal(600.0, CDbl(items.Rows(0)("amount")))
+                posted = Rows(YearDb, ledger)
+                Assert.Equal(600.0, Balance(posted, 20))
+                Assert.Equal(-600.0, Balance(posted, 3))
+                ' The item has no stock yet: the pad warns and goes on. The print dialog that follows a new
+                ' bill cannot be built (082 printddialogfrm: its image list has no images), which the
+                ' pad reports and goes on.
+                Assert.True(shown.All(Function(b) b.Contains("There is no stock.") OrElse b.Contains("PrintCall")), String.Join(" | ", shown))
+            End Using
+        Finally
+            CloseCompany(oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+End Class
