@@ -7,7 +7,7 @@ Imports Xunit
 ''' <summary>
 ''' Menu entries of the main window (105 MDI_frm_Main) with an agency company open: the entries
 ''' joined to their jobs open their windows, and Voucher to Voucher Print (DOS) shows its window
-''' only when menumaster holds a module.
+''' only when menumaster holds a module; a Production entry of short-entry kind 8 opens the PP fabric window.
 ''' </summary>
 Public Class MainWindowMenuTests
 
@@ -104,6 +104,19 @@ Public Class MainWindowMenuTests
                         main.ttsm_vv_print.PerformClick()
                         Application.DoEvents()
                         Assert.Contains("frmPrintCall", OpenedNames())
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProductionEntryWithShortEntry8OpensThePPFabricWindow()
+        WithCompany(Sub(main, shown)
+                        Exec(YearDb, "INSERT INTO menumaster (trnasid, menudesc, menutype, menu_for, showasmenu, taka_wise, designwise, catlgorder, ewaygen, mtype, parantmenu, shortentry, trans_type) VALUES " &
+                             "(1,'PRODUCTION',9101,'I','1','0','0','0','0','0','Production','8','INWARD');")
+                        main.AddMenuMaster_Inventories_MenuDropDown()
+                        main.tsm_inv_Production.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&Production").PerformClick()
+                        Application.DoEvents()
+                        Assert.Contains("ppfab_production", OpenedNames())
+                        Assert.Empty(shown)
                     End Sub)
     End Sub
 
