@@ -1,11 +1,12 @@
 Imports MySql.Data.MySqlClient
 
 ''' <summary>
-''' Reads and writes the program's configuration tags in the year database's config table, one row
-''' per tag and company: module, tagid, tagname, tagvalue, tagcaption, coid. Tags and modules come
-''' from GARRETRA.Common.Enumerations (ConfigTags, SASMODULES), which this part cannot name, so
-''' they are taken as Object: a tag is keyed by its number (an enum member or a plain number, as
-''' the callers pass either) and a module by its name.
+''' Reads and writes the program's configuration tags in defaultsas.config (behind the server's
+''' database prefix), where the configuration windows keep them, whatever database the caller's
+''' connection is on; one row per tag and company: module, tagid, tagname, tagvalue, tagcaption,
+''' coid. Tags and modules come from GARRETRA.Common.Enumerations (ConfigTags, SASMODULES),
+''' which this part cannot name, so they are taken as Object: a tag is keyed by its number (an
+''' enum member or a plain number, as the callers pass either) and a module by its name.
 ''' </summary>
 Public Class ConfigReader : Inherits ObjectDisposeClass
 
@@ -16,12 +17,21 @@ Public Class ConfigReader : Inherits ObjectDisposeClass
     Public Const DEFAULT_VALUE As String = "0"
 
     ''' <summary>
+    ''' The config table qualified with its schema, the server's database prefix plus defaultsas.
+    ''' </summary>
+    Public Shared Function ConfigTable() As String
+        Using srv As New serverconfigurationreader
+            Return srv.GetDBPrefix.Trim & "defaultsas.config"
+        End Using
+    End Function
+
+    ''' <summary>
     ''' The stored value of the tag for the company, or DEFAULT_VALUE when none is stored.
     ''' </summary>
     Public Function GetTagValue(ByVal pTag As Object, ByVal pConn As MySqlConnection, Optional ByVal pCompanyID As Integer = 0) As String
         Dim result As String = DEFAULT_VALUE
         Try
-            Using cmd As New MySqlCommand("SELECT tagvalue FROM config WHERE (tagid = @tagid) AND (coid = @coid);", pConn)
+            Using cmd As New MySqlCommand("SELECT tagvalue FROM " & ConfigTable() & " WHERE (tagid = @tagid) AND (coid = @coid);", pConn)
                 cmd.Parameters.AddWithValue("@tagid", Convert.ToInt32(pTag))
                 cmd.Parameters.AddWithValue("@coid", pCompanyID)
                 Dim value As Object = cmd.ExecuteScalar()
@@ -47,8 +57,8 @@ Public Class ConfigReader : Inherits ObjectDisposeClass
                               ByVal pConn As MySqlConnection, Optional ByVal pCompanyID As Integer = 0) As Boolean
         Dim saved As Boolean = False
         Try
-            Using cmd As New MySqlCommand("DELETE FROM config WHERE (tagid = @tagid) AND (coid = @coid);" & _
-                                          "INSERT INTO config (module, tagid, tagname, tagvalue, tagcaption, coid) " & _
+            Using cmd As New MySqlCommand("DELETE FROM " & ConfigTable() & " WHERE (tagid = @tagid) AND (coid = @coid);" & _
+                                          "INSERT INTO " & ConfigTable() & " (module, tagid, tagname, tagvalue, tagcaption, coid) " & _
                                           "VALUES (@module, @tagid, @tagname, @tagvalue, @tagcaption, @coid);", pConn)
                 cmd.Parameters.AddWithValue("@module", pModule.ToString)
                 cmd.Parameters.AddWithValue("@tagid", Convert.ToInt32(pTag))
@@ -71,7 +81,7 @@ Public Class ConfigReader : Inherits ObjectDisposeClass
     ''' </summary>
     Public Function IsConfigurationExists(ByVal pModule As Object, ByVal pConn As MySqlConnection, Optional ByVal pCompanyID As Integer = 0) As Boolean
         Dim moduleName As String = pModule.ToString
-        Dim sql As String = "SELECT COUNT(*) FROM config WHERE (coid = @coid)"
+        Dim sql As String = "SELECT COUNT(*) FROM " & ConfigTable() & " WHERE (coid = @coid)"
         If moduleName.ToUpper <> "NONE" Then sql &= " AND (module = @module)"
         Dim exists As Boolean = False
         Try

@@ -72,7 +72,7 @@ Public Class Server : Inherits ServerDispose
                     .Add("user", SVR.GetUser)
                     ' The configuration stores the password encrypted. It is decrypted only here,
                     ' while the connection string is built.
-                    .Add("password", tSecure.Decrypt(SVR.GetKey, "<DECRYPTION_KEY>"))
+                    .Add("password", tSecure.Decrypt(SVR.GetKey, "DECRYPTION_KEY_PLACEHOLDER"))
                     .Add("port", SVR.GetPort)
                     .Add("database", _DATABASENAME.Trim)
                     ' With pooling off, Close ends the server session instead of returning it to a
@@ -224,15 +224,20 @@ Public Class Server : Inherits ServerDispose
                 End While
             End Using
             resp = IO.Directory.Exists(baseDir)
-            Dim Services() As ServiceController = ServiceController.GetServices
-            For Each servicetoCheck As ServiceController In Services
-                ' A matching service sets True even when the directory is missing. If the query
-                ' throws, the result is False even when the service exists.
-                If servicetoCheck.ServiceName.ToUpper = "SASERVER" Then
-                    resp = True
-                    Exit For
-                End If
-            Next
+            Try
+                Dim Services() As ServiceController = ServiceController.GetServices
+                For Each servicetoCheck As ServiceController In Services
+                    ' A matching service sets True even when the directory is missing. If the query
+                    ' throws otherwise, the result is False even when the service exists.
+                    If servicetoCheck.ServiceName.ToUpper = "SASERVER" Then
+                        resp = True
+                        Exit For
+                    End If
+                Next
+            Catch ex As NotImplementedException
+                ' Mono has no service list (GetServices is not implemented): there is no SASERVER
+                ' service to find, and the basedir alone decides.
+            End Try
         Catch ex As Exception
             resp = False
         Finally

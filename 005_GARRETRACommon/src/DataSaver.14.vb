@@ -93,8 +93,8 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
                         retval = "'0'"
                     Case "DAT" 'Date
                         retval = "'" & Date.Parse("26/05/1979").ToString("yyyy/MM/dd") & "'"
-                    Case Else 'String
-                        retval = "'" & row(0)("coldefault").ToString & "'"
+                    Case Else 'String (MariaDB gives a text default in quotes and no default as NULL, MySQL neither)
+                        retval = "'" & If(row(0)("coldefault").ToString = "NULL", "", row(0)("coldefault").ToString.Trim("'"c)) & "'"
                 End Select
             End If
         Catch ex As Exception

@@ -52,13 +52,32 @@ Partial Public Class comfunc
     ''' The menu types (menumaster.menutype) of the companies pCompanyIDs (a comma list; all when
     ''' empty) whose books are sales (RECEIVABLE: trans_type OUTWARD) or purchases (PAYABLE: INWARD),
     ''' comma separated, with pCondition added to the WHERE; "0" when there are none, so that an
-    ''' IN (...) stays valid.
+    ''' IN (...) stays valid. The previous-year kinds of the year-end import (103 xtraimport_pending)
+    ''' name the previous year's database in pCondition and give the menus there of the documents
+    ''' that the import carries: stock 5200-5299 and 8200-8299, orders 200001-200099, sale and
+    ''' inward challans 2201-2299; it carries no outstanding (CashBank) documents; "" when none.
     ''' </summary>
     Public Function GetMenusTypes(ByVal pFor As Enumerations.MenuTypeFor, ByVal pCompanyIDs As Object, ByVal mySqlConn As MySqlConnection,
                                   ByVal pCondition As String) As String
         Dim types As New List(Of String)
+        Dim prevYear As String = ""
+        Select Case pFor
+            Case Enumerations.MenuTypeFor.CashBankFromPrevYear : Return ""
+            Case Enumerations.MenuTypeFor.StockFromPrevYear : prevYear = "(menutype BETWEEN 5200 AND 5299) OR (menutype BETWEEN 8200 AND 8299)"
+            Case Enumerations.MenuTypeFor.OrderFromPrevYear : prevYear = "(menutype BETWEEN 200001 AND 200099)"
+            Case Enumerations.MenuTypeFor.SaleChallanFromPrevYear, Enumerations.MenuTypeFor.InwardChallanFromPrevYear : prevYear = "(menutype BETWEEN 2201 AND 2299)"
+        End Select
         Try
             Using cmd As New MySqlCommand("", mySqlConn)
+                If prevYear.Length > 0 Then
+                    cmd.CommandText = "SELECT DISTINCT menutype FROM `" & ("" & pCondition).Replace("`", "``") & "`.menumaster WHERE (" & prevYear & ") ORDER BY menutype;"
+                    Using rd As MySqlDataReader = cmd.ExecuteReader()
+                        While rd.Read()
+                            types.Add(Convert.ToString(rd(0)))
+                        End While
+                    End Using
+                    Return String.Join(",", types)
+                End If
                 Dim sql As String = "SELECT DISTINCT menutype FROM menumaster WHERE (trans_type=@tr)"
                 cmd.Parameters.AddWithValue("@tr", If(pFor = Enumerations.MenuTypeFor.PAYABLE, "INWARD", "OUTWARD"))
                 Dim names As New List(Of String)

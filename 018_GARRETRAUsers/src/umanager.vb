@@ -502,12 +502,12 @@ Partial Public Class umanager
             With itm
                 Try
                     If dRow("uloggedin").ToString = "1" Then
-                        .Appearance.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\images\apps\uline.png")
+                        .Appearance.Image = Image.FromFile(Path.Combine(My.Application.Info.DirectoryPath, "images", "apps", "uline.png"))
                     Else
-                        .Appearance.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\images\users\" & dRow("uimage").ToString)
+                        .Appearance.Image = Image.FromFile(Path.Combine(My.Application.Info.DirectoryPath, "images", "users", dRow("uimage").ToString))
                     End If
                 Catch ex As Exception
-                    .Appearance.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\images\users\default.ico")
+                    .Appearance.Image = Image.FromFile(Path.Combine(My.Application.Info.DirectoryPath, "images", "users", "default.ico"))
                 End Try
                 .Value = dRow("uname")
                 .Tag = Val(dRow("uid"))
@@ -701,9 +701,9 @@ Partial Public Class umanager
 
                 End Select
                 Try
-                    Me.pic_user.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\images\users\" & dr("uimage").ToString)
+                    Me.pic_user.Image = Image.FromFile(Path.Combine(My.Application.Info.DirectoryPath, "images", "users", dr("uimage").ToString))
                 Catch ex As Exception
-                    Me.pic_user.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\images\users\default.ico")
+                    Me.pic_user.Image = Image.FromFile(Path.Combine(My.Application.Info.DirectoryPath, "images", "users", "default.ico"))
                 End Try
                 LoadUserPrivileges(userid)
             Next
@@ -1113,7 +1113,7 @@ Partial Public Class umanager
                 rb_admin.Checked = True
                 ResetPrivileges()
                 pic_user.Image = Nothing
-                pic_user.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\images\users\default.ico")
+                pic_user.Image = Image.FromFile(Path.Combine(My.Application.Info.DirectoryPath, "images", "users", "default.ico"))
                 btn_add.Text = "&Cancel [Ctrl+N]"
                 lbl_user.Text = "New User"
                 lbl_usertype.Text = ""

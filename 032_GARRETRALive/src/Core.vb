@@ -16,7 +16,7 @@ Public Class Core
         With dbConnBuildr
             .Add("server", cnfgReader.GetServer)
             .Add("user", cnfgReader.GetUser)
-            .Add("password", algsecurity.Decrypt(cnfgReader.GetKey, "<APP_SECRET_KEY>"))
+            .Add("password", algsecurity.Decrypt(cnfgReader.GetKey, "DECRYPTION_KEY_PLACEHOLDER"))
             .Add("port", cnfgReader.GetPort)
             .Add("database", databaseName.Trim)
             ' With pooling off, every Open creates its own server session, and Close really ends

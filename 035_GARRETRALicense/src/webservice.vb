@@ -11,6 +11,22 @@ Imports System.Management
 
 Public Class WebService
 
+#Region "service address"
+
+    ''' <summary>
+    ''' The appSettings key GSTServicesUrl (scheme, host and port, e.g. http://127.0.0.1:8077): when
+    ''' given, every service call goes to that address with its own path and query; empty or missing
+    ''' leaves the addresses as written.
+    ''' </summary>
+    Public Shared ServicesUrl As String = System.Configuration.ConfigurationManager.AppSettings("GSTServicesUrl")
+
+    Private Function ServiceUrl(ByVal url As String) As String
+        If String.IsNullOrEmpty(ServicesUrl) Then Return url
+        Return ServicesUrl.TrimEnd("/"c) & New Uri(url).PathAndQuery
+    End Function
+
+#End Region
+
 #Region "webservice usage function"
 
     Public Function GetData(ByVal sql As String, ByVal mysqlconn As Global.MySql.Data.MySqlClient.MySqlConnection) As DataTable
@@ -442,6 +458,17 @@ Public Class WebService
 
     Public Function IsInternetConnected() As Boolean
         IsInternetConnected = False
+        ' With GSTServicesUrl given, the services are reached at that address: it is what must answer.
+        If Not String.IsNullOrEmpty(ServicesUrl) Then
+            Try
+                Using client As New WebClient()
+                    client.DownloadString(ServicesUrl)
+                End Using
+                Return True
+            Catch ex As Exception
+                Return False
+            End Try
+        End If
         Dim cls As New comfunc
         IsInternetConnected = cls.IsInternetConnected
         cls = Nothing
@@ -495,7 +522,7 @@ Public Class WebService
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
                 data = Encoding.UTF8.GetBytes(post_params)
 
-                httpWReqAdmin = WebRequest.Create(url)
+                httpWReqAdmin = WebRequest.Create(ServiceUrl(url))
                 httpWReqAdmin.Method = "POST"
                 httpWReqAdmin.ContentType = "application/json"
                 httpWReqAdmin.ContentLength = data.Length
@@ -539,7 +566,7 @@ Public Class WebService
             If IsInternetConnected() Then
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
 
-                httpWReqAdmin = WebRequest.Create(url)
+                httpWReqAdmin = WebRequest.Create(ServiceUrl(url))
                 httpWReqAdmin.Method = "GET"
                 httpWReqAdmin.ContentType = "application/json"
                 httpWReqAdmin.Headers.Add("Authorization", "Bearer " & accessToken)
@@ -620,7 +647,7 @@ Public Class WebService
                 System.Net.ServicePointManager.Expect100Continue = True
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
                 data = Encoding.UTF8.GetBytes(post_params)
-                httpWReqAdmin = WebRequest.Create(url)
+                httpWReqAdmin = WebRequest.Create(ServiceUrl(url))
                 httpWReqAdmin.Method = "POST"
                 httpWReqAdmin.ContentType = "application/json"
                 httpWReqAdmin.UseDefaultCredentials = True
@@ -785,7 +812,7 @@ Public Class WebService
                 System.Net.ServicePointManager.Expect100Continue = True
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
                 data = Encoding.UTF8.GetBytes(post_params)
-                httpWReqAdmin = WebRequest.Create(url)
+                httpWReqAdmin = WebRequest.Create(ServiceUrl(url))
                 httpWReqAdmin.Method = "POST"
                 httpWReqAdmin.ContentType = "application/json"
                 httpWReqAdmin.UseDefaultCredentials = True
@@ -839,7 +866,7 @@ Public Class WebService
             System.Net.ServicePointManager.Expect100Continue = True
             System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
             data = Encoding.UTF8.GetBytes(post_params)
-            httpWReqAdmin = WebRequest.Create(url)
+            httpWReqAdmin = WebRequest.Create(ServiceUrl(url))
             httpWReqAdmin.Method = "POST"
             httpWReqAdmin.ContentType = "application/json"
             httpWReqAdmin.UseDefaultCredentials = True

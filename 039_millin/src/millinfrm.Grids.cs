@@ -294,6 +294,9 @@ namespace millin
                 AddHiddenEntryColumn("OUT_BILL_ID", "OUT_BILL_ID", null, "0", null);
                 AddHiddenEntryColumn("CONPCS", "CONPCS", null, "0", null);
                 AddHiddenEntryColumn("CONQTY", "CONQTY", null, "0", null);
+                AddHiddenEntryColumn("lotno", "LOTNO", typeof(string), "", null);
+                AddHiddenEntryColumn("SHORT", "SHORT", null, "0", null);
+                AddHiddenEntryColumn("SHRT_PER", "SHRT_PER", null, "0", null);
                 // The item editor is attached to desc1 unless the template made it non-editable.
                 if (SearchColumns("desc1") && flx_Entry.Cols["desc1"].Style.BackColor != _bckColor)
                     flx_Entry.Cols["desc1"].Editor = txt_GrdEditor;

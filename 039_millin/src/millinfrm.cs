@@ -255,7 +255,7 @@ namespace millin
                 {
                     ac = new accountLister.listerfrm();
                     bool ret1 = false;
-                    accTable = ac.LoadLister(this.MdiParent, accountLister.listerfrm.ListerEnum.Accounts, txt_Account.Text, "0", _CompanyID, conn, 0, Conversions.ToString(Conversion.Val(RuntimeHelpers.GetObjectValue(txt_MainAc.Tag))), accountLister.listerfrm.BillEnum.NONE, "", accountLister.listerfrm.BillStatEnum.All, ret1, false, "", true, true, false);
+                    accTable = ac.LoadLister(this.MdiParent, accountLister.listerfrm.ListerEnum.Accounts, txt_Account.Text, "0", _CompanyID, conn, 0, Conversions.ToString(Conversion.Val(RuntimeHelpers.GetObjectValue(txt_MainAc.Tag))), accountLister.listerfrm.BillEnum.NONE, "", accountLister.listerfrm.BillStatEnum.All, ret1, false, "", false, true, false);
                     if (accTable.Rows.Count > 0)
                     {
                         txt_Account.Tag = accTable.Rows[0]["TrnasID"];
@@ -314,7 +314,7 @@ namespace millin
                 {
                     ac = new accountLister.listerfrm();
                     bool ret1 = false;
-                    accTable = ac.LoadLister(this.MdiParent, accountLister.listerfrm.ListerEnum.Accounts, TXT_REF_AC.Text, "0", _CompanyID, conn, 0, Conversions.ToString(Conversion.Val(RuntimeHelpers.GetObjectValue(TXT_REF_AC.Tag))), accountLister.listerfrm.BillEnum.NONE, "", accountLister.listerfrm.BillStatEnum.All, ret1, false, "", true, true, false);
+                    accTable = ac.LoadLister(this.MdiParent, accountLister.listerfrm.ListerEnum.Accounts, TXT_REF_AC.Text, "0", _CompanyID, conn, 0, Conversions.ToString(Conversion.Val(RuntimeHelpers.GetObjectValue(TXT_REF_AC.Tag))), accountLister.listerfrm.BillEnum.NONE, "", accountLister.listerfrm.BillStatEnum.All, ret1, false, "", false, true, false);
                     if (accTable.Rows.Count > 0)
                     {
                         TXT_REF_AC.Tag = accTable.Rows[0]["TrnasID"];
@@ -360,7 +360,7 @@ namespace millin
                     // The main account lookup passes the party account's Tag, while the party
                     // lookup passes the main account's Tag. Each lookup is filtered by the other
                     // account.
-                    accTable = ac.LoadLister(this.MdiParent, accountLister.listerfrm.ListerEnum.Accounts, txt_MainAc.Text, "0", _CompanyID, conn, 0, Conversions.ToString(Conversion.Val(RuntimeHelpers.GetObjectValue(txt_Account.Tag))), accountLister.listerfrm.BillEnum.NONE, "", accountLister.listerfrm.BillStatEnum.All, ret1, false, "", true, true, false);
+                    accTable = ac.LoadLister(this.MdiParent, accountLister.listerfrm.ListerEnum.Accounts, txt_MainAc.Text, "0", _CompanyID, conn, 0, Conversions.ToString(Conversion.Val(RuntimeHelpers.GetObjectValue(txt_Account.Tag))), accountLister.listerfrm.BillEnum.NONE, "", accountLister.listerfrm.BillStatEnum.All, ret1, false, "", false, true, false);
                     if (accTable.Rows.Count > 0)
                     {
                         txt_MainAc.Tag = accTable.Rows[0]["TrnasID"];

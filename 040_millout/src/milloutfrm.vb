@@ -125,8 +125,9 @@ Public Class milloutfrm
         ShowTotals()
     End Sub
 
-    ''' <summary>The checked takas of the list.</summary>
+    ''' <summary>The checked takas of the list, the row being ticked included.</summary>
     Private Function SelectedTakas() As DataRow()
+        Me.BindingContext(grd_takas.DataSource).EndCurrentEdit()
         Return CType(grd_takas.DataSource, DataTable).Select("sel=true")
     End Function
 

@@ -72,7 +72,7 @@ Partial Public Class SaleChallanForm
                 .Parameters.AddWithValue("pRemarks", Mid(flx_Misc_Defalt.Item(5, 1), 1, 499).Trim)
                 .Parameters.AddWithValue("pNetAmount", NET_AMOUNT)
                 .Parameters.AddWithValue("pActualNetAmount", ACTUAL_NET_AMOUNT)
-                .Parameters.AddWithValue("pOrderNo", txt_pslipno.Text.ToUpper.Trim)
+                .Parameters.AddWithValue("pOrderNo", Val(txt_pslipno.Text))
                 .Parameters.AddWithValue("pOrderDate", ORDER_DT.ToString("yyyy/MM/dd"))
                 .Parameters.AddWithValue("pRecPayAmount", 0)
                 .Parameters.AddWithValue("pUserID", _UserID)

@@ -217,6 +217,8 @@ Partial Public Class SaleChallanForm
             ' Replaces the "dd/MM/yyyy" date set in CommonSettings with the machine culture's date
             ' string.
             txtmsk_Date.Text = Now().Date.ToString
+            ' The LR date defaults to the challan date (the misc grid was built before it was set).
+            flx_Misc.Item(0, 3) = txtmsk_Date.Text
             txt_MainAc.Text = _mnuAccountName
             txt_MainAc.Tag = _mnuMasterAcID
             ShowCurrentBalances(_mnuMasterAcID, False)

@@ -574,4 +574,312 @@ Partial Public Class SaleChallanForm
 
 #End Region
 
+    ''' <summary>
+    ''' The party account box, as the reference account box: its first letter opens the account
+    ''' list (leaving out the sale account); Tag holds the picked account's TrnasID, 0 when the box
+    ''' is emptied or nothing is picked. A new challan takes the account's TDS rate and days.
+    ''' </summary>
+    Private Sub txt_Account_TextChanged(sender As Object, e As EventArgs) Handles txt_Account.TextChanged
+        Dim dtbl As New DataTable
+        Try
+            If txt_Account.Text.Length = 0 Then
+                txt_Account.Tag = 0
+            ElseIf txt_Account.Text.Length = 1 Then
+                Dim objListerfrm As New accountLister.listerfrm
+                dtbl = objListerfrm.LoadLister(Me.MdiParent, 0, txt_Account.Text, "0", _CompanyID, conn, 0, Val(txt_MainAc.Tag), 0, "", 0, False)
+                If dtbl.Rows.Count > 0 Then
+                    txt_Account.Tag = dtbl.Rows(0).Item("TrnasID")
+                    txt_Account.Text = dtbl.Rows(0).Item("Account")
+                    If Not EditMode Then
+                        _TDSPercentage = Val(dtbl.Rows(0).Item("TDSPER").ToString)
+                        _SDays = Int(Val(dtbl.Rows(0).Item("SDAYS").ToString))
+                    End If
+                    If txt_VucherNo.ReadOnly Then txt_Bill.Focus() Else txt_VucherNo.Focus()
+                Else
+                    txt_Account.Tag = 0
+                End If
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message, , "FireLister : Party")
+        Finally
+            dtbl.Dispose()
+        End Try
+    End Sub
+
+#Region "    Save    "
+
+    ''' <summary>
+    ''' Saves the challan: a new one (no bill id in txt_Bill.Tag) gets its bill master row, an opened
+    ''' one has its row updated; then its item lines (ctrans) and add/less rows are written anew,
+    ''' with the item-wise tax rows when the pad asks for them. A challan needs a party and at least
+    ''' one item row. The screen is then made ready for the next challan.
+    ''' </summary>
+    Private Sub btn_Save_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Save.Click
+        Dim isNew As Boolean = Val(txt_Bill.Tag) <= 0
+        Dim billID As Integer = 0
+        Try
+            If Val(txt_Account.Tag) <= 0 Then
+                ErrProvdr.SetError(txt_Account, "Party account should be provided.")
+                txt_Account.Focus()
+                Exit Sub
+            End If
+            If SumOfItemRows("itemcode") = 0 Then
+                MessageBox.Show("Invalid entries found. Check the entries, including Item details.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+            Me.Cursor = Cursors.WaitCursor
+            btn_Save.Enabled = False : btn_Close.Enabled = False
+            CalculateNETAmount(True)
+            If isNew Then
+                billID = SaveInBillMaster(CInt(Val(txt_Account.Tag)), _mnuMasterAcID)
+                If billID <= 0 Then
+                    Exceptions("Could not Save Bill Master Transactions.", "SaveInBillMaster")
+                    Exit Sub
+                End If
+                txt_Bill.Tag = billID
+            Else
+                billID = CInt(txt_Bill.Tag)
+                If Not UpdateBillMaster(billID) Then
+                    Exceptions("Could not update Bill Master.", "UpdateBillMaster")
+                    Exit Sub
+                End If
+            End If
+            ShowProcess(True, If(isNew, "Saving. Please wait..", "Updating. Please wait.."))
+            If Not SaveBillTransactions(billID) Then
+                Exceptions("Could not Save Bill Transactions.", "SaveBillTransactions")
+                Exit Sub
+            End If
+            If Not SaveBillAddLessTransactions(billID) Then
+                Exceptions("Could not Save Add/Less Transactions.", "SaveBillAddLessTransactions")
+                Exit Sub
+            End If
+            If ITEMWISE_VAT Then
+                VATSummery()
+                If ITEMWISE_VAT_POSTING Then SaveItemwise_AL(billID)
+            End If
+            Services.ReleaseVoucherReservation(CInt(Val(Me.Tag)), _DSerial, conn)
+            Services.ReleaseEditModeReserveations(CInt(Val(Me.Tag)), _DSerial, _mnuType, conn)
+            PrepareToNewBill()
+        Catch ex As Exception
+            Exceptions(ex.Message, "Save/UpdateCLK")
+        Finally
+            btn_Save.Enabled = True : btn_Close.Enabled = True
+            ShowProcess(False, "")
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    ''' <summary>Sends the challan header to Update_Bill_Master from the fields SaveInBillMaster reads.</summary>
+    Private Function UpdateBillMaster(ByVal BillMasterTransID As Integer) As Boolean
+        Try
+            Using cmd As New MySqlCommand("Update_Bill_Master", conn)
+                cmd.CommandType = CommandType.StoredProcedure
+                cmd.CommandTimeout = conn.ConnectionTimeout
+                _BrokerCode = Val(flx_Misc_Defalt.Rows(0).UserData)
+                With cmd.Parameters
+                    .AddWithValue("pTrnasID", BillMasterTransID)
+                    .AddWithValue("pVoucherNo", txt_VucherNo.Text)
+                    .AddWithValue("pAcTrnasID", Val(txt_Account.Tag))
+                    .AddWithValue("pBill", txt_Bill.Text.Trim.ToUpper)
+                    .AddWithValue("pChalln", "SORDER")
+                    .AddWithValue("pBillDate", Format(Date.Parse(txtmsk_Date.Text), "yyyy/MM/dd"))
+                    .AddWithValue("pBrokerCode", _BrokerCode)
+                    .AddWithValue("pTranportrCode", Services.GetTransporterID(flx_Misc.Item(0, 7), conn))
+                    .AddWithValue("pHasteCode", GetHateCode(flx_Misc_Defalt.GetDataDisplay(1, 1)))
+                    .AddWithValue("pLRNumber", Mid(flx_Misc.Item(0, 1), 1, 20))
+                    .AddWithValue("pLRDate", Format(flx_Misc.Item(0, 3), "yyyy/MM/dd"))
+                    .AddWithValue("pCaseNo", Mid(flx_Misc.Item(0, 5), 1, 20))
+                    .AddWithValue("pNoOfCases", Mid(flx_Misc.Item(1, 5), 1, 10))
+                    .AddWithValue("pWeight", Mid(flx_Misc.Item(1, 1), 1, 10))
+                    .AddWithValue("pFreight", Mid(flx_Misc.Item(1, 3), 1, 10))
+                    .AddWithValue("pDhara", Mid(flx_Misc_Defalt.Item(2, 1), 1, 10))
+                    .AddWithValue("pPayDays", flx_Misc_Defalt.Item(3, 1))
+                    .AddWithValue("pRemarks", Mid(flx_Misc_Defalt.Item(5, 1), 1, 499).Trim)
+                    .AddWithValue("pNetAmount", NET_AMOUNT)
+                    .AddWithValue("pActualNetAmount", ACTUAL_NET_AMOUNT)
+                    .AddWithValue("pOrderNo", Val(txt_pslipno.Text))
+                    .AddWithValue("pOrderDate", ORDER_DT.ToString("yyyy/MM/dd"))
+                    .AddWithValue("pUpdatedUser", _UserID)
+                    .AddWithValue("pUpdatedOn", Format(Now.Date, "yyyy/MM/dd"))
+                    .AddWithValue("pmnuAcTransID", _mnuMasterAcID)
+                    .AddWithValue("pGCODE", Services.GetAccountPartyGroupID(CInt(Val(txt_Account.Tag)), conn))
+                    .AddWithValue("pEPTID", _EPTemplateID)
+                    .AddWithValue("pGAmt", GetGrossAmt())
+                    .AddWithValue("pDelivery", Val(flx_Misc_Defalt.Rows(4).UserData))
+                    .AddWithValue("pDestination", Mid(IIf(IsDBNull(flx_Misc(1, 7)), "", flx_Misc(1, 7)), 1, 50).Trim.ToUpper)
+                    .AddWithValue("pduedate", Format(DateAdd(DateInterval.Day, Val(flx_Misc_Defalt(3, 1)), Date.Parse(txtmsk_Date.Text).Date), "yyyy/MM/dd"))
+                    .AddWithValue("pbillno", GetNumeralBillNo())
+                    .AddWithValue("pchecker", txt_pslipno.Text.Trim)
+                    .AddWithValue("pchdt", Format(Date.Parse(txtmsk_Date.Text), "yyyy/MM/dd"))
+                    .AddWithValue("pcheckdt", Format(Date.Parse(txtmsk_Date.Text), "yyyy/MM/dd"))
+                    .AddWithValue("pgodown", cmb_team.Text.ToUpper)
+                    .AddWithValue("plotno", cmb_team.Text.ToUpper)
+                    .AddWithValue("pterms", "ND")
+                    .AddWithValue("ptot_pcs", GetTotalPcs())
+                    .AddWithValue("ptot_qty", GetTotalQty())
+                    .AddWithValue("pEXCNG_AMT", 0)
+                    .AddWithValue("pEXCNG_RATE", 0)
+                    .AddWithValue("pTAX_TYPE", pTAX_TYPE)
+                    .AddWithValue("pINV_TYPE", pINV_TYPE)
+                    .AddWithValue("pact_recamt", NET_AMOUNT)
+                End With
+                cmd.ExecuteNonQuery()
+            End Using
+            Return True
+        Catch ex As Exception
+            Exceptions(ex.Message, "UpdateBillMaster")
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Writes the challan's item lines anew into ctrans (where LoadBillTransactions reads them):
+    ''' one Insert_ctrans per grid row with an item code, each ctrans column taking the bill's own
+    ''' value (line id "bill.row", bill, company, menu, serial, date, party), else the grid column
+    ''' of its name, else an empty value of its type.
+    ''' </summary>
+    Private Function SaveBillTransactions(ByVal NewBillMasterTransID As Integer) As Boolean
+        Try
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_challan, NewBillMasterTransID, _CompanyID, conn, 0)
+            Dim cols As DataTable = Services.GetSchema("ctrans", Services.GetConnectedDatabaseName, conn).Tables(0)
+            Dim numeric() As String = {"int", "decimal", "double", "float", "tinyint", "smallint", "bigint"}
+            Using cmd As New MySqlCommand("Insert_ctrans", conn)
+                cmd.CommandType = CommandType.StoredProcedure
+                cmd.CommandTimeout = conn.ConnectionTimeout
+                Dim srNo As Integer = 0
+                For r As Integer = 1 To flx_Entry.Rows.Count - 1
+                    If Val(flx_Entry.GetDataDisplay(r, "itemcode")) <= 0 Then Continue For
+                    srNo += 1
+                    cmd.Parameters.Clear()
+                    For Each c As DataRow In cols.Rows
+                        Dim colName As String = c("ColName").ToString.ToUpper
+                        Dim gridCol As Integer = FindColumn(colName)
+                        Dim v As Object
+                        Select Case colName
+                            Case "TRNASID" : v = Format(NewBillMasterTransID, "000000000000") & "." & Format(srNo, "000")
+                            Case "BILLTRANSID" : v = NewBillMasterTransID
+                            Case "COMPANYID" : v = _CompanyID
+                            Case "MENU_TYPE" : v = _mnuType
+                            Case "SRNO" : v = srNo
+                            Case "BILLDT" : v = Format(Date.Parse(txtmsk_Date.Text), "yyyy/MM/dd")
+                            Case "PARTY_ID" : v = Val(txt_Account.Tag)
+                            Case "PARTY" : v = txt_Account.Text
+                            Case Else
+                                If gridCol >= 0 AndAlso flx_Entry(r, gridCol) IsNot Nothing AndAlso Not IsDBNull(flx_Entry(r, gridCol)) Then
+                                    v = flx_Entry(r, gridCol)
+                                ElseIf numeric.Contains(c("DataType").ToString.ToLower) Then
+                                    v = 0
+                                Else
+                                    v = ""
+                                End If
+                        End Select
+                        cmd.Parameters.AddWithValue("p" & colName, v)
+                    Next
+                    cmd.ExecuteNonQuery()
+                Next
+            End Using
+            Return True
+        Catch ex As Exception
+            Exceptions(ex.Message, "SaveBillTransactions")
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>Writes the add/less grid's rows (those with an add/less id) anew for the bill.</summary>
+    Private Function SaveBillAddLessTransactions(ByVal NewBillMasterTransID As Integer) As Boolean
+        Try
+            Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.AddLessDescriptions, NewBillMasterTransID, _CompanyID, conn, 0)
+            Using cmd As New MySqlCommand("Insert_bill_add_less_trans", conn)
+                cmd.CommandType = CommandType.StoredProcedure
+                cmd.CommandTimeout = conn.ConnectionTimeout
+                With flx_AddLess
+                    For r As Integer = 1 To .Rows.Count - 1
+                        If Val(.Item(r, flxALCols.TransID)) <= 0 Then Continue For
+                        cmd.Parameters.Clear()
+                        cmd.Parameters.AddWithValue("pTrnasID", Services.GetMaxNo("bill_add_less_trans", "TrnasID", "", conn))
+                        cmd.Parameters.AddWithValue("pBillTransID", NewBillMasterTransID)
+                        cmd.Parameters.AddWithValue("pSrNo", r)
+                        cmd.Parameters.AddWithValue("pDescription", Mid(.GetDataDisplay(r, flxALCols.Description), 1, 35))
+                        cmd.Parameters.AddWithValue("pRateAmount", Val(.Item(r, flxALCols.RateAmount)))
+                        cmd.Parameters.AddWithValue("pOnAmount", Val(.Item(r, flxALCols.OnAmount)))
+                        cmd.Parameters.AddWithValue("pAmount", Val(.Item(r, flxALCols.ALAmount)))
+                        cmd.Parameters.AddWithValue("pRemark", Mid(.GetDataDisplay(r, flxALCols.Remarks), 1, 30))
+                        cmd.Parameters.AddWithValue("pOutPutAmount", Val(.Item(r, flxALCols.OutPut)))
+                        cmd.Parameters.AddWithValue("pALTransID", .Item(r, flxALCols.TransID))
+                        cmd.Parameters.AddWithValue("pACTransID", Val(.Item(r, flxALCols.ACTransID)))
+                        cmd.Parameters.AddWithValue("pExpression", .GetDataDisplay(r, flxALCols.Expression))
+                        cmd.Parameters.AddWithValue("pBehavior", .GetDataDisplay(r, flxALCols.Behavior))
+                        cmd.Parameters.AddWithValue("pCalWithBill", .GetDataDisplay(r, flxALCols.CalWithBill))
+                        cmd.Parameters.AddWithValue("pSourceValue", .GetDataDisplay(r, flxALCols.SourceVal))
+                        cmd.Parameters.AddWithValue("pALOutPut", .GetDataDisplay(r, flxALCols.Kind))
+                        cmd.Parameters.AddWithValue("pCompanyID", _CompanyID)
+                        cmd.Parameters.AddWithValue("pPostInAccount", If(.GetCellCheck(r, flxALCols.PostInAC) = CheckEnum.Checked, "1", "0"))
+                        cmd.Parameters.AddWithValue("pTTYPE", "BILL")
+                        cmd.Parameters.AddWithValue("precpay_id", Val(.GetDataDisplay(r, flxALCols.recpay_id)))
+                        cmd.ExecuteNonQuery()
+                    Next
+                End With
+            End Using
+            Return True
+        Catch ex As Exception
+            Exceptions(ex.Message, "SaveBillAddLessTransactions")
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Clears the screen for a new challan of the same menu: no bill id, one blank item row and
+    ''' add/less row, no party, and a new voucher number reserved.
+    ''' </summary>
+    Private Sub PrepareToNewBill()
+        EditMode = False
+        txt_Bill.Tag = 0
+        txt_Account.Text = ""
+        ErrProvdr.SetError(txt_Account, "")
+        flx_Entry.Rows.Count = 1 : flx_Entry.Rows.Count = 2
+        flx_AddLess.Rows.Count = 1 : flx_AddLess.Rows.Count = 2
+        flx_AddLess.Item(1, flxALCols.recpay_id) = 0
+        SetGrdSrNos(flx_Entry) : SetGrdSrNos(flx_AddLess)
+        EvaluatateFormulaAndTotals(0)
+        CalculateNETAmount(True)
+        btn_Close.Text = "&Close [F9]"
+        AutoGenerations()
+    End Sub
+
+    ''' <summary>Opens the challan of the next lower (Previous) or higher (Next) voucher number of the menu.</summary>
+    Private Sub MoveToBill(ByVal pMove As comfunc.MoveTo)
+        Dim billID As Integer = 0
+        Dim voucher As Integer = _ComnFunc.MoveBetweenVouchers(billID, pMove, txt_VucherNo.Text, _mnuType, _CompanyID, Me.Tag, _DSerial, conn, btn_Previous, btn_Next, Nothing, Nothing)
+        If voucher <= 0 Then Exit Sub
+        txt_VucherNo.Text = voucher.ToString
+        PrepareToLoadExistedBill()
+    End Sub
+
+    Private Sub btn_Previous_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Previous.Click
+        MoveToBill(comfunc.MoveTo.Previous)
+    End Sub
+
+    Private Sub btn_Next_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Next.Click
+        MoveToBill(comfunc.MoveTo.Nextious)
+    End Sub
+
+    Private Sub btn_Close_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Close.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>The keys the buttons name: Ctrl+S save, F9 close, Ctrl+PgDn previous, Ctrl+PgUp next.</summary>
+    Private Sub SaleChallanForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.S AndAlso e.Control Then
+            btn_Save.PerformClick()
+        ElseIf e.KeyCode = Keys.F9 Then
+            btn_Close.PerformClick()
+        ElseIf e.KeyCode = Keys.Next AndAlso e.Control Then
+            btn_Previous.PerformClick()
+        ElseIf e.KeyCode = Keys.Prior AndAlso e.Control Then
+            btn_Next.PerformClick()
+        End If
+    End Sub
+
+#End Region
+
 End Class

@@ -12,7 +12,7 @@ Friend Module ConfigReaderText
     ''' </summary>
     <Extension()>
     Friend Function GetTagText(ByVal pReader As ConfigReader, ByVal pTag As Object, ByVal pModule As Object, ByVal pDefault As String, ByVal pConn As MySqlConnection) As String
-        Using cmd As New MySqlCommand("SELECT tagvalue FROM config WHERE (tagid = @tagid) AND (module = @module) AND (coid = 0);", pConn)
+        Using cmd As New MySqlCommand("SELECT tagvalue FROM " & ConfigReader.ConfigTable() & " WHERE (tagid = @tagid) AND (module = @module) AND (coid = 0);", pConn)
             cmd.Parameters.AddWithValue("@tagid", Convert.ToInt32(pTag))
             cmd.Parameters.AddWithValue("@module", pModule.ToString)
             Dim value As Object = cmd.ExecuteScalar()

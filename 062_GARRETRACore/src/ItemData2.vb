@@ -1,31 +1,25 @@
 ''' <summary>
-''' A combo item pairing an entry pad's name (Text) with its TrnasID (Value); the combo shows the
-''' name.
+''' A combo item pairing an entry pad's name, which the combo shows, with its TrnasID, which Text
+''' gives: the agency configuration keeps Text in CMB_EPT.Tag and saves Val of it as the pad.
 ''' </summary>
 Friend Class ItemData2
 
-    Private s2Text As String = ""
-    Private i2Value As Integer = 0
+    Private s2Name As String = ""
+    Private i2ID As Integer = 0
 
-    Sub New(ByVal Text As String, ByVal Value As Integer)
-        s2Text = Text
-        i2Value = Value
+    Sub New(ByVal Name As String, ByVal ID As Integer)
+        s2Name = Name
+        i2ID = ID
     End Sub
 
     Public ReadOnly Property Text() As String
         Get
-            Return s2Text
-        End Get
-    End Property
-
-    Public ReadOnly Property Value() As Integer
-        Get
-            Return i2Value
+            Return i2ID.ToString
         End Get
     End Property
 
     Public Overrides Function ToString() As String
-        Return s2Text
+        Return s2Name
     End Function
 
 End Class

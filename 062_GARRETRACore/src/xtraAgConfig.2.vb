@@ -127,7 +127,7 @@ Partial Public Class xtraAgConfig
 
     Private Sub CMB_EPT_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CMB_EPT.SelectedIndexChanged
         With CType(CMB_EPT.Properties.Items(CMB_EPT.SelectedIndex), ItemData2)
-            ' Tag keeps the display text of the chosen pad.
+            ' Tag keeps the chosen pad's TrnasID, which SaveTags stores.
             CMB_EPT.Tag = .Text
         End With
     End Sub

@@ -213,7 +213,7 @@ Public Class restorefrm
             ' call the saved file
             myarg = BASE_DIR & "\mysql -h" & Services.GetServer.ToLower & _
                     " -u""" & Services.GetUser & """" & _
-                    " -p""" & Services.Password & """" & _
+                    " --password=""" & Services.Password & """" & _
                     " -P" & Services.GetPort.ToString & _
                     " """ & cmb_dbs.Text & """" & _
                     " < " & pdumpfile
@@ -234,10 +234,13 @@ Public Class restorefrm
 
         Try
             With myProcess
-                .StartInfo.FileName = "cmd.exe"
+                ' No cmd.exe where "/" separates paths (Mono on Linux): /bin/sh runs the line there under
+                ' setsid (no terminal, as cmd.exe has no window), its backslashes read as separators and
+                ' the programs named without ".exe".
+                .StartInfo.FileName = If(IO.Path.DirectorySeparatorChar = "\"c, "cmd.exe", "setsid")
                 ' The "<" redirection in the mysql command is a cmd.exe feature, so the command
                 ' runs through "cmd /c" rather than starting mysql directly.
-                .StartInfo.Arguments = " /c " + arg
+                .StartInfo.Arguments = If(IO.Path.DirectorySeparatorChar = "\"c, " /c " & arg, "-w /bin/sh -c '" & arg.Replace("\", "/").Replace(".exe ", " ").Replace("'", "'\''") & "'")
                 ' CreateNoWindow only takes effect when UseShellExecute is False.
                 .StartInfo.UseShellExecute = False
                 .StartInfo.CreateNoWindow = True

@@ -173,11 +173,14 @@ Public Class updschemaform
 
         Try
             With ProcDumper
-                .StartInfo.FileName = "cmd.exe"
+                ' No cmd.exe where "/" separates paths (Mono on Linux): /bin/sh runs the line there under
+                ' setsid (no terminal, as cmd.exe has no window), its backslashes read as separators and
+                ' the programs named without ".exe".
+                .StartInfo.FileName = If(IO.Path.DirectorySeparatorChar = "\"c, "cmd.exe", "setsid")
                 ' Running through cmd.exe /c is what makes the "<" and ">" redirections in the
                 ' command lines work; Process alone would pass them to the program as plain
                 ' arguments.
-                .StartInfo.Arguments = " /c " & arg
+                .StartInfo.Arguments = If(IO.Path.DirectorySeparatorChar = "\"c, " /c " & arg, "-w /bin/sh -c '" & arg.Replace("\", "/").Replace(".exe ", " ").Replace("'", "'\''") & "'")
                 .StartInfo.UseShellExecute = False
                 .StartInfo.CreateNoWindow = True
                 .StartInfo.RedirectStandardOutput = False
@@ -297,7 +300,7 @@ Public Class updschemaform
             ' The backup holds data only: -t leaves out CREATE TABLE and --no-create-db leaves out
             ' CREATE DATABASE. The schema script can then rebuild the tables and this file refills
             ' them. Because of --databases, the file still carries a USE statement for pDBName.
-            cmd_line = BASE_DIR & "\mysqldump -Q -t --no-create-db  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " -p" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " --databases " & QuoteArg(pDBName) + " > " & QuoteArg(bckfile)
+            cmd_line = BASE_DIR & "\mysqldump -Q -t --no-create-db  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " --password=" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " --databases " & QuoteArg(pDBName) + " > " & QuoteArg(bckfile)
             status = DOSShell(cmd_line)
         Catch ex As Exception
             status = False
@@ -315,13 +318,13 @@ Public Class updschemaform
                 Application.DoEvents()
                 ' -d with --routines gives table definitions plus stored routines, no rows.
                 ' Triggers are skipped.
-                cmd_line = BASE_DIR & "\mysqldump.exe -d --opt --skip-triggers --routines  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " -p" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " > " & QuoteArg(pdumpfile)
+                cmd_line = BASE_DIR & "\mysqldump.exe -d --opt --skip-triggers --routines  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " --password=" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " > " & QuoteArg(pdumpfile)
             Else
                 Label1.Text = "Dumping Database Routines [" & pDBName & "] Please wait.."
                 Application.DoEvents()
                 ' This pass writes only routine definitions: no tables, no database statement, no
                 ' data.
-                cmd_line = BASE_DIR & "\mysqldump.exe --skip-triggers --routines --no-create-info --no-create-db --no-data  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " -p" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " > " & QuoteArg(pdumpfile)
+                cmd_line = BASE_DIR & "\mysqldump.exe --skip-triggers --routines --no-create-info --no-create-db --no-data  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " --password=" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " > " & QuoteArg(pdumpfile)
             End If
             status = DOSShell(cmd_line)
         Catch ex As Exception
@@ -342,7 +345,7 @@ Public Class updschemaform
                 lbl_pro_text.Text = "Updating Database Schema/Structure [" & pDBName & "] Please wait.."
                 Application.DoEvents()
 
-                cmd_line = BASE_DIR & "\mysql.exe  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " -p" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " < " & QuoteArg(txt_sql_file.Text)
+                cmd_line = BASE_DIR & "\mysql.exe  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " --password=" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " < " & QuoteArg(txt_sql_file.Text)
 
                 status = DOSShell(cmd_line)
             Else
@@ -362,7 +365,7 @@ Public Class updschemaform
             Application.DoEvents()
             ' This loads the data-only backup into the tables that the schema script has just
             ' rebuilt.
-            cmd_line = BASE_DIR & "\mysql.exe  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " -p" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " < " & QuoteArg(bckfile)
+            cmd_line = BASE_DIR & "\mysql.exe  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " --password=" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " < " & QuoteArg(bckfile)
 
             status = DOSShell(cmd_line)
         Catch ex As Exception

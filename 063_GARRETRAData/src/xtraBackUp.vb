@@ -291,15 +291,15 @@ ExitMe:
                 XtraMessageBox.Show("Invalid database name: " & dbname, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End If
-            'create temp file
-            barg = "c:\" & dbname & ".btemp"
+            'create temp file (in the temp folder: a drive root such as c:\ is not there on every system)
+            barg = IO.Path.GetTempPath() & dbname & ".btemp"
             LBL_MSG.Text = "Taking backup of " & acyear & ". Please wait..."
             Application.DoEvents()
             ' cmd.exe does the ">" redirect into the temp file. Double quotes are stripped from
             ' server, user and password so none can end its quoted argument early. The password
-            ' must follow -p with no space, or mysqldump prompts for it and the hidden window
-            ' waits.
-            strCmd = "" & _BASE_DIR_PATH & "\mysqldump --opt --skip-triggers --routines  -h""" & _Services.GetServer.ToLower.Replace("""", "") & """ -u""" & _Services.GetUser.Replace("""", "") & """ -p""" & _Services.Password.Replace("""", "") & """ -P" & _Services.GetPort.ToString & " " & dbname & ">" & barg & ""
+            ' goes as --password="...": an empty one after -p would leave -p alone, and mysqldump
+            ' would prompt for it while the hidden window waits.
+            strCmd = "" & _BASE_DIR_PATH & "\mysqldump --opt --skip-triggers --routines  -h""" & _Services.GetServer.ToLower.Replace("""", "") & """ -u""" & _Services.GetUser.Replace("""", "") & """ --password=""" & _Services.Password.Replace("""", "") & """ -P" & _Services.GetPort.ToString & " " & dbname & ">" & barg & ""
             If DOSShell(strCmd) = True Then
                 LBL_MSG.Text = "Copying backed-up file. Please wait.."
                 Application.DoEvents()
@@ -331,8 +331,11 @@ ExitMe:
         Dim procCall As New Process
         Dim proc As New Process
         Try
-            proc.StartInfo.FileName = "cmd.exe"
-            proc.StartInfo.Arguments = " /c " + arg
+            ' No cmd.exe where "/" separates paths (Mono on Linux): /bin/sh runs the line there under
+            ' setsid (no terminal, as cmd.exe has no window), its backslashes read as separators and
+            ' the programs named without ".exe".
+            proc.StartInfo.FileName = If(IO.Path.DirectorySeparatorChar = "\"c, "cmd.exe", "setsid")
+            proc.StartInfo.Arguments = If(IO.Path.DirectorySeparatorChar = "\"c, " /c " & arg, "-w /bin/sh -c '" & arg.Replace("\", "/").Replace(".exe ", " ").Replace("'", "'\''") & "'")
             proc.StartInfo.UseShellExecute = False
             proc.StartInfo.CreateNoWindow = True 'not visible
             proc.StartInfo.RedirectStandardOutput = False

@@ -297,7 +297,7 @@ Partial Public Class frmTakaInward
                     .Item(0, 7) = mList(0).ToUpper
                     flx_Misc_Defalt.Item(1, 1) = mList(1).ToUpper
                     SetTDSPercentage(Val(mList(4)))
-                    _SDays = Int(mList(5))
+                    _SDays = Int(Val(mList(5)))
                     flx_Misc_Defalt.Item(3, 1) = _SDays
 
                     flx_Misc_Defalt.Item(2, 1) = mList(8)

@@ -236,7 +236,7 @@ Partial Public Class xtraProductMst
                 cmdsave.Parameters.AddWithValue("@cut", TXT_CUT.Text)
                 cmdsave.Parameters.AddWithValue("@per", CMB_UNIT.Text)
                 cmdsave.Parameters.AddWithValue("@itcode", TXT_CODE.Text)
-                cmdsave.Parameters.AddWithValue("@pack", TXT_PACK.Text)
+                cmdsave.Parameters.AddWithValue("@pack", Val(TXT_PACK.Text))
                 cmdsave.Parameters.AddWithValue("@batchno", TXT_BATCHNO.Text)
                 cmdsave.Parameters.AddWithValue("@hsncode", TXT_HSN.Text)
                 cmdsave.Parameters.AddWithValue("@stock", IIf(CHK_SHW_STK.Checked = True, "1", "0"))

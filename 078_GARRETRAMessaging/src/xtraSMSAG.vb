@@ -431,7 +431,7 @@ Public Class xtraSMSAG
             _CTRLBIND.SetCityCheckedComboList(CMB_CITY, _CONN)
             _CTRLBIND.SetStateCheckedComboList(CMB_STATE, _CONN, False)
             ini = New IO.FileInfo(iniPath)
-            If ini.Length > 50 Then
+            If ini.Exists AndAlso ini.Length > 50 Then
                 If Not CheckForInternetConnection() Then
                     Exit Function
                 End If

@@ -225,8 +225,8 @@ Partial Public Class Printer
 
 
     ''' <summary>
-    ''' Passes the report where, period, title and having strings to GSTR1_BILL unchanged. On error
-    ''' an empty GSTR1_BILL table is returned.
+    ''' Passes the report where, period, title and having strings to GSTR1_BILL unchanged, with empty
+    ''' group-by and order-by (the procedure's own apply). On error an empty GSTR1_BILL table is returned.
     ''' </summary>
     Private Function GetGSTR1_Bills() As DataTable
         GetGSTR1_Bills = New DataTable("GSTR1_BILL")
@@ -238,6 +238,8 @@ Partial Public Class Printer
                 _DA.SelectCommand.Parameters.AddWithValue("ST_PERIOD", _ReportParamPeriod)
                 _DA.SelectCommand.Parameters.AddWithValue("ST_REPTITLE", _ReportParamTitle)
                 _DA.SelectCommand.Parameters.AddWithValue("ST_HAVING", _ReportParamHaving)
+                _DA.SelectCommand.Parameters.AddWithValue("ST_GROUPBY", "")
+                _DA.SelectCommand.Parameters.AddWithValue("ST_ORDERBY", "")
                 _DA.Fill(GetGSTR1_Bills)
             End Using
 

@@ -128,7 +128,7 @@ Partial Public Class Printer
                     xtbl = GetFinalReportData(GetTodaysBalance, "TODAYSBAL")
                 Case Enumerations.PRINTMODEL.DESIGN_LOTWISE_STOCK
                     xtbl = GetFinalReportData(GetDesignLotStock, "DESGSTOK")
-                Case Enumerations.PRINTMODEL.Payment_BillDetails
+                Case Enumerations.PRINTMODEL.Payment_BillDetails, Enumerations.PRINTMODEL.PaymentDetails
                     xtbl = GetFinalReportData(GetPaymentBillDetails, "PAYBILLDETAIL")
                 Case Enumerations.PRINTMODEL.TDS_REGISTER
                     xtbl = GetFinalReportData(GetTDSRegister, "TDSREG")
@@ -136,7 +136,7 @@ Partial Public Class Printer
                     ' Agency register is the only model here that does not pass through
                     ' GetFinalReportData.
                     xtbl = GetAgencyRegiter()
-                Case Enumerations.PRINTMODEL.VAT_201_FORM_REPORT
+                Case Enumerations.PRINTMODEL.VAT_201_FORM_REPORT, Enumerations.PRINTMODEL.VATFORM201
                     xtbl = GetFinalReportData(GetVAT201FormData, "VAT201")
                 Case Enumerations.PRINTMODEL.DESIGN_MASTER
                     xtbl = GetFinalReportData(GetDesignMaster, "DESIGNMST")
@@ -156,7 +156,7 @@ Partial Public Class Printer
                     xtbl = GetFinalReportData(GetDiagnosisRegister, "DIAGNOSISREG")
                 Case Enumerations.PRINTMODEL.LEDGER_REPORT
                     xtbl = GetFinalReportData(GetConfmLedger, "LEDGER")
-                Case Enumerations.PRINTMODEL.AGENCY_PENDING_LIST
+                Case Enumerations.PRINTMODEL.AGENCY_PENDING_LIST, Enumerations.PRINTMODEL.AG_PEND_LIST
                     xtbl = GetFinalReportData(GetAgencyPendingList, "AGPENDING")
                 Case Enumerations.PRINTMODEL.HANDWORK_PENDING
                     xtbl = GetFinalReportData(GetHandworkPending, "JOBPNDLIST")

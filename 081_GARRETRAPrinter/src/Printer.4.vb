@@ -438,7 +438,7 @@ Partial Public Class Printer
                         Application.DoEvents()
                     Next
 
-                Case PRINTMODEL.YARN_PRODUCTION_REPORT
+                Case PRINTMODEL.YARN_PRODUCTION_REPORT, PRINTMODEL.YARN_PROD_REPORT
                     Dim prevProHeader As String = ""
                     Dim headerRowNo As Integer = 0
                     For Each dCol As DataColumn In fetchedData.Columns

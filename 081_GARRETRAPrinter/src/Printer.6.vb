@@ -104,7 +104,7 @@ Partial Public Class Printer
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End If
-            Case PRINTMODEL.CHALAN_REPORT
+            Case PRINTMODEL.CHALAN_REPORT, PRINTMODEL.CHALLAN
                 Dim _xtraChalanReport As New repCHALLANREPO
                 _ReportDataSet = New DataSet("CHALNREP")
                 _ReportDataTable = GetChallanReport()
@@ -140,7 +140,7 @@ Partial Public Class Printer
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End If
-            Case PRINTMODEL.NOTEPADREGISTER
+            Case PRINTMODEL.NOTEPADREGISTER, PRINTMODEL.NOTEPAD
                 Dim _xtraNotepad As New repNOTEPAD
                 _ReportDataSet = New DataSet("NOTEPAD")
                 _ReportDataTable = GetNotepadData()
@@ -287,7 +287,7 @@ Partial Public Class Printer
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End If
-            Case PRINTMODEL.PAYMENTBILLDETAILS
+            Case PRINTMODEL.PAYMENTBILLDETAILS, PRINTMODEL.PaymentDetails
                 Dim _xtrPAYMENTBILLDETAILS As New repPAYBILLDETAILS
                 _ReportDataSet = New DataSet("PAYBILLDETAIL")
                 _ReportDataTable = GetPaymentBillDetails()
@@ -376,7 +376,7 @@ Partial Public Class Printer
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End If
-            Case PRINTMODEL.NOTEPADREGIREPO
+            Case PRINTMODEL.NOTEPADREGIREPO, PRINTMODEL.NOTEPAD_REPORT
                 Dim _xtrNOTEPADREPORT As New repNOTEPADREPORT
                 _ReportDataSet = New DataSet("NOTEPADREPORT")
                 ' This uses the same data source as NOTEPADREGISTER, bound to a different layout
@@ -402,7 +402,7 @@ Partial Public Class Printer
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End If
-            Case PRINTMODEL.DATACHECKREPORT
+            Case PRINTMODEL.DATACHECKREPORT, PRINTMODEL.DATAERRORREP
                 Dim _xtrDataErrorCheck As New repDATACHEKERROR
                 _ReportDataSet = New DataSet("DATAERRORREP")
                 _ReportDataTable = GetDataCheckErrorReport()
@@ -414,7 +414,7 @@ Partial Public Class Printer
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End If
-            Case PRINTMODEL.VAT201FORM
+            Case PRINTMODEL.VAT201FORM, PRINTMODEL.VATFORM201
                 Dim _xtrVat201Form As New repVAT201FORM
                 _ReportDataSet = New DataSet("VAT201")
                 _ReportDataTable = GetVAT201FormData()
@@ -644,7 +644,7 @@ Partial Public Class Printer
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End If
-            Case PRINTMODEL.STUDENTFEERECEIPT
+            Case PRINTMODEL.STUDENTFEERECEIPT, PRINTMODEL.STUDENT_RECEIPT
                 Dim _xtrStudFeeReceipt As New repSUDENTFEERECEIPT
                 _ReportDataSet = New DataSet("STUD_RECPT")
                 _ReportDataTable = GetStudentFeeReceipt()
@@ -824,7 +824,7 @@ Partial Public Class Printer
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End If
-            Case PRINTMODEL.USER_LOG
+            Case PRINTMODEL.USER_LOG, PRINTMODEL.ActivityLogPrint
                 Dim _xtruserlog As New repUserActionLog
                 ' The user action log is fetched here, and the row check applies to that fetched
                 ' table.

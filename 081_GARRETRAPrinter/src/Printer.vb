@@ -185,92 +185,92 @@ Partial Public Class Printer
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGPAYVH"
                 Case PRINTMODEL.AGPVHB2B
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGPVHB2B"
-                Case PRINTMODEL.AGCOMLIST
+                Case PRINTMODEL.AGCOMLIST, PRINTMODEL.COMMISSION_LIST
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGCOMLIST"
-                Case PRINTMODEL.AG_DISP
+                Case PRINTMODEL.AG_DISP, PRINTMODEL.AGENCYDISPATCH
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AG_DISP"
-                Case PRINTMODEL.INWOUTPEND
+                Case PRINTMODEL.INWOUTPEND, PRINTMODEL.INWARD_OUTWARD_LIST
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\INWOUTPEND"
-                Case PRINTMODEL.CHALNREP
+                Case PRINTMODEL.CHALNREP, PRINTMODEL.CHALAN_REPORT, PRINTMODEL.CHALLAN
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\CHALNREP"
-                Case PRINTMODEL.DDR_REPO
+                Case PRINTMODEL.DDR_REPO, PRINTMODEL.DDRETURN
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\DDRREPO"
-                Case PRINTMODEL.AGPAYLIST
+                Case PRINTMODEL.AGPAYLIST, PRINTMODEL.AGPAYMENTLIST
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGPAYLIST"
-                Case PRINTMODEL.NOTEPAD
+                Case PRINTMODEL.NOTEPAD, PRINTMODEL.NOTEPADREGISTER
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\NOTEPAD"
-                Case PRINTMODEL.AGFINAL
+                Case PRINTMODEL.AGFINAL, PRINTMODEL.GetAgencyBillReport
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGFINAL"
-                Case PRINTMODEL.DAYBOOK
+                Case PRINTMODEL.DAYBOOK, PRINTMODEL.DAY_BOOK
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\DAYBOOK"
-                Case PRINTMODEL.ANLYSIS_YEAR
+                Case PRINTMODEL.ANLYSIS_YEAR, PRINTMODEL.YEARWISE_AC_ANALYSIS, PRINTMODEL.ACCOUNTS_ANALYSIS_YEARWISE
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\ANLYSIS_YEAR"
-                Case PRINTMODEL.POSTREG
+                Case PRINTMODEL.POSTREG, PRINTMODEL.POSTREGISTER
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\POSTREG"
-                Case PRINTMODEL.TODAYSBAL
+                Case PRINTMODEL.TODAYSBAL, PRINTMODEL.TODAYSBALANCE, PRINTMODEL.AVAILABLE_TODAY
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\TODAYSBAL"
-                Case PRINTMODEL.AGREGISTR
+                Case PRINTMODEL.AGREGISTR, PRINTMODEL.AGENCYREGISTER, PRINTMODEL.AGENCY_REGISTER
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGREGISTR"
-                Case PRINTMODEL.AGDEALING
+                Case PRINTMODEL.AGDEALING, PRINTMODEL.AGENCYDEALING
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGDEALING"
-                Case PRINTMODEL.CARTON_MASTER
+                Case PRINTMODEL.CARTON_MASTER, PRINTMODEL.CARTON_PENDING_REPORT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\CARTON"
-                Case PRINTMODEL.DSHTCK
+                Case PRINTMODEL.DSHTCK, PRINTMODEL.DESIGN_LOT_STOCK, PRINTMODEL.DESIGN_LOTWISE_STOCK
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\DESGSTOK"
-                Case PRINTMODEL.AG_RG_DISP
+                Case PRINTMODEL.AG_RG_DISP, PRINTMODEL.AGRGDISPATCH
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGRGDISP"
-                Case PRINTMODEL.AG_RG_PPEND
+                Case PRINTMODEL.AG_RG_PPEND, PRINTMODEL.AGRGPAIDPEND
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGRGPPEND"
-                Case PRINTMODEL.AGRGDISPVH
+                Case PRINTMODEL.AGRGDISPVH, PRINTMODEL.AGRDISP_VH_PRINT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGRGDISPVH"
-                Case PRINTMODEL.PAY_BILL_DETAIL
+                Case PRINTMODEL.PAY_BILL_DETAIL, PRINTMODEL.PAYMENTBILLDETAILS, PRINTMODEL.PaymentDetails, PRINTMODEL.Payment_BillDetails
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\PAYBILLDETAIL"
-                Case PRINTMODEL.DSGSTCK
+                Case PRINTMODEL.DSGSTCK, PRINTMODEL.DESIGN_MENU_TO_MENU_STOCK
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\DSGMENUSTK"
-                Case PRINTMODEL.LABLS
+                Case PRINTMODEL.LABLS, PRINTMODEL.LABELPRINT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\LABELS"
                 Case PRINTMODEL.TDS_CALC
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\TDS"
-                Case PRINTMODEL.PRODYARN
+                Case PRINTMODEL.PRODYARN, PRINTMODEL.PROD_YARN_PRODUCTION
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\PRODYARN"
-                Case PRINTMODEL.AGDDLRISS
+                Case PRINTMODEL.AGDDLRISS, PRINTMODEL.AGDDLRETURN
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGDDLRISSUE"
-                Case PRINTMODEL.NOTEPADREPOTPRINT
+                Case PRINTMODEL.NOTEPADREPOTPRINT, PRINTMODEL.NOTEPADREGIREPO, PRINTMODEL.NOTEPAD_REPORT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\NOTEPADREPORT"
-                Case PRINTMODEL.YRNPRODREPO
+                Case PRINTMODEL.YRNPRODREPO, PRINTMODEL.YARN_PROD_REPORT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\YRNPRODREP"
-                Case PRINTMODEL.DATA_ERROR_REPORT
+                Case PRINTMODEL.DATA_ERROR_REPORT, PRINTMODEL.DATACHECKREPORT, PRINTMODEL.DATAERRORREP
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\DATAERRORREP"
-                Case PRINTMODEL.VAT201
+                Case PRINTMODEL.VAT201, PRINTMODEL.VAT201FORM, PRINTMODEL.VATFORM201, PRINTMODEL.VAT_201_FORM_REPORT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\VAT201"
                 Case PRINTMODEL.STOCKREPOT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\STOCKREPORT"
-                Case PRINTMODEL.DESGMSTR
+                Case PRINTMODEL.DESGMSTR, PRINTMODEL.DESIGNMASTER, PRINTMODEL.DESIGN_MASTER
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\DESIGNMASTER"
-                Case PRINTMODEL.PARTY_ITEM_STOCK
+                Case PRINTMODEL.PARTY_ITEM_STOCK, PRINTMODEL.PARTYITMSTOC, PRINTMODEL.PARTY_ITEMWISE_STOCK
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\PARTYITMSTOCK"
                 Case PRINTMODEL.GREYPUNCHIT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\GREYPBIL"
-                Case PRINTMODEL.PURCHASERDER
+                Case PRINTMODEL.PURCHASERDER, PRINTMODEL.STOCK_PURCHAE_ORDER, PRINTMODEL.PURCHASEORDERSTOCK_REPORT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\PURCHASEORDERSTOCK"
-                Case PRINTMODEL.SALESORDER
+                Case PRINTMODEL.SALESORDER, PRINTMODEL.STOCK_SALES_ORDER, PRINTMODEL.SALESORDERSTOCK_REPORT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\SALESORDERSTOCK"
-                Case PRINTMODEL.AGCHKLST
+                Case PRINTMODEL.AGCHKLST, PRINTMODEL.AGENCY_CHECK_LIST, PRINTMODEL.AGENCY_CHECKLIST
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGCHKLST"
-                Case PRINTMODEL.ITEMMASTR
+                Case PRINTMODEL.ITEMMASTR, PRINTMODEL.ITEMMSTRPRINT, PRINTMODEL.ITEMMASTER_REPORT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\ITEMMASTER"
-                Case PRINTMODEL.PARTYCARD
+                Case PRINTMODEL.PARTYCARD, PRINTMODEL.PCARD_REGISTER, PRINTMODEL.PATIENT_CARDREGISTER_REPORT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\PCARDREG"
-                Case PRINTMODEL.DIAGNOSISREG
+                Case PRINTMODEL.DIAGNOSISREG, PRINTMODEL.DIANOSIS_REPORT, PRINTMODEL.DIAGNOSIS_REGISTER
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\DIAGNOSISREG"
-                Case PRINTMODEL.CONFRMAC
+                Case PRINTMODEL.CONFRMAC, PRINTMODEL.CONF_LEDGER_REPT, PRINTMODEL.LEDGER_REPORT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\CONFRMAC"
 
-                Case PRINTMODEL.JOBPENDING
+                Case PRINTMODEL.JOBPENDING, PRINTMODEL.JOB_WORK_PENDING, PRINTMODEL.HANDWORK_PENDING
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\JOBPENDING"
-                Case PRINTMODEL.ITMCDBARCD
+                Case PRINTMODEL.ITMCDBARCD, PRINTMODEL.ITEM_MST_BARCODE
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\ITMCDBARCD"
-                Case PRINTMODEL.JRNLREGISTR
+                Case PRINTMODEL.JRNLREGISTR, PRINTMODEL.JOURNAL_REGISTER_REPORT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\JRNLREG"
 
                 ' The three final-account reports sit one level deeper, under a shared FINALAC
@@ -287,11 +287,11 @@ Partial Public Class Printer
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\MONTHITEMSTOK"
                 Case PRINTMODEL.STUDENTMASTER, PRINTMODEL.STUDENTMSTR
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\STUDENT_MST"
-                Case PRINTMODEL.STUDENTRECEIPT
+                Case PRINTMODEL.STUDENTRECEIPT, PRINTMODEL.STUDENTFEERECEIPT, PRINTMODEL.STUDENT_RECEIPT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\STUD_RECPT"
-                Case PRINTMODEL.STUDENTFEELIST
+                Case PRINTMODEL.STUDENTFEELIST, PRINTMODEL.STUDENT_FEE_LIST
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\STUD_FEE_LIST"
-                Case PRINTMODEL.AGPOPEND
+                Case PRINTMODEL.AGPOPEND, PRINTMODEL.AG_PO_PENDING
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AG_PO_PENDING"
                 Case PRINTMODEL.GSTREG
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\GST_REG"
@@ -303,9 +303,9 @@ Partial Public Class Printer
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\GSTR3B"
                 Case PRINTMODEL.GST2RCLVH
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\GSTR2RECON"
-                Case PRINTMODEL.BROKENREP
+                Case PRINTMODEL.BROKENREP, PRINTMODEL.REP_BROKEN_ENTRY
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\BROKENTRY"
-                Case PRINTMODEL.AGPEND
+                Case PRINTMODEL.AGPEND, PRINTMODEL.AG_PEND_LIST, PRINTMODEL.AGENCY_PENDING_LIST
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGPENDIG"
                     'EWAYBILL
                 Case PRINTMODEL.EWAYBILL
@@ -314,9 +314,9 @@ Partial Public Class Printer
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\GSTR1SUM"
                 Case PRINTMODEL.JOBINV
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\JOBINVOICE"
-                Case PRINTMODEL.TDS_CHALLAN
+                Case PRINTMODEL.TDS_CHALLAN, PRINTMODEL.TDS_CHALAN
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\TDSCHALLAN"
-                Case PRINTMODEL.USERLOG
+                Case PRINTMODEL.USERLOG, PRINTMODEL.USER_LOG, PRINTMODEL.ActivityLogPrint
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\USERLOG"
             End Select
 

@@ -448,6 +448,8 @@ Partial Public Class frmPreview
             l_invDtTble = l_GetData.GetAgPayVher(pCONN, primerybillid, payvhid)
             If l_invDtTble.Rows.Count > 0 Then
                 _PARTY_ID = l_invDtTble.Rows(0)("party_id")
+                ' The payment date the bill days of ArrangeAgPayVherData count to.
+                _AG_PAY_DATE = CDate(l_invDtTble.Rows(0)("VH_DATE"))
                 _MySqlConn = pCONN
             End If
             ' The rows are rearranged for payvhid before binding. The report gets the rearranged

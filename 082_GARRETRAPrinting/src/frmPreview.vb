@@ -436,6 +436,7 @@ Partial Public Class frmPreview
             ' GetInvoiceData must fill a table with that name.
             _SubReport.DataSource = DS
             _SubReport.DataMember = "ALDATA"
+            _Invoice.XrSubreport1.ReportSource = _SubReport
             pCtrl.PrintingSystem = _Invoice.PrintingSystem
             _Invoice.CreateDocument(True)
             _SubReport.CreateDocument(True)

@@ -49,15 +49,14 @@ Public Class xtraAGCheckList
         ' title and report title keep the name as passed.
         _REPXFILE = pFormatFile.ToUpper
         If InitializeCtrls() Then
-            ' With no format file, no layouts are loaded and the title falls back to DEALING
-            ' REPORT.
+            ' With no format file, no layouts are loaded and the title falls back to CHECK LIST.
             If _REPXFILE.Trim.Length > 0 Then
                 Me.Text = "Check List [Agency] - " & pFormatFile
                 TXT_REP_TITLE.Text = pFormatFile
                 _COMNFUNC.LoadLayouts(CMB_LAYOUT, _REPXPATH, _REPXFILE, True, False, 0, Nothing, False)
             Else
                 Me.Text = "Check List [Agency]"
-                TXT_REP_TITLE.Text = "DEALING REPORT"
+                TXT_REP_TITLE.Text = "CHECK LIST"
             End If
             ' This runs after InitializeCtrls has filled the lists, so the user's saved selections
             ' are applied to populated controls.

@@ -296,10 +296,10 @@ Public Class XtraOpeningBal
 #End Region
 #Region " Company Click Event "
     ''' <summary>
-    ''' Looks up the company by its display text in the previous accounting year.
+    ''' Looks up the company by its display text in the previous year's database.
     ''' </summary>
     Private Sub cmbCompanyFrm_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmbCompanyFrm.SelectedIndexChanged
-        preComapnyId = comnFunc.GetCompanyID(cmbCompanyFrm.Text, mysqlConn, comnFunc.GetAccountingYear(preYearDatabase))
+        preComapnyId = comnFunc.GetCompanyID(cmbCompanyFrm.Text, mysqlConn, preYearDatabase)
     End Sub
     Private Sub cmbCompanyTo_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmbCompanyTo.SelectedIndexChanged
         curComapnyId = comnFunc.GetCompanyID(cmbCompanyTo.Text, mysqlConn, "")

@@ -391,7 +391,7 @@ Partial Public Class Fetch
                             LastBill = GetTableMaxValue("select max(billno) from billmaster where menutype in (" & m_mnutype & ")" & " and coid=" & CompanyId & ";", mysql_Conn)
 
                             MaxChallanBill = GetTableMaxValue("select max(billno) from getvourcherno where menutype in (" & m_mnutype & ")" & " and coid=" & CompanyId & ";", mysql_Conn)
-                            If LastBill < MaxChallanBill Then
+                            If Val(LastBill) < Val(MaxChallanBill) Then
                                 tmpBill = MaxChallanBill
                             Else
                                 tmpBill = LastBill
@@ -401,7 +401,7 @@ Partial Public Class Fetch
                             LastBill = GetTableMaxValue("select max(cardno) from cutting where menutype in (" & m_mnutype & ")" & " and coid=" & CompanyId & ";", mysql_Conn)
 
                             MaxChallanBill = GetTableMaxValue("select max(billno) from getvourcherno where menutype in (" & m_mnutype & ")" & " and coid=" & CompanyId & ";", mysql_Conn)
-                            If LastBill < MaxChallanBill Then
+                            If Val(LastBill) < Val(MaxChallanBill) Then
                                 tmpBill = MaxChallanBill
                             Else
                                 tmpBill = LastBill

@@ -341,9 +341,9 @@ Partial Public Class Fetch
                 Using cmd As New MySqlCommand(lSql, pConn)
                     lDtr = cmd.ExecuteReader
                     While lDtr.Read
-                        ' A missing account or a null AcTDS leaves 0, which lets the entry
+                        ' A missing account or a null or empty AcTDS leaves 0, which lets the entry
                         ' continue without a prompt.
-                        lTdsInPercent = lDtr.GetDouble("TDS_PERC")
+                        lTdsInPercent = Val(lDtr("TDS_PERC").ToString)
                     End While
                 End Using
                 If lTdsInPercent = 0 Then

@@ -57,7 +57,7 @@ Public Class InfoPanel
     Private Sub AddMenuNode(ByVal nodes As TreeNodeCollection, ByVal item As ToolStripItem)
         ' A hidden menu reports Available = False, so closed-company menus stay out of the tree.
         If TypeOf item Is ToolStripSeparator OrElse Not item.Available Then Exit Sub
-        Dim caption As String = item.Text.Replace("&", "").Trim
+        Dim caption As String = ("" & item.Text).Replace("&", "").Trim
         If caption.Length = 0 Then Exit Sub
         Dim node As TreeNode = nodes.Add(caption)
         node.Tag = item

@@ -322,6 +322,7 @@ Partial Public Class MDI_frm_Main
             ' and return at once. Clearing the name is what turns them off.
             gblCompanyID = 0
             gblCompanyName = ""
+            InfoPanel.RefreshMenus()
             CloseCoob = Nothing
         End If
 

@@ -7,7 +7,7 @@ Partial Public Class MDI_frm_Main
     ''' it in defaultsas.existedcompanyinfo: the company's id, name, year and nature become the
     ''' program's, and service_fetch and mysql_conn move to its year database (prefix + databasenme),
     ''' where the company menus read their data. False, with nothing changed, when no such company is
-    ''' registered. The caller shows the company menus (SetMenuStrip).
+    ''' registered. The caller shows the company menus (SetMenuStrip); the report menus are built here.
     ''' </summary>
     Public Function OpenCompany(ByVal pCoName As String, ByVal pCoAYear As String) As Boolean
         Dim found As New DataTable
@@ -26,7 +26,25 @@ Partial Public Class MDI_frm_Main
         Dim yearDatabase As String = gbl_DB_PREFIX & co("databasenme").ToString
         Change_MDI_Services_Database(yearDatabase)
         mysql_conn.ChangeDatabase(yearDatabase)
+        ' The Final Reports entries of the company's report designs.
+        AddRepSubMenus(mysql_conn)
         Return True
     End Function
+
+    Friend WithEvents ttmi_newyear As System.Windows.Forms.ToolStripMenuItem
+
+    ''' <summary>
+    ''' Data > Create New Year: the year after the newest year database, built from that year, or from
+    ''' schemasas ("0-1") when there is no year database.
+    ''' </summary>
+    Private Sub ttmi_newyear_Click(sender As Object, e As EventArgs) Handles ttmi_newyear.Click
+        Dim sourceyear As String = ""
+        Dim newyear As String = service_fetch.GetNewYearDatabase(mysql_conn, sourceyear)
+        If newyear.Length = 0 Then Exit Sub
+        Dim frm As New newyearform
+        If frm.LoadMe(Me, newyear, sourceyear, Val(newyear) > 0) Then
+            MessageBox.Show("The new year's database has been created. Open the company in the new year from Masters > Company.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+    End Sub
 
 End Class

@@ -476,6 +476,7 @@ Partial Class MDI_frm_Main
         "munMain|ttmi_data|&Data", _
         "ttmi_data|ttmi_backup|&Backup", _
         "ttmi_data|ttmi_restore|&Restore", _
+        "ttmi_data|ttmi_newyear|Create &New Year", _
         "ttmi_data|ttsm_Detach|Detach", _
         "ttmi_data|ToolStripMenuItem54", _
         "ttmi_data|CheckDataErrorsToolStripMenuItem|Check Data Errors", _

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Splash form. Its BackgroundWorker gathers system info, connects to MySQL (with service recovery
-''' if needed), checks the licence, then opens the main window.
+''' if needed), checks the licence, then hands on to XtraSplash (sign-in page).
 ''' </summary>
 Public NotInheritable Class SpScreen
     Private Delegate Sub ShowHideCloseFormDelegate()
@@ -64,12 +64,9 @@ Public NotInheritable Class SpScreen
                     Application.ExitThread()
                 Else
                     'show forms
-                    Dim mdi As New CaldaTix.Utilities.MDIForm
-                    ' Puts the main window into the no-company state before it is shown. This
-                    ' hides the company menus and resets gblCompanyID to 0.
-                    mdi.SetMenuStrip(False, "")
-                    mdi = Nothing
-                    MDI_frm_Main.Show()
+                    ' XtraSplash connects, shows the sign-in page (or, with /nologin, the main
+                    ' window) and opens the main window in its no-company state.
+                    XtraSplash.Show()
                 End If
 
             Catch ex As Exception
@@ -133,7 +130,7 @@ Public NotInheritable Class SpScreen
                     End If
                     ShowProgress("System Verification...")
                     ShowProgress("Launching. Please wait...")
-                    ' The main window is shown before the splash hides, so a window is always
+                    ' The sign-in form is shown before the splash hides, so a window is always
                     ' visible.
                     ShowForm()
                     HideForm()

@@ -28,7 +28,8 @@ Public Class XtraSplash
         comn_func = New GARRETRA.Common.comfunc
         server_config_reader = New GARRETRA.Core.serverconfiguration
     End Sub
-    Private Sub XTRA_STARTUP_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    ' Runs on Shown, once the form is on screen, so the splash page shows while it connects.
+    Private Sub XTRA_STARTUP_Load(sender As Object, e As EventArgs) Handles MyBase.Shown
         Dim app_version As New Version _
                              (My.Application.Info.Version.Major, _
                            My.Application.Info.Version.Minor, _

@@ -102,8 +102,8 @@ Public Class newyearform
 
         ' Normalises separators so the path joins with the backslash file names below.
         BASE_DIR = BASE_DIR.Replace("/", "\")
-        If IO.File.Exists(BASE_DIR & "\mysql.exe") = True Then
-            If IO.File.Exists(BASE_DIR & "\mysqldump.exe") = True Then
+        If ToolExists("mysql.exe") = True Then
+            If ToolExists("mysqldump.exe") = True Then
                 Me.ShowDialog(parent)
             Else
                 RETURN_VALUE = False
@@ -123,6 +123,14 @@ Public Class newyearform
         End If
 
         Return RETURN_VALUE
+    End Function
+
+    ''' <summary>
+    ''' Where "/" separates paths (Mono on Linux) the server's tools are named without ".exe".
+    ''' </summary>
+    Private Function ToolExists(ByVal name As String) As Boolean
+        If IO.Path.DirectorySeparatorChar = "\"c Then Return IO.File.Exists(BASE_DIR & "\" & name)
+        Return IO.File.Exists((BASE_DIR & "\" & name).Replace("\", "/").Replace(".exe", ""))
     End Function
 
     ''' <summary>
@@ -186,12 +194,13 @@ Public Class newyearform
             Application.DoEvents()
             ' The short path keeps cmd from splitting the executable path at spaces.
             BASE_DIR = SYSMANGE.GetShortPathName(BASE_DIR, sysmanage.APIImplements.DirectoryPathLength.Length256)
-            ' The name comes from the current second and millisecond, e.g. "C:\DMP_7_250.sasdmp".
-            SQL_FILE = "C:\DMP_" & Now.Second.ToString & "_" & Now.Millisecond.ToString & ".sasdmp"
+            ' The name comes from the current second and millisecond, e.g. "DMP_7_250.sasdmp" in the
+            ' temp folder (a drive root such as c:\ is not there on every system).
+            SQL_FILE = IO.Path.GetTempPath() & "DMP_" & Now.Second.ToString & "_" & Now.Millisecond.ToString & ".sasdmp"
             cont = BASE_DIR & "\mysqldump.exe -d  " & _
                 "-h" & Services.GetServer.ToLower & " " & _
                 "-u" & Services.GetUser & " " & _
-                "-p" & Services.Password & " " & _
+                "--password=""" & Services.Password.Replace("""", "") & """ " & _
                 "-P" & Services.GetPort.ToString & " " & _
                 SOURCE_YEAR_DB & " --routines > " & SQL_FILE
 
@@ -218,7 +227,7 @@ Public Class newyearform
             cont = BASE_DIR & "\mysql.exe" & _
                   " -h" & Services.GetServer.ToLower & " " & _
                   "-u" & Services.GetUser & " " & _
-                  "-p" & Services.Password & " " & _
+                  "--password=""" & Services.Password.Replace("""", "") & """ " & _
                   "-P" & Services.GetPort.ToString & " " & _
                   NEW_YEAR_DB & " < " & SQL_FILE
 
@@ -241,8 +250,11 @@ Public Class newyearform
 
         Try
             With MyProcess2
-                .StartInfo.FileName = "cmd.exe"
-                .StartInfo.Arguments = " /c " & arg
+                ' No cmd.exe where "/" separates paths (Mono on Linux): /bin/sh runs the line there under
+                ' setsid (no terminal, as cmd.exe has no window), its backslashes read as separators and
+                ' the programs named without ".exe".
+                .StartInfo.FileName = If(IO.Path.DirectorySeparatorChar = "\"c, "cmd.exe", "setsid")
+                .StartInfo.Arguments = If(IO.Path.DirectorySeparatorChar = "\"c, " /c " & arg, "-w /bin/sh -c '" & arg.Replace("\", "/").Replace(".exe ", " ").Replace("'", "'\''") & "'")
                 .StartInfo.UseShellExecute = False
                 .StartInfo.CreateNoWindow = True
                 .StartInfo.RedirectStandardOutput = False

@@ -917,9 +917,9 @@ Namespace C1.Win.C1FlexGrid
         End Property
         Default Public ReadOnly Property Item(name As String) As Column
             Get
+                ' Nothing for a name the grid doesn't have: the parts test the lookup for Nothing.
                 Dim i = IndexOf(name)
-                If i < 0 Then Throw New ArgumentException("Column '" & name & "' not found.")
-                Return List(i)
+                Return If(i < 0, Nothing, List(i))
             End Get
         End Property
 

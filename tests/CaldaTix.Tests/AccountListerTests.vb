@@ -59,9 +59,9 @@ Public Class AccountListerTests
             "(4, 'ALPHA OTHERCO', 'A4', 3, 'sale'), (5, 'ALPHA MASTERCO', 'A5', 2, 'sale'), (6, 'BETA', 'B1', 1, ''), (7, 'BETA TRADERS', 'B2', 1, '');" &
             "INSERT INTO menumaster (trnasid, menutype, trans_type) VALUES (1, 100, 'OUTWARD'), (2, 200, 'INWARD');" &
             "INSERT INTO billmaster (trnasid, bill, billdate, voucherno, coid, actrnasid, menutype, eptid, netamount, act_recamt) VALUES " &
-            "(11, 'S1', '2024-04-01', 'V1', 1, 1, 100, 7, 100, 0), (12, 'S2', '2024-04-02', 'V2', 1, 1, 100, 7, 100, 100)," &
-            "(13, 'S3', '2024-04-05', 'V3', 1, 1, 100, 7, 250, 50), (14, 'SP1', '2024-04-06', 'V4', 1, 1, 200, 7, 80, 0)," &
-            "(15, 'S5', '2024-04-07', 'V5', 1, 5, 100, 7, 90, 0), (16, 'S6', '2024-04-08', 'V6', 3, 1, 100, 7, 90, 0);")
+            "(11, 'S1', '2024-04-01', 1, 1, 1, 100, 7, 100, 0), (12, 'S2', '2024-04-02', 2, 1, 1, 100, 7, 100, 100)," &
+            "(13, 'S3', '2024-04-05', 3, 1, 1, 100, 7, 250, 50), (14, 'SP1', '2024-04-06', 4, 1, 1, 200, 7, 80, 0)," &
+            "(15, 'S5', '2024-04-07', 5, 1, 5, 100, 7, 90, 0), (16, 'S6', '2024-04-08', 6, 3, 1, 100, 7, 90, 0);")
         _closer = New Timer With {.Interval = 300}
         AddHandler _closer.Tick, Sub()
                                      For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -112,7 +112,7 @@ Public Class AccountListerTests
             Dim row As DataRow = t.Rows(0)
             Assert.Equal("S3", row("Bill"))
             Assert.Equal(13, CInt(row("billid")))
-            Assert.Equal("V3", row("Voucher"))
+            Assert.Equal("3", row("Voucher").ToString)
             Assert.Equal(100, CInt(row("MenuType")))
             Assert.Equal("ALPHA SALES", row("account"))
             Assert.Equal(1, CInt(row("trnasid")))

@@ -49,10 +49,10 @@ Public Class AgencyEntryTests
     End Sub
 
     ''' <summary>
-    ''' A config row as the agency configuration (062) writes it: keyed by the tag's number.
+    ''' A config row as the agency configuration (062) writes it: keyed by the tag's number, in defaultsas.config.
     ''' </summary>
     Private Shared Function ConfigRow(ByVal tag As GARRETRA.Common.Enumerations.ConfigTags, ByVal value As String) As String
-        Return String.Format("INSERT INTO config (coid,tagid,tagname,tagvalue) VALUES (0,{0},'{1}','{2}');", CInt(tag), tag.ToString, value)
+        Return String.Format("INSERT INTO defaultsas.config (coid,tagid,tagname,tagvalue,module) VALUES (0,{0},'{1}','{2}','AgencyEntryTests');", CInt(tag), tag.ToString, value)
     End Function
 
     Private Shared Function Member(ByVal o As Object, ByVal name As String) As Object
@@ -127,7 +127,7 @@ Public Class AgencyEntryTests
             End Using
         Finally
             Thread.CurrentThread.CurrentCulture = oldCulture
-            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+            Exec("DELETE FROM defaultsas.config WHERE module='AgencyEntryTests'; DROP DATABASE IF EXISTS " & Db & ";")
         End Try
     End Sub
 
@@ -164,7 +164,7 @@ Public Class AgencyEntryTests
                 End Using
             End Using
         Finally
-            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+            Exec("DELETE FROM defaultsas.config WHERE module='AgencyEntryTests'; DROP DATABASE IF EXISTS " & Db & ";")
         End Try
     End Sub
 

@@ -102,7 +102,7 @@ Public Class AgencyPurchaseTests
              " (2,1,'2','pcs','PCS','int','0','1','1','','1','60',60,'0','')," &
              " (3,1,'3','rate','RATE','double','2','1','0','','1','80',80,'0','')," &
              " (4,1,'4','amount','AMOUNT','double','2','1','1','','1','90',90,'0','');" &
-             "INSERT INTO config (coid,tagid,tagname,tagvalue) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','1');" &
+             "INSERT INTO defaultsas.config (coid,tagid,tagname,tagvalue,module) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','1','AgencyPurchaseTests');" &
              "INSERT INTO companymaster (TrnasID,CoName,fromdt,todate) VALUES (1,'AGENCY','2026-04-01','2027-03-31');" &
              "INSERT INTO accountmaster (TrnasID,AcName,AcCode) VALUES (21,'MILL','M1'),(31,'SHOP','S1');", Db)
         Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
@@ -153,7 +153,7 @@ Public Class AgencyPurchaseTests
             End Using
         Finally
             Thread.CurrentThread.CurrentCulture = oldCulture
-            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+            Exec("DELETE FROM defaultsas.config WHERE module='AgencyPurchaseTests'; DROP DATABASE IF EXISTS " & Db & ";")
         End Try
     End Sub
 
@@ -173,7 +173,7 @@ Public Class AgencyPurchaseTests
              " (1,1,'1','item','DESC1','varchar','0','1','0','','1','150',150,'0','')," &
              " (2,1,'2','rate','RATE','double','2','1','0','','1','80',80,'0','')," &
              " (3,1,'3','amount','AMOUNT','double','2','1','1','','1','90',90,'0','');" &
-             "INSERT INTO config (coid,tagid,tagname,tagvalue) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','1');" &
+             "INSERT INTO defaultsas.config (coid,tagid,tagname,tagvalue,module) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','1','AgencyPurchaseTests');" &
              "INSERT INTO companymaster (TrnasID,CoName,fromdt,todate) VALUES (1,'AGENCY','2026-04-01','2027-03-31');" &
              "INSERT INTO accountmaster (TrnasID,AcName,AcCode) VALUES (21,'MILL','M1'),(31,'SHOP','S1');", Db)
         Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
@@ -214,7 +214,7 @@ Public Class AgencyPurchaseTests
             End Using
         Finally
             Thread.CurrentThread.CurrentCulture = oldCulture
-            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+            Exec("DELETE FROM defaultsas.config WHERE module='AgencyPurchaseTests'; DROP DATABASE IF EXISTS " & Db & ";")
         End Try
     End Sub
 
@@ -305,7 +305,7 @@ Public Class AgencyPurchaseTests
              " (1,1,'1','item','DESC1','varchar','0','1','0','','1','150',150,'0','')," &
              " (2,1,'2','rate','RATE','double','2','1','0','','1','80',80,'0','')," &
              " (3,1,'3','amount','AMOUNT','double','2','1','1','','1','90',90,'0','');" &
-             "INSERT INTO config (coid,tagid,tagname,tagvalue) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','1');" &
+             "INSERT INTO defaultsas.config (coid,tagid,tagname,tagvalue,module) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','1','AgencyPurchaseTests');" &
              "INSERT INTO companymaster (TrnasID,CoName,fromdt,todate) VALUES (1,'AGENCY','2026-04-01','2027-03-31');" &
              "INSERT INTO accountmaster (TrnasID,AcName,AcCode) VALUES (21,'MILL','M1'),(31,'SHOP','S1');", Db)
         Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
@@ -343,7 +343,7 @@ Public Class AgencyPurchaseTests
             End Using
         Finally
             Thread.CurrentThread.CurrentCulture = oldCulture
-            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+            Exec("DELETE FROM defaultsas.config WHERE module='AgencyPurchaseTests'; DROP DATABASE IF EXISTS " & Db & ";")
         End Try
     End Sub
 
@@ -420,7 +420,7 @@ Public Class AgencyPurchaseTests
                     Assert.Equal(1L, CLng(Exec("SELECT COUNT(*) FROM postreg WHERE edate='2026/06/12'", Db)))
                     Assert.Equal(750.0, CDbl(Exec("SELECT chqamt FROM postreg", Db)))
 
-                    Exec("INSERT INTO config (coid,tagid,tagname,tagvalue) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_SHOW_TAG_PSTREG) & ",'AG_SHOW_TAG_PSTREG','1');", Db)
+                    Exec("INSERT INTO defaultsas.config (coid,tagid,tagname,tagvalue,module) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_SHOW_TAG_PSTREG) & ",'AG_SHOW_TAG_PSTREG','1','AgencyPurchaseTests');", Db)
                     Assert.True(CBool(Run(f, "SaveData")))
                     Assert.Equal("002", CStr(Exec("SELECT chqno FROM postreg WHERE edate='2026/06/12'", Db)))
 
@@ -433,7 +433,7 @@ Public Class AgencyPurchaseTests
             End Using
         Finally
             Thread.CurrentThread.CurrentCulture = oldCulture
-            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+            Exec("DELETE FROM defaultsas.config WHERE module='AgencyPurchaseTests'; DROP DATABASE IF EXISTS " & Db & ";")
         End Try
     End Sub
 

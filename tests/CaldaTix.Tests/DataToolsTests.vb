@@ -4,8 +4,9 @@ Imports Xunit
 
 ''' <summary>
 ''' The data tools of 063 against a scratch year database loaded from table.sql: the broker-code
-''' repair lists the sale bills whose broker code names no account. Needs MariaDB on
-''' 127.0.0.1:3310 and the mysql client.
+''' repair lists the sale bills whose broker code names no account; backup and restore carry a
+''' year database through mysqldump and mysql; the server connection of GARRETRA.Core reads the
+''' key as it is written. Needs MariaDB on 127.0.0.1:3310 and the mysql client.
 ''' </summary>
 <Collection("ProcedureScratchDb")>
 Public Class DataToolsTests
@@ -68,5 +69,61 @@ Public Class DataToolsTests
         Finally
             Exec("DROP DATABASE IF EXISTS " & ScratchDb)
         End Try
+    End Sub
+    <Fact>
+    Public Sub BackupThenRestoreBringsTheYearDatabaseBack()
+        Const db As String = "garretra_datatools_bk"
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), db)
+        IO.Directory.CreateDirectory(folder)
+        MiscDb.NewYearDatabase(db)
+        Dim appPath As String = ""
+        Try
+            Using Masters074Tests.CloseDialogsSoon()
+                MiscDb.Exec(db, "INSERT INTO accountmaster (trnasid, acname) VALUES (3,'ASHA TEXTILES');")
+                ' Backup: mysqldump through the shell into a temp file, encrypted into the folder.
+                Using f As New GARRETRA.Data.xtraBackUp("2071-2072")
+                    MiscDb.Run(f, "SetCrl")
+                    CType(MiscDb.Member(f, "TXT_MLOC"), Control).Text = folder
+                    Assert.True(CBool(MiscDb.Run(f, "CreateBackup", db, "2071-2072")))
+                End Using
+                Dim file As String = IO.Directory.GetFiles(folder, db & "_*_3310.sbkup").Single()
+                Assert.DoesNotContain("ASHA TEXTILES", IO.File.ReadAllText(file))
+                MiscDb.Exec(db, "DELETE FROM accountmaster;")
+                ' Restore as btn_restore_Click does after its Yes: decrypt beside the program, feed to mysql.
+                Dim r As New GARRETRA.Data.restorefrm()
+                Assert.True(CBool(MiscDb.Run(r, "GetDatabases")))
+                CType(MiscDb.Member(r, "cmb_dbs"), Control).Text = db
+                appPath = CStr(MiscDb.Member(r, "APP_PATH"))
+                Using xf As New GARRETRA.Core.CryptFile()
+                    xf.DecryptFile(file, "sbaks.sql", appPath)
+                End Using
+                Assert.True(CBool(MiscDb.Run(r, "DoDump", appPath & "sbaks.sql")))
+                Assert.Equal("ASHA TEXTILES", MiscDb.Rows(db, "SELECT acname FROM accountmaster").Rows(0)(0))
+            End Using
+        Finally
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+            IO.Directory.Delete(folder, True)
+            If appPath <> "" Then IO.File.Delete(appPath & "sbaks.sql")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheMachineOfTheDatabaseServerIsTheServerWithoutAKeyBox()
+        ' Backup and Restore open only where Server says this is the server: the key of
+        ' server.garretra decrypts without a box, and the basedir decides where there is no
+        ' service list.
+        Dim shown As New List(Of String)
+        Using t As New Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If f.Modal Then shown.Add(f.Text) : f.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            Using s As New GARRETRA.Core.Server("defaultsas")
+                Assert.True(s.IsthisServer)
+            End Using
+        End Using
+        Assert.Empty(shown)
     End Sub
 End Class

@@ -210,10 +210,9 @@ Public Class DefaultRowsTests
                 posted = Rows(YearDb, ledger)
                 Assert.Equal(600.0, Balance(posted, 20))
                 Assert.Equal(-600.0, Balance(posted, 3))
-                ' The item has no stock yet: the pad warns and goes on. The print dialog that follows a new
-                ' bill cannot be built (082 printddialogfrm: its image list has no images), which the
-                ' pad reports and goes on.
-                Assert.True(shown.All(Function(b) b.Contains("There is no stock.") OrElse b.Contains("PrintCall")), String.Join(" | ", shown))
+                ' The item has no stock yet: the pad warns and goes on. The print dialog follows a new bill;
+                ' closed by the timer (not cancelled) it prints, and this machine has no printer.
+                Assert.True(shown.All(Function(b) b.Contains("There is no stock.") OrElse b.StartsWith("Print:") OrElse b.Contains("No printers are installed.")), String.Join(" | ", shown))
             End Using
         Finally
             CloseCompany(oldFetch, oldConn, oldCulture)

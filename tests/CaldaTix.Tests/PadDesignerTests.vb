@@ -79,7 +79,7 @@ Public Class PadDesignerTests
                     For Each o As Object In CType(MiscDb.Member(f, "Cmb_PadName"), DevExpress.XtraEditors.ComboBoxEdit).Properties.Items
                         names.Add(o.ToString)
                     Next
-                    Assert.Equal({"CHALLAN", "JOB WORK", "PURCHASE", "SALES"}, names.OrderBy(Function(s) s).ToArray)
+                    Assert.Equal({"AG PURCHASE", "CHALLAN", "JOB WORK", "PURCHASE", "SALES"}, names.OrderBy(Function(s) s).ToArray)
                     Dim props As DataTable = CType(MiscDb.Member(f, "dTbleProperties"), DataTable)
                     Assert.Equal("NO", props.Select("pField = 'DESP'")(0)("pValue").ToString)
                     Assert.Equal("WINDOWS", props.Select("pField = 'PRNMODE'")(0)("pValue").ToString)

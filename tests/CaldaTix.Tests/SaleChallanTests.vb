@@ -162,4 +162,72 @@ Public Class SaleChallanTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A challan of the Sale Challan menu (2201, book account 3, CHALLAN pad 3 of tabledata.sql)
+    ''' typed on the screen is saved with Ctrl+S into billmaster and its lines into ctrans; opened
+    ''' again through the Previous button, a changed quantity saved with the Save button replaces
+    ''' the line.
+    ''' </summary>
+    <Fact>
+    Public Sub ChallanSavedReopenedThroughPreviousAndChanged()
+        Const Db As String = "garretra_challan_save"
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        MiscDb.NewYearDatabase(Db)
+        Dim shown As New List(Of String)
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If f.Modal Then shown.Add(f.Text & ": " & String.Join(" ", f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f))))) : f.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Dim frm As salechallan.SaleChallanForm = Nothing
+        Try
+            Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & Db) With {.UseShellExecute = False, .RedirectStandardInput = True}
+            Using p As Process = Process.Start(psi)
+                p.StandardInput.Write(IO.File.ReadAllText(DatabaseFile("tabledata.sql")))
+                p.StandardInput.Close()
+                p.WaitForExit()
+            End Using
+            MiscDb.Exec(Db, "INSERT INTO companymaster (trnasid, coname, coayear, decimals, fromdt, todate) VALUES (1,'CHALLAN TRADERS','2097-2098','2','2097-04-01','2098-03-31');" &
+                        "INSERT INTO accountmaster (trnasid, acname, accode, companyid, ac_tr_type) VALUES (13,'MUMBAI CLOTH HOUSE','MC1',1,'sale');" &
+                        "INSERT INTO itemmaster (trnasid, itemname, per) VALUES (11,'SILK','MTRS');" &
+                        "INSERT INTO btrans (trnasid, billtransid, itemcode, companyid, pqty, sqty) VALUES ('1.001',1,11,1,100,0);")
+            frm = New salechallan.SaleChallanForm(Nothing, Db, 1, "2097-2098", 2, 3, 0)
+            frm.ShowMeNow("SALE CHALLAN", 3, 2201, "SALES", 0)
+            CType(Member(frm, "txtmsk_Date"), MaskedTextBox).Text = "06/05/2097"
+            Dim party = CType(Member(frm, "txt_Account"), TextBox)
+            party.Text = "M"
+            Dim entry = CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+            entry(1, "itemcode") = 11 : entry(1, "DESC1") = "SILK" : entry(1, "PCS") = 2 : entry(1, "QTY") = 40 : entry(1, "RATE") = 100
+            Dim qtyCol As Integer = entry.Cols("QTY").Index
+            entry.Row = 1 : entry.Col = qtyCol
+            CallPrivate(frm, "flx_Entry_AfterEdit", entry, New C1.Win.C1FlexGrid.RowColEventArgs(1, qtyCol))
+            CallPrivate(frm, "SaleChallanForm_KeyDown", frm, New KeyEventArgs(Keys.Control Or Keys.S))
+            Assert.True(shown.Count = 0, String.Join(" | ", shown))
+            Assert.Equal("1|13|40", MiscDb.Rows(Db, "SELECT CONCAT(voucherno,'|',actrnasid,'|',ROUND(tot_qty)) FROM billmaster WHERE menutype=2201").Rows(0)(0).ToString)
+            Assert.Equal("SILK|40|4000", MiscDb.Rows(Db, "SELECT CONCAT(desc1,'|',ROUND(qty),'|',ROUND(amount)) FROM ctrans").Rows(0)(0).ToString)
+            ' The screen is ready for the next challan; Previous opens the saved one.
+            Assert.Equal(0, CInt(Val(party.Tag)))
+            CType(Member(frm, "btn_Previous"), Button).PerformClick()
+            Assert.True(shown.Count = 0, String.Join(" | ", shown))
+            Assert.Equal("MUMBAI CLOTH HOUSE", party.Text)
+            Assert.Equal(40, CInt(Val(entry.GetDataDisplay(1, "QTY"))))
+            entry(1, "QTY") = 25 : entry.Row = 1 : entry.Col = qtyCol
+            CallPrivate(frm, "flx_Entry_AfterEdit", entry, New C1.Win.C1FlexGrid.RowColEventArgs(1, qtyCol))
+            CType(Member(frm, "btn_Save"), Button).PerformClick()
+            Assert.True(shown.Count = 0, String.Join(" | ", shown))
+            Dim lines As DataTable = MiscDb.Rows(Db, "SELECT CONCAT(ROUND(qty),'|',ROUND(amount)) FROM ctrans")
+            Assert.Equal(1, lines.Rows.Count)
+            Assert.Equal("25|2500", lines.Rows(0)(0).ToString)
+            Assert.Equal(1, CInt(MiscDb.Rows(Db, "SELECT COUNT(*) FROM billmaster WHERE menutype=2201").Rows(0)(0)))
+        Finally
+            closer.Dispose()
+            If frm IsNot Nothing Then frm.Close() : frm.Dispose()
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
 End Class

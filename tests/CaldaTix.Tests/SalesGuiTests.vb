@@ -52,4 +52,64 @@ Public Class SalesGuiTests
         End Try
     End Sub
 
+    ''' <summary>Keys as the window receives them: WM_KEYDOWN, WM_CHAR and WM_KEYUP for each character.</summary>
+    Private Shared Sub KeyIn(ByVal box As Control, ByVal text As String)
+        Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+        For Each ch As Char In text
+            For Each msg As Integer In {&H100, &H102, &H101}
+                wndProc.Invoke(box, New Object() {Message.Create(box.Handle, msg, New IntPtr(AscW(ch)), IntPtr.Zero)})
+            Next
+        Next
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' The bill date typed key by key over today's date in the pad's masked box (txtmsk_Date, right of
+    ''' the bill number; the "Date:" box under the bill number is the challan date) is the date the
+    ''' saved bill carries, and the challan date follows it when the box is left.
+    ''' </summary>
+    <Fact>
+    Public Sub BillDateTypedIntoTheDateBoxIsTheSavedBillDate()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Exec("garretra_defrows_20612062", "INSERT INTO accountmaster (trnasid, acname, accode, acgpname, acgptype, actype, actypegrpid, companyid) VALUES (20,'ZEN FABRICS','SD1','SUNDRY DEBTORS','BALANCE SHEET',3,9,1);" &
+                     "INSERT INTO itemmaster (trnasid, itemname, companyid) VALUES (30,'COTTON',1);")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                main.Sales_Trns.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "&Sales").PerformClick()
+                Dim f As sales.salesfrm = main.MdiChildren.OfType(Of sales.salesfrm).Single()
+                Dim dateBox As MaskedTextBox = CType(Member(f, "txtmsk_Date"), MaskedTextBox)
+                Assert.Equal(Now.Date, Date.Parse(dateBox.Text))
+                dateBox.Focus()
+                Application.DoEvents()
+                KeyIn(dateBox, "15052061")
+                CType(Member(f, "txt_Account"), Control).Focus()
+                Application.DoEvents()
+                Assert.Equal("15/05/2061", CType(Member(f, "txtmsk_chDate"), Control).Text)
+                CType(Member(f, "txt_Account"), Control).Text = "Z"
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Assert.True(grid.StartEditing(1, grid.Cols("DESC1").Index))
+                grid.Editor.Text = "COTTON"
+                Run(f, "txt_GrdEditor_KeyDown", grid.Editor, New KeyEventArgs(Keys.Enter))
+                grid.FinishEditing()
+                For Each cell As String() In {New String() {"QTY", "10"}, New String() {"RATE", "50"}}
+                    grid(1, grid.Cols(cell(0)).Index) = cell(1)
+                    Run(grid, "OnAfterEdit", New C1.Win.C1FlexGrid.RowColEventArgs(1, grid.Cols(cell(0)).Index))
+                Next
+                CType(Member(f, "btn_Save"), Button).PerformClick()
+                Dim bill As DataTable = Rows("garretra_defrows_20612062", "SELECT billdate, chdt FROM billmaster WHERE menutype=201")
+                Assert.Equal(1, bill.Rows.Count)
+                Assert.Equal(New Date(2061, 5, 15), CDate(bill.Rows(0)("billdate")))
+                Assert.Equal(New Date(2061, 5, 15), CDate(bill.Rows(0)("chdt")))
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
 End Class

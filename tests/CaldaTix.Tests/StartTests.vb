@@ -52,6 +52,58 @@ Public Class StartTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' After the licence check SpScreen hands on to XtraSplash, which connects and shows its sign-in
+    ''' page; there a wrong password keeps the main window closed, and admin's shipped password (the
+    ''' empty one) signs him in when focus leaves the box.
+    ''' </summary>
+    <Fact>
+    Public Sub StartHandsOnToTheSignInPageWhereAdminSignsInWithTheShippedPassword()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim oldFetch As RaldaDor.Services.Fetch = InitializeApp.service_fetch
+        Dim main As MDI_frm_Main = Global.CaldaTix.My.MyProject.Forms.MDI_frm_Main
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        InitializeApp.gbl_NO_LOGIN = False
+        InitializeApp.gblUserID = 0
+        Using conn As New MySqlConnection(ConnText)
+            conn.Open()
+            InitializeApp.mysql_conn = conn
+            Try
+                Call New SpScreen().ShowForm()
+                Dim splash As XtraSplash = Global.CaldaTix.My.MyProject.Forms.XtraSplash
+                Dim tabs As DevExpress.XtraTab.XtraTabControl = CType(Member(splash, "TAB_CTRL"), DevExpress.XtraTab.XtraTabControl)
+                Dim until As Date = Now.AddSeconds(15)
+                While tabs.SelectedTabPageIndex <> 2 AndAlso Now < until
+                    Application.DoEvents()
+                End While
+                Assert.Equal(2, tabs.SelectedTabPageIndex)
+                Dim users As DevExpress.XtraEditors.ComboBoxEdit = CType(Member(splash, "CMB_USERS"), DevExpress.XtraEditors.ComboBoxEdit)
+                users.SelectedIndex = users.Properties.Items.IndexOf("admin")
+                Assert.Equal(2, InitializeApp.gblUserID)
+
+                Dim pass As DevExpress.XtraEditors.TextEdit = CType(Member(splash, "TXT_USER_PASS"), DevExpress.XtraEditors.TextEdit)
+                pass.Text = "wrong"
+                pass.DoValidate()
+                Assert.False(main.Visible)
+                pass.Text = ""
+                pass.DoValidate()
+                Assert.True(main.Visible)
+                Assert.False(splash.Visible)
+            Finally
+                main.Hide()
+                Global.CaldaTix.My.MyProject.Forms.XtraSplash = Nothing
+                ' XtraSplash replaced the connection and the Fetch with its own.
+                If InitializeApp.mysql_conn IsNot Nothing Then InitializeApp.mysql_conn.Close()
+                InitializeApp.mysql_conn = Nothing
+                InitializeApp.service_fetch = oldFetch
+                InitializeApp.gblUserID = 0
+                InitializeApp.gblUserName = ""
+                InitializeApp.gblUserImage = ""
+                Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub NoCompanyStateHidesTheCompanyMenusAndClearsTheCompany()
         InitializeApp.gblCompanyID = 5

@@ -573,6 +573,12 @@ CREATE TABLE IF NOT EXISTS `messaging` (
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
+-- The backup folders that Tools > Backup remembers (063 xtraBackUp reads and writes it through defaultsas).
+CREATE TABLE IF NOT EXISTS `sysdef` (
+  `ato_backup_dir` VARCHAR(255) NULL,
+  `lst_backup_dir` VARCHAR(255) NULL
+) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+
 -- ======================= rows the start needs =======================
 -- One webservices row: GetBlockApp reads blc_app (0 = not blocked), the hit counters are
 -- read and updated in place.
@@ -580,11 +586,12 @@ INSERT IGNORE INTO `webservices` (`blc_app`,`reg_app`,`reg_com_id`) SELECT 0,0,0
   WHERE NOT EXISTS (SELECT 1 FROM `webservices`);
 
 -- The two default users, as 063 ucCleanData/FluDesgDevOption reset them. Their passwords are
--- hidden in the code, so ulogpass is left empty here: set it through the user manager
--- (Users.EncryptPassword) before use.
+-- hidden in the code, so the vendor user's ulogpass is left empty (no sign-in until it is set
+-- through the user manager), and admin's is the empty password.
+-- '6ZRg8H5crXs=' = New GARRETRA.Core.Users().EncryptPassword(""): admin signs in with no password.
 INSERT IGNORE INTO `usermster` (`uid`,`uname`,`ulogname`,`ulogpass`,`uimage`,`utype`,`sysuser`) VALUES
   (1,'GARRETRA','garretra','','garretra.png','GARRETRA','1'),
-  (2,'ADMIN','admin','','admin.png','ADMINISTRATORS','0');
+  (2,'ADMIN','admin','6ZRg8H5crXs=','admin.png','ADMINISTRATORS','0');
 
 -- Company natures, as 063 ucCleanData resets them (read by the company form and new year).
 INSERT IGNORE INTO `conature` (`TrnasID`,`nature`,`descr`,`SALES_TAX`) VALUES

@@ -25,7 +25,7 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `bill_id` INT NOT NULL DEFAULT 0,
   `billdate` DATE NULL,
   `billid` INT NOT NULL DEFAULT 0,
-  `billno` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `billno` INT NOT NULL DEFAULT 0,
   `billtransid` INT NOT NULL DEFAULT 0,
   `bremark` VARCHAR(150) NOT NULL DEFAULT '',
   `brkchlnid` INT NOT NULL DEFAULT 0,
@@ -148,7 +148,7 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `updatedon` DATETIME NULL,
   `updateduser` INT NOT NULL DEFAULT 0,
   `userid` INT NOT NULL DEFAULT 0,
-  `voucherno` VARCHAR(150) NOT NULL DEFAULT '',
+  `voucherno` INT NOT NULL DEFAULT 0,
   `weight` VARCHAR(150) NOT NULL DEFAULT '',
   `withbox` VARCHAR(150) NOT NULL DEFAULT '',
   `woff_jv_entry` VARCHAR(255) NULL,
@@ -189,7 +189,7 @@ CREATE TABLE IF NOT EXISTS `accountmaster` (
   `acstate` VARCHAR(150) NOT NULL DEFAULT '',
   `acstreetrd` VARCHAR(150) NOT NULL DEFAULT '',
   `actan` VARCHAR(150) NOT NULL DEFAULT '',
-  `actds` VARCHAR(150) NOT NULL DEFAULT '',
+  `actds` VARCHAR(150) NOT NULL DEFAULT '0',
   `acterms` VARCHAR(150) NOT NULL DEFAULT '',
   `actype` INT NOT NULL DEFAULT 0,
   `actypegrpid` INT NOT NULL DEFAULT 0,
@@ -271,6 +271,9 @@ CREATE TABLE IF NOT EXISTS `accountmaster` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `btrans` (
+  `brand` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Brand ',
+  `carton_no` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Carton No ',
+  `colorcode` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Color Code ',
   `pcs` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Pcs ',
   `qty` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Qty ',
   `jchallan` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Job Challan ',
@@ -285,8 +288,6 @@ CREATE TABLE IF NOT EXISTS `btrans` (
   `billdt` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Bill Date*',
   `billid` INT NOT NULL DEFAULT 0 COMMENT 'Bill Id*',
   `billtransid` INT NOT NULL DEFAULT 0 COMMENT 'Bill Trans Id*',
-  `bpcs_1` DOUBLE NOT NULL DEFAULT 0 COMMENT 'B Pcs 1 ',
-  `bqty_1` DOUBLE NOT NULL DEFAULT 0 COMMENT 'B Qty 1 ',
   `bundle` VARCHAR(255) NULL COMMENT 'Bundle ',
   `cat` VARCHAR(255) NULL COMMENT 'Catalog ',
   `catid` INT NOT NULL DEFAULT 0 COMMENT 'Catalog Id*',
@@ -850,15 +851,17 @@ CREATE TABLE IF NOT EXISTS `ctrans` (
   `acitemrate` DOUBLE NOT NULL DEFAULT 0,
   `amount` DOUBLE NOT NULL DEFAULT 0,
   `bal` DOUBLE NOT NULL DEFAULT 0,
+  `batchno` VARCHAR(150) NOT NULL DEFAULT '',
   `billdt` VARCHAR(255) NULL,
   `billtransid` VARCHAR(150) NOT NULL DEFAULT '',
-  `bpcs_1` DOUBLE NOT NULL DEFAULT 0,
-  `bqty_1` DOUBLE NOT NULL DEFAULT 0,
+  `brand` VARCHAR(150) NOT NULL DEFAULT '',
   `cartno` VARCHAR(150) NOT NULL DEFAULT '',
   `carton_no` VARCHAR(150) NOT NULL DEFAULT '',
   `cat` VARCHAR(255) NULL,
   `catid` INT NOT NULL DEFAULT 0,
   `cha` VARCHAR(255) NULL,
+  `colorcode` VARCHAR(150) NOT NULL DEFAULT '',
+  `colorno` VARCHAR(150) NOT NULL DEFAULT '',
   `companyid` INT NOT NULL DEFAULT 0,
   `cqty` DOUBLE NOT NULL DEFAULT 0,
   `cut` VARCHAR(255) NULL,
@@ -1024,7 +1027,7 @@ CREATE TABLE IF NOT EXISTS `recdtrn_ag` (
   `old_trnsid` INT NOT NULL DEFAULT 0,
   `other_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `partentry` VARCHAR(255) NULL,
-  `paytime` DATETIME NULL,
+  `paytime` TIME NULL,
   `person` VARCHAR(255) NULL,
   `py_menu` VARCHAR(255) NULL,
   `recived` DECIMAL(15,3) NOT NULL DEFAULT 0,
@@ -1328,7 +1331,7 @@ CREATE TABLE IF NOT EXISTS `productionmst` (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `stktype` (
-  `acids` VARCHAR(255) NULL,
+  `acids` VARCHAR(255) NOT NULL DEFAULT '',
   `module` VARCHAR(150) NOT NULL DEFAULT '',
   `p_id` INT NOT NULL DEFAULT 0,
   `party` VARCHAR(255) NULL,
@@ -1431,7 +1434,7 @@ CREATE TABLE IF NOT EXISTS `eway` (
   `eway_vlid_dt` VARCHAR(150) NOT NULL DEFAULT '',
   `hsn_codes` VARCHAR(255) NULL,
   `irn` VARCHAR(255) NULL,
-  `signedqrcode` VARCHAR(20) NOT NULL DEFAULT '',
+  `signedqrcode` TEXT NULL,
   `sub_type` VARCHAR(20) NOT NULL DEFAULT '',
   `sup_type` VARCHAR(20) NOT NULL DEFAULT '',
   `transtype` VARCHAR(20) NOT NULL DEFAULT '',
@@ -1795,6 +1798,7 @@ CREATE TABLE IF NOT EXISTS `reportsetting` (
   `rptcaption` VARCHAR(150) NOT NULL DEFAULT '',
   `srno` INT NOT NULL DEFAULT 0,
   `title` VARCHAR(150) NOT NULL DEFAULT '',
+  `trnasid` INT NOT NULL DEFAULT 0,
   `visible` VARCHAR(255) NULL,
   `width` VARCHAR(255) NULL
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
@@ -1940,7 +1944,7 @@ CREATE TABLE IF NOT EXISTS `gstr2b_xl` (
   `sgst` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `sheet` VARCHAR(255) NULL,
   `taxbleval` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `taxperiod` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `taxperiod` VARCHAR(150) NOT NULL DEFAULT '',
   `taxval` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `trnasid` INT NOT NULL DEFAULT 0,
   PRIMARY KEY (`trnasid`)
@@ -4021,7 +4025,7 @@ CREATE PROCEDURE `Insert_recdtrn_ag`(IN pTrnasID INT,
   IN pbrokcomp DECIMAL(15,3),
   IN pBRKCHLNID INT,
   IN pCOMM_FRM_CUST DECIMAL(15,3),
-  IN ppaytime DATETIME,
+  IN ppaytime TIME,
   IN pRGDISP_ID INT,
   IN pPERSON VARCHAR(255),
   IN pGSTAMT DECIMAL(15,3),
@@ -4955,8 +4959,6 @@ CREATE PROCEDURE `Insert_BillTransaction`(IN pACC_VALUE DECIMAL(15,3),
   IN pBILLDT VARCHAR(150),
   IN pBILLID INT,
   IN pBILLTRANSID INT,
-  IN pBPCS_1 DECIMAL(15,3),
-  IN pBQTY_1 DECIMAL(15,3),
   IN pBUNDLE VARCHAR(255),
   IN pCAT VARCHAR(255),
   IN pCATID INT,
@@ -5115,8 +5117,8 @@ CREATE PROCEDURE `Insert_BillTransaction`(IN pACC_VALUE DECIMAL(15,3),
   IN pWTSHRT DECIMAL(15,3),
   IN pBCD VARCHAR(255))
 BEGIN
-  INSERT INTO `btrans` (`acc_value`, `acc_value_hsn`, `acitemrate`, `amount`, `barcode`, `batchno`, `bil_header`, `billdt`, `billid`, `billtransid`, `bpcs_1`, `bqty_1`, `bundle`, `cat`, `catid`, `ccd`, `cgst_amt`, `cgst_amt_hsn`, `cgst_rate`, `cgst_rate_hsn`, `cha`, `color`, `colorno`, `companyid`, `conpcs`, `conqty`, `cpcs`, `cqty`, `cut`, `dat`, `dcd`, `desc1`, `desc2`, `desg`, `desg_type`, `design_id`, `design_img`, `detach_flg`, `disper`, `dou`, `dpcs`, `dqty`, `full`, `godown`, `grossamt`, `grpname`, `gst_cess`, `gst_cess_hsn`, `gst_cess_rate`, `gst_cess_rate_hsn`, `gst_percentage`, `gst_sgr`, `hsn_type`, `hsncode`, `igst_amt`, `igst_amt_hsn`, `igst_rate`, `igst_rate_hsn`, `in_bill_id`, `in_itm_uid`, `inw_itm_name`, `itcode`, `item`, `item_print_name`, `item_screen_name`, `itemcode`, `itemsalerate`, `itemvatper`, `itm_amount`, `itm_batchno`, `itm_desg`, `itm_grossamt`, `itm_grpname`, `itm_hsncode`, `itm_lotno`, `itm_pcs`, `itm_per`, `itm_qty`, `itm_rate`, `itm_rshort`, `itm_shrt_per`, `itm_sub_grp`, `itm_vatamt`, `itm_vatpercentage`, `itmdisc`, `itmnetamt`, `jcl`, `jfresh`, `jobchno`, `jplain`, `jrange`, `jrf`, `jrremark`, `jsecond`, `jtype`, `jwork`, `kfc_acid`, `kgdiff`, `kind`, `lotno`, `machineno`, `menu_type`, `month_header`, `months`, `move_next`, `move_previous`, `mrp`, `netrate`, `out_bill_id`, `p`, `pack`, `party`, `party_ch`, `party_id`, `pbill_id`, `pcs`, `pdt`, `per`, `ppcs`, `pqty`, `prate`, `pur_bill_id`, `pur_voucher`, `qcd`, `qgr`, `qty`, `rate`, `rateincvat`, `recuniq`, `remark`, `rg_amt`, `rg_paid`, `rpcs`, `rqty`, `rrate`, `rshort`, `sano`, `sbno`, `sgst_amt`, `sgst_amt_hsn`, `sgst_rate`, `sgst_rate_hsn`, `short`, `shrt_per`, `sizes`, `sman`, `smancode`, `spcs`, `sqty`, `srate`, `srno`, `stdbarcd`, `stock`, `suit`, `taka`, `takatransid`, `tin`, `trnasid`, `ubar`, `uid`, `var`, `vatamt`, `vatpercentage`, `voucher`, `waste`, `weight`, `wrate`, `wtshrt`, `bcd`)
-  VALUES (pACC_VALUE, pACC_VALUE_HSN, pACITEMRATE, pAMOUNT, pBARCODE, pBATCHNO, pBIL_HEADER, pBILLDT, pBILLID, pBILLTRANSID, pBPCS_1, pBQTY_1, pBUNDLE, pCAT, pCATID, pCCD, pCGST_AMT, pCGST_AMT_HSN, pCGST_RATE, pCGST_RATE_HSN, pCHA, pCOLOR, pCOLORNO, pCOMPANYID, pCONPCS, pCONQTY, pCPCS, pCQTY, pCUT, pDAT, pDCD, pDESC1, pDESC2, pDESG, pDESG_TYPE, pDESIGN_ID, pDESIGN_IMG, pDETACH_FLG, pDISPER, pDOU, pDPCS, pDQTY, pFULL, pGODOWN, pGROSSAMT, pGRPNAME, pGST_CESS, pGST_CESS_HSN, pGST_CESS_RATE, pGST_CESS_RATE_HSN, pGST_PERCENTAGE, pGST_SGR, pHSN_TYPE, pHSNCODE, pIGST_AMT, pIGST_AMT_HSN, pIGST_RATE, pIGST_RATE_HSN, pIN_BILL_ID, pIN_ITM_UID, pINW_ITM_NAME, pITCODE, pITEM, pITEM_PRINT_NAME, pITEM_SCREEN_NAME, pITEMCODE, pITEMSALERATE, pITEMVATPER, pITM_AMOUNT, pITM_BATCHNO, pITM_DESG, pITM_GROSSAMT, pITM_GRPNAME, pITM_HSNCODE, pITM_LOTNO, pITM_PCS, pITM_PER, pITM_QTY, pITM_RATE, pITM_RSHORT, pITM_SHRT_PER, pITM_SUB_GRP, pITM_VATAMT, pITM_VATPERCENTAGE, pITMDISC, pITMNETAMT, pJCL, pJFRESH, pJOBCHNO, pJPLAIN, pJRANGE, pJRF, pJRREMARK, pJSECOND, pJTYPE, pJWORK, pKFC_ACID, pKGDIFF, pKIND, pLOTNO, pMACHINENO, pMENU_TYPE, pMONTH_HEADER, pMONTHS, pMOVE_NEXT, pMOVE_PREVIOUS, pMRP, pNETRATE, pOUT_BILL_ID, pP, pPACK, pPARTY, pPARTY_CH, pPARTY_ID, pPBILL_ID, pPCS, pPDT, pPER, pPPCS, pPQTY, pPRATE, pPUR_BILL_ID, pPUR_VOUCHER, pQCD, pQGR, pQTY, pRATE, pRATEINCVAT, pRECUNIQ, pREMARK, pRG_AMT, pRG_PAID, pRPCS, pRQTY, pRRATE, pRSHORT, pSANO, pSBNO, pSGST_AMT, pSGST_AMT_HSN, pSGST_RATE, pSGST_RATE_HSN, pSHORT, pSHRT_PER, pSIZES, pSMAN, pSMANCODE, pSPCS, pSQTY, pSRATE, pSRNO, pSTDBARCD, pSTOCK, pSUIT, pTAKA, pTAKATRANSID, pTIN, pTRNASID, pUBAR, pUID, pVAR, pVATAMT, pVATPERCENTAGE, pVOUCHER, pWASTE, pWEIGHT, pWRATE, pWTSHRT, pBCD);
+  INSERT INTO `btrans` (`acc_value`, `acc_value_hsn`, `acitemrate`, `amount`, `barcode`, `batchno`, `bil_header`, `billdt`, `billid`, `billtransid`, `bundle`, `cat`, `catid`, `ccd`, `cgst_amt`, `cgst_amt_hsn`, `cgst_rate`, `cgst_rate_hsn`, `cha`, `color`, `colorno`, `companyid`, `conpcs`, `conqty`, `cpcs`, `cqty`, `cut`, `dat`, `dcd`, `desc1`, `desc2`, `desg`, `desg_type`, `design_id`, `design_img`, `detach_flg`, `disper`, `dou`, `dpcs`, `dqty`, `full`, `godown`, `grossamt`, `grpname`, `gst_cess`, `gst_cess_hsn`, `gst_cess_rate`, `gst_cess_rate_hsn`, `gst_percentage`, `gst_sgr`, `hsn_type`, `hsncode`, `igst_amt`, `igst_amt_hsn`, `igst_rate`, `igst_rate_hsn`, `in_bill_id`, `in_itm_uid`, `inw_itm_name`, `itcode`, `item`, `item_print_name`, `item_screen_name`, `itemcode`, `itemsalerate`, `itemvatper`, `itm_amount`, `itm_batchno`, `itm_desg`, `itm_grossamt`, `itm_grpname`, `itm_hsncode`, `itm_lotno`, `itm_pcs`, `itm_per`, `itm_qty`, `itm_rate`, `itm_rshort`, `itm_shrt_per`, `itm_sub_grp`, `itm_vatamt`, `itm_vatpercentage`, `itmdisc`, `itmnetamt`, `jcl`, `jfresh`, `jobchno`, `jplain`, `jrange`, `jrf`, `jrremark`, `jsecond`, `jtype`, `jwork`, `kfc_acid`, `kgdiff`, `kind`, `lotno`, `machineno`, `menu_type`, `month_header`, `months`, `move_next`, `move_previous`, `mrp`, `netrate`, `out_bill_id`, `p`, `pack`, `party`, `party_ch`, `party_id`, `pbill_id`, `pcs`, `pdt`, `per`, `ppcs`, `pqty`, `prate`, `pur_bill_id`, `pur_voucher`, `qcd`, `qgr`, `qty`, `rate`, `rateincvat`, `recuniq`, `remark`, `rg_amt`, `rg_paid`, `rpcs`, `rqty`, `rrate`, `rshort`, `sano`, `sbno`, `sgst_amt`, `sgst_amt_hsn`, `sgst_rate`, `sgst_rate_hsn`, `short`, `shrt_per`, `sizes`, `sman`, `smancode`, `spcs`, `sqty`, `srate`, `srno`, `stdbarcd`, `stock`, `suit`, `taka`, `takatransid`, `tin`, `trnasid`, `ubar`, `uid`, `var`, `vatamt`, `vatpercentage`, `voucher`, `waste`, `weight`, `wrate`, `wtshrt`, `bcd`)
+  VALUES (pACC_VALUE, pACC_VALUE_HSN, pACITEMRATE, pAMOUNT, pBARCODE, pBATCHNO, pBIL_HEADER, pBILLDT, pBILLID, pBILLTRANSID, pBUNDLE, pCAT, pCATID, pCCD, pCGST_AMT, pCGST_AMT_HSN, pCGST_RATE, pCGST_RATE_HSN, pCHA, pCOLOR, pCOLORNO, pCOMPANYID, pCONPCS, pCONQTY, pCPCS, pCQTY, pCUT, pDAT, pDCD, pDESC1, pDESC2, pDESG, pDESG_TYPE, pDESIGN_ID, pDESIGN_IMG, pDETACH_FLG, pDISPER, pDOU, pDPCS, pDQTY, pFULL, pGODOWN, pGROSSAMT, pGRPNAME, pGST_CESS, pGST_CESS_HSN, pGST_CESS_RATE, pGST_CESS_RATE_HSN, pGST_PERCENTAGE, pGST_SGR, pHSN_TYPE, pHSNCODE, pIGST_AMT, pIGST_AMT_HSN, pIGST_RATE, pIGST_RATE_HSN, pIN_BILL_ID, pIN_ITM_UID, pINW_ITM_NAME, pITCODE, pITEM, pITEM_PRINT_NAME, pITEM_SCREEN_NAME, pITEMCODE, pITEMSALERATE, pITEMVATPER, pITM_AMOUNT, pITM_BATCHNO, pITM_DESG, pITM_GROSSAMT, pITM_GRPNAME, pITM_HSNCODE, pITM_LOTNO, pITM_PCS, pITM_PER, pITM_QTY, pITM_RATE, pITM_RSHORT, pITM_SHRT_PER, pITM_SUB_GRP, pITM_VATAMT, pITM_VATPERCENTAGE, pITMDISC, pITMNETAMT, pJCL, pJFRESH, pJOBCHNO, pJPLAIN, pJRANGE, pJRF, pJRREMARK, pJSECOND, pJTYPE, pJWORK, pKFC_ACID, pKGDIFF, pKIND, pLOTNO, pMACHINENO, pMENU_TYPE, pMONTH_HEADER, pMONTHS, pMOVE_NEXT, pMOVE_PREVIOUS, pMRP, pNETRATE, pOUT_BILL_ID, pP, pPACK, pPARTY, pPARTY_CH, pPARTY_ID, pPBILL_ID, pPCS, pPDT, pPER, pPPCS, pPQTY, pPRATE, pPUR_BILL_ID, pPUR_VOUCHER, pQCD, pQGR, pQTY, pRATE, pRATEINCVAT, pRECUNIQ, pREMARK, pRG_AMT, pRG_PAID, pRPCS, pRQTY, pRRATE, pRSHORT, pSANO, pSBNO, pSGST_AMT, pSGST_AMT_HSN, pSGST_RATE, pSGST_RATE_HSN, pSHORT, pSHRT_PER, pSIZES, pSMAN, pSMANCODE, pSPCS, pSQTY, pSRATE, pSRNO, pSTDBARCD, pSTOCK, pSUIT, pTAKA, pTAKATRANSID, pTIN, pTRNASID, pUBAR, pUID, pVAR, pVATAMT, pVATPERCENTAGE, pVOUCHER, pWASTE, pWEIGHT, pWRATE, pWTSHRT, pBCD);
 END$$
 
 DROP PROCEDURE IF EXISTS `Insert_ctrans`$$
@@ -5127,8 +5129,6 @@ CREATE PROCEDURE `Insert_ctrans`(IN pACITEMRATE DECIMAL(15,3),
   IN pBAL DECIMAL(15,3),
   IN pBILLDT VARCHAR(255),
   IN pBILLTRANSID VARCHAR(150),
-  IN pBPCS_1 DECIMAL(15,3),
-  IN pBQTY_1 DECIMAL(15,3),
   IN pCARTNO VARCHAR(150),
   IN pCARTON_NO VARCHAR(150),
   IN pCAT VARCHAR(255),
@@ -5193,8 +5193,8 @@ CREATE PROCEDURE `Insert_ctrans`(IN pACITEMRATE DECIMAL(15,3),
   IN pWEIGHT DECIMAL(15,3),
   IN pWRATE DECIMAL(15,3))
 BEGIN
-  INSERT INTO `ctrans` (`acitemrate`, `amount`, `bal`, `billdt`, `billtransid`, `bpcs_1`, `bqty_1`, `cartno`, `carton_no`, `cat`, `catid`, `cha`, `companyid`, `cqty`, `cut`, `dat`, `desc1`, `desc2`, `desg`, `desg_type`, `disper`, `dou`, `dsublst`, `godown`, `gqty`, `gst_cess`, `hsncode`, `in_bill_id`, `itcode`, `item_dsgnno_id`, `item_print_name`, `item_screen_name`, `itemcode`, `kfc_amt`, `kfc_rate`, `lotno`, `menu_type`, `mrp`, `party`, `party_ch`, `party_disc`, `party_id`, `pcs`, `per`, `ppcs`, `pqty`, `prate`, `pur_bill_id`, `qty`, `rate`, `rrate`, `scs`, `short`, `size_m`, `sizedesc`, `sman`, `smancode`, `spcs`, `sqty`, `srate`, `srno`, `stock`, `taka`, `tin`, `trnasid`, `uid`, `var`, `vatpercentage`, `weight`, `wrate`)
-  VALUES (pACITEMRATE, pAMOUNT, pBAL, pBILLDT, pBILLTRANSID, pBPCS_1, pBQTY_1, pCARTNO, pCARTON_NO, pCAT, pCATID, pCHA, pCOMPANYID, pCQTY, pCUT, pDAT, pDESC1, pDESC2, pDESG, pDESG_TYPE, pDISPER, pDOU, pDSUBLST, pGODOWN, pGQTY, pGST_CESS, pHSNCODE, pIN_BILL_ID, pITCODE, pITEM_DSGNNO_ID, pITEM_PRINT_NAME, pITEM_SCREEN_NAME, pITEMCODE, pKFC_AMT, pKFC_RATE, pLOTNO, pMENU_TYPE, pMRP, pPARTY, pPARTY_CH, pPARTY_DISC, pPARTY_ID, pPCS, pPER, pPPCS, pPQTY, pPRATE, pPUR_BILL_ID, pQTY, pRATE, pRRATE, pSCS, pSHORT, pSIZE_M, pSIZEDESC, pSMAN, pSMANCODE, pSPCS, pSQTY, pSRATE, pSRNO, pSTOCK, pTAKA, pTIN, pTRNASID, pUID, pVAR, pVATPERCENTAGE, pWEIGHT, pWRATE);
+  INSERT INTO `ctrans` (`acitemrate`, `amount`, `bal`, `billdt`, `billtransid`, `cartno`, `carton_no`, `cat`, `catid`, `cha`, `companyid`, `cqty`, `cut`, `dat`, `desc1`, `desc2`, `desg`, `desg_type`, `disper`, `dou`, `dsublst`, `godown`, `gqty`, `gst_cess`, `hsncode`, `in_bill_id`, `itcode`, `item_dsgnno_id`, `item_print_name`, `item_screen_name`, `itemcode`, `kfc_amt`, `kfc_rate`, `lotno`, `menu_type`, `mrp`, `party`, `party_ch`, `party_disc`, `party_id`, `pcs`, `per`, `ppcs`, `pqty`, `prate`, `pur_bill_id`, `qty`, `rate`, `rrate`, `scs`, `short`, `size_m`, `sizedesc`, `sman`, `smancode`, `spcs`, `sqty`, `srate`, `srno`, `stock`, `taka`, `tin`, `trnasid`, `uid`, `var`, `vatpercentage`, `weight`, `wrate`)
+  VALUES (pACITEMRATE, pAMOUNT, pBAL, pBILLDT, pBILLTRANSID, pCARTNO, pCARTON_NO, pCAT, pCATID, pCHA, pCOMPANYID, pCQTY, pCUT, pDAT, pDESC1, pDESC2, pDESG, pDESG_TYPE, pDISPER, pDOU, pDSUBLST, pGODOWN, pGQTY, pGST_CESS, pHSNCODE, pIN_BILL_ID, pITCODE, pITEM_DSGNNO_ID, pITEM_PRINT_NAME, pITEM_SCREEN_NAME, pITEMCODE, pKFC_AMT, pKFC_RATE, pLOTNO, pMENU_TYPE, pMRP, pPARTY, pPARTY_CH, pPARTY_DISC, pPARTY_ID, pPCS, pPER, pPPCS, pPQTY, pPRATE, pPUR_BILL_ID, pQTY, pRATE, pRRATE, pSCS, pSHORT, pSIZE_M, pSIZEDESC, pSMAN, pSMANCODE, pSPCS, pSQTY, pSRATE, pSRNO, pSTOCK, pTAKA, pTIN, pTRNASID, pUID, pVAR, pVATPERCENTAGE, pWEIGHT, pWRATE);
 END$$
 
 DROP PROCEDURE IF EXISTS `Delete_Templates`$$
@@ -6452,6 +6452,2454 @@ CREATE PROCEDURE `GST_OUT_CHART`(IN ST_WHERE TEXT)
 BEGIN
   CALL GST_CHART_RUN(ST_WHERE, '(billmaster.MenuType BETWEEN 201 AND 299) OR (billmaster.MenuType BETWEEN 701 AND 799) OR ((billmaster.MenuType BETWEEN 901 AND 999) AND (menumaster.sw_gstr1 = ''1''))');
 END$$
+
+-- ==== procedures of the GST returns jobs (begin) ====
+
+-- GSTR-1 workbook (065 xtraGSTR1, GetData / GenerateExcelSheets): one procedure per sheet. pwhere
+-- is "where (1=1) and ..." on billmaster, the party as accountmaster (acexiseno: its GSTIN), its
+-- state as statemaster, the company's state as co_state and menumaster. The invoice sheets give one
+-- row per bill and GST rate: the bill's GST add-less lines (bill_add_less_trans of behavior IGST,
+-- CGST or SGST, as the bill screens save them) grouped on their rate, so CGST 2.5 + SGST 2.5 make
+-- gst_rates 5 on the taxable value they were worked on (onamount).
+DROP PROCEDURE IF EXISTS `gstr1_b2b`$$
+CREATE PROCEDURE `gstr1_b2b`(IN pwhere TEXT)
+BEGIN
+  SET @g1b_sql = CONCAT(
+    'SELECT TRIM(accountmaster.acexiseno) AS recipient_gstin, accountmaster.AcName AS recipient_name, billmaster.bill AS invoice_no, ',
+    'billmaster.billdate AS invoice_date, CAST(billmaster.netamount AS DOUBLE) AS invoice_value, ',
+    'CONCAT(IFNULL(statemaster.st_code, ''''), ''-'', IFNULL(statemaster.StName, '''')) AS place_of_supply, ',
+    'IF(billmaster.rcm = ''1'', ''Y'', ''N'') AS reverse_charge, CAST(NULL AS DOUBLE) AS app_perc_tax, ',
+    'IF(TRIM(billmaster.inv_type) = '''', ''Regular'', billmaster.inv_type) AS invoice_type, IF(accountmaster.ecomerce = ''1'', TRIM(accountmaster.acexiseno), SPACE(0)) AS ecomerce_gstin, ',
+    'CAST(SUM(bill_add_less_trans.rateamount) AS DOUBLE) AS gst_rates, CAST(MAX(bill_add_less_trans.onamount) AS DOUBLE) AS taxable_value, ',
+    'CAST(SUM(bill_add_less_trans.gst_cess) AS DOUBLE) AS cess_amount ',
+    'FROM billmaster INNER JOIN bill_add_less_trans ON (bill_add_less_trans.billtransid = billmaster.TrnasID AND bill_add_less_trans.behavior IN (''IGST'', ''CGST'', ''SGST'')) ',
+    'LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = accountmaster.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    IFNULL(pwhere, ''), ' GROUP BY billmaster.TrnasID, bill_add_less_trans.rateamount ',
+    'ORDER BY companymaster.coname, billmaster.billdate, LPAD(billmaster.bill, 35, ''0''), gst_rates');
+  PREPARE g1b_stmt FROM @g1b_sql;
+  EXECUTE g1b_stmt;
+  DEALLOCATE PREPARE g1b_stmt;
+END$$
+
+-- B2CL: the large interstate bills to unregistered parties that pwhere keeps, one row per rate.
+DROP PROCEDURE IF EXISTS `gstr1_b2cl`$$
+CREATE PROCEDURE `gstr1_b2cl`(IN pwhere TEXT)
+BEGIN
+  SET @g1l_sql = CONCAT(
+    'SELECT billmaster.bill AS invoice_no, billmaster.billdate AS invoice_date, CAST(billmaster.netamount AS DOUBLE) AS invoice_value, ',
+    'CONCAT(IFNULL(statemaster.st_code, ''''), ''-'', IFNULL(statemaster.StName, '''')) AS place_of_supply, CAST(NULL AS DOUBLE) AS app_perc_tax, ',
+    'CAST(SUM(bill_add_less_trans.rateamount) AS DOUBLE) AS gst_rates, CAST(MAX(bill_add_less_trans.onamount) AS DOUBLE) AS taxable_value, ',
+    'CAST(SUM(bill_add_less_trans.gst_cess) AS DOUBLE) AS cess_amount, IF(accountmaster.ecomerce = ''1'', TRIM(accountmaster.acexiseno), SPACE(0)) AS ecomerce_gstin ',
+    'FROM billmaster INNER JOIN bill_add_less_trans ON (bill_add_less_trans.billtransid = billmaster.TrnasID AND bill_add_less_trans.behavior IN (''IGST'', ''CGST'', ''SGST'')) ',
+    'LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = accountmaster.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    IFNULL(pwhere, ''), ' GROUP BY billmaster.TrnasID, bill_add_less_trans.rateamount ',
+    'ORDER BY companymaster.coname, billmaster.billdate, LPAD(billmaster.bill, 35, ''0''), gst_rates');
+  PREPARE g1l_stmt FROM @g1l_sql;
+  EXECUTE g1l_stmt;
+  DEALLOCATE PREPARE g1l_stmt;
+END$$
+
+-- B2CS: the other sales to unregistered parties and their notes that pwhere keeps, by place of
+-- supply and rate; credit notes (701-799, 901-999) count against the sales, debit notes with them.
+DROP PROCEDURE IF EXISTS `gstr1_b2cs`$$
+CREATE PROCEDURE `gstr1_b2cs`(IN pwhere TEXT)
+BEGIN
+  SET @g1s_sql = CONCAT(
+    'SELECT IF(R.ecom = '''', ''OE'', ''E'') AS e_type, R.place_of_supply, CAST(NULL AS DOUBLE) AS app_perc_tax, R.gst_rates, ',
+    'CAST(SUM(R.taxable_value) AS DOUBLE) AS taxable_value, CAST(SUM(R.cess_amount) AS DOUBLE) AS cess_amount, R.ecom AS ecomerce_gstin ',
+    'FROM (SELECT IF(accountmaster.ecomerce = ''1'', TRIM(accountmaster.acexiseno), SPACE(0)) AS ecom, CONCAT(IFNULL(statemaster.st_code, ''''), ''-'', IFNULL(statemaster.StName, '''')) AS place_of_supply, ',
+    'CAST(SUM(bill_add_less_trans.rateamount) AS DOUBLE) AS gst_rates, ',
+    'IF((billmaster.MenuType BETWEEN 701 AND 799) OR (billmaster.MenuType BETWEEN 901 AND 999), -1, 1) * MAX(bill_add_less_trans.onamount) AS taxable_value, ',
+    'IF((billmaster.MenuType BETWEEN 701 AND 799) OR (billmaster.MenuType BETWEEN 901 AND 999), -1, 1) * SUM(bill_add_less_trans.gst_cess) AS cess_amount ',
+    'FROM billmaster INNER JOIN bill_add_less_trans ON (bill_add_less_trans.billtransid = billmaster.TrnasID AND bill_add_less_trans.behavior IN (''IGST'', ''CGST'', ''SGST'')) ',
+    'LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = accountmaster.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    IFNULL(pwhere, ''), ' GROUP BY billmaster.TrnasID, bill_add_less_trans.rateamount) R ',
+    'GROUP BY R.ecom, R.place_of_supply, R.gst_rates ORDER BY R.place_of_supply, R.gst_rates, R.ecom');
+  PREPARE g1s_stmt FROM @g1s_sql;
+  EXECUTE g1s_stmt;
+  DEALLOCATE PREPARE g1s_stmt;
+END$$
+
+-- CDNR: the credit notes (sales returns 701-799, 901-999) and debit notes (801-899) to registered
+-- parties that pwhere keeps, one row per note and rate; note_type C or D.
+DROP PROCEDURE IF EXISTS `gstr1_cdnr`$$
+CREATE PROCEDURE `gstr1_cdnr`(IN pwhere TEXT)
+BEGIN
+  SET @g1c_sql = CONCAT(
+    'SELECT TRIM(accountmaster.acexiseno) AS recipient_gstin, accountmaster.AcName AS recipient_name, billmaster.bill AS note_no, billmaster.billdate AS note_date, ',
+    'IF(billmaster.MenuType BETWEEN 801 AND 899, ''D'', ''C'') AS note_type, ',
+    'CONCAT(IFNULL(statemaster.st_code, ''''), ''-'', IFNULL(statemaster.StName, '''')) AS place_of_supply, ',
+    'IF(billmaster.rcm = ''1'', ''Y'', ''N'') AS reverse_charge, IF(TRIM(billmaster.inv_type) = '''', ''Regular'', billmaster.inv_type) AS note_supply_type, ',
+    'CAST(billmaster.netamount AS DOUBLE) AS note_value, CAST(NULL AS DOUBLE) AS app_perc_tax, ',
+    'CAST(SUM(bill_add_less_trans.rateamount) AS DOUBLE) AS gst_rates, CAST(MAX(bill_add_less_trans.onamount) AS DOUBLE) AS taxable_value, ',
+    'CAST(SUM(bill_add_less_trans.gst_cess) AS DOUBLE) AS cess_amount ',
+    'FROM billmaster INNER JOIN bill_add_less_trans ON (bill_add_less_trans.billtransid = billmaster.TrnasID AND bill_add_less_trans.behavior IN (''IGST'', ''CGST'', ''SGST'')) ',
+    'LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = accountmaster.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    IFNULL(pwhere, ''), ' GROUP BY billmaster.TrnasID, bill_add_less_trans.rateamount ',
+    'ORDER BY companymaster.coname, billmaster.billdate, LPAD(billmaster.bill, 35, ''0''), gst_rates');
+  PREPARE g1c_stmt FROM @g1c_sql;
+  EXECUTE g1c_stmt;
+  DEALLOCATE PREPARE g1c_stmt;
+END$$
+
+-- CDNUR: the large interstate notes to unregistered parties (ur_type B2CL), one row per note and rate.
+DROP PROCEDURE IF EXISTS `gstr1_cdnur`$$
+CREATE PROCEDURE `gstr1_cdnur`(IN pwhere TEXT)
+BEGIN
+  SET @g1u_sql = CONCAT(
+    'SELECT ''B2CL'' AS ur_type, billmaster.bill AS note_no, billmaster.billdate AS note_date, ',
+    'IF(billmaster.MenuType BETWEEN 801 AND 899, ''D'', ''C'') AS note_type, ',
+    'CONCAT(IFNULL(statemaster.st_code, ''''), ''-'', IFNULL(statemaster.StName, '''')) AS place_of_supply, ',
+    'CAST(billmaster.netamount AS DOUBLE) AS note_value, CAST(NULL AS DOUBLE) AS app_perc_tax, ',
+    'CAST(SUM(bill_add_less_trans.rateamount) AS DOUBLE) AS gst_rates, CAST(MAX(bill_add_less_trans.onamount) AS DOUBLE) AS taxable_value, ',
+    'CAST(SUM(bill_add_less_trans.gst_cess) AS DOUBLE) AS cess_amount ',
+    'FROM billmaster INNER JOIN bill_add_less_trans ON (bill_add_less_trans.billtransid = billmaster.TrnasID AND bill_add_less_trans.behavior IN (''IGST'', ''CGST'', ''SGST'')) ',
+    'LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = accountmaster.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    IFNULL(pwhere, ''), ' GROUP BY billmaster.TrnasID, bill_add_less_trans.rateamount ',
+    'ORDER BY companymaster.coname, billmaster.billdate, LPAD(billmaster.bill, 35, ''0''), gst_rates');
+  PREPARE g1u_stmt FROM @g1u_sql;
+  EXECUTE g1u_stmt;
+  DEALLOCATE PREPARE g1u_stmt;
+END$$
+
+-- EXP: the export sales pwhere keeps, one row per bill and rate; WPAY when IGST was charged, else
+-- WOPAY. The bill keeps no port or shipping bill, so those stay empty.
+DROP PROCEDURE IF EXISTS `gstr1_exp`$$
+CREATE PROCEDURE `gstr1_exp`(IN pwhere TEXT)
+BEGIN
+  SET @g1e_sql = CONCAT(
+    'SELECT IF(SUM(bill_add_less_trans.amount) <> 0, ''WPAY'', ''WOPAY'') AS export_type, billmaster.bill AS invoice_no, billmaster.billdate AS invoice_date, ',
+    'CAST(billmaster.netamount AS DOUBLE) AS invoice_value, SPACE(0) AS port_code, SPACE(0) AS shipping_billno, CAST(NULL AS DATE) AS shipping_bill_date, ',
+    'CAST(SUM(bill_add_less_trans.rateamount) AS DOUBLE) AS gst_rates, CAST(MAX(bill_add_less_trans.onamount) AS DOUBLE) AS taxable_value, ',
+    'CAST(SUM(bill_add_less_trans.gst_cess) AS DOUBLE) AS cess_amount ',
+    'FROM billmaster INNER JOIN bill_add_less_trans ON (bill_add_less_trans.billtransid = billmaster.TrnasID AND bill_add_less_trans.behavior IN (''IGST'', ''CGST'', ''SGST'')) ',
+    'LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = accountmaster.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    IFNULL(pwhere, ''), ' GROUP BY billmaster.TrnasID, bill_add_less_trans.rateamount ',
+    'ORDER BY companymaster.coname, billmaster.billdate, LPAD(billmaster.bill, 35, ''0''), gst_rates');
+  PREPARE g1e_stmt FROM @g1e_sql;
+  EXECUTE g1e_stmt;
+  DEALLOCATE PREPARE g1e_stmt;
+END$$
+
+-- EXEMP: the zero-taxable sales pwhere keeps, as the four rows of the sheet (inter/intra state to
+-- registered/unregistered persons); their bill value counts as nil rated supply.
+DROP PROCEDURE IF EXISTS `gstr1_exemp`$$
+CREATE PROCEDURE `gstr1_exemp`(IN pwhere TEXT)
+BEGIN
+  SET @g1x_sql = CONCAT(
+    'SELECT D.description, CAST(IFNULL(SUM(S.netamount), 0) AS DOUBLE) AS nill_rated_supply, CAST(0 AS DOUBLE) AS exempted, CAST(0 AS DOUBLE) AS non_gst_supply ',
+    'FROM (SELECT 1 AS ID, ''Inter-State supplies to registered persons'' AS description UNION ALL ',
+    'SELECT 2, ''Intra-State supplies to registered persons'' UNION ALL SELECT 3, ''Inter-State supplies to unregistered persons'' UNION ALL ',
+    'SELECT 4, ''Intra-State supplies to unregistered persons'') D LEFT JOIN (',
+    'SELECT billmaster.netamount, IF(LENGTH(TRIM(accountmaster.acexiseno)) = 15, 0, 2) + IF(IFNULL(co_state.st_code, '''') <> IFNULL(statemaster.st_code, ''''), 1, 2) AS ID ',
+    'FROM billmaster LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = accountmaster.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    IFNULL(pwhere, ''), ') S ON (S.ID = D.ID) GROUP BY D.ID, D.description ORDER BY D.ID');
+  PREPARE g1x_stmt FROM @g1x_sql;
+  EXECUTE g1x_stmt;
+  DEALLOCATE PREPARE g1x_stmt;
+END$$
+
+-- HSN sheets: the bill lines (btrans) ST_WHERE keeps ("where ..." on billmaster, btrans, the party
+-- as party, menumaster), grouped by ST_GROUPBY (on btrans.hsncode and the line's gst_rates) and
+-- filtered by ST_HAVING; credit notes (701-799, 901-999) count against the sales. The unit (UQC)
+-- and description come from hsnmst; PER is the lines' unit (P for pieces). ST_HSN_QTY (the
+-- caller's quantity mode) picks between TOTPCS and TOTQTY on the caller's side.
+DROP PROCEDURE IF EXISTS `gstr1_hsn_item`$$
+CREATE PROCEDURE `gstr1_hsn_item`(IN ST_WHERE TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REPTITLE VARCHAR(255),
+  IN ST_HAVING TEXT,
+  IN ST_GROUPBY TEXT,
+  IN ST_HSN_QTY VARCHAR(10))
+BEGIN
+  SET @g1h_sg = 'IF((billmaster.MenuType BETWEEN 701 AND 799) OR (billmaster.MenuType BETWEEN 901 AND 999), -1, 1)';
+  SET @g1hi_sql = CONCAT(
+    'SELECT btrans.hsncode AS HSN_CODE, IFNULL(MAX(hsnmst.hsndesc), SPACE(1)) AS HSNDESC, IFNULL(MAX(hsnmst.uqc), SPACE(0)) AS UQC, ',
+    'CAST(SUM(', @g1h_sg, ' * btrans.pcs) AS DOUBLE) AS TOTPCS, CAST(SUM(', @g1h_sg, ' * btrans.qty) AS DOUBLE) AS TOTQTY, MAX(btrans.per) AS PER, ',
+    'CAST(ROUND(SUM(', @g1h_sg, ' * (btrans.acc_value + btrans.igst_amt + btrans.cgst_amt + btrans.sgst_amt + btrans.gst_cess)), 2) AS DOUBLE) AS TOTVAL, ',
+    'CAST(btrans.igst_rate + btrans.cgst_rate + btrans.sgst_rate AS DOUBLE) AS gst_rates, ',
+    'CAST(SUM(', @g1h_sg, ' * btrans.acc_value) AS DOUBLE) AS TAXBLEVAL, CAST(SUM(', @g1h_sg, ' * btrans.igst_amt) AS DOUBLE) AS IGST, ',
+    'CAST(SUM(', @g1h_sg, ' * btrans.cgst_amt) AS DOUBLE) AS CGST, CAST(SUM(', @g1h_sg, ' * btrans.sgst_amt) AS DOUBLE) AS SGST, ',
+    'CAST(SUM(', @g1h_sg, ' * btrans.gst_cess) AS DOUBLE) AS CESS, ? AS PERIOD, ? AS REPTITLE ',
+    'FROM btrans INNER JOIN billmaster ON (billmaster.TrnasID = btrans.billtransid) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'LEFT JOIN hsnmst ON (hsnmst.hsn = btrans.hsncode) ',
+    IFNULL(ST_WHERE, ''), ' ',
+    IF(TRIM(IFNULL(ST_GROUPBY, '')) = '', 'GROUP BY btrans.hsncode, gst_rates', ST_GROUPBY), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY LPAD(btrans.hsncode, 40, ''0''), gst_rates');
+  SET @g1h_period = ST_PERIOD, @g1h_title = ST_REPTITLE;
+  PREPARE g1hi_stmt FROM @g1hi_sql;
+  EXECUTE g1hi_stmt USING @g1h_period, @g1h_title;
+  DEALLOCATE PREPARE g1hi_stmt;
+END$$
+
+-- DOCS sheet (and the GSTR-1 bill list): one row per bill ST_WHERE keeps ("where ..." on billmaster,
+-- its add-less lines as bill_add_less_trans and addless_master, the party as accountmaster,
+-- menumaster), grouped by ST_GROUPBY, filtered by ST_HAVING, in ST_ORDER order: bill number (BNO),
+-- menu type (MENU_TPE), party and GSTIN, bill value (NETAMT), taxable value (TAMT), taxes and cess.
+DROP PROCEDURE IF EXISTS `gstr1_bill`$$
+CREATE PROCEDURE `gstr1_bill`(IN ST_WHERE TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REPTITLE VARCHAR(255),
+  IN ST_HAVING TEXT,
+  IN ST_GROUPBY TEXT,
+  IN ST_ORDERBY TEXT)
+BEGIN
+  SET @g1d_sql = CONCAT(
+    'SELECT billmaster.TrnasID AS BILLID, billmaster.bill AS BNO, billmaster.billdate AS BDATE, billmaster.MenuType AS MENU_TPE, ',
+    'accountmaster.AcName AS PARTY, TRIM(accountmaster.acexiseno) AS PARTY_GSTIN, companymaster.coname AS CONAME, ',
+    'CAST(billmaster.netamount AS DOUBLE) AS NETAMT, CAST(billmaster.taxble_amt AS DOUBLE) AS TAMT, CAST(billmaster.igst_amt AS DOUBLE) AS IGST, ',
+    'CAST(billmaster.cgst_amt AS DOUBLE) AS CGST, CAST(billmaster.sgst_amt AS DOUBLE) AS SGST, CAST(billmaster.gst_cess AS DOUBLE) AS CESS, ',
+    '? AS PERIOD, ? AS REPTITLE ',
+    'FROM billmaster LEFT JOIN bill_add_less_trans ON (bill_add_less_trans.billtransid = billmaster.TrnasID) ',
+    'LEFT JOIN addless_master ON (addless_master.TrnasID = bill_add_less_trans.altransid) ',
+    'LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    IFNULL(ST_WHERE, ''), ' ',
+    IF(TRIM(IFNULL(ST_GROUPBY, '')) = '', 'GROUP BY billmaster.TrnasID', ST_GROUPBY), ' ', IFNULL(ST_HAVING, ''), ' ',
+    IF(TRIM(IFNULL(ST_ORDERBY, '')) = '', 'ORDER BY billmaster.MenuType, LPAD(billmaster.bill, 35, ''0'')', ST_ORDERBY));
+  SET @g1d_period = ST_PERIOD, @g1d_title = ST_REPTITLE;
+  PREPARE g1d_stmt FROM @g1d_sql;
+  EXECUTE g1d_stmt USING @g1d_period, @g1d_title;
+  DEALLOCATE PREPARE g1d_stmt;
+END$$
+
+-- GSTR-3B table 3.2 (065 xtraGST3B, Get3BInterStateSupplyData, printed beside the 3B grid): the
+-- interstate sales and credit notes with IGST, to unregistered parties or composition dealers
+-- (accountmaster.gst_compo), of the bills that have a posting ST_WHERE keeps ("and ..." on garretra:
+-- period, company, GST accounts); per place of supply and kind, taxable value and IGST, the notes
+-- counting against the sales.
+DROP PROCEDURE IF EXISTS `gst_3b_intr_supply`$$
+CREATE PROCEDURE `gst_3b_intr_supply`(IN ST_WHERE TEXT)
+BEGIN
+  SET @g3s_sg = 'IF((billmaster.MenuType BETWEEN 701 AND 799) OR (billmaster.MenuType BETWEEN 901 AND 999), -1, 1)';
+  SET @g3s_sql = CONCAT(
+    'SELECT CONCAT(IFNULL(statemaster.st_code, ''''), ''-'', IFNULL(statemaster.StName, '''')) AS PLACE_OF_SUPPLY, ',
+    'IF(LENGTH(TRIM(accountmaster.acexiseno)) = 15, ''COMPOSITION'', ''UNREGISTERED'') AS SUPPLY_TYPE, ',
+    'CAST(SUM(', @g3s_sg, ' * billmaster.taxble_amt) AS DOUBLE) AS TAXABLE_VALUE, CAST(SUM(', @g3s_sg, ' * billmaster.igst_amt) AS DOUBLE) AS IGST ',
+    'FROM billmaster LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = accountmaster.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'WHERE ((billmaster.MenuType BETWEEN 201 AND 299) OR (billmaster.MenuType BETWEEN 701 AND 799) OR ((billmaster.MenuType BETWEEN 901 AND 999) AND (menumaster.sw_gstr1 = ''1''))) ',
+    'AND (billmaster.igst_amt <> 0) AND (IFNULL(co_state.st_code, '''') <> IFNULL(statemaster.st_code, '''')) ',
+    'AND ((LENGTH(TRIM(accountmaster.acexiseno)) <> 15) OR (accountmaster.gst_compo > 0)) ',
+    'AND billmaster.TrnasID IN (SELECT garretra.billid FROM garretra WHERE (0=0) ', IFNULL(ST_WHERE, ''), ') ',
+    'GROUP BY PLACE_OF_SUPPLY, SUPPLY_TYPE ORDER BY PLACE_OF_SUPPLY, SUPPLY_TYPE');
+  PREPARE g3s_stmt FROM @g3s_sql;
+  EXECUTE g3s_stmt;
+  DEALLOCATE PREPARE g3s_stmt;
+END$$
+
+-- e-Invoice offline workbook (065 XtraE_Invoice_Offline, WriteEInvoice): the header row of bill
+-- pbill_id for the "eInvoice" sheet: supply type (B2B, SEZWP/SEZWOP, EXPWP/EXPWOP, DEXP from the
+-- bill's invoice type), document type INV, CRN (701-799, 901-999) or DBN (801-899), the buyer (the
+-- party, its GSTIN or URP, its state code as place of supply), the bill's taxes and value; what the
+-- bill adds beyond its taxable value and taxes is its round off.
+DROP PROCEDURE IF EXISTS `einvoice_invoice_offline`$$
+CREATE PROCEDURE `einvoice_invoice_offline`(IN pbill_id INT)
+BEGIN
+  SELECT CASE WHEN UPPER(billmaster.inv_type) LIKE 'SEZ%WITHOUT%' THEN 'SEZWOP' WHEN UPPER(billmaster.inv_type) LIKE 'SEZ%' THEN 'SEZWP'
+      WHEN UPPER(billmaster.inv_type) LIKE 'EXPORT%WITHOUT%' THEN 'EXPWOP' WHEN UPPER(billmaster.inv_type) LIKE 'EXPORT%' THEN 'EXPWP'
+      WHEN UPPER(billmaster.inv_type) LIKE 'DEEMED%' THEN 'DEXP' ELSE 'B2B' END AS supply_type,
+    IF(billmaster.rcm = '1', 'Y', 'N') AS reverse_charge, SPACE(0) AS ecomerce_gstin, 'N' AS igst_on_intra,
+    CASE WHEN billmaster.MenuType BETWEEN 801 AND 899 THEN 'DBN' WHEN (billmaster.MenuType BETWEEN 701 AND 799) OR (billmaster.MenuType BETWEEN 901 AND 999) THEN 'CRN' ELSE 'INV' END AS doc_type,
+    billmaster.bill AS doc_no, billmaster.billdate AS doc_date,
+    IF(LENGTH(TRIM(IFNULL(accountmaster.acexiseno, ''))) = 15, TRIM(accountmaster.acexiseno), 'URP') AS buyer_gstin,
+    IFNULL(accountmaster.AcName, SPACE(0)) AS buyer_name, IFNULL(statemaster.st_code, SPACE(0)) AS buyer_pos,
+    TRIM(CONCAT(IFNULL(accountmaster.acflatno, ''), ' ', IFNULL(accountmaster.acstreetrd, ''))) AS buyer_add1, IFNULL(accountmaster.acothers, SPACE(0)) AS buyer_add2,
+    IFNULL(accountmaster.cityname, SPACE(0)) AS buyer_loca, CAST(IFNULL(NULLIF(TRIM(accountmaster.acpin), ''), '0') AS UNSIGNED) AS buyer_pin,
+    IFNULL(statemaster.st_code, SPACE(0)) AS buyer_state,
+    CAST(billmaster.taxble_amt AS DOUBLE) AS taxable_value, CAST(billmaster.sgst_amt AS DOUBLE) AS sgst_amt, CAST(billmaster.cgst_amt AS DOUBLE) AS cgst_amt,
+    CAST(billmaster.igst_amt AS DOUBLE) AS igst_amt, CAST(billmaster.gst_cess AS DOUBLE) AS cess_amt, CAST(0 AS DOUBLE) AS dis_amt,
+    CAST(ROUND(billmaster.netamount - (billmaster.taxble_amt + billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt + billmaster.gst_cess), 2) AS DOUBLE) AS round_off,
+    CAST(billmaster.netamount AS DOUBLE) AS invoice_value
+  FROM billmaster LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID)
+    LEFT JOIN statemaster ON (statemaster.TrnasID = accountmaster.AcState)
+  WHERE billmaster.TrnasID = pbill_id;
+END$$
+
+-- e-Invoice offline workbook, "Items" sheet (WriteItems): one row per line (btrans) of bill
+-- pbill_id in line order: the item, its HSN and unit (hsnmst.uqc, else the line's unit), quantity,
+-- rate, amount, discount, taxable value, GST rate and taxes, cess, and the line total with taxes.
+DROP PROCEDURE IF EXISTS `einvoice_items_offline`$$
+CREATE PROCEDURE `einvoice_items_offline`(IN pbill_id INT)
+BEGIN
+  SELECT CASE WHEN billmaster.MenuType BETWEEN 801 AND 899 THEN 'DBN' WHEN (billmaster.MenuType BETWEEN 701 AND 799) OR (billmaster.MenuType BETWEEN 901 AND 999) THEN 'CRN' ELSE 'INV' END AS doc_type,
+    billmaster.bill AS doc_no, billmaster.billdate AS doc_date, btrans.srno AS slno, btrans.item AS descriptn, 'N' AS is_service,
+    btrans.hsncode AS hsn_code, btrans.barcode AS barcode, CAST(btrans.qty AS DOUBLE) AS quantity, CAST(0 AS DOUBLE) AS free_qty,
+    UPPER(IF(TRIM(IFNULL(hsnmst.uqc, '')) <> '', SUBSTRING_INDEX(hsnmst.uqc, '-', 1), btrans.per)) AS unit,
+    CAST(btrans.rate AS DOUBLE) AS unit_price, CAST(btrans.amount AS DOUBLE) AS gross_amt, CAST(btrans.itmdisc AS DOUBLE) AS discount,
+    CAST(0 AS DOUBLE) AS pre_tax_value, CAST(btrans.acc_value AS DOUBLE) AS taxable_amt,
+    CAST(btrans.igst_rate + btrans.cgst_rate + btrans.sgst_rate AS DOUBLE) AS gst_rate, CAST(btrans.sgst_amt AS DOUBLE) AS sgstamt,
+    CAST(btrans.cgst_amt AS DOUBLE) AS cgstamt, CAST(btrans.igst_amt AS DOUBLE) AS igstamt, CAST(btrans.gst_cess_rate AS DOUBLE) AS cess_rate,
+    CAST(btrans.gst_cess AS DOUBLE) AS cess_amt, CAST(0 AS DOUBLE) AS cess_non_advl, CAST(0 AS DOUBLE) AS state_cess, CAST(0 AS DOUBLE) AS state_cess_advl,
+    CAST(0 AS DOUBLE) AS state_cess_non_advl, CAST(0 AS DOUBLE) AS other_chrgs,
+    CAST(ROUND(btrans.acc_value + btrans.igst_amt + btrans.cgst_amt + btrans.sgst_amt + btrans.gst_cess, 2) AS DOUBLE) AS item_total
+  FROM btrans INNER JOIN billmaster ON (billmaster.TrnasID = btrans.billtransid)
+    LEFT JOIN hsnmst ON (hsnmst.hsn = btrans.hsncode)
+  WHERE btrans.billtransid = pbill_id
+  ORDER BY btrans.srno;
+END$$
+
+-- GSTR-2 workbook (065 xtraGSTR2, GetData): the purchase bills and notes ST_WHERE keeps ("and ..."
+-- on billmaster, the supplier as party, menumaster), one row per bill and GST rate (ALRATE: the IGST
+-- rate or CGST + SGST) as ST_GROUPBY groups them ("group by billmaster.trnasid,alrate"), filtered by
+-- ST_HAVING: the supplier's GSTIN and name, bill number and date, value, place of supply (the
+-- company's state), reverse charge, taxable value and taxes of that rate, all taken as eligible
+-- input-tax credit (ELIG_ITC Inputs, the ITC columns equal to the taxes).
+DROP PROCEDURE IF EXISTS `gstr2_bill`$$
+CREATE PROCEDURE `gstr2_bill`(IN ST_WHERE TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REPTITLE VARCHAR(255),
+  IN ST_HAVING TEXT,
+  IN ST_GROUPBY TEXT)
+BEGIN
+  SET @g2b_sql = CONCAT(
+    'SELECT billmaster.TrnasID AS BILLID, TRIM(party.acexiseno) AS PARTY_GSTIN, party.AcName AS PARTY_NAME, billmaster.bill AS BNO, billmaster.billdate AS BDT, ',
+    'CAST(billmaster.netamount AS DOUBLE) AS NETAMT, CONCAT(IFNULL(co_state.st_code, ''''), ''-'', IFNULL(co_state.StName, '''')) AS POS, ',
+    'IF(billmaster.rcm = ''1'', ''Y'', ''N'') AS RCM, IF(TRIM(billmaster.inv_type) = '''', ''Regular'', billmaster.inv_type) AS INV_TYPE, ',
+    'IF(IFNULL(co_state.st_code, '''') <> IFNULL(statemaster.st_code, ''''), ''Inter State'', ''Intra State'') AS SUPLY_TYPE, ',
+    'CAST(gstl.alrate AS DOUBLE) AS ALRATE, CAST(MAX(gstl.onamount) AS DOUBLE) AS TAMT, CAST(SUM(gstl.igst) AS DOUBLE) AS IGST, ',
+    'CAST(SUM(gstl.cgst) AS DOUBLE) AS CGST, CAST(SUM(gstl.sgst) AS DOUBLE) AS SGST, CAST(SUM(gstl.cess) AS DOUBLE) AS CESS, ''Inputs'' AS ELIG_ITC, ',
+    'CAST(SUM(gstl.igst) AS DOUBLE) AS IGST_ITC, CAST(SUM(gstl.cgst) AS DOUBLE) AS CGST_ITC, CAST(SUM(gstl.sgst) AS DOUBLE) AS SGST_ITC, ',
+    'CAST(SUM(gstl.cess) AS DOUBLE) AS CESS_ITC, ? AS PERIOD, ? AS REPTITLE ',
+    'FROM billmaster INNER JOIN (SELECT billtransid, IF(behavior = ''IGST'', rateamount, 2 * rateamount) AS alrate, onamount, ',
+    'IF(behavior = ''IGST'', amount, 0) AS igst, IF(behavior = ''CGST'', amount, 0) AS cgst, IF(behavior = ''SGST'', amount, 0) AS sgst, gst_cess AS cess ',
+    'FROM bill_add_less_trans WHERE behavior IN (''IGST'', ''CGST'', ''SGST'')) gstl ON (gstl.billtransid = billmaster.TrnasID) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = party.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'WHERE (1=1) ', IFNULL(ST_WHERE, ''), ' ',
+    IF(TRIM(IFNULL(ST_GROUPBY, '')) = '', 'GROUP BY billmaster.TrnasID, alrate', ST_GROUPBY), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY billmaster.billdate, LPAD(billmaster.bill, 35, ''0''), ALRATE');
+  SET @g2b_period = ST_PERIOD, @g2b_title = ST_REPTITLE;
+  PREPARE g2b_stmt FROM @g2b_sql;
+  EXECUTE g2b_stmt USING @g2b_period, @g2b_title;
+  DEALLOCATE PREPARE g2b_stmt;
+END$$
+
+-- GSTR-2 HSN summary (HSNSUM sheet): the purchase lines (btrans) ST_WHERE keeps, per HSN as
+-- ST_GROUPBY groups them; returns (601-699) and debit notes (801-899) count against the purchases.
+-- TOTQTY is the pieces when ST_HSN_QTY is '0', else the quantity; UQC and HSNDESC from hsnmst.
+DROP PROCEDURE IF EXISTS `gstr2_hsn_item`$$
+CREATE PROCEDURE `gstr2_hsn_item`(IN ST_WHERE TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REPTITLE VARCHAR(255),
+  IN ST_HAVING TEXT,
+  IN ST_GROUPBY TEXT,
+  IN ST_HSN_QTY VARCHAR(10))
+BEGIN
+  SET @g2h_sg = 'IF((billmaster.MenuType BETWEEN 601 AND 699) OR (billmaster.MenuType BETWEEN 801 AND 899), -1, 1)';
+  SET @g2h_sql = CONCAT(
+    'SELECT btrans.hsncode AS HSN, IFNULL(MAX(hsnmst.hsndesc), SPACE(1)) AS HSNDESC, IFNULL(MAX(hsnmst.uqc), SPACE(0)) AS UQC, ',
+    'CAST(SUM(', @g2h_sg, IF(TRIM(IFNULL(ST_HSN_QTY, '')) = '0', ' * btrans.pcs', ' * btrans.qty'), ') AS DOUBLE) AS TOTQTY, ',
+    'CAST(ROUND(SUM(', @g2h_sg, ' * (btrans.acc_value + btrans.igst_amt + btrans.cgst_amt + btrans.sgst_amt + btrans.gst_cess)), 2) AS DOUBLE) AS TOTVAL, ',
+    'CAST(SUM(', @g2h_sg, ' * btrans.acc_value) AS DOUBLE) AS TAXBLEVAL, CAST(SUM(', @g2h_sg, ' * btrans.igst_amt) AS DOUBLE) AS IGST, ',
+    'CAST(SUM(', @g2h_sg, ' * btrans.cgst_amt) AS DOUBLE) AS CGST, CAST(SUM(', @g2h_sg, ' * btrans.sgst_amt) AS DOUBLE) AS SGST, ',
+    'CAST(SUM(', @g2h_sg, ' * btrans.gst_cess) AS DOUBLE) AS CESS, ? AS PERIOD, ? AS REPTITLE ',
+    'FROM btrans INNER JOIN billmaster ON (billmaster.TrnasID = btrans.billtransid) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'LEFT JOIN hsnmst ON (hsnmst.hsn = btrans.hsncode) ',
+    'WHERE (1=1) ', IFNULL(ST_WHERE, ''), ' ',
+    IF(TRIM(IFNULL(ST_GROUPBY, '')) = '', 'GROUP BY btrans.hsncode', ST_GROUPBY), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY LPAD(btrans.hsncode, 40, ''0'')');
+  SET @g2h_period = ST_PERIOD, @g2h_title = ST_REPTITLE;
+  PREPARE g2h_stmt FROM @g2h_sql;
+  EXECUTE g2h_stmt USING @g2h_period, @g2h_title;
+  DEALLOCATE PREPARE g2h_stmt;
+END$$
+
+-- GSTR-2B reconciliation (065 xtraGSTR2B, LoadPurchaseRegister): the purchase register side. B2B:
+-- the purchase bills (101-199, 1101-1199, 4101-4199, 6101-6199) from registered suppliers that
+-- param_where keeps (a condition on billmaster: company, g2b_flg, period), doc_type Regular: the
+-- supplier's GSTIN and name, bill number and date, taxable value, taxes and their sum (taxval), the
+-- bill id, its month as the imported statement keeps it (mnth "APRIL, 2025", mnthno 202504), menu type.
+DROP PROCEDURE IF EXISTS `gstr2b_b2b`$$
+CREATE PROCEDURE `gstr2b_b2b`(IN param_where TEXT)
+BEGIN
+  SET @g2bb_sql = CONCAT(
+    'SELECT UPPER(TRIM(accountmaster.acexiseno)) AS gstin, accountmaster.AcName AS lname, ''Regular'' AS doc_type, billmaster.bill AS doc_no, ',
+    'billmaster.billdate AS doc_dt, CAST(billmaster.taxble_amt AS DOUBLE) AS taxbleval, CAST(billmaster.igst_amt AS DOUBLE) AS igst, ',
+    'CAST(billmaster.cgst_amt AS DOUBLE) AS cgst, CAST(billmaster.sgst_amt AS DOUBLE) AS sgst, CAST(billmaster.gst_cess AS DOUBLE) AS cess, ',
+    'CAST(billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt + billmaster.gst_cess AS DOUBLE) AS taxval, billmaster.TrnasID AS id, ',
+    'UPPER(DATE_FORMAT(billmaster.billdate, ''%M, %Y'')) AS mnth, CAST(DATE_FORMAT(billmaster.billdate, ''%Y%m'') AS UNSIGNED) AS mnthno, billmaster.MenuType AS menutype ',
+    'FROM billmaster LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'WHERE ((billmaster.MenuType BETWEEN 101 AND 199) OR (billmaster.MenuType BETWEEN 1101 AND 1199) OR (billmaster.MenuType BETWEEN 4101 AND 4199) OR (billmaster.MenuType BETWEEN 6101 AND 6199)) ',
+    'AND (LENGTH(TRIM(accountmaster.acexiseno)) = 15) AND (billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt <> 0) AND (',
+    IF(TRIM(IFNULL(param_where, '')) = '', '1=1', param_where), ') ORDER BY billmaster.billdate, LPAD(billmaster.bill, 35, ''0'')');
+  PREPARE g2bb_stmt FROM @g2bb_sql;
+  EXECUTE g2bb_stmt;
+  DEALLOCATE PREPARE g2bb_stmt;
+END$$
+
+-- CDNR: the purchase returns (601-699) and the suppliers' notes (901-999 credit, 801-899 debit, of
+-- menus not in GSTR-1) with registered suppliers, in the same columns.
+DROP PROCEDURE IF EXISTS `gstr2b_cdnr`$$
+CREATE PROCEDURE `gstr2b_cdnr`(IN param_where TEXT)
+BEGIN
+  SET @g2bc_sql = CONCAT(
+    'SELECT UPPER(TRIM(accountmaster.acexiseno)) AS gstin, accountmaster.AcName AS lname, ',
+    'IF(billmaster.MenuType BETWEEN 801 AND 899, ''Debit Note'', ''Credit Note'') AS doc_type, billmaster.bill AS doc_no, ',
+    'billmaster.billdate AS doc_dt, CAST(billmaster.taxble_amt AS DOUBLE) AS taxbleval, CAST(billmaster.igst_amt AS DOUBLE) AS igst, ',
+    'CAST(billmaster.cgst_amt AS DOUBLE) AS cgst, CAST(billmaster.sgst_amt AS DOUBLE) AS sgst, CAST(billmaster.gst_cess AS DOUBLE) AS cess, ',
+    'CAST(billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt + billmaster.gst_cess AS DOUBLE) AS taxval, billmaster.TrnasID AS id, ',
+    'UPPER(DATE_FORMAT(billmaster.billdate, ''%M, %Y'')) AS mnth, CAST(DATE_FORMAT(billmaster.billdate, ''%Y%m'') AS UNSIGNED) AS mnthno, billmaster.MenuType AS menutype ',
+    'FROM billmaster LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'WHERE ((billmaster.MenuType BETWEEN 601 AND 699) OR (((billmaster.MenuType BETWEEN 801 AND 899) OR (billmaster.MenuType BETWEEN 901 AND 999)) AND (IFNULL(menumaster.sw_gstr1, '''') <> ''1''))) ',
+    'AND (LENGTH(TRIM(accountmaster.acexiseno)) = 15) AND (billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt <> 0) AND (',
+    IF(TRIM(IFNULL(param_where, '')) = '', '1=1', param_where), ') ORDER BY billmaster.billdate, LPAD(billmaster.bill, 35, ''0'')');
+  PREPARE g2bc_stmt FROM @g2bc_sql;
+  EXECUTE g2bc_stmt;
+  DEALLOCATE PREPARE g2bc_stmt;
+END$$
+
+-- GSTR-2B statement search (005 DataSaver, SearchExactMatch/SearchPartialMatch/SearchProbableMatch):
+-- the imported 2B statement rows (gstr2b_xl) that pwhere keeps ("where ..." on its columns), in
+-- their order.
+DROP PROCEDURE IF EXISTS `gstr2b_match`$$
+CREATE PROCEDURE `gstr2b_match`(IN pwhere TEXT)
+BEGIN
+  SET @g2bm_sql = CONCAT('SELECT * FROM gstr2b_xl ', IFNULL(pwhere, ''), ' ORDER BY trnasid');
+  PREPARE g2bm_stmt FROM @g2bm_sql;
+  EXECUTE g2bm_stmt;
+  DEALLOCATE PREPARE g2bm_stmt;
+END$$
+
+-- ITC-04 workbook (065 xtraITC04, GetData), HOME and Table 4 (goods sent to a job worker): one row
+-- per outward challan ST_WHERE keeps (a condition on billmaster: company, months, period, the
+-- outward menus) as ST_GROUPBY groups it (default per bill), filtered by ST_HAVING: the company's
+-- GSTIN and state, the job worker's GSTIN and state, challan number and date, the goods (first line's
+-- description, UQC and quantity, the challan's taxable value and GST rates; the window refines them
+-- from btrans).
+DROP PROCEDURE IF EXISTS `itc04_mfg_to_jw`$$
+CREATE PROCEDURE `itc04_mfg_to_jw`(IN ST_WHERE TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REPTITLE VARCHAR(255),
+  IN ST_HAVING TEXT,
+  IN ST_GROUPBY TEXT)
+BEGIN
+  SET @i4o_sql = CONCAT(
+    'SELECT billmaster.TrnasID AS BILLID, billmaster.MenuType AS MENU_TYPE, TRIM(companymaster.coexciseno) AS COMP_GSTIN, ',
+    'CONCAT(IFNULL(co_state.st_code, ''''), ''-'', IFNULL(co_state.StName, '''')) AS COMP_STATE, TRIM(party.acexiseno) AS PARTY_GSTIN, ',
+    'CONCAT(IFNULL(statemaster.st_code, ''''), ''-'', IFNULL(statemaster.StName, '''')) AS PARTY_STATE, billmaster.bill AS CHALN_NO, billmaster.billdate AS CHALN_DT, ',
+    '''Inputs'' AS TYPE_GOODS, UPPER(TRIM(MAX(btrans.desc1))) AS DESC_GOODS, IF(UPPER(TRIM(MAX(btrans.per))) = ''P'', ''PIECES'', ''METERS'') AS UQC, ',
+    'CAST(IF(UPPER(TRIM(MAX(btrans.per))) = ''P'', SUM(btrans.pcs), SUM(btrans.qty)) AS DOUBLE) AS QTY, CAST(SUM(btrans.amount) AS DOUBLE) AS TABLE_VLUE, ',
+    'CAST(billmaster.igst_rate AS DOUBLE) AS IGST_RATE, CAST(billmaster.cgst_rate AS DOUBLE) AS CGST_RATE, CAST(billmaster.sgst_rate AS DOUBLE) AS SGST_RATE, ',
+    'CAST(billmaster.gst_cess AS DOUBLE) AS CESS, ? AS PERIOD, ? AS REPTITLE ',
+    'FROM billmaster LEFT JOIN btrans ON (btrans.billtransid = billmaster.TrnasID) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = party.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'WHERE ', IF(TRIM(IFNULL(ST_WHERE, '')) = '', '(1=1)', ST_WHERE), ' ',
+    IF(TRIM(IFNULL(ST_GROUPBY, '')) = '', 'GROUP BY billmaster.TrnasID', ST_GROUPBY), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY billmaster.billdate, LPAD(billmaster.bill, 35, ''0'')');
+  SET @i4o_period = ST_PERIOD, @i4o_title = ST_REPTITLE;
+  PREPARE i4o_stmt FROM @i4o_sql;
+  EXECUTE i4o_stmt USING @i4o_period, @i4o_title;
+  DEALLOCATE PREPARE i4o_stmt;
+END$$
+
+-- ITC-04 Table 5A (goods received back from a job worker): one row per inward challan (inw_tr_id)
+-- ST_WHERE keeps (company, months, period, the inward menus), filtered by ST_HAVING (on out_date,
+-- the date of the original challan its lines name in btrans.out_bill_id, else its own): the job
+-- worker's GSTIN and state, the original challan's number and date, the job worker's challan
+-- (PREMI_JOB_NO/DT), the goods and their consumed quantity (QTY, PCS: conqty/conpcs where saved)
+-- and received quantity (ACTUL_QTY, ACTUL_PCS), the loss (SHORT_QTY).
+DROP PROCEDURE IF EXISTS `itc04_jw_to_mfg`$$
+CREATE PROCEDURE `itc04_jw_to_mfg`(IN ST_WHERE TEXT,
+  IN ST_PERIOD VARCHAR(255),
+  IN ST_REPTITLE VARCHAR(255),
+  IN ST_HAVING TEXT,
+  IN ST_GROUPBY TEXT)
+BEGIN
+  SET @i4i_sql = CONCAT(
+    'SELECT billmaster.TrnasID AS BILLID, billmaster.TrnasID AS inw_tr_id, billmaster.MenuType AS MENU_TYPE, IFNULL(MAX(btrans.out_bill_id), 0) AS OUT_BILL_ID, ',
+    'IFNULL(MIN(orig.billdate), billmaster.billdate) AS out_date, TRIM(companymaster.coexciseno) AS COMP_GSTIN, ',
+    'CONCAT(IFNULL(co_state.st_code, ''''), ''-'', IFNULL(co_state.StName, '''')) AS COMP_STATE, TRIM(party.acexiseno) AS PARTY_GSTIN, ',
+    'CONCAT(IFNULL(statemaster.st_code, ''''), ''-'', IFNULL(statemaster.StName, '''')) AS PARTY_STATE, ',
+    'IFNULL(MIN(orig.bill), SPACE(0)) AS ORG_CHALN_NO, MIN(orig.billdate) AS ORG_CHALN_DT, billmaster.bill AS PREMI_JOB_NO, billmaster.billdate AS PREMI_JOB_DT, ',
+    '''Goods received back from job worker'' AS NTUR_TRANS, UPPER(TRIM(MAX(btrans.desc1))) AS DESC_GOODS, ',
+    'IF(UPPER(TRIM(MAX(btrans.per))) = ''P'', ''PIECES'', ''METERS'') AS UQC, MAX(btrans.per) AS PER, ',
+    'CAST(SUM(IF(btrans.conpcs <> 0, btrans.conpcs, btrans.pcs)) AS DOUBLE) AS PCS, CAST(SUM(IF(btrans.conqty <> 0, btrans.conqty, btrans.qty)) AS DOUBLE) AS QTY, ',
+    'CAST(SUM(btrans.pcs) AS DOUBLE) AS ACTUL_PCS, CAST(SUM(btrans.qty) AS DOUBLE) AS ACTUL_QTY, CAST(SUM(btrans.short) AS DOUBLE) AS SHORT_QTY, ',
+    '? AS PERIOD, ? AS REPTITLE ',
+    'FROM billmaster LEFT JOIN btrans ON (btrans.billtransid = billmaster.TrnasID) ',
+    'LEFT JOIN billmaster orig ON (orig.TrnasID = btrans.out_bill_id) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = party.AcState) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState) ',
+    'WHERE ', IF(TRIM(IFNULL(ST_WHERE, '')) = '', '(1=1)', ST_WHERE), ' ',
+    IF(TRIM(IFNULL(ST_GROUPBY, '')) = '', 'GROUP BY inw_tr_id', ST_GROUPBY), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY billmaster.billdate, LPAD(billmaster.bill, 35, ''0'')');
+  SET @i4i_period = ST_PERIOD, @i4i_title = ST_REPTITLE;
+  PREPARE i4i_stmt FROM @i4i_sql;
+  EXECUTE i4i_stmt USING @i4i_period, @i4i_title;
+  DEALLOCATE PREPARE i4i_stmt;
+END$$
+
+-- GSTR-9 annual return (065 xtraGSTR9, GetGSTRData), table 4 (outward supplies): for the bills
+-- ST_WHERE keeps ("and ..." on billmaster: company, months, period) one row per row of the table
+-- (row_index): A sales to unregistered persons, B to registered persons, C exports, D SEZ supplies
+-- with payment, E deemed exports, G inward supplies on reverse charge, I credit notes, J debit
+-- notes; with their taxable value and taxes.
+DROP PROCEDURE IF EXISTS `gstr9_4outward`$$
+CREATE PROCEDURE `gstr9_4outward`(IN ST_WHERE TEXT)
+BEGIN
+  SET @g94_sql = CONCAT(
+    'SELECT row_index, CAST(SUM(taxble_amt) AS DOUBLE) AS taxble_amt, CAST(SUM(cgst_amt) AS DOUBLE) AS cgst_amt, CAST(SUM(sgst_amt) AS DOUBLE) AS sgst_amt, ',
+    'CAST(SUM(igst_amt) AS DOUBLE) AS igst_amt, CAST(SUM(gst_cess) AS DOUBLE) AS gst_cess FROM (',
+    'SELECT CASE WHEN billmaster.MenuType BETWEEN 201 AND 299 THEN ',
+    '(CASE WHEN UPPER(billmaster.inv_type) LIKE ''EXPORT%'' THEN ''C'' WHEN UPPER(billmaster.inv_type) LIKE ''SEZ%WITHOUT%'' THEN NULL ',
+    'WHEN UPPER(billmaster.inv_type) LIKE ''SEZ%'' THEN ''D'' WHEN UPPER(billmaster.inv_type) LIKE ''DEEMED%'' THEN ''E'' ',
+    'WHEN LENGTH(TRIM(accountmaster.acexiseno)) = 15 THEN ''B'' ELSE ''A'' END) ',
+    'WHEN ((billmaster.MenuType BETWEEN 101 AND 199) OR (billmaster.MenuType BETWEEN 1101 AND 1199) OR (billmaster.MenuType BETWEEN 4101 AND 4199)) AND (billmaster.rcm = ''1'') THEN ''G'' ',
+    'WHEN (billmaster.MenuType BETWEEN 701 AND 799) OR ((billmaster.MenuType BETWEEN 901 AND 999) AND (menumaster.sw_gstr1 = ''1'')) THEN ''I'' ',
+    'WHEN (billmaster.MenuType BETWEEN 801 AND 899) AND (menumaster.sw_gstr1 = ''1'') THEN ''J'' END AS row_index, ',
+    'billmaster.taxble_amt, billmaster.cgst_amt, billmaster.sgst_amt, billmaster.igst_amt, billmaster.gst_cess ',
+    'FROM billmaster LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'WHERE (1=1) ', IFNULL(ST_WHERE, ''), ') R WHERE row_index IS NOT NULL GROUP BY row_index ORDER BY row_index');
+  PREPARE g94_stmt FROM @g94_sql;
+  EXECUTE g94_stmt;
+  DEALLOCATE PREPARE g94_stmt;
+END$$
+
+-- GSTR-9 table 6 (input tax credit availed): one row with the taxes of the purchase bills ST_WHERE
+-- keeps ("and ..." on billmaster: company, months, period, the purchase menus) as credit on inputs
+-- (inpu_*); the bills keep no mark for capital goods or input services, so those (cgds_*, iser_*)
+-- stay 0.
+DROP PROCEDURE IF EXISTS `gstr9_6itc_availed`$$
+CREATE PROCEDURE `gstr9_6itc_availed`(IN ST_WHERE TEXT)
+BEGIN
+  SET @g96_sql = CONCAT(
+    'SELECT CAST(IFNULL(SUM(billmaster.cgst_amt), 0) AS DOUBLE) AS inpu_cgst_amt, CAST(IFNULL(SUM(billmaster.sgst_amt), 0) AS DOUBLE) AS inpu_sgst_amt, ',
+    'CAST(IFNULL(SUM(billmaster.igst_amt), 0) AS DOUBLE) AS inpu_igst_amt, CAST(IFNULL(SUM(billmaster.gst_cess), 0) AS DOUBLE) AS inpu_gst_cess, ',
+    'CAST(0 AS DOUBLE) AS cgds_cgst_amt, CAST(0 AS DOUBLE) AS cgds_sgst_amt, CAST(0 AS DOUBLE) AS cgds_igst_amt, CAST(0 AS DOUBLE) AS cgds_gst_cess, ',
+    'CAST(0 AS DOUBLE) AS iser_cgst_amt, CAST(0 AS DOUBLE) AS iser_sgst_amt, CAST(0 AS DOUBLE) AS iser_igst_amt, CAST(0 AS DOUBLE) AS iser_gst_cess ',
+    'FROM billmaster LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'WHERE (IFNULL(billmaster.rcm, '''') <> ''1'') ', IFNULL(ST_WHERE, ''));
+  PREPARE g96_stmt FROM @g96_sql;
+  EXECUTE g96_stmt;
+  DEALLOCATE PREPARE g96_stmt;
+END$$
+
+-- GSTR-9 table 6, the debit notes and purchase returns ST_WHERE keeps ("and ..." on billmaster and
+-- menumaster): one row with their taxes (inpu_*), which the window takes off the credit on inputs.
+DROP PROCEDURE IF EXISTS `gstr9_6itc_drnote`$$
+CREATE PROCEDURE `gstr9_6itc_drnote`(IN ST_WHERE TEXT)
+BEGIN
+  SET @g9d_sql = CONCAT(
+    'SELECT CAST(IFNULL(SUM(billmaster.cgst_amt), 0) AS DOUBLE) AS inpu_cgst_amt, CAST(IFNULL(SUM(billmaster.sgst_amt), 0) AS DOUBLE) AS inpu_sgst_amt, ',
+    'CAST(IFNULL(SUM(billmaster.igst_amt), 0) AS DOUBLE) AS inpu_igst_amt, CAST(IFNULL(SUM(billmaster.gst_cess), 0) AS DOUBLE) AS inpu_gst_cess ',
+    'FROM billmaster LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'WHERE (1=1) ', IFNULL(ST_WHERE, ''));
+  PREPARE g9d_stmt FROM @g9d_sql;
+  EXECUTE g9d_stmt;
+  DEALLOCATE PREPARE g9d_stmt;
+END$$
+
+-- GSTR-9 table 17 (HSN of outward supplies): the lines (btrans) of the sales (201-299) and of the
+-- notes of GSTR-1 (credit notes 701-799 and 901-999 against them, debit notes 801-899 with them)
+-- ST_WHERE keeps ("and ..." on billmaster: company, months, period), per HSN and GST rate: the
+-- description and UQC (hsnmst), the quantity as st_uqc asks (PIECES: pieces, QTY: quantity,
+-- UNIT-WISE: pieces for lines kept in pieces, else quantity, UQC: quantity in the HSN's UQC),
+-- taxable value, rate and taxes.
+DROP PROCEDURE IF EXISTS `gstr9_hsn_outward`$$
+CREATE PROCEDURE `gstr9_hsn_outward`(IN st_where TEXT,
+  IN st_uqc VARCHAR(50))
+BEGIN
+  SET @g9o_sg = 'IF((billmaster.MenuType BETWEEN 701 AND 799) OR (billmaster.MenuType BETWEEN 901 AND 999), -1, 1)';
+  SET @g9o_sql = CONCAT(
+    'SELECT btrans.hsncode AS hsncode, IFNULL(MAX(hsnmst.hsndesc), SPACE(1)) AS desciption, ',
+    CASE UPPER(TRIM(IFNULL(st_uqc, ''))) WHEN 'PIECES' THEN '''PCS-PIECES''' WHEN 'QTY' THEN '''MTR-METERS'''
+      WHEN 'UNIT-WISE' THEN 'IF(UPPER(TRIM(MAX(btrans.per))) = ''P'', ''PCS-PIECES'', ''MTR-METERS'')' ELSE 'IFNULL(MAX(hsnmst.uqc), SPACE(0))' END, ' AS uqc, ',
+    'CAST(SUM(', @g9o_sg, ' * ', CASE UPPER(TRIM(IFNULL(st_uqc, ''))) WHEN 'PIECES' THEN 'btrans.pcs'
+      WHEN 'UNIT-WISE' THEN 'IF(UPPER(TRIM(btrans.per)) = ''P'', btrans.pcs, btrans.qty)' ELSE 'btrans.qty' END, ') AS DOUBLE) AS total_quantity, ',
+    'CAST(SUM(', @g9o_sg, ' * btrans.acc_value) AS DOUBLE) AS taxble_amt, ''N'' AS conce_rate_tax, ',
+    'CAST(btrans.igst_rate + btrans.cgst_rate + btrans.sgst_rate AS DOUBLE) AS rate_of_tax, CAST(SUM(', @g9o_sg, ' * btrans.igst_amt) AS DOUBLE) AS igst_amt, ',
+    'CAST(SUM(', @g9o_sg, ' * btrans.cgst_amt) AS DOUBLE) AS cgst_amt, CAST(SUM(', @g9o_sg, ' * btrans.sgst_amt) AS DOUBLE) AS sgst_amt, ',
+    'CAST(SUM(', @g9o_sg, ' * btrans.gst_cess) AS DOUBLE) AS cess_amt ',
+    'FROM btrans INNER JOIN billmaster ON (billmaster.TrnasID = btrans.billtransid) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'LEFT JOIN hsnmst ON (hsnmst.hsn = btrans.hsncode) ',
+    'WHERE ((billmaster.MenuType BETWEEN 201 AND 299) OR (billmaster.MenuType BETWEEN 701 AND 799) ',
+    'OR (((billmaster.MenuType BETWEEN 801 AND 899) OR (billmaster.MenuType BETWEEN 901 AND 999)) AND (menumaster.sw_gstr1 = ''1''))) ',
+    'AND (btrans.acc_value <> 0) ', IFNULL(st_where, ''),
+    ' GROUP BY btrans.hsncode, rate_of_tax ORDER BY LPAD(btrans.hsncode, 40, ''0''), rate_of_tax');
+  PREPARE g9o_stmt FROM @g9o_sql;
+  EXECUTE g9o_stmt;
+  DEALLOCATE PREPARE g9o_stmt;
+END$$
+
+-- GSTR-9 table 18 (HSN of inward supplies): as table 17 for the purchase lines (101-199, 1101-1199,
+-- 4101-4199, and the job-work inward 6101-6199 when st_hndinw is '1'), the purchase returns
+-- (601-699) and debit notes not in GSTR-1 (801-899) counting against them.
+DROP PROCEDURE IF EXISTS `gstr9_hsn_inward`$$
+CREATE PROCEDURE `gstr9_hsn_inward`(IN st_where TEXT,
+  IN st_uqc VARCHAR(50),
+  IN st_hndinw VARCHAR(5))
+BEGIN
+  SET @g9i_sg = 'IF((billmaster.MenuType BETWEEN 601 AND 699) OR (billmaster.MenuType BETWEEN 801 AND 899), -1, 1)';
+  SET @g9i_sql = CONCAT(
+    'SELECT btrans.hsncode AS hsncode, IFNULL(MAX(hsnmst.hsndesc), SPACE(1)) AS desciption, ',
+    CASE UPPER(TRIM(IFNULL(st_uqc, ''))) WHEN 'PIECES' THEN '''PCS-PIECES''' WHEN 'QTY' THEN '''MTR-METERS'''
+      WHEN 'UNIT-WISE' THEN 'IF(UPPER(TRIM(MAX(btrans.per))) = ''P'', ''PCS-PIECES'', ''MTR-METERS'')' ELSE 'IFNULL(MAX(hsnmst.uqc), SPACE(0))' END, ' AS uqc, ',
+    'CAST(SUM(', @g9i_sg, ' * ', CASE UPPER(TRIM(IFNULL(st_uqc, ''))) WHEN 'PIECES' THEN 'btrans.pcs'
+      WHEN 'UNIT-WISE' THEN 'IF(UPPER(TRIM(btrans.per)) = ''P'', btrans.pcs, btrans.qty)' ELSE 'btrans.qty' END, ') AS DOUBLE) AS total_quantity, ',
+    'CAST(SUM(', @g9i_sg, ' * btrans.acc_value) AS DOUBLE) AS taxble_amt, ''N'' AS conce_rate_tax, ',
+    'CAST(btrans.igst_rate + btrans.cgst_rate + btrans.sgst_rate AS DOUBLE) AS rate_of_tax, CAST(SUM(', @g9i_sg, ' * btrans.igst_amt) AS DOUBLE) AS igst_amt, ',
+    'CAST(SUM(', @g9i_sg, ' * btrans.cgst_amt) AS DOUBLE) AS cgst_amt, CAST(SUM(', @g9i_sg, ' * btrans.sgst_amt) AS DOUBLE) AS sgst_amt, ',
+    'CAST(SUM(', @g9i_sg, ' * btrans.gst_cess) AS DOUBLE) AS cess_amt ',
+    'FROM btrans INNER JOIN billmaster ON (billmaster.TrnasID = btrans.billtransid) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'LEFT JOIN hsnmst ON (hsnmst.hsn = btrans.hsncode) ',
+    'WHERE ((billmaster.MenuType BETWEEN 101 AND 199) OR (billmaster.MenuType BETWEEN 1101 AND 1199) OR (billmaster.MenuType BETWEEN 4101 AND 4199) ',
+    IF(TRIM(IFNULL(st_hndinw, '')) = '1', 'OR (billmaster.MenuType BETWEEN 6101 AND 6199) ', ''),
+    'OR (billmaster.MenuType BETWEEN 601 AND 699) OR ((billmaster.MenuType BETWEEN 801 AND 899) AND (IFNULL(menumaster.sw_gstr1, '''') <> ''1''))) ',
+    'AND (btrans.acc_value <> 0) ', IFNULL(st_where, ''),
+    ' GROUP BY btrans.hsncode, rate_of_tax ORDER BY LPAD(btrans.hsncode, 40, ''0''), rate_of_tax');
+  PREPARE g9i_stmt FROM @g9i_sql;
+  EXECUTE g9i_stmt;
+  DEALLOCATE PREPARE g9i_stmt;
+END$$
+
+-- GST refund Statement 1A and Annexure-B (065 XtraStatement1A, GetData): one row per bill pWHERE
+-- keeps (a condition on billmaster and menumaster: company, period, the purchase or sales menus):
+-- the company's GSTIN, the party's GSTIN and name, the kind of supply (B2B for a registered
+-- party, else B2C; inward ones as Inputs), the document type (Invoice, Credit Note for returns and
+-- credit notes 601-799 and 901-999, Debit Note for 801-899), number, date, first HSN, taxable value,
+-- taxes and cess, and the credit they give (eligible_for_itc Yes when any tax was paid).
+DROP PROCEDURE IF EXISTS `gstr_stment_1a`$$
+CREATE PROCEDURE `gstr_stment_1a`(IN pWHERE TEXT)
+BEGIN
+  SET @g1a_sql = CONCAT(
+    'SELECT TRIM(companymaster.coexciseno) AS co_gstin, TRIM(accountmaster.acexiseno) AS gstin, accountmaster.AcName AS supplier_name, ',
+    'IF(LENGTH(TRIM(accountmaster.acexiseno)) = 15, ''B2B'', ''B2BUR'') AS type_of_inw_supply, ',
+    'IF(LENGTH(TRIM(accountmaster.acexiseno)) = 15, ''B2B'', ''B2C'') AS type_of_out_supply, ''Inputs'' AS category_of_supplies, ',
+    'CASE WHEN billmaster.MenuType BETWEEN 801 AND 899 THEN ''Debit Note'' WHEN (billmaster.MenuType BETWEEN 601 AND 799) OR (billmaster.MenuType BETWEEN 901 AND 999) THEN ''Credit Note'' ELSE ''Invoice'' END AS type_of_doc, ',
+    'billmaster.bill AS bill_no, billmaster.billdate AS bill_dt, ',
+    '(SELECT btrans.hsncode FROM btrans WHERE btrans.billtransid = billmaster.TrnasID ORDER BY btrans.srno LIMIT 1) AS hsncode, ',
+    'CAST(billmaster.taxble_amt AS DOUBLE) AS taxable_value, CAST(billmaster.igst_amt AS DOUBLE) AS igst_amt, CAST(billmaster.cgst_amt AS DOUBLE) AS cgst_amt, ',
+    'CAST(billmaster.sgst_amt AS DOUBLE) AS sgst_amt, CAST(billmaster.gst_cess AS DOUBLE) AS cess, ',
+    'IF(billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt + billmaster.gst_cess <> 0, ''Yes'', ''No'') AS eligible_for_itc, ',
+    'CAST(billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt + billmaster.gst_cess AS DOUBLE) AS amount_of_itc ',
+    'FROM billmaster LEFT JOIN accountmaster ON (accountmaster.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'WHERE ', IF(TRIM(IFNULL(pWHERE, '')) = '', '(1=1)', pWHERE),
+    ' ORDER BY billmaster.billdate, billmaster.MenuType, LPAD(billmaster.bill, 35, ''0'')');
+  PREPARE g1a_stmt FROM @g1a_sql;
+  EXECUTE g1a_stmt;
+  DEALLOCATE PREPARE g1a_stmt;
+END$$
+
+-- e-Invoice online (065 XtraE_Invoice_Online, GetData, JSon.GenerateEInvoiceJSonString): the
+-- invoice row of bill pbill_id: supply and document type as the offline sheet has them (INV, CRN,
+-- DBN), the company as seller and dispatcher, the party as buyer (its GSTIN or URP, its state code
+-- as place of supply), the consignee (billmaster.delivery, else the party) as ship-to; transaction
+-- type "Bill To-Ship To" when they differ; the bill's values and round off; dates as dd/mm/yyyy.
+DROP PROCEDURE IF EXISTS `einvoice_invoice`$$
+CREATE PROCEDURE `einvoice_invoice`(IN pbill_id INT)
+BEGIN
+  SELECT CASE WHEN UPPER(billmaster.inv_type) LIKE 'SEZ%WITHOUT%' THEN 'SEZWOP' WHEN UPPER(billmaster.inv_type) LIKE 'SEZ%' THEN 'SEZWP'
+      WHEN UPPER(billmaster.inv_type) LIKE 'EXPORT%WITHOUT%' THEN 'EXPWOP' WHEN UPPER(billmaster.inv_type) LIKE 'EXPORT%' THEN 'EXPWP'
+      WHEN UPPER(billmaster.inv_type) LIKE 'DEEMED%' THEN 'DEXP' ELSE 'B2B' END AS supply_type,
+    IF(IFNULL(billmaster.delivery, 0) > 0 AND billmaster.delivery <> billmaster.AcTrnasID, 'Bill To-Ship To', 'Regular') AS transaction_type,
+    TRIM(companymaster.coexciseno) AS user_gstin, 'erp' AS data_source, IF(billmaster.rcm = '1', 'Y', 'N') AS charge_type, 'N' AS igst_on_intra,
+    SPACE(0) AS ecommerce_gstin,
+    CASE WHEN billmaster.MenuType BETWEEN 801 AND 899 THEN 'DBN' WHEN (billmaster.MenuType BETWEEN 701 AND 799) OR (billmaster.MenuType BETWEEN 901 AND 999) THEN 'CRN' ELSE 'INV' END AS document_type,
+    billmaster.bill AS document_number, DATE_FORMAT(billmaster.billdate, '%d/%m/%Y') AS document_date,
+    TRIM(companymaster.coexciseno) AS seller_gstin, companymaster.coname AS seller_legal_name, companymaster.coname AS seller_trade_name,
+    TRIM(CONCAT(IFNULL(companymaster.coshopno, ''), ' ', IFNULL(companymaster.costreetrd, ''))) AS seller_address1, IFNULL(companymaster.coothers, SPACE(0)) AS seller_address2,
+    IFNULL(companymaster.cityname, SPACE(0)) AS seller_location, CAST(IFNULL(companymaster.copin, 0) AS UNSIGNED) AS seller_pincode,
+    IFNULL(co_state.st_code, SPACE(0)) AS seller_state_code, IFNULL(companymaster.cophone, SPACE(0)) AS seller_phone_number, IFNULL(companymaster.coemail, SPACE(0)) AS seller_email,
+    IF(LENGTH(TRIM(IFNULL(party.acexiseno, ''))) = 15, TRIM(party.acexiseno), 'URP') AS buyer_gstin, IFNULL(party.AcName, SPACE(0)) AS buyer_legal_name,
+    IFNULL(party.AcName, SPACE(0)) AS buyer_trade_name, TRIM(CONCAT(IFNULL(party.acflatno, ''), ' ', IFNULL(party.acstreetrd, ''))) AS buyer_address1,
+    IFNULL(party.acothers, SPACE(0)) AS buyer_address2, IFNULL(party.cityname, SPACE(0)) AS buyer_location,
+    CAST(IFNULL(NULLIF(TRIM(party.acpin), ''), '0') AS UNSIGNED) AS buyer_pincode, IFNULL(pstate.st_code, SPACE(0)) AS buyer_place_of_supply,
+    IFNULL(pstate.st_code, SPACE(0)) AS buyer_state_code, IFNULL(party.mobile, SPACE(0)) AS buyer_phone_number, IFNULL(party.acemail, SPACE(0)) AS buyer_email,
+    companymaster.coname AS disp_company_name, TRIM(CONCAT(IFNULL(companymaster.coshopno, ''), ' ', IFNULL(companymaster.costreetrd, ''))) AS disp_address1,
+    IFNULL(companymaster.coothers, SPACE(0)) AS disp_address2, IFNULL(companymaster.cityname, SPACE(0)) AS disp_location,
+    CAST(IFNULL(companymaster.copin, 0) AS UNSIGNED) AS disp_pincode, IFNULL(co_state.st_code, SPACE(0)) AS disp_state_code,
+    IF(LENGTH(TRIM(IFNULL(cons.acexiseno, ''))) = 15, TRIM(cons.acexiseno), 'URP') AS ship_gstin, IFNULL(cons.AcName, SPACE(0)) AS ship_legal_name,
+    IFNULL(cons.AcName, SPACE(0)) AS ship_trade_name, TRIM(CONCAT(IFNULL(cons.acflatno, ''), ' ', IFNULL(cons.acstreetrd, ''))) AS ship_address1,
+    IFNULL(cons.acothers, SPACE(0)) AS ship_address2, IFNULL(cons.cityname, SPACE(0)) AS ship_location,
+    CAST(IFNULL(NULLIF(TRIM(cons.acpin), ''), '0') AS UNSIGNED) AS ship_pincode, IFNULL(cstate.st_code, SPACE(0)) AS ship_state_code,
+    IF(UPPER(billmaster.inv_type) LIKE 'EXPORT%WITHOUT%', 'Y', 'N') AS EXPW, IFNULL(billmaster.remarks, SPACE(0)) AS invoice_remarks,
+    DATE_FORMAT(billmaster.billdate, '%d/%m/%Y') AS invoice_period_start_date, DATE_FORMAT(billmaster.billdate, '%d/%m/%Y') AS invoice_period_end_date,
+    CAST(billmaster.taxble_amt AS DOUBLE) AS total_assessable_value, CAST(billmaster.cgst_amt AS DOUBLE) AS total_cgst_value,
+    CAST(billmaster.sgst_amt AS DOUBLE) AS total_sgst_value, CAST(billmaster.igst_amt AS DOUBLE) AS total_igst_value,
+    CAST(billmaster.gst_cess AS DOUBLE) AS total_cess_value, CAST(0 AS DOUBLE) AS total_cess_value_of_state, CAST(0 AS DOUBLE) AS total_discount,
+    CAST(0 AS DOUBLE) AS total_other_charge, CAST(billmaster.netamount AS DOUBLE) AS total_invoice_value,
+    CAST(ROUND(billmaster.netamount - (billmaster.taxble_amt + billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt + billmaster.gst_cess), 2) AS DOUBLE) AS round_off_amount,
+    CAST(0 AS DOUBLE) AS total_invoice_value_additional_currency
+  FROM billmaster LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID)
+    LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState)
+    LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID)
+    LEFT JOIN statemaster pstate ON (pstate.TrnasID = party.AcState)
+    LEFT JOIN accountmaster cons ON (cons.TrnasID = IF(IFNULL(billmaster.delivery, 0) > 0, billmaster.delivery, billmaster.AcTrnasID))
+    LEFT JOIN statemaster cstate ON (cstate.TrnasID = cons.AcState)
+  WHERE billmaster.TrnasID = pbill_id;
+END$$
+
+-- e-Invoice online, the item rows of bill pbill_id (one per btrans line, in line order): as the
+-- offline Items sheet, with the line's amount before discount (total_amount), taxable value
+-- (assessable_value) and total with taxes (total_item_value).
+DROP PROCEDURE IF EXISTS `einvoice_items`$$
+CREATE PROCEDURE `einvoice_items`(IN pbill_id INT)
+BEGIN
+  SELECT btrans.srno AS item_serial_number, btrans.item AS product_description, 'N' AS is_service, btrans.hsncode AS hsn_code, btrans.barcode AS bar_code,
+    CAST(btrans.qty AS DOUBLE) AS quantity, CAST(0 AS DOUBLE) AS free_quantity,
+    UPPER(IF(TRIM(IFNULL(hsnmst.uqc, '')) <> '', SUBSTRING_INDEX(hsnmst.uqc, '-', 1), IF(TRIM(btrans.per) = '', 'OTH', btrans.per))) AS unit,
+    CAST(btrans.rate AS DOUBLE) AS unit_price, CAST(btrans.amount AS DOUBLE) AS total_amount, CAST(0 AS DOUBLE) AS pre_tax_value,
+    CAST(btrans.itmdisc AS DOUBLE) AS discount, CAST(0 AS DOUBLE) AS other_charge, CAST(btrans.acc_value AS DOUBLE) AS assessable_value,
+    CAST(btrans.igst_rate + btrans.cgst_rate + btrans.sgst_rate AS DOUBLE) AS gst_rate, CAST(btrans.igst_amt AS DOUBLE) AS igst_amount,
+    CAST(btrans.cgst_amt AS DOUBLE) AS cgst_amount, CAST(btrans.sgst_amt AS DOUBLE) AS sgst_amount, CAST(btrans.gst_cess_rate AS DOUBLE) AS cess_rate,
+    CAST(btrans.gst_cess AS DOUBLE) AS cess_amount, CAST(0 AS DOUBLE) AS cess_nonadvol_amount, CAST(0 AS DOUBLE) AS state_cess_rate,
+    CAST(0 AS DOUBLE) AS state_cess_amount, CAST(0 AS DOUBLE) AS state_cess_nonadvol_amount,
+    CAST(ROUND(btrans.acc_value + btrans.igst_amt + btrans.cgst_amt + btrans.sgst_amt + btrans.gst_cess, 2) AS DOUBLE) AS total_item_value
+  FROM btrans LEFT JOIN hsnmst ON (hsnmst.hsn = btrans.hsncode)
+  WHERE btrans.billtransid = pbill_id
+  ORDER BY btrans.srno;
+END$$
+
+-- e-Way bill online (065 xtraE_Way_Online, GetInvoiceData): one row per line of bill billid, the
+-- header fields repeated: the company as consignor, the party and the consignee (billmaster.delivery,
+-- else the party; transaction type 2 when they differ, else 1), state names, the bill's e-way details
+-- (eway: supply, sub-supply and document type, mode, distance, vehicle), its transporter
+-- (transportermaster) and LR, its values (other_value: what the bill adds beyond taxable value and
+-- taxes), and the line's item, HSN, quantity, unit, rates and taxable value; dates as dd/mm/yyyy.
+DROP PROCEDURE IF EXISTS `json_eway_api`$$
+CREATE PROCEDURE `json_eway_api`(IN billid INT)
+BEGIN
+  SELECT TRIM(companymaster.coexciseno) AS usergstin, IFNULL(NULLIF(TRIM(eway.sup_type), ''), 'Outward') AS supply_type,
+    IFNULL(NULLIF(TRIM(eway.sub_type), ''), 'Supply') AS sub_supply_type, IFNULL(NULLIF(TRIM(eway.sub_type), ''), 'Supply') AS sub_supply_description,
+    IFNULL(NULLIF(TRIM(eway.doc_type), ''), 'Tax Invoice') AS document_type, billmaster.bill AS document_number,
+    DATE_FORMAT(billmaster.billdate, '%d/%m/%Y') AS document_date,
+    IF(IFNULL(billmaster.delivery, 0) > 0 AND billmaster.delivery <> billmaster.AcTrnasID, 2, 1) AS transaction_type,
+    TRIM(companymaster.coexciseno) AS gstin_of_consignor, companymaster.coname AS legal_name_of_consignor,
+    TRIM(CONCAT(IFNULL(companymaster.coshopno, ''), ' ', IFNULL(companymaster.costreetrd, ''))) AS address1_of_consignor,
+    IFNULL(companymaster.coothers, SPACE(0)) AS address2_of_consignor, IFNULL(companymaster.cityname, SPACE(0)) AS place_of_consignor,
+    CAST(IFNULL(companymaster.copin, 0) AS UNSIGNED) AS pincode_of_consignor, IFNULL(co_state.StName, SPACE(0)) AS state_of_consignor,
+    IFNULL(co_state.StName, SPACE(0)) AS actual_from_state_name,
+    IF(LENGTH(TRIM(IFNULL(party.acexiseno, ''))) = 15, TRIM(party.acexiseno), 'URP') AS gstin_of_consignee, IFNULL(party.AcName, SPACE(0)) AS legal_name_of_consignee,
+    TRIM(CONCAT(IFNULL(cons.acflatno, ''), ' ', IFNULL(cons.acstreetrd, ''))) AS address1_of_consignee, IFNULL(cons.acothers, SPACE(0)) AS address2_of_consignee,
+    IFNULL(cons.cityname, SPACE(0)) AS place_of_consignee,
+    CAST(IFNULL(NULLIF(TRIM(party.acpin), ''), '0') AS UNSIGNED) AS actual_party_pin, IFNULL(pstate.StName, SPACE(0)) AS actual_party_state,
+    CAST(IFNULL(NULLIF(TRIM(cons.acpin), ''), '0') AS UNSIGNED) AS pincode_of_consignee, IFNULL(cstate.StName, SPACE(0)) AS state_of_supply,
+    IFNULL(transportermaster.gstin, SPACE(0)) AS transporter_id, IFNULL(transportermaster.trnsname, SPACE(0)) AS transporter_name,
+    IFNULL(billmaster.lrnumber, SPACE(0)) AS transporter_document_number, DATE_FORMAT(IFNULL(billmaster.lrdate, billmaster.billdate), '%d/%m/%Y') AS transporter_document_date,
+    IFNULL(NULLIF(TRIM(eway.distance), ''), '0') AS transportation_distance, IFNULL(NULLIF(TRIM(eway.eway_mode), ''), 'Road') AS transportation_mode,
+    'Y' AS auto_print, IFNULL(eway.vheclno, SPACE(0)) AS vehicle_number,
+    CAST(ROUND(billmaster.netamount - (billmaster.taxble_amt + billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt + billmaster.gst_cess), 2) AS DOUBLE) AS other_value,
+    CAST(billmaster.netamount AS DOUBLE) AS total_invoice_value, CAST(billmaster.taxble_amt AS DOUBLE) AS taxable_amount,
+    CAST(billmaster.cgst_amt AS DOUBLE) AS cgst_amount, CAST(billmaster.sgst_amt AS DOUBLE) AS sgst_amount, CAST(billmaster.igst_amt AS DOUBLE) AS igst_amount,
+    CAST(billmaster.gst_cess AS DOUBLE) AS cess_amount, CAST(0 AS DOUBLE) AS cess_nonadvol_value, 1 AS generate_status, 'erp' AS data_source,
+    CAST(billmaster.TrnasID AS CHAR) AS user_ref, SPACE(0) AS location_code, IFNULL(companymaster.coemail, SPACE(0)) AS email,
+    btrans.item AS product_name, IFNULL(itemmaster.itemdesc, btrans.item) AS product_description, btrans.hsncode AS hsn_code,
+    CAST(btrans.qty AS DOUBLE) AS quantity, UPPER(IF(TRIM(btrans.per) = '', 'OTH', btrans.per)) AS unit_of_product,
+    CAST(btrans.cgst_rate AS DOUBLE) AS cgst_rate, CAST(btrans.sgst_rate AS DOUBLE) AS sgst_rate, CAST(btrans.igst_rate AS DOUBLE) AS igst_rate,
+    CAST(btrans.gst_cess_rate AS DOUBLE) AS cess_rate, CAST(0 AS DOUBLE) AS cessNonAdvol, CAST(btrans.acc_value AS DOUBLE) AS item_taxable_amount
+  FROM billmaster INNER JOIN btrans ON (btrans.billtransid = billmaster.TrnasID)
+    LEFT JOIN itemmaster ON (itemmaster.TrnasID = btrans.itemcode)
+    LEFT JOIN eway ON (eway.billid = billmaster.TrnasID)
+    LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID)
+    LEFT JOIN statemaster co_state ON (co_state.TrnasID = companymaster.CoState)
+    LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID)
+    LEFT JOIN statemaster pstate ON (pstate.TrnasID = party.AcState)
+    LEFT JOIN accountmaster cons ON (cons.TrnasID = IF(IFNULL(billmaster.delivery, 0) > 0, billmaster.delivery, billmaster.AcTrnasID))
+    LEFT JOIN statemaster cstate ON (cstate.TrnasID = cons.AcState)
+    LEFT JOIN transportermaster ON (CAST(transportermaster.TrnasID AS CHAR) = billmaster.tranportrcode)
+  WHERE billmaster.TrnasID = billid
+  ORDER BY btrans.srno;
+END$$
+
+-- e-Way bill print (xtraE_Way_Online, Get_eway_data for eway_transport.repx): one row for bill
+-- bill_id with its e-way bill (number, date, validity: eway), the company and party GSTINs and names,
+-- document number and date, value, first HSN, places, transporter, LR and vehicle; uniq_no,
+-- entered_dt_header, entered_by and gstin_of_recipient are filled in by the window.
+DROP PROCEDURE IF EXISTS `pirnt_eway_bill`$$
+CREATE PROCEDURE `pirnt_eway_bill`(IN bill_id INT)
+BEGIN
+  SELECT CAST(SPACE(0) AS CHAR(255)) AS uniq_no, IFNULL(eway.eway_no, SPACE(0)) AS eway_no, IFNULL(NULLIF(TRIM(eway.eway_dt), ''), DATE_FORMAT(billmaster.billdate, '%d/%m/%Y')) AS entered_dt,
+    CAST(SPACE(0) AS CHAR(255)) AS entered_dt_header, IFNULL(eway.eway_vlid_dt, SPACE(0)) AS valid_upto, TRIM(companymaster.coexciseno) AS company_gstin,
+    companymaster.coname AS company_name, CAST(SPACE(0) AS CHAR(255)) AS entered_by,
+    IF(LENGTH(TRIM(IFNULL(party.acexiseno, ''))) = 15, TRIM(party.acexiseno), 'URP') AS recipient_gstin, IFNULL(party.AcName, SPACE(0)) AS recipient_name,
+    CAST(SPACE(0) AS CHAR(255)) AS gstin_of_recipient, billmaster.bill AS document_no, billmaster.billdate AS document_date,
+    IFNULL(NULLIF(TRIM(eway.doc_type), ''), 'Tax Invoice') AS document_type, CAST(billmaster.netamount AS DOUBLE) AS value_of_goods,
+    (SELECT btrans.hsncode FROM btrans WHERE btrans.billtransid = billmaster.TrnasID ORDER BY btrans.srno LIMIT 1) AS hsn_code,
+    CONCAT(IFNULL(eway.sup_type, 'Outward'), ' - ', IFNULL(NULLIF(TRIM(eway.sub_type), ''), 'Supply')) AS reason_for_transport,
+    IFNULL(companymaster.cityname, SPACE(0)) AS place_of_dispatch, IFNULL(party.cityname, SPACE(0)) AS place_of_delivery,
+    IFNULL(transportermaster.gstin, SPACE(0)) AS transporter_id, IFNULL(transportermaster.trnsname, SPACE(0)) AS transporter_name,
+    IFNULL(billmaster.lrnumber, SPACE(0)) AS transporter_doc_no, billmaster.lrdate AS transporter_doc_date,
+    IFNULL(NULLIF(TRIM(eway.eway_mode), ''), 'Road') AS transport_mode, IFNULL(eway.vheclno, SPACE(0)) AS vehicle_number
+  FROM billmaster LEFT JOIN eway ON (eway.billid = billmaster.TrnasID)
+    LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID)
+    LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID)
+    LEFT JOIN transportermaster ON (CAST(transportermaster.TrnasID AS CHAR) = billmaster.tranportrcode)
+  WHERE billmaster.TrnasID = bill_id;
+END$$
+
+-- ==== procedures of the GST returns jobs (end) ====
+
+-- ==== procedures of the bill and voucher print jobs (begin) ====
+-- Sales bill print (082 GetData.GetInvoiceData, frmPreview SALE_INVOICE; also the sales/purchase
+-- return and grey purchase return prints, and through SALE_CHALLAN etc. below): one row per item
+-- line of the bill (btrans.billtransid = billmaster.trnasid as the sales pad saves them; ctrans for
+-- the challans, packing slips and orders that save their lines there), each carrying the bill head, the company
+-- (companymaster of billmaster.coid), the party (accountmaster of billmaster.actrnasid), the delivery
+-- party (billmaster.delivery, else the party), the transporter, the e-way bill and the totals.
+-- GST_AMT is the bill's IGST/CGST/SGST add/less lines, TAXBLE_AMT the amount they were worked on
+-- (else the items' total). pDBPREFIX is taken as the callers pass it; the year database holds all.
+DROP PROCEDURE IF EXISTS `INVOICE`$$
+CREATE PROCEDURE `INVOICE`(IN pBILLID INT, IN pDBPREFIX VARCHAR(150), IN pAMTWORDS TEXT, IN pCHALNNOS TEXT)
+BEGIN
+  SELECT b.trnasid AS BIL_ID, b.voucherno AS BIL_VHNO, b.bill AS BIL_NO, b.billdate AS BIL_DATE,
+    b.challn AS BIL_CHLN, IFNULL(pCHALNNOS, '') AS BIL_CHLN_NOS, b.menutype AS BIL_MENUTYPE,
+    b.lrnumber AS BIL_LRNO, IFNULL(DATE_FORMAT(b.lrdate, '%d/%m/%Y'), '') AS BIL_LRDATE, b.caseno AS BIL_CASENO,
+    b.noofcases AS BIL_NOOFCASES, b.weight AS BIL_WEIGHT, b.freight AS BIL_FREIGHT, b.paydays AS BIL_PAYDAYS,
+    IFNULL(DATE_FORMAT(b.duedate, '%d/%m/%Y'), '') AS BIL_DUEDATE, b.remarks AS BIL_REMARKS, b.terms AS BIL_TERMS,
+    b.orderno AS BIL_ORDERNO, IFNULL(DATE_FORMAT(b.orderdate, '%d/%m/%Y'), '') AS BIL_ORDERDATE,
+    b.destination AS BIL_DESTINATION, b.godown AS BIL_GODOWN, b.lotno AS BIL_LOTNO,
+    CAST(b.gamt AS DOUBLE) AS BIL_GAMT, CAST(b.netamount AS DOUBLE) AS BIL_NETAMT,
+    CAST(b.tot_pcs AS DOUBLE) AS BIL_TOTPCS, CAST(b.tot_qty AS DOUBLE) AS BIL_TOTQTY,
+    IFNULL(pAMTWORDS, '') AS BIL_AMTWORDS,
+    CAST(IF(b.taxble_amt <> 0, b.taxble_amt, IFNULL(gst.onamt, itm.amt)) AS DOUBLE) AS TAXBLE_AMT,
+    CAST(IFNULL(gst.amt, 0) AS DOUBLE) AS GST_AMT,
+    CAST(IFNULL(gst.igst, 0) AS DOUBLE) AS IGST_AMT, CAST(IFNULL(gst.cgst, 0) AS DOUBLE) AS CGST_AMT,
+    CAST(IFNULL(gst.sgst, 0) AS DOUBLE) AS SGST_AMT,
+    c.trnasid AS CO_ID, c.coname AS CO_NAME, TRIM(CONCAT(c.coshopno, ' ', c.costreetrd)) AS CO_ADD1,
+    TRIM(CONCAT(c.coothers, ' ', IFNULL(cc.cityname, ''), ' ', IFNULL(cs.stname, ''))) AS CO_ADD2,
+    IFNULL(cc.cityname, '') AS CO_CITY, IFNULL(cs.stname, '') AS CO_STATE, IFNULL(cs.st_code, '') AS CO_STATE_CODE,
+    CAST(c.copin AS SIGNED) AS CO_PIN, TRIM(CONCAT(c.cophone, ' ', c.comobile)) AS CO_PHONE, c.coemail AS CO_EMAIL,
+    c.copan AS CO_PAN, c.costatetin AS CO_STIN, c.cocentraltin AS CO_CTIN, c.coexciseno AS CO_EXNO,
+    c.bnk_detail1 AS CO_BANK1, c.bnk_detail2 AS CO_BANK2,
+    b.actrnasid AS party_id, p.acname AS PARTY_NAME, TRIM(CONCAT(p.acflatno, ' ', p.acstreetrd)) AS PARTY_ADD1,
+    TRIM(p.acothers) AS PARTY_ADD2, p.cityname AS PARTY_CITY, p.acpin AS PARTY_PIN, p.acstate AS PARTY_STATE,
+    TRIM(CONCAT(p.acphone, ' ', p.mobile)) AS PARTY_PHONE, p.acpan AS PARTY_PAN, p.acgsttin AS PARTY_STIN,
+    p.accsttin AS PARTY_CTIN, p.acexiseno AS PARTY_EXNO,
+    IFNULL(d.acname, p.acname) AS DELVTO, TRIM(CONCAT(IFNULL(d.acflatno, p.acflatno), ' ', IFNULL(d.acstreetrd, p.acstreetrd))) AS DELVTO_ADD1,
+    IFNULL(d.cityname, p.cityname) AS DELVTO_CITY, IFNULL(d.acstate, p.acstate) AS DELVTO_STATE,
+    IFNULL(d.acpin, p.acpin) AS DELVTO_PIN, IFNULL(d.acexiseno, p.acexiseno) AS DELVTO_EXNO,
+    IFNULL(brk.acname, '') AS BROKER, IFNULL(t.trnsname, '') AS TRANSPORT, IFNULL(t.gstin, '') AS TRNP_GSTIN,
+    IFNULL(e.eway_no, '') AS EWAY_NO, IFNULL(e.eway_dt, '') AS EW_ENTERED_DT, IFNULL(e.vheclno, '') AS EW_VEHICLE,
+    IFNULL(b.irn, '') AS IRN,
+    i.srno AS SRNO, i.desc1 AS DESC1, i.desc2 AS DESC2, i.itemcode AS ITEMCODE, i.hsncode AS HSNCODE, i.per AS PER,
+    CAST(i.pcs AS DOUBLE) AS PCS, CAST(i.qty AS DOUBLE) AS QTY, CAST(i.rate AS DOUBLE) AS RATE,
+    CAST(i.amount AS DOUBLE) AS AMOUNT, CAST(i.disper AS DOUBLE) AS DISC_PERC, i.lotno AS LOTNO, i.batchno AS BATCHNO,
+    i.desg AS DESIGN, i.cut AS CUT, i.taka AS TAKA, i.remark AS REMARK,
+    CAST(i.gst_percentage AS DOUBLE) AS GST_PERC, CAST(i.gst AS DOUBLE) AS ITM_GST_AMT,
+    IFNULL((SELECT GROUP_CONCAT(CONCAT_WS(';', s.srno, s.pcs, IFNULL(s.taka, ''), s.qty) ORDER BY s.srno SEPARATOR '|')
+            FROM btransub s WHERE s.billid = b.trnasid AND s.itmsrno = CAST(i.srno AS CHAR)), '') AS ISUB_ENTRY
+  FROM billmaster b
+  INNER JOIN (SELECT trnasid, srno, desc1, desc2, itemcode, hsncode, per, pcs, qty, rate, amount, disper, lotno, batchno,
+                desg, IFNULL(cut, '') AS cut, IFNULL(taka, '') AS taka, remark, gst_percentage, igst_amt + cgst_amt + sgst_amt AS gst
+              FROM btrans WHERE billtransid = pBILLID
+              UNION ALL
+              SELECT trnasid, srno, desc1, desc2, itemcode, hsncode, per, pcs, qty, rate, amount, disper, lotno, '',
+                desg, IFNULL(cut, ''), IFNULL(taka, ''), '', vatpercentage, 0
+              FROM ctrans WHERE billtransid = pBILLID) i ON 1 = 1
+  LEFT JOIN companymaster c ON c.trnasid = b.coid
+  LEFT JOIN citymaster cc ON cc.trnasid = c.cocitycode
+  LEFT JOIN statemaster cs ON cs.trnasid = c.costate
+  LEFT JOIN accountmaster p ON p.trnasid = b.actrnasid
+  LEFT JOIN accountmaster d ON d.trnasid = b.delivery AND b.delivery <> 0
+  LEFT JOIN accountmaster brk ON brk.trnasid = b.brokercode AND b.brokercode <> 0
+  LEFT JOIN transportermaster t ON t.trnasid = b.tranportrcode
+  LEFT JOIN eway e ON e.billid = b.trnasid
+  LEFT JOIN (SELECT SUM(amount) AS amt FROM (SELECT amount FROM btrans WHERE billtransid = pBILLID
+               UNION ALL SELECT amount FROM ctrans WHERE billtransid = pBILLID) x) itm ON 1 = 1
+  LEFT JOIN (SELECT SUM(amount) AS amt, MAX(onamount) AS onamt,
+               SUM(IF(behavior = 'IGST', amount, 0)) AS igst, SUM(IF(behavior = 'CGST', amount, 0)) AS cgst,
+               SUM(IF(behavior = 'SGST', amount, 0)) AS sgst
+             FROM bill_add_less_trans WHERE billtransid = pBILLID AND ttype LIKE 'B%' AND behavior IN ('IGST', 'CGST', 'SGST')
+             HAVING COUNT(*) > 0) gst ON 1 = 1
+  WHERE b.trnasid = pBILLID
+  ORDER BY i.srno, i.trnasid;
+END$$
+
+-- Add/less lines of a bill (table ALDATA of the invoice, challan, packing slip and job invoice
+-- prints): the bill's own lines as the bill screens save them (bill_add_less_trans of ttype BILL),
+-- in their order, with the add/less master's name when the line has none; AL_AMT as saved.
+DROP PROCEDURE IF EXISTS `INVOICE_ADDLESS`$$
+CREATE PROCEDURE `INVOICE_ADDLESS`(IN pBILLID INT)
+BEGIN
+  SELECT a.billtransid AS BIL_ID, a.srno AS AL_SRNO, a.altransid AS AL_ID, a.actransid AS AL_AC_ID,
+    IF(TRIM(a.description) <> '', a.description, IFNULL(m.aldescptn, '')) AS AL_DESC,
+    a.behavior AS AL_BEHAVIOR, CAST(a.rateamount AS DOUBLE) AS AL_RATE, CAST(a.onamount AS DOUBLE) AS AL_ONAMT,
+    CAST(a.amount AS DOUBLE) AS AL_AMT, CAST(a.outputamount AS DOUBLE) AS AL_OUTPUT,
+    a.remark AS AL_REMARK
+  FROM bill_add_less_trans a
+  LEFT JOIN addless_master m ON m.trnasid = a.altransid
+  WHERE a.billtransid = pBILLID AND a.ttype LIKE 'B%'
+  ORDER BY a.srno, a.trnasid;
+END$$
+
+-- Payment/receipt voucher print (082 GetData.GetReceiptPaymentVoucherData, frmPreview option
+-- VOUCHER of the payment and receipt windows): RECD_TRN_ID is the voucher line (recdtrn.trnasid);
+-- one row per bill it settles (recdtrn_trans of that slipid, typeitem BILL; a line settling no bill
+-- gives one row with BILID 0), and one more row per add/less line worked on that bill (recdtrn_trans
+-- with altransid): ALOUTPUT its add/less name in column form (upper case, spaces as _), ALAMOUNT
+-- its signed amount, which comfunc.SetHorizVoucher lays out as column "_" & ALOUTPUT.
+DROP PROCEDURE IF EXISTS `RECPAY_VOUCHER`$$
+CREATE PROCEDURE `RECPAY_VOUCHER`(IN RECD_TRN_ID INT)
+BEGIN
+  SELECT r.trnasid AS VHID, r.voucherno AS VH_NO, r.transdate AS VH_DATE, r.slipno AS SLIPNO, r.mnutype AS MENUTYPE,
+    CAST(r.amount AS DOUBLE) AS VH_AMOUNT, r.chq_no AS CHQ_NO, IFNULL(DATE_FORMAT(r.chq_dt, '%d/%m/%Y'), '') AS CHQ_DATE,
+    r.bank AS BANK, r.remarks AS VH_REMARKS, r.mnuactransid AS BOOK_ID, IFNULL(bk.acname, '') AS BOOK_NAME,
+    r.actransid AS party_id, IFNULL(p.acname, '') AS PARTY_NAME, TRIM(CONCAT(IFNULL(p.acflatno, ''), ' ', IFNULL(p.acstreetrd, ''))) AS PARTY_ADD1,
+    IFNULL(p.cityname, '') AS PARTY_CITY, IFNULL(p.acgsttin, '') AS PARTY_STIN, IFNULL(p.acpan, '') AS PARTY_PAN,
+    IFNULL(c.coname, '') AS CO_NAME, TRIM(CONCAT(IFNULL(c.coshopno, ''), ' ', IFNULL(c.costreetrd, ''))) AS CO_ADD1,
+    TRIM(CONCAT(IFNULL(c.cophone, ''), ' ', IFNULL(c.comobile, ''))) AS CO_PHONE, IFNULL(c.costatetin, '') AS CO_STIN,
+    IFNULL(t.billid, 0) AS BILID, IFNULL(t.billno, '') AS BILL_NO, IFNULL(bm.billdate, t.billorchqdate) AS BILL_DATE,
+    CAST(IFNULL(t.cramount, 0) AS DOUBLE) AS BILL_AMT, CAST(IFNULL(t.dramount, r.amount) AS DOUBLE) AS PAID_AMT,
+    CAST(IFNULL(t.tdsamount, 0) AS DOUBLE) AS TDS_AMT, CAST(IFNULL(t.totaldays, 0) AS DOUBLE) AS DAYS,
+    CAST(IFNULL(t.balance, 0) AS DOUBLE) AS BILL_BALANCE, r.partentry AS PART_ENTRY,
+    '' AS ALOUTPUT, CAST(0 AS DOUBLE) AS ALAMOUNT, IFNULL(t.srno, 0) AS SRNO, 0 AS AL_LINE
+  FROM recdtrn r
+  LEFT JOIN recdtrn_trans t ON t.slipid = CAST(r.trnasid AS CHAR) AND t.typeitem = 'BILL'
+  LEFT JOIN billmaster bm ON bm.trnasid = t.billid
+  LEFT JOIN accountmaster p ON p.trnasid = r.actransid
+  LEFT JOIN accountmaster bk ON bk.trnasid = r.mnuactransid
+  LEFT JOIN companymaster c ON c.trnasid = r.companyid
+  WHERE r.trnasid = RECD_TRN_ID
+  UNION ALL
+  SELECT r.trnasid, r.voucherno, r.transdate, r.slipno, r.mnutype, CAST(r.amount AS DOUBLE), r.chq_no,
+    IFNULL(DATE_FORMAT(r.chq_dt, '%d/%m/%Y'), ''), r.bank, r.remarks, r.mnuactransid, IFNULL(bk.acname, ''),
+    r.actransid, IFNULL(p.acname, ''), TRIM(CONCAT(IFNULL(p.acflatno, ''), ' ', IFNULL(p.acstreetrd, ''))),
+    IFNULL(p.cityname, ''), IFNULL(p.acgsttin, ''), IFNULL(p.acpan, ''),
+    IFNULL(c.coname, ''), TRIM(CONCAT(IFNULL(c.coshopno, ''), ' ', IFNULL(c.costreetrd, ''))),
+    TRIM(CONCAT(IFNULL(c.cophone, ''), ' ', IFNULL(c.comobile, ''))), IFNULL(c.costatetin, ''),
+    a.billid, a.billno, IFNULL(bm.billdate, a.billorchqdate), CAST(0 AS DOUBLE), CAST(0 AS DOUBLE), CAST(0 AS DOUBLE),
+    CAST(0 AS DOUBLE), CAST(0 AS DOUBLE), r.partentry,
+    UPPER(REPLACE(TRIM(IFNULL(m.aldescptn, a.typeitem)), ' ', '_')), CAST(a.aloutput AS DOUBLE), a.srno, 1
+  FROM recdtrn r
+  INNER JOIN recdtrn_trans a ON a.slipid = CAST(r.trnasid AS CHAR) AND a.altransid > 0
+  LEFT JOIN addless_master m ON m.trnasid = a.altransid
+  LEFT JOIN billmaster bm ON bm.trnasid = a.billid
+  LEFT JOIN accountmaster p ON p.trnasid = r.actransid
+  LEFT JOIN accountmaster bk ON bk.trnasid = r.mnuactransid
+  LEFT JOIN companymaster c ON c.trnasid = r.companyid
+  WHERE r.trnasid = RECD_TRN_ID
+  ORDER BY BILID, AL_LINE, SRNO;
+END$$
+
+-- The same voucher with its part payments (frmPreview PAYMENTPRNT_WITHPART / RECEIPTPRNT_WITHPART):
+-- as RECPAY_VOUCHER, each bill also carrying what was paid on it before this voucher (PREV_PAID:
+-- the BILL lines of other vouchers on the bill) and the RG bills an RG voucher paid (RG_BILLS).
+DROP PROCEDURE IF EXISTS `RECPAY_VOUCHER_RG_PART`$$
+CREATE PROCEDURE `RECPAY_VOUCHER_RG_PART`(IN RECD_TRN_ID INT)
+BEGIN
+  DROP TEMPORARY TABLE IF EXISTS tmp_rpv_part;
+  CREATE TEMPORARY TABLE tmp_rpv_part AS
+  SELECT r.trnasid AS VHID, r.voucherno AS VH_NO, r.transdate AS VH_DATE, r.slipno AS SLIPNO, r.mnutype AS MENUTYPE,
+    CAST(r.amount AS DOUBLE) AS VH_AMOUNT, r.chq_no AS CHQ_NO, IFNULL(DATE_FORMAT(r.chq_dt, '%d/%m/%Y'), '') AS CHQ_DATE,
+    r.bank AS BANK, r.remarks AS VH_REMARKS, r.actransid AS party_id, IFNULL(p.acname, '') AS PARTY_NAME,
+    IFNULL(p.cityname, '') AS PARTY_CITY, IFNULL(c.coname, '') AS CO_NAME,
+    IFNULL(t.billid, 0) AS BILID, IFNULL(t.billno, '') AS BILL_NO, IFNULL(bm.billdate, t.billorchqdate) AS BILL_DATE,
+    CAST(IFNULL(t.cramount, 0) AS DOUBLE) AS BILL_AMT, CAST(IFNULL(t.dramount, r.amount) AS DOUBLE) AS PAID_AMT,
+    CAST(IFNULL(t.balance, 0) AS DOUBLE) AS BILL_BALANCE, r.partentry AS PART_ENTRY,
+    CAST(IFNULL((SELECT SUM(o.dramount) FROM recdtrn_trans o WHERE o.billid = t.billid AND o.typeitem = 'BILL'
+                   AND o.slipid <> t.slipid), 0) AS DOUBLE) AS PREV_PAID,
+    IFNULL((SELECT GROUP_CONCAT(g.billno ORDER BY g.trnasid SEPARATOR ',') FROM billrg g WHERE g.rgvhid = r.trnasid AND g.rg_paid <> 0), '') AS RG_BILLS
+  FROM recdtrn r
+  LEFT JOIN recdtrn_trans t ON t.slipid = CAST(r.trnasid AS CHAR) AND t.typeitem = 'BILL'
+  LEFT JOIN billmaster bm ON bm.trnasid = t.billid
+  LEFT JOIN accountmaster p ON p.trnasid = r.actransid
+  LEFT JOIN companymaster c ON c.trnasid = r.companyid
+  WHERE r.trnasid = RECD_TRN_ID;
+  SELECT v.*, '' AS ALOUTPUT, CAST(0 AS DOUBLE) AS ALAMOUNT FROM tmp_rpv_part v
+  UNION ALL
+  SELECT v.*, UPPER(REPLACE(TRIM(IFNULL(m.aldescptn, a.typeitem)), ' ', '_')), CAST(a.aloutput AS DOUBLE)
+  FROM tmp_rpv_part v
+  INNER JOIN recdtrn_trans a ON a.slipid = CAST(v.VHID AS CHAR) AND a.billid = v.BILID AND a.altransid > 0
+  LEFT JOIN addless_master m ON m.trnasid = a.altransid
+  ORDER BY BILID;
+  DROP TEMPORARY TABLE IF EXISTS tmp_rpv_part;
+END$$
+
+-- Cheque print of a payment (082 GetData.GetChequeData, table PAYDATA): the payment line
+-- pVHERID (recdtrn.trnasid) with the payee, amount, cheque number/date and the amount in words.
+DROP PROCEDURE IF EXISTS `PAYMENT_PRINT`$$
+CREATE PROCEDURE `PAYMENT_PRINT`(IN pVHERID INT, IN pAMTWORDS TEXT)
+BEGIN
+  SELECT r.trnasid AS VHID, r.voucherno AS VH_NO, r.transdate AS VH_DATE, r.actransid AS party_id,
+    IF(TRIM(IFNULL(r.acalias, '')) <> '', r.acalias, IFNULL(p.acname, '')) AS PAYEE, IFNULL(p.acname, '') AS PARTY_NAME,
+    CAST(r.amount AS DOUBLE) AS AMOUNT, r.chq_no AS CHQ_NO, r.chq_dt AS CHQ_DATE,
+    IFNULL(DATE_FORMAT(r.chq_dt, '%d%m%Y'), '') AS CHQ_DATE_DIGITS, r.bank AS BANK, IFNULL(bk.acname, '') AS BOOK_NAME,
+    IFNULL(pAMTWORDS, '') AS AMT_IN_WORDS, r.remarks AS REMARKS, IFNULL(c.coname, '') AS CO_NAME
+  FROM recdtrn r
+  LEFT JOIN accountmaster p ON p.trnasid = r.actransid
+  LEFT JOIN accountmaster bk ON bk.trnasid = r.mnuactransid
+  LEFT JOIN companymaster c ON c.trnasid = r.companyid
+  WHERE r.trnasid = pVHERID;
+END$$
+
+-- Bank deposit slip of a receipt slip (082 GetData.GetBankSlipData, table BANKSLIP): the receipt
+-- lines of slip pSLIPNO of the menu and company (as GetTotalReceipt sums them), one row per cheque,
+-- with the bank account they go into (the receipt book) and the slip total in words.
+DROP PROCEDURE IF EXISTS `BANK_SLIP`$$
+CREATE PROCEDURE `BANK_SLIP`(IN pSLIPNO VARCHAR(150), IN pCOMPANYID INT, IN pMENUTYPE INT, IN pAMTWORDS TEXT)
+BEGIN
+  SELECT r.slipno AS SLIPNO, r.transdate AS SLIP_DATE, r.trnasid AS VHID, r.voucherno AS VH_NO,
+    r.actransid AS party_id, IFNULL(p.acname, '') AS PARTY_NAME, r.chq_no AS CHQ_NO,
+    IFNULL(DATE_FORMAT(r.chq_dt, '%d/%m/%Y'), '') AS CHQ_DATE, r.bank AS DRAWEE_BANK, CAST(r.amount AS DOUBLE) AS AMOUNT,
+    CAST(tot.amt AS DOUBLE) AS SLIP_TOTAL, tot.cnt AS SLIP_CHQS, IFNULL(pAMTWORDS, '') AS AMT_IN_WORDS,
+    r.mnuactransid AS BANK_ID, IFNULL(bk.acname, '') AS BANK_NAME, IFNULL(bk.acno, '') AS BANK_ACNO,
+    IFNULL(bk.ifccode, '') AS BANK_IFSC, IFNULL(c.coname, '') AS CO_NAME
+  FROM recdtrn r
+  INNER JOIN (SELECT SUM(amount) AS amt, COUNT(*) AS cnt FROM recdtrn
+              WHERE slipno = pSLIPNO AND mnutype = pMENUTYPE AND companyid = pCOMPANYID) tot ON 1 = 1
+  LEFT JOIN accountmaster p ON p.trnasid = r.actransid
+  LEFT JOIN accountmaster bk ON bk.trnasid = r.mnuactransid
+  LEFT JOIN companymaster c ON c.trnasid = r.companyid
+  WHERE r.slipno = pSLIPNO AND r.mnutype = pMENUTYPE AND r.companyid = pCOMPANYID
+  ORDER BY r.voucherno + 0, r.trnasid;
+END$$
+
+-- Bank transfer sheet of a payment slip (082 GetData.GetPaymentBankSlipData, table RBIADAPTER):
+-- one row per payment of slip pSLIPNO of the menu and company, with the payee's bank account
+-- (accountmaster acno/ifccode/bank), PAY_MODE (recdtrn.txntype as the NEFT payment window saves
+-- it) and PAY_AMOUNT; TRN_TYPE_HDFC is filled by the caller from PAY_MODE.
+DROP PROCEDURE IF EXISTS `RBI_ADAPTER`$$
+CREATE PROCEDURE `RBI_ADAPTER`(IN pSLIPNO VARCHAR(150), IN pCOMPANYID INT, IN pMENUTYPE INT)
+BEGIN
+  SELECT r.slipno AS SLIPNO, r.transdate AS PAY_DATE, IFNULL(DATE_FORMAT(r.transdate, '%d/%m/%Y'), '') AS PAY_DATE_TEXT,
+    r.trnasid AS VHID, r.voucherno AS VH_NO, IFNULL(r.txntype, '') AS PAY_MODE, CAST('' AS CHAR(20)) AS TRN_TYPE_HDFC,
+    CAST(r.amount AS DOUBLE) AS PAY_AMOUNT, r.chq_no AS CHQ_NO, IFNULL(r.instdate, '') AS INST_DATE,
+    r.actransid AS party_id, IFNULL(p.acname, '') AS BENE_NAME, IFNULL(p.acno, '') AS BENE_ACNO,
+    IFNULL(p.ifccode, '') AS BENE_IFSC, IFNULL(p.bank, '') AS BENE_BANK, IFNULL(p.acemail, '') AS BENE_EMAIL,
+    IFNULL(p.mobile, '') AS BENE_MOBILE, TRIM(CONCAT(IFNULL(p.acflatno, ''), ' ', IFNULL(p.acstreetrd, ''), ' ', IFNULL(p.cityname, ''))) AS BENE_ADDRESS,
+    IFNULL(bk.acname, '') AS DEBIT_BANK, IFNULL(bk.acno, '') AS DEBIT_ACNO, IFNULL(bk.ifccode, '') AS DEBIT_IFSC,
+    r.remarks AS REMARKS, IFNULL(c.coname, '') AS CO_NAME
+  FROM recdtrn r
+  LEFT JOIN accountmaster p ON p.trnasid = r.actransid
+  LEFT JOIN accountmaster bk ON bk.trnasid = r.mnuactransid
+  LEFT JOIN companymaster c ON c.trnasid = r.companyid
+  WHERE r.slipno = pSLIPNO AND r.mnutype = pMENUTYPE AND r.companyid = pCOMPANYID
+  ORDER BY r.voucherno + 0, r.trnasid;
+END$$
+
+-- Sale challan, order (082 GetData.GetSaleChallanData), packing slip (GetPackingSlipData), job work
+-- invoice (GetJobInvoiceData) and grey purchase bill (GetGreyPurchaseBill): the same bill rows as
+-- INVOICE (their screens save the head in billmaster and the lines in btrans or ctrans).
+DROP PROCEDURE IF EXISTS `SALE_CHALLAN`$$
+CREATE PROCEDURE `SALE_CHALLAN`(IN pBILLID INT, IN pDBPREFIX VARCHAR(150), IN pAMTWORDS TEXT)
+BEGIN
+  CALL INVOICE(pBILLID, pDBPREFIX, pAMTWORDS, '');
+END$$
+
+DROP PROCEDURE IF EXISTS `PACKING_SLIP`$$
+CREATE PROCEDURE `PACKING_SLIP`(IN pBILLID INT, IN pDBPREFIX VARCHAR(150))
+BEGIN
+  CALL INVOICE(pBILLID, pDBPREFIX, '', '');
+END$$
+
+DROP PROCEDURE IF EXISTS `JOBINVOICE`$$
+CREATE PROCEDURE `JOBINVOICE`(IN pBILLID INT, IN pDBPREFIX VARCHAR(150), IN pAMTWORDS TEXT)
+BEGIN
+  CALL INVOICE(pBILLID, pDBPREFIX, pAMTWORDS, '');
+END$$
+
+DROP PROCEDURE IF EXISTS `GREYPBILL`$$
+CREATE PROCEDURE `GREYPBILL`(IN pBILLID INT, IN pDBPREFIX VARCHAR(150), IN pAMTWORDS TEXT)
+BEGIN
+  CALL INVOICE(pBILLID, pDBPREFIX, pAMTWORDS, '');
+END$$
+
+-- Takas of a job work invoice (table TAKAS; GetData.SetJobInvoiceTakaDataSet lays them out four
+-- lots across): the takas rows of the bill, TAKA_LOT_HEADER grouping them by lot.
+DROP PROCEDURE IF EXISTS `JOBINVOICE_TAKA`$$
+CREATE PROCEDURE `JOBINVOICE_TAKA`(IN pBILLID INT)
+BEGIN
+  SELECT t.billid AS BIL_ID, t.bsrno AS BSRNO, t.takano AS TAKA_NO, t.lotno AS TAKA_LOTNO,
+    IF(TRIM(t.lotno) = '', 'LOT', t.lotno) AS TAKA_LOT_HEADER,
+    CAST(t.cqty AS DOUBLE) AS TAKA_CQTY, CAST(t.qty AS DOUBLE) AS TAKA_QTY, CAST(t.short AS DOUBLE) AS TAKA_SHORT,
+    t.tp AS TAKA_TP, t.tp_desc AS TAKA_TP_DESC, CAST(t.pcs AS DOUBLE) AS TAKA_PCS, CAST(t.rate AS DOUBLE) AS TAKA_RATE,
+    CAST(t.amount AS DOUBLE) AS TAKA_AMOUNT
+  FROM takas t
+  WHERE t.billid = pBILLID
+  ORDER BY t.lotno, t.bsrno, t.trnasid;
+END$$
+
+-- Job work challan (082 GetData.GetJobChallanData / GetJobInwardChallanData): the bill head, company
+-- and party with the lines of the item table the caller names (pTABLE, btrans by default), each
+-- with its design image path under pIMGPATH.
+DROP PROCEDURE IF EXISTS `JOBCHALLAN`$$
+CREATE PROCEDURE `JOBCHALLAN`(IN pBILLID INT, IN pDBPREFIX VARCHAR(150), IN pAMTWORDS TEXT, IN pTABLE VARCHAR(64), IN pIMGPATH TEXT)
+BEGIN
+  SET @jch_sql = CONCAT(
+    'SELECT b.trnasid AS BIL_ID, b.voucherno AS BIL_VHNO, b.bill AS BIL_NO, b.billdate AS BIL_DATE, b.challn AS BIL_CHLN, ',
+    'b.lrnumber AS BIL_LRNO, b.remarks AS BIL_REMARKS, CAST(b.netamount AS DOUBLE) AS BIL_NETAMT, ? AS BIL_AMTWORDS, ',
+    'IFNULL(c.coname, '''') AS CO_NAME, TRIM(CONCAT(IFNULL(c.coshopno, ''''), '' '', IFNULL(c.costreetrd, ''''))) AS CO_ADD1, ',
+    'IFNULL(c.costatetin, '''') AS CO_STIN, IFNULL(c.coexciseno, '''') AS CO_EXNO, ',
+    'b.actrnasid AS party_id, IFNULL(p.acname, '''') AS PARTY_NAME, TRIM(CONCAT(IFNULL(p.acflatno, ''''), '' '', IFNULL(p.acstreetrd, ''''))) AS PARTY_ADD1, ',
+    'IFNULL(p.cityname, '''') AS PARTY_CITY, IFNULL(p.acgsttin, '''') AS PARTY_STIN, ',
+    'i.srno AS SRNO, i.desc1 AS DESC1, i.desc2 AS DESC2, i.itemcode AS ITEMCODE, i.hsncode AS HSNCODE, i.per AS PER, ',
+    'CAST(i.pcs AS DOUBLE) AS PCS, CAST(i.qty AS DOUBLE) AS QTY, CAST(i.rate AS DOUBLE) AS RATE, CAST(i.amount AS DOUBLE) AS AMOUNT, ',
+    'i.lotno AS LOTNO, i.desg AS DESIGN, IFNULL(i.cut, '''') AS CUT, IFNULL(i.taka, '''') AS TAKA, ',
+    'IF(IFNULL(i.design_img, '''') = '''', '''', CONCAT(?, i.design_img)) AS DESIGN_IMG ',
+    'FROM billmaster b INNER JOIN `', REPLACE(pTABLE, '`', ''), '` i ON i.billtransid = b.trnasid ',
+    'LEFT JOIN companymaster c ON c.trnasid = b.coid LEFT JOIN accountmaster p ON p.trnasid = b.actrnasid ',
+    'WHERE b.trnasid = ? ORDER BY i.srno');
+  SET @jch_words = IFNULL(pAMTWORDS, ''), @jch_img = IFNULL(pIMGPATH, ''), @jch_id = pBILLID;
+  PREPARE jch_stmt FROM @jch_sql;
+  EXECUTE jch_stmt USING @jch_words, @jch_img, @jch_id;
+  DEALLOCATE PREPARE jch_stmt;
+END$$
+
+-- Mill outward challan (082 GetData.GetMillOutwardData, table OUTDATA; frmPreview.SetMillChallanTaka
+-- lays the takas side by side): one row per taka of the outward bill pOUTID (takas.billid), TAKANO
+-- its number in the challan (characters 17-19 of takarow, as the mill inward print reads it).
+DROP PROCEDURE IF EXISTS `MILL_OUT_CHALAN`$$
+CREATE PROCEDURE `MILL_OUT_CHALAN`(IN pOUTID INT)
+BEGIN
+  SELECT b.trnasid AS OUT_ID, b.voucherno AS OUT_VHNO, b.bill AS OUT_CHALLAN, b.billdate AS OUT_DATE, b.challn AS PARTY_CHALN,
+    b.lotno AS OUT_LOTNO, b.remarks AS REMARKS, IFNULL(c.coname, '') AS CO_NAME,
+    TRIM(CONCAT(IFNULL(c.coshopno, ''), ' ', IFNULL(c.costreetrd, ''))) AS CO_ADD1, IFNULL(c.costatetin, '') AS CO_STIN,
+    b.actrnasid AS party_id, IFNULL(p.acname, '') AS PARTY_NAME, TRIM(CONCAT(IFNULL(p.acflatno, ''), ' ', IFNULL(p.acstreetrd, ''))) AS PARTY_ADD1,
+    IFNULL(p.cityname, '') AS PARTY_CITY, IFNULL(p.acgsttin, '') AS PARTY_STIN,
+    IFNULL(i.desc1, IFNULL(im.itemname, '')) AS QUALITY, IFNULL(i.hsncode, '') AS HSNCODE, CAST(IFNULL(i.rate, t.rate) AS DOUBLE) AS OUT_RATE,
+    IFNULL(CAST(SUBSTRING(t.takarow, 17, 3) AS SIGNED), 0) AS TAKANO, t.takano AS TAKA_NO, t.lotno AS LOTNO,
+    CAST(t.pcs AS SIGNED) AS OUT_PCS, CAST(t.qty AS DOUBLE) AS OUT_MTRS, CAST(t.weight AS DOUBLE) AS WEIGHT,
+    CAST(IF(t.qty <> 0, t.weight / t.qty, 0) AS DOUBLE) AS AVG_WEIGHT
+  FROM billmaster b
+  INNER JOIN takas t ON t.billid = b.trnasid
+  LEFT JOIN btrans i ON i.billtransid = b.trnasid AND i.srno = t.bsrno
+  LEFT JOIN itemmaster im ON im.trnasid = t.itemcode
+  LEFT JOIN companymaster c ON c.trnasid = b.coid
+  LEFT JOIN accountmaster p ON p.trnasid = b.actrnasid
+  WHERE b.trnasid = pOUTID
+  ORDER BY t.takarow, t.trnasid;
+END$$
+
+-- Mill inward voucher (082 GetData.GetMillInwardData with voucherprint, table INWDATA): one row per
+-- taka received on the inward bill pINWID (takas.billid), with the outward taka it returns
+-- (takarow = contakarow) and the outward bill, in the columns of the challan-wise inward print.
+DROP PROCEDURE IF EXISTS `MILL_INW_CHALAN`$$
+CREATE PROCEDURE `MILL_INW_CHALAN`(IN pINWID INT)
+BEGIN
+  SELECT IFNULL(c.coname, '') AS CO_NAME, TRIM(CONCAT(IFNULL(c.coshopno, ''), ' ', IFNULL(c.costreetrd, ''))) AS CO_ADD1,
+    TRIM(CONCAT(IFNULL(c.coothers, ''), ' ', IFNULL(cc.cityname, ''), ' ', IFNULL(cs.stname, ''))) AS CO_ADD2,
+    TRIM(CONCAT(IFNULL(c.cophone, ''), ' ', IFNULL(c.comobile, ''))) AS CO_PHONE, IFNULL(c.copan, '') AS CO_PAN,
+    IFNULL(c.costatetin, '') AS CO_STIN, IFNULL(c.coexciseno, '') AS CO_EXNO, IFNULL(c.coemail, '') AS CO_EMAIL,
+    IFNULL(p.acname, '') AS PARTY_NAME, TRIM(CONCAT(IFNULL(p.acflatno, ''), ' ', IFNULL(p.acstreetrd, ''))) AS PARTY_ADD1,
+    TRIM(IFNULL(p.acothers, '')) AS PARTY_ADD2, IFNULL(p.acgsttin, '') AS PARTY_STIN, IFNULL(p.cityname, '') AS PARTY_CITY,
+    IFNULL(p.acpin, '') AS PARTY_PIN,
+    ib.challn AS PARTY_CHALN, ib.voucherno AS IN_VHNO, ib.bill AS IN_CHALLAN, DATE_FORMAT(ib.billdate, '%d/%m/%Y') AS IN_DATE,
+    IFNULL(ob.bill, '') AS OUT_CHALLAN, ob.billdate AS OUT_DATE, IFNULL(ob.voucherno, '') AS OUT_VHNO,
+    IFNULL(oi.desc1, IFNULL(im.itemname, '')) AS QUALITY, CAST(IFNULL(oi.rate, 0) AS DOUBLE) AS OUT_RATE,
+    IFNULL(CAST(SUBSTRING(IFNULL(o.takarow, t.contakarow), 17, 3) AS SIGNED), 0) AS TAKANO, IFNULL(o.lotno, t.lotno) AS LOTNO,
+    CAST(IFNULL(o.qty, 0) AS DOUBLE) AS DQTY, CAST(IFNULL(t.taka, 0) AS DOUBLE) AS INW_PCS, CAST(t.qty AS DOUBLE) AS INW_MTRS,
+    CAST(t.qty AS DOUBLE) AS INW_RQTY, CAST(t.short AS DOUBLE) AS INW_SHRTQTY,
+    CAST(IF(t.cqty <> 0, t.short / t.cqty * 100, 0) AS DOUBLE) AS INW_SHRT_PERC,
+    CAST(IFNULL(o.qty, 0) - (t.qty + t.short) AS DOUBLE) AS BALQTY, CAST(t.rate AS DOUBLE) AS INW_RATE,
+    ib.godown AS INW_HSNCODE, IFNULL(im.cut, '') AS CUT
+  FROM billmaster ib
+  INNER JOIN takas t ON t.billid = ib.trnasid
+  LEFT JOIN takas o ON o.takarow = t.contakarow AND o.billid <> ib.trnasid
+  LEFT JOIN billmaster ob ON ob.trnasid = o.billid
+  LEFT JOIN btrans oi ON oi.billtransid = o.billid AND oi.srno = o.bsrno
+  LEFT JOIN itemmaster im ON im.trnasid = t.itemcode
+  LEFT JOIN companymaster c ON c.trnasid = ib.coid
+  LEFT JOIN citymaster cc ON cc.trnasid = c.cocitycode
+  LEFT JOIN statemaster cs ON cs.trnasid = c.costate
+  LEFT JOIN accountmaster p ON p.trnasid = ib.actrnasid
+  WHERE ib.trnasid = pINWID
+  ORDER BY t.takarow, t.trnasid;
+END$$
+
+-- Sale challan taka-wise (082 GetData.GetSaleChallanTakawise, table SCHALLANTAKA): the challan
+-- pID with one row per taka of its lines (takas.billid), with the line's quality and rate.
+DROP PROCEDURE IF EXISTS `SALECHALN_TAKA`$$
+CREATE PROCEDURE `SALECHALN_TAKA`(IN pID INT)
+BEGIN
+  SELECT b.trnasid AS BIL_ID, b.voucherno AS BIL_VHNO, b.bill AS BIL_NO, b.billdate AS BIL_DATE, b.challn AS BIL_CHLN,
+    b.lrnumber AS BIL_LRNO, IFNULL(tr.trnsname, '') AS TRANSPORT, IFNULL(c.coname, '') AS CO_NAME,
+    TRIM(CONCAT(IFNULL(c.coshopno, ''), ' ', IFNULL(c.costreetrd, ''))) AS CO_ADD1, IFNULL(c.costatetin, '') AS CO_STIN,
+    b.actrnasid AS party_id, IFNULL(p.acname, '') AS PARTY_NAME, TRIM(CONCAT(IFNULL(p.acflatno, ''), ' ', IFNULL(p.acstreetrd, ''))) AS PARTY_ADD1,
+    IFNULL(p.cityname, '') AS PARTY_CITY, IFNULL(p.acgsttin, '') AS PARTY_STIN,
+    t.bsrno AS SRNO, IFNULL(i.desc1, IFNULL(im.itemname, '')) AS DESC1, CAST(IFNULL(i.rate, t.rate) AS DOUBLE) AS RATE,
+    t.takano AS TAKA_NO, t.lotno AS LOTNO, CAST(t.pcs AS DOUBLE) AS PCS, CAST(t.qty AS DOUBLE) AS QTY,
+    CAST(t.weight AS DOUBLE) AS WEIGHT
+  FROM billmaster b
+  INNER JOIN takas t ON t.billid = b.trnasid
+  LEFT JOIN btrans i ON i.billtransid = b.trnasid AND i.srno = t.bsrno
+  LEFT JOIN itemmaster im ON im.trnasid = t.itemcode
+  LEFT JOIN transportermaster tr ON tr.trnasid = b.tranportrcode
+  LEFT JOIN companymaster c ON c.trnasid = b.coid
+  LEFT JOIN accountmaster p ON p.trnasid = b.actrnasid
+  WHERE b.trnasid = pID
+  ORDER BY t.bsrno, t.takarow, t.trnasid;
+END$$
+
+-- Cutting voucher (082 GetData.GetCuttingVoucherData, table CUTNGVHER): the cutting entry pBILLID
+-- (cutting.trnasid, as the cutting window 031 saves it) with its finished lines (cutting_trans.bilid),
+-- its book, party and weaver.
+DROP PROCEDURE IF EXISTS `CUTTINGVOUCHER`$$
+CREATE PROCEDURE `CUTTINGVOUCHER`(IN pBILLID INT, IN pDBPREFIX VARCHAR(150))
+BEGIN
+  SELECT k.trnasid AS CUTID, k.vhno AS VHNO, k.dates AS VH_DATE, k.lotno AS LOTNO, k.cardno AS CARDNO, k.design AS DESIGN,
+    k.screen AS SCREEN, k.cut AS CUT, k.cutshrt AS CUT_SHORT, k.box AS BOX, k.packing AS PACKING, k.greyqual AS GREY_QUALITY,
+    IFNULL(im.itemname, '') AS ITEM, UPPER(IFNULL(bk.acname, '')) AS BOOK, UPPER(IFNULL(p.acname, '')) AS PARTY,
+    IFNULL(w.acname, '') AS WEAVER, IFNULL(c.coname, '') AS CO_NAME,
+    CAST(k.gry_mtr AS DOUBLE) AS GRY_MTR, CAST(k.gry_rate AS DOUBLE) AS GRY_RATE, CAST(k.gry_gamt AS DOUBLE) AS GRY_GAMT,
+    CAST(k.gry_disc AS DOUBLE) AS GRY_DISC, CAST(k.gry_netamt AS DOUBLE) AS GRY_NETAMT,
+    CAST(k.pro_mtr AS DOUBLE) AS PRO_MTR, CAST(k.pro_rate AS DOUBLE) AS PRO_RATE, CAST(k.pro_gamt AS DOUBLE) AS PRO_GAMT,
+    CAST(k.pro_disc AS DOUBLE) AS PRO_DISC, CAST(k.pro_netamt AS DOUBLE) AS PRO_NETAMT,
+    CAST(k.secd_pcs AS DOUBLE) AS SECD_PCS, CAST(k.secd_rate AS DOUBLE) AS SECD_RATE, CAST(k.secd_amt AS DOUBLE) AS SECD_AMT,
+    CAST(k.cut_chrge AS DOUBLE) AS CUT_CHRGE, CAST(k.cst_basic AS DOUBLE) AS CST_BASIC, CAST(k.cst_rate_mtr AS DOUBLE) AS CST_RATE_MTR,
+    CAST(k.cst_rate_pcs AS DOUBLE) AS CST_RATE_PCS, CAST(k.sale_rate AS DOUBLE) AS SALE_RATE, CAST(k.net_income AS DOUBLE) AS NET_INCOME,
+    CAST(k.pcs AS DOUBLE) AS TOT_PCS, CAST(k.qty AS DOUBLE) AS TOT_QTY,
+    IFNULL(t.srno, 0) AS SRNO, CAST(IFNULL(t.dqty, 0) AS DOUBLE) AS DQTY, CAST(IFNULL(t.qty, 0) AS DOUBLE) AS FIN_QTY,
+    CAST(IFNULL(t.pcs, 0) AS DOUBLE) AS FIN_PCS, CAST(IFNULL(t.mshort, 0) AS DOUBLE) AS MSHORT, CAST(IFNULL(t.shrt_per, 0) AS DOUBLE) AS SHRT_PER,
+    IFNULL(t.fold, '') AS FOLD, IFNULL(t.cut, '') AS LINE_CUT, CAST(IFNULL(t.fpcs, 0) AS DOUBLE) AS FPCS, CAST(IFNULL(t.fmtrs, 0) AS DOUBLE) AS FMTRS,
+    CAST(IFNULL(t.seconds, 0) AS DOUBLE) AS SECONDS, CAST(IFNULL(t.cutpcs, 0) AS DOUBLE) AS CUTPCS
+  FROM cutting k
+  LEFT JOIN cutting_trans t ON t.bilid = k.trnasid
+  LEFT JOIN itemmaster im ON im.trnasid = k.itmid
+  LEFT JOIN accountmaster bk ON bk.trnasid = k.bookid
+  LEFT JOIN accountmaster p ON p.trnasid = k.partyid
+  LEFT JOIN accountmaster w ON w.trnasid = k.weaverid
+  LEFT JOIN companymaster c ON c.trnasid = k.coid
+  WHERE k.trnasid = pBILLID
+  ORDER BY t.srno;
+END$$
+
+-- Multi journal voucher (082 GetData.GetMultiJournalVoucherData, table MLTIJRNLVH): the journal
+-- pBILLID (journaltrn.trnasid) with its lines (journaltrn_trans.mastertransid): the main and the
+-- party account, debit or credit amount.
+DROP PROCEDURE IF EXISTS `MLTIJRNLVH`$$
+CREATE PROCEDURE `MLTIJRNLVH`(IN pBILLID INT)
+BEGIN
+  SELECT j.trnasid AS VHID, j.voucherno AS VHNO, j.transdate AS VH_DATE, j.slipno AS SLIPNO, j.mnutype AS MENUTYPE,
+    CAST(j.amt AS DOUBLE) AS VH_AMOUNT, j.rmk AS VH_REMARKS, IFNULL(c.coname, '') AS CO_NAME,
+    t.srno AS SRNO, t.mainacid AS MAIN_ACID, IFNULL(m.acname, '') AS MAIN_ACNAME, t.partyacid AS PARTY_ACID,
+    IFNULL(p.acname, '') AS PARTY_ACNAME, t.debit AS DRCR, CAST(t.amount AS DOUBLE) AS AMOUNT,
+    CAST(IF(UPPER(t.debit) IN ('1', 'D', 'DR', 'DEBIT'), t.amount, 0) AS DOUBLE) AS DR_AMOUNT,
+    CAST(IF(UPPER(t.debit) IN ('1', 'D', 'DR', 'DEBIT'), 0, t.amount) AS DOUBLE) AS CR_AMOUNT,
+    t.billid AS BILID, t.chqno AS CHQNO, t.remarks AS REMARKS, t.crremark AS CR_REMARK
+  FROM journaltrn j
+  INNER JOIN journaltrn_trans t ON t.mastertransid = j.trnasid
+  LEFT JOIN accountmaster m ON m.trnasid = t.mainacid
+  LEFT JOIN accountmaster p ON p.trnasid = t.partyacid
+  LEFT JOIN companymaster c ON c.trnasid = j.companyid
+  WHERE j.trnasid = pBILLID
+  ORDER BY t.srno, t.trnasid;
+END$$
+
+-- Brokerage list (082 xtraBrokerage through GetData.GetBrokerageList): the bills the form's
+-- ST_WHERE picks (" WHERE ..." on billmaster as BILL, as the form builds it), each with its broker,
+-- party and brokerage: at rate ST_BR_PRC on the bill's gross amount, or with 0 the brokerage
+-- entered for the bill (brokerage table). ST_PERIOD is the period text of the report.
+DROP PROCEDURE IF EXISTS `BROKLIST`$$
+CREATE PROCEDURE `BROKLIST`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_BR_PRC DOUBLE)
+BEGIN
+  SET @brl_sql = CONCAT(
+    'SELECT ? AS PERIOD, BILL.trnasid AS BILID, BILL.voucherno AS VHNO, BILL.bill AS BILL_NO, BILL.billdate AS BILL_DATE, ',
+    'BILL.recd_dt AS RECD_DT, BILL.coid AS CO_ID, BILL.brokercode AS BROKER_ID, IFNULL(BRK.acname, '''') AS BROKER, ',
+    'BILL.actrnasid AS party_id, IFNULL(PARTY.acname, '''') AS PARTY_NAME, IFNULL(PARTY.cityname, '''') AS PARTY_CITY, ',
+    'BILL.salesman AS SALESMAN, CAST(BILL.netamount AS DOUBLE) AS BILL_AMT, ',
+    'CAST(IF(? <> 0, IF(BILL.gamt <> 0, BILL.gamt, BILL.netamount), IFNULL(BK.brok_on, 0)) AS DOUBLE) AS BRK_ON, ',
+    'CAST(IF(? <> 0, ?, IFNULL(BK.brok_rate, 0)) AS DOUBLE) AS BRK_PERC, ',
+    'CAST(IF(? <> 0, ROUND(IF(BILL.gamt <> 0, BILL.gamt, BILL.netamount) * ? / 100, 2), IFNULL(BK.brok_amt, 0)) AS DOUBLE) AS BRK_AMT ',
+    'FROM billmaster BILL LEFT JOIN accountmaster BRK ON BRK.trnasid = BILL.brokercode ',
+    'LEFT JOIN accountmaster PARTY ON PARTY.trnasid = BILL.actrnasid LEFT JOIN brokerage BK ON BK.billid = BILL.trnasid ',
+    IFNULL(ST_WHERE, ''), ' ORDER BY BROKER, BILL.billdate, BILL.trnasid');
+  SET @brl_period = IFNULL(ST_PERIOD, ''), @brl_rate = IFNULL(ST_BR_PRC, 0);
+  PREPARE brl_stmt FROM @brl_sql;
+  EXECUTE brl_stmt USING @brl_period, @brl_rate, @brl_rate, @brl_rate, @brl_rate, @brl_rate;
+  DEALLOCATE PREPARE brl_stmt;
+END$$
+
+-- Patient card (082 frmPreview PATIENT_CARD, GetData.GetPatientCardData, table PCARD): the card
+-- pBILLID (pcard.trnasid) with its doctor and book (accountmaster), the company and the amount in
+-- words.
+DROP PROCEDURE IF EXISTS `PCARD`$$
+CREATE PROCEDURE `PCARD`(IN pBILLID INT, IN pDBPREFIX VARCHAR(150), IN pAMTWORDS TEXT)
+BEGIN
+  SELECT k.trnasid AS CARD_ID, k.cdno AS CARD_NO, k.cddt AS CARD_DATE, k.pcaseno AS CASE_NO, k.psrno AS SRNO,
+    k.patient AS PATIENT, k.age AS AGE, k.gender AS GENDER, k.mobile AS MOBILE, k.add1 AS ADDRESS,
+    k.pcdt AS VISIT_DATE, k.pcdaycnt AS DAY_COUNT, k.valdays AS VALID_DAYS, k.todate AS VALID_TO,
+    k.etypes AS ENTRY_TYPE, k.foc AS FOC, k.cancel AS CANCELLED, CAST(k.amount AS DOUBLE) AS AMOUNT,
+    IFNULL(pAMTWORDS, '') AS AMT_IN_WORDS, k.docid AS DOC_ID, IFNULL(d.acname, '') AS DOCTOR, k.self_doc AS SELF_DOC,
+    IFNULL(bk.acname, '') AS BOOK_NAME, IFNULL(c.coname, '') AS CO_NAME,
+    TRIM(CONCAT(IFNULL(c.coshopno, ''), ' ', IFNULL(c.costreetrd, ''))) AS CO_ADD1,
+    TRIM(CONCAT(IFNULL(c.cophone, ''), ' ', IFNULL(c.comobile, ''))) AS CO_PHONE
+  FROM pcard k
+  LEFT JOIN accountmaster d ON d.trnasid = k.docid
+  LEFT JOIN accountmaster bk ON bk.trnasid = k.bookid
+  LEFT JOIN companymaster c ON c.trnasid = k.coid
+  WHERE k.trnasid = pBILLID;
+END$$
+
+-- Diagnosis slip (082 frmPreview Diagnosis, GetData.GetDiagnosisData, table DIAGNOSIS): the slip
+-- pBILLID (diagnosis.trnasid) with one row per test on it (diagtrans.diagslpid, the test's name
+-- from diag_items) and the patient of its card (pcard of crdid).
+DROP PROCEDURE IF EXISTS `DIAGNOSISSLIP`$$
+CREATE PROCEDURE `DIAGNOSISSLIP`(IN pBILLID INT, IN pDBPREFIX VARCHAR(150), IN pAMTWORDS TEXT)
+BEGIN
+  SELECT s.trnasid AS SLIP_ID, s.slipno AS SLIPNO, s.slipdt AS SLIP_DATE, s.foc AS FOC, s.cancel AS CANCELLED,
+    CAST(s.amount AS DOUBLE) AS SLIP_AMOUNT, IFNULL(pAMTWORDS, '') AS AMT_IN_WORDS,
+    s.crdid AS CARD_ID, IFNULL(k.cdno, '') AS CARD_NO, IFNULL(k.patient, '') AS PATIENT, IFNULL(k.age, '') AS AGE,
+    IFNULL(k.gender, '') AS GENDER, IFNULL(k.mobile, '') AS MOBILE, IFNULL(d.acname, '') AS DOCTOR,
+    IFNULL(bk.acname, '') AS BOOK_NAME, IFNULL(c.coname, '') AS CO_NAME,
+    TRIM(CONCAT(IFNULL(c.coshopno, ''), ' ', IFNULL(c.costreetrd, ''))) AS CO_ADD1,
+    IFNULL(t.diagid, 0) AS DIAG_ID, IFNULL(i.diag, '') AS DIAGNOSIS, IFNULL(i.dcd, '') AS DIAG_CODE,
+    CAST(IFNULL(t.amount, 0) AS DOUBLE) AS AMOUNT
+  FROM diagnosis s
+  LEFT JOIN diagtrans t ON t.diagslpid = s.trnasid
+  LEFT JOIN diag_items i ON i.trnasid = t.diagid
+  LEFT JOIN pcard k ON k.trnasid = s.crdid
+  LEFT JOIN accountmaster d ON d.trnasid = k.docid
+  LEFT JOIN accountmaster bk ON bk.trnasid = s.bookid
+  LEFT JOIN companymaster c ON c.trnasid = s.coid
+  WHERE s.trnasid = pBILLID
+  ORDER BY t.trnasid;
+END$$
+
+-- Agency payment voucher (082 GetData.GetAgPayVher; frmPreview.ArrangeAgPayVherData sets the debit
+-- and credit lines side by side): the lines of the agency payment ST_VHID (recdtrn_trans_ag of that
+-- slipid, as the agency payment window 055 saves them, broker holding the primary bill
+-- ST_PRMRYBID) in their own column names, with the voucher's head in columns named with "_" (the
+-- supplier paid is party_id, the customer the book) and its commission.
+DROP PROCEDURE IF EXISTS `AG_PAY_VHER`$$
+CREATE PROCEDURE `AG_PAY_VHER`(IN ST_PRMRYBID INT, IN ST_VHID INT)
+BEGIN
+  SELECT r.actransid AS party_id, r.trnasid AS VH_ID, r.voucherno AS VH_NO, r.transdate AS VH_DATE, r.slipno AS VH_SLIPNO,
+    CAST(r.amount AS DOUBLE) AS VH_AMOUNT, r.remarks AS VH_REMARKS, IFNULL(s.acname, '') AS SUPPLIER_NAME,
+    IFNULL(s.cityname, '') AS SUPPLIER_CITY, IFNULL(cu.acname, '') AS CUSTOMER_NAME, IFNULL(cu.cityname, '') AS CUSTOMER_CITY,
+    IFNULL(pb.bill, '') AS PRM_BILL, pb.billdate AS PRM_BILL_DATE, CAST(IFNULL(pb.netamount, 0) AS DOUBLE) AS PRM_BILL_AMT,
+    r.ddno AS DD_NO, CAST(r.ddamt AS DOUBLE) AS DD_AMT, IFNULL(c.coname, '') AS CO_NAME,
+    CAST(r.brokper AS DOUBLE) AS COMM_PERC, CAST(r.brokamt AS DOUBLE) AS COMM_ON_AMT, CAST(r.brok AS DOUBLE) AS COMM_AMT,
+    t.srno, t.billid AS BillID, t.billorchqdate AS BillOrChqDate, t.billorcheqno AS BillOrCheqNo, t.typeitem AS TypeItem,
+    t.typeid AS TypeID, t.remarks AS Remarks, CAST(t.sdorrateamt AS DOUBLE) AS SDorRateAmt,
+    CAST(t.intperoronamt AS DOUBLE) AS IntPerOrOnAmt, CAST(t.dramount AS DOUBLE) AS DrAmount,
+    CAST(t.cramount AS DOUBLE) AS CrAmount, CAST(t.alamount AS DOUBLE) AS ALAmount, t.alkind AS ALKind,
+    t.billno AS BillNo, CAST(t.balance AS DOUBLE) AS Balance, CAST(t.totaldays AS DOUBLE) AS TotalDays
+  FROM recdtrn_ag r
+  INNER JOIN recdtrn_trans_ag t ON t.slipid = r.trnasid
+  LEFT JOIN billmaster pb ON pb.trnasid = ST_PRMRYBID
+  LEFT JOIN accountmaster s ON s.trnasid = r.actransid
+  LEFT JOIN accountmaster cu ON cu.trnasid = r.mnuactransid
+  LEFT JOIN companymaster c ON c.trnasid = r.companyid
+  WHERE r.trnasid = ST_VHID AND (ST_PRMRYBID = 0 OR CAST(t.broker AS UNSIGNED) = ST_PRMRYBID)
+  ORDER BY t.srno, t.trnasid;
+END$$
+
+-- The same voucher printed single side (frmPreview binds the rows as they come).
+DROP PROCEDURE IF EXISTS `AG_PAY_VH_SINLE_SIDE`$$
+CREATE PROCEDURE `AG_PAY_VH_SINLE_SIDE`(IN ST_PRMRYBID INT, IN ST_VHID INT)
+BEGIN
+  CALL AG_PAY_VHER(ST_PRMRYBID, ST_VHID);
+END$$
+
+-- ==== procedures of the bill and voucher print jobs (end) ====
+
+-- ==== procedures of the printer reports jobs (begin) ====
+-- Agency reports of 083 (GARRETRA.Printer): the window passes its filter as a WHERE fragment
+-- written on the aliases below (recdtrn_ag / recdtrn_trans_ag for payments, billmaster for agency
+-- bills 10001 and RG vouchers 10010, SUPP = supplier, CUST = customer, their cities and states);
+-- the period and title come back on every row.
+DROP PROCEDURE IF EXISTS `REP_AG_COMM_LIST`$$
+CREATE PROCEDURE `REP_AG_COMM_LIST`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT)
+BEGIN
+  -- One row per agency payment with its commission: the amount it is charged on, the rate, the
+  -- brokerage, what the supplier has paid of it (received + deducted) and the rest.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, recdtrn_ag.TrnasID AS VHID, recdtrn_ag.VoucherNo AS VHNO, ',
+    'recdtrn_ag.TransDate AS VHDT, recdtrn_ag.BrkDate AS BRK_DT, recdtrn_ag.CompanyID AS COID, ',
+    'IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(SUPP_CITY.CityName, SUPP.CityName) AS SUPP_CITY, ',
+    'CAST(CONCAT(IFNULL(SUPP.AcName, SPACE(1)), ''_'', recdtrn_ag.AcTransID) AS CHAR) AS SUPP_HEADER, ',
+    'IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, IFNULL(CUST.CityName, SPACE(1)) AS CUST_CITY, ',
+    'CAST(recdtrn_ag.BrokAmt AS DOUBLE) AS COMM_ON_AMT, CAST(recdtrn_ag.BrokPer AS DOUBLE) AS COMM_PERC, ',
+    'CAST(recdtrn_ag.brok AS DOUBLE) AS COMM_AMT, CAST(recdtrn_ag.Recived AS DOUBLE) AS RECEIVED, ',
+    'CAST(recdtrn_ag.Deducted AS DOUBLE) AS DEDUCTED, CAST(recdtrn_ag.brok - recdtrn_ag.Recived - recdtrn_ag.Deducted AS DOUBLE) AS COMM_BAL, ',
+    'recdtrn_ag.FullPaid AS FULLPAID, recdtrn_ag.brok_remk AS COMM_REMARK ',
+    'FROM recdtrn_ag ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = recdtrn_ag.AcTransID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = recdtrn_ag.mnuAcTransID) ',
+    'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY SUPP_NAME, recdtrn_ag.BrkDate, LPAD(recdtrn_ag.VoucherNo, 15, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `REP_AG_PAYLIST`$$
+CREATE PROCEDURE `REP_AG_PAYLIST`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT)
+BEGIN
+  -- One row per agency payment voucher: the bills it settles (lines of type 0), the money paid
+  -- (type -1), the RG and discount lines (add/less lines by their behaviour) and the interest.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, recdtrn_ag.TrnasID AS VHID, recdtrn_ag.VoucherNo AS VHNO, ',
+    'recdtrn_ag.TransDate AS VHDT, recdtrn_ag.CompanyID AS COID, IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, ',
+    'IFNULL(SUPP_CITY.CityName, SUPP.CityName) AS SUPP_CITY, IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, ',
+    'IFNULL(CUST_CITY.CityName, CUST.CityName) AS CUST_CITY, ',
+    'CAST(GROUP_CONCAT(DISTINCT CASE WHEN recdtrn_trans_ag.TypeID = 0 THEN recdtrn_trans_ag.BillNo END ORDER BY recdtrn_trans_ag.SrNo SEPARATOR '', '') AS CHAR) AS BILLS, ',
+    'CAST(SUM(CASE WHEN recdtrn_trans_ag.TypeID = 0 THEN recdtrn_trans_ag.DrAmount + recdtrn_trans_ag.CrAmount ELSE 0 END) AS DOUBLE) AS BILL_AMT, ',
+    'CAST(SUM(CASE WHEN recdtrn_trans_ag.TypeID = -1 THEN recdtrn_trans_ag.DrAmount + recdtrn_trans_ag.CrAmount ELSE 0 END) AS DOUBLE) AS PAYMENT, ',
+    'CAST(GROUP_CONCAT(DISTINCT CASE WHEN recdtrn_trans_ag.TypeID = -1 THEN recdtrn_trans_ag.BillOrCheqNo END SEPARATOR '', '') AS CHAR) AS CHQ_NOS, ',
+    'CAST(SUM(CASE WHEN recdtrn_trans_ag.TypeID > 0 AND recdtrn_trans_ag.ALBehavior = ''RGP'' THEN recdtrn_trans_ag.DrAmount + recdtrn_trans_ag.CrAmount ELSE 0 END) AS DOUBLE) AS RGPAID, ',
+    'CAST(IFNULL(MAX(CASE WHEN recdtrn_trans_ag.ALBehavior = ''RGP'' THEN recdtrn_trans_ag.Remarks END), SPACE(1)) AS CHAR) AS RGP_REMARS, ',
+    'CAST(SUM(CASE WHEN recdtrn_trans_ag.TypeID > 0 AND recdtrn_trans_ag.ALBehavior = ''RGB'' THEN recdtrn_trans_ag.DrAmount + recdtrn_trans_ag.CrAmount ELSE 0 END) AS DOUBLE) AS BILRG_AMT, ',
+    'CAST(SUM(CASE WHEN recdtrn_trans_ag.TypeID > 0 AND recdtrn_trans_ag.ALBehavior NOT IN (''RGP'', ''RGB'') THEN recdtrn_trans_ag.DrAmount + recdtrn_trans_ag.CrAmount ELSE 0 END) AS DOUBLE) AS BILDISC_AMT, ',
+    'CAST(SUM(recdtrn_trans_ag.IntDisAmount) AS DOUBLE) AS INTEREST_AMT, ',
+    'CAST(SUM(CASE WHEN recdtrn_trans_ag.TypeID = -1 THEN recdtrn_trans_ag.DrAmount + recdtrn_trans_ag.CrAmount ELSE 0 END) ',
+    '  - SUM(CASE WHEN recdtrn_trans_ag.TypeID = 0 THEN recdtrn_trans_ag.DrAmount + recdtrn_trans_ag.CrAmount ELSE 0 END) AS DOUBLE) AS EXCESS_AMT, ',
+    'CAST(IFNULL(MAX(recdtrn_trans_ag.ExPayUpd), ''0'') AS CHAR) AS EXCESS_UPD, ',
+    'CAST(SUM(CASE WHEN recdtrn_trans_ag.TypeID > 0 AND recdtrn_trans_ag.ALBehavior = ''RGP'' THEN recdtrn_trans_ag.DrAmount + recdtrn_trans_ag.CrAmount ELSE 0 END) ',
+    '  - SUM(CASE WHEN recdtrn_trans_ag.TypeID > 0 AND recdtrn_trans_ag.ALBehavior = ''RGB'' THEN recdtrn_trans_ag.DrAmount + recdtrn_trans_ag.CrAmount ELSE 0 END) AS DOUBLE) AS RG_EXCESS, ',
+    'CAST(recdtrn_ag.brok AS DOUBLE) AS COMM_AMT, CAST(IF(recdtrn_ag.FullPaid = ''1'', ''1'', ''0'') AS CHAR) AS COMM_PAID, recdtrn_ag.Remarks AS REMARKS ',
+    'FROM recdtrn_ag ',
+    'INNER JOIN recdtrn_trans_ag ON (recdtrn_trans_ag.SlipID = recdtrn_ag.TrnasID) ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = recdtrn_ag.AcTransID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = recdtrn_ag.mnuAcTransID) ',
+    'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
+    'LEFT JOIN citymaster CUST_CITY ON (CUST_CITY.TrnasID = CUST.CityCode) ',
+    'LEFT JOIN statemaster SUPP_ST ON (SUPP_ST.TrnasID = SUPP.AcState) ',
+    'LEFT JOIN statemaster CUST_ST ON (CUST_ST.TrnasID = CUST.AcState) ',
+    IFNULL(ST_WHERE, ''), ' GROUP BY recdtrn_ag.TrnasID ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY recdtrn_ag.TransDate, LPAD(recdtrn_ag.VoucherNo, 15, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `AG_CHECKLIST`$$
+CREATE PROCEDURE `AG_CHECKLIST`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255))
+BEGIN
+  -- Every line of the agency payment vouchers (bill, payment and add/less lines) under its
+  -- voucher, for checking them against the documents.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, recdtrn_ag.TrnasID AS VHID, recdtrn_ag.VoucherNo AS VHNO, ',
+    'recdtrn_ag.TransDate AS VHDT, CAST(CONCAT(LPAD(recdtrn_ag.VoucherNo, 15, ''0''), ''_'', recdtrn_ag.TrnasID) AS CHAR) AS VH_HEADER, ',
+    'IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(SUPP.CityName, SPACE(1)) AS SUPP_CITY, ',
+    'IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, IFNULL(CUST.CityName, SPACE(1)) AS CUST_CITY, ',
+    'recdtrn_trans_ag.SrNo AS SRNO, recdtrn_trans_ag.TypeID AS TYPEID, ',
+    'CAST(CASE WHEN recdtrn_trans_ag.TypeID = 0 THEN ''BILL'' WHEN recdtrn_trans_ag.TypeID = -1 THEN ''PAYMENT'' ELSE IFNULL(recdtrn_trans_ag.TypeItem, SPACE(1)) END AS CHAR) AS LINE_TYPE, ',
+    'recdtrn_trans_ag.BillOrCheqNo AS BILL_CHQ_NO, recdtrn_trans_ag.BillOrChqDate AS BILL_CHQ_DT, ',
+    'CAST(recdtrn_trans_ag.DrAmount AS DOUBLE) AS DR_AMT, CAST(recdtrn_trans_ag.CrAmount AS DOUBLE) AS CR_AMT, ',
+    'recdtrn_trans_ag.Remarks AS LINE_REMARKS, CAST(recdtrn_ag.brok AS DOUBLE) AS COMM_AMT, recdtrn_ag.Remarks AS REMARKS ',
+    'FROM recdtrn_ag ',
+    'INNER JOIN recdtrn_trans_ag ON (recdtrn_trans_ag.SlipID = recdtrn_ag.TrnasID) ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = recdtrn_ag.AcTransID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = recdtrn_ag.mnuAcTransID) ',
+    IFNULL(ST_WHERE, ''),
+    ' ORDER BY recdtrn_ag.TransDate, LPAD(recdtrn_ag.VoucherNo, 15, ''0''), recdtrn_ag.TrnasID, recdtrn_trans_ag.SrNo');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `AG_DEALING`$$
+CREATE PROCEDURE `AG_DEALING`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255))
+BEGIN
+  -- The business done between each supplier and customer: the agency bills (10001) of the
+  -- period summed per pair.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, ',
+    'IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(SUPP.CityName, SPACE(1)) AS SUPP_CITY, ',
+    'CAST(CONCAT(IFNULL(SUPP.AcName, SPACE(1)), ''_'', billmaster.MnuAcTransID) AS CHAR) AS SUPP_HEADER, ',
+    'IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, IFNULL(CUST.CityName, SPACE(1)) AS CUST_CITY, ',
+    'IFNULL(areamaster.AreaName, SPACE(1)) AS MARKET, COUNT(*) AS BILLS, ',
+    'CAST(SUM(billmaster.Tot_Pcs) AS DOUBLE) AS PCS, CAST(SUM(billmaster.Tot_Qty) AS DOUBLE) AS QTY, ',
+    'CAST(SUM(billmaster.GAmt) AS DOUBLE) AS GROS_AMT, CAST(SUM(billmaster.NetAmount) AS DOUBLE) AS NETAMT, ',
+    'CAST(SUM(billmaster.RecPayAmount) AS DOUBLE) AS RECD_AMT, CAST(SUM(billmaster.NetAmount - billmaster.RecPayAmount) AS DOUBLE) AS BALANCE ',
+    'FROM billmaster ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = billmaster.MnuAcTransID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
+    'LEFT JOIN citymaster CUST_CITY ON (CUST_CITY.TrnasID = CUST.CityCode) ',
+    'LEFT JOIN statemaster SUPP_ST ON (SUPP_ST.TrnasID = SUPP.AcState) ',
+    'LEFT JOIN statemaster CUST_ST ON (CUST_ST.TrnasID = CUST.AcState) ',
+    'LEFT JOIN areamaster ON (areamaster.TrnasID = CUST.AreaCode) ',
+    IFNULL(ST_WHERE, ''),
+    ' GROUP BY billmaster.MnuAcTransID, billmaster.AcTrnasID ORDER BY SUPP_NAME, CUST_NAME');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `AG_AC_REGITER`$$
+CREATE PROCEDURE `AG_AC_REGITER`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT, IN ST_JOIN TEXT, IN ST_TYPE INT)
+BEGIN
+  -- The agency postings (garretra_agency) with their bills, or the agency bills with their
+  -- postings (ST_JOIN gives the FROM part and which side leads; ST_TYPE 0 is ledger-wise).
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, ''), @pp_type = IFNULL(ST_TYPE, 0);
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, @pp_type AS REP_TYPE, ',
+    'garretra_agency.TrnasID AS TRN_ID, garretra_agency.VoucherNo AS VHNO, garretra_agency.AcDate AS ACDATE, ',
+    'garretra_agency.MenuType AS MENU_TYPE, garretra_agency.RecType AS RECTYPE, ',
+    'IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, ',
+    'IFNULL(billmaster.TrnasID, 0) AS BIL_ID, IFNULL(billmaster.Bill, garretra_agency.Bill) AS BILNO, billmaster.BillDate AS BILDATE, ',
+    'CAST(IFNULL(billmaster.NetAmount, 0) AS DOUBLE) AS NETAMT, ',
+    'CAST(IFNULL(garretra_agency.DrAmount, 0) AS DOUBLE) AS DR_AMT, CAST(IFNULL(garretra_agency.CrAmount, 0) AS DOUBLE) AS CR_AMT, ',
+    'IFNULL(garretra_agency.Remarks, SPACE(1)) AS REMARKS, IFNULL(garretra_agency.UserID, billmaster.UserID) AS USER_ID ',
+    IFNULL(ST_JOIN, ' FROM garretra_agency LEFT JOIN billmaster ON (garretra_agency.billid = billmaster.trnasid AND billmaster.menutype = 10001) '),
+    ' LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = IFNULL(garretra_agency.AcTrnasID, billmaster.MnuAcTransID)) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = IFNULL(garretra_agency.RefAcTrnasID, billmaster.AcTrnasID)) ',
+    'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
+    'LEFT JOIN citymaster CUST_CITY ON (CUST_CITY.TrnasID = CUST.CityCode) ',
+    'LEFT JOIN statemaster SUPP_ST ON (SUPP_ST.TrnasID = SUPP.AcState) ',
+    'LEFT JOIN statemaster CUST_ST ON (CUST_ST.TrnasID = CUST.AcState) ',
+    -- the users (USMT) are joined only when the filter names them: they live in defaultsas
+    IF(LOCATE('USMT', UPPER(IFNULL(ST_WHERE, ''))) > 0, 'LEFT JOIN defaultsas.usermster USMT ON (USMT.uid = IFNULL(garretra_agency.UserID, billmaster.UserID)) ', ''),
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY ACDATE, BILDATE, LPAD(VHNO, 15, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `AG_PENDINGLST`$$
+CREATE PROCEDURE `AG_PENDINGLST`(IN ST_PERIOD VARCHAR(255), IN ST_WHERE TEXT, IN ST_FRDCHQ_WHERE TEXT, IN ST_HAVING TEXT)
+BEGIN
+  -- The agency outstanding list: the agency bills (10001) chosen by ST_WHERE with what is
+  -- received and the balance, as the pending list window (082) reads them; then, under
+  -- ST_FRDCHQ_WHERE, the cheques forwarded against bills (payment lines of type -1 as pay_tble,
+  -- paydt their date), each as a row of its own with FRWRD_CHQ_HEADER 'B001'. The callers add ORDER BY / title parameters that a
+  -- procedure shared by both cannot take, so the rows come in bill date order.
+  SET @pp_period = IFNULL(ST_PERIOD, '');
+  SET @pp_from = CONCAT(
+    ' FROM billmaster ',
+    'LEFT JOIN accountmaster supp ON (billmaster.mnuactransid = supp.trnasid) ',
+    'LEFT JOIN accountmaster cust ON (billmaster.actrnasid = cust.trnasid) ',
+    'LEFT JOIN statemaster cust_state ON (cust.acstate = cust_state.trnasid) ',
+    'LEFT JOIN citymaster supp_city ON (supp.citycode = supp_city.trnasid) ',
+    'LEFT JOIN citymaster cust_city ON (cust.citycode = cust_city.trnasid) ',
+    'LEFT JOIN accountmaster broker ON (broker.trnasid = cust.acbrokercode) ',
+    'LEFT JOIN transportermaster ON (billmaster.tranportrcode = transportermaster.trnasid) ',
+    'LEFT JOIN companymaster ON (billmaster.coid = companymaster.trnasid) ');
+  SET @pp_cols = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, IFNULL(companymaster.CoShtName, SPACE(1)) AS CO_SHRT, IFNULL(companymaster.CoName, SPACE(1)) AS CO_NAME_CUST, ',
+    'billmaster.TrnasID AS BIL_ID, billmaster.VoucherNo AS VHNO, billmaster.Bill AS BILNO, billmaster.BillDate AS BILDATE, ',
+    'billmaster.LRNumber AS LRNO, billmaster.LRDate AS LRDT, CAST(billmaster.NetAmount AS DOUBLE) AS NETAMT, ',
+    'CAST(billmaster.RecPayAmount AS DOUBLE) AS RECD_AMT, CAST(billmaster.RG_AMT AS DOUBLE) AS RG_AMT, CAST(billmaster.RG_PAID AS DOUBLE) AS RG_PAID, ',
+    'CAST(billmaster.TOT_AL AS DOUBLE) AS TOT_ADDLESS, CAST(billmaster.act_recamt AS DOUBLE) AS ACTUAL_RECAMT, ',
+    'CAST(billmaster.tot_pcs AS DOUBLE) AS PCS, CAST(billmaster.tot_qty AS DOUBLE) AS QTY, IFNULL(transportermaster.TrnsName, SPACE(1)) AS TRANSPORTER, ',
+    'IFNULL(supp.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(supp.CityName, SPACE(1)) AS SUPP_CITY, ',
+    'CAST(CONCAT(IFNULL(supp.AcName, SPACE(1)), ''_'', billmaster.MnuAcTransID) AS CHAR) AS SUPP_HEADER, ',
+    'IFNULL(cust.AcName, SPACE(1)) AS CUST_NAME, IFNULL(cust.CityName, SPACE(1)) AS CUST_CITY, IFNULL(UPPER(cust_state.StName), SPACE(1)) AS CUST_STATE, ',
+    'CAST(CONCAT(IFNULL(cust.AcName, SPACE(1)), ''_'', billmaster.AcTrnasID) AS CHAR) AS CUST_HEADER, IFNULL(broker.AcName, SPACE(1)) AS BROKER, ',
+    'CAST(CASE WHEN (billmaster.RecPayAmount = 0 AND billmaster.upd = ''1'') THEN 0 ',
+    '  ELSE billmaster.act_recamt + billmaster.TOT_AL - billmaster.RG_AMT - billmaster.RG_PAID - billmaster.RecPayAmount END AS DOUBLE) AS BALANCE, ',
+    'CAST(TO_DAYS(CURDATE()) - TO_DAYS(billmaster.BillDate) AS SIGNED) AS DAYS, ',
+    'CAST(DATE_FORMAT(billmaster.BillDate, ''%Y%m'') AS UNSIGNED) AS MONTH_HEADER, UPPER(CAST(MONTHNAME(billmaster.BillDate) AS CHAR)) AS MONTHS, ',
+    'billmaster.Remarks AS BIL_REMARKS, CAST(billmaster.upd AS SIGNED) AS UPD, ');
+  SET @pp_sql = CONCAT(
+    @pp_cols,
+    '''A001'' AS FRWRD_CHQ_HEADER, CAST(IFNULL(DATE_FORMAT(recdvh.vhdt, ''%d/%m/%Y''), SPACE(1)) AS CHAR) AS PAYVHDT, ',
+    'CAST(IFNULL(recdvh.VoucherNo, SPACE(1)) AS CHAR) AS PAYVHNO, CAST(SPACE(1) AS CHAR) AS CHQ_NO, CAST(0 AS DOUBLE) AS CHQ_AMT',
+    @pp_from,
+    'LEFT JOIN (SELECT MAX(recdtrn_ag.TransDate) AS vhdt, recdtrn_trans_ag.Broker AS id, MAX(recdtrn_ag.VoucherNo) AS VoucherNo ',
+    '  FROM recdtrn_ag INNER JOIN recdtrn_trans_ag ON (recdtrn_ag.TrnasID = recdtrn_trans_ag.SlipID) GROUP BY recdtrn_trans_ag.Broker) recdvh ',
+    '  ON (recdvh.id = billmaster.TrnasID) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_HAVING, ''),
+    ' UNION ALL ',
+    @pp_cols,
+    '''B001'' AS FRWRD_CHQ_HEADER, CAST(DATE_FORMAT(pay_tble.paydt, ''%d/%m/%Y'') AS CHAR) AS PAYVHDT, ',
+    'CAST(recdtrn_ag.VoucherNo AS CHAR) AS PAYVHNO, CAST(recdtrn_trans_ag.BillOrCheqNo AS CHAR) AS CHQ_NO, ',
+    'CAST(recdtrn_trans_ag.DrAmount + recdtrn_trans_ag.CrAmount AS DOUBLE) AS CHQ_AMT',
+    @pp_from,
+    'INNER JOIN recdtrn_trans_ag ON (recdtrn_trans_ag.Broker = billmaster.TrnasID AND recdtrn_trans_ag.TypeID = -1) ',
+    'INNER JOIN recdtrn_ag ON (recdtrn_ag.TrnasID = recdtrn_trans_ag.SlipID) ',
+    'INNER JOIN (SELECT TrnasID AS lineid, BillOrChqDate AS paydt FROM recdtrn_trans_ag) pay_tble ON (pay_tble.lineid = recdtrn_trans_ag.TrnasID) ',
+    IFNULL(ST_FRDCHQ_WHERE, ' WHERE (1=2) '),
+    ' ORDER BY FRWRD_CHQ_HEADER, BILDATE, LPAD(BILNO, 20, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `REP_DDRETURN`$$
+CREATE PROCEDURE `REP_DDRETURN`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT)
+BEGIN
+  -- The DD / LR returns (ddretmst_ag) of the period with supplier, customer, salesman, the draft
+  -- and the payment voucher it came back from.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, ddretmst_ag.TrnasID AS DDR_ID, ddretmst_ag.VHNO AS VHNO, ddretmst_ag.TDATE AS VHDT, ',
+    'ddretmst_ag.ETYPE AS ETYPE, IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(SUPP.CityName, SPACE(1)) AS SUPP_CITY, ',
+    'IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, IFNULL(CUST.CityName, SPACE(1)) AS CUST_CITY, IFNULL(SMAN.AcName, SPACE(1)) AS SALESMAN, ',
+    'ddretmst_ag.BNO AS BILNO, ddretmst_ag.DDNO AS DDNO, ddretmst_ag.DDDT AS DDDT, ddretmst_ag.BANK AS BANK, ',
+    'CAST(ddretmst_ag.DDAMT AS DOUBLE) AS DDAMT, ddretmst_ag.PAYVHNO AS PAYVHNO, ddretmst_ag.REASON AS REASON, ',
+    'ddretmst_ag.REMARK AS REMARK, ddretmst_ag.CLEAR AS CLEARED, ddretmst_ag.DDTOPARTY AS DDTOPARTY, ',
+    'CAST(ddretmst_ag.COM_PAID_AMT AS DOUBLE) AS COMM_PAID_AMT ',
+    'FROM ddretmst_ag ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = ddretmst_ag.SUPPID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = ddretmst_ag.CUSTID) ',
+    'LEFT JOIN accountmaster SMAN ON (SMAN.TrnasID = ddretmst_ag.SMANAC) ',
+    'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
+    'LEFT JOIN citymaster CUST_CITY ON (CUST_CITY.TrnasID = CUST.CityCode) ',
+    'LEFT JOIN citymaster SMAN_CITY ON (SMAN_CITY.TrnasID = SMAN.CityCode) ',
+    'LEFT JOIN statemaster SUPP_ST ON (SUPP_ST.TrnasID = SUPP.AcState) ',
+    'LEFT JOIN statemaster CUST_ST ON (CUST_ST.TrnasID = CUST.AcState) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY ddretmst_ag.TDATE, LPAD(ddretmst_ag.VHNO, 15, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `AG_RG_REPORT`$$
+CREATE PROCEDURE `AG_RG_REPORT`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255))
+BEGIN
+  -- The RG vouchers (10010) with what their dispatches (rg_dispatch) have paid of them
+  -- (DISPACTH.RRGPAID) and the rest.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, billmaster.TrnasID AS RGID, billmaster.VoucherNo AS VHNO, ',
+    'billmaster.BillDate AS VHDT, billmaster.Bill AS BILNO, IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(SUPP.CityName, SPACE(1)) AS SUPP_CITY, ',
+    'IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, IFNULL(CUST.CityName, SPACE(1)) AS CUST_CITY, IFNULL(areamaster.AreaName, SPACE(1)) AS MARKET, ',
+    'CAST(billmaster.Tot_Pcs AS DOUBLE) AS PCS, CAST(billmaster.NetAmount AS DOUBLE) AS RG_AMT, ',
+    'CAST(IFNULL(DISPACTH.RRGPAID, 0) AS DOUBLE) AS RG_DISPATCHED, CAST(billmaster.NetAmount - IFNULL(DISPACTH.RRGPAID, 0) AS DOUBLE) AS RG_BALANCE, ',
+    'billmaster.Remarks AS REMARKS ',
+    'FROM billmaster ',
+    'LEFT JOIN (SELECT rgbillid, SUM(rgamt) AS RRGPAID FROM rg_dispatch GROUP BY rgbillid) DISPACTH ON (DISPACTH.rgbillid = billmaster.TrnasID) ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = billmaster.MnuAcTransID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
+    'LEFT JOIN citymaster CUST_CITY ON (CUST_CITY.TrnasID = CUST.CityCode) ',
+    'LEFT JOIN statemaster SUPP_ST ON (SUPP_ST.TrnasID = SUPP.AcState) ',
+    'LEFT JOIN statemaster CUST_ST ON (CUST_ST.TrnasID = CUST.AcState) ',
+    'LEFT JOIN areamaster ON (areamaster.TrnasID = CUST.AreaCode) ',
+    IFNULL(ST_WHERE, ''),
+    ' ORDER BY billmaster.BillDate, LPAD(billmaster.VoucherNo, 15, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `AG_RG_PAID_PENDING`$$
+CREATE PROCEDURE `AG_RG_PAID_PENDING`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255))
+BEGIN
+  -- RG paid directly in the payments: the RG vouchers (10010) with what the agency payments have
+  -- adjusted of them (billmaster.RG_PAID) and what is still pending (upd '0').
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, billmaster.TrnasID AS RGID, billmaster.VoucherNo AS VHNO, ',
+    'billmaster.BillDate AS VHDT, billmaster.Bill AS BILNO, IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, ',
+    'IFNULL(CUST.CityName, SPACE(1)) AS CUST_CITY, CAST(billmaster.NetAmount AS DOUBLE) AS RG_AMT, CAST(billmaster.RG_PAID AS DOUBLE) AS RG_PAID, ',
+    'CAST(billmaster.NetAmount - billmaster.RG_PAID AS DOUBLE) AS RG_BALANCE, ',
+    'CAST(IF(billmaster.upd = ''1'', ''PAID'', ''PENDING'') AS CHAR) AS RG_STATUS, billmaster.Remarks AS REMARKS ',
+    'FROM billmaster ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = billmaster.MnuAcTransID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
+    'LEFT JOIN citymaster CUST_CITY ON (CUST_CITY.TrnasID = CUST.CityCode) ',
+    'LEFT JOIN statemaster SUPP_ST ON (SUPP_ST.TrnasID = SUPP.AcState) ',
+    'LEFT JOIN statemaster CUST_ST ON (CUST_ST.TrnasID = CUST.AcState) ',
+    'LEFT JOIN areamaster ON (areamaster.TrnasID = CUST.AreaCode) ',
+    IFNULL(ST_WHERE, ''),
+    ' ORDER BY billmaster.BillDate, LPAD(billmaster.VoucherNo, 15, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `AG_RGDISPATCH`$$
+CREATE PROCEDURE `AG_RGDISPATCH`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255))
+BEGIN
+  -- The RG dispatches (rg_dispatch) of the period with the RG voucher each pays and the dealer
+  -- bill it went with.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, rg_dispatch.TrnasID AS DISP_ID, rg_dispatch.VHNO AS VHNO, rg_dispatch.VHDT AS VHDT, ',
+    'IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, IFNULL(CUST.CityName, SPACE(1)) AS CUST_CITY, ',
+    'rg_dispatch.RGBILLID AS RGID, IFNULL(RG.VoucherNo, SPACE(1)) AS RG_VHNO, RG.BillDate AS RG_DATE, ',
+    'CAST(rg_dispatch.PCS AS DOUBLE) AS PCS, CAST(rg_dispatch.BALPCS AS DOUBLE) AS BALPCS, CAST(rg_dispatch.RGAMT AS DOUBLE) AS RGAMT, ',
+    'CAST(rg_dispatch.EXPAMT AS DOUBLE) AS EXPAMT, CAST(rg_dispatch.EXTRAMT AS DOUBLE) AS EXTRAMT, ',
+    'rg_dispatch.DLR_LRNO AS LRNO, rg_dispatch.DLR_LRDT AS LRDT, rg_dispatch.ADJRG AS ADJRG, rg_dispatch.UPD AS UPD, rg_dispatch.REMARK AS REMARKS ',
+    'FROM rg_dispatch ',
+    'LEFT JOIN billmaster RG ON (RG.TrnasID = rg_dispatch.RGBILLID) ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = rg_dispatch.SUPPID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = rg_dispatch.CUSTID) ',
+    'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
+    'LEFT JOIN citymaster CUST_CITY ON (CUST_CITY.TrnasID = CUST.CityCode) ',
+    'LEFT JOIN statemaster SUPP_ST ON (SUPP_ST.TrnasID = SUPP.AcState) ',
+    'LEFT JOIN statemaster CUST_ST ON (CUST_ST.TrnasID = CUST.AcState) ',
+    'LEFT JOIN areamaster ON (areamaster.TrnasID = CUST.AreaCode) ',
+    IFNULL(ST_WHERE, ''),
+    ' ORDER BY rg_dispatch.VHDT, LPAD(rg_dispatch.VHNO, 15, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `AG_RGDISPVHR`$$
+CREATE PROCEDURE `AG_RGDISPVHR`(IN ST_WHERE TEXT, IN ST_TITLE VARCHAR(255))
+BEGIN
+  -- One RG dispatch voucher for printing (058 passes its TrnasID in ST_WHERE).
+  SET @pp_title = IFNULL(ST_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_title AS REP_TITLE, rg_dispatch.TrnasID AS DISP_ID, rg_dispatch.VHNO AS VHNO, rg_dispatch.VHDT AS VHDT, rg_dispatch.TITLE AS VH_TITLE, ',
+    'IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(SUPP.CityName, SPACE(1)) AS SUPP_CITY, ',
+    'IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, IFNULL(CUST.CityName, SPACE(1)) AS CUST_CITY, ',
+    'IFNULL(RG.VoucherNo, SPACE(1)) AS RG_VHNO, RG.BillDate AS RG_DATE, CAST(IFNULL(RG.NetAmount, 0) AS DOUBLE) AS RG_NETAMT, ',
+    'CAST(rg_dispatch.PCS AS DOUBLE) AS PCS, CAST(rg_dispatch.RGAMT AS DOUBLE) AS RGAMT, CAST(rg_dispatch.EXPAMT AS DOUBLE) AS EXPAMT, ',
+    'CAST(rg_dispatch.EXTRAMT AS DOUBLE) AS EXTRAMT, IFNULL(DLR.Bill, SPACE(1)) AS DLR_BILNO, rg_dispatch.DLR_LRNO AS LRNO, rg_dispatch.DLR_LRDT AS LRDT, ',
+    'IFNULL(transportermaster.TrnsName, SPACE(1)) AS TRANSPORTER, rg_dispatch.REMARK AS REMARKS ',
+    'FROM rg_dispatch ',
+    'LEFT JOIN billmaster RG ON (RG.TrnasID = rg_dispatch.RGBILLID) ',
+    'LEFT JOIN billmaster DLR ON (DLR.TrnasID = rg_dispatch.DLR_BILID) ',
+    'LEFT JOIN transportermaster ON (transportermaster.TrnasID = rg_dispatch.DLR_TRNSP_ID) ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = rg_dispatch.SUPPID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = rg_dispatch.CUSTID) ',
+    IFNULL(ST_WHERE, ''), ' ORDER BY rg_dispatch.TrnasID');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `REP_AGFINAL`$$
+CREATE PROCEDURE `REP_AGFINAL`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255))
+BEGIN
+  -- The agency bills (10001) of the period with their supplier and customer, amounts, what is
+  -- received and the balance (083 total transactions).
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, billmaster.TrnasID AS BIL_ID, billmaster.VoucherNo AS VHNO, ',
+    'billmaster.Bill AS BILNO, billmaster.BillDate AS BILDATE, billmaster.LotNo AS ITEM, billmaster.LRNumber AS LRNO, ',
+    'IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(SUPP.CityName, SPACE(1)) AS SUPP_CITY, ',
+    'CAST(CONCAT(IFNULL(SUPP.AcName, SPACE(1)), ''_'', billmaster.MnuAcTransID) AS CHAR) AS SUPP_HEADER, ',
+    'IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, IFNULL(CUST.CityName, SPACE(1)) AS CUST_CITY, ',
+    'CAST(billmaster.Tot_Pcs AS DOUBLE) AS PCS, CAST(billmaster.Tot_Qty AS DOUBLE) AS QTY, CAST(billmaster.GAmt AS DOUBLE) AS GROS_AMT, ',
+    'CAST(billmaster.Taxble_Amt AS DOUBLE) AS TAXABLE_AMT, CAST(billmaster.NetAmount AS DOUBLE) AS NETAMT, ',
+    'CAST(billmaster.RecPayAmount AS DOUBLE) AS RECD_AMT, CAST(billmaster.NetAmount - billmaster.RecPayAmount AS DOUBLE) AS BALANCE ',
+    'FROM billmaster ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = billmaster.MnuAcTransID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
+    'LEFT JOIN citymaster CUST_CITY ON (CUST_CITY.TrnasID = CUST.CityCode) ',
+    'LEFT JOIN statemaster SUPP_ST ON (SUPP_ST.TrnasID = SUPP.AcState) ',
+    'LEFT JOIN statemaster CUST_ST ON (CUST_ST.TrnasID = CUST.AcState) ',
+    IFNULL(ST_WHERE, ''),
+    ' ORDER BY billmaster.BillDate, LPAD(billmaster.Bill, 20, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+-- Pending lists, registers and checks of 085, 086 and 088 (GARRETRA.Printer).
+DROP PROCEDURE IF EXISTS `INW_OUT_PENDINGLIST`$$
+CREATE PROCEDURE `INW_OUT_PENDINGLIST`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT,
+  IN ST_PRNT_TBLE VARCHAR(20), IN ST_CHLD_TBLE VARCHAR(20), IN ST_PSRK_01 TEXT, IN ST_PSRK_02 TEXT)
+BEGIN
+  -- One row per line of the chosen inward/outward documents (ST_WHERE on billmaster) with what
+  -- the documents made against it have taken (lines of ST_CHLD_TBLE whose link column, uid or
+  -- ST_PSRK_02, holds the line's TrnasID: their conpcs/conqty) and the balance (BALPCS, BALQTY).
+  -- ST_PSRK_01 adds to the child join.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, billmaster.TrnasID AS BIL_ID, billmaster.MenuType AS MENU_TYPE, ',
+    'IFNULL(menumaster.MenuDesc, SPACE(1)) AS MENU, billmaster.VoucherNo AS VHNO, billmaster.Bill AS BILNO, billmaster.BillDate AS BILDATE, ',
+    'IFNULL(party.AcName, SPACE(1)) AS PARTY, IFNULL(companymaster.CoShtName, SPACE(1)) AS CO_SHRT, ',
+    'PARNT.srno AS SRNO, IFNULL(itemmaster.ItemName, SPACE(1)) AS ITEM, PARNT.lotno AS LOTNO, ',
+    'CAST(PARNT.pcs AS DOUBLE) AS PCS, CAST(PARNT.qty AS DOUBLE) AS QTY, ',
+    'CAST(IFNULL(SUM(CHLD.conpcs), 0) AS DOUBLE) AS RECD_PCS, CAST(IFNULL(SUM(CHLD.conqty), 0) AS DOUBLE) AS RECD_QTY, ',
+    'CAST(PARNT.pcs - IFNULL(SUM(CHLD.conpcs), 0) AS DOUBLE) AS BALPCS, CAST(PARNT.qty - IFNULL(SUM(CHLD.conqty), 0) AS DOUBLE) AS BALQTY, ',
+    'CAST(TO_DAYS(CURDATE()) - TO_DAYS(billmaster.BillDate) AS SIGNED) AS DAYS ',
+    'FROM billmaster INNER JOIN ', IF(LOWER(TRIM(IFNULL(ST_PRNT_TBLE, ''))) = 'ctrans', 'ctrans', 'btrans'), ' PARNT ',
+    'ON (PARNT.billtransid = billmaster.TrnasID) ',
+    'LEFT JOIN ', IF(LOWER(TRIM(IFNULL(ST_CHLD_TBLE, ''))) = 'ctrans', 'ctrans', 'btrans'), ' CHLD ',
+    'ON (CHLD.', IF(TRIM(IFNULL(ST_PSRK_02, '')) REGEXP '^[A-Za-z_][A-Za-z_0-9]*$', TRIM(ST_PSRK_02), 'uid'), ' = PARNT.trnasid) ',
+    'AND (CHLD.trnasid <> PARNT.trnasid) ', IFNULL(ST_PSRK_01, ''), ' ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = PARNT.itemcode) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    IF(TRIM(IFNULL(ST_WHERE, '')) = '', ' WHERE (0=0) ', ST_WHERE),
+    ' GROUP BY PARNT.trnasid ', IFNULL(ST_HAVING, ''), ' ORDER BY BILDATE, LPAD(VHNO, 15, ''0''), BIL_ID, SRNO');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `REP_CHALN_PENDING`$$
+CREATE PROCEDURE `REP_CHALN_PENDING`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT)
+BEGIN
+  -- The commission challans (billmaster 22xx, lines in ctrans) with what sale bills have taken
+  -- of their lines (btrans lines whose uid is the challan line): SALE_AMT 0 is still pending.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, billmaster.TrnasID AS CHLN_ID, billmaster.MenuType AS MENU_TYPE, ',
+    'billmaster.VoucherNo AS VHNO, billmaster.Bill AS CHLN_NO, billmaster.BillDate AS CHLN_DATE, ',
+    'IFNULL(SUPP.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(SUPP.CityName, SPACE(1)) AS SUPP_CITY, ',
+    'CAST(CONCAT(IFNULL(SUPP.AcName, SPACE(1)), ''_'', billmaster.AcTrnasID) AS CHAR) AS SUPP_HEADER, ',
+    'IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, CAST(billmaster.NetAmount AS DOUBLE) AS CHLN_AMT, ',
+    'CAST(IFNULL((SELECT SUM(ctrans.amount) FROM ctrans WHERE ctrans.billtransid = billmaster.TrnasID), 0) AS DOUBLE) AS COMM_AMT, ',
+    'CAST(IFNULL((SELECT SUM(btrans.amount) FROM ctrans INNER JOIN btrans ON (btrans.uid = ctrans.trnasid) ',
+    '  WHERE ctrans.billtransid = billmaster.TrnasID), 0) AS DOUBLE) AS SALE_AMT, billmaster.Remarks AS REMARKS ',
+    'FROM billmaster ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = billmaster.RefAcID) ',
+    'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
+    'LEFT JOIN citymaster CUST_CITY ON (CUST_CITY.TrnasID = CUST.CityCode) ',
+    'LEFT JOIN statemaster SUPP_ST ON (SUPP_ST.TrnasID = SUPP.AcState) ',
+    'LEFT JOIN statemaster CUST_ST ON (CUST_ST.TrnasID = CUST.AcState) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY SUPP_NAME, billmaster.BillDate, LPAD(billmaster.Bill, 20, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `REP_NOTEPAD`$$
+CREATE PROCEDURE `REP_NOTEPAD`(IN ST_WHERE TEXT, IN ST_REP_TITLE VARCHAR(255))
+BEGIN
+  -- The letters of the notepad (one by its TrnasID, or the register of 085's notepad report)
+  -- with the party's name and address.
+  SET @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_title AS REP_TITLE, notepad.TrnasID AS LETTER_ID, notepad.VhNo AS VHNO, notepad.TDate AS LETTER_DATE, ',
+    'notepad.Header AS HEADER, notepad.Letter AS LETTER, IFNULL(PARTY.AcName, SPACE(1)) AS PARTY, ',
+    'IFNULL(PARTY.AcFlatNo, SPACE(1)) AS PARTY_ADD1, IFNULL(PARTY.AcStreetRd, SPACE(1)) AS PARTY_ADD2, ',
+    'IFNULL(PARTY.AcOthers, SPACE(1)) AS PARTY_ADD3, IFNULL(PARTY.CityName, SPACE(1)) AS PARTY_CITY, ',
+    'IFNULL(UPPER(statemaster.StName), SPACE(1)) AS PARTY_STATE, IFNULL(PARTY.AcPin, SPACE(1)) AS PARTY_PIN ',
+    'FROM notepad ',
+    'LEFT JOIN accountmaster PARTY ON (PARTY.TrnasID = notepad.PartyID) ',
+    'LEFT JOIN statemaster ON (statemaster.TrnasID = PARTY.AcState) ',
+    IFNULL(ST_WHERE, ''), ' ORDER BY notepad.TDate, notepad.TrnasID');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `DATA_CHECK_ERROR`$$
+CREATE PROCEDURE `DATA_CHECK_ERROR`(IN pWHERE TEXT, IN pHAVING TEXT)
+BEGIN
+  -- Each chosen bill against its own parts: the item lines (btrans) plus the add/less lines
+  -- (bill_add_less_trans) against its net amount (DIFF_AMT), and the party's ledger posting of
+  -- the bill (garretra) against it (LEDGER_DIFF).
+  SET @pp_sql = CONCAT(
+    'SELECT billmaster.TrnasID AS BIL_ID, billmaster.MenuType AS MENU_TYPE, IFNULL(menumaster.MenuDesc, SPACE(1)) AS MENU, ',
+    'IFNULL(book.AcName, SPACE(1)) AS BOOK, billmaster.VoucherNo AS VHNO, billmaster.Bill AS BILNO, billmaster.BillDate AS BILDATE, ',
+    'IFNULL(party.AcName, SPACE(1)) AS PARTY, CAST(billmaster.NetAmount AS DOUBLE) AS NETAMT, ',
+    'CAST(IFNULL(itm.amt, 0) AS DOUBLE) AS ITEM_AMT, CAST(IFNULL(al.amt, 0) AS DOUBLE) AS ADDLESS_AMT, ',
+    'CAST(ROUND(billmaster.NetAmount - IFNULL(itm.amt, 0) - IFNULL(al.amt, 0), 2) AS DOUBLE) AS DIFF_AMT, ',
+    'CAST(IFNULL(led.amt, 0) AS DOUBLE) AS LEDGER_AMT, CAST(ROUND(billmaster.NetAmount - IFNULL(led.amt, 0), 2) AS DOUBLE) AS LEDGER_DIFF ',
+    'FROM billmaster ',
+    'LEFT JOIN (SELECT billtransid, SUM(amount) AS amt FROM btrans GROUP BY billtransid) itm ON (itm.billtransid = billmaster.TrnasID) ',
+    'LEFT JOIN (SELECT billtransid, SUM(amount) AS amt FROM bill_add_less_trans GROUP BY billtransid) al ON (al.billtransid = billmaster.TrnasID) ',
+    'LEFT JOIN (SELECT billid, acactrnasid, SUM(ABS(dramount - cramount)) AS amt FROM ',
+    '  (SELECT garretra.BillID AS billid, garretra.AcTrnasID AS acactrnasid, garretra.DrAmount AS dramount, garretra.CrAmount AS cramount FROM garretra) g ',
+    '  GROUP BY billid, acactrnasid) led ON (led.billid = billmaster.TrnasID AND led.acactrnasid = billmaster.AcTrnasID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    'LEFT JOIN accountmaster book ON (book.TrnasID = billmaster.MnuAcTransID) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    IFNULL(pWHERE, ''), ' ', IFNULL(pHAVING, ''),
+    ' ORDER BY billmaster.MenuType, billmaster.BillDate, LPAD(billmaster.VoucherNo, 15, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `useractionlog`$$
+CREATE PROCEDURE `useractionlog`(IN pPERIOD VARCHAR(255), IN PWHERE TEXT)
+BEGIN
+  -- The user action log (logs) of the period: who did what on which menu and document.
+  SET @pp_period = IFNULL(pPERIOD, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, logs.TrnasID AS LOG_ID, logs.ActionDt AS ACTION_DT, logs.ActDtTime AS ACTION_TIME, ',
+    'logs.UserID AS USER_ID, logs.UserName AS USER_NAME, logs.PCName AS PC_NAME, logs.CoID AS COID, logs.CoName AS COMPANY, ',
+    'logs.ParentMenu AS PARENT_MENU, logs.MenuType AS MENU_TYPE, logs.MenuName AS MENU, logs.ActionType AS ACTION_TYPE, ',
+    'logs.DocDt AS DOC_DT, logs.Reason AS REASON ',
+    'FROM logs ', IFNULL(PWHERE, ''), ' ORDER BY logs.ActionDt, logs.ActDtTime, logs.TrnasID');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `VATFORM201`$$
+CREATE PROCEDURE `VATFORM201`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT)
+BEGIN
+  -- Form 201 (VAT return): the chosen bills with the party's TIN, the taxable value, the tax rate
+  -- and the tax (the GST add-less amounts the bill screens save on the bill).
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, billmaster.TrnasID AS BIL_ID, billmaster.MenuType AS MENU_TYPE, ',
+    'IFNULL(book.AcName, SPACE(1)) AS BOOK, billmaster.VoucherNo AS VHNO, billmaster.Bill AS BILNO, billmaster.BillDate AS BILDATE, ',
+    'IFNULL(party.AcName, SPACE(1)) AS PARTY, IFNULL(party.AcExiseNo, SPACE(1)) AS PARTY_TIN, ',
+    'CAST(billmaster.Taxble_Amt AS DOUBLE) AS TAXABLE_AMT, CAST(billmaster.TaxPerc AS DOUBLE) AS TAX_PERC, ',
+    'CAST(billmaster.CGST_Amt + billmaster.SGST_Amt + billmaster.IGST_Amt AS DOUBLE) AS TAX_AMT, CAST(billmaster.NetAmount AS DOUBLE) AS NETAMT ',
+    'FROM billmaster ',
+    'LEFT JOIN accountmaster book ON (book.TrnasID = billmaster.MnuAcTransID) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY billmaster.BillDate, LPAD(billmaster.Bill, 20, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `REP_STUDENT_FEE_LIST`$$
+CREATE PROCEDURE `REP_STUDENT_FEE_LIST`(IN ST_WHERE TEXT, IN ST_REP_PERIOD VARCHAR(255), IN ST_BASICAMT DOUBLE)
+BEGIN
+  -- The fee receipts (recdtrn) of the students (student) in the period, one row per student with
+  -- the fee paid and what is left of the basic fee the window gives.
+  SET @pp_period = IFNULL(ST_REP_PERIOD, ''), @pp_basic = IFNULL(ST_BASICAMT, 0);
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, student.TrnasID AS STUDENT_ID, IFNULL(student.GR_No, SPACE(1)) AS GR_NO, ',
+    'IFNULL(student.Roll_No, SPACE(1)) AS ROLL_NO, IFNULL(TRIM(CONCAT(student.Surname, SPACE(1), student.St_Name, SPACE(1), student.Fathr_Name)), IFNULL(stac.AcName, SPACE(1))) AS STUDENT, ',
+    'IFNULL(student.Pr_Std, SPACE(1)) AS STANDARD, IFNULL(student.Division, SPACE(1)) AS DIVISION, ',
+    'COUNT(recdtrn.TrnasID) AS RECEIPTS, CAST(SUM(recdtrn.Amount) AS DOUBLE) AS FEE_PAID, ',
+    'CAST(@pp_basic AS DOUBLE) AS BASIC_AMT, CAST(@pp_basic - SUM(recdtrn.Amount) AS DOUBLE) AS FEE_BALANCE, ',
+    'MAX(recdtrn.TransDate) AS LAST_PAID_DT ',
+    'FROM recdtrn ',
+    'LEFT JOIN accountmaster stac ON (stac.TrnasID = recdtrn.AcTransID) ',
+    'LEFT JOIN student ON (student.TrnasID = IF(recdtrn.Studnt_ID <> 0, recdtrn.Studnt_ID, stac.Studnt_ID)) ',
+    IFNULL(ST_WHERE, ''),
+    ' GROUP BY recdtrn.AcTransID ORDER BY STANDARD, DIVISION, STUDENT');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+-- GST register (065 GSTR-2 print), school, payment details, design sub-list stock and yarn
+-- production reports of the printer.
+DROP PROCEDURE IF EXISTS `GST_TRANS`$$
+CREATE PROCEDURE `GST_TRANS`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REPTITLE VARCHAR(255), IN ST_HAVING TEXT, IN ST_ACYEAR VARCHAR(50))
+BEGIN
+  -- One row per bill (ST_WHERE: " and ..." conditions on billmaster) with its taxable value and
+  -- its GST add-less lines (bill_add_less_trans of behavior IGST, CGST, SGST, as the bill screens
+  -- save them) spread by tax and rate: I_<rate>_AMT, C_<rate>_AMT, S_<rate>_AMT.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REPTITLE, ''), @pp_year = IFNULL(ST_ACYEAR, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, @pp_year AS AC_YEAR, billmaster.TrnasID AS id, billmaster.MenuType AS MENU_TYPE, ',
+    'IFNULL(book.AcName, SPACE(1)) AS BOOK_NAME, billmaster.Bill AS BNO, billmaster.BillDate AS BDT, ',
+    'IFNULL(party.AcName, SPACE(1)) AS PARTY_NAME, TRIM(IFNULL(party.AcExiseNo, SPACE(1))) AS PARTY_GSTIN, ',
+    'CAST(IF(TRIM(IFNULL(party.AcExiseNo, '''')) = '''', ''UNREGISTERED'', ''REGISTERED'') AS CHAR) AS PARTY_GST_TYPE, ',
+    'CAST(billmaster.Taxble_Amt AS DOUBLE) AS TAMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''IGST'' AND gst.rateamount = 0.1 THEN gst.amount ELSE 0 END) AS DOUBLE) AS I_01_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''IGST'' AND gst.rateamount = 5 THEN gst.amount ELSE 0 END) AS DOUBLE) AS I_5_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''IGST'' AND gst.rateamount = 12 THEN gst.amount ELSE 0 END) AS DOUBLE) AS I_12_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''IGST'' AND gst.rateamount = 18 THEN gst.amount ELSE 0 END) AS DOUBLE) AS I_18_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''IGST'' AND gst.rateamount = 28 THEN gst.amount ELSE 0 END) AS DOUBLE) AS I_28_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''CGST'' AND gst.rateamount = 2.5 THEN gst.amount ELSE 0 END) AS DOUBLE) AS C_2_5_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''CGST'' AND gst.rateamount = 6 THEN gst.amount ELSE 0 END) AS DOUBLE) AS C_6_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''CGST'' AND gst.rateamount = 9 THEN gst.amount ELSE 0 END) AS DOUBLE) AS C_9_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''CGST'' AND gst.rateamount = 14 THEN gst.amount ELSE 0 END) AS DOUBLE) AS C_14_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''SGST'' AND gst.rateamount = 2.5 THEN gst.amount ELSE 0 END) AS DOUBLE) AS S_2_5_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''SGST'' AND gst.rateamount = 6 THEN gst.amount ELSE 0 END) AS DOUBLE) AS S_6_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''SGST'' AND gst.rateamount = 9 THEN gst.amount ELSE 0 END) AS DOUBLE) AS S_9_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''SGST'' AND gst.rateamount = 14 THEN gst.amount ELSE 0 END) AS DOUBLE) AS S_14_AMT, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''IGST'' THEN gst.amount ELSE 0 END) AS DOUBLE) AS TOT_IGST, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''CGST'' THEN gst.amount ELSE 0 END) AS DOUBLE) AS TOT_CGST, ',
+    'CAST(SUM(CASE WHEN gst.behavior = ''SGST'' THEN gst.amount ELSE 0 END) AS DOUBLE) AS TOT_SGST, ',
+    'CAST(billmaster.NetAmount AS DOUBLE) AS _TOTAL ',
+    'FROM billmaster ',
+    'LEFT JOIN bill_add_less_trans gst ON (gst.billtransid = billmaster.TrnasID AND gst.behavior IN (''IGST'', ''CGST'', ''SGST'')) ',
+    'LEFT JOIN accountmaster book ON (book.TrnasID = billmaster.MnuAcTransID) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    'WHERE (1=1) ', IFNULL(ST_WHERE, ''), ' GROUP BY billmaster.TrnasID ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY BOOK_NAME, billmaster.BillDate, LPAD(billmaster.Bill, 20, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `REP_STUDENT_MST`$$
+CREATE PROCEDURE `REP_STUDENT_MST`(IN ST_WHERE TEXT)
+BEGIN
+  -- The student master card (076 prints one student by its TrnasID).
+  SET @pp_sql = CONCAT(
+    'SELECT student.TrnasID AS STUDENT_ID, student.Code AS CODE, student.GR_No AS GR_NO, student.Roll_No AS ROLL_NO, ',
+    'student.Surname AS SURNAME, student.St_Name AS ST_NAME, student.Fathr_Name AS FATHR_NAME, student.Mothr_Name AS MOTHR_NAME, ',
+    'student.Gender AS GENDER, student.Date_O_Brt AS DATE_O_BRT, student.Place_Brth AS PLACE_BRTH, student.Date_O_Adm AS DATE_O_ADM, ',
+    'student.Admn_Strd AS ADMN_STRD, student.PR_Std AS PR_STD, student.Division AS DIVISION, student.Religion AS RELIGION, ',
+    'student.Caste AS CASTE, student.Add1 AS ADD1, student.Add2 AS ADD2, student.City AS CITY, student.Phone AS PHONE, ',
+    'student.Mob AS MOB, student.Email AS EMAIL, student.Gurdn_Name AS GURDN_NAME, student.Lst_Schl AS LST_SCHL, student.Img_Name AS IMG_NAME ',
+    'FROM student ', IFNULL(ST_WHERE, ''), ' ORDER BY student.PR_Std, student.Division, student.Roll_No');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `REP_STUDENT_FEE_RECPT`$$
+CREATE PROCEDURE `REP_STUDENT_FEE_RECPT`(IN ST_WHERE TEXT, IN ST_AMT_WORDS VARCHAR(500), IN ST_DUE_MNTH VARCHAR(50))
+BEGIN
+  -- A fee receipt (recdtrn, 102 prints one by its TrnasID): one row per fee head of it (its
+  -- recdtrn_trans lines: ALDESC, ALOUTAMT) with the student, the amount in words and the month
+  -- the next fee is due.
+  SET @pp_words = IFNULL(ST_AMT_WORDS, ''), @pp_due = IFNULL(ST_DUE_MNTH, '');
+  SET @pp_sql = CONCAT(
+    'SELECT recdtrn.TrnasID AS RECPT_ID, recdtrn.VoucherNo AS _NB, recdtrn.TransDate AS RECPT_DT, recdtrn.QTR AS QTR, ',
+    'CAST(recdtrn.Amount AS DOUBLE) AS Amount, @pp_words AS AMT_WORDS, @pp_due AS DUE_MONTH, ',
+    'IFNULL(student.Code, SPACE(1)) AS CODE, IFNULL(TRIM(CONCAT(student.Surname, SPACE(1), student.St_Name, SPACE(1), student.Fathr_Name)), IFNULL(stac.AcName, SPACE(1))) AS ST_NAME, ',
+    'IFNULL(student.PR_Std, recdtrn.PR_Std) AS PR_STD, IFNULL(student.Division, SPACE(1)) AS DIVISION, ',
+    'recdtrn.Fees_Frm AS FEES_FRM, recdtrn.Fees_To AS FEES_TO, recdtrn.Chq_No AS CHQ_NO, recdtrn.Bank AS BANK, ',
+    'IFNULL(recdtrn_trans.SrNo, 0) AS SRNO, IFNULL(recdtrn_trans.TypeItem, SPACE(1)) AS ALDESC, CAST(IFNULL(recdtrn_trans.ALOutPut, 0) AS DOUBLE) AS ALOUTAMT ',
+    'FROM recdtrn ',
+    'LEFT JOIN recdtrn_trans ON (recdtrn_trans.SlipID = recdtrn.TrnasID) ',
+    'LEFT JOIN accountmaster stac ON (stac.TrnasID = recdtrn.AcTransID) ',
+    'LEFT JOIN student ON (student.TrnasID = IF(recdtrn.Studnt_ID <> 0, recdtrn.Studnt_ID, stac.Studnt_ID)) ',
+    IFNULL(ST_WHERE, ''), ' ORDER BY recdtrn.TrnasID, recdtrn_trans.SrNo');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `RECPAY_BIL_DETAILS`$$
+CREATE PROCEDURE `RECPAY_BIL_DETAILS`(IN ST_WHERE TEXT, IN ST_HAVING TEXT, IN ST_TITLE VARCHAR(255), IN ST_PERIOD VARCHAR(255))
+BEGIN
+  -- The receipts and payments (recdtrn) with the bills each settles (its recdtrn_trans lines that
+  -- name a bill), one row per line: the bill, its amount and the part of it settled here.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, recdtrn.TrnasID AS VHID, recdtrn.VoucherNo AS VHNO, recdtrn.TransDate AS VHDT, ',
+    'recdtrn.mnuType AS MENU_TYPE, IFNULL(book.AcName, SPACE(1)) AS BOOK, IFNULL(party.AcName, SPACE(1)) AS PARTY, ',
+    'IFNULL(party.CityName, SPACE(1)) AS CITY, recdtrn.Chq_No AS CHQ_NO, recdtrn.Chq_Dt AS CHQ_DT, recdtrn.Bank AS BANK, ',
+    'CAST(recdtrn.Amount AS DOUBLE) AS VH_AMT, recdtrn_trans.SrNo AS SRNO, IFNULL(BILL.Bill, recdtrn_trans.BillNo) AS BILLNO, ',
+    'IFNULL(BILL.BillDate, recdtrn_trans.BillOrChqDate) AS BILLDATE, CAST(IFNULL(BILL.NetAmount, 0) AS DOUBLE) AS BILL_AMT, ',
+    'CAST(ABS(recdtrn_trans.DrAmount - recdtrn_trans.CrAmount) AS DOUBLE) AS PAID_AMT, CAST(recdtrn_trans.TDSAmount AS DOUBLE) AS TDS_AMT, ',
+    'IFNULL(broker.AcName, SPACE(1)) AS BROKER, recdtrn.Remarks AS REMARKS ',
+    'FROM recdtrn ',
+    'INNER JOIN recdtrn_trans ON (recdtrn_trans.SlipID = recdtrn.TrnasID AND recdtrn_trans.BillID <> 0) ',
+    'LEFT JOIN billmaster BILL ON (BILL.TrnasID = recdtrn_trans.BillID) ',
+    'LEFT JOIN accountmaster book ON (book.TrnasID = recdtrn.mnuAcTransID) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = recdtrn.AcTransID) ',
+    'LEFT JOIN accountmaster broker ON (broker.TrnasID = recdtrn_trans.bcd) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY recdtrn.TransDate, LPAD(recdtrn.VoucherNo, 15, ''0''), recdtrn.TrnasID, recdtrn_trans.SrNo');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `DESIGN_SUB_LIST_STOCK`$$
+CREATE PROCEDURE `DESIGN_SUB_LIST_STOCK`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT, IN ST_FILE VARCHAR(500))
+BEGIN
+  -- The design-wise stock of the design sub-lists (item_sub_entry: pieces in ppcs, out spcs, per
+  -- bill and item), in the columns of the design menu stock report; ST_FILE is the folder of the
+  -- design images.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, ''), @pp_file = IFNULL(ST_FILE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_title AS rep_title, @pp_period AS rep_period, @pp_file AS img_path, ',
+    'CONCAT(@pp_file, IFNULL(designmaster.image, ''default.png'')) AS imagefile, IFNULL(MAX(ctrans.desc1), SPACE(1)) AS itmname, ',
+    'item_sub_entry.design AS desgno, IFNULL(designmaster.image, ''default.png'') AS img, ',
+    'CAST(SUM(item_sub_entry.spcs) AS DOUBLE) AS out_pcs, CAST(SUM(item_sub_entry.ppcs) AS DOUBLE) AS in_pcs, ',
+    'CAST(SUM(item_sub_entry.sqty) AS DOUBLE) AS out_qty, CAST(SUM(item_sub_entry.pqty) AS DOUBLE) AS in_qty, ',
+    'CAST(SUM(item_sub_entry.ppcs) - SUM(item_sub_entry.spcs) AS DOUBLE) AS bal_pcs, CAST(SUM(item_sub_entry.pqty) - SUM(item_sub_entry.sqty) AS DOUBLE) AS bal_qty ',
+    'FROM item_sub_entry ',
+    'INNER JOIN billmaster ON (billmaster.TrnasID = item_sub_entry.billtransid) ',
+    'LEFT JOIN (SELECT billtransid, itemcode, MAX(desc1) AS desc1 FROM ctrans GROUP BY billtransid, itemcode) ctrans ',
+    '  ON (ctrans.billtransid = item_sub_entry.billtransid AND ctrans.itemcode = item_sub_entry.itemcode) ',
+    'LEFT JOIN designmaster ON (designmaster.design = item_sub_entry.design) ',
+    IFNULL(ST_WHERE, ''), ' GROUP BY item_sub_entry.design ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY LPAD(item_sub_entry.design, 20, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `REP_YARN_PROD_LIST`$$
+CREATE PROCEDURE `REP_YARN_PROD_LIST`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT)
+BEGIN
+  -- The yarn productions (yarnproduction) chosen with the cartons packed from each
+  -- (productionmst.prodid), one row per carton under its production (PRO_HEADER); the
+  -- printer fills BALANCE and CHEESE_BAL on the first row of each production.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, yarnproduction.TrnasID AS TRNASID, ',
+    'CAST(CONCAT(LPAD(yarnproduction.Voucher, 10, ''0''), ''_'', yarnproduction.TrnasID) AS CHAR) AS PRO_HEADER, ',
+    'yarnproduction.Voucher AS VOUCHER, yarnproduction.EDate AS EDATE, IFNULL(party.AcName, SPACE(1)) AS PARTY, ',
+    'yarnproduction.ShadeNo AS SHADENO, yarnproduction.Machine AS MACHINE, yarnproduction.ColName AS COLOUR, ',
+    'CAST(yarnproduction.NetWt AS DOUBLE) AS PRO_NETWT, CAST(0 AS DOUBLE) AS BALANCE, CAST(0 AS DOUBLE) AS CHEESE_BAL, ',
+    'IFNULL(productionmst.BoxNo, SPACE(1)) AS BOXNO, IFNULL(productionmst.LotNo, SPACE(1)) AS LOTNO, ',
+    'CAST(IFNULL(productionmst.Units, 0) AS DOUBLE) AS UNITS, CAST(IFNULL(productionmst.GrossWt, 0) AS DOUBLE) AS GROSSWT, ',
+    'CAST(IFNULL(productionmst.TareWt, 0) AS DOUBLE) AS TAREWT, CAST(IFNULL(productionmst.NetWt, 0) AS DOUBLE) AS NETWT ',
+    'FROM yarnproduction ',
+    'LEFT JOIN productionmst ON (productionmst.ProdID = yarnproduction.TrnasID) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = yarnproduction.PartyID) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_HAVING, ''),
+    ' ORDER BY yarnproduction.EDate, yarnproduction.Voucher, yarnproduction.TrnasID, productionmst.TrnasID');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+-- Roll and barcode stock of the production (070) and year-opening (103) windows.
+DROP PROCEDURE IF EXISTS `ppfab_pro_stock`$$
+CREATE PROCEDURE `ppfab_pro_stock`(IN pwhere TEXT)
+BEGIN
+  -- The PP fabric rolls produced (ppfab_pro_rolls, pwhere: conditions on it without WHERE) that
+  -- no consumption has taken yet (ppfab_con_rolls naming the roll in parent_trnasid), with the
+  -- roll's product and id as the consumption's parent.
+  SET @pp_sql = CONCAT(
+    'SELECT ppfab_pro_rolls.roll, ppfab_pro_rolls.rollno, ppfab_pro_rolls.sizes, ppfab_pro_rolls.unit, ppfab_pro_rolls.qty, ',
+    'ppfab_pro_rolls.gr_weight, ppfab_pro_rolls.tr_weight, ppfab_pro_rolls.net_weight, ppfab_pro_rolls.avg_kg, ppfab_pro_rolls.avg_gram, ',
+    'ppfab_pro_rolls.loom_no, ppfab_pro_rolls.rmks, ppfab_pro_rolls.item_id AS parent_item_id, ppfab_pro_rolls.trnasid AS parent_trnasid ',
+    'FROM ppfab_pro_rolls ',
+    'WHERE NOT EXISTS (SELECT 1 FROM ppfab_con_rolls WHERE ppfab_con_rolls.parent_trnasid = ppfab_pro_rolls.trnasid) ',
+    IF(TRIM(IFNULL(pwhere, '')) = '', '', CONCAT('AND (', pwhere, ') ')),
+    'ORDER BY ppfab_pro_rolls.pro_mst_id, ppfab_pro_rolls.srno');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `retail_obnora_itm_stock`$$
+CREATE PROCEDURE `retail_obnora_itm_stock`(IN pwhere TEXT, IN pperiod VARCHAR(255), IN prep_title VARCHAR(255), IN pcoids VARCHAR(255), IN phaving TEXT)
+BEGIN
+  -- The barcode stock left of each purchase line (btrans of the bills pwhere picks): its quantity
+  -- less what the purchase returns (601-699), sales (201-299) and sales returns (701-799) of the
+  -- companies pcoids took of it (lines naming it in uid), the rule of the barcode search
+  -- (RaldaDor Fetch); with the bill, book, party and the line's item fields.
+  SET @pp_period = IFNULL(pperiod, ''), @pp_title = IFNULL(prep_title, '');
+  SET @pp_cos = IF(TRIM(IFNULL(pcoids, '')) REGEXP '^[0-9]+( *, *[0-9]+)*$', TRIM(pcoids), '0');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS rep_period, @pp_title AS rep_title, billmaster.TrnasID AS billid, billmaster.Bill AS bno, billmaster.BillDate AS bdt, ',
+    'billmaster.VoucherNo AS vhno, billmaster.MnuAcTransID AS bookid, billmaster.AcTrnasID AS partyid, billmaster.eptid, billmaster.MenuType AS menutype, ',
+    'btrans.trnasid, btrans.desc1 AS item, btrans.desc2 AS item_desc, btrans.itemcode, ',
+    'CAST(btrans.qty - IFNULL(used.qty, 0) AS DOUBLE) AS bqty, btrans.rate, btrans.srate, btrans.mrp, btrans.disper, ',
+    'IFNULL(itemmaster.gst_sgr, btrans.gst_sgr) AS gst_sgr, btrans.netrate, btrans.weight, btrans.kgdiff, btrans.recuniq, btrans.ubar, ',
+    'btrans.barcode AS barcode_no, btrans.sizes ',
+    'FROM billmaster INNER JOIN btrans ON (btrans.billtransid = billmaster.TrnasID) ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = btrans.itemcode) ',
+    'LEFT JOIN (SELECT uid, SUM(qty) AS qty FROM btrans WHERE ((menu_type BETWEEN 201 AND 299) OR (menu_type BETWEEN 601 AND 699) ',
+    '  OR (menu_type BETWEEN 701 AND 799)) AND (companyid IN (', @pp_cos, ')) AND (uid <> '''') GROUP BY uid) used ON (used.uid = btrans.trnasid) ',
+    IFNULL(pwhere, ''), ' ', IFNULL(phaving, ''),
+    ' ORDER BY billmaster.BillDate, billmaster.TrnasID, btrans.srno');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+-- Day book, today's balance, year-wise account analysis, journal register and item register of
+-- the printer (081 GetDayBook ... GetRegiterFromBillsData). The filter texts may come with or
+-- without their WHERE: the procedure adds them to its own date condition.
+DROP PROCEDURE IF EXISTS `DAY_BOOK`$$
+CREATE PROCEDURE `DAY_BOOK`(IN pFRM_DT VARCHAR(20), IN pTO_DT VARCHAR(20), IN pWHERE TEXT, IN pHAVING TEXT, IN pORDERBY TEXT, IN pPERIOD VARCHAR(255), IN pREP_TITLE VARCHAR(255))
+BEGIN
+  -- Every posting of the ledger (garretra, openings left out) between the dates, by date and
+  -- voucher, with the menu it came from, its account and the other account.
+  SET @pp_period = IFNULL(pPERIOD, ''), @pp_title = IFNULL(pREP_TITLE, ''), @pp_from = pFRM_DT, @pp_to = pTO_DT;
+  SET @pp_w = TRIM(IFNULL(pWHERE, ''));
+  SET @pp_w = IF(LOWER(LEFT(@pp_w, 5)) = 'where', CONCAT(' AND ', SUBSTRING(@pp_w, 6)), CONCAT(' ', @pp_w));
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, garretra.TrnasID AS TRN_ID, garretra.AcDate AS TRDATE, garretra.VoucherNo AS VOUCHERNO, ',
+    'garretra.MenuType AS MENU_TYPE, IFNULL(menumaster.MenuDesc, SPACE(1)) AS MENU, garretra.CompanyID AS CO_ID, ',
+    'IFNULL(account.AcName, SPACE(1)) AS ACCOUNT, IFNULL(particular.AcName, SPACE(1)) AS PARTICULAR, garretra.Bill AS BILLNO, ',
+    'IFNULL(garretra.Remarks, SPACE(1)) AS REMARKS, CAST(garretra.DrAmount AS DOUBLE) AS DRAMT, CAST(garretra.CrAmount AS DOUBLE) AS CRAMT ',
+    'FROM garretra ',
+    'LEFT JOIN accountmaster account ON (account.TrnasID = garretra.AcTrnasID) ',
+    'LEFT JOIN accountmaster particular ON (particular.TrnasID = garretra.RefAcTrnasID) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = garretra.MenuType) ',
+    'WHERE (garretra.BillID <> -100) AND (garretra.AcDate BETWEEN @pp_from AND @pp_to)', @pp_w, ' ', IFNULL(pHAVING, ''), ' ',
+    IF(TRIM(IFNULL(pORDERBY, '')) = '', 'ORDER BY garretra.AcDate, garretra.MenuType, LPAD(garretra.VoucherNo, 15, ''0''), garretra.TrnasID', pORDERBY));
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `DAY_BOOK_DETAIL`$$
+CREATE PROCEDURE `DAY_BOOK_DETAIL`(IN pWHERE TEXT, IN pHAVING TEXT, IN pPERIOD VARCHAR(255), IN pREP_TITLE VARCHAR(255))
+BEGIN
+  -- Today's balance: each account's opening and postings (garretra) as one balance, shown as debit
+  -- or credit; settled accounts are left out.
+  SET @pp_period = IFNULL(pPERIOD, ''), @pp_title = IFNULL(pREP_TITLE, '');
+  SET @pp_w = TRIM(IFNULL(pWHERE, ''));
+  SET @pp_w = IF(LOWER(LEFT(@pp_w, 5)) = 'where', CONCAT(' AND ', SUBSTRING(@pp_w, 6)), CONCAT(' ', @pp_w));
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, garretra.AcTrnasID AS AC_ID, IFNULL(account.AcName, SPACE(1)) AS ACCOUNT, ',
+    'IFNULL(acgroupmaster.AcGpName, SPACE(1)) AS ACGROUP, IFNULL(account.CityName, SPACE(1)) AS CITY, ',
+    'CAST(GREATEST(SUM(garretra.DrAmount - garretra.CrAmount), 0) AS DOUBLE) AS DRAMT, ',
+    'CAST(GREATEST(SUM(garretra.CrAmount - garretra.DrAmount), 0) AS DOUBLE) AS CRAMT ',
+    'FROM garretra ',
+    'LEFT JOIN accountmaster account ON (account.TrnasID = garretra.AcTrnasID) ',
+    'LEFT JOIN acgroupmaster ON (acgroupmaster.TrnasID = account.AcGrpID) ',
+    'WHERE (0=0)', @pp_w, ' GROUP BY garretra.AcTrnasID ',
+    IF(TRIM(IFNULL(pHAVING, '')) = '', 'HAVING (SUM(garretra.DrAmount - garretra.CrAmount) <> 0)', pHAVING),
+    ' ORDER BY ACCOUNT');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `ACANALYSIS_YEAR`$$
+CREATE PROCEDURE `ACANALYSIS_YEAR`(IN pFRM_DT VARCHAR(20), IN pTO_DT VARCHAR(20), IN pWHERE TEXT, IN pHAVING TEXT, IN pORDERBY TEXT, IN pPERIOD VARCHAR(255),
+  IN pREP_TITLE VARCHAR(255), IN pCOIDS VARCHAR(255), IN pVALUE INT)
+BEGIN
+  -- Each account's debit and credit (garretra) month by month between the dates, for the
+  -- companies pCOIDS; pVALUE 1 shows only the debits, 2 only the credits, else both and the net.
+  SET @pp_period = IFNULL(pPERIOD, ''), @pp_title = IFNULL(pREP_TITLE, ''), @pp_from = pFRM_DT, @pp_to = pTO_DT, @pp_value = IFNULL(pVALUE, 0);
+  SET @pp_cos = IF(TRIM(IFNULL(pCOIDS, '')) REGEXP '^[0-9]+( *, *[0-9]+)*$', CONCAT(' AND (garretra.CompanyID IN (', TRIM(pCOIDS), '))'), '');
+  SET @pp_w = TRIM(IFNULL(pWHERE, ''));
+  SET @pp_w = IF(LOWER(LEFT(@pp_w, 5)) = 'where', CONCAT(' AND ', SUBSTRING(@pp_w, 6)), CONCAT(' ', @pp_w));
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, garretra.AcTrnasID AS AC_ID, IFNULL(account.AcName, SPACE(1)) AS ACCOUNT, ',
+    'CAST(DATE_FORMAT(garretra.AcDate, ''%Y%m'') AS UNSIGNED) AS MONTH_HEADER, UPPER(DATE_FORMAT(garretra.AcDate, ''%b-%Y'')) AS MONTHS, ',
+    'CAST(IF(@pp_value = 2, 0, SUM(garretra.DrAmount)) AS DOUBLE) AS DR_AMT, CAST(IF(@pp_value = 1, 0, SUM(garretra.CrAmount)) AS DOUBLE) AS CR_AMT, ',
+    'CAST(IF(@pp_value = 1, SUM(garretra.DrAmount), IF(@pp_value = 2, -SUM(garretra.CrAmount), SUM(garretra.DrAmount - garretra.CrAmount))) AS DOUBLE) AS BALANCE ',
+    'FROM garretra LEFT JOIN accountmaster account ON (account.TrnasID = garretra.AcTrnasID) ',
+    'WHERE (garretra.BillID <> -100) AND (garretra.AcDate BETWEEN @pp_from AND @pp_to)', @pp_cos, @pp_w,
+    ' GROUP BY garretra.AcTrnasID, MONTH_HEADER ', IFNULL(pHAVING, ''), ' ',
+    IF(TRIM(IFNULL(pORDERBY, '')) = '', 'ORDER BY ACCOUNT, MONTH_HEADER', pORDERBY));
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `REP_JOURNAL_REG`$$
+CREATE PROCEDURE `REP_JOURNAL_REG`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255))
+BEGIN
+  -- The journal vouchers (journaltrn) line by line: the debit flag '1' debits the main account
+  -- and credits the party, otherwise the other way round.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, journaltrn.TrnasID AS JV_ID, journaltrn.TransDate AS TRNDT, ',
+    'journaltrn.VoucherNo AS VOUCHERNO, journaltrn.Slip AS SLIP, journaltrn_trans.SrNo AS SRNO, ',
+    'IFNULL(IF(journaltrn_trans.Debit = ''1'', mainac.AcName, partyac.AcName), SPACE(1)) AS DR_ACCOUNT, ',
+    'IFNULL(IF(journaltrn_trans.Debit = ''1'', partyac.AcName, mainac.AcName), SPACE(1)) AS CR_ACCOUNT, ',
+    'CAST(journaltrn_trans.Amount AS DOUBLE) AS AMT, journaltrn_trans.Remarks AS REMARKS ',
+    'FROM journaltrn INNER JOIN journaltrn_trans ON (journaltrn_trans.MasterTransID = journaltrn.TrnasID) ',
+    'LEFT JOIN accountmaster mainac ON (mainac.TrnasID = journaltrn_trans.MainAcID) ',
+    'LEFT JOIN accountmaster partyac ON (partyac.TrnasID = journaltrn_trans.PartyAcID) ',
+    IFNULL(ST_WHERE, ''), ' ORDER BY journaltrn.TransDate, LPAD(journaltrn.VoucherNo, 15, ''0''), journaltrn_trans.SrNo');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `ITEM_REGISTER`$$
+CREATE PROCEDURE `ITEM_REGISTER`(IN REP_PERIOD VARCHAR(255), IN REP_TILE VARCHAR(255), IN REP_WHERE TEXT, IN REP_HAVING TEXT, IN REP_ORDER TEXT)
+BEGIN
+  -- The item lines (btrans) of the bills REP_WHERE picks, with the bill, party and item.
+  SET @pp_period = IFNULL(REP_PERIOD, ''), @pp_title = IFNULL(REP_TILE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, billmaster.TrnasID AS BILL_ID, billmaster.MenuType AS MENU_TYPE, ',
+    'IFNULL(menumaster.MenuDesc, SPACE(1)) AS MENU, billmaster.VoucherNo AS VHNO, billmaster.Bill AS BNO, billmaster.BillDate AS BILLDT, ',
+    'IFNULL(party.AcName, SPACE(1)) AS PARTY, btrans.srno AS SRNO, btrans.itemcode AS ITEM_ID, IFNULL(itemmaster.ItemName, btrans.desc1) AS ITEM, ',
+    'btrans.desg AS DESIGN, btrans.lotno AS LOTNO, CAST(btrans.pcs AS DOUBLE) AS PCS, CAST(btrans.qty AS DOUBLE) AS QTY, ',
+    'CAST(btrans.rate AS DOUBLE) AS RATE, CAST(btrans.amount AS DOUBLE) AS AMOUNT ',
+    'FROM billmaster INNER JOIN btrans ON (btrans.billtransid = billmaster.TrnasID) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = btrans.itemcode) ',
+    'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
+    IFNULL(REP_WHERE, ''), ' ', IFNULL(REP_HAVING, ''), ' ',
+    IF(TRIM(IFNULL(REP_ORDER, '')) = '', 'ORDER BY billmaster.BillDate, billmaster.TrnasID, btrans.srno', REP_ORDER));
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+-- Post register, agency order pending, item and design masters, yarn production and carton
+-- pending of the printer (081 GetPostRegisterReport ... GetCartonReport).
+DROP PROCEDURE IF EXISTS `AG_POST_REG`$$
+CREATE PROCEDURE `AG_POST_REG`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT)
+BEGIN
+  -- The cheques posted (postreg) with the party, the supplier, the cheque and the courier.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, postreg.TrnasID AS POST_ID, postreg.EDate AS EDATE, ',
+    'IFNULL(CUST.AcName, SPACE(1)) AS PARTY, IFNULL(SUPP.AcName, SPACE(1)) AS SUPPLIER, postreg.BNo AS BILLNO, postreg.PayBookNo AS PAYBOOKNO, ',
+    'postreg.ChqNo AS CHQNO, postreg.ChqDt AS CHQDT, CAST(postreg.ChqAmt AS DOUBLE) AS CHQAMT, postreg.Bank AS BANK, ',
+    'postreg.Courier AS COURIER, postreg.CourierNo AS COURIERNO, postreg.Remark AS REMARK ',
+    'FROM postreg ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = postreg.PartyID) ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = postreg.SupplierID) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_HAVING, ''), ' ORDER BY postreg.TrnasID');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `AG_PO_PENDING`$$
+CREATE PROCEDURE `AG_PO_PENDING`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT)
+BEGIN
+  -- The agency purchase orders (billmaster 100001, lines in ctrans) with what purchase bills have
+  -- taken of them (btrans.pur_bill_id) and what is pending.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, billmaster.TrnasID AS ORDER_ID, billmaster.BillDate AS ORDERDATE, ',
+    'billmaster.VoucherNo AS VOUCHERNO, billmaster.Bill AS ORDERNO, IFNULL(CUST.AcName, SPACE(1)) AS PARTY, IFNULL(SUPP.AcName, SPACE(1)) AS SUPPLIER, ',
+    'CAST(IFNULL(ord.ordered, 0) AS DOUBLE) AS ORDERED, CAST(IFNULL(billed.billed, 0) AS DOUBLE) AS BILLED, ',
+    'CAST(IFNULL(ord.ordered, 0) - IFNULL(billed.billed, 0) AS DOUBLE) AS PENDING ',
+    'FROM billmaster ',
+    'LEFT JOIN (SELECT billtransid, SUM(stock) AS ordered FROM ctrans GROUP BY billtransid) ord ON (ord.billtransid = billmaster.TrnasID) ',
+    'LEFT JOIN (SELECT pur_bill_id, SUM(stock) AS billed FROM btrans GROUP BY pur_bill_id) billed ON (billed.pur_bill_id = billmaster.TrnasID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = billmaster.MnuAcTransID) ',
+    IF(TRIM(IFNULL(ST_WHERE, '')) = '', ' WHERE (billmaster.MenuType = 100001) ', ST_WHERE), ' ',
+    IF(TRIM(IFNULL(ST_HAVING, '')) = '', 'HAVING (PENDING > 0)', ST_HAVING),
+    ' ORDER BY billmaster.BillDate, LPAD(billmaster.VoucherNo, 15, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `ITEMMST`$$
+CREATE PROCEDURE `ITEMMST`(IN ST_WHERE TEXT, IN ST_RLVL INT, IN ST_HAVING TEXT)
+BEGIN
+  -- The item master with its group, HSN, unit and rates; RATE is the rate of level ST_RLVL
+  -- (itemmaster rl_01 .. rl_05), the sale rate for any other level.
+  SET @pp_lvl = IFNULL(ST_RLVL, 0);
+  SET @pp_sql = CONCAT(
+    'SELECT itemmaster.TrnasID AS ITEMID, itemmaster.ItemName AS ITEMNAME, itemmaster.ItemDesc AS ITEMDESC, itemmaster.GpName AS ITEMGROUP, ',
+    'itemmaster.HSNCode AS HSNCODE, itemmaster.Per AS UNIT, CAST(itemmaster.ItemRate AS DOUBLE) AS PUR_RATE, ',
+    'CAST(itemmaster.ItemSaleRate AS DOUBLE) AS SALE_RATE, CAST(itemmaster.GST_SGR AS DOUBLE) AS GST_PERC, ',
+    'CAST(CASE @pp_lvl WHEN 1 THEN itemmaster.rl_01 WHEN 2 THEN itemmaster.rl_02 WHEN 3 THEN itemmaster.rl_03 ',
+    '  WHEN 4 THEN itemmaster.rl_04 WHEN 5 THEN itemmaster.rl_05 ELSE itemmaster.ItemSaleRate END AS DOUBLE) AS RATE ',
+    'FROM itemmaster ', IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_HAVING, ''), ' ORDER BY itemmaster.GpName, itemmaster.ItemName');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `DESIGNMST`$$
+CREATE PROCEDURE `DESIGNMST`(IN st_where TEXT, IN st_in_where TEXT, IN st_out_where TEXT)
+BEGIN
+  -- The designs with their quality and rates and the pieces that came in and went out (btrans
+  -- lines of the design: ppcs in, spcs out, each picked by its own filter on btrans/billmaster).
+  SET @pp_in = TRIM(IFNULL(st_in_where, '')), @pp_out = TRIM(IFNULL(st_out_where, ''));
+  SET @pp_in = IF(LOWER(LEFT(@pp_in, 5)) = 'where', CONCAT(' AND ', SUBSTRING(@pp_in, 6)), CONCAT(' ', @pp_in));
+  SET @pp_out = IF(LOWER(LEFT(@pp_out, 5)) = 'where', CONCAT(' AND ', SUBSTRING(@pp_out, 6)), CONCAT(' ', @pp_out));
+  SET @pp_sql = CONCAT(
+    'SELECT designmaster.TrnasID AS DESIGNID, designmaster.Design AS DESIGN, designmaster.Description AS DESCRIPTION, ',
+    'IFNULL(itemmaster.ItemName, designmaster.Quality) AS QUALITY, CAST(designmaster.Rate AS DOUBLE) AS RATE, ',
+    'CAST(designmaster.CostRate AS DOUBLE) AS COSTRATE, designmaster.Cut AS CUT, designmaster.Image AS IMAGE, ',
+    'CAST(IFNULL(inw.pcs, 0) AS DOUBLE) AS IN_PCS, CAST(IFNULL(outw.pcs, 0) AS DOUBLE) AS OUT_PCS, ',
+    'CAST(designmaster.OpBal + IFNULL(inw.pcs, 0) - IFNULL(outw.pcs, 0) AS DOUBLE) AS STOCK ',
+    'FROM designmaster ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = designmaster.QualityID) ',
+    'LEFT JOIN (SELECT btrans.itcode, SUM(btrans.ppcs) AS pcs FROM btrans LEFT JOIN billmaster ON (billmaster.TrnasID = btrans.billtransid) ',
+    '  WHERE (btrans.ppcs <> 0)', @pp_in, ' GROUP BY btrans.itcode) inw ON (inw.itcode = designmaster.Design) ',
+    'LEFT JOIN (SELECT btrans.itcode, SUM(btrans.spcs) AS pcs FROM btrans LEFT JOIN billmaster ON (billmaster.TrnasID = btrans.billtransid) ',
+    '  WHERE (btrans.spcs <> 0)', @pp_out, ' GROUP BY btrans.itcode) outw ON (outw.itcode = designmaster.Design) ',
+    IFNULL(st_where, ''), ' ORDER BY QUALITY, designmaster.Design');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `YARN_PRODUCTION`$$
+CREATE PROCEDURE `YARN_PRODUCTION`(IN ST_WHERE TEXT)
+BEGIN
+  -- The yarn productions with the weight and cheeses not yet packed into cartons (productionmst).
+  SET @pp_sql = CONCAT(
+    'SELECT yarnproduction.TrnasID AS TRNASID, yarnproduction.Voucher AS VOUCHER, yarnproduction.EDate AS EDATE, ',
+    'IFNULL(party.AcName, SPACE(1)) AS PARTY, yarnproduction.ShadeNo AS SHADENO, yarnproduction.Machine AS MACHINE, ',
+    'CAST(yarnproduction.NetWt AS DOUBLE) AS PRO_NETWT, CAST(IFNULL(SUM(productionmst.NetWt), 0) AS DOUBLE) AS PACKED_NETWT, ',
+    'CAST(yarnproduction.NetWt - IFNULL(SUM(productionmst.NetWt), 0) AS DOUBLE) AS BALANCE, ',
+    'CAST(CAST(IFNULL(yarnproduction.Chease, ''0'') AS DECIMAL(15,3)) - IFNULL(SUM(productionmst.Units), 0) AS DOUBLE) AS CHEESE_BAL ',
+    'FROM yarnproduction ',
+    'LEFT JOIN productionmst ON (productionmst.ProdID = yarnproduction.TrnasID) ',
+    'LEFT JOIN accountmaster party ON (party.TrnasID = yarnproduction.PartyID) ',
+    IFNULL(ST_WHERE, ''), ' GROUP BY yarnproduction.TrnasID ORDER BY yarnproduction.EDate, yarnproduction.Voucher');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `PRODUCTN_PENDING`$$
+CREATE PROCEDURE `PRODUCTN_PENDING`(IN pWHERE TEXT, IN pPERIOD VARCHAR(255), IN pTITLE VARCHAR(255))
+BEGIN
+  -- The cartons packed (productionmst) that no challan has taken yet (billchlid 0).
+  SET @pp_period = IFNULL(pPERIOD, ''), @pp_title = IFNULL(pTITLE, '');
+  SET @pp_w = TRIM(IFNULL(pWHERE, ''));
+  SET @pp_w = IF(LOWER(LEFT(@pp_w, 5)) = 'where', CONCAT(' AND ', SUBSTRING(@pp_w, 6)), CONCAT(' ', @pp_w));
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, productionmst.TrnasID AS CARTON_ID, productionmst.EntryDate AS ENTRYDATE, ',
+    'productionmst.ProVhNo AS VOUCHERNO, productionmst.Party AS PARTY, IFNULL(itemmaster.ItemName, SPACE(1)) AS ITEM, ',
+    'productionmst.LotNo AS LOTNO, productionmst.BoxNo AS BOXNO, productionmst.Colour AS COLOUR, productionmst.Denier AS DENIER, ',
+    'CAST(productionmst.Units AS DOUBLE) AS UNITS, CAST(productionmst.GrossWt AS DOUBLE) AS GROSSWT, ',
+    'CAST(productionmst.TareWt AS DOUBLE) AS TAREWT, CAST(productionmst.NetWt AS DOUBLE) AS NETWT ',
+    'FROM productionmst LEFT JOIN itemmaster ON (itemmaster.TrnasID = productionmst.ItemID) ',
+    'WHERE (productionmst.BillChlID = 0)', @pp_w,
+    ' ORDER BY productionmst.EntryDate, productionmst.LotNo, productionmst.BoxNo');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+-- Patient card and diagnosis registers of the printer (081 GetPateintCardRegister, GetDiagnosisRegister).
+DROP PROCEDURE IF EXISTS `REP_PCARDREG`$$
+CREATE PROCEDURE `REP_PCARDREG`(IN ST_WHERE TEXT, IN ST_HAVING TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255))
+BEGIN
+  -- The patient cards (pcard) with the doctor and book; cancelled and free cards count no amount.
+  SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, pcard.TrnasID AS CARD_ID, pcard.CdNo AS CARD_NO, pcard.CdDt AS CARD_DATE, ',
+    'pcard.PCaseNo AS CASE_NO, pcard.Patient AS PATIENT, pcard.Age AS AGE, pcard.Gender AS GENDER, pcard.Mobile AS MOBILE, ',
+    'IFNULL(doctor.AcName, SPACE(1)) AS DOCTOR, IFNULL(book.AcName, SPACE(1)) AS BOOK_NAME, pcard.FOC AS FOC, pcard.Cancel AS CANCELLED, ',
+    'CAST(IF(pcard.Cancel = ''1'' OR pcard.FOC = ''1'', 0, pcard.Amount) AS DOUBLE) AS AMOUNT ',
+    'FROM pcard ',
+    'LEFT JOIN accountmaster doctor ON (doctor.TrnasID = pcard.DocID) ',
+    'LEFT JOIN accountmaster book ON (book.TrnasID = pcard.BookID) ',
+    IFNULL(ST_WHERE, ''), ' ', IFNULL(ST_HAVING, ''), ' ORDER BY pcard.CdDt, LPAD(pcard.CdNo, 15, ''0'')');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+DROP PROCEDURE IF EXISTS `DIAGNOSISREG`$$
+CREATE PROCEDURE `DIAGNOSISREG`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255))
+BEGIN
+  -- The diagnosis slips (diagnosis) test by test (diagtrans, names from diag_items) with the
+  -- patient of the card; cancelled and free slips count no amount.
+  SET @pp_period = IFNULL(ST_PERIOD, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, diagnosis.TrnasID AS SLIP_ID, diagnosis.SlipNo AS SLIPNO, diagnosis.SlipDt AS SLIP_DATE, ',
+    'IFNULL(pcard.CdNo, SPACE(1)) AS CARD_NO, IFNULL(pcard.Patient, SPACE(1)) AS PATIENT, IFNULL(doctor.AcName, SPACE(1)) AS DOCTOR, ',
+    'IFNULL(diag_items.Diag, SPACE(1)) AS DIAGNOSIS, IFNULL(diag_items.Dcd, SPACE(1)) AS DIAG_CODE, diagnosis.FOC AS FOC, diagnosis.Cancel AS CANCELLED, ',
+    'CAST(IF(diagnosis.Cancel = ''1'' OR diagnosis.FOC = ''1'', 0, IFNULL(diagtrans.Amount, 0)) AS DOUBLE) AS AMOUNT ',
+    'FROM diagnosis ',
+    'LEFT JOIN diagtrans ON (diagtrans.DiagSlpID = diagnosis.TrnasID) ',
+    'LEFT JOIN diag_items ON (diag_items.TrnasID = diagtrans.DiagID) ',
+    'LEFT JOIN pcard ON (pcard.TrnasID = diagnosis.CrdID) ',
+    'LEFT JOIN accountmaster doctor ON (doctor.TrnasID = pcard.DocID) ',
+    IFNULL(ST_WHERE, ''), ' ORDER BY diagnosis.SlipDt, LPAD(diagnosis.SlipNo, 15, ''0''), diagtrans.TrnasID');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
+-- ==== procedures of the printer reports jobs (end) ====
 
 DELIMITER ;
 

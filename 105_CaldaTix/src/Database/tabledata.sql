@@ -41,12 +41,15 @@ INSERT IGNORE INTO `accountmaster` (`trnasid`,`acname`,`accode`,`acd_num`,`acgpn
 
 -- Entry pads: 1 purchase bill, 2 sales bill (both write btrans, take challan rows from ctrans),
 -- 3 challan (goods out to a party, written to ctrans), 4 job work inward/outward (the goods sent and
--- received with the consumed pieces and quantity CONPCS/CONQTY the inward window requires).
+-- received with the consumed pieces and quantity CONPCS/CONQTY the inward window requires), 5 the
+-- agency purchase pad (the agency configuration offers the pads named AG... for the detail purchase,
+-- purchase order and purchase return entries, which need its DESC1 and RATE columns).
 INSERT IGNORE INTO `inputdesign_master` (`trnasid`,`companyid`,`padname`,`sourcetransmenuname`,`naturecode`,`singlepost`,`rndoff_net`,`transtype`,`trans_get_type`,`style`,`prnmode`,`ac_post`,`itmlistertype`) VALUES
   (1,0,'PURCHASE','PURCHASE','','0','0','BTRANS','CTRANS','DEFAULT','WINDOWS','1','DEFAULT'),
   (2,0,'SALES','SALES','','0','0','BTRANS','CTRANS','DEFAULT','WINDOWS','1','DEFAULT'),
   (3,0,'CHALLAN','CHALLAN','','0','0','CTRANS','CTRANS','DEFAULT','WINDOWS','0','DEFAULT'),
-  (4,0,'JOB WORK','JOB WORK','','0','0','BTRANS','BTRANS','DEFAULT','WINDOWS','0','DEFAULT');
+  (4,0,'JOB WORK','JOB WORK','','0','0','BTRANS','BTRANS','DEFAULT','WINDOWS','0','DEFAULT'),
+  (5,0,'AG PURCHASE','PURCHASE','','0','0','BTRANS','CTRANS','DEFAULT','WINDOWS','0','DEFAULT');
 
 INSERT IGNORE INTO `inputdesign_child` (`trnasid`,`mastertransid`,`colorder`,`coltext`,`coldbfield`,`coldatatype`,`decimals`,`editable`,`skip`,`showsum`,`colformula`,`showingformula`,`showinbill`,`colwidth_800`,`colwidth_other`,`colcombo`,`coltype`) VALUES
   (1,1,'1','ITEM','DESC1','varchar','0','1','0','0','','','1','200',220,'0',''),
@@ -70,7 +73,12 @@ INSERT IGNORE INTO `inputdesign_child` (`trnasid`,`mastertransid`,`colorder`,`co
   (19,4,'4','CON.PCS','CONPCS','int','0','1','0','1','','','1','60',70,'0',''),
   (20,4,'5','CON.QTY','CONQTY','double','2','1','0','1','','','1','80',90,'0',''),
   (21,4,'6','RATE','RATE','double','2','1','0','0','','','1','80',90,'0',''),
-  (22,4,'7','AMOUNT','AMOUNT','double','2','0','0','1','QTY;*;RATE','','1','100',110,'0','');
+  (22,4,'7','AMOUNT','AMOUNT','double','2','0','0','1','QTY;*;RATE','','1','100',110,'0',''),
+  (23,5,'1','ITEM','DESC1','varchar','0','1','0','0','','','1','200',220,'0',''),
+  (24,5,'2','PCS','PCS','int','0','1','0','1','','','1','60',70,'0',''),
+  (25,5,'3','QTY','QTY','double','2','1','0','1','','','1','80',90,'0',''),
+  (26,5,'4','RATE','RATE','double','2','1','0','0','','','1','80',90,'0',''),
+  (27,5,'5','AMOUNT','AMOUNT','double','2','0','0','1','QTY;*;RATE','','1','100',110,'0','');
 
 -- Menus. shortentry is the entry type of the menu master ('0' default pad); designwise, taka_wise,
 -- mtype, ewaygen and catlgorder '0' select the plain window of each dispatcher.

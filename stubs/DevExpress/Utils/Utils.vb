@@ -374,6 +374,14 @@ Namespace DevExpress.Utils
                 Return _keys.Values
             End Get
         End Property
+        ''' <summary>Images a designer names by locator; each is kept under its locator's name.</summary>
+        Public Overloads Sub AddRange(images As DefaultImage())
+            For Each d In images
+                Add(d.Image)
+                Dim loc = TryCast(d.Locator, LocalImageLocator)
+                If loc IsNot Nothing Then SetKeyName(Count - 1, loc.Name)
+            Next
+        End Sub
     End Class
 
     ''' <summary>A list of images for buttons and items; also serves as a WinForms ImageList.</summary>

@@ -175,6 +175,7 @@ Namespace DevExpress.XtraEditors
         End Function
 
         Protected Overridable Sub OnEditValueChanged()
+            If _props.IsLoading Then Return
             RaiseEvent EditValueChanged(Me, EventArgs.Empty)
             _props.RaiseEditValueChanged(Me, EventArgs.Empty)
         End Sub
@@ -387,7 +388,7 @@ Namespace DevExpress.XtraEditors
         ''' <summary>Typed text becomes the edit value (parsed by the mask); the text itself is left as typed.</summary>
         Private Sub InnerTextChanged(sender As Object, e As EventArgs)
             If Not _updating Then OnTextTyped(Inner.Text)
-            OnTextChanged(e)
+            If Not MyBase.Properties.IsLoading Then OnTextChanged(e)
         End Sub
 
         Protected Overridable Sub OnTextTyped(text As String)
@@ -846,6 +847,7 @@ Namespace DevExpress.XtraEditors
             Dim idx = SelectedIndex
             If idx <> _lastIndex Then
                 _lastIndex = idx
+                If Properties.IsLoading Then Return
                 RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
                 RaiseEvent SelectedValueChanged(Me, EventArgs.Empty)
             End If
@@ -1025,8 +1027,11 @@ Namespace DevExpress.XtraEditors
             ApplyEditValueToItems()
         End Sub
 
+        ' With the edit value synchronized, an editor that has none takes it from its items ("" when none is checked).
         Protected Friend Overrides Sub OnPropertiesChanged()
-            If Not _applying Then ApplyEditValueToItems()
+            If Not _applying Then
+                If EditValue Is Nothing AndAlso Properties.SynchronizeEditValueWithCheckedItems Then RefreshEditValue() Else ApplyEditValueToItems()
+            End If
             MyBase.OnPropertiesChanged()
         End Sub
 
@@ -1588,6 +1593,7 @@ Namespace DevExpress.XtraEditors
             Dim st = StateOf(EditValue)
             If st <> _lastState Then
                 _lastState = st
+                If Properties.IsLoading Then Return
                 RaiseEvent CheckedChanged(Me, EventArgs.Empty)
                 RaiseEvent CheckStateChanged(Me, EventArgs.Empty)
                 Properties.RaiseCheckedChanged(Me, EventArgs.Empty)
@@ -1696,11 +1702,15 @@ Namespace DevExpress.XtraEditors
             _buttons.Clear()
             For i = 0 To Properties.Items.Count - 1
                 Dim it = Properties.Items(i)
-                Dim rb As New RadioButton() With {.Text = it.Description, .Enabled = it.Enabled AndAlso Not Properties.ReadOnly, .Tag = i, .AutoSize = False, .TabStop = i = 0}
+                ' Not AutoCheck: a WinForms radio button checks itself when it takes the focus; a click picks it.
+                Dim rb As New RadioButton() With {.Text = it.Description, .Enabled = it.Enabled AndAlso Not Properties.ReadOnly, .Tag = i, .AutoSize = False, .TabStop = i = 0, .AutoCheck = False}
                 AddHandler rb.CheckedChanged, AddressOf ButtonCheckedChanged
                 AddHandler rb.KeyDown, Sub(s, e) OnKeyDown(e)
                 AddHandler rb.KeyPress, Sub(s, e) OnKeyPress(e)
-                AddHandler rb.Click, Sub(s, e) OnClick(e)
+                AddHandler rb.Click, Sub(s, e)
+                                         SelectedIndex = CInt(DirectCast(s, RadioButton).Tag)
+                                         OnClick(e)
+                                     End Sub
                 _buttons.Add(rb)
                 _panel.Controls.Add(rb)
             Next
@@ -1744,6 +1754,7 @@ Namespace DevExpress.XtraEditors
             Dim idx = SelectedIndex
             If idx <> _lastIndex Then
                 _lastIndex = idx
+                If Properties.IsLoading Then Return
                 RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
             End If
         End Sub

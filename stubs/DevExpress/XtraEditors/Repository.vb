@@ -14,11 +14,20 @@ Namespace DevExpress.XtraEditors.Repository
         Inherits Component
         Implements ISupportInitialize
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+            _initCount += 1
             BeginUpdate()
         End Sub
         Public Sub EndInit() Implements ISupportInitialize.EndInit
+            _initCount = Math.Max(0, _initCount - 1)
             EndUpdate()
         End Sub
+        Private _initCount As Integer
+        ''' <summary>True between BeginInit and EndInit (the designer's setup): the editor raises no value events then.</summary>
+        Public ReadOnly Property IsLoading As Boolean
+            Get
+                Return _initCount > 0
+            End Get
+        End Property
         Friend OwnerEdit As BaseEdit
         Private _lock As Integer
         Private _readOnly As Boolean
