@@ -1062,7 +1062,8 @@ Namespace C1.Win.C1FlexGrid
         Friend Sub RowsChanged()
             If _row >= _rows.Count Then _row = If(_rows.Count > _rows.Fixed, _rows.Count - 1, -1)
             If _rowSel >= _rows.Count OrElse _row < 0 Then _rowSel = _row
-            If _row < _rows.Fixed AndAlso _rows.Count > _rows.Fixed AndAlso _row >= 0 Then _row = _rows.Fixed : _rowSel = _row
+            ' Rows added to a grid without any: the cursor goes to the first of them.
+            If _row < _rows.Fixed AndAlso _rows.Count > _rows.Fixed Then _row = _rows.Fixed : _rowSel = _row
             If _row >= 0 AndAlso _col < 0 AndAlso _cols.Count > _cols.Fixed Then _col = _cols.Fixed : _colSel = _col
             If _topRow > _rows.Count - 1 Then _topRow = Math.Max(FixedRowCount(), _rows.Count - 1)
             If _topRow < FixedRowCount() Then _topRow = FixedRowCount()

@@ -130,6 +130,8 @@ Public Class AgencyPurchaseTests
                     Assert.Equal(10, CInt(Exec("SELECT ppcs FROM btrans WHERE billtransid=" & billid, Db)))
                     Assert.Equal(1000.0, CDbl(Exec("SELECT cramount FROM garretra_agency WHERE billid=" & billid & " AND actrnasid=21", Db)))
                     Assert.Equal(1000.0, CDbl(Exec("SELECT dramount FROM garretra_agency WHERE billid=" & billid & " AND actrnasid=31", Db)))
+                    ' A text column that the posting leaves takes its default, empty (MariaDB gives it as '').
+                    Assert.Equal("", CStr(Exec("SELECT chequeno FROM garretra_agency WHERE billid=" & billid & " AND actrnasid=21", Db)))
 
                     ' Paid and tallied, then changed and saved again: the same bill, keeping its marks.
                     Exec("UPDATE billmaster SET upd='1', tallied='1' WHERE TrnasID=" & billid, Db)
