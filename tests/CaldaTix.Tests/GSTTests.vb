@@ -174,6 +174,7 @@ Public Class GSTTests
         SeedGstBooks()
         Try
             Dim book As New C1.C1Excel.C1XLBook
+            book.Load(ShippedTemplate("itc4_tmplte.xls"))
             Using Masters074Tests.CloseDialogsSoon()
                 Dim f As New GARRETRA.GST.xtraITC04(Db)
                 f.xShow(Nothing, 1, "2025-2026", 2)
