@@ -734,15 +734,13 @@ Partial Public Class SaleChallanForm
 
     ''' <summary>
     ''' Writes the challan's item lines anew into ctrans (where LoadBillTransactions reads them):
-    ''' one Insert_ctrans per grid row with an item code, each ctrans column taking the bill's own
-    ''' value (line id "bill.row", bill, company, menu, serial, date, party), else the grid column
-    ''' of its name, else an empty value of its type.
+    ''' one Insert_ctrans per grid row with an item code, with the bill's own values (line id
+    ''' "bill.row", bill, company, menu, serial, date, party) and the grid columns of the row
+    ''' (Fetch.AddProcedureParameters gives the other parameters their empty values).
     ''' </summary>
     Private Function SaveBillTransactions(ByVal NewBillMasterTransID As Integer) As Boolean
         Try
             Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_challan, NewBillMasterTransID, _CompanyID, conn, 0)
-            Dim cols As DataTable = Services.GetSchema("ctrans", Services.GetConnectedDatabaseName, conn).Tables(0)
-            Dim numeric() As String = {"int", "decimal", "double", "float", "tinyint", "smallint", "bigint"}
             Using cmd As New MySqlCommand("Insert_ctrans", conn)
                 cmd.CommandType = CommandType.StoredProcedure
                 cmd.CommandTimeout = conn.ConnectionTimeout
@@ -750,31 +748,17 @@ Partial Public Class SaleChallanForm
                 For r As Integer = 1 To flx_Entry.Rows.Count - 1
                     If Val(flx_Entry.GetDataDisplay(r, "itemcode")) <= 0 Then Continue For
                     srNo += 1
-                    cmd.Parameters.Clear()
-                    For Each c As DataRow In cols.Rows
-                        Dim colName As String = c("ColName").ToString.ToUpper
-                        Dim gridCol As Integer = FindColumn(colName)
-                        Dim v As Object
-                        Select Case colName
-                            Case "TRNASID" : v = Format(NewBillMasterTransID, "000000000000") & "." & Format(srNo, "000")
-                            Case "BILLTRANSID" : v = NewBillMasterTransID
-                            Case "COMPANYID" : v = _CompanyID
-                            Case "MENU_TYPE" : v = _mnuType
-                            Case "SRNO" : v = srNo
-                            Case "BILLDT" : v = Format(Date.Parse(txtmsk_Date.Text), "yyyy/MM/dd")
-                            Case "PARTY_ID" : v = Val(txt_Account.Tag)
-                            Case "PARTY" : v = txt_Account.Text
-                            Case Else
-                                If gridCol >= 0 AndAlso flx_Entry(r, gridCol) IsNot Nothing AndAlso Not IsDBNull(flx_Entry(r, gridCol)) Then
-                                    v = flx_Entry(r, gridCol)
-                                ElseIf numeric.Contains(c("DataType").ToString.ToLower) Then
-                                    v = 0
-                                Else
-                                    v = ""
-                                End If
-                        End Select
-                        cmd.Parameters.AddWithValue("p" & colName, v)
+                    Dim values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+                    For c As Integer = 1 To flx_Entry.Cols.Count - 1
+                        Dim v As Object = flx_Entry(r, c)
+                        If v IsNot Nothing AndAlso Not IsDBNull(v) AndAlso v.ToString.Length > 0 Then values("p" & flx_Entry.Cols(c).Name.Trim) = v
                     Next
+                    values("pTRNASID") = Format(NewBillMasterTransID, "000000000000") & "." & Format(srNo, "000")
+                    values("pBILLTRANSID") = NewBillMasterTransID : values("pCOMPANYID") = _CompanyID : values("pMENU_TYPE") = _mnuType
+                    values("pSRNO") = srNo : values("pBILLDT") = Format(Date.Parse(txtmsk_Date.Text), "yyyy/MM/dd")
+                    values("pPARTY_ID") = Val(txt_Account.Tag) : values("pPARTY") = txt_Account.Text
+                    cmd.Parameters.Clear()
+                    RaldaDor.Services.Fetch.AddProcedureParameters(cmd, values)
                     cmd.ExecuteNonQuery()
                 Next
             End Using
