@@ -396,7 +396,8 @@ Partial Public Class hndwoutform
                 cmd.ExecuteNonQuery()
             End Using
             Using cmd As New MySqlCommand("UPDATE billmaster SET refacid=@ref, rmvtime=@rt, lotno=@lot WHERE TrnasID=@id", CONN, trn)
-                cmd.Parameters.AddWithValue("@ref", String.Join(",", GetRefAccountIDs()))
+                ' refacid holds one account (the loader reads it back as REF_ACCOUNT): the first ticked, else 0.
+                cmd.Parameters.AddWithValue("@ref", GetRefAccountIDs().DefaultIfEmpty(0).First())
                 ' The revaluation time is shown as "dd/MM/yyyy hh:mm tt"; text that is no time saves now.
                 Dim rt As DateTime
                 If Not DateTime.TryParseExact(TXT_REVAL_DT.Text.Trim, "dd/MM/yyyy hh:mm tt", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, rt) AndAlso

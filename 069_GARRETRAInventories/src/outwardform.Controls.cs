@@ -165,6 +165,7 @@ namespace GARRETRA.Inventories
             gp_vhlister.MouseUp += pnl_odr_lst_MouseUp;
             cmbOutMenus.KeyPress += cmbOutMenus_KeyPress;
             cmbOutMenus.SelectedIndexChanged += cmbOutMenus_SelectedIndexChanged;
+            flx_Entry.AfterEdit += flx_Entry_AfterEdit;
             flx_AddLess.BeforeEdit += flx_AddLess_BeforeEdit;
             flx_AddLess.KeyPress += flx_AddLess_KeyPress;
             btn_copybill.Click += btn_copybill_Click;

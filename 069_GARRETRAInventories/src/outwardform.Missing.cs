@@ -5,6 +5,7 @@ using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.Data;
+using System.Linq;
 using System.Drawing;
 using System.Windows.Forms;
 using C1.Win.C1FlexGrid;
@@ -371,6 +372,43 @@ namespace GARRETRA.Inventories
             finally
             {
                 Cursor = Cursors.Default;
+            }
+        }
+        #endregion
+
+        #region Entry grid
+        /// <summary>
+        /// After a cell of the entry grid is edited: a menu, godown, design or carton typed is looked up
+        /// into the row, the row's formulas and the totals are worked out, and the cursor moves to the
+        /// next visible column that the entry pad lets the user edit; past the last one it goes to the next row, or a new row is added.
+        /// </summary>
+        private void flx_Entry_AfterEdit(object sender, RowColEventArgs e)
+        {
+            try
+            {
+                string text = flx_Entry.GetDataDisplay(e.Row, e.Col);
+                switch ((flx_Entry.Cols[e.Col].Name ?? "").ToUpper())
+                {
+                    case "MENU_TEMP": SetInwardMenu(text, e.Row); break;
+                    case "GODOWN": SetGodwon(text, e.Row); break;
+                    case "DESG": SetDesign(text, e.Row); break;
+                    case "CARTON_NO": if (!CheckCartonSelected(e.Row)) FillCartonData(text, e.Row); break;
+                }
+                EvaluatateFormulaAndTotals(e.Row);
+                int next = e.Col + 1;
+                while (next < flx_Entry.Cols.Count && (!flx_Entry.Cols[next].Visible || Convert.ToString(flx_Entry.Cols[next].UserData).Split('|').ElementAtOrDefault(1) == "0")) next++;
+                if (next < flx_Entry.Cols.Count) flx_Entry.Col = next;
+                else if (e.Row < flx_Entry.Rows.Count - 1) { flx_Entry.Row = e.Row + 1; flx_Entry.Col = flx_Entry.Cols["Desc1"].Index; }
+                else InsertNewRowAtLast(flx_Entry);
+            }
+            catch (Exception ex)
+            {
+                Exceptions(ex.Message, "AE");
+            }
+            finally
+            {
+                SetGrdSrNos(flx_Entry);
+                CalculateNETAmount(true);
             }
         }
         #endregion

@@ -219,4 +219,81 @@ Public Class DefaultRowsTests
         End Try
     End Sub
 
+    ''' <summary>Picks an item into the pad's item cell through its own lister (typed name, Enter), as in the sales test.</summary>
+    Private Shared Sub PickItem(ByVal f As Form, ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal item As String)
+        grid.Select(row, grid.Cols("DESC1").Index)
+        Assert.True(grid.StartEditing(row, grid.Cols("DESC1").Index))
+        grid.Editor.Text = item
+        Run(f, "txt_GrdEditor_KeyDown", grid.Editor, New KeyEventArgs(Keys.Enter))
+        grid.FinishEditing()
+    End Sub
+
+    ''' <summary>
+    ''' Inventories > Handwork Outward (default menu row, no reference account) and Inventories >
+    ''' Outward: two lines typed (GREY CLOTH 60, 2 pcs, 100 m at 40; COTTON SHIRTING, 1 pc, 50 m at 65)
+    ''' are priced by the pad, saved with the Save button (7250) and found again by Previous.
+    ''' </summary>
+    <Fact>
+    Public Sub HandworkOutwardAndOutwardSaveTwoTypedLinesAndReopen()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        LoadByTableBat()
+        Exec(YearDb, "INSERT INTO accountmaster (trnasid, acname, accode, actype, actypegrpid, companyid) VALUES (20,'RAJ FABRICS','RF',3,9,1);" &
+                     "INSERT INTO itemmaster (trnasid, itemname, companyid) VALUES (30,'GREY CLOTH 60',1), (31,'COTTON SHIRTING',1);")
+        Try
+            Using BoxCloser(shown)
+                Dim main As MDI_frm_Main = OpenCompany()
+                main.AddMenuMaster_Inventories_MenuDropDown()
+                main.inv_handwork_out_TS.DropDownItems(0).PerformClick()
+                Dim hw As Form = main.MdiChildren.Single(Function(c) c.GetType.Name = "hndwoutform")
+                CType(Member(hw, "txt_Account"), Control).Text = "RAJ FABRICS" : CType(Member(hw, "txt_Account"), Control).Tag = 20
+                CType(Member(hw, "txt_bill"), Control).Text = "HO-1"
+                CType(Member(hw, "txtmsk_Date"), Control).Text = "15/06/2061"
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(hw, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                For Each line As String() In {New String() {"1", "GREY CLOTH 60", "2", "100", "40"}, New String() {"2", "COTTON SHIRTING", "1", "50", "65"}}
+                    PickItem(hw, grid, CInt(line(0)), line(1))
+                    Type(grid, CInt(line(0)), "PCS", line(2)) : Type(grid, CInt(line(0)), "QTY", line(3)) : Type(grid, CInt(line(0)), "RATE", line(4))
+                Next
+                CType(Member(hw, "btn_Save"), Button).PerformClick()
+                Dim bill As DataTable = Rows(YearDb, "SELECT trnasid, netamount, refacid FROM billmaster WHERE menutype=5201")
+                Assert.True(bill.Rows.Count = 1, String.Join(" | ", shown))
+                Assert.Equal(7250.0, CDbl(bill.Rows(0)("netamount")))
+                Assert.Equal(0, CInt(bill.Rows(0)("refacid")))
+                Assert.Equal(2, Rows(YearDb, "SELECT * FROM btrans WHERE billtransid=" & CInt(bill.Rows(0)("trnasid"))).Rows.Count)
+                CType(Member(hw, "btn_Previous"), Button).PerformClick()
+                Assert.Equal("HO-1", CType(Member(hw, "txt_bill"), Control).Text)
+                Assert.Equal("COTTON SHIRTING", grid.GetDataDisplay(2, "DESC1"))
+                hw.Close()
+
+                ' The outward's lines come from the voucher lister (item code and name); the user types the rest.
+                main.tsm_inv_Outward.DropDownItems(0).PerformClick()
+                Dim ow As Form = main.MdiChildren.Single(Function(c) c.GetType.Name = "outwardform")
+                CType(Member(ow, "txt_Account"), Control).Text = "RAJ FABRICS" : CType(Member(ow, "txt_Account"), Control).Tag = 20
+                CType(Member(ow, "txt_bill"), Control).Text = "OW-1"
+                CType(Member(ow, "txtmsk_Date"), Control).Text = "15/06/2061"
+                grid = CType(Member(ow, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                For Each line As String() In {New String() {"1", "30", "GREY CLOTH 60", "2", "100", "40"}, New String() {"2", "31", "COTTON SHIRTING", "1", "50", "65"}}
+                    Dim r As Integer = CInt(line(0))
+                    Assert.Equal(r + 1, grid.Rows.Count)
+                    grid(r, "ITEMCODE") = line(1) : grid(r, "DESC1") = line(2)
+                    Type(grid, r, "PCS", line(3)) : Type(grid, r, "QTY", line(4)) : Type(grid, r, "CONPCS", line(3)) : Type(grid, r, "CONQTY", line(4)) : Type(grid, r, "RATE", line(5))
+                Next
+                Assert.Equal(4000.0, Val(grid.GetDataDisplay(1, "AMOUNT")))
+                CType(Member(ow, "btn_Save"), Button).PerformClick()
+                bill = Rows(YearDb, "SELECT trnasid, netamount FROM billmaster WHERE menutype=8201")
+                Assert.True(bill.Rows.Count = 1, String.Join(" | ", shown))
+                Assert.Equal(7250.0, CDbl(bill.Rows(0)("netamount")))
+                Assert.Equal(2, Rows(YearDb, "SELECT * FROM btrans WHERE billtransid=" & CInt(bill.Rows(0)("trnasid"))).Rows.Count)
+                CType(Member(ow, "btn_Previous"), Button).PerformClick()
+                Assert.Equal("OW-1", CType(Member(ow, "txt_bill"), Control).Text)
+                Assert.Equal(3250.0, Val(grid.GetDataDisplay(2, "AMOUNT")))
+                ow.Close()
+            End Using
+        Finally
+            CloseCompany(oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
 End Class

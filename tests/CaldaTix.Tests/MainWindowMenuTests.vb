@@ -7,7 +7,8 @@ Imports Xunit
 ''' <summary>
 ''' Menu entries of the main window (105 MDI_frm_Main) with an agency company open: the entries
 ''' joined to their jobs open their windows, and Voucher to Voucher Print (DOS) shows its window
-''' only when menumaster holds a module; a Production entry of short-entry kind 8 opens the PP fabric window.
+''' only when menumaster holds a module; a Production entry of short-entry kind 8 opens the PP fabric window;
+''' School > Fees List offers its New Report on the first opening.
 ''' </summary>
 Public Class MainWindowMenuTests
 
@@ -88,6 +89,22 @@ Public Class MainWindowMenuTests
                             Assert.Contains(entry.Value, OpenedNames())
                             main.CloseAllForms()
                         Next
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SchoolFeesListOffersTheDefaultReportOnItsFirstOpening()
+        WithCompany(Sub(main, shown)
+                        InitializeApp.GBL_SCHOOL_ENABLED = True
+                        Try
+                            main.TTSM_SCHOOL.PerformClick()
+                            Dim entry As ToolStripItem = main.TSMI_SCH_FEES_PEDNG.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "&New Report")
+                            entry.PerformClick()
+                            Application.DoEvents()
+                            Assert.Contains("xtraStudentFeeList", main.MdiChildren.Select(Function(f) f.GetType.Name))
+                        Finally
+                            InitializeApp.GBL_SCHOOL_ENABLED = False
+                        End Try
                     End Sub)
     End Sub
 
