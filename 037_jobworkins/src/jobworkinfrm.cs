@@ -91,11 +91,13 @@ namespace jobworkins
                     else
                     {
                         var _with2 = flx_Entry;
-                        // Every data row is written into this one grid row, so with several rows
-                        // the last one wins.
+                        // The first data row goes into the current grid row, each later one into
+                        // a new row, as SaveTakaRows does with the chosen pieces.
                         int Trow = _with2.Row;
                         foreach (DataRow dr in dt.Rows)
                         {
+                            if (dr != dt.Rows[0])
+                                Trow = _with2.Rows.Add().Index;
                             foreach (DataColumn dc in dt.Columns)
                             {
                                 // Columns with the same name in the grid are copied straight

@@ -256,10 +256,9 @@ Public Class frmRG23DRpt
         Dim nRowstart2 As Integer = 0
         Try
             ' Filters arrive as ready-made lists such as "( 3,5 )" and are pasted in after "in".
-            ' The account and company filters are dropped when empty; the menu filter is always
-            ' applied.
-            mDs = Services.ExecuteQuery(" select * from billmaster where menutype in ( select menutype from menumaster where trnasid in " + strMenu & _
-                " )  and billdate between '" & CDate(txtFromDate.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).ToString("yyyy-MM-dd") & "'" & _
+            ' The menu, account and company filters are dropped when empty (All).
+            mDs = Services.ExecuteQuery(" select * from billmaster where " & IIf(strMenu <> "", "menutype in ( select menutype from menumaster where trnasid in " + strMenu & " ) and ", "") & _
+                " billdate between '" & CDate(txtFromDate.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).ToString("yyyy-MM-dd") & "'" & _
                 IIf(strAccount <> "", " and actrnasid in " & strAccount, "") & _
                 IIf(strComp <> "", " and coid in " & strComp, ""))
             Dim mdt As DataTable = mDs.Tables(0)

@@ -766,9 +766,9 @@ from ( "
                     ' Example: closings 30 and 10, TotOpeningPcs 35, OutpPcs -8 gives 40 - (35 -
                     ' 8) = 13.
                     Rpt.Fields("Pcs", CInt(ClosingPcs + ClosingPcs_Consumption - (TotOpeningPcs + OutpPcs)), True, 0, "Sub.Tot.")
-                    ' Grey adds TotOpeningQty here, while the Finish consumption row subtracts it.
-                    ' Example: 400 + (-225) + 900 = 1075.
-                    Rpt.Fields("Qty", ClosingQty + ClosingQty_Consumption + TotOpeningQty, True, 0, "Sub.Tot.")
+                    ' Closing less opening, as the pieces and amount here and the Finish row.
+                    ' Example: 400 + (-225) - 175 = 0.
+                    Rpt.Fields("Qty", ClosingQty + ClosingQty_Consumption - TotOpeningQty, True, 0, "Sub.Tot.")
                     Rpt.Fields("Amount", ClosingAmt + ClosingAmt_Consumption - (TotOpeningAmt + OutpAmt), True, 0, "Sub.Tot.")
 
                     Rpt.InsertRow()

@@ -249,7 +249,7 @@ Partial Public Class frmTakaInward
                 ' Free-text grid values are cut to the column limits with Mid: 20 characters here,
                 ' 10 for cases, weight, freight and dhara, and 50 for destination.
                 cmd.Parameters.AddWithValue("pLRNumber", Mid(flx_Misc.Item(0, 1), 1, 20))
-                cmd.Parameters.AddWithValue("pLRDate", Format(flx_Misc.Item(0, 3), "yyyy/MM/dd"))
+                cmd.Parameters.AddWithValue("pLRDate", Format(Date.Parse(flx_Misc.Item(0, 3)), "yyyy/MM/dd"))
                 cmd.Parameters.AddWithValue("pCaseNo", Mid(flx_Misc.Item(0, 5), 1, 20))
                 cmd.Parameters.AddWithValue("pNoOfCases", Mid(flx_Misc.Item(1, 5), 1, 10))
                 cmd.Parameters.AddWithValue("pWeight", Mid(flx_Misc.Item(1, 1), 1, 10))

@@ -125,6 +125,9 @@ Partial Public Class frmTakaInward
                                 cmdSaveTakas.Parameters.AddWithValue("pWASTE", 0)
                                 cmdSaveTakas.Parameters.AddWithValue("pubillid", Val(.GetDataDisplay(mrow, "PUR_BILL_ID")))
                                 cmdSaveTakas.Parameters.AddWithValue("pTAKANO", 0)
+                                cmdSaveTakas.Parameters.AddWithValue("pTP_DESC", "")
+                                cmdSaveTakas.Parameters.AddWithValue("pPCHALN", "")
+                                cmdSaveTakas.Parameters.AddWithValue("pBSRNO", 0)
                                 cmdSaveTakas.ExecuteNonQuery()
                                 cmdSaveTakas.Parameters.Clear()
                             End If

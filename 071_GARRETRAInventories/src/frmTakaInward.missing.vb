@@ -429,12 +429,13 @@ Partial Public Class frmTakaInward
                 flx_Misc(r, c * 2) = caps(r, c)
             Next
         Next
-        flx_Misc_Defalt.Rows.Count = 5
+        flx_Misc_Defalt.Rows.Count = 6
         flx_Misc_Defalt.Rows.Fixed = 0
         flx_Misc_Defalt.Cols.Count = 2
         flx_Misc_Defalt.Cols.Fixed = 0
         flx_Misc_Defalt.Cols(0).StyleNew.BackColor = _bckColor
-        Dim names() As String = {"Broker", "Haste", "Dhara", "Pay Days", "Party"}
+        ' Row 5 is the narration the ledger posting reads.
+        Dim names() As String = {"Broker", "Haste", "Dhara", "Pay Days", "Party", "Remarks"}
         For r As Integer = 0 To names.Length - 1
             flx_Misc_Defalt(r, 0) = names(r)
         Next
@@ -450,7 +451,7 @@ Partial Public Class frmTakaInward
             Next
         Next
         flx_Misc(0, 3) = Now.Date.ToString("dd/MM/yyyy")
-        Dim values() As Object = {"", "", 0, 0, ""}
+        Dim values() As Object = {"", "", 0, 0, "", ""}
         For r As Integer = 0 To values.Length - 1
             flx_Misc_Defalt(r, 1) = values(r)
         Next
@@ -657,7 +658,7 @@ Partial Public Class frmTakaInward
                 cmd.Parameters.AddWithValue("pTranportrCode", Services.GetTransporterID(flx_Misc.Item(0, 7), conn))
                 cmd.Parameters.AddWithValue("pHasteCode", Services.GetHasteID(flx_Misc_Defalt.Item(1, 1), conn))
                 cmd.Parameters.AddWithValue("pLRNumber", Mid(flx_Misc.Item(0, 1), 1, 20))
-                cmd.Parameters.AddWithValue("pLRDate", Format(flx_Misc.Item(0, 3), "yyyy/MM/dd"))
+                cmd.Parameters.AddWithValue("pLRDate", Format(Date.Parse(flx_Misc.Item(0, 3)), "yyyy/MM/dd"))
                 cmd.Parameters.AddWithValue("pCaseNo", Mid(flx_Misc.Item(0, 5), 1, 20))
                 cmd.Parameters.AddWithValue("pNoOfCases", Mid(flx_Misc.Item(1, 5), 1, 10))
                 cmd.Parameters.AddWithValue("pWeight", Mid(flx_Misc.Item(1, 1), 1, 10))

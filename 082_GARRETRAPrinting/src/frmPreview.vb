@@ -165,8 +165,9 @@ Partial Public Class frmPreview
 
                 Case Enumerations.PRINTMODEL.LEDGER_STATEMENT : [Print] = PrintLedger(Parant, pCONN, DSets)
                 Case Enumerations.PRINTMODEL.PACKING_SLIP : [Print] = PrintPackingSlip(Parant, pCONN)
-                Case Enumerations.PRINTMODEL.SALE_RETURN : [Print] = PrintSalesRetrun(Parant, pCONN)
-                Case Enumerations.PRINTMODEL.PURCHASE_RETURN : [Print] = PrintPurchaseRetrun(Parant, pCONN)
+                ' The returns go by either name of their model: the voucher prints (091) pass SALESRETURN/PURCHASERETURN.
+                Case Enumerations.PRINTMODEL.SALE_RETURN, Enumerations.PRINTMODEL.SALESRETURN : [Print] = PrintSalesRetrun(Parant, pCONN)
+                Case Enumerations.PRINTMODEL.PURCHASE_RETURN, Enumerations.PRINTMODEL.PURCHASERETURN : [Print] = PrintPurchaseRetrun(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.Miil_Inward_Challan : [Print] = PrintMillInwardChallan(Parant, pCONN, millvoucherprint)
                 Case Enumerations.PRINTMODEL.Sales_Challan_Taka : [Print] = PrintSaleChallanTaka(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.Miil_Outward_Challan : [Print] = PrintMillOutwardChallan(Parant, pCONN)

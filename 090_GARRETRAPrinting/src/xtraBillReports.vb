@@ -87,7 +87,8 @@ End Class
 
 ''' <summary>
 ''' Retailer profit: per item, the sale value of the bill lines of the sale menus (200-299) in
-''' the period against their cost at the purchase rate, and the profit.
+''' the period against their cost at the purchase rate (the line's, else the item master's purchase
+''' rate, which the retail sale does not write on its lines), and the profit.
 ''' </summary>
 Public Class retl_profit
     Inherits xtraReportWindow
@@ -97,8 +98,8 @@ Public Class retl_profit
     End Sub
 
     Protected Overrides Function ReportSql(ByVal cmd As MySqlCommand) As String
-        Return "SELECT IFNULL(i.itemname, '') AS ITEM, SUM(t.qty) AS QTY, SUM(t.amount) AS SALEAMT, SUM(t.qty * t.prate) AS COST, " &
-               "SUM(t.amount - t.qty * t.prate) AS PROFIT " &
+        Return "SELECT IFNULL(i.itemname, '') AS ITEM, SUM(t.qty) AS QTY, SUM(t.amount) AS SALEAMT, SUM(t.qty * IF(t.prate <> 0, t.prate, IFNULL(i.itemrate, 0))) AS COST, " &
+               "SUM(t.amount - t.qty * IF(t.prate <> 0, t.prate, IFNULL(i.itemrate, 0))) AS PROFIT " &
                "FROM btrans t INNER JOIN billmaster b ON (b.trnasid = t.billtransid) LEFT JOIN itemmaster i ON (i.trnasid = t.itemcode) " &
                "WHERE (b.billdate BETWEEN @FRM AND @TO) AND (b.menutype BETWEEN 200 AND 299)" & CompanyFilter(cmd, "b.coid") &
                " GROUP BY t.itemcode, i.itemname ORDER BY i.itemname;"

@@ -6,7 +6,8 @@ Imports MySql.Data.MySqlClient
 ''' and the GARRETRA ledger posting) opened on a sales return menu type (701-799); what differs is
 ''' the side: the window is titled Sales Return, and the ledger rows the purchase return posts
 ''' (party debited, return account credited) are turned round after each save, so the customer is
-''' credited and the sales return account debited.
+''' credited and the sales return account debited; the lines it saves as goods out (sqty, spcs) are
+''' turned into goods in (pqty, ppcs), as the ordinary sales return saves them.
 ''' </summary>
 Public Class sretrnfrm
     Inherits pretrnfrm
@@ -36,6 +37,11 @@ Public Class sretrnfrm
     ''' <summary>Runs after the purchase return's own save on the same click.</summary>
     Private Sub SaleSide_Click(sender As Object, e As EventArgs)
         _POSTEDUPTO = _SRFUNC.SwapGARRETRASides(_SRMENUTYPE, _SRCOMPANYID, _POSTEDUPTO, _SRCONN)
+        Using cmd As New MySqlCommand("UPDATE btrans SET pqty=pqty+sqty, ppcs=ppcs+spcs, sqty=0, spcs=0 WHERE (menu_type=@menutype) AND (companyid=@coid) AND ((sqty<>0) OR (spcs<>0));", _SRCONN)
+            cmd.Parameters.AddWithValue("@menutype", _SRMENUTYPE)
+            cmd.Parameters.AddWithValue("@coid", _SRCOMPANYID)
+            cmd.ExecuteNonQuery()
+        End Using
     End Sub
 
     Private Sub sretrnfrm_TextChanged(sender As Object, e As EventArgs) Handles Me.TextChanged

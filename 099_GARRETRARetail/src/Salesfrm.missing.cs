@@ -1539,7 +1539,7 @@ namespace GARRETRA.Retail
             finally { Cursor = Cursors.Default; }
         }
 
-        /// <summary>Posts the bill to the ledger (party against the account book) as the entry pad's posting mode says.</summary>
+        /// <summary>Posts the bill to the ledger (the party debited, the account book credited) as the entry pad's posting mode says.</summary>
         private bool SaveGARRETRABillTransactions(int billID)
         {
             try
@@ -1561,7 +1561,7 @@ namespace GARRETRA.Retail
                 }
                 return _Services.SaveGARRETRATransaction((int)Conversion.Val(txtVHNO.Text), billID, txtBNO.Text, party, account, _COMPANYID, _MENU_TYPE, billDate, ACTUAL_NET_AMOUNT, 0, "", noDate,
                     GetTotalPcs(), GetTotalQty(), 0, remarks, m[2], _USERID, m[1], DateTime.Parse(m[0]), "0", 0, 0, 0, (int)Conversion.Val(lueSalesMan.EditValue), _EPTID, _ACYEAR,
-                    false, _CONN, NETAMOUNT: SINGLE_ACCOUNT_POSTING ? NET_AMOUNT : 0);
+                    true, _CONN, NETAMOUNT: SINGLE_ACCOUNT_POSTING ? NET_AMOUNT : 0);
             }
             catch (Exception ex)
             {

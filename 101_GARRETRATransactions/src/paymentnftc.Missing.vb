@@ -113,6 +113,8 @@ Partial Public Class paymentnftc
                         .Item(r, fcolMain.dates) = DateMaskedTextBox2.Text
                         .Item(r, fcolMain.bank) = txt_mainac.Text
                     End If
+                    ' The instrument date starts as the row's date, as a saved slip without one shows it.
+                    .Item(r, fcolMain.instdate) = .GetDataDisplay(r, fcolMain.dates)
                     Dim vno As Integer = Services.GetMaxNo("recdtrn", "VoucherNo", "mnuType=" & _mnuType & " AND CompanyID=" & _coid, conn)
                     ' Rows added before this one and not saved yet hold the numbers after it.
                     For i As Integer = 1 To r - 1

@@ -1,8 +1,10 @@
 ''' <summary>
 ''' Asks which print format and how many copies. The formats are the comma-separated names in the
 ''' Print column of the settings rows the caller passes (one row per company setting of the menu),
-''' each written as Name(Key), e.g. "Invoice(R1)". After the dialog, GetCopies is 0 and GetFormat
-''' empty when the user cancelled.
+''' each offered as Name(Type) with the type at the same place of the Type column (Tools >
+''' Preference writes the two lists side by side), e.g. "Invoice(DOS)"; the callers print the
+''' design Name as a Type print. After the dialog, GetCopies is 0 and GetFormat empty when the
+''' user cancelled.
 ''' </summary>
 Public Class dialogfrm
     Inherits System.Windows.Forms.Form
@@ -34,8 +36,12 @@ Public Class dialogfrm
         If Settings Is Nothing OrElse Not Settings.Columns.Contains("Print") Then Return formats
         For Each r As DataRow In Settings.Rows
             If IsDBNull(r("Print")) Then Continue For
-            For Each f As String In r("Print").ToString.Split(","c)
-                If f.Trim <> "" AndAlso Not formats.Contains(f.Trim) Then formats.Add(f.Trim)
+            Dim types() As String = If(Settings.Columns.Contains("Type"), r("Type").ToString, "").Split(","c)
+            Dim names() As String = r("Print").ToString.Split(","c)
+            For n As Integer = 0 To names.Length - 1
+                Dim f As String = names(n).Trim
+                If f <> "" AndAlso Not f.Contains("(") AndAlso n < types.Length AndAlso types(n).Trim <> "" Then f &= "(" & types(n).Trim & ")"
+                If f <> "" AndAlso Not formats.Contains(f) Then formats.Add(f)
             Next
         Next
         Return formats

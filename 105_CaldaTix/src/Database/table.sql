@@ -1539,7 +1539,8 @@ CREATE TABLE IF NOT EXISTS `btransub` (
   `spcs` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `srno` INT NOT NULL DEFAULT 0,
   `taka` VARCHAR(255) NULL,
-  `trnasid` INT NOT NULL DEFAULT 0,
+  -- the design inward (033) inserts its lines without a key and leaves it to the table
+  `trnasid` INT NOT NULL AUTO_INCREMENT,
   `vhdt` VARCHAR(255) NULL,
   `vhno` VARCHAR(150) NOT NULL DEFAULT '',
   PRIMARY KEY (`trnasid`)
@@ -2072,8 +2073,8 @@ CREATE TABLE IF NOT EXISTS `ppfab_pro_trans` (
   `item_id` INT NOT NULL DEFAULT 0,
   `parent_item_id` INT NOT NULL DEFAULT 0,
   `parent_row_id` INT NOT NULL DEFAULT 0,
-  `parent_trnasid` INT NOT NULL DEFAULT 0,
-  `per` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `parent_trnasid` VARCHAR(150) NOT NULL DEFAULT '',
+  `per` VARCHAR(150) NOT NULL DEFAULT '',
   `pkg` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `pqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `pro_mst_id` INT NOT NULL DEFAULT 0,
@@ -2083,7 +2084,7 @@ CREATE TABLE IF NOT EXISTS `ppfab_pro_trans` (
   `skg` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `sqty` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `srno` INT NOT NULL DEFAULT 0,
-  `trnasid` INT NOT NULL DEFAULT 0,
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
@@ -2264,7 +2265,7 @@ CREATE TABLE IF NOT EXISTS `ppfab_pro_rolls` (
   `sizes` VARCHAR(255) NULL,
   `srno` INT NOT NULL DEFAULT 0,
   `tr_weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `trnasid` INT NOT NULL DEFAULT 0,
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
   `unit` VARCHAR(255) NULL,
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
@@ -2346,7 +2347,7 @@ CREATE TABLE IF NOT EXISTS `ppfab_con_rolls` (
   `loom_no` VARCHAR(150) NOT NULL DEFAULT '',
   `net_weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `parent_item_id` INT NOT NULL DEFAULT 0,
-  `parent_trnasid` INT NOT NULL DEFAULT 0,
+  `parent_trnasid` VARCHAR(150) NOT NULL DEFAULT '',
   `pro_mst_id` INT NOT NULL DEFAULT 0,
   `pro_row_id` INT NOT NULL DEFAULT 0,
   `qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
@@ -2356,7 +2357,7 @@ CREATE TABLE IF NOT EXISTS `ppfab_con_rolls` (
   `sizes` VARCHAR(255) NULL,
   `srno` INT NOT NULL DEFAULT 0,
   `tr_weight` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `trnasid` INT NOT NULL DEFAULT 0,
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
   `unit` VARCHAR(255) NULL,
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;

@@ -80,6 +80,15 @@ INSERT IGNORE INTO `inputdesign_child` (`trnasid`,`mastertransid`,`colorder`,`co
   (26,5,'4','RATE','RATE','double','2','1','0','0','','','1','80',90,'0',''),
   (27,5,'5','AMOUNT','AMOUNT','double','2','0','0','1','QTY;*;RATE','','1','100',110,'0','');
 
+-- Print designs (044 PrintSamples, Masters > Bill Designer): 'Account Print' is the design that
+-- Reports > Envelope prints for each account ticked, its header the account's name and address
+-- (source AC, accountmaster); the parts are split on 'ô' in the designer's order. Listed under
+-- Sales in the designer, where it is changed.
+INSERT IGNORE INTO `printmaster` (`trnasid`,`print`,`printname`,`size`,`company`,`companyaddr`,`printdocument`,`doubleprint`,`printaddless0`,`sumaftereachaddless`,`leaveitemspace`,`itemprint`,`subitemprintvert`,`subitemprinthorz`,`pageeject`,`itemprinthoriz`,`billdet`,`leaveitemdetailsspace`,`addlesstype`,`richtext`,`landspace`,`alltrim`,`imagepath`) VALUES
+  (1,'Sales','Account Print','12','0','0','0','0','0','0','0','0','0','0','-1','0','0','0','All',
+   CONCAT('ôHeader:PRN_BOLD_START + padr(acname,AC,40) + PRN_BOLD_END\npadr(acflatno,AC,40)\npadr(acstreetrd,AC,40)\npadr(acothers,AC,40)\npadr(cityname,AC,40)\n',
+          'ôDetails:\nôDetMaster:\nôFooter:\nôTermsCond:\nôSubItemHeader:\nôSubItemDet:\nôSubItemFooter:\nôAddLess:\nôItemTotal:\nôDistinctDet:\n'),'0','0','');
+
 -- Menus. shortentry is the entry type of the menu master ('0' default pad); designwise, taka_wise,
 -- mtype, ewaygen and catlgorder '0' select the plain window of each dispatcher.
 INSERT IGNORE INTO `menumaster` (`trnasid`,`menudesc`,`menutype`,`menu_for`,`parantmenu`,`trans_type`,`actrnasid`,`ref_account`,`templateid`,`shortentry`,`designwise`,`taka_wise`,`mtype`,`ewaygen`,`catlgorder`,`out_after_purch`,`chkacp`,`showasmenu`,`companyid`,`tultip`,`stktypes`) VALUES
