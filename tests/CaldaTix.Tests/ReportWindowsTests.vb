@@ -155,7 +155,8 @@ Public Class ReportWindowsTests
         Using w As New retl_profit(_Name)
             Dim t As DataTable = Rows(w)
             Assert.Equal({"COTTON", "LINEN", "SILK"}, Col(t, "ITEM"))
-            Assert.Equal({60D, 150D, 100D}, Amounts(t, "PROFIT"))
+            ' COTTON at its line's purchase rate (100), LINEN and SILK at their items' (20 and 50).
+            Assert.Equal({60D, 50D, 0D}, Amounts(t, "PROFIT"))
         End Using
     End Sub
 

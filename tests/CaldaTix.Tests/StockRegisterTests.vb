@@ -1,0 +1,74 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The stock registers of Final Reports (046): the stock consumption report and RG23D, opened as
+''' the main window opens them (signed in as admin, user 2) and run with their own buttons; the
+''' figures are read from the report window they show.
+''' </summary>
+Public Class StockRegisterTests
+
+    Private Const Db As String = "entries_registers_test"
+
+    ''' <summary>The report window (SlReport) the parameters window opened, and the value of a column on the row of an account.</summary>
+    Private Shared Function ReportValue(ByVal account As String, ByVal column As String) As Object
+        Dim rpt As ReportDesignerIxvezo.SlReport = Application.OpenForms.OfType(Of ReportDesignerIxvezo.SlReport).Last()
+        For Each oRow In rpt.oGrid.DataRows
+            If Convert.ToString(oRow.Cells("Account").Value) = account Then Return oRow.Cells(column).Value
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' A grey purchase of 100 m lying at the shop, nothing sent to the mill: what came in is still
+    ''' in stock, so nothing was consumed.
+    ''' </summary>
+    <Fact>
+    Public Sub StockConsumption_GreyStillAtTheShop_IsNoConsumption()
+        InYear(Db, False, Sub(shown)
+                              MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname) VALUES (2,'GREY PURCHASE'),(5,'SHYAM');" &
+                                          "INSERT INTO itemmaster (trnasid, itemname, stock) VALUES (1,'GREY',1);" &
+                                          "INSERT INTO menumaster (trnasid, menudesc, menutype, trans_type) VALUES (1,'GREY PURCHASE',1101,'INWARD');" &
+                                          "INSERT INTO billmaster (trnasid, coid, menutype, mnuactransid, actrnasid, billdate, netamount) VALUES (1,1,1101,2,5,CURDATE(),5000);" &
+                                          "INSERT INTO btrans (trnasid, billtransid, itemcode, ppcs, pqty, companyid, menu_type) VALUES ('000000000001.001',1,1,4,100,1,1101);")
+                              Using parent As New Form With {.IsMdiContainer = True}
+                                  parent.Show()
+                                  Dim f As New ReportDesignerIxvezo.frmStockConsumptionReport(Db)
+                                  f.LoadMe(parent, 1, 0, Year, 2)
+                                  MiscDb.Run(f, "Button1_Click", f, EventArgs.Empty)
+                                  Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                                  Assert.Equal(100D, CDec(ReportValue("Closing Grey at Shop", "Qty")))
+                                  Assert.Equal(0D, CDec(ReportValue("Consumption", "Qty")))
+                              End Using
+                          End Sub)
+    End Sub
+
+    ''' <summary>With Menu "All" (its default) RG23D lists the bills of every menu of the company.</summary>
+    <Fact>
+    Public Sub RG23D_WithEveryMenu_ListsTheBillsOfThePeriod()
+        InYear(Db, False, Sub(shown)
+                              MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname) VALUES (5,'SHYAM MILLS');" &
+                                          "INSERT INTO itemmaster (trnasid, itemname) VALUES (1,'GREY');" &
+                                          "INSERT INTO billmaster (trnasid, coid, menutype, actrnasid, voucherno, bill, billdate) VALUES (1,1,101,5,'7','PB-7',CURDATE()),(2,2,101,5,'8','PB-8',CURDATE());" &
+                                          "INSERT INTO btrans (trnasid, billtransid, itemcode, qty) VALUES ('000000000001.001',1,1,40);")
+                              Using parent As New Form With {.IsMdiContainer = True}
+                                  parent.Show()
+                                  Dim f As New ReportDesignerIxvezo.frmRG23DRpt(Db)
+                                  f.LoadMe(parent, 1, 0, Year, 2)
+                                  MiscDb.Run(f, "btnOk_Click", f, EventArgs.Empty)
+                                  Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                                  Dim rpt As ReportDesignerIxvezo.SlReport = Application.OpenForms.OfType(Of ReportDesignerIxvezo.SlReport).Last()
+                                  Dim bills As New List(Of String), qty As Decimal = 0
+                                  For Each oRow In rpt.oGrid.DataRows
+                                      If Convert.ToString(oRow.Cells("Mfg.Inv&Dt.").Value) <> "" Then bills.Add(Convert.ToString(oRow.Cells("Mfg.Inv&Dt.").Value))
+                                      If oRow.Cells("ProductName").Value IsNot Nothing AndAlso Convert.ToString(oRow.Cells("ProductName").Value) = "GREY" Then qty += CDec(oRow.Cells("Qty").Value)
+                                  Next
+                                  ' The company's bill only, with its line of 40.
+                                  Assert.Contains("PB-7", bills)
+                                  Assert.DoesNotContain("PB-8", bills)
+                                  Assert.Equal(40D, qty)
+                              End Using
+                          End Sub)
+    End Sub
+
+End Class
