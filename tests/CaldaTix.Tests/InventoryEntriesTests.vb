@@ -12,6 +12,9 @@ Friend Module EntriesYear
 
     Friend Const Year As String = "2026-2027"
 
+    ''' <summary>Modal windows of these types are answered with the result given instead of closed.</summary>
+    Friend ReadOnly Answers As New Dictionary(Of Type, DialogResult)
+
     Friend Function Today() As String
         Return Date.Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
     End Function
@@ -23,7 +26,9 @@ Friend Module EntriesYear
         Dim closer As New Timer With {.Interval = 200}
         AddHandler closer.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                        If f.Modal Then
+                                        If f.Modal AndAlso Answers.ContainsKey(f.GetType) Then
+                                            f.DialogResult = Answers(f.GetType)
+                                        ElseIf f.Modal Then
                                             shown.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " &
                                                       String.Join(" ", f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))))
                                             f.Close()
@@ -45,6 +50,7 @@ Friend Module EntriesYear
             check(shown)
         Finally
             closer.Dispose()
+            Answers.Clear()
             Threading.Thread.CurrentThread.CurrentCulture = oldCulture
             MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
         End Try
