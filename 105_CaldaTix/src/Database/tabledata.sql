@@ -12,7 +12,8 @@
 --                  AddMenuMaster_Transaction_MenuDropDown, menu_for 'T') and per Inventories
 --                  parent menu whose dispatcher opens a window (menutype (head+1)(in/out)01 as
 --                  mnumaster numbers them, menu_for 'I'; Transfer has none: MDI_frm_Main opens
---                  nothing for it).
+--                  nothing for it);
+--   printmaster    the print design the envelope prints.
 -- Rows are INSERT IGNORE, so loading the file again keeps what the user has changed.
 
 INSERT IGNORE INTO `acgroupmaster` (`trnasid`,`acgpname`,`acgptype`,`accd`,`schedule`,`show`,`showsumery`) VALUES
