@@ -12,7 +12,8 @@
 --                  AddMenuMaster_Transaction_MenuDropDown, menu_for 'T') and per Inventories
 --                  parent menu whose dispatcher opens a window (menutype (head+1)(in/out)01 as
 --                  mnumaster numbers them, menu_for 'I'; Transfer has none: MDI_frm_Main opens
---                  nothing for it).
+--                  nothing for it);
+--   printmaster    the print design the envelope prints.
 -- Rows are INSERT IGNORE, so loading the file again keeps what the user has changed.
 
 INSERT IGNORE INTO `acgroupmaster` (`trnasid`,`acgpname`,`acgptype`,`accd`,`schedule`,`show`,`showsumery`) VALUES
@@ -79,6 +80,15 @@ INSERT IGNORE INTO `inputdesign_child` (`trnasid`,`mastertransid`,`colorder`,`co
   (25,5,'3','QTY','QTY','double','2','1','0','1','','','1','80',90,'0',''),
   (26,5,'4','RATE','RATE','double','2','1','0','0','','','1','80',90,'0',''),
   (27,5,'5','AMOUNT','AMOUNT','double','2','0','0','1','QTY;*;RATE','','1','100',110,'0','');
+
+-- Print designs (044 PrintSamples, Masters > Bill Designer): 'Account Print' is the design that
+-- Reports > Envelope prints for each account ticked, its header the account's name and address
+-- (source AC, accountmaster); the parts are split on 'ô' in the designer's order. Listed under
+-- Sales in the designer, where it is changed.
+INSERT IGNORE INTO `printmaster` (`trnasid`,`print`,`printname`,`size`,`company`,`companyaddr`,`printdocument`,`doubleprint`,`printaddless0`,`sumaftereachaddless`,`leaveitemspace`,`itemprint`,`subitemprintvert`,`subitemprinthorz`,`pageeject`,`itemprinthoriz`,`billdet`,`leaveitemdetailsspace`,`addlesstype`,`richtext`,`landspace`,`alltrim`,`imagepath`) VALUES
+  (1,'Sales','Account Print','12','0','0','0','0','0','0','0','0','0','0','-1','0','0','0','All',
+   CONCAT('ôHeader:PRN_BOLD_START + padr(acname,AC,40) + PRN_BOLD_END\npadr(acflatno,AC,40)\npadr(acstreetrd,AC,40)\npadr(acothers,AC,40)\npadr(cityname,AC,40)\n',
+          'ôDetails:\nôDetMaster:\nôFooter:\nôTermsCond:\nôSubItemHeader:\nôSubItemDet:\nôSubItemFooter:\nôAddLess:\nôItemTotal:\nôDistinctDet:\n'),'0','0','');
 
 -- Menus. shortentry is the entry type of the menu master ('0' default pad); designwise, taka_wise,
 -- mtype, ewaygen and catlgorder '0' select the plain window of each dispatcher.
