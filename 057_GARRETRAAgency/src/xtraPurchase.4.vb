@@ -75,8 +75,8 @@ Partial Public Class xtraPurchase
                 SetTotals()
             Case flxcols.bdt - 1
                 ' Queues a D keystroke for the grid. It is processed after this handler has moved
-                ' to the next column.
-                SendKeys.Send("{D}")
+                ' to the next column. ("D", as Mono's SendKeys takes no letter in braces.)
+                SendKeys.Send("D")
             Case flxcols.amt
                 SetTotals()
                 ' Totals are refreshed before the save. If the dispatch details are not accepted,

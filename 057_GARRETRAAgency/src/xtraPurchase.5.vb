@@ -135,7 +135,7 @@ Partial Public Class xtraPurchase
                             If _Validator.ValidateTrasactionDate(.GetDataDisplay(pRowIndex, flxcols.bdt), ncompanyid, _CONN, 0, False, False, True) = False Then
                                 ValidateEntries = False
                                 pFocusColIndex = pColIndex
-                                SendKeys.Send("{D}")
+                                SendKeys.Send("D")
                                 Exit Function
                             End If
                         Case flxcols.amt

@@ -107,7 +107,7 @@ Partial Public Class acLister
                                                             "left join `accountmaster` broker on (broker.`trnasid` = accountmaster.`acbrokercode`) left join `hastemaster` on (hastemaster.trnasid = `accountmaster`.`hastecode`) left join " &
                                                             "`statemaster` on (accountmaster.acstate = `statemaster`.trnasid) left join `transportermaster` on (transportermaster.trnasid = `accountmaster`.trnsprtrcode)" &
                                                             " where (1=1) " & IIf(CompanyIDs.Trim.Length = 0, "", " and (accountmaster.companyid in (" & CompanyIDs & "))") & IIf(_skipacid = 0, "", " and (accountmaster.trnasid<>" & _skipacid & ") ") & WHERE & " order by party;"
-                Case ACCOUNTTYPES.SALESPARTY
+                Case ACCOUNTTYPES.SALESPARTY, ACCOUNTTYPES.Customer
                     ' LIKE with no wildcard acts as an equality match on ac_tr_type, so only
                     ' accounts coded 'sale' are listed.
                     strSQL = "select accountmaster.acgpname as grpname,concat(`accountmaster`.acname,' [' ,accountmaster.accode,']') as party,accountmaster.cityname as p_city," &
@@ -183,7 +183,7 @@ Partial Public Class acLister
                                                          " where (1=1) " & IIf(CompanyIDs.Trim.Length = 0, "", " and (accountmaster.companyid in (" & CompanyIDs & "))") & " and (accountmaster.trnasid<>" & _skipacid & ") " & IIf(_AccountTypes = ACCOUNTTYPES.WorkerOrParty, " and ((accountmaster.ac_tr_type like 'jobr') or (accountmaster.ac_tr_type like 'purc') or (accountmaster.ac_tr_type like 'sale')) ", " and (`accountmaster`.ac_tr_type like 'jobr') ") & WHERE & " order by party;"
                 ' The bracketed OR takes both 'cash' and 'bank' codes without escaping the company
                 ' and skip conditions.
-                Case ACCOUNTTYPES.CASH_BANK
+                Case ACCOUNTTYPES.CASH_BANK, ACCOUNTTYPES.CASHBANK, ACCOUNTTYPES.BANK
                     strSQL = "select accountmaster.acgpname as grpname,concat(`accountmaster`.acname,' [' ,accountmaster.accode,']') as party,accountmaster.cityname as p_city," &
                                                            " trim(concat(accountmaster.acflatno,space(1),accountmaster.acstreetrd,space(1),accountmaster.acothers,space(1),accountmaster.`cityname`,space(1),upper(cast(ifnull(`statemaster`.stname,space(1)) as char))))" &
                                                            " as p_add,accountmaster.`acpan` as p_pan,accountmaster.`tran` as p_tan,accountmaster.`percentage` as p_per,accountmaster.`int_perc` as p_int_perc,accountmaster.`locked` as p_locked," &
