@@ -44,7 +44,8 @@ Friend Module Enumerations
         SIGN_RECD_CINFIM = GARRETRA.Common.Enumerations.ConfigTags.AG_SIGN_RECD_CONRIM
         PAYMENT_SLIP_TYPE = GARRETRA.Common.Enumerations.ConfigTags.AG_PAY_SLIP_TYPE
         SERVICE_TAX_PERCENT = GARRETRA.Common.Enumerations.ConfigTags.SERVICE_TAX_PERC
-        GEN_SALCHLAN = GARRETRA.Common.Enumerations.ConfigTags.AG_GEN_SALECHLAN
+        ' The commission challan that the agency payment (055) generates when this is set.
+        GEN_SALCHLAN = GARRETRA.Common.Enumerations.ConfigTags.AUTOGENERATE_COMMISSION_INPAYMENT
         SALE_CASHID = GARRETRA.Common.Enumerations.ConfigTags.RT_PARTYID
         SALE_RNDOF2_5 = GARRETRA.Common.Enumerations.ConfigTags.RT_ROUND5RS
         PRNTRON_UPD = GARRETRA.Common.Enumerations.ConfigTags.RT_PRINT_AFTR_UPD

@@ -287,7 +287,9 @@ Partial Public Class xtraAgConfig : Inherits DevExpress.XtraEditors.XtraForm
                 ' Missing or non-numeric text shows as "0". Unlike DHARA_DAYS, no default replaces
                 ' it.
                 .TXT_LMT_DAYS.Text = Val(_READER.GetTagText(Enumerations.ConfigTags.LMT_DAYS, Enumerations.SASMODULES._COMMON, "", _CONN))
-                _COMNFUNC.SetComboSelectedIndex(.CMB_EPT, _READER.GetTagText(Enumerations.ConfigTags.PR_EPT, Enumerations.SASMODULES._COMMON, "", _CONN), False)
+                ' PR_EPT holds the pad's TrnasID, as SaveTags stores it and the agency entries read it,
+                ' so the pad is found by its id (ItemData2.Text); none stored picks the blank entry.
+                .CMB_EPT.SelectedIndex = Math.Max(0, .CMB_EPT.Properties.Items.Cast(Of ItemData2).Select(Function(i) i.Text).ToList.IndexOf(CStr(Val(_READER.GetTagText(Enumerations.ConfigTags.PR_EPT, Enumerations.SASMODULES._COMMON, "", _CONN)))))
                 ' Restores by list position, the same way SaveTags stored it. Non-numeric or
                 ' missing text gives index 0.
                 .CMB_PAYSLP_TYPE.SelectedIndex = Val(_READER.GetTagText(Enumerations.ConfigTags.PAYMENT_SLIP_TYPE, Enumerations.SASMODULES._COMMON, "", _CONN))

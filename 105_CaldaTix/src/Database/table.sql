@@ -7965,6 +7965,37 @@ BEGIN
   DEALLOCATE PREPARE pp_stmt;
 END$$
 
+DROP PROCEDURE IF EXISTS `AG_DISPTCH_LETTER`$$
+CREATE PROCEDURE `AG_DISPTCH_LETTER`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255))
+BEGIN
+  -- The dispatch report of 083 (Printer's AGENCYDISPATCH): each agency bill (10001) of the
+  -- filter with the goods sent by the supplier to the customer (LR, transport, cases, pieces).
+  -- The filter names the bill, its customer (AcTrnasID) and supplier (MnuAcTransID).
+  SET @pp_period = IFNULL(ST_PERIOD, '');
+  SET @pp_sql = CONCAT(
+    'SELECT @pp_period AS REP_PERIOD, billmaster.TrnasID AS BIL_ID, billmaster.VoucherNo AS VHNO, billmaster.Bill AS BILNO, billmaster.BillDate AS BILDATE, ',
+    'IFNULL(companymaster.CoName, SPACE(1)) AS COMPANY, IFNULL(companymaster.CoShtName, SPACE(1)) AS CO_SHRT, ',
+    'IFNULL(supplier.AcName, SPACE(1)) AS SUPP_NAME, IFNULL(supplier.CityName, SPACE(1)) AS SUPP_CITY, ',
+    'TRIM(CONCAT(IFNULL(supplier.AcFlatNo, ''''), SPACE(1), IFNULL(supplier.AcStreetRd, ''''), SPACE(1), IFNULL(supplier.AcOthers, ''''))) AS SUPP_ADD, ',
+    'IFNULL(customer.AcName, SPACE(1)) AS CUST_NAME, IFNULL(customer.CityName, SPACE(1)) AS CUST_CITY, ',
+    'TRIM(CONCAT(IFNULL(customer.AcFlatNo, ''''), SPACE(1), IFNULL(customer.AcStreetRd, ''''), SPACE(1), IFNULL(customer.AcOthers, ''''))) AS CUST_ADD, ',
+    'TRIM(CONCAT(IFNULL(customer.AcPhone, ''''), SPACE(1), IFNULL(customer.Mobile, ''''))) AS CUST_PHONE, IFNULL(broker.AcName, SPACE(1)) AS BROKER, ',
+    'IFNULL(transportermaster.TrnsName, SPACE(1)) AS TRANSPORT, billmaster.LRNumber AS LRNO, billmaster.LRDate AS LRDATE, ',
+    'billmaster.NoOfCases AS CASES, billmaster.Destination AS DESTINATION, CAST(billmaster.Tot_Pcs AS DOUBLE) AS PCS, CAST(billmaster.Tot_Qty AS DOUBLE) AS QTY, ',
+    'CAST(billmaster.GAmt AS DOUBLE) AS GROS_AMT, CAST(billmaster.NetAmount AS DOUBLE) AS NETAMT, billmaster.SignRecd AS SIGN_RECD, billmaster.Remarks AS REMARKS ',
+    'FROM billmaster ',
+    'LEFT JOIN accountmaster supplier ON (supplier.TrnasID = billmaster.MnuAcTransID) ',
+    'LEFT JOIN accountmaster customer ON (customer.TrnasID = billmaster.AcTrnasID) ',
+    'LEFT JOIN accountmaster broker ON (broker.TrnasID = customer.AcBrokerCode) ',
+    'LEFT JOIN transportermaster ON (transportermaster.TrnasID = billmaster.TranportrCode) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
+    IFNULL(ST_WHERE, ''),
+    ' ORDER BY billmaster.BillDate, LPAD(billmaster.VoucherNo, 15, ''0''), billmaster.TrnasID');
+  PREPARE pp_stmt FROM @pp_sql;
+  EXECUTE pp_stmt;
+  DEALLOCATE PREPARE pp_stmt;
+END$$
+
 DROP PROCEDURE IF EXISTS `AG_AC_REGITER`$$
 CREATE PROCEDURE `AG_AC_REGITER`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255), IN ST_REP_TITLE VARCHAR(255), IN ST_HAVING TEXT, IN ST_JOIN TEXT, IN ST_TYPE INT)
 BEGIN
@@ -8265,6 +8296,9 @@ CREATE PROCEDURE `REP_CHALN_PENDING`(IN ST_WHERE TEXT, IN ST_PERIOD VARCHAR(255)
 BEGIN
   -- The commission challans (billmaster 22xx, lines in ctrans) with what sale bills have taken
   -- of their lines (btrans lines whose uid is the challan line): SALE_AMT 0 is still pending.
+  -- The agency payment saves a challan with the supplier in AcTrnasID, the customer in
+  -- MnuAcTransID and its payment voucher in BRKCHLNID (recdtrn_ag: the amount and rate of the
+  -- commission, which the change of commission rate filters on and rewrites).
   SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_REP_TITLE, '');
   SET @pp_sql = CONCAT(
     'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, billmaster.TrnasID AS CHLN_ID, billmaster.MenuType AS MENU_TYPE, ',
@@ -8274,10 +8308,19 @@ BEGIN
     'IFNULL(CUST.AcName, SPACE(1)) AS CUST_NAME, CAST(billmaster.NetAmount AS DOUBLE) AS CHLN_AMT, ',
     'CAST(IFNULL((SELECT SUM(ctrans.amount) FROM ctrans WHERE ctrans.billtransid = billmaster.TrnasID), 0) AS DOUBLE) AS COMM_AMT, ',
     'CAST(IFNULL((SELECT SUM(btrans.amount) FROM ctrans INNER JOIN btrans ON (btrans.uid = ctrans.trnasid) ',
-    '  WHERE ctrans.billtransid = billmaster.TrnasID), 0) AS DOUBLE) AS SALE_AMT, billmaster.Remarks AS REMARKS ',
+    '  WHERE ctrans.billtransid = billmaster.TrnasID), 0) AS DOUBLE) AS SALE_AMT, billmaster.Remarks AS REMARKS, ',
+    'billmaster.TrnasID AS CHLAN_ID, billmaster.CoID AS BROK_COM_ID, IFNULL(companymaster.CoShtName, SPACE(1)) AS COM_SHRT, ',
+    'IFNULL(SUPP.AcName, SPACE(1)) AS SUPPLIER, IFNULL(SUPP.TrnasID, 0) AS BOOKID, IFNULL(SUPP.doc_by, SPACE(1)) AS DOCMNT_BY, ',
+    'TRIM(CONCAT(IFNULL(SUPP.AcFlatNo, ''''), SPACE(1), IFNULL(SUPP.AcStreetRd, ''''), SPACE(1), IFNULL(SUPP.AcOthers, ''''), SPACE(1), IFNULL(SUPP.CityName, ''''))) AS SUPP_ADD_JOINED, ',
+    'IFNULL(CUST.AcName, SPACE(1)) AS CUSTOMER, IFNULL(CUST.CityName, SPACE(1)) AS CUST_CITY, ',
+    'IFNULL(recdtrn_ag.TrnasID, 0) AS RECD_ID, CAST(IFNULL(recdtrn_ag.BrokAmt, 0) AS DOUBLE) AS PAYMENT_AMT, CAST(IFNULL(recdtrn_ag.BrokPer, 0) AS DOUBLE) AS BROK_RATE, ',
+    'IFNULL((SELECT MIN(ctrans.trnasid) FROM ctrans WHERE ctrans.billtransid = billmaster.TrnasID), SPACE(1)) AS CTRAN_TRN_ID, ',
+    'IFNULL((SELECT MIN(ctrans.sizedesc) FROM ctrans WHERE ctrans.billtransid = billmaster.TrnasID), SPACE(1)) AS SEL_BILLS ',
     'FROM billmaster ',
     'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = billmaster.AcTrnasID) ',
-    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = billmaster.RefAcID) ',
+    'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = billmaster.MnuAcTransID) ',
+    'LEFT JOIN recdtrn_ag ON (recdtrn_ag.TrnasID = billmaster.BRKCHLNID) ',
+    'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
     'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
     'LEFT JOIN citymaster CUST_CITY ON (CUST_CITY.TrnasID = CUST.CityCode) ',
     'LEFT JOIN statemaster SUPP_ST ON (SUPP_ST.TrnasID = SUPP.AcState) ',
