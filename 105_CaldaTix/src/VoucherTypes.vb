@@ -6,7 +6,9 @@
 ''' </summary>
 Public Enum VOUCHER_TYPE As Integer
     JOURNAL = 500
-    GSTPURRETURN = 601
+    ' The agency's return goods (Agency > Return Goods > Purchase Return): the RG voucher that the RG
+    ' dispatch, the RG reports and the payment's RG adjustment read as billmaster.MenuType 10010.
+    GSTPURRETURN = 10010
 End Enum
 
 ''' <summary>The agency purchase order's menu type: 057's detail entry reads orders back as billmaster.MenuType=100001.</summary>

@@ -8131,7 +8131,7 @@ BEGIN
     'CAST(IFNULL(DISPACTH.RRGPAID, 0) AS DOUBLE) AS RG_DISPATCHED, CAST(billmaster.NetAmount - IFNULL(DISPACTH.RRGPAID, 0) AS DOUBLE) AS RG_BALANCE, ',
     'billmaster.Remarks AS REMARKS ',
     'FROM billmaster ',
-    'LEFT JOIN (SELECT rgbillid, SUM(rgamt) AS RRGPAID FROM rg_dispatch GROUP BY rgbillid) DISPACTH ON (DISPACTH.rgbillid = billmaster.TrnasID) ',
+    'LEFT JOIN (SELECT rgvhid, SUM(rgamt) AS RRGPAID FROM rg_dispatch GROUP BY rgvhid) DISPACTH ON (DISPACTH.rgvhid = billmaster.TrnasID) ',
     'LEFT JOIN accountmaster SUPP ON (SUPP.TrnasID = billmaster.MnuAcTransID) ',
     'LEFT JOIN accountmaster CUST ON (CUST.TrnasID = billmaster.AcTrnasID) ',
     'LEFT JOIN citymaster SUPP_CITY ON (SUPP_CITY.TrnasID = SUPP.CityCode) ',
