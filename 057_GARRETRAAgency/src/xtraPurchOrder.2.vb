@@ -351,7 +351,7 @@ Partial Public Class xtraPurchOrder
         Try
             ' Applies only when the template has a "per" column: STOCK takes PCS when per is "P",
             ' otherwise QTY.
-            If FindColumn("per") Then
+            If FindColumn("per") >= 0 Then
                 If flxEntry.GetDataDisplay(e.Row, "per").Trim().ToUpper() = "P" Then
                     flxEntry(e.Row, "STOCK") = Val(flxEntry.GetDataDisplay(e.Row, "PCS"))
                 Else
