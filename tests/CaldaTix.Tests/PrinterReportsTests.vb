@@ -120,7 +120,7 @@ Public Class PrinterReportsTests
                  "(102, 10001, '2', '502', '2081-06-01', 1, 10, 20, 5, 50, 5000, 5000, 5000, '1'), " &
                  "(103, 10001, '3', '503', '2081-07-01', 1, 11, 21, 3, 30, 3000, 3000, 0, '0'), " &
                  "(201, 10010, '1', 'RG1', '2081-08-01', 1, 10, 20, 1, 10, 500, 0, 0, '0');" &
-                 "INSERT INTO rg_dispatch (trnasid, rgbillid, vhno, vhdt, coid, suppid, custid, rgamt) VALUES (1, 201, '1', '2081/08/05', 1, 10, 20, 200);",
+                 "INSERT INTO rg_dispatch (trnasid, rgvhid, vhno, vhdt, coid, suppid, custid, rgamt) VALUES (1, 201, '1', '2081/08/05', 1, 10, 20, 200);",
                  Sub(mdi)
                      Using f As New GARRETRA.Printing.xtraAGOutStandingList(Db)
                          f.xShow(mdi, 1, 1, 0, IO.Path.GetTempPath(), "")
