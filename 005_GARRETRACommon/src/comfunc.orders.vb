@@ -321,7 +321,7 @@ Partial Public Class comfunc
     Private Function GetBillGSTTotals(ByVal pBillID As Integer, ByVal mySqlConn As MySqlConnection) As Dictionary(Of String, Double())
         Dim tot As New Dictionary(Of String, Double()) From {{"IGST", New Double() {0, 0}}, {"CGST", New Double() {0, 0}}, {"SGST", New Double() {0, 0}}, {"CESS", New Double() {0, 0}}, {"TAXABLE", New Double() {0, 0}}}
         Dim lines As New DataTable
-        Using da As New MySqlDataAdapter("select igst_amt,igst_rate,cgst_amt,cgst_rate,sgst_amt,sgst_rate,gst_cess,gst_cess_rate,acc_value,amount from btrans where (billid=@b);", mySqlConn)
+        Using da As New MySqlDataAdapter("select igst_amt,igst_rate,cgst_amt,cgst_rate,sgst_amt,sgst_rate,gst_cess,gst_cess_rate,acc_value,amount from btrans where (billtransid=@b);", mySqlConn)
             da.SelectCommand.Parameters.AddWithValue("@b", pBillID)
             da.Fill(lines)
         End Using
@@ -379,7 +379,8 @@ Partial Public Class comfunc
             Dim id As Integer = CInt(Val("" & pBillID))
             If id <= 0 Then Exit Sub
             Dim lines As New DataTable
-            Using da As New MySqlDataAdapter("select trnasid,hsncode,amount,acc_value,igst_amt,igst_rate,cgst_amt,cgst_rate,sgst_amt,sgst_rate,gst_cess,gst_cess_rate from btrans where (billid=@b) order by trnasid;", mySqlConn)
+            ' A line without its own HSN code takes its item's (itemmaster.hsncode).
+            Using da As New MySqlDataAdapter("select btrans.trnasid,if(btrans.hsncode='',ifnull(itemmaster.hsncode,''),btrans.hsncode) as hsncode,amount,acc_value,igst_amt,igst_rate,cgst_amt,cgst_rate,sgst_amt,sgst_rate,gst_cess,gst_cess_rate from btrans left join itemmaster on (itemmaster.trnasid=btrans.itemcode) where (btrans.billtransid=@b) order by btrans.trnasid;", mySqlConn)
                 da.SelectCommand.Parameters.AddWithValue("@b", id)
                 da.Fill(lines)
             End Using
@@ -421,8 +422,10 @@ Partial Public Class comfunc
                     vals(k(0)) = New Double() {Math.Round(amt, 2), rt}
                 Next
                 Dim accValue As Double = If(Val("" & r("acc_value")) <> 0, Val("" & r("acc_value")), Val("" & r("amount")))
-                Using cmd As New MySqlCommand("update btrans set acc_value_hsn=@av,igst_amt_hsn=@ia,igst_rate_hsn=@ir,cgst_amt_hsn=@ca,cgst_rate_hsn=@cr,sgst_amt_hsn=@sa,sgst_rate_hsn=@sr,gst_cess_hsn=@ga,gst_cess_rate_hsn=@gr where (trnasid=@id);", mySqlConn)
+                ' The line keeps its taxable value (acc_value) and HSN code as the GST returns read them.
+                Using cmd As New MySqlCommand("update btrans set acc_value=@av,hsncode=@hsn,acc_value_hsn=@av,igst_amt_hsn=@ia,igst_rate_hsn=@ir,cgst_amt_hsn=@ca,cgst_rate_hsn=@cr,sgst_amt_hsn=@sa,sgst_rate_hsn=@sr,gst_cess_hsn=@ga,gst_cess_rate_hsn=@gr where (trnasid=@id);", mySqlConn)
                     cmd.Parameters.AddWithValue("@av", Math.Round(accValue, 2))
+                    cmd.Parameters.AddWithValue("@hsn", ("" & r("hsncode")).Trim)
                     cmd.Parameters.AddWithValue("@ia", vals("IGST")(0)) : cmd.Parameters.AddWithValue("@ir", vals("IGST")(1))
                     cmd.Parameters.AddWithValue("@ca", vals("CGST")(0)) : cmd.Parameters.AddWithValue("@cr", vals("CGST")(1))
                     cmd.Parameters.AddWithValue("@sa", vals("SGST")(0)) : cmd.Parameters.AddWithValue("@sr", vals("SGST")(1))
@@ -486,7 +489,7 @@ Partial Public Class comfunc
     ''' </summary>
     Public Function GetPostingAmountForSinglePosting(ByVal pAmount As Double, ByVal pBillID As Integer, ByVal mySqlConn As MySqlConnection) As Double
         Try
-            Dim gst As Double = Val("" & GetScalar("select ifnull(sum(igst_amt+cgst_amt+sgst_amt+gst_cess),0) from btrans where (billid=@p0);", mySqlConn, pBillID))
+            Dim gst As Double = Val("" & GetScalar("select ifnull(sum(igst_amt+cgst_amt+sgst_amt+gst_cess),0) from btrans where (billtransid=@p0);", mySqlConn, pBillID))
             Dim net As Double = Val("" & GetScalar("select netamount from billmaster where (trnasid=@p0) limit 1;", mySqlConn, pBillID))
             If net > 0 AndAlso Math.Abs(net - pAmount) < 0.01 Then Return pAmount
             Return Math.Round(pAmount + gst, 2)

@@ -283,14 +283,14 @@ Partial Public Class salesfrm
                                         Case "MENU_TYPE".ToUpper
                                             .Parameters.AddWithValue("p" & "MENU_TYPE", _mnuType)
 
-                                        Case "PQty".ToUpper
-                                            .Parameters.AddWithValue("p" & "PQty", Val(flx_Entry.GetDataDisplay(iMainLoop, "Qty")))
-                                        Case "PPcs".ToUpper
-                                            ' Without a pcs column, PPcs is saved as 0.
+                                        Case "SQty".ToUpper
+                                            .Parameters.AddWithValue("p" & "SQty", Val(flx_Entry.GetDataDisplay(iMainLoop, "Qty")))
+                                        Case "SPcs".ToUpper
+                                            ' Without a pcs column, SPcs is saved as 0.
                                             If FindColumn("pcs") >= 0 Then
-                                                .Parameters.AddWithValue("p" & "PPcs", Val(flx_Entry.GetDataDisplay(iMainLoop, "pcs")))
+                                                .Parameters.AddWithValue("p" & "SPcs", Val(flx_Entry.GetDataDisplay(iMainLoop, "pcs")))
                                             Else
-                                                .Parameters.AddWithValue("p" & "PPcs", 0)
+                                                .Parameters.AddWithValue("p" & "SPcs", 0)
                                             End If
                                         Case "billDt".ToUpper
                                             .Parameters.AddWithValue("p" & "billDt", Format(Date.Parse(txtmsk_Date.Text), "yyyy/MM/dd"))
@@ -1585,6 +1585,9 @@ Partial Public Class salesfrm
                 txt_Account.Tag = PartyID
             End If
             ShowCurrentBalances(_mnuMasterAcID, False)
+            ' The rate level starts at the first level, where PrepareToNewBill leaves it for the
+            ' next bill (changing it later re-rates the lines on screen).
+            CMB_RATE_LVL.SelectedIndex = 0
             AutoGenerations()
             ' A grid handed over by the copy option (ITEM_GRID) fills the new bill's items.
             If COPY_GRD IsNot Nothing Then CopyItemsFromGrid(COPY_GRD)
@@ -1938,7 +1941,7 @@ Partial Public Class salesfrm
         Try
             If Check_Bill_Sele_onLoad(pBillID) Then Exit Sub
             Dim items As New DataTable
-            Using da As New MySqlDataAdapter("select * from btrans where billid=@id order by trnasid;", conn)
+            Using da As New MySqlDataAdapter("select * from btrans where billtransid=@id order by trnasid;", conn)
                 da.SelectCommand.Parameters.AddWithValue("@id", Val(pBillID))
                 da.Fill(items)
             End Using

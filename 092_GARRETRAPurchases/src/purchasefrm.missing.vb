@@ -70,10 +70,14 @@ Partial Public Class purchasefrm
         Return False
     End Function
 
-    ''' <summary>Reloads the lists the entry uses; ItemList and All reload the item lister.</summary>
+    ''' <summary>
+    ''' Reloads the lists the entry uses; ItemList and All reload the item lister, EntryType and All
+    ''' the add/less descriptions.
+    ''' </summary>
     Private Function RefreshAllData(ByVal Refreshing As EumRefresh) As Boolean
         Try
             If Refreshing = EumRefresh.All OrElse Refreshing = EumRefresh.ItemList Then RefreshItemList()
+            If Refreshing = EumRefresh.All OrElse Refreshing = EumRefresh.EntryType Then LoadAddLessDescriptionsToGrd()
             Return True
         Catch ex As Exception
             Exceptions(ex.Message, "RefreshAllData")
@@ -97,6 +101,54 @@ Partial Public Class purchasefrm
             Exceptions(ex.Message, "RefreshItemList")
         End Try
     End Sub
+
+    ''' <summary>The company's add/less master (AddLessDSet), offered as the list of the description column.</summary>
+    Private Sub LoadAddLessDescriptionsToGrd()
+        Try
+            AddLessDSet = Services.GetAddLessDescriptionInfo(_CompanyID, False, conn)
+            Dim list As String = ""
+            For Each dt As DataTable In AddLessDSet.Tables
+                For Each r As DataRow In dt.Rows
+                    list &= r("ALDescptn").ToString.ToUpper & "|"
+                Next
+            Next
+            flx_AddLess.Cols(flxALCols.Description).ComboList = list
+        Catch ex As Exception
+            Exceptions(ex.Message, "LoadAddLessDescriptionsToGrd")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Fills an add/less row from the master entry of its description, as the sales and grey purchase
+    ''' pads do: its ids, behaviour, formula, source, rate (the party's TDS % for TDS, its discount for a
+    ''' DISC entry, else the master's when none is typed), remark, account, kind, calculation with the
+    ''' bill and the post-in-account tick. False when no entry has that description.
+    ''' </summary>
+    Private Function SearchAddLessDescription(ByVal ALDescription As String, ByVal mRow As Integer) As Boolean
+        Dim found() As DataRow = AddLessDSet.Tables(0).Select("ALDescptn='" & Replace(ALDescription, "'", "''") & "'")
+        If found.Length = 0 Then Return False
+        Dim m As DataRow = found(0)
+        With flx_AddLess
+            .Item(mRow, flxALCols.TransID) = m("TrnasID")
+            .Item(mRow, flxALCols.Description) = m("ALDescptn")
+            .Item(mRow, flxALCols.Behavior) = m("ALBehavior")
+            .Item(mRow, flxALCols.Expression) = m("ALFormula")
+            .Item(mRow, flxALCols.SourceVal) = m("ALSourceVal")
+            If m("ALBehavior").ToString.ToUpper = "TDS" Then
+                .Item(mRow, flxALCols.RateAmount) = _TDSPercentage
+            ElseIf ALDescription.ToUpper.Contains("DISC") Then
+                .Item(mRow, flxALCols.RateAmount) = _DISC_PERC
+            ElseIf Val("" & .Item(mRow, flxALCols.RateAmount)) = 0 Then
+                .Item(mRow, flxALCols.RateAmount) = m("RateAmount")
+            End If
+            .Item(mRow, flxALCols.Remarks) = m("ALRemark")
+            .Item(mRow, flxALCols.ACTransID) = m("AcTrnasID")
+            .Item(mRow, flxALCols.Kind) = m("ALOutput")
+            .Item(mRow, flxALCols.CalWithBill) = m("ALCalWithBillAmt")
+            .SetCellCheck(mRow, flxALCols.PostInAC, If(m("ALAcPosting").ToString = "1", CheckEnum.Checked, CheckEnum.Unchecked))
+        End With
+        Return True
+    End Function
 #End Region
 
 #Region "Voucher navigation"
@@ -363,6 +415,7 @@ Partial Public Class purchasefrm
                     Select Case nm.ToUpper
                         Case "DESC1" : .Item(er, c) = flx_ItemList.Item(lr, "ItemName") : txt_GrdEditor.Text = .Item(er, c).ToString
                         Case "ITEMCODE" : .Item(er, c) = flx_ItemList.Item(lr, "TrnasID")
+                        Case "TRNASID" ' the line's own key (btrans.trnasid), given when the bill is saved
                         Case "DESC2" : .Item(er, c) = flx_ItemList.Item(lr, "Description")
                         Case "VATPERCENTAGE" : .Item(er, c) = Format(Val(flx_ItemList.Item(lr, "VATPerc")), "0.00")
                         Case "RATE", "ACITEMRATE"
@@ -394,6 +447,14 @@ Partial Public Class purchasefrm
 #Region "Saving lines"
     ''' <summary>Writes the item rows of the grid into btrans for the bill (replacing its old rows).</summary>
     Private Function SaveBillTransactions(ByVal NewBillMasterTransID As Integer) As Boolean
+        ' Each item line's hidden TRNASID cell, which the saver writes as btrans.trnasid, holds the
+        ' key the savers build: the bill id (12 digits), a dot and the line's number (3 digits).
+        Dim n As Integer = 0
+        For r As Integer = 1 To flx_Entry.Rows.Count - 1
+            If Not flx_Entry.Cols.Contains("TRNASID") OrElse Val(flx_Entry.GetDataDisplay(r, "itemcode")) <= 0 Then Continue For
+            n += 1
+            flx_Entry(r, "TRNASID") = Format(NewBillMasterTransID, "000000000000") & "." & Format(n, "000")
+        Next
         Return _DATASERVER.SaveBillTransactions(NewBillMasterTransID, flx_Entry, _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text),
                                                 CInt(Val(txt_Account.Tag)), Val("" & txt_dhara.Value), True, Enumerations.ProductManageMode.NORMAL,
                                                 Services.GetAccountPartyGroupID(CInt(Val(txt_Account.Tag)), conn), conn, "btrans")
@@ -616,6 +677,15 @@ Partial Public Class purchasefrm
     End Sub
 
     Private Sub flx_AddLess_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flx_AddLess.AfterEdit
+        ' A description typed or picked is looked up in the add/less master.
+        If e.Row > 0 AndAlso e.Col = flxALCols.Description AndAlso ("" & flx_AddLess(e.Row, e.Col)).Trim.Length > 0 Then
+            If Not SearchAddLessDescription(("" & flx_AddLess(e.Row, e.Col)).Trim, e.Row) Then
+                MessageBox.Show("Referred Add/Less Description does not exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                flx_AddLess(e.Row, flxALCols.TransID) = 0
+                flx_AddLess.Col = flxALCols.Description
+                Exit Sub
+            End If
+        End If
         CalculateNETAmount(True)
         MoveToNextCell(flx_AddLess, e.Row, e.Col)
         SetGrdSrNos(flx_AddLess)

@@ -80,18 +80,19 @@ INSERT IGNORE INTO `inputdesign_child` (`trnasid`,`mastertransid`,`colorder`,`co
   (26,5,'4','RATE','RATE','double','2','1','0','0','','','1','80',90,'0',''),
   (27,5,'5','AMOUNT','AMOUNT','double','2','0','0','1','QTY;*;RATE','','1','100',110,'0','');
 
--- Menus. shortentry is the entry type of the menu master ('0' default pad); designwise, taka_wise,
+-- Menus. trans_type INWARD/OUTWARD is the way the bills of a menu move the stock (read by the stock
+-- reports). shortentry is the entry type of the menu master ('0' default pad); designwise, taka_wise,
 -- mtype, ewaygen and catlgorder '0' select the plain window of each dispatcher.
 INSERT IGNORE INTO `menumaster` (`trnasid`,`menudesc`,`menutype`,`menu_for`,`parantmenu`,`trans_type`,`actrnasid`,`ref_account`,`templateid`,`shortentry`,`designwise`,`taka_wise`,`mtype`,`ewaygen`,`catlgorder`,`out_after_purch`,`chkacp`,`showasmenu`,`companyid`,`tultip`,`stktypes`) VALUES
-  (1,'PURCHASE',101,'T','Purchases','',2,0,1,'0','0','0','0','0','0','0','0','1',0,'','0'),
-  (2,'SALES',201,'T','Sales','',3,0,2,'0','0','0','0','0','0','0','0','1',0,'','0'),
+  (1,'PURCHASE',101,'T','Purchases','INWARD',2,0,1,'0','0','0','0','0','0','0','0','1',0,'','0'),
+  (2,'SALES',201,'T','Sales','OUTWARD',3,0,2,'0','0','0','0','0','0','0','0','1',0,'','0'),
   (3,'CASH PAYMENT',301,'T','Payments','',1,0,0,'0','0','0','0','0','0','0','0','1',0,'','0'),
   (4,'BANK PAYMENT',302,'T','Payments','',4,0,0,'0','0','0','0','0','0','0','0','1',0,'','0'),
   (5,'CASH RECEIPT',401,'T','Receipts','',1,0,0,'0','0','0','0','0','0','0','0','1',0,'','0'),
   (6,'BANK RECEIPT',402,'T','Receipts','',4,0,0,'0','0','0','0','0','0','0','0','1',0,'','0'),
   (7,'JOURNAL',501,'T','Journals','',0,0,0,'0','0','0','0','0','0','0','0','1',0,'','0'),
-  (8,'PURCHASE RETURN',601,'T','Purchase Returns','',5,0,1,'0','0','0','0','0','0','0','0','1',0,'','0'),
-  (9,'SALES RETURN',701,'T','Sale Returns','',6,0,2,'0','0','0','0','0','0','0','0','1',0,'','0'),
+  (8,'PURCHASE RETURN',601,'T','Purchase Returns','OUTWARD',5,0,1,'0','0','0','0','0','0','0','0','1',0,'','0'),
+  (9,'SALES RETURN',701,'T','Sale Returns','INWARD',6,0,2,'0','0','0','0','0','0','0','0','1',0,'','0'),
   (10,'DEBIT NOTE',801,'T','Debit Note','',5,0,1,'0','0','0','0','0','0','0','0','1',0,'','0'),
   (11,'CREDIT NOTE',901,'T','Credit Note','',6,0,2,'0','0','0','0','0','0','0','0','1',0,'','0'),
   (12,'PURCHASE ORDER',100001,'T','Purchase Order','',2,0,1,'0','0','0','0','0','0','0','0','1',0,'','0'),
