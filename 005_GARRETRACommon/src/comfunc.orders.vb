@@ -359,7 +359,9 @@ Partial Public Class comfunc
                 cmd.Parameters.AddWithValue("@ia", Math.Round(t("IGST")(0), 2)) : cmd.Parameters.AddWithValue("@ir", t("IGST")(1))
                 cmd.Parameters.AddWithValue("@ca", Math.Round(t("CGST")(0), 2)) : cmd.Parameters.AddWithValue("@cr", t("CGST")(1))
                 cmd.Parameters.AddWithValue("@sa", Math.Round(t("SGST")(0), 2)) : cmd.Parameters.AddWithValue("@sr", t("SGST")(1))
-                cmd.Parameters.AddWithValue("@gc", Math.Round(t("CESS")(0), 2)) : cmd.Parameters.AddWithValue("@tx", Math.Round(t("TAXABLE")(0), 2))
+                ' A bill that charges no GST keeps no taxable value: GSTR-1 lists it among the nil/exempt supplies.
+                Dim taxed As Boolean = t("IGST")(0) + t("CGST")(0) + t("SGST")(0) + t("CESS")(0) <> 0
+                cmd.Parameters.AddWithValue("@gc", Math.Round(t("CESS")(0), 2)) : cmd.Parameters.AddWithValue("@tx", If(taxed, Math.Round(t("TAXABLE")(0), 2), 0))
                 cmd.Parameters.AddWithValue("@rcm", If(pReverseCharge, "1", "0")) : cmd.Parameters.AddWithValue("@id", id)
                 cmd.ExecuteNonQuery()
             End Using

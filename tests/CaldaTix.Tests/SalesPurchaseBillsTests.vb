@@ -94,13 +94,6 @@ Public Class SalesPurchaseBillsTests
         Helper("LoadByTableBat")
         Try
             Using CType(Helper("BoxCloser", shown), Timer)
-                Dim dbgT As New Timer With {.Interval = 100}
-                AddHandler dbgT.Tick, Sub()
-                                          For Each fm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                              If fm.Modal Then IO.File.AppendAllText("/tmp/sales-stack.txt", "=====" & vbLf & Environment.StackTrace & vbLf)
-                                          Next
-                                      End Sub
-                dbgT.Start()
                 Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
                 Masters()
                 main.AddMenuMaster_Transaction_MenuDropDown()
@@ -113,8 +106,7 @@ Public Class SalesPurchaseBillsTests
                 Dim al As C1FlexGrid = Grid(f, "flx_AddLess")
                 AddLessLine(al, 1, "CGST 2.5%")
                 AddLessLine(al, 2, "SGST 2.5%")
-                Dim dbg As String = String.Join(" | ", shown) & " // " & String.Join(";", Enumerable.Range(0, al.Rows.Count).Select(Function(r) String.Join(",", Enumerable.Range(0, al.Cols.Count).Select(Function(c) al.GetDataDisplay(r, c)))))
-                Assert.True(2100.0 = CDbl(Member(f, "NET_AMOUNT")), dbg)
+                Assert.Equal(2100.0, CDbl(Member(f, "NET_AMOUNT")))
                 Dim boxes As Integer = shown.Count
                 CType(Member(f, "btn_Save"), Button).PerformClick()
                 Assert.True(shown.Skip(boxes).All(Function(b) b.StartsWith("Print:") OrElse b.Contains("No printers are installed.") OrElse b.Contains("There is no stock.")), String.Join(" | ", shown))
@@ -132,6 +124,119 @@ Public Class SalesPurchaseBillsTests
                 Dim posted As DataTable = Rows(YearDb, "SELECT actrnasid, sum(dramount)-sum(cramount) AS bal FROM garretra WHERE billid=" & id & " AND menutype=201 GROUP BY actrnasid ORDER BY actrnasid")
                 Assert.Equal({"20 2100.000", "3 -2000.000", "30 -50.000", "31 -50.000"},
                              posted.Rows.Cast(Of DataRow).Select(Function(r) r("actrnasid").ToString & " " & Convert.ToString(r("bal"), CultureInfo.InvariantCulture)).OrderBy(Function(s) s).ToArray)
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>Today's bills are dated 15 December of the company's year (2061-2062).</summary>
+    Private Shared Sub BillHeader(ByVal f As Form, ByVal party As String, ByVal expected As String, ByVal bill As String)
+        CType(Member(f, "txtmsk_Date"), Control).Text = "15/12/2061"
+        CType(Member(f, "txt_Account"), Control).Text = party
+        Assert.Equal(expected, CType(Member(f, "txt_Account"), Control).Text)
+        If bill.Length > 0 Then CType(Member(f, "txt_Bill"), Control).Text = bill
+    End Sub
+
+    ''' <summary>
+    ''' The bills of the issue typed into the pads: purchase BM-101 from BETA (COTTON 50 x 80 + SILK
+    ''' 10 x 200 with IGST 5 %, while btrans already holds lines '1' and '2' as the short purchase
+    ''' numbers them), sale to ALPHA (10 x 100 + 4 x 250 with CGST and SGST) and sale to BETA (20 x 100
+    ''' + 2 x 250). The purchase saves 6300 with its IGST line and postings and its lines under the
+    ''' savers' keys; Item Trial Balance leaves COTTON SAREE at 20 and SILK DUPATTA at 4; GSTR-1 for
+    ''' December lists the B2B invoice and the HSN sheet; e-Invoice PENDING lists the sale to ALPHA.
+    ''' </summary>
+    <Fact>
+    Public Sub PurchaseWithIgstAndTwoSalesLeaveTheStockAndGstReturnsTheyRead()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                Exec(YearDb, "INSERT INTO btrans (trnasid, billtransid) VALUES ('1',900),('2',900);")
+                main.AddMenuMaster_Transaction_MenuDropDown()
+
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                BillHeader(p, "B", "BETA MILLS", "BM-101")
+                Dim entry As C1FlexGrid = Grid(p, "flx_Entry")
+                ItemLine(p, entry, 1, "COTTON SAREE", "50", "80")
+                ItemLine(p, entry, 2, "SILK DUPATTA", "10", "200")
+                AddLessLine(Grid(p, "flx_AddLess"), 1, "IGST 5%")
+                Assert.Equal(6300.0, CDbl(Member(p, "NET_AMOUNT")))
+                CType(Member(p, "btn_Save"), Button).PerformClick()
+                Dim pid As Integer = CInt(Rows(YearDb, "SELECT trnasid FROM billmaster WHERE menutype=101").Rows(0)(0))
+                Dim pbill As DataRow = Rows(YearDb, "SELECT bill, netamount, taxble_amt, igst_amt FROM billmaster WHERE trnasid=" & pid).Rows(0)
+                Assert.Equal({"BM-101", "6300.000", "6000.000", "300.000"}, pbill.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)).ToArray)
+                Assert.Equal({pid.ToString("000000000000") & ".001 50 0", pid.ToString("000000000000") & ".002 10 0"},
+                             Rows(YearDb, "SELECT trnasid, pqty, sqty FROM btrans WHERE billtransid=" & pid & " ORDER BY trnasid").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray)
+                Assert.Equal("IGST 5% 300.000", String.Join(" ", Rows(YearDb, "SELECT description, amount FROM bill_add_less_trans WHERE billtransid=" & pid).Rows(0).ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture))))
+                Assert.Equal({"2 6000.000", "21 -6300.000", "32 300.000"},
+                             Rows(YearDb, "SELECT actrnasid, sum(dramount)-sum(cramount) FROM garretra WHERE billid=" & pid & " AND menutype=101 GROUP BY actrnasid ORDER BY actrnasid").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)))).ToArray)
+                p.Close()
+
+                Dim s As sales.salesfrm = Open(Of sales.salesfrm)(main, main.Sales_Trns, "&Sales")
+                BillHeader(s, "A", "ALPHA FABRICS", "")
+                entry = Grid(s, "flx_Entry")
+                ItemLine(s, entry, 1, "COTTON SAREE", "10", "100")
+                ItemLine(s, entry, 2, "SILK DUPATTA", "4", "250")
+                AddLessLine(Grid(s, "flx_AddLess"), 1, "CGST 2.5%")
+                AddLessLine(Grid(s, "flx_AddLess"), 2, "SGST 2.5%")
+                CType(Member(s, "btn_Save"), Button).PerformClick()
+                BillHeader(s, "B", "BETA MILLS", "")
+                ItemLine(s, entry, 1, "COTTON SAREE", "20", "100")
+                ItemLine(s, entry, 2, "SILK DUPATTA", "2", "250")
+                CType(Member(s, "btn_Save"), Button).PerformClick()
+                Assert.Equal({"2100.000", "2500.000"}, Rows(YearDb, "SELECT netamount FROM billmaster WHERE menutype=201 ORDER BY trnasid").Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0), CultureInfo.InvariantCulture)).ToArray)
+                s.Close()
+                Assert.True(shown.All(Function(b) b.StartsWith("Print:") OrElse b.Contains("No printers are installed.")), String.Join(" | ", shown))
+
+                ' Final Reports > Item Trial Balance for the year.
+                Using t As New GARRETRA.Reports.Products.itmtrbalform(1, "2061-2062", YearDb, 2)
+                    Run(t, "InitializeTable")
+                    Run(t, "InitializeGrd")
+                    CType(Member(t, "txtmak_FromDate"), MaskedTextBox).Text = "01/04/2061"
+                    CType(Member(t, "txtmak_toDate"), MaskedTextBox).Text = "31/03/2062"
+                    CType(Member(t, "cmb_types"), ComboBox).SelectedIndex = 2
+                    Assert.True(CBool(Run(t, "GetBalances")))
+                    Assert.True(CBool(Run(t, "UpdateTotals")))
+                    Run(t, "LoadTrialBal")
+                    Dim g As C1FlexGrid = CType(Member(t, "flxtrbal"), C1FlexGrid)
+                    Dim c As Integer = g.FindRow("COTTON SAREE", 0, 2, False, True, False)
+                    Assert.Equal({50.0, 30.0, 20.0}, {Val(g.GetDataDisplay(c, 4)), Val(g.GetDataDisplay(c, 5)), Val(g.GetDataDisplay(c, 6))})
+                    Assert.Equal(4.0, Val(g.GetDataDisplay(g.FindRow("SILK DUPATTA", 0, 2, False, True, False), 6)))
+                End Using
+
+                ' GST > GSTR-1 for December into the shipped template: the B2B invoice of ALPHA and BETA's, the HSN sheet.
+                Dim book As New C1.C1Excel.C1XLBook
+                book.Load(CType(GetType(GSTTests).GetMethod("ShippedTemplate", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, New Object() {"gstr1_tmplte.xlsx"}), String))
+                Using r As New GARRETRA.GST.xtraGSTR1(YearDb)
+                    r.xShow(Nothing, 1, "2061-2062")
+                    CType(Member(r, "CMB_MONTHS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "12"
+                    For Each sheet As String In {"b2b,sez,de", "hsn(b2b)"}
+                        Assert.True(CBool(Run(r, "GenerateExcelSheets", book, sheet)), sheet)
+                    Next
+                End Using
+                Dim b2b = book.Sheets("b2b,sez,de")
+                Assert.Equal({"24AAAPA1234A1Z5", "5", "2000"}, {CStr(b2b(4, 0).Value), CStr(b2b(4, 10).Value), CStr(b2b(4, 11).Value)})
+                Dim hsn = book.Sheets("hsn(b2b)")
+                Dim hsnRows = Enumerable.Range(4, 4).Where(Function(i) hsn(i, 0).Value IsNot Nothing).Select(Function(i) CStr(hsn(i, 0).Value) & " " & CStr(hsn(i, 3).Value) & " " & CStr(hsn(i, 6).Value)).ToArray
+                Assert.Contains("540752 10 1000", hsnRows)
+                Assert.Contains("500720 4 1000", hsnRows)
+
+                ' GST > e-Invoice online, PENDING: the new sales bills of the registered parties, no IRN yet.
+                Using ei As New GARRETRA.GST.XtraE_Invoice_Online(YearDb)
+                    ei.xShow(Nothing, 1, "2061-2062", 2)
+                    CType(Member(ei, "CMB_MENUS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "201"
+                    CType(Member(ei, "TXT_DT_FROM"), Control).Text = "01/12/2061"
+                    CType(Member(ei, "TXT_DT_TO"), Control).Text = "31/12/2061"
+                    CType(Member(ei, "CMB_FILTER"), DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex = 0
+                    Assert.True(CBool(Run(ei, "LoadBills")))
+                    Assert.Equal(3, CType(Member(ei, "FLX"), C1FlexGrid).Rows.Count)
+                End Using
             End Using
         Finally
             Helper("CloseCompany", oldFetch, oldConn, oldCulture)
