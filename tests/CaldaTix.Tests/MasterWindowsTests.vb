@@ -79,7 +79,7 @@ Public Class MasterWindowsTests
                          t.Rows(0)("acgpname") = "Debtors"
                          Assert.False(Save(f))
                          Assert.Equal(New String() {"1|DEBTORS|3|", "2|FIXED ASSETS|3|FA"}, Values("select trnasid,acgpname,acgptype,accd from acgroupmaster order by trnasid"))
-                         Assert.Equal("02", Values("select `schedule` from acgroupmaster where trnasid=2")(0))
+                         Assert.Equal("2", Values("select `schedule` from acgroupmaster where trnasid=2")(0))
                          Assert.Equal(New String() {"DEBTORS"}, Values("select acgpname from accountmaster"))
                          Assert.False(CBool(H.Run(f, "DeleteRow", t.Rows(0))))
                          Assert.True(CBool(H.Run(f, "DeleteRow", t.Rows(1))))
@@ -98,7 +98,7 @@ Public Class MasterWindowsTests
                          Assert.True(CBool(H.Run(f, "MoveRow", 2, -1)))
                          Assert.False(CBool(H.Run(f, "MoveRow", 0, -1)))
                          Assert.True(Save(f))
-                         Assert.Equal(New String() {"SUNDRY DEBTORS|01", "SALES|02", "CAPITAL|03"}, Values("select acgpname,`schedule` from acgroupmaster order by `schedule`"))
+                         Assert.Equal(New String() {"SUNDRY DEBTORS|1", "SALES|2", "CAPITAL|3"}, Values("select acgpname,`schedule` from acgroupmaster order by `schedule`"))
                      End Using
                  End Sub)
     End Sub
