@@ -143,7 +143,8 @@ Public Class SalesPurchaseBillsTests
     ''' 10 x 200 with IGST 5 %, while btrans already holds lines '1' and '2' as the short purchase
     ''' numbers them), sale to ALPHA (10 x 100 + 4 x 250 with CGST and SGST) and sale to BETA (20 x 100
     ''' + 2 x 250). The purchase saves 6300 with its IGST line and postings and its lines under the
-    ''' savers' keys; Item Trial Balance leaves COTTON SAREE at 20 and SILK DUPATTA at 4; GSTR-1 for
+    ''' savers' keys; Item Trial Balance leaves COTTON SAREE at 20 and SILK DUPATTA at 4; the stock
+    ''' report from accounts values the month's inward at 6000 and outward at 4500; GSTR-1 for
     ''' December lists the B2B invoice and the HSN sheet; e-Invoice PENDING lists the sale to ALPHA.
     ''' </summary>
     <Fact>
@@ -209,6 +210,23 @@ Public Class SalesPurchaseBillsTests
                     Assert.Equal({50.0, 30.0, 20.0}, {Val(g.GetDataDisplay(c, 4)), Val(g.GetDataDisplay(c, 5)), Val(g.GetDataDisplay(c, 6))})
                     Assert.Equal(4.0, Val(g.GetDataDisplay(g.FindRow("SILK DUPATTA", 0, 2, False, True, False), 6)))
                 End Using
+
+                ' Final Reports > Stock Report from Accounts (DOS): finish stock of PURCHASE A/C and SALES A/C
+                ' (as their selection list leaves it), in pieces, date-wise for December.
+                CType(Member(main, "StockFromAccountsToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+                Dim sr As ReportDesignerIxvezo.frmStockReport = main.MdiChildren.OfType(Of ReportDesignerIxvezo.frmStockReport).Single()
+                SetField(sr, "strings", "(2,3)")
+                CType(Member(sr, "rbFinishStock"), RadioButton).Checked = True
+                CType(Member(sr, "rbPcs"), RadioButton).Checked = True
+                CType(Member(sr, "rbDatewise"), RadioButton).Checked = True
+                CType(Member(sr, "txtFrom"), Control).Text = "01-12-2061"
+                CType(Member(sr, "txtTo"), Control).Text = "31-12-2061"
+                CType(Member(sr, "Button1"), Button).PerformClick()
+                Dim rep As ReportDesignerIxvezo.SlReport = main.MdiChildren.OfType(Of ReportDesignerIxvezo.SlReport).Single()
+                Dim day As Xceed.Grid.DataRow = CType(Member(rep, "oGrid"), Xceed.Grid.GridControl).DataRows(0)
+                Assert.Equal({60D, 6000D, 36D, 4500D}, {CDec(day.Cells("INWARD").Value), CDec(day.Cells("INWARDAMT").Value), CDec(day.Cells("OUTWARD").Value), CDec(day.Cells("OUTWARDAMT").Value)})
+                rep.Close()
+                sr.Close()
 
                 ' GST > GSTR-1 for December into the shipped template: the B2B invoice of ALPHA and BETA's, the HSN sheet.
                 Dim book As New C1.C1Excel.C1XLBook
