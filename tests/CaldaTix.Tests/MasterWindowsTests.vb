@@ -74,8 +74,8 @@ Public Class MasterWindowsTests
                      Using f As New acgroups.acgroupsfrm
                          f.ShowMeNow(Nothing, Db, 1, "T")
                          Dim t As DataTable = Rows(f)
-                         t.Rows.Add(DBNull.Value, "fixed assets", 3, "fa", "", "1", "0")
-                         t.Rows.Add(DBNull.Value, "wrong head", 4, "", "", "1", "0")
+                         t.Rows.Add(DBNull.Value, "fixed assets", 3, "fa", DBNull.Value, "1", "0")
+                         t.Rows.Add(DBNull.Value, "wrong head", 4, "", DBNull.Value, "1", "0")
                          t.Rows(0)("acgpname") = "Debtors"
                          Assert.False(Save(f))
                          Assert.Equal(New String() {"1|DEBTORS|3|", "2|FIXED ASSETS|3|FA"}, Values("select trnasid,acgpname,acgptype,accd from acgroupmaster order by trnasid"))

@@ -139,7 +139,7 @@ Public Class SaleReturnTests
             Try
                 ' A return of two lines (600 and 400) with 9% CGST/SGST charged on the bill as add/less rows.
                 Exec(conn, "INSERT INTO billmaster (trnasid,menutype,actrnasid,netamount) VALUES (10,701,7,1180);")
-                Exec(conn, "INSERT INTO btrans (trnasid,billid,hsncode,amount) VALUES (1,10,'5208',600),(2,10,'5208',400);")
+                Exec(conn, "INSERT INTO btrans (trnasid,billtransid,hsncode,amount) VALUES (1,10,'5208',600),(2,10,'5208',400);")
                 Exec(conn, "INSERT INTO bill_add_less_trans (trnasid,billtransid,behavior,rateamount,amount) VALUES (1,10,'CGST',9,90),(2,10,'SGST',9,90),(3,10,'ADD',0,10);")
                 Dim cf As New GARRETRA.Common.comfunc(1, "2024-2025", conn)
                 cf.UpdateTaxValuesInBillMaster(10, conn, True)
