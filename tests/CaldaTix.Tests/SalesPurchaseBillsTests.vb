@@ -1,0 +1,264 @@
+Imports System.Globalization
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports C1.Win.C1FlexGrid
+Imports MySql.Data.MySqlClient
+Imports RaldaDor.Services
+Imports Xunit
+
+''' <summary>
+''' Sales and purchase bills typed into the default pads (050 sales.salesfrm, 092 purchasefrm) of a
+''' company opened in the main window (DefaultRowsTests' year database from table.bat): a sale to a
+''' party of the company's state with CGST and SGST add/less rows, a purchase from another state
+''' with IGST, saved by the pads' Save buttons; then what the stock, GST and e-invoice code reads
+''' from them. MariaDB 127.0.0.1:3310 (db.sh) and the mysql client are needed.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class SalesPurchaseBillsTests
+
+    Private Const YearDb As String = "garretra_defrows_20612062"
+
+    Private Shared Function Helper(ByVal name As String, ParamArray args As Object()) As Object
+        Return GetType(DefaultRowsTests).GetMethod(name, BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, args)
+    End Function
+
+    ''' <summary>
+    ''' The company in Gujarat; ALPHA FABRICS of Gujarat, BETA MILLS of Maharashtra; the tax accounts,
+    ''' (the states ship with table.sql) the add/less entries CGST 2.5%, SGST 2.5% and IGST 5% as the add/less master saves them; two
+    ''' items with their HSN codes.
+    ''' </summary>
+    Private Shared Sub Masters()
+        Exec(YearDb, "UPDATE companymaster SET costate='GUJARAT', coexciseno='24AAACC1206D1ZM';" &
+             "INSERT INTO accountmaster (trnasid, acname, accode, acgpname, acgptype, actype, actypegrpid, companyid, acstate, acexiseno) VALUES " &
+             "(20,'ALPHA FABRICS','AF1','SUNDRY DEBTORS','BALANCE SHEET',3,9,1,'GUJARAT','24AAAPA1234A1Z5')," &
+             "(21,'BETA MILLS','BM1','SUNDRY CREDITORS','BALANCE SHEET',3,10,1,'MAHARASHTRA','27AAACB1111K1Z2')," &
+             "(30,'OUTPUT CGST','CG1','DUTIES & TAXES','BALANCE SHEET',3,11,1,'',''),(31,'OUTPUT SGST','SG1','DUTIES & TAXES','BALANCE SHEET',3,11,1,'','')," &
+             "(32,'INPUT IGST','IG1','DUTIES & TAXES','BALANCE SHEET',3,11,1,'','');" &
+             "INSERT INTO addless_master (trnasid, aldescptn, rateamount, aloutput, albehavior, actrnasid, alremark, alacposting, alcalwithbillamt, alformula, alsourceval, showorder) VALUES " &
+             "(1,'CGST 2.5%',2.5,'PERCENTAGE','CGST',30,'','1','1','onamount;*;rateamount;/;100','ON AMOUNT','1')," &
+             "(2,'SGST 2.5%',2.5,'PERCENTAGE','SGST',31,'','1','1','onamount;*;rateamount;/;100','ON AMOUNT','2')," &
+             "(3,'IGST 5%',5,'PERCENTAGE','IGST',32,'','1','1','onamount;*;rateamount;/;100','ON AMOUNT','3');" &
+             "INSERT INTO itemmaster (trnasid, itemname, itcode, hsncode, companyid, stock) VALUES (40,'COTTON SAREE','CS01','540752',1,1),(41,'SILK DUPATTA','SD01','500720',1,1);")
+    End Sub
+
+    ''' <summary>A value typed into a cell of a pad's grid: stored, then the grid's AfterEdit as when its editor closes.</summary>
+    Private Shared Sub Type(ByVal grid As C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal text As String)
+        grid.Select(row, col)
+        grid(row, col) = text
+        Run(grid, "OnAfterEdit", New RowColEventArgs(row, col))
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>An item picked in the item column (its lister, Enter), then its pieces, quantity and rate.</summary>
+    Private Shared Sub ItemLine(ByVal f As Form, ByVal grid As C1FlexGrid, ByVal row As Integer, ByVal item As String, ByVal qty As String, ByVal rate As String)
+        If grid.Rows.Count <= row Then grid.Rows.Count = row + 1
+        grid.Select(row, grid.Cols("DESC1").Index)
+        Assert.True(grid.StartEditing(row, grid.Cols("DESC1").Index))
+        grid.Editor.Text = item
+        Run(f, "txt_GrdEditor_KeyDown", grid.Editor, New KeyEventArgs(Keys.Enter))
+        grid.FinishEditing()
+        Assert.Equal(item, grid.GetDataDisplay(row, "DESC1"))
+        Type(grid, row, grid.Cols("PCS").Index, qty)
+        Type(grid, row, grid.Cols("QTY").Index, qty)
+        Type(grid, row, grid.Cols("RATE").Index, rate)
+    End Sub
+
+    ''' <summary>An add/less entry typed into the description column of a row of the pad's add/less grid.</summary>
+    Private Shared Sub AddLessLine(ByVal grid As C1FlexGrid, ByVal row As Integer, ByVal description As String)
+        If grid.Rows.Count <= row Then grid.Rows.Count = row + 1
+        Type(grid, row, grid.Cols("Description").Index, description)
+    End Sub
+
+    Private Shared Function Open(Of T As Form)(ByVal main As MDI_frm_Main, ByVal menu As ToolStripMenuItem, ByVal caption As String) As T
+        Dim before As List(Of T) = main.MdiChildren.OfType(Of T).ToList()
+        menu.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = caption).PerformClick()
+        Return main.MdiChildren.OfType(Of T).Single(Function(x) Not before.Contains(x))
+    End Function
+
+    Private Shared Function Grid(ByVal f As Form, ByVal name As String) As C1FlexGrid
+        Return CType(Member(f, name), C1FlexGrid)
+    End Function
+
+    ''' <summary>
+    ''' The sale to ALPHA (COTTON SAREE 10 x 100 + SILK DUPATTA 4 x 250, CGST and SGST 2.5 %) saved by
+    ''' the sales pad: net 2100 with its two GST add/less lines and their postings; the lines carry the
+    ''' sold quantities (sqty/spcs), their HSN codes and taxable values, and the bill its taxable value
+    ''' and GST, as the GST returns read them; no box but the print dialog's.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleWithCgstAndSgstSavesItsGstLinesSoldQuantitiesAndTaxableValues()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim f As sales.salesfrm = Open(Of sales.salesfrm)(main, main.Sales_Trns, "&Sales")
+                CType(Member(f, "txt_Account"), Control).Text = "A"
+                Assert.Equal("ALPHA FABRICS", CType(Member(f, "txt_Account"), Control).Text)
+                Dim entry As C1FlexGrid = Grid(f, "flx_Entry")
+                ItemLine(f, entry, 1, "COTTON SAREE", "10", "100")
+                ItemLine(f, entry, 2, "SILK DUPATTA", "4", "250")
+                Dim al As C1FlexGrid = Grid(f, "flx_AddLess")
+                AddLessLine(al, 1, "CGST 2.5%")
+                AddLessLine(al, 2, "SGST 2.5%")
+                Assert.Equal(2100.0, CDbl(Member(f, "NET_AMOUNT")))
+                Dim boxes As Integer = shown.Count
+                CType(Member(f, "btn_Save"), Button).PerformClick()
+                Assert.True(shown.Skip(boxes).All(Function(b) b.StartsWith("Print:") OrElse b.Contains("No printers are installed.") OrElse b.Contains("There is no stock.")), String.Join(" | ", shown))
+
+                Dim bill As DataRow = Rows(YearDb, "SELECT trnasid, netamount, taxble_amt, cgst_amt, sgst_amt, irn FROM billmaster WHERE menutype=201").Rows(0)
+                Dim id As Integer = CInt(bill("trnasid"))
+                Assert.Equal({2100D, 2000D, 50D, 50D}, {CDec(bill("netamount")), CDec(bill("taxble_amt")), CDec(bill("cgst_amt")), CDec(bill("sgst_amt"))})
+                Assert.Equal("", bill("irn").ToString)
+                Dim lines As DataTable = Rows(YearDb, "SELECT itemcode, sqty, spcs, pqty, ppcs, hsncode, acc_value FROM btrans WHERE billtransid=" & id & " ORDER BY trnasid")
+                Assert.Equal({"40 10 10 0 0 540752 1000", "41 4 4 0 0 500720 1000"},
+                             lines.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)))).ToArray)
+                Dim gst As DataTable = Rows(YearDb, "SELECT description, amount, sourcevalue FROM bill_add_less_trans WHERE billtransid=" & id & " ORDER BY srno")
+                Assert.Equal({"CGST 2.5% 50.000 ON AMOUNT", "SGST 2.5% 50.000 ON AMOUNT"},
+                             gst.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)))).ToArray)
+                Dim posted As DataTable = Rows(YearDb, "SELECT actrnasid, sum(dramount)-sum(cramount) AS bal FROM garretra WHERE billid=" & id & " AND menutype=201 GROUP BY actrnasid ORDER BY actrnasid")
+                Assert.Equal({"20 2100.000", "3 -2000.000", "30 -50.000", "31 -50.000"},
+                             posted.Rows.Cast(Of DataRow).Select(Function(r) r("actrnasid").ToString & " " & Convert.ToString(r("bal"), CultureInfo.InvariantCulture)).OrderBy(Function(s) s).ToArray)
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>Today's bills are dated 15 December of the company's year (2061-2062).</summary>
+    Private Shared Sub BillHeader(ByVal f As Form, ByVal party As String, ByVal expected As String, ByVal bill As String)
+        CType(Member(f, "txtmsk_Date"), Control).Text = "15/12/2061"
+        CType(Member(f, "txt_Account"), Control).Text = party
+        Assert.Equal(expected, CType(Member(f, "txt_Account"), Control).Text)
+        If bill.Length > 0 Then CType(Member(f, "txt_Bill"), Control).Text = bill
+    End Sub
+
+    ''' <summary>
+    ''' The bills of the issue typed into the pads: purchase BM-101 from BETA (COTTON 50 x 80 + SILK
+    ''' 10 x 200 with IGST 5 %, while btrans already holds lines '1' and '2' as the short purchase
+    ''' numbers them), sale to ALPHA (10 x 100 + 4 x 250 with CGST and SGST) and sale to BETA (20 x 100
+    ''' + 2 x 250). The purchase saves 6300 with its IGST line and postings and its lines under the
+    ''' savers' keys; Item Trial Balance leaves COTTON SAREE at 20 and SILK DUPATTA at 4; the stock
+    ''' report from accounts values the month's inward at 6000 and outward at 4500; GSTR-1 for
+    ''' December lists the B2B invoice and the HSN sheet; e-Invoice PENDING lists the sale to ALPHA.
+    ''' </summary>
+    <Fact>
+    Public Sub PurchaseWithIgstAndTwoSalesLeaveTheStockAndGstReturnsTheyRead()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                Exec(YearDb, "INSERT INTO btrans (trnasid, billtransid) VALUES ('1',900),('2',900);")
+                main.AddMenuMaster_Transaction_MenuDropDown()
+
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                BillHeader(p, "B", "BETA MILLS", "BM-101")
+                Dim entry As C1FlexGrid = Grid(p, "flx_Entry")
+                ItemLine(p, entry, 1, "COTTON SAREE", "50", "80")
+                ItemLine(p, entry, 2, "SILK DUPATTA", "10", "200")
+                AddLessLine(Grid(p, "flx_AddLess"), 1, "IGST 5%")
+                Assert.Equal(6300.0, CDbl(Member(p, "NET_AMOUNT")))
+                CType(Member(p, "btn_Save"), Button).PerformClick()
+                Dim pid As Integer = CInt(Rows(YearDb, "SELECT trnasid FROM billmaster WHERE menutype=101").Rows(0)(0))
+                Dim pbill As DataRow = Rows(YearDb, "SELECT bill, netamount, taxble_amt, igst_amt FROM billmaster WHERE trnasid=" & pid).Rows(0)
+                Assert.Equal({"BM-101", "6300.000", "6000.000", "300.000"}, pbill.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)).ToArray)
+                Assert.Equal({pid.ToString("000000000000") & ".001 50 0", pid.ToString("000000000000") & ".002 10 0"},
+                             Rows(YearDb, "SELECT trnasid, pqty, sqty FROM btrans WHERE billtransid=" & pid & " ORDER BY trnasid").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray)
+                Assert.Equal("IGST 5% 300.000", String.Join(" ", Rows(YearDb, "SELECT description, amount FROM bill_add_less_trans WHERE billtransid=" & pid).Rows(0).ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture))))
+                Assert.Equal({"2 6000.000", "21 -6300.000", "32 300.000"},
+                             Rows(YearDb, "SELECT actrnasid, sum(dramount)-sum(cramount) FROM garretra WHERE billid=" & pid & " AND menutype=101 GROUP BY actrnasid ORDER BY actrnasid").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)))).ToArray)
+                p.Close()
+
+                Dim s As sales.salesfrm = Open(Of sales.salesfrm)(main, main.Sales_Trns, "&Sales")
+                BillHeader(s, "A", "ALPHA FABRICS", "")
+                entry = Grid(s, "flx_Entry")
+                ItemLine(s, entry, 1, "COTTON SAREE", "10", "100")
+                ItemLine(s, entry, 2, "SILK DUPATTA", "4", "250")
+                AddLessLine(Grid(s, "flx_AddLess"), 1, "CGST 2.5%")
+                AddLessLine(Grid(s, "flx_AddLess"), 2, "SGST 2.5%")
+                CType(Member(s, "btn_Save"), Button).PerformClick()
+                BillHeader(s, "B", "BETA MILLS", "")
+                ItemLine(s, entry, 1, "COTTON SAREE", "20", "100")
+                ItemLine(s, entry, 2, "SILK DUPATTA", "2", "250")
+                CType(Member(s, "btn_Save"), Button).PerformClick()
+                Assert.Equal({"2100.000", "2500.000"}, Rows(YearDb, "SELECT netamount FROM billmaster WHERE menutype=201 ORDER BY trnasid").Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0), CultureInfo.InvariantCulture)).ToArray)
+                s.Close()
+                Assert.True(shown.All(Function(b) b.StartsWith("Print:") OrElse b.Contains("No printers are installed.")), String.Join(" | ", shown))
+
+                ' Final Reports > Item Trial Balance for the year.
+                Using t As New GARRETRA.Reports.Products.itmtrbalform(1, "2061-2062", YearDb, 2)
+                    Run(t, "InitializeTable")
+                    Run(t, "InitializeGrd")
+                    CType(Member(t, "txtmak_FromDate"), MaskedTextBox).Text = "01/04/2061"
+                    CType(Member(t, "txtmak_toDate"), MaskedTextBox).Text = "31/03/2062"
+                    CType(Member(t, "cmb_types"), ComboBox).SelectedIndex = 2
+                    Assert.True(CBool(Run(t, "GetBalances")))
+                    Assert.True(CBool(Run(t, "UpdateTotals")))
+                    Run(t, "LoadTrialBal")
+                    Dim g As C1FlexGrid = CType(Member(t, "flxtrbal"), C1FlexGrid)
+                    Dim c As Integer = g.FindRow("COTTON SAREE", 0, 2, False, True, False)
+                    Assert.Equal({50.0, 30.0, 20.0}, {Val(g.GetDataDisplay(c, 4)), Val(g.GetDataDisplay(c, 5)), Val(g.GetDataDisplay(c, 6))})
+                    Assert.Equal(4.0, Val(g.GetDataDisplay(g.FindRow("SILK DUPATTA", 0, 2, False, True, False), 6)))
+                End Using
+
+                ' Final Reports > Stock Report from Accounts (DOS): finish stock of PURCHASE A/C and SALES A/C
+                ' (as their selection list leaves it), in pieces, date-wise for December.
+                CType(Member(main, "StockFromAccountsToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+                Dim sr As ReportDesignerIxvezo.frmStockReport = main.MdiChildren.OfType(Of ReportDesignerIxvezo.frmStockReport).Single()
+                SetField(sr, "strings", "(2,3)")
+                CType(Member(sr, "rbFinishStock"), RadioButton).Checked = True
+                CType(Member(sr, "rbPcs"), RadioButton).Checked = True
+                CType(Member(sr, "rbDatewise"), RadioButton).Checked = True
+                CType(Member(sr, "txtFrom"), Control).Text = "01-12-2061"
+                CType(Member(sr, "txtTo"), Control).Text = "31-12-2061"
+                CType(Member(sr, "Button1"), Button).PerformClick()
+                Dim rep As ReportDesignerIxvezo.SlReport = main.MdiChildren.OfType(Of ReportDesignerIxvezo.SlReport).Single()
+                Dim day As Xceed.Grid.DataRow = CType(Member(rep, "oGrid"), Xceed.Grid.GridControl).DataRows(0)
+                Assert.Equal({60D, 6000D, 36D, 4500D}, {CDec(day.Cells("INWARD").Value), CDec(day.Cells("INWARDAMT").Value), CDec(day.Cells("OUTWARD").Value), CDec(day.Cells("OUTWARDAMT").Value)})
+                rep.Close()
+                sr.Close()
+
+                ' GST > GSTR-1 for December into the shipped template: the B2B invoice of ALPHA and BETA's, the HSN sheet.
+                Dim book As New C1.C1Excel.C1XLBook
+                book.Load(CType(GetType(GSTTests).GetMethod("ShippedTemplate", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, New Object() {"gstr1_tmplte.xlsx"}), String))
+                Using r As New GARRETRA.GST.xtraGSTR1(YearDb)
+                    r.xShow(Nothing, 1, "2061-2062")
+                    CType(Member(r, "CMB_MONTHS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "12"
+                    For Each sheet As String In {"b2b,sez,de", "hsn(b2b)"}
+                        Assert.True(CBool(Run(r, "GenerateExcelSheets", book, sheet)), sheet)
+                    Next
+                End Using
+                Dim b2b = book.Sheets("b2b,sez,de")
+                Assert.Equal({"24AAAPA1234A1Z5", "5", "2000"}, {CStr(b2b(4, 0).Value), CStr(b2b(4, 10).Value), CStr(b2b(4, 11).Value)})
+                Dim hsn = book.Sheets("hsn(b2b)")
+                Dim hsnRows = Enumerable.Range(4, 4).Where(Function(i) hsn(i, 0).Value IsNot Nothing).Select(Function(i) CStr(hsn(i, 0).Value) & " " & CStr(hsn(i, 3).Value) & " " & CStr(hsn(i, 6).Value)).ToArray
+                Assert.Contains("540752 10 1000", hsnRows)
+                Assert.Contains("500720 4 1000", hsnRows)
+
+                ' GST > e-Invoice online, PENDING: the new sales bills of the registered parties, no IRN yet.
+                Using ei As New GARRETRA.GST.XtraE_Invoice_Online(YearDb)
+                    ei.xShow(Nothing, 1, "2061-2062", 2)
+                    CType(Member(ei, "CMB_MENUS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "201"
+                    CType(Member(ei, "TXT_DT_FROM"), Control).Text = "01/12/2061"
+                    CType(Member(ei, "TXT_DT_TO"), Control).Text = "31/12/2061"
+                    CType(Member(ei, "CMB_FILTER"), DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex = 0
+                    Assert.True(CBool(Run(ei, "LoadBills")))
+                    Assert.Equal(3, CType(Member(ei, "FLX"), C1FlexGrid).Rows.Count)
+                End Using
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+End Class
