@@ -30,3 +30,11 @@ if [ -z "$($MYSQL -N -e "show databases like 'schemasas'")" ]; then
   $MYSQL schemasas < 105_CaldaTix/src/Database/table.sql
   $MYSQL schemasas < 105_CaldaTix/src/Database/tabledata.sql
 fi
+# The company dialog offers the years of the year databases (garretraYYYYYYYY); when there is
+# none, the current financial year's (it starts on 1 April) is made from the same two files.
+if [ -z "$($MYSQL -N -e "show databases where \`Database\` regexp '^garretra[0-9]{8}$'")" ]; then
+  y=$(date +%Y); [ "$(date +%-m)" -lt 4 ] && y=$((y-1))
+  $MYSQL -e "create database \`garretra$y$((y+1))\`"
+  $MYSQL "garretra$y$((y+1))" < 105_CaldaTix/src/Database/table.sql
+  $MYSQL "garretra$y$((y+1))" < 105_CaldaTix/src/Database/tabledata.sql
+fi

@@ -79,7 +79,7 @@ Public Class updatemstform
     End Sub
 
     Private Sub btn_close_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_close.Click
-        Me.CloseMe()
+        Me.Close()
     End Sub
 
     Private Sub WriteState()
@@ -178,7 +178,7 @@ Public Class updatemstform
                         Windows.Forms.Application.DoEvents()
                     Next
                     MessageBox.Show("Account Master has been updated.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Me.CloseMe()
+                    Me.Close()
                 Else
                     MessageBox.Show("There is nothing to update.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If

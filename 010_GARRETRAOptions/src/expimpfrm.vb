@@ -214,9 +214,9 @@ Public Class expimpfrm
             If (System.IO.Directory.Exists(Filename) = False) Then
                 System.IO.Directory.CreateDirectory(Filename)
             End If
-            ' txt_exp_path ends with "\" when set by the browse button, so the two strings can
-            ' simply be joined. FileMode.Create replaces an existing file of the same name.
-            fileStream = New System.IO.FileStream(Filename + EXPORT_FILE, System.IO.FileMode.Create, IO.FileAccess.Write)
+            ' The file goes inside the folder, whether or not txt_exp_path ends with "\" (the
+            ' browse button adds one). FileMode.Create replaces an existing file of the same name.
+            fileStream = New System.IO.FileStream(System.IO.Path.Combine(Filename, EXPORT_FILE), System.IO.FileMode.Create, IO.FileAccess.Write)
             ' UTF - 8 file type:
 
             WriteLine(fileStream, "[SASOPT]")

@@ -118,7 +118,7 @@ Public Class frmMenuImport
                                 ' The column list comes from the staging table, which LoadData
                                 ' made as a copy of the live table. Because of that, every staged
                                 ' column has a live column of the same name.
-                                queryString = " SELECT `COLUMN_NAME` FROM `INFORMATION_SCHEMA`.`COLUMNS` WHERE  `TABLE_NAME`='temp_inputdesign_master' "
+                                queryString = " SELECT `COLUMN_NAME` FROM `INFORMATION_SCHEMA`.`COLUMNS` WHERE  `TABLE_NAME`='temp_inputdesign_master' AND `TABLE_SCHEMA`=DATABASE() "
 
                                 dt.Clear()
                                 Using idaTemp = New MySqlDataAdapter(queryString, mysqlConn)
@@ -153,7 +153,7 @@ Public Class frmMenuImport
                                 queryString += "where trnasid in ('" & MySqlHelper.EscapeString(dgvImport("Trnasid", i).Value.ToString) & "')"
                                 Services.ExecuteQuery(queryString, True, Nothing)
 
-                                queryString = " SELECT `COLUMN_NAME` FROM `INFORMATION_SCHEMA`.`COLUMNS` WHERE  `TABLE_NAME`='temp_inputdesign_child' "
+                                queryString = " SELECT `COLUMN_NAME` FROM `INFORMATION_SCHEMA`.`COLUMNS` WHERE  `TABLE_NAME`='temp_inputdesign_child' AND `TABLE_SCHEMA`=DATABASE() "
                                 dt.Clear()
                                 Using idaTemp = New MySqlDataAdapter(queryString, mysqlConn)
                                     idaTemp.Fill(dt)
@@ -163,7 +163,8 @@ Public Class frmMenuImport
                                 For ilp As Integer = 0 To dt.Rows.Count - 1
                                     If dt.Rows(ilp).Item(0) = "trnasid" Then
                                         queryString += dt.Rows(ilp).Item(0) & ","
-                                        Pk = Pk & CStr(Services.GetMaxNo("inputdesign_child", "trnasid", "", Nothing)) & ","
+                                        ' Each child row gets the next free id in turn.
+                                        Pk = Pk & CStr(Services.GetMaxNo("inputdesign_child", "trnasid", "", Nothing) - 1) & "+row_number() over (order by trnasid),"
                                     ElseIf dt.Rows(ilp).Item(0) = "MasterTransID" Then
                                         queryString += dt.Rows(ilp).Item(0) & ","
                                         Pk += PKVal
@@ -177,7 +178,7 @@ Public Class frmMenuImport
                                 queryString = queryString.Substring(0, queryString.Length - 1)
                                 Pk = Pk.Substring(0, Pk.Length - 1)
                                 queryString += ") select " & Pk & " from temp_inputdesign_child "
-                                queryString += "where trnasid in ('" & MySqlHelper.EscapeString(dgvImport("Trnasid", i).Value.ToString) & "')"
+                                queryString += "where MasterTransID in ('" & MySqlHelper.EscapeString(dgvImport("Trnasid", i).Value.ToString) & "')"
                                 Services.ExecuteQuery(queryString, True, Nothing)
                             End If
                         Next

@@ -128,12 +128,12 @@ Partial Public Class PrintSamples
         frm.ShowDialog()
     End Sub
     Private Sub PathInitalizing()
-        If Directory.Exists(Class1.AppPath & "\Images") = False Then
-            Directory.CreateDirectory(Class1.AppPath & "\Images")
+        If Directory.Exists(Class1.AppPath & "\images") = False Then
+            Directory.CreateDirectory(Class1.AppPath & "\images")
         End If
         ' Saves the chosen picture as Images\<format name>.JPG under the application folder,
         ' overwriting any earlier logo with that name.
-        File.Copy(txtPath.Text, Class1.AppPath & "\Images\" & cmbName.Text & ".JPG", True)
+        File.Copy(txtPath.Text, Class1.AppPath & "\images\" & cmbName.Text & ".JPG", True)
     End Sub
     Private Sub btnClearImage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClearImage.Click
         ' This only clears the path box; no file is deleted here.

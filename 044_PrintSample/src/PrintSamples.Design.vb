@@ -70,7 +70,7 @@ Partial Public Class PrintSamples
         Try
             Dim cImage As String = txtPath.Text.Trim
             If cImage <> "" Then
-                Dim cCopy As String = Class1.AppPath & "\Images\" & cmbName.Text & ".JPG"
+                Dim cCopy As String = Class1.AppPath & "\images\" & cmbName.Text & ".JPG"
                 If Not String.Equals(Path.GetFullPath(cImage), Path.GetFullPath(cCopy), StringComparison.OrdinalIgnoreCase) Then PathInitalizing()
                 cImage = cCopy
             End If

@@ -10,9 +10,9 @@ Public Class ParamDlg
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         RaiseEvent ReportCancel()
-        ' ReportCancel handlers run before Dispose, so the dialog's controls are still usable
+        ' ReportCancel handlers run before Close, so the dialog's controls are still usable
         ' inside them.
-        Me.Dispose()
+        Me.Close()
     End Sub
     Public Sub New()
 

@@ -9,7 +9,7 @@ Partial Public Class xtraDDR
 
     Private Function SetCtrls() As Boolean
         Dim bRet As Boolean = False
-        Dim sDirectoryPath As String = My.Application.Info.DirectoryPath & "\reports\DDRREPO"
+        Dim sDirectoryPath As String = My.Application.Info.DirectoryPath & "\Reports\DDRREPO"
         ' Only the text before the first ';' of the stored print format is used as the layout
         ' name.
         Dim sDefaultLayout As String = _COMNFNC.GetDefaultPrintFormat(_MNUTYPE, Val(CMB_COMPANY.Tag), _CONN, "", -1, True).Split(";")(0)

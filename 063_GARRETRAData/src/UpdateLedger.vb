@@ -148,7 +148,7 @@ Public Class UpdateLedger
             ' from each checked combo is placed inside IN (...), so it must be a comma-separated
             ' list of ids. lpad sorts bill numbers numerically within a company, e.g. "9" becomes
             ' "000000000000009" and sorts before "10".
-            _SQL = "select billmaster.trnasid as id,billmaster.bill as bno,billmaster.netamount as bamt,sum(garretra.dramount) as ac_dr,sum(garretra.cramount) as ac_cr,sum(garretra.dramount)-sum(garretra.cramount) as ac_amt,ifnull(inputdesign_master.singlepost,'0') as sngl_post,companymaster.coname from billmaster left join garretra on (garretra.billid=billmaster.trnasid and garretra.menutype=billmaster.menutype and garretra.companyid=billmaster.coid) left join menumaster on (menumaster.menutype=billmaster.menutype) left join inputdesign_master on (inputdesign_master.trnasid=menumaster.templateid) left join companymaster on (companymaster.trnasid=billmaster.coid) where billmaster.menutype in (" & CMB_MENUS.EditValue & ") and billmaster.coid in (" & CMB_COMPANY.EditValue & ") " & "group by billmaster.trnasid order by billmaster.coid,lpad(billmaster.bill,15,'0');"
+            _SQL = "select billmaster.trnasid as id,billmaster.bill as bno,billmaster.netamount as bamt,billmaster.voucherno as vno,billmaster.actrnasid as party,billmaster.coid,billmaster.menutype as mnutype,billmaster.billdate,billmaster.paydays,billmaster.brokercode as broker,billmaster.eptid,sum(if(garretra.actrnasid=billmaster.actrnasid and garretra.alcode=0,garretra.dramount-garretra.cramount,0)) as party_amt,sum(garretra.dramount) as ac_dr,sum(garretra.cramount) as ac_cr,sum(garretra.dramount)-sum(garretra.cramount) as ac_amt,ifnull(inputdesign_master.singlepost,'0') as sngl_post,companymaster.coname from billmaster left join garretra on (garretra.billid=billmaster.trnasid and garretra.menutype=billmaster.menutype and garretra.companyid=billmaster.coid) left join menumaster on (menumaster.menutype=billmaster.menutype) left join inputdesign_master on (inputdesign_master.trnasid=menumaster.templateid) left join companymaster on (companymaster.trnasid=billmaster.coid) where billmaster.menutype in (" & CMB_MENUS.EditValue & ") and billmaster.coid in (" & CMB_COMPANY.EditValue & ") " & "group by billmaster.trnasid order by billmaster.coid,lpad(billmaster.bill,15,'0');"
             _DATATBLE = _COMMON.GetData(_SQL, _CONN, False)
             If _DATATBLE.Rows.Count > 0 Then
                 LBL_MSG.Text = "Total " & _DATATBLE.Rows.Count.ToString & " entrie(s) found."
@@ -209,8 +209,36 @@ Public Class UpdateLedger
                 ' loop still continues and the progress bar still steps.
                 If _GrossAmount > 0 Then
                     _BILLEXTRACTS = GetAddLess(_billid)
+                    ' The bill's add/less postings are made again, as the entry pads post them on save.
+                    Using _CMD As New MySqlCommand("delete from garretra where (billid=@billid) and (menutype=@menutype) and (companyid=@coid) and (alcode>0);", _CONN)
+                        _CMD.Parameters.AddWithValue("@billid", _billid)
+                        _CMD.Parameters.AddWithValue("@menutype", row("mnutype"))
+                        _CMD.Parameters.AddWithValue("@coid", row("coid"))
+                        _CMD.ExecuteNonQuery()
+                    End Using
+                    Dim _Clearing() As String = _Services.GetGARRETRAClearingData(_billid, CInt(row("coid")), _CONN, CInt(row("mnutype"))).Split(";")
                     For Each brow As DataRow In _BILLEXTRACTS.Rows
-
+                        ' A line ticked "post in account" goes between the party and its add/less
+                        ' account (brokerage to the bill's broker): an add kind on the party's side
+                        ' of the bill (debit on a sale, credit on a purchase), any other on the
+                        ' other side; with single posting a line calculated with the bill is one row.
+                        If Val(brow("altransid")) > 0 And Val(brow("postinaccount")) = 1 Then
+                            Dim _ACCOUNT As Integer = CInt(Val(brow("actransid")))
+                            Dim _PARTYDEBIT As Boolean = Val(row("party_amt")) >= 0
+                            Select Case brow("behavior").ToString.ToUpper
+                                Case "ADD", "VAT", "EXCISE", "CST", "EXCESS", "HEDUC", "EDUC", "STAX", "INTEREST", "IGST", "SGST", "CGST", "GCESS", "TCS"
+                                Case "BROK"
+                                    _ACCOUNT = CInt(Val(row("broker")))
+                                    _PARTYDEBIT = Not _PARTYDEBIT
+                                Case Else
+                                    _PARTYDEBIT = Not _PARTYDEBIT
+                            End Select
+                            Dim _ONEROW As Boolean = _SinglePost And ("" & brow("calwithbill")) <> "0"
+                            If _ACCOUNT > 0 Then
+                                _Services.SaveGARRETRATransaction(CInt(row("vno")), _billid, row("bno").ToString, CInt(row("party")), _ACCOUNT, CInt(row("coid")), CInt(row("mnutype")), CDate(row("billdate")), Val(brow("amount")), CInt(Val(row("paydays"))), "", New Date(1979, 5, 26), 0, 0, 0, "Add/Less Entry of Bill " & row("bno").ToString, _Clearing(2), _USERID, _Clearing(1), Date.Parse(_Clearing(0)), "0",
+                                                                  CInt(brow("altransid")), Val(brow("rateamount")), Val(brow("onamount")), CInt(Val(row("broker"))), CInt(Val(row("eptid"))), Strings.Right(_CONN.Database, 8).Insert(4, "-"), _PARTYDEBIT, _CONN, 0, _ONEROW, IIf(_ONEROW, 1, 0), False, 0, "", "BILL")
+                            End If
+                        End If
                     Next
                 Else
                     XtraMessageBox.Show("Gross Amount not valid.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)

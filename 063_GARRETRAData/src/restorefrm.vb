@@ -124,7 +124,7 @@ Public Class restorefrm
     End Sub
 
     Private Sub btn_cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_cancel.Click
-        CloseMe()
+        Me.Close()
     End Sub
 
     Private Sub btn_restore_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_restore.Enter, btn_browse.Enter, btn_cancel.Enter
@@ -192,7 +192,7 @@ Public Class restorefrm
                     lbl_msg.Text = "Restore completed."
                     Application.DoEvents()
                     MessageBox.Show("Data have been restored successfully.", My.Application.Info.Title + " - Security Hub", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    CloseMe()
+                    Me.Close()
                 End If
 
                 Cursor = Cursors.Default

@@ -38,7 +38,7 @@ Public Class syncform
     End Sub
 
     Private Sub btn_close_Click(sender As Object, e As EventArgs) Handles btn_close.Click
-        CloseMe()
+        Me.Close()
     End Sub
 
     Public Sub New()
@@ -388,13 +388,13 @@ Public Class syncform
                     MatchNewYear()
                 Else
                     MessageBox.Show("There are no more entries that having mismatches.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    CloseMe()
+                    Me.Close()
                 End If
             Else
-                CloseMe()
+                Me.Close()
             End If
         Else
-            CloseMe()
+            Me.Close()
         End If
     End Sub
 

@@ -85,7 +85,7 @@ Public Class updbillbroker
     End Sub
 
     Private Sub btn_close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_close.Click
-        CloseMe()
+        Me.Close()
     End Sub
 
     Private Sub SetGrd()
@@ -270,12 +270,12 @@ Public Class updbillbroker
                     Application.DoEvents()
                 Next i
                 MessageBox.Show("Broker codes have been updated.", My.Application.Info.Title, MessageBoxButtons.OK)
-                CloseMe()
+                Me.Close()
             End With
 
         Else
             ' Answering No also closes the dialog.
-            CloseMe()
+            Me.Close()
         End If
     End Sub
 

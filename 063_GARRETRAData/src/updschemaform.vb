@@ -157,7 +157,7 @@ Public Class updschemaform
     End Function
 
     Private Sub btn_cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_cancel.Click
-        CloseMe()
+        Me.Close()
     End Sub
 
     Private Function QuoteArg(ByVal value As String) As String
@@ -190,9 +190,9 @@ Public Class updschemaform
                 .WaitForExit()
             End With
 
-            ' True only means cmd.exe started and exited. The command's exit code is never read,
-            ' so a mysqldump or mysql error still returns True.
-            Status = True
+            ' True only when the command line ended with exit code 0, so a failed mysqldump or
+            ' mysql stops the steps that follow it.
+            Status = (ProcDumper.ExitCode = 0)
         Catch e As System.ComponentModel.Win32Exception
             Status = False
             MessageBox.Show(e.Message, My.Application.Info.Title & " - Win32Exception [DOSShell]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -241,6 +241,7 @@ Public Class updschemaform
         Dim status As Boolean = False
         Dim bckfile As String = ""
         Try
+            IO.Directory.CreateDirectory(APP_PATH & "\Backup")
             Select Case dbenum
                 Case DB.DEFAULTSAS
                     ' Back Up Default GARRETRA

@@ -65,7 +65,7 @@ Public Class xtraBackUp
         Dim strSQL As String = ""
         Dim tblDefs As New DataTable
 
-        Dim backupPath As String = My.Application.Info.DirectoryPath & "\backup"
+        Dim backupPath As String = My.Application.Info.DirectoryPath & "\Backup"
         Try
             strSQL = "select * from sysdef;"
             tblDefs = _COMN.GetData(strSQL, _CONN, False)
@@ -226,12 +226,12 @@ Public Class xtraBackUp
                                     LBL_MSG.Text = "Taking backup of Report Folder. Please wait..."
                                     Application.DoEvents()
                                     'copy reports folder
-                                    If Directory.Exists(TXT_MLOC.Text & "\reports") = False Then
-                                        Directory.CreateDirectory(TXT_MLOC.Text & "\reports")
+                                    If Directory.Exists(TXT_MLOC.Text & "\Reports") = False Then
+                                        Directory.CreateDirectory(TXT_MLOC.Text & "\Reports")
                                     End If
                                     ' Files with the same name in the target are overwritten.
                                     ' Files present only in the target are kept.
-                                    My.Computer.FileSystem.CopyDirectory(My.Application.Info.DirectoryPath & "\reports", TXT_MLOC.Text & "\reports", True)
+                                    My.Computer.FileSystem.CopyDirectory(My.Application.Info.DirectoryPath & "\Reports", TXT_MLOC.Text & "\Reports", True)
                                 Case Else
                                     ' Year databases are named from the year value with dashes
                                     ' removed, e.g. "2023-2024" gives "garretra20232024", which

@@ -289,7 +289,7 @@ Public Class pendingtransform
         End Try
     End Sub
     Private Sub btn_close_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_close.Click
-        CloseMe()
+        Me.Close()
     End Sub
     Private Sub btn_browse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_browse.Click
         Try
@@ -1335,7 +1335,7 @@ Public Class pendingtransform
             End With
             MessageBox.Show("Finished")
             ' After a completed update the form closes itself.
-            CloseMe()
+            Me.Close()
         Catch ex As Exception
             UpdatePRemark = False
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - DOS Version Data Import [UpdatePRemark]", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)

@@ -596,7 +596,7 @@ Public Class XtraE_Invoice_Offline
     Private Sub BTN_GENXL_Click(sender As Object, e As EventArgs) Handles BTN_GENXL.Click
         ' The template is looked up under the application folder; without it the export never
         ' starts.
-        einv_templte_file = My.Application.Info.DirectoryPath & "\reports\gstr1_tmplte\" & "EINV_FormB_V1_1.xlsm"
+        einv_templte_file = My.Application.Info.DirectoryPath & "\Reports\gstr1_tmplte\" & "EINV_FormB_V1_1.xlsm"
         If File.Exists(einv_templte_file) Then
             GenerateEInvoice()
         Else

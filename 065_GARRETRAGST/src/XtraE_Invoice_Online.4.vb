@@ -392,7 +392,7 @@ Partial Public Class XtraE_Invoice_Online
 
     Private Sub FLX_CellButtonClick(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FLX.CellButtonClick
         ' Every click overwrites the same file, so only the last JSON opened stays on disk.
-        Dim path As String = My.Application.Info.DirectoryPath & "\reports\einvoice.json"
+        Dim path As String = My.Application.Info.DirectoryPath & "\Reports\einvoice.json"
 
         Dim fs As System.IO.StreamWriter = Nothing
 

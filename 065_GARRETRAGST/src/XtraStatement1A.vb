@@ -23,8 +23,8 @@ Public Class XtraStatement1A
     ''' Both templates are looked up under the application folder. Generation checks that the chosen
     ''' one exists first.
     ''' </summary>
-    Dim GST_1A_Template As String = My.Application.Info.DirectoryPath & "\reports\gstr1_tmplte\stment_1a.xlsx"
-    Dim GST_AnnexB_Template As String = My.Application.Info.DirectoryPath & "\reports\gstr1_tmplte\annexure_b.xlsx"
+    Dim GST_1A_Template As String = My.Application.Info.DirectoryPath & "\Reports\gstr1_tmplte\stment_1a.xlsx"
+    Dim GST_AnnexB_Template As String = My.Application.Info.DirectoryPath & "\Reports\gstr1_tmplte\annexure_b.xlsx"
     Dim company_id As Integer
     Dim services As RaldaDor.Services.Fetch
     Dim comon_func As GARRETRA.Common.comfunc

@@ -940,7 +940,7 @@ Public Class xtraE_Way_Online
                                 pfrm_transport.CompanyID = _CompanyID
                                 pfrm_transport.PrinterName = ""
                                 ' The print path passes the bare layout name. The export path
-                                ' below passes the full path under reports\Invoices.
+                                ' below passes the full path under Reports\Invoices.
                                 pfrm_transport.ReportLayout = "eway_transport.repx"
                                 pfrm_transport.NetAmount = bill_net
                                 pfrm_transport.TransactionID = bill_id
@@ -967,7 +967,7 @@ Public Class xtraE_Way_Online
                         Case 1 'Export to PDF
                             pfrm = New Printing.frmPreview(_Services.GetDBPrefix)
                             If eway_transport_format_exists Then
-                                pfrm.ReportLayout = My.Application.Info.DirectoryPath & "\reports\Invoices\eway_transport.repx"
+                                pfrm.ReportLayout = My.Application.Info.DirectoryPath & "\Reports\Invoices\eway_transport.repx"
                             Else
                                 ' An empty layout is passed when the transport layout file is
                                 ' absent.
@@ -1010,7 +1010,7 @@ Public Class xtraE_Way_Online
     End Function
     Private Function IsEwayTransportPrintFormatFileExists() As Boolean
         IsEwayTransportPrintFormatFileExists = False
-        Dim _fileDir As String = My.Application.Info.DirectoryPath & "\reports\invoices\"
+        Dim _fileDir As String = My.Application.Info.DirectoryPath & "\Reports\Invoices\"
         Try
             IsEwayTransportPrintFormatFileExists = (IO.File.Exists(_fileDir & "eway_transport.repx"))
         Catch ex As Exception

@@ -23,7 +23,7 @@ Partial Public Class xtraGSTR1
 
         ' The template is looked up beside the executable, so it must be installed with the
         ' application.
-        GSTR1Template = My.Application.Info.DirectoryPath & "\reports\gstr1_tmplte\gstr1_tmplte.xlsx"
+        GSTR1Template = My.Application.Info.DirectoryPath & "\Reports\gstr1_tmplte\gstr1_tmplte.xlsx"
 
         _ReportPath = My.Application.Info.DirectoryPath & "\Reports\GSTR1SUM"
         _Services = New Fetch(database)

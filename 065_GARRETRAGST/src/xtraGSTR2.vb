@@ -18,7 +18,7 @@ Public Class xtraGSTR2
 
     Public Sub New(ByVal database As String)
         InitializeComponent()
-        GSTR2Template = My.Application.Info.DirectoryPath & "\reports\gstr1_tmplte\gstr2_tmplte.xlsx"
+        GSTR2Template = My.Application.Info.DirectoryPath & "\Reports\gstr1_tmplte\gstr2_tmplte.xlsx"
         _Services = New RaldaDor.Services.Fetch(database)
         _COMON = New GARRETRA.Common.comfunc
         _CTRLBIND = New GARRETRA.Common.ControlBindings

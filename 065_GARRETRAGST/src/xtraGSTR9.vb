@@ -74,7 +74,7 @@ Public Class xtraGSTR9
         SetCtrls = False
         Try
 
-            Me._gstr9_templte_file = My.Application.Info.DirectoryPath & "\reports\gstr1_tmplte\gstr9_tmplte.xlsm"
+            Me._gstr9_templte_file = My.Application.Info.DirectoryPath & "\Reports\gstr1_tmplte\gstr9_tmplte.xlsm"
 
             ' Handlers are attached here, not in the constructor. SetCtrls must therefore run only
             ' once per form, or each generate run would fire twice.

@@ -28,7 +28,7 @@ Public Class xtraITC04
         Me.InitializeComponent()
         ' The template path is relative to the application folder. It is checked for existence
         ' before each export.
-        ITC04Template = My.Application.Info.DirectoryPath & "\reports\gstr1_tmplte\itc4_tmplte.xls"
+        ITC04Template = My.Application.Info.DirectoryPath & "\Reports\gstr1_tmplte\itc4_tmplte.xls"
         _Services = New RaldaDor.Services.Fetch(database)
         _COMON = New GARRETRA.Common.comfunc
         _CTRLBIND = New GARRETRA.Common.ControlBindings

@@ -57,7 +57,7 @@ Public Class xtraBrokPayment
     Private Function SetCtrl() As Boolean
         Dim ret As Boolean = False
         Dim BackColor As Color
-        Dim reportpath As String = My.Application.Info.DirectoryPath & "\reports\" & "BROKENTRY"
+        Dim reportpath As String = My.Application.Info.DirectoryPath & "\Reports\" & "BROKENTRY"
         Try
 
             BTN_SAVE.Enabled = False

@@ -84,7 +84,7 @@ Public Class xtraTDSChallan
         Dim GridColor As System.Drawing.Color
         ' Report layouts for the preview are listed from this folder under the application
         ' directory.
-        Dim LayoutPath As String = My.Application.Info.DirectoryPath & "\reports\" & "TDSCHALLAN"
+        Dim LayoutPath As String = My.Application.Info.DirectoryPath & "\Reports\" & "TDSCHALLAN"
         Try
             Me._Services.SetFlexGridAppearance(Me, GridColor, 0, C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter, False)
             ' Save, Preview and Apply stay disabled until a load returns rows.

@@ -264,12 +264,12 @@ Partial Public Class Printer
                 Case PRINTMODEL.DIAGNOSISREG, PRINTMODEL.DIANOSIS_REPORT, PRINTMODEL.DIAGNOSIS_REGISTER
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\DIAGNOSISREG"
                 Case PRINTMODEL.CONFRMAC, PRINTMODEL.CONF_LEDGER_REPT, PRINTMODEL.LEDGER_REPORT
-                    _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\CONFRMAC"
+                    _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\ConfrmAc"
 
                 Case PRINTMODEL.JOBPENDING, PRINTMODEL.JOB_WORK_PENDING, PRINTMODEL.HANDWORK_PENDING
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\JOBPENDING"
                 Case PRINTMODEL.ITMCDBARCD, PRINTMODEL.ITEM_MST_BARCODE
-                    _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\ITMCDBARCD"
+                    _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\ItmCdBarCd"
                 Case PRINTMODEL.JRNLREGISTR, PRINTMODEL.JOURNAL_REGISTER_REPORT
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\JRNLREG"
 
@@ -306,7 +306,7 @@ Partial Public Class Printer
                 Case PRINTMODEL.BROKENREP, PRINTMODEL.REP_BROKEN_ENTRY
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\BROKENTRY"
                 Case PRINTMODEL.AGPEND, PRINTMODEL.AG_PEND_LIST, PRINTMODEL.AGENCY_PENDING_LIST
-                    _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGPENDIG"
+                    _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\AGPendig"
                     'EWAYBILL
                 Case PRINTMODEL.EWAYBILL
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\EWAYBILL"

@@ -203,7 +203,7 @@ End Class
 Public Class MLTIJRNLVH
     Inherits XtraReport
 End Class
-''' <summary>Agency final statement (Reports\AGFinal).</summary>
+''' <summary>Agency final statement (Reports\AGFINAL).</summary>
 Public Class xtraAgFinalrepo
     Inherits XtraReport
 End Class

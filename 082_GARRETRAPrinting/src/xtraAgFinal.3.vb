@@ -99,8 +99,8 @@ Partial Public Class xtraAgFinal
 
             ' The folder holds both the .repx layouts and the XML data file, so it must exist
             ' before either is used.
-            If System.IO.Directory.Exists(My.Application.Info.DirectoryPath & "\Reports\AGFinal") = False Then
-                System.IO.Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\Reports\AGFinal")
+            If System.IO.Directory.Exists(My.Application.Info.DirectoryPath & "\Reports\AGFINAL") = False Then
+                System.IO.Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\Reports\AGFINAL")
             End If
 
             LoadLayouts()
@@ -218,7 +218,7 @@ Partial Public Class xtraAgFinal
 
             ' The XML is rewritten on every Show, even when there are no rows, so the file always
             ' matches the last run.
-            DsPENDLST.WriteXml(My.Application.Info.DirectoryPath & "\Reports\AGFinal\AGFinal.xml", XmlWriteMode.IgnoreSchema)
+            DsPENDLST.WriteXml(My.Application.Info.DirectoryPath & "\Reports\AGFINAL\AGFinal.xml", XmlWriteMode.IgnoreSchema)
 
 
             If DsPENDLST.Tables(0).Rows.Count > 0 Then
@@ -232,7 +232,7 @@ Partial Public Class xtraAgFinal
                 ' is used. Listed names are upper-cased, but Windows paths ignore case, so the
                 ' file still resolves.
                 If Me.cmbLayout.Text.Trim.Length > 0 Then
-                    _xtraAgFinalrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\AGFinal\" & Me.cmbLayout.Text & ".repx")
+                    _xtraAgFinalrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\AGFINAL\" & Me.cmbLayout.Text & ".repx")
                 End If
                 _xtraAgFinalrepo.DataSource = DsPENDLST
                 pCtrls.PrintingSystem = _xtraAgFinalrepo.PrintingSystem
@@ -402,7 +402,7 @@ Partial Public Class xtraAgFinal
                 ' Index 0 is always the blank "no saved layout" entry.
                 colItems.Add("")
 
-                templatefolder = My.Application.Info.DirectoryPath & "\Reports\AGFinal"
+                templatefolder = My.Application.Info.DirectoryPath & "\Reports\AGFINAL"
 
                 templatedir = New DirectoryInfo(templatefolder)
 

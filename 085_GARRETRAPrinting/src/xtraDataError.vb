@@ -37,7 +37,7 @@ Public Class xtraDataError
         End Try
     End Sub
     ''' <summary>
-    ''' Call this after New. Layouts are listed from reports\DATAERRORREP under the application
+    ''' Call this after New. Layouts are listed from Reports\DATAERRORREP under the application
     ''' folder.
     ''' </summary>
     Public Sub xShow(ByVal parant As Form, ByVal CompanyID As Integer, ByVal MenuTag As Integer, _
@@ -46,7 +46,7 @@ Public Class xtraDataError
         Me.MdiParent = parant
             _CompanyID = CompanyID
             _REPTAG = MenuTag
-            _REPXPATH = My.Application.Info.DirectoryPath & "\reports\DATAERRORREP\"
+            _REPXPATH = My.Application.Info.DirectoryPath & "\Reports\DATAERRORREP\"
         _REPXFILE = pFormatFile.ToUpper
 
             ' If the controls fail to load, the form is disposed without being shown.

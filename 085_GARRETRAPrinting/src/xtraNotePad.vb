@@ -61,7 +61,7 @@ Public Class xtraNotePad
 #End Region
     Private Function SetCtrls() As Boolean
         SetCtrls = False
-        Dim _FORMSPATH As String = My.Application.Info.DirectoryPath & "\reports\NOTEPAD"
+        Dim _FORMSPATH As String = My.Application.Info.DirectoryPath & "\Reports\NOTEPAD"
         Dim LAYOUT As String = _COMNFNC.GetDefaultPrintFormat(_MNUTYPE, 1, _CONN, "", -1, True)
         ' The stored format may hold several ";"-separated parts and only the first is the layout
         ' name. A value with no ";" is used whole.

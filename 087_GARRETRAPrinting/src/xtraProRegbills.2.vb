@@ -275,11 +275,11 @@ Partial Public Class xtraProRegbills
             _finalData.Tables.Add(Me.PopulateData())
             ' The data and its schema are written to FindItem.xml on every run, even when there
             ' are no rows, replacing the previous file.
-            _finalData.WriteXml(My.Application.Info.DirectoryPath & "\Reports\FindItem\" & "FindItem" & ".xml", True)
+            _finalData.WriteXml(My.Application.Info.DirectoryPath & "\Reports\FINDITEM\" & "FindItem" & ".xml", True)
             If _finalData.Tables(0).Rows.Count > 0 Then
                 ' Without a layout name, the report keeps its built-in design.
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then
-                    _xtraFindItemrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\FindItem\" & CMB_LAY_OUT.Text & ".repx")
+                    _xtraFindItemrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\FINDITEM\" & CMB_LAY_OUT.Text & ".repx")
                 End If
 
                 Me._xtraFindItemrepo.DataSource = _finalData

@@ -260,13 +260,13 @@ Partial Public Class xtraProStock
             ' carry over.
             _xtraStokrep = New xtraProStockRepo
             ds.Tables.Add(PropulateReport(False))
-            ' Writes the data together with its schema to Reports\ProStok\ProStok.xml on every
+            ' Writes the data together with its schema to Reports\PROSTOK\ProStok.xml on every
             ' preview, even when the table is empty.
-            ds.WriteXml(My.Application.Info.DirectoryPath & "\Reports\ProStok\ProStok.xml", XmlWriteMode.WriteSchema)
+            ds.WriteXml(My.Application.Info.DirectoryPath & "\Reports\PROSTOK\ProStok.xml", XmlWriteMode.WriteSchema)
             ' The chosen layout name maps to "<name>.repx" in the same folder. A blank name keeps
             ' the report's built-in layout.
             If Me.CMB_LAY_OUT.Text.Trim.Length > 0 Then
-                _xtraStokrep.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\ProStok\" & Me.CMB_LAY_OUT.Text & ".repx")
+                _xtraStokrep.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\PROSTOK\" & Me.CMB_LAY_OUT.Text & ".repx")
             End If
 
             ' With no rows, only a message is shown and no document is built. The filter settings

@@ -55,7 +55,7 @@ Public Class XtraLogReport
 
     Private Function InitializeCtrls() As Boolean
         Dim Ret As Boolean = False
-        Dim DirString As String = My.Application.Info.DirectoryPath + "\reports\userlog"
+        Dim DirString As String = My.Application.Info.DirectoryPath + "\Reports\USERLOG"
 
         Try
 

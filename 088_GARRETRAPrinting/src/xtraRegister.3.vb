@@ -157,16 +157,16 @@ Partial Public Class xtraRegister
             DSReportData.Tables.Clear()
 
             DSReportData.Tables.Add(PopulateData())
-            ' Written on every run, even when there are no rows. The Reports\Register folder must
+            ' Written on every run, even when there are no rows. The Reports\REGISTER folder must
             ' exist, or the exception is shown as a warning.
-            DSReportData.WriteXml(My.Application.Info.DirectoryPath & "\Reports\Register\Register.xml", True)
+            DSReportData.WriteXml(My.Application.Info.DirectoryPath & "\Reports\REGISTER\Register.xml", True)
             If DSReportData.Tables(0).Rows.Count > 0 Then
                 ' The chosen layout is saved as the default before it is loaded.
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then _COMNFUNC.SetDefaultPrintFormat(-101, _CompanyID, CMB_LAY_OUT.Text, _CONN, "WIN", -1)
 
-                ' The layout file is looked up by name in the same Reports\Register folder. A
+                ' The layout file is looked up by name in the same Reports\REGISTER folder. A
                 ' blank choice keeps the report's own layout.
-                If CMB_LAY_OUT.Text.Trim.Length > 0 Then _xtraRegisterRepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Register\" & CMB_LAY_OUT.Text & ".repx")
+                If CMB_LAY_OUT.Text.Trim.Length > 0 Then _xtraRegisterRepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\REGISTER\" & CMB_LAY_OUT.Text & ".repx")
 
                 _xtraRegisterRepo.DataSource = DSReportData
 

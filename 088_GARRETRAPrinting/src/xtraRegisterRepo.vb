@@ -2,7 +2,7 @@ Imports DevExpress.XtraReports.UI
 
 ''' <summary>
 ''' The report that the register form shows. Its designer file did not come down with the part:
-''' the layout is the .repx chosen in the form's layout list (Reports\Register), loaded before the data
+''' the layout is the .repx chosen in the form's layout list (Reports\REGISTER), loaded before the data
 ''' is bound.
 ''' </summary>
 Public Class xtraRegisterRepo

@@ -197,12 +197,12 @@ Partial Public Class XtraStock_Report
         Return strAccountsIds.Trim
     End Function
     ''' <summary>
-    ''' Fills the layout list with the .repx file names in the reports\stockreport folder, in upper
+    ''' Fills the layout list with the .repx file names in the Reports\STOCKREPORT folder, in upper
     ''' case and without the extension. If the folder does not exist, it is created and the list is
     ''' left unchanged.
     ''' </summary>
     Private Sub LoadReportLayout()
-        Dim rep_dir As String = My.Application.Info.DirectoryPath & "\reports\stockreport\"
+        Dim rep_dir As String = My.Application.Info.DirectoryPath & "\Reports\STOCKREPORT\"
         Dim dir_info As IO.DirectoryInfo
         Dim file_inf As IO.FileInfo
         Try

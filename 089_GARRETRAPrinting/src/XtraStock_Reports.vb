@@ -325,7 +325,7 @@ Partial Public Class XtraStock_Report
         LoadOpeningStock()
 
         'Set the template as per selection ======================================================
-        Dim RepDir As String = My.Application.Info.DirectoryPath & "\reports\stockreport\"
+        Dim RepDir As String = My.Application.Info.DirectoryPath & "\Reports\STOCKREPORT\"
         ' Cleared first so the layout stays empty when the matching template file is missing.
         ' Checks run in order and the first match wins, so a type whose text contains both GREY
         ' and MILL picks GREY.

@@ -376,6 +376,6 @@ Partial Public Class winimpform
     End Sub
 
     Private Sub btn_cancel_Click(sender As Object, e As EventArgs) Handles btn_cancel.Click
-        CloseMeNow()
+        Me.Close()
     End Sub
 End Class

@@ -128,7 +128,7 @@ Partial Public Class winimpform
                         btn_cancel.Enabled = True
                     ' Answering No to the main confirmation closes the form.
                     Case Else
-                        CloseMeNow()
+                        Me.Close()
                 End Select
             End If
         End If

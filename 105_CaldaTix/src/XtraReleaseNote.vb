@@ -10,7 +10,7 @@ Public Class XtraReleaseNote
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        pdf_file = My.Application.Info.DirectoryPath & "\docs\chngs.pdf"
+        pdf_file = My.Application.Info.DirectoryPath & "\DOCS\chngs.pdf"
     End Sub
 
     Public Sub XShow(parent As Form)

@@ -7,9 +7,9 @@ Public Class ParamDlg
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-        ' Handlers run before the form is disposed, so they can still read its controls.
+        ' Handlers run before the form is closed, so they can still read its controls.
         RaiseEvent ReportCancel()
-        MyBase.Dispose()
+        MyBase.Close()
     End Sub
     Public Sub New()
 

@@ -117,7 +117,7 @@ Public Class GSTTests
     <Fact>
     Public Sub Gstr9FillsTheShippedTemplateFromTheYearsBills()
         SeedGstBooks()
-        Dim template As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "reports", "gstr1_tmplte", "gstr9_tmplte.xlsm")
+        Dim template As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "gstr1_tmplte", "gstr9_tmplte.xlsm")
         Dim saved As String = IO.Path.Combine(IO.Path.GetTempPath(), "gstr9_test.xlsx")
         Try
             IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(template))

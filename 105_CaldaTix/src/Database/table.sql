@@ -1640,7 +1640,7 @@ CREATE TABLE IF NOT EXISTS `inputdesign_child` (
   `colwidth_other` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `decimals` VARCHAR(255) NULL,
   `editable` VARCHAR(255) NULL,
-  `mastertransid` INT NOT NULL DEFAULT 0,
+  `MasterTransID` INT NOT NULL DEFAULT 0,
   `showinbill` VARCHAR(255) NULL,
   `showingformula` VARCHAR(255) NULL,
   `showsum` VARCHAR(255) NULL,
