@@ -592,6 +592,9 @@ Partial Public Class comfunc
     Public Function StartProcess(ByVal pFileName As String, ByVal pArguments As String, ByVal pWindowStyle As ProcessWindowStyle) As Boolean
         Try
             Dim psi As New ProcessStartInfo(pFileName, If(pArguments, "").Trim)
+            ' Where "/" separates paths (Mono on Linux) a document or folder, being no program, is
+            ' opened by the desktop's opener, xdg-open, as the shell opens it on Windows.
+            If Path.DirectorySeparatorChar = "/"c AndAlso (File.Exists(pFileName) OrElse Directory.Exists(pFileName)) AndAlso Not pFileName.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) Then psi = New ProcessStartInfo("xdg-open", """" & pFileName.Replace("\", "/") & """")
             psi.WindowStyle = pWindowStyle
             psi.UseShellExecute = True
             psi.WorkingDirectory = Path.GetDirectoryName(Path.GetFullPath(pFileName))

@@ -5,7 +5,8 @@ Imports MySql.Data.MySqlClient
 ''' One Excel import definition of import_excel_master (opened from frmImportExcel_lists): the
 ''' Transactions menu (menumaster) whose vouchers the sheet is imported into. An empty _MenuTypeId
 ''' opens a new definition, which gets the next menutypeid; Save replaces the definition's rows and
-''' Delete removes them.
+''' Delete removes them. Import reads a sheet (ImportExcelWorksheet) whose rows hold BILL NO, DATE,
+''' PARTY (account name) and AMOUNT into bills of the menu, each posted to the ledger as its pad posts it.
 ''' </summary>
 Public Class frmImportExcels
     Inherits System.Windows.Forms.Form
@@ -18,6 +19,7 @@ Public Class frmImportExcels
     Private WithEvents BTN_SAVE As New Button With {.Text = "&Save"}
     Private WithEvents BTN_DELETE As New Button With {.Text = "&Delete"}
     Private WithEvents BTN_CLOSE As New Button With {.Text = "&Close"}
+    Private WithEvents BTN_IMPORT As New Button With {.Text = "&Import"}
     Private ReadOnly Menus As New DataTable
 
     Public Sub New(ByVal DataBaseName As String)
@@ -29,11 +31,12 @@ Public Class frmImportExcels
         Dim lbl As New Label With {.Text = "Menu", .AutoSize = True}
         lbl.Location = New Point(12, 15)
         CMB_MENU.SetBounds(60, 12, 348, 21)
+        BTN_IMPORT.SetBounds(90, 55, 75, 23)
         BTN_SAVE.SetBounds(171, 55, 75, 23)
         BTN_DELETE.SetBounds(252, 55, 75, 23)
         BTN_CLOSE.SetBounds(333, 55, 75, 23)
         CancelButton = BTN_CLOSE
-        Controls.AddRange(New Control() {lbl, CMB_MENU, BTN_SAVE, BTN_DELETE, BTN_CLOSE})
+        Controls.AddRange(New Control() {lbl, CMB_MENU, BTN_IMPORT, BTN_SAVE, BTN_DELETE, BTN_CLOSE})
     End Sub
 
     Private Sub frmImportExcels_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -85,6 +88,40 @@ Public Class frmImportExcels
         End Using
         Close()
     End Sub
+
+    Private Sub BTN_IMPORT_Click(sender As Object, e As EventArgs) Handles BTN_IMPORT.Click
+        If CMB_MENU.SelectedIndex < 0 Then Exit Sub
+        Using dlg As New OpenFileDialog With {.Filter = "Excel 97-2003 Workbook (*.xls)|*.xls"}
+            If dlg.ShowDialog() = DialogResult.OK Then MessageBox.Show(ImportSheet(dlg.FileName).ToString & " bill(s) imported.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Using
+    End Sub
+
+    ''' <summary>Imports the sheet's rows with a bill number as bills of the chosen menu; returns how many.</summary>
+    Private Function ImportSheet(ByVal file As String) As Integer
+        Dim sheet As New ImportExcelWorksheet(file)
+        Dim n As Integer = 0
+        Try
+            Using conn As New MySqlConnection(Services.GetConnectionString)
+                conn.Open()
+                For Each row As DataRow In sheet.GetData.Rows
+                    If ("" & row("bill no")).Trim.Length = 0 Then Continue For
+                    Dim id As Long = Services.GetMaxNo("billmaster", "trnasid", "", conn)
+                    Using cmd As New MySqlCommand("insert into billmaster (trnasid, bill, billdate, account, netamount) values (@id, @bill, @date, @party, @amount);", conn)
+                        cmd.Parameters.AddWithValue("@id", id)
+                        cmd.Parameters.AddWithValue("@bill", ("" & row("bill no")).Trim)
+                        cmd.Parameters.AddWithValue("@date", CDate(row("date")))
+                        cmd.Parameters.AddWithValue("@party", ("" & row("party")).Trim)
+                        cmd.Parameters.AddWithValue("@amount", Val("" & row("amount")))
+                        cmd.ExecuteNonQuery()
+                    End Using
+                    If GARRETRA.Data.xtraStrucITransXLImport.PostBill(Services, conn, CInt(id), CMB_MENU.Text, CInt(Val(_CompId))) Then n += 1
+                Next
+            End Using
+        Finally
+            sheet.Dispose()
+        End Try
+        Return n
+    End Function
 
     Private Sub BTN_CLOSE_Click(sender As Object, e As EventArgs) Handles BTN_CLOSE.Click
         Close()

@@ -80,6 +80,22 @@ INSERT IGNORE INTO `inputdesign_child` (`trnasid`,`mastertransid`,`colorder`,`co
   (26,5,'4','RATE','RATE','double','2','1','0','0','','','1','80',90,'0',''),
   (27,5,'5','AMOUNT','AMOUNT','double','2','0','0','1','QTY;*;RATE','','1','100',110,'0','');
 
+-- Excel import structures (xlimpstruc): per structure (iheader) the table it reads or fills
+-- (itable), the sheet's header row (hdrow) and each table column (myfield) with its sheet column
+-- (xlfield). PURCHASE, named after its menu, imports a purchase sheet as bills of that menu (Data >
+-- Import Purchase Transaction from Excel); BANK STATEMENT matches a bank's sheet with the bank
+-- account's ledger rows by date, cheque number and amounts (Data > Compare Bank Statement).
+INSERT IGNORE INTO `xlimpstruc` (`trnasid`,`iheader`,`itable`,`hdrow`,`myfield`,`xlfield`) VALUES
+  (1,'PURCHASE','billmaster',1,'bill','BILL NO'),
+  (2,'PURCHASE','billmaster',1,'billdate','DATE'),
+  (3,'PURCHASE','billmaster',1,'account','PARTY'),
+  (4,'PURCHASE','billmaster',1,'netamount','AMOUNT'),
+  (5,'BANK STATEMENT','garretra',1,'acdate','ACDATE'),
+  (6,'BANK STATEMENT','garretra',1,'chequeno','CHEQUENO'),
+  (7,'BANK STATEMENT','garretra',1,'dramount','DRAMOUNT'),
+  (8,'BANK STATEMENT','garretra',1,'cramount','CRAMOUNT'),
+  (9,'BANK STATEMENT','garretra',1,'tallied','TALLIED');
+
 -- Menus. shortentry is the entry type of the menu master ('0' default pad); designwise, taka_wise,
 -- mtype, ewaygen and catlgorder '0' select the plain window of each dispatcher.
 INSERT IGNORE INTO `menumaster` (`trnasid`,`menudesc`,`menutype`,`menu_for`,`parantmenu`,`trans_type`,`actrnasid`,`ref_account`,`templateid`,`shortentry`,`designwise`,`taka_wise`,`mtype`,`ewaygen`,`catlgorder`,`out_after_purch`,`chkacp`,`showasmenu`,`companyid`,`tultip`,`stktypes`) VALUES
