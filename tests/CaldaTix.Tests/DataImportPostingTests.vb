@@ -1,0 +1,232 @@
+Imports System.Globalization
+Imports System.Threading
+Imports accountLister
+Imports Xunit
+
+''' <summary>
+''' The data tools of issue 36 against scratch year databases (table.sql and its default rows,
+''' tabledata.sql): Update Schema keeps the years' rows, the Excel imports of masters and purchases,
+''' the shipped bank statement structure, Import Excel's sheet import and Update Ledger's add/less
+''' postings, each through its window's own code.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class DataImportPostingTests
+
+    Private Shared Sub YearWithDefaults(ByVal db As String)
+        MiscDb.NewYearDatabase(db)
+        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & db) With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardError = True}
+        Using p As Process = Process.Start(psi)
+            p.StandardInput.Write(IO.File.ReadAllText(IO.Path.Combine(My.Application.Info.DirectoryPath, "tabledata.sql")))
+            p.StandardInput.Close()
+            Dim err As String = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            Assert.True(p.ExitCode = 0, "tabledata.sql does not load: " & err)
+        End Using
+        MiscDb.Exec(db, "INSERT INTO companymaster (trnasid, coname, coshtname) VALUES (1,'EPSILON TRADERS','EPS');")
+    End Sub
+
+    Private Shared Function NewXls(ByVal ParamArray rows As Object()()) As String
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "dataimport_" & Guid.NewGuid.ToString("N") & ".xls")
+        Using book As New C1.C1Excel.C1XLBook
+            Dim sheet As C1.C1Excel.XLSheet = book.Sheets(0)
+            For r As Integer = 0 To rows.Length - 1
+                For c As Integer = 0 To rows(r).Length - 1
+                    sheet(r, c).Value = rows(r)(c)
+                Next
+            Next
+            book.Save(path)
+        End Using
+        Return path
+    End Function
+
+    Private Shared Function Lines(ByVal db As String, ByVal sql As String) As String()
+        Return MiscDb.Rows(db, sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)))).ToArray
+    End Function
+
+    ''' <summary>Answers Yes to the message boxes whose text starts with one of yes, closes the others.</summary>
+    Private Shared Function Answer(ByVal seen As List(Of String), ByVal ParamArray yes As String()) As System.Windows.Forms.Timer
+        Dim handled As New HashSet(Of Form)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If Not f.Modal OrElse Not f.IsHandleCreated OrElse handled.Contains(f) Then Continue For
+                                   handled.Add(f)
+                                   Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                   Dim text As String = If(fi Is Nothing, f.Text, CStr(fi.GetValue(f)))
+                                   seen.Add(text)
+                                   If yes.Any(Function(y) text.StartsWith(y)) Then
+                                       f.BeginInvoke(Sub() f.DialogResult = DialogResult.Yes)
+                                   Else
+                                       f.BeginInvoke(Sub() f.Close())
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    <Fact>
+    Public Sub UpdateSchemaWithTheDumpedSchemaKeepsEveryRowOfBothYears()
+        Dim years As String() = {"garretra29012902", "garretra29022903"}
+        Dim schema As String = IO.Path.Combine(IO.Path.GetTempPath(), "data_schema_" & Guid.NewGuid.ToString("N") & ".sql")
+        Dim seen As New List(Of String)
+        Try
+            For Each y As String In years
+                MiscDb.NewYearDatabase(y)
+                MiscDb.Exec(y, "INSERT INTO accountmaster (trnasid, acname) VALUES (1,'ALPHA CLOTH STORES'),(2,'BETA FABRICS');" &
+                               "INSERT INTO garretra (trnasid, actrnasid, dramount) VALUES (1,1,6100);")
+            Next
+            ' Only these two years are answered Yes; every other year database keeps its schema.
+            Using Answer(seen, "Are you sure you want to update schema of database " & years(0), "Are you sure you want to update schema of database " & years(1))
+                Using f As New GARRETRA.Data.updschemaform("defaultsas")
+                    MiscDb.Run(f, "InitialStore")
+                    Assert.True(CBool(MiscDb.Run(f, "DoDump", "schemasas", schema, False)))
+                    CType(MiscDb.Member(f, "txt_sql_file"), TextBox).Text = schema
+                    Assert.True(CBool(MiscDb.Run(f, "StartBackUp", GARRETRA.Data.updschemaform.DB.GARRETRA)))
+                End Using
+            End Using
+            For Each y As String In years
+                Assert.Equal({"1 ALPHA CLOTH STORES", "2 BETA FABRICS"}, Lines(y, "SELECT trnasid, acname FROM accountmaster ORDER BY trnasid"))
+                Assert.Equal({"1 6100.000"}, Lines(y, "SELECT actrnasid, dramount FROM garretra"))
+            Next
+            Assert.DoesNotContain(seen, Function(s) s.Contains("Exception"))
+        Finally
+            For Each y As String In years
+                MiscDb.Exec("", "DROP DATABASE IF EXISTS " & y)
+                For Each b As String In IO.Directory.GetFiles(IO.Path.Combine(My.Application.Info.DirectoryPath, "Backup"), y & "_*.sbk")
+                    IO.File.Delete(b)
+                Next
+            Next
+            IO.File.Delete(schema)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExcelMasterImportSavesAccountsThatTheListerFinds()
+        Const db As String = "data_xlmst_import"
+        YearWithDefaults(db)
+        Dim xls As String = NewXls({"NAME", "GROUP", "CITY", "STATE"},
+                                   {"ALPHA CLOTH STORES", "SUNDRY DEBTORS", "SURAT", "GUJARAT"},
+                                   {"BETA FABRICS", "SUNDRY CREDITORS", "SURAT", "GUJARAT"},
+                                   {"ALPHA CLOTH STORES", "SUNDRY DEBTORS", "SURAT", "GUJARAT"},
+                                   {"GAMMA", "NO SUCH GROUP", "", ""})
+        Try
+            Using f As New GARRETRA.Data.xtraImportXLMst(db)
+                CType(MiscDb.Member(f, "_TXT_PATH"), TextBox).Text = xls
+                Assert.True(CBool(MiscDb.Run(f, "LoadFile")))
+                Assert.Equal(2, CInt(MiscDb.Run(f, "SaveRows", CType(CType(MiscDb.Member(f, "_GRD"), DataGridView).DataSource, DataTable))))
+            End Using
+            Assert.Equal({"ALPHA CLOTH STORES 1 1 9 GUJARAT SURAT", "BETA FABRICS 1 1 10 GUJARAT SURAT"},
+                         Lines(db, "SELECT a.acname, a.companyid, a.acgrpid=a.trnasid, a.actypegrpid, s.stname, c.cityname FROM accountmaster a " &
+                                   "JOIN statemaster s ON s.trnasid=a.acstate JOIN citymaster c ON c.trnasid=a.citycode WHERE a.acname IN ('ALPHA CLOTH STORES','BETA FABRICS') ORDER BY a.acname"))
+            Using conn As New MySql.Data.MySqlClient.MySqlConnection(MiscDb.ServerText & "database=" & db), lister As New listerfrm
+                conn.Open()
+                Dim found As DataTable = lister.LoadLister(Nothing, listerfrm.ListerEnum.Normal, "BETA FABRICS", "0", 1, conn)
+                Assert.Equal(1, found.Rows.Count)
+            End Using
+        Finally
+            IO.File.Delete(xls)
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseSheetImportsThroughItsStructureAsBillsWithLedgerRows()
+        Const db As String = "data_xlpur_import"
+        YearWithDefaults(db)
+        MiscDb.Exec(db, "INSERT INTO accountmaster (trnasid, acname) VALUES (20,'ALPHA CLOTH STORES'),(21,'BETA FABRICS');")
+        Dim xls As String = NewXls({"BILL NO", "DATE", "PARTY", "AMOUNT"},
+                                   {"P-1", "2026-05-04", "ALPHA CLOTH STORES", "1500"},
+                                   {"P-2", "2026-05-06", "BETA FABRICS", "2500"})
+        Try
+            Using f As New GARRETRA.Data.xtraStrucITransXLImport(db)
+                Dim struc As ComboBox = CType(MiscDb.Member(f, "_CMB_STRUCTURE"), ComboBox)
+                Assert.Equal({"BANK STATEMENT", "PURCHASE"}, struc.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray)
+                struc.SelectedItem = "PURCHASE"
+                CType(MiscDb.Member(f, "_TXT_PATH"), TextBox).Text = xls
+                Assert.True(CBool(MiscDb.Run(f, "LoadFile")))
+                Assert.Equal(2, CInt(MiscDb.Run(f, "SaveRows", CType(CType(MiscDb.Member(f, "_GRD"), DataGridView).DataSource, DataTable))))
+            End Using
+            Assert.Equal({"P-1 1 101 20 1 2026-05-04 1500.000", "P-2 2 101 21 1 2026-05-06 2500.000"},
+                         Lines(db, "SELECT bill, voucherno, menutype, actrnasid, coid, date_format(billdate,'%Y-%m-%d'), netamount FROM billmaster ORDER BY bill"))
+            ' The party is credited, the PURCHASE account (2) debited, as the purchase pad posts.
+            Assert.Equal({"P-1 2 1500.000 0.000", "P-1 20 0.000 1500.000", "P-2 2 2500.000 0.000", "P-2 21 0.000 2500.000"},
+                         Lines(db, "SELECT bill, actrnasid, dramount, cramount FROM garretra WHERE menutype=101 AND companyid=1 ORDER BY bill, actrnasid"))
+        Finally
+            IO.File.Delete(xls)
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CompareBankStatementLaysOutTheShippedStructure()
+        Const db As String = "data_bank_compare"
+        YearWithDefaults(db)
+        Try
+            Using f As New GARRETRA.Data.xtraXLDataCompfrm(db)
+                Assert.True(CBool(MiscDb.Run(f, "LoadStructure")))
+                CType(MiscDb.Member(f, "CMB_STRUCTRE"), Control).Text = "BANK STATEMENT"
+                Assert.True(CBool(MiscDb.Run(f, "SetColumns")))
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(MiscDb.Member(f, "FLX_XL"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Assert.Equal({"ACDATE", "CHEQUENO", "DRAMOUNT", "CRAMOUNT", "TALLIED", "ID"}, Enumerable.Range(0, grid.Cols.Count).Select(Function(c) grid.Cols(c).Name).ToArray)
+            End Using
+        Finally
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImportExcelDefinitionImportsASheetIntoBillsOfItsMenu()
+        Const db As String = "data_xldef_import"
+        YearWithDefaults(db)
+        MiscDb.Exec(db, "INSERT INTO accountmaster (trnasid, acname) VALUES (20,'ALPHA CLOTH STORES');")
+        Dim xls As String = NewXls({"BILL NO", "DATE", "PARTY", "AMOUNT"}, {"S-7", "2026-06-01", "ALPHA CLOTH STORES", "900"})
+        Try
+            Using f As New Global.CaldaTix.frmImportExcels(db)
+                f._CompId = "1"
+                MiscDb.Run(f, "frmImportExcels_Load", f, EventArgs.Empty)
+                CType(MiscDb.Member(f, "CMB_MENU"), ComboBox).SelectedValue = 201
+                Assert.Equal(1, CInt(MiscDb.Run(f, "ImportSheet", xls)))
+            End Using
+            Assert.Equal({"S-7 1 201 20 900.000"}, Lines(db, "SELECT bill, voucherno, menutype, actrnasid, netamount FROM billmaster"))
+            ' A sale debits the party and credits the SALES account (3).
+            Assert.Equal({"3 0.000 900.000", "20 900.000 0.000"}, Lines(db, "SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=1 ORDER BY actrnasid"))
+        Finally
+            IO.File.Delete(xls)
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UpdateLedgerPostsTheBillsAddLessLinesOnce()
+        Const db As String = "data_upd_ledger"
+        YearWithDefaults(db)
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Try
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+            ' A sale of 1000 with cartage added (posted), a discount less (posted) and an insurance
+            ' line that is not posted; the bill itself is already in the ledger.
+            MiscDb.Exec(db, "INSERT INTO accountmaster (trnasid, acname) VALUES (20,'ALPHA CLOTH STORES'),(30,'CARTAGE'),(31,'DISCOUNT'),(32,'INSURANCE');" &
+                            "INSERT INTO billmaster (trnasid, voucherno, bill, billdate, actrnasid, coid, menutype, netamount) VALUES (1,1,'S-1','2026-05-04',20,1,201,1030);" &
+                            "INSERT INTO btrans (trnasid, billtransid, amount) VALUES (1,1,1000);" &
+                            "INSERT INTO bill_add_less_trans (trnasid, billtransid, altransid, actransid, behavior, postinaccount, amount, rateamount, onamount, calwithbill, companyid) VALUES " &
+                            "(1,1,5,30,'ADD',1,50,5,1000,'0',1),(2,1,6,31,'LESS',1,20,2,1000,'0',1),(3,1,7,32,'ADD',0,10,1,1000,'0',1);" &
+                            "INSERT INTO garretra (trnasid, rectype, voucherno, billid, bill, companyid, acdate, menutype, actrnasid, refactrnasid, dramount, cramount, clearingdate) VALUES " &
+                            "(1,1,'1',1,'S-1',1,'2026-05-04',201,20,3,1030,0,'1979-05-26'),(2,2,'1',1,'S-1',1,'2026-05-04',201,3,20,0,1030,'1979-05-26');")
+            Using f As New GARRETRA.Data.UpdateLedger(db)
+                CType(MiscDb.Member(f, "CMB_MENUS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "201"
+                CType(MiscDb.Member(f, "CMB_COMPANY"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "1"
+                For i As Integer = 1 To 2
+                    Assert.True(CBool(MiscDb.Run(f, "CheckData")))
+                    Assert.True(CBool(MiscDb.Run(f, "UpdateData")))
+                Next
+            End Using
+            Assert.Equal({"5 20 50.000 0.000", "5 30 0.000 50.000", "6 20 0.000 20.000", "6 31 20.000 0.000"},
+                         Lines(db, "SELECT alcode, actrnasid, dramount, cramount FROM garretra WHERE billid=1 AND alcode>0 ORDER BY alcode, actrnasid"))
+        Finally
+            Thread.CurrentThread.CurrentCulture = oldCulture
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+End Class
