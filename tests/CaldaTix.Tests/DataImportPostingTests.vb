@@ -104,6 +104,7 @@ Public Class DataImportPostingTests
     <Fact>
     Public Sub ExcelMasterImportSavesAccountsThatTheListerFinds()
         Const db As String = "data_xlmst_import"
+        Dim boxes As New List(Of String)
         YearWithDefaults(db)
         Dim xls As String = NewXls({"NAME", "GROUP", "CITY", "STATE"},
                                    {"ALPHA CLOTH STORES", "SUNDRY DEBTORS", "SURAT", "GUJARAT"},
@@ -111,10 +112,10 @@ Public Class DataImportPostingTests
                                    {"ALPHA CLOTH STORES", "SUNDRY DEBTORS", "SURAT", "GUJARAT"},
                                    {"GAMMA", "NO SUCH GROUP", "", ""})
         Try
-            Using f As New GARRETRA.Data.xtraImportXLMst(db)
-                CType(MiscDb.Member(f, "_TXT_PATH"), TextBox).Text = xls
+            Using closer As System.Windows.Forms.Timer = Answer(boxes), f As New GARRETRA.Data.xtraImportXLMst(db)
+                CType(ReportYearDb.Member(f, "TXT_PATH"), TextBox).Text = xls
                 Assert.True(CBool(MiscDb.Run(f, "LoadFile")))
-                Assert.Equal(2, CInt(MiscDb.Run(f, "SaveRows", CType(CType(MiscDb.Member(f, "_GRD"), DataGridView).DataSource, DataTable))))
+                Assert.Equal(2, CInt(MiscDb.Run(f, "SaveRows", CType(CType(ReportYearDb.Member(f, "GRD"), DataGridView).DataSource, DataTable))))
             End Using
             Assert.Equal({"ALPHA CLOTH STORES 1 1 9 GUJARAT SURAT", "BETA FABRICS 1 1 10 GUJARAT SURAT"},
                          Lines(db, "SELECT a.acname, a.companyid, a.acgrpid=a.trnasid, a.actypegrpid, s.stname, c.cityname FROM accountmaster a " &
@@ -124,6 +125,7 @@ Public Class DataImportPostingTests
                 Dim found As DataTable = lister.LoadLister(Nothing, listerfrm.ListerEnum.Normal, "BETA FABRICS", "0", 1, conn)
                 Assert.Equal(1, found.Rows.Count)
             End Using
+            Assert.Empty(boxes)
         Finally
             IO.File.Delete(xls)
             MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
@@ -133,26 +135,31 @@ Public Class DataImportPostingTests
     <Fact>
     Public Sub PurchaseSheetImportsThroughItsStructureAsBillsWithLedgerRows()
         Const db As String = "data_xlpur_import"
+        Dim boxes As New List(Of String)
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
         YearWithDefaults(db)
         MiscDb.Exec(db, "INSERT INTO accountmaster (trnasid, acname) VALUES (20,'ALPHA CLOTH STORES'),(21,'BETA FABRICS');")
         Dim xls As String = NewXls({"BILL NO", "DATE", "PARTY", "AMOUNT"},
                                    {"P-1", "2026-05-04", "ALPHA CLOTH STORES", "1500"},
                                    {"P-2", "2026-05-06", "BETA FABRICS", "2500"})
         Try
-            Using f As New GARRETRA.Data.xtraStrucITransXLImport(db)
-                Dim struc As ComboBox = CType(MiscDb.Member(f, "_CMB_STRUCTURE"), ComboBox)
+            Using closer As System.Windows.Forms.Timer = Answer(boxes), f As New GARRETRA.Data.xtraStrucITransXLImport(db)
+                Dim struc As ComboBox = CType(ReportYearDb.Member(f, "CMB_STRUCTURE"), ComboBox)
                 Assert.Equal({"BANK STATEMENT", "PURCHASE"}, struc.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray)
                 struc.SelectedItem = "PURCHASE"
-                CType(MiscDb.Member(f, "_TXT_PATH"), TextBox).Text = xls
+                CType(ReportYearDb.Member(f, "TXT_PATH"), TextBox).Text = xls
                 Assert.True(CBool(MiscDb.Run(f, "LoadFile")))
-                Assert.Equal(2, CInt(MiscDb.Run(f, "SaveRows", CType(CType(MiscDb.Member(f, "_GRD"), DataGridView).DataSource, DataTable))))
+                Assert.Equal(2, CInt(MiscDb.Run(f, "SaveRows", CType(CType(ReportYearDb.Member(f, "GRD"), DataGridView).DataSource, DataTable))))
             End Using
             Assert.Equal({"P-1 1 101 20 1 2026-05-04 1500.000", "P-2 2 101 21 1 2026-05-06 2500.000"},
                          Lines(db, "SELECT bill, voucherno, menutype, actrnasid, coid, date_format(billdate,'%Y-%m-%d'), netamount FROM billmaster ORDER BY bill"))
             ' The party is credited, the PURCHASE account (2) debited, as the purchase pad posts.
             Assert.Equal({"P-1 2 1500.000 0.000", "P-1 20 0.000 1500.000", "P-2 2 2500.000 0.000", "P-2 21 0.000 2500.000"},
                          Lines(db, "SELECT bill, actrnasid, dramount, cramount FROM garretra WHERE menutype=101 AND companyid=1 ORDER BY bill, actrnasid"))
+            Assert.Empty(boxes)
         Finally
+            Thread.CurrentThread.CurrentCulture = oldCulture
             IO.File.Delete(xls)
             MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
         End Try
@@ -161,15 +168,17 @@ Public Class DataImportPostingTests
     <Fact>
     Public Sub CompareBankStatementLaysOutTheShippedStructure()
         Const db As String = "data_bank_compare"
+        Dim boxes As New List(Of String)
         YearWithDefaults(db)
         Try
-            Using f As New GARRETRA.Data.xtraXLDataCompfrm(db)
+            Using closer As System.Windows.Forms.Timer = Answer(boxes), f As New GARRETRA.Data.xtraXLDataCompfrm(db)
                 Assert.True(CBool(MiscDb.Run(f, "LoadStructure")))
                 CType(MiscDb.Member(f, "CMB_STRUCTRE"), Control).Text = "BANK STATEMENT"
                 Assert.True(CBool(MiscDb.Run(f, "SetColumns")))
                 Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(MiscDb.Member(f, "FLX_XL"), C1.Win.C1FlexGrid.C1FlexGrid)
                 Assert.Equal({"ACDATE", "CHEQUENO", "DRAMOUNT", "CRAMOUNT", "TALLIED", "ID"}, Enumerable.Range(0, grid.Cols.Count).Select(Function(c) grid.Cols(c).Name).ToArray)
             End Using
+            Assert.Empty(boxes)
         Finally
             MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
         End Try
@@ -178,11 +187,14 @@ Public Class DataImportPostingTests
     <Fact>
     Public Sub ImportExcelDefinitionImportsASheetIntoBillsOfItsMenu()
         Const db As String = "data_xldef_import"
+        Dim boxes As New List(Of String)
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
         YearWithDefaults(db)
         MiscDb.Exec(db, "INSERT INTO accountmaster (trnasid, acname) VALUES (20,'ALPHA CLOTH STORES');")
         Dim xls As String = NewXls({"BILL NO", "DATE", "PARTY", "AMOUNT"}, {"S-7", "2026-06-01", "ALPHA CLOTH STORES", "900"})
         Try
-            Using f As New Global.CaldaTix.frmImportExcels(db)
+            Using closer As System.Windows.Forms.Timer = Answer(boxes), f As New Global.CaldaTix.frmImportExcels(db)
                 f._CompId = "1"
                 MiscDb.Run(f, "frmImportExcels_Load", f, EventArgs.Empty)
                 CType(MiscDb.Member(f, "CMB_MENU"), ComboBox).SelectedValue = 201
@@ -191,7 +203,9 @@ Public Class DataImportPostingTests
             Assert.Equal({"S-7 1 201 20 900.000"}, Lines(db, "SELECT bill, voucherno, menutype, actrnasid, netamount FROM billmaster"))
             ' A sale debits the party and credits the SALES account (3).
             Assert.Equal({"3 0.000 900.000", "20 900.000 0.000"}, Lines(db, "SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=1 ORDER BY actrnasid"))
+            Assert.Empty(boxes)
         Finally
+            Thread.CurrentThread.CurrentCulture = oldCulture
             IO.File.Delete(xls)
             MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
         End Try
@@ -200,6 +214,7 @@ Public Class DataImportPostingTests
     <Fact>
     Public Sub UpdateLedgerPostsTheBillsAddLessLinesOnce()
         Const db As String = "data_upd_ledger"
+        Dim boxes As New List(Of String)
         YearWithDefaults(db)
         Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
         Try
@@ -213,7 +228,7 @@ Public Class DataImportPostingTests
                             "(1,1,5,30,'ADD',1,50,5,1000,'0',1),(2,1,6,31,'LESS',1,20,2,1000,'0',1),(3,1,7,32,'ADD',0,10,1,1000,'0',1);" &
                             "INSERT INTO garretra (trnasid, rectype, voucherno, billid, bill, companyid, acdate, menutype, actrnasid, refactrnasid, dramount, cramount, clearingdate) VALUES " &
                             "(1,1,'1',1,'S-1',1,'2026-05-04',201,20,3,1030,0,'1979-05-26'),(2,2,'1',1,'S-1',1,'2026-05-04',201,3,20,0,1030,'1979-05-26');")
-            Using f As New GARRETRA.Data.UpdateLedger(db)
+            Using closer As System.Windows.Forms.Timer = Answer(boxes), f As New GARRETRA.Data.UpdateLedger(db)
                 CType(MiscDb.Member(f, "CMB_MENUS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "201"
                 CType(MiscDb.Member(f, "CMB_COMPANY"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "1"
                 For i As Integer = 1 To 2
@@ -223,6 +238,7 @@ Public Class DataImportPostingTests
             End Using
             Assert.Equal({"5 20 50.000 0.000", "5 30 0.000 50.000", "6 20 0.000 20.000", "6 31 20.000 0.000"},
                          Lines(db, "SELECT alcode, actrnasid, dramount, cramount FROM garretra WHERE billid=1 AND alcode>0 ORDER BY alcode, actrnasid"))
+            Assert.Empty(boxes)
         Finally
             Thread.CurrentThread.CurrentCulture = oldCulture
             MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)

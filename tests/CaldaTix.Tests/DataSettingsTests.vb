@@ -38,7 +38,7 @@ Public Class DataSettingsTests
         MiscDb.NewYearDatabase(db)
         Try
             MiscDb.Exec(db, "INSERT INTO companymaster (trnasid, coname, coshtname) VALUES (901,'ZETA RETAIL','ZET');")
-            MiscDb.Exec("defaultsas", "DELETE FROM sasopt WHERE co_id=901; INSERT INTO sasopt (id, co_id, ac_year, msg_enbl_sms, AG_ITEMWISE_PURCH) VALUES (90901, 901, '2091-2092', '1', 'YES');")
+            MiscDb.Exec("defaultsas", "DELETE FROM sasopt WHERE co_id=901; INSERT INTO sasopt (id, co_id, ac_year, msg_enbl_sms, msg_enbl_email) VALUES (90901, 901, '2091-2092', '1', '1');")
             Using YesToAll(seen)
                 Using f As New GARRETRA.Options.expimpfrm(db)
                     Assert.True(CBool(MiscDb.Run(f, "CheckSettingsExisted", 901, "2091-2092")))
@@ -49,7 +49,7 @@ Public Class DataSettingsTests
                     Assert.True(CBool(MiscDb.Run(f, "Export")))
                 End Using
                 Assert.True(IO.File.Exists(IO.Path.Combine(folder, "ZET20912092.sassetting")))
-                MiscDb.Exec("defaultsas", "UPDATE sasopt SET msg_enbl_sms='0', AG_ITEMWISE_PURCH='NO' WHERE co_id=901;")
+                MiscDb.Exec("defaultsas", "UPDATE sasopt SET msg_enbl_sms='0', msg_enbl_email='0' WHERE co_id=901;")
                 Using f As New GARRETRA.Options.expimpfrm(db)
                     MiscDb.SetField(f, "COMPANY_ID", 901)
                     MiscDb.SetField(f, "AC_YEAR", "2091-2092")
@@ -57,9 +57,9 @@ Public Class DataSettingsTests
                     Assert.True(CBool(MiscDb.Run(f, "Import")))
                 End Using
             End Using
-            Dim rows As DataTable = MiscDb.Rows("defaultsas", "SELECT msg_enbl_sms, AG_ITEMWISE_PURCH FROM sasopt WHERE co_id=901 AND ac_year='2091-2092'")
+            Dim rows As DataTable = MiscDb.Rows("defaultsas", "SELECT msg_enbl_sms, msg_enbl_email FROM sasopt WHERE co_id=901 AND ac_year='2091-2092'")
             Assert.Equal(1, rows.Rows.Count)
-            Assert.Equal({"1", "YES"}, {rows.Rows(0)(0).ToString, rows.Rows(0)(1).ToString})
+            Assert.Equal({"1", "1"}, {rows.Rows(0)(0).ToString, rows.Rows(0)(1).ToString})
         Finally
             MiscDb.Exec("defaultsas", "DELETE FROM sasopt WHERE co_id=901;")
             MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
