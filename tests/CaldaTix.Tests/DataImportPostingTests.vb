@@ -71,6 +71,8 @@ Public Class DataImportPostingTests
         Dim schema As String = IO.Path.Combine(IO.Path.GetTempPath(), "data_schema_" & Guid.NewGuid.ToString("N") & ".sql")
         Dim seen As New List(Of String)
         Try
+            ' The schema file is dumped, as Dump does, from a year structure of table.sql.
+            MiscDb.NewYearDatabase("data_schema_src")
             For Each y As String In years
                 MiscDb.NewYearDatabase(y)
                 MiscDb.Exec(y, "INSERT INTO accountmaster (trnasid, acname) VALUES (1,'ALPHA CLOTH STORES'),(2,'BETA FABRICS');" &
@@ -80,7 +82,7 @@ Public Class DataImportPostingTests
             Using Answer(seen, "Are you sure you want to update schema of database " & years(0), "Are you sure you want to update schema of database " & years(1))
                 Using f As New GARRETRA.Data.updschemaform("defaultsas")
                     MiscDb.Run(f, "InitialStore")
-                    Assert.True(CBool(MiscDb.Run(f, "DoDump", "schemasas", schema, False)))
+                    Assert.True(CBool(MiscDb.Run(f, "DoDump", "data_schema_src", schema, False)))
                     CType(MiscDb.Member(f, "txt_sql_file"), TextBox).Text = schema
                     Assert.True(CBool(MiscDb.Run(f, "StartBackUp", GARRETRA.Data.updschemaform.DB.GARRETRA)))
                 End Using
@@ -97,6 +99,7 @@ Public Class DataImportPostingTests
                     IO.File.Delete(b)
                 Next
             Next
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS data_schema_src")
             IO.File.Delete(schema)
         End Try
     End Sub
