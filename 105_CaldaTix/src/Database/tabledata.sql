@@ -90,6 +90,22 @@ INSERT IGNORE INTO `printmaster` (`trnasid`,`print`,`printname`,`size`,`company`
    CONCAT('ôHeader:PRN_BOLD_START + padr(acname,AC,40) + PRN_BOLD_END\npadr(acflatno,AC,40)\npadr(acstreetrd,AC,40)\npadr(acothers,AC,40)\npadr(cityname,AC,40)\n',
           'ôDetails:\nôDetMaster:\nôFooter:\nôTermsCond:\nôSubItemHeader:\nôSubItemDet:\nôSubItemFooter:\nôAddLess:\nôItemTotal:\nôDistinctDet:\n'),'0','0','');
 
+-- Excel import structures (xlimpstruc): per structure (iheader) the table it reads or fills
+-- (itable), the sheet's header row (hdrow) and each table column (myfield) with its sheet column
+-- (xlfield). PURCHASE, named after its menu, imports a purchase sheet as bills of that menu (Data >
+-- Import Purchase Transaction from Excel); BANK STATEMENT matches a bank's sheet with the bank
+-- account's ledger rows by date, cheque number and amounts (Data > Compare Bank Statement).
+INSERT IGNORE INTO `xlimpstruc` (`trnasid`,`iheader`,`itable`,`hdrow`,`myfield`,`xlfield`) VALUES
+  (1,'PURCHASE','billmaster',1,'bill','BILL NO'),
+  (2,'PURCHASE','billmaster',1,'billdate','DATE'),
+  (3,'PURCHASE','billmaster',1,'account','PARTY'),
+  (4,'PURCHASE','billmaster',1,'netamount','AMOUNT'),
+  (5,'BANK STATEMENT','garretra',1,'acdate','ACDATE'),
+  (6,'BANK STATEMENT','garretra',1,'chequeno','CHEQUENO'),
+  (7,'BANK STATEMENT','garretra',1,'dramount','DRAMOUNT'),
+  (8,'BANK STATEMENT','garretra',1,'cramount','CRAMOUNT'),
+  (9,'BANK STATEMENT','garretra',1,'tallied','TALLIED');
+
 -- Menus. trans_type INWARD/OUTWARD is the way the bills of a menu move the stock (read by the stock
 -- reports). shortentry is the entry type of the menu master ('0' default pad); designwise, taka_wise,
 -- mtype, ewaygen and catlgorder '0' select the plain window of each dispatcher.
