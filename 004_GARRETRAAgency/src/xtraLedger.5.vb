@@ -194,6 +194,7 @@ Partial Public Class xtraLedger
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then
                     _xtraLedgerrepo.LoadLayout(_REPX_PATH & "\" & CMB_LAY_OUT.Text & ".repx")
                 End If
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraLedgerrepo, _preDataSet.Tables(0), {})
                 _xtraLedgerrepo.DataSource = _preDataSet
                 _xtraLedgerrepo.CreateDocument(True)
                 PRNTCTRL.SetCompanyID = _COMPANYID

@@ -25,6 +25,13 @@ Partial Public Class Printer
             ' Stops the margins warning from interrupting output when the layout's margins fall
             ' outside the printer's printable area.
             xtraReportClass.ShowPrintMarginsWarning = False
+            ' A report class without a designed layout is laid out over its data when no layout
+            ' file is named (ReportBands).
+            Dim data As DataSet = TryCast(xtraReportClass.DataSource, DataSet)
+            If _REPX_FILE.Trim.Length = 0 AndAlso xtraReportClass.Bands.Count = 0 AndAlso data IsNot Nothing AndAlso data.Tables.Count > 0 Then
+                ReportBands.AddBands(xtraReportClass, If(data.Tables.Contains(xtraReportClass.DataMember), data.Tables(xtraReportClass.DataMember), data.Tables(0)),
+                                     {_ReportParamTitle, If(data.Tables(0).Columns.Contains("REP_PERIOD"), "", _ReportParamPeriod)})
+            End If
             Select Case PrintMethods
                 Case Enumerations.PrintMethod.PrintDialog
                     ' An empty name keeps the report's built-in layout. Otherwise the path is

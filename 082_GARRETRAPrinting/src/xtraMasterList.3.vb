@@ -165,6 +165,7 @@ Partial Public Class xtraMasterList
                 If cmbLayout.Text.Trim.Length > 0 Then
                     _xtraMasterListrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\acmstlst\" & cmbLayout.Text & ".repx")
                 End If
+                If cmbLayout.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraMasterListrepo, RepDs.Tables(0), {"ACCOUNT MASTER LIST"}, {"PARTY", "AC_GROUP", "PARTY_CITY", "PARTY_PHONE", "PARTY_GST", "DR_AMT", "CR_AMT"})
                 _xtraMasterListrepo.DataSource = RepDs
                 ' The preview control is linked to the report's printing system before the
                 ' document is built.

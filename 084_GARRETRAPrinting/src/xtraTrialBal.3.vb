@@ -87,6 +87,7 @@ Partial Public Class xtraTrialBal
             If ds.Tables(0).Rows.Count > 0 Then
                 _COMNFUNC.SetDefaultPrintFormat(-4100, _CompanyID, cmbLayout.Text, _CONN, "WIN", -1)
                 If cmbLayout.Text.Trim.Length > 0 Then _xtraTrialBalRepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\TrialBal\" & cmbLayout.Text & ".repx")
+                If cmbLayout.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraTrialBalRepo, ds.Tables(0), {"TRIAL BALANCE"}, {"ACCOUNT", "ACGROUP", "CITY", "OPENING", "DEBIT", "CREDIT", "DRBAL", "CRBAL"})
                 _xtraTrialBalRepo.DataSource = ds
                 pCtrl.PrintingSystem = _xtraTrialBalRepo.PrintingSystem
                 _xtraTrialBalRepo.CreateDocument(True)

@@ -109,6 +109,7 @@ Partial Public Class xtraEnvlopPrint
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then
                     _xtraEnveloprepo.LoadLayout(_REPX_PATH & "\" & CMB_LAY_OUT.Text & ".repx")
                 End If
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraEnveloprepo, dst_REPX.Tables(0), {}, {"PARTY", "PARTY_ADD_JOINT", "MOBILE", "GSTIN"})
                 _xtraEnveloprepo.DataSource = dst_REPX                                       'SETTING DATASET 2 TABLE
                 ' The print control is bound to the report before the document is built so the
                 ' preview shows it.

@@ -233,6 +233,7 @@ Partial Public Class xtraPartyPendlst
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then
                     _xrep_pendlst.LoadLayout(_REPX_PATH & "\" & CMB_LAY_OUT.Text & ".repx")
                 End If
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xrep_pendlst, DS.Tables(0), {}, {"BILL_DT", "BOOK", "BNO", "PARTY", "CITY", "DAYS", "BILL_AMT", "RECD_AMT", "BALANCE"})
                 _xrep_pendlst.DataSource = DS
 
                 SASPREVIEW.SetLayoutComboboxEdit = CMB_LAY_OUT

@@ -217,6 +217,7 @@ Partial Public Class xtraProLedger
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then
                     _xtraStockingrepo.LoadLayout(_REPX_PATH & "\" & CMB_LAY_OUT.Text & ".repx")
                 End If
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraStockingrepo, dsReport.Tables(0), {}, {"BDT", "VHNO", "BNO", "PARTY_NAME", "INW_PCS", "OUT_PCS", "INW_QTY", "OUT_QTY"}, Nothing, "ITEM")
                 _xtraStockingrepo.DataSource = dsReport
                 pntCtrl.PrintingSystem = _xtraStockingrepo.PrintingSystem
                 _xtraStockingrepo.CreateDocument(True)

@@ -281,6 +281,7 @@ Partial Public Class xtraProRegbills
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then
                     _xtraFindItemrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\FindItem\" & CMB_LAY_OUT.Text & ".repx")
                 End If
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(Me._xtraFindItemrepo, _finalData.Tables(0), {}, {"BIL_DT", "VHNO", "BILL", "PARTY_ACCOUNT", "ITEM", "BPCS", "BQTY", "rate", "amount"})
 
                 Me._xtraFindItemrepo.DataSource = _finalData
                 Me.pCtrl.PrintingSystem = Me._xtraFindItemrepo.PrintingSystem

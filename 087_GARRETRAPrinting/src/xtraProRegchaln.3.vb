@@ -102,6 +102,7 @@ Partial Public Class xtraProRegchaln
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then
                     _xtraFindItemrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\PRORGCLAN\" & CMB_LAY_OUT.Text & ".repx")
                 End If
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraFindItemrepo, RepDtSet.Tables(0), {}, {"BIL_DT", "VHNO", "BILL", "PARTY_ACCOUNT", "ITEM", "BPCS", "BQTY", "rate", "amount"})
                 _xtraFindItemrepo.DataSource = RepDtSet
                 ' The preview control is bound before the document is built so it shows the pages
                 ' as they are created.

@@ -116,6 +116,7 @@ Partial Public Class xtraProStockDetail
             If xDsRep.Tables(0).Rows.Count > 0 Then
                 ' With no layout chosen, the report's built-in layout is used.
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then _xtraProReports.LoadLayout(_REPX_PATH & "\" & CMB_LAY_OUT.Text & ".repx")
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraProReports, xDsRep.Tables(0), {}, {"DESC1", "ITEM_GROUP", "SIZES", "OPENING", "INWARD", "OUTWARD", "CLOSING", "INW_AMT", "OUT_AMT"})
 
                 _xtraProReports.DataSource = xDsRep
                 pntCtrl.PrintingSystem = _xtraProReports.PrintingSystem

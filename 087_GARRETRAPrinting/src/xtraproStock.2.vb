@@ -268,6 +268,7 @@ Partial Public Class xtraProStock
             If Me.CMB_LAY_OUT.Text.Trim.Length > 0 Then
                 _xtraStokrep.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\ProStok\" & Me.CMB_LAY_OUT.Text & ".repx")
             End If
+            If Me.CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraStokrep, ds.Tables(0), {}, {"ITEM_NAME", "ITEM_GRP", "OPENING", "INWARD", "OUTWARD", "BALANCE", "RATE", "VALUES"}, {"OPENING", "INWARD", "OUTWARD", "BALANCE", "VALUES"})
 
             ' With no rows, only a message is shown and no document is built. The filter settings
             ' are still saved below, and the function still returns True.

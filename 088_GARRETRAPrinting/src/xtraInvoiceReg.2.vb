@@ -240,6 +240,7 @@ Partial Public Class xtraInvoiceReg
                                                   "\Reports\INVREG\" & CMB_LAY_OUT.Text & ".repx")
 
                 End If
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraPaymntRegrepo, dsetRep.Tables(0), {}, {"BILLDT", "VHNO", "BNO", "BOOK", "PARTY", "_*", "BALANCE"})
 
                 _xtraPaymntRegrepo.DataSource = dsetRep
 

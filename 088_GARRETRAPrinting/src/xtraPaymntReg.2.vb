@@ -198,6 +198,7 @@ Partial Public Class xtraPaymntReg
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then
                     _xtraPaymntRegrepo.LoadLayout(My.Application.Info.DirectoryPath + "\Reports\PAYMTREG\" + CMB_LAY_OUT.Text + ".repx")
                 End If
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraPaymntRegrepo, dstStatements.Tables(0), {}, {"BILLDT", "VHNO", "BNO", "BOOK", "PARTY", "_*", "BALANCE"})
                 _xtraPaymntRegrepo.DataSource = dstStatements
                 pCtrls.PrintingSystem = _xtraPaymntRegrepo.PrintingSystem
                 _xtraPaymntRegrepo.CreateDocument(True)

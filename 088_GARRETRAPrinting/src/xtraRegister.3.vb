@@ -167,6 +167,7 @@ Partial Public Class xtraRegister
                 ' The layout file is looked up by name in the same Reports\Register folder. A
                 ' blank choice keeps the report's own layout.
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then _xtraRegisterRepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Register\" & CMB_LAY_OUT.Text & ".repx")
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraRegisterRepo, DSReportData.Tables(0), {}, {"TRN_DATE", "BOOK_NAME", "VHNO", "BNO", "PARTY", "REF_PARTY", "DRAMT", "CRAMT"})
 
                 _xtraRegisterRepo.DataSource = DSReportData
 

@@ -76,6 +76,7 @@ Partial Public Class xtraTakaReg
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then
                     _xtraTakaRegrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\TAKAREG\" & CMB_LAY_OUT.Text & ".repx")
                 End If
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraTakaRegrepo, rptData.Tables(0), {})
                 _xtraTakaRegrepo.DataSource = rptData
                 pCtrls.PrintingSystem = _xtraTakaRegrepo.PrintingSystem
                 _xtraTakaRegrepo.CreateDocument(True)

@@ -66,7 +66,7 @@ Public Class xtraToDaysBalance
     Protected Overrides Function ReportSql(ByVal cmd As MySqlCommand) As String
         Return "SELECT a.acname AS ACCOUNT, IFNULL(gp.acgpname, '') AS ACGROUP, a.cityname AS CITY, " &
                "GREATEST(SUM(g.dramount - g.cramount), 0) AS DRAMT, GREATEST(SUM(g.cramount - g.dramount), 0) AS CRAMT " &
-               "FROM garretra g INNER JOIN accountmaster a ON (a.trnasid = g.actrnasid) LEFT JOIN acgroupmaster gp ON (gp.trnasid = a.acgrpid) " &
+               "FROM garretra g INNER JOIN accountmaster a ON (a.trnasid = g.actrnasid) LEFT JOIN acgroupmaster gp ON (gp.trnasid = a.actypegrpid) " &
                "WHERE ((g.billid = -100) OR (g.acdate <= @TO))" & CompanyFilter(cmd, "g.companyid") & AccountFilter(cmd, "g.actrnasid") &
                " GROUP BY g.actrnasid, a.acname, gp.acgpname, a.cityname HAVING (SUM(g.dramount - g.cramount) <> 0) ORDER BY a.acname;"
     End Function

@@ -29,6 +29,11 @@ Public Class xtraLdgrTrans
                " ORDER BY ACCOUNT, ACID, SEQ, TRDATE, VOUCHERNO;"
     End Function
 
+    ''' <summary>The built-in layout: the lines of each account under its name, with its debit and credit totals.</summary>
+    Protected Overrides Sub LayOut(ByVal rep As DevExpress.XtraReports.UI.XtraReport, ByVal data As DataTable, ByVal lines As String())
+        GARRETRA.Printer.ReportBands.AddBands(rep, data, lines, {"TRDATE", "VOUCHERNO", "PARTICULAR", "REMARKS", "DRAMT", "CRAMT", "BALANCE"}, {"DRAMT", "CRAMT"}, "ACCOUNT")
+    End Sub
+
     ''' <summary>Adds BALANCE, the running debit-less-credit balance of each account.</summary>
     Protected Overrides Function ShapeData(ByVal data As DataTable) As DataTable
         data.Columns.Add("BALANCE", GetType(Decimal))

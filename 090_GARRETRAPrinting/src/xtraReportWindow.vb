@@ -203,6 +203,14 @@ Public MustInherit Class xtraReportWindow
                "WHERE (b.billdate BETWEEN @FRM AND @TO)" & CompanyFilter(cmd, "b.coid") & AccountFilter(cmd, "b.actrnasid")
     End Function
 
+    ''' <summary>
+    ''' The report as built when no layout is chosen (GARRETRA.Printer.ReportBands): the company,
+    ''' title and period over a row for each of the report's rows, with its amounts summed.
+    ''' </summary>
+    Protected Overridable Sub LayOut(ByVal rep As XtraReport, ByVal data As DataTable, ByVal lines As String())
+        GARRETRA.Printer.ReportBands.AddBands(rep, data, lines)
+    End Sub
+
     ''' <summary>The rows of the report for the filters as they stand, named after the report.</summary>
     Public Function GetReportData() As DataTable
         Dim data As New DataTable(_DataName)
@@ -220,7 +228,7 @@ Public MustInherit Class xtraReportWindow
     End Function
 
     ''' <summary>
-    ''' The report of the filters: the chosen layout (none: the report as built) bound to the
+    ''' The report of the filters: the chosen layout (none: the report as LayOut builds it) bound to the
     ''' rows, with the title and period as parameters; Nothing when there are no rows.
     ''' </summary>
     Public Function BuildReport() As XtraReport
@@ -231,6 +239,8 @@ Public MustInherit Class xtraReportWindow
         Dim rep As New XtraReport With {.DisplayName = TXT_REP_TITLE.Text}
         If CMB_LAYOUT.Text.Trim.Length > 0 Then
             rep.LoadLayout((_REPXPATH & "\" & CMB_LAYOUT.Text.Trim & ".repx").Replace("\"c, IO.Path.DirectorySeparatorChar))
+        Else
+            LayOut(rep, data, {CMB_COMPANY.Text, TXT_REP_TITLE.Text, If(_WithDates, TXT_DT_FROM.Text & " to " & TXT_DT_TO.Text, "")})
         End If
         rep.Parameters.AddRange({New DevExpress.XtraReports.Parameters.Parameter("REP_TITLE", TXT_REP_TITLE.Text),
                                  New DevExpress.XtraReports.Parameters.Parameter("PERIOD", If(_WithDates, TXT_DT_FROM.Text & " to " & TXT_DT_TO.Text, ""))})

@@ -71,6 +71,11 @@ Public Class xtraItemMstPrint
         MyBase.New(databasename, "Item Master", "ITEMMASTER", False, False)
     End Sub
 
+    ''' <summary>The built-in layout lists the master without totals.</summary>
+    Protected Overrides Sub LayOut(ByVal rep As DevExpress.XtraReports.UI.XtraReport, ByVal data As DataTable, ByVal lines As String())
+        GARRETRA.Printer.ReportBands.AddBands(rep, data, lines, Nothing, {})
+    End Sub
+
     Protected Overrides Function ReportSql(ByVal cmd As MySqlCommand) As String
         Return "SELECT i.trnasid AS ITEMID, i.itemname AS ITEMNAME, i.itemdesc AS ITEMDESC, i.gpname AS ITEMGROUP, i.hsncode AS HSNCODE, i.per AS UNIT, " &
                "i.itemrate AS RATE, i.itemsalerate AS SALERATE FROM itemmaster i ORDER BY i.gpname, i.itemname;"
@@ -83,6 +88,11 @@ Public Class xtraDesignMstPrint
 
     Public Sub New(ByVal databasename As String)
         MyBase.New(databasename, "Design Master", "DESIGNMASTER", False, False)
+    End Sub
+
+    ''' <summary>The built-in layout lists the master without totals.</summary>
+    Protected Overrides Sub LayOut(ByVal rep As DevExpress.XtraReports.UI.XtraReport, ByVal data As DataTable, ByVal lines As String())
+        GARRETRA.Printer.ReportBands.AddBands(rep, data, lines, Nothing, {})
     End Sub
 
     Protected Overrides Function ReportSql(ByVal cmd As MySqlCommand) As String

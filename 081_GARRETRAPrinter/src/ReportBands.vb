@@ -1,0 +1,124 @@
+Imports DevExpress.XtraReports.UI
+
+''' <summary>
+''' The built-in layout of the report classes whose designer files did not come down with the
+''' parts: a report header with the company, title and period, a row of captions on each page, one
+''' detail row with a cell for each field, and the sums of the total fields under each group and at
+''' the end of the report. A layout file chosen in the report's window replaces it (LoadLayout).
+''' </summary>
+Public Module ReportBands
+
+    ''' <summary>The company columns that GetCompanyXReportHeader adds to the rows of a report.</summary>
+    Private ReadOnly CompanyColumns As String() = {"GROUPNAME", "CIN", "BNK_DETAIL1", "BNK_DETAIL2", "OWNER_MOB", "CA_MOB"}
+
+    ''' <summary>
+    ''' Lays the bands out over the table pDataMember. pHeader: the lines above the captions, each a
+    ''' field of the rows ("FIELD" or "FIELD|BOOK {0:0.00}") or, in quotes ('TRIAL BALANCE'), a text of
+    ''' its own; pFields: each field as "FIELD" or "FIELD|format" ("0.00", "dd/MM/yyyy"); pTotals: the
+    ''' fields summed; pGroup: a field whose value heads each group of rows.
+    ''' </summary>
+    Public Sub AddBands(ByVal pReport As XtraReport, ByVal pDataMember As String, ByVal pHeader As String(), ByVal pFields As String(),
+                        Optional ByVal pTotals As String() = Nothing, Optional ByVal pGroup As String = "")
+        Dim fields As String()() = pFields.Select(Function(f) f.Split("|"c)).ToArray()
+        Dim totals As String() = If(pTotals, New String() {})
+        pReport.DataMember = pDataMember
+        pReport.Font = New Font("Tahoma", 8.0!)
+        pReport.Landscape = fields.Length > 8
+        Dim width As Single = If(pReport.Landscape, Math.Max(pReport.PageWidth, pReport.PageHeight), Math.Min(pReport.PageWidth, pReport.PageHeight)) - pReport.Margins.Left - pReport.Margins.Right
+
+        Dim header As New ReportHeaderBand() With {.Name = "ReportHeader", .HeightF = 20 * pHeader.Length + 5}
+        For i As Integer = 0 To pHeader.Length - 1
+            Dim lbl As New XRLabel() With {.Name = "XrHeader" & i, .LocationFloat = New DevExpress.Utils.PointFloat(0, 20 * i), .SizeF = New SizeF(width, 20),
+                                           .TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter, .Font = New Font("Tahoma", If(i = 0, 11.0!, 9.0!), FontStyle.Bold)}
+            If pHeader(i).StartsWith("'") Then
+                lbl.Text = pHeader(i).Trim("'"c)
+            Else
+                lbl.DataBindings.Add(New XRBinding("Text", Nothing, pDataMember & "." & pHeader(i).Split("|"c)(0), If(pHeader(i).Contains("|"), pHeader(i).Split("|"c)(1), "")))
+            End If
+            header.Controls.Add(lbl)
+        Next
+
+        Dim pageHeader As New PageHeaderBand() With {.Name = "PageHeader", .HeightF = 20}
+        pageHeader.Controls.Add(RowTable("XrCaptions", width, fields.Select(Function(f) New XRTableCell() With {.Text = f(0).Trim("_"c).Replace("_", " ")})))
+        pageHeader.Controls(0).Font = New Font("Tahoma", 8.0!, FontStyle.Bold)
+
+        Dim detail As New DetailBand() With {.Name = "Detail", .HeightF = 20}
+        detail.Controls.Add(RowTable("XrDetail", width, fields.Select(Function(f) BoundCell(pDataMember, f, SummaryRunning.None))))
+
+        Dim bands As New List(Of Band) From {header, pageHeader, detail}
+        If pGroup.Length > 0 Then
+            Dim groupHeader As New GroupHeaderBand() With {.Name = "GroupHeader1", .HeightF = 20}
+            groupHeader.GroupFields.Add(New GroupField(pGroup, XRColumnSortOrder.None))
+            groupHeader.Controls.Add(New XRLabel() With {.Name = "XrGroup", .SizeF = New SizeF(width, 20), .Font = New Font("Tahoma", 8.0!, FontStyle.Bold)})
+            groupHeader.Controls(0).DataBindings.Add(New XRBinding("Text", Nothing, pDataMember & "." & pGroup))
+            bands.Add(groupHeader)
+            If totals.Length > 0 Then bands.Add(TotalBand(New GroupFooterBand() With {.Name = "GroupFooter1"}, "XrGroupTotals", pDataMember, width, fields, totals, SummaryRunning.Group))
+        End If
+        If totals.Length > 0 Then bands.Add(TotalBand(New ReportFooterBand() With {.Name = "ReportFooter"}, "XrTotals", pDataMember, width, fields, totals, SummaryRunning.Report))
+        pReport.Bands.AddRange(bands.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The same layout over the columns of a table the report is given: the company, title and
+    ''' period columns of the rows (CO_NAME, CO_ADD_JOINED, REP_TITLE, REP_PERIOD...) head it with
+    ''' the lines given (texts, or fields of the rows as in the header above), and pFields (Nothing: every other column; "_*": the columns starting with "_")
+    ''' get a cell each, numbers with two decimals and dates day first; pTotals Nothing sums the
+    ''' numbers among them.
+    ''' </summary>
+    Public Sub AddBands(ByVal pReport As XtraReport, ByVal pData As DataTable, ByVal pLines As String(), Optional ByVal pFields As String() = Nothing,
+                        Optional ByVal pTotals As String() = Nothing, Optional ByVal pGroup As String = "")
+        Dim header As List(Of String) = {"CO_NAME", "CO_ADD_JOINED", "REP_TITLE", "REPO_TITLE", "REP_PERIOD", "REPO_PERIOD", "PERIOD"}.Where(Function(c) pData.Columns.Contains(c)).ToList()
+        header.AddRange(pLines.Where(Function(l) Not String.IsNullOrEmpty(l) AndAlso l.Trim.Length > 0).Select(Function(l) If(pData.Columns.Contains(l.Split("|"c)(0)), l, "'" & l.Trim & "'")))
+        Dim names As IEnumerable(Of String) = If(pFields, pData.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).Where(
+            Function(n) Not (n.StartsWith("CO_", StringComparison.OrdinalIgnoreCase) OrElse CompanyColumns.Contains(n.ToUpper) OrElse header.Contains(n) OrElse n = pGroup)))
+        Dim fields As New List(Of String)
+        Dim numbers As New List(Of String)
+        names = names.SelectMany(Function(n) If(n.EndsWith("*"), pData.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).Where(Function(c) c.StartsWith(n.TrimEnd("*"c))), {n}))
+        For Each name As String In names.Where(Function(n) pData.Columns.Contains(n))
+            Dim type As Type = pData.Columns(name).DataType
+            If type Is GetType(Date) Then
+                fields.Add(name & "|dd/MM/yyyy")
+            ElseIf type Is GetType(Decimal) OrElse type Is GetType(Double) OrElse type Is GetType(Single) Then
+                fields.Add(name & "|0.00")
+                numbers.Add(name)
+            Else
+                fields.Add(name)
+            End If
+        Next
+        AddBands(pReport, pData.TableName, header.ToArray(), fields.ToArray(), If(pTotals, numbers.ToArray()), pGroup)
+    End Sub
+
+    Private Function BoundCell(ByVal pDataMember As String, ByVal pField As String(), ByVal pRunning As SummaryRunning) As XRTableCell
+        Dim cell As New XRTableCell()
+        Dim format As String = If(pField.Length > 1, "{0:" & pField(1) & "}", "")
+        cell.DataBindings.Add(New XRBinding("Text", Nothing, pDataMember & "." & pField(0), format))
+        If pRunning <> SummaryRunning.None Then cell.Summary = New XRSummary(pRunning, SummaryFunc.Sum, If(format.Length > 0, format, "{0:0.00}"))
+        If format.Contains("0.00") OrElse pRunning <> SummaryRunning.None Then cell.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
+        Return cell
+    End Function
+
+    ''' <summary>A footer band with the sums of the total fields under their columns.</summary>
+    Private Function TotalBand(ByVal pBand As Band, ByVal pName As String, ByVal pDataMember As String, ByVal pWidth As Single, ByVal pFields As String()(),
+                               ByVal pTotals As String(), ByVal pRunning As SummaryRunning) As Band
+        pBand.HeightF = 20
+        pBand.Controls.Add(RowTable(pName, pWidth, pFields.Select(Function(f, i) If(pTotals.Contains(f(0)), BoundCell(pDataMember, f, pRunning),
+                                                                                      New XRTableCell() With {.Text = If(i = 0, "TOTAL", "")}))))
+        pBand.Controls(0).Font = New Font("Tahoma", 8.0!, FontStyle.Bold)
+        Return pBand
+    End Function
+
+    Private Function RowTable(ByVal pName As String, ByVal pWidth As Single, ByVal pCells As IEnumerable(Of XRTableCell)) As XRTable
+        Dim table As New XRTable() With {.Name = pName, .SizeF = New SizeF(pWidth, 20), .Borders = DevExpress.XtraPrinting.BorderSide.All,
+                                         .Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)}
+        Dim row As New XRTableRow() With {.Name = pName & "Row"}
+        Dim n As Integer = 0
+        For Each cell As XRTableCell In pCells
+            cell.Name = pName & "Cell" & n
+            row.Cells.Add(cell)
+            n += 1
+        Next
+        table.Rows.Add(row)
+        Return table
+    End Function
+
+End Module
