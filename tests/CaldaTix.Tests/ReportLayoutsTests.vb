@@ -226,4 +226,86 @@ Public Class ReportLayoutsTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ProductReports_WithoutLayout_PreviewTheItemsQuantitiesAndTheirTotals()
+        InYear(Sub(parent)
+                   For Each d As String In {"FindItem", "ProStok"}
+                       IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", d))
+                   Next
+                   Dim dir As String = IO.Path.GetTempPath()
+                   Dim detail As New GARRETRA.Printing.xtraProStockDetail(_Name)
+                   detail.xShow(parent, 1, -12, dir, "", 1)
+                   Btn(detail, "btnPreview").PerformClick()
+                   Dim page As List(Of String) = PageText(CType(ReportYearDb.Member(detail, "_xtraProReports"), XtraReport))
+                   detail.Close()
+                   AssertRow(page, "COTTON", " ", " ", "0.00", "4.00", "2.00", "2.00", "6000.00", "2000.00")
+                   AssertRow(page, "TOTAL", "", "", "0.00", "4.00", "3.00", "1.00", "6000.00", "4500.00")
+
+                   Dim stock As New GARRETRA.Printing.xtraProStock(_Name)
+                   stock.xShow(parent, 1, -17, dir, "", 1)
+                   Btn(stock, "btnPreview").PerformClick()
+                   page = PageText(CType(ReportYearDb.Member(stock, "_xtraStokrep"), XtraReport))
+                   stock.Close()
+                   AssertRow(page, "PRODUCT STOCK")
+                   AssertRow(page, "SILK", "FABRIC")
+
+                   Dim ledger As New GARRETRA.Printing.xtraProLedger(_Name)
+                   ledger.xShow(parent, 1, -14, dir, "", 1)
+                   Btn(ledger, "btnPreview").PerformClick()
+                   page = PageText(CType(ReportYearDb.Member(ledger, "_xtraStockingrepo"), XtraReport))
+                   ledger.Close()
+                   AssertRow(page, "20/05/2026", "1", "BM-101", "BETA MILLS", "4.00", "0.00", "40.00", "0.00")
+                   AssertRow(page, "TOTAL", "", "", "", "4.00", "2.00", "40.00", "20.00")
+
+                   Dim bills As New GARRETRA.Printing.xtraProRegbills(_Name, "TRADERS")
+                   bills.xShow(parent, 1, -15, dir, "", 1)
+                   Btn(bills, "btnPreview").PerformClick()
+                   page = PageText(CType(ReportYearDb.Member(bills, "_xtraFindItemrepo"), XtraReport))
+                   bills.Close()
+                   AssertRow(page, "02/05/2026", "1", "1", "ALPHA FABRICS", "COTTON")
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AccountMasterListAndBankReconciliation_WithoutLayout_PreviewTheAccountsAndTheUnclearedCheque()
+        InYear(Sub(parent)
+                   For Each d As String In {"acmstlst", "bankrecon"}
+                       IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", d))
+                   Next
+                   Dim list As New GARRETRA.Printing.xtraMasterList(_Name)
+                   list.xShow(parent, 1, "TRADERS")
+                   Btn(list, "btnPreview").PerformClick()
+                   Dim page As List(Of String) = PageText(CType(ReportYearDb.Member(list, "_xtraMasterListrepo"), XtraReport))
+                   list.Close()
+                   AssertRow(page, "ACCOUNT MASTER LIST")
+                   AssertRow(page, "BANK A/C", "BANK ACCOUNTS", "", "", "", "0.00", "3000.00")
+                   AssertRow(page, "TOTAL", "", "", "", "", "7500.00", "7500.00")
+
+                   Dim recon As New GARRETRA.Printing.xtraReconciliation(_Name)
+                   recon.xShow(parent, 1, 1, 0, "", "", "", "")
+                   Dim bank As ComboBoxEdit = CType(ReportYearDb.Member(recon, "cmbbnkac"), ComboBoxEdit)
+                   bank.SelectedIndex = bank.Properties.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.ToString.StartsWith("BANK A/C"))
+                   Btn(recon, "btnPreview").PerformClick()
+                   page = PageText(CType(ReportYearDb.Member(recon, "_xtraReconciliationrepo"), XtraReport))
+                   recon.Close()
+                   AssertRow(page, "BANK A/C [BA1]", "01/04/2026 to 31/03/2027", "BALANCE AS PER BOOK -3000.00")
+                   AssertRow(page, "05/07/2026", "501", "BETA MILLS", "", "0.00", "3000.00", "-3000.00")
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UserLog_PreviewThroughPrinter_ListsTheLoggedActions()
+        InYear(Sub(parent)
+                   Dim w As New GARRETRA.Printing.XtraLogReport(_Name)
+                   w.XShowMe(parent, 1, 1, "20262027")
+                   CType(ReportYearDb.Member(w, "TxtFromDate"), DateEdit).EditValue = #4/1/2026#
+                   CType(ReportYearDb.Member(w, "TxtToDate"), DateEdit).EditValue = #3/31/2027#
+                   Btn(w, "BTN_PREVIEW").PerformClick()
+                   Dim page As List(Of String) = PageText(CType(ReportYearDb.Member(ReportYearDb.Member(w, "SASPREVIEW"), "_XtraReport"), XtraReport))
+                   w.Close()
+                   AssertRow(page, "SIGMA TRADERS", "SURAT GUJARAT", "01/04/2026 to 31/03/2027", "USER ACTION LOG REPORT")
+                   AssertRow(page, "2026/07/01", "01/07/2026 11:00:00 AM", "1", "ADMIN", "PC1", "1", "SIGMA TRADERS", "Receipts", "401", "CASH RECEIPT", "ADD")
+               End Sub)
+    End Sub
+
 End Class
