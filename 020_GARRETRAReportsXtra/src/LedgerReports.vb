@@ -4,8 +4,8 @@ Imports DevExpress.XtraReports.UI
 ''' The built-in layouts of the three reports the final ledger and the account confirmation print.
 ''' The forms bind a DataSet to DataSource and may replace the layout with a saved .repx
 ''' (LoadLayout). finalLedger and confldgr read the table LEDGER (the company header columns CO_*,
-''' the confirmation procedure's columns PARTY_ID, TRNDT, DRAMT, CRAMT, and the running BALANCE with
-''' its DRCR); xr_LIndex reads LINDEX (PRMKEY, AcName, ADDRESS, AcLPage, PERIOD).
+''' the confirmation procedure's columns PARTY_ID, PARTY, PARTY_ADD, TRNDT, VHNO, BILL, PARTICULAR,
+''' DRAMT, CRAMT, and the running BALANCE with its DRCR); xr_LIndex reads LINDEX (PRMKEY, AcName, ADDRESS, AcLPage, PERIOD).
 ''' </summary>
 Friend Module LedgerReportLayout
 
@@ -23,34 +23,48 @@ Friend Module LedgerReportLayout
 
     ''' <summary>
     ''' Report header with the company, a page header with the column captions, one group per
-    ''' party (PARTY_ID) and a detail line per ledger row.
+    ''' party (PARTY_ID) headed by its name and address, a detail line per ledger row and the
+    ''' party's debit and credit totals in the group footer, which it returns.
     ''' </summary>
-    Friend Sub BuildLedgerLayout(ByVal pReport As XtraReport, ByVal pTitle As String)
+    Friend Function BuildLedgerLayout(ByVal pReport As XtraReport, ByVal pTitle As String) As GroupFooterBand
         Dim header As New ReportHeaderBand() With {.HeightF = 70}
         AddLabel(header, "", "LEDGER.CO_NAME", 0, 0, 650, "", True)
         AddLabel(header, "", "LEDGER.CO_ADD_JOINED", 0, 22, 650)
         AddLabel(header, pTitle, "", 0, 45, 650, "", True)
 
         Dim pageHeader As New PageHeaderBand() With {.HeightF = 22}
-        AddLabel(pageHeader, "DATE", "", 0, 0, 100, "", True)
-        AddLabel(pageHeader, "DEBIT", "", 300, 0, 110, "", True)
-        AddLabel(pageHeader, "CREDIT", "", 410, 0, 110, "", True)
-        AddLabel(pageHeader, "BALANCE", "", 520, 0, 130, "", True)
+        AddLabel(pageHeader, "DATE", "", 0, 0, 70, "", True)
+        AddLabel(pageHeader, "VH NO", "", 70, 0, 50, "", True)
+        AddLabel(pageHeader, "BILL", "", 120, 0, 70, "", True)
+        AddLabel(pageHeader, "PARTICULAR", "", 190, 0, 140, "", True)
+        AddLabel(pageHeader, "DEBIT", "", 330, 0, 90, "", True)
+        AddLabel(pageHeader, "CREDIT", "", 420, 0, 90, "", True)
+        AddLabel(pageHeader, "BALANCE", "", 510, 0, 140, "", True)
 
-        Dim group As New GroupHeaderBand() With {.HeightF = 22}
+        Dim group As New GroupHeaderBand() With {.HeightF = 44}
         group.GroupFields.Add(New GroupField("PARTY_ID"))
-        AddLabel(group, "", "LEDGER.PARTY_ID", 0, 0, 300, "Party {0}", True)
+        AddLabel(group, "", "LEDGER.PARTY", 0, 0, 650, "", True)
+        AddLabel(group, "", "LEDGER.PARTY_ADD", 0, 22, 650)
 
         Dim detail As New DetailBand() With {.HeightF = 20}
-        AddLabel(detail, "", "LEDGER.TRNDT", 0, 0, 100, "{0:dd/MM/yyyy}")
-        AddLabel(detail, "", "LEDGER.DRAMT", 300, 0, 110, "{0:0.00}")
-        AddLabel(detail, "", "LEDGER.CRAMT", 410, 0, 110, "{0:0.00}")
-        AddLabel(detail, "", "LEDGER.BALANCE", 520, 0, 100, "{0:0.00}")
-        AddLabel(detail, "", "LEDGER.DRCR", 620, 0, 30)
+        AddLabel(detail, "", "LEDGER.TRNDT", 0, 0, 70, "{0:dd/MM/yyyy}")
+        AddLabel(detail, "", "LEDGER.VHNO", 70, 0, 50)
+        AddLabel(detail, "", "LEDGER.BILL", 120, 0, 70)
+        AddLabel(detail, "", "LEDGER.PARTICULAR", 190, 0, 140)
+        AddLabel(detail, "", "LEDGER.DRAMT", 330, 0, 90, "{0:0.00}")
+        AddLabel(detail, "", "LEDGER.CRAMT", 420, 0, 90, "{0:0.00}")
+        AddLabel(detail, "", "LEDGER.BALANCE", 510, 0, 100, "{0:0.00}")
+        AddLabel(detail, "", "LEDGER.DRCR", 610, 0, 40)
 
-        pReport.Bands.AddRange(New Band() {header, pageHeader, group, detail})
+        Dim footer As New GroupFooterBand() With {.HeightF = 22}
+        AddLabel(footer, "TOTAL", "", 190, 0, 140, "", True)
+        AddLabel(footer, "", "LEDGER.DRAMT", 330, 0, 90, "", True).Summary = New XRSummary(SummaryRunning.Group, SummaryFunc.Sum, "{0:0.00}")
+        AddLabel(footer, "", "LEDGER.CRAMT", 420, 0, 90, "", True).Summary = New XRSummary(SummaryRunning.Group, SummaryFunc.Sum, "{0:0.00}")
+
+        pReport.Bands.AddRange(New Band() {header, pageHeader, group, detail, footer})
         pReport.DataMember = "LEDGER"
-    End Sub
+        Return footer
+    End Function
 
 End Module
 
@@ -73,11 +87,10 @@ Public Class confldgr
 
     Public Sub New()
         MyBase.New()
-        BuildLedgerLayout(Me, "CONFIRMATION OF ACCOUNT")
-        Dim footer As New GroupFooterBand() With {.HeightF = 45}
-        AddLabel(footer, "Kindly confirm the balance shown above as per your books of account.", "", 0, 0, 650)
-        AddLabel(footer, "For", "LEDGER.CO_NAME", 400, 22, 250, "For {0}", True)
-        Bands.Add(footer)
+        Dim footer As GroupFooterBand = BuildLedgerLayout(Me, "CONFIRMATION OF ACCOUNT")
+        footer.HeightF = 67
+        AddLabel(footer, "Kindly confirm the balance shown above as per your books of account.", "", 0, 22, 650)
+        AddLabel(footer, "For", "LEDGER.CO_NAME", 400, 44, 250, "For {0}", True)
     End Sub
 End Class
 

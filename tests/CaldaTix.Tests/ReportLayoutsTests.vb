@@ -308,4 +308,31 @@ Public Class ReportLayoutsTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub FinalLedgerAndConfirmation_WithoutLayout_PreviewEachPartysLinesUnderItsName_WithItsTotals()
+        InYear(Sub(parent)
+                   For Each d As String In {"FLedger", "ConfrmAc"}
+                       IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", d))
+                   Next
+                   Dim w As New GARRETRA.Reports.Xtra.frmFinalLedger(_Name)
+                   w.XtraShow(parent, 1, 1)
+                   CType(ReportYearDb.Member(w, "cmbGroups"), CheckedComboBoxEdit).SetEditValue("9,10")
+                   Btn(w, "btnShow").PerformClick()
+                   Dim page As List(Of String) = PageText(CType(ReportYearDb.Member(w, "_finalLedger"), XtraReport))
+                   w.Close()
+                   AssertRow(page, "SIGMA TRADERS", "SURAT GUJARAT", "FINAL LEDGER")
+                   AssertRow(page, "ALPHA FABRICS", "12 RING ROAD TEXTILE MARKET", "02/05/2026", "1", "1", "SALES A/C", "2000.00", "0.00", "2000.00", "Dr")
+                   AssertRow(page, "01/08/2026", "1", "", "BETA MILLS", "500.00", "0.00", "1000.00", "Dr", "TOTAL", "2500.00", "1500.00")
+
+                   Dim c As New GARRETRA.Reports.Xtra.frmCofirmac(_Name)
+                   c.XtraShow(parent, 1, 1)
+                   CType(ReportYearDb.Member(c, "cmbGroups"), CheckedComboBoxEdit).SetEditValue("10")
+                   Btn(c, "btnShow").PerformClick()
+                   page = PageText(CType(ReportYearDb.Member(c, "_confledger"), XtraReport))
+                   c.Close()
+                   AssertRow(page, "CONFIRMATION OF ACCOUNT")
+                   AssertRow(page, "TOTAL", "5500.00", "6500.00", "Kindly confirm the balance shown above as per your books of account.", "For SIGMA TRADERS")
+               End Sub)
+    End Sub
+
 End Class
