@@ -194,7 +194,7 @@ Partial Public Class xtraLedger
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then
                     _xtraLedgerrepo.LoadLayout(_REPX_PATH & "\" & CMB_LAY_OUT.Text & ".repx")
                 End If
-                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraLedgerrepo, _preDataSet.Tables(0), {})
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraLedgerrepo, _preDataSet.Tables(0), {}, {"TRN_DT", "VHNO", "BIL_CHQNO", "REFAC", "DRAMT", "CRAMT", "BALANCE"}, {"DRAMT", "CRAMT"}, "ACCOUNT")
                 _xtraLedgerrepo.DataSource = _preDataSet
                 _xtraLedgerrepo.CreateDocument(True)
                 PRNTCTRL.SetCompanyID = _COMPANYID
@@ -243,6 +243,9 @@ Partial Public Class xtraLedger
                                     ' SetLedgerDetail appends to REFAC stays out of the printed
                                     ' reference.
                                     _printRow(.Cols(Col).Name) = .GetDataDisplay(Row, Col).Split(vbCrLf)(0)
+                                Case "TALLY"
+                                    ' The tally mark is the cell's check box (SetLedgerData), not its data.
+                                    _printRow(.Cols(Col).Name) = If(.GetCellCheck(Row, Col) = CheckEnum.Checked, 1, 0)
                                 Case Else
                                     _printRow(.Cols(Col).Name) = .GetData(Row, Col)
                             End Select

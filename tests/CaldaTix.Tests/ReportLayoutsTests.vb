@@ -335,4 +335,20 @@ Public Class ReportLayoutsTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AgencyLedger_WithoutLayout_PreviewsThePartysLedgerLines()
+        InYear(Sub(parent)
+                   Dim w As New GARRETRA.Agency.xtraLedger(_Name)
+                   w.xShow(parent, 1, -1000, IO.Path.Combine(IO.Path.GetTempPath(), "rl_agledger"), "", 1, "20262027", 7, "1", "01/04/2026", "31/03/2027")
+                   Btn(w, "btnLoad").PerformClick()
+                   Btn(w, "btnPreview").PerformClick()
+                   Dim rep As XtraReport = CType(ReportYearDb.Member(w, "_xtraLedgerrepo"), XtraReport)
+                   Dim page As List(Of String) = PageText(rep)
+                   AssertRow(page, "SIGMA TRADERS", "SURAT GUJARAT", "GENERAL LEDGER")
+                   AssertRow(page, "ALPHA FABRICS [SD1]", "02/05/2026", "1", "A-1", "BETA MILLS", "2000.00", "0.00", "2000.00")
+                   AssertRow(page, "01/07/2026", "2", "", "BETA MILLS", "0.00", "1500.00", "500.00", "TOTAL", "", "", "", "2000.00", "1500.00")
+                   w.Close()
+               End Sub)
+    End Sub
+
 End Class
