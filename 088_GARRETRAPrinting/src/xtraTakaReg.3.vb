@@ -76,7 +76,7 @@ Partial Public Class xtraTakaReg
                 If CMB_LAY_OUT.Text.Trim.Length > 0 Then
                     _xtraTakaRegrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\TAKAREG\" & CMB_LAY_OUT.Text & ".repx")
                 End If
-                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraTakaRegrepo, rptData.Tables(0), {})
+                If CMB_LAY_OUT.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraTakaRegrepo, rptData.Tables(0), {}, {"BILL_DT", "BNO", "BOOK", "PARTY", "ITEM", "TAKA_NO", "PCS", "QTY", "BAL_QTY"}, {"PCS", "QTY", "BAL_QTY"})
                 _xtraTakaRegrepo.DataSource = rptData
                 pCtrls.PrintingSystem = _xtraTakaRegrepo.PrintingSystem
                 _xtraTakaRegrepo.CreateDocument(True)

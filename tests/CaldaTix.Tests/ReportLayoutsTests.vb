@@ -48,6 +48,7 @@ Public NotInheritable Class ReportLayoutsDb
         "(11,'2026-08-01',7,8,1,501,0,500,0,'1','',1,'','1979-05-26'),(12,'2026-08-01',8,7,1,501,0,0,500,'1','',1,'','1979-05-26');" &
         "INSERT INTO logs (trnasid,actiondt,actdttime,userid,username,pcname,coid,coname,parentmenu,menutype,menuname,actiontype,docdt,reason) VALUES " &
         "(1,'2026/05/02','02/05/2026 10:15:00 AM',1,'ADMIN','PC1',1,'SIGMA TRADERS','Sales',201,'SALES','ADD','2026/05/02','ADD OF DOCUMENT ID 1'),(2,'2026/07/01','01/07/2026 11:00:00 AM',1,'ADMIN','PC1',1,'SIGMA TRADERS','Receipts',401,'CASH RECEIPT','ADD','2026/07/01','ADD OF DOCUMENT ID 1');" &
+        "INSERT INTO takatrans (trnasid,pur_billid,pur_utn,itemcode,companyid,pcs,mtrs,pur_balpcs,pur_balmtrs,pur_rate) VALUES (1,3,101,1,1,2,22,2,22,150),(2,3,102,1,1,2,18,2,18,150);" &
         "INSERT INTO designmaster (trnasid,design,description,qualityid,rate,stock) VALUES (1,'D-101','FLORAL',1,120,15);" &
         "INSERT INTO garretra_agency (trnasid,acdate,actrnasid,refactrnasid,companyid,menutype,billid,dramount,cramount,voucherno,bill,tallied) VALUES " &
         "(1,'2026-05-02',7,8,1,100201,1,2000,0,'1','A-1','0'),(2,'2026-07-01',7,8,1,100401,0,0,1500,'2','','0');"
@@ -347,6 +348,22 @@ Public Class ReportLayoutsTests
                    AssertRow(page, "SIGMA TRADERS", "SURAT GUJARAT", "GENERAL LEDGER")
                    AssertRow(page, "ALPHA FABRICS [SD1]", "02/05/2026", "1", "A-1", "BETA MILLS", "2000.00", "0.00", "2000.00")
                    AssertRow(page, "01/07/2026", "2", "", "BETA MILLS", "0.00", "1500.00", "500.00", "TOTAL", "", "", "", "2000.00", "1500.00")
+                   w.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TakaRegister_NewReport_PreviewsTheTakasOfThePurchase_WithTheirMetres()
+        InYear(Sub(parent)
+                   IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "TAKAREG"))
+                   Dim w As New GARRETRA.Printing.xtraTakaReg(_Name)
+                   w.xShow(parent, 1, -5, "", "", 1)
+                   Btn(w, "btnShow").PerformClick()
+                   Dim rep As XtraReport = CType(ReportYearDb.Member(w, "_xtraTakaRegrepo"), XtraReport)
+                   Dim page As List(Of String) = PageText(rep)
+                   AssertRow(page, "TAKA REGISTER", "01/04/2026 to 31/03/2027")
+                   AssertRow(page, "20/05/2026", "BM-101", "PURCHASE", "BETA MILLS", "COTTON", "102", "2.00", "18.00", "18.00")
+                   AssertRow(page, "TOTAL", "", "", "", "", "", "4.00", "40.00", "40.00")
                    w.Close()
                End Sub)
     End Sub
