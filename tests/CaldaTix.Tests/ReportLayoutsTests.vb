@@ -49,6 +49,8 @@ Public NotInheritable Class ReportLayoutsDb
         "INSERT INTO logs (trnasid,actiondt,actdttime,userid,username,pcname,coid,coname,parentmenu,menutype,menuname,actiontype,docdt,reason) VALUES " &
         "(1,'2026/05/02','02/05/2026 10:15:00 AM',1,'ADMIN','PC1',1,'SIGMA TRADERS','Sales',201,'SALES','ADD','2026/05/02','ADD OF DOCUMENT ID 1'),(2,'2026/07/01','01/07/2026 11:00:00 AM',1,'ADMIN','PC1',1,'SIGMA TRADERS','Receipts',401,'CASH RECEIPT','ADD','2026/07/01','ADD OF DOCUMENT ID 1');" &
         "INSERT INTO takatrans (trnasid,pur_billid,pur_utn,itemcode,companyid,pcs,mtrs,pur_balpcs,pur_balmtrs,pur_rate) VALUES (1,3,101,1,1,2,22,2,22,150),(2,3,102,1,1,2,18,2,18,150);" &
+        "INSERT INTO cutting (trnasid,vhno,dates,lotno,design,itmid,partyid,coid,qty,pcs) VALUES (1,'4','2026-06-15','L-7','D-101',1,7,1,40,12);" &
+        "INSERT INTO cutting_trans (trnasid,bilid,srno,dqty,qty,pcs,mshort,shrt_per) VALUES (1,1,1,22,21,6,1,4.55),(2,1,2,18,17.5,6,0.5,2.78);" &
         "INSERT INTO designmaster (trnasid,design,description,qualityid,rate,stock) VALUES (1,'D-101','FLORAL',1,120,15);" &
         "INSERT INTO garretra_agency (trnasid,acdate,actrnasid,refactrnasid,companyid,menutype,billid,dramount,cramount,voucherno,bill,tallied) VALUES " &
         "(1,'2026-05-02',7,8,1,100201,1,2000,0,'1','A-1','0'),(2,'2026-07-01',7,8,1,100401,0,0,1500,'2','','0');"
@@ -365,6 +367,27 @@ Public Class ReportLayoutsTests
                    AssertRow(page, "20/05/2026", "BM-101", "PURCHASE", "BETA MILLS", "COTTON", "102", "2.00", "18.00", "18.00")
                    AssertRow(page, "TOTAL", "", "", "", "", "", "4.00", "40.00", "40.00")
                    w.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CuttingVoucher_PrintedWithoutLayout_PreviewsItsCuttingLinesAndTotals()
+        InYear(Sub(parent)
+                   IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "CUTNGVHER"))
+                   Using conn As New MySql.Data.MySqlClient.MySqlConnection("server=127.0.0.1;port=3310;user id=root;password=;SslMode=none;database=" & _Name)
+                       conn.Open()
+                       Dim preview As New GARRETRA.Printing.frmPreview("")
+                       preview.ReportLayout = ""
+                       preview.PrinterName = ""
+                       preview.PrintPreview = True
+                       preview.TransactionID = 1
+                       Assert.True(preview.Print(parent, GARRETRA.Common.Enumerations.PRINTMODEL.CUTTING, GARRETRA.Common.Enumerations.PRINTOPTION.NONE, conn))
+                       Dim page As List(Of String) = PageText(CType(ReportYearDb.Member(preview, "_xtraCUTTINGVHER"), XtraReport))
+                       preview.Close()
+                       AssertRow(page, "SIGMA TRADERS", "CUTTING VOUCHER NO. 4 DT. 15/06/2026", "LOT NO. L-7", "ITEM : COTTON", "DESIGN : D-101", "PARTY : ALPHA FABRICS")
+                       AssertRow(page, "2", "18.00", "17.50", "6.00")
+                       AssertRow(page, "TOTAL", "40.00", "38.50", "12.00", "0.00", "0.00", "1.50")
+                   End Using
                End Sub)
     End Sub
 
