@@ -2,7 +2,8 @@ Imports DevExpress.XtraReports.UI
 
 ' The report classes that Printer (PrintData) binds its data to. Their designer files did not come
 ' down with the part: each report takes its layout from the .repx file that PrintReport loads from
-' the model's Reports folder (ReportLayoutRepxFileName), and prints its DataSource with it.
+' the model's Reports folder (ReportLayoutRepxFileName), and prints its DataSource with it; with
+' no file named, PrintReport lays it out over its data (ReportBands).
 Public Class repAGACCHECKLIST
     Inherits XtraReport
 End Class

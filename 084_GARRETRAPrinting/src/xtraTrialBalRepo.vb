@@ -3,7 +3,8 @@ Imports DevExpress.XtraReports.UI
 ''' <summary>
 ''' The trial balance report that xtraTrialBal shows. Its designer file did not come down with the
 ''' part: the layout is the .repx chosen in the form's layout list (Reports\TrialBal), loaded
-''' before the data is bound.
+''' before the data is bound; with none chosen, the window lays the report out over the rows it
+''' binds (GARRETRA.Printer.ReportBands).
 ''' </summary>
 Public Class xtraTrialBalRepo
     Inherits XtraReport
