@@ -39,7 +39,7 @@ Public Module ReportBands
         Next
 
         Dim pageHeader As New PageHeaderBand() With {.Name = "PageHeader", .HeightF = 20}
-        pageHeader.Controls.Add(RowTable("XrCaptions", width, fields.Select(Function(f) New XRTableCell() With {.Text = f(0).Trim("_"c).Replace("_", " ")})))
+        pageHeader.Controls.Add(RowTable("XrCaptions", width, fields.Select(Function(f) New XRTableCell() With {.Text = f(0).Trim("_"c).Replace("_", " "), .Weight = CellWeight(f)})))
         pageHeader.Controls(0).Font = New Font("Tahoma", 8.0!, FontStyle.Bold)
 
         Dim detail As New DetailBand() With {.Name = "Detail", .HeightF = 20}
@@ -89,7 +89,7 @@ Public Module ReportBands
     End Sub
 
     Private Function BoundCell(ByVal pDataMember As String, ByVal pField As String(), ByVal pRunning As SummaryRunning) As XRTableCell
-        Dim cell As New XRTableCell()
+        Dim cell As New XRTableCell() With {.Weight = CellWeight(pField)}
         Dim format As String = If(pField.Length > 1, "{0:" & pField(1) & "}", "")
         cell.DataBindings.Add(New XRBinding("Text", Nothing, pDataMember & "." & pField(0), format))
         If pRunning <> SummaryRunning.None Then cell.Summary = New XRSummary(pRunning, SummaryFunc.Sum, If(format.Length > 0, format, "{0:0.00}"))
@@ -102,9 +102,14 @@ Public Module ReportBands
                                ByVal pTotals As String(), ByVal pRunning As SummaryRunning) As Band
         pBand.HeightF = 20
         pBand.Controls.Add(RowTable(pName, pWidth, pFields.Select(Function(f, i) If(pTotals.Contains(f(0)), BoundCell(pDataMember, f, pRunning),
-                                                                                      New XRTableCell() With {.Text = If(i = 0, "TOTAL", "")}))))
+                                                                                      New XRTableCell() With {.Text = If(i = 0, "TOTAL", ""), .Weight = CellWeight(f)}))))
         pBand.Controls(0).Font = New Font("Tahoma", 8.0!, FontStyle.Bold)
         Return pBand
+    End Function
+
+    ''' <summary>Texts get wider cells than numbers and dates (the fields with a format).</summary>
+    Private Function CellWeight(ByVal pField As String()) As Double
+        Return If(pField.Length > 1, 1.0, 1.6)
     End Function
 
     Private Function RowTable(ByVal pName As String, ByVal pWidth As Single, ByVal pCells As IEnumerable(Of XRTableCell)) As XRTable
