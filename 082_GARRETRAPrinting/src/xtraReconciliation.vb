@@ -297,7 +297,7 @@ Partial Public Class xtraReconciliation
                 If cmbLayout.Text.Trim.Length > 0 Then
                     _xtraReconciliationrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\bankrecon\" & cmbLayout.Text)
                 End If
-                If cmbLayout.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraReconciliationrepo, dsPrint.Tables(0), {"BANK_NAME", "RECN_PERIOD", "ACCOUNT_BALANCE|BALANCE AS PER BOOK {0:0.00}", "OP_AS_PER_RECN_TOTAL|NOT CLEARED {0:0.00}", "BNK_STMT_BAL|BALANCE AS PER BANK {0:0.00}"},
+                If cmbLayout.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraReconciliationrepo, dsPrint.Tables(0), {"BANK_NAME", "RECN_PERIOD", "ACCOUNT_BALANCE|BALANCE AS PER BOOK {0:0.00}", "BALANCE|NOT CLEARED {0:0.00}", "BNK_STMT_BAL|BALANCE AS PER BANK {0:0.00}"},
                                                                                 {"TRN_DATE", "BIL_CHQ_NO", "PARTY_AC", "CLG_DT", "DRAMT", "CRAMT", "RUNING_BAL"}, {"DRAMT", "CRAMT"})
                 _xtraReconciliationrepo.DataSource = dsPrint
                 ' The preview control is bound to the report's printing system before the document

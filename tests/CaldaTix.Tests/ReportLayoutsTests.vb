@@ -291,7 +291,7 @@ Public Class ReportLayoutsTests
                    Btn(recon, "btnPreview").PerformClick()
                    page = PageText(CType(ReportYearDb.Member(recon, "_xtraReconciliationrepo"), XtraReport))
                    recon.Close()
-                   AssertRow(page, "BANK A/C [BA1]", "01/04/2026 to 31/03/2027", "BALANCE AS PER BOOK -3000.00")
+                   AssertRow(page, "BANK A/C [BA1]", "01/04/2026 to 31/03/2027", "BALANCE AS PER BOOK -3000.00", "NOT CLEARED -3000.00", "BALANCE AS PER BANK 0.00")
                    AssertRow(page, "05/07/2026", "501", "BETA MILLS", "", "0.00", "3000.00", "-3000.00")
                End Sub)
     End Sub
