@@ -129,6 +129,7 @@ Partial Public Class xtraProStockDetail
         Me.LayoutControlItem23 = New DevExpress.XtraLayout.LayoutControlItem()
         Me.SuspendLayout()
         Me.RB_STK_ON.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(0, "Quantity"), New DevExpress.XtraEditors.Controls.RadioGroupItem(1, "Pieces")})
+        Me.RB_STK_ON.EditValue = 0
         Me.LayoutControlGroup1.Name = "LayoutControlGroup1"
         Me.layoutGrp.Name = "layoutGrp"
         Me.layoutGrp.Text = "Filters"

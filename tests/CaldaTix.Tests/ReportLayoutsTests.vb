@@ -241,8 +241,9 @@ Public Class ReportLayoutsTests
                    Btn(detail, "btnPreview").PerformClick()
                    Dim page As List(Of String) = PageText(CType(ReportYearDb.Member(detail, "_xtraProReports"), XtraReport))
                    detail.Close()
-                   AssertRow(page, "COTTON", " ", " ", "0.00", "4.00", "2.00", "2.00", "6000.00", "2000.00")
-                   AssertRow(page, "TOTAL", "", "", "0.00", "4.00", "3.00", "1.00", "6000.00", "4500.00")
+                   ' Stock on quantity, the first choice, unless the user picks pieces.
+                   AssertRow(page, "COTTON", " ", " ", "0.00", "40.00", "20.00", "20.00", "6000.00", "2000.00")
+                   AssertRow(page, "TOTAL", "", "", "0.00", "40.00", "30.00", "10.00", "6000.00", "4500.00")
 
                    Dim stock As New GARRETRA.Printing.xtraProStock(_Name)
                    stock.xShow(parent, 1, -17, dir, "", 1)
