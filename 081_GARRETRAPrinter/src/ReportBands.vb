@@ -61,9 +61,9 @@ Public Module ReportBands
     ''' <summary>
     ''' The same layout over the columns of a table the report is given: the company, title and
     ''' period columns of the rows (CO_NAME, CO_ADD_JOINED, REP_TITLE, REP_PERIOD...) head it with
-    ''' the lines given (texts, or fields of the rows as in the header above), and pFields (Nothing: every other column; "_*": the columns starting with "_")
-    ''' get a cell each, numbers with two decimals and dates day first; pTotals Nothing sums the
-    ''' numbers among them.
+    ''' the lines given (texts, or fields of the rows as in pHeader above), and pFields (Nothing:
+    ''' every other column; "_*": the columns starting with "_") get a cell each, numbers with two
+    ''' decimals and dates day first; pTotals Nothing sums the numbers among them.
     ''' </summary>
     Public Sub AddBands(ByVal pReport As XtraReport, ByVal pData As DataTable, ByVal pLines As String(), Optional ByVal pFields As String() = Nothing,
                         Optional ByVal pTotals As String() = Nothing, Optional ByVal pGroup As String = "")
