@@ -107,9 +107,9 @@ Public Module ReportBands
         Return pBand
     End Function
 
-    ''' <summary>Texts get wider cells than numbers and dates (the fields with a format).</summary>
+    ''' <summary>Texts get wider cells than dates, and dates than amounts (the fields with a format).</summary>
     Private Function CellWeight(ByVal pField As String()) As Double
-        Return If(pField.Length > 1, 1.0, 1.6)
+        Return If(pField.Length = 1, 1.6, If(pField(1).Contains("yyyy"), 1.3, 1.0))
     End Function
 
     Private Function RowTable(ByVal pName As String, ByVal pWidth As Single, ByVal pCells As IEnumerable(Of XRTableCell)) As XRTable
