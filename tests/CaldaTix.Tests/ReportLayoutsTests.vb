@@ -56,6 +56,8 @@ Public NotInheritable Class ReportLayoutsDb
         "(1,'2026-05-02',7,8,1,100201,1,2000,0,'1','A-1','0'),(2,'2026-07-01',7,8,1,100401,0,0,1500,'2','','0');"
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The windows' pooled connections to the scratch year go with it.
+        MySql.Data.MySqlClient.MySqlConnection.ClearAllPools()
         Db.Dispose()
     End Sub
 End Class
