@@ -6,8 +6,10 @@ Imports Xunit
 
 ''' <summary>
 ''' A year of SIGMA TRADERS (2026-27) with the vouchers of a new user: ALPHA FABRICS buys bill 1
-''' (2000), BETA MILLS buys bill 3 (2500) and sells BM-101 (6000), a cash receipt of 1500 from ALPHA,
-''' a bank payment of 3000 to BETA and a journal debiting ALPHA and crediting BETA 500.
+''' (2000), BETA MILLS buys bill 3 (2500) and sells BM-101 (6000, two takas), a cash receipt of 1500
+''' from ALPHA, a bank payment of 3000 to BETA (cheque 501, not cleared) and a journal debiting ALPHA
+''' and crediting BETA 500; besides, two logged actions, a cutting voucher, a design and two agency
+''' ledger lines of ALPHA.
 ''' </summary>
 Public NotInheritable Class ReportLayoutsDb
     Implements IDisposable
