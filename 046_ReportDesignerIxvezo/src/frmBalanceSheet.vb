@@ -225,7 +225,7 @@ Public Class frmBalanceSheet
                 Else
                     SL.Fields("Name of Account", "Net Loss C/D. ", , , "Sub.Tot.")
                     SL.Fields("Balance Credit", CType(Math.Abs((TotalExpTotCredit + nGross1) - TotalExpTotDebit), Decimal), , , "Sub.Tot.")
-                    nExpTotDebitSum = Math.Abs(((TotalExpTotCredit + nGross1) - TotalExpTotDebit))
+                    nExpTotDebitSum = ((TotalExpTotCredit + nGross1) - TotalExpTotDebit)
                     TotalExpTotCredit += Math.Abs(((TotalExpTotCredit + nGross1) - TotalExpTotDebit))
                 End If
 
@@ -240,9 +240,9 @@ Public Class frmBalanceSheet
                 SL.Fields("Name of Account", "Closing Stock ", True, , "Sub.Tot.")
                 SL.Fields("Balance Credit", CType(txtStock.Text, Decimal), True, , "Sub.Tot.")
                 SL.InsertRow()
-                ' Report 2 always leaves nExpTotDebitSum zero or positive, since its loss branch
-                ' stores Math.Abs. So after report 2 this takes the second branch.
-                If nExpTotDebitSum < 0 Then
+                ' Report 2 leaves the net result in nExpTotDebitSum: a profit above zero, a loss
+                ' below it.
+                If nExpTotDebitSum > 0 Then
                     SL.Fields("Name of Account", "Net Profit C/D. ", , , "Sub.Tot.")
                     SL.Fields("Present Debit", CType(nExpTotDebitSum, Decimal), , , "Sub.Tot.")
                     TotalExpTotDebit += nExpTotDebitSum
@@ -263,14 +263,17 @@ Public Class frmBalanceSheet
                         str = mDtTrading.Rows(Rn).Item("ExpAcGpName")
                     End If
                     SL.InsertRow()
+                    ' The balance sheet lists each account's balance on its side: a credit balance
+                    ' with the net profit (Present Debit), a debit balance with the closing stock.
+                    Dim nBal As Decimal = CDec(IIf(mDtTrading.Rows(Rn).Item("ExpTotDebit") Is Nothing, 0, mDtTrading.Rows(Rn).Item("ExpTotDebit"))) - CDec(IIf(mDtTrading.Rows(Rn).Item("ExpTotCredit") Is Nothing, 0, mDtTrading.Rows(Rn).Item("ExpTotCredit")))
 
                     SL.Fields("Name of Account", mDtTrading.Rows(Rn).Item("ExpAcName"), , , "Sub.Tot.")
-                    SL.Fields("Present Debit", CType(IIf(mDtTrading.Rows(Rn).Item("ExpTotDebit") Is Nothing, 0, mDtTrading.Rows(Rn).Item("ExpTotDebit")), Decimal), , , "Sub.Tot.")
-                    SL.Fields("Balance Credit", CType(IIf(mDtTrading.Rows(Rn).Item("ExpTotCredit") Is Nothing, 0, mDtTrading.Rows(Rn).Item("ExpTotCredit")), Decimal), , , "Sub.Tot.")
-                    TotalExpTotDebit += IIf(mDtTrading.Rows(Rn).Item("ExpTotDebit") Is Nothing, 0, mDtTrading.Rows(Rn).Item("ExpTotDebit"))
-                    TotalExpTotCredit += IIf(mDtTrading.Rows(Rn).Item("ExpTotCredit") Is Nothing, 0, mDtTrading.Rows(Rn).Item("ExpTotCredit"))
-                    nSubTotalDr += IIf(mDtTrading.Rows(Rn).Item("ExpTotDebit") Is Nothing, 0, mDtTrading.Rows(Rn).Item("ExpTotDebit"))
-                    nSubTotalCr += IIf(mDtTrading.Rows(Rn).Item("ExpTotCredit") Is Nothing, 0, mDtTrading.Rows(Rn).Item("ExpTotCredit"))
+                    SL.Fields("Present Debit", Math.Max(-nBal, 0D), , , "Sub.Tot.")
+                    SL.Fields("Balance Credit", Math.Max(nBal, 0D), , , "Sub.Tot.")
+                    TotalExpTotDebit += Math.Max(-nBal, 0D)
+                    TotalExpTotCredit += Math.Max(nBal, 0D)
+                    nSubTotalDr += Math.Max(-nBal, 0D)
+                    nSubTotalCr += Math.Max(nBal, 0D)
 
                     If Rn < mDtTrading.Rows.Count - 1 Then
                         If str <> mDtTrading.Rows(Rn + 1).Item("ExpAcGpName") Then

@@ -402,6 +402,9 @@ Public Class frmBalanceSheetdouble
                 oReport.Fields("AMOUNTS", nSubTotalInc, True, 0, "Sub.Tot.")
 
             Else
+                ' With no account of this kind the loop still runs once, on an empty row, so that
+                ' the closing stock or the gross profit carried in below is counted.
+                If mDtExpInc.Rows.Count = 0 Then mDtExpInc.Rows.Add()
                 For ctr = 0 To mDtExpInc.Rows.Count - 1
 
                     If ctr = 0 Then

@@ -1,0 +1,158 @@
+Imports System.Globalization
+Imports System.Reflection
+Imports System.Threading
+Imports MySql.Data.MySqlClient
+Imports Xunit
+
+''' <summary>
+''' The year of DELTA TRADERS as its entry windows leave it (company 1, 2026-2027): ALPHA FABRICS (7,
+''' sundry debtors) and BETA MILLS (8, sundry creditors); purchase BM-101 from BETA 6000 (10 COTTON
+''' SAREE at 400, 20 SILK DUPATTA at 100), sale 2 to ALPHA 2000 (5 COTTON SAREE), sale 4 to BETA 2500
+''' (16 SILK DUPATTA), cash receipt from ALPHA 1500, cash payment to BETA 3000, journal Dr ALPHA / Cr
+''' BETA 500. Closing stock at cost 2400, gross and net profit 900, ALPHA 1000 Dr, BETA 1000 Cr, CASH
+''' 1500 Cr. table.sql and tabledata.sql on MariaDB 127.0.0.1:3310; dropped by Dispose.
+''' </summary>
+Friend NotInheritable Class DeltaYearDb
+    Implements IDisposable
+
+    Public Const ServerText As String = "server=127.0.0.1;port=3310;user id=root;password=;SslMode=none;"
+    Public ReadOnly Name As String
+
+    Public Sub New(ByVal dbName As String)
+        Name = dbName
+        Exec("DROP DATABASE IF EXISTS " & Name & "; CREATE DATABASE " & Name & ";")
+        For Each f As String In {"table.sql", "tabledata.sql"}
+            Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & Name)
+            psi.UseShellExecute = False
+            psi.RedirectStandardInput = True
+            psi.RedirectStandardError = True
+            Using p As Process = Process.Start(psi)
+                p.StandardInput.Write(IO.File.ReadAllText(ReportYearDb.DatabaseFile(f)))
+                p.StandardInput.Close()
+                Dim err As String = p.StandardError.ReadToEnd()
+                p.WaitForExit()
+                Assert.True(p.ExitCode = 0, f & " does not load: " & err)
+            End Using
+        Next
+        Exec("USE " & Name & ";" &
+             "INSERT INTO companymaster (trnasid,coname,coshtname,coayear,fromdt,todate,visible,decimals) VALUES (1,'DELTA TRADERS','DEL','2026-2027','2026-04-01','2027-03-31','1','2');" &
+             "INSERT INTO accountmaster (trnasid,acname,accode,acgpname,acgptype,actype,actypegrpid,acflatno,cityname) VALUES " &
+             "(7,'ALPHA FABRICS','SD1','SUNDRY DEBTORS','BALANCE SHEET',3,9,'12 RING ROAD','SURAT'),(8,'BETA MILLS','SC1','SUNDRY CREDITORS','BALANCE SHEET',3,10,'4 UDHNA ESTATE','SURAT');" &
+             "INSERT INTO itemmaster (trnasid,itemname,gpname,itemrate,stock) VALUES (1,'COTTON SAREE','SAREE',400,1),(2,'SILK DUPATTA','DUPATTA',100,1);" &
+             "INSERT INTO billmaster (trnasid,coid,menutype,billdate,voucherno,bill,actrnasid) VALUES " &
+             "(1,1,101,'2026-04-15','1','BM-101',8),(2,1,201,'2026-05-02','2','2',7),(3,1,201,'2026-05-10','4','4',8);" &
+             "INSERT INTO btrans (trnasid,billtransid,itemcode,desc1,pcs,qty,pqty,sqty,rate,amount) VALUES " &
+             "(1,1,1,'COTTON SAREE',10,10,10,0,400,4000),(2,1,2,'SILK DUPATTA',20,20,20,0,100,2000)," &
+             "(3,2,1,'COTTON SAREE',5,5,0,5,400,2000),(4,3,2,'SILK DUPATTA',16,16,0,16,156.25,2500);" &
+             "INSERT INTO garretra (trnasid,rectype,voucherno,billid,bill,companyid,acdate,postingdate,menutype,actrnasid,refactrnasid,dramount,cramount,clearingdate) VALUES " &
+             "(1,1,'1',1,'BM-101',1,'2026-04-15','2026-04-15',101,2,8,6000,0,'1979-05-26'),(2,1,'1',1,'BM-101',1,'2026-04-15','2026-04-15',101,8,2,0,6000,'1979-05-26')," &
+             "(3,1,'2',2,'2',1,'2026-05-02','2026-05-02',201,7,3,2000,0,'1979-05-26'),(4,1,'2',2,'2',1,'2026-05-02','2026-05-02',201,3,7,0,2000,'1979-05-26')," &
+             "(5,1,'4',3,'4',1,'2026-05-10','2026-05-10',201,8,3,2500,0,'1979-05-26'),(6,1,'4',3,'4',1,'2026-05-10','2026-05-10',201,3,8,0,2500,'1979-05-26')," &
+             "(7,1,'1',1,'',1,'2026-06-01','2026-06-01',401,1,7,1500,0,'1979-05-26'),(8,1,'1',1,'',1,'2026-06-01','2026-06-01',401,7,1,0,1500,'1979-05-26')," &
+             "(9,1,'1',1,'',1,'2026-06-05','2026-06-05',301,8,1,3000,0,'1979-05-26'),(10,1,'1',1,'',1,'2026-06-05','2026-06-05',301,1,8,0,3000,'1979-05-26')," &
+             "(11,1,'1',1,'',1,'2026-06-10','2026-06-10',501,7,8,500,0,'1979-05-26'),(12,1,'1',1,'',1,'2026-06-10','2026-06-10',501,8,7,0,500,'1979-05-26');")
+    End Sub
+
+    Public Shared Sub Exec(ByVal sql As String)
+        Using conn As New MySqlConnection(ServerText)
+            conn.Open()
+            Using cmd As New MySqlCommand(sql, conn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>The report windows (SlReport) a report opened in the MDI parent, in opening order.</summary>
+    Public Shared Function Reports(ByVal parent As Form) As List(Of ReportDesignerIxvezo.SlReport)
+        Return parent.MdiChildren.OfType(Of ReportDesignerIxvezo.SlReport).ToList()
+    End Function
+
+    ''' <summary>The text of a report's column, row by row.</summary>
+    Public Shared Function Column(ByVal rpt As ReportDesignerIxvezo.SlReport, ByVal cCol As String) As List(Of String)
+        Return rpt.oGrid.DataRows.Cast(Of Object).Select(Function(r) If(r.Cells(cCol).Value Is Nothing, "", r.Cells(cCol).Value.ToString)).ToList()
+    End Function
+
+    ''' <summary>The value in column cCol of the row whose column cKey reads cText (trimmed).</summary>
+    Public Shared Function ValueBeside(ByVal rpt As ReportDesignerIxvezo.SlReport, ByVal cKey As String, ByVal cText As String, ByVal cCol As String) As Decimal
+        Dim keys = Column(rpt, cKey)
+        Dim i As Integer = keys.FindIndex(Function(s) s.Trim = cText)
+        Assert.True(i >= 0, cText & " is not in " & cKey & ": " & String.Join("|", keys))
+        Return CDec(Val(Column(rpt, cCol)(i)))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Exec("DROP DATABASE IF EXISTS " & Name)
+    End Sub
+End Class
+
+''' <summary>
+''' The final reports of 046 (balance sheet, final accounts, ledgers) on DELTA TRADERS' year,
+''' through the report windows' own code; each report opens as an SlReport in the MDI parent.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class FinalReportsTests
+
+    Private Shared Function InGB(ByVal body As Action) As Boolean
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        Try
+            Using ReportYearDb.CloseDialogsSoon()
+                body()
+            End Using
+        Finally
+            Thread.CurrentThread.CurrentCulture = oldCulture
+        End Try
+        Return True
+    End Function
+
+    <Fact>
+    Public Sub BalanceSheet_CarriesTheNetProfitOfThePLAccount()
+        Using db As New DeltaYearDb("garretra_finals_bs")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmBalanceSheet(db.Name, 1, 1)
+                         f.MdiParent = parent
+                         CType(ReportYearDb.Member(f, "txtDate"), Control).Text = "31-03-2027"
+                         CType(ReportYearDb.Member(f, "txtStock"), Control).Text = "2400"
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim r = DeltaYearDb.Reports(parent)
+                         Assert.Equal(3, r.Count)
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(0), "Name of Account", "Gross Profit to P/L A/C.", "Present Debit"))
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(1), "Name of Account", "Net Profit C/D.", "Present Debit"))
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(2), "Name of Account", "Net Profit C/D.", "Present Debit"))
+                         ' Liabilities (BETA 1000 Cr, CASH 1500 Cr, the profit) against assets
+                         ' (ALPHA 1000 Dr, the closing stock): the closing line reads 3400 on each side.
+                         Assert.Equal(1000D, DeltaYearDb.ValueBeside(r(2), "Name of Account", "BETA MILLS", "Present Debit"))
+                         Assert.Equal(1000D, DeltaYearDb.ValueBeside(r(2), "Name of Account", "ALPHA FABRICS", "Balance Credit"))
+                         Assert.Equal({3400D, 3400D}, {CDec(Val(DeltaYearDb.Column(r(2), "Present Debit").Last(Function(s) s <> ""))), CDec(Val(DeltaYearDb.Column(r(2), "Balance Credit").Last(Function(s) s <> "")))})
+                         f.Close()
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FinalAccounts_CarryTheGrossProfitIntoAPLAccountWithoutIndirectAccounts()
+        Using db As New DeltaYearDb("garretra_finals_fa")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmBalanceSheetdouble(parent, db.Name, 1, 1)
+                         CType(ReportYearDb.Member(f, "txtDate"), Control).Text = "31-03-2027"
+                         CType(ReportYearDb.Member(f, "txtStock"), Control).Text = "2400"
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim r = DeltaYearDb.Reports(parent)
+                         Assert.Equal(3, r.Count)
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(0), "DESCRIPTION", "Gross Profit to P/L A/C.", "AMOUNT"))
+                         ' No indirect income or expense: the P&L account is the gross profit alone.
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(1), "DESCRIPTIONS", "Gross Profit", "AMOUNTS"))
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(1), "DESCRIPTION", "Net Profit", "AMOUNT"))
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(2), "DESCRIPTION", "Net Pofit", "AMOUNT"))
+                         Assert.Equal({3400D, 3400D}, {CDec(Val(DeltaYearDb.Column(r(2), "AMOUNT").Last(Function(x) x <> ""))), CDec(Val(DeltaYearDb.Column(r(2), "AMOUNTS").Last(Function(x) x <> "")))})
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+End Class
