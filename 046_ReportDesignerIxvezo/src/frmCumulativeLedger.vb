@@ -176,7 +176,8 @@ Public Class frmCumulativeLedger
         ' The first SELECT gives one opening row per account from entries dated before the from
         ' date. Entries with BillId -100 count as one day earlier, so a -100 entry dated on the
         ' from date still falls into the opening. The second SELECT leaves out -100 entries and
-        ' sums movements per counter-account between the two dates, both ends included.
+        ' sums movements per counter-account between the two dates, both ends included. The rows
+        ' come by account (column 3), the opening first, so that each account is one block.
         str_sql = " SELECT ' Opening upto the starting date of " & CDate(txtFromDate.Text).ToString("yyyy-MM-dd") & "' AS RefAcName, '' RefAddress, " & _
                     "IFNULL(a.AcName,'') as Account,IFNULL(a.AcFlatno,'') Address1, ifnull(a.AcStreetrd,'') Address2, ifnull(a.AcOthers,'') Address3," & _
                     " ifnull(a.CityName,'') CityName,  " & _
@@ -222,7 +223,7 @@ Public Class frmCumulativeLedger
                     " AND garretra.AcDate BETWEEN '" & CDate(txtFromDate.Text).ToString("yyyy-MM-dd") & "' AND '" & CDate(txtToDate.Text).ToString("yyyy-MM-dd") & "'" & _
                     IIf(strComp <> "", " AND garretra.CompanyID in " & strComp, "") & _
                     "group by a.AcName,companymaster.CoAYear , garretra.AcYear,garretra.AcTrnasID,garretra.RefAcTrnasID " & _
-                    "ORDER BY 2,1;"
+                    "ORDER BY 3,1;"
         Try
             Using Dadapter As New MySqlDataAdapter(str_sql, conn)
                 Dadapter.Fill(DataSet, "LoadReport")

@@ -155,4 +155,72 @@ Public Class FinalReportsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Opens a ledger window of 046 for ALPHA FABRICS over the year as the menu does, presses OK
+    ''' and returns the report it shows.
+    ''' </summary>
+    Private Shared Function LedgerOfAlpha(ByVal parent As Form, ByVal f As Form) As ReportDesignerIxvezo.SlReport
+        f.GetType.GetMethod("LoadMe").Invoke(f, New Object() {parent, 1, 0, "2026-2027", 2})
+        CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-04-2026"
+        CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "31-03-2027"
+        ReportYearDb.SetField(f, "strAccount", "( 7 )")
+        ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+        Dim r = DeltaYearDb.Reports(parent)
+        Assert.Equal(1, r.Count)
+        Return r(0)
+    End Function
+
+    <Fact>
+    Public Sub ConfirmationLedger_ShowsWithTheLetterFormatANewYearShips()
+        Using db As New DeltaYearDb("garretra_finals_cl")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim rpt = LedgerOfAlpha(parent, New ReportDesignerIxvezo.frmConfirmationLedger(db.Name))
+                         Assert.Equal("Confirmation Ledger Report", rpt.cRptCaption2)
+                         ' Sale 2000 and journal 500 debited, receipt 1500 credited: 1000 Dr.
+                         Assert.Contains("1000", DeltaYearDb.Column(rpt, "Balance").Select(Function(x) Val(x).ToString))
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DoubleSidedLedger_ShowsWithTheLetterFormatANewYearShips()
+        Using db As New DeltaYearDb("garretra_finals_dl")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim rpt = LedgerOfAlpha(parent, New ReportDesignerIxvezo.frmDoubleSidedLedger(db.Name))
+                         Assert.Equal("Confirmation Double Sided Ledger Report", rpt.cRptCaption2)
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CumulativeLedger_KeepsEachAccountInOneBlock()
+        Using db As New DeltaYearDb("garretra_finals_cu")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmCumulativeLedger(db.Name)
+                         f.LoadMe(parent, 1, 0, "2026-2027", 2)
+                         CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-04-2026"
+                         CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "31-03-2027"
+                         ReportYearDb.SetField(f, "strAccount", "( 7,8 )")
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim rpt = DeltaYearDb.Reports(parent).Single
+                         Dim refs = DeltaYearDb.Column(rpt, "RefAccount")
+                         Dim accounts = DeltaYearDb.Column(rpt, "Account")
+                         Dim balances = DeltaYearDb.Column(rpt, "Balance")
+                         Dim totals = Enumerable.Range(0, refs.Count).Where(Function(i) refs(i) = "Account Total").ToList()
+                         ' One total per party: ALPHA 2500 Dr - 1500 Cr, BETA 5500 Dr - 6500 Cr.
+                         Assert.Equal({"ALPHA FABRICS", "BETA MILLS"}, totals.Select(Function(i) accounts(i)).ToArray())
+                         Assert.Equal({1000.0, -1000.0}, totals.Select(Function(i) Val(balances(i))).ToArray())
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
 End Class

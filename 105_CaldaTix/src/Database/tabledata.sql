@@ -80,6 +80,13 @@ INSERT IGNORE INTO `inputdesign_child` (`trnasid`,`mastertransid`,`colorder`,`co
   (26,5,'4','RATE','RATE','double','2','1','0','0','','','1','80',90,'0',''),
   (27,5,'5','AMOUNT','AMOUNT','double','2','0','0','1','QTY;*;RATE','','1','100',110,'0','');
 
+-- The letter format (header and footer, empty) that the Confirmation and Double-sided Ledgers read by
+-- report caption before their first report; showing a report saves its column settings over it.
+INSERT INTO `reportsetting` (`trnasid`,`rptcaption`,`letterheader`,`letterfooter`)
+  SELECT 1,'Confirmation Ledger','','' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM `reportsetting` WHERE `rptcaption` = 'Confirmation Ledger');
+INSERT INTO `reportsetting` (`trnasid`,`rptcaption`,`letterheader`,`letterfooter`)
+  SELECT 2,'Double Sided Ledger','','' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM `reportsetting` WHERE `rptcaption` = 'Double Sided Ledger');
+
 -- Menus. shortentry is the entry type of the menu master ('0' default pad); designwise, taka_wise,
 -- mtype, ewaygen and catlgorder '0' select the plain window of each dispatcher.
 INSERT IGNORE INTO `menumaster` (`trnasid`,`menudesc`,`menutype`,`menu_for`,`parantmenu`,`trans_type`,`actrnasid`,`ref_account`,`templateid`,`shortentry`,`designwise`,`taka_wise`,`mtype`,`ewaygen`,`catlgorder`,`out_after_purch`,`chkacp`,`showasmenu`,`companyid`,`tultip`,`stktypes`) VALUES
