@@ -4,7 +4,7 @@ Imports DevExpress.XtraReports.UI
 ''' The built-in layouts of the three reports the final ledger and the account confirmation print.
 ''' The forms bind a DataSet to DataSource and may replace the layout with a saved .repx
 ''' (LoadLayout). finalLedger and confldgr read the table LEDGER (the company header columns CO_*,
-''' the confirmation procedure's columns PARTY_ID, TRNDT, DRAMT, CRAMT, and the running BALANCE with
+''' the confirmation procedure's columns PARTY_ID, PARTY, TRNDT, DRAMT, CRAMT, and the running BALANCE with
 ''' its DRCR); xr_LIndex reads LINDEX (PRMKEY, AcName, ADDRESS, AcLPage, PERIOD).
 ''' </summary>
 Friend Module LedgerReportLayout
@@ -23,7 +23,7 @@ Friend Module LedgerReportLayout
 
     ''' <summary>
     ''' Report header with the company, a page header with the column captions, one group per
-    ''' party (PARTY_ID) and a detail line per ledger row.
+    ''' party (PARTY_ID, headed by its name) and a detail line per ledger row.
     ''' </summary>
     Friend Sub BuildLedgerLayout(ByVal pReport As XtraReport, ByVal pTitle As String)
         Dim header As New ReportHeaderBand() With {.HeightF = 70}
@@ -39,7 +39,7 @@ Friend Module LedgerReportLayout
 
         Dim group As New GroupHeaderBand() With {.HeightF = 22}
         group.GroupFields.Add(New GroupField("PARTY_ID"))
-        AddLabel(group, "", "LEDGER.PARTY_ID", 0, 0, 300, "Party {0}", True)
+        AddLabel(group, "", "LEDGER.PARTY", 0, 0, 300, "", True)
 
         Dim detail As New DetailBand() With {.HeightF = 20}
         AddLabel(detail, "", "LEDGER.TRNDT", 0, 0, 100, "{0:dd/MM/yyyy}")

@@ -223,4 +223,31 @@ Public Class FinalReportsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FinalLedger_HeadsEachPartyWithItsName()
+        Using db As New DeltaYearDb("garretra_finals_fl")
+            Dim layouts As String = IO.Path.Combine(IO.Path.GetTempPath(), "finals_fledger")
+            IO.Directory.CreateDirectory(layouts)
+            InGB(Sub()
+                     Using f As New GARRETRA.Reports.Xtra.frmFinalLedger(db.Name)
+                         ReportYearDb.SetField(f, "_CompanyID", 1)
+                         ReportYearDb.SetField(f, "_LayOutPath", layouts)
+                         CType(ReportYearDb.Member(f, "txtFrom"), Control).Text = "01/04/2026"
+                         CType(ReportYearDb.Member(f, "txtTo"), Control).Text = "31/03/2027"
+                         CType(ReportYearDb.Member(f, "cmbCompany"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "1"
+                         CType(ReportYearDb.Member(f, "cmbGroups"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "9,10"
+                         CType(ReportYearDb.Member(f, "cmbParties"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = ""
+                         ReportYearDb.Run(f, "ReadData")
+                         Dim txt As String = IO.Path.Combine(layouts, "fledger.txt")
+                         CType(ReportYearDb.Member(f, "_finalLedger"), DevExpress.XtraReports.UI.XtraReport).ExportToText(txt)
+                         Dim page As String = IO.File.ReadAllText(txt)
+                         Assert.Contains("ALPHA FABRICS", page)
+                         Assert.Contains("BETA MILLS", page)
+                         Assert.DoesNotContain("Party 7", page)
+                     End Using
+                 End Sub)
+            IO.Directory.Delete(layouts, True)
+        End Using
+    End Sub
+
 End Class
