@@ -250,4 +250,41 @@ Public Class FinalReportsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Final Reports > Check List, Item Register and Item Ledger, opened as the menu opens them and
+    ''' shown month by month over the year: the report interface (095 Settings) writes each
+    ''' transaction's rows, so the grid lists the bills (and the check list the postings).
+    ''' </summary>
+    <Theory>
+    <InlineData(0, "ALPHA FABRICS")>
+    <InlineData(1, "BM-101")>
+    <InlineData(2, "BM-101")>
+    Public Sub Register_ListsTheTransactionsOfTheYear(ByVal nWindow As Integer, ByVal cExpected As String)
+        Using db As New DeltaYearDb("garretra_finals_rg")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim windows() As Type = {GetType(GARRETRA.Reports.chcklistform), GetType(GARRETRA.Reports.Products.itemregierfrm), GetType(GARRETRA.Reports.Products.itemledgrform)}
+                         Dim f As Form = CType(Activator.CreateInstance(windows(nWindow), db.Name), Form)
+                         f.GetType.GetMethod("ShowMeNow", New Type() {GetType(Form), GetType(Integer), GetType(Integer)}).Invoke(f, New Object() {parent, 1, 2})
+                         CType(ReportYearDb.Member(f, "txt_frm_dt"), Control).Text = "01/04/2026"
+                         CType(ReportYearDb.Member(f, "txt_to_dt"), Control).Text = "31/03/2027"
+                         CType(ReportYearDb.Member(f, "cmb_gp1"), Control).Text = "NONE"
+                         CType(ReportYearDb.Member(f, "cmb_gp2"), Control).Text = "NONE"
+                         CType(ReportYearDb.Member(f, "cmb_account"), Control).Text = "Month"
+                         ReportYearDb.Run(f, "btn_show_Click", Nothing, EventArgs.Empty)
+                         Dim g As C1.Win.C1FlexGrid.C1FlexGrid = CType(ReportYearDb.Member(f, "flx"), C1.Win.C1FlexGrid.C1FlexGrid)
+                         Dim cells As New List(Of String)
+                         For r As Integer = 0 To g.Rows.Count - 1
+                             For c As Integer = 0 To g.Cols.Count - 1
+                                 cells.Add(g.GetDataDisplay(r, c))
+                             Next
+                         Next
+                         Assert.Contains(cExpected, cells)
+                         f.Close()
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
 End Class
