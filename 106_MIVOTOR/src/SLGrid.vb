@@ -63,6 +63,13 @@ Public Class SLGrid
         End Set
     End Property
 
+    ''' <summary>The cell of a row in the column of that name, the name matched without regard to case.</summary>
+    Default Public Overloads ReadOnly Property Item(ByVal columnName As String, ByVal rowIndex As Integer) As DataGridViewCell
+        Get
+            Return MyBase.Item(FindColumn(columnName).Index, rowIndex)
+        End Get
+    End Property
+
     ''' <summary>AddRow(n) = k adds k rows at the end, above the new-row line; n is not used.</summary>
     Public WriteOnly Property AddRow(ByVal nPosition As Integer) As Integer
         Set(ByVal value As Integer)

@@ -343,16 +343,16 @@ CREATE TABLE IF NOT EXISTS `cor_wo` (
 
 CREATE TABLE IF NOT EXISTS `sqlq` (
   `id` INT NOT NULL DEFAULT 0,
-  `q_1` VARCHAR(255) NULL,
-  `q_2` VARCHAR(255) NULL,
-  `q_3` VARCHAR(255) NULL,
-  `q_4` VARCHAR(255) NULL,
+  `q_1` TEXT NULL,
+  `q_2` TEXT NULL,
+  `q_3` TEXT NULL,
+  `q_4` TEXT NULL,
   `q_desc` VARCHAR(150) NOT NULL DEFAULT '',
   `rep_id` VARCHAR(150) NOT NULL DEFAULT ''
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `repdsg_child` (
-  `trnid` INT NOT NULL DEFAULT 0,
+  `trnasid` INT NOT NULL DEFAULT 0,
   `txt_align` VARCHAR(255) NOT NULL DEFAULT '',
   `expr_id` INT NOT NULL DEFAULT 0,
   `showcol` VARCHAR(255) NOT NULL DEFAULT '',
@@ -367,7 +367,7 @@ CREATE TABLE IF NOT EXISTS `repdsg_child` (
   `fld_name` VARCHAR(150) NOT NULL DEFAULT '',
   `groups` VARCHAR(255) NULL,
   `masters` VARCHAR(255) NULL,
-  `menuid` INT NOT NULL DEFAULT 0,
+  `menuid` VARCHAR(150) NOT NULL DEFAULT '',
   `org_wdth` VARCHAR(255) NULL,
   `orgfield` VARCHAR(255) NULL,
   `quries` VARCHAR(255) NULL,
@@ -621,6 +621,38 @@ INSERT IGNORE INTO `sqlq` (`id`,`q_1`,`q_2`,`q_3`,`q_4`,`q_desc`,`rep_id`) VALUE
   (13,'SELECT accountmaster.*','FROM accountmaster WHERE 1 = 1','','','AccountMaster','0'),
   (14,'SELECT s.*','FROM salepurchsumdet s JOIN billmaster b ON b.TrnasID = s.BILLID WHERE 1 = 1','','','SalePurchSumDet','0');
 
+-- The report types of the report designer (046 Designer, Masters > Designer): one per report group
+-- of the menus, rep_id being the group's menu tag (Final Reports > Account Ledger 4002, Day Book 4003,
+-- Pending List 4004, VAT Register 4011, Account Master 4021, Daily Payment 4022, Bill Transactions
+-- 4024, Statement of Accounts 4025, TDS Register 4026, Processing Ageing Analysis 4030, Cash Report
+-- 4031; Inventory Reports > Grey Reports 4015, Mill Outward 4016, Mill Inward 4017, Mill Taka-wise
+-- 4020, Finish Stock 4028, Grey Stock 4029, Jobwork Pending 4033; Agency > Register of Account 4013,
+-- Pending List 4040). A designed report is saved with rep_tag = rep_id and listed under its group.
+-- The report runs q_1 q_2 [and its conditions] q_3 [order by its columns,] q_4 in the year database:
+-- q_2 ends in a WHERE, q_4 is a lower-case "order by"; each column of q_1 is followed by the field
+-- it comes from in /*...*/, which the designer keeps as the column's source for conditions and order.
+INSERT IGNORE INTO `sqlq` (`id`,`q_1`,`q_2`,`q_3`,`q_4`,`q_desc`,`rep_id`) VALUES
+  (15,'SELECT a.acname AS `ACCOUNT` /*a.acname*/, g.acdate AS `DATE` /*g.acdate*/, m.menudesc AS `BOOK` /*m.menudesc*/, g.voucherno AS `VOUCHER` /*g.voucherno*/, g.dramount AS `DEBIT` /*g.dramount*/, g.cramount AS `CREDIT` /*g.cramount*/','FROM garretra g LEFT JOIN accountmaster a ON a.trnasid = g.actrnasid LEFT JOIN menumaster m ON m.menutype = g.menutype WHERE 1 = 1','','order by a.acname, g.acdate, g.trnasid','Account Ledger','4002'),
+  (16,'SELECT g.acdate AS `DATE` /*g.acdate*/, m.menudesc AS `BOOK` /*m.menudesc*/, g.voucherno AS `VOUCHER` /*g.voucherno*/, a.acname AS `ACCOUNT` /*a.acname*/, g.dramount AS `DEBIT` /*g.dramount*/, g.cramount AS `CREDIT` /*g.cramount*/','FROM garretra g LEFT JOIN accountmaster a ON a.trnasid = g.actrnasid LEFT JOIN menumaster m ON m.menutype = g.menutype WHERE 1 = 1','','order by g.acdate, g.trnasid','Day Book','4003'),
+  (17,'SELECT b.billdate AS `DATE` /*b.billdate*/, b.bill AS `BILL` /*b.bill*/, a.acname AS `PARTY` /*a.acname*/, b.netamount AS `AMOUNT` /*b.netamount*/, b.recpayamount AS `RECEIVED` /*b.recpayamount*/, b.netamount - b.recpayamount AS `PENDING` /*b.netamount - b.recpayamount*/','FROM billmaster b LEFT JOIN accountmaster a ON a.trnasid = b.actrnasid WHERE b.menutype BETWEEN 101 AND 299 AND b.netamount <> b.recpayamount','','order by a.acname, b.billdate','Pending List','4004'),
+  (18,'SELECT b.billdate AS `DATE` /*b.billdate*/, b.bill AS `BILL` /*b.bill*/, a.acname AS `PARTY` /*a.acname*/, b.taxble_amt AS `TAXABLE` /*b.taxble_amt*/, b.cgst_amt AS `CGST` /*b.cgst_amt*/, b.sgst_amt AS `SGST` /*b.sgst_amt*/, b.igst_amt AS `IGST` /*b.igst_amt*/, b.netamount AS `AMOUNT` /*b.netamount*/','FROM billmaster b LEFT JOIN accountmaster a ON a.trnasid = b.actrnasid WHERE b.menutype BETWEEN 101 AND 299','','order by b.billdate, b.trnasid','VAT Register','4011'),
+  (19,'SELECT a.acname AS `ACCOUNT` /*a.acname*/, a.accode AS `CODE` /*a.accode*/, a.acgpname AS `GROUP` /*a.acgpname*/, a.acflatno AS `ADDRESS` /*a.acflatno*/, a.cityname AS `CITY` /*a.cityname*/, a.acexiseno AS `GSTIN` /*a.acexiseno*/','FROM accountmaster a WHERE 1 = 1','','order by a.acname','Account Master','4021'),
+  (20,'SELECT g.acdate AS `DATE` /*g.acdate*/, g.voucherno AS `VOUCHER` /*g.voucherno*/, a.acname AS `PARTY` /*a.acname*/, g.chequeno AS `CHEQUE` /*g.chequeno*/, g.dramount AS `AMOUNT` /*g.dramount*/','FROM garretra g LEFT JOIN accountmaster a ON a.trnasid = g.actrnasid LEFT JOIN menumaster m ON m.menutype = g.menutype WHERE g.menutype BETWEEN 301 AND 399 AND g.dramount <> 0','','order by g.acdate, g.trnasid','Daily Payment','4022'),
+  (21,'SELECT b.billdate AS `DATE` /*b.billdate*/, b.bill AS `BILL` /*b.bill*/, a.acname AS `PARTY` /*a.acname*/, t.desc1 AS `ITEM` /*t.desc1*/, t.pcs AS `PCS` /*t.pcs*/, t.qty AS `QTY` /*t.qty*/, t.rate AS `RATE` /*t.rate*/, t.amount AS `AMOUNT` /*t.amount*/','FROM billmaster b INNER JOIN btrans t ON t.billtransid = b.trnasid LEFT JOIN accountmaster a ON a.trnasid = b.actrnasid WHERE 1 = 1','','order by b.billdate, b.trnasid, t.trnasid','Bill Transactions','4024'),
+  (22,'SELECT a.acname AS `ACCOUNT` /*a.acname*/, g.acdate AS `DATE` /*g.acdate*/, g.voucherno AS `VOUCHER` /*g.voucherno*/, g.bill AS `BILL` /*g.bill*/, g.dramount AS `DEBIT` /*g.dramount*/, g.cramount AS `CREDIT` /*g.cramount*/','FROM garretra g LEFT JOIN accountmaster a ON a.trnasid = g.actrnasid LEFT JOIN menumaster m ON m.menutype = g.menutype WHERE 1 = 1','','order by a.acname, g.acdate, g.trnasid','Statement of Accounts','4025'),
+  (23,'SELECT g.acdate AS `DATE` /*g.acdate*/, a.acname AS `ACCOUNT` /*a.acname*/, g.tdschalno AS `CHALLAN` /*g.tdschalno*/, g.tdschaldt AS `CHDATE` /*g.tdschaldt*/, g.dramount AS `DEBIT` /*g.dramount*/, g.cramount AS `CREDIT` /*g.cramount*/','FROM garretra g LEFT JOIN accountmaster a ON a.trnasid = g.actrnasid LEFT JOIN menumaster m ON m.menutype = g.menutype WHERE g.tdschalno <> ''''','','order by g.acdate, g.trnasid','TDS Register','4026'),
+  (24,'SELECT b.billdate AS `DATE` /*b.billdate*/, b.bill AS `CHALLAN` /*b.bill*/, a.acname AS `MILL` /*a.acname*/, b.tot_pcs AS `PCS` /*b.tot_pcs*/, b.tot_qty AS `QTY` /*b.tot_qty*/, DATEDIFF(CURDATE(), b.billdate) AS `DAYS` /*DATEDIFF(CURDATE(), b.billdate)*/','FROM billmaster b LEFT JOIN accountmaster a ON a.trnasid = b.actrnasid WHERE b.menutype BETWEEN 3201 AND 3299','','order by b.billdate, b.trnasid','Processing Ageing Analysis','4030'),
+  (25,'SELECT g.acdate AS `DATE` /*g.acdate*/, m.menudesc AS `BOOK` /*m.menudesc*/, g.voucherno AS `VOUCHER` /*g.voucherno*/, r.acname AS `PARTY` /*r.acname*/, g.dramount AS `RECEIPT` /*g.dramount*/, g.cramount AS `PAYMENT` /*g.cramount*/','FROM garretra g LEFT JOIN accountmaster a ON a.trnasid = g.actrnasid LEFT JOIN menumaster m ON m.menutype = g.menutype LEFT JOIN accountmaster r ON r.trnasid = g.refactrnasid WHERE a.acgpname = ''CASH-IN-HAND''','','order by g.acdate, g.trnasid','Cash Report','4031'),
+  (26,'SELECT b.billdate AS `DATE` /*b.billdate*/, b.bill AS `BILL` /*b.bill*/, a.acname AS `PARTY` /*a.acname*/, t.desc1 AS `ITEM` /*t.desc1*/, t.pcs AS `PCS` /*t.pcs*/, t.qty AS `QTY` /*t.qty*/, t.amount AS `AMOUNT` /*t.amount*/','FROM billmaster b INNER JOIN btrans t ON t.billtransid = b.trnasid LEFT JOIN accountmaster a ON a.trnasid = b.actrnasid WHERE b.menutype BETWEEN 1101 AND 1199','','order by b.billdate, b.trnasid, t.trnasid','Grey Reports','4015'),
+  (27,'SELECT b.billdate AS `DATE` /*b.billdate*/, b.bill AS `CHALLAN` /*b.bill*/, a.acname AS `MILL` /*a.acname*/, t.desc1 AS `ITEM` /*t.desc1*/, t.pcs AS `PCS` /*t.pcs*/, t.qty AS `QTY` /*t.qty*/','FROM billmaster b INNER JOIN btrans t ON t.billtransid = b.trnasid LEFT JOIN accountmaster a ON a.trnasid = b.actrnasid WHERE b.menutype BETWEEN 3201 AND 3299','','order by b.billdate, b.trnasid, t.trnasid','Mill Outward Reports','4016'),
+  (28,'SELECT b.billdate AS `DATE` /*b.billdate*/, b.bill AS `CHALLAN` /*b.bill*/, a.acname AS `MILL` /*a.acname*/, t.desc1 AS `ITEM` /*t.desc1*/, t.pcs AS `PCS` /*t.pcs*/, t.qty AS `QTY` /*t.qty*/','FROM billmaster b INNER JOIN btrans t ON t.billtransid = b.trnasid LEFT JOIN accountmaster a ON a.trnasid = b.actrnasid WHERE b.menutype BETWEEN 4101 AND 4199','','order by b.billdate, b.trnasid, t.trnasid','Mill Inward Reports','4017'),
+  (29,'SELECT b.billdate AS `DATE` /*b.billdate*/, b.bill AS `CHALLAN` /*b.bill*/, a.acname AS `MILL` /*a.acname*/, k.takano AS `TAKA` /*k.takano*/, k.pcs AS `PCS` /*k.pcs*/, k.qty AS `QTY` /*k.qty*/','FROM takas k INNER JOIN billmaster b ON b.trnasid = k.billid LEFT JOIN accountmaster a ON a.trnasid = b.actrnasid WHERE b.menutype BETWEEN 3201 AND 4199','','order by b.billdate, b.trnasid, k.trnasid','Mill Taka-wise Details','4020'),
+  (30,'SELECT i.itemname AS `ITEM` /*i.itemname*/, i.gpname AS `GROUP` /*i.gpname*/, SUM(t.pqty) AS `INWARD` /*SUM(t.pqty)*/, SUM(t.sqty) AS `OUTWARD` /*SUM(t.sqty)*/, SUM(t.pqty - t.sqty) AS `STOCK` /*SUM(t.pqty - t.sqty)*/','FROM btrans t INNER JOIN billmaster b ON b.trnasid = t.billtransid INNER JOIN itemmaster i ON i.trnasid = t.itemcode WHERE b.menutype NOT BETWEEN 1101 AND 3299','group by i.trnasid','order by i.itemname','Finish Stock','4028'),
+  (31,'SELECT i.itemname AS `ITEM` /*i.itemname*/, i.gpname AS `GROUP` /*i.gpname*/, SUM(t.pqty) AS `INWARD` /*SUM(t.pqty)*/, SUM(t.sqty) AS `OUTWARD` /*SUM(t.sqty)*/, SUM(t.pqty - t.sqty) AS `STOCK` /*SUM(t.pqty - t.sqty)*/','FROM btrans t INNER JOIN billmaster b ON b.trnasid = t.billtransid INNER JOIN itemmaster i ON i.trnasid = t.itemcode WHERE b.menutype BETWEEN 1101 AND 3299','group by i.trnasid','order by i.itemname','Grey Stock','4029'),
+  (32,'SELECT b.billdate AS `DATE` /*b.billdate*/, b.bill AS `CHALLAN` /*b.bill*/, a.acname AS `PARTY` /*a.acname*/, t.desc1 AS `ITEM` /*t.desc1*/, t.pcs AS `PCS` /*t.pcs*/, t.qty AS `QTY` /*t.qty*/, t.rpcs AS `RECEIVED` /*t.rpcs*/, t.pcs - t.rpcs AS `PENDING` /*t.pcs - t.rpcs*/','FROM billmaster b INNER JOIN btrans t ON t.billtransid = b.trnasid LEFT JOIN accountmaster a ON a.trnasid = b.actrnasid WHERE b.menutype BETWEEN 5201 AND 5299 AND t.pcs <> t.rpcs','','order by b.billdate, b.trnasid, t.trnasid','Jobwork Pending','4033'),
+  (33,'SELECT g.acdate AS `DATE` /*g.acdate*/, g.voucherno AS `VOUCHER` /*g.voucherno*/, g.bill AS `BILL` /*g.bill*/, a.acname AS `ACCOUNT` /*a.acname*/, r.acname AS `PARTY` /*r.acname*/, g.dramount AS `DEBIT` /*g.dramount*/, g.cramount AS `CREDIT` /*g.cramount*/','FROM garretra_agency g LEFT JOIN accountmaster a ON a.trnasid = g.actrnasid LEFT JOIN accountmaster r ON r.trnasid = g.refactrnasid WHERE 1 = 1','','order by g.acdate, g.trnasid','Agency Register of Account','4013'),
+  (34,'SELECT b.billdate AS `DATE` /*b.billdate*/, b.bill AS `BILL` /*b.bill*/, a.acname AS `SUPPLIER` /*a.acname*/, c.acname AS `CUSTOMER` /*c.acname*/, b.netamount AS `AMOUNT` /*b.netamount*/, b.recpayamount AS `PAID` /*b.recpayamount*/, b.netamount - b.recpayamount AS `PENDING` /*b.netamount - b.recpayamount*/','FROM billmaster b LEFT JOIN accountmaster a ON a.trnasid = b.actrnasid LEFT JOIN accountmaster c ON c.trnasid = b.refacid WHERE b.menutype = 10001 AND b.netamount <> b.recpayamount','','order by a.acname, b.billdate','Agency Pending List','4040');
+
 -- Keys the schema sync adds to defaultsas (025 SyncSchema.CreateIndex).
 ALTER TABLE `gstr1_json` ADD INDEX IF NOT EXISTS `ctin` (`ctin`), ADD INDEX IF NOT EXISTS `idt` (`idt`), ADD INDEX IF NOT EXISTS `chksum` (`chksum`);
 
@@ -784,8 +816,8 @@ CREATE PROCEDURE `insert_rep_dsg`(IN prep_id INT,
   IN pLetterHeader VARCHAR(255),
   IN pLetterFooter VARCHAR(255))
 BEGIN
-  INSERT INTO `repdsg_master` (`rep_id`, `rep_name`, `rep_tag`, `rep_tip`, `pg_mrg_top`, `pg_mrg_bot`, `pg_mrg_lft`, `pg_mrg_rgt`, `pg_pap_name`, `pg_pap_ht`, `pg_pap_wd`, `pg_ornt`, `opt_src_fltr`, `opt_pr_1`, `opt_sp_2`, `opt_hs_3`, `opt_hc_4`, `opt_sn_5`, `opt_co_6`, `opt_sa_7`, `co_font`, `co_alignment`, `ac_font`, `ac_alignment`, `reptype_font`, `reptype_alignment`, `reptype_text`, `body_font`, `header_font`, `header_alignment`, `header_text`, `rep_detailsumm`, `printcompaddr`, `printmstcomp`, `printsubcomp`, `letterformat`, `currcomp`, `group1`, `group2`, `height`, `groupchar`, `printlinegrp1`, `printgrp1type`, `printgrp2type`, `orderby`, `whereclause`, `letterheader`, `letterfooter`)
-  VALUES (prep_id, prep_name, prep_tag, prep_tip, ppg_mrg_top, ppg_mrg_bot, ppg_mrg_lft, ppg_mrg_rgt, ppg_pap_name, ppg_pap_ht, ppg_pap_wd, ppg_ornt, popt_src_fltr, popt_pr_1, popt_sp_2, popt_hs_3, popt_hc_4, popt_sn_5, popt_co_6, popt_sa_7, pco_font, pco_alignment, pac_font, pac_alignment, preptype_font, preptype_alignment, preptype_text, pbody_font, pheader_font, pheader_alignment, pheader_text, prep_DetailSumm, pPrintCompAddr, pPrintMstComp, pPrintSubComp, pLetterFormat, pCurrComp, pGroup1, pGroup2, pHeight, pGroupChar, pPrintLineGrp1, pPrintGrp1Type, pPrintGrp2Type, pOrderBy, pWhereClause, pLetterHeader, pLetterFooter);
+  INSERT INTO `repdsg_master` (`trnasid`, `rep_id`, `rep_name`, `rep_tag`, `rep_tip`, `pg_mrg_top`, `pg_mrg_bot`, `pg_mrg_lft`, `pg_mrg_rgt`, `pg_pap_name`, `pg_pap_ht`, `pg_pap_wd`, `pg_ornt`, `opt_src_fltr`, `opt_pr_1`, `opt_sp_2`, `opt_hs_3`, `opt_hc_4`, `opt_sn_5`, `opt_co_6`, `opt_sa_7`, `co_font`, `co_alignment`, `ac_font`, `ac_alignment`, `reptype_font`, `reptype_alignment`, `reptype_text`, `body_font`, `header_font`, `header_alignment`, `header_text`, `rep_detailsumm`, `printcompaddr`, `printmstcomp`, `printsubcomp`, `letterformat`, `currcomp`, `group1`, `group2`, `height`, `groupchar`, `printlinegrp1`, `printgrp1type`, `printgrp2type`, `orderby`, `whereclause`, `letterheader`, `letterfooter`)
+  VALUES (prep_id, prep_id, prep_name, prep_tag, prep_tip, ppg_mrg_top, ppg_mrg_bot, ppg_mrg_lft, ppg_mrg_rgt, ppg_pap_name, ppg_pap_ht, ppg_pap_wd, ppg_ornt, popt_src_fltr, popt_pr_1, popt_sp_2, popt_hs_3, popt_hc_4, popt_sn_5, popt_co_6, popt_sa_7, pco_font, pco_alignment, pac_font, pac_alignment, preptype_font, preptype_alignment, preptype_text, pbody_font, pheader_font, pheader_alignment, pheader_text, prep_DetailSumm, pPrintCompAddr, pPrintMstComp, pPrintSubComp, pLetterFormat, pCurrComp, pGroup1, pGroup2, pHeight, pGroupChar, pPrintLineGrp1, pPrintGrp1Type, pPrintGrp2Type, pOrderBy, pWhereClause, pLetterHeader, pLetterFooter);
 END$$
 
 DROP PROCEDURE IF EXISTS `Insert_rep_dsg_child`$$
@@ -814,9 +846,9 @@ CREATE PROCEDURE `Insert_rep_dsg_child`(IN ptrnid INT,
   IN pAcGrp VARCHAR(255),
   IN pSelected VARCHAR(255),
   IN pOrgField VARCHAR(255),
-  IN pMenuId INT)
+  IN pMenuId VARCHAR(150))
 BEGIN
-  INSERT INTO `repdsg_child` (`trnid`, `rep_id`, `fld_name`, `col_head`, `col_wdth`, `show_sum`, `txt_align`, `col_position`, `db_fldname`, `db_expr`, `dbfldtype`, `expr_id`, `quries`, `groups`, `masters`, `suppress1`, `suppress2`, `summary`, `repparam`, `showcol`, `visible`, `contsum`, `acgrp`, `selected`, `orgfield`, `menuid`)
+  INSERT INTO `repdsg_child` (`trnasid`, `rep_id`, `fld_name`, `col_head`, `col_wdth`, `show_sum`, `txt_align`, `col_position`, `db_fldname`, `db_expr`, `dbfldtype`, `expr_id`, `quries`, `groups`, `masters`, `suppress1`, `suppress2`, `summary`, `repparam`, `showcol`, `visible`, `contsum`, `acgrp`, `selected`, `orgfield`, `menuid`)
   VALUES (ptrnid, prep_id, pfld_name, pcol_head, pcol_wdth, pshow_sum, ptxt_align, pcol_position, pdb_fldname, pdb_expr, pdbfldtype, pexpr_id, pquries, pgroups, pmasters, psuppress1, psuppress2, psummary, pRepParam, pShowCol, pVisible, pContSum, pAcGrp, pSelected, pOrgField, pMenuId);
 END$$
 
