@@ -108,6 +108,8 @@ Partial Public Class Designer
             ElseIf e.Col = FlxCols.Summary Then
             Else
                 If e.Col = FlxCols.ShowCol Then
+                    ' A shown column is printed, as when its caption is typed (Visible is not on the pad).
+                    .SetCellCheck(e.Row, FlxCols.Visible, .GetCellCheck(e.Row, FlxCols.ShowCol))
                     Call PerformShowCol(e.Row)
                 ElseIf e.Col = FlxCols.Groups Then
                     ' The group combo lists captions of rows with Groups checked, so renaming a

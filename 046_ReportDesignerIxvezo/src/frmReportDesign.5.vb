@@ -335,7 +335,7 @@ Partial Public Class frmReportDesign
         End If
     End Sub
 
-    '--- change save button color on enter 
+    '--- change save button color on enter (the button keeps the font it is given)
     Private Sub ChangeBtnColorOnEnter(ByVal btn As Button)
         Dim fn As New Font("tahoma", 8, FontStyle.Bold)
         Try
@@ -346,8 +346,6 @@ Partial Public Class frmReportDesign
             End With
         Catch ex As Exception
 
-        Finally
-            fn.Dispose()
         End Try
     End Sub
 
@@ -361,8 +359,6 @@ Partial Public Class frmReportDesign
             End With
         Catch ex As Exception
 
-        Finally
-            fn.Dispose()
         End Try
     End Sub
 

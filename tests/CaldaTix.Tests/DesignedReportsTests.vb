@@ -27,8 +27,8 @@ Public Class DesignedReportsTests
 
     ''' <summary>
     ''' What a user does in the designer: picks the report type, types the report's name and presses
-    ''' Enter (a new template), ticks Show on the DATE and ACCOUNT fields, orders by DATE, saves and
-    ''' closes.
+    ''' Enter (a new template), ticks Show on the DATE and ACCOUNT fields, orders by DATE,
+    ''' saves and closes.
     ''' </summary>
     Private Shared Sub DesignDayBook(ByVal d As ReportDesignerIxvezo.Designer)
         Dim types As ComboBox = CType(ReportYearDb.Member(d, "cmb_Rep_Type"), ComboBox)
@@ -95,6 +95,7 @@ Public Class DesignedReportsTests
                 Invoke(criteria, "btnOk_Click", criteria, EventArgs.Empty)
                 Dim rpt = main.MdiChildren.OfType(Of ReportDesignerIxvezo.SlReport).Single
                 Assert.True(rpt.Visible)
+                Assert.Equal({"ACCOUNT", "DATE"}, rpt.oGrid.Columns.Cast(Of Xceed.Grid.Column).Where(Function(c) c.Visible).Select(Function(c) c.Title).OrderBy(Function(t) t).ToArray)
                 Dim dates = DeltaYearDb.Column(rpt, "DATE").Where(Function(x) x <> "").Select(Function(x) CDate(x)).ToList
                 Dim accounts = DeltaYearDb.Column(rpt, "ACCOUNT").Where(Function(x) x <> "").ToList
                 ' The twelve postings of the year, by date.
