@@ -252,8 +252,8 @@ Public Class FinalReportsTests
 
     ''' <summary>
     ''' Final Reports > Check List, Item Register and Item Ledger, opened as the menu opens them and
-    ''' shown month by month over the year: the report interface (095 Settings) writes each
-    ''' transaction's rows, so the grid lists the bills (and the check list the postings).
+    ''' shown month by month over the year: the report interface (095 Settings) heads each month and
+    ''' writes each transaction's rows, so the grid lists the bills (and the check list the postings).
     ''' </summary>
     <Theory>
     <InlineData(0, "ALPHA FABRICS")>
@@ -281,6 +281,8 @@ Public Class FinalReportsTests
                              Next
                          Next
                          Assert.Contains(cExpected, cells)
+                         ' Each month of the year's entries heads its group.
+                         Assert.Contains("APRIL", cells)
                          f.Close()
                      End Using
                  End Sub)

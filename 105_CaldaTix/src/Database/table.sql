@@ -5261,7 +5261,8 @@ DELIMITER ;
 -- the caller's WHERE, GROUP BY, HAVING and ORDER BY text is put in place as the caller builds it,
 -- and the columns it returns are those the report forms and the report interface (095, Settings
 -- LoadEntries: AC_ID/ACCOUNT, PARTYADD, PARTYGRP, BR_ID/BROKER, BROKERADD, USER_ID/USERNAME,
--- ITEM_ID/ITEM, ITEMGROUP, TRNDATE, POSTDATE, BILLDT, MONTHS, COSHRT, and TRNAS_ID, the transaction
+-- ITEM_ID/ITEM, ITEMGROUP, TRNDATE, POSTDATE, BILLDT, MONTHS ("2026 04 April": year and month to
+-- sort by, the month's name heads its group), COSHRT, and TRNAS_ID, the transaction
 -- whose consecutive rows show its fixed columns once: the posting, or the bill) read back. Names with
 -- an underscore start hidden in the report; amounts and quantities are DOUBLE so the report sums them.
 
@@ -5278,7 +5279,7 @@ CREATE PROCEDURE `REPO_201_AC_CHEKLST`(IN ST_WHERE TEXT,
 BEGIN
   SET @REPO_SQL = CONCAT(
     'SELECT garretra.TrnasID AS TR_ID, garretra.TrnasID AS TRNAS_ID, garretra.AcDate AS TRNDATE, garretra.PostingDate AS POSTDATE, ',
-    'DATE_FORMAT(garretra.AcDate, ''%Y-%m'') AS MONTHS, garretra.VoucherNo AS VOUCHER, garretra.Bill AS BILL, ',
+    'DATE_FORMAT(garretra.AcDate, ''%Y %m %M'') AS MONTHS, garretra.VoucherNo AS VOUCHER, garretra.Bill AS BILL, ',
     'garretra.MenuType AS MENU_TYPE, IFNULL(menumaster.MenuDesc, SPACE(1)) AS BOOK, ',
     'garretra.AcTrnasID AS AC_ID, IFNULL(accountmaster.AcName, SPACE(1)) AS ACCOUNT, ',
     'TRIM(CONCAT_WS(SPACE(1), accountmaster.AcName, accountmaster.AcFlatNo, accountmaster.AcStreetRd, accountmaster.CityName)) AS PARTYADD, ',
@@ -5320,7 +5321,7 @@ BEGIN
   DECLARE ALL_CO VARCHAR(1);
   SET ALL_CO = IF(TRIM(IFNULL(COMPANY, '')) IN ('', '0'), '1', '0');
   SET @REPO_SQL = CONCAT(
-    'SELECT TR_TBLE.TR_DATE AS TRNDATE, TR_TBLE.TR_DATE AS BILLDT, DATE_FORMAT(TR_TBLE.TR_DATE, ''%Y-%m'') AS MONTHS, ',
+    'SELECT TR_TBLE.TR_DATE AS TRNDATE, TR_TBLE.TR_DATE AS BILLDT, DATE_FORMAT(TR_TBLE.TR_DATE, ''%Y %m %M'') AS MONTHS, ',
     'TR_TBLE.VOUCHER AS VOUCHER, TR_TBLE.BILL AS BILL, TR_TBLE.BILLID AS BILL_ID, TR_TBLE.BILLID AS TRNAS_ID, TR_TBLE.MENU_TYPE AS MENU_TYPE, ',
     'IF(TR_TBLE.MENU_TYPE = -100, ''OPENING'', IFNULL(menumaster.MenuDesc, SPACE(1))) AS BOOK, ',
     'TR_TBLE.CO_ID AS CO_ID, IFNULL(companymaster.CoShtName, SPACE(1)) AS COSHRT, ',
@@ -5378,7 +5379,7 @@ CREATE PROCEDURE `REPO_501_ITEM_REG`(IN ST_WHERE TEXT,
   IN ST_HAVING TEXT)
 BEGIN
   SET @REPO_SQL = CONCAT(
-    'SELECT btrans.TrnasID AS TR_ID, BILL.TrnasID AS BILL_ID, BILL.TrnasID AS TRNAS_ID, BILL.BillDate AS BILLDT, DATE_FORMAT(BILL.BillDate, ''%Y-%m'') AS MONTHS, ',
+    'SELECT btrans.TrnasID AS TR_ID, BILL.TrnasID AS BILL_ID, BILL.TrnasID AS TRNAS_ID, BILL.BillDate AS BILLDT, DATE_FORMAT(BILL.BillDate, ''%Y %m %M'') AS MONTHS, ',
     'BILL.VoucherNo AS VOUCHER, BILL.Bill AS BILL, BILL.MenuType AS MENU_TYPE, IFNULL(menumaster.MenuDesc, SPACE(1)) AS BOOK, ',
     'BILL.CoID AS CO_ID, IFNULL(companymaster.CoShtName, SPACE(1)) AS COSHRT, ',
     'BILL.AcTrnasID AS AC_ID, IFNULL(PARTY.AcName, SPACE(1)) AS ACCOUNT, ',
