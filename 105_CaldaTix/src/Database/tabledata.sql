@@ -106,6 +106,13 @@ INSERT IGNORE INTO `xlimpstruc` (`trnasid`,`iheader`,`itable`,`hdrow`,`myfield`,
   (8,'BANK STATEMENT','garretra',1,'cramount','CRAMOUNT'),
   (9,'BANK STATEMENT','garretra',1,'tallied','TALLIED');
 
+-- The letter format (header and footer, empty) that the Confirmation and Double-sided Ledgers read by
+-- report caption before their first report; showing a report saves its column settings over it.
+INSERT INTO `reportsetting` (`trnasid`,`rptcaption`,`letterheader`,`letterfooter`)
+  SELECT 1,'Confirmation Ledger','','' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM `reportsetting` WHERE `rptcaption` = 'Confirmation Ledger');
+INSERT INTO `reportsetting` (`trnasid`,`rptcaption`,`letterheader`,`letterfooter`)
+  SELECT 2,'Double Sided Ledger','','' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM `reportsetting` WHERE `rptcaption` = 'Double Sided Ledger');
+
 -- Menus. trans_type INWARD/OUTWARD is the way the bills of a menu move the stock (read by the stock
 -- reports). shortentry is the entry type of the menu master ('0' default pad); designwise, taka_wise,
 -- mtype, ewaygen and catlgorder '0' select the plain window of each dispatcher.

@@ -1,0 +1,292 @@
+Imports System.Globalization
+Imports System.Reflection
+Imports System.Threading
+Imports MySql.Data.MySqlClient
+Imports Xunit
+
+''' <summary>
+''' The year of DELTA TRADERS as its entry windows leave it (company 1, 2026-2027): ALPHA FABRICS (7,
+''' sundry debtors) and BETA MILLS (8, sundry creditors); purchase BM-101 from BETA 6000 (10 COTTON
+''' SAREE at 400, 20 SILK DUPATTA at 100), sale 2 to ALPHA 2000 (5 COTTON SAREE), sale 4 to BETA 2500
+''' (16 SILK DUPATTA), cash receipt from ALPHA 1500, cash payment to BETA 3000, journal Dr ALPHA / Cr
+''' BETA 500. Closing stock at cost 2400, gross and net profit 900, ALPHA 1000 Dr, BETA 1000 Cr, CASH
+''' 1500 Cr. table.sql and tabledata.sql on MariaDB 127.0.0.1:3310; dropped by Dispose.
+''' </summary>
+Friend NotInheritable Class DeltaYearDb
+    Implements IDisposable
+
+    Public Const ServerText As String = "server=127.0.0.1;port=3310;user id=root;password=;SslMode=none;"
+    Public ReadOnly Name As String
+
+    Public Sub New(ByVal dbName As String)
+        Name = dbName
+        Exec("DROP DATABASE IF EXISTS " & Name & "; CREATE DATABASE " & Name & ";")
+        For Each f As String In {"table.sql", "tabledata.sql"}
+            Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & Name)
+            psi.UseShellExecute = False
+            psi.RedirectStandardInput = True
+            psi.RedirectStandardError = True
+            Using p As Process = Process.Start(psi)
+                p.StandardInput.Write(IO.File.ReadAllText(ReportYearDb.DatabaseFile(f)))
+                p.StandardInput.Close()
+                Dim err As String = p.StandardError.ReadToEnd()
+                p.WaitForExit()
+                Assert.True(p.ExitCode = 0, f & " does not load: " & err)
+            End Using
+        Next
+        Exec("USE " & Name & ";" &
+             "INSERT INTO companymaster (trnasid,coname,coshtname,coayear,fromdt,todate,visible,decimals) VALUES (1,'DELTA TRADERS','DEL','2026-2027','2026-04-01','2027-03-31','1','2');" &
+             "INSERT INTO accountmaster (trnasid,acname,accode,acgpname,acgptype,actype,actypegrpid,acflatno,cityname) VALUES " &
+             "(7,'ALPHA FABRICS','SD1','SUNDRY DEBTORS','BALANCE SHEET',3,9,'12 RING ROAD','SURAT'),(8,'BETA MILLS','SC1','SUNDRY CREDITORS','BALANCE SHEET',3,10,'4 UDHNA ESTATE','SURAT');" &
+             "INSERT INTO itemmaster (trnasid,itemname,gpname,itemrate,stock) VALUES (1,'COTTON SAREE','SAREE',400,1),(2,'SILK DUPATTA','DUPATTA',100,1);" &
+             "INSERT INTO billmaster (trnasid,coid,menutype,billdate,voucherno,bill,actrnasid) VALUES " &
+             "(1,1,101,'2026-04-15','1','BM-101',8),(2,1,201,'2026-05-02','2','2',7),(3,1,201,'2026-05-10','4','4',8);" &
+             "INSERT INTO btrans (trnasid,billtransid,itemcode,desc1,pcs,qty,pqty,sqty,rate,amount) VALUES " &
+             "(1,1,1,'COTTON SAREE',10,10,10,0,400,4000),(2,1,2,'SILK DUPATTA',20,20,20,0,100,2000)," &
+             "(3,2,1,'COTTON SAREE',5,5,0,5,400,2000),(4,3,2,'SILK DUPATTA',16,16,0,16,156.25,2500);" &
+             "INSERT INTO garretra (trnasid,rectype,voucherno,billid,bill,companyid,acdate,postingdate,menutype,actrnasid,refactrnasid,dramount,cramount,clearingdate) VALUES " &
+             "(1,1,'1',1,'BM-101',1,'2026-04-15','2026-04-15',101,2,8,6000,0,'1979-05-26'),(2,1,'1',1,'BM-101',1,'2026-04-15','2026-04-15',101,8,2,0,6000,'1979-05-26')," &
+             "(3,1,'2',2,'2',1,'2026-05-02','2026-05-02',201,7,3,2000,0,'1979-05-26'),(4,1,'2',2,'2',1,'2026-05-02','2026-05-02',201,3,7,0,2000,'1979-05-26')," &
+             "(5,1,'4',3,'4',1,'2026-05-10','2026-05-10',201,8,3,2500,0,'1979-05-26'),(6,1,'4',3,'4',1,'2026-05-10','2026-05-10',201,3,8,0,2500,'1979-05-26')," &
+             "(7,1,'1',1,'',1,'2026-06-01','2026-06-01',401,1,7,1500,0,'1979-05-26'),(8,1,'1',1,'',1,'2026-06-01','2026-06-01',401,7,1,0,1500,'1979-05-26')," &
+             "(9,1,'1',1,'',1,'2026-06-05','2026-06-05',301,8,1,3000,0,'1979-05-26'),(10,1,'1',1,'',1,'2026-06-05','2026-06-05',301,1,8,0,3000,'1979-05-26')," &
+             "(11,1,'1',1,'',1,'2026-06-10','2026-06-10',501,7,8,500,0,'1979-05-26'),(12,1,'1',1,'',1,'2026-06-10','2026-06-10',501,8,7,0,500,'1979-05-26');")
+    End Sub
+
+    Public Shared Sub Exec(ByVal sql As String)
+        Using conn As New MySqlConnection(ServerText)
+            conn.Open()
+            Using cmd As New MySqlCommand(sql, conn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>The report windows (SlReport) a report opened in the MDI parent, in opening order.</summary>
+    Public Shared Function Reports(ByVal parent As Form) As List(Of ReportDesignerIxvezo.SlReport)
+        Return parent.MdiChildren.OfType(Of ReportDesignerIxvezo.SlReport).ToList()
+    End Function
+
+    ''' <summary>The text of a report's column, row by row.</summary>
+    Public Shared Function Column(ByVal rpt As ReportDesignerIxvezo.SlReport, ByVal cCol As String) As List(Of String)
+        Return rpt.oGrid.DataRows.Cast(Of Object).Select(Function(r) If(r.Cells(cCol).Value Is Nothing, "", r.Cells(cCol).Value.ToString)).ToList()
+    End Function
+
+    ''' <summary>The value in column cCol of the row whose column cKey reads cText (trimmed).</summary>
+    Public Shared Function ValueBeside(ByVal rpt As ReportDesignerIxvezo.SlReport, ByVal cKey As String, ByVal cText As String, ByVal cCol As String) As Decimal
+        Dim keys = Column(rpt, cKey)
+        Dim i As Integer = keys.FindIndex(Function(s) s.Trim = cText)
+        Assert.True(i >= 0, cText & " is not in " & cKey & ": " & String.Join("|", keys))
+        Return CDec(Val(Column(rpt, cCol)(i)))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Exec("DROP DATABASE IF EXISTS " & Name)
+    End Sub
+End Class
+
+''' <summary>
+''' The final reports of 046 (balance sheet, final accounts, ledgers) on DELTA TRADERS' year,
+''' through the report windows' own code; each report opens as an SlReport in the MDI parent.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class FinalReportsTests
+
+    Private Shared Function InGB(ByVal body As Action) As Boolean
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        Try
+            Using ReportYearDb.CloseDialogsSoon()
+                body()
+            End Using
+        Finally
+            Thread.CurrentThread.CurrentCulture = oldCulture
+        End Try
+        Return True
+    End Function
+
+    <Fact>
+    Public Sub BalanceSheet_CarriesTheNetProfitOfThePLAccount()
+        Using db As New DeltaYearDb("garretra_finals_bs")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmBalanceSheet(db.Name, 1, 1)
+                         f.MdiParent = parent
+                         CType(ReportYearDb.Member(f, "txtDate"), Control).Text = "31-03-2027"
+                         CType(ReportYearDb.Member(f, "txtStock"), Control).Text = "2400"
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim r = DeltaYearDb.Reports(parent)
+                         Assert.Equal(3, r.Count)
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(0), "Name of Account", "Gross Profit to P/L A/C.", "Present Debit"))
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(1), "Name of Account", "Net Profit C/D.", "Present Debit"))
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(2), "Name of Account", "Net Profit C/D.", "Present Debit"))
+                         ' Liabilities (BETA 1000 Cr, CASH 1500 Cr, the profit) against assets
+                         ' (ALPHA 1000 Dr, the closing stock): the closing line reads 3400 on each side.
+                         Assert.Equal(1000D, DeltaYearDb.ValueBeside(r(2), "Name of Account", "BETA MILLS", "Present Debit"))
+                         Assert.Equal(1000D, DeltaYearDb.ValueBeside(r(2), "Name of Account", "ALPHA FABRICS", "Balance Credit"))
+                         Assert.Equal({3400D, 3400D}, {CDec(Val(DeltaYearDb.Column(r(2), "Present Debit").Last(Function(s) s <> ""))), CDec(Val(DeltaYearDb.Column(r(2), "Balance Credit").Last(Function(s) s <> "")))})
+                         f.Close()
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FinalAccounts_CarryTheGrossProfitIntoAPLAccountWithoutIndirectAccounts()
+        Using db As New DeltaYearDb("garretra_finals_fa")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmBalanceSheetdouble(parent, db.Name, 1, 1)
+                         CType(ReportYearDb.Member(f, "txtDate"), Control).Text = "31-03-2027"
+                         CType(ReportYearDb.Member(f, "txtStock"), Control).Text = "2400"
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim r = DeltaYearDb.Reports(parent)
+                         Assert.Equal(3, r.Count)
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(0), "DESCRIPTION", "Gross Profit to P/L A/C.", "AMOUNT"))
+                         ' No indirect income or expense: the P&L account is the gross profit alone.
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(1), "DESCRIPTIONS", "Gross Profit", "AMOUNTS"))
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(1), "DESCRIPTION", "Net Profit", "AMOUNT"))
+                         Assert.Equal(900D, DeltaYearDb.ValueBeside(r(2), "DESCRIPTION", "Net Pofit", "AMOUNT"))
+                         Assert.Equal({3400D, 3400D}, {CDec(Val(DeltaYearDb.Column(r(2), "AMOUNT").Last(Function(x) x <> ""))), CDec(Val(DeltaYearDb.Column(r(2), "AMOUNTS").Last(Function(x) x <> "")))})
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Opens a ledger window of 046 for ALPHA FABRICS over the year as the menu does, presses OK
+    ''' and returns the report it shows.
+    ''' </summary>
+    Private Shared Function LedgerOfAlpha(ByVal parent As Form, ByVal f As Form) As ReportDesignerIxvezo.SlReport
+        f.GetType.GetMethod("LoadMe").Invoke(f, New Object() {parent, 1, 0, "2026-2027", 2})
+        CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-04-2026"
+        CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "31-03-2027"
+        ReportYearDb.SetField(f, "strAccount", "( 7 )")
+        ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+        Dim r = DeltaYearDb.Reports(parent)
+        Assert.Equal(1, r.Count)
+        Return r(0)
+    End Function
+
+    <Fact>
+    Public Sub ConfirmationLedger_ShowsWithTheLetterFormatANewYearShips()
+        Using db As New DeltaYearDb("garretra_finals_cl")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim rpt = LedgerOfAlpha(parent, New ReportDesignerIxvezo.frmConfirmationLedger(db.Name))
+                         Assert.Equal("Confirmation Ledger Report", rpt.cRptCaption2)
+                         ' Sale 2000 and journal 500 debited, receipt 1500 credited: 1000 Dr.
+                         Assert.Contains("1000", DeltaYearDb.Column(rpt, "Balance").Select(Function(x) Val(x).ToString))
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DoubleSidedLedger_ShowsWithTheLetterFormatANewYearShips()
+        Using db As New DeltaYearDb("garretra_finals_dl")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim rpt = LedgerOfAlpha(parent, New ReportDesignerIxvezo.frmDoubleSidedLedger(db.Name))
+                         Assert.Equal("Confirmation Double Sided Ledger Report", rpt.cRptCaption2)
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CumulativeLedger_KeepsEachAccountInOneBlock()
+        Using db As New DeltaYearDb("garretra_finals_cu")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmCumulativeLedger(db.Name)
+                         f.LoadMe(parent, 1, 0, "2026-2027", 2)
+                         CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-04-2026"
+                         CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "31-03-2027"
+                         ReportYearDb.SetField(f, "strAccount", "( 7,8 )")
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim rpt = DeltaYearDb.Reports(parent).Single
+                         Dim refs = DeltaYearDb.Column(rpt, "RefAccount")
+                         Dim accounts = DeltaYearDb.Column(rpt, "Account")
+                         Dim balances = DeltaYearDb.Column(rpt, "Balance")
+                         Dim totals = Enumerable.Range(0, refs.Count).Where(Function(i) refs(i) = "Account Total").ToList()
+                         ' One total per party: ALPHA 2500 Dr - 1500 Cr, BETA 5500 Dr - 6500 Cr.
+                         Assert.Equal({"ALPHA FABRICS", "BETA MILLS"}, totals.Select(Function(i) accounts(i)).ToArray())
+                         Assert.Equal({1000.0, -1000.0}, totals.Select(Function(i) Val(balances(i))).ToArray())
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FinalLedger_HeadsEachPartyWithItsName()
+        Using db As New DeltaYearDb("garretra_finals_fl")
+            Dim layouts As String = IO.Path.Combine(IO.Path.GetTempPath(), "finals_fledger")
+            IO.Directory.CreateDirectory(layouts)
+            InGB(Sub()
+                     Using f As New GARRETRA.Reports.Xtra.frmFinalLedger(db.Name)
+                         ReportYearDb.SetField(f, "_CompanyID", 1)
+                         ReportYearDb.SetField(f, "_LayOutPath", layouts)
+                         CType(ReportYearDb.Member(f, "txtFrom"), Control).Text = "01/04/2026"
+                         CType(ReportYearDb.Member(f, "txtTo"), Control).Text = "31/03/2027"
+                         CType(ReportYearDb.Member(f, "cmbCompany"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "1"
+                         CType(ReportYearDb.Member(f, "cmbGroups"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "9,10"
+                         CType(ReportYearDb.Member(f, "cmbParties"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = ""
+                         ReportYearDb.Run(f, "ReadData")
+                         Dim txt As String = IO.Path.Combine(layouts, "fledger.txt")
+                         CType(ReportYearDb.Member(f, "_finalLedger"), DevExpress.XtraReports.UI.XtraReport).ExportToText(txt)
+                         Dim page As String = IO.File.ReadAllText(txt)
+                         Assert.Contains("ALPHA FABRICS", page)
+                         Assert.Contains("BETA MILLS", page)
+                         Assert.DoesNotContain("Party 7", page)
+                     End Using
+                 End Sub)
+            IO.Directory.Delete(layouts, True)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Final Reports > Check List, Item Register and Item Ledger, opened as the menu opens them and
+    ''' shown month by month over the year: the report interface (095 Settings) heads each month and
+    ''' writes each transaction's rows, so the grid lists the bills (and the check list the postings).
+    ''' </summary>
+    <Theory>
+    <InlineData(0, "ALPHA FABRICS")>
+    <InlineData(1, "BM-101")>
+    <InlineData(2, "BM-101")>
+    Public Sub Register_ListsTheTransactionsOfTheYear(ByVal nWindow As Integer, ByVal cExpected As String)
+        Using db As New DeltaYearDb("garretra_finals_rg")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim windows() As Type = {GetType(GARRETRA.Reports.chcklistform), GetType(GARRETRA.Reports.Products.itemregierfrm), GetType(GARRETRA.Reports.Products.itemledgrform)}
+                         Dim f As Form = CType(Activator.CreateInstance(windows(nWindow), db.Name), Form)
+                         f.GetType.GetMethod("ShowMeNow", New Type() {GetType(Form), GetType(Integer), GetType(Integer)}).Invoke(f, New Object() {parent, 1, 2})
+                         CType(ReportYearDb.Member(f, "txt_frm_dt"), Control).Text = "01/04/2026"
+                         CType(ReportYearDb.Member(f, "txt_to_dt"), Control).Text = "31/03/2027"
+                         CType(ReportYearDb.Member(f, "cmb_gp1"), Control).Text = "NONE"
+                         CType(ReportYearDb.Member(f, "cmb_gp2"), Control).Text = "NONE"
+                         CType(ReportYearDb.Member(f, "cmb_account"), Control).Text = "Month"
+                         ReportYearDb.Run(f, "btn_show_Click", Nothing, EventArgs.Empty)
+                         Dim g As C1.Win.C1FlexGrid.C1FlexGrid = CType(ReportYearDb.Member(f, "flx"), C1.Win.C1FlexGrid.C1FlexGrid)
+                         Dim cells As New List(Of String)
+                         For r As Integer = 0 To g.Rows.Count - 1
+                             For c As Integer = 0 To g.Cols.Count - 1
+                                 cells.Add(g.GetDataDisplay(r, c))
+                             Next
+                         Next
+                         Assert.Contains(cExpected, cells)
+                         ' Each month of the year's entries heads its group.
+                         Assert.Contains("APRIL", cells)
+                         f.Close()
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+End Class
