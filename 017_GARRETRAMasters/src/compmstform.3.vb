@@ -79,11 +79,8 @@ Partial Public Class compmstform
                 Next
                 .EndUpdate()
                 If .Items.Count > 0 Then
+                    ' The change handler stores the first state's key: the state shown is the one saved.
                     .SelectedIndex = 0
-                    ' Setting SelectedIndex has already fired the change handler, which stored the
-                    ' first state's key. This line then resets the code to 0, so it stays 0 until
-                    ' the user picks a different state.
-                    _StateKode = 0
                 End If
                 .AutoCompleteMode = AutoCompleteMode.SuggestAppend
                 .AutoCompleteSource = AutoCompleteSource.ListItems

@@ -124,7 +124,7 @@ Partial Public Class compmstform
         Dim nReturn As Integer = 0
         Try
             nReturn = Services.EntryExist("citymaster", "CityName", cmb_City.Text, conn, False)
-            If nReturn = 0 Then
+            If nReturn <= 0 Then
                 Using cmd As New MySqlCommand("Insert_City", conn)
                     cmd.CommandType = CommandType.StoredProcedure
 
@@ -146,10 +146,8 @@ Partial Public Class compmstform
         ''Save Town/City Information in default database
         Try
             conn.ChangeDatabase(Services.GetDBPrefix & "defaultsas")
-            ' The return value comes from this second lookup. It stays 0 when the city has just
-            ' been inserted here.
-            nReturn = Services.EntryExist("citymaster", "CityName", cmb_City.Text, conn, False)
-            If nReturn = 0 Then
+            ' The code returned is the company database's, which its companymaster joins.
+            If Services.EntryExist("citymaster", "CityName", cmb_City.Text, conn, False) <= 0 Then
                 Using cmd As New MySqlCommand("Insert_City", conn)
                     cmd.CommandType = CommandType.StoredProcedure
 

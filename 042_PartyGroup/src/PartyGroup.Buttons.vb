@@ -2,6 +2,7 @@ Partial Public Class PartyGroup
 
     ''' <summary>
     ''' The focused button shows its caption in bold red; Leave puts it back to regular black.
+    ''' The button keeps the font it is given (under Mono it paints with it), so it is not disposed.
     ''' </summary>
     Private Sub ChangeBtnColorOnEnter(ByVal btn As Button)
         Dim NewFont As New Font("tahoma", 8, FontStyle.Bold)
@@ -10,8 +11,6 @@ Partial Public Class PartyGroup
             btn.Font = NewFont
         Catch ex As Exception
             Exceptions(ex.Message, "ChangeBtnColorOnEnter")
-        Finally
-            NewFont.Dispose()
         End Try
     End Sub
 
@@ -22,8 +21,6 @@ Partial Public Class PartyGroup
             btn.Font = NewFont
         Catch ex As Exception
             Exceptions(ex.Message, "ChangeBtnColorOnLeave")
-        Finally
-            NewFont.Dispose()
         End Try
     End Sub
 

@@ -47,7 +47,7 @@ Public Class PartyGroup
         ' Set Form Title
         Me.Text = "Party Account Group Setup"
 
-        If AlignControls() Then
+        If AlignControls(ParentFrm) Then
             If InitializeGrds() Then
                 ' LoadExistedAccounts calls Clear on AcGrpDSet, so the DataSet must exist before
                 ' that call.
@@ -126,13 +126,17 @@ Public Class PartyGroup
     End Sub
 
 
-    Private Function AlignControls() As Boolean
+    Private Function AlignControls(ByVal ParentFrm As Form) As Boolean
         Dim Success As Boolean = False
         Try
-            ' Set Location on full screen size
-            Me.Top = My.Computer.Screen.Bounds.Top + 78
-            Me.Width = My.Computer.Screen.Bounds.Width - 5
-            Me.Height = My.Computer.Screen.Bounds.Height - 133
+            ' Set Location on full screen size: the main window's area below its menus and bars,
+            ' its MDI client (less the client's scroll bars) where the window is an MDI child.
+            Dim area As New Rectangle(0, My.Computer.Screen.Bounds.Top + 78, My.Computer.Screen.Bounds.Width - 5 + SystemInformation.VerticalScrollBarWidth, My.Computer.Screen.Bounds.Height - 133 + SystemInformation.HorizontalScrollBarHeight)
+            If ParentFrm IsNot Nothing AndAlso ParentFrm.IsMdiContainer Then area = ParentFrm.Controls.OfType(Of MdiClient)().First().ClientRectangle
+            Me.StartPosition = FormStartPosition.Manual
+            Me.Location = area.Location
+            Me.Width = area.Width - SystemInformation.VerticalScrollBarWidth
+            Me.Height = area.Height - SystemInformation.HorizontalScrollBarHeight
             _ScreenWidth = My.Computer.Screen.Bounds.Width
 
             gpBox_1.Left = 4

@@ -216,6 +216,7 @@ Public Class PriceListPrintfrm
         Me.Close()
     End Sub
 
+    ' The button keeps the font it is given (under Mono it paints with it), so it is not disposed.
     Private Sub ChangeBtnColorOnEnter(ByVal btn As Button)
         Dim newFont As New Font("tahoma", CSng(8.0), FontStyle.Bold)
         Try
@@ -223,8 +224,6 @@ Public Class PriceListPrintfrm
             btn.Font = newFont
         Catch ex As Exception
             Call Exceptions(ex.Message, "ChangeBtnColorOnEnter")
-        Finally
-            newFont.Dispose()
         End Try
     End Sub
 
@@ -235,8 +234,6 @@ Public Class PriceListPrintfrm
             btn.Font = newFont
         Catch ex As Exception
             Call Exceptions(ex.Message, "ChangeBtnColorOnLeave")
-        Finally
-            newFont.Dispose()
         End Try
     End Sub
 

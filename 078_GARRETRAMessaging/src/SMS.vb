@@ -52,7 +52,8 @@ Public Class SMS : Inherits SMSDispose
     ''' <remarks></remarks>
     Public ReadOnly Property COMMPorts() As Array
         Get
-            Return SerialPort.GetPortNames
+            ' Mono on Linux lists the serial ports as /dev/ttyS0, /dev/ttyS1...: COM1, COM2... as a modem's AttachedTo names them.
+            Return Array.ConvertAll(SerialPort.GetPortNames(), Function(p) If(p.StartsWith("/dev/ttyS"), "COM" & (Val(p.Substring(9)) + 1), p))
         End Get
     End Property
     ''' <summary>

@@ -15,7 +15,8 @@ Public Class xtraBillDueSMS
 
     Public ReadOnly Property COMMPorts() As Array
         Get
-            Return IO.Ports.SerialPort.GetPortNames
+            ' Mono on Linux lists the serial ports as /dev/ttyS0, /dev/ttyS1...: COM1, COM2... as a modem's AttachedTo names them.
+            Return Array.ConvertAll(IO.Ports.SerialPort.GetPortNames(), Function(p) If(p.StartsWith("/dev/ttyS"), "COM" & (Val(p.Substring(9)) + 1), p))
         End Get
     End Property
     Public ReadOnly Property ModemPort(Optional ByVal pModemName As String = "") As Integer

@@ -307,7 +307,8 @@ Public Class xtraGroupSMS
 
     Public ReadOnly Property COMMPorts As Array
         Get
-            Return System.IO.Ports.SerialPort.GetPortNames()
+            ' Mono on Linux lists the serial ports as /dev/ttyS0, /dev/ttyS1...: COM1, COM2... as a modem's AttachedTo names them.
+            Return Array.ConvertAll(System.IO.Ports.SerialPort.GetPortNames(), Function(p) If(p.StartsWith("/dev/ttyS"), "COM" & (Val(p.Substring(9)) + 1), p))
         End Get
     End Property
 

@@ -783,7 +783,7 @@ Public Class xtraMultiTallyJournal
                         .Item(iCount, fcols.vhno) = vhno
                         DR_CR = .Item(iCount, fcols.drcr)
 
-                        CHQNO = .Item(iCount, fcols.chqno)
+                        CHQNO = .GetDataDisplay(iCount, fcols.chqno)
                         'SAVE Trn_Detl
                         If (_DataSave.SaveJournaltransactions(aRow, Remarks, IIf(DBTID = MainRowIndex, MainAcID, MAC), IIf(DBTID = MainRowIndex, MAC, MainAcID), IIf(DR_CR = "DR", "1", "0"), Amount, 0, 0, 0, 0, 0, Remarks, _CONN, 0, 0, DBTID, "", 0, IIf(iCount = 1, True, False), CHQNO)) Then
                             'all good so far...

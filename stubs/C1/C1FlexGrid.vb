@@ -996,6 +996,20 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
+        Friend ReadOnly Property IsBound As Boolean
+            Get
+                Return _dataView IsNot Nothing
+            End Get
+        End Property
+
+        ''' <summary>The header row shows the captions of the bound fields.</summary>
+        Friend Sub ShowBoundCaptions()
+            If _dataView Is Nothing Then Return
+            For Each c As Column In _cols
+                If c.Name <> "" AndAlso _dataView.Table.Columns.Contains(c.Name) Then c.Caption = _dataView.Table.Columns(c.Name).Caption
+            Next
+        End Sub
+
         Private Sub BindData()
             If _editing Then FinishEditing(True)
             Dim dv As DataView = Nothing
@@ -1011,7 +1025,7 @@ Namespace C1.Win.C1FlexGrid
                 dv = TryCast(bs.List, DataView)
             End If
             _dataView = dv
-            Dim fixedRows = Math.Max(_rows.Fixed, 1)
+            Dim fixedRows = _rows.Fixed
             If dv Is Nothing Then
                 _rows.Count = fixedRows
                 Return

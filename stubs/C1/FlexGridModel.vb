@@ -713,11 +713,15 @@ Namespace C1.Win.C1FlexGrid
                 Return _fixed
             End Get
             Set(value As Integer)
-                _fixed = Math.Max(0, value)
+                value = Math.Max(0, value)
+                If Grid IsNot Nothing AndAlso Grid.IsBound AndAlso value <> _fixed Then FixedChanging(value)
+                _fixed = value
                 If Count < _fixed Then Count = _fixed
                 If Grid IsNot Nothing Then Grid.LayoutChanged()
             End Set
         End Property
+        Protected Overridable Sub FixedChanging(value As Integer)
+        End Sub
         Public Property Frozen As Integer
             Get
                 Return _frozen
@@ -766,6 +770,17 @@ Namespace C1.Win.C1FlexGrid
         Private Function NewRow() As Row
             Return New Row With {.Grid = Grid}
         End Function
+
+        ''' <summary>A bound grid keeps its records after the fixed rows, which are added or dropped in front.</summary>
+        Protected Overrides Sub FixedChanging(value As Integer)
+            If value < _fixed Then List.RemoveRange(0, _fixed - value)
+            For i = _fixed + 1 To value
+                List.Insert(0, NewRow())
+            Next
+            _fixed = value
+            Grid.ShowBoundCaptions()
+            Grid.RowsChanged()
+        End Sub
 
         Default Public ReadOnly Property Item(index As Integer) As Row
             Get
@@ -902,6 +917,21 @@ Namespace C1.Win.C1FlexGrid
         Private Function NewCol() As Column
             Return New Column With {.Grid = Grid}
         End Function
+
+        ''' <summary>A bound grid keeps its data columns after the fixed ones: as in C1, fixed
+        ''' columns are added or dropped in front of them (Cols.Fixed = 0 makes column 0 the first field).</summary>
+        Protected Overrides Sub FixedChanging(value As Integer)
+            While _fixed > value
+                RemoveData(List(0))
+                List.RemoveAt(0)
+                _fixed -= 1
+            End While
+            While _fixed < value
+                List.Insert(0, NewCol())
+                _fixed += 1
+            End While
+            Grid.ColsChanged()
+        End Sub
 
         Private Sub RemoveData(c As Column)
             For Each r In Grid.Rows.List

@@ -358,7 +358,12 @@ Namespace DevExpress.Utils
     Public Class ImageCollectionImages
         Inherits List(Of Image)
         Private ReadOnly _keys As New Dictionary(Of Integer, String)
+        ''' <summary>Names the image at index. A designer names the images of its ImageStream; where the
+        ''' stream brought none (the resource sets hold no image data), the named place gets a blank image.</summary>
         Public Sub SetKeyName(index As Integer, name As String)
+            While Count <= index
+                Add(New Bitmap(16, 16))
+            End While
             _keys(index) = name
         End Sub
         Public Overloads ReadOnly Property Item(name As String) As Image

@@ -735,6 +735,7 @@ Namespace DevExpress.XtraEditors
     Public Class ComboBoxEdit
         Inherits PopupBaseEdit
         Private _lastIndex As Integer = -1
+        Private _lastItem As Object
         Public Event SelectedIndexChanged As EventHandler
         Public Event SelectedValueChanged As EventHandler
 
@@ -795,7 +796,6 @@ Namespace DevExpress.XtraEditors
                 cb.MaxDropDownItems = Math.Max(1, p.DropDownRows)
             End If
             MyBase.OnPropertiesChanged()
-            CheckIndexChanged()
         End Sub
 
         Protected Overrides Sub UpdateDisplay()
@@ -843,10 +843,13 @@ Namespace DevExpress.XtraEditors
             CheckIndexChanged()
         End Sub
 
+        ''' <summary>As DevExpress, raised when the edit value changes to another item (not when the items change).</summary>
         Private Sub CheckIndexChanged()
             Dim idx = SelectedIndex
-            If idx <> _lastIndex Then
+            Dim item = If(idx >= 0, Properties.Items(idx), Nothing)
+            If idx <> _lastIndex OrElse item IsNot _lastItem Then
                 _lastIndex = idx
+                _lastItem = item
                 If Properties.IsLoading Then Return
                 RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
                 RaiseEvent SelectedValueChanged(Me, EventArgs.Empty)
@@ -1673,6 +1676,7 @@ Namespace DevExpress.XtraEditors
         Private _buttons As New List(Of RadioButton)
         Private _sync As Boolean
         Private _lastIndex As Integer = -1
+        Private _index As Integer = -1
         Public Event SelectedIndexChanged As EventHandler
 
         Public Sub New()
@@ -1751,6 +1755,10 @@ Namespace DevExpress.XtraEditors
 
         Protected Overrides Sub OnEditValueChanged()
             MyBase.OnEditValueChanged()
+            CheckIndexChanged()
+        End Sub
+
+        Private Sub CheckIndexChanged()
             Dim idx = SelectedIndex
             If idx <> _lastIndex Then
                 _lastIndex = idx
@@ -1759,16 +1767,18 @@ Namespace DevExpress.XtraEditors
             End If
         End Sub
 
+        ''' <summary>The chosen item. As in DevExpress it is kept while its value is the edit value, so
+        ''' items sharing a value stay apart; a new edit value picks the first item holding it.</summary>
         Public Property SelectedIndex As Integer
             Get
-                Return Properties.Items.GetItemIndexByValue(EditValue)
+                Dim items = Properties.Items
+                If _index < 0 OrElse _index >= items.Count OrElse Not ImageComboBoxItemCollection.ValuesEqual(items(_index).Value, EditValue) Then _index = items.GetItemIndexByValue(EditValue)
+                Return _index
             End Get
             Set(value As Integer)
-                If value >= 0 AndAlso value < Properties.Items.Count Then
-                    EditValue = Properties.Items(value).Value
-                Else
-                    EditValue = Nothing
-                End If
+                If value < 0 OrElse value >= Properties.Items.Count Then value = -1
+                _index = value
+                If Not SetEditValueCore(If(value < 0, Nothing, Properties.Items(value).Value), True) Then CheckIndexChanged()
             End Set
         End Property
     End Class
