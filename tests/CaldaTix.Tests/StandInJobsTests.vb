@@ -1,0 +1,238 @@
+Imports System.Globalization
+Imports System.Reflection
+Imports C1.Win.C1FlexGrid
+Imports Xunit
+
+''' <summary>
+''' Jobs that rest on the stand-ins of stubs/ (DevExpress, C1, the GSM modem), each run through the
+''' window the menu opens, on a scratch year database (table.sql) on MariaDB 127.0.0.1:3310 (db.sh).
+''' Message boxes are closed by a timer and their texts kept.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class StandInJobsTests
+
+    ''' <summary>Closes each modal box soon after it opens, keeping its caption and text.</summary>
+    Private Shared Function BoxCloser(ByVal shown As List(Of String)) As Timer
+        Dim t As New Timer With {.Interval = 250}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal AndAlso f IsNot Dialog Then
+                                       Dim texts As New List(Of String) From {f.Text}
+                                       For Each fi As FieldInfo In f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
+                                           If fi.FieldType Is GetType(String) AndAlso fi.GetValue(f) IsNot Nothing Then texts.Add(CStr(fi.GetValue(f)))
+                                       Next
+                                       texts.AddRange(f.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                                       shown.Add(String.Join(" ", texts))
+                                       f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>The window under test when it is itself modal: left open.</summary>
+    Private Shared Dialog As Form
+
+    Private Shared Function Ctl(Of T)(ByVal f As Object, ByVal name As String) As T
+        Return CType(MiscDb.Member(f, name), T)
+    End Function
+
+    ''' <summary>Runs the job on a scratch year database with an en-GB culture, then drops it.</summary>
+    Private Shared Sub InYear(ByVal db As String, ByVal sql As String, ByVal job As Action(Of List(Of String)))
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        MiscDb.NewYearDatabase(db)
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+            If sql <> "" Then MiscDb.Exec(db, sql)
+            Using BoxCloser(shown)
+                job(shown)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            MySql.Data.MySqlClient.MySqlConnection.ClearAllPools()
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    Private Const Company As String = "INSERT INTO companymaster (trnasid, coname, fromdt, todate, decimals, conaturebuss) VALUES (1,'STUB TEXTILES','2061-04-01','2062-03-31','2',3);"
+
+    ''' <summary>The company in the accounting year of today, for the windows that enter today's date.</summary>
+    Private Shared Function CompanyOfToday() As String
+        Dim y As Integer = If(Date.Today.Month >= 4, Date.Today.Year, Date.Today.Year - 1)
+        Return Company.Replace("2061-04-01", y & "-04-01").Replace("2062-03-31", (y + 1) & "-03-31")
+    End Function
+
+    <Fact>
+    Public Sub ChangePurchaser_ClosesTheCurrentPurchaserTheDayBeforeAndStartsTheNewOne()
+        InYear("garretra_stubpurc_20612062", Company &
+               "INSERT INTO accountmaster (trnasid, acname) VALUES (7,'ALPHA FABRICS');" &
+               "INSERT INTO purchermst VALUES (2,'RAVI',1),(3,'SITA',2);" &
+               "INSERT INTO purcher_trans (acid, flg, frmdt, pusrmstid, todt, trnasid) VALUES (7,'N','2061/04/01',1,'2062/03/31',1);",
+               Sub(shown)
+                   Using parent As New Form()
+                       parent.Show()
+                       Dim f As New GARRETRA.Masters.xtraPurcDetils("garretra_stubpurc_20612062")
+                       f.xShow(parent, 1)
+                       ' The window opens on its second option, Change Purchaser, whose item has the same value as Set Purchaser.
+                       Dim options As DevExpress.XtraEditors.RadioGroup = Ctl(Of DevExpress.XtraEditors.RadioGroup)(f, "RG_OPTNS")
+                       Assert.Equal(1, options.SelectedIndex)
+                       Dim party As DevExpress.XtraEditors.TextEdit = Ctl(Of DevExpress.XtraEditors.TextEdit)(f, "TXT_PARTY")
+                       party.Text = "ALPHA FABRICS"
+                       party.Tag = 7
+                       ' As picking the party in the account lister does.
+                       Ctl(Of DevExpress.XtraEditors.SimpleButton)(f, "BTN_SAVE").Enabled = True
+                       MiscDb.Run(f, "LoadPartyExistedData", 7)
+                       Dim purchaser As DevExpress.XtraEditors.ComboBoxEdit = Ctl(Of DevExpress.XtraEditors.ComboBoxEdit)(f, "CMB_PURCHSR")
+                       purchaser.SelectedIndex = purchaser.Properties.Items.IndexOf("SITA")
+                       Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "TXT_DT_FROM").Value = New Date(2061, 10, 1)
+                       Ctl(Of DevExpress.XtraEditors.SimpleButton)(f, "BTN_SAVE").PerformClick()
+                       Application.DoEvents()
+                       Dim rows As DataTable = MiscDb.Rows("garretra_stubpurc_20612062", "SELECT trnasid, pusrmstid, flg, frmdt, todt FROM purcher_trans ORDER BY trnasid")
+                       Assert.True(rows.Rows.Count = 2, String.Join(" | ", shown))
+                       Assert.Equal({"1", "C", "2061/09/30"}, {rows.Rows(0)("pusrmstid").ToString, rows.Rows(0)("flg").ToString, rows.Rows(0)("todt").ToString})
+                       Assert.Equal({"2", "N"}, {rows.Rows(1)("pusrmstid").ToString, rows.Rows(1)("flg").ToString})
+                       Assert.Equal(New Date(2061, 10, 1), Date.Parse(rows.Rows(1)("frmdt").ToString))
+                   End Using
+                   Assert.True(shown.Count = 1 AndAlso shown(0).Contains("Data have been updated"), String.Join(" | ", shown))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PriceList_HeadedByTheCompanyAsSaved_TypedAccountIsFoundAndItsPricesLoad()
+        Const db As String = "garretra_stubprice_20612062"
+        InYear(db, "INSERT INTO acgroupmaster (trnasid, acgpname, accd) VALUES (20,'SUNDRY DEBTORS','SD');" &
+               "INSERT INTO accountmaster (trnasid, acname, accode, actypegrpid, acgrpid) VALUES (7,'ALPHA FABRICS','AF',20,7),(8,'BETA MILLS','BM',20,8);" &
+               "INSERT INTO itemmaster (trnasid, itemname, itemdesc) VALUES (1,'COTTON SAREE','PLAIN'),(2,'SILK DUPATTA','');" &
+               "INSERT INTO party_item_trans (trnasid, acid, companyid, itemcode, rates, dis_perc) VALUES (1,7,1,'1',120,2),(2,7,1,'2',650,0),(3,8,1,'1',99,0);",
+               Sub(shown)
+                   ' The company as the company window saves it: its city (new to both databases) and the state it shows.
+                   Using co As New GARRETRA.Masters.compmstform()
+                       MiscDb.Run(co, "LoadOtherInfo")
+                       Dim conn As MySql.Data.MySqlClient.MySqlConnection = Ctl(Of MySql.Data.MySqlClient.MySqlConnection)(co, "conn")
+                       conn.ChangeDatabase(db)
+                       Ctl(Of TextBox)(co, "txtCoName").Text = "STUB TEXTILES"
+                       Ctl(Of TextBox)(co, "txtOthers").Text = "NEAR STATION"
+                       Ctl(Of ComboBox)(co, "cmb_City").Text = "ZSTUBCITY"
+                       Ctl(Of Control)(co, "cmb_coyear").Text = "2061"
+                       Ctl(Of Control)(co, "txt_frm_dt").Text = "01/04/2061"
+                       Ctl(Of Control)(co, "txt_to_dt").Text = "31/03/2062"
+                       Try
+                           Dim city As Integer = CInt(MiscDb.Run(co, "SaveTownCityInfo", db))
+                           Assert.Equal(city, CInt(MiscDb.Rows(db, "SELECT trnasid FROM citymaster WHERE cityname='ZSTUBCITY'").Rows(0)(0)))
+                           Assert.Equal(1, CInt(MiscDb.Run(co, "SaveCompanyInfo", city, 1, 3, MiscDb.Member(co, "_StateKode"), 0)))
+                       Finally
+                           MiscDb.Exec("defaultsas", "DELETE FROM citymaster WHERE cityname='ZSTUBCITY'")
+                       End Try
+                   End Using
+                   Dim f As New PriceLister.PriceListPrintfrm(db)
+                   Dim found As Integer = -1, typed As String = "", loaded As New List(Of String), header As String = ""
+                   ' The user's steps run inside the window's own modal loop.
+                   Dim steps As New Timer With {.Interval = 100}
+                   AddHandler f.Shown, Sub() steps.Start()
+                   AddHandler steps.Tick, Sub()
+                                           steps.Stop()
+                                           Dim box As TextBox = Ctl(Of TextBox)(f, "txt_Selection")
+                                           Dim list As C1FlexGrid = Ctl(Of C1FlexGrid)(f, "flx_AccList")
+                                           box.Focus()
+                                           For Each ch As Char In "ALPHA"
+                                               box.Text &= ch
+                                           Next
+                                           typed = box.Text
+                                           found = list.Row
+                                           MiscDb.Run(f, "SelectAccount")
+                                           MiscDb.Run(f, "btn_Load_Click", f, EventArgs.Empty)
+                                           Dim prices As C1FlexGrid = Ctl(Of C1FlexGrid)(f, "flx_Entry")
+                                           For r As Integer = 1 To prices.Rows.Count - 1
+                                               loaded.Add(prices.GetDataDisplay(r, "Particulr") & " " & prices.GetDataDisplay(r, "Price"))
+                                           Next
+                                           Dim info As Object = MiscDb.Member(f, "coInfo")
+                                           header = CStr(info.GetType.GetField("Address2").GetValue(info))
+                                           f.Close()
+                                       End Sub
+                   Dialog = f
+                   Try
+                       f.ShowMeNow(Nothing, 1)
+                   Finally
+                       Dialog = Nothing
+                   End Try
+                   Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                   Assert.Equal("ALPHA", typed)
+                   Assert.Equal(1, found)
+                   Assert.StartsWith("NEAR STATION ZSTUBCITY ", header)
+                   Assert.Equal({"COTTON SAREE 120", "SILK DUPATTA 650"}, loaded.Select(Function(l) l.Replace(".000", "")).ToArray())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseShort_PartyTypedIntoTheRowIsFoundInTheListAndPicked()
+        Const db As String = "garretra_stubpshort_20612062"
+        InYear(db, CompanyOfToday() & "INSERT INTO acgroupmaster (trnasid, acgpname, accd) VALUES (20,'SUNDRY DEBTORS','SD'),(21,'SUNDRY CREDITORS','SC');" &
+               "INSERT INTO accountmaster (trnasid, acname, accode, actypegrpid, acgrpid) VALUES (7,'KIRAN SILK','KS',20,7),(8,'RAM TEXTILES','RT',20,8),(9,'SHYAM FABRICS','SF',21,9);",
+               Sub(shown)
+                   Using parent As New Form With {.IsMdiContainer = True}
+                       parent.Show()
+                       Dim f As New GARRETRA.Purchases.PurchaseShort(parent, db, 1, CStr(MiscDb.Rows(db, "SELECT CONCAT(YEAR(fromdt), '-', YEAR(todate)) FROM companymaster").Rows(0)(0)), 2)
+                       f.ShowMeNow(2, "PURCHASE A/C", 2)
+                       Dim box As TextBox = Ctl(Of TextBox)(f, "txt_GrdEd_Cust")
+                       Dim list As C1FlexGrid = Ctl(Of C1FlexGrid)(f, "flx_AccList_Cust")
+                       For Each ch As Char In "RA"
+                           box.Text &= ch
+                       Next
+                       ' Each letter stays: the list's first column holds the account names.
+                       Assert.Equal("RA", box.Text)
+                       Assert.Equal("RAM TEXTILES [RT]", list.GetDataDisplay(list.Row, 0))
+                       MiscDb.Run(f, "SelectCustomers")
+                       Assert.Equal("RAM TEXTILES [RT]", box.Text)
+                       Dim grd As Object = MiscDb.Member(f, "grd")
+                       Dim entry As C1FlexGrid = Ctl(Of C1FlexGrid)(f, "flx")
+                       Assert.Equal("8", entry.GetDataDisplay(entry.Row, CInt(grd.GetType.GetField("H_AcCodeCust").GetValue(grd))))
+                       f.Close()
+                   End Using
+                   Assert.True(shown.Count = 0, String.Join(" | ", shown))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PartyGroup_ShownWithinTheMainWindow_SavesTwoAccountsIntoAGroupAccount()
+        Const db As String = "garretra_stubpgrp_20612062"
+        InYear(db, "INSERT INTO accountmaster (trnasid, acname, acgrpid, citycode, acstate) VALUES (7,'ALPHA FABRICS',7,1,24),(8,'BETA MILLS',8,1,24),(9,'GAMMA GROUP',9,1,24);",
+               Sub(shown)
+                   Using parent As New Form With {.IsMdiContainer = True, .Size = New Size(1000, 700)}
+                       parent.Show()
+                       Dim f As New PartyGroup.PartyGroup
+                       f.ShowMeNow(parent, db, 1)
+                       Application.DoEvents()
+                       Dim client As MdiClient = parent.Controls.OfType(Of MdiClient).First()
+                       Dim area As Rectangle = client.RectangleToScreen(client.ClientRectangle)
+                       For Each b As String In {"btn_Save", "btn_Close", "gpBox_1"}
+                           Dim c As Control = Ctl(Of Control)(f, b)
+                           Assert.True(area.Contains(c.RectangleToScreen(c.ClientRectangle)), b & " lies outside the main window")
+                       Next
+                       Dim grid As C1FlexGrid = Ctl(Of C1FlexGrid)(f, "flx_Entry")
+                       Dim combo As ComboBox = Ctl(Of ComboBox)(f, "cmb_GpAccount")
+                       For r As Integer = 1 To grid.Rows.Count - 1
+                           If {"7", "8"}.Contains(grid.GetDataDisplay(r, 4)) Then
+                               grid.Select(r, 3)
+                               grid.StartEditing(r, 3)
+                               combo.SelectedIndex = combo.FindStringExact("GAMMA GROUP")
+                               grid.FinishEditing()
+                           End If
+                       Next
+                       ' The focused button paints its caption in the font it was given.
+                       Dim save As Button = Ctl(Of Button)(f, "btn_Save")
+                       save.Focus()
+                       Application.DoEvents()
+                       Using bmp As New Bitmap(save.Width, save.Height)
+                           save.DrawToBitmap(bmp, save.ClientRectangle)
+                       End Using
+                       save.PerformClick()
+                       Application.DoEvents()
+                   End Using
+                   Assert.Equal({"7 9", "8 9", "9 9"}, MiscDb.Rows(db, "SELECT CONCAT(trnasid, ' ', acgrpid) FROM accountmaster WHERE trnasid > 6 ORDER BY trnasid").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+                   Assert.True(shown.Count = 1 AndAlso shown(0).Contains("saved successfully"), String.Join(" | ", shown))
+               End Sub)
+    End Sub
+
+End Class
