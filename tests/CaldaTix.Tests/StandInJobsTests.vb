@@ -235,4 +235,119 @@ Public Class StandInJobsTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AgencyPayment_CompanyListRefilledWhenACustomerIsPicked_KeepsItsCompany()
+        Const db As String = "garretra_stubagpay_20612062"
+        InYear(db, Company & "INSERT INTO companymaster (trnasid, coname) VALUES (2,'STUB AGENCIES');",
+               Sub(shown)
+                   Using f As New GARRETRA.Agency.xtraagpay(db)
+                       MiscDb.SetField(f, "COMPANY_ID", 2)
+                       MiscDb.SetField(f, "MENU_TYPE", 3002)
+                       Assert.True(CBool(MiscDb.Run(f, "InitializeCtrls")))
+                       Dim brokerage As DevExpress.XtraEditors.ComboBoxEdit = Ctl(Of DevExpress.XtraEditors.ComboBoxEdit)(f, "CMB_BROK_COMPANY")
+                       Assert.Equal(2, CInt(brokerage.Tag))
+                       ' A customer picked from the lister refills the list for the company it belongs to.
+                       MiscDb.Run(f, "LoadCompanyList", 1)
+                       Assert.Equal("STUB TEXTILES", brokerage.Text)
+                       Assert.Equal(1, CInt(brokerage.Tag))
+                   End Using
+                   Assert.True(shown.Count = 0, String.Join(" | ", shown))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentRegister_OpenedFromItsMenuListsThePeriodsBills()
+        Const db As String = "garretra_stubpayreg_20612062"
+        InYear(db, Company & "INSERT INTO accountmaster (trnasid, acname, cityname) VALUES (7,'RAM TRADERS','SURAT');" &
+               "INSERT INTO billmaster (trnasid, coid, menutype, billdate, voucherno, bill, actrnasid, netamount, recpayamount, upd) VALUES " &
+               "(1,1,10001,'2061-05-01','1','B1',7,1000,0,'0'),(2,1,10001,'2061-06-01','2','B2',7,800,300,'0');",
+               Sub(shown)
+                   Using parent As New Form With {.IsMdiContainer = True}
+                       parent.Show()
+                       Dim f As New GARRETRA.Reports.payregform(db)
+                       f.ShowMeNow(parent, 1, 2)
+                       Ctl(Of Control)(f, "txt_frm_dt").Text = "01/04/2061"
+                       Ctl(Of Control)(f, "txt_to_dt").Text = "31/03/2062"
+                       Ctl(Of Control)(f, "cmb_gp1").Text = "NONE"
+                       Ctl(Of Control)(f, "cmb_gp2").Text = "NONE"
+                       Ctl(Of Control)(f, "cmb_type").Text = "Pending"
+                       MiscDb.Run(f, "btn_show_Click", Nothing, EventArgs.Empty)
+                       Dim grid As C1FlexGrid = Ctl(Of C1FlexGrid)(f, "flx")
+                       Dim bills As New List(Of String)
+                       For r As Integer = grid.Rows.Fixed To grid.Rows.Count - 1
+                           bills.Add(grid.GetDataDisplay(r, "BILL_NO") & " " & grid.GetDataDisplay(r, "PENDING_AMT"))
+                       Next
+                       Assert.Equal({"B1 1000.000", "B2 500.000"}, bills.ToArray())
+                       f.Close()
+                   End Using
+                   Assert.True(shown.Count = 0, String.Join(" | ", shown))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WorkOrder_OpensWithTheImagesOfItsDesigner()
+        Const db As String = "garretra_stubwo_20612062"
+        InYear(db, CompanyOfToday(),
+               Sub(shown)
+                   Using parent As New Form With {.IsMdiContainer = True}
+                       parent.Show()
+                       Dim f As New GARRETRA.Corporate.workorder(db)
+                       f.ShowGUI(parent, 1, "2061-2062", 2, 0, 0)
+                       Application.DoEvents()
+                       Assert.True(f.Visible AndAlso Not f.IsDisposed)
+                       Assert.NotNull(Ctl(Of DevExpress.XtraEditors.HyperLinkEdit)(f, "HLINK_ADDNEW").Properties.Image)
+                       f.Close()
+                   End Using
+                   Assert.True(shown.Count = 0, String.Join(" | ", shown))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FinalizeAccounts_LoadMarksTheStatementsWithItsImages_PreviewEnabled()
+        Const db As String = "garretra_stubfinal_20612062"
+        InYear(db, Company,
+               Sub(shown)
+                   Using parent As New Form With {.IsMdiContainer = True}
+                       parent.Show()
+                       Dim f As New GARRETRA.Accounts.xtraFinalize(db, "TRADERS")
+                       f.ShowMeNow(parent, 1, 2, "2061-2062")
+                       Ctl(Of DevExpress.XtraEditors.SimpleButton)(f, "BTN_LOAD").PerformClick()
+                       Application.DoEvents()
+                       Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                       Assert.NotNull(Ctl(Of DevExpress.XtraEditors.PictureEdit)(f, "PIC_TRAD").Image)
+                       Assert.True(Ctl(Of Control)(f, "BTN_PRINT").Enabled)
+                       f.Close()
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MultipleAccountJournal_SavesWithTheChequeColumnLeftBlank()
+        Const db As String = "garretra_stubmjrnl_20612062"
+        InYear(db, CompanyOfToday() & "INSERT INTO accountmaster (trnasid, acname) VALUES (7,'RAM TEXTILES'),(8,'SHYAM FABRICS');",
+               Sub(shown)
+                   Using parent As New Form With {.IsMdiContainer = True}
+                       parent.Show()
+                       Dim f As New GARRETRA.Transactions.xtraMultiTallyJournal(db)
+                       f.xShow(parent, 1, 2, "", 500)
+                       Dim grid As C1FlexGrid = Ctl(Of C1FlexGrid)(f, "FLXENTRY")
+                       Dim cols As Object = MiscDb.Member(f, "fcols")
+                       Dim col As Func(Of String, Integer) = Function(n) CInt(cols.GetType.GetField(n).GetValue(cols))
+                       ' Each account as the account lister puts it in its row; the cheque cells stay empty.
+                       grid(1, col("account")) = "RAM TEXTILES" : grid(1, col("acid")) = 7 : grid(1, col("dramt")) = 300
+                       MiscDb.Run(f, "InsertNewRow")
+                       grid(2, col("account")) = "SHYAM FABRICS" : grid(2, col("acid")) = 8
+                       grid(2, col("drcr")) = "CR" : grid(2, col("dramt")) = 0 : grid(2, col("cramt")) = 300
+                       MiscDb.Run(f, "CalculateTotal")
+                       Ctl(Of DevExpress.XtraEditors.SimpleButton)(f, "BTN_SAVE").PerformClick()
+                       Application.DoEvents()
+                       f.Close()
+                   End Using
+                   ' The voucher print that follows the save finds no printer here.
+                   Assert.True(shown.All(Function(b) Not b.Contains("[DataSaver") AndAlso Not b.Contains("SQL syntax")), String.Join(" | ", shown))
+                   Assert.Equal({"7 300.000 0.000", "8 0.000 300.000"},
+                                MiscDb.Rows(db, "SELECT CONCAT(actrnasid, ' ', SUM(dramount), ' ', SUM(cramount)) FROM garretra WHERE actrnasid IN (7, 8) GROUP BY actrnasid ORDER BY actrnasid").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+               End Sub)
+    End Sub
+
 End Class
