@@ -351,3 +351,154 @@ Public Class StandInJobsTests
     End Sub
 
 End Class
+
+''' <summary>
+''' The three SMS jobs of Tools > Messaging through the GSM modem stand-in: a modem set up as
+''' README says (its device-class key in the machine registry, attached to COM1, the first serial
+''' port), each job appends its messages to GsmModem.log beside the program. Mono keeps the machine
+''' registry in files; the tests point it at a folder of their own for their run. The queue form
+''' reads prefix+defaultsas: the settings file gets the prefix "aostub_" for that test.
+''' </summary>
+<Collection("ServerSettingsFile")>
+Public Class StandInModemTests
+
+    Private Const ModemClass As String = "SYSTEM\CurrentControlSet\Control\Class\{4D36E96D-E325-11CE-BFC1-08002BE10318}"
+
+    Private Shared Sub WithModem(ByVal job As Action(Of List(Of String)))
+        Dim kh As Type = GetType(Microsoft.Win32.RegistryKey).Assembly.GetType("Microsoft.Win32.KeyHandler")
+        Dim store As FieldInfo = kh.GetField("machine_store", BindingFlags.Static Or BindingFlags.NonPublic)
+        Dim handlers As Hashtable = CType(kh.GetField("key_to_handler", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), Hashtable)
+        Dim oldStore As Object = store.GetValue(Nothing)
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "stubmodem-" & Guid.NewGuid.ToString("N"))
+        Dim shown As New List(Of String)
+        Dim answer As New Timer With {.Interval = 250}
+        ' Each box is answered Yes where it asks (the confirmation before sending), else closed.
+        AddHandler answer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If Not f.Modal Then Continue For
+                                        shown.Add(f.Text & " " & String.Join(" ", f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
+                                        Dim yes As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                        If yes IsNot Nothing Then yes.PerformClick() Else f.Close()
+                                    Next
+                                End Sub
+        Try
+            store.SetValue(Nothing, dir)
+            handlers.Remove(Microsoft.Win32.Registry.LocalMachine)
+            Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(ModemClass & "\0000")
+                k.SetValue("AttachedTo", "COM1")
+                k.SetValue("Model", "STUB GSM MODEM")
+            End Using
+            answer.Start()
+            job(shown)
+        Finally
+            answer.Dispose()
+            store.SetValue(Nothing, oldStore)
+            handlers.Remove(Microsoft.Win32.Registry.LocalMachine)
+            If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    ''' <summary>The modem log's lines written since <paramref name="before"/>: port, number and text of each.</summary>
+    Private Shared Function Sent(ByVal before As Integer) As String()
+        Dim log As String = GsmComm.GsmCommunication.GsmCommMain.LogFile
+        Dim lines As String() = If(IO.File.Exists(log), IO.File.ReadAllLines(log), New String() {})
+        Return lines.Skip(before).Select(Function(l) String.Join(" ", l.Split(ControlChars.Tab).Skip(1).Where(Function(x, i) i <> 2))).ToArray()
+    End Function
+
+    Private Shared Function LogLength() As Integer
+        Return Sent(0).Length
+    End Function
+
+    <Fact>
+    Public Sub SendSms_StartSendingSendsTheQueuedRowsThroughTheModem()
+        Const db As String = "aostub_defaultsas"
+        WithModem(Sub(shown)
+                      Using cfg As New GARRETRA.Core.serverconfiguration
+                          Dim oldPrefix As String = cfg(GARRETRA.Core.serverconfiguration.xmlTag.server_dbprefix)
+                          Try
+                              cfg.ReplaceElementValue(GARRETRA.Core.serverconfiguration.xmlTag.server_dbprefix, "aostub_")
+                              MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db & "; CREATE DATABASE " & db & ";" &
+                                   "CREATE TABLE " & db & ".smssend (trnasid INT PRIMARY KEY, acid INT, acname VARCHAR(150), coid INT, mobile VARCHAR(150)," &
+                                   " msg VARCHAR(150), mstat VARCHAR(150), trtype VARCHAR(150), fstamp DATETIME NULL, tstamp VARCHAR(150) NULL);" &
+                                   "CREATE TABLE " & db & ".accountmaster (TrnasID INT PRIMARY KEY, mobile VARCHAR(40));" &
+                                   "INSERT INTO " & db & ".accountmaster VALUES (7,'9800000007'),(8,'9800000008');" &
+                                   "INSERT INTO " & db & ".smssend (trnasid,acid,acname,coid,mobile,msg,mstat,trtype) VALUES " &
+                                   "(1,7,'ASHA',1,'9800000007','Bill 12 of Rs.1500','US','SMS'),(2,8,'BINA',1,'9800000008','Bill 14 of Rs.800','US','SMS');")
+                              Dim before As Integer = LogLength()
+                              Using parent As New Form With {.IsMdiContainer = True}
+                                  parent.Show()
+                                  Dim f As New GARRETRA.Messaging.SendSmsForm("defaultsas")
+                                  f.ShowMeNow(parent, 1)
+                                  CType(MiscDb.Member(f, "btn_startsnd"), Button).PerformClick()
+                                  f.Close()
+                              End Using
+                              Assert.Equal({"COM1 9800000007 Bill 12 of Rs.1500", "COM1 9800000008 Bill 14 of Rs.800"}, Sent(before))
+                              Assert.Equal({"SD", "SD"}, MiscDb.Rows(db, "SELECT mstat FROM smssend ORDER BY trnasid").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+                          Finally
+                              cfg.ReplaceElementValue(GARRETRA.Core.serverconfiguration.xmlTag.server_dbprefix, oldPrefix)
+                              MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+                          End Try
+                      End Using
+                      Assert.True(shown.Count = 2 AndAlso shown(0).Contains("Are you sure") AndAlso shown(1).Contains("Messaging finished"), String.Join(" | ", shown))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BillDueSms_SendSendsEachPartysMessageThroughTheModem()
+        Const db As String = "garretra_stubbilldue"
+        WithModem(Sub(shown)
+                      MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db & "; CREATE DATABASE " & db & ";" &
+                           "CREATE TABLE " & db & ".accountmaster (TrnasID INT, AcName VARCHAR(50), CityName VARCHAR(50), mobile VARCHAR(40));" &
+                           "CREATE TABLE " & db & ".companymaster (TrnasID INT, GROUPNAME VARCHAR(50));" &
+                           "CREATE TABLE " & db & ".billmaster (TrnasID INT, AcTrnasID INT, BrokerCode INT, CoID INT, MenuType INT, Upd CHAR(1), BillDate DATE," &
+                           " NetAmount DOUBLE, TOT_AL DOUBLE, RG_PAID DOUBLE, RecPayAmount DOUBLE);" &
+                           "INSERT INTO " & db & ".accountmaster VALUES (1,'ASHA TEXTILES','SURAT','9800000001'),(2,'BINA TRADERS','PUNE','9800000002');" &
+                           "INSERT INTO " & db & ".companymaster VALUES (1,'GRP ONE');" &
+                           "INSERT INTO " & db & ".billmaster VALUES (1,1,0,1,201,'0',CURDATE()-INTERVAL 40 DAY,1500,0,0,0),(2,2,0,1,201,'0',CURDATE()-INTERVAL 60 DAY,300,0,0,0);")
+                      Try
+                          Dim before As Integer = LogLength()
+                          Using f As New GARRETRA.Messaging.xtraBillDueSMS(db)
+                              MiscDb.Run(f, "SetGrdCols")
+                              CType(MiscDb.Member(f, "TXT_DUEDAY"), Control).Text = "30"
+                              MiscDb.Run(f, "LoadSMSData")
+                              MiscDb.Run(f, "BTN_OK_Click", Nothing, EventArgs.Empty)
+                          End Using
+                          Dim lines As String() = Sent(before)
+                          Assert.True(lines.Length = 2, String.Join(" | ", shown))
+                          Assert.StartsWith("COM1 9800000001 ASHA TEXTILES [SURAT], \r\nOur 1 bill(s) are due as above 30 days of Rs.1500.00.", lines(0))
+                          Assert.StartsWith("COM1 9800000002 BINA TRADERS [PUNE], \r\nOur 1 bill(s) are due as above 30 days of Rs.300.00.", lines(1))
+                      Finally
+                          MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+                      End Try
+                      Assert.True(shown.All(Function(b) b.Contains("Are you sure")), String.Join(" | ", shown))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GroupSms_SendSendsTheMessageToTheListedAccountsThroughTheModem()
+        Const db As String = "garretra_stubgrpsms"
+        WithModem(Sub(shown)
+                      MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db & "; CREATE DATABASE " & db & ";" &
+                           "CREATE TABLE " & db & ".accountmaster (TrnasID INT, AcName VARCHAR(50), CityName VARCHAR(50), mobile VARCHAR(40), AcTypeGrpID INT);" &
+                           "CREATE TABLE " & db & ".acgroupmaster (TrnasID INT, AcGpName VARCHAR(50));" &
+                           "INSERT INTO " & db & ".accountmaster VALUES (7,'ASHA TEXTILES','SURAT','9800000001',1),(8,'BINA TRADERS','PUNE','9800000002',1);")
+                      Try
+                          Dim before As Integer = LogLength()
+                          Using f As New GARRETRA.Messaging.xtraGroupSMS(db)
+                              MiscDb.Run(f, "SetGrdCols")
+                              f.WinModemDetect()
+                              CType(MiscDb.Member(f, "RB_OPTNS"), DevExpress.XtraEditors.RadioGroup).SelectedIndex = 1
+                              CType(MiscDb.Member(f, "TXT_MSG"), Control).Text = "Stock arrived"
+                              MiscDb.Run(f, "BTN_LOAD_Click", Nothing, EventArgs.Empty)
+                              MiscDb.Run(f, "BTN_OK_Click", Nothing, EventArgs.Empty)
+                          End Using
+                          Assert.True(Sent(before).Length = 2, String.Join(" | ", shown))
+                          Assert.Equal({"COM1 9800000001 Stock arrived", "COM1 9800000002 Stock arrived"}, Sent(before))
+                      Finally
+                          MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+                      End Try
+                      Assert.True(shown.All(Function(b) b.Contains("Are you sure")), String.Join(" | ", shown))
+                  End Sub)
+    End Sub
+
+End Class
