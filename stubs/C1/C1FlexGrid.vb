@@ -1002,6 +1002,18 @@ Namespace C1.Win.C1FlexGrid
             End Get
         End Property
 
+        ''' <summary>Fixed rows or columns added (+) or dropped (-) in front of a bound grid's data: the
+        ''' cursor and the scroll position stay on the same data.</summary>
+        Friend Sub ShiftFront(rows As Boolean, delta As Integer)
+            If rows Then
+                If _row >= 0 Then _row = Math.Max(0, _row + delta) : _rowSel = Math.Max(0, _rowSel + delta)
+                _topRow = Math.Max(0, _topRow + delta)
+            Else
+                If _col >= 0 Then _col = Math.Max(0, _col + delta) : _colSel = Math.Max(0, _colSel + delta)
+                _leftCol = Math.Max(0, _leftCol + delta)
+            End If
+        End Sub
+
         ''' <summary>The header row shows the captions of the bound fields.</summary>
         Friend Sub ShowBoundCaptions()
             If _dataView Is Nothing Then Return

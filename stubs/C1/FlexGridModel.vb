@@ -777,6 +777,7 @@ Namespace C1.Win.C1FlexGrid
             For i = _fixed + 1 To value
                 List.Insert(0, NewRow())
             Next
+            Grid.ShiftFront(True, value - _fixed)
             _fixed = value
             Grid.ShowBoundCaptions()
             Grid.RowsChanged()
@@ -921,6 +922,7 @@ Namespace C1.Win.C1FlexGrid
         ''' <summary>A bound grid keeps its data columns after the fixed ones: as in C1, fixed
         ''' columns are added or dropped in front of them (Cols.Fixed = 0 makes column 0 the first field).</summary>
         Protected Overrides Sub FixedChanging(value As Integer)
+            Dim delta = value - _fixed
             While _fixed > value
                 RemoveData(List(0))
                 List.RemoveAt(0)
@@ -930,6 +932,7 @@ Namespace C1.Win.C1FlexGrid
                 List.Insert(0, NewCol())
                 _fixed += 1
             End While
+            Grid.ShiftFront(False, delta)
             Grid.ColsChanged()
         End Sub
 

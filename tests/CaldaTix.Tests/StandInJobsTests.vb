@@ -140,7 +140,7 @@ Public Class StandInJobsTests
                                                box.Text &= ch
                                            Next
                                            typed = box.Text
-                                           found = list.Row
+                                           found = If(list.LeftCol = 0, list.Row, -2)
                                            MiscDb.Run(f, "SelectAccount")
                                            MiscDb.Run(f, "btn_Load_Click", f, EventArgs.Empty)
                                            Dim prices As C1FlexGrid = Ctl(Of C1FlexGrid)(f, "flx_Entry")
@@ -159,6 +159,7 @@ Public Class StandInJobsTests
                    End Try
                    Assert.True(shown.Count = 0, String.Join(" | ", shown))
                    Assert.Equal("ALPHA", typed)
+                   ' The account names show in the list's first column, where the typed text is found.
                    Assert.Equal(1, found)
                    Assert.StartsWith("NEAR STATION ZSTUBCITY ", header)
                    Assert.Equal({"COTTON SAREE 120", "SILK DUPATTA 650"}, loaded.Select(Function(l) l.Replace(".000", "")).ToArray())
