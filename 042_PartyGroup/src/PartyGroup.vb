@@ -131,12 +131,11 @@ Public Class PartyGroup
         Try
             ' Set Location on full screen size: the main window's area below its menus and bars,
             ' its MDI client (less the client's scroll bars) where the window is an MDI child.
-            Dim area As New Rectangle(0, My.Computer.Screen.Bounds.Top + 78, My.Computer.Screen.Bounds.Width - 5 + SystemInformation.VerticalScrollBarWidth, My.Computer.Screen.Bounds.Height - 133 + SystemInformation.HorizontalScrollBarHeight)
-            If ParentFrm IsNot Nothing AndAlso ParentFrm.IsMdiContainer Then area = ParentFrm.Controls.OfType(Of MdiClient)().First().ClientRectangle
+            Dim area As New Rectangle(0, My.Computer.Screen.Bounds.Top + 78, My.Computer.Screen.Bounds.Width - 5, My.Computer.Screen.Bounds.Height - 133)
+            If ParentFrm IsNot Nothing AndAlso ParentFrm.IsMdiContainer Then area = ParentFrm.Controls.OfType(Of MdiClient)().First().ClientRectangle : area.Size -= New Size(SystemInformation.VerticalScrollBarWidth, SystemInformation.HorizontalScrollBarHeight)
             Me.StartPosition = FormStartPosition.Manual
             Me.Location = area.Location
-            Me.Width = area.Width - SystemInformation.VerticalScrollBarWidth
-            Me.Height = area.Height - SystemInformation.HorizontalScrollBarHeight
+            Me.Size = area.Size
             _ScreenWidth = My.Computer.Screen.Bounds.Width
 
             gpBox_1.Left = 4
