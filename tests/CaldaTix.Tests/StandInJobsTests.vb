@@ -123,6 +123,7 @@ Public Class StandInJobsTests
                            Assert.Equal(city, CInt(MiscDb.Rows(db, "SELECT trnasid FROM citymaster WHERE cityname='ZSTUBCITY'").Rows(0)(0)))
                            Assert.Equal(1, CInt(MiscDb.Run(co, "SaveCompanyInfo", city, 1, 3, MiscDb.Member(co, "_StateKode"), 0)))
                        Finally
+                           conn.Close()
                            MiscDb.Exec("defaultsas", "DELETE FROM citymaster WHERE cityname='ZSTUBCITY'")
                        End Try
                    End Using
@@ -241,7 +242,8 @@ Public Class StandInJobsTests
         Const db As String = "garretra_stubagpay_20612062"
         InYear(db, Company & "INSERT INTO companymaster (trnasid, coname) VALUES (2,'STUB AGENCIES');",
                Sub(shown)
-                   Using f As New GARRETRA.Agency.xtraagpay(db)
+                   Dim f As New GARRETRA.Agency.xtraagpay(db)
+                   Try
                        MiscDb.SetField(f, "COMPANY_ID", 2)
                        MiscDb.SetField(f, "MENU_TYPE", 3002)
                        Assert.True(CBool(MiscDb.Run(f, "InitializeCtrls")))
@@ -251,7 +253,9 @@ Public Class StandInJobsTests
                        MiscDb.Run(f, "LoadCompanyList", 1)
                        Assert.Equal("STUB TEXTILES", brokerage.Text)
                        Assert.Equal(1, CInt(brokerage.Tag))
-                   End Using
+                   Finally
+                       MiscDb.Run(f, "CloseMe")
+                   End Try
                    Assert.True(shown.Count = 0, String.Join(" | ", shown))
                End Sub)
     End Sub
@@ -458,12 +462,15 @@ Public Class StandInModemTests
                            "INSERT INTO " & db & ".billmaster VALUES (1,1,0,1,201,'0',CURDATE()-INTERVAL 40 DAY,1500,0,0,0),(2,2,0,1,201,'0',CURDATE()-INTERVAL 60 DAY,300,0,0,0);")
                       Try
                           Dim before As Integer = LogLength()
-                          Using f As New GARRETRA.Messaging.xtraBillDueSMS(db)
+                          Dim f As New GARRETRA.Messaging.xtraBillDueSMS(db)
+                          Try
                               MiscDb.Run(f, "SetGrdCols")
                               CType(MiscDb.Member(f, "TXT_DUEDAY"), Control).Text = "30"
                               MiscDb.Run(f, "LoadSMSData")
                               MiscDb.Run(f, "BTN_OK_Click", Nothing, EventArgs.Empty)
-                          End Using
+                          Finally
+                              MiscDb.Run(f, "CloseMe")
+                          End Try
                           Dim lines As String() = Sent(before)
                           Assert.True(lines.Length = 2, String.Join(" | ", shown))
                           Assert.StartsWith("COM1 9800000001 ASHA TEXTILES [SURAT], \r\nOur 1 bill(s) are due as above 30 days of Rs.1500.00.", lines(0))
@@ -485,14 +492,17 @@ Public Class StandInModemTests
                            "INSERT INTO " & db & ".accountmaster VALUES (7,'ASHA TEXTILES','SURAT','9800000001',1),(8,'BINA TRADERS','PUNE','9800000002',1);")
                       Try
                           Dim before As Integer = LogLength()
-                          Using f As New GARRETRA.Messaging.xtraGroupSMS(db)
+                          Dim f As New GARRETRA.Messaging.xtraGroupSMS(db)
+                          Try
                               MiscDb.Run(f, "SetGrdCols")
                               f.WinModemDetect()
                               CType(MiscDb.Member(f, "RB_OPTNS"), DevExpress.XtraEditors.RadioGroup).SelectedIndex = 1
                               CType(MiscDb.Member(f, "TXT_MSG"), Control).Text = "Stock arrived"
                               MiscDb.Run(f, "BTN_LOAD_Click", Nothing, EventArgs.Empty)
                               MiscDb.Run(f, "BTN_OK_Click", Nothing, EventArgs.Empty)
-                          End Using
+                          Finally
+                              MiscDb.Run(f, "CloseMe")
+                          End Try
                           Assert.True(Sent(before).Length = 2, String.Join(" | ", shown))
                           Assert.Equal({"COM1 9800000001 Stock arrived", "COM1 9800000002 Stock arrived"}, Sent(before))
                       Finally
