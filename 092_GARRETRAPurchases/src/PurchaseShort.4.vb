@@ -167,14 +167,13 @@ Partial Public Class PurchaseShort
         Return sBill
     End Function
 
+    ' The button keeps the font it is given (under Mono it paints with it), so it is not disposed.
     Private Sub ChangeBtnColorOnEnter(ByVal btn As Button)
         Dim fnt As New Font("tahoma", 8, FontStyle.Bold)
         Try
             btn.ForeColor = Color.Red : btn.Font = fnt
         Catch ex As Exception
             Exceptions(ex.Message, "ChangeBtnColorOnEnter")
-        Finally
-            fnt.Dispose()
         End Try
     End Sub
 
@@ -184,8 +183,6 @@ Partial Public Class PurchaseShort
             btn.ForeColor = Color.Black : btn.Font = fnt
         Catch ex As Exception
             Exceptions(ex.Message, "ChangeBtnColorOnLeave")
-        Finally
-            fnt.Dispose()
         End Try
     End Sub
 

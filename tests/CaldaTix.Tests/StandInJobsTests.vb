@@ -190,6 +190,13 @@ Public Class StandInJobsTests
                        Dim grd As Object = MiscDb.Member(f, "grd")
                        Dim entry As C1FlexGrid = Ctl(Of C1FlexGrid)(f, "flx")
                        Assert.Equal("8", entry.GetDataDisplay(entry.Row, CInt(grd.GetType.GetField("H_AcCodeCust").GetValue(grd))))
+                       ' Save, focused as Escape from the grid leaves it, paints its caption in the font it was given.
+                       Dim save As Button = Ctl(Of Button)(f, "btn_Save")
+                       save.Focus()
+                       Application.DoEvents()
+                       Using bmp As New Bitmap(save.Width, save.Height)
+                           save.DrawToBitmap(bmp, save.ClientRectangle)
+                       End Using
                        f.Close()
                    End Using
                    Assert.True(shown.Count = 0, String.Join(" | ", shown))
