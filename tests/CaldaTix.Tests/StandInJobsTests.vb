@@ -68,7 +68,7 @@ Public Class StandInJobsTests
     Public Sub ChangePurchaser_ClosesTheCurrentPurchaserTheDayBeforeAndStartsTheNewOne()
         InYear("garretra_stubpurc_20612062", Company &
                "INSERT INTO accountmaster (trnasid, acname) VALUES (7,'ALPHA FABRICS');" &
-               "INSERT INTO purchermst VALUES (2,'RAVI',1),(3,'SITA',2);" &
+               "INSERT INTO purchermst (trnasid, pname, perc) VALUES (1,'RAVI',2),(2,'SITA',3);" &
                "INSERT INTO purcher_trans (acid, flg, frmdt, pusrmstid, todt, trnasid) VALUES (7,'N','2061/04/01',1,'2062/03/31',1);",
                Sub(shown)
                    Using parent As New Form()
