@@ -51,9 +51,16 @@ Public Class StandInJobsTests
             End Using
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = oldCulture
-            MySql.Data.MySqlClient.MySqlConnection.ClearAllPools()
+            ReleaseConnections()
             MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
         End Try
+    End Sub
+
+    ''' <summary>Gives back the server connections the windows left to the garbage collector, and the idle pooled ones.</summary>
+    Friend Shared Sub ReleaseConnections()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        MySql.Data.MySqlClient.MySqlConnection.ClearAllPools()
     End Sub
 
     Private Const Company As String = "INSERT INTO companymaster (trnasid, coname, fromdt, todate, decimals, conaturebuss) VALUES (1,'STUB TEXTILES','2061-04-01','2062-03-31','2',3);"
@@ -404,6 +411,7 @@ Public Class StandInModemTests
             job(shown)
         Finally
             answer.Dispose()
+            StandInJobsTests.ReleaseConnections()
             store.SetValue(Nothing, oldStore)
             handlers.Remove(Microsoft.Win32.Registry.LocalMachine)
             If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
