@@ -10,9 +10,10 @@ if ! $MYSQL -e 'select 1' >/dev/null 2>&1; then
     mkdir -p "$DIR"
     mysql_install_db --user=root --datadir="$DIR" --auth-root-authentication-method=normal >"$DIR.install.log" 2>&1
   fi
-  # lower_case_table_names and sql-mode as MyApplication writes them into my.ini
+  # lower_case_table_names and sql-mode as MyApplication writes them into my.ini; room for the
+  # connections that the test suite's windows hold open at once
   (mariadbd --user=root --datadir="$DIR" --port=3310 --socket="$DIR/sock" --bind-address=127.0.0.1 \
-    --lower_case_table_names=1 --sql-mode=STRICT_TRANS_TABLES,NO_AUTO_CREATE_USER,NO_ENGINE_SUBSTITUTION >"$DIR.log" 2>&1 &)
+    --max-connections=500 --lower_case_table_names=1 --sql-mode=STRICT_TRANS_TABLES,NO_AUTO_CREATE_USER,NO_ENGINE_SUBSTITUTION >"$DIR.log" 2>&1 &)
   for i in $(seq 1 60); do $MYSQL -e 'select 1' >/dev/null 2>&1 && break; sleep 1; done
 fi
 for f in 105_CaldaTix/src/Database/defaultsas.sql; do

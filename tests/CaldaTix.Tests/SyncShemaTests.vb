@@ -3,8 +3,8 @@ Imports Xunit
 
 ''' <summary>
 ''' SyncShema's SyncSchema: a year database (garretra2...) brought in line with the staging
-''' database schemasas. Works on scratch databases it creates and drops, on MariaDB at
-''' 127.0.0.1:3310 (db.sh). The routines step finds no script or mysql client here and says so in
+''' database schemasas. Works on scratch databases it creates and drops (schemasas is made again
+''' by db.sh afterwards), on MariaDB at 127.0.0.1:3310 (db.sh). The routines step finds no script or mysql client here and says so in
 ''' message boxes, which the test closes.
 ''' </summary>
 <Collection("LiveMessageBoxes")>
@@ -70,6 +70,14 @@ Public Class SyncShemaTests
                 Assert.Equal(5L, Scalar(conn, "SELECT COUNT(DISTINCT index_name) FROM information_schema.statistics WHERE table_schema='" & Dest & "' AND table_name='logs'"))
             Finally
                 Exec(conn, "DROP DATABASE IF EXISTS schemasas; DROP DATABASE IF EXISTS " & Dest & ";")
+                ' schemasas is the staging year that db.sh makes for a new year: made again as db.sh makes it.
+                Dim root As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+                While Not IO.File.Exists(IO.Path.Combine(root.FullName, "db.sh"))
+                    root = root.Parent
+                End While
+                Using p As Process = Process.Start(New ProcessStartInfo("bash", IO.Path.Combine(root.FullName, "db.sh")) With {.UseShellExecute = False})
+                    p.WaitForExit()
+                End Using
             End Try
         End Using
     End Sub
