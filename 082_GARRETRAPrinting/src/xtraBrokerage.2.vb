@@ -170,6 +170,7 @@ Partial Public Class xtraBrokerage
                 If cmbLayout.Text.Trim.Length > 0 Then
                     _xtra_Brokeragerepo.LoadLayout(My.Application.Info.DirectoryPath + "\Reports\Brokerge\" & cmbLayout.Text & ".repx")
                 End If
+                If cmbLayout.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtra_Brokeragerepo, ds.Tables(0), {"BROKERAGE LIST"}, {"BILL_DATE", "VHNO", "BILL_NO", "PARTY_NAME", "BILL_AMT", "BRK_ON", "BRK_PERC", "BRK_AMT"}, {"BILL_AMT", "BRK_ON", "BRK_AMT"}, "BROKER")
                 ' The layout is loaded before the data is attached, and the preview is bound to
                 ' the report's printing system before CreateDocument, so the pages render into
                 ' pCtrls.

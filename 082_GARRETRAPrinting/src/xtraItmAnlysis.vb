@@ -151,6 +151,7 @@ Partial Public Class xtraItmAnlysis
                 ' With no layout name, the report keeps the layout it was built with. Otherwise
                 ' the file is read from the ITMALYSIS folder under that name.
                 If cmbLayout.Text.Trim.Length > 0 Then _xtraItmAnlysisrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\ITMALYSIS\" & cmbLayout.Text & ".repx")
+                If cmbLayout.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraItmAnlysisrepo, dsEmp.Tables(0), {"PRODUCT MONTHLY ANALYSIS"}, {"ITEM_NAME", "QTY_*", "TOT_PCS", "TOT_QTY"})
                 ' The data source must be set before CreateDocument, and the preview is bound to
                 ' this report's printing system so it shows the new document.
                 _xtraItmAnlysisrepo.DataSource = dsEmp

@@ -165,6 +165,7 @@ Partial Public Class xtraMillPendlst
                 If Me.cmbLayout.Text.Trim.Length > 0 Then
                     _xtraMillPendlstrepo.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\MillPendg\" & Me.cmbLayout.Text & ".repx")
                 End If
+                If Me.cmbLayout.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_xtraMillPendlstrepo, dsPrint.Tables(0), {"MILL OUTSTANDING LIST", "REPPERIOD"}, {"OUT_DT", "OUT_VHNO", "OUT_CHALAN", "PARTY", "LOTNO", "ITEM", "OUT_PCS", "OUT_QTY", "INW_DT_COMN", "INW_VHNO_COMN", "INW_PCS_COMN", "INW_QTY_COMN", "INW_SHRT_QTY_COMN", "BAL_QTY"}, {"OUT_PCS", "OUT_QTY", "INW_PCS_COMN", "INW_QTY_COMN", "INW_SHRT_QTY_COMN", "BAL_QTY"})
                 _xtraMillPendlstrepo.DataSource = dsPrint
                 Me.pCtrls.PrintingSystem = Me._xtraMillPendlstrepo.PrintingSystem
                 Me._xtraMillPendlstrepo.CreateDocument(True)

@@ -83,7 +83,7 @@ Public Class ReportLayoutsTests
         Return rep.PrintingSystem.Pages.Cast(Of DevExpress.XtraPrinting.Page)().SelectMany(Function(p) p.Bricks).Select(Function(b) b.Text).ToList()
     End Function
 
-    Private Shared Sub InYear(ByVal check As Action(Of Form))
+    Friend Shared Sub InYear(ByVal check As Action(Of Form))
         Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
         Try
@@ -96,12 +96,12 @@ Public Class ReportLayoutsTests
         End Try
     End Sub
 
-    Private Shared Function Btn(ByVal w As Object, ByVal name As String) As SimpleButton
+    Friend Shared Function Btn(ByVal w As Object, ByVal name As String) As SimpleButton
         Return CType(ReportYearDb.Member(w, name), SimpleButton)
     End Function
 
     ''' <summary>Asserts that the cells stand one after the other on the page, as a row of the report.</summary>
-    Private Shared Sub AssertRow(ByVal page As List(Of String), ParamArray cells As String())
+    Friend Shared Sub AssertRow(ByVal page As List(Of String), ParamArray cells As String())
         For i As Integer = 0 To page.Count - cells.Length
             If Enumerable.Range(0, cells.Length).All(Function(k) page(i + k) = cells(k)) Then Return
         Next

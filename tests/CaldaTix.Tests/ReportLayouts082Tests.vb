@@ -1,0 +1,105 @@
+Imports DevExpress.XtraEditors
+Imports DevExpress.XtraReports.UI
+Imports Xunit
+
+''' <summary>
+''' The year of ReportLayoutsDb with what the report windows of 082 read besides: the agent GAMMA
+''' AGENCIES on sales bills 1 and 3, and a mill outward (MO-1, 4 pcs 40 mtrs of COTTON to BETA MILLS,
+''' lot L-9) of which the mill inward MI-1 has brought back 2 pcs 18 mtrs, 1 mtr short, 19 confirmed.
+''' </summary>
+Public NotInheritable Class ReportLayouts082Db
+    Implements IDisposable
+
+    Friend ReadOnly Db As New P88YearDb("rl_layouts082_test")
+
+    Public Sub New()
+        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & Db.Name) With {.UseShellExecute = False, .RedirectStandardInput = True}
+        Using p As Process = Process.Start(psi)
+            p.StandardInput.Write(IO.File.ReadAllText(ReportYearDb.DatabaseFile("tabledata.sql")))
+            p.StandardInput.Close()
+            p.WaitForExit()
+        End Using
+        Db.Exec(ReportLayoutsDb.Scenario &
+            "INSERT INTO accountmaster (trnasid,acname,accode,acgpname,acgptype,actype,actypegrpid,cityname) VALUES (9,'GAMMA AGENCIES','AG1','AGENTS','BALANCE SHEET',3,10,'SURAT');" &
+            "UPDATE billmaster SET brokercode=9 WHERE trnasid IN (1,2);" &
+            "INSERT INTO billmaster (trnasid,coid,companyid,menutype,mnuactransid,billdate,voucherno,bill,challn,lotno,actrnasid,netamount,upd) VALUES " &
+            "(4,1,1,3201,3,'2026-06-20',1,'MO-1','CH-1','L-9',8,400,'0'),(5,1,1,4101,2,'2026-07-10',1,'MI-1','','L-9',8,0,'0');" &
+            "INSERT INTO btrans (trnasid,billtransid,srno,itemcode,desc1,companyid,menu_type,party_id,pcs,qty,rate,amount,`short`,conpcs,conqty,out_bill_id) VALUES " &
+            "(4,4,1,1,'COTTON',1,3201,8,4,40,10,400,0,0,0,0),(5,5,1,1,'COTTON',1,4101,8,2,18,0,0,1,2,19,4);")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        MySql.Data.MySqlClient.MySqlConnection.ClearAllPools()
+        Db.Dispose()
+    End Sub
+End Class
+
+''' <summary>
+''' The report windows of 082 whose report classes carry no layout (Brokerage List, Product Monthly
+''' Analysis, Mill Outstanding List): with no layout file chosen, Show lays the report out over the
+''' rows it hands over (GARRETRA.Printer.ReportBands), with the company, title and period above them.
+''' </summary>
+<Collection("ReportLayouts")>
+Public Class ReportLayouts082Tests
+    Implements IClassFixture(Of ReportLayouts082Db)
+
+    Private ReadOnly _Name As String
+
+    Public Sub New(ByVal fixture As ReportLayouts082Db)
+        _Name = fixture.Db.Name
+    End Sub
+
+    Private Shared Function Page(ByVal w As Form, ByVal report As String) As List(Of String)
+        ReportLayoutsTests.Btn(w, "btnShow").PerformClick()
+        Dim rep As XtraReport = CType(ReportYearDb.Member(w, report), XtraReport)
+        w.Close()
+        Return ReportLayoutsTests.PageText(rep)
+    End Function
+
+    <Fact>
+    Public Sub BrokerageList_AtARateTyped_PreviewsTheAgentsBillsWithTheirBrokerage()
+        ReportLayoutsTests.InYear(
+            Sub(parent)
+                Dim w As New GARRETRA.Printing.xtraBrokerage(_Name)
+                w.XShow(parent, 1, 1, "20262027")
+                CType(ReportYearDb.Member(w, "CHK_BILL_DATE"), CheckEdit).Checked = True
+                CType(ReportYearDb.Member(w, "cmbchkAgent"), CheckedComboBoxEdit).SetEditValue("9")
+                CType(ReportYearDb.Member(w, "txtBrokerage"), TextEdit).Text = "2"
+                Dim p As List(Of String) = Page(w, "_xtra_Brokeragerepo")
+                ReportLayoutsTests.AssertRow(p, "SIGMA TRADERS", "SURAT GUJARAT", "01/04/2026 to 31/03/2027", "BROKERAGE LIST")
+                ReportLayoutsTests.AssertRow(p, "GAMMA AGENCIES", "02/05/2026", "1", "1", "ALPHA FABRICS", "2000.00", "2000.00", "2.00", "40.00")
+                ReportLayoutsTests.AssertRow(p, "10/06/2026", "3", "3", "BETA MILLS", "2500.00", "2500.00", "2.00", "50.00")
+                ReportLayoutsTests.AssertRow(p, "TOTAL", "", "", "", "4500.00", "4500.00", "", "90.00")
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProductMonthlyAnalysis_WithoutLayout_PreviewsEachItemsQuantityByMonth()
+        ReportLayoutsTests.InYear(
+            Sub(parent)
+                Dim w As New GARRETRA.Printing.xtraItmAnlysis(_Name)
+                w.XShow(parent, 1, 1)
+                CType(ReportYearDb.Member(w, "mtbTo"), MaskedTextBox).Text = "31/03/2027"
+                Dim p As List(Of String) = Page(w, "_xtraItmAnlysisrepo")
+                ReportLayoutsTests.AssertRow(p, "SIGMA TRADERS", "SURAT GUJARAT", "01/04/2026 to 31/03/2027", "PRODUCT MONTHLY ANALYSIS")
+                ReportLayoutsTests.AssertRow(p, "COTTON", "0.00", "60.00", "40.00", "18.00", "0.00", "0.00", "0.00", "0.00", "0.00", "0.00", "0.00", "0.00", "12.00", "118.00")
+                ReportLayoutsTests.AssertRow(p, "SILK", "0.00", "0.00", "10.00", "0.00")
+                ReportLayoutsTests.AssertRow(p, "TOTAL", "0.00", "60.00", "50.00", "18.00", "0.00", "0.00", "0.00", "0.00", "0.00", "0.00", "0.00", "0.00", "13.00", "128.00")
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MillOutstandingList_WithoutLayout_PreviewsTheOutwardWithWhatCameBackAndItsBalance()
+        ReportLayoutsTests.InYear(
+            Sub(parent)
+                Dim w As New GARRETRA.Printing.xtraMillPendlst(_Name)
+                w.XShow(parent, 1, 1)
+                CType(ReportYearDb.Member(w, "mskTodt"), MaskedTextBox).Text = "31/03/2027"
+                Dim p As List(Of String) = Page(w, "_xtraMillPendlstrepo")
+                ReportLayoutsTests.AssertRow(p, "SIGMA TRADERS", "SURAT GUJARAT", "MILL OUTSTANDING LIST", "01/04/2026 to 31/03/2027")
+                ReportLayoutsTests.AssertRow(p, "20/06/2026", "1", "CH-1", "BETA MILLS", "L-9", "COTTON", "4.00", "40.00", "10/07/2026", "1", "2", "18.00", "1.00", "21.00")
+                ReportLayoutsTests.AssertRow(p, "TOTAL", "", "", "", "", "", "4.00", "40.00", "", "", "2.00", "18.00", "1.00", "21.00")
+            End Sub)
+    End Sub
+
+End Class
