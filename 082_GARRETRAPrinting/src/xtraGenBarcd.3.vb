@@ -293,6 +293,7 @@ Partial Public Class xtraGenBarcd
                 If cmbLayout.Text.Trim.Length > 0 Then
                     _barcode_xtra_itmcode.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\ItmCdBarCd\" & cmbLayout.Text)
                 End If
+                If cmbLayout.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_barcode_xtra_itmcode, ds.Tables(0), {}, {"BARCODE", "DESC1", "DESC2", "GRPNAME", "SRATE", "MRP"}, {})
                 ' The DataSource is set after LoadLayout because loading a .repx replaces the
                 ' report definition, and the fresh DataSet must be the one used.
                 _barcode_xtra_itmcode.DataSource = ds
@@ -316,6 +317,7 @@ Partial Public Class xtraGenBarcd
                 If cmbDesgLayout.Text.Trim.Length > 0 Then
                     _barcode_xtra_design.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\DesgBarCd\" & cmbDesgLayout.Text)
                 End If
+                If cmbDesgLayout.Text.Trim.Length = 0 Then GARRETRA.Printer.ReportBands.AddBands(_barcode_xtra_design, ds.Tables(0), {}, {"BARCODE", "DESC1", "DESG", "CATLOG", "SRATE"}, {})
                 _barcode_xtra_design.DataSource = ds
                 pntCtrl.PrintingSystem = _barcode_xtra_design.PrintingSystem
 

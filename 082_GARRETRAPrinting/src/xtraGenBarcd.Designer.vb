@@ -1,6 +1,7 @@
 ' The designer part of xtraGenBarcd did not come down with the part. This creates the controls that its
-' code uses: the filter editors and buttons in a panel across the top, the preview (print control
-' or grid) filling the rest, and the preview bar that works on the print control.
+' code uses: the filter editors and buttons in a panel across the top, the product and design grids
+' on their tabs at the left, the preview (print control) filling the rest, and the preview bar that
+' works on the print control.
 Partial Public Class xtraGenBarcd
 
     Friend WithEvents pnlFilters As System.Windows.Forms.FlowLayoutPanel
@@ -169,10 +170,20 @@ Partial Public Class xtraGenBarcd
         Me.pBarMnger.DockControls.Add(Me.barDockControlLeft)
         Me.pBarMnger.DockControls.Add(Me.barDockControlRight)
         Me.grcCtrl.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.grdDesgn.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tpProduct.Text = "Products"
+        Me.tpProduct.Controls.Add(Me.grcCtrl)
+        Me.tpDesign.Text = "Designs"
+        Me.tpDesign.Controls.Add(Me.grdDesgn)
+        Me.tbCtrl.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.tpProduct, Me.tpDesign})
+        Me.tbCtrl.Dock = System.Windows.Forms.DockStyle.Left
+        Me.tbCtrl.Width = 450
+        Me.pntCtrl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(900, 640)
-        Me.Controls.Add(Me.grcCtrl)
+        Me.Controls.Add(Me.pntCtrl)
+        Me.Controls.Add(Me.tbCtrl)
         Me.Controls.Add(Me.pnlFilters)
         Me.barDockControlTop.Dock = System.Windows.Forms.DockStyle.Top
         Me.Controls.Add(Me.barDockControlTop)

@@ -5,7 +5,8 @@ Imports Xunit
 ''' <summary>
 ''' The year of ReportLayoutsDb with what the report windows of 082 read besides: the agent GAMMA
 ''' AGENCIES on sales bills 1 and 3, and a mill outward (MO-1, 4 pcs 40 mtrs of COTTON to BETA MILLS,
-''' lot L-9) of which the mill inward MI-1 has brought back 2 pcs 18 mtrs, 1 mtr short, 19 confirmed.
+''' lot L-9) of which the mill inward MI-1 has brought back 2 pcs 18 mtrs, 1 mtr short, 19 confirmed;
+''' COTTON has the code C01 and the retail rate 150.
 ''' </summary>
 Public NotInheritable Class ReportLayouts082Db
     Implements IDisposable
@@ -22,6 +23,7 @@ Public NotInheritable Class ReportLayouts082Db
         Db.Exec(ReportLayoutsDb.Scenario &
             "INSERT INTO accountmaster (trnasid,acname,accode,acgpname,acgptype,actype,actypegrpid,cityname) VALUES (9,'GAMMA AGENCIES','AG1','AGENTS','BALANCE SHEET',3,10,'SURAT');" &
             "UPDATE billmaster SET brokercode=9 WHERE trnasid IN (1,2);" &
+            "UPDATE itemmaster SET itcode='C01',itemsalerate=120,retail_rate=150,itemdesc='PLAIN' WHERE trnasid=1;" &
             "INSERT INTO billmaster (trnasid,coid,companyid,menutype,mnuactransid,billdate,voucherno,bill,challn,lotno,actrnasid,netamount,upd) VALUES " &
             "(4,1,1,3201,3,'2026-06-20',1,'MO-1','CH-1','L-9',8,400,'0'),(5,1,1,4101,2,'2026-07-10',1,'MI-1','','L-9',8,0,'0');" &
             "INSERT INTO btrans (trnasid,billtransid,srno,itemcode,desc1,companyid,menu_type,party_id,pcs,qty,rate,amount,`short`,conpcs,conqty,out_bill_id) VALUES " &
@@ -36,7 +38,7 @@ End Class
 
 ''' <summary>
 ''' The report windows of 082 whose report classes carry no layout (Brokerage List, Product Monthly
-''' Analysis, Mill Outstanding List): with no layout file chosen, Show lays the report out over the
+''' Analysis, Mill Outstanding List, Generate Barcode): with no layout file chosen, Show lays the report out over the
 ''' rows it hands over (GARRETRA.Printer.ReportBands), with the company, title and period above them.
 ''' </summary>
 <Collection("ReportLayouts")>
@@ -99,6 +101,21 @@ Public Class ReportLayouts082Tests
                 ReportLayoutsTests.AssertRow(p, "SIGMA TRADERS", "SURAT GUJARAT", "MILL OUTSTANDING LIST", "01/04/2026 to 31/03/2027")
                 ReportLayoutsTests.AssertRow(p, "20/06/2026", "1", "CH-1", "BETA MILLS", "L-9", "COTTON", "4.00", "40.00", "10/07/2026", "1", "2", "18.00", "1.00", "21.00")
                 ReportLayoutsTests.AssertRow(p, "TOTAL", "", "", "", "", "", "4.00", "40.00", "", "", "2.00", "18.00", "1.00", "21.00")
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GenerateBarcode_ProductTicked_PreviewsItsLabelWithoutLayout()
+        ReportLayoutsTests.InYear(
+            Sub(parent)
+                Dim w As New GARRETRA.Printing.xtraGenBarcd(_Name)
+                w.XShow(parent, 1)
+                CType(ReportYearDb.Member(w, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView).SetRowCellValue(0, "SEL", "Checked")
+                ReportLayoutsTests.Btn(w, "btnPrint").PerformClick()
+                Dim rep As XtraReport = CType(ReportYearDb.Member(w, "_barcode_xtra_itmcode"), XtraReport)
+                w.Close()
+                Dim p As List(Of String) = ReportLayoutsTests.PageText(rep)
+                ReportLayoutsTests.AssertRow(p, "BARCODE", "DESC1", "DESC2", "GRPNAME", "SRATE", "MRP", "C01", "COTTON", "PLAIN", " ", "150.00", "150")
             End Sub)
     End Sub
 
