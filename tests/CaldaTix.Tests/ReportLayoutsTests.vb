@@ -194,7 +194,7 @@ Public Class ReportLayoutsTests
     <Fact>
     Public Sub RegisterOfAccounts_WithoutLayout_PreviewsBothSidesOfEachVoucher_WithEqualTotals()
         InYear(Sub(parent)
-                   IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "Register"))
+                   IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "REGISTER"))
                    Dim w As New GARRETRA.Printing.xtraRegister(_Name)
                    w.xShow(parent, 1, -1, "", "", 1)
                    Btn(w, "btnPreview").PerformClick()
@@ -236,7 +236,7 @@ Public Class ReportLayoutsTests
     <Fact>
     Public Sub ProductReports_WithoutLayout_PreviewTheItemsQuantitiesAndTheirTotals()
         InYear(Sub(parent)
-                   For Each d As String In {"FindItem", "ProStok"}
+                   For Each d As String In {"FINDITEM", "PROSTOK"}
                        IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", d))
                    Next
                    Dim dir As String = IO.Path.GetTempPath()
