@@ -5,9 +5,9 @@ Imports DevExpress.XtraReports.UI
 ' that its caller loads from the model's Reports folder, and prints its DataSource with it. The
 ' controls that the callers set by name (caption, amount in words, barcode, add/less subreports)
 ' are declared here in the bands where the layouts place them; a loaded layout takes them over by
-' name. The account master list, the bank reconciliation, the brokerage list, the item analysis and
-' the mill pending list are laid out over their rows by their windows when no layout is chosen
-' (GARRETRA.Printer.ReportBands).
+' name. The account master list, the bank reconciliation, the brokerage list, the item analysis, the
+' mill pending list and the barcode labels of Generate Barcode are laid out over their rows by their
+' windows when no layout is chosen (GARRETRA.Printer.ReportBands).
 
 ''' <summary>Sale invoice (Reports\Invoices, Reports\GREYPRETURN); add/less lines in XrSubreport1.</summary>
 Public Class Invoice
