@@ -216,7 +216,7 @@ Partial Public Class salereturnfrm
                 Exit Sub
             End If
 
-            If Not IsNothing(SchemaDataTable) Then
+            If IsNothing(SchemaDataTable) Then
                 Dim ds As New DataSet : ds = Services.GetSchema("btrans", Services.GetConnectedDatabaseName, conn)
                 SchemaDataTable = ds.Tables(0)
             End If

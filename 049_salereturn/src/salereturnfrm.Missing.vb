@@ -733,8 +733,6 @@ Partial Public Class salereturnfrm
                             flx_Entry(flx_Entry.Row, "AL_AC_ID") = flx_ItemList(flx_ItemList.Row, "ADDLESS_AC_ID")
                         Case "AL_DESC"
                             flx_Entry(flx_Entry.Row, "AL_DESC") = flx_ItemList(flx_ItemList.Row, "ADDLESS_DESC")
-                        Case "ITM_SUB_GRP"
-                            flx_Entry(flx_Entry.Row, "ITM_SUB_GRP") = Val(flx_ItemList(flx_ItemList.Row, "SUBGRPID"))
 
                     End Select
 

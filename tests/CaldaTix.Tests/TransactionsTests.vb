@@ -1,0 +1,207 @@
+Imports System.Globalization
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports C1.Win.C1FlexGrid
+Imports MySql.Data.MySqlClient
+Imports RaldaDor.Services
+Imports Xunit
+
+''' <summary>
+''' The Transactions entries of a new company, opened from the main window (105 MDI_frm_Main) on a
+''' year database as table.bat loads it (table.sql, then the default rows of tabledata.sql), with
+''' the party RAM TEXTILES (debtor) and the items COTTON SHIRTING and SILK SAREE: each entry saved
+''' through its own Save (or loaded through its own Load) and read back in the database. MariaDB
+''' 127.0.0.1:3310 (db.sh) and the mysql client are needed.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class TransactionsTests
+
+    Private Const YearDb As String = "garretra_trans_year"
+    ''' <summary>The accounting year of today, in which the entries open.</summary>
+    Private Shared ReadOnly FromYear As Integer = If(Now.Month >= 4, Now.Year, Now.Year - 1)
+    Private Shared ReadOnly AcYear As String = FromYear & "-" & (FromYear + 1)
+    Private Const ServerText As String = "server=127.0.0.1;port=3310;user id=root;password=;SslMode=none;"
+
+    Private Shared Sub Exec(ByVal db As String, ByVal sql As String)
+        Using c As New MySqlConnection(ServerText & If(db = "", "", "database=" & db))
+            c.Open()
+            Using cmd As New MySqlCommand(sql, c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Rows(ByVal sql As String) As DataTable
+        Dim dt As New DataTable
+        Using da As New MySqlDataAdapter(sql, ServerText & "database=" & YearDb)
+            da.Fill(dt)
+        End Using
+        Return dt
+    End Function
+
+    Private Shared Function Member(ByVal o As Object, ByVal name As String) As Object
+        Dim t As Type = o.GetType
+        While t IsNot Nothing
+            Dim fi As FieldInfo = t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
+            If fi IsNot Nothing Then Return fi.GetValue(o)
+            Dim pi As PropertyInfo = t.GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
+            If pi IsNot Nothing Then Return pi.GetValue(o)
+            t = t.BaseType
+        End While
+        Throw New MissingMemberException(o.GetType.Name, name)
+    End Function
+
+    Private Shared Function Run(ByVal o As Object, ByVal name As String, ParamArray args As Object()) As Object
+        Dim t As Type = o.GetType
+        While t IsNot Nothing
+            Dim mi As MethodInfo = t.GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).FirstOrDefault(Function(m) m.Name = name AndAlso m.GetParameters.Length = args.Length)
+            If mi IsNot Nothing Then Return mi.Invoke(o, args)
+            t = t.BaseType
+        End While
+        Throw New MissingMethodException(o.GetType.Name, name)
+    End Function
+
+    ''' <summary>The year database as table.bat loads it, with the company's parties and items.</summary>
+    Private Shared Sub LoadByTableBat()
+        Exec("", "DROP DATABASE IF EXISTS " & YearDb & "; CREATE DATABASE " & YearDb & ";")
+        Dim dir As String = IO.Path.GetDirectoryName(GetType(MDI_frm_Main).Assembly.Location)
+        Dim psi As New ProcessStartInfo("sh", """" & IO.Path.Combine(dir, "table.bat") & """ mysql 127.0.0.1 3310 root " & YearDb & " """ & IO.Path.Combine(dir, "table.sql") & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardError = True
+        Using p As Process = Process.Start(psi)
+            Dim err As String = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            Assert.True(p.ExitCode = 0, "table.bat fails: " & err)
+        End Using
+        Exec(YearDb, "INSERT INTO accountmaster (trnasid, acname, accode, acgpname, acgptype, actype, actypegrpid, companyid, percentage) VALUES " &
+                     "(20,'RAM TEXTILES','SD1','SUNDRY DEBTORS','BALANCE SHEET',3,9,1,'0.00'),(21,'SHYAM FABRICS','SC1','SUNDRY CREDITORS','BALANCE SHEET',3,10,1,'0.00');" &
+                     "INSERT INTO itemmaster (trnasid, itemname, companyid) VALUES (30,'COTTON SHIRTING',1),(31,'SILK SAREE',1);")
+    End Sub
+
+    Private Shared Function OpenCompany() As MDI_frm_Main
+        Exec("defaultsas", "DELETE FROM existedcompanyinfo WHERE trnasid=90613;" &
+             "INSERT INTO existedcompanyinfo (trnasid, coname, coshtname, coid, coayear, databasenme, companynature) VALUES (90613,'KAPPA TRADERS','KT',1,'" & AcYear & "','" & YearDb & "','TRADERS');")
+        Exec(YearDb, "INSERT INTO companymaster (trnasid, coname, fromdt, todate, decimals, conaturebuss) VALUES (1,'KAPPA TRADERS','" & FromYear & "-04-01','" & (FromYear + 1) & "-03-31','2',3);")
+        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        InitializeApp.gblUserID = 2 ' ADMIN of defaultsas.usermster
+        InitializeApp.service_fetch = New Fetch("defaultsas")
+        InitializeApp.mysql_conn = New MySqlConnection(InitializeApp.service_fetch.GetConnectionString)
+        InitializeApp.mysql_conn.Open()
+        Dim main As MDI_frm_Main = Global.CaldaTix.My.MyProject.Forms.MDI_frm_Main
+        main.Show()
+        Assert.True(main.OpenCompany("kappa traders", AcYear))
+        Call New Utilities.MDIForm().SetMenuStrip(True, "")
+        main.AddMenuMaster_Transaction_MenuDropDown()
+        Return main
+    End Function
+
+    ''' <summary>Closes modal boxes, noting their caption and text.</summary>
+    Private Shared Function BoxCloser(ByVal shown As List(Of String)) As Timer
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal Then
+                                       Dim texts As New List(Of String) From {f.Text}
+                                       For Each fi As FieldInfo In f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
+                                           If fi.FieldType Is GetType(String) AndAlso fi.GetValue(f) IsNot Nothing Then texts.Add(CStr(fi.GetValue(f)))
+                                       Next
+                                       texts.AddRange(f.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                                       shown.Add(String.Join(" ", texts))
+                                       f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>Opens the company, runs the check with the boxes closed and noted, and drops it all.</summary>
+    Private Shared Sub InCompany(ByVal check As Action(Of MDI_frm_Main, List(Of String)))
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        LoadByTableBat()
+        Try
+            Using BoxCloser(shown)
+                check(OpenCompany(), shown)
+            End Using
+        Finally
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If Not TypeOf f Is MDI_frm_Main Then f.Close()
+            Next
+            Global.CaldaTix.My.MyProject.Forms.MDI_frm_Main.Hide()
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            If InitializeApp.mysql_conn IsNot Nothing Then InitializeApp.mysql_conn.Close()
+            InitializeApp.service_fetch = oldFetch
+            InitializeApp.mysql_conn = oldConn
+            InitializeApp.gblCompanyID = 0
+            InitializeApp.gblUserID = 0
+            InitializeApp.gblCompanyName = ""
+            Exec("defaultsas", "DELETE FROM existedcompanyinfo WHERE databasenme='" & YearDb & "';")
+            MySqlConnection.ClearAllPools()
+            Exec("", "DROP DATABASE IF EXISTS " & YearDb)
+        End Try
+    End Sub
+
+    ''' <summary>Clicks the entry of a Transactions menu and returns the window it opened.</summary>
+    Private Shared Function OpenEntry(Of T As Form)(ByVal main As MDI_frm_Main, ByVal menu As ToolStripMenuItem, ByVal entry As String) As T
+        menu.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text.Replace("&", "").ToUpper = entry.ToUpper).PerformClick()
+        Application.DoEvents()
+        Return Application.OpenForms.OfType(Of T).Concat(main.MdiChildren.OfType(Of T)).Distinct().Single()
+    End Function
+
+    ''' <summary>A value typed into a cell of a pad: stored, then the grid's AfterEdit as when its editor closes.</summary>
+    Private Shared Sub Type(ByVal grid As C1FlexGrid, ByVal row As Integer, ByVal col As String, ByVal text As String)
+        grid.Select(row, grid.Cols(col).Index)
+        grid(row, grid.Cols(col).Index) = text
+        Run(grid, "OnAfterEdit", New RowColEventArgs(row, grid.Cols(col).Index))
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>An item picked in the pad's item column by its name, as the pad's editor takes it.</summary>
+    Private Shared Sub TypeItem(ByVal f As Form, ByVal grid As C1FlexGrid, ByVal row As Integer, ByVal item As String)
+        grid.Focus()
+        Application.DoEvents()
+        grid.Select(row, grid.Cols("DESC1").Index)
+        Assert.True(grid.StartEditing(row, grid.Cols("DESC1").Index))
+        grid.Editor.Text = item
+        Run(f, "txt_GrdEditor_KeyDown", grid.Editor, New KeyEventArgs(Keys.Enter))
+        grid.FinishEditing()
+    End Sub
+
+    Private Shared Function Balance(ByVal ledger As DataTable, ByVal account As Integer) As Double
+        Return ledger.Rows.Cast(Of DataRow).Where(Function(r) CInt(r("actrnasid")) = account).Sum(Function(r) CDbl(r("dramount")) - CDbl(r("cramount")))
+    End Function
+
+    ''' <summary>Sales Returns > SALES RETURN and Credit Note > CREDIT NOTE: RAM, 1 x 120 + 1 x 650.</summary>
+    <Theory>
+    <InlineData("SALES RETURN", 701)>
+    <InlineData("CREDIT NOTE", 901)>
+    Public Sub SaleReturnAndCreditNoteSaveTheirLinesAndCreditTheParty(ByVal entry As String, ByVal menuType As Integer)
+        InCompany(Sub(main, shown)
+                      Dim f As salereturn.salereturnfrm = OpenEntry(Of salereturn.salereturnfrm)(main, If(menuType = 701, main.SalesReturn_trans, main.CreditNote_Trans), entry)
+                      Dim account As Control = CType(Member(f, "txt_Account"), Control)
+                      account.Text = "R"
+                      Assert.Equal("RAM TEXTILES", account.Text)
+                      CType(Member(f, "txt_Challan"), Control).Text = "S-12"
+                      Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
+                      TypeItem(f, grid, 1, "COTTON SHIRTING")
+                      Type(grid, 1, "PCS", "1") : Type(grid, 1, "QTY", "1") : Type(grid, 1, "RATE", "120")
+                      If grid.Rows.Count < 3 Then grid.Rows.Add()
+                      TypeItem(f, grid, 2, "SILK SAREE")
+                      Type(grid, 2, "PCS", "1") : Type(grid, 2, "QTY", "1") : Type(grid, 2, "RATE", "650")
+                      CType(Member(f, "btn_Save"), Button).PerformClick()
+                      Dim bill As DataTable = Rows("SELECT trnasid, netamount FROM billmaster WHERE menutype=" & menuType)
+                      Assert.Equal(1, bill.Rows.Count)
+                      Assert.Equal(770.0, CDbl(bill.Rows(0)("netamount")))
+                      Dim billId As Integer = CInt(bill.Rows(0)("trnasid"))
+                      Assert.Equal({30, 31}, Rows("SELECT itemcode FROM btrans WHERE billtransid=" & billId & " ORDER BY itemcode").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToArray())
+                      Dim posted As DataTable = Rows("SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=" & billId & " AND menutype=" & menuType)
+                      Assert.Equal(-770.0, Balance(posted, 20))
+                      Assert.Equal(770.0, Balance(posted, 6))
+                      Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
+                  End Sub)
+    End Sub
+
+End Class
