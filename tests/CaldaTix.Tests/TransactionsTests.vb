@@ -204,4 +204,29 @@ Public Class TransactionsTests
                   End Sub)
     End Sub
 
+    ''' <summary>Transactions > LR Entry: the sales of the period listed by Load, a bill with no LR yet among them.</summary>
+    <Fact>
+    Public Sub LREntryLoadsTheSalesOfThePeriodWithABillThatHasNoLR()
+        InCompany(Sub(main, shown)
+                      ' A sales bill as the sales pad saves it: the LR date is the bill date, no LR number.
+                      Exec(YearDb, "INSERT INTO billmaster (trnasid, voucherno, coid, menutype, actrnasid, mnuactransid, bill, billdate, lrdate, netamount) VALUES " &
+                                   "(1,1,1,201,20,3,'S-1',CURDATE(),CURDATE(),4400);")
+                      main.LREntryToolStripMenuItem.PerformClick()
+                      Application.DoEvents()
+                      Dim f As sales.xtraLREntry = main.MdiChildren.OfType(Of sales.xtraLREntry).Single()
+                      CType(Member(f, "CMB_MENU"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "201"
+                      CType(Member(f, "TXT_DT_FROM"), C1.Win.C1Input.C1DateEdit).Value = New Date(FromYear, 4, 1)
+                      CType(Member(f, "TXT_DT_TO"), C1.Win.C1Input.C1DateEdit).Value = Now.Date
+                      CType(Member(f, "BTN_LOAD"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                      Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                      Dim grid As C1FlexGrid = CType(Member(f, "FLX"), C1FlexGrid)
+                      Dim fcol As Object = Member(f, "_fcol")
+                      Assert.Equal(2, grid.Rows.Count)
+                      Assert.Equal("RAM TEXTILES", grid.GetDataDisplay(1, CInt(Member(fcol, "party"))))
+                      ' No LR received yet: the LR date stands for it.
+                      Assert.Equal(Now.Date.ToString("dd/MM/yyyy"), grid.GetDataDisplay(1, CInt(Member(fcol, "recdlr"))))
+                      Assert.True(CType(Member(f, "BTN_OPEN"), Control).Enabled)
+                  End Sub)
+    End Sub
+
 End Class

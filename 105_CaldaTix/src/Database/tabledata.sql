@@ -3,7 +3,8 @@
 -- What the screens of a new company read before the user has set anything up:
 --   acgroupmaster  the account groups the account master offers (acgptype 1 trading, 2 profit &
 --                  loss, 3 balance sheet; accd is the code prefix of the group's accounts);
---   accountmaster  the book accounts the default menus post to (menumaster.actrnasid);
+--   accountmaster  the book accounts the default menus post to (menumaster.actrnasid); CASH and
+--                  BANK A/C of the account types (ac_tr_type) the cash and bank lists read;
 --   inputdesign_*  the entry pads (templates) the default menus open: a pad's columns are
 --                  btrans/ctrans columns (coldbfield), typed int/double/varchar, formula
 --                  "QTY;*;RATE" as the pads evaluate it; the item lister 'DEFAULT' lists the items
@@ -31,13 +32,13 @@ INSERT IGNORE INTO `acgroupmaster` (`trnasid`,`acgpname`,`acgptype`,`accd`,`sche
   (13,'LOANS & ADVANCES',3,'LA','13','1','1'),
   (14,'BROKERS',3,'BR','14','1','1');
 
-INSERT IGNORE INTO `accountmaster` (`trnasid`,`acname`,`accode`,`acd_num`,`acgpname`,`acgptype`,`actype`,`actypegrpid`,`companyid`,`createdon`) VALUES
-  (1,'CASH','CH1','1','CASH-IN-HAND','BALANCE SHEET',3,7,0,NOW()),
-  (2,'PURCHASE A/C','PU1','1','PURCHASE ACCOUNTS','TRADING ACCOUNT',1,1,0,NOW()),
-  (3,'SALES A/C','SA1','1','SALES ACCOUNTS','TRADING ACCOUNT',1,2,0,NOW()),
-  (4,'BANK A/C','BA1','1','BANK ACCOUNTS','BALANCE SHEET',3,8,0,NOW()),
-  (5,'PURCHASE RETURN A/C','PU2','2','PURCHASE ACCOUNTS','TRADING ACCOUNT',1,1,0,NOW()),
-  (6,'SALES RETURN A/C','SA2','2','SALES ACCOUNTS','TRADING ACCOUNT',1,2,0,NOW());
+INSERT IGNORE INTO `accountmaster` (`trnasid`,`acname`,`accode`,`acd_num`,`acgpname`,`acgptype`,`actype`,`actypegrpid`,`companyid`,`createdon`,`ac_tr_type`) VALUES
+  (1,'CASH','CH1','1','CASH-IN-HAND','BALANCE SHEET',3,7,0,NOW(),'CASH'),
+  (2,'PURCHASE A/C','PU1','1','PURCHASE ACCOUNTS','TRADING ACCOUNT',1,1,0,NOW(),''),
+  (3,'SALES A/C','SA1','1','SALES ACCOUNTS','TRADING ACCOUNT',1,2,0,NOW(),''),
+  (4,'BANK A/C','BA1','1','BANK ACCOUNTS','BALANCE SHEET',3,8,0,NOW(),'BANK'),
+  (5,'PURCHASE RETURN A/C','PU2','2','PURCHASE ACCOUNTS','TRADING ACCOUNT',1,1,0,NOW(),''),
+  (6,'SALES RETURN A/C','SA2','2','SALES ACCOUNTS','TRADING ACCOUNT',1,2,0,NOW(),'');
 
 -- Entry pads: 1 purchase bill, 2 sales bill (both write btrans, take challan rows from ctrans),
 -- 3 challan (goods out to a party, written to ctrans), 4 job work inward/outward (the goods sent and
