@@ -92,6 +92,7 @@ Public Class xtraAllTrans
             Call _CONTROL.SetCompanyCmbList(Me.CMB_COMPANY, _CONN, _COMPANYID, "")
             ' Only the date part is used, so the received date defaults to midnight today.
             TXT_RECD_DT.Value = Now.Date
+            TXT_BDATE.Value = Now.Date
 
             SetColtrols = True
         Catch ex As Exception

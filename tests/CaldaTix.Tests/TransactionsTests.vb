@@ -229,4 +229,37 @@ Public Class TransactionsTests
                   End Sub)
     End Sub
 
+    ''' <summary>Transactions > All Transaction Entries: a purchase of SHYAM (10 x 100) saved by Save, with its line and posting.</summary>
+    <Fact>
+    Public Sub AllTransactionEntriesSavesAPurchaseWithItsLineAndPosting()
+        InCompany(Sub(main, shown)
+                      main.AllTransactionEntriesToolStripMenuItem.PerformClick()
+                      Application.DoEvents()
+                      Dim f As GARRETRA.AllDataEntry.xtraAllTrans = Application.OpenForms.OfType(Of GARRETRA.AllDataEntry.xtraAllTrans).Single()
+                      Assert.Equal(Now.Date, CDate(CType(Member(f, "TXT_BDATE"), C1.Win.C1Input.C1TextBox).Value).Date)
+                      Assert.Equal("PURCHASE", CType(Member(f, "CMB_SUB_MNUS"), Control).Text)
+                      ' The party as its lister sets it.
+                      Dim party As Control = CType(Member(f, "TXT_PARTY"), Control)
+                      party.Text = "SHYAM FABRICS" : party.Tag = 21
+                      CType(Member(f, "TXT_BNO"), Control).Text = "PB-101"
+                      CType(Member(f, "TXT_ITEM"), Control).Text = "COTTON SHIRTING"
+                      CType(Member(f, "TXT_PCS"), Control).Text = "10"
+                      CType(Member(f, "TXT_QTY"), Control).Text = "10"
+                      CType(Member(f, "TXT_RATE"), Control).Text = "100"
+                      CType(Member(f, "BTN_SAVE"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                      Assert.True(shown.All(Function(b) b.Contains("Saved.")), String.Join(" | ", shown))
+                      Dim bill As DataTable = Rows("SELECT trnasid, voucherno, bill, netamount, actrnasid, mnuactransid, eptid FROM billmaster WHERE menutype=101")
+                      Assert.Equal(1, bill.Rows.Count)
+                      Assert.Equal({"1", "PB-101", "1000.000", "21", "2", "1"}, {bill.Rows(0)("voucherno").ToString, bill.Rows(0)("bill").ToString, CDec(bill.Rows(0)("netamount")).ToString("0.000", CultureInfo.InvariantCulture),
+                                                                             bill.Rows(0)("actrnasid").ToString, bill.Rows(0)("mnuactransid").ToString, bill.Rows(0)("eptid").ToString})
+                      Dim billId As Integer = CInt(bill.Rows(0)("trnasid"))
+                      Dim line As DataTable = Rows("SELECT itemcode, pqty, rate, amount FROM btrans WHERE billtransid=" & billId)
+                      Assert.Equal(1, line.Rows.Count)
+                      Assert.Equal({30.0, 10.0, 100.0, 1000.0}, {CDbl(line.Rows(0)(0)), CDbl(line.Rows(0)(1)), CDbl(line.Rows(0)(2)), CDbl(line.Rows(0)(3))})
+                      Dim posted As DataTable = Rows("SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=" & billId & " AND menutype=101")
+                      Assert.Equal(-1000.0, Balance(posted, 21))
+                      Assert.Equal(1000.0, Balance(posted, 2))
+                  End Sub)
+    End Sub
+
 End Class
