@@ -368,7 +368,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
     ''' <summary>
     ''' Builds ITEMWISE_VAT_TABLE as one row per tax rate from the item grid. Tax-free lines are
     ''' collected under their own TAX_LESS row. ITEMWISE_VAT_POSTING is set only when at least one
-    ''' grid line qualifies.
+    ''' grid line carries tax: a bill of tax-free lines alone posts its net amount.
     ''' </summary>
     Private Sub VATSummery()
 
@@ -493,7 +493,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                 Next
             End With
 
-            If vdt.Rows.Count > 0 Then
+            If vdt.Select("VATPERCENTAGE > 0").Length > 0 Then
 
                 ITEMWISE_VAT_POSTING = True
                 ITEMWISE_VAT_TABLE.Clear()
@@ -852,5 +852,88 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
             Me.Cursor = Cursors.Default
         End Try
     End Function
+
+    ''' <summary>
+    ''' The DESG column's editor: what is typed finds the design in the design list (shown under the
+    ''' cell), Up/Down move in it, Enter takes the design into the row, Escape hides the list.
+    ''' </summary>
+    Private Sub txt_GrdEditor_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_GrdEditor.TextChanged
+        If txt_GrdEditor.Text.Trim.Length = 0 Then Exit Sub
+        If pnl_ItemList.Visible = False Then ShowDesignLister(True)
+        flx_designList.Row = flx_designList.FindRow(txt_GrdEditor.Text.Trim, 1, flx_designList.Cols("DESIGN").Index, False, False, False)
+    End Sub
+
+    Private Sub txt_GrdEditor_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_GrdEditor.KeyDown
+        With flx_designList
+            Select Case e.KeyCode
+                Case Keys.Down
+                    e.Handled = True
+                    If .Row < .Rows.Count - 1 Then .Row += 1
+                Case Keys.Up
+                    e.Handled = True
+                    If .Row > 1 Then .Row -= 1
+                Case Keys.Enter
+                    If .Row > 0 Then SelectDesign()
+                Case Keys.Escape
+                    ShowDesignLister(False)
+            End Select
+        End With
+    End Sub
+
+    Private Sub txt_GrdEditor_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_GrdEditor.Leave
+        ShowDesignLister(False)
+    End Sub
+
+    ''' <summary>
+    ''' The picked design fills the row: the design, its id and image, its quality (item code and
+    ''' name) and, where the row has none yet, the design's rate (also as the account item rate the
+    ''' pad works the rate out from, as the sales pad sets it), cut and per.
+    ''' </summary>
+    Private Sub SelectDesign()
+        Dim r As Integer = flx_designList.Row
+        Dim row As Integer = flx_Entry.Row
+        flx_Entry(row, "DESG") = flx_designList(r, "DESIGN")
+        flx_Entry(row, "DESIGN_ID") = flx_designList(r, "TRNASID")
+        flx_Entry(row, "DESIGN_IMG") = flx_designList(r, "IMAGE")
+        flx_Entry(row, "ITEMCODE") = flx_designList(r, "QUALITYID")
+        If SearchColumns("DESC1") Then flx_Entry(row, "DESC1") = flx_designList(r, "ITEMNAME")
+        For Each col As String In {"RATE", "ACITEMRATE", "CUT", "PER"}
+            If SearchColumns(col) AndAlso Val(flx_Entry.GetDataDisplay(row, col)) = 0 Then flx_Entry(row, col) = flx_designList(r, If(col = "ACITEMRATE", "RATE", col))
+        Next
+        txt_GrdEditor.Text = flx_designList(r, "DESIGN").ToString
+        ShowDesignLister(False)
+        DP_ADD_IMAGES(row)
+    End Sub
+
+    ''' <summary>
+    ''' An edited line: a typed rate is its account item rate (from which the pad works the rate out,
+    ''' as in the sales return pad), then the line's formulas, the totals and the net amount.
+    ''' </summary>
+    Private Sub flx_Entry_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_Entry.AfterEdit
+        If flx_Entry.Cols(e.Col).Name.Trim.ToUpper = "RATE" AndAlso SearchColumns("ACITEMRATE") Then flx_Entry(e.Row, "ACITEMRATE") = flx_Entry(e.Row, "RATE")
+        EvaluatateFormulaAndTotals(e.Row)
+        CalculateNETAmount(True)
+    End Sub
+
+    ''' <summary>
+    ''' The account boxes: typing opens the account list (txt_Account_TextChanged), Up/Down move in
+    ''' it, Enter takes the account (SelectAccount), Escape hides the list.
+    ''' </summary>
+    Private Sub txt_Account_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Account.KeyDown, txt_MainAc.KeyDown, txt_delivery.KeyDown
+        With flx_AccList
+            Select Case e.KeyCode
+                Case Keys.Down
+                    e.Handled = True
+                    If .Row < .Rows.Count - 1 Then .Row += 1
+                Case Keys.Up
+                    e.Handled = True
+                    If .Row > 1 Then .Row -= 1
+                Case Keys.Enter
+                    If pnl_AccList.Visible AndAlso .Row > 0 Then SelectAccount(CType(sender, TextBox))
+                Case Keys.Escape
+                    ShowAccountLister(False)
+            End Select
+        End With
+    End Sub
 
 End Class

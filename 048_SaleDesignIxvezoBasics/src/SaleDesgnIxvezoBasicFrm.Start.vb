@@ -78,6 +78,8 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
         If RefreshAllData(EumRefresh.All) = True Then
             txt_MainAc.Text = _mnuAccountName
             txt_MainAc.Tag = _mnuMasterAcID
+            ' From here on typing in the account boxes drives the account list.
+            FirstRun_for_textChange_AccountList = False
             ShowCurrentBalances(_mnuMasterAcID, False)
             AutoGenerations()
             RefreshExistedBills()
@@ -123,6 +125,8 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                 ' The item list has no row-header column, so data starts at column 0.
                 .Cols.Fixed = 0
             End With
+            ' Nor has the account list: typing searches its first column (Reference).
+            flx_AccList.Cols.Fixed = 0
 
             With flx_Entry
                 .BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.Fixed3D

@@ -107,7 +107,9 @@ Public Class TransactionsTests
                                        Next
                                        texts.AddRange(f.Controls.Cast(Of Control).Select(Function(c) c.Text))
                                        shown.Add(String.Join(" ", texts))
-                                       f.Close()
+                                       ' A save that asks to be confirmed is confirmed.
+                                       Dim yes As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                       If yes IsNot Nothing AndAlso String.Join(" ", texts).Contains("Are you sure") Then yes.PerformClick() Else f.Close()
                                    End If
                                Next
                            End Sub
@@ -145,10 +147,13 @@ Public Class TransactionsTests
     End Sub
 
     ''' <summary>Clicks the entry of a Transactions menu and returns the window it opened.</summary>
-    Private Shared Function OpenEntry(Of T As Form)(ByVal main As MDI_frm_Main, ByVal menu As ToolStripMenuItem, ByVal entry As String) As T
+    Private Shared Function OpenEntry(Of T As Form)(ByVal main As MDI_frm_Main, ByVal menu As ToolStripMenuItem, ByVal entry As String, Optional ByVal shown As List(Of String) = Nothing) As T
         menu.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text.Replace("&", "").ToUpper = entry.ToUpper).PerformClick()
         Application.DoEvents()
-        Return Application.OpenForms.OfType(Of T).Concat(main.MdiChildren.OfType(Of T)).Distinct().Single()
+        If shown IsNot Nothing Then entry &= " (" & String.Join(" | ", shown) & ")"
+        Dim opened As List(Of T) = Application.OpenForms.OfType(Of T).Concat(main.MdiChildren.OfType(Of T)).Distinct().ToList()
+        Assert.True(opened.Count = 1, entry & " opened " & opened.Count & " windows")
+        Return opened(0)
     End Function
 
     ''' <summary>A value typed into a cell of a pad: stored, then the grid's AfterEdit as when its editor closes.</summary>
@@ -159,12 +164,12 @@ Public Class TransactionsTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>An item picked in the pad's item column by its name, as the pad's editor takes it.</summary>
-    Private Shared Sub TypeItem(ByVal f As Form, ByVal grid As C1FlexGrid, ByVal row As Integer, ByVal item As String)
+    ''' <summary>An item (or design) picked in the pad's item column by its name, as the pad's editor takes it.</summary>
+    Private Shared Sub TypeItem(ByVal f As Form, ByVal grid As C1FlexGrid, ByVal row As Integer, ByVal item As String, Optional ByVal col As String = "DESC1")
         grid.Focus()
         Application.DoEvents()
-        grid.Select(row, grid.Cols("DESC1").Index)
-        Assert.True(grid.StartEditing(row, grid.Cols("DESC1").Index))
+        grid.Select(row, grid.Cols(col).Index)
+        Assert.True(grid.StartEditing(row, grid.Cols(col).Index))
         grid.Editor.Text = item
         Run(f, "txt_GrdEditor_KeyDown", grid.Editor, New KeyEventArgs(Keys.Enter))
         grid.FinishEditing()
@@ -259,6 +264,82 @@ Public Class TransactionsTests
                       Dim posted As DataTable = Rows("SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=" & billId & " AND menutype=101")
                       Assert.Equal(-1000.0, Balance(posted, 21))
                       Assert.Equal(1000.0, Balance(posted, 2))
+                  End Sub)
+    End Sub
+
+    ''' <summary>A Transactions > Purchase entry of entry type 3 (Retail purchase, made in Masters > Create Menus) on the PURCHASE pad.</summary>
+    <Fact>
+    Public Sub RetailPurchaseOpensAndSavesABillWithItsLines()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,parantmenu,trans_type,actrnasid,ref_account,templateid,shortentry,designwise,taka_wise,mtype,ewaygen,catlgorder,out_after_purch,chkacp,showasmenu,companyid,tultip,stktypes) VALUES " &
+                                   "(40,'RETAIL PURCHASE',102,'T','Purchases','',2,0,1,'3','0','0','0','0','0','0','0','1',0,'','0');")
+                      main.AddMenuMaster_Transaction_MenuDropDown()
+                      Dim f As GARRETRA.Retail.Purchasefrm = OpenEntry(Of GARRETRA.Retail.Purchasefrm)(main, main.Purchase_Trns, "RETAIL PURCHASE")
+                      Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                      CType(Member(f, "lueParty"), DevExpress.XtraEditors.LookUpEdit).EditValue = 21
+                      CType(Member(f, "txtBNO"), Control).Text = "RP-1"
+                      Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
+                      TypeItem(f, grid, 1, "COTTON SHIRTING")
+                      Type(grid, 1, "PCS", "10") : Type(grid, 1, "QTY", "10") : Type(grid, 1, "RATE", "100")
+                      If grid.Rows.Count < 3 Then grid.Rows.Add()
+                      TypeItem(f, grid, 2, "SILK SAREE")
+                      Type(grid, 2, "PCS", "5") : Type(grid, 2, "QTY", "5") : Type(grid, 2, "RATE", "500")
+                      CType(Member(f, "btnSave"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                      Dim bill As DataTable = Rows("SELECT trnasid, netamount FROM billmaster WHERE menutype=102")
+                      Assert.True(bill.Rows.Count = 1, String.Join(" | ", shown))
+                      Assert.Equal(3500.0, CDbl(bill.Rows(0)("netamount")))
+                      Dim billId As Integer = CInt(bill.Rows(0)("trnasid"))
+                      Assert.Equal({30, 31}, Rows("SELECT itemcode FROM btrans WHERE billtransid=" & billId & " ORDER BY itemcode").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToArray())
+                      Dim posted As DataTable = Rows("SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=" & billId & " AND menutype=102")
+                      Assert.Equal(-3500.0, Balance(posted, 21))
+                      Assert.Equal(3500.0, Balance(posted, 2))
+                      Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
+                  End Sub)
+    End Sub
+
+    ''' <summary>A Transactions > Sales entry of entry type 1 (design-wise sales, made in Masters > Create Menus) on the SALES pad.</summary>
+    <Fact>
+    Public Sub DesignWiseSalesOpensAndSavesABillWithItsLines()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,parantmenu,trans_type,actrnasid,ref_account,templateid,shortentry,designwise,taka_wise,mtype,ewaygen,catlgorder,out_after_purch,chkacp,showasmenu,companyid,tultip,stktypes) VALUES " &
+                                   "(41,'DESIGN SALES',202,'T','Sales','',3,0,6,'1','0','0','0','0','0','0','0','1',0,'','0');" &
+                                   "INSERT INTO inputdesign_master (trnasid,companyid,padname,sourcetransmenuname,naturecode,singlepost,rndoff_net,transtype,trans_get_type,style,prnmode,ac_post,itmlistertype) VALUES " &
+                                   "(6,0,'DESIGN SALES','SALES','','0','0','BTRANS','CTRANS','DEFAULT','WINDOWS','1','DEFAULT');" &
+                                   "INSERT INTO inputdesign_child (trnasid,mastertransid,colorder,coltext,coldbfield,coldatatype,decimals,editable,skip,showsum,colformula,showingformula,showinbill,colwidth_800,colwidth_other,colcombo,coltype) VALUES " &
+                                   "(60,6,'1','DESIGN','DESG','varchar','0','1','0','0','','','1','100',110,'0','')," &
+                                   "(61,6,'2','ITEM','DESC1','varchar','0','0','0','0','','','1','200',220,'0','')," &
+                                   "(62,6,'3','PCS','PCS','int','0','1','0','1','','','1','60',70,'0','')," &
+                                   "(63,6,'4','QTY','QTY','double','2','1','0','1','','','1','80',90,'0','')," &
+                                   "(64,6,'5','RATE','RATE','double','2','1','0','0','','','1','80',90,'0','')," &
+                                   "(65,6,'6','AMOUNT','AMOUNT','double','2','0','0','1','QTY;*;RATE','','1','100',110,'0','');" &
+                                   "INSERT INTO designmaster (trnasid, design, qualityid, rate) VALUES (1,'D-101',30,120),(2,'D-202',31,650);")
+                      main.AddMenuMaster_Transaction_MenuDropDown()
+                      Dim f As SaleDesignIxvezoBasics.SaleDesgnIxvezoBasicFrm = OpenEntry(Of SaleDesignIxvezoBasics.SaleDesgnIxvezoBasicFrm)(main, main.Sales_Trns, "DESIGN SALES", shown)
+                      Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                      Dim account As Control = CType(Member(f, "txt_Account"), Control)
+                      account.Focus()
+                      account.Text = "RAM"
+                      Run(f, "txt_Account_KeyDown", account, New KeyEventArgs(Keys.Enter))
+                      Assert.Equal("RAM TEXTILES", account.Text)
+                      Assert.Equal(20, CInt(account.Tag))
+                      CType(Member(f, "txt_Bill"), Control).Text = "DS-1"
+                      Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
+                      TypeItem(f, grid, 1, "D-101", "DESG")
+                      Type(grid, 1, "PCS", "1") : Type(grid, 1, "QTY", "1")
+                      If grid.Rows.Count < 3 Then grid.Rows.Add()
+                      TypeItem(f, grid, 2, "D-202", "DESG")
+                      Type(grid, 2, "PCS", "1") : Type(grid, 2, "QTY", "1")
+                      Assert.Equal({"COTTON SHIRTING", "120.00"}, {grid.GetDataDisplay(1, "DESC1"), grid.GetDataDisplay(1, "AMOUNT")})
+                      CType(Member(f, "btn_Save"), Button).PerformClick()
+                      Dim bill As DataTable = Rows("SELECT trnasid, netamount FROM billmaster WHERE menutype=202")
+                      Assert.True(bill.Rows.Count = 1, String.Join(" | ", shown))
+                      Assert.Equal(770.0, CDbl(bill.Rows(0)("netamount")))
+                      Dim billId As Integer = CInt(bill.Rows(0)("trnasid"))
+                      Assert.Equal({"30 D-101", "31 D-202"}, Rows("SELECT itemcode, desg FROM btrans WHERE billtransid=" & billId & " ORDER BY itemcode").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & r(1).ToString).ToArray())
+                      Dim posted As DataTable = Rows("SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=" & billId & " AND menutype=202")
+                      Assert.Equal(770.0, Balance(posted, 20))
+                      Assert.Equal(-770.0, Balance(posted, 3))
+                      Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
                   End Sub)
     End Sub
 

@@ -382,7 +382,7 @@ CREATE TABLE IF NOT EXISTS `btrans` (
   `months` VARCHAR(255) NULL COMMENT 'Months*',
   `move_next` VARCHAR(255) NULL COMMENT 'Move Next*',
   `move_previous` VARCHAR(255) NULL COMMENT 'Move Previous*',
-  `mrp` VARCHAR(255) NULL COMMENT 'Mrp ',
+  `mrp` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Mrp ',
   `netrate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Net Rate ',
   `out_bill_id` INT NOT NULL DEFAULT 0 COMMENT 'Out Bill Id*',
   `p` VARCHAR(255) NULL COMMENT 'P*',
@@ -400,6 +400,7 @@ CREATE TABLE IF NOT EXISTS `btrans` (
   `pur_voucher` VARCHAR(255) NULL COMMENT 'Purchase Voucher ',
   `qcd` VARCHAR(20) NOT NULL DEFAULT '' COMMENT 'Q Code ',
   `qgr` VARCHAR(255) NULL COMMENT 'Qgr ',
+  `qname` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Quality Name ',
   `rate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Rate ',
   `rateincvat` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Rate Inc Vat ',
   `recuniq` VARCHAR(255) NULL COMMENT 'Record Unique*',
@@ -1403,7 +1404,6 @@ CREATE TABLE IF NOT EXISTS `barcodes` (
   `desg` VARCHAR(150) NOT NULL DEFAULT '',
   `grpname` VARCHAR(150) NOT NULL DEFAULT '',
   `itemid` INT NOT NULL DEFAULT 0,
-  `jrnlreg` VARCHAR(255) NULL,
   `mrp` VARCHAR(255) NULL,
   `mtrdtail` VARCHAR(150) NOT NULL DEFAULT '',
   `party` VARCHAR(255) NULL,
@@ -1413,11 +1413,9 @@ CREATE TABLE IF NOT EXISTS `barcodes` (
   `rsymbl` VARCHAR(150) NOT NULL DEFAULT '',
   `sale_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `srate` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `stud_recpt` VARCHAR(255) NULL,
-  `student_mst` VARCHAR(255) NULL,
-  `trnasid` INT NOT NULL DEFAULT 0,
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
   `ubar` VARCHAR(255) NULL,
-  PRIMARY KEY (`trnasid`)
+  KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `eway` (
@@ -2571,12 +2569,14 @@ CREATE TABLE IF NOT EXISTS `unicodetxt` (
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
-CREATE TABLE IF NOT EXISTS `accountlister` (
-  `groupname` VARCHAR(150) NOT NULL DEFAULT '',
-  `reference` VARCHAR(150) NOT NULL DEFAULT '',
-  `trnasid` INT NOT NULL DEFAULT 0,
-  PRIMARY KEY (`trnasid`)
-) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+-- The account list of the entry pads (Fetch.GetAccountMasterForLister): the accounts by name
+-- (Reference) with their group, address and the fields the pads copy into a bill.
+CREATE OR REPLACE VIEW `accountlister` AS
+  SELECT a.`acname` AS `Reference`, CONCAT(a.`acflatno`, ' ', a.`acstreetrd`, ' ', a.`acothers`) AS `Address`, a.`acgpname` AS `GroupName`,
+    IFNULL(ar.`areaname`, '') AS `Areas`, a.`cityname` AS `City`, IFNULL(st.`stname`, a.`acstate`) AS `State`, a.`acpan` AS `PAN`,
+    a.`actds` AS `TDS`, a.`acperson` AS `Person`, a.`acsdays` AS `AcSDays`, a.`trnasid` AS `TrnasID`, a.`actypegrpid` AS `AcTypeGrpID`,
+    a.`actype` AS `AcType`, a.`companyid` AS `CompanyID`
+  FROM `accountmaster` a LEFT JOIN `areamaster` ar ON (ar.`trnasid` = a.`areacode`) LEFT JOIN `statemaster` st ON (st.`trnasid` = a.`acstate`);
 
 CREATE TABLE IF NOT EXISTS `acmst_trans` (
   `acid` INT NOT NULL DEFAULT 0,
@@ -5053,7 +5053,7 @@ CREATE PROCEDURE `Insert_BillTransaction`(IN pACC_VALUE DECIMAL(15,3),
   IN pMONTHS VARCHAR(255),
   IN pMOVE_NEXT VARCHAR(255),
   IN pMOVE_PREVIOUS VARCHAR(255),
-  IN pMRP VARCHAR(255),
+  IN pMRP DOUBLE,
   IN pNETRATE DECIMAL(15,3),
   IN pOUT_BILL_ID INT,
   IN pP VARCHAR(255),
