@@ -68,7 +68,7 @@ Partial Public Class xtraReceiptDetail
                         TXT_CHQ_AMT.Text = Val(drow("amount")).ToString("0.00")
 
                         TXT_REMARKS.Text = CStr(drow("remark"))
-                        TXT_CHQ_BALANCE.Tag = Val(drow("AUTO_POST"))
+                        TXT_CHQ_BALANCE.Tag = Val(drow("autopost"))
                         TXT_CLG_DATE.Value = DateTime.Parse(drow("clg_dt"))
                         TXT_CHQ_DT.Value = DateTime.Parse(drow("chq_dt"))
 

@@ -109,7 +109,7 @@ Public Class TransactionsTests
                                        shown.Add(String.Join(" ", texts))
                                        ' A save that asks to be confirmed is confirmed.
                                        Dim yes As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-                                       If yes IsNot Nothing AndAlso String.Join(" ", texts).Contains("Are you sure") Then yes.PerformClick() Else f.Close()
+                                       If yes IsNot Nothing AndAlso (String.Join(" ", texts).Contains("Are you sure") OrElse String.Join(" ", texts).Contains("paid this voucher")) Then yes.PerformClick() Else f.Close()
                                    End If
                                Next
                            End Sub
@@ -340,6 +340,77 @@ Public Class TransactionsTests
                       Assert.Equal(770.0, Balance(posted, 20))
                       Assert.Equal(-770.0, Balance(posted, 3))
                       Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
+                  End Sub)
+    End Sub
+
+    ''' <summary>Picks the first bill a bill lister offers and takes it (OK), as a user ticks it and presses Esc.</summary>
+    Private Shared Function BillPicker() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each lister As GARRETRA.Listers.xtraBillLister In Application.OpenForms.OfType(Of GARRETRA.Listers.xtraBillLister).ToList()
+                                   Dim grid As C1FlexGrid = CType(Member(lister, "FLX"), C1FlexGrid)
+                                   If grid.Rows.Count < 2 Then Continue For
+                                   Dim sel As Integer = CInt(Member(Member(lister, "_fcol"), "SEL"))
+                                   grid.SetCellCheck(1, sel, CheckEnum.Checked)
+                                   Run(lister, "FLX_AfterEdit", grid, New RowColEventArgs(1, sel))
+                                   CType(Member(lister, "BTN_OK"), Control).GetType.GetMethod("PerformClick").Invoke(Member(lister, "BTN_OK"), Nothing)
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>
+    ''' Receipts > CASH RECEIPT against RAM's sale S-1 and Payments > CASH PAYMENT against SHYAM's
+    ''' purchase P-1 (4400 each): saved with the bill's line, then reopened by voucher number with
+    ''' the line loaded, changed and saved again.
+    ''' </summary>
+    <Theory>
+    <InlineData(401, 20, 201, 3)>
+    <InlineData(301, 21, 101, 2)>
+    Public Sub ReceiptAndPaymentReopenWithTheirLines(ByVal menuType As Integer, ByVal party As Integer, ByVal billMenu As Integer, ByVal billBook As Integer)
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO billmaster (trnasid, voucherno, coid, menutype, actrnasid, mnuactransid, bill, billdate, netamount, actualnetamount, upd) VALUES " &
+                                   "(1,1,1," & billMenu & "," & party & "," & billBook & ",'B-1',CURDATE(),4400,4400,'0');")
+                      Using BillPicker()
+                          Dim f As Form = OpenEntry(Of GARRETRA.Transactions.xtraReceiptDetail)(main, If(menuType = 401, main.Receipt_Trans, main.Payment_Trans), If(menuType = 401, "CASH RECEIPT", "CASH PAYMENT"), shown)
+                          Dim partyBox As Control = CType(Member(f, "TXT_PARTY"), Control)
+                          partyBox.Text = If(party = 20, "RAM TEXTILES", "SHYAM FABRICS") : partyBox.Tag = party
+                          CType(Member(f, "TXT_CHQ_AMT"), Control).Text = "4400.00"
+                          Dim bills As C1FlexGrid = CType(Member(f, "FLX_BILLS"), C1FlexGrid)
+                          Dim fc As Object = Member(f, "_fcBills")
+                          If bills.Rows.Count < 2 Then Run(f, "InsertNewRow", bills, -1)
+                          For Each cell In {({"types", "BILL"}), ({"bill", "B-1"}), ({"currentpay", "4400"})}
+                              Dim col As Integer = CInt(Member(fc, cell(0)))
+                              bills.Select(1, col)
+                              bills(1, col) = cell(1)
+                              Run(bills, "OnAfterEdit", New RowColEventArgs(1, col))
+                              Application.DoEvents()
+                          Next
+                          Assert.True(Val(bills.GetDataDisplay(1, CInt(Member(fc, "billid")))) = 1, String.Join(" | ", shown))
+                          ' The payment line the amount made is taken back to the bill by Esc in the payment grid.
+                          Dim pay As C1FlexGrid = CType(Member(f, "FLX_PAY"), C1FlexGrid)
+                          Run(f, "FLX_PAY_KeyDown", pay, New KeyEventArgs(Keys.Escape))
+                          Assert.Equal(4400.0, Val(bills.GetDataDisplay(1, CInt(Member(fc, "currentpay")))))
+                          CType(Member(f, "BTN_SAVE"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                          Dim slip As DataTable = Rows("SELECT trnasid, voucherno, amount FROM recdtrn WHERE mnutype=" & menuType)
+                          Assert.True(slip.Rows.Count = 1, String.Join(" | ", shown))
+                          Assert.Equal(1, Rows("SELECT COUNT(*) FROM recdtrn_trans WHERE slipid=" & slip.Rows(0)("trnasid").ToString & " AND billid=1 AND typeitem='BILL'").Rows(0)(0))
+                          ' Reopened by its number: the voucher and its bill's line are back.
+                          CType(Member(f, "TXT_VOUCHER"), Control).Text = slip.Rows(0)("voucherno").ToString
+                          Run(f, "TXT_VOUCHER_KeyPress", Member(f, "TXT_VOUCHER"), New KeyPressEventArgs(ChrW(13)))
+                          Assert.False(shown.Any(Function(b) b.Contains("[LoadVoucher]")), String.Join(" | ", shown))
+                          Assert.Equal("B-1", bills.GetDataDisplay(1, CInt(Member(fc, "bill"))))
+                          Assert.Equal(4400.0, Val(CType(Member(f, "TXT_CHQ_AMT"), Control).Text))
+                          Assert.Equal(CInt(slip.Rows(0)("trnasid")), CInt(Val(CType(Member(f, "TXT_VOUCHER"), Control).Tag)))
+                          ' Changed and saved again: the same voucher.
+                          CType(Member(f, "TXT_REMARKS"), Control).Text = "SECOND LOOK"
+                          CType(Member(f, "BTN_SAVE"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                          slip = Rows("SELECT trnasid, remarks FROM recdtrn WHERE mnutype=" & menuType)
+                          Assert.Equal(1, slip.Rows.Count)
+                          Assert.Equal("SECOND LOOK", slip.Rows(0)("remarks").ToString)
+                          Assert.Equal(1, Rows("SELECT COUNT(*) FROM recdtrn_trans WHERE slipid=" & slip.Rows(0)("trnasid").ToString & " AND billid=1 AND typeitem='BILL'").Rows(0)(0))
+                      End Using
                   End Sub)
     End Sub
 
