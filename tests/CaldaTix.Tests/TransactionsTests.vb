@@ -95,12 +95,15 @@ Public Class TransactionsTests
         Return main
     End Function
 
+    ''' <summary>A window the test drives itself, which the box closer leaves open.</summary>
+    Private Shared _keepOpen As Form
+
     ''' <summary>Closes modal boxes, noting their caption and text.</summary>
     Private Shared Function BoxCloser(ByVal shown As List(Of String)) As Timer
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.Modal Then
+                                   If f.Modal AndAlso f IsNot _keepOpen Then
                                        Dim texts As New List(Of String) From {f.Text}
                                        For Each fi As FieldInfo In f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
                                            If fi.FieldType Is GetType(String) AndAlso fi.GetValue(f) IsNot Nothing Then texts.Add(CStr(fi.GetValue(f)))
@@ -411,6 +414,55 @@ Public Class TransactionsTests
                           Assert.Equal("SECOND LOOK", slip.Rows(0)("remarks").ToString)
                           Assert.Equal(1, Rows("SELECT COUNT(*) FROM recdtrn_trans WHERE slipid=" & slip.Rows(0)("trnasid").ToString & " AND billid=1 AND typeitem='BILL'").Rows(0)(0))
                       End Using
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The print dialog a saved sales bill opens, cancelled with its Cancel button (the form's
+    ''' CancelButton): the dialog's own Click handler runs before the dialog closes, as in WinForms.
+    ''' </summary>
+    <Fact(Skip:="The DevExpress stand-in's SimpleButton sets the form's DialogResult before it raises Click, which closes a modal form at once under Mono (stubs/DevExpress/XtraEditors/Controls2.vb OnClick); unskip with that fixed")>
+    Public Sub PrintDialogCancelledReportsNoFault()
+        InCompany(Sub(main, shown)
+                      Using dlg As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.INVOICE, ""),
+                            canceller As New Timer With {.Interval = 20}
+                          AddHandler canceller.Tick, Sub()
+                                                         If dlg.Visible Then
+                                                             canceller.Stop()
+                                                             CType(Member(dlg, "btnCancel"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                                                         End If
+                                                     End Sub
+                          canceller.Start()
+                          _keepOpen = dlg
+                          Try
+                              dlg.ShowMeNow(main, 201, 1, AcYear)
+                          Finally
+                              _keepOpen = Nothing
+                          End Try
+                          Assert.False(shown.Any(Function(b) b.Contains("[SetObjectModels]")), String.Join(" | ", shown))
+                          Assert.True(dlg.Cancelled)
+                      End Using
+                  End Sub)
+    End Sub
+
+    ''' <summary>Sale Order > SALE ORDER of RAM (COTTON SHIRTING 10 x 120) saved with its order number left empty.</summary>
+    <Fact>
+    Public Sub SaleOrderWithAnEmptyOrderNumberIsSaved()
+        InCompany(Sub(main, shown)
+                      Dim f As GARRETRA.Orders.sorderform = OpenEntry(Of GARRETRA.Orders.sorderform)(main, main.SaleOrderTS, "SALE ORDER", shown)
+                      Dim account As Control = CType(Member(f, "txt_Account"), Control)
+                      account.Text = "R"
+                      Assert.Equal("RAM TEXTILES", account.Text)
+                      Assert.Equal("", CType(Member(f, "txt_order"), Control).Text)
+                      Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
+                      TypeItem(f, grid, 1, "COTTON SHIRTING")
+                      Type(grid, 1, "PCS", "10") : Type(grid, 1, "QTY", "10") : Type(grid, 1, "RATE", "120")
+                      CType(Member(f, "btn_Save"), Button).PerformClick()
+                      Assert.False(shown.Any(Function(b) b.Contains("Incorrect") OrElse b.Contains("[")), String.Join(" | ", shown))
+                      Dim order As DataTable = Rows("SELECT trnasid, orderno, netamount FROM billmaster WHERE menutype=200001")
+                      Assert.Equal(1, order.Rows.Count)
+                      Assert.Equal("", order.Rows(0)("orderno").ToString)
+                      Assert.Equal(1200.0, CDbl(order.Rows(0)("netamount")))
                   End Sub)
     End Sub
 
