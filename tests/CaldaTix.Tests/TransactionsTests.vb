@@ -95,15 +95,15 @@ Public Class TransactionsTests
         Return main
     End Function
 
-    ''' <summary>A window the test drives itself, which the box closer leaves open.</summary>
-    Private Shared _keepOpen As Form
+    ''' <summary>A window (or a window type) the test drives itself, which the box closer leaves open.</summary>
+    Private Shared _keepOpen As Object
 
     ''' <summary>Closes modal boxes, noting their caption and text.</summary>
     Private Shared Function BoxCloser(ByVal shown As List(Of String)) As Timer
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.Modal AndAlso f IsNot _keepOpen Then
+                                   If f.Modal AndAlso Not (f Is _keepOpen OrElse f.GetType Is _keepOpen) Then
                                        Dim texts As New List(Of String) From {f.Text}
                                        For Each fi As FieldInfo In f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
                                            If fi.FieldType Is GetType(String) AndAlso fi.GetValue(f) IsNot Nothing Then texts.Add(CStr(fi.GetValue(f)))
@@ -463,6 +463,41 @@ Public Class TransactionsTests
                       Assert.Equal(1, order.Rows.Count)
                       Assert.Equal("", order.Rows(0)("orderno").ToString)
                       Assert.Equal(1200.0, CDbl(order.Rows(0)("netamount")))
+                  End Sub)
+    End Sub
+
+    ''' <summary>Transactions > Cheque Return: a cheque received in the default BANK A/C (a bank receipt) is found by its number.</summary>
+    <Fact>
+    Public Sub ChequeReturnFindsAChequeOfTheDefaultBankAccount()
+        InCompany(Sub(main, shown)
+                      ' A bank receipt of RAM's cheque 000777 (5000) into BANK A/C, as the receipt saves it.
+                      Exec(YearDb, "INSERT INTO recdtrn (trnasid, voucherno, mnutype, actransid, mnuactransid, amount, companyid, transdate, chq_dt, chq_no, bank, chq_ret) VALUES " &
+                                   "(1,1,402,20,4,5000,1,CURDATE(),CURDATE(),'000777','SBI','0');")
+                      ' The window is a dialog: it is driven while it is open and its fields read before it closes.
+                      Dim found As String() = Nothing
+                      Using driver As New Timer With {.Interval = 100}
+                          AddHandler driver.Tick, Sub()
+                                                      Dim f As GARRETRA.Transactions.xrtaChequeReturn = Application.OpenForms.OfType(Of GARRETRA.Transactions.xrtaChequeReturn).FirstOrDefault()
+                                                      If f Is Nothing OrElse Not f.Visible Then Exit Sub
+                                                      driver.Stop()
+                                                      Dim chq As Control = CType(Member(f, "TXT_CHQNO"), Control)
+                                                      chq.Text = "000777"
+                                                      Run(f, "TXT_CHQNO_KeyPress", chq, New KeyPressEventArgs(ChrW(13)))
+                                                      found = {CInt(Val(chq.Tag)).ToString, CType(Member(f, "TXT_PARTY_BNK"), Control).Text, CType(Member(f, "TXT_CHQ_AMT"), Control).Text}
+                                                      f.Close()
+                                                  End Sub
+                          driver.Start()
+                          _keepOpen = GetType(GARRETRA.Transactions.xrtaChequeReturn)
+                          Try
+                              main.ChequeReturnToolStripMenuItem.PerformClick()
+                          Finally
+                              _keepOpen = Nothing
+                          End Try
+                      End Using
+                      Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                      Assert.Equal("1", found(0))
+                      Assert.StartsWith("BANK A/C", found(1))
+                      Assert.Equal("5000.00", found(2))
                   End Sub)
     End Sub
 
