@@ -22,17 +22,20 @@ Partial Public Class comfunc
     ''' Exchanges the debit and credit amounts of the GARRETRA ledger rows of one menu type and
     ''' company written after the mark pAfterTrnasID: how a window that saves through its mirror
     ''' voucher (payment through receipt, sales return through purchase return) turns the
-    ''' mirror's posting to its own side. Returns the new mark (the highest TrnasID after the swap).
+    ''' mirror's posting to its own side. A voucher saved again is posted again under its old
+    ''' TrnasIDs: its rows (pBillID, the voucher's id in the ledger) are turned too. Returns the new
+    ''' mark (the highest TrnasID after the swap).
     ''' </summary>
-    Public Function SwapGARRETRASides(ByVal pMenuType As Integer, ByVal pCompanyID As Integer, ByVal pAfterTrnasID As Integer, ByVal pMysqlConn As MySqlConnection) As Integer
+    Public Function SwapGARRETRASides(ByVal pMenuType As Integer, ByVal pCompanyID As Integer, ByVal pAfterTrnasID As Integer, ByVal pMysqlConn As MySqlConnection, Optional ByVal pBillID As Integer = 0) As Integer
         Try
             ' Three single assignments (d+c, then the old debit, then the old credit), so the swap
             ' holds whether the server assigns left to right or all at once.
-            Dim rows As String = " WHERE (trnasid>@mark) AND (menutype=@menutype) AND (companyid=@coid);"
+            Dim rows As String = " WHERE ((trnasid>@mark) OR (@bill>0 AND billid=@bill)) AND (menutype=@menutype) AND (companyid=@coid);"
             Using cmd As New MySqlCommand("UPDATE garretra SET dramount=dramount+cramount" & rows &
                                           "UPDATE garretra SET cramount=dramount-cramount" & rows &
                                           "UPDATE garretra SET dramount=dramount-cramount" & rows, pMysqlConn)
                 cmd.Parameters.AddWithValue("@mark", pAfterTrnasID)
+                cmd.Parameters.AddWithValue("@bill", pBillID)
                 cmd.Parameters.AddWithValue("@menutype", pMenuType)
                 cmd.Parameters.AddWithValue("@coid", pCompanyID)
                 cmd.ExecuteNonQuery()

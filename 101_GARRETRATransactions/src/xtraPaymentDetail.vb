@@ -16,6 +16,8 @@ Public Class xtraPaymentDetail
     Private _PAYCOMPANYID As Integer
     ''' <summary>The last ledger row that is already on the payment side.</summary>
     Private _POSTEDUPTO As Integer
+    ''' <summary>The voucher being saved (its recdtrn id; 0 for a new one), taken as the save starts.</summary>
+    Private _SAVINGID As Integer
 
     Public Sub New(databaseName As String, acyear As String, pUserid As Integer)
         MyBase.New(databaseName, acyear, pUserid)
@@ -29,6 +31,10 @@ Public Class xtraPaymentDetail
         ' The receipt's buttons are its own (Friend) controls, so the save button is found by name.
         For Each btn As Control In Me.Controls.Find("BTN_SAVE", True)
             AddHandler btn.Click, AddressOf PaymentSide_Click
+            ' The receipt's save turns its button off first, while the voucher's id is still shown.
+            AddHandler btn.EnabledChanged, Sub(s, e)
+                                               If Not CType(s, Control).Enabled Then _SAVINGID = CInt(Val(Me.Controls.Find("TXT_VOUCHER", True)(0).Tag))
+                                           End Sub
         Next
     End Sub
 
@@ -41,7 +47,7 @@ Public Class xtraPaymentDetail
 
     ''' <summary>Runs after the receipt's own save on the same click.</summary>
     Private Sub PaymentSide_Click(sender As Object, e As EventArgs)
-        _POSTEDUPTO = _PAYFUNC.SwapGARRETRASides(_PAYMENUTYPE, _PAYCOMPANYID, _POSTEDUPTO, _PAYCONN)
+        _POSTEDUPTO = _PAYFUNC.SwapGARRETRASides(_PAYMENUTYPE, _PAYCOMPANYID, _POSTEDUPTO, _PAYCONN, _SAVINGID)
     End Sub
 
     Private Sub xtraPaymentDetail_TextChanged(sender As Object, e As EventArgs) Handles Me.TextChanged

@@ -16,10 +16,10 @@ Imports Xunit
 <Collection("ProcedureScratchDb")>
 Public Class TransactionsTests
 
-    Private Const YearDb As String = "garretra_trans_year"
-    ''' <summary>The accounting year of today, in which the entries open.</summary>
+    ''' <summary>The accounting year of today, in which the entries open, and its year database as a company's is named.</summary>
     Private Shared ReadOnly FromYear As Integer = If(Now.Month >= 4, Now.Year, Now.Year - 1)
     Private Shared ReadOnly AcYear As String = FromYear & "-" & (FromYear + 1)
+    Private Shared ReadOnly YearDb As String = "garretra" & FromYear & (FromYear + 1)
     Private Const ServerText As String = "server=127.0.0.1;port=3310;user id=root;password=;SslMode=none;"
 
     Private Shared Sub Exec(ByVal db As String, ByVal sql As String)
@@ -178,6 +178,17 @@ Public Class TransactionsTests
         grid.FinishEditing()
     End Sub
 
+    ''' <summary>An account's balance (debit less credit) as the Account Ledger window lists it for the year.</summary>
+    Private Shared Function LedgerBalance(ByVal main As MDI_frm_Main, ByVal account As Integer) As Double
+        Dim f As New GARRETRA.Accounts.ledgerform(YearDb, "TRADERS")
+        f.LoadMeNow(main, 1, AcYear, 2, account.ToString, "01/04/" & FromYear, "31/03/" & (FromYear + 1), False)
+        Dim g As C1FlexGrid = CType(Member(f, "_flx_ledger"), C1FlexGrid)
+        Dim body As IEnumerable(Of Integer) = Enumerable.Range(1, g.Rows.Count - 1).Where(Function(r) g.GetDataDisplay(r, g.Cols("E_TYPE").Index) = "BODY")
+        Dim total As Double = body.Sum(Function(r) Val(g.GetDataDisplay(r, g.Cols("DEBIT").Index).Replace(",", "")) - Val(g.GetDataDisplay(r, g.Cols("CREDIT").Index).Replace(",", "")))
+        f.Close()
+        Return total
+    End Function
+
     Private Shared Function Balance(ByVal ledger As DataTable, ByVal account As Integer) As Double
         Return ledger.Rows.Cast(Of DataRow).Where(Function(r) CInt(r("actrnasid")) = account).Sum(Function(r) CDbl(r("dramount")) - CDbl(r("cramount")))
     End Function
@@ -208,6 +219,16 @@ Public Class TransactionsTests
                       Dim posted As DataTable = Rows("SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=" & billId & " AND menutype=" & menuType)
                       Assert.Equal(-770.0, Balance(posted, 20))
                       Assert.Equal(770.0, Balance(posted, 6))
+                      Assert.Equal(-770.0, LedgerBalance(main, 20))
+                      ' Reopened by Previous, the silk line changed to 700 and saved again over the same bill.
+                      CType(Member(f, "btn_Previous"), Button).PerformClick()
+                      Assert.Equal(billId, CInt(Val(CType(Member(f, "txt_Bill"), Control).Tag)))
+                      Assert.Equal("SILK SAREE", grid.GetDataDisplay(2, "DESC1"))
+                      Type(grid, 2, "RATE", "700")
+                      CType(Member(f, "btn_Save"), Button).PerformClick()
+                      Assert.Equal(820.0, CDbl(Rows("SELECT netamount FROM billmaster WHERE menutype=" & menuType).Rows(0)(0)))
+                      Assert.Equal(2, CInt(Rows("SELECT COUNT(*) FROM btrans WHERE billtransid=" & billId).Rows(0)(0)))
+                      Assert.Equal(-820.0, LedgerBalance(main, 20))
                       Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
                   End Sub)
     End Sub
@@ -267,6 +288,7 @@ Public Class TransactionsTests
                       Dim posted As DataTable = Rows("SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=" & billId & " AND menutype=101")
                       Assert.Equal(-1000.0, Balance(posted, 21))
                       Assert.Equal(1000.0, Balance(posted, 2))
+                      Assert.Equal(-1000.0, LedgerBalance(main, 21))
                   End Sub)
     End Sub
 
@@ -296,6 +318,7 @@ Public Class TransactionsTests
                       Dim posted As DataTable = Rows("SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=" & billId & " AND menutype=102")
                       Assert.Equal(-3500.0, Balance(posted, 21))
                       Assert.Equal(3500.0, Balance(posted, 2))
+                      Assert.Equal(-3500.0, LedgerBalance(main, 21))
                       Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
                   End Sub)
     End Sub
@@ -342,6 +365,7 @@ Public Class TransactionsTests
                       Dim posted As DataTable = Rows("SELECT actrnasid, dramount, cramount FROM garretra WHERE billid=" & billId & " AND menutype=202")
                       Assert.Equal(770.0, Balance(posted, 20))
                       Assert.Equal(-770.0, Balance(posted, 3))
+                      Assert.Equal(770.0, LedgerBalance(main, 20))
                       Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
                   End Sub)
     End Sub
@@ -399,6 +423,8 @@ Public Class TransactionsTests
                           Dim slip As DataTable = Rows("SELECT trnasid, voucherno, amount FROM recdtrn WHERE mnutype=" & menuType)
                           Assert.True(slip.Rows.Count = 1, String.Join(" | ", shown))
                           Assert.Equal(1, Rows("SELECT COUNT(*) FROM recdtrn_trans WHERE slipid=" & slip.Rows(0)("trnasid").ToString & " AND billid=1 AND typeitem='BILL'").Rows(0)(0))
+                          ' The party credited by a receipt, debited by a payment.
+                          Assert.Equal(If(menuType = 401, -4400.0, 4400.0), LedgerBalance(main, party))
                           ' Reopened by its number: the voucher and its bill's line are back.
                           CType(Member(f, "TXT_VOUCHER"), Control).Text = slip.Rows(0)("voucherno").ToString
                           Run(f, "TXT_VOUCHER_KeyPress", Member(f, "TXT_VOUCHER"), New KeyPressEventArgs(ChrW(13)))
@@ -412,6 +438,7 @@ Public Class TransactionsTests
                           slip = Rows("SELECT trnasid, remarks FROM recdtrn WHERE mnutype=" & menuType)
                           Assert.Equal(1, slip.Rows.Count)
                           Assert.Equal("SECOND LOOK", slip.Rows(0)("remarks").ToString)
+                          Assert.Equal(If(menuType = 401, -4400.0, 4400.0), LedgerBalance(main, party))
                           Assert.Equal(1, Rows("SELECT COUNT(*) FROM recdtrn_trans WHERE slipid=" & slip.Rows(0)("trnasid").ToString & " AND billid=1 AND typeitem='BILL'").Rows(0)(0))
                       End Using
                   End Sub)
