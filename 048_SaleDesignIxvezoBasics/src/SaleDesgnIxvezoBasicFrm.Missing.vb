@@ -936,4 +936,13 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
         End With
     End Sub
 
+    ''' <summary>Previous and Next load the bill of the voucher before or after the one shown.</summary>
+    Private Sub btn_Previous_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Previous.Click
+        MovePrevious()
+    End Sub
+
+    Private Sub btn_Next_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Next.Click
+        MoveNext()
+    End Sub
+
 End Class

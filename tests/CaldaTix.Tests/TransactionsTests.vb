@@ -319,6 +319,15 @@ Public Class TransactionsTests
                       Assert.Equal(-3500.0, Balance(posted, 21))
                       Assert.Equal(3500.0, Balance(posted, 2))
                       Assert.Equal(-3500.0, LedgerBalance(main, 21))
+                      ' Reopened by Previous, the cotton line changed to 110 and saved again over the same bill.
+                      CType(Member(f, "btnPrevious"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                      Assert.Equal(billId, CInt(Val(CType(Member(f, "txtBNO"), Control).Tag)))
+                      Assert.Equal("COTTON SHIRTING", grid.GetDataDisplay(1, "DESC1"))
+                      Type(grid, 1, "RATE", "110")
+                      CType(Member(f, "btnSave"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                      Assert.Equal(3600.0, CDbl(Rows("SELECT netamount FROM billmaster WHERE menutype=102").Rows(0)(0)))
+                      Assert.Equal(2, CInt(Rows("SELECT COUNT(*) FROM btrans WHERE billtransid=" & billId).Rows(0)(0)))
+                      Assert.Equal(-3600.0, LedgerBalance(main, 21))
                       Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
                   End Sub)
     End Sub
@@ -366,6 +375,16 @@ Public Class TransactionsTests
                       Assert.Equal(770.0, Balance(posted, 20))
                       Assert.Equal(-770.0, Balance(posted, 3))
                       Assert.Equal(770.0, LedgerBalance(main, 20))
+                      ' Reopened by Previous, two sarees on the second line, saved again over the same bill.
+                      CType(Member(f, "txt_VucherNo"), Control).Focus()
+                      CType(Member(f, "btn_Previous"), Button).PerformClick()
+                      Assert.Equal(billId, CInt(Val(CType(Member(f, "txt_Bill"), Control).Tag)))
+                      Assert.Equal("D-202", grid.GetDataDisplay(2, "DESG"))
+                      Type(grid, 2, "QTY", "2")
+                      CType(Member(f, "btn_Save"), Button).PerformClick()
+                      Assert.Equal(1420.0, CDbl(Rows("SELECT netamount FROM billmaster WHERE menutype=202").Rows(0)(0)))
+                      Assert.Equal(2, CInt(Rows("SELECT COUNT(*) FROM btrans WHERE billtransid=" & billId).Rows(0)(0)))
+                      Assert.Equal(1420.0, LedgerBalance(main, 20))
                       Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
                   End Sub)
     End Sub
