@@ -81,7 +81,7 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `inv_type` VARCHAR(150) NOT NULL DEFAULT '',
   `irn` VARCHAR(255) NULL DEFAULT '',
   `lotno` VARCHAR(150) NOT NULL DEFAULT '',
-  `lr_recd_dt` VARCHAR(150) NOT NULL DEFAULT '',
+  `lr_recd_dt` DATE NOT NULL DEFAULT '1979-05-26',
   `lrdate` DATE NULL,
   `lrnumber` VARCHAR(150) NOT NULL DEFAULT '',
   `lrupddt` VARCHAR(150) NOT NULL DEFAULT '',
@@ -97,7 +97,7 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `old_billid` INT NOT NULL DEFAULT 0,
   `old_year` VARCHAR(255) NULL,
   `orderdate` DATE NULL,
-  `orderno` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `orderno` VARCHAR(150) NOT NULL DEFAULT '',
   `ortime` VARCHAR(150) NOT NULL DEFAULT '',
   `others` VARCHAR(255) NULL,
   `packing` VARCHAR(255) NULL,
@@ -385,7 +385,7 @@ CREATE TABLE IF NOT EXISTS `btrans` (
   `months` VARCHAR(255) NULL COMMENT 'Months*',
   `move_next` VARCHAR(255) NULL COMMENT 'Move Next*',
   `move_previous` VARCHAR(255) NULL COMMENT 'Move Previous*',
-  `mrp` VARCHAR(255) NULL COMMENT 'Mrp ',
+  `mrp` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Mrp ',
   `netrate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Net Rate ',
   `out_bill_id` INT NOT NULL DEFAULT 0 COMMENT 'Out Bill Id*',
   `p` VARCHAR(255) NULL COMMENT 'P*',
@@ -403,6 +403,7 @@ CREATE TABLE IF NOT EXISTS `btrans` (
   `pur_voucher` VARCHAR(255) NULL COMMENT 'Purchase Voucher ',
   `qcd` VARCHAR(20) NOT NULL DEFAULT '' COMMENT 'Q Code ',
   `qgr` VARCHAR(255) NULL COMMENT 'Qgr ',
+  `qname` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Quality Name ',
   `rate` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Rate ',
   `rateincvat` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Rate Inc Vat ',
   `recuniq` VARCHAR(255) NULL COMMENT 'Record Unique*',
@@ -1406,7 +1407,6 @@ CREATE TABLE IF NOT EXISTS `barcodes` (
   `desg` VARCHAR(150) NOT NULL DEFAULT '',
   `grpname` VARCHAR(150) NOT NULL DEFAULT '',
   `itemid` INT NOT NULL DEFAULT 0,
-  `jrnlreg` VARCHAR(255) NULL,
   `mrp` VARCHAR(255) NULL,
   `mtrdtail` VARCHAR(150) NOT NULL DEFAULT '',
   `party` VARCHAR(255) NULL,
@@ -1416,11 +1416,9 @@ CREATE TABLE IF NOT EXISTS `barcodes` (
   `rsymbl` VARCHAR(150) NOT NULL DEFAULT '',
   `sale_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `srate` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `stud_recpt` VARCHAR(255) NULL,
-  `student_mst` VARCHAR(255) NULL,
-  `trnasid` INT NOT NULL DEFAULT 0,
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
   `ubar` VARCHAR(255) NULL,
-  PRIMARY KEY (`trnasid`)
+  KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
 CREATE TABLE IF NOT EXISTS `eway` (
@@ -2575,12 +2573,14 @@ CREATE TABLE IF NOT EXISTS `unicodetxt` (
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
-CREATE TABLE IF NOT EXISTS `accountlister` (
-  `groupname` VARCHAR(150) NOT NULL DEFAULT '',
-  `reference` VARCHAR(150) NOT NULL DEFAULT '',
-  `trnasid` INT NOT NULL DEFAULT 0,
-  PRIMARY KEY (`trnasid`)
-) ENGINE=InnoDB DEFAULT CHARSET=utf8;
+-- The account list of the entry pads (Fetch.GetAccountMasterForLister): the accounts by name
+-- (Reference) with their group, address and the fields the pads copy into a bill.
+CREATE OR REPLACE VIEW `accountlister` AS
+  SELECT a.`acname` AS `Reference`, CONCAT(a.`acflatno`, ' ', a.`acstreetrd`, ' ', a.`acothers`) AS `Address`, a.`acgpname` AS `GroupName`,
+    IFNULL(ar.`areaname`, '') AS `Areas`, a.`cityname` AS `City`, IFNULL(st.`stname`, a.`acstate`) AS `State`, a.`acpan` AS `PAN`,
+    a.`actds` AS `TDS`, a.`acperson` AS `Person`, a.`acsdays` AS `AcSDays`, a.`trnasid` AS `TrnasID`, a.`actypegrpid` AS `AcTypeGrpID`,
+    a.`actype` AS `AcType`, a.`companyid` AS `CompanyID`
+  FROM `accountmaster` a LEFT JOIN `areamaster` ar ON (ar.`trnasid` = a.`areacode`) LEFT JOIN `statemaster` st ON (st.`trnasid` = a.`acstate`);
 
 CREATE TABLE IF NOT EXISTS `acmst_trans` (
   `acid` INT NOT NULL DEFAULT 0,
@@ -3398,7 +3398,7 @@ CREATE PROCEDURE `Insert_Bill_Master`(IN pTrnasID INT,
   IN pRemarks VARCHAR(150),
   IN pNetAmount DECIMAL(15,3),
   IN pActualNetAmount DECIMAL(15,3),
-  IN pOrderNo DECIMAL(15,3),
+  IN pOrderNo VARCHAR(150),
   IN pOrderDate DATE,
   IN pRecPayAmount DECIMAL(15,3),
   IN pUserID INT,
@@ -4415,7 +4415,7 @@ CREATE PROCEDURE `Update_Bill_Master`(IN pTrnasID INT,
   IN pRemarks VARCHAR(150),
   IN pNetAmount DECIMAL(15,3),
   IN pActualNetAmount DECIMAL(15,3),
-  IN pOrderNo DECIMAL(15,3),
+  IN pOrderNo VARCHAR(150),
   IN pOrderDate DATE,
   IN pUpdatedUser INT,
   IN pUpdatedOn DATETIME,
@@ -5057,7 +5057,7 @@ CREATE PROCEDURE `Insert_BillTransaction`(IN pACC_VALUE DECIMAL(15,3),
   IN pMONTHS VARCHAR(255),
   IN pMOVE_NEXT VARCHAR(255),
   IN pMOVE_PREVIOUS VARCHAR(255),
-  IN pMRP VARCHAR(255),
+  IN pMRP DOUBLE,
   IN pNETRATE DECIMAL(15,3),
   IN pOUT_BILL_ID INT,
   IN pP VARCHAR(255),
@@ -6195,7 +6195,7 @@ BEGIN
     'LEFT JOIN companymaster ON (companymaster.TrnasID = BILLMASTER.CoID) ',
     'LEFT JOIN (SELECT D.AcTrnasID AS D_PARTY, D.OrderNo AS D_ORDNO, T.itemcode AS D_ITEM, SUM(T.pcs) AS PCS, SUM(T.qty) AS QTY ',
     'FROM billmaster D INNER JOIN ', IF(LOWER(TRIM(IFNULL(pDLV_TBLE, ''))) = 'btrans', 'btrans', 'ctrans'), ' T ON (T.billtransid = D.TrnasID) ',
-    'WHERE (D.OrderNo <> 0) GROUP BY D.AcTrnasID, D.OrderNo, T.itemcode) DLV ',
+    'WHERE (D.OrderNo NOT IN ('''', ''0'')) GROUP BY D.AcTrnasID, D.OrderNo, T.itemcode) DLV ',
     'ON (DLV.D_PARTY = BILLMASTER.AcTrnasID) AND (DLV.D_ORDNO = BILLMASTER.Bill) AND (DLV.D_ITEM = ', @os_l, '.itemcode) ',
     IF(TRIM(IFNULL(ST_WHERE, '')) = '', ' WHERE (0=0) ', ST_WHERE),
     ' GROUP BY BILLMASTER.TrnasID, ', @os_l, '.itemcode ', IFNULL(ST_HAVING, ''),
