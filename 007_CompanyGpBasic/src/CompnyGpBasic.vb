@@ -323,8 +323,6 @@ Public Class CompnyGpBasic
             btn.ForeColor = Color.Red
             btn.Font = NewFont
         Catch ex As Exception
-        Finally
-            NewFont.Dispose()
         End Try
     End Sub
 
@@ -334,8 +332,6 @@ Public Class CompnyGpBasic
             btn.ForeColor = Color.Black
             btn.Font = NewFont
         Catch ex As Exception
-        Finally
-            NewFont.Dispose()
         End Try
     End Sub
 

@@ -423,8 +423,6 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
             btn.Font = fBold
         Catch ex As Exception
             Call Exceptions(ex.Message, "ChangeBtnColorOnEnter")
-        Finally
-            fBold.Dispose()
         End Try
     End Sub
 
@@ -436,8 +434,6 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
             btn.Font = fBold
         Catch ex As Exception
             Call Exceptions(ex.Message, "ChangeBtnColorOnLeave")
-        Finally
-            fBold.Dispose()
         End Try
     End Sub
 

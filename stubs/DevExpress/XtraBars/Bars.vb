@@ -681,6 +681,11 @@ Namespace DevExpress.XtraBars
             SetStyle(ControlStyles.Selectable, False)
             TabStop = False
         End Sub
+        ''' <summary>The bars of the manager move into the dock control of their side once it has one.</summary>
+        Protected Overrides Sub OnDockChanged(e As EventArgs)
+            MyBase.OnDockChanged(e)
+            Manager?.RequestBuild()
+        End Sub
     End Class
 
     Public Class StandaloneBarDockControl
@@ -688,8 +693,18 @@ Namespace DevExpress.XtraBars
         Public Property AutoSize2 As Boolean
     End Class
 
+    ''' <summary>The dock controls of a manager; one added joins the manager, and its bars are placed in it.</summary>
     Public Class BarDockControls
-        Inherits List(Of BarDockControl)
+        Inherits System.Collections.ObjectModel.Collection(Of BarDockControl)
+        Private ReadOnly _owner As BarManager
+        Friend Sub New(owner As BarManager)
+            _owner = owner
+        End Sub
+        Protected Overrides Sub InsertItem(index As Integer, item As BarDockControl)
+            MyBase.InsertItem(index, item)
+            If item.Manager Is Nothing Then item.Manager = _owner
+            _owner.RequestBuild()
+        End Sub
     End Class
 
     Public Class BarAndDockingAppearances
@@ -740,7 +755,7 @@ Namespace DevExpress.XtraBars
         Private _form As Control
         Public ReadOnly Property Bars As BarCollection
         Public ReadOnly Property Items As BarItems
-        Public ReadOnly Property DockControls As New BarDockControls()
+        Public ReadOnly Property DockControls As BarDockControls
         Public Property MainMenu As Bar
         Public Property StatusBar As Bar
         Public Property Controller As BarAndDockingController
@@ -765,6 +780,7 @@ Namespace DevExpress.XtraBars
         Public Sub New()
             Bars = New BarCollection(Me)
             Items = New BarItems(Me)
+            DockControls = New BarDockControls(Me)
         End Sub
         Public Sub New(container As IContainer)
             Me.New()

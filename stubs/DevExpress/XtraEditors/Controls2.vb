@@ -313,6 +313,40 @@ Namespace DevExpress.XtraEditors
         Public Property SvgImageSize As Size
     End Class
 
+    ''' <summary>The WinForms button inside a SimpleButton. It draws its caption itself, centred in the button as
+    ''' DevExpress does: Mono's Button draws none when the caption is taller than the room inside its border
+    ''' (a 9.75 pt caption in a 23 px button).</summary>
+    Friend Class CaptionButton
+        Inherits Button
+        Private _painting As Boolean
+        Public Overrides Property Text As String
+            Get
+                Return If(_painting, "", MyBase.Text)
+            End Get
+            Set(value As String)
+                MyBase.Text = value
+            End Set
+        End Property
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            _painting = True
+            Try
+                MyBase.OnPaint(e)
+            Finally
+                _painting = False
+            End Try
+            If String.IsNullOrEmpty(MyBase.Text) Then Return
+            Dim r = ClientRectangle
+            r.Inflate(-3, -2)
+            If r.Height < Font.Height Then r = New Rectangle(r.X, (ClientSize.Height - Font.Height) \ 2, r.Width, Font.Height)
+            Using sf As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center,
+                                                  .FormatFlags = StringFormatFlags.NoWrap, .HotkeyPrefix = Global.System.Drawing.Text.HotkeyPrefix.Show}
+                Using b As New SolidBrush(If(Enabled, ForeColor, SystemColors.GrayText))
+                    e.Graphics.DrawString(MyBase.Text, Font, b, r, sf)
+                End Using
+            End Using
+        End Sub
+    End Class
+
     ''' <summary>A push button: a WinForms Button inside a BaseStyleControl; Click, DialogResult and AcceptButton work as usual.</summary>
     Public Class SimpleButton
         Inherits BaseStyleControl
@@ -320,7 +354,7 @@ Namespace DevExpress.XtraEditors
         Private ReadOnly _button As Button
         Private _dialogResult As DialogResult
         Public Sub New()
-            _button = New Button() With {.Dock = DockStyle.Fill, .UseVisualStyleBackColor = True}
+            _button = New CaptionButton() With {.Dock = DockStyle.Fill, .UseVisualStyleBackColor = True}
             SetStyle(ControlStyles.Selectable, False)
             Controls.Add(_button)
             ImageOptions = New SimpleButtonImageOptions(_button)

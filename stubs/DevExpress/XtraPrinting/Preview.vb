@@ -22,6 +22,8 @@ Namespace DevExpress.XtraPrinting.Control
         Public Property ShowPageMargins As Boolean = True
         Public Event ZoomChanged As EventHandler
         Public Event SelectedPageChanged As EventHandler
+        ''' <summary>The printing system or its pages changed (the bar manager updates its commands).</summary>
+        Friend Event DocumentShown As EventHandler
 
         Public Sub New()
             DoubleBuffered = True
@@ -90,7 +92,21 @@ Namespace DevExpress.XtraPrinting.Control
                 AutoScrollMinSize = New Size(CInt((w + 40) * Scale1()), CInt(h * Scale1()) + 20)
             End If
             Invalidate()
+            RaiseEvent DocumentShown(Me, EventArgs.Empty)
         End Sub
+        ''' <summary>Whether ExecCommand runs command now: a document with pages and a command it carries out.</summary>
+        Friend Function CanRun(command As PrintingSystemCommand) As Boolean
+            If command = PrintingSystemCommand.ClosePreview Then Return True
+            If _ps Is Nothing OrElse _ps.Document.Pages.Count = 0 OrElse Not _ps.IsCommandVisible(command) Then Return False
+            Select Case command
+                Case PrintingSystemCommand.ZoomIn, PrintingSystemCommand.ZoomOut, PrintingSystemCommand.ViewWholePage,
+                     PrintingSystemCommand.ShowFirstPage, PrintingSystemCommand.FirstPage, PrintingSystemCommand.ShowPrevPage,
+                     PrintingSystemCommand.PreviousPage, PrintingSystemCommand.ShowNextPage, PrintingSystemCommand.NextPage,
+                     PrintingSystemCommand.ShowLastPage, PrintingSystemCommand.LastPage
+                    Return True
+            End Select
+            Return _ps.CanExecCommand(command)
+        End Function
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
             If _ps Is Nothing Then Return
@@ -186,7 +202,7 @@ Namespace DevExpress.XtraPrinting.Preview
     ''' <summary>A bar manager whose preview items run their command on PrintControl.</summary>
     Public Class PrintBarManager
         Inherits BarManager
-        Public Property PrintControl As Control.PrintControl
+        Private _pc As Control.PrintControl
         Public Property PreviewBar As Bar
         Public Property ImageStream As Object
         Public Property TransparentEditorsMode As Utils.DefaultBoolean
@@ -200,6 +216,26 @@ Namespace DevExpress.XtraPrinting.Preview
         End Sub
         Public Sub Initialize(pc As Control.PrintControl)
             PrintControl = pc
+        End Sub
+        ''' <summary>The print control whose document the items act on; its items are enabled as its document allows.</summary>
+        Public Property PrintControl As Control.PrintControl
+            Get
+                Return _pc
+            End Get
+            Set(value As Control.PrintControl)
+                If _pc IsNot Nothing Then RemoveHandler _pc.DocumentShown, AddressOf UpdateCommands
+                _pc = value
+                If _pc IsNot Nothing Then AddHandler _pc.DocumentShown, AddressOf UpdateCommands
+                UpdateCommands(Me, EventArgs.Empty)
+            End Set
+        End Property
+        Private Sub UpdateCommands(sender As Object, e As EventArgs)
+            For Each it As BarItem In Items
+                Dim pi = TryCast(it, PrintPreviewBarItem)
+                Dim ci = TryCast(it, PrintPreviewBarCheckItem)
+                Dim cmd = If(pi IsNot Nothing, pi.Command, If(ci IsNot Nothing, ci.Command, PrintingSystemCommand.None))
+                If cmd <> PrintingSystemCommand.None Then it.Enabled = _pc IsNot Nothing AndAlso _pc.CanRun(cmd)
+            Next
         End Sub
         Friend Sub Run(command As PrintingSystemCommand)
             If PrintControl IsNot Nothing AndAlso command <> PrintingSystemCommand.None Then PrintControl.ExecCommand(command)

@@ -27,6 +27,7 @@ Namespace DevExpress.XtraReports.UI
         Private _bottomMargin As BottomMarginBand
         Private _detail As DetailBand
         Private _pageHasBody As Boolean
+        Private _pageHeaderDone As Boolean
 
         Public Sub New(report As XtraReport)
             _r = report
@@ -56,9 +57,11 @@ Namespace DevExpress.XtraReports.UI
             If _r.DataSource Is Nothing Then rows = New List(Of Object) From {Nothing}
             rows = SortRows(rows)
 
-            NewPage()
+            ' the first page: the report header, then the page header below it
+            NewPage(False)
             _row = If(rows.Count > 0, rows(0), Nothing)
             PrintBand(BandOf(Of ReportHeaderBand)())
+            PrintPageHeader()
             Dim prevKeys As List(Of String) = Nothing
             Dim prevRow As Object = Nothing
             For Each row In rows
@@ -138,13 +141,19 @@ Namespace DevExpress.XtraReports.UI
         End Function
 
         ' ---- pages ----
-        Private Sub NewPage()
+        Private Sub NewPage(Optional withPageHeader As Boolean = True)
             _page = New Page() With {.PageSize = _size, .Index = _doc.Pages.Count}
             _doc.Pages.Add(_page)
             _pageRows.Clear()
             _pageHasBody = False
             If _topMargin IsNot Nothing AndAlso _topMargin.Visible Then RenderBand(_topMargin, 0)
             _y = _r.Margins.Top
+            _pageHeaderDone = False
+            If withPageHeader Then PrintPageHeader()
+        End Sub
+        Private Sub PrintPageHeader()
+            If _pageHeaderDone Then Return
+            _pageHeaderDone = True
             If _pageHeader IsNot Nothing AndAlso _pageHeader.Visible Then
                 Dim grow = RenderBand(_pageHeader, _y)
                 _y += _pageHeader.HeightF + grow
