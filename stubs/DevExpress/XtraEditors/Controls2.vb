@@ -340,6 +340,8 @@ Namespace DevExpress.XtraEditors
             If r.Height < Font.Height Then r = New Rectangle(r.X, (ClientSize.Height - Font.Height) \ 2, r.Width, Font.Height)
             Using sf As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center,
                                                   .FormatFlags = StringFormatFlags.NoWrap, .HotkeyPrefix = Global.System.Drawing.Text.HotkeyPrefix.Show}
+                ' a caption wider than the button shows its start
+                If e.Graphics.MeasureString(MyBase.Text, Font, PointF.Empty, sf).Width > r.Width Then sf.Alignment = StringAlignment.Near
                 Using b As New SolidBrush(If(Enabled, ForeColor, SystemColors.GrayText))
                     e.Graphics.DrawString(MyBase.Text, Font, b, r, sf)
                 End Using
