@@ -95,6 +95,11 @@ Public Class StandInWindowsTests
                    ' The preview's print and export buttons work once the pages show.
                    Assert.True(bars.GetBarItemByCommand(PrintingSystemCommand.Print).Enabled)
                    Assert.True(export.Enabled)
+                   ' The preview's bar wraps its buttons onto further lines (MultiLine), so Export Document is on it, not in an overflow menu.
+                   Application.DoEvents()
+                   Dim onBar As ToolStripItem = AllControls(CType(ReportYearDb.Member(ReportYearDb.Member(w, "SASPREVIEW"), "barDockControlTop"), System.Windows.Forms.Control)).OfType(Of ToolStrip).
+                       SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)).First(Function(i) i.Text = "Export Document...")
+                   Assert.Equal(ToolStripItemPlacement.Main, onBar.Placement)
                    Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "stubs_ledger_export.csv")
                    If IO.File.Exists(file) Then IO.File.Delete(file)
                    Using SaveAsSoon(file, 3)

@@ -843,6 +843,8 @@ Namespace DevExpress.XtraBars
                 End If
                 strip.Text = b.Text
                 strip.Visible = b.Visible
+                ' a multi-line tool bar wraps its items onto further lines
+                If b.OptionsBar.MultiLine AndAlso Not (TypeOf strip Is MenuStrip OrElse TypeOf strip Is StatusStrip) Then strip.LayoutStyle = ToolStripLayoutStyle.Flow
                 FillStrip(strip, b.AllLinks(), TypeOf strip Is MenuStrip)
                 b.Strip = strip
                 Dim host As Control = Nothing
@@ -856,9 +858,10 @@ Namespace DevExpress.XtraBars
                 strip.Dock = If(TypeOf host Is BarDockControl, DockStyle.Top, wanted)
                 If b.DockStyle = BarDockStyle.Left OrElse b.DockStyle = BarDockStyle.Right Then strip.Dock = DockStyle.Fill
                 host.Controls.Add(strip)
-                If TypeOf host Is BarDockControl Then
-                    Dim total = host.Controls.Cast(Of Control)().Where(Function(c) c.Visible OrElse Not host.Visible).Sum(Function(c) c.PreferredSize.Height)
-                    If wanted = DockStyle.Top OrElse wanted = DockStyle.Bottom Then host.Height = Math.Max(total, strip.PreferredSize.Height)
+                If TypeOf host Is BarDockControl AndAlso (wanted = DockStyle.Top OrElse wanted = DockStyle.Bottom) Then
+                    Dim dock = host
+                    FitDock(dock)
+                    If strip.LayoutStyle = ToolStripLayoutStyle.Flow Then AddHandler strip.SizeChanged, Sub(s, e) FitDock(dock)
                 End If
                 Dim f = TryCast(_form, Form)
                 If f IsNot Nothing AndAlso TypeOf strip Is MenuStrip Then
@@ -867,6 +870,12 @@ Namespace DevExpress.XtraBars
                     If mdiList IsNot Nothing Then DirectCast(strip, MenuStrip).MdiWindowListItem = mdiList
                 End If
             Next
+        End Sub
+
+        ''' <summary>A top or bottom dock control as high as its bars, a wrapped bar as high as its lines.</summary>
+        Private Shared Sub FitDock(host As Control)
+            host.Height = host.Controls.Cast(Of Control)().Where(Function(c) c.Visible OrElse Not host.Visible).
+                Sum(Function(c) If(TypeOf c Is ToolStrip AndAlso DirectCast(c, ToolStrip).LayoutStyle = ToolStripLayoutStyle.Flow, c.Height, c.PreferredSize.Height))
         End Sub
 
         Private Shared Sub FillStrip(strip As ToolStrip, links As List(Of BarItemLink), inMenu As Boolean)
