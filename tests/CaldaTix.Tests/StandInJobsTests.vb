@@ -330,6 +330,11 @@ Public Class StandInJobsTests
                        parent.Show()
                        Dim f As New GARRETRA.Accounts.xtraFinalize(db, "TRADERS")
                        f.ShowMeNow(parent, 1, 2, "2061-2062")
+                       ' Load stands inside its layout, which fits the tab page a little smaller than designed.
+                       Dim load As Control = Ctl(Of Control)(f, "BTN_LOAD")
+                       Application.DoEvents()
+                       Assert.True(load.Bottom <= load.Parent.ClientSize.Height AndAlso Not CType(load.Parent, ScrollableControl).VerticalScroll.Visible,
+                                   "Load at " & load.Bounds.ToString() & " in " & load.Parent.ClientSize.ToString())
                        Ctl(Of DevExpress.XtraEditors.SimpleButton)(f, "BTN_LOAD").PerformClick()
                        Application.DoEvents()
                        Assert.True(shown.Count = 0, String.Join(" | ", shown))

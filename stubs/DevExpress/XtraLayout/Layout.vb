@@ -750,9 +750,11 @@ Namespace DevExpress.XtraLayout
                 _captions.Clear() : _frames.Clear() : _tabHeaders.Clear()
                 Dim design = _root.Size
                 Dim avail = ClientSize
+                ' The items fill the client area: they grow with it and, as the library shrinks them toward their
+                ' minimum sizes, shrink with it down to 85 % of the designed size; below that the layout scrolls.
                 Dim fx = 1.0, fy = 1.0
-                If design.Width > 0 AndAlso avail.Width > design.Width Then fx = avail.Width / design.Width
-                If design.Height > 0 AndAlso avail.Height > design.Height Then fy = avail.Height / design.Height
+                If design.Width > 0 AndAlso avail.Width > 0 Then fx = Math.Max(avail.Width / design.Width, 0.85)
+                If design.Height > 0 AndAlso avail.Height > 0 Then fy = Math.Max(avail.Height / design.Height, 0.85)
                 Dim flowY = 0
                 ArrangeGroup(_root, Point.Empty, fx, fy, flowY, True)
             Finally
