@@ -681,6 +681,11 @@ Namespace DevExpress.XtraBars
             SetStyle(ControlStyles.Selectable, False)
             TabStop = False
         End Sub
+        ''' <summary>The bars of the manager move into the dock control of their side once it has one.</summary>
+        Protected Overrides Sub OnDockChanged(e As EventArgs)
+            MyBase.OnDockChanged(e)
+            Manager?.RequestBuild()
+        End Sub
     End Class
 
     Public Class StandaloneBarDockControl
@@ -688,8 +693,18 @@ Namespace DevExpress.XtraBars
         Public Property AutoSize2 As Boolean
     End Class
 
+    ''' <summary>The dock controls of a manager; one added joins the manager, and its bars are placed in it.</summary>
     Public Class BarDockControls
-        Inherits List(Of BarDockControl)
+        Inherits System.Collections.ObjectModel.Collection(Of BarDockControl)
+        Private ReadOnly _owner As BarManager
+        Friend Sub New(owner As BarManager)
+            _owner = owner
+        End Sub
+        Protected Overrides Sub InsertItem(index As Integer, item As BarDockControl)
+            MyBase.InsertItem(index, item)
+            If item.Manager Is Nothing Then item.Manager = _owner
+            _owner.RequestBuild()
+        End Sub
     End Class
 
     Public Class BarAndDockingAppearances
@@ -740,7 +755,7 @@ Namespace DevExpress.XtraBars
         Private _form As Control
         Public ReadOnly Property Bars As BarCollection
         Public ReadOnly Property Items As BarItems
-        Public ReadOnly Property DockControls As New BarDockControls()
+        Public ReadOnly Property DockControls As BarDockControls
         Public Property MainMenu As Bar
         Public Property StatusBar As Bar
         Public Property Controller As BarAndDockingController
@@ -765,6 +780,7 @@ Namespace DevExpress.XtraBars
         Public Sub New()
             Bars = New BarCollection(Me)
             Items = New BarItems(Me)
+            DockControls = New BarDockControls(Me)
         End Sub
         Public Sub New(container As IContainer)
             Me.New()
@@ -827,6 +843,8 @@ Namespace DevExpress.XtraBars
                 End If
                 strip.Text = b.Text
                 strip.Visible = b.Visible
+                ' a multi-line tool bar wraps its items onto further lines
+                If b.OptionsBar.MultiLine AndAlso Not (TypeOf strip Is MenuStrip OrElse TypeOf strip Is StatusStrip) Then strip.LayoutStyle = ToolStripLayoutStyle.Flow
                 FillStrip(strip, b.AllLinks(), TypeOf strip Is MenuStrip)
                 b.Strip = strip
                 Dim host As Control = Nothing
@@ -840,9 +858,10 @@ Namespace DevExpress.XtraBars
                 strip.Dock = If(TypeOf host Is BarDockControl, DockStyle.Top, wanted)
                 If b.DockStyle = BarDockStyle.Left OrElse b.DockStyle = BarDockStyle.Right Then strip.Dock = DockStyle.Fill
                 host.Controls.Add(strip)
-                If TypeOf host Is BarDockControl Then
-                    Dim total = host.Controls.Cast(Of Control)().Where(Function(c) c.Visible OrElse Not host.Visible).Sum(Function(c) c.PreferredSize.Height)
-                    If wanted = DockStyle.Top OrElse wanted = DockStyle.Bottom Then host.Height = Math.Max(total, strip.PreferredSize.Height)
+                If TypeOf host Is BarDockControl AndAlso (wanted = DockStyle.Top OrElse wanted = DockStyle.Bottom) Then
+                    Dim dock = host
+                    FitDock(dock)
+                    If strip.LayoutStyle = ToolStripLayoutStyle.Flow Then AddHandler strip.SizeChanged, Sub(s, e) FitDock(dock)
                 End If
                 Dim f = TryCast(_form, Form)
                 If f IsNot Nothing AndAlso TypeOf strip Is MenuStrip Then
@@ -851,6 +870,12 @@ Namespace DevExpress.XtraBars
                     If mdiList IsNot Nothing Then DirectCast(strip, MenuStrip).MdiWindowListItem = mdiList
                 End If
             Next
+        End Sub
+
+        ''' <summary>A top or bottom dock control as high as its bars, a wrapped bar as high as its lines.</summary>
+        Private Shared Sub FitDock(host As Control)
+            host.Height = host.Controls.Cast(Of Control)().Where(Function(c) c.Visible OrElse Not host.Visible).
+                Sum(Function(c) If(TypeOf c Is ToolStrip AndAlso DirectCast(c, ToolStrip).LayoutStyle = ToolStripLayoutStyle.Flow, c.Height, c.PreferredSize.Height))
         End Sub
 
         Private Shared Sub FillStrip(strip As ToolStrip, links As List(Of BarItemLink), inMenu As Boolean)
