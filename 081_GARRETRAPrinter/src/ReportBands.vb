@@ -28,14 +28,7 @@ Public Module ReportBands
 
         Dim header As New ReportHeaderBand() With {.Name = "ReportHeader", .HeightF = 20 * pHeader.Length + 5}
         For i As Integer = 0 To pHeader.Length - 1
-            Dim lbl As New XRLabel() With {.Name = "XrHeader" & i, .LocationFloat = New DevExpress.Utils.PointFloat(0, 20 * i), .SizeF = New SizeF(width, 20),
-                                           .TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter, .Font = New Font("Tahoma", If(i = 0, 11.0!, 9.0!), FontStyle.Bold)}
-            If pHeader(i).StartsWith("'") Then
-                lbl.Text = pHeader(i).Trim("'"c)
-            Else
-                lbl.DataBindings.Add(New XRBinding("Text", Nothing, pDataMember & "." & pHeader(i).Split("|"c)(0), If(pHeader(i).Contains("|"), pHeader(i).Split("|"c)(1), "")))
-            End If
-            header.Controls.Add(lbl)
+            header.Controls.Add(LineLabel("XrHeader" & i, pDataMember, pHeader(i), 20 * i, width, If(i = 0, 11.0!, 9.0!)))
         Next
 
         Dim pageHeader As New PageHeaderBand() With {.Name = "PageHeader", .HeightF = 20}
@@ -87,6 +80,73 @@ Public Module ReportBands
         Next
         AddBands(pReport, pData.TableName, header.ToArray(), fields.ToArray(), If(pTotals, numbers.ToArray()), pGroup)
     End Sub
+
+    ''' <summary>
+    ''' The layout of a voucher print (082 frmPreview) over its table pData, in the bands of a
+    ''' report class that keeps named controls of its own there (the caption xInvType and barcode
+    ''' xBarCode in its report header, the add/less subreport XrSubreport1 and the amount in words
+    ''' xRupees in its report footer): on top the header's own controls, then the lines pHeader and
+    ''' the captions of the columns; a detail row per line with pFields (as in AddBands, "_*" for the
+    ''' columns starting with "_"); then the sums of pTotals, the footer's subreports, the lines
+    ''' pFooter and the footer's other controls, one below the other. Lines and fields that pData
+    ''' lacks are left out.
+    ''' </summary>
+    Public Sub AddVoucherBands(ByVal pReport As XtraReport, ByVal pData As DataTable, ByVal pHeader As String(), ByVal pFields As String(),
+                               Optional ByVal pTotals As String() = Nothing, Optional ByVal pFooter As String() = Nothing)
+        Dim has As Func(Of String, Boolean) = Function(l) If(l.StartsWith("'"), l.Trim("'"c).Trim.Length > 0, pData.Columns.Contains(l.Split("|"c)(0)))
+        Dim expand As Func(Of String, IEnumerable(Of String)) = Function(f) If(f.Split("|"c)(0).EndsWith("*"), pData.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).Where(
+            Function(c) c.StartsWith(f.Split("|"c)(0).TrimEnd("*"c))).Select(Function(c) c & f.Substring(f.Split("|"c)(0).Length)), {f})
+        Dim own As List(Of XRControl) = pReport.Bands.OfType(Of ReportHeaderBand).SelectMany(Function(b) b.Controls.Cast(Of XRControl)).ToList()
+        Dim ownFooter As List(Of XRControl) = pReport.Bands.OfType(Of ReportFooterBand).SelectMany(Function(b) b.Controls.Cast(Of XRControl)).ToList()
+        pReport.Bands.Clear()
+        AddBands(pReport, pData.TableName, pHeader.Where(has).ToArray(), pFields.SelectMany(expand).Where(has).ToArray(), If(pTotals, New String() {}).SelectMany(expand).Where(has).ToArray())
+        Dim header As Band = pReport.Bands.OfType(Of ReportHeaderBand).First()
+        Dim captions As Band = pReport.Bands.OfType(Of PageHeaderBand).First()
+        Dim width As Single = captions.Controls(0).WidthF
+        For Each c As XRControl In own
+            c.Font = New Font("Tahoma", 9.0!, FontStyle.Bold)
+            c.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Next
+        Stack(header, own.Concat(header.Controls).Concat(captions.Controls).ToList(), width)
+        pReport.Bands.Remove(captions)
+        Dim footer As Band = pReport.Bands.OfType(Of ReportFooterBand).FirstOrDefault()
+        If footer Is Nothing Then
+            footer = New ReportFooterBand() With {.Name = "ReportFooter"}
+            pReport.Bands.Add(footer)
+        End If
+        ' The sums and subreports go in a footer band of their own, printed before the report footer,
+        ' as a subreport grows its band but moves no control below it.
+        Dim sums As New GroupFooterBand() With {.Name = "GroupFooter1"}
+        Stack(sums, footer.Controls.Concat(ownFooter.Where(Function(c) TypeOf c Is XRSubreport)).ToList(), width)
+        If sums.Controls.Count > 0 Then pReport.Bands.Add(sums)
+        Dim lines As IEnumerable(Of XRControl) = If(pFooter, New String() {}).Where(has).Select(Function(l, i) CType(LineLabel("XrFooter" & i, pData.TableName, l, 0, width, 9.0!), XRControl))
+        Stack(footer, lines.Concat(ownFooter.Where(Function(c) Not TypeOf c Is XRSubreport)).ToList(), width)
+    End Sub
+
+    ''' <summary>Puts the controls one below the other across the band.</summary>
+    Private Sub Stack(ByVal pBand As Band, ByVal pControls As List(Of XRControl), ByVal pWidth As Single)
+        pBand.Controls.Clear()
+        Dim y As Single = 0
+        For Each c As XRControl In pControls
+            c.LocationFloat = New DevExpress.Utils.PointFloat(0, y)
+            c.SizeF = New SizeF(pWidth, 20)
+            pBand.Controls.Add(c)
+            y += 20
+        Next
+        pBand.HeightF = y + 5
+    End Sub
+
+    ''' <summary>A line of the header or footer: a field of the rows ("FIELD" or "FIELD|format") or a text in quotes.</summary>
+    Private Function LineLabel(ByVal pName As String, ByVal pDataMember As String, ByVal pLine As String, ByVal pTop As Single, ByVal pWidth As Single, ByVal pSize As Single) As XRLabel
+        Dim lbl As New XRLabel() With {.Name = pName, .LocationFloat = New DevExpress.Utils.PointFloat(0, pTop), .SizeF = New SizeF(pWidth, 20),
+                                       .TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter, .Font = New Font("Tahoma", pSize, FontStyle.Bold)}
+        If pLine.StartsWith("'") Then
+            lbl.Text = pLine.Trim("'"c)
+        Else
+            lbl.DataBindings.Add(New XRBinding("Text", Nothing, pDataMember & "." & pLine.Split("|"c)(0), If(pLine.Contains("|"), pLine.Split("|"c)(1), "")))
+        End If
+        Return lbl
+    End Function
 
     Private Function BoundCell(ByVal pDataMember As String, ByVal pField As String(), ByVal pRunning As SummaryRunning) As XRTableCell
         Dim cell As New XRTableCell() With {.Weight = CellWeight(pField)}

@@ -7,7 +7,9 @@ Imports DevExpress.XtraReports.UI
 ' are declared here in the bands where the layouts place them; a loaded layout takes them over by
 ' name. The account master list, the bank reconciliation, the brokerage list, the item analysis, the
 ' mill pending list and the barcode labels of Generate Barcode are laid out over their rows by their
-' windows when no layout is chosen (GARRETRA.Printer.ReportBands).
+' windows when no layout is chosen (GARRETRA.Printer.ReportBands), the bills and vouchers by
+' frmPreview (ReportBands.AddVoucherBands, keeping the named controls) and the add/less
+' subreports by themselves.
 
 ''' <summary>Sale invoice (Reports\Invoices, Reports\GREYPRETURN); add/less lines in XrSubreport1.</summary>
 Public Class Invoice
@@ -117,21 +119,36 @@ End Class
 Public Class JobInvoiceTaka
     Inherits XtraReport
 End Class
-''' <summary>Add/less lines of a job work invoice (table ALDATA).</summary>
+''' <summary>Add/less lines of a job work invoice (table ALDATA), laid out as subAddLess.</summary>
 Public Class JobInvoiceAddLess
     Inherits XtraReport
+    Public Sub New()
+        GARRETRA.Printer.ReportBands.AddBands(Me, "ALDATA", {}, {"AL_DESC", "AL_RATE|0.00", "AL_ONAMT|0.00", "AL_AMT|0.00"})
+    End Sub
 End Class
-''' <summary>Add/less lines of an invoice, challan or packing slip (table ALDATA).</summary>
+''' <summary>
+''' Add/less lines of an invoice, challan or packing slip (table ALDATA): a row per line with its
+''' name, rate, the amount it was worked on and its amount (GARRETRA.Printer.ReportBands).
+''' </summary>
 Public Class subAddLess
     Inherits XtraReport
+    Public Sub New()
+        GARRETRA.Printer.ReportBands.AddBands(Me, "ALDATA", {}, {"AL_DESC", "AL_RATE|0.00", "AL_ONAMT|0.00", "AL_AMT|0.00"})
+    End Sub
 End Class
-''' <summary>Add/less lines of a sales return.</summary>
+''' <summary>Add/less lines of a sales return (table ALDATA), laid out as subAddLess.</summary>
 Public Class subSRetrn
     Inherits XtraReport
+    Public Sub New()
+        GARRETRA.Printer.ReportBands.AddBands(Me, "ALDATA", {}, {"AL_DESC", "AL_RATE|0.00", "AL_ONAMT|0.00", "AL_AMT|0.00"})
+    End Sub
 End Class
-''' <summary>Add/less lines of a purchase return.</summary>
+''' <summary>Add/less lines of a purchase return (table ALDATA), laid out as subAddLess.</summary>
 Public Class subPRetrn
     Inherits XtraReport
+    Public Sub New()
+        GARRETRA.Printer.ReportBands.AddBands(Me, "ALDATA", {}, {"AL_DESC", "AL_RATE|0.00", "AL_ONAMT|0.00", "AL_AMT|0.00"})
+    End Sub
 End Class
 ''' <summary>Patient card (Reports\PCARD).</summary>
 Public Class PatientCard

@@ -20,7 +20,7 @@ Partial Public Class frmPreview
             Cursor.Current = Cursors.WaitCursor
             _JobChallan = New JobChallan
             ObjData.GetJobChallanData(dSet, _ID, _comon.RupeesToWords(Me._NetAmount), ItemTable, pCONN)
-            If Me._LAYOUT.Trim.Length > 0 Then _JobChallan.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\JobChalan\" & Me._LAYOUT)
+            If Me._LAYOUT.Trim.Length > 0 Then _JobChallan.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\JobChalan\" & Me._LAYOUT) Else BillBands(_JobChallan, dSet.Tables(0), "")
             ' A zero amount leaves the words line blank, so no converted text for zero is printed.
             If Me._NetAmount = 0 Then
                 _JobChallan.xRupees.Text = ""
@@ -61,7 +61,7 @@ Partial Public Class frmPreview
             ' This layout has no xRupees control set here, so the amount in words reaches the
             ' report only through the data rows.
             ObjData.GetJobInwardChallanData(dSet, _ID, _comon.RupeesToWords(Me._NetAmount), ItemTable, pCONN)
-            If Me._LAYOUT.Trim.Length > 0 Then _JobInwardChallan.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\JobInwChalan\" & Me._LAYOUT)
+            If Me._LAYOUT.Trim.Length > 0 Then _JobInwardChallan.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\JobInwChalan\" & Me._LAYOUT) Else BillBands(_JobInwardChallan, dSet.Tables(0), "")
             If Me._PrinterName.Trim.Length > 0 Then _JobInwardChallan.PrinterName = Me._PrinterName
             _JobInwardChallan.DataSource = dSet
             pCtrl.PrintingSystem = _JobInwardChallan.PrintingSystem
@@ -109,6 +109,7 @@ Partial Public Class frmPreview
                     _SaleChaln.xInvType.Text = "PURCHASE ORDER"
                     If Me._LAYOUT.Trim.Length > 0 Then _SaleChaln.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\POrders\" & Me._LAYOUT)
             End Select
+            If Me._LAYOUT.Trim.Length = 0 Then BillBands(_SaleChaln, dSet.Tables(0), "")
             ' _PARTY_ID changes only when the query returns a row, so an empty result keeps the
             ' earlier value.
             If dSet.Tables(0).Rows.Count > 0 Then
@@ -203,6 +204,7 @@ Partial Public Class frmPreview
                 ' Each add/less column is laid out across the row, then adjusted with the bill's
                 ' direct add/less entries, before binding.
                 RecPayvhDset = FinalizeRecPayVoucher(_comon.SetHorizVoucher(dSet.Tables(0), pCONN, False), pCONN)
+                If Me._LAYOUT.Trim.Length = 0 Then VoucherBands(_payvoucher, RecPayvhDset.Tables(0))
                 ' Voucher.xml is written next to the Payment layouts with its schema, so the
                 ' column types are stored with the rows. The file is overwritten on every print.
                 RecPayvhDset.WriteXml(pathfile & "Payment\Voucher.xml", XmlWriteMode.WriteSchema)
@@ -222,7 +224,7 @@ Partial Public Class frmPreview
                 _RBIAdapter = New repRBIAdapter
                 ' The slip is chosen by slip number, company and menu type, not by _ID.
                 ObjData.GetPaymentBankSlipData(dSet, SlipNo, _COMPANYID, pMenuType, pCONN)
-                If Me._LAYOUT.Trim.Length > 0 Then _RBIAdapter.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Payment\" & Me._LAYOUT)
+                If Me._LAYOUT.Trim.Length > 0 Then _RBIAdapter.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Payment\" & Me._LAYOUT) Else GARRETRA.Printer.ReportBands.AddVoucherBands(_RBIAdapter, dSet.Tables(0), {"CO_NAME", "SLIPNO|SLIP NO. {0}", "PAY_DATE|DATE {0:dd/MM/yyyy}", "DEBIT_BANK", "DEBIT_ACNO"}, {"VH_NO", "BENE_NAME", "BENE_ACNO", "BENE_IFSC", "BENE_BANK", "PAY_MODE", "PAY_AMOUNT|0.00"}, {"PAY_AMOUNT"})
                 _RBIAdapter.DataSource = dSet
                 pCtrl.PrintingSystem = _RBIAdapter.PrintingSystem
                 _RBIAdapter.CreateDocument()
@@ -260,6 +262,7 @@ Partial Public Class frmPreview
             ' No FinalizeRecPayVoucher step runs here, so the add/less columns stay as
             ' SetHorizVoucher returns them.
             RecPayvhDset = _comon.SetHorizVoucher(dSet.Tables(0), pCONN)
+            If Me._LAYOUT.Trim.Length = 0 Then VoucherBands(_PAYVHWITHPART, RecPayvhDset.Tables(0))
             RecPayvhDset.WriteXml(pathfile & "Payment\Voucher.xml", XmlWriteMode.WriteSchema)
             _PAYVHWITHPART.DataSource = RecPayvhDset
             pCtrl.PrintingSystem = _PAYVHWITHPART.PrintingSystem
@@ -294,6 +297,7 @@ Partial Public Class frmPreview
             If Me._LAYOUT.Trim.Length > 0 Then _RECVHWITHPART.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Receipts\" & Me._LAYOUT)
             If Me._PrinterName.Trim.Length > 0 Then _RECVHWITHPART.PrinterName = Me._PrinterName
             RecPayvhDset = _comon.SetHorizVoucher(dSet.Tables(0), pCONN)
+            If Me._LAYOUT.Trim.Length = 0 Then VoucherBands(_RECVHWITHPART, RecPayvhDset.Tables(0))
             RecPayvhDset.WriteXml(pathfile & "Receipts\Voucher.xml", CType(-1, XmlWriteMode))
             _RECVHWITHPART.DataSource = RecPayvhDset
             pCtrl.PrintingSystem = _RECVHWITHPART.PrintingSystem
@@ -444,6 +448,7 @@ Partial Public Class frmPreview
                     ' The same add/less adjustment is applied as for payment vouchers, and the
                     ' result is written under Receipts.
                     RecPayvhDset = FinalizeRecPayVoucher(_comon.SetHorizVoucher(dset.Tables(0), pCONN, False), pCONN)
+                    If Me._LAYOUT.Trim.Length = 0 Then VoucherBands(_recvoucher, RecPayvhDset.Tables(0))
                     RecPayvhDset.WriteXml(pathfile & "Receipts\Voucher.xml", CType(-1, XmlWriteMode))
                     _recvoucher.DataSource = RecPayvhDset
                     pCtrl.PrintingSystem = _recvoucher.PrintingSystem

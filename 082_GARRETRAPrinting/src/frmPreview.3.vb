@@ -86,6 +86,8 @@ Partial Public Class frmPreview
 
             If _LAYOUT.Trim.Length > 0 Then
                 _PackingSlip.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\PSlip\" & _LAYOUT)
+            Else
+                BillBands(_PackingSlip, l_DtBle.Tables(0), "")
             End If
 
             ' With no barcode value the barcode control is hidden, not printed empty.
@@ -152,6 +154,8 @@ Partial Public Class frmPreview
 
             If _LAYOUT.Trim.Length > 0 Then
                 _SReturn.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\SRetrun\" & _LAYOUT)
+            Else
+                BillBands(_SReturn, l_DtBle.Tables(0), "SALES RETURN")
             End If
 
             If _PrinterName.Trim.Length > 0 Then
@@ -204,6 +208,8 @@ Partial Public Class frmPreview
 
             If _LAYOUT.Trim.Length > 0 Then
                 _PReturn.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\PRetrun\" & _LAYOUT)
+            Else
+                BillBands(_PReturn, l_DtBle.Tables(0), "PURCHASE RETURN")
             End If
 
             If _PrinterName.Trim.Length > 0 Then
@@ -252,6 +258,8 @@ Partial Public Class frmPreview
 
             If _LAYOUT.Trim.Length > 0 Then
                 _barCodes.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Barcodes\" & _LAYOUT)
+            Else
+                GARRETRA.Printer.ReportBands.AddVoucherBands(_barCodes, l_DtBle.Tables(0), {"company"}, {"barcode", "bilno", "desc1", "desc2", "desg", "hsncode", "mrp", "srate|0.00"})
             End If
             If _PrinterName.Trim.Length > 0 Then
                 _barCodes.PrinterName = _PrinterName
@@ -462,6 +470,9 @@ Partial Public Class frmPreview
 
             If _LAYOUT.Trim.Length > 0 Then
                 _ag_payvher.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\AGPAYVH\" & _LAYOUT)
+            Else
+                GARRETRA.Printer.ReportBands.AddVoucherBands(_ag_payvher, l_dataTable, {"CO_NAME", "'" & _InvoiceCaption, "VH_NO|VOUCHER NO. {0}", "VH_DATE|DATE {0:dd/MM/yyyy}", "SUPPLIER_NAME|SUPPLIER {0}", "CUSTOMER_NAME|CUSTOMER {0}"},
+                    {"DRBILDT", "DRBILL", "DRTYPE", "DRBDAYS", "DRAMT|0.00", "CRBILDT", "CRBILL", "CRTYPE", "CRAMT|0.00"}, {"DRAMT", "CRAMT"}, {"VH_AMOUNT|AMOUNT {0:0.00}", "VH_REMARKS"})
             End If
             If _PrinterName.Trim.Length > 0 Then
                 _ag_payvher.PrinterName = _PrinterName
@@ -515,6 +526,9 @@ Partial Public Class frmPreview
 
             If _LAYOUT.Trim.Length > 0 Then
                 _AG_PAY_VH_SNGL_SIDE.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\AGPAYVH\" & _LAYOUT)
+            Else
+                GARRETRA.Printer.ReportBands.AddVoucherBands(_AG_PAY_VH_SNGL_SIDE, l_invDtTble, {"CO_NAME", "'" & _InvoiceCaption, "VH_NO|VOUCHER NO. {0}", "VH_DATE|DATE {0:dd/MM/yyyy}", "SUPPLIER_NAME|SUPPLIER {0}", "CUSTOMER_NAME|CUSTOMER {0}"},
+                    {"BillOrChqDate|dd/MM/yyyy", "BillOrCheqNo", "TypeItem", "Remarks", "DrAmount|0.00", "CrAmount|0.00"}, {"DrAmount", "CrAmount"}, {"VH_AMOUNT|AMOUNT {0:0.00}", "VH_REMARKS"})
             End If
             If _PrinterName.Trim.Length > 0 Then
                 _AG_PAY_VH_SNGL_SIDE.PrinterName = _PrinterName

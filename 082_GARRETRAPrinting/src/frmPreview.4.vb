@@ -186,7 +186,7 @@ Partial Public Class frmPreview
       dataFct.GetGreyPurchaseBill(dSet, _ID, _comon.RupeesToWords(CStr(_NetAmount)), pCONN)
       ' A blank layout name keeps the report's built-in design. Otherwise the saved layout file in
       ' the grey-bill folder replaces it.
-      If _LAYOUT.Trim.Length > 0 Then _repGREYPURCHASEBIL.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\GREYPBIL\" & _LAYOUT)
+      If _LAYOUT.Trim.Length > 0 Then _repGREYPURCHASEBIL.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\GREYPBIL\" & _LAYOUT) Else BillBands(_repGREYPURCHASEBIL, dSet.Tables(0), _InvoiceCaption)
       ' A blank printer name leaves the report on the default printer.
       If _PrinterName.Trim.Length > 0 Then _repGREYPURCHASEBIL.PrinterName = _PrinterName
       _repGREYPURCHASEBIL.DataSource = dSet
@@ -227,7 +227,7 @@ Partial Public Class frmPreview
       _SubReport = New subAddLess
       dataFct.GreyPurchaseReturnData(dSet, _ID, amountInWords, _CHALLAN_NOS, pCONN)
 
-      If _LAYOUT.Trim.Length > 0 Then _Invoice.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\GREYPRETURN\" & _LAYOUT)
+      If _LAYOUT.Trim.Length > 0 Then _Invoice.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\GREYPRETURN\" & _LAYOUT) Else BillBands(_Invoice, dSet.Tables(0), _InvoiceCaption)
       If _PrinterName.Trim.Length > 0 Then _Invoice.PrinterName = _PrinterName
 
       _Invoice.DataSource = dSet
@@ -298,7 +298,7 @@ Partial Public Class frmPreview
       Cursor.Current = Cursors.WaitCursor
       _MLTIJRNLVH = New MLTIJRNLVH
       dataFct.GetMultiJournalVoucherData(dSet, _ID, pCONN)
-      If _LAYOUT.Trim.Length > 0 Then _MLTIJRNLVH.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\MLTIJRNLVH\" & _LAYOUT)
+      If _LAYOUT.Trim.Length > 0 Then _MLTIJRNLVH.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\MLTIJRNLVH\" & _LAYOUT) Else GARRETRA.Printer.ReportBands.AddVoucherBands(_MLTIJRNLVH, dSet.Tables(0), {"CO_NAME", "'JOURNAL VOUCHER", "VHNO|VOUCHER NO. {0}", "VH_DATE|DATE {0:dd/MM/yyyy}"}, {"SRNO", "MAIN_ACNAME", "PARTY_ACNAME", "REMARKS", "DR_AMOUNT|0.00", "CR_AMOUNT|0.00"}, {"DR_AMOUNT", "CR_AMOUNT"}, {"VH_REMARKS"})
       If _PrinterName.Trim.Length > 0 Then _MLTIJRNLVH.PrinterName = _PrinterName
       _MLTIJRNLVH.DataSource = dSet
       pCtrl.PrintingSystem = _MLTIJRNLVH.PrintingSystem
@@ -342,6 +342,7 @@ Partial Public Class frmPreview
       dataFct.GetJobInvoiceData(dSet, _ID, amountInWords, pCONN, _CHALLAN_NOS = "1")
 
       _JobInvoice.DataSource = dSet
+      If _LAYOUT.Trim.Length = 0 Then BillBands(_JobInvoice, dSet.Tables(0), _InvoiceCaption)
 
       ' When the layout already carries subreport sources, they are rebound to the same dataset
       ' through the TAKAS and ALDATA tables.
@@ -364,6 +365,8 @@ Partial Public Class frmPreview
         AddSubReport.DataMember = "ALDATA"
         AddSubReport.CreateDocument(True)
         TakaSubReport.CreateDocument(True)
+        _JobInvoice.XrSubreport1.ReportSource = TakaSubReport
+        _JobInvoice.XrSubreport2.ReportSource = AddSubReport
       End If
       _JobInvoice.CreateDocument(True)
 

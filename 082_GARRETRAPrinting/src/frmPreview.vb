@@ -153,7 +153,7 @@ Partial Public Class frmPreview
             ' Any model without a branch here, including the ones with no call, leaves the
             ' property at its default of False.
             Select Case pPRINTTYPE
-                Case Enumerations.PRINTMODEL.SALE_INVOICE : [Print] = PrintInvoice(Parant, pCONN)
+                Case Enumerations.PRINTMODEL.SALE_INVOICE, Enumerations.PRINTMODEL.PURCHASEINVOICE : [Print] = PrintInvoice(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.PATIENT_CARD : [Print] = PrintPatientCard(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.Diagnosis : [Print] = PrintDiagnosis(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.JOBWORKCHLN_INWD : [Print] = PrintJobChallan(Parant, ItemTable, pCONN)
@@ -427,7 +427,7 @@ Partial Public Class frmPreview
             _SubReport = New subAddLess
 
             objGetData.GetInvoiceData(DS, _ID, lRupeesWord, _CHALLAN_NOS, pCONN)
-            If _LAYOUT.Trim.Length > 0 Then _Invoice.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Invoices\" & _LAYOUT)
+            If _LAYOUT.Trim.Length > 0 Then _Invoice.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Invoices\" & _LAYOUT) Else BillBands(_Invoice, DS.Tables(0), _InvoiceCaption)
             If _PrinterName.Trim.Length > 0 Then _Invoice.PrinterName = _PrinterName
             ' In a single-line If, both statements after Then are conditional, so the connection
             ' is kept only when the bill has rows.
@@ -530,5 +530,28 @@ Partial Public Class frmPreview
         End Try
         Return lResult
     End Function
+
+    ''' <summary>
+    ''' The bills' layout when no layout file is chosen (GARRETRA.Printer.ReportBands): the company,
+    ''' the caption, the bill's number, date and party, a row per item line with the totals, the
+    ''' add/less lines of the report's subreport, the net amount and the amount in words (the data's
+    ''' own line where the report has no xRupees of its own).
+    ''' </summary>
+    Private Sub BillBands(ByVal pReport As XtraReport, ByVal pData As DataTable, ByVal pCaption As String)
+        Dim words As String = If(pReport.Bands.Any(Function(b) b.Controls("xRupees") IsNot Nothing), "'", "BIL_AMTWORDS")
+        GARRETRA.Printer.ReportBands.AddVoucherBands(pReport, pData, {"CO_NAME", "CO_ADD1", "CO_ADD2", "'" & pCaption, "BIL_NO|BILL NO. {0}", "BIL_DATE|DATE {0:dd/MM/yyyy}", "PARTY_NAME|M/S. {0}", "PARTY_CITY"},
+                                                     {"SRNO", "DESC1", "HSNCODE", "PCS|0.00", "QTY|0.00", "RATE|0.00", "AMOUNT|0.00"}, {"PCS", "QTY", "AMOUNT"}, {"BIL_NETAMT|NET AMOUNT {0:0.00}", words})
+    End Sub
+
+    ''' <summary>
+    ''' The payment and receipt vouchers' layout when no layout file is chosen: the company, the book,
+    ''' the voucher's number, date and party, a row per bill it settles with its add/less columns
+    ''' ("_" and the add/less name), the total paid, the voucher's amount and the amount in words.
+    ''' </summary>
+    Private Sub VoucherBands(ByVal pReport As XtraReport, ByVal pData As DataTable)
+        GARRETRA.Printer.ReportBands.AddVoucherBands(pReport, pData, {"CO_NAME", "CO_ADD1", "BOOK_NAME", "VH_NO|VOUCHER NO. {0}", "VH_DATE|DATE {0:dd/MM/yyyy}", "PARTY_NAME|M/S. {0}"},
+                                                     {"BILL_NO", "BILL_DATE|dd/MM/yyyy", "BILL_AMT|0.00", "PREV_PAID|0.00", "PAID_AMT|0.00", "_*|0.00", "BILL_BALANCE|0.00"}, {"PAID_AMT", "_*"},
+                                                     {"VH_AMOUNT|AMOUNT {0:0.00}", "'" & _comon.RupeesToWords(_NetAmount), "VH_REMARKS"})
+    End Sub
 
 End Class
