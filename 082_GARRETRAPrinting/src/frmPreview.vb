@@ -172,13 +172,13 @@ Partial Public Class frmPreview
                 Case Enumerations.PRINTMODEL.Sales_Challan_Taka : [Print] = PrintSaleChallanTaka(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.Miil_Outward_Challan : [Print] = PrintMillOutwardChallan(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.RETAILER_BARCODE : [Print] = PrintRetailerBarCode(Parant, pCONN, pBillID)
-                Case Enumerations.PRINTMODEL.AgainstPaymentVher : [Print] = PrintAGPayVher(Parant, pCONN, pBillID, pVhTrnsID)
+                Case Enumerations.PRINTMODEL.AgainstPaymentVher, Enumerations.PRINTMODEL.PAY_TAG : [Print] = PrintAGPayVher(Parant, pCONN, pBillID, pVhTrnsID)
                 Case Enumerations.PRINTMODEL.CashPaymentWithPart : [Print] = PrintPaymentWithPart(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.CashReceiptWithPart : [Print] = PrintReceiptWithPart(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.PURCHASE_ORDER : 'Not implemeted
                 Case Enumerations.PRINTMODEL.SALES_ORDER : 'Not implemeted
                 Case Enumerations.PRINTMODEL.PROFORMA_INVOICE : 'Not implemeted
-                Case Enumerations.PRINTMODEL.AgainstPaymentVher_SINGLESIDE : [Print] = PrintAGPayVherSingleSide(Parant, pCONN, pBillID, pVhTrnsID)
+                Case Enumerations.PRINTMODEL.AgainstPaymentVher_SINGLESIDE, Enumerations.PRINTMODEL.AGPAY_VIEW : [Print] = PrintAGPayVherSingleSide(Parant, pCONN, pBillID, pVhTrnsID)
                 Case Enumerations.PRINTMODEL.PURCHASE_GREY_INVOICE : [Print] = PrintGreyPurchaseBill(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.CUTTING_VOUCHER : [Print] = PrintCuttingVoucher(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.MULTIJOURNAL : [Print] = PrintMultiJournalVoucher(Parant, pCONN)

@@ -198,7 +198,8 @@ Public Class VoucherLayoutsTests
 
     ''' <summary>
     ''' The cash receipt of 1500 as the receipt pad (102) prints it as a voucher, also with its part
-    ''' payments, and the agency payment voucher (AGPAYVH) with its bill and cheque side by side.
+    ''' payments, and the agency payment voucher as its pad (055) prints it: its bill and cheque side by
+    ''' side, or one below the other.
     ''' </summary>
     <Fact>
     Public Sub ReceiptAndAgencyPaymentVouchers_PreviewTheirPartyAmountsAndWords()
@@ -209,10 +210,15 @@ Public Class VoucherLayoutsTests
                        ReportLayoutsTests.AssertRow(page, "1500.00", "0.00", "TOTAL")
                        ReportLayoutsTests.AssertRow(page, "AMOUNT 1500.00", "Rupees One Thousand Five Hundred Only")
                    Next
-                   Dim ag As List(Of String) = Preview(PRINTMODEL.AgainstPaymentVher, PRINTOPTION.VOUCHER, 1, 0, "PAYMENT VOUCHER", 1, 7)
+                   ' The agency payment pad (055 xtraagpay) prints PAY_TAG, or AGPAY_VIEW (single side) by its setting.
+                   Dim ag As List(Of String) = Preview(PRINTMODEL.PAY_TAG, PRINTOPTION.ReportView, 1, 0, "PAYMENT VOUCHER", 1, 7)
                    ReportLayoutsTests.AssertRow(ag, "SIGMA TRADERS", "PAYMENT VOUCHER", "VOUCHER NO. 7", "DATE 10/08/2026", "SUPPLIER GAMMA SILKS", "CUSTOMER ALPHA FABRICS")
                    ReportLayoutsTests.AssertRow(ag, "11/07/2026", "AG-1", "BILL", "30", "1180.00", "10/08/2026", "000456", "CHEQUE", "1180.00")
                    ReportLayoutsTests.AssertRow(ag, "TOTAL", "", "", "", "1180.00", "", "", "", "1180.00", "AMOUNT 1180.00")
+                   ag = Preview(PRINTMODEL.AGPAY_VIEW, PRINTOPTION.ReportView, 1, 0, "PAYMENT VOUCHER", 1, 7)
+                   ReportLayoutsTests.AssertRow(ag, "SIGMA TRADERS", "PAYMENT VOUCHER", "VOUCHER NO. 7")
+                   ReportLayoutsTests.AssertRow(ag, "AG-1", "SELECT BILL", "", "1180.00", "0.00")
+                   ReportLayoutsTests.AssertRow(ag, "000456", "CHEQUE", "", "0.00", "1180.00", "TOTAL", "", "", "", "1180.00", "1180.00")
                End Sub)
     End Sub
 
