@@ -222,4 +222,24 @@ Public Class VoucherLayoutsTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Reports > Payment with Invoice Details (090 xtraPaymentDetail), receipts, Preview: the cash
+    ''' receipt of 1500 from ALPHA FABRICS, which settles no bill, is on the page with its amount.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentWithInvoiceDetails_ListsTheCashReceiptOnAccount()
+        ReportLayoutsTests.InYear(
+            Sub(parent)
+                IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "PAYBILLDETAIL"))
+                Dim w As New GARRETRA.Printing.xtraPaymentDetail(_Name)
+                w.xShow(parent, 1, 1, -7, "", "")
+                ReportLayoutsTests.Btn(w, "BTN_PREVIEW").PerformClick()
+                Dim rep As XtraReport = CType(ReportYearDb.Member(ReportYearDb.Member(w, "SASPREVIEW"), "_XtraReport"), XtraReport)
+                w.Close()
+                Dim page As List(Of String) = ReportLayoutsTests.PageText(rep)
+                ReportLayoutsTests.AssertRow(page, "01/07/2026", "401", "CASH", "ALPHA FABRICS", "SURAT")
+                ReportLayoutsTests.AssertRow(page, "0.00", "1500.00", "0.00")
+            End Sub)
+    End Sub
+
 End Class

@@ -8536,8 +8536,8 @@ END$$
 DROP PROCEDURE IF EXISTS `RECPAY_BIL_DETAILS`$$
 CREATE PROCEDURE `RECPAY_BIL_DETAILS`(IN ST_WHERE TEXT, IN ST_HAVING TEXT, IN ST_TITLE VARCHAR(255), IN ST_PERIOD VARCHAR(255))
 BEGIN
-  -- The receipts and payments (recdtrn) with the bills each settles (its recdtrn_trans lines that
-  -- name a bill), one row per line: the bill, its amount and the part of it settled here.
+  -- The receipts and payments (recdtrn) with the bills each settles, one row per recdtrn_trans line:
+  -- the bill, its amount and the part of it settled here (a line on account names no bill).
   SET @pp_period = IFNULL(ST_PERIOD, ''), @pp_title = IFNULL(ST_TITLE, '');
   SET @pp_sql = CONCAT(
     'SELECT @pp_period AS REP_PERIOD, @pp_title AS REP_TITLE, recdtrn.TrnasID AS VHID, recdtrn.VoucherNo AS VHNO, recdtrn.TransDate AS VHDT, ',
@@ -8548,8 +8548,8 @@ BEGIN
     'CAST(ABS(recdtrn_trans.DrAmount - recdtrn_trans.CrAmount) AS DOUBLE) AS PAID_AMT, CAST(recdtrn_trans.TDSAmount AS DOUBLE) AS TDS_AMT, ',
     'IFNULL(broker.AcName, SPACE(1)) AS BROKER, recdtrn.Remarks AS REMARKS ',
     'FROM recdtrn ',
-    'INNER JOIN recdtrn_trans ON (recdtrn_trans.SlipID = recdtrn.TrnasID AND recdtrn_trans.BillID <> 0) ',
-    'LEFT JOIN billmaster BILL ON (BILL.TrnasID = recdtrn_trans.BillID) ',
+    'INNER JOIN recdtrn_trans ON (recdtrn_trans.SlipID = recdtrn.TrnasID) ',
+    'LEFT JOIN billmaster BILL ON (BILL.TrnasID = recdtrn_trans.BillID AND recdtrn_trans.BillID <> 0) ',
     'LEFT JOIN accountmaster book ON (book.TrnasID = recdtrn.mnuAcTransID) ',
     'LEFT JOIN accountmaster party ON (party.TrnasID = recdtrn.AcTransID) ',
     'LEFT JOIN accountmaster broker ON (broker.TrnasID = recdtrn_trans.bcd) ',
