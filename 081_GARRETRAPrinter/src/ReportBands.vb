@@ -86,16 +86,16 @@ Public Module ReportBands
     ''' report class that keeps named controls of its own there (the caption xInvType and barcode
     ''' xBarCode in its report header, the add/less subreport XrSubreport1 and the amount in words
     ''' xRupees in its report footer): on top the header's own controls, then the lines pHeader and
-    ''' the captions of the columns; a detail row per line with pFields (as in AddBands, "_*" for the
-    ''' columns starting with "_"); then the sums of pTotals, the footer's subreports, the lines
-    ''' pFooter and the footer's other controls, one below the other. Lines and fields that pData
-    ''' lacks are left out.
+    ''' the captions of the columns; a detail row per line with pFields (as in AddBands; "_*" or
+    ''' "TAKANO_##" stand for the columns whose names fit them); then the sums of pTotals, the
+    ''' footer's subreports, the lines pFooter and the footer's other controls, one below the other.
+    ''' Lines and fields that pData lacks are left out.
     ''' </summary>
     Public Sub AddVoucherBands(ByVal pReport As XtraReport, ByVal pData As DataTable, ByVal pHeader As String(), ByVal pFields As String(),
                                Optional ByVal pTotals As String() = Nothing, Optional ByVal pFooter As String() = Nothing)
         Dim has As Func(Of String, Boolean) = Function(l) If(l.StartsWith("'"), l.Trim("'"c).Trim.Length > 0, pData.Columns.Contains(l.Split("|"c)(0)))
-        Dim expand As Func(Of String, IEnumerable(Of String)) = Function(f) If(f.Split("|"c)(0).EndsWith("*"), pData.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).Where(
-            Function(c) c.StartsWith(f.Split("|"c)(0).TrimEnd("*"c))).Select(Function(c) c & f.Substring(f.Split("|"c)(0).Length)), {f})
+        Dim expand As Func(Of String, IEnumerable(Of String)) = Function(f) If(f.Split("|"c)(0).IndexOfAny({"*"c, "#"c}) >= 0, pData.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).Where(
+            Function(c) c Like f.Split("|"c)(0)).Select(Function(c) c & f.Substring(f.Split("|"c)(0).Length)), {f})
         Dim own As List(Of XRControl) = pReport.Bands.OfType(Of ReportHeaderBand).SelectMany(Function(b) b.Controls.Cast(Of XRControl)).ToList()
         Dim ownFooter As List(Of XRControl) = pReport.Bands.OfType(Of ReportFooterBand).SelectMany(Function(b) b.Controls.Cast(Of XRControl)).ToList()
         pReport.Bands.Clear()

@@ -201,7 +201,7 @@ Partial Public Class frmPreview
             objGetData.GetMillInwardData(DS, _ID, pCONN, voucherprint)
             ' The layout is loaded before DataSource is set, because a saved layout can carry its
             ' own data source that would otherwise replace DS.
-            If _LAYOUT.Trim.Length > 0 Then _millinward.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\MilInwrd\" & _LAYOUT)
+            If _LAYOUT.Trim.Length > 0 Then _millinward.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\MilInwrd\" & _LAYOUT) Else MillBands(_millinward, DS.Tables(0), "MILL INWARD CHALLAN")
             If _PrinterName.Trim.Length > 0 Then _millinward.PrinterName = _PrinterName
 
             _millinward.DataSource = DS
@@ -243,7 +243,7 @@ Partial Public Class frmPreview
             Cursor.Current = Cursors.WaitCursor
             _salechalantaka = New salechalantaka
             objGetData.GetSaleChallanTakawise(DS, _ID, pCONN)
-            If _LAYOUT.Trim.Length > 0 Then _salechalantaka.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\SalechlnTaka\" & _LAYOUT)
+            If _LAYOUT.Trim.Length > 0 Then _salechalantaka.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\SalechlnTaka\" & _LAYOUT) Else GARRETRA.Printer.ReportBands.AddVoucherBands(_salechalantaka, DS.Tables(0), {"CO_NAME", "CO_ADD1", "'CHALLAN", "BIL_NO|CHALLAN NO. {0}", "BIL_DATE|DATE {0:dd/MM/yyyy}", "PARTY_NAME|M/S. {0}", "PARTY_CITY"}, {"SRNO", "DESC1", "LOTNO", "TAKA_NO", "PCS|0.00", "QTY|0.00", "RATE|0.00"}, {"PCS", "QTY"})
             If _PrinterName.Trim.Length > 0 Then _salechalantaka.PrinterName = _PrinterName
 
             _salechalantaka.DataSource = DS
@@ -284,6 +284,7 @@ Partial Public Class frmPreview
             ' The pivot runs after the layout is loaded, and its column setting has to match the
             ' TAKANO_nn fields in the chosen layout.
             _millchalan.DataSource = SetMillChallanTaka(DS)
+            If _LAYOUT.Trim.Length = 0 Then MillBands(_millchalan, CType(_millchalan.DataSource, DataSet).Tables(0), "MILL OUTWARD CHALLAN")
             pCtrl.PrintingSystem = _millchalan.PrintingSystem
             _millchalan.CreateDocument(True)
             lResult = True
@@ -552,6 +553,18 @@ Partial Public Class frmPreview
         GARRETRA.Printer.ReportBands.AddVoucherBands(pReport, pData, {"CO_NAME", "CO_ADD1", "BOOK_NAME", "VH_NO|VOUCHER NO. {0}", "VH_DATE|DATE {0:dd/MM/yyyy}", "PARTY_NAME|M/S. {0}"},
                                                      {"BILL_NO", "BILL_DATE|dd/MM/yyyy", "BILL_AMT|0.00", "PREV_PAID|0.00", "PAID_AMT|0.00", "_*|0.00", "BILL_BALANCE|0.00"}, {"PAID_AMT", "_*"},
                                                      {"VH_AMOUNT|AMOUNT {0:0.00}", "'" & _comon.RupeesToWords(_NetAmount), "VH_REMARKS"})
+    End Sub
+
+    ''' <summary>
+    ''' The mill challans' layout when no layout file is chosen: the company, the caption, the
+    ''' challan's number, date, party and quality, a row per taka (or, with MILCHALAN_COLUMNS, a row
+    ''' of that many takas side by side) with the pieces and metres and their totals.
+    ''' </summary>
+    Private Sub MillBands(ByVal pReport As XtraReport, ByVal pData As DataTable, ByVal pCaption As String)
+        Dim takas As String() = If(Val(My.Settings.MILCHALAN_COLUMNS) = 0, {"OUT_DATE|dd/MM/yyyy", "OUT_CHALLAN", "QUALITY", "LOTNO", "TAKANO", "TAKA_NO|0", "DQTY|0.00", "OUT_PCS|0", "OUT_MTRS|0.00", "WEIGHT|0.00", "IN_CHALLAN", "IN_DATE", "INW_PCS|0.00", "INW_MTRS|0.00", "INW_SHRTQTY|0.00", "BALQTY|0.00"},
+                                   {"TAKANO_##", "TAKANO_##_PCS|0", "TAKANO_##_MTR|0.00"})
+        GARRETRA.Printer.ReportBands.AddVoucherBands(pReport, pData, {"CO_NAME", "CO_ADD1", "'" & pCaption, "OUT_CHALLAN|CHALLAN NO. {0}", "OUT_DATE|DATE {0:dd/MM/yyyy}", "IN_CHALLAN|CHALLAN NO. {0}", "PARTY_NAME|M/S. {0}", "QUALITY|QUALITY {0}"},
+                                                     takas, {"DQTY", "OUT_PCS", "OUT_MTRS", "WEIGHT", "INW_PCS", "INW_MTRS", "INW_SHRTQTY", "BALQTY", "TAKANO_##_PCS", "TAKANO_##_MTR"})
     End Sub
 
 End Class

@@ -13,7 +13,8 @@ Imports Xunit
 ''' sales return SR-1 of ALPHA (2 mtr COTTON at 100, less 10 discount), a purchase return PR-1 to
 ''' BETA MILLS (1 mtr SILK at 250), a job work outward JC-1 to BETA (5 pcs 50 mtr COTTON), a sale
 ''' challan CH-1 to ALPHA (3 pcs 30 mtr COTTON at 100) with its barcode CH1-0001, and an agency payment 7 of GAMMA SILKS for
-''' bill AG-1 (1180) by cheque 000456.
+''' bill AG-1 (1180) by cheque 000456; a mill outward MO-1 to BETA MILLS of two takas (101: 12 mtr, 102:
+''' 10 mtr of COTTON, lot L-9).
 ''' </summary>
 Public NotInheritable Class VoucherLayoutsDb
     Implements IDisposable
@@ -40,7 +41,11 @@ Public NotInheritable Class VoucherLayoutsDb
             "INSERT INTO recdtrn_ag (trnasid,voucherno,actransid,mnuactransid,companyid,transdate,amount) VALUES (7,'7',10,7,1,'2026-08-10',1180);" &
             "INSERT INTO recdtrn_trans_ag (trnasid,slipid,srno,billid,billorchqdate,billorcheqno,typeitem,dramount,cramount,broker) VALUES " &
             "(1,7,1,1,'2026-07-11','AG-1','SELECT BILL',1180,0,'1'),(2,7,2,0,'2026-08-10','000456','CHEQUE',0,1180,'1');" &
-            "INSERT INTO barcodes (trnasid,barcode,billtransid,bilno,itemid,desc1,srate,companyid) VALUES (1,'CH1-0001',9,'CH-1',1,'COTTON',120,1);")
+            "INSERT INTO barcodes (trnasid,barcode,billtransid,bilno,itemid,desc1,srate,companyid) VALUES (1,'CH1-0001',9,'CH-1',1,'COTTON',120,1);" &
+            "INSERT INTO billmaster (trnasid,coid,companyid,menutype,mnuactransid,billdate,voucherno,bill,actrnasid,lotno,upd) VALUES (10,1,1,3201,3,'2026-08-20',1,'MO-1',8,'L-9','0');" &
+            "INSERT INTO btrans (trnasid,billtransid,srno,itemcode,desc1,companyid,menu_type,party_id,pcs,qty,rate,amount) VALUES (10,10,1,1,'COTTON',1,3201,8,2,22,10,220);" &
+            "INSERT INTO takas (trnasid,billid,bsrno,itemcode,takarow,takano,lotno,pcs,qty,weight) VALUES " &
+            "(11,'10',1,'1','0000000000000010001',101,'L-9',1,12,6),(12,'10',1,'1','0000000000000010002',102,'L-9',1,10,5);")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -77,7 +82,7 @@ Public Class VoucherLayoutsTests
     ''' <summary>The page frmPreview shows for a print model, with its properties set as the pads set them.</summary>
     Private Function Preview(ByVal model As PRINTMODEL, ByVal opt As PRINTOPTION, ByVal id As Integer, ByVal netAmount As Double, ByVal caption As String,
                              Optional ByVal billId As Integer = 0, Optional ByVal vhId As Integer = 0) As List(Of String)
-        Using conn As New MySqlConnection(ServerText & "database=" & _Name), parent As New Form() With {.IsMdiContainer = True}
+        Using conn As New MySqlConnection(ServerText & "database=" & _Name), parent As New Form() With {.IsMdiContainer = True}, boxes As System.Windows.Forms.Timer = Masters074Tests.CloseDialogsSoon()
             conn.Open()
             parent.Show()
             Dim p As New frmPreview("")
@@ -102,7 +107,7 @@ Public Class VoucherLayoutsTests
         Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
         Try
-            For Each d As String In {"Invoices", "SRetrun", "PRetrun", "Salechln", "JobChalan", "Receipts", "Payment", "AGPAYVH", "Barcodes"}
+            For Each d As String In {"Invoices", "SRetrun", "PRetrun", "Salechln", "JobChalan", "Receipts", "Payment", "AGPAYVH", "Barcodes", "MilChlan"}
                 IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", d))
             Next
             check()
@@ -178,7 +183,8 @@ Public Class VoucherLayoutsTests
 
     ''' <summary>
     ''' The challans: the job work outward challan as the handwork outward pad (067) calls it, with
-    ''' the caption it sets, and a sale challan; the barcode labels the sale challan pad (047) prints.
+    ''' the caption it sets, a sale challan, the mill outward challan as the mill outward window (040)
+    ''' prints it, and the barcode labels the sale challan pad (047) prints.
     ''' </summary>
     <Fact>
     Public Sub Challans_PreviewTheirCaptionLinesAndTotals()
@@ -191,6 +197,10 @@ Public Class VoucherLayoutsTests
                    ReportLayoutsTests.AssertRow(page, "CHALLAN", "SIGMA TRADERS")
                    ReportLayoutsTests.AssertRow(page, "BILL NO. CH-1", "DATE 28/07/2026", "M/S. ALPHA FABRICS")
                    ReportLayoutsTests.AssertRow(page, "TOTAL", "", "", "3.00", "30.00", "", "3000.00", "NET AMOUNT 3000.00", "Rupees Three Thousand Only")
+                   page = Preview(PRINTMODEL.MILLCHALLAN, CType(-1, PRINTOPTION), 10, 0, Nothing)
+                   ReportLayoutsTests.AssertRow(page, "MILL OUTWARD CHALLAN", "CHALLAN NO. MO-1", "DATE 20/08/2026", "M/S. BETA MILLS", "QUALITY COTTON")
+                   ReportLayoutsTests.AssertRow(page, "20/08/2026", "MO-1", "COTTON", "L-9", "1", "101", "1", "12.00", "6.00")
+                   ReportLayoutsTests.AssertRow(page, "TOTAL", "", "", "", "", "", "2", "22.00", "11.00")
                    page = Preview(PRINTMODEL.BARCODE, PRINTOPTION.NONE, 9, 3000, Nothing, 9)
                    ReportLayoutsTests.AssertRow(page, "CH1-0001", "CH-1", "COTTON", "", "", "", "", "120.00")
                End Sub)
