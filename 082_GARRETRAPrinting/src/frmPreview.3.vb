@@ -471,8 +471,7 @@ Partial Public Class frmPreview
             If _LAYOUT.Trim.Length > 0 Then
                 _ag_payvher.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\AGPAYVH\" & _LAYOUT)
             Else
-                GARRETRA.Printer.ReportBands.AddVoucherBands(_ag_payvher, l_dataTable, {"CO_NAME", "'" & _InvoiceCaption, "VH_NO|VOUCHER NO. {0}", "VH_DATE|DATE {0:dd/MM/yyyy}", "SUPPLIER_NAME|SUPPLIER {0}", "CUSTOMER_NAME|CUSTOMER {0}"},
-                    {"DRBILDT", "DRBILL", "DRTYPE", "DRBDAYS", "DRAMT|0.00", "CRBILDT", "CRBILL", "CRTYPE", "CRAMT|0.00"}, {"DRAMT", "CRAMT"}, {"VH_AMOUNT|AMOUNT {0:0.00}", "VH_REMARKS"})
+                AgPayBands(_ag_payvher, l_dataTable)
             End If
             If _PrinterName.Trim.Length > 0 Then
                 _ag_payvher.PrinterName = _PrinterName

@@ -50,6 +50,8 @@ Partial Public Class frmPreview
                     ' returns Nothing.
                     If _LAYOUT.Trim.Length > 0 Then
                         _PReturn.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\PRetrun\" & _LAYOUT)
+                    Else
+                        BillBands(_PReturn, ds.Tables(0), "PURCHASE RETURN")
                     End If
 
                     ' A blank printer name leaves the report on the default printer.
@@ -78,6 +80,8 @@ Partial Public Class frmPreview
                     mygData.GetSalesRetrun(ds, _ID, _comon.RupeesToWords(_NetAmount), mysqlConn)
                     If _LAYOUT.Trim.Length > 0 Then
                         _SReturn.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\SRetrun\" & _LAYOUT)
+                    Else
+                        BillBands(_SReturn, ds.Tables(0), "SALES RETURN")
                     End If
 
                     If _PrinterName.Trim.Length > 0 Then
@@ -103,6 +107,8 @@ Partial Public Class frmPreview
 
                     If _LAYOUT.Trim.Length > 0 Then
                         _SaleChaln.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Salechln\" & _LAYOUT)
+                    Else
+                        BillBands(_SaleChaln, ds.Tables(0), "")
                     End If
 
                     If _barCode.Trim.Length = 0 Then
@@ -143,6 +149,7 @@ Partial Public Class frmPreview
                     ' The report binds to the table returned by SetMillChallanTaka, not to the raw
                     ' dataset.
                     _millchalan.DataSource = Me.SetMillChallanTaka(ds)
+                    If _LAYOUT.Trim.Length = 0 Then MillBands(_millchalan, CType(_millchalan.DataSource, DataSet).Tables(0), "MILL OUTWARD CHALLAN")
 
                     pCtrl.PrintingSystem = _millchalan.PrintingSystem
                     _millchalan.CreateDocument(True)
@@ -155,6 +162,8 @@ Partial Public Class frmPreview
 
                     If _LAYOUT.Trim.Length > 0 Then
                         _JobChallan.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\JobChalan\" & _LAYOUT)
+                    Else
+                        BillBands(_JobChallan, ds.Tables(0), "")
                     End If
 
                     If _NetAmount = 0 Then
@@ -183,6 +192,8 @@ Partial Public Class frmPreview
 
                     If _LAYOUT.Trim.Length > 0 Then
                         _Invoice.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Invoices\" & _LAYOUT)
+                    Else
+                        BillBands(_Invoice, ds.Tables(0), _InvoiceCaption)
                     End If
                     _Invoice.DataSource = ds
                     _SubReport.DataSource = ds
@@ -225,6 +236,8 @@ Partial Public Class frmPreview
                     ds.Tables.Add(dtagPayVher)
                     If _LAYOUT.Trim.Length > 0 Then
                         _ag_payvher.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\AGPAYVH\" & _LAYOUT)
+                    Else
+                        AgPayBands(_ag_payvher, dtagPayVher)
                     End If
 
                     _ag_payvher.DataSource = ds

@@ -567,4 +567,14 @@ Partial Public Class frmPreview
                                                      takas, {"DQTY", "OUT_PCS", "OUT_MTRS", "WEIGHT", "INW_PCS", "INW_MTRS", "INW_SHRTQTY", "BALQTY", "TAKANO_##_PCS", "TAKANO_##_MTR"})
     End Sub
 
+    ''' <summary>
+    ''' The agency payment voucher's layout when no layout file is chosen: the company, the caption,
+    ''' the voucher's number and date, the supplier and customer, its debit lines (bills) and credit
+    ''' lines (cheques, add/less) side by side with their totals, and the voucher's amount.
+    ''' </summary>
+    Private Sub AgPayBands(ByVal pReport As XtraReport, ByVal pData As DataTable)
+        GARRETRA.Printer.ReportBands.AddVoucherBands(pReport, pData, {"CO_NAME", "'" & _InvoiceCaption, "VH_NO|VOUCHER NO. {0}", "VH_DATE|DATE {0:dd/MM/yyyy}", "SUPPLIER_NAME|SUPPLIER {0}", "CUSTOMER_NAME|CUSTOMER {0}"},
+                                                     {"DRBILDT", "DRBILL", "DRTYPE", "DRBDAYS", "DRAMT|0.00", "CRBILDT", "CRBILL", "CRTYPE", "CRAMT|0.00"}, {"DRAMT", "CRAMT"}, {"VH_AMOUNT|AMOUNT {0:0.00}", "VH_REMARKS"})
+    End Sub
+
 End Class

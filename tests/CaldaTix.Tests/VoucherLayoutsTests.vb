@@ -252,4 +252,29 @@ Public Class VoucherLayoutsTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The document the messaging windows (077) send for sales bill 1 (frmPreview
+    ''' GenerateExportableReportDocument) holds the same page: its lines, tax lines and net amount.
+    ''' </summary>
+    <Fact>
+    Public Sub SalesBill_DocumentForMessaging_HoldsItsLinesAndTaxLines()
+        InYear(Sub()
+                   Using conn As New MySqlConnection(ServerText & "database=" & _Name), boxes As System.Windows.Forms.Timer = Masters074Tests.CloseDialogsSoon()
+                       conn.Open()
+                       Dim p As New frmPreview("")
+                       p.TransactionID = 1
+                       p.NetAmount = 2100
+                       p.InvoiceCaption = "TAX INVOICE"
+                       p.ReportLayout = ""
+                       p.PrinterName = ""
+                       Dim rep As XtraReport = p.GenerateExportableReportDocument(PRINTMODEL.INVOICE, conn)
+                       Dim page As List(Of String) = ReportLayoutsTests.PageText(rep)
+                       p.Dispose()
+                       ReportLayoutsTests.AssertRow(page, "TAX INVOICE", "BILL NO. 1", "DATE 02/05/2026", "M/S. ALPHA FABRICS")
+                       ReportLayoutsTests.AssertRow(page, "TOTAL", "", "", "2.00", "20.00", "", "2000.00", "CGST", "2.50", "2000.00", "50.00", "SGST")
+                       ReportLayoutsTests.AssertRow(page, "NET AMOUNT 2100.00", "Rupees Two Thousand One Hundred Only")
+                   End Using
+               End Sub)
+    End Sub
+
 End Class
