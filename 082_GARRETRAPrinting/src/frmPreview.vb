@@ -153,7 +153,7 @@ Partial Public Class frmPreview
             ' Any model without a branch here, including the ones with no call, leaves the
             ' property at its default of False.
             Select Case pPRINTTYPE
-                Case Enumerations.PRINTMODEL.SALE_INVOICE : [Print] = PrintInvoice(Parant, pCONN)
+                Case Enumerations.PRINTMODEL.SALE_INVOICE, Enumerations.PRINTMODEL.PURCHASEINVOICE : [Print] = PrintInvoice(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.PATIENT_CARD : [Print] = PrintPatientCard(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.Diagnosis : [Print] = PrintDiagnosis(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.JOBWORKCHLN_INWD : [Print] = PrintJobChallan(Parant, ItemTable, pCONN)
@@ -172,13 +172,13 @@ Partial Public Class frmPreview
                 Case Enumerations.PRINTMODEL.Sales_Challan_Taka : [Print] = PrintSaleChallanTaka(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.Miil_Outward_Challan : [Print] = PrintMillOutwardChallan(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.RETAILER_BARCODE : [Print] = PrintRetailerBarCode(Parant, pCONN, pBillID)
-                Case Enumerations.PRINTMODEL.AgainstPaymentVher : [Print] = PrintAGPayVher(Parant, pCONN, pBillID, pVhTrnsID)
+                Case Enumerations.PRINTMODEL.AgainstPaymentVher, Enumerations.PRINTMODEL.PAY_TAG : [Print] = PrintAGPayVher(Parant, pCONN, pBillID, pVhTrnsID)
                 Case Enumerations.PRINTMODEL.CashPaymentWithPart : [Print] = PrintPaymentWithPart(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.CashReceiptWithPart : [Print] = PrintReceiptWithPart(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.PURCHASE_ORDER : 'Not implemeted
                 Case Enumerations.PRINTMODEL.SALES_ORDER : 'Not implemeted
                 Case Enumerations.PRINTMODEL.PROFORMA_INVOICE : 'Not implemeted
-                Case Enumerations.PRINTMODEL.AgainstPaymentVher_SINGLESIDE : [Print] = PrintAGPayVherSingleSide(Parant, pCONN, pBillID, pVhTrnsID)
+                Case Enumerations.PRINTMODEL.AgainstPaymentVher_SINGLESIDE, Enumerations.PRINTMODEL.AGPAY_VIEW : [Print] = PrintAGPayVherSingleSide(Parant, pCONN, pBillID, pVhTrnsID)
                 Case Enumerations.PRINTMODEL.PURCHASE_GREY_INVOICE : [Print] = PrintGreyPurchaseBill(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.CUTTING_VOUCHER : [Print] = PrintCuttingVoucher(Parant, pCONN)
                 Case Enumerations.PRINTMODEL.MULTIJOURNAL : [Print] = PrintMultiJournalVoucher(Parant, pCONN)
@@ -201,7 +201,7 @@ Partial Public Class frmPreview
             objGetData.GetMillInwardData(DS, _ID, pCONN, voucherprint)
             ' The layout is loaded before DataSource is set, because a saved layout can carry its
             ' own data source that would otherwise replace DS.
-            If _LAYOUT.Trim.Length > 0 Then _millinward.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\MilInwrd\" & _LAYOUT)
+            If _LAYOUT.Trim.Length > 0 Then _millinward.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\MilInwrd\" & _LAYOUT) Else MillBands(_millinward, DS.Tables(0), "MILL INWARD CHALLAN")
             If _PrinterName.Trim.Length > 0 Then _millinward.PrinterName = _PrinterName
 
             _millinward.DataSource = DS
@@ -243,7 +243,7 @@ Partial Public Class frmPreview
             Cursor.Current = Cursors.WaitCursor
             _salechalantaka = New salechalantaka
             objGetData.GetSaleChallanTakawise(DS, _ID, pCONN)
-            If _LAYOUT.Trim.Length > 0 Then _salechalantaka.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\SalechlnTaka\" & _LAYOUT)
+            If _LAYOUT.Trim.Length > 0 Then _salechalantaka.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\SalechlnTaka\" & _LAYOUT) Else GARRETRA.Printer.ReportBands.AddVoucherBands(_salechalantaka, DS.Tables(0), {"CO_NAME", "CO_ADD1", "'CHALLAN", "BIL_NO|CHALLAN NO. {0}", "BIL_DATE|DATE {0:dd/MM/yyyy}", "PARTY_NAME|M/S. {0}", "PARTY_CITY"}, {"SRNO", "DESC1", "LOTNO", "TAKA_NO", "PCS|0.00", "QTY|0.00", "RATE|0.00"}, {"PCS", "QTY"})
             If _PrinterName.Trim.Length > 0 Then _salechalantaka.PrinterName = _PrinterName
 
             _salechalantaka.DataSource = DS
@@ -284,6 +284,7 @@ Partial Public Class frmPreview
             ' The pivot runs after the layout is loaded, and its column setting has to match the
             ' TAKANO_nn fields in the chosen layout.
             _millchalan.DataSource = SetMillChallanTaka(DS)
+            If _LAYOUT.Trim.Length = 0 Then MillBands(_millchalan, CType(_millchalan.DataSource, DataSet).Tables(0), "MILL OUTWARD CHALLAN")
             pCtrl.PrintingSystem = _millchalan.PrintingSystem
             _millchalan.CreateDocument(True)
             lResult = True
@@ -427,7 +428,7 @@ Partial Public Class frmPreview
             _SubReport = New subAddLess
 
             objGetData.GetInvoiceData(DS, _ID, lRupeesWord, _CHALLAN_NOS, pCONN)
-            If _LAYOUT.Trim.Length > 0 Then _Invoice.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Invoices\" & _LAYOUT)
+            If _LAYOUT.Trim.Length > 0 Then _Invoice.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Invoices\" & _LAYOUT) Else BillBands(_Invoice, DS.Tables(0), _InvoiceCaption)
             If _PrinterName.Trim.Length > 0 Then _Invoice.PrinterName = _PrinterName
             ' In a single-line If, both statements after Then are conditional, so the connection
             ' is kept only when the bill has rows.
@@ -530,5 +531,50 @@ Partial Public Class frmPreview
         End Try
         Return lResult
     End Function
+
+    ''' <summary>
+    ''' The bills' layout when no layout file is chosen (GARRETRA.Printer.ReportBands): the company,
+    ''' the caption, the bill's number, date and party, a row per item line with the totals, the
+    ''' add/less lines of the report's subreport, the net amount and the amount in words (the data's
+    ''' own line where the report has no xRupees of its own).
+    ''' </summary>
+    Private Sub BillBands(ByVal pReport As XtraReport, ByVal pData As DataTable, ByVal pCaption As String)
+        Dim words As String = If(pReport.Bands.Any(Function(b) b.Controls("xRupees") IsNot Nothing), "'", "BIL_AMTWORDS")
+        GARRETRA.Printer.ReportBands.AddVoucherBands(pReport, pData, {"CO_NAME", "CO_ADD1", "CO_ADD2", "'" & pCaption, "BIL_NO|BILL NO. {0}", "BIL_DATE|DATE {0:dd/MM/yyyy}", "PARTY_NAME|M/S. {0}", "PARTY_CITY"},
+                                                     {"SRNO", "DESC1", "HSNCODE", "PCS|0.00", "QTY|0.00", "RATE|0.00", "AMOUNT|0.00"}, {"PCS", "QTY", "AMOUNT"}, {"BIL_NETAMT|NET AMOUNT {0:0.00}", words})
+    End Sub
+
+    ''' <summary>
+    ''' The payment and receipt vouchers' layout when no layout file is chosen: the company, the book,
+    ''' the voucher's number, date and party, a row per bill it settles with its add/less columns
+    ''' ("_" and the add/less name), the total paid, the voucher's amount and the amount in words.
+    ''' </summary>
+    Private Sub VoucherBands(ByVal pReport As XtraReport, ByVal pData As DataTable)
+        GARRETRA.Printer.ReportBands.AddVoucherBands(pReport, pData, {"CO_NAME", "CO_ADD1", "BOOK_NAME", "VH_NO|VOUCHER NO. {0}", "VH_DATE|DATE {0:dd/MM/yyyy}", "PARTY_NAME|M/S. {0}"},
+                                                     {"BILL_NO", "BILL_DATE|dd/MM/yyyy", "BILL_AMT|0.00", "PREV_PAID|0.00", "PAID_AMT|0.00", "_*|0.00", "BILL_BALANCE|0.00"}, {"PAID_AMT", "_*"},
+                                                     {"VH_AMOUNT|AMOUNT {0:0.00}", "'" & _comon.RupeesToWords(_NetAmount), "VH_REMARKS"})
+    End Sub
+
+    ''' <summary>
+    ''' The mill challans' layout when no layout file is chosen: the company, the caption, the
+    ''' challan's number, date, party and quality, a row per taka (or, with MILCHALAN_COLUMNS, a row
+    ''' of that many takas side by side) with the pieces and metres and their totals.
+    ''' </summary>
+    Private Sub MillBands(ByVal pReport As XtraReport, ByVal pData As DataTable, ByVal pCaption As String)
+        Dim takas As String() = If(Val(My.Settings.MILCHALAN_COLUMNS) = 0, {"OUT_DATE|dd/MM/yyyy", "OUT_CHALLAN", "QUALITY", "LOTNO", "TAKANO", "TAKA_NO|0", "DQTY|0.00", "OUT_PCS|0", "OUT_MTRS|0.00", "WEIGHT|0.00", "IN_CHALLAN", "IN_DATE", "INW_PCS|0.00", "INW_MTRS|0.00", "INW_SHRTQTY|0.00", "BALQTY|0.00"},
+                                   {"TAKANO_##", "TAKANO_##_PCS|0", "TAKANO_##_MTR|0.00"})
+        GARRETRA.Printer.ReportBands.AddVoucherBands(pReport, pData, {"CO_NAME", "CO_ADD1", "'" & pCaption, "OUT_CHALLAN|CHALLAN NO. {0}", "OUT_DATE|DATE {0:dd/MM/yyyy}", "IN_CHALLAN|CHALLAN NO. {0}", "PARTY_NAME|M/S. {0}", "QUALITY|QUALITY {0}"},
+                                                     takas, {"DQTY", "OUT_PCS", "OUT_MTRS", "WEIGHT", "INW_PCS", "INW_MTRS", "INW_SHRTQTY", "BALQTY", "TAKANO_##_PCS", "TAKANO_##_MTR"})
+    End Sub
+
+    ''' <summary>
+    ''' The agency payment voucher's layout when no layout file is chosen: the company, the caption,
+    ''' the voucher's number and date, the supplier and customer, its debit lines (bills) and credit
+    ''' lines (cheques, add/less) side by side with their totals, and the voucher's amount.
+    ''' </summary>
+    Private Sub AgPayBands(ByVal pReport As XtraReport, ByVal pData As DataTable)
+        GARRETRA.Printer.ReportBands.AddVoucherBands(pReport, pData, {"CO_NAME", "'" & _InvoiceCaption, "VH_NO|VOUCHER NO. {0}", "VH_DATE|DATE {0:dd/MM/yyyy}", "SUPPLIER_NAME|SUPPLIER {0}", "CUSTOMER_NAME|CUSTOMER {0}"},
+                                                     {"DRBILDT", "DRBILL", "DRTYPE", "DRBDAYS", "DRAMT|0.00", "CRBILDT", "CRBILL", "CRTYPE", "CRAMT|0.00"}, {"DRAMT", "CRAMT"}, {"VH_AMOUNT|AMOUNT {0:0.00}", "VH_REMARKS"})
+    End Sub
 
 End Class
