@@ -328,7 +328,7 @@ Public Class TransactionsTests
                       Assert.Equal(3600.0, CDbl(Rows("SELECT netamount FROM billmaster WHERE menutype=102").Rows(0)(0)))
                       Assert.Equal(2, CInt(Rows("SELECT COUNT(*) FROM btrans WHERE billtransid=" & billId).Rows(0)(0)))
                       Assert.Equal(-3600.0, LedgerBalance(main, 21))
-                      Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
+                      Assert.False(shown.Any(Function(b) b.Contains("[") AndAlso Not b.Contains("No printers are installed.")), String.Join(" | ", shown))
                   End Sub)
     End Sub
 
