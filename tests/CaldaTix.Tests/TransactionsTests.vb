@@ -467,7 +467,7 @@ Public Class TransactionsTests
     ''' The print dialog a saved sales bill opens, cancelled with its Cancel button (the form's
     ''' CancelButton): the dialog's own Click handler runs before the dialog closes, as in WinForms.
     ''' </summary>
-    <Fact(Skip:="The DevExpress stand-in's SimpleButton sets the form's DialogResult before it raises Click, which closes a modal form at once under Mono (stubs/DevExpress/XtraEditors/Controls2.vb OnClick); unskip with that fixed")>
+    <Fact>
     Public Sub PrintDialogCancelledReportsNoFault()
         InCompany(Sub(main, shown)
                       Using dlg As New GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.INVOICE, ""),

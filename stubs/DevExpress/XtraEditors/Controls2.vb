@@ -418,13 +418,14 @@ Namespace DevExpress.XtraEditors
         Public Sub PerformClick() Implements IButtonControl.PerformClick
             _button.PerformClick()
         End Sub
-        ''' <summary>Like a WinForms Button: the form takes DialogResult first, then Click is raised.</summary>
+        ''' <summary>As in WinForms, Click runs before a modal form closes with the button's DialogResult (Mono's
+        ''' Form closes as soon as DialogResult is set, so it is set after Click, unless the handler closed the form or set one).</summary>
         Protected Overrides Sub OnClick(e As EventArgs)
+            MyBase.OnClick(e)
             If _dialogResult <> DialogResult.None Then
                 Dim f = FindForm()
-                If f IsNot Nothing Then f.DialogResult = _dialogResult
+                If f IsNot Nothing AndAlso Not f.IsDisposed AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then f.DialogResult = _dialogResult
             End If
-            MyBase.OnClick(e)
         End Sub
         Public Shadows Function Focus() As Boolean
             Return _button.Focus()
