@@ -1673,6 +1673,13 @@ Borders:
             Dim ke = New KeyPressEditEventArgs(_editRow, _editCol, key)
             RaiseEvent KeyPressEdit(Me, ke)
             If ke.Handled OrElse Not _editing OrElse _editor IsNot ed Then Return
+            Dim tb = TryCast(ed, TextBox)
+            If tb IsNot Nothing Then
+                ' as a typed key: the caret is already after it when TextChanged runs, so keys that a
+                ' handler's DoEvents lets in come after it
+                tb.SelectAll() : tb.SelectedText = ke.KeyChar.ToString()
+                Return
+            End If
             ed.Text = ke.KeyChar.ToString()
             Dim tbb = TryCast(ed, TextBoxBase)
             If tbb IsNot Nothing Then tbb.SelectionStart = tbb.TextLength : tbb.SelectionLength = 0
