@@ -920,6 +920,9 @@ Namespace DevExpress.XtraGrid.Views.Base
             If Not IsShown Then Return
             Dim col = ColAt(e.ColumnIndex)
             If col IsNot Nothing AndAlso Not col.OptionsColumn.AllowFocus Then e.Cancel = True : Return
+            ' the editor opens on the focused cell: ShowingEditor sees its row and column focused
+            SetFocusedRow(e.RowIndex, False)
+            If col IsNot Nothing Then SetFocusedColumn(col, False)
             Dim ce As New CancelEventArgs()
             RaiseEvent ShowingEditor(Me, ce)
             e.Cancel = ce.Cancel
