@@ -58,6 +58,8 @@ Partial Public Class compmstform
         ' "=" binds tighter than "And", so this reads as Control And (KeyCode = S).
         If e.Control And e.KeyCode = Keys.S Then btn_Addnew.PerformClick()
         If e.Control And e.KeyCode = Keys.Delete Then btn_del.PerformClick()
+        ' Closed by the button (under Mono a modal form closes and is disposed at once): the key goes no further.
+        If IsDisposed Then e.Handled = True
     End Sub
 
     ''' <summary>
