@@ -84,6 +84,7 @@ Partial Public Class xtraReceiptDetail
                             .Row = iRow
                             .Col = _fcBills.types
                             .Item(iRow, _fcBills.types) = "BILL"
+                            .Item(iRow, _fcBills.typeid) = 0
                             .Item(iRow, _fcBills.currentpay) = "0.00"
                             .Item(iRow, _fcBills.chqbal) = "0.00"
                             .SetCellCheck(iRow, _fcBills.paid, CheckEnum.Unchecked)
@@ -98,6 +99,7 @@ Partial Public Class xtraReceiptDetail
                                     .Col = _fcBills.types
                                     ' The new row inherits the type shown in the row above it.
                                     .Item(iRow, _fcBills.types) = .GetDataDisplay(iRow - 1, _fcBills.types)
+                                    .Item(iRow, _fcBills.typeid) = .GetDataDisplay(iRow - 1, _fcBills.typeid)
                                     .Item(iRow, _fcBills.currentpay) = "0.00"
                                     .Item(iRow, _fcBills.chqbal) = "0.00"
                                     .SetCellCheck(iRow, _fcBills.paid, CheckEnum.Unchecked)

@@ -464,6 +464,34 @@ Public Class TransactionsTests
     End Sub
 
     ''' <summary>
+    ''' Receipts > CASH RECEIPT: RAM's bill B-1 typed straight into the first line's BILL/CHQ cell,
+    ''' its type left at the BILL the new line starts with: the bill is picked into the line.
+    ''' </summary>
+    <Fact>
+    Public Sub ReceiptBillTypedIntoANewLineIsPicked()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO billmaster (trnasid, voucherno, coid, menutype, actrnasid, mnuactransid, bill, billdate, netamount, actualnetamount, upd) VALUES (1,1,1,201,20,3,'B-1',CURDATE(),4400,4400,'0');")
+                      Using BillPicker()
+                          Dim f As Form = OpenEntry(Of GARRETRA.Transactions.xtraReceiptDetail)(main, main.Receipt_Trans, "CASH RECEIPT", shown)
+                          Dim partyBox As Control = CType(Member(f, "TXT_PARTY"), Control)
+                          partyBox.Text = "RAM TEXTILES" : partyBox.Tag = 20
+                          CType(Member(f, "TXT_CHQ_AMT"), Control).Text = "4400.00"
+                          Dim bills As C1FlexGrid = CType(Member(f, "FLX_BILLS"), C1FlexGrid)
+                          Dim fc As Object = Member(f, "_fcBills")
+                          If bills.Rows.Count < 2 Then Run(f, "InsertNewRow", bills, -1)
+                          Dim col As Integer = CInt(Member(fc, "bill"))
+                          bills.Select(1, col)
+                          bills(1, col) = "B-1"
+                          Run(bills, "OnAfterEdit", New RowColEventArgs(1, col))
+                          Application.DoEvents()
+                          Assert.False(shown.Any(Function(b) b.Contains("[SetSelectedVoucherToGrd]")), String.Join(" | ", shown))
+                          Assert.Equal(1.0, Val(bills.GetDataDisplay(1, CInt(Member(fc, "billid")))))
+                          Assert.Equal(4400.0, Val(bills.GetDataDisplay(1, CInt(Member(fc, "bilbal")))))
+                      End Using
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' The print dialog a saved sales bill opens, cancelled with its Cancel button (the form's
     ''' CancelButton): the dialog's own Click handler runs before the dialog closes, as in WinForms.
     ''' </summary>
