@@ -39,7 +39,7 @@ Partial Public Class saleordercatlog
                 ' Mid cuts the grid text to the stated widths (20, 10, 250) instead of raising an
                 ' error on longer input.
                 .Parameters.AddWithValue("pLRNumber", Mid(flx_Misc(0, 1), 1, 20))
-                .Parameters.AddWithValue("pLRDate", Format(flx_Misc(0, 3), "yyyy/MM/dd"))
+                .Parameters.AddWithValue("pLRDate", Format(Date.Parse(flx_Misc(0, 3)), "yyyy/MM/dd"))
                 .Parameters.AddWithValue("pCaseNo", Mid(flx_Misc(0, 5), 1, 20))
                 .Parameters.AddWithValue("pNoOfCases", Mid(flx_Misc(1, 5), 1, 10))
                 .Parameters.AddWithValue("pWeight", Mid(flx_Misc(1, 1), 1, 10))

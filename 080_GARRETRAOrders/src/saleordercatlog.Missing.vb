@@ -512,7 +512,7 @@ Partial Public Class saleordercatlog
                     ' Mid keeps the first 20 characters, so a 25-character LR number is stored
                     ' without its last 5. The other Mid calls below cap their fields the same way.
                     .Parameters.AddWithValue("pLRNumber", Mid(CStr(flx_Misc(0, 1)), 1, 20))
-                    .Parameters.AddWithValue("pLRDate", Format(flx_Misc(0, 3), "yyyy/MM/dd"))
+                    .Parameters.AddWithValue("pLRDate", Format(Date.Parse(flx_Misc(0, 3)), "yyyy/MM/dd"))
                     .Parameters.AddWithValue("pCaseNo", Mid(CStr(flx_Misc(0, 5)), 1, 20))
                     .Parameters.AddWithValue("pNoOfCases", Mid(CStr(flx_Misc(1, 5)), 1, 10))
                     .Parameters.AddWithValue("pWeight", Mid(CStr(flx_Misc(1, 1)), 1, 10))

@@ -492,6 +492,37 @@ Public Class TransactionsTests
     End Sub
 
     ''' <summary>
+    ''' A Transactions > Sale Order entry taken from the catalogue (catlgorder 1, made in Masters >
+    ''' Create Menus on the CHALLAN pad, whose lines the order's Insert_ctrans takes): RAM, COTTON 12
+    ''' and SILK 4, saved with its date's LR date and both lines.
+    ''' </summary>
+    <Fact>
+    Public Sub CatalogueSaleOrderSavesWithItsLines()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,parantmenu,trans_type,actrnasid,ref_account,templateid,shortentry,designwise,taka_wise,mtype,ewaygen,catlgorder,out_after_purch,chkacp,showasmenu,companyid,tultip,stktypes) VALUES " &
+                                   "(44,'CATALOG ORDER',200002,'T','Sale Order','',3,0,3,'0','0','0','0','0','1','0','0','1',0,'','0');")
+                      main.AddMenuMaster_Transaction_MenuDropDown()
+                      Dim f As Form = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
+                      Dim acc As Control = CType(Member(f, "txt_Account"), Control)
+                      acc.Text = "RAM TEXTILES" : acc.Tag = 20
+                      Run(f, "SetAccountMiscInfo", 20)
+                      Run(f, "txtmsk_Date_Validating", Member(f, "txtmsk_Date"), New System.ComponentModel.CancelEventArgs())
+                      Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
+                      TypeItem(f, grid, 1, "COTTON SHIRTING")
+                      Type(grid, 1, "QTY", "12")
+                      If grid.Rows.Count < 3 Then grid.Rows.Add()
+                      TypeItem(f, grid, 2, "SILK SAREE")
+                      Type(grid, 2, "QTY", "4")
+                      CType(Member(f, "btn_Save"), Button).PerformClick()
+                      Dim bill As DataTable = Rows("SELECT trnasid, lrdate FROM billmaster WHERE menutype=200002")
+                      Assert.True(bill.Rows.Count = 1, String.Join(" | ", shown))
+                      Assert.Equal(Date.Today, CDate(bill.Rows(0)("lrdate")).Date)
+                      Assert.Equal({12.0, 4.0}, Rows("SELECT qty FROM ctrans WHERE billtransid=" & bill.Rows(0)("trnasid").ToString & " ORDER BY itemcode").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))).ToArray())
+                      Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' The print dialog a saved sales bill opens, cancelled with its Cancel button (the form's
     ''' CancelButton): the dialog's own Click handler runs before the dialog closes, as in WinForms.
     ''' </summary>
