@@ -1,5 +1,6 @@
-' The form's own KeyDown, which no piece of it declared (the form has KeyPreview on and its buttons
-' name their keys): written as the sibling entry pad greypfrm (092) handles the same buttons.
+' The form's own KeyDown and the add/less grid's context menu, which no piece of it declared (the form
+' has KeyPreview on and its buttons name their keys): written as the sibling entry pad greypfrm (092)
+' handles the same buttons and menu.
 Partial Public Class salesfrm
 
     ''' <summary>The buttons' keys: F9 closes, Ctrl+PgDn and Ctrl+PgUp go to the previous and next bill,
@@ -18,6 +19,20 @@ Partial Public Class salesfrm
         ElseIf e.KeyCode = Keys.P And e.Control Then
             btn_Print.PerformClick()
         End If
+    End Sub
+
+    ' The add/less grid's context menu (Insert, Shift+Insert, Shift+Delete), as greypfrm handles it.
+    Private Sub mitm_InsertLast_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mitm_InsertLast.Click
+        InsertNewRowAtLast(flx_AddLess)
+    End Sub
+
+    Private Sub mitm_Inserthere_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mitm_Inserthere.Click
+        InsertNewRowAtHere(flx_AddLess, flx_AddLess.Row)
+    End Sub
+
+    Private Sub mitm_Removerow_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mitm_Removerow.Click
+        RemoveSelectedRows(flx_AddLess)
+        CalculateNETAmount(True)
     End Sub
 
 End Class

@@ -1610,6 +1610,7 @@ Borders:
                 If key.HasValue AndAlso Not editable Then
                     Dim k = items.FindIndex(Function(s) s.StartsWith(key.Value.ToString(), StringComparison.OrdinalIgnoreCase))
                     If k >= 0 Then _cb.SelectedIndex = k
+                    _cbTyped = key.Value.ToString() : _cbTypedAt = DateTime.Now
                 ElseIf key.HasValue Then
                     _cb.Text = ""
                 End If
@@ -1844,7 +1845,19 @@ Borders:
             RaiseEvent KeyPressEdit(Me, ke)
             If ke.Handled Then e.Handled = True : Return
             If ke.KeyChar <> e.KeyChar Then e.KeyChar = ke.KeyChar
+            If _editor Is _cb AndAlso _cb.DropDownStyle = ComboBoxStyle.DropDownList AndAlso Not Char.IsControl(e.KeyChar) Then
+                ' as the Windows list box of the editor: keys typed in quick succession pick the first item
+                ' that starts with them all
+                If (DateTime.Now - _cbTypedAt).TotalMilliseconds > 1000 Then _cbTyped = ""
+                _cbTyped &= e.KeyChar : _cbTypedAt = DateTime.Now
+                Dim typed = _cbTyped
+                Dim k = _cb.Items.Cast(Of Object)().ToList().FindIndex(Function(it) it.ToString().StartsWith(typed, StringComparison.OrdinalIgnoreCase))
+                If k >= 0 Then _cb.SelectedIndex = k
+                e.Handled = True
+            End If
         End Sub
+        Private _cbTyped As String = ""
+        Private _cbTypedAt As DateTime
 
         Private Sub Editor_TextChanged(sender As Object, e As EventArgs)
             If _editing AndAlso sender Is _editor Then RaiseEvent ChangeEdit(Me, EventArgs.Empty)
@@ -1871,6 +1884,17 @@ Borders:
                     Return KeyActionTab <> KeyActionEnum.None
             End Select
             Return MyBase.IsInputKey(keyData)
+        End Function
+
+        ''' <summary>As on .NET, the grid's own context menu takes its shortcut keys while the grid has the focus
+        ''' (Mono offers them to every context menu of the program first).</summary>
+        Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+            If ContextMenuStrip IsNot Nothing Then
+                For Each it In ContextMenuStrip.Items.OfType(Of ToolStripMenuItem)()
+                    If it.ShortcutKeys = keyData AndAlso keyData <> Keys.None AndAlso it.Enabled Then it.PerformClick() : Return True
+                Next
+            End If
+            Return MyBase.ProcessCmdKey(msg, keyData)
         End Function
 
         ''' <summary>Every typed character is the grid's (it starts the cell editor), never a button's mnemonic.</summary>
