@@ -738,7 +738,8 @@ Partial Public Class purchasefrm
         RefreshExistedBills()
     End Sub
 
-    ''' <summary>Ctrl+PageDown / Ctrl+PageUp step to the previous / next voucher, F5 refreshes.</summary>
+    ''' <summary>Ctrl+PageDown / Ctrl+PageUp step to the previous / next voucher, F5 refreshes; Ctrl+S
+    ''' saves, Ctrl+P prints and F9 closes, as the buttons name their keys.</summary>
     Private Sub purchasefrm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         If e.Control AndAlso e.KeyCode = Keys.Next Then
             MovePrevious()
@@ -746,6 +747,12 @@ Partial Public Class purchasefrm
             MoveNext()
         ElseIf e.KeyCode = Keys.F5 Then
             btn_Refresh.PerformClick()
+        ElseIf e.Control AndAlso e.KeyCode = Keys.S Then
+            btn_Save.PerformClick()
+        ElseIf e.Control AndAlso e.KeyCode = Keys.P Then
+            btn_Print.PerformClick()
+        ElseIf e.KeyCode = Keys.F9 Then
+            Me.Close()
         End If
     End Sub
 
