@@ -145,7 +145,7 @@ Namespace C1.Win.C1Input
                 Case FormatTypeEnum.Scientific : Return "E"
                 Case FormatTypeEnum.Integer : Return "0"
                 Case FormatTypeEnum.NumericPositive : Return "0.##########"
-                Case FormatTypeEnum.GeneralDate : Return "G"
+                Case FormatTypeEnum.GeneralDate : Return "g"
                 Case FormatTypeEnum.LongDate : Return dtf.LongDatePattern
                 Case FormatTypeEnum.DateMedium : Return "dd-MMM-yy"
                 Case FormatTypeEnum.ShortDate, FormatTypeEnum.RegionDate : Return dtf.ShortDatePattern
@@ -343,6 +343,8 @@ Namespace C1.Win.C1Input
             Dim fi = If(forEdit, _editFormat, _displayFormat)
             If v Is Nothing OrElse TypeOf v Is DBNull Then Return If(forEdit, "", fi.EffectiveNullText(_nullText))
             Dim pattern = fi.Pattern(_formatType, _customFormat)
+            ' GeneralDate (as the library shows it): the date and short time, the date alone when it has no time
+            If pattern = "g" AndAlso TypeOf v Is DateTime AndAlso CDate(v).TimeOfDay = TimeSpan.Zero Then pattern = "d"
             If pattern <> "" AndAlso TypeOf v Is IFormattable AndAlso Not TypeOf v Is String Then
                 Try
                     Return CType(v, IFormattable).ToString(pattern, CultureInfo.CurrentCulture)
