@@ -556,6 +556,15 @@ Namespace DevExpress.XtraEditors
 
         Protected Friend Overrides Sub OnPropertiesChanged()
             MyBase.OnPropertiesChanged()
+            BuildButtons()
+        End Sub
+
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            BuildButtons()
+        End Sub
+
+        Private Sub BuildButtons()
             Dim p = TryCast(MyBase.Properties, RepositoryItemButtonEdit)
             If p Is Nothing OrElse Inner Is Nothing OrElse _buttonControls Is Nothing Then Return
             If p.ButtonsVersion = _builtVersion Then Return
@@ -566,7 +575,9 @@ Namespace DevExpress.XtraEditors
                 c.Dispose()
             Next
             _buttonControls.Clear()
-            For Each eb In p.Buttons
+            Dim shown As IEnumerable(Of EditorButton) = p.Buttons
+            If p.Buttons.Count = 0 AndAlso DefaultButton() IsNot Nothing Then shown = {DefaultButton()}
+            For Each eb In shown
                 If Not eb.Visible OrElse ButtonIsBuiltIn(eb) Then Continue For
                 Dim b As New Button() With {
                     .Text = eb.DisplayText(), .Image = If(eb.Image, eb.ImageOptions.Image), .TabStop = False,
@@ -580,6 +591,11 @@ Namespace DevExpress.XtraEditors
             Inner.BringToFront()
             ResumeLayout()
         End Sub
+
+        ''' <summary>The button the editor shows when its properties list none (as the library's default button).</summary>
+        Protected Overridable Function DefaultButton() As EditorButton
+            Return Nothing
+        End Function
 
         ''' <summary>Acts on a pressed button: popup editors open their list; every button raises ButtonClick.</summary>
         Public Overridable Sub PerformButtonClick(button As EditorButton)
@@ -634,6 +650,12 @@ Namespace DevExpress.XtraEditors
 
         Protected Overrides Function CreateRepositoryItem() As RepositoryItem
             Return New RepositoryItemPopupBase()
+        End Function
+
+        Private ReadOnly _comboButton As New EditorButton(ButtonPredefines.Combo)
+        ''' <summary>A popup editor has its Combo button also when the designer lists no buttons.</summary>
+        Protected Overrides Function DefaultButton() As EditorButton
+            Return _comboButton
         End Function
 
         Public Shadows ReadOnly Property Properties As RepositoryItemPopupBase
