@@ -1,0 +1,186 @@
+Imports System.Globalization
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports C1.Win.C1FlexGrid
+Imports MySql.Data.MySqlClient
+Imports RaldaDor.Services
+Imports Xunit
+
+''' <summary>
+''' What a run of the program by keys and eyes showed: the sales and purchase pads as a user keys them
+''' in (the bills of SalesPurchaseBillsTests, whose masters and line typing they use): the bill date
+''' typed into the date box, add/less descriptions typed into the list cell, the Insert key that gives
+''' the add/less grid its next row, Ctrl+S on the purchase pad; the period boxes of Total Transactions;
+''' the drop-down button of a checked list whose designer lists no buttons.
+''' </summary>
+<Collection("ProcedureScratchDb")>
+Public Class GuiRunTests
+
+    Private Const YearDb As String = "garretra_defrows_20612062"
+
+    Private Shared Function Helper(ByVal name As String, ParamArray args As Object()) As Object
+        Return GetType(DefaultRowsTests).GetMethod(name, BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, args)
+    End Function
+
+    Private Shared Function Bills(ByVal name As String, ParamArray args As Object()) As Object
+        Return GetType(SalesPurchaseBillsTests).GetMethod(name, BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, args)
+    End Function
+
+    ''' <summary>Keys as the window receives them (WM_KEYDOWN, WM_CHAR, WM_KEYUP), as StandInKeysTests types.</summary>
+    Private Shared Sub KeyIn(ByVal box As Control, ByVal keys As String)
+        Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+        For Each ch As Char In keys
+            For Each msg As Integer In {&H100, &H102, &H101}
+                wndProc.Invoke(box, New Object() {Message.Create(box.Handle, msg, New IntPtr(AscW(ch)), IntPtr.Zero)})
+            Next
+        Next
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A key pressed in a focused control, as the message loop hands it on (shortcut keys first).</summary>
+    Private Shared Sub Press(ByVal c As Control, ByVal key As Keys)
+        Dim m As Message = Message.Create(c.Handle, &H100, New IntPtr(key), IntPtr.Zero)
+        If Not c.PreProcessMessage(m) Then GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, New Object() {m})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>An add/less description typed into the grid's list cell (its first key opens the editor), then Enter.</summary>
+    Private Shared Sub AddLessKeys(ByVal grid As C1FlexGrid, ByVal description As String)
+        KeyIn(grid, description.Substring(0, 1))
+        KeyIn(grid.Editor, description.Substring(1))
+        Press(grid.Editor, Keys.Enter)
+    End Sub
+
+    Private Shared Function Open(Of T As Form)(ByVal main As MDI_frm_Main, ByVal menu As ToolStripMenuItem, ByVal caption As String) As T
+        Dim before As List(Of T) = main.MdiChildren.OfType(Of T).ToList()
+        menu.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = caption).PerformClick()
+        Return main.MdiChildren.OfType(Of T).Single(Function(x) Not before.Contains(x))
+    End Function
+
+    Private Shared Function Grid(ByVal f As Form, ByVal name As String) As C1FlexGrid
+        Return CType(Member(f, name), C1FlexGrid)
+    End Function
+
+    ''' <summary>
+    ''' Transactions > Sales > Sales: 02/05/2061 typed into the date box, the two lines, CGST typed into
+    ''' the add/less grid's first row, Insert for its next row, SGST typed there; Save: the bill is dated
+    ''' 2 May with net 2100 and both GST lines.
+    ''' </summary>
+    <Fact>
+    Public Sub Sale_TypedDateAndInsertForTheSecondGstRow_SavesBoth()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Bills("Masters")
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim f As sales.salesfrm = Open(Of sales.salesfrm)(main, main.Sales_Trns, "&Sales")
+                Dim dt As MaskedTextBox = CType(Member(f, "txtmsk_Date"), MaskedTextBox)
+                dt.Focus()
+                dt.SelectionStart = 0
+                KeyIn(dt, "02052061")
+                Assert.Equal("02/05/2061", dt.Text)
+                CType(Member(f, "txt_Account"), Control).Text = "A"
+                Dim entry As C1FlexGrid = Grid(f, "flx_Entry")
+                Bills("ItemLine", f, entry, 1, "COTTON SAREE", "10", "100")
+                Bills("ItemLine", f, entry, 2, "SILK DUPATTA", "4", "250")
+                Dim al As C1FlexGrid = Grid(f, "flx_AddLess")
+                al.Focus()
+                al.Select(1, al.Cols("Description").Index)
+                AddLessKeys(al, "CGST 2.5%")
+                Press(al, Keys.Insert)
+                Assert.Equal(3, al.Rows.Count)
+                AddLessKeys(al, "SGST 2.5%")
+                Assert.Equal(2100.0, CDbl(Member(f, "NET_AMOUNT")))
+                CType(Member(f, "btn_Save"), Button).PerformClick()
+                Dim bill As DataRow = Rows(YearDb, "SELECT trnasid, billdate, netamount FROM billmaster WHERE menutype=201").Rows(0)
+                Assert.Equal("2061-05-02 2100.000", CDate(bill("billdate")).ToString("yyyy-MM-dd") & " " & Convert.ToString(bill("netamount"), CultureInfo.InvariantCulture))
+                Assert.Equal({"CGST 2.5%", "SGST 2.5%"}, Rows(YearDb, "SELECT description FROM bill_add_less_trans WHERE billtransid=" & bill("trnasid").ToString & " ORDER BY srno").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Transactions > Purchases > Purchase: the purchase BM-101 with IGST 5 %, saved by Ctrl+S as its
+    ''' Save [Ctrl+S] button names: the bill is stored with 6300.
+    ''' </summary>
+    <Fact>
+    Public Sub Purchase_CtrlS_SavesTheBill()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Bills("Masters")
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                Bills("BillHeader", p, "B", "BETA MILLS", "BM-101")
+                Dim entry As C1FlexGrid = Grid(p, "flx_Entry")
+                Bills("ItemLine", p, entry, 1, "COTTON SAREE", "50", "80")
+                Bills("ItemLine", p, entry, 2, "SILK DUPATTA", "10", "200")
+                Bills("AddLessLine", Grid(p, "flx_AddLess"), 1, "IGST 5%")
+                Run(p, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.S))
+                Assert.Equal("BM-101 6300.000", String.Join(" ", Rows(YearDb, "SELECT bill, netamount FROM billmaster WHERE menutype=101").Rows(0).ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture))))
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Reports > Total Transactions (083): its period boxes (C1 date boxes in the general date format)
+    ''' show the company's year as dates, without a time.
+    ''' </summary>
+    <Fact>
+    Public Sub TotalTransactions_PeriodBoxes_ShowTheYearsDates()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Helper("LoadByTableBat")
+        Try
+            Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+            Using f As New GARRETRA.Printing.xtraAGTotalTrans(YearDb)
+                f.xShow(main, 1, 2, 0, IO.Path.GetTempPath(), "")
+                Application.DoEvents()
+                Assert.Equal({"01/04/2061", "31/03/2062"}, {CType(Member(f, "TXT_DT_FROM"), Control).Text, CType(Member(f, "TXT_DT_TO"), Control).Text})
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Final Reports > Trial Balance: the company list (a checked list whose designer lists no buttons)
+    ''' has its drop-down button, and clicking it opens the list.
+    ''' </summary>
+    <Fact>
+    Public Sub TrialBalance_CompanyList_OpensByItsDropDownButton()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Helper("LoadByTableBat")
+        Try
+            Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+            Dim f As New GARRETRA.Printing.xtraTrialBal(YearDb)
+            f.xShow(main, 1, 2)
+            Application.DoEvents()
+            Dim list As DevExpress.XtraEditors.CheckedComboBoxEdit = CType(Member(f, "cmbCompany"), DevExpress.XtraEditors.CheckedComboBoxEdit)
+            list.Controls.OfType(Of Button).Single(Function(b) b.Text = "▼").PerformClick()
+            Assert.True(list.IsPopupOpen)
+            list.ClosePopup()
+            f.Close()
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+End Class
