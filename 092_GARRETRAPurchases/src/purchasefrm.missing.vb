@@ -238,6 +238,8 @@ Partial Public Class purchasefrm
             btn_Save.Text = "&Save [Ctrl+S]"
             btn_Print.Enabled = False
             btn_copybill.Visible = False
+            ' the previous bill's add/less lines go; one blank row stays (as the sales pad leaves it)
+            flx_AddLess.Rows.Count = 1
             flx_AddLess.Rows.Count = 2
             SetGrdSrNos(flx_AddLess)
             flx_Entry.Rows.Count = 1

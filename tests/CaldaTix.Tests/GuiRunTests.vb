@@ -108,7 +108,8 @@ Public Class GuiRunTests
 
     ''' <summary>
     ''' Transactions > Purchases > Purchase: the purchase BM-101 with IGST 5 %, saved by Ctrl+S as its
-    ''' Save [Ctrl+S] button names: the bill is stored with 6300.
+    ''' Save [Ctrl+S] button names: the bill is stored with 6300, and the new bill's add/less grid
+    ''' starts blank.
     ''' </summary>
     <Fact>
     Public Sub Purchase_CtrlS_SavesTheBill()
@@ -130,6 +131,7 @@ Public Class GuiRunTests
                 Bills("AddLessLine", Grid(p, "flx_AddLess"), 1, "IGST 5%")
                 Run(p, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.S))
                 Assert.Equal("BM-101 6300.000", String.Join(" ", Rows(YearDb, "SELECT bill, netamount FROM billmaster WHERE menutype=101").Rows(0).ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture))))
+                Assert.Equal("", Grid(p, "flx_AddLess").GetDataDisplay(1, "Description"))
             End Using
         Finally
             Helper("CloseCompany", oldFetch, oldConn, oldCulture)
