@@ -585,6 +585,11 @@ Namespace DevExpress.XtraEditors
                     .Dock = If(eb.IsLeft, DockStyle.Left, DockStyle.Right), .FlatStyle = FlatStyle.Flat, .Tag = eb}
                 b.FlatAppearance.BorderSize = 1
                 AddHandler b.Click, Sub(s, e) PerformButtonClick(DirectCast(DirectCast(s, Button).Tag, EditorButton))
+                ' Mono's Button draws no caption taller than its room (4 px each side): the glyph is drawn here then
+                AddHandler b.Paint, Sub(s, pe)
+                                        Dim bt = DirectCast(s, Button)
+                                        If bt.Image Is Nothing AndAlso bt.Font.Height > bt.ClientSize.Height - 8 Then TextRenderer.DrawText(pe.Graphics, bt.Text, bt.Font, bt.ClientRectangle, If(bt.Enabled, bt.ForeColor, SystemColors.GrayText), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPadding)
+                                    End Sub
                 _buttonControls.Add(b)
                 Controls.Add(b)
             Next
