@@ -365,4 +365,45 @@ Public Class AgencyJobsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Agency > Purchase Orders on the default agency pad: a line of 20 pieces, 100 metres (per M, as the item lister fills it) at
+    ''' 300 saved, Agency > Purchase Order Reports > New Report, Preview lists the order pending with
+    ''' its 100 metres, none billed yet.
+    ''' </summary>
+    <Fact>
+    Public Sub PurchaseOrder_SavedOrderIsPendingWithItsStock_InThePurchaseOrderReport()
+        Const Db As String = "agjobs_popending_test"
+        NewYearDatabase(Db, "table.sql", "tabledata.sql")
+        Exec(Db, Accounts & "INSERT INTO defaultsas.config (coid,tagid,tagname,tagvalue,module) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','5','AgencyJobsTests');")
+        Dim boxes As New List(Of String)
+        Try
+            WithWindow(boxes, Sub(parent)
+                                  Dim f As New GARRETRA.Agency.xtraPurchOrder(Db)
+                                  f.xShow(parent, 1, 2, CInt(GSTRATES2_ENUM.AGPURCHORDER), "2026-2027")
+                                  CType(Member(f, "TXT_SUPPLIER"), Control).Tag = 7
+                                  CType(Member(f, "TXT_CUSTOMER"), Control).Tag = 9
+                                  CType(Member(f, "TXT_BILNO"), Control).Text = "PO-1"
+                                  Member(f, "TXT_BIL_DT").Value = "15/12/2026"
+                                  Dim grid As C1FlexGrid = CType(Member(f, "flxEntry"), C1FlexGrid)
+                                  grid(1, "desc1") = "SILK SAREE" : grid(1, "ITEMCODE") = 1
+                                  grid(1, "per") = "M" : grid(1, "pcs") = 20 : grid(1, "qty") = 100 : grid(1, "rate") = 300
+                                  For Each c As String In {"qty", "rate"}
+                                      grid.Select(1, grid.Cols(c).Index)
+                                      Run(f, "flxEntry_AfterEdit", grid, New RowColEventArgs(1, grid.Cols(c).Index))
+                                  Next
+                                  Assert.True(CBool(Run(f, "SaveData")), String.Join(";", boxes))
+                                  f.Close()
+                                  Dim r As New GARRETRA.Printing.xtraAGPOPending(Db)
+                                  r.xShow(parent, 1, 2, -70010, "", "")
+                                  CType(Member(r, "BTN_PREVIEW"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                                  Dim rows As DataTable = CType(Member(Member(Member(r, "SASPREVIEW"), "_XtraReport"), "DataSource"), DataSet).Tables(0)
+                                  Assert.Equal({"PO-1|MEHTA SAREE CENTRE|100|0|100"}, rows.Rows.Cast(Of DataRow).Select(Function(x) String.Join("|", {x("ORDERNO"), x("PARTY"), x("ORDERED"), x("BILLED"), x("PENDING")})).ToArray)
+                                  r.Close()
+                              End Sub)
+            Assert.Empty(boxes)
+        Finally
+            Exec("", "DELETE FROM defaultsas.config WHERE module='AgencyJobsTests'; DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
 End Class

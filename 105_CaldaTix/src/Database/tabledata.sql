@@ -45,7 +45,8 @@ INSERT IGNORE INTO `accountmaster` (`trnasid`,`acname`,`accode`,`acd_num`,`acgpn
 -- 3 challan (goods out to a party, written to ctrans), 4 job work inward/outward (the goods sent and
 -- received with the consumed pieces and quantity CONPCS/CONQTY the inward window requires), 5 the
 -- agency purchase pad (the agency configuration offers the pads named AG... for the detail purchase,
--- purchase order and purchase return entries, which need its DESC1 and RATE columns).
+-- purchase order and purchase return entries, which need its DESC1 and RATE columns, and PER, P or M,
+-- by which a line's STOCK is its pieces or its quantity).
 INSERT IGNORE INTO `inputdesign_master` (`trnasid`,`companyid`,`padname`,`sourcetransmenuname`,`naturecode`,`singlepost`,`rndoff_net`,`transtype`,`trans_get_type`,`style`,`prnmode`,`ac_post`,`itmlistertype`) VALUES
   (1,0,'PURCHASE','PURCHASE','','0','0','BTRANS','CTRANS','DEFAULT','WINDOWS','1','DEFAULT'),
   (2,0,'SALES','SALES','','0','0','BTRANS','CTRANS','DEFAULT','WINDOWS','1','DEFAULT'),
@@ -80,7 +81,8 @@ INSERT IGNORE INTO `inputdesign_child` (`trnasid`,`mastertransid`,`colorder`,`co
   (24,5,'2','PCS','PCS','int','0','1','0','1','','','1','60',70,'0',''),
   (25,5,'3','QTY','QTY','double','2','1','0','1','','','1','80',90,'0',''),
   (26,5,'4','RATE','RATE','double','2','1','0','0','','','1','80',90,'0',''),
-  (27,5,'5','AMOUNT','AMOUNT','double','2','0','0','1','QTY;*;RATE','','1','100',110,'0','');
+  (27,5,'6','AMOUNT','AMOUNT','double','2','0','0','1','QTY;*;RATE','','1','100',110,'0',''),
+  (28,5,'5','PER','PER','varchar','0','1','0','0','','','1','40',50,'0','');
 
 -- Print designs (044 PrintSamples, Masters > Bill Designer): 'Account Print' is the design that
 -- Reports > Envelope prints for each account ticked, its header the account's name and address
