@@ -10,7 +10,8 @@ Imports Xunit
 ''' tabledata.sql where the job needs the default entry pads) on MariaDB 127.0.0.1:3310 (db.sh): the
 ''' account lister as the short entry calls it, the change of commission rate loading a payment's
 ''' commission challan, the dispatch report, the agency configuration's entry pad and commission
-''' challan switch, the DD return report and the return goods from purchase return to RG reports.
+''' challan switch, the DD return report, the return goods from purchase return to RG reports, the
+''' purchase order pending report and the account boxes of rate slabs, note pad and bank statement.
 ''' </summary>
 Public Class AgencyJobsTests
 
@@ -78,10 +79,10 @@ Public Class AgencyJobsTests
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If Not f.Modal OrElse answered.Contains(f) Then Continue For
                                    answered.Add(f)
-                                   If f.GetType.Name = "xtraLister" Then
+                                   If f.GetType.Name = "xtraLister" OrElse f.GetType.Name = "acLister" Then
                                        Dim g As C1FlexGrid = CType(Member(f, "flxLister"), C1FlexGrid)
                                        boxes.Add(CType(Member(f, "grpCtrl"), Control).Text & ": " & String.Join(",", Enumerable.Range(1, g.Rows.Count - 1).Select(Function(r) g.GetDataDisplay(r, "PARTY"))))
-                                       Dim ok As DevExpress.XtraEditors.SimpleButton = CType(Member(f, "btnOK"), DevExpress.XtraEditors.SimpleButton)
+                                       Dim ok As DevExpress.XtraEditors.SimpleButton = CType(Member(f, If(f.GetType.Name = "acLister", "BTN_SELECT", "btnOK")), DevExpress.XtraEditors.SimpleButton)
                                        f.BeginInvoke(New Action(Sub() ok.PerformClick()))
                                    Else
                                        boxes.Add(f.GetType.Name & ": " & If(f.GetType.Name = "MessageBoxForm", CStr(Member(f, "msgbox_text")), String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))))
@@ -403,6 +404,40 @@ Public Class AgencyJobsTests
             Assert.Empty(boxes)
         Finally
             Exec("", "DELETE FROM defaultsas.config WHERE module='AgencyJobsTests'; DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The other account boxes of issue 29, each through its window's own key press of "M": Masters >
+    ''' Others > Party Rate Slabs' party lists the customers, Tools > Note Pad's party every account and
+    ''' Data > Tally Account Data With's (bank statement) account the banks; the first listed is picked.
+    ''' </summary>
+    <Fact>
+    Public Sub RateSlabsNotePadAndBankStatement_AccountBoxesListTheirKind()
+        Const Db As String = "agjobs_listers_test"
+        NewYearDatabase(Db, "table.sql", "tabledata.sql")
+        Exec(Db, Accounts & "INSERT INTO accountmaster (TrnasID,AcName,AcCode,AC_TR_TYPE) VALUES (12,'MAHALAXMI BANK','BKM1','BANK'); UPDATE accountmaster SET companyid=1 WHERE TrnasID>6;")
+        Dim boxes As New List(Of String)
+        Dim picked As New List(Of String)
+        Try
+            WithWindow(boxes, Sub(parent)
+                                  Dim slabs As New GARRETRA.Masters.xrtaRateSlabs(Db)
+                                  slabs.ShowMe(parent, 1)
+                                  Dim notes As New GARRETRA.Printing.xtraNotePad(Db)
+                                  notes.xShow(parent, 1, 2)
+                                  Dim bank As New GARRETRA.Data.xtraXLDataCompfrm(Db)
+                                  bank.xShow(parent, 1, 2, "2026-2027")
+                                  For Each f As Form In {slabs, notes, bank}
+                                      Dim box As Control = CType(Member(f, If(f Is notes, "TXT_PARTY", "TXT_ACCOUNT")), Control)
+                                      Run(f, box.Name & "_KeyPress", box, New KeyPressEventArgs("M"c))
+                                      picked.Add(box.Tag.ToString & "|" & box.Text)
+                                      f.Close()
+                                  Next
+                              End Sub)
+            Assert.Equal({"9|MEHTA SAREE CENTRE [SDM1]", "12|MAHALAXMI BANK [BKM1]", "12|MAHALAXMI BANK [BKM1]"}, picked.ToArray)
+            Assert.Equal({"Search Accounts: MEHTA SAREE CENTRE [SDM1]", "GroupControl1: MAHALAXMI BANK [BKM1],MEHTA SAREE CENTRE [SDM1]", "GroupControl1: MAHALAXMI BANK [BKM1]"}, boxes.ToArray)
+        Finally
+            Exec("", "DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
 
