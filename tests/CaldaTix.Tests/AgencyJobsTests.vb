@@ -11,7 +11,8 @@ Imports Xunit
 ''' account lister as the short entry calls it, the change of commission rate loading a payment's
 ''' commission challan, the dispatch report, the agency configuration's entry pad and commission
 ''' challan switch, the DD return report, the return goods from purchase return to RG reports, the
-''' purchase order pending report and the account boxes of rate slabs, note pad and bank statement.
+''' purchase order pending report, the account boxes of rate slabs, note pad and bank statement and
+''' the designed Agency Pending List.
 ''' </summary>
 Public Class AgencyJobsTests
 
@@ -438,6 +439,67 @@ Public Class AgencyJobsTests
             Assert.Equal({"Search Accounts: MEHTA SAREE CENTRE [SDM1]", "GroupControl1: MAHALAXMI BANK [BKM1],MEHTA SAREE CENTRE [SDM1]", "GroupControl1: MAHALAXMI BANK [BKM1]"}, boxes.ToArray)
         Finally
             Exec("", "DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Agency > Agency Pending List: a report designed in Masters > Designer on the report type the
+    ''' group ships (Agency Pending List, SUPPLIER, CUSTOMER and PENDING shown) lists an unpaid agency
+    ''' bill with its supplier (the bill's MnuAcTransID), its customer (AcTrnasID) and what is pending.
+    ''' </summary>
+    <Fact>
+    Public Sub AgencyPendingList_DesignedReport_ShowsTheBillsSupplierCustomerAndPending()
+        Const Db As String = "agjobs_designed_test"
+        Const RepName As String = "AGJOBS PENDING"
+        NewYearDatabase(Db, "table.sql")
+        Exec(Db, Accounts & "INSERT INTO billmaster (TrnasID,MenuType,VoucherNo,Bill,BillDate,CoID,AcTrnasID,MnuAcTransID,NetAmount,RecPayAmount) VALUES (1,10001,1,'B-1','2026-12-10',1,9,7,10185,185);")
+        Dim parent As New Form With {.IsMdiContainer = True}
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If TypeOf f Is ReportDesignerIxvezo.Designer AndAlso f.Tag Is Nothing Then
+                                           f.Tag = "designing"
+                                           f.BeginInvoke(New Action(Sub()
+                                                                        Dim types As ComboBox = CType(Member(f, "cmb_Rep_Type"), ComboBox)
+                                                                        types.SelectedIndex = types.Items.Cast(Of Object).ToList.FindIndex(Function(x) x.ToString = "Agency Pending List")
+                                                                        Dim names As ComboBox = CType(Member(f, "cmb_Rep_Names"), ComboBox)
+                                                                        names.Text = RepName
+                                                                        Run(f, "cmb_Rep_Names_KeyDown", names, New KeyEventArgs(Keys.Enter))
+                                                                        Dim flex As C1FlexGrid = CType(Member(f, "_flex"), C1FlexGrid)
+                                                                        For Each field As String In {"SUPPLIER", "CUSTOMER", "PENDING"}
+                                                                            Dim r As Integer = Enumerable.Range(1, flex.Rows.Count - 1).First(Function(i) CStr(flex(i, 1)) = field)
+                                                                            flex.SetCellCheck(r, 9, CheckEnum.Checked)
+                                                                            Run(f, "_flex_AfterEdit", flex, New RowColEventArgs(r, 9))
+                                                                        Next
+                                                                        Run(f, "btn_Save_Click", f, EventArgs.Empty)
+                                                                        f.Close()
+                                                                    End Sub))
+                                       ElseIf f.Modal AndAlso Not TypeOf f Is ReportDesignerIxvezo.Designer Then
+                                           f.Close()
+                                       End If
+                                   Next
+                               End Sub
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+            parent.Show()
+            timer.Start()
+            Dim d As New ReportDesignerIxvezo.Designer(Db)
+            d.ShowMeNow(parent, 0, New String() {"", ""})
+            Dim criteria As New ReportDesignerIxvezo.frmReportDesign(Db)
+            criteria.LoadMe(parent, 1, CInt(Exec(Db, "SELECT trnasid FROM defaultsas.repdsg_master WHERE rep_name='" & RepName & "'")), "2026-2027", "2")
+            Run(criteria, "btnOk_Click", criteria, EventArgs.Empty)
+            Dim rpt As ReportDesignerIxvezo.SlReport = parent.MdiChildren.OfType(Of ReportDesignerIxvezo.SlReport).Single
+            Assert.Equal("RAJ TEXTILE MILLS|MEHTA SAREE CENTRE|10000.000", String.Join("|", {"SUPPLIER", "CUSTOMER", "PENDING"}.Select(Function(c) DeltaYearDb.Column(rpt, c).First(Function(x) x <> ""))))
+        Finally
+            timer.Dispose()
+            For Each f As Form In parent.MdiChildren
+                f.Close()
+            Next
+            parent.Close()
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Exec("", "DELETE FROM defaultsas.repdsg_child WHERE rep_id IN (SELECT trnasid FROM defaultsas.repdsg_master WHERE rep_name='" & RepName & "');" &
+                 "DELETE FROM defaultsas.repdsg_master WHERE rep_name='" & RepName & "'; DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
 
