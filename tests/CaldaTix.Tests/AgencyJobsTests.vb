@@ -10,7 +10,9 @@ Imports Xunit
 ''' tabledata.sql where the job needs the default entry pads) on MariaDB 127.0.0.1:3310 (db.sh): the
 ''' account lister as the short entry calls it, the change of commission rate loading a payment's
 ''' commission challan, the dispatch report, the agency configuration's entry pad and commission
-''' challan switch, the DD return report and the return goods from purchase return to RG reports.
+''' challan switch, the DD return report, the return goods from purchase return to RG reports, the
+''' purchase order pending report, the account boxes of rate slabs, note pad and bank statement and
+''' the designed Agency Pending List.
 ''' </summary>
 Public Class AgencyJobsTests
 
@@ -78,10 +80,10 @@ Public Class AgencyJobsTests
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If Not f.Modal OrElse answered.Contains(f) Then Continue For
                                    answered.Add(f)
-                                   If f.GetType.Name = "xtraLister" Then
+                                   If f.GetType.Name = "xtraLister" OrElse f.GetType.Name = "acLister" Then
                                        Dim g As C1FlexGrid = CType(Member(f, "flxLister"), C1FlexGrid)
                                        boxes.Add(CType(Member(f, "grpCtrl"), Control).Text & ": " & String.Join(",", Enumerable.Range(1, g.Rows.Count - 1).Select(Function(r) g.GetDataDisplay(r, "PARTY"))))
-                                       Dim ok As DevExpress.XtraEditors.SimpleButton = CType(Member(f, "btnOK"), DevExpress.XtraEditors.SimpleButton)
+                                       Dim ok As DevExpress.XtraEditors.SimpleButton = CType(Member(f, If(f.GetType.Name = "acLister", "BTN_SELECT", "btnOK")), DevExpress.XtraEditors.SimpleButton)
                                        f.BeginInvoke(New Action(Sub() ok.PerformClick()))
                                    Else
                                        boxes.Add(f.GetType.Name & ": " & If(f.GetType.Name = "MessageBoxForm", CStr(Member(f, "msgbox_text")), String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))))
@@ -362,6 +364,142 @@ Public Class AgencyJobsTests
             Assert.Equal({"GroupControl1: PATEL FABRICS [SDP1]"}, boxes.ToArray)
         Finally
             Exec("", "DELETE FROM defaultsas.config WHERE module='AgencyJobsTests'; DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Agency > Purchase Orders on the default agency pad: a line of 20 pieces, 100 metres (per M, as the item lister fills it) at
+    ''' 300 saved, Agency > Purchase Order Reports > New Report, Preview lists the order pending with
+    ''' its 100 metres, none billed yet.
+    ''' </summary>
+    <Fact>
+    Public Sub PurchaseOrder_SavedOrderIsPendingWithItsStock_InThePurchaseOrderReport()
+        Const Db As String = "agjobs_popending_test"
+        NewYearDatabase(Db, "table.sql", "tabledata.sql")
+        Exec(Db, Accounts & "INSERT INTO defaultsas.config (coid,tagid,tagname,tagvalue,module) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','5','AgencyJobsTests');")
+        Dim boxes As New List(Of String)
+        Try
+            WithWindow(boxes, Sub(parent)
+                                  Dim f As New GARRETRA.Agency.xtraPurchOrder(Db)
+                                  f.xShow(parent, 1, 2, CInt(GSTRATES2_ENUM.AGPURCHORDER), "2026-2027")
+                                  CType(Member(f, "TXT_SUPPLIER"), Control).Tag = 7
+                                  CType(Member(f, "TXT_CUSTOMER"), Control).Tag = 9
+                                  CType(Member(f, "TXT_BILNO"), Control).Text = "PO-1"
+                                  Member(f, "TXT_BIL_DT").Value = "15/12/2026"
+                                  Dim grid As C1FlexGrid = CType(Member(f, "flxEntry"), C1FlexGrid)
+                                  grid(1, "desc1") = "SILK SAREE" : grid(1, "ITEMCODE") = 1
+                                  grid(1, "per") = "M" : grid(1, "pcs") = 20 : grid(1, "qty") = 100 : grid(1, "rate") = 300
+                                  For Each c As String In {"qty", "rate"}
+                                      grid.Select(1, grid.Cols(c).Index)
+                                      Run(f, "flxEntry_AfterEdit", grid, New RowColEventArgs(1, grid.Cols(c).Index))
+                                  Next
+                                  Assert.True(CBool(Run(f, "SaveData")), String.Join(";", boxes))
+                                  f.Close()
+                                  Dim r As New GARRETRA.Printing.xtraAGPOPending(Db)
+                                  r.xShow(parent, 1, 2, -70010, "", "")
+                                  CType(Member(r, "BTN_PREVIEW"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                                  Dim rows As DataTable = CType(Member(Member(Member(r, "SASPREVIEW"), "_XtraReport"), "DataSource"), DataSet).Tables(0)
+                                  Assert.Equal({"PO-1|MEHTA SAREE CENTRE|100|0|100"}, rows.Rows.Cast(Of DataRow).Select(Function(x) String.Join("|", {x("ORDERNO"), x("PARTY"), x("ORDERED"), x("BILLED"), x("PENDING")})).ToArray)
+                                  r.Close()
+                              End Sub)
+            Assert.Empty(boxes)
+        Finally
+            Exec("", "DELETE FROM defaultsas.config WHERE module='AgencyJobsTests'; DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The other account boxes of issue 29, each through its window's own key press of "M": Masters >
+    ''' Others > Party Rate Slabs' party lists the customers, Tools > Note Pad's party every account and
+    ''' Data > Tally Account Data With's (bank statement) account the banks; the first listed is picked.
+    ''' </summary>
+    <Fact>
+    Public Sub RateSlabsNotePadAndBankStatement_AccountBoxesListTheirKind()
+        Const Db As String = "agjobs_listers_test"
+        NewYearDatabase(Db, "table.sql", "tabledata.sql")
+        Exec(Db, Accounts & "INSERT INTO accountmaster (TrnasID,AcName,AcCode,AC_TR_TYPE) VALUES (12,'MAHALAXMI BANK','BKM1','BANK'); UPDATE accountmaster SET companyid=1 WHERE TrnasID>6;")
+        Dim boxes As New List(Of String)
+        Dim picked As New List(Of String)
+        Try
+            WithWindow(boxes, Sub(parent)
+                                  Dim slabs As New GARRETRA.Masters.xrtaRateSlabs(Db)
+                                  slabs.ShowMe(parent, 1)
+                                  Dim notes As New GARRETRA.Printing.xtraNotePad(Db)
+                                  notes.xShow(parent, 1, 2)
+                                  Dim bank As New GARRETRA.Data.xtraXLDataCompfrm(Db)
+                                  bank.xShow(parent, 1, 2, "2026-2027")
+                                  For Each f As Form In {slabs, notes, bank}
+                                      Dim box As Control = CType(Member(f, If(f Is notes, "TXT_PARTY", "TXT_ACCOUNT")), Control)
+                                      Run(f, box.Name & "_KeyPress", box, New KeyPressEventArgs("M"c))
+                                      picked.Add(box.Tag.ToString & "|" & box.Text)
+                                      f.Close()
+                                  Next
+                              End Sub)
+            Assert.Equal({"9|MEHTA SAREE CENTRE [SDM1]", "12|MAHALAXMI BANK [BKM1]", "12|MAHALAXMI BANK [BKM1]"}, picked.ToArray)
+            Assert.Equal({"Search Accounts: MEHTA SAREE CENTRE [SDM1]", "GroupControl1: MAHALAXMI BANK [BKM1],MEHTA SAREE CENTRE [SDM1]", "GroupControl1: MAHALAXMI BANK [BKM1]"}, boxes.ToArray)
+        Finally
+            Exec("", "DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Agency > Agency Pending List: a report designed in Masters > Designer on the report type the
+    ''' group ships (Agency Pending List, SUPPLIER, CUSTOMER and PENDING shown) lists an unpaid agency
+    ''' bill with its supplier (the bill's MnuAcTransID), its customer (AcTrnasID) and what is pending.
+    ''' </summary>
+    <Fact>
+    Public Sub AgencyPendingList_DesignedReport_ShowsTheBillsSupplierCustomerAndPending()
+        Const Db As String = "agjobs_designed_test"
+        Const RepName As String = "AGJOBS PENDING"
+        NewYearDatabase(Db, "table.sql")
+        Exec(Db, Accounts & "INSERT INTO billmaster (TrnasID,MenuType,VoucherNo,Bill,BillDate,CoID,AcTrnasID,MnuAcTransID,NetAmount,RecPayAmount) VALUES (1,10001,1,'B-1','2026-12-10',1,9,7,10185,185);")
+        Dim parent As New Form With {.IsMdiContainer = True}
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If TypeOf f Is ReportDesignerIxvezo.Designer AndAlso f.Tag Is Nothing Then
+                                           f.Tag = "designing"
+                                           f.BeginInvoke(New Action(Sub()
+                                                                        Dim types As ComboBox = CType(Member(f, "cmb_Rep_Type"), ComboBox)
+                                                                        types.SelectedIndex = types.Items.Cast(Of Object).ToList.FindIndex(Function(x) x.ToString = "Agency Pending List")
+                                                                        Dim names As ComboBox = CType(Member(f, "cmb_Rep_Names"), ComboBox)
+                                                                        names.Text = RepName
+                                                                        Run(f, "cmb_Rep_Names_KeyDown", names, New KeyEventArgs(Keys.Enter))
+                                                                        Dim flex As C1FlexGrid = CType(Member(f, "_flex"), C1FlexGrid)
+                                                                        For Each field As String In {"SUPPLIER", "CUSTOMER", "PENDING"}
+                                                                            Dim r As Integer = Enumerable.Range(1, flex.Rows.Count - 1).First(Function(i) CStr(flex(i, 1)) = field)
+                                                                            flex.SetCellCheck(r, 9, CheckEnum.Checked)
+                                                                            Run(f, "_flex_AfterEdit", flex, New RowColEventArgs(r, 9))
+                                                                        Next
+                                                                        Run(f, "btn_Save_Click", f, EventArgs.Empty)
+                                                                        f.Close()
+                                                                    End Sub))
+                                       ElseIf f.Modal AndAlso Not TypeOf f Is ReportDesignerIxvezo.Designer Then
+                                           f.Close()
+                                       End If
+                                   Next
+                               End Sub
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+            parent.Show()
+            timer.Start()
+            Dim d As New ReportDesignerIxvezo.Designer(Db)
+            d.ShowMeNow(parent, 0, New String() {"", ""})
+            Dim criteria As New ReportDesignerIxvezo.frmReportDesign(Db)
+            criteria.LoadMe(parent, 1, CInt(Exec(Db, "SELECT trnasid FROM defaultsas.repdsg_master WHERE rep_name='" & RepName & "'")), "2026-2027", "2")
+            Run(criteria, "btnOk_Click", criteria, EventArgs.Empty)
+            Dim rpt As ReportDesignerIxvezo.SlReport = parent.MdiChildren.OfType(Of ReportDesignerIxvezo.SlReport).Single
+            Assert.Equal("RAJ TEXTILE MILLS|MEHTA SAREE CENTRE|10000.000", String.Join("|", {"SUPPLIER", "CUSTOMER", "PENDING"}.Select(Function(c) DeltaYearDb.Column(rpt, c).First(Function(x) x <> ""))))
+        Finally
+            timer.Dispose()
+            For Each f As Form In parent.MdiChildren
+                f.Close()
+            Next
+            parent.Close()
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Exec("", "DELETE FROM defaultsas.repdsg_child WHERE rep_id IN (SELECT trnasid FROM defaultsas.repdsg_master WHERE rep_name='" & RepName & "');" &
+                 "DELETE FROM defaultsas.repdsg_master WHERE rep_name='" & RepName & "'; DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
 
