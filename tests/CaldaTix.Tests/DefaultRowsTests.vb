@@ -231,7 +231,8 @@ Public Class DefaultRowsTests
     ''' <summary>
     ''' Inventories > Handwork Outward (default menu row, no reference account) and Inventories >
     ''' Outward: two lines typed (GREY CLOTH 60, 2 pcs, 100 m at 40; COTTON SHIRTING, 1 pc, 50 m at 65)
-    ''' are priced by the pad, saved with the Save button (7250) and found again by Previous.
+    ''' are priced by the pad, saved with the Save button (7250) and found again by Previous; after a
+    ''' goods inward, Product Stock with Jobber Details shows both issued to the jobber.
     ''' </summary>
     <Fact>
     Public Sub HandworkOutwardAndOutwardSaveTwoTypedLinesAndReopen()
@@ -241,7 +242,9 @@ Public Class DefaultRowsTests
         Dim shown As New List(Of String)
         LoadByTableBat()
         Exec(YearDb, "INSERT INTO accountmaster (trnasid, acname, accode, actype, actypegrpid, companyid) VALUES (20,'RAJ FABRICS','RF',3,9,1);" &
-                     "INSERT INTO itemmaster (trnasid, itemname, companyid) VALUES (30,'GREY CLOTH 60',1), (31,'COTTON SHIRTING',1);")
+                     "INSERT INTO itemmaster (trnasid, itemname, companyid) VALUES (30,'GREY CLOTH 60',1), (31,'COTTON SHIRTING',1);" &
+                     "INSERT INTO billmaster (trnasid, voucherno, coid, menutype, actrnasid, bill, billdate) VALUES (1,1,1,1101,20,'GI-1','2061-06-10');" &
+                     "INSERT INTO btrans (trnasid, billtransid, srno, itemcode, companyid, menu_type, ppcs, pqty) VALUES ('1.1',1,1,30,1,1101,5,250), ('1.2',1,2,31,1,1101,3,150);")
         Try
             Using BoxCloser(shown)
                 Dim main As MDI_frm_Main = OpenCompany()
@@ -290,6 +293,19 @@ Public Class DefaultRowsTests
                 Assert.Equal("OW-1", CType(Member(ow, "txt_bill"), Control).Text)
                 Assert.Equal(3250.0, Val(grid.GetDataDisplay(2, "AMOUNT")))
                 ow.Close()
+
+                ' Inventories > Product Stock with Jobber Details: the goods inward brought in 5 and 3 pieces,
+                ' the handwork outward and the outward issued 2 + 2 and 1 + 1 of them to jobbers.
+                main.ProductStockWithJobberDetailToolStripMenuItem.PerformClick()
+                Dim rep As Form = main.MdiChildren.Single(Function(c) c.GetType.Name = "xtraStkRepKLKTA")
+                CType(Member(rep, "BTN_LOAD"), IButtonControl).PerformClick()
+                grid = CType(Member(rep, "FLX_MONTH"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Dim figures As New List(Of String)
+                For r As Integer = 1 To grid.Rows.Count - 1
+                    figures.Add(String.Join(":", {"MONTHS", "OP_VALUE", "PU_VALUE", "JO_VALUE", "CL_VALUE"}.Select(Function(c) grid.GetDataDisplay(r, c).Trim)))
+                Next
+                Assert.Equal({"COTTON SHIRTING::::", "JUNE:0:3:2:1", "TOTAL:0:3:2:1", "GREY CLOTH 60::::", "JUNE:0:5:4:1", "TOTAL:0:5:4:1"}, figures.ToArray())
+                Assert.Equal("6", CType(Member(rep, "TXT_JOBSTCK"), Control).Text)
             End Using
         Finally
             CloseCompany(oldFetch, oldConn, oldCulture)

@@ -5415,9 +5415,9 @@ DELIMITER ;
 DELIMITER $$
 
 -- The month-wise stock of each item (089 xtraStkRepKLKTA): one row per item and month of the
--- period with what came in (purchases 101-199 PU, sale returns 701-799 SR, job and mill inwards
--- 4101-4199 / 6101-6199 JI) and went out (sales 201-299 SA, purchase returns 601-699 PR, job and
--- mill outwards 3201-3299 / 5201-5299 JO), in pieces (pSTKONPCS 0) or quantity, with the
+-- period with what came in (purchases 101-199 and goods inwards 1101-1199 PU, sale returns 701-799
+-- SR, job and mill inwards 4101-4199 / 6101-6199 / 7101-7199 JI) and went out (sales 201-299 SA,
+-- purchase returns 601-699 PR, job and mill outwards 3201-3299 / 5201-5299 / 8201-8299 JO), in pieces (pSTKONPCS 0) or quantity, with the
 -- amounts (*_AMT). OP_VALUE is the item's stock before pFROMDT: its opening of the year
 -- (itemopeningmst, of every company) and the bills from pCOFRMDT up to pFROMDT that pWHERE
 -- keeps; the window carries it from month to month and works out CL_VALUE itself. pWHERE is the caller's condition on btrans ("and ...").
@@ -5442,18 +5442,18 @@ BEGIN
     ' IFNULL((SELECT SUM(', REPLACE(@stk_in, 'btrans.', 'b2.'), ' - ', REPLACE(@stk_out, 'btrans.', 'b2.'), ') FROM btrans b2 ',
     '  INNER JOIN billmaster m2 ON (m2.trnasid = b2.billtransid) WHERE b2.itemcode = itemmaster.trnasid ',
     '  AND m2.billdate >= @stk_cofrm AND m2.billdate < @stk_from ', REPLACE(IFNULL(pWHERE, ''), 'btrans.', 'b2.'), '), 0)) AS OP_VALUE, 0 AS OP_AMT, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 101 AND 199 THEN ', @stk_in, ' ELSE 0 END) AS PU_VALUE, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 101 AND 199 THEN btrans.amount ELSE 0 END) AS PU_AMT, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 101 AND 199 OR billmaster.menutype BETWEEN 1101 AND 1199 THEN ', @stk_in, ' ELSE 0 END) AS PU_VALUE, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 101 AND 199 OR billmaster.menutype BETWEEN 1101 AND 1199 THEN btrans.amount ELSE 0 END) AS PU_AMT, ',
     'SUM(CASE WHEN billmaster.menutype BETWEEN 701 AND 799 THEN ', @stk_in, ' ELSE 0 END) AS SR_VALUE, ',
     'SUM(CASE WHEN billmaster.menutype BETWEEN 701 AND 799 THEN btrans.amount ELSE 0 END) AS SR_AMT, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 4101 AND 4199 OR billmaster.menutype BETWEEN 6101 AND 6199 THEN ', @stk_in, ' ELSE 0 END) AS JI_VALUE, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 4101 AND 4199 OR billmaster.menutype BETWEEN 6101 AND 6199 THEN btrans.amount ELSE 0 END) AS JI_AMT, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 4101 AND 4199 OR billmaster.menutype BETWEEN 6101 AND 6199 OR billmaster.menutype BETWEEN 7101 AND 7199 THEN ', @stk_in, ' ELSE 0 END) AS JI_VALUE, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 4101 AND 4199 OR billmaster.menutype BETWEEN 6101 AND 6199 OR billmaster.menutype BETWEEN 7101 AND 7199 THEN btrans.amount ELSE 0 END) AS JI_AMT, ',
     'SUM(CASE WHEN billmaster.menutype BETWEEN 201 AND 299 THEN ', @stk_out, ' ELSE 0 END) AS SA_VALUE, ',
     'SUM(CASE WHEN billmaster.menutype BETWEEN 201 AND 299 THEN btrans.amount ELSE 0 END) AS SA_AMT, ',
     'SUM(CASE WHEN billmaster.menutype BETWEEN 601 AND 699 THEN ', @stk_out, ' ELSE 0 END) AS PR_VALUE, ',
     'SUM(CASE WHEN billmaster.menutype BETWEEN 601 AND 699 THEN btrans.amount ELSE 0 END) AS PR_AMT, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 3201 AND 3299 OR billmaster.menutype BETWEEN 5201 AND 5299 THEN ', @stk_out, ' ELSE 0 END) AS JO_VALUE, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 3201 AND 3299 OR billmaster.menutype BETWEEN 5201 AND 5299 THEN btrans.amount ELSE 0 END) AS JO_AMT, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 3201 AND 3299 OR billmaster.menutype BETWEEN 5201 AND 5299 OR billmaster.menutype BETWEEN 8201 AND 8299 THEN ', @stk_out, ' ELSE 0 END) AS JO_VALUE, ',
+    'SUM(CASE WHEN billmaster.menutype BETWEEN 3201 AND 3299 OR billmaster.menutype BETWEEN 5201 AND 5299 OR billmaster.menutype BETWEEN 8201 AND 8299 THEN btrans.amount ELSE 0 END) AS JO_AMT, ',
     '0 AS CL_VALUE, 0 AS CL_AMT ',
     'FROM btrans INNER JOIN billmaster ON (billmaster.trnasid = btrans.billtransid) ',
     'INNER JOIN itemmaster ON (itemmaster.trnasid = btrans.itemcode) ',
