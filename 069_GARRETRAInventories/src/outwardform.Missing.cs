@@ -348,9 +348,10 @@ namespace GARRETRA.Inventories
                         object v = flx_Entry[r, c];
                         if (v != null && !(v is DBNull) && v.ToString().Length > 0) line["p" + flx_Entry.Cols[c].Name.Trim()] = v;
                     }
-                    // The goods go out of stock (SPCS/SQTY), as the handwork outward writes them.
-                    if (!line.ContainsKey("pSPCS")) line["pSPCS"] = Conversion.Val(flx_Entry.GetDataDisplay(r, "PCS"));
-                    if (!line.ContainsKey("pSQTY")) line["pSQTY"] = Conversion.Val(flx_Entry.GetDataDisplay(r, "QTY"));
+                    // The goods go out of stock (SPCS/SQTY), as the handwork outward writes them: the pad's
+                    // pieces and quantity, else those taken from the inward voucher.
+                    if (!line.ContainsKey("pSPCS")) line["pSPCS"] = Conversion.Val(flx_Entry.GetDataDisplay(r, FindColumn("PCS") >= 0 ? "PCS" : "CONPCS"));
+                    if (!line.ContainsKey("pSQTY")) line["pSQTY"] = Conversion.Val(flx_Entry.GetDataDisplay(r, FindColumn("QTY") >= 0 ? "QTY" : "CONQTY"));
                     line["pTRNASID"] = next + srno - 1; line["pBILLTRANSID"] = id; line["pCOMPANYID"] = COMPANY_ID;
                     line["pMENU_TYPE"] = MENU_TYPE; line["pBILLDT"] = billDate; line["pSRNO"] = srno;
                     line["pPARTY_ID"] = (int)Conversion.Val(txt_Account.Tag);
