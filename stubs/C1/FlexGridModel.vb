@@ -143,6 +143,8 @@ Namespace C1.Win.C1FlexGrid
             End Get
             Set(value As Control)
                 SetValue("Editor", value)
+                ' as in ComponentOne, a control made a cell editor stays hidden until a cell is edited
+                If value IsNot Nothing Then value.Visible = False
             End Set
         End Property
         Public Property UserData As Object

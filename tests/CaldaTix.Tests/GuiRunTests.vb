@@ -11,7 +11,8 @@ Imports Xunit
 ''' in (the bills of SalesPurchaseBillsTests, whose masters and line typing they use): the bill date
 ''' typed into the date box, add/less descriptions typed into the list cell, the Insert key that gives
 ''' the add/less grid its next row, Ctrl+S on the purchase pad; the period boxes of Total Transactions;
-''' the drop-down button of a checked list whose designer lists no buttons.
+''' the drop-down button of a checked list whose designer lists no buttons; a cash receipt reopened by
+''' its voucher number and Enter; the payment transfer grid's column editors hidden while no cell is edited.
 ''' </summary>
 <Collection("ProcedureScratchDb")>
 Public Class GuiRunTests
@@ -155,6 +156,66 @@ Public Class GuiRunTests
                 Application.DoEvents()
                 Assert.Equal({"01/04/2061", "31/03/2062"}, {CType(Member(f, "TXT_DT_FROM"), Control).Text, CType(Member(f, "TXT_DT_TO"), Control).Text})
             End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Transactions > Receipts > Cash Receipt: a receipt of 500 from ALPHA saved, then its voucher number
+    ''' typed into the voucher box and Enter: the saved receipt is back (its party and amount).
+    ''' </summary>
+    <Fact>
+    Public Sub CashReceipt_VoucherNumberAndEnter_ReopensTheSavedReceipt()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Bills("Masters")
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim f As GARRETRA.Transactions.xtraReceiptDetail = Open(Of GARRETRA.Transactions.xtraReceiptDetail)(main, main.Receipt_Trans, "&Cash Receipt")
+                Dim party As Control = CType(Member(f, "TXT_PARTY"), Control)
+                For Each d As String In {"TXT_VH_DATE", "TXT_CLG_DATE", "TXT_CHQ_DT"}
+                    CType(Member(f, d), C1.Win.C1Input.C1DateEdit).Value = New Date(2061, 12, 15)
+                Next
+                party.Text = "ALPHA FABRICS [AF1]" : party.Tag = 20
+                CType(Member(f, "TXT_CHQ_AMT"), Control).Text = "500.00"
+                CType(Member(f, "BTN_SAVE"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                Dim voucher As String = Rows(YearDb, "SELECT voucherno FROM recdtrn WHERE mnutype=401").Rows(0)(0).ToString
+                Assert.Equal("", party.Text)
+                Dim box As Control = CType(Member(f, "TXT_VOUCHER"), Control)
+                box.Focus()
+                Dim inner As Control = box.Controls.OfType(Of TextBoxBase).First()
+                inner.Text = voucher
+                KeyIn(inner, vbCr)
+                Assert.Equal({"ALPHA FABRICS [AF1]", "500.00"}, {party.Text, CType(Member(f, "TXT_CHQ_AMT"), Control).Text})
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Transactions > Payment Transfer: the grid's date box and bank list (the NEW BANK and CHQ. DT
+    ''' columns' editors) stay hidden while no cell is edited.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentTransfer_ColumnEditorsHiddenUntilACellIsEdited()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Helper("LoadByTableBat")
+        Try
+            Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+            main.PAY_TRANSFER.PerformClick()
+            Dim f As Form = main.MdiChildren.OfType(Of GARRETRA.Transactions.xtraChqPrint).Single()
+            Application.DoEvents()
+            Assert.Equal({False, False}, {CType(Member(f, "TXT_CHDT"), Control).Visible, CType(Member(f, "CMB_BANK"), Control).Visible})
+            f.Close()
         Finally
             Helper("CloseCompany", oldFetch, oldConn, oldCulture)
         End Try

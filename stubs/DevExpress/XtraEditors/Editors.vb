@@ -122,6 +122,8 @@ Namespace DevExpress.XtraEditors
                 e.SuppressKeyPress = True
                 e.Handled = True
                 MoveToNextControl(Not e.Shift)
+                ' the library moves on and still raises the editor's KeyPress for Enter
+                OnKeyPress(New KeyPressEventArgs(ChrW(13)))
             End If
         End Sub
 
