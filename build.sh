@@ -20,19 +20,22 @@ for t in $(python3 -c "
 import xml.etree.ElementTree as ET
 for t in ET.parse('bin/TestResults.xml').getroot().iter('test'):
     if t.get('result') == 'Fail': print(t.get('method') and t.get('type') + '.' + t.get('method') or t.get('name'))
-"); do
+" | sort -u); do
   echo "again: $t"
   xvfb-run -a mono "$RUNNER" bin/CaldaTix.Tests.dll -noshadow -parallel none -method "$t" -xml "bin/Retry.$t.xml"
 done
 set -e
 python3 - <<'PY'
-import glob, sys, xml.etree.ElementTree as ET
+import os, sys, xml.etree.ElementTree as ET
 a = ET.parse('bin/TestResults.xml').getroot().find('assembly')
 failed = int(a.get('failed')) + int(a.get('errors'))
-for f in glob.glob('bin/Retry.*.xml'):
-    r = ET.parse(f).getroot().find('assembly')
-    if int(r.get('passed')) == 1 and int(r.get('failed')) + int(r.get('errors')) == 0:
-        failed -= 1
+# a retry with no failures forgives every case of its method (a theory runs all its cases again)
+for t in a.iter('test'):
+    f = 'bin/Retry.%s.%s.xml' % (t.get('type'), t.get('method'))
+    if t.get('result') == 'Fail' and os.path.exists(f):
+        r = ET.parse(f).getroot().find('assembly')
+        if int(r.get('passed')) >= 1 and int(r.get('failed')) + int(r.get('errors')) == 0:
+            failed -= 1
 print('%d passed, %d failed' % (int(a.get('total')) - int(a.get('skipped')) - failed, failed))
 sys.exit(1 if failed or int(a.get('total')) == 0 else 0)
 PY

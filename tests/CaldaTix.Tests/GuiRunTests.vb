@@ -187,6 +187,8 @@ Public Class GuiRunTests
                 CType(Member(f, "BTN_SAVE"), DevExpress.XtraEditors.SimpleButton).PerformClick()
                 Dim voucher As String = Rows(YearDb, "SELECT voucherno FROM recdtrn WHERE mnutype=401").Rows(0)(0).ToString
                 Assert.Equal("", party.Text)
+                ' No bill in its bills line: the receipt's one cheque line.
+                Assert.Equal("500", Rows(YearDb, "SELECT GROUP_CONCAT(ROUND(cramount)) FROM recdtrn_trans WHERE billid=0").Rows(0)(0).ToString)
                 Dim box As Control = CType(Member(f, "TXT_VOUCHER"), Control)
                 box.Focus()
                 Dim inner As Control = box.Controls.OfType(Of TextBoxBase).First()
