@@ -288,6 +288,9 @@ Partial Public Class xtraReceiptDetail
             ' re-enables it even after an early Exit Function.
             BTN_SAVE.Enabled = False
             Me.Refresh()
+            ' The payment grid's lines that Esc or the remark has not yet taken back go with their bill.
+            Dim payBill As Integer = If(FLX_PAY.Rows.Count > 1, CInt(Val(FLX_PAY.GetDataDisplay(1, _fcPay.billid))), 0)
+            If payBill <> 0 AndAlso Not IsPaymentExist(payBill) Then AddNewRows(payBill)
             'STEP 1: SAVE PAYMENT MASTER
             If ValidateData() = False Then
                 Exit Function

@@ -126,9 +126,9 @@ Partial Public Class xtraReceiptDetail
         Dim i As Integer, j As Integer
         Try
             Tallied = "1"
-            ' With no bill in the bills grid a single cheque line is written, otherwise one line per
-            ' bill, as SaveAccountTransaction tells the ledger.
-            If IsAnyBillAdjusted() Then Book = 1
+            ' The mode here follows _FLX_HIDDEN, not FLX_BILLS as in SaveMaster. With one row or
+            ' fewer a single cheque line is written, otherwise one line per bill.
+            If _FLX_HIDDEN.Rows.Count > 1 Then Book = 1
             With cmd
                 .Connection = _CONN
                 .CommandTimeout = _CONN.ConnectionTimeout

@@ -442,6 +442,8 @@ Public Class TransactionsTests
                           Dim slip As DataTable = Rows("SELECT trnasid, voucherno, amount FROM recdtrn WHERE mnutype=" & menuType)
                           Assert.True(slip.Rows.Count = 1, String.Join(" | ", shown))
                           Assert.Equal(1, Rows("SELECT COUNT(*) FROM recdtrn_trans WHERE slipid=" & slip.Rows(0)("trnasid").ToString & " AND billid=1 AND typeitem='BILL'").Rows(0)(0))
+                          ' The bill is paid: the pending list reads its received amount.
+                          Assert.Equal(4400.0, CDbl(Rows("SELECT recpayamount FROM billmaster WHERE trnasid=1").Rows(0)(0)))
                           ' The party credited by a receipt, debited by a payment.
                           Assert.Equal(If(menuType = 401, -4400.0, 4400.0), LedgerBalance(main, party))
                           ' Reopened by its number: the voucher and its bill's line are back.
