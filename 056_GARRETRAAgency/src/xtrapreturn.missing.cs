@@ -3,7 +3,7 @@
 // keys, and loading and saving a return. It works as the agency purchase detail entry (057
 // xtraPurchdetails) does, the ledger the other way round: the supplier is debited and the customer
 // credited with the net. The purchase bill the goods came from (TXT_PURC_BILL) is kept in
-// billmaster.challn and billmaster.bill_id, the debit note date in billmaster.chdt.
+// billmaster.challn and billmaster.brkchlnid, the debit note date in billmaster.chdt.
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -881,7 +881,7 @@ namespace GARRETRA.Agency
                     if (!(dr["BillDate"] is DBNull)) TXT_BIL_DT.Value = Convert.ToDateTime(dr["BillDate"]).ToString("dd/MM/yyyy");
                     if (dr.Table.Columns.Contains("chdt") && !(dr["chdt"] is DBNull)) TXT_DNOTE_DT.Value = Convert.ToDateTime(dr["chdt"]).ToString("dd/MM/yyyy");
                     TXT_PURC_BILL.Text = Field(dr, "challn");
-                    TXT_PURC_BILL.Tag = (int)Val(Field(dr, "bill_id"));
+                    TXT_PURC_BILL.Tag = (int)Val(Field(dr, "brkchlnid"));
                     txtLRNo.Text = Field(dr, "LRNumber");
                     if (dr.Table.Columns.Contains("LRDate") && !(dr["LRDate"] is DBNull)) txtLRDt.Value = Convert.ToDateTime(dr["LRDate"]).ToString("dd/MM/yyyy");
                     txtCases.Text = Field(dr, "NoOfCases");
@@ -1108,7 +1108,7 @@ namespace GARRETRA.Agency
                 if (billid <= 0) return false;
                 TXT_BILNO.Tag = billid;
                 TXT_VHNO.Text = vhno.ToString();
-                using (MySqlCommand cmd = new MySqlCommand("UPDATE billmaster SET bill_id=@pb, tallied=@tallied, slips=@slips WHERE TrnasID=@id;", _CONN))
+                using (MySqlCommand cmd = new MySqlCommand("UPDATE billmaster SET brkchlnid=@pb, tallied=@tallied, slips=@slips WHERE TrnasID=@id;", _CONN))
                 {
                     cmd.Parameters.AddWithValue("@pb", (int)Val(TXT_PURC_BILL.Tag));
                     cmd.Parameters.AddWithValue("@tallied", status[1]);

@@ -10,9 +10,10 @@ Imports Xunit
 ''' tabledata.sql where the job needs the default entry pads) on MariaDB 127.0.0.1:3310 (db.sh): the
 ''' account lister as the short entry calls it, the change of commission rate loading a payment's
 ''' commission challan, the dispatch report, the agency configuration's entry pad and commission
-''' challan switch, the DD return report, the return goods from purchase return to RG reports, the
-''' purchase order pending report, the account boxes of rate slabs, note pad and bank statement and
-''' the designed Agency Pending List.
+''' challan switch, the DD return report, the return goods from purchase return to RG reports and
+''' a return's dispatch booked against its purchase bill, the
+''' purchase order pending report, the account boxes of rate slabs, note pad and bank statement and the
+''' designed Agency Pending List.
 ''' </summary>
 Public Class AgencyJobsTests
 
@@ -326,6 +327,58 @@ Public Class AgencyJobsTests
                                   Assert.Equal({"R-1|1000|1000|0"}, rg.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", {r("BILNO"), r("RG_AMT"), r("RG_DISPATCHED"), r("RG_BALANCE")})).ToArray)
                                   Dim paid As DataTable = Preview(parent, New GARRETRA.Printing.xtraAGRGPaidReport(Db), -2)
                                   Assert.Equal({rgid & "|1|2|1000"}, paid.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", {r("RGID"), r("RG_VHNO"), r("PCS"), r("RGAMT")})).ToArray)
+                              End Sub)
+        Finally
+            Exec("", "DELETE FROM defaultsas.config WHERE module='AgencyJobsTests'; DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Return goods against a purchase bill: R-1 returns 2000 + 1000 of bill D-1 (13000); the RG
+    ''' dispatch window, given the RG lister's row of R-1, shows D-1 as the parcel's bill with no
+    ''' extra, and the dispatch of the 3000 saved from the window is booked as RG of D-1, so the RG
+    ''' report's dispatched filter shows R-1 dispatched with nothing left.
+    ''' </summary>
+    <Fact>
+    Public Sub ReturnGoods_DispatchOfAReturn_IsBookedAsRGOfItsPurchaseBill()
+        Const Db As String = "agjobs_rgbill_test"
+        NewYearDatabase(Db, "table.sql", "tabledata.sql")
+        Exec(Db, Accounts & "INSERT INTO defaultsas.config (coid,tagid,tagname,tagvalue,module) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','5','AgencyJobsTests');" &
+             "INSERT INTO billmaster (TrnasID,VoucherNo,CoID,MenuType,Bill,BillDate,mnuAcTransID,AcTrnasID,NetAmount,Upd) VALUES (1,1,1,10001,'D-1','2026-12-15',7,9,13000,'0');")
+        Dim boxes As New List(Of String)
+        Try
+            WithWindow(boxes, Sub(parent)
+                                  Dim f As New GARRETRA.Agency.xtraPReturn(Db)
+                                  f.xShow(parent, 1, 2, CInt(VOUCHER_TYPE.GSTPURRETURN), "2026-2027")
+                                  Dim grid As C1FlexGrid = CType(Member(f, "flxEntry"), C1FlexGrid)
+                                  CType(Member(f, "TXT_SUPPLIER"), Control).Tag = 7
+                                  CType(Member(f, "TXT_CUSTOMER"), Control).Tag = 9
+                                  CType(Member(f, "TXT_BILNO"), Control).Text = "R-1"
+                                  CType(Member(f, "TXT_BIL_DT"), Control).Text = "16/12/2026"
+                                  Dim purchaseBill As Control = CType(Member(f, "TXT_PURC_BILL"), Control)
+                                  purchaseBill.Text = "D-1" : purchaseBill.Tag = 1
+                                  grid.Rows.Count = 3
+                                  grid(1, "desc1") = "CHIFFON SAREE" : grid(1, "ITEMCODE") = 1 : grid(1, "pcs") = 1 : grid(1, "qty") = 5 : grid(1, "rate") = 400
+                                  grid(2, "desc1") = "DRESS MATERIAL" : grid(2, "ITEMCODE") = 2 : grid(2, "pcs") = 1 : grid(2, "qty") = 4 : grid(2, "rate") = 250
+                                  Run(f, "EvaluatateFormulaAndTotals", 1)
+                                  Run(f, "EvaluatateFormulaAndTotals", 2)
+                                  Assert.True(CBool(Run(f, "SaveData")))
+                                  f.Close()
+
+                                  Dim d As New GARRETRA.Agency.xtraRGDispatch(Db)
+                                  d.xShow(parent, 1, 2, "2026-2027")
+                                  Using lister As New GARRETRA.Agency.xtraagRGLister(New MySqlConnection(ServerText & "database=" & Db))
+                                      CType(Member(lister, "_CONN"), MySqlConnection).Open()
+                                      Run(d, "SetListerData", lister.GetRGPaidData(""))
+                                  End Using
+                                  Assert.Equal("D-1|3000.00|0.00", String.Join("|", {CType(Member(d, "TXT_PRL_BNO"), Control).Text, CType(Member(d, "TXT_BAL_RGP"), Control).Text, CType(Member(d, "TXT_EXTA_AMT"), Control).Text}))
+                                  CType(Member(d, "TXT_DATE"), Control).Text = "17/12/2026"
+                                  CType(Member(d, "TXT_RG_AMT"), Control).Text = "3000"
+                                  Run(d, "TXT_RG_AMT_Leave", Nothing, EventArgs.Empty)
+                                  Run(d, "BTN_SAVE_Click", Nothing, EventArgs.Empty)
+                                  Assert.Equal("1|2|3000|0", CStr(Exec(Db, "SELECT CONCAT_WS('|', RGBILLID, CAST(PCS AS SIGNED), CAST(RGAMT AS SIGNED), CAST(EXTRAMT AS SIGNED)) FROM rg_dispatch")))
+                                  Dim rg As DataTable = Preview(parent, New GARRETRA.Printing.xtraAGRGReport(Db), -1, Sub(r) CType(Member(r, "CMB_FILTER"), DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex = 1)
+                                  Assert.Equal({"R-1|3000|3000|0"}, rg.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", {r("BILNO"), r("RG_AMT"), r("RG_DISPATCHED"), r("RG_BALANCE")})).ToArray)
                               End Sub)
         Finally
             Exec("", "DELETE FROM defaultsas.config WHERE module='AgencyJobsTests'; DROP DATABASE IF EXISTS " & Db)

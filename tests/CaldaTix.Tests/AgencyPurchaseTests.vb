@@ -200,7 +200,7 @@ Public Class AgencyPurchaseTests
                     Assert.True(CBool(Run(f, "SaveData")))
                     Dim billid As Integer = CInt(Exec("SELECT TrnasID FROM billmaster WHERE Bill='R-3' AND MenuType=10002", Db))
                     Assert.Equal(300.0, CDbl(Exec("SELECT NetAmount FROM billmaster WHERE TrnasID=" & billid, Db)))
-                    Assert.Equal(44, CInt(Exec("SELECT bill_id FROM billmaster WHERE TrnasID=" & billid, Db)))
+                    Assert.Equal(44, CInt(Exec("SELECT brkchlnid FROM billmaster WHERE TrnasID=" & billid, Db)))
                     Assert.Equal(300.0, CDbl(Exec("SELECT dramount FROM garretra_agency WHERE billid=" & billid & " AND actrnasid=21", Db)))
                     Assert.Equal(300.0, CDbl(Exec("SELECT cramount FROM garretra_agency WHERE billid=" & billid & " AND actrnasid=31", Db)))
 
