@@ -372,8 +372,9 @@ Partial Public Class xtraPurchOrder
     Private Sub RemoveSelectedRows(ByVal flx As C1FlexGrid)
         If flx.Rows.Count <= 1 Then Exit Sub
         If XtraMessageBox.Show("Are you sure you want to remove the selected Row(s)?", My.Application.Info.Title & " - Confirm Remove", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then Exit Sub
+        Dim cur As Integer = flx.Row
         For r As Integer = flx.Rows.Count - 1 To 1 Step -1
-            If flx.Rows(r).Selected OrElse r = flx.Row Then flx.Rows.Remove(r)
+            If flx.Rows(r).Selected OrElse r = cur Then flx.Rows.Remove(r)
         Next
         SetGrdSrNos(flx)
         For r As Integer = 1 To flxEntry.Rows.Count - 1

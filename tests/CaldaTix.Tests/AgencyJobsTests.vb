@@ -11,8 +11,8 @@ Imports Xunit
 ''' account lister as the short entry calls it, the change of commission rate loading a payment's
 ''' commission challan, the dispatch report, the agency configuration's entry pad and commission
 ''' challan switch, the DD return report, the return goods from purchase return to RG reports and
-''' a return's dispatch booked against its purchase bill, the
-''' purchase order pending report, the account boxes of rate slabs, note pad and bank statement and the
+''' a return's dispatch booked against its purchase bill, the purchase order's Shift+Delete of a
+''' line and pending report, the account boxes of rate slabs, note pad and bank statement and the
 ''' designed Agency Pending List.
 ''' </summary>
 Public Class AgencyJobsTests
@@ -70,7 +70,7 @@ Public Class AgencyJobsTests
     ''' <summary>
     ''' Runs the job in an MDI window with culture en-GB; a timer answers the modal windows the job
     ''' opens: a lister is answered with its first row (OK), as Enter on it does, boxes are noted
-    ''' and closed.
+    ''' and closed, but for the confirmation of removing grid rows, which is answered Yes.
     ''' </summary>
     Private Shared Sub WithWindow(ByVal boxes As List(Of String), ByVal job As Action(Of Form))
         Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
@@ -87,8 +87,9 @@ Public Class AgencyJobsTests
                                        Dim ok As DevExpress.XtraEditors.SimpleButton = CType(Member(f, If(f.GetType.Name = "acLister", "BTN_SELECT", "btnOK")), DevExpress.XtraEditors.SimpleButton)
                                        f.BeginInvoke(New Action(Sub() ok.PerformClick()))
                                    Else
-                                       boxes.Add(f.GetType.Name & ": " & If(f.GetType.Name = "MessageBoxForm", CStr(Member(f, "msgbox_text")), String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))))
-                                       f.Close()
+                                       Dim text As String = If(f.GetType.Name = "MessageBoxForm", CStr(Member(f, "msgbox_text")), String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                       boxes.Add(f.GetType.Name & ": " & text)
+                                       If text.StartsWith("Are you sure you want to remove") Then f.BeginInvoke(New Action(Sub() f.DialogResult = DialogResult.Yes)) Else f.Close()
                                    End If
                                Next
                            End Sub
@@ -456,6 +457,44 @@ Public Class AgencyJobsTests
                                   r.Close()
                               End Sub)
             Assert.Empty(boxes)
+        Finally
+            Exec("", "DELETE FROM defaultsas.config WHERE module='AgencyJobsTests'; DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Agency > Purchase Orders: three lines entered (Insert adds a line), Shift+Delete on the last
+    ''' one, confirmed, removes that line only; the other two stay, numbered 1 and 2, with their
+    ''' total.
+    ''' </summary>
+    <Fact>
+    Public Sub PurchaseOrder_ShiftDeleteOnALine_RemovesThatLineOnly()
+        Const Db As String = "agjobs_podel_test"
+        NewYearDatabase(Db, "table.sql", "tabledata.sql")
+        Exec(Db, Accounts & "INSERT INTO defaultsas.config (coid,tagid,tagname,tagvalue,module) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','5','AgencyJobsTests');")
+        Dim boxes As New List(Of String)
+        Try
+            WithWindow(boxes, Sub(parent)
+                                  Dim f As New GARRETRA.Agency.xtraPurchOrder(Db)
+                                  f.xShow(parent, 1, 2, CInt(GSTRATES2_ENUM.AGPURCHORDER), "2026-2027")
+                                  CType(Member(f, "TXT_SUPPLIER"), Control).Tag = 7
+                                  Dim grid As C1FlexGrid = CType(Member(f, "flxEntry"), C1FlexGrid)
+                                  Dim lines As Object()() = {New Object() {"CHIFFON SAREE", 1, 5, 400}, New Object() {"DRESS MATERIAL", 2, 3, 250}, New Object() {"SILK SAREE", 3, 2, 300}}
+                                  For r As Integer = 1 To 3
+                                      If r > 1 Then Run(f, "flxEntry_KeyDown", grid, New KeyEventArgs(Keys.Insert))
+                                      grid(r, "desc1") = lines(r - 1)(0) : grid(r, "ITEMCODE") = lines(r - 1)(1)
+                                      grid(r, "pcs") = lines(r - 1)(2) : grid(r, "qty") = lines(r - 1)(2) : grid(r, "rate") = lines(r - 1)(3)
+                                      grid.Select(r, grid.Cols("rate").Index)
+                                      Run(f, "flxEntry_AfterEdit", grid, New RowColEventArgs(r, grid.Cols("rate").Index))
+                                  Next
+                                  Assert.Equal(4, grid.Rows.Count)
+                                  grid.Select(3, grid.Cols("rate").Index)
+                                  Run(f, "flxEntry_KeyDown", grid, New KeyEventArgs(Keys.Shift Or Keys.Delete))
+                                  Assert.Equal({"001|CHIFFON SAREE|2000", "002|DRESS MATERIAL|750"}, Enumerable.Range(1, grid.Rows.Count - 1).Select(Function(r) grid.GetDataDisplay(r, "srno") & "|" & grid.GetDataDisplay(r, "desc1") & "|" & Val(grid.GetDataDisplay(r, "amount"))).ToArray)
+                                  Assert.Equal(2750.0, Val(CType(Member(f, "flxTotal"), C1FlexGrid).GetDataDisplay(0, "amount")))
+                                  f.Close()
+                              End Sub)
+            Assert.Equal({"MessageBoxForm: Are you sure you want to remove the selected Row(s)?"}, boxes.ToArray)
         Finally
             Exec("", "DELETE FROM defaultsas.config WHERE module='AgencyJobsTests'; DROP DATABASE IF EXISTS " & Db)
         End Try
