@@ -10,9 +10,10 @@ Imports Xunit
 ''' tabledata.sql where the job needs the default entry pads) on MariaDB 127.0.0.1:3310 (db.sh): the
 ''' account lister as the short entry calls it, the change of commission rate loading a payment's
 ''' commission challan, the dispatch report, the agency configuration's entry pad and commission
-''' challan switch, the DD return report, the return goods from purchase return to RG reports, the
-''' purchase order pending report, the account boxes of rate slabs, note pad and bank statement and
-''' the designed Agency Pending List.
+''' challan switch, the DD return report, the return goods from purchase return to RG reports and
+''' a return's dispatch booked against its purchase bill, the purchase order's Shift+Delete of a
+''' line and pending report, the account boxes of rate slabs, note pad and bank statement and the
+''' designed Agency Pending List.
 ''' </summary>
 Public Class AgencyJobsTests
 
@@ -69,7 +70,7 @@ Public Class AgencyJobsTests
     ''' <summary>
     ''' Runs the job in an MDI window with culture en-GB; a timer answers the modal windows the job
     ''' opens: a lister is answered with its first row (OK), as Enter on it does, boxes are noted
-    ''' and closed.
+    ''' and closed, but for the confirmation of removing grid rows, which is answered Yes.
     ''' </summary>
     Private Shared Sub WithWindow(ByVal boxes As List(Of String), ByVal job As Action(Of Form))
         Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
@@ -86,8 +87,9 @@ Public Class AgencyJobsTests
                                        Dim ok As DevExpress.XtraEditors.SimpleButton = CType(Member(f, If(f.GetType.Name = "acLister", "BTN_SELECT", "btnOK")), DevExpress.XtraEditors.SimpleButton)
                                        f.BeginInvoke(New Action(Sub() ok.PerformClick()))
                                    Else
-                                       boxes.Add(f.GetType.Name & ": " & If(f.GetType.Name = "MessageBoxForm", CStr(Member(f, "msgbox_text")), String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))))
-                                       f.Close()
+                                       Dim text As String = If(f.GetType.Name = "MessageBoxForm", CStr(Member(f, "msgbox_text")), String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                       boxes.Add(f.GetType.Name & ": " & text)
+                                       If text.StartsWith("Are you sure you want to remove") Then f.BeginInvoke(New Action(Sub() f.DialogResult = DialogResult.Yes)) Else f.Close()
                                    End If
                                Next
                            End Sub
@@ -333,6 +335,58 @@ Public Class AgencyJobsTests
     End Sub
 
     ''' <summary>
+    ''' Return goods against a purchase bill: R-1 returns 2000 + 1000 of bill D-1 (13000); the RG
+    ''' dispatch window, given the RG lister's row of R-1, shows D-1 as the parcel's bill with no
+    ''' extra, and the dispatch of the 3000 saved from the window is booked as RG of D-1, so the RG
+    ''' report's dispatched filter shows R-1 dispatched with nothing left.
+    ''' </summary>
+    <Fact>
+    Public Sub ReturnGoods_DispatchOfAReturn_IsBookedAsRGOfItsPurchaseBill()
+        Const Db As String = "agjobs_rgbill_test"
+        NewYearDatabase(Db, "table.sql", "tabledata.sql")
+        Exec(Db, Accounts & "INSERT INTO defaultsas.config (coid,tagid,tagname,tagvalue,module) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','5','AgencyJobsTests');" &
+             "INSERT INTO billmaster (TrnasID,VoucherNo,CoID,MenuType,Bill,BillDate,mnuAcTransID,AcTrnasID,NetAmount,Upd) VALUES (1,1,1,10001,'D-1','2026-12-15',7,9,13000,'0');")
+        Dim boxes As New List(Of String)
+        Try
+            WithWindow(boxes, Sub(parent)
+                                  Dim f As New GARRETRA.Agency.xtraPReturn(Db)
+                                  f.xShow(parent, 1, 2, CInt(VOUCHER_TYPE.GSTPURRETURN), "2026-2027")
+                                  Dim grid As C1FlexGrid = CType(Member(f, "flxEntry"), C1FlexGrid)
+                                  CType(Member(f, "TXT_SUPPLIER"), Control).Tag = 7
+                                  CType(Member(f, "TXT_CUSTOMER"), Control).Tag = 9
+                                  CType(Member(f, "TXT_BILNO"), Control).Text = "R-1"
+                                  CType(Member(f, "TXT_BIL_DT"), Control).Text = "16/12/2026"
+                                  Dim purchaseBill As Control = CType(Member(f, "TXT_PURC_BILL"), Control)
+                                  purchaseBill.Text = "D-1" : purchaseBill.Tag = 1
+                                  grid.Rows.Count = 3
+                                  grid(1, "desc1") = "CHIFFON SAREE" : grid(1, "ITEMCODE") = 1 : grid(1, "pcs") = 1 : grid(1, "qty") = 5 : grid(1, "rate") = 400
+                                  grid(2, "desc1") = "DRESS MATERIAL" : grid(2, "ITEMCODE") = 2 : grid(2, "pcs") = 1 : grid(2, "qty") = 4 : grid(2, "rate") = 250
+                                  Run(f, "EvaluatateFormulaAndTotals", 1)
+                                  Run(f, "EvaluatateFormulaAndTotals", 2)
+                                  Assert.True(CBool(Run(f, "SaveData")))
+                                  f.Close()
+
+                                  Dim d As New GARRETRA.Agency.xtraRGDispatch(Db)
+                                  d.xShow(parent, 1, 2, "2026-2027")
+                                  Using lister As New GARRETRA.Agency.xtraagRGLister(New MySqlConnection(ServerText & "database=" & Db))
+                                      CType(Member(lister, "_CONN"), MySqlConnection).Open()
+                                      Run(d, "SetListerData", lister.GetRGPaidData(""))
+                                  End Using
+                                  Assert.Equal("D-1|3000.00|0.00", String.Join("|", {CType(Member(d, "TXT_PRL_BNO"), Control).Text, CType(Member(d, "TXT_BAL_RGP"), Control).Text, CType(Member(d, "TXT_EXTA_AMT"), Control).Text}))
+                                  CType(Member(d, "TXT_DATE"), Control).Text = "17/12/2026"
+                                  CType(Member(d, "TXT_RG_AMT"), Control).Text = "3000"
+                                  Run(d, "TXT_RG_AMT_Leave", Nothing, EventArgs.Empty)
+                                  Run(d, "BTN_SAVE_Click", Nothing, EventArgs.Empty)
+                                  Assert.Equal("1|2|3000|0", CStr(Exec(Db, "SELECT CONCAT_WS('|', RGBILLID, CAST(PCS AS SIGNED), CAST(RGAMT AS SIGNED), CAST(EXTRAMT AS SIGNED)) FROM rg_dispatch")))
+                                  Dim rg As DataTable = Preview(parent, New GARRETRA.Printing.xtraAGRGReport(Db), -1, Sub(r) CType(Member(r, "CMB_FILTER"), DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex = 1)
+                                  Assert.Equal({"R-1|3000|3000|0"}, rg.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", {r("BILNO"), r("RG_AMT"), r("RG_DISPATCHED"), r("RG_BALANCE")})).ToArray)
+                              End Sub)
+        Finally
+            Exec("", "DELETE FROM defaultsas.config WHERE module='AgencyJobsTests'; DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Agency > Purchase Orders: the customer box lists the customers (the lister kind the window
     ''' asks for is 3) and a line entered on the default agency pad, which has no PER column, is
     ''' priced without an error box.
@@ -403,6 +457,44 @@ Public Class AgencyJobsTests
                                   r.Close()
                               End Sub)
             Assert.Empty(boxes)
+        Finally
+            Exec("", "DELETE FROM defaultsas.config WHERE module='AgencyJobsTests'; DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Agency > Purchase Orders: three lines entered (Insert adds a line), Shift+Delete on the last
+    ''' one, confirmed, removes that line only; the other two stay, numbered 1 and 2, with their
+    ''' total.
+    ''' </summary>
+    <Fact>
+    Public Sub PurchaseOrder_ShiftDeleteOnALine_RemovesThatLineOnly()
+        Const Db As String = "agjobs_podel_test"
+        NewYearDatabase(Db, "table.sql", "tabledata.sql")
+        Exec(Db, Accounts & "INSERT INTO defaultsas.config (coid,tagid,tagname,tagvalue,module) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AG_EPT_ID) & ",'AG_EPT_ID','5','AgencyJobsTests');")
+        Dim boxes As New List(Of String)
+        Try
+            WithWindow(boxes, Sub(parent)
+                                  Dim f As New GARRETRA.Agency.xtraPurchOrder(Db)
+                                  f.xShow(parent, 1, 2, CInt(GSTRATES2_ENUM.AGPURCHORDER), "2026-2027")
+                                  CType(Member(f, "TXT_SUPPLIER"), Control).Tag = 7
+                                  Dim grid As C1FlexGrid = CType(Member(f, "flxEntry"), C1FlexGrid)
+                                  Dim lines As Object()() = {New Object() {"CHIFFON SAREE", 1, 5, 400}, New Object() {"DRESS MATERIAL", 2, 3, 250}, New Object() {"SILK SAREE", 3, 2, 300}}
+                                  For r As Integer = 1 To 3
+                                      If r > 1 Then Run(f, "flxEntry_KeyDown", grid, New KeyEventArgs(Keys.Insert))
+                                      grid(r, "desc1") = lines(r - 1)(0) : grid(r, "ITEMCODE") = lines(r - 1)(1)
+                                      grid(r, "pcs") = lines(r - 1)(2) : grid(r, "qty") = lines(r - 1)(2) : grid(r, "rate") = lines(r - 1)(3)
+                                      grid.Select(r, grid.Cols("rate").Index)
+                                      Run(f, "flxEntry_AfterEdit", grid, New RowColEventArgs(r, grid.Cols("rate").Index))
+                                  Next
+                                  Assert.Equal(4, grid.Rows.Count)
+                                  grid.Select(3, grid.Cols("rate").Index)
+                                  Run(f, "flxEntry_KeyDown", grid, New KeyEventArgs(Keys.Shift Or Keys.Delete))
+                                  Assert.Equal({"001|CHIFFON SAREE|2000", "002|DRESS MATERIAL|750"}, Enumerable.Range(1, grid.Rows.Count - 1).Select(Function(r) grid.GetDataDisplay(r, "srno") & "|" & grid.GetDataDisplay(r, "desc1") & "|" & Val(grid.GetDataDisplay(r, "amount"))).ToArray)
+                                  Assert.Equal(2750.0, Val(CType(Member(f, "flxTotal"), C1FlexGrid).GetDataDisplay(0, "amount")))
+                                  f.Close()
+                              End Sub)
+            Assert.Equal({"MessageBoxForm: Are you sure you want to remove the selected Row(s)?"}, boxes.ToArray)
         Finally
             Exec("", "DELETE FROM defaultsas.config WHERE module='AgencyJobsTests'; DROP DATABASE IF EXISTS " & Db)
         End Try
