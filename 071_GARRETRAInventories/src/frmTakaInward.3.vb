@@ -212,6 +212,18 @@ Partial Public Class frmTakaInward
                         flx_ETotals.Cols(i).Name = flx_Entry.Cols(i).Name
                         flx_ETotals.Cols(i).Visible = flx_Entry.Cols(i).Visible
                     End If
+                    ' The entry reads each line's lot (the cursor starts on it, F9 takes its
+                    ' rolls, the save updates the lot's mill challans), so a pad without one gets it.
+                    If Not SearchColumns("LOTNO") Then
+                        flx_Entry.Cols.Count = flx_Entry.Cols.Count + 1
+                        flx_ETotals.Cols.Count = flx_ETotals.Cols.Count + 1
+                        i += 1
+                        flx_Entry(0, i) = "Lot No"
+                        flx_Entry.Cols(i).Name = "LOTNO"
+                        flx_Entry.Cols(i).DataType = GetType(String)
+                        flx_ETotals(0, i) = ""
+                        flx_ETotals.Cols(i).Name = flx_Entry.Cols(i).Name
+                    End If
                     ' The text editor is attached to desc1 only when that column was not shaded as
                     ' non-editable.
                     If flx_Entry.Cols("desc1").Style.BackColor <> _bckColor Then

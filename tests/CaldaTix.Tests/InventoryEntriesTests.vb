@@ -274,4 +274,37 @@ Public Class InventoryEntriesTests
                           End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Taka inward on the challan pad a new menu is given (no lot column): the pad gets the lot
+    ''' column the entry reads, so the save shows no box, keeps the line's lot and brings the lot's
+    ''' received figures onto the mill's outward challan.
+    ''' </summary>
+    <Fact>
+    Public Sub TakaInward_OnTheChallanPad_SavesWithItsLotAndNoBox()
+        InYear(Db, True, Sub(shown)
+                             ' Mill 12 got lot L-101 on outward challan 20 (100 m) and sent back 95 m of it on inward 21.
+                             MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname, accode, companyid, ac_tr_type) VALUES (12,'SHREE DYEING MILL','SD1',1,'purc');" &
+                                         "INSERT INTO itemmaster (trnasid, itemname) VALUES (1,'GREY CLOTH 60');" &
+                                         "INSERT INTO billmaster (trnasid, voucherno, coid, menutype, actrnasid, bill, billdate) VALUES (20,1,1,3201,12,'MO-1','2026-05-01'),(21,1,1,4101,12,'MI-1','2026-05-10');" &
+                                         "INSERT INTO btrans (trnasid, billtransid, itemcode, companyid, lotno, pcs, qty) VALUES ('20.001',20,1,1,'L-101',2,100),('21.001',21,1,1,'L-101',2,95);")
+                             Dim f As New GARRETRA.Inventories.frmTakaInward(Nothing, Db, 1, Year, 1, 3)
+                             Try
+                                 f.ShowMeNow("TAKA INWARD", 3, 2202, "SALES A/C", 1, 0)
+                                 CType(MiscDb.Member(f, "txt_Account"), TextBox).Text = "SHREE DYEING MILL"
+                                 CType(MiscDb.Member(f, "txt_Account"), TextBox).Tag = 12
+                                 CType(MiscDb.Member(f, "txt_Bill"), TextBox).Text = "TI-2"
+                                 Dim g As C1FlexGrid = Grid(f, "flx_Entry")
+                                 g(1, "ItemCode") = 1 : g(1, "DESC1") = "GREY CLOTH 60" : g(1, "LOTNO") = "L-101" : g(1, "PCS") = 2 : g(1, "QTY") = 100 : g(1, "RATE") = 40
+                                 MiscDb.Run(f, "EvaluatateFormulaAndTotals", 1, g)
+                                 MiscDb.Run(f, "CalculateNETAmount", False)
+                                 CType(MiscDb.Member(f, "btn_Save"), Button).PerformClick()
+                                 Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                                 Assert.Equal("L-101|100|4000", Value(Db, "SELECT CONCAT(lotno,'|',ROUND(qty),'|',ROUND(amount)) FROM btrans WHERE menu_type=2202"))
+                                 Assert.Equal("95", Value(Db, "SELECT ROUND(rqty) FROM btrans WHERE billtransid=20"))
+                             Finally
+                                 f.Close() : f.Dispose()
+                             End Try
+                         End Sub)
+    End Sub
+
 End Class
