@@ -331,7 +331,8 @@ Partial Public Class hndwinwardform
 
                             'appending the remaining rows from schema
                             'The remaining columns are read from the colInfo collection. TrnasID, BillTransID,
-                            'CompanyID, MENU_TYPE, PQty, PPcs and billDt get their own values. Other columns get
+                            'CompanyID, MENU_TYPE, PQty, PPcs (SQty, SPcs for an entry taking goods out of stock)
+                            'and billDt get their own values. Other columns get
                             'a default value by datatype: '0' for number columns, '' for String and char,
                             '0' for Bool and TinyInt, and the standard date for date columns.
                             For ictr As Integer = 0 To colInfo.Count - 1
@@ -351,17 +352,17 @@ Partial Public Class hndwinwardform
                                     .Parameters.AddWithValue("p" + "CompanyID", COMPANY_ID)
                                 ElseIf columName = "MENU_TYPE".ToUpper Then
                                     .Parameters.AddWithValue("p" + "MENU_TYPE", MENU_TYPE)
-                                ElseIf columName = "PQty".ToUpper Then
+                                ElseIf columName = STOCK_QTY.ToUpper Then
                                     ' PQty is read from the displayed text of the Qty column, not
                                     ' from conqty.
-                                    .Parameters.AddWithValue("p" + "PQty", Val(flx_Entry.GetDataDisplay(r, "Qty")))
-                                ElseIf columName = "PPcs".ToUpper Then
+                                    .Parameters.AddWithValue("p" + STOCK_QTY, Val(flx_Entry.GetDataDisplay(r, "Qty")))
+                                ElseIf columName = STOCK_PCS.ToUpper Then
                                     ' A negative FindColumn result means the grid has no pcs
                                     ' column, so PPcs falls back to 0.
                                     If FindColumn("pcs") >= 0 Then
-                                        .Parameters.AddWithValue("p" + "PPcs", Val(flx_Entry.GetDataDisplay(r, "pcs")))
+                                        .Parameters.AddWithValue("p" + STOCK_PCS, Val(flx_Entry.GetDataDisplay(r, "pcs")))
                                     Else
-                                        .Parameters.AddWithValue("p" + "PPcs", 0)
+                                        .Parameters.AddWithValue("p" + STOCK_PCS, 0)
                                     End If
 
                                 ElseIf columName = "billDt".ToUpper Then

@@ -19,6 +19,12 @@ Partial Public Class hndwinwardform
         Legders = Enumerations.ACCOUNTTYPES.TRADE_PARTY_ACCOUNTS
     End Enum
 
+    ''' <summary>
+    ''' The btrans columns that a line's pieces and quantity are saved in: PPcs/PQty, goods coming
+    ''' into stock; an entry that takes goods out of stock (consumption) sets SPcs/SQty.
+    ''' </summary>
+    Protected STOCK_PCS As String = "PPcs", STOCK_QTY As String = "PQty"
+
     Public Sub New(ByVal parentform As Form, ByVal databasename As String, ByVal CompanyID As Integer, ByVal AcYear As String, ByVal UserID As Integer, ByVal EPTID As Integer, ByVal REFERENCE_ACCOUNT As Integer)
         InitializeComponent()
         PARENT_FRM = parentform

@@ -307,4 +307,31 @@ Public Class InventoryEntriesTests
                          End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Consumption (Inventories > Consumption, the job work pad of its default menu): the lines saved
+    ''' go out of stock, their pieces and quantity kept as SPcs/SQty.
+    ''' </summary>
+    <Fact>
+    Public Sub Consumption_TakesItsLinesOutOfStock()
+        InYear(Db, True, Sub(shown)
+                             MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname, accode, companyid) VALUES (14,'WEAVING SHED','WS1',1);" &
+                                         "INSERT INTO itemmaster (trnasid, itemname) VALUES (1,'GREY CLOTH 60'),(2,'COTTON SHIRTING');")
+                             Dim f As New GARRETRA.Inventories.consumform(Nothing, Db, 1, Year, 1, 4, 0)
+                             Try
+                                 f.ShowMeNow("CONSUMPTION", 3, 10201, "SALES A/C")
+                                 Dim acc As TextBox = CType(MiscDb.Member(f, "txt_Account"), TextBox)
+                                 acc.Text = "WEAVING SHED" : acc.Tag = 14
+                                 CType(MiscDb.Member(f, "txt_bill"), TextBox).Text = "CO-1"
+                                 Dim g As C1FlexGrid = Grid(f, "flx_Entry")
+                                 g(1, "ITEMCODE") = "1" : g(1, "DESC1") = "GREY CLOTH 60" : g(1, "PCS") = 2 : g(1, "QTY") = 100 : g(1, "CONPCS") = 2 : g(1, "CONQTY") = 100 : g(1, "RATE") = 40
+                                 g.Rows.Add()
+                                 g(2, "ITEMCODE") = "2" : g(2, "DESC1") = "COTTON SHIRTING" : g(2, "PCS") = 1 : g(2, "QTY") = 50 : g(2, "CONPCS") = 1 : g(2, "CONQTY") = 50 : g(2, "RATE") = 65
+                                 CType(MiscDb.Member(f, "btn_Save"), Button).PerformClick()
+                                 Assert.Equal({"0|0|2|100", "0|0|1|50"}, Values(Db, "SELECT CONCAT(ROUND(ppcs),'|',ROUND(pqty),'|',ROUND(spcs),'|',ROUND(sqty)) FROM btrans WHERE menu_type=10201 ORDER BY trnasid"))
+                             Finally
+                                 f.Close() : f.Dispose()
+                             End Try
+                         End Sub)
+    End Sub
+
 End Class
