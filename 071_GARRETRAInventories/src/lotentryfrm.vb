@@ -4,7 +4,7 @@ Imports MySql.Data.MySqlClient
 Namespace Global.LotEntry
 
     ''' <summary>
-    ''' Mill LOT number entry: lists the company's challans whose takas went to a mill (trtype GOUT)
+    ''' Mill LOT number entry: lists the company's mill outward challans (takas of trtype GOUT)
     ''' with their LOT numbers, and saves a typed LOT to the challan, its lines and its takas, the
     ''' way the LOT panel of the taka inward form does.
     ''' </summary>
@@ -49,13 +49,16 @@ Namespace Global.LotEntry
             Show()
         End Sub
 
-        ''' <summary>One row per mill challan of the company; only the LOT column can be typed in.</summary>
+        ''' <summary>
+        ''' One row per mill challan (mill outward menus 3201-3299, not the sale challans whose takas
+        ''' are GOUT too) of the company; only the LOT column can be typed in.
+        ''' </summary>
         Friend Sub LoadChallans()
             Dim dt As New DataTable
             Using da As New MySqlDataAdapter("SELECT b.TrnasID AS challanid, b.AcTrnasID AS millid, b.bill AS Challan, b.billdate AS `Date`, " &
                     "IFNULL(a.AcName, '') AS Mill, SUM(t.dpcs) AS Pcs, SUM(t.dqty) AS Mtrs, b.lotno AS LOT, b.lotno AS oldlot " &
                     "FROM billmaster b INNER JOIN takas t ON (t.billid = b.TrnasID AND t.trtype = 'GOUT') " &
-                    "LEFT JOIN accountmaster a ON (a.TrnasID = b.AcTrnasID) WHERE (b.CoID = @coid) " &
+                    "LEFT JOIN accountmaster a ON (a.TrnasID = b.AcTrnasID) WHERE (b.CoID = @coid) AND (b.MenuType BETWEEN 3201 AND 3299) " &
                     "GROUP BY b.TrnasID ORDER BY b.billdate, b.TrnasID;", conn)
                 da.SelectCommand.Parameters.AddWithValue("@coid", _CompanyID)
                 da.Fill(dt)
@@ -70,13 +73,13 @@ Namespace Global.LotEntry
 
         ''' <summary>
         ''' Gives the LOT number pLot to challan pChallanID of mill pMillID. Returns "" when saved or
-        ''' unchanged, else why not: an empty LOT, or one that another challan of the mill carries.
+        ''' unchanged, else why not: an empty LOT, or one that another bill of the mill carries.
         ''' </summary>
         Friend Function SaveLOT(ByVal pChallanID As Integer, ByVal pMillID As Integer, ByVal pLot As String, ByVal pOldLot As String) As String
             pLot = If(pLot, "").Trim
             If pLot.Length = 0 Then Return "Enter the LOT number."
             If pLot.ToUpper = If(pOldLot, "").Trim.ToUpper Then Return ""
-            If Services.SearchLOTNo(pMillID, pLot, pChallanID, _CompanyID, conn, True) Then Return "Referred LOT Number " & pLot & ", already exist."
+            If Services.SearchLOTNo(pMillID, pLot, pChallanID, _CompanyID, conn) Then Return "Referred LOT Number " & pLot & ", already exist."
             Using tr As MySqlTransaction = conn.BeginTransaction
                 For Each q As String In New String() {"UPDATE billmaster SET lotno=@lot WHERE (TrnasID=@id);",
                                                       "UPDATE btrans SET lotno=@lot WHERE (BILLTRANSID=@id);",
