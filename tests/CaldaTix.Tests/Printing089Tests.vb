@@ -134,4 +134,49 @@ Public Class Printing089Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The month-wise stock counts every entry in a column: the sale challan's lines (ctrans, as the
+    ''' sale challan saves them) as sales, production and job-work inward as received, consumption as
+    ''' issued; a month closes at opening + in - out and the next period opens there.
+    ''' </summary>
+    <Fact>
+    Public Sub MonthWiseStock_PutsEachEntryInItsColumn_AndTheNextPeriodOpensAtTheClosing()
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Using db As New P88YearDb("p88_stkcolumns_test")
+            Try
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+                ' GREY: 5 opening; April: goods inward 2, sale challan 2; May: production 2,
+                ' job-work inward 2, consumption 2, sale challan 1.
+                db.Exec("INSERT INTO itemmaster (trnasid,itemname) VALUES (1,'GREY');" &
+                        "INSERT INTO itemopeningmst (trnasid,itemid,companyid,oppieces) VALUES (1,1,1,5);" &
+                        "INSERT INTO billmaster (trnasid,coid,menutype,billdate) VALUES (1,1,1101,'2024-04-10'),(2,1,2201,'2024-04-11'),(3,1,9101,'2024-05-01'),(4,1,5101,'2024-05-02'),(5,1,10201,'2024-05-03'),(6,1,2201,'2024-05-04');" &
+                        "INSERT INTO btrans (trnasid,billtransid,itemcode,companyid,ppcs,spcs) VALUES (1,1,1,1,2,0),(3,3,1,1,2,0),(4,4,1,1,2,0),(5,5,1,1,0,2);" &
+                        "INSERT INTO ctrans (trnasid,billtransid,itemcode,companyid,menu_type,pcs,qty) VALUES ('2.001','2','1',1,2201,2,100),('6.001','6','1',1,2201,1,50);")
+                Using ReportYearDb.CloseDialogsSoon()
+                    Using f As New GARRETRA.Printing.xtraStkRepKLKTA(db.Name)
+                        ReportYearDb.SetField(f, "_COMPANYID", 1)
+                        Assert.True(CBool(ReportYearDb.Run(f, "InitializeCtrls")))
+                        Dim g As C1FlexGrid = CType(ReportYearDb.Member(f, "FLX_MONTH"), C1FlexGrid)
+                        Dim months = Function(fromDate As String) As String()
+                                         CType(ReportYearDb.Member(f, "TXT_DT_FROM"), Control).Text = fromDate
+                                         CType(ReportYearDb.Member(f, "TXT_DT_TO"), Control).Text = "31/03/2025"
+                                         Assert.True(CBool(ReportYearDb.Run(f, "GenerateReport")))
+                                         Dim rows As New List(Of String)
+                                         For r As Integer = g.Rows.Fixed To g.Rows.Count - 1
+                                             If g.GetDataDisplay(r, "ETYPE") = "H" OrElse g.GetDataDisplay(r, "MONTHS").Trim.Length = 0 Then Continue For
+                                             rows.Add(g.GetDataDisplay(r, "MONTHS").Trim & ":" & String.Join(":", {"OP_VALUE", "PU_VALUE", "JI_VALUE", "SA_VALUE", "JO_VALUE", "CL_VALUE"}.Select(Function(c) Val(g.GetDataDisplay(r, c)).ToString).ToArray))
+                                         Next
+                                         Return rows.ToArray()
+                                     End Function
+                        ' Month: opening, purchase, job received, sales, job issue, closing.
+                        Assert.Equal({"APRIL:5:2:0:2:0:5", "MAY:5:0:4:1:2:6", "TOTAL:5:2:4:3:2:6"}, months("01/04/2024"))
+                        Assert.Equal({"MAY:5:0:4:1:2:6", "TOTAL:5:0:4:1:2:6"}, months("01/05/2024"))
+                    End Using
+                End Using
+            Finally
+                Thread.CurrentThread.CurrentCulture = oldCulture
+            End Try
+        End Using
+    End Sub
+
 End Class

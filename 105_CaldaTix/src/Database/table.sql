@@ -5416,11 +5416,14 @@ DELIMITER $$
 
 -- The month-wise stock of each item (089 xtraStkRepKLKTA): one row per item and month of the
 -- period with what came in (purchases 101-199 and goods inwards 1101-1199 PU, sale returns 701-799
--- SR, job and mill inwards 4101-4199 / 6101-6199 / 7101-7199 JI) and went out (sales 201-299 SA,
--- purchase returns 601-699 PR, job and mill outwards 3201-3299 / 5201-5299 / 8201-8299 JO), in pieces (pSTKONPCS 0) or quantity, with the
--- amounts (*_AMT). OP_VALUE is the item's stock before pFROMDT: its opening of the year
--- (itemopeningmst, of every company) and the bills from pCOFRMDT up to pFROMDT that pWHERE
--- keeps; the window carries it from month to month and works out CL_VALUE itself. pWHERE is the caller's condition on btrans ("and ...").
+-- SR, every other entry bringing goods in JI: job, mill and general inwards, production) and went
+-- out (sales 201-299 and sale challans 2201-2299 SA, purchase returns 601-699 PR, every other entry
+-- taking goods out JO: job, mill and general outwards, consumption), in pieces (pSTKONPCS 0) or
+-- quantity, with the amounts (*_AMT). The lines are btrans's and the sale challans' (ctrans, their
+-- pieces and quantity going out). OP_VALUE is the item's stock before pFROMDT: its opening of the
+-- year (itemopeningmst, of every company) and the lines from pCOFRMDT up to pFROMDT that pWHERE
+-- keeps; the window carries it from month to month and works out CL_VALUE itself. pWHERE is the
+-- caller's condition on btrans ("and ...").
 DROP PROCEDURE IF EXISTS `REP_STOK_MTHWISE_KOL`$$
 CREATE PROCEDURE `REP_STOK_MTHWISE_KOL`(IN pCOFRMDT VARCHAR(20),
   IN pFROMDT VARCHAR(20),
@@ -5433,29 +5436,34 @@ BEGIN
   SET @stk_in = IF(pSTKONPCS = 0, 'btrans.ppcs', 'btrans.pqty');
   SET @stk_out = IF(pSTKONPCS = 0, 'btrans.spcs', 'btrans.sqty');
   SET @stk_op = IF(pSTKONPCS = 0, 'oppieces', 'opmeters');
+  SET @stk_lines = CONCAT('(SELECT billtransid, itemcode, companyid, ppcs, spcs, pqty, sqty, amount FROM btrans UNION ALL ',
+    'SELECT c.billtransid, c.itemcode, c.companyid, 0, c.pcs, 0, c.qty, c.amount FROM ctrans c ',
+    'INNER JOIN billmaster cm ON (cm.trnasid = c.billtransid) WHERE cm.menutype BETWEEN 2201 AND 2299)');
+  SET @stk_pu = 'billmaster.menutype BETWEEN 101 AND 199 OR billmaster.menutype BETWEEN 1101 AND 1199';
+  SET @stk_sa = 'billmaster.menutype BETWEEN 201 AND 299 OR billmaster.menutype BETWEEN 2201 AND 2299';
   SET @stk_sql = CONCAT(
     'SELECT @stk_period AS REP_PERIOD, ',
     'CAST(CONCAT(itemmaster.itemname, ''_'', LPAD(itemmaster.trnasid, 10, ''0'')) AS CHAR) AS ITEM_HEADER, itemmaster.itemname AS ITEMNAME, ',
     'UPPER(CAST(MONTHNAME(billmaster.billdate) AS CHAR)) AS MONTHS, CAST(DATE_FORMAT(billmaster.billdate, ''%Y%m'') AS CHAR) AS MONTH_HEADER, ',
     'MONTH(billmaster.billdate) AS MTH_VAL, ',
     '(IFNULL((SELECT SUM(o.', @stk_op, ') FROM itemopeningmst o WHERE o.itemid = itemmaster.trnasid), 0) + ',
-    ' IFNULL((SELECT SUM(', REPLACE(@stk_in, 'btrans.', 'b2.'), ' - ', REPLACE(@stk_out, 'btrans.', 'b2.'), ') FROM btrans b2 ',
+    ' IFNULL((SELECT SUM(', REPLACE(@stk_in, 'btrans.', 'b2.'), ' - ', REPLACE(@stk_out, 'btrans.', 'b2.'), ') FROM ', @stk_lines, ' b2 ',
     '  INNER JOIN billmaster m2 ON (m2.trnasid = b2.billtransid) WHERE b2.itemcode = itemmaster.trnasid ',
     '  AND m2.billdate >= @stk_cofrm AND m2.billdate < @stk_from ', REPLACE(IFNULL(pWHERE, ''), 'btrans.', 'b2.'), '), 0)) AS OP_VALUE, 0 AS OP_AMT, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 101 AND 199 OR billmaster.menutype BETWEEN 1101 AND 1199 THEN ', @stk_in, ' ELSE 0 END) AS PU_VALUE, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 101 AND 199 OR billmaster.menutype BETWEEN 1101 AND 1199 THEN btrans.amount ELSE 0 END) AS PU_AMT, ',
+    'SUM(CASE WHEN ', @stk_pu, ' THEN ', @stk_in, ' ELSE 0 END) AS PU_VALUE, ',
+    'SUM(CASE WHEN ', @stk_pu, ' THEN btrans.amount ELSE 0 END) AS PU_AMT, ',
     'SUM(CASE WHEN billmaster.menutype BETWEEN 701 AND 799 THEN ', @stk_in, ' ELSE 0 END) AS SR_VALUE, ',
     'SUM(CASE WHEN billmaster.menutype BETWEEN 701 AND 799 THEN btrans.amount ELSE 0 END) AS SR_AMT, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 4101 AND 4199 OR billmaster.menutype BETWEEN 6101 AND 6199 OR billmaster.menutype BETWEEN 7101 AND 7199 THEN ', @stk_in, ' ELSE 0 END) AS JI_VALUE, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 4101 AND 4199 OR billmaster.menutype BETWEEN 6101 AND 6199 OR billmaster.menutype BETWEEN 7101 AND 7199 THEN btrans.amount ELSE 0 END) AS JI_AMT, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 201 AND 299 THEN ', @stk_out, ' ELSE 0 END) AS SA_VALUE, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 201 AND 299 THEN btrans.amount ELSE 0 END) AS SA_AMT, ',
+    'SUM(CASE WHEN ', @stk_pu, ' OR billmaster.menutype BETWEEN 701 AND 799 THEN 0 ELSE ', @stk_in, ' END) AS JI_VALUE, ',
+    'SUM(CASE WHEN btrans.ppcs + btrans.pqty = 0 OR ', @stk_pu, ' OR billmaster.menutype BETWEEN 701 AND 799 THEN 0 ELSE btrans.amount END) AS JI_AMT, ',
+    'SUM(CASE WHEN ', @stk_sa, ' THEN ', @stk_out, ' ELSE 0 END) AS SA_VALUE, ',
+    'SUM(CASE WHEN ', @stk_sa, ' THEN btrans.amount ELSE 0 END) AS SA_AMT, ',
     'SUM(CASE WHEN billmaster.menutype BETWEEN 601 AND 699 THEN ', @stk_out, ' ELSE 0 END) AS PR_VALUE, ',
     'SUM(CASE WHEN billmaster.menutype BETWEEN 601 AND 699 THEN btrans.amount ELSE 0 END) AS PR_AMT, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 3201 AND 3299 OR billmaster.menutype BETWEEN 5201 AND 5299 OR billmaster.menutype BETWEEN 8201 AND 8299 THEN ', @stk_out, ' ELSE 0 END) AS JO_VALUE, ',
-    'SUM(CASE WHEN billmaster.menutype BETWEEN 3201 AND 3299 OR billmaster.menutype BETWEEN 5201 AND 5299 OR billmaster.menutype BETWEEN 8201 AND 8299 THEN btrans.amount ELSE 0 END) AS JO_AMT, ',
+    'SUM(CASE WHEN ', @stk_sa, ' OR billmaster.menutype BETWEEN 601 AND 699 THEN 0 ELSE ', @stk_out, ' END) AS JO_VALUE, ',
+    'SUM(CASE WHEN btrans.spcs + btrans.sqty = 0 OR ', @stk_sa, ' OR billmaster.menutype BETWEEN 601 AND 699 THEN 0 ELSE btrans.amount END) AS JO_AMT, ',
     '0 AS CL_VALUE, 0 AS CL_AMT ',
-    'FROM btrans INNER JOIN billmaster ON (billmaster.trnasid = btrans.billtransid) ',
+    'FROM ', @stk_lines, ' btrans INNER JOIN billmaster ON (billmaster.trnasid = btrans.billtransid) ',
     'INNER JOIN itemmaster ON (itemmaster.trnasid = btrans.itemcode) ',
     'WHERE (billmaster.billdate BETWEEN @stk_from AND @stk_to) ', IFNULL(pWHERE, ''), ' ',
     'GROUP BY itemmaster.trnasid, DATE_FORMAT(billmaster.billdate, ''%Y%m'') ORDER BY itemmaster.itemname, DATE_FORMAT(billmaster.billdate, ''%Y%m'');');
