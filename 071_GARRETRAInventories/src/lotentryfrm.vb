@@ -73,13 +73,13 @@ Namespace Global.LotEntry
 
         ''' <summary>
         ''' Gives the LOT number pLot to challan pChallanID of mill pMillID. Returns "" when saved or
-        ''' unchanged, else why not: an empty LOT, or one that another bill of the mill carries.
+        ''' unchanged, else why not: an empty LOT, or one that another challan of the mill carries.
         ''' </summary>
         Friend Function SaveLOT(ByVal pChallanID As Integer, ByVal pMillID As Integer, ByVal pLot As String, ByVal pOldLot As String) As String
             pLot = If(pLot, "").Trim
             If pLot.Length = 0 Then Return "Enter the LOT number."
             If pLot.ToUpper = If(pOldLot, "").Trim.ToUpper Then Return ""
-            If Services.SearchLOTNo(pMillID, pLot, pChallanID, _CompanyID, conn) Then Return "Referred LOT Number " & pLot & ", already exist."
+            If Services.SearchLOTNo(pMillID, pLot, pChallanID, _CompanyID, conn, True) Then Return "Referred LOT Number " & pLot & ", already exist."
             Using tr As MySqlTransaction = conn.BeginTransaction
                 For Each q As String In New String() {"UPDATE billmaster SET lotno=@lot WHERE (TrnasID=@id);",
                                                       "UPDATE btrans SET lotno=@lot WHERE (BILLTRANSID=@id);",

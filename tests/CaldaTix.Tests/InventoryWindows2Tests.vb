@@ -59,12 +59,12 @@ Public Class InventoryWindows2Tests
         _conn.Open()
         ' Mill 20 got mill outward challans 1 and 2 of company 1 and challan 3 of company 2 (takas
         ' T1-T3 sent, trtype GOUT); challan 1 carries LOT L1; 20 of the 50 metres of T1 came back on
-        ' inward 5. Sale challan 6 of PARTY A keeps its takas as GOUT too (the taka-wise challan).
+        ' inward 5 (its line carries L1). Sale challan 6 of PARTY A keeps its takas as GOUT too (the taka-wise challan).
         Exec(_conn, "DELETE FROM accountmaster; DELETE FROM billmaster; DELETE FROM btrans; DELETE FROM takas;" &
             "INSERT INTO accountmaster (trnasid, acname, companyid) VALUES (20, 'MILL ONE', 1), (30, 'PARTY A', 1), (31, 'PARTY B', 1);" &
             "INSERT INTO billmaster (trnasid, coid, actrnasid, bill, billdate, lotno, menutype) VALUES " &
-            "(1, 1, 20, 'C1', '2024-05-01', 'L1', 3201), (2, 1, 20, 'C2', '2024-05-02', '', 3201), (3, 2, 20, 'C3', '2024-05-03', '', 3201), (4, 1, 20, 'C4', '2024-05-04', '', 3201), (6, 1, 30, 'S1', '2024-05-06', '', 2202);" &
-            "INSERT INTO btrans (trnasid, billtransid, companyid, menu_type, lotno) VALUES ('1.001', 1, 1, 3201, 'L1'), ('2.001', 2, 1, 3201, '');" &
+            "(1, 1, 20, 'C1', '2024-05-01', 'L1', 3201), (2, 1, 20, 'C2', '2024-05-02', '', 3201), (3, 2, 20, 'C3', '2024-05-03', '', 3201), (4, 1, 20, 'C4', '2024-05-04', '', 3201), (5, 1, 20, 'I5', '2024-05-05', 'L1', 1101), (6, 1, 30, 'S1', '2024-05-06', '', 2202);" &
+            "INSERT INTO btrans (trnasid, billtransid, companyid, menu_type, lotno) VALUES ('1.001', 1, 1, 3201, 'L1'), ('2.001', 2, 1, 3201, ''), ('5.001', 5, 1, 1101, 'L1');" &
             "INSERT INTO takas (trnasid, billid, trtype, uid, takarow, contakarow, dpcs, dqty, cqty, lotno) VALUES " &
             "(1, '1', 'GOUT', 'T1', '1', '', 1, 50, 0, 'L1'), (2, '2', 'GOUT', 'T2', '2', '', 1, 40, 0, ''), (3, '3', 'GOUT', 'T3', '3', '', 1, 30, 0, ''), (4, '5', 'GIN', '', '4', '1', 0, 0, 20, 'L1'), (5, '6', 'GOUT', 'S6.1', '6.1', '', 1, 100, 0, '');")
         _closer = New Timer With {.Interval = 300}
