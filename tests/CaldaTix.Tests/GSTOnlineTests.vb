@@ -121,6 +121,8 @@ Public Class GSTOnlineTests
                                  Dim answer As DevExpress.XtraEditors.LabelControl = CType(Member(f, "LNK_WEBRESPO"), DevExpress.XtraEditors.LabelControl)
                                  Dim lookUp = Function(gstin As String) As String
                                                   CType(Member(f, "TXT_GSTIN"), DevExpress.XtraEditors.TextEdit).Text = gstin
+                                                  ' The last answer is not taken for this one's before its worker starts.
+                                                  answer.Visible = False
                                                   CType(Member(f, "LNK_CHKONLINE"), DevExpress.XtraEditors.HyperLinkEdit).ShowBrowser()
                                                   Dim until As Date = Date.Now.AddSeconds(30)
                                                   Dim worker As ComponentModel.BackgroundWorker = CType(Member(f, "BckgrndWkr_GSTIN"), ComponentModel.BackgroundWorker)
