@@ -188,7 +188,7 @@ Partial Public Class xtraLister
     Private Sub txtSearch_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearch.Enter
         ' Puts the caret after any existing text on entry, so typing extends the search instead of
         ' replacing it.
-        SendKeys.Send("{END}")
+        txtSearch.SelectionStart = txtSearch.Text.Length
     End Sub
 
     Private Sub txtSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyDown

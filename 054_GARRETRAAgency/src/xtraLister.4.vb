@@ -139,7 +139,7 @@ Partial Public Class xtraLister
     End Sub
     Private Sub txtAccount_Enter(sender As Object, e As System.EventArgs) Handles txtAccount.Enter
         ' Moves the caret to the end so typing adds to the prefilled name instead of replacing it.
-        SendKeys.Send("{END}")
+        txtAccount.SelectionStart = txtAccount.Text.Length
     End Sub
     Private Sub cmbState_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cmbState.SelectedIndexChanged
         ' Tag holds the value btnSave_Click sends for the state. Typed text that matches no item

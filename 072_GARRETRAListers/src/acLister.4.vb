@@ -100,7 +100,7 @@ Partial Public Class acLister
     Private Sub txtSearch_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearch.Enter
         ' Moves the caret to the end instead of leaving the text selected, so typing extends the
         ' search.
-        SendKeys.Send("{END}")
+        txtSearch.SelectionStart = txtSearch.Text.Length
     End Sub
     Private Sub txtSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyDown
         If e.KeyCode = Keys.Up Then
@@ -349,7 +349,7 @@ Partial Public Class acLister
     End Sub
 
     Private Sub txtAccount_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAccount.Enter
-        SendKeys.Send("{END}")
+        txtAccount.SelectionStart = txtAccount.Text.Length
     End Sub
     Private Sub cmbState_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbState.SelectedIndexChanged
         Dim _Value As ItemData2 = CType(cmbState.Properties.Items(cmbState.SelectedIndex), ItemData2)

@@ -99,6 +99,41 @@ Public Class AgencyTests
     End Sub
 
     <Fact>
+    Public Sub ListerOpenedOnTheFirstLetterKeepsItWhenTheRestIsTyped()
+        ' The ledger's account box opens the lister on the first key, seeded with that letter; the
+        ' next keys typed in the open lister add to it.
+        NewYearDatabase(Db)
+        Exec("INSERT INTO companymaster (TrnasID, CoName) VALUES (1, 'AGENCY ONE');" &
+             "INSERT INTO accountmaster (TrnasID, AcName, accode, AC_TR_TYPE) VALUES (7, 'RAM TRADERS', 'R01', 'SALE'), (9, 'RAMA MILLS', 'R03', 'PURC');", Db)
+        Dim typed As Boolean = False
+        Dim typer As New System.Windows.Forms.Timer With {.Interval = 300}
+        AddHandler typer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If TypeOf f Is GARRETRA.Agency.xtraLister AndAlso f.Visible AndAlso Not typed Then
+                                           typed = True
+                                           CType(Member(f, "txtSearch"), DevExpress.XtraEditors.TextEdit).SelectedText = "AMA"
+                                           CType(Member(f, "btnOK"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                                       ElseIf f.Modal Then
+                                           f.Close()
+                                       End If
+                                   Next
+                               End Sub
+        Try
+            Using conn As New MySqlConnection(ServerText & "database=" & Db)
+                conn.Open()
+                typer.Start()
+                Using lister As New GARRETRA.Agency.xtraLister(conn, False)
+                    Dim picked As DataTable = lister.xShow(Nothing, "R", GARRETRA.Common.Enumerations.ACCOUNTTYPES.All, 0, 1, True, 0)
+                    Assert.Equal("9", CStr(picked?.Rows(0)("P_ID")))
+                End Using
+            End Using
+        Finally
+            typer.Dispose()
+            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RGListShowsVouchersNotFullyDispatched_TheDispatchBeingEditedDoesNotCount()
         NewYearDatabase(Db)
         Exec("INSERT INTO companymaster (TrnasID, CoName) VALUES (1, 'AGENCY ONE');" &

@@ -23,6 +23,7 @@ Public Class ListersTests
     Private _listerType As Type
     Private _idColumn As String = ""
     Private _selectButton As String = ""
+    Private _typed As String = ""
 
     Private Shared Function DatabaseFile(ByVal name As String) As String
         Dim dir As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
@@ -85,6 +86,7 @@ Public Class ListersTests
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If _listerType IsNot Nothing AndAlso _listerType.IsInstanceOfType(f) AndAlso f.Visible Then
                 _listerType = Nothing
+                If _typed.Length > 0 Then CType(f.Controls.Find("txtSearch", True)(0), DevExpress.XtraEditors.TextEdit).SelectedText = _typed
                 Dim grid As C1FlexGrid = CType(f.Controls.Find("flxLister", True)(0), C1FlexGrid)
                 For r As Integer = 1 To grid.Rows.Count - 1
                     _listed.Add(grid.GetDataDisplay(r, _idColumn))
@@ -105,6 +107,7 @@ Public Class ListersTests
         _listerType = lister
         _idColumn = idColumn
         _selectButton = selectButton
+        _typed = ""
     End Sub
 
     <Fact>
@@ -127,6 +130,18 @@ Public Class ListersTests
         Assert.Equal(1, picked.Rows.Count)
         Assert.Equal(2, CInt(picked.Rows(0)("p_id")))
         Assert.Equal("ALPHA PURCHASE [A2]", CStr(picked.Rows(0)("party")))
+    End Sub
+
+    <Fact>
+    Public Sub AccountLister_OpenedOnTheFirstLetterKeepsItWhenTheRestIsTyped()
+        ' A party box opens the lister on its first key, seeded with that letter; the keys typed
+        ' next in the open lister add to it.
+        Expect(GetType(acLister), "p_id", "")
+        _typed = "ETA"
+        Using f As New acLister(_conn)
+            f.xShow(Nothing, "B", Enumerations.ACCOUNTTYPES.SALESPARTY, 0, 1, False)
+        End Using
+        Assert.Equal(New String() {"6"}, _listed.ToArray())
     End Sub
 
     <Fact>
