@@ -354,6 +354,7 @@ Partial Public Class ReceiptShortForm
         txt_Slip.Text = GenerateSlipNo()
         DateMaskedBox.Text = Format(Now.Date, "dd/MM/yyyy")
         ShowPartyChangeWind(False)
+        ShowAccountInf(False, 0)
         AlignCtrls()
         RefreshAddLess()
         ' The grids and data table are prepared before LoadVoucher fills them.

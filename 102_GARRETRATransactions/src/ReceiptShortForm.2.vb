@@ -80,6 +80,7 @@ Partial Public Class ReceiptShortForm
         txt_Slip.Text = GenerateSlipNo()
         DateMaskedBox.Text = Format(Now.Date, "dd/MM/yyyy")
         ShowPartyChangeWind(False)
+        ShowAccountInf(False, 0)
         AlignCtrls()
         RefreshAddLess()
         InitializeGrd()

@@ -108,7 +108,7 @@ Partial Public Class ReceiptShortForm
                             .Item(.Row, fcolMain.rowid) = 1
                             .Item(.Row, fcolMain.voucher) = GenerateVoucher()
                             .Item(.Row, fcolMain.oldVoucher) = .GetDataDisplay(.Row, fcolMain.voucher)
-                            .Item(.Row, fcolMain.dates) = msk_dt.Text
+                            .Item(.Row, fcolMain.dates) = DateMaskedBox.Text
                             .Col = fcolMain.BillNo
                         End If
                         ' EditMode and the labels are reset even when validation above rejected

@@ -70,7 +70,7 @@ Public Class PaymentReceiptTests
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If f.Modal Then
-                                       captions.Add(f.Text)
+                                       captions.Add(f.Text & " " & String.Join(" ", f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
                                        f.Close()
                                    End If
                                Next
@@ -84,14 +84,20 @@ Public Class PaymentReceiptTests
     End Function
 
     Private Shared Sub InYear(ByVal check As Action(Of Form))
+        InYear(Sub(parent, shown) check(parent))
+    End Sub
+
+    ''' <summary>The same, the boxes shown (caption and text) handed to the check.</summary>
+    Private Shared Sub InYear(ByVal check As Action(Of Form, List(Of String)))
         Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
         Try
             NewYearDatabase()
             Using parent As New Form With {.IsMdiContainer = True}
                 parent.Show()
-                Using CloseDialogsSoon(New List(Of String))
-                    check(parent)
+                Dim shown As New List(Of String)
+                Using CloseDialogsSoon(shown)
+                    check(parent, shown)
                 End Using
             End Using
         Finally
@@ -100,8 +106,9 @@ Public Class PaymentReceiptTests
         End Try
     End Sub
 
-    ''' <summary>Keys the slip's first cheque row: party 3, no bills adjusted.</summary>
-    Private Shared Function KeyChequeRow(ByVal f As Form, ByVal amount As Double) As C1FlexGrid
+    ''' <summary>Keys the slip's first cheque row: party 3, no bills adjusted; the date as the
+    ''' row has it when none is given.</summary>
+    Private Shared Function KeyChequeRow(ByVal f As Form, ByVal amount As Double, Optional ByVal chqDate As String = "15/05/2026") As C1FlexGrid
         Dim g As C1FlexGrid = CType(Field(f, "flx_main"), C1FlexGrid)
         ' The slip opens with its first cheque row.
         Assert.Equal(2, g.Rows.Count)
@@ -114,7 +121,7 @@ Public Class PaymentReceiptTests
         g(r, g.Cols("adjbill").Index) = "0"
         g(r, g.Cols("Party").Index) = "ASHA TEXTILES"
         g(r, g.Cols("partyid").Index) = 3
-        g(r, g.Cols("dates").Index) = "15/05/2026"
+        If chqDate IsNot Nothing Then g(r, g.Cols("dates").Index) = chqDate
         g(r, g.Cols("chqno").Index) = "000123"
         g(r, g.Cols("bank").Index) = "CITY BANK"
         g(r, g.Cols("amt").Index) = amount
@@ -175,6 +182,36 @@ Public Class PaymentReceiptTests
                    Assert.Equal("3", ledger.Rows.Cast(Of DataRow).Single(Function(r) CDec(r("CrAmount")) > 0)("AcTrnasID").ToString)
                    Assert.Equal("5", ledger.Rows.Cast(Of DataRow).Single(Function(r) CDec(r("DrAmount")) > 0)("AcTrnasID").ToString)
                    f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptShortEntry_LineTakesTheVoucherDate_SavedAndReopened()
+        InYear(Sub(parent, shown)
+                   Exec("UPDATE accountmaster SET ac_tr_type='SALE' WHERE trnasid=3;" &
+                        "UPDATE companymaster SET fromdt=DATE_SUB(CURDATE(), INTERVAL 6 MONTH), todate=DATE_ADD(CURDATE(), INTERVAL 6 MONTH) WHERE trnasid=" & CoID, ScratchDb)
+                   Dim today As String = Format(Now.Date, "dd/MM/yyyy")
+                   Dim f As New GARRETRA.Transactions.ReceiptShortForm(parent, ScratchDb, CoID, "2026-2027", 1)
+                   f.ShowForNew(401, 5, "CITY BANK", "RECEIPT")
+                   Assert.Equal(today, CType(Field(f, "DateMaskedBox"), MaskedTextBox).Text)
+                   ' No party is chosen yet: the party's information panel is not shown.
+                   Assert.False(CType(Field(f, "pnl_acinfo"), Panel).Visible)
+                   KeyChequeRow(f, 900, Nothing)
+                   CType(Field(f, "btn_Save"), Button).PerformClick()
+                   f.Close()
+
+                   Dim head As DataTable = Rows("SELECT * FROM recdtrn")
+                   Assert.Equal(1, head.Rows.Count)
+                   Assert.Equal(900D, CDec(head.Rows(0)("Amount")))
+                   Assert.Equal(Now.Date, CDate(head.Rows(0)("TransDate")))
+
+                   Dim again As New GARRETRA.Transactions.ReceiptShortForm(parent, ScratchDb, CoID, "2026-2027", 1)
+                   again.LoadVoucherFromLedger(401, CInt(head.Rows(0)("VoucherNo")))
+                   Dim g As C1FlexGrid = CType(Field(again, "flx_main"), C1FlexGrid)
+                   Assert.Equal({"ASHA TEXTILES", today, "900"},
+                                {g.GetDataDisplay(1, g.Cols("Party").Index), g.GetDataDisplay(1, g.Cols("dates").Index), CDec(g(1, g.Cols("amt").Index)).ToString("0")})
+                   Assert.False(shown.Any(Function(b) b.Contains("exception")), String.Join(" | ", shown))
+                   again.Close()
                End Sub)
     End Sub
 

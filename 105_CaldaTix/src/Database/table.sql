@@ -661,6 +661,7 @@ CREATE TABLE IF NOT EXISTS `recdtrn` (
   `fees_to` VARCHAR(255) NULL,
   `gcode` VARCHAR(20) NOT NULL DEFAULT '',
   `instdate` VARCHAR(150) NOT NULL DEFAULT '',
+  `jrnl_id` INT NOT NULL DEFAULT 0,
   `mnuactransid` INT NOT NULL DEFAULT 0,
   `mnutype` VARCHAR(20) NOT NULL DEFAULT '',
   `old_trn_id` INT NOT NULL DEFAULT 0,
