@@ -466,4 +466,78 @@ exitsub:
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The item column's editor, as the twin purchase order's: the items whose name starts with
+    ''' what is typed are listed under the cell; Up and Down move in the list, Enter takes the
+    ''' item into the line (SelectItem), Escape and leaving close the list.
+    ''' </summary>
+    Private Sub txt_GrdEditor_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txt_GrdEditor.TextChanged
+        If APP_OPTIONS.CO_ITMGRP_LISTER = "1" OrElse txt_GrdEditor.Text.Trim.Length = 0 Then Exit Sub
+        Try
+            flx_ItemList.DataSource = Services.GetItemMasterForLister(COMPANY_ID, txtmsk_Date.Text, False, CONN, False, "", "", txt_GrdEditor.Text).Tables(0)
+            ' The twin's columns are shown; the others stay for SelectItem to read.
+            For Each c As Column In flx_ItemList.Cols
+                c.Visible = {"CODE", "ITEMNAME", "PURCRATE", "DESCRIPTION", "STOCK"}.Contains(c.Name.ToUpper)
+            Next
+            flx_ItemList.Cols("ItemName").Width = 200
+            If Not pnl_ItemList.Visible Then ShowItemLister(True)
+            If flx_ItemList.Rows.Count > 1 Then flx_ItemList.Row = 1
+        Catch ex As Exception
+            Exceptions(ex.Message, "txt_GrdEditor_TextChanged")
+        End Try
+    End Sub
+
+    Private Sub txt_GrdEditor_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txt_GrdEditor.KeyDown
+        Select Case e.KeyCode
+            Case Keys.Up
+                e.Handled = True
+                If flx_ItemList.Row > 1 Then flx_ItemList.Row -= 1
+            Case Keys.Down
+                e.Handled = True
+                If flx_ItemList.Row < flx_ItemList.Rows.Count - 1 Then flx_ItemList.Row += 1
+            Case Keys.Enter
+                If pnl_ItemList.Visible AndAlso flx_ItemList.Row > 0 Then SelectItem()
+            Case Keys.Escape
+                ShowItemLister(False)
+        End Select
+    End Sub
+
+    Private Sub txt_GrdEditor_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles txt_GrdEditor.Leave
+        ShowItemLister(False)
+    End Sub
+
+    ''' <summary>
+    ''' Saves the order as the other order windows do: a new one (no id in txt_bill.Tag) or the one
+    ''' loaded, then its lines; prints it and moves on as the last move chose, or starts a new order.
+    ''' </summary>
+    Private Sub btn_Save_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Save.Click
+        Dim mBillID As Integer = CInt(Val(txt_bill.Tag))
+        Try
+            If ValidateChallan() = False Then Exit Sub
+            Me.Cursor = Cursors.WaitCursor
+            lbl_process.Text = "Saving..." : pic_proc.Visible = True
+            Application.DoEvents()
+            If mBillID = 0 Then
+                mBillID = SaveInBillMaster()
+            ElseIf UpdateBillMaster(mBillID) = False Then
+                Exit Sub
+            End If
+            If mBillID <= 0 Then Exit Sub
+            If SaveBillTransactions(mBillID) = False Then Exit Sub
+            lbl_process.Text = "" : pic_proc.Visible = False
+            PrintCall(mBillID, False)
+            Select Case BILL_MOVE_SELECTED_ACTION
+                Case "MOVE_PREVIOUS"
+                    If btn_Previous.Enabled Then btn_Previous.PerformClick() Else PrepareToNewBill(REPEAT_PARTY_ACCOUNT)
+                Case Else
+                    If btn_Next.Enabled Then btn_Next.PerformClick() Else PrepareToNewBill(REPEAT_PARTY_ACCOUNT)
+            End Select
+        Catch ex As Exception
+            Exceptions(ex.Message, "btn_Save_Click")
+        Finally
+            lbl_process.Text = "" : pic_proc.Visible = False
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
 End Class

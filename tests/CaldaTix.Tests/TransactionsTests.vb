@@ -571,6 +571,43 @@ Public Class TransactionsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Sale Order > GARMENT ORDER (entry type Garments) of RAM: COTTON SHIRTING 10 x 120 and SILK SAREE
+    ''' 4 x 650 picked in the item column's list, saved by Save and reopened by Previous.
+    ''' </summary>
+    <Fact>
+    Public Sub GarmentSaleOrderSavesItsLinesAndReopens()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,parantmenu,trans_type,actrnasid,ref_account,templateid,shortentry,designwise,taka_wise,mtype,ewaygen,catlgorder,out_after_purch,chkacp,showasmenu,companyid,tultip,stktypes) VALUES " &
+                                   "(45,'GARMENT ORDER',200002,'T','Sale Order','',3,0,3,'4','0','0','0','0','0','0','0','1',0,'','0');")
+                      main.AddMenuMaster_Transaction_MenuDropDown()
+                      Dim f As GARRETRA.Orders.SalesOrderEntryForm = OpenEntry(Of GARRETRA.Orders.SalesOrderEntryForm)(main, main.SaleOrderTS, "GARMENT ORDER", shown)
+                      Dim account As Control = CType(Member(f, "txt_Account"), Control)
+                      account.Text = "R"
+                      Assert.Equal("RAM TEXTILES", account.Text)
+                      Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
+                      Dim sizes As Button = CType(Member(f, "btnListCancel"), Button)
+                      TypeItem(f, grid, 1, "COTTON SHIRTING") : sizes.PerformClick()
+                      Type(grid, 1, "PCS", "10") : Type(grid, 1, "QTY", "10") : Type(grid, 1, "RATE", "120")
+                      If grid.Rows.Count < 3 Then grid.Rows.Add()
+                      TypeItem(f, grid, 2, "SILK SAREE") : sizes.PerformClick()
+                      Type(grid, 2, "PCS", "4") : Type(grid, 2, "QTY", "4") : Type(grid, 2, "RATE", "650")
+                      CType(Member(f, "btn_Save"), Button).PerformClick()
+                      Dim order As DataTable = Rows("SELECT trnasid, actrnasid, netamount FROM billmaster WHERE menutype=200002")
+                      Assert.True(order.Rows.Count = 1, String.Join(" | ", shown))
+                      Assert.Equal({20.0, 3800.0}, {CDbl(order.Rows(0)("actrnasid")), CDbl(order.Rows(0)("netamount"))})
+                      Dim billId As Integer = CInt(order.Rows(0)("trnasid"))
+                      Assert.Equal({30, 31}, Rows("SELECT itemcode FROM ctrans WHERE billtransid=" & billId & " ORDER BY itemcode").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToArray())
+                      ' A new order is offered; Previous brings the saved one back with its lines.
+                      Assert.Equal(0, CInt(Val(CType(Member(f, "txt_bill"), Control).Tag)))
+                      CType(Member(f, "btn_Previous"), Button).PerformClick()
+                      Assert.Equal(billId, CInt(Val(CType(Member(f, "txt_bill"), Control).Tag)))
+                      Assert.Equal({"COTTON SHIRTING", "SILK SAREE"}, {grid.GetDataDisplay(1, "DESC1"), grid.GetDataDisplay(2, "DESC1")})
+                      Assert.Equal(650.0, Val(grid.GetDataDisplay(2, "RATE")))
+                      Assert.False(shown.Any(Function(b) b.Contains("An exception was encountered")), String.Join(" | ", shown))
+                  End Sub)
+    End Sub
+
     ''' <summary>Transactions > Cheque Return: a cheque received in the default BANK A/C (a bank receipt) is found by its number.</summary>
     <Fact>
     Public Sub ChequeReturnFindsAChequeOfTheDefaultBankAccount()
