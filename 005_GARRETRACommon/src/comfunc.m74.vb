@@ -153,12 +153,12 @@ Partial Public Class comfunc
     End Enum
 
     ''' <summary>
-    ''' The GST state code (statemaster.st_code) of the company's state (companymaster.costate);
-    ''' "" when the company or its state is not found.
+    ''' The GST state code (statemaster.st_code) of the company's state, kept in companymaster.costate
+    ''' by name or by the state's id; "" when the company or its state is not found.
     ''' </summary>
     Public Function GetStateCode(ByVal pID As Integer, ByVal pOf As STATECODEENUM, ByVal mySqlConn As MySqlConnection) As String
         Try
-            Return ("" & GetScalar("select statemaster.st_code from companymaster inner join statemaster on (statemaster.stname=companymaster.costate) where (companymaster.trnasid=@p0) limit 1;", mySqlConn, pID)).Trim
+            Return ("" & GetScalar("select statemaster.st_code from companymaster inner join statemaster on ((statemaster.stname=companymaster.costate) or (cast(statemaster.trnasid as char)=companymaster.costate)) where (companymaster.trnasid=@p0) limit 1;", mySqlConn, pID)).Trim
         Catch ex As Exception
             ShowError("GetStateCode", ex)
         End Try

@@ -23,15 +23,16 @@ Public Class SalesPurchaseBillsTests
     End Function
 
     ''' <summary>
-    ''' The company in Gujarat; ALPHA FABRICS of Gujarat, BETA MILLS of Maharashtra; the tax accounts,
+    ''' The company in Gujarat; ALPHA FABRICS of Gujarat, BETA MILLS of Maharashtra (their states kept
+    ''' by key, as the company and account dialogs keep them); the tax accounts,
     ''' (the states ship with table.sql) the add/less entries CGST 2.5%, SGST 2.5% and IGST 5% as the add/less master saves them; two
     ''' items with their HSN codes.
     ''' </summary>
     Private Shared Sub Masters()
-        Exec(YearDb, "UPDATE companymaster SET costate='GUJARAT', coexciseno='24AAACC1206D1ZM';" &
+        Exec(YearDb, "UPDATE companymaster SET costate='24', coexciseno='24AAACC1206D1ZM';" &
              "INSERT INTO accountmaster (trnasid, acname, accode, acgpname, acgptype, actype, actypegrpid, companyid, acstate, acexiseno) VALUES " &
-             "(20,'ALPHA FABRICS','AF1','SUNDRY DEBTORS','BALANCE SHEET',3,9,1,'GUJARAT','24AAAPA1234A1Z5')," &
-             "(21,'BETA MILLS','BM1','SUNDRY CREDITORS','BALANCE SHEET',3,10,1,'MAHARASHTRA','27AAACB1111K1Z2')," &
+             "(20,'ALPHA FABRICS','AF1','SUNDRY DEBTORS','BALANCE SHEET',3,9,1,'24','24AAAPA1234A1Z5')," &
+             "(21,'BETA MILLS','BM1','SUNDRY CREDITORS','BALANCE SHEET',3,10,1,'26','27AAACB1111K1Z2')," &
              "(30,'OUTPUT CGST','CG1','DUTIES & TAXES','BALANCE SHEET',3,11,1,'',''),(31,'OUTPUT SGST','SG1','DUTIES & TAXES','BALANCE SHEET',3,11,1,'','')," &
              "(32,'INPUT IGST','IG1','DUTIES & TAXES','BALANCE SHEET',3,11,1,'','');" &
              "INSERT INTO addless_master (trnasid, aldescptn, rateamount, aloutput, albehavior, actrnasid, alremark, alacposting, alcalwithbillamt, alformula, alsourceval, showorder) VALUES " &
@@ -142,10 +143,11 @@ Public Class SalesPurchaseBillsTests
     ''' The bills of the issue typed into the pads: purchase BM-101 from BETA (COTTON 50 x 80 + SILK
     ''' 10 x 200 with IGST 5 %, while btrans already holds lines '1' and '2' as the short purchase
     ''' numbers them), sale to ALPHA (10 x 100 + 4 x 250 with CGST and SGST) and sale to BETA (20 x 100
-    ''' + 2 x 250). The purchase saves 6300 with its IGST line and postings and its lines under the
-    ''' savers' keys; Item Trial Balance leaves COTTON SAREE at 20 and SILK DUPATTA at 4; the stock
-    ''' report from accounts values the month's inward at 6000 and outward at 4500; GSTR-1 for
-    ''' December lists the B2B invoice and the HSN sheet; e-Invoice PENDING lists the sale to ALPHA.
+    ''' + 2 x 250 with IGST 5 %). The purchase saves 6300 with its IGST line and postings and its lines
+    ''' under the savers' keys, the sale to BETA 2625 with its IGST posted; Item Trial Balance leaves
+    ''' COTTON SAREE at 20 and SILK DUPATTA at 4; the stock report from accounts values the month's
+    ''' inward at 6000 and outward at 4500; GSTR-1 for December lists the B2B invoices and the HSN
+    ''' sheet with rate and taxes, as GSTR-9's table 17 does; e-Invoice PENDING lists the sales.
     ''' </summary>
     <Fact>
     Public Sub PurchaseWithIgstAndTwoSalesLeaveTheStockAndGstReturnsTheyRead()
@@ -190,8 +192,12 @@ Public Class SalesPurchaseBillsTests
                 BillHeader(s, "B", "BETA MILLS", "")
                 ItemLine(s, entry, 1, "COTTON SAREE", "20", "100")
                 ItemLine(s, entry, 2, "SILK DUPATTA", "2", "250")
+                AddLessLine(Grid(s, "flx_AddLess"), 1, "IGST 5%")
                 CType(Member(s, "btn_Save"), Button).PerformClick()
-                Assert.Equal({"2100.000", "2500.000"}, Rows(YearDb, "SELECT netamount FROM billmaster WHERE menutype=201 ORDER BY trnasid").Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0), CultureInfo.InvariantCulture)).ToArray)
+                Assert.Equal({"2100.000", "2625.000"}, Rows(YearDb, "SELECT netamount FROM billmaster WHERE menutype=201 ORDER BY trnasid").Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0), CultureInfo.InvariantCulture)).ToArray)
+                Dim sid As Integer = CInt(Rows(YearDb, "SELECT max(trnasid) FROM billmaster WHERE menutype=201").Rows(0)(0))
+                Assert.Equal({"3 -2500.000", "21 2625.000", "32 -125.000"},
+                             Rows(YearDb, "SELECT actrnasid, sum(dramount)-sum(cramount) FROM garretra WHERE billid=" & sid & " AND menutype=201 GROUP BY actrnasid ORDER BY actrnasid").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)))).ToArray)
                 s.Close()
                 Assert.True(shown.All(Function(b) b.StartsWith("Print:") OrElse b.Contains("No printers are installed.")), String.Join(" | ", shown))
 
@@ -228,7 +234,8 @@ Public Class SalesPurchaseBillsTests
                 rep.Close()
                 sr.Close()
 
-                ' GST > GSTR-1 for December into the shipped template: the B2B invoice of ALPHA and BETA's, the HSN sheet.
+                ' GST > GSTR-1 for December into the shipped template: the B2B invoices of ALPHA and BETA, the HSN sheet
+                ' with each code's rate and its IGST, CGST and SGST.
                 Dim book As New C1.C1Excel.C1XLBook
                 book.Load(CType(GetType(GSTTests).GetMethod("ShippedTemplate", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, New Object() {"gstr1_tmplte.xlsx"}), String))
                 Using r As New GARRETRA.GST.xtraGSTR1(YearDb)
@@ -240,10 +247,29 @@ Public Class SalesPurchaseBillsTests
                 End Using
                 Dim b2b = book.Sheets("b2b,sez,de")
                 Assert.Equal({"24AAAPA1234A1Z5", "5", "2000"}, {CStr(b2b(4, 0).Value), CStr(b2b(4, 10).Value), CStr(b2b(4, 11).Value)})
+                Assert.Equal({"27AAACB1111K1Z2", "5", "2500"}, {CStr(b2b(5, 0).Value), CStr(b2b(5, 10).Value), CStr(b2b(5, 11).Value)})
                 Dim hsn = book.Sheets("hsn(b2b)")
-                Dim hsnRows = Enumerable.Range(4, 4).Where(Function(i) hsn(i, 0).Value IsNot Nothing).Select(Function(i) CStr(hsn(i, 0).Value) & " " & CStr(hsn(i, 3).Value) & " " & CStr(hsn(i, 6).Value)).ToArray
-                Assert.Contains("540752 10 1000", hsnRows)
-                Assert.Contains("500720 4 1000", hsnRows)
+                Dim hsnRows = Enumerable.Range(4, 4).Where(Function(i) hsn(i, 0).Value IsNot Nothing).Select(Function(i) String.Join(" ", {0, 3, 5, 6, 7, 8, 9}.Select(Function(c) CStr(hsn(i, c).Value)))).ToArray
+                Assert.Contains("540752 30 5 3000 100 25 25", hsnRows)
+                Assert.Contains("500720 6 5 1500 25 25 25", hsnRows)
+
+                ' GST > GSTR-9 for December: table 17 (HSN of outward supplies) the same.
+                Dim template As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "gstr1_tmplte", "gstr9_tmplte.xlsm")
+                Dim saved As String = IO.Path.Combine(IO.Path.GetTempPath(), "gstr9_bills_test.xlsx")
+                IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(template))
+                IO.File.Copy(CType(GetType(GSTTests).GetMethod("ShippedTemplate", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, New Object() {"gstr9_tmplte.xlsm"}), String), template, True)
+                Using g As New GARRETRA.GST.xtraGSTR9(YearDb)
+                    g.XShow(Nothing, 1, "2061-2062")
+                    CType(Member(g, "CMB_MONTHS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "12"
+                    Run(g, "GenerateGSTR9")
+                    CType(Member(g, "SpreadSheetCtrl"), DevExpress.XtraSpreadsheet.SpreadsheetControl).SaveDocument(saved)
+                End Using
+                Using fs As New IO.FileStream(saved, IO.FileMode.Open, IO.FileAccess.Read)
+                    Dim t17 = NPOI.SS.UserModel.WorkbookFactory.Create(fs).GetSheet("17 HSN Outward")
+                    Assert.Equal({"500720 1500 5 25 25 25", "540752 3000 5 100 25 25"},
+                                 {5, 6}.Select(Function(r) String.Join(" ", {1, 5, 7, 8, 9, 10}.Select(Function(c) New NPOI.SS.UserModel.DataFormatter().FormatCellValue(t17.GetRow(r).GetCell(c))))).ToArray)
+                End Using
+                IO.File.Delete(saved)
 
                 ' GST > e-Invoice online, PENDING: the new sales bills of the registered parties, no IRN yet.
                 Using ei As New GARRETRA.GST.XtraE_Invoice_Online(YearDb)
