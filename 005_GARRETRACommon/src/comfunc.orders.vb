@@ -372,9 +372,10 @@ Partial Public Class comfunc
 
     ''' <summary>
     ''' Fills each item line's HSN columns (acc_value_hsn and the *_hsn rates and amounts) of the
-    ''' bill (only the lines of that HSN code when pHSN is given): a line's own GST is kept as it
-    ''' is; GST charged on the whole bill through add/less rows is shared out over the lines in
-    ''' proportion to their amounts, the last line taking what rounding leaves.
+    ''' bill (only the lines of that HSN code when pHSN is given): GST charged on the whole bill
+    ''' through add/less rows is shared out over the lines in proportion to their amounts, the last
+    ''' line taking what rounding leaves, in place of the lines' own GST of that kind; a kind the
+    ''' add/less rows do not charge keeps each line's own.
     ''' </summary>
     Public Sub SplitGSTAmountForHSN(ByVal pBillID As Object, ByVal pEntryGrid As C1FlexGrid, ByVal mySqlConn As MySqlConnection, ByVal pHSN As String)
         Try
@@ -418,7 +419,7 @@ Partial Public Class comfunc
                     If billGST(k(0))(0) <> 0 Then
                         Dim part As Double = If(last, Math.Round(billGST(k(0))(0) - given(k(0)), 2), Math.Round(billGST(k(0))(0) * share, 2))
                         given(k(0)) += part
-                        amt += part
+                        amt = part
                         If rt = 0 Then rt = billGST(k(0))(1)
                     End If
                     vals(k(0)) = New Double() {Math.Round(amt, 2), rt}

@@ -57,14 +57,23 @@ Public Class SalesPurchaseSchemaTests
                  End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Data > Update Add/Less to Bill on an unprinted bill whose line keeps its own CGST and SGST (as an
+    ''' imported bill does) beside its add/less rows: the add/less GST is recomputed from the line's rate
+    ''' and the line's HSN taxes are that GST, not the line's own added to it.
+    ''' </summary>
     <Fact>
-    Public Sub UpdateBillAddLessRecalculatesTheUnprintedBill()
+    Public Sub UpdateBillAddLessRecalculatesTheUnprintedBillAndItsHsnTaxes()
         WithYear(Sub()
                      NewSalesBill()
+                     H.Exec("UPDATE " & Db & ".btrans SET cgst_rate=2.5, cgst_amt=25, sgst_rate=2.5, sgst_amt=25;" &
+                            "INSERT INTO " & Db & ".bill_add_less_trans (trnasid,billtransid,srno,description,behavior,amount) VALUES (2,1,2,'SGST 2.5%','SGST',25);")
                      Using f As New GARRETRA.Data.xtra_upd_bill_addless(Db)
                          Assert.True(CBool(H.Run(f, "UpdateData")))
                      End Using
-                     Assert.Equal(25D, CDec(H.Table("select amount from bill_add_less_trans where billtransid=1", Db).Rows(0)(0)))
+                     Assert.Equal({25D, 25D}, H.Table("select amount from bill_add_less_trans where billtransid=1 order by srno", Db).Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray)
+                     Dim line As DataRow = H.Table("select cgst_amt_hsn, sgst_amt_hsn from btrans where billtransid=1", Db).Rows(0)
+                     Assert.Equal({25D, 25D}, {CDec(line(0)), CDec(line(1))})
                  End Sub)
     End Sub
 
