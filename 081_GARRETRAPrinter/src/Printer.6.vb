@@ -781,7 +781,7 @@ Partial Public Class Printer
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End If
-            Case sBillTabID.REP_GST1_SUMRY
+            Case sBillTabID.REP_GST1_SUMRY, PRINTMODEL.GSTR1_SUMMARY
                 Dim _xtrGstr1Sumry As New repGSTR1SUMRY
                 ' The GSTR-1 summary rows come from the caller, and the Dispose at the end is
                 ' called on that table.
@@ -791,6 +791,8 @@ Partial Public Class Printer
                     _ReportDataSet.Tables.Add(GetFinalReportData(_ReportDataTable, "GSTR1SUM"))
                     _ReportDataSet.WriteXml(_REPX_FILE_PATH & "\GSTR1SUM.xml", XmlWriteMode.WriteSchema)
                     _xtrGstr1Sumry.DataSource = _ReportDataSet
+                    ' Without a layout file: each sheet's five rows (AV and the taxes) by month, no sums across them.
+                    If _REPX_FILE.Trim.Length = 0 Then ReportBands.AddBands(_xtrGstr1Sumry, _ReportDataSet.Tables(0), {"GSTR-1 SUMMARY"}, {"TAX_TYPE", "APR", "MAY", "JUN", "JUL", "AUG", "SEP", "OCT", "NOV", "DEC", "JAN", "FEB", "MAR", "TOTAL"}, {}, "SHEET_HEADER")
                     PrintComplete = PrintReport(parant, _xtrGstr1Sumry, PrintMethods, GARRETRAPreview, ShowPrintDialog, Copies)
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)

@@ -310,7 +310,7 @@ Partial Public Class Printer
                     'EWAYBILL
                 Case PRINTMODEL.EWAYBILL
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\EWAYBILL"
-                Case PRINTMODEL.GSTR1SUM
+                Case PRINTMODEL.GSTR1SUM, PRINTMODEL.GSTR1_SUMMARY
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\GSTR1SUM"
                 Case PRINTMODEL.JOBINV
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\JOBINVOICE"

@@ -114,6 +114,37 @@ Public Class GSTTests
         End Try
     End Sub
 
+    ''' <summary>GSTR-1 Summary [F5] for April previews each sheet's taxable value and taxes in the window's preview tab.</summary>
+    <Fact>
+    Public Sub Gstr1SummaryPreviewsEachSheetsFiguresOfTheMonth()
+        SeedGstBooks()
+        Dim template As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "gstr1_tmplte", "gstr1_tmplte.xlsx")
+        Try
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(template))
+            IO.File.Copy(ShippedTemplate("gstr1_tmplte.xlsx"), template, True)
+            Using Masters074Tests.CloseDialogsSoon()
+                Dim f As New GARRETRA.GST.xtraGSTR1(Db)
+                f.xShow(Nothing, 1, "2025-2026")
+                CType(Masters074Tests.Member(f, "CMB_MONTHS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "4"
+                CType(Masters074Tests.Member(f, "BTN_SUMARY"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                Dim rep = CType(Masters074Tests.Member(Masters074Tests.Member(f, "SASPREVIEW"), "_XtraReport"), DevExpress.XtraReports.UI.XtraReport)
+                Assert.NotNull(rep)
+                Dim page As List(Of String) = ReportLayoutsTests.PageText(rep)
+                f.Close()
+                ' B2B: bills 101 and 103; B2CL: bill 102; CDNR: the sales return; each under its sheet.
+                Dim z As String() = Enumerable.Repeat("0.00", 11).ToArray
+                ReportLayoutsTests.AssertRow(page, "ACME TEXTILES", "SURAT GUJARAT", "FOR THE MONTH(S) - APRIL", "GSTR-1 SUMMARY", "TAX TYPE", "APR")
+                ReportLayoutsTests.AssertRow(page, {"01_B2B,SEZ,DE", "AV", "3000.00"}.Concat(z).Concat({"3000.00", "IGST", "240.00"}).ToArray)
+                ReportLayoutsTests.AssertRow(page, {"CGST", "25.00"}.Concat(z).Concat({"25.00", "SGST", "25.00"}).ToArray)
+                ReportLayoutsTests.AssertRow(page, {"02_B2CL", "AV", "300000.00"}.Concat(z).Concat({"300000.00", "IGST", "15000.00"}).ToArray)
+                ReportLayoutsTests.AssertRow(page, {"04_CDNR", "AV", "200.00"}.Concat(z).Concat({"200.00", "IGST", "0.00"}).ToArray)
+                Assert.DoesNotContain("637000.00", page)
+            End Using
+        Finally
+            DropScratch()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Gstr9FillsTheShippedTemplateFromTheYearsBills()
         SeedGstBooks()
