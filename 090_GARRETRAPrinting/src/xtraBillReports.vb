@@ -17,7 +17,7 @@ Public Class xtraGSTRegister
     End Sub
 
     Protected Overrides Function ReportSql(ByVal cmd As MySqlCommand) As String
-        Return "SELECT b.billdate AS BILLDATE, b.bill AS BILLNO, b.voucherno AS VOUCHERNO, IFNULL(mn.menudesc, '') AS MENU, a.acname AS PARTY, IFNULL(a.acgsttin, '') AS GSTIN, " &
+        Return "SELECT b.billdate AS BILLDATE, b.bill AS BILLNO, b.voucherno AS VOUCHERNO, IFNULL(mn.menudesc, '') AS MENU, a.acname AS PARTY, IFNULL(a.acexiseno, '') AS GSTIN, " &
                "b.taxble_amt AS TAXABLE, b.cgst_amt AS CGST, b.sgst_amt AS SGST, b.igst_amt AS IGST, b.gst_cess AS CESS, b.netamount AS NETAMT " &
                BillsOfPeriod(cmd) & " AND ((b.taxble_amt <> 0) OR (b.cgst_amt + b.sgst_amt + b.igst_amt <> 0)) ORDER BY b.billdate, b.menutype, b.voucherno;"
     End Function

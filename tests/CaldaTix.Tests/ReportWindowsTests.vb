@@ -17,6 +17,7 @@ Public NotInheritable Class ReportWindowsDb
     Public Sub New()
         ReportYearDb.Exec("USE " & Db.Name & ";" &
             "INSERT INTO accountmaster (trnasid,acname) VALUES (8,'SETTLED');" &
+            "UPDATE accountmaster SET acexiseno='24AAAPR1234F1Z5' WHERE trnasid=6;" &
             "INSERT INTO garretra (trnasid,acdate,actrnasid,refactrnasid,companyid,menutype,billid,dramount,cramount,voucherno) VALUES " &
             "(10,'2024-04-01',6,7,1,-1,-100,200,0,'0'),(11,'2024-05-10',8,7,1,401,0,50,0,'5'),(12,'2024-05-11',8,7,1,301,0,0,50,'6');" &
             "INSERT INTO journaltrn (trnasid,transdate,companyid,voucherno) VALUES (1,'2024-05-10','1','1');" &
@@ -125,7 +126,10 @@ Public Class ReportWindowsTests
     <Fact>
     Public Sub GstRegisterAndVatForms_KeepTheTaxedBills_AndVatFormsTaxThemAtTheirRate()
         Using w As New xtraGSTRegister(_Name)
-            Assert.Equal({"S1", "G1"}, Col(Rows(w), "BILLNO"))
+            Dim t As DataTable = Rows(w)
+            Assert.Equal({"S1", "G1"}, Col(t, "BILLNO"))
+            ' The party's GSTIN as the account master keeps it.
+            Assert.Equal({"24AAAPR1234F1Z5", ""}, Col(t, "GSTIN"))
         End Using
         Using w As New xtraVatForms(_Name)
             Dim t As DataTable = Rows(w)
