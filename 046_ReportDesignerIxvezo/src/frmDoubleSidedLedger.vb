@@ -375,6 +375,20 @@ Public Class frmDoubleSidedLedger
             Dim bdBtcd As Boolean = True
             Dim dtBk As New DataTable
             Dim dtC1 As New DataTable
+            If dTable.Rows.Count + dTable1.Rows.Count > 0 Then
+            ' The two sides pair their rows by place, so each account is written on its own: its
+            ' rows side by side, its totals and its balance carried down.
+            Dim dtDrAll As DataTable = dTable
+            Dim dtCrAll As DataTable = dTable1
+            For Each acc As String In dtDrAll.Rows.Cast(Of DataRow).Concat(dtCrAll.Rows.Cast(Of DataRow)).Select(Function(r) r("Account").ToString).Distinct().OrderBy(Function(a) a).ToList()
+            dTable = dtDrAll.Clone()
+            dTable1 = dtCrAll.Clone()
+            For Each r As DataRow In dtDrAll.Rows.Cast(Of DataRow).Where(Function(x) x("Account").ToString = acc)
+                dTable.ImportRow(r)
+            Next
+            For Each r As DataRow In dtCrAll.Rows.Cast(Of DataRow).Where(Function(x) x("Account").ToString = acc)
+                dTable1.ImportRow(r)
+            Next
             ' The longer side is written first and creates the grid rows with InsertRow. The
             ' shorter side then fills the opposite columns of those same rows. bdBtcd True means
             ' debits lead, and a tie also goes to debits.
@@ -387,7 +401,7 @@ Public Class frmDoubleSidedLedger
                 dtC1 = dTable
                 bdBtcd = False
             End If
-            If dtBk.Rows.Count > 0 Then
+            Dim nFirstRow As Integer = RpSlRpt.oGrid.DataRows.Count
                 With dtBk
                     If .Rows.Count > 0 Then
                         ' The bar runs from 1 to the row count and steps once per row written.
@@ -644,9 +658,9 @@ Public Class frmDoubleSidedLedger
                     If .Rows.Count > 0 Then
                         With RpSlRpt
                             ' The shorter side is written by row address, not by InsertRow.
-                            ' Starting nRowIndex at 0 places its first entry beside the first row
-                            ' of the longer side.
-                            .nRowIndex = 0
+                            ' Starting nRowIndex at the account's first row places its first entry
+                            ' beside the first row of the longer side.
+                            .nRowIndex = nFirstRow
                         End With
                         For v = 0 To .Rows.Count - 1
                             If sAccount <> IIf(.Rows(v)("Account") Is DBNull.Value, "", .Rows(v)("Account")) Then
@@ -716,11 +730,8 @@ Public Class frmDoubleSidedLedger
                                 RpSlRpt.Fields(IIf(bdBtcd, "RefAccount", "RefAccounts"), .Rows(v)("Narration"), False, 0, "Sub.Tot.")
                             End If
                         Next
-                    End If
                     ' This jumps to the last grid row, the totals row added after the first pass.
-                    ' The shorter side's total is then written beside it. The step needs dtC1 to
-                    ' hold at least one row; with none, the indexing below raises and the
-                    ' LoadReport message box appears.
+                    ' The shorter side's total is then written beside it, when that side has rows.
                     RpSlRpt.nRowIndex = RpSlRpt.oGrid.DataRows.Count - 1
                     RpSlRpt.Fields("Account", sAccount, False, 0, "Sub.Tot.")
                     RpSlRpt.Fields("Account", dtC1.Rows(dtC1.Rows.Count - 1)("Account"), False, 0, "Sub.Tot.")
@@ -744,21 +755,8 @@ Public Class frmDoubleSidedLedger
                     Else
                         RpSlRpt.Fields("Debit", dSubTotalDr, True, 0, "")
                     End If
+                    End If
                 End With
-
-                ' Groups the output by the hidden Account column.
-                RpSlRpt.GroupText("Account")
-                RpSlRpt.HideColumn("Account")
-                RpSlRpt.HideColumn("Address1")
-                RpSlRpt.HideColumn("Address2")
-                RpSlRpt.HideColumn("Address3")
-                RpSlRpt.HideColumn("AcPAN")
-                RpSlRpt.HideColumn("PeriodOf")
-                RpSlRpt.HideColumn("AsseYear")
-                RpSlRpt.HideColumn("Company")
-                RpSlRpt.HideColumn("Person")
-                RpSlRpt.HideColumn("Signatures")
-                RpSlRpt.HideColumn("CityName")
 
                 ' Worked example: debits 1000 and credits 1500 give -500. "To Balance C/D" then
                 ' shows 500 under Debit, so both columns total 1500. A positive or zero result
@@ -783,6 +781,21 @@ Public Class frmDoubleSidedLedger
 
                 End If
                 RpSlRpt.AutoLineFill("=")
+            Next
+
+                ' Groups the output by the hidden Account column.
+                RpSlRpt.GroupText("Account")
+                RpSlRpt.HideColumn("Account")
+                RpSlRpt.HideColumn("Address1")
+                RpSlRpt.HideColumn("Address2")
+                RpSlRpt.HideColumn("Address3")
+                RpSlRpt.HideColumn("AcPAN")
+                RpSlRpt.HideColumn("PeriodOf")
+                RpSlRpt.HideColumn("AsseYear")
+                RpSlRpt.HideColumn("Company")
+                RpSlRpt.HideColumn("Person")
+                RpSlRpt.HideColumn("Signatures")
+                RpSlRpt.HideColumn("CityName")
                 pBar.ResetText()
                 ' The letter header and footer are copied into the report from dtLetter row 0,
                 ' which LoadMe or the letter editor provides.

@@ -15,7 +15,8 @@ Public Module ReportBands
     ''' Lays the bands out over the table pDataMember. pHeader: the lines above the captions, each a
     ''' field of the rows ("FIELD" or "FIELD|BOOK {0:0.00}") or, in quotes ('TRIAL BALANCE'), a text of
     ''' its own; pFields: each field as "FIELD" or "FIELD|format" ("0.00", "dd/MM/yyyy"); pTotals: the
-    ''' fields summed; pGroup: a field whose value heads each group of rows.
+    ''' fields summed; pGroup: a field whose value heads each group of rows (the rows are sorted by
+    ''' it, keeping their order within a group).
     ''' </summary>
     Public Sub AddBands(ByVal pReport As XtraReport, ByVal pDataMember As String, ByVal pHeader As String(), ByVal pFields As String(),
                         Optional ByVal pTotals As String() = Nothing, Optional ByVal pGroup As String = "")
@@ -41,7 +42,7 @@ Public Module ReportBands
         Dim bands As New List(Of Band) From {header, pageHeader, detail}
         If pGroup.Length > 0 Then
             Dim groupHeader As New GroupHeaderBand() With {.Name = "GroupHeader1", .HeightF = 20}
-            groupHeader.GroupFields.Add(New GroupField(pGroup, XRColumnSortOrder.None))
+            groupHeader.GroupFields.Add(New GroupField(pGroup, XRColumnSortOrder.Ascending))
             groupHeader.Controls.Add(New XRLabel() With {.Name = "XrGroup", .SizeF = New SizeF(width, 20), .Font = New Font("Tahoma", 8.0!, FontStyle.Bold)})
             groupHeader.Controls(0).DataBindings.Add(New XRBinding("Text", Nothing, pDataMember & "." & pGroup))
             bands.Add(groupHeader)

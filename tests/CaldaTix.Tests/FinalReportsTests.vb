@@ -199,6 +199,36 @@ Public Class FinalReportsTests
     End Sub
 
     <Fact>
+    Public Sub DoubleSidedLedger_OfTwoAccounts_CarriesDownEachAccountsOwnBalance()
+        Using db As New DeltaYearDb("garretra_finals_dl2")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmDoubleSidedLedger(db.Name)
+                         f.LoadMe(parent, 1, 0, "2026-2027", 2)
+                         CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-04-2026"
+                         CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "31-03-2027"
+                         ReportYearDb.SetField(f, "strAccount", "( 7,8 )")
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim rpt = DeltaYearDb.Reports(parent).Single
+                         Dim accounts = DeltaYearDb.Column(rpt, "Account")
+                         Dim debits = DeltaYearDb.Column(rpt, "Debit")
+                         Dim credits = DeltaYearDb.Column(rpt, "Credit")
+                         ' Each party's lines stand together, under its own name and address.
+                         Assert.Equal({"ALPHA FABRICS [12 RING ROAD  SURAT]", "BETA MILLS [4 UDHNA ESTATE  SURAT]"}, accounts.Where(Function(a) a <> "").Distinct().ToArray())
+                         Assert.Equal(accounts.Where(Function(a) a <> "").OrderBy(Function(a) a).ToArray(), accounts.Where(Function(a) a <> "").ToArray())
+                         Dim cd = Function(a As String) Enumerable.Range(0, accounts.Count).Last(Function(i) accounts(i).StartsWith(a))
+                         ' ALPHA: 2500 debited, 1500 credited, 1000 carried down on the credit side;
+                         ' BETA: 5500 against 6500, 1000 carried down on the debit side.
+                         Assert.Equal({0.0, 1000.0}, {Val(debits(cd("ALPHA"))), Val(credits(cd("ALPHA")))})
+                         Assert.Equal({1000.0, 0.0}, {Val(debits(cd("BETA"))), Val(credits(cd("BETA")))})
+                         Assert.Contains(5500.0, Enumerable.Range(0, accounts.Count).Where(Function(i) accounts(i).StartsWith("BETA")).Select(Function(i) Val(debits(i))))
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CumulativeLedger_KeepsEachAccountInOneBlock()
         Using db As New DeltaYearDb("garretra_finals_cu")
             InGB(Sub()

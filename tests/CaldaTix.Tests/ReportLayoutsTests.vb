@@ -273,6 +273,32 @@ Public Class ReportLayoutsTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Inventory Reports > Product Ledger, "New Report", over DELTA TRADERS' year, whose bills take
+    ''' the two items turn by turn (the purchase of both, then a sale of each): each item is one
+    ''' block with all its lines and its totals.
+    ''' </summary>
+    <Fact>
+    Public Sub ProductLedger_NewReport_KeepsEachItemInOneBlock()
+        Using db As New DeltaYearDb("rl_proledger_test")
+            ' The company and the pieces in and out of each line, as the bill windows save them.
+            DeltaYearDb.Exec("UPDATE " & db.Name & ".btrans b INNER JOIN " & db.Name & ".billmaster m ON (m.trnasid = b.billtransid) " &
+                             "SET b.companyid = m.coid, b.ppcs = IF(m.menutype = 101, b.pcs, 0), b.spcs = IF(m.menutype = 201, b.pcs, 0);")
+            InYear(Sub(parent)
+                       Dim ledger As New GARRETRA.Printing.xtraProLedger(db.Name)
+                       ledger.xShow(parent, 1, -14, IO.Path.GetTempPath(), "", 1)
+                       Btn(ledger, "btnPreview").PerformClick()
+                       Dim page As List(Of String) = PageText(CType(ReportYearDb.Member(ledger, "_xtraStockingrepo"), XtraReport))
+                       ledger.Close()
+                       Assert.Equal(1, page.Where(Function(t) t = "COTTON SAREE").Count)
+                       Assert.Equal(1, page.Where(Function(t) t = "SILK DUPATTA").Count)
+                       AssertRow(page, "COTTON SAREE", "15/04/2026", "1", "BM-101", "BETA MILLS", "10.00", "0.00", "10.00", "0.00",
+                                 "02/05/2026", "2", "2", "ALPHA FABRICS", "0.00", "5.00", "0.00", "5.00", "TOTAL", "", "", "", "10.00", "5.00", "10.00", "5.00")
+                       AssertRow(page, "TOTAL", "", "", "", "20.00", "16.00", "20.00", "16.00")
+                   End Sub)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub AccountMasterListAndBankReconciliation_WithoutLayout_PreviewTheAccountsAndTheUnclearedCheque()
         InYear(Sub(parent)
