@@ -178,16 +178,17 @@ Public Class frmBalanceSheet
                     nGross += (TotalExpTotCredit + CType(txtStock.Text, Double)) - TotalExpTotDebit
                     TotalExpTotDebit += (TotalExpTotCredit + CType(txtStock.Text, Double)) - TotalExpTotDebit
                 Else
-                    SL.Fields("Name of Account", "Gross Profit to P/L A/C. ", , , "Sub.Tot.")
+                    ' A gross loss goes on the credit side and is carried to the P&L as a negative.
+                    SL.Fields("Name of Account", "Gross Loss to P/L A/C. ", , , "Sub.Tot.")
                     SL.Fields("Balance Credit", CType(Math.Abs((TotalExpTotCredit + CType(txtStock.Text, Double)) - TotalExpTotDebit), Decimal), , , "Sub.Tot.")
-                    TotalExpTotCredit += (TotalExpTotCredit + CType(txtStock.Text, Double)) - TotalExpTotDebit
+                    nGross += (TotalExpTotCredit + CType(txtStock.Text, Double)) - TotalExpTotDebit
+                    TotalExpTotCredit -= (TotalExpTotCredit + CType(txtStock.Text, Double)) - TotalExpTotDebit
                 End If
-                ' Only report 1 sets nGross1. On a gross loss nGross stays 0, so report 2 carries
-                ' 0 forward.
+                ' Only report 1 sets nGross1 (a gross loss below zero), which report 2 carries forward.
                 nGross1 = nGross
                 SL.InsertRow()
-                SL.Fields("Present Debit", CType(nGross, Decimal), True, , "Sub.Tot.")
-                SL.Fields("Balance Credit", CType(txtStock.Text, Decimal), True, , "Sub.Tot.")
+                SL.Fields("Present Debit", CType(Math.Max(nGross, 0D), Decimal), True, , "Sub.Tot.")
+                SL.Fields("Balance Credit", CType(txtStock.Text, Decimal) + Math.Max(-nGross, 0D), True, , "Sub.Tot.")
 
                 SL.InsertRow()
                 SL.Fields("Present Debit", CType(TotalExpTotDebit, Decimal), True, , "Sub.Tot.")
@@ -197,8 +198,13 @@ Public Class frmBalanceSheet
                 SL.ShowReport(Me.MdiParent, , True)
             ElseIf nNo = 2 Then
                 SL.InsertRow()
-                SL.Fields("Name of Account", "Gross Profit Trading A/c ", True, , "Sub.Tot.")
-                SL.Fields("Balance Credit", CType(nGross1, Decimal), True, , "Sub.Tot.")
+                If nGross1 < 0 Then
+                    SL.Fields("Name of Account", "Gross Loss Trading A/c ", True, , "Sub.Tot.")
+                    SL.Fields("Present Debit", CType(-nGross1, Decimal), True, , "Sub.Tot.")
+                Else
+                    SL.Fields("Name of Account", "Gross Profit Trading A/c ", True, , "Sub.Tot.")
+                    SL.Fields("Balance Credit", CType(nGross1, Decimal), True, , "Sub.Tot.")
+                End If
                 SL.InsertRow()
                 SL.Fields("Name of Account", IIf(nNo = 1, "Trading A/C", IIf(nNo = 2, "P&L A/C", "Balance Sheet")), True, , "Sub.Tot.")
                 For Rn As Integer = 0 To mDtTrading.Rows.Count - 1
@@ -230,8 +236,8 @@ Public Class frmBalanceSheet
                 End If
 
                 SL.InsertRow()
-                SL.Fields("Present Debit", CType(TotalExpTotDebit, Decimal), True, , "Sub.Tot.")
-                SL.Fields("Balance Credit", CType(TotalExpTotCredit + nGross1, Decimal), True, , "Sub.Tot.")
+                SL.Fields("Present Debit", CType(TotalExpTotDebit + Math.Max(-nGross1, 0D), Decimal), True, , "Sub.Tot.")
+                SL.Fields("Balance Credit", CType(TotalExpTotCredit + Math.Max(nGross1, 0D), Decimal), True, , "Sub.Tot.")
                 SL.cRptCaption2 = sRepName
                 SL.ShowReport(Me.MdiParent, , True)
             ElseIf nNo = 3 Then

@@ -593,7 +593,7 @@ Partial Public Class Printer
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End If
-            Case PRINTMODEL.PROLOSSAC
+            Case PRINTMODEL.PROLOSSAC, PRINTMODEL.PROFITLOSAC
                 Dim _xtraProLossAc As New xtraPROLOSSAC
                 ' The profit and loss report has the same precondition as TRADINGAC: a
                 ' caller-filled DataSet with at least one table, and only Tables(0) counted.

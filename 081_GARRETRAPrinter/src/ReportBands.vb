@@ -53,6 +53,46 @@ Public Module ReportBands
     End Sub
 
     ''' <summary>
+    ''' The two-sided layout of a final account (trading account, profit and loss account, balance
+    ''' sheet) over the tables Finalize Accounts hands over: the company and the account's title and
+    ''' period from the row of HEADER (coname, pPrefix_TITLE, pPrefix_PERIOD), the rows of the tables
+    ''' pLeft and pRight side by side (each a group, account and amount), and under them the two
+    ''' totals of HEADER (pPrefix_DR_TOTAL, pPrefix_CR_TOTAL).
+    ''' </summary>
+    Public Sub AddTwoSidedBands(ByVal pReport As XtraReport, ByVal pPrefix As String, ByVal pLeft As String, ByVal pRight As String)
+        pReport.DataMember = "HEADER"
+        pReport.Font = New Font("Tahoma", 8.0!)
+        Dim width As Single = Math.Min(pReport.PageWidth, pReport.PageHeight) - pReport.Margins.Left - pReport.Margins.Right
+        Dim header As New ReportHeaderBand() With {.Name = "ReportHeader", .HeightF = 85}
+        header.Controls.Add(LineLabel("XrHeader0", "HEADER", "coname", 0, width, 11.0!))
+        header.Controls.Add(LineLabel("XrHeader1", "HEADER", pPrefix & "_TITLE", 20, width, 9.0!))
+        header.Controls.Add(LineLabel("XrHeader2", "HEADER", pPrefix & "_PERIOD", 40, width, 9.0!))
+        Dim captions As XRTable = RowTable("XrCaptions", width, {pLeft, pRight}.SelectMany(Function(t) {New XRTableCell() With {.Text = t, .Weight = 3.2}, New XRTableCell() With {.Text = "AMOUNT", .Weight = 1.0}}))
+        captions.LocationFloat = New DevExpress.Utils.PointFloat(0, 62)
+        captions.Font = New Font("Tahoma", 8.0!, FontStyle.Bold)
+        header.Controls.Add(captions)
+
+        ' Each side is a subreport over its own table of the report's DataSet.
+        Dim detail As New DetailBand() With {.Name = "Detail", .HeightF = 20}
+        For Each side As String In {pLeft, pRight}
+            Dim part As New XtraReport() With {.DataMember = side}
+            Dim rows As New DetailBand() With {.Name = "Detail", .HeightF = 20}
+            rows.Controls.Add(RowTable("Xr" & side, width / 2, {"ACGROUP", "ACCOUNT", "AMOUNT|0.00"}.Select(Function(f) BoundCell(side, f.Split("|"c), SummaryRunning.None))))
+            part.Bands.Add(rows)
+            Dim subreport As New XRSubreport() With {.Name = "XrSub" & side, .ReportSource = part, .SizeF = New SizeF(width / 2, 20),
+                                                     .LocationFloat = New DevExpress.Utils.PointFloat(If(side = pLeft, 0, width / 2), 0)}
+            AddHandler subreport.BeforePrint, Sub(sender, e) part.DataSource = pReport.DataSource
+            detail.Controls.Add(subreport)
+        Next
+
+        Dim footer As New ReportFooterBand() With {.Name = "ReportFooter", .HeightF = 20}
+        footer.Controls.Add(RowTable("XrTotals", width, {pPrefix & "_DR_TOTAL", pPrefix & "_CR_TOTAL"}.SelectMany(Function(f) {New XRTableCell() With {.Text = "TOTAL", .Weight = 3.2},
+                                                                                                                           BoundCell("HEADER", {f, "0.00"}, SummaryRunning.None)})))
+        footer.Controls(0).Font = New Font("Tahoma", 8.0!, FontStyle.Bold)
+        pReport.Bands.AddRange(New Band() {header, detail, footer})
+    End Sub
+
+    ''' <summary>
     ''' The same layout over the columns of a table the report is given: the company, title and
     ''' period columns of the rows (CO_NAME, CO_ADD_JOINED, REP_TITLE, REP_PERIOD...) head it with
     ''' the lines given (texts, or fields of the rows as in pHeader above), and pFields (Nothing:

@@ -169,12 +169,22 @@ End Class
 Public Class rpAGRGDISPVHPRINT
     Inherits XtraReport
 End Class
+' The final accounts of Finalize Accounts: two sides over the tables it hands over (ReportBands).
 Public Class xtraBALSHEET
     Inherits XtraReport
+    Public Sub New()
+        ReportBands.AddTwoSidedBands(Me, "BS", "LIABILITIES", "ASSETS")
+    End Sub
 End Class
 Public Class xtraPROLOSSAC
     Inherits XtraReport
+    Public Sub New()
+        ReportBands.AddTwoSidedBands(Me, "PL", "EXPENDITURE", "INCOME")
+    End Sub
 End Class
 Public Class xtraTRADINGAC
     Inherits XtraReport
+    Public Sub New()
+        ReportBands.AddTwoSidedBands(Me, "TR", "EXPENDITURE", "INCOME")
+    End Sub
 End Class

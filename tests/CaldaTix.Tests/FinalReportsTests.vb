@@ -133,6 +133,72 @@ Public Class FinalReportsTests
     End Sub
 
     <Fact>
+    Public Sub BalanceSheet_WithAGrossLoss_CarriesTheLossThroughThePLAccountWithEqualTotals()
+        Using db As New DeltaYearDb("garretra_finals_bsl")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmBalanceSheet(db.Name, 1, 1)
+                         f.MdiParent = parent
+                         CType(ReportYearDb.Member(f, "txtDate"), Control).Text = "31-03-2027"
+                         CType(ReportYearDb.Member(f, "txtStock"), Control).Text = "0"
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim r = DeltaYearDb.Reports(parent)
+                         Dim last = Function(rpt As ReportDesignerIxvezo.SlReport, col As String) CDec(Val(DeltaYearDb.Column(rpt, col).Last(Function(x) x <> "")))
+                         ' Purchases 6000 against sales 4500 and no stock: a gross loss of 1500 on the
+                         ' credit side makes both sides 6000.
+                         Assert.Equal(1500D, DeltaYearDb.ValueBeside(r(0), "Name of Account", "Gross Loss to P/L A/C.", "Balance Credit"))
+                         Assert.Equal({6000D, 6000D}, {last(r(0), "Present Debit"), last(r(0), "Balance Credit")})
+                         ' The P&L account takes the loss on its debit side and carries it down.
+                         Assert.Equal(1500D, DeltaYearDb.ValueBeside(r(1), "Name of Account", "Gross Loss Trading A/c", "Present Debit"))
+                         Assert.Equal(1500D, DeltaYearDb.ValueBeside(r(1), "Name of Account", "Net Loss C/D.", "Balance Credit"))
+                         Assert.Equal({1500D, 1500D}, {last(r(1), "Present Debit"), last(r(1), "Balance Credit")})
+                         ' BETA 1000 Cr and CASH 1500 Cr against ALPHA 1000 Dr and the net loss.
+                         Assert.Equal(1500D, DeltaYearDb.ValueBeside(r(2), "Name of Account", "Net Loss C/D.", "Balance Credit"))
+                         Assert.Equal({2500D, 2500D}, {last(r(2), "Present Debit"), last(r(2), "Balance Credit")})
+                         f.Close()
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Final Reports > Finalize Accounts with the closing stock typed, Load, and Preview on each of
+    ''' the three statements: each page shows the statement's rows on two sides and its totals.
+    ''' </summary>
+    <Fact>
+    Public Sub FinalizeAccounts_PreviewsTradingPLAndBalanceSheetOnTwoSides()
+        Using db As New DeltaYearDb("garretra_finals_fz")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New GARRETRA.Accounts.xtraFinalize(db.Name, "TRADERS")
+                         f.ShowMeNow(parent, 1, 2, "2026-2027")
+                         CType(ReportYearDb.Member(f, "TXT_STOCK"), Control).Text = "2400"
+                         CType(ReportYearDb.Member(f, "BTN_LOAD"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                         Dim pages As New List(Of List(Of String))
+                         For i As Integer = 0 To 2
+                             ' The statement's page of the data tab, Preview, then Back.
+                             CType(ReportYearDb.Member(f, "TABCTRL_DATA"), DevExpress.XtraTab.XtraTabControl).SelectedTabPageIndex = i
+                             CType(ReportYearDb.Member(f, "BTN_PRINT"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                             Dim rep = ReportYearDb.Member(ReportYearDb.Member(f, {"SASPRE_TRDAC", "SASPRE_PLAC", "SASPRE_BSHEET"}(i)), "_XtraReport")
+                             Assert.NotNull(rep)
+                             pages.Add(ReportLayoutsTests.PageText(CType(rep, DevExpress.XtraReports.UI.XtraReport)))
+                             CType(ReportYearDb.Member(f, "TABCTRL_MAIN"), DevExpress.XtraTab.XtraTabControl).SelectedTabPageIndex = 0
+                         Next
+                         ReportLayoutsTests.AssertRow(pages(0), "DELTA TRADERS", "TRADING ACCOUNT")
+                         ReportLayoutsTests.AssertRow(pages(0), "PURCHASE ACCOUNTS", "PURCHASE A/C", "6000.00", "GROSS PROFIT", "GROSS PROFIT TO P & L ACCOUNT", "900.00")
+                         ReportLayoutsTests.AssertRow(pages(0), "INVENTORIES", "CLOSING STOCK", "2400.00", "TOTAL", "6900.00", "TOTAL", "6900.00")
+                         ReportLayoutsTests.AssertRow(pages(1), "NET PROFIT", "NET PROFIT", "900.00", "GROSS PROFIT", "GROSS PROFIT", "900.00", "TOTAL", "900.00", "TOTAL", "900.00")
+                         ReportLayoutsTests.AssertRow(pages(2), "SUNDRY CREDITORS", "BETA MILLS", "1000.00")
+                         ReportLayoutsTests.AssertRow(pages(2), "SUNDRY DEBTORS", "ALPHA FABRICS", "1000.00", "TOTAL", "3400.00", "TOTAL", "3400.00")
+                         f.Close()
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FinalAccounts_CarryTheGrossProfitIntoAPLAccountWithoutIndirectAccounts()
         Using db As New DeltaYearDb("garretra_finals_fa")
             InGB(Sub()
