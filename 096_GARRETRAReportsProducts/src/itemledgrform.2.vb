@@ -92,8 +92,8 @@ Partial Public Class itemledgrform
             End With
             DTBLE_LEDGER.Columns.Add(dtc_autopri)
 
-            'create and add column to working datatable
-            DTBLE_DATA.Columns.Add("BALANCE", GetType(Double)).DefaultValue = 0
+            'create and add column to working datatable: each line's balance, its inward less its outward
+            DTBLE_DATA.Columns.Add("BALANCE", GetType(Double), "INWARD - OUTWARD")
 
             ' BALANCE was added to DTBLE_DATA just above, so this loop carries it into the ledger
             ' as well.

@@ -385,4 +385,45 @@ Public Class FinalReportsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Final Reports > Item Ledger shown over the year without grouping: every bill line is written
+    ''' with its balance (inward less outward), the group totals under them, and no box comes up.
+    ''' </summary>
+    <Fact>
+    Public Sub ItemLedger_WritesEveryLineWithItsBalance_WithoutABox()
+        Using db As New DeltaYearDb("garretra_finals_il")
+            Dim boxes As New List(Of String)
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}, t As New System.Windows.Forms.Timer With {.Interval = 100}
+                         AddHandler t.Tick, Sub()
+                                                For Each m As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                                    boxes.Add(m.Text)
+                                                    m.Close()
+                                                Next
+                                            End Sub
+                         t.Start()
+                         parent.Show()
+                         Dim f As New GARRETRA.Reports.Products.itemledgrform(db.Name)
+                         f.ShowMeNow(parent, 1, 2)
+                         CType(ReportYearDb.Member(f, "txt_frm_dt"), Control).Text = "01/04/2026"
+                         CType(ReportYearDb.Member(f, "txt_to_dt"), Control).Text = "31/03/2027"
+                         CType(ReportYearDb.Member(f, "cmb_gp1"), Control).Text = "NONE"
+                         CType(ReportYearDb.Member(f, "cmb_gp2"), Control).Text = "NONE"
+                         CType(ReportYearDb.Member(f, "cmb_account"), Control).Text = "Month"
+                         ReportYearDb.Run(f, "btn_show_Click", Nothing, EventArgs.Empty)
+                         Dim g As C1.Win.C1FlexGrid.C1FlexGrid = CType(ReportYearDb.Member(f, "flx"), C1.Win.C1FlexGrid.C1FlexGrid)
+                         Dim balance As Integer = Enumerable.Range(0, g.Cols.Count).Single(Function(c) g.Cols(c).Name = "BALANCE")
+                         Dim voucher As Integer = Enumerable.Range(0, g.Cols.Count).Single(Function(c) g.Cols(c).Name = "BILL")
+                         Dim lines = Enumerable.Range(0, g.Rows.Count).Select(Function(r) g.GetDataDisplay(r, voucher) & " " & g.GetDataDisplay(r, balance)).ToList()
+                         ' The purchase of 10 and 20 pieces, sale 2 of 5 and sale 4 of 16.
+                         For Each line As String In {"BM-101 10.00", "BM-101 20.00", "2 -5.00", "4 -16.00"}
+                             Assert.Contains(line, lines)
+                         Next
+                         f.Close()
+                     End Using
+                 End Sub)
+            Assert.True(boxes.Count = 0, String.Join(" | ", boxes))
+        End Using
+    End Sub
+
 End Class
