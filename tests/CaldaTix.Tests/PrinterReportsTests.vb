@@ -238,12 +238,13 @@ Public Class PrinterReportsTests
     <Fact>
     Public Sub DataErrorChecksEachBillAgainstItsLinesAndLedger_Vat201ListsTheTaxOfEachBill()
         ' Sale bill 601 of 1000: items 900, add/less 100, posted to the party's ledger. Bill 602 of
-        ' 500: items 450 and no posting. Both in May, with their tax as the bill screens save it.
+        ' 500: items 450 and no posting. Both in May, with their tax as the bill screens save it. A
+        ' receipt of the party's, whose voucher id is the bill's, is no part of the bill.
         WithYear("INSERT INTO billmaster (trnasid, menutype, voucherno, bill, billdate, coid, actrnasid, taxble_amt, taxperc, cgst_amt, sgst_amt, netamount) VALUES " &
                  "(601, 101, '1', 'S1', '2081-05-03', 1, 20, 952.38, 5, 23.81, 23.81, 1000), (602, 101, '2', 'S2', '2081-05-04', 1, 21, 476.19, 5, 11.9, 11.9, 500);" &
                  "INSERT INTO btrans (trnasid, billtransid, srno, itemcode, amount) VALUES ('T1', 601, 1, 0, 900), ('T2', 602, 1, 0, 450);" &
                  "INSERT INTO bill_add_less_trans (trnasid, billtransid, behavior, amount) VALUES (1, 601, 'FREIGHT', 100);" &
-                 "INSERT INTO garretra (trnasid, acdate, actrnasid, refactrnasid, billid, dramount, companyid, menutype) VALUES (1, '2081-05-03', 20, 0, 601, 1000, 1, 101);",
+                 "INSERT INTO garretra (trnasid, acdate, actrnasid, refactrnasid, billid, dramount, cramount, companyid, menutype) VALUES (1, '2081-05-03', 20, 0, 601, 1000, 0, 1, 101), (2, '2081-05-20', 20, 1, 601, 0, 700, 1, 401);",
                  Sub(mdi)
                      Using f As New GARRETRA.Printing.xtraDataError(Db)
                          f.xShow(mdi, 1, 0, IO.Path.GetTempPath(), "")

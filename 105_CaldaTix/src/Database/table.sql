@@ -8364,7 +8364,7 @@ CREATE PROCEDURE `DATA_CHECK_ERROR`(IN pWHERE TEXT, IN pHAVING TEXT)
 BEGIN
   -- Each chosen bill against its own parts: the item lines (btrans) plus the add/less lines
   -- (bill_add_less_trans) against its net amount (DIFF_AMT), and the party's ledger posting of
-  -- the bill (garretra) against it (LEDGER_DIFF).
+  -- the bill (garretra rows of its id and menu type) against it (LEDGER_DIFF).
   SET @pp_sql = CONCAT(
     'SELECT billmaster.TrnasID AS BIL_ID, billmaster.MenuType AS MENU_TYPE, IFNULL(menumaster.MenuDesc, SPACE(1)) AS MENU, ',
     'IFNULL(book.AcName, SPACE(1)) AS BOOK, billmaster.VoucherNo AS VHNO, billmaster.Bill AS BILNO, billmaster.BillDate AS BILDATE, ',
@@ -8375,9 +8375,9 @@ BEGIN
     'FROM billmaster ',
     'LEFT JOIN (SELECT billtransid, SUM(amount) AS amt FROM btrans GROUP BY billtransid) itm ON (itm.billtransid = billmaster.TrnasID) ',
     'LEFT JOIN (SELECT billtransid, SUM(amount) AS amt FROM bill_add_less_trans GROUP BY billtransid) al ON (al.billtransid = billmaster.TrnasID) ',
-    'LEFT JOIN (SELECT billid, acactrnasid, SUM(ABS(dramount - cramount)) AS amt FROM ',
-    '  (SELECT garretra.BillID AS billid, garretra.AcTrnasID AS acactrnasid, garretra.DrAmount AS dramount, garretra.CrAmount AS cramount FROM garretra) g ',
-    '  GROUP BY billid, acactrnasid) led ON (led.billid = billmaster.TrnasID AND led.acactrnasid = billmaster.AcTrnasID) ',
+    'LEFT JOIN (SELECT billid, menutype, acactrnasid, SUM(ABS(dramount - cramount)) AS amt FROM ',
+    '  (SELECT garretra.BillID AS billid, garretra.MenuType AS menutype, garretra.AcTrnasID AS acactrnasid, garretra.DrAmount AS dramount, garretra.CrAmount AS cramount FROM garretra) g ',
+    '  GROUP BY billid, menutype, acactrnasid) led ON (led.billid = billmaster.TrnasID AND led.menutype = billmaster.MenuType AND led.acactrnasid = billmaster.AcTrnasID) ',
     'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
     'LEFT JOIN accountmaster book ON (book.TrnasID = billmaster.MnuAcTransID) ',
     'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
