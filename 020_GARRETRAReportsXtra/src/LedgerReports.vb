@@ -23,8 +23,9 @@ Friend Module LedgerReportLayout
 
     ''' <summary>
     ''' Report header with the company, a page header with the column captions, one group per
-    ''' party (PARTY_ID) headed by its name and address, a detail line per ledger row and the
-    ''' party's debit and credit totals in the group footer, which it returns.
+    ''' party (PARTY_ID) headed by its name and address, a detail line per ledger row with its
+    ''' running balance Dr or Cr, and the party's debit and credit totals in the group footer with
+    ''' its closing balance and DRCR (the party's side), which it returns.
     ''' </summary>
     Friend Function BuildLedgerLayout(ByVal pReport As XtraReport, ByVal pTitle As String) As GroupFooterBand
         Dim header As New ReportHeaderBand() With {.HeightF = 70}
@@ -53,13 +54,14 @@ Friend Module LedgerReportLayout
         AddLabel(detail, "", "LEDGER.PARTICULAR", 190, 0, 140)
         AddLabel(detail, "", "LEDGER.DRAMT", 330, 0, 90, "{0:0.00}")
         AddLabel(detail, "", "LEDGER.CRAMT", 420, 0, 90, "{0:0.00}")
-        AddLabel(detail, "", "LEDGER.BALANCE", 510, 0, 100, "{0:0.00}")
-        AddLabel(detail, "", "LEDGER.DRCR", 610, 0, 40)
+        AddLabel(detail, "", "LEDGER.BALANCE", 510, 0, 140, "{0:0.00' Dr';0.00' Cr';0.00}")
 
         Dim footer As New GroupFooterBand() With {.HeightF = 22}
         AddLabel(footer, "TOTAL", "", 190, 0, 140, "", True)
         AddLabel(footer, "", "LEDGER.DRAMT", 330, 0, 90, "", True).Summary = New XRSummary(SummaryRunning.Group, SummaryFunc.Sum, "{0:0.00}")
         AddLabel(footer, "", "LEDGER.CRAMT", 420, 0, 90, "", True).Summary = New XRSummary(SummaryRunning.Group, SummaryFunc.Sum, "{0:0.00}")
+        AddLabel(footer, "", "LEDGER.BALANCE", 510, 0, 100, "{0:0.00;0.00}", True)
+        AddLabel(footer, "", "LEDGER.DRCR", 610, 0, 40, "", True)
 
         pReport.Bands.AddRange(New Band() {header, pageHeader, group, detail, footer})
         pReport.DataMember = "LEDGER"

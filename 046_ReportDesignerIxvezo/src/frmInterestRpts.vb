@@ -412,7 +412,7 @@ Public Class frmInterestRpts
                             ' report.
                             If rbPartywise.Checked Then
                                 DayCount = DateDiff(DateInterval.Day, CDate(.Rows(j)("AcDate")), TDate)
-                                intPeriodAmount = (AccountTotal * CDec(txtRate.Text)) * DayCount * 0.01 / Val(txtIntrDays.Text)
+                                intPeriodAmount = Math.Round((AccountTotal * CDec(txtRate.Text)) * DayCount * 0.01 / Val(txtIntrDays.Text), 2)
                                 FinalTotalAmount = intPeriodAmount + (.Rows(j)("DrAmount") - .Rows(j)("CrAmount"))
                             Else
 
@@ -428,7 +428,7 @@ Public Class frmInterestRpts
                                 Else
                                     DayCount = DateDiff(DateInterval.Day, (CDate(.Rows(j)("AcDate"))), (CDate(txtToDate.Text).AddDays(1)))
                                 End If
-                                intPeriodAmount = CDec(.Rows(j)("DrAmount") - .Rows(j)("CrAmount")) / Val(txtIntrDays.Text) * DayCount
+                                intPeriodAmount = Math.Round(CDec(.Rows(j)("DrAmount") - .Rows(j)("CrAmount")) / Val(txtIntrDays.Text) * DayCount, 2)
                                 ' Here FinalTotalAmount is the product plus the running balance,
                                 ' unlike the Simple branch, where it is the interest plus only
                                 ' this row's movement.
@@ -650,11 +650,11 @@ Public Class frmInterestRpts
                             RX.Fields("Balance", Math.Round(AccountTotal, 2), False, 0, "Sub.Tot.")
                             If rbPartywise.Checked Then
                                 DayCount = DateDiff(DateInterval.Day, (CDate(txtFromDate.Text)), (CDate(txtToDate.Text)))
-                                intPeriodAmount = ((CDec(ds.Tables(0).Rows(i).Item("Value")) * CDec(txtRate.Text)) * DayCount) / (Val(txtIntrDays.Text) * 100)
+                                intPeriodAmount = Math.Round(((CDec(ds.Tables(0).Rows(i).Item("Value")) * CDec(txtRate.Text)) * DayCount) / (Val(txtIntrDays.Text) * 100), 2)
                                 FinalTotalAmount = intPeriodAmount + AccountTotal
                             Else
                                 DayCount = DateDiff(DateInterval.Day, (CDate(txtFromDate.Text)), (CDate(txtToDate.Text)))
-                                intPeriodAmount = (CDec(ds.Tables(0).Rows(i).Item("Value"))) / Val(txtIntrDays.Text) * DayCount
+                                intPeriodAmount = Math.Round((CDec(ds.Tables(0).Rows(i).Item("Value"))) / Val(txtIntrDays.Text) * DayCount, 2)
                                 FinalTotalAmount = intPeriodAmount + AccountTotal
                             End If
                             RX.Fields("Int.Days", DayCount, False, 0, "Sub.Tot.")
@@ -853,7 +853,7 @@ Public Class frmInterestRpts
                         RX.Fields("RefAccount", "Vatav Diffrence Amount", True, 0, "")
                         ' Example: 100000 at rate 12 with 3 side days on a 365-day basis gives
                         ' 100000 * 12 * 3 / (365 * 100) = 98.63.
-                        intPeriodAmount = ((TotalAmountCr * CDec(txtRate.Text)) * CDbl(txtSidesDays.Text)) / (Val(txtIntrDays.Text) * 100)
+                        intPeriodAmount = Math.Round(((TotalAmountCr * CDec(txtRate.Text)) * CDbl(txtSidesDays.Text)) / (Val(txtIntrDays.Text) * 100), 2)
                         RX.Fields("Debit", intPeriodAmount, True, 0, "")
 
                         RX.InsertRow()

@@ -120,6 +120,8 @@ Public MustInherit Class xtraReportWindow
         _CompanyID = CompanyID
         _UserID = UserID
         _REPTAG = CInt(Val(Convert.ToString(MenuTag)))
+        ' An entry without a tag of its own keeps its filters under a key made from its report's name.
+        If _REPTAG = 0 Then _REPTAG = _DataName.Aggregate(17, Function(h, c) (h * 31 + AscW(c)) And &HFFFFFF)
         _REPXPATH = If(If(repFilePath, "").Trim.Length > 0, repFilePath.Trim.TrimEnd("\"c, "/"c), My.Application.Info.DirectoryPath & "\Reports\" & _DataName)
         _REPXFILE = If(formatFile, "").Trim.ToUpper
         If InitializeCtrls() Then

@@ -320,8 +320,27 @@ Public Class FinalReportsTests
     End Sub
 
     <Fact>
-    Public Sub FinalLedger_HeadsEachPartyWithItsName()
+    Public Sub InterestReport_WritesEachInterestRoundedToThePaisa()
+        Using db As New DeltaYearDb("garretra_finals_ir")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim rpt = LedgerOfAlpha(parent, New ReportDesignerIxvezo.frmInterestRpts(db.Name))
+                         ' Sale 2 of 2000 at 1 % for the 30 days to the receipt: 1.6438... written as 1.64.
+                         Dim interest = DeltaYearDb.Column(rpt, "Int.Amt")
+                         Assert.Equal("1.64", interest(DeltaYearDb.Column(rpt, "VouchNo").IndexOf("2")))
+                         Assert.All(interest.Where(Function(x) x <> ""), Sub(x) Assert.Equal(Math.Round(CDec(x), 2), CDec(x)))
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FinalLedger_HeadsEachPartyWithItsName_AndMarksEachRunningBalanceDrOrCr()
         Using db As New DeltaYearDb("garretra_finals_fl")
+            ' BETA's sale 4 (2500, a debit) before its purchase: its first balance is 2500 Dr,
+            ' though BETA closes 1000 Cr.
+            DeltaYearDb.Exec("UPDATE " & db.Name & ".garretra SET acdate='2026-04-10', postingdate='2026-04-10' WHERE trnasid IN (5,6);")
             Dim layouts As String = IO.Path.Combine(IO.Path.GetTempPath(), "finals_fledger")
             IO.Directory.CreateDirectory(layouts)
             InGB(Sub()
@@ -340,6 +359,8 @@ Public Class FinalReportsTests
                          Assert.Contains("ALPHA FABRICS", page)
                          Assert.Contains("BETA MILLS", page)
                          Assert.DoesNotContain("Party 7", page)
+                         Assert.Contains("2500.00 Dr", page)
+                         Assert.Contains("3500.00 Cr", page)
                      End Using
                  End Sub)
             IO.Directory.Delete(layouts, True)

@@ -354,8 +354,8 @@ Public Class ReportLayoutsTests
                    Dim page As List(Of String) = PageText(CType(ReportYearDb.Member(w, "_finalLedger"), XtraReport))
                    w.Close()
                    AssertRow(page, "SIGMA TRADERS", "SURAT GUJARAT", "FINAL LEDGER")
-                   AssertRow(page, "ALPHA FABRICS", "12 RING ROAD TEXTILE MARKET", "02/05/2026", "1", "1", "SALES A/C", "2000.00", "0.00", "2000.00", "Dr")
-                   AssertRow(page, "01/08/2026", "1", "", "BETA MILLS", "500.00", "0.00", "1000.00", "Dr", "TOTAL", "2500.00", "1500.00")
+                   AssertRow(page, "ALPHA FABRICS", "12 RING ROAD TEXTILE MARKET", "02/05/2026", "1", "1", "SALES A/C", "2000.00", "0.00", "2000.00 Dr")
+                   AssertRow(page, "01/08/2026", "1", "", "BETA MILLS", "500.00", "0.00", "1000.00 Dr", "TOTAL", "2500.00", "1500.00", "1000.00", "Dr")
 
                    Dim c As New GARRETRA.Reports.Xtra.frmCofirmac(_Name)
                    c.XtraShow(parent, 1, 1)
@@ -364,7 +364,7 @@ Public Class ReportLayoutsTests
                    page = PageText(CType(ReportYearDb.Member(c, "_confledger"), XtraReport))
                    c.Close()
                    AssertRow(page, "CONFIRMATION OF ACCOUNT")
-                   AssertRow(page, "TOTAL", "5500.00", "6500.00", "Kindly confirm the balance shown above as per your books of account.", "For SIGMA TRADERS")
+                   AssertRow(page, "TOTAL", "5500.00", "6500.00", "1000.00", "Cr", "Kindly confirm the balance shown above as per your books of account.", "For SIGMA TRADERS")
                End Sub)
     End Sub
 

@@ -236,4 +236,36 @@ Public Class ReportWindowsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ReportMenuEntriesWithoutATag_PutBackOnlyTheirOwnFilters()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Using parent As New Form With {.IsMdiContainer = True}, boxes As Timer = ReportYearDb.CloseDialogsSoon()
+                parent.Show()
+                ' Purchase Pieces vs Sale (no tag) previewed: its filters are kept for next time.
+                Dim compare As New frmPurSaleCompare(_Name)
+                compare.XtraShow(parent, 1, 1)
+                CType(ReportYearDb.Member(compare, "TXT_DT_FROM"), DateEdit).EditValue = #4/1/2024#
+                CType(ReportYearDb.Member(compare, "TXT_DT_TO"), DateEdit).EditValue = #3/31/2025#
+                CType(ReportYearDb.Member(compare, "BTN_PREVIEW"), SimpleButton).PerformClick()
+                Assert.False(CType(ReportYearDb.Member(compare, "layoutMainCtrl"), Control).Visible)
+                compare.Close()
+                ' Year-wise Account Analysis, whose menu entry has no tag either, opens with its own title.
+                Dim analysis As New xtraACAnlysisYear(_Name)
+                analysis.xShow(parent, 1, 1, Nothing, "", "")
+                Assert.Equal("ACCOUNT ANALYSIS YEAR-WISE", CType(ReportYearDb.Member(analysis, "TXT_REP_TITLE"), TextEdit).Text)
+                analysis.Close()
+                ' And the comparison gets its own back.
+                compare = New frmPurSaleCompare(_Name)
+                compare.XtraShow(parent, 1, 1)
+                Assert.Equal("PURCHASE PIECES VS SALE", CType(ReportYearDb.Member(compare, "TXT_REP_TITLE"), TextEdit).Text)
+                Assert.Equal(#4/1/2024#, CDate(CType(ReportYearDb.Member(compare, "TXT_DT_FROM"), DateEdit).EditValue).Date)
+                compare.Close()
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+        End Try
+    End Sub
+
 End Class
