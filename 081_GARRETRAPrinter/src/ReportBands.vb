@@ -75,7 +75,7 @@ Public Module ReportBands
         ' Each side is a subreport over its own table of the report's DataSet.
         Dim detail As New DetailBand() With {.Name = "Detail", .HeightF = 20}
         For Each side As String In {pLeft, pRight}
-            Dim part As New XtraReport() With {.DataMember = side}
+            Dim part As New XtraReport() With {.DataMember = side, .Font = pReport.Font}
             Dim rows As New DetailBand() With {.Name = "Detail", .HeightF = 20}
             rows.Controls.Add(RowTable("Xr" & side, width / 2, {"ACGROUP", "ACCOUNT", "AMOUNT|0.00"}.Select(Function(f) BoundCell(side, f.Split("|"c), SummaryRunning.None))))
             part.Bands.Add(rows)
