@@ -15,7 +15,8 @@ Public Module ReportBands
     ''' Lays the bands out over the table pDataMember. pHeader: the lines above the captions, each a
     ''' field of the rows ("FIELD" or "FIELD|BOOK {0:0.00}") or, in quotes ('TRIAL BALANCE'), a text of
     ''' its own; pFields: each field as "FIELD" or "FIELD|format" ("0.00", "dd/MM/yyyy"); pTotals: the
-    ''' fields summed; pGroup: a field whose value heads each group of rows.
+    ''' fields summed; pGroup: a field whose value heads each group of rows (the rows are sorted by
+    ''' it, keeping their order within a group).
     ''' </summary>
     Public Sub AddBands(ByVal pReport As XtraReport, ByVal pDataMember As String, ByVal pHeader As String(), ByVal pFields As String(),
                         Optional ByVal pTotals As String() = Nothing, Optional ByVal pGroup As String = "")
@@ -41,7 +42,7 @@ Public Module ReportBands
         Dim bands As New List(Of Band) From {header, pageHeader, detail}
         If pGroup.Length > 0 Then
             Dim groupHeader As New GroupHeaderBand() With {.Name = "GroupHeader1", .HeightF = 20}
-            groupHeader.GroupFields.Add(New GroupField(pGroup, XRColumnSortOrder.None))
+            groupHeader.GroupFields.Add(New GroupField(pGroup, XRColumnSortOrder.Ascending))
             groupHeader.Controls.Add(New XRLabel() With {.Name = "XrGroup", .SizeF = New SizeF(width, 20), .Font = New Font("Tahoma", 8.0!, FontStyle.Bold)})
             groupHeader.Controls(0).DataBindings.Add(New XRBinding("Text", Nothing, pDataMember & "." & pGroup))
             bands.Add(groupHeader)
@@ -49,6 +50,46 @@ Public Module ReportBands
         End If
         If totals.Length > 0 Then bands.Add(TotalBand(New ReportFooterBand() With {.Name = "ReportFooter"}, "XrTotals", pDataMember, width, fields, totals, SummaryRunning.Report))
         pReport.Bands.AddRange(bands.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The two-sided layout of a final account (trading account, profit and loss account, balance
+    ''' sheet) over the tables Finalize Accounts hands over: the company and the account's title and
+    ''' period from the row of HEADER (coname, pPrefix_TITLE, pPrefix_PERIOD), the rows of the tables
+    ''' pLeft and pRight side by side (each a group, account and amount), and under them the two
+    ''' totals of HEADER (pPrefix_DR_TOTAL, pPrefix_CR_TOTAL).
+    ''' </summary>
+    Public Sub AddTwoSidedBands(ByVal pReport As XtraReport, ByVal pPrefix As String, ByVal pLeft As String, ByVal pRight As String)
+        pReport.DataMember = "HEADER"
+        pReport.Font = New Font("Tahoma", 8.0!)
+        Dim width As Single = Math.Min(pReport.PageWidth, pReport.PageHeight) - pReport.Margins.Left - pReport.Margins.Right
+        Dim header As New ReportHeaderBand() With {.Name = "ReportHeader", .HeightF = 85}
+        header.Controls.Add(LineLabel("XrHeader0", "HEADER", "coname", 0, width, 11.0!))
+        header.Controls.Add(LineLabel("XrHeader1", "HEADER", pPrefix & "_TITLE", 20, width, 9.0!))
+        header.Controls.Add(LineLabel("XrHeader2", "HEADER", pPrefix & "_PERIOD", 40, width, 9.0!))
+        Dim captions As XRTable = RowTable("XrCaptions", width, {pLeft, pRight}.SelectMany(Function(t) {New XRTableCell() With {.Text = t, .Weight = 3.2}, New XRTableCell() With {.Text = "AMOUNT", .Weight = 1.0}}))
+        captions.LocationFloat = New DevExpress.Utils.PointFloat(0, 62)
+        captions.Font = New Font("Tahoma", 8.0!, FontStyle.Bold)
+        header.Controls.Add(captions)
+
+        ' Each side is a subreport over its own table of the report's DataSet.
+        Dim detail As New DetailBand() With {.Name = "Detail", .HeightF = 20}
+        For Each side As String In {pLeft, pRight}
+            Dim part As New XtraReport() With {.DataMember = side, .Font = pReport.Font}
+            Dim rows As New DetailBand() With {.Name = "Detail", .HeightF = 20}
+            rows.Controls.Add(RowTable("Xr" & side, width / 2, {"ACGROUP", "ACCOUNT", "AMOUNT|0.00"}.Select(Function(f) BoundCell(side, f.Split("|"c), SummaryRunning.None))))
+            part.Bands.Add(rows)
+            Dim subreport As New XRSubreport() With {.Name = "XrSub" & side, .ReportSource = part, .SizeF = New SizeF(width / 2, 20),
+                                                     .LocationFloat = New DevExpress.Utils.PointFloat(If(side = pLeft, 0, width / 2), 0)}
+            AddHandler subreport.BeforePrint, Sub(sender, e) part.DataSource = pReport.DataSource
+            detail.Controls.Add(subreport)
+        Next
+
+        Dim footer As New ReportFooterBand() With {.Name = "ReportFooter", .HeightF = 20}
+        footer.Controls.Add(RowTable("XrTotals", width, {pPrefix & "_DR_TOTAL", pPrefix & "_CR_TOTAL"}.SelectMany(Function(f) {New XRTableCell() With {.Text = "TOTAL", .Weight = 3.2},
+                                                                                                                           BoundCell("HEADER", {f, "0.00"}, SummaryRunning.None)})))
+        footer.Controls(0).Font = New Font("Tahoma", 8.0!, FontStyle.Bold)
+        pReport.Bands.AddRange(New Band() {header, detail, footer})
     End Sub
 
     ''' <summary>

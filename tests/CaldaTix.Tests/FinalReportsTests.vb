@@ -133,6 +133,72 @@ Public Class FinalReportsTests
     End Sub
 
     <Fact>
+    Public Sub BalanceSheet_WithAGrossLoss_CarriesTheLossThroughThePLAccountWithEqualTotals()
+        Using db As New DeltaYearDb("garretra_finals_bsl")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmBalanceSheet(db.Name, 1, 1)
+                         f.MdiParent = parent
+                         CType(ReportYearDb.Member(f, "txtDate"), Control).Text = "31-03-2027"
+                         CType(ReportYearDb.Member(f, "txtStock"), Control).Text = "0"
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim r = DeltaYearDb.Reports(parent)
+                         Dim last = Function(rpt As ReportDesignerIxvezo.SlReport, col As String) CDec(Val(DeltaYearDb.Column(rpt, col).Last(Function(x) x <> "")))
+                         ' Purchases 6000 against sales 4500 and no stock: a gross loss of 1500 on the
+                         ' credit side makes both sides 6000.
+                         Assert.Equal(1500D, DeltaYearDb.ValueBeside(r(0), "Name of Account", "Gross Loss to P/L A/C.", "Balance Credit"))
+                         Assert.Equal({6000D, 6000D}, {last(r(0), "Present Debit"), last(r(0), "Balance Credit")})
+                         ' The P&L account takes the loss on its debit side and carries it down.
+                         Assert.Equal(1500D, DeltaYearDb.ValueBeside(r(1), "Name of Account", "Gross Loss Trading A/c", "Present Debit"))
+                         Assert.Equal(1500D, DeltaYearDb.ValueBeside(r(1), "Name of Account", "Net Loss C/D.", "Balance Credit"))
+                         Assert.Equal({1500D, 1500D}, {last(r(1), "Present Debit"), last(r(1), "Balance Credit")})
+                         ' BETA 1000 Cr and CASH 1500 Cr against ALPHA 1000 Dr and the net loss.
+                         Assert.Equal(1500D, DeltaYearDb.ValueBeside(r(2), "Name of Account", "Net Loss C/D.", "Balance Credit"))
+                         Assert.Equal({2500D, 2500D}, {last(r(2), "Present Debit"), last(r(2), "Balance Credit")})
+                         f.Close()
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Final Reports > Finalize Accounts with the closing stock typed, Load, and Preview on each of
+    ''' the three statements: each page shows the statement's rows on two sides and its totals.
+    ''' </summary>
+    <Fact>
+    Public Sub FinalizeAccounts_PreviewsTradingPLAndBalanceSheetOnTwoSides()
+        Using db As New DeltaYearDb("garretra_finals_fz")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New GARRETRA.Accounts.xtraFinalize(db.Name, "TRADERS")
+                         f.ShowMeNow(parent, 1, 2, "2026-2027")
+                         CType(ReportYearDb.Member(f, "TXT_STOCK"), Control).Text = "2400"
+                         CType(ReportYearDb.Member(f, "BTN_LOAD"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                         Dim pages As New List(Of List(Of String))
+                         For i As Integer = 0 To 2
+                             ' The statement's page of the data tab, Preview, then Back.
+                             CType(ReportYearDb.Member(f, "TABCTRL_DATA"), DevExpress.XtraTab.XtraTabControl).SelectedTabPageIndex = i
+                             CType(ReportYearDb.Member(f, "BTN_PRINT"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                             Dim rep = ReportYearDb.Member(ReportYearDb.Member(f, {"SASPRE_TRDAC", "SASPRE_PLAC", "SASPRE_BSHEET"}(i)), "_XtraReport")
+                             Assert.NotNull(rep)
+                             pages.Add(ReportLayoutsTests.PageText(CType(rep, DevExpress.XtraReports.UI.XtraReport)))
+                             CType(ReportYearDb.Member(f, "TABCTRL_MAIN"), DevExpress.XtraTab.XtraTabControl).SelectedTabPageIndex = 0
+                         Next
+                         ReportLayoutsTests.AssertRow(pages(0), "DELTA TRADERS", "TRADING ACCOUNT")
+                         ReportLayoutsTests.AssertRow(pages(0), "PURCHASE ACCOUNTS", "PURCHASE A/C", "6000.00", "GROSS PROFIT", "GROSS PROFIT TO P & L ACCOUNT", "900.00")
+                         ReportLayoutsTests.AssertRow(pages(0), "INVENTORIES", "CLOSING STOCK", "2400.00", "TOTAL", "6900.00", "TOTAL", "6900.00")
+                         ReportLayoutsTests.AssertRow(pages(1), "NET PROFIT", "NET PROFIT", "900.00", "GROSS PROFIT", "GROSS PROFIT", "900.00", "TOTAL", "900.00", "TOTAL", "900.00")
+                         ReportLayoutsTests.AssertRow(pages(2), "SUNDRY CREDITORS", "BETA MILLS", "1000.00")
+                         ReportLayoutsTests.AssertRow(pages(2), "SUNDRY DEBTORS", "ALPHA FABRICS", "1000.00", "TOTAL", "3400.00", "TOTAL", "3400.00")
+                         f.Close()
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FinalAccounts_CarryTheGrossProfitIntoAPLAccountWithoutIndirectAccounts()
         Using db As New DeltaYearDb("garretra_finals_fa")
             InGB(Sub()
@@ -199,6 +265,36 @@ Public Class FinalReportsTests
     End Sub
 
     <Fact>
+    Public Sub DoubleSidedLedger_OfTwoAccounts_CarriesDownEachAccountsOwnBalance()
+        Using db As New DeltaYearDb("garretra_finals_dl2")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmDoubleSidedLedger(db.Name)
+                         f.LoadMe(parent, 1, 0, "2026-2027", 2)
+                         CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-04-2026"
+                         CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "31-03-2027"
+                         ReportYearDb.SetField(f, "strAccount", "( 7,8 )")
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim rpt = DeltaYearDb.Reports(parent).Single
+                         Dim accounts = DeltaYearDb.Column(rpt, "Account")
+                         Dim debits = DeltaYearDb.Column(rpt, "Debit")
+                         Dim credits = DeltaYearDb.Column(rpt, "Credit")
+                         ' Each party's lines stand together, under its own name and address.
+                         Assert.Equal({"ALPHA FABRICS [12 RING ROAD  SURAT]", "BETA MILLS [4 UDHNA ESTATE  SURAT]"}, accounts.Where(Function(a) a <> "").Distinct().ToArray())
+                         Assert.Equal(accounts.Where(Function(a) a <> "").OrderBy(Function(a) a).ToArray(), accounts.Where(Function(a) a <> "").ToArray())
+                         Dim cd = Function(a As String) Enumerable.Range(0, accounts.Count).Last(Function(i) accounts(i).StartsWith(a))
+                         ' ALPHA: 2500 debited, 1500 credited, 1000 carried down on the credit side;
+                         ' BETA: 5500 against 6500, 1000 carried down on the debit side.
+                         Assert.Equal({0.0, 1000.0}, {Val(debits(cd("ALPHA"))), Val(credits(cd("ALPHA")))})
+                         Assert.Equal({1000.0, 0.0}, {Val(debits(cd("BETA"))), Val(credits(cd("BETA")))})
+                         Assert.Contains(5500.0, Enumerable.Range(0, accounts.Count).Where(Function(i) accounts(i).StartsWith("BETA")).Select(Function(i) Val(debits(i))))
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CumulativeLedger_KeepsEachAccountInOneBlock()
         Using db As New DeltaYearDb("garretra_finals_cu")
             InGB(Sub()
@@ -224,8 +320,27 @@ Public Class FinalReportsTests
     End Sub
 
     <Fact>
-    Public Sub FinalLedger_HeadsEachPartyWithItsName()
+    Public Sub InterestReport_WritesEachInterestRoundedToThePaisa()
+        Using db As New DeltaYearDb("garretra_finals_ir")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim rpt = LedgerOfAlpha(parent, New ReportDesignerIxvezo.frmInterestRpts(db.Name))
+                         ' Sale 2 of 2000 at 1 % for the 30 days to the receipt: 1.6438... written as 1.64.
+                         Dim interest = DeltaYearDb.Column(rpt, "Int.Amt")
+                         Assert.Equal("1.64", interest(DeltaYearDb.Column(rpt, "VouchNo").IndexOf("2")))
+                         Assert.All(interest.Where(Function(x) x <> ""), Sub(x) Assert.Equal(Math.Round(CDec(x), 2), CDec(x)))
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FinalLedger_HeadsEachPartyWithItsName_AndMarksEachRunningBalanceDrOrCr()
         Using db As New DeltaYearDb("garretra_finals_fl")
+            ' BETA's sale 4 (2500, a debit) before its purchase: its first balance is 2500 Dr,
+            ' though BETA closes 1000 Cr.
+            DeltaYearDb.Exec("UPDATE " & db.Name & ".garretra SET acdate='2026-04-10', postingdate='2026-04-10' WHERE trnasid IN (5,6);")
             Dim layouts As String = IO.Path.Combine(IO.Path.GetTempPath(), "finals_fledger")
             IO.Directory.CreateDirectory(layouts)
             InGB(Sub()
@@ -244,6 +359,8 @@ Public Class FinalReportsTests
                          Assert.Contains("ALPHA FABRICS", page)
                          Assert.Contains("BETA MILLS", page)
                          Assert.DoesNotContain("Party 7", page)
+                         Assert.Contains("2500.00 Dr", page)
+                         Assert.Contains("3500.00 Cr", page)
                      End Using
                  End Sub)
             IO.Directory.Delete(layouts, True)
@@ -286,6 +403,47 @@ Public Class FinalReportsTests
                          f.Close()
                      End Using
                  End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Final Reports > Item Ledger shown over the year without grouping: every bill line is written
+    ''' with its balance (inward less outward), the group totals under them, and no box comes up.
+    ''' </summary>
+    <Fact>
+    Public Sub ItemLedger_WritesEveryLineWithItsBalance_WithoutABox()
+        Using db As New DeltaYearDb("garretra_finals_il")
+            Dim boxes As New List(Of String)
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}, t As New System.Windows.Forms.Timer With {.Interval = 100}
+                         AddHandler t.Tick, Sub()
+                                                For Each m As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                                    boxes.Add(m.Text)
+                                                    m.Close()
+                                                Next
+                                            End Sub
+                         t.Start()
+                         parent.Show()
+                         Dim f As New GARRETRA.Reports.Products.itemledgrform(db.Name)
+                         f.ShowMeNow(parent, 1, 2)
+                         CType(ReportYearDb.Member(f, "txt_frm_dt"), Control).Text = "01/04/2026"
+                         CType(ReportYearDb.Member(f, "txt_to_dt"), Control).Text = "31/03/2027"
+                         CType(ReportYearDb.Member(f, "cmb_gp1"), Control).Text = "NONE"
+                         CType(ReportYearDb.Member(f, "cmb_gp2"), Control).Text = "NONE"
+                         CType(ReportYearDb.Member(f, "cmb_account"), Control).Text = "Month"
+                         ReportYearDb.Run(f, "btn_show_Click", Nothing, EventArgs.Empty)
+                         Dim g As C1.Win.C1FlexGrid.C1FlexGrid = CType(ReportYearDb.Member(f, "flx"), C1.Win.C1FlexGrid.C1FlexGrid)
+                         Dim balance As Integer = Enumerable.Range(0, g.Cols.Count).Single(Function(c) g.Cols(c).Name = "BALANCE")
+                         Dim voucher As Integer = Enumerable.Range(0, g.Cols.Count).Single(Function(c) g.Cols(c).Name = "BILL")
+                         Dim lines = Enumerable.Range(0, g.Rows.Count).Select(Function(r) g.GetDataDisplay(r, voucher) & " " & g.GetDataDisplay(r, balance)).ToList()
+                         ' The purchase of 10 and 20 pieces, sale 2 of 5 and sale 4 of 16.
+                         For Each line As String In {"BM-101 10.00", "BM-101 20.00", "2 -5.00", "4 -16.00"}
+                             Assert.Contains(line, lines)
+                         Next
+                         f.Close()
+                     End Using
+                 End Sub)
+            Assert.True(boxes.Count = 0, String.Join(" | ", boxes))
         End Using
     End Sub
 
