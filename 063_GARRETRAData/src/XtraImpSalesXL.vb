@@ -1014,7 +1014,7 @@ Public Class XtraImpSalesXL
                         If Me.SaveBillTransactions(new_billid, row) Then
                             If Me.SaveInvoiceAccountTransactions(new_billid, row, invoice_netamount, partyid) Then
                                 If Me.SaveAddLessBillTransactions(new_billid, row) Then
-                                    If Me.SaveAddLessAccountTransactions(CInt(new_billid), row) Then
+                                    If Me.SaveAddLessAccountTransactions(CInt(new_billid), row, partyid) Then
                                         success = True
                                     Else
                                         Exit For
@@ -1468,12 +1468,12 @@ Public Class XtraImpSalesXL
     ''' Posts one ledger entry per tax line of the bill. It reads the bill_add_less_trans rows back
     ''' from the database, so it must run after SaveAddLessBillTransactions has inserted them.
     ''' </summary>
-    Private Function SaveAddLessAccountTransactions(ByVal bill_id As Integer, ByVal row_index As Integer) As Boolean
+    Private Function SaveAddLessAccountTransactions(ByVal bill_id As Integer, ByVal row_index As Integer, ByVal partyid As Integer) As Boolean
         Dim success As Boolean = False
         Dim sql_text As String = ""
         Dim dt_bal_addless As New DataTable
-        ' The counter account is the party chosen in the combo box, taken from its Tag.
-        Dim coaid As Integer = Me.CMB_PARTY.Tag
+        ' The counter account is the row's party, as SaveInvoiceAccountTransactions posts it.
+        Dim coaid As Integer = partyid
         Dim voucherno As Integer = 0
         Dim billno As String = ""
         Dim vdate As Date
