@@ -418,12 +418,12 @@ Public Class xtraXLDataCompfrm
             With FLX_XL
                 .Rows.Count = 1
                 .BeginUpdate()
-                ' Header text is read from sheet row _XL_HDR_INDEX - 1, and cells are copied only
-                ' for rows after _XL_HDR_INDEX. For example, 100 sheet rows with a header index of
+                ' Header text is read from sheet row _XL_HDR_INDEX - 1, and cells are copied for
+                ' the rows from _XL_HDR_INDEX on. For example, 100 sheet rows with a header index of
                 ' 1 give 100 grid rows including the fixed row.
                 .Rows.Count = xlSheet.Rows.Count - _XL_HDR_INDEX + 1
-                For xrow As Integer = 0 To xlSheet.Rows.Count
-                    If xrow > _XL_HDR_INDEX Then
+                For xrow As Integer = 0 To xlSheet.Rows.Count - 1
+                    If xrow >= _XL_HDR_INDEX Then
                         i += 1
                         For col As Integer = 0 To xlTotalColumns
                             xlColHeader = xlSheet(_XL_HDR_INDEX - 1, col).Text
