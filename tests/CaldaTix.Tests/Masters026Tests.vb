@@ -48,4 +48,30 @@ Public Class Masters026Tests
             H.Exec("DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TwoEntriesSavedOneAfterTheOtherEachTakeTheirAccount()
+        H.NewYearDatabase(Db)
+        Try
+            H.Exec("INSERT INTO " & Db & ".accountmaster (trnasid,acname,accode) VALUES (7,'OUTPUT GST','OG1');")
+            Using H.CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.XtraALMaster(Db)
+                    f.ShowMeNow(Nothing)
+                    ' As the user does: each entry typed, its account picked, Save pressed.
+                    For Each name As String In {"CGST 2.5%", "SGST 2.5%"}
+                        CType(H.Member(f, "txtDescription"), TextEdit).Text = name
+                        CType(H.Member(f, "cmbBehavior"), ComboBoxEdit).SelectedItem = name.Substring(0, 4)
+                        CType(H.Member(f, "cmbOutput"), ComboBoxEdit).SelectedItem = "PERCENTAGE"
+                        CType(H.Member(f, "txtRate"), TextEdit).EditValue = 2.5
+                        CType(H.Member(f, "chkAccountPost"), CheckEdit).Checked = True
+                        CType(H.Member(f, "cmbAccounts"), ComboBoxEdit).SelectedIndex = 0
+                        CType(H.Member(f, "btnSave"), SimpleButton).PerformClick()
+                    Next
+                End Using
+            End Using
+            Assert.Equal({"CGST 2.5% 7", "SGST 2.5% 7"}, H.Table("select aldescptn,actrnasid from addless_master order by trnasid", Db).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & r(1).ToString).ToArray)
+        Finally
+            H.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
 End Class

@@ -836,6 +836,8 @@ Namespace DevExpress.XtraEditors
             Quietly(Sub()
                         If idx >= 0 AndAlso idx < cb.Items.Count Then
                             If cb.SelectedIndex <> idx Then cb.SelectedIndex = idx
+                            ' A text set over the item keeps the list's index: the item is shown again.
+                            If cb.Text <> cb.GetItemText(cb.Items(idx)) Then cb.Text = cb.GetItemText(cb.Items(idx))
                         Else
                             If cb.SelectedIndex <> -1 Then cb.SelectedIndex = -1
                             Dim shown = DisplayTextOf(EditValue)
