@@ -131,6 +131,32 @@ Public Class DefaultRowsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PreviousYearMenusOfThePendingListImportAreListedInTheTransactionsMenu()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        LoadByTableBat()
+        Try
+            Using BoxCloser(shown)
+                Dim main As MDI_frm_Main = OpenCompany()
+                ' The menus that Data > Import from Previous Year > Pending List adds when it finishes.
+                Dim imp As New GARRETRA.Win.winimpform(YearDb)
+                Run(imp, "GenerateMenus")
+                Run(imp, "CloseMeNow")
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Assert.True(shown.Count = 0, String.Join(vbLf, shown))
+                Assert.Contains("&Previous Year Purchases", main.Purchase_Trns.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+                Assert.Contains("&Previous Year Sales", main.Sales_Trns.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+                Assert.Contains("&Previous Year (Part Paid)", main.Payment_Trans.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+                Assert.Contains("&Previous Year (Part Paid)", main.Receipt_Trans.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+            End Using
+        Finally
+            CloseCompany(oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
     ''' <summary>A value typed into a cell of the pad: stored, then the grid's AfterEdit as when its editor closes.</summary>
     Private Shared Sub Type(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As String, ByVal text As String)
         grid.Select(row, grid.Cols(col).Index)
