@@ -64,7 +64,8 @@ Public Class Masters026Tests
                         CType(H.Member(f, "cmbOutput"), ComboBoxEdit).SelectedItem = "PERCENTAGE"
                         CType(H.Member(f, "txtRate"), TextEdit).EditValue = 2.5
                         CType(H.Member(f, "chkAccountPost"), CheckEdit).Checked = True
-                        CType(H.Member(f, "cmbAccounts"), ComboBoxEdit).SelectedIndex = 0
+                        ' The account picked in the drop-down list, as a click on it does.
+                        CType(H.Member(f, "cmbAccounts"), ComboBoxEdit).Controls.OfType(Of ComboBox).Single().SelectedIndex = 0
                         CType(H.Member(f, "btnSave"), SimpleButton).PerformClick()
                     Next
                 End Using

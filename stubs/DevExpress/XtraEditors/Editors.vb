@@ -836,8 +836,6 @@ Namespace DevExpress.XtraEditors
             Quietly(Sub()
                         If idx >= 0 AndAlso idx < cb.Items.Count Then
                             If cb.SelectedIndex <> idx Then cb.SelectedIndex = idx
-                            ' A text set over the item keeps the list's index: the item is shown again.
-                            If cb.Text <> cb.GetItemText(cb.Items(idx)) Then cb.Text = cb.GetItemText(cb.Items(idx))
                         Else
                             If cb.SelectedIndex <> -1 Then cb.SelectedIndex = -1
                             Dim shown = DisplayTextOf(EditValue)
@@ -858,6 +856,16 @@ Namespace DevExpress.XtraEditors
             If Properties.ReadOnly Then UpdateDisplay() : Return
             If Combo.SelectedIndex >= 0 AndAlso Combo.SelectedIndex < Properties.Items.Count AndAlso Convert.ToString(Properties.Items(Combo.SelectedIndex)) = text Then Return
             SetEditValueCore(ValueForText(text), False)
+            ' A text that stands for no item leaves the list without a selected item, so that
+            ' picking the item it showed before selects it again (Mono keeps the list's index).
+            If IndexOfValue(EditValue) < 0 AndAlso Combo.SelectedIndex >= 0 Then
+                Dim caret = Combo.SelectionStart
+                Quietly(Sub()
+                            Combo.SelectedIndex = -1
+                            If Combo.Text <> text Then Combo.Text = text
+                            Combo.SelectionStart = caret
+                        End Sub)
+            End If
         End Sub
 
         ''' <summary>Typed text stands for the item that shows it, else for itself.</summary>
