@@ -64,8 +64,11 @@ Public Class Masters026Tests
                         CType(H.Member(f, "cmbOutput"), ComboBoxEdit).SelectedItem = "PERCENTAGE"
                         CType(H.Member(f, "txtRate"), TextEdit).EditValue = 2.5
                         CType(H.Member(f, "chkAccountPost"), CheckEdit).Checked = True
-                        ' The account picked in the drop-down list, as a click on it does.
-                        CType(H.Member(f, "cmbAccounts"), ComboBoxEdit).Controls.OfType(Of ComboBox).Single().SelectedIndex = 0
+                        ' The account clicked in the drop-down list: the list takes the item and
+                        ' commits the pick (also when the list still held that item).
+                        Dim list As ComboBox = CType(H.Member(f, "cmbAccounts"), ComboBoxEdit).Controls.OfType(Of ComboBox).Single()
+                        list.SelectedIndex = 0
+                        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(list, {EventArgs.Empty})
                         CType(H.Member(f, "btnSave"), SimpleButton).PerformClick()
                     Next
                 End Using

@@ -770,6 +770,7 @@ Namespace DevExpress.XtraEditors
 
         Public Sub New()
             AddHandler Combo.SelectedIndexChanged, AddressOf ComboIndexChanged
+            AddHandler Combo.SelectionChangeCommitted, AddressOf ComboPicked
         End Sub
 
         Protected Overrides Function CreateRepositoryItem() As RepositoryItem
@@ -836,6 +837,8 @@ Namespace DevExpress.XtraEditors
             Quietly(Sub()
                         If idx >= 0 AndAlso idx < cb.Items.Count Then
                             If cb.SelectedIndex <> idx Then cb.SelectedIndex = idx
+                            ' A text set over the item keeps the list's index: the item is shown again.
+                            If cb.Text <> cb.GetItemText(cb.Items(idx)) Then cb.Text = cb.GetItemText(cb.Items(idx))
                         Else
                             If cb.SelectedIndex <> -1 Then cb.SelectedIndex = -1
                             Dim shown = DisplayTextOf(EditValue)
@@ -852,20 +855,18 @@ Namespace DevExpress.XtraEditors
             If idx >= 0 AndAlso idx < Properties.Items.Count Then SetEditValueCore(ItemValue(Properties.Items(idx)), False)
         End Sub
 
+        ''' <summary>An item picked in the list is the edit value, also the one the list still held under a text set over it.</summary>
+        Private Sub ComboPicked(sender As Object, e As EventArgs)
+            If IsUpdating OrElse Properties.ReadOnly Then Return
+            Dim idx = Combo.SelectedIndex
+            If idx >= 0 AndAlso Combo.Sorted Then idx = Properties.Items.IndexOf(Combo.SelectedItem)
+            If idx >= 0 AndAlso idx < Properties.Items.Count AndAlso IndexOfValue(EditValue) <> idx Then SetEditValueCore(ItemValue(Properties.Items(idx)), True)
+        End Sub
+
         Protected Overrides Sub OnTextTyped(text As String)
             If Properties.ReadOnly Then UpdateDisplay() : Return
             If Combo.SelectedIndex >= 0 AndAlso Combo.SelectedIndex < Properties.Items.Count AndAlso Convert.ToString(Properties.Items(Combo.SelectedIndex)) = text Then Return
             SetEditValueCore(ValueForText(text), False)
-            ' A text that stands for no item leaves the list without a selected item, so that
-            ' picking the item it showed before selects it again (Mono keeps the list's index).
-            If IndexOfValue(EditValue) < 0 AndAlso Combo.SelectedIndex >= 0 Then
-                Dim caret = Combo.SelectionStart
-                Quietly(Sub()
-                            Combo.SelectedIndex = -1
-                            If Combo.Text <> text Then Combo.Text = text
-                            Combo.SelectionStart = caret
-                        End Sub)
-            End If
         End Sub
 
         ''' <summary>Typed text stands for the item that shows it, else for itself.</summary>
