@@ -48,4 +48,34 @@ Public Class Masters026Tests
             H.Exec("DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TwoEntriesSavedOneAfterTheOtherEachTakeTheirAccount()
+        H.NewYearDatabase(Db)
+        Try
+            H.Exec("INSERT INTO " & Db & ".accountmaster (trnasid,acname,accode) VALUES (7,'OUTPUT GST','OG1');")
+            Using H.CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.XtraALMaster(Db)
+                    f.ShowMeNow(Nothing)
+                    ' As the user does: each entry typed, its account picked, Save pressed.
+                    For Each name As String In {"CGST 2.5%", "SGST 2.5%"}
+                        CType(H.Member(f, "txtDescription"), TextEdit).Text = name
+                        CType(H.Member(f, "cmbBehavior"), ComboBoxEdit).SelectedItem = name.Substring(0, 4)
+                        CType(H.Member(f, "cmbOutput"), ComboBoxEdit).SelectedItem = "PERCENTAGE"
+                        CType(H.Member(f, "txtRate"), TextEdit).EditValue = 2.5
+                        CType(H.Member(f, "chkAccountPost"), CheckEdit).Checked = True
+                        ' The account clicked in the drop-down list: the list takes the item and
+                        ' commits the pick (also when the list still held that item).
+                        Dim list As ComboBox = CType(H.Member(f, "cmbAccounts"), ComboBoxEdit).Controls.OfType(Of ComboBox).Single()
+                        list.SelectedIndex = 0
+                        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(list, {EventArgs.Empty})
+                        CType(H.Member(f, "btnSave"), SimpleButton).PerformClick()
+                    Next
+                End Using
+            End Using
+            Assert.Equal({"CGST 2.5% 7", "SGST 2.5% 7"}, H.Table("select aldescptn,actrnasid from addless_master order by trnasid", Db).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & r(1).ToString).ToArray)
+        Finally
+            H.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
 End Class

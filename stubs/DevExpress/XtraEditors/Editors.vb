@@ -770,6 +770,7 @@ Namespace DevExpress.XtraEditors
 
         Public Sub New()
             AddHandler Combo.SelectedIndexChanged, AddressOf ComboIndexChanged
+            AddHandler Combo.SelectionChangeCommitted, AddressOf ComboPicked
         End Sub
 
         Protected Overrides Function CreateRepositoryItem() As RepositoryItem
@@ -836,6 +837,8 @@ Namespace DevExpress.XtraEditors
             Quietly(Sub()
                         If idx >= 0 AndAlso idx < cb.Items.Count Then
                             If cb.SelectedIndex <> idx Then cb.SelectedIndex = idx
+                            ' A text set over the item keeps the list's index: the item is shown again.
+                            If cb.Text <> cb.GetItemText(cb.Items(idx)) Then cb.Text = cb.GetItemText(cb.Items(idx))
                         Else
                             If cb.SelectedIndex <> -1 Then cb.SelectedIndex = -1
                             Dim shown = DisplayTextOf(EditValue)
@@ -850,6 +853,14 @@ Namespace DevExpress.XtraEditors
             Dim idx = Combo.SelectedIndex
             If idx >= 0 AndAlso Combo.Sorted Then idx = Properties.Items.IndexOf(Combo.SelectedItem)
             If idx >= 0 AndAlso idx < Properties.Items.Count Then SetEditValueCore(ItemValue(Properties.Items(idx)), False)
+        End Sub
+
+        ''' <summary>An item picked in the list is the edit value, also the one the list still held under a text set over it.</summary>
+        Private Sub ComboPicked(sender As Object, e As EventArgs)
+            If IsUpdating OrElse Properties.ReadOnly Then Return
+            Dim idx = Combo.SelectedIndex
+            If idx >= 0 AndAlso Combo.Sorted Then idx = Properties.Items.IndexOf(Combo.SelectedItem)
+            If idx >= 0 AndAlso idx < Properties.Items.Count AndAlso IndexOfValue(EditValue) <> idx Then SetEditValueCore(ItemValue(Properties.Items(idx)), True)
         End Sub
 
         Protected Overrides Sub OnTextTyped(text As String)
