@@ -1078,7 +1078,7 @@ concludion:
                         If SaveBillTransactions(bill_id, row_index) = True Then
                             If SaveInvoiceAccountTransactions(bill_id, row_index, invoice_net_amt, party_id) = True Then
                                 If SaveAddLessBillTransactions(bill_id, row_index) = True Then
-                                    If SaveAddLessAccountTransactions(CInt(bill_id), row_index) = True Then
+                                    If SaveAddLessAccountTransactions(CInt(bill_id), row_index, party_id) = True Then
                                         ' Runs only after all five posting steps succeed for the
                                         ' row.
                                         Call ChangeSalesInvoiceStatus(order_no, party_id, CInt(bill_id), taxable_amt)
@@ -1489,11 +1489,10 @@ concludion:
     ''' Reads back the add/less rows that SaveAddLessBillTransactions just inserted for this bill,
     ''' ordered by srno, and posts each one to its ledger account. It must run after that step.
     ''' </summary>
-    Private Function SaveAddLessAccountTransactions(ByVal bill_id As Integer, ByVal row_index As Integer) As Boolean
+    Private Function SaveAddLessAccountTransactions(ByVal bill_id As Integer, ByVal row_index As Integer, ByVal partyid As Integer) As Boolean
         Dim bln_retval As Boolean = False
         Dim strsql As String = ""
         Dim dtab As New DataTable
-        Dim partyid As Integer = CType(CMB_PARTY.Tag, Integer)
         Dim vhno As Integer = 0
         Dim billnum As String = ""
         Dim tdate As Date

@@ -308,4 +308,55 @@ Public Class DataImportPostingTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SaleReturnSheetWithGstCreditsTheWholeBillToTheSheetsParty()
+        Const db As String = "data_xlsret_gst"
+        Dim boxes As New List(Of String)
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        YearWithDefaults(db)
+        ' CGST and SGST of 2.5 % post to OUTPUT GST (40); the party is left to each sheet row.
+        MiscDb.Exec(db, "UPDATE companymaster SET fromdt='2026-04-01', todate='2027-03-31' WHERE trnasid=1;" &
+                        "INSERT INTO accountmaster (trnasid, acname) VALUES (40,'OUTPUT GST');" &
+                        "INSERT INTO addless_master (trnasid, aldescptn, rateamount, aloutput, albehavior, actrnasid, alacposting, alcalwithbillamt, alformula, alsourceval) VALUES " &
+                        "(1,'CGST 2.5%',2.5,'PERCENTAGE','CGST',40,'1','1','onamount;*;rateamount;/;100','ON AMOUNT'),(2,'SGST 2.5%',2.5,'PERCENTAGE','SGST',40,'1','1','onamount;*;rateamount;/;100','ON AMOUNT');")
+        Dim xls As String = IO.Path.Combine(IO.Path.GetTempPath(), "dataimport_" & Guid.NewGuid.ToString("N") & ".xls")
+        Using book As New C1.C1Excel.C1XLBook
+            Dim sheet As C1.C1Excel.XLSheet = book.Sheets(0)
+            sheet.Name = "SALESRETN"
+            Dim rows As Object()() = {New Object() {"DATE", "ORDER", "PARTY", "ITEM", "STATE", "HSN", "GST", "PCS", "RATIO", "QTY", "RATE", "AMOUNT", "REMARKS"},
+                                      New Object() {New Date(2026, 5, 4), "3", "DELTA", "SHIRT", "GUJARAT", "6205", 5, 10, 0, 10, 120, 1200, ""}}
+            For r As Integer = 0 To rows.Length - 1
+                For c As Integer = 0 To rows(r).Length - 1
+                    sheet(r, c).Value = rows(r)(c)
+                Next
+            Next
+            book.Save(xls)
+        End Using
+        Dim parent As New Form With {.IsMdiContainer = True}
+        Try
+            parent.Show()
+            Using closer As System.Windows.Forms.Timer = Answer(boxes, "Are you sure you want to import?")
+                Dim f As New GARRETRA.Data.XtraImpSalesReturnXL(db)
+                f.XShow(parent, 1, 1)
+                ' The path as OpenXL leaves it after the file dialog, then Load.
+                CType(MiscDb.Member(f, "TXT_XL_PATH"), Control).Text = xls
+                Assert.True(CBool(MiscDb.Run(f, "LoadXLInvoices")))
+                CType(MiscDb.Member(f, "BTN_SAVE"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+            End Using
+            Dim delta As Integer = CInt(MiscDb.Rows(db, "SELECT trnasid FROM accountmaster WHERE acname='DELTA'").Rows(0)(0))
+            ' DELTA is credited the whole return of 1260: 1200 against SALES RETURN, 30 + 30 against OUTPUT GST.
+            Assert.Equal({"1260.000"}, Lines(db, "SELECT netamount FROM billmaster"))
+            Assert.Equal({"0.000 1260.000"}, Lines(db, "SELECT SUM(dramount), SUM(cramount) FROM garretra WHERE actrnasid=" & delta))
+            Assert.Equal({"60.000 0.000"}, Lines(db, "SELECT SUM(dramount), SUM(cramount) FROM garretra WHERE actrnasid=40"))
+            Assert.Empty(Lines(db, "SELECT * FROM garretra WHERE actrnasid=0"))
+            Assert.DoesNotContain(boxes, Function(b) b.StartsWith("["))
+        Finally
+            parent.Close()
+            Thread.CurrentThread.CurrentCulture = oldCulture
+            IO.File.Delete(xls)
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
 End Class

@@ -268,6 +268,10 @@ Public Class SalesPurchaseBillsTests
                     Dim t17 = NPOI.SS.UserModel.WorkbookFactory.Create(fs).GetSheet("17 HSN Outward")
                     Assert.Equal({"500720 1500 5 25 25 25", "540752 3000 5 100 25 25"},
                                  {5, 6}.Select(Function(r) String.Join(" ", {1, 5, 7, 8, 9, 10}.Select(Function(c) New NPOI.SS.UserModel.DataFormatter().FormatCellValue(t17.GetRow(r).GetCell(c))))).ToArray)
+                    ' Table 18 (HSN of inward supplies): the purchase's lines with their share of its IGST.
+                    Dim t18 = t17.Workbook.GetSheet("18 HSN Inward")
+                    Assert.Equal({"500720 2000 5 100", "540752 4000 5 200"},
+                                 {5, 6}.Select(Function(r) String.Join(" ", {1, 5, 7, 8}.Select(Function(c) New NPOI.SS.UserModel.DataFormatter().FormatCellValue(t18.GetRow(r).GetCell(c))))).ToArray)
                 End Using
                 IO.File.Delete(saved)
 

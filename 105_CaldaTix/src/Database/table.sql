@@ -6387,9 +6387,9 @@ DROP PROCEDURE IF EXISTS `GSTR1_HSN_SUMARY`$$
 CREATE PROCEDURE `GSTR1_HSN_SUMARY`(IN ST_WHERE TEXT)
 BEGIN
   SET @g1h_sql = CONCAT(
-    'SELECT CAST(IFNULL(SUM(btrans.acc_value), 0) AS DOUBLE) AS ACC_VALUE, CAST(IFNULL(SUM(btrans.igst_amt), 0) AS DOUBLE) AS IGST, ',
-    'CAST(IFNULL(SUM(btrans.cgst_amt), 0) AS DOUBLE) AS CGST, CAST(IFNULL(SUM(btrans.sgst_amt), 0) AS DOUBLE) AS SGST, ',
-    'CAST(IFNULL(SUM(btrans.gst_cess), 0) AS DOUBLE) AS CESS ',
+    'SELECT CAST(IFNULL(SUM(btrans.acc_value), 0) AS DOUBLE) AS ACC_VALUE, CAST(IFNULL(SUM(btrans.igst_amt_hsn), 0) AS DOUBLE) AS IGST, ',
+    'CAST(IFNULL(SUM(btrans.cgst_amt_hsn), 0) AS DOUBLE) AS CGST, CAST(IFNULL(SUM(btrans.sgst_amt_hsn), 0) AS DOUBLE) AS SGST, ',
+    'CAST(IFNULL(SUM(btrans.gst_cess_hsn), 0) AS DOUBLE) AS CESS ',
     'FROM btrans INNER JOIN billmaster ON (billmaster.TrnasID = btrans.billtransid) ',
     'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
     'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
@@ -7101,9 +7101,9 @@ BEGIN
     'CAST(SUM(', @g9i_sg, ' * ', CASE UPPER(TRIM(IFNULL(st_uqc, ''))) WHEN 'PIECES' THEN 'btrans.pcs'
       WHEN 'UNIT-WISE' THEN 'IF(UPPER(TRIM(btrans.per)) = ''P'', btrans.pcs, btrans.qty)' ELSE 'btrans.qty' END, ') AS DOUBLE) AS total_quantity, ',
     'CAST(SUM(', @g9i_sg, ' * btrans.acc_value) AS DOUBLE) AS taxble_amt, ''N'' AS conce_rate_tax, ',
-    'CAST(btrans.igst_rate + btrans.cgst_rate + btrans.sgst_rate AS DOUBLE) AS rate_of_tax, CAST(SUM(', @g9i_sg, ' * btrans.igst_amt) AS DOUBLE) AS igst_amt, ',
-    'CAST(SUM(', @g9i_sg, ' * btrans.cgst_amt) AS DOUBLE) AS cgst_amt, CAST(SUM(', @g9i_sg, ' * btrans.sgst_amt) AS DOUBLE) AS sgst_amt, ',
-    'CAST(SUM(', @g9i_sg, ' * btrans.gst_cess) AS DOUBLE) AS cess_amt ',
+    'CAST(btrans.igst_rate_hsn + btrans.cgst_rate_hsn + btrans.sgst_rate_hsn AS DOUBLE) AS rate_of_tax, CAST(SUM(', @g9i_sg, ' * btrans.igst_amt_hsn) AS DOUBLE) AS igst_amt, ',
+    'CAST(SUM(', @g9i_sg, ' * btrans.cgst_amt_hsn) AS DOUBLE) AS cgst_amt, CAST(SUM(', @g9i_sg, ' * btrans.sgst_amt_hsn) AS DOUBLE) AS sgst_amt, ',
+    'CAST(SUM(', @g9i_sg, ' * btrans.gst_cess_hsn) AS DOUBLE) AS cess_amt ',
     'FROM btrans INNER JOIN billmaster ON (billmaster.TrnasID = btrans.billtransid) ',
     'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
     'LEFT JOIN hsnmst ON (hsnmst.hsn = btrans.hsncode) ',
