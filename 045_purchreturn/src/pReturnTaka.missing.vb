@@ -675,8 +675,8 @@ Partial Public Class pReturnTaka
             Case "MENU_TYPE" : Return _mnuType
             Case "SRNO" : Return pLine
             Case "BILLDT" : Return Date.Parse(txtmsk_Date.Text).ToString("yyyy-MM-dd")
-            Case "PQTY" : Return Val(flx_Entry.GetDataDisplay(pRow, "QTY"))
-            Case "PPCS" : Return If(FindColumn("PCS") >= 0, Val(flx_Entry.GetDataDisplay(pRow, "PCS")), 0)
+            Case "SQTY" : Return Val(flx_Entry.GetDataDisplay(pRow, "QTY"))
+            Case "SPCS" : Return If(FindColumn("PCS") >= 0, Val(flx_Entry.GetDataDisplay(pRow, "PCS")), 0)
         End Select
         Dim c As Integer = FindColumn(pCol)
         If c < 0 Then Return Nothing

@@ -140,7 +140,8 @@ Public Class PurchaseReturnTests
                        Run(f, "btn_Save_Click", Nothing, EventArgs.Empty)
                        Dim billID As Integer = CInt(Scalar("SELECT trnasid FROM billmaster WHERE menutype=601"))
                        Assert.Equal(5000D, CDec(Scalar("SELECT netamount FROM billmaster WHERE trnasid=" & billID)))
-                       Assert.Equal(100D, CDec(Scalar("SELECT qty FROM btrans WHERE billtransid=" & billID)))
+                       ' The goods go back out of stock, as the return's takas do.
+                       Assert.Equal("100 0", Scalar("SELECT CONCAT(ROUND(sqty), ' ', ROUND(pqty)) FROM btrans WHERE qty=100 AND billtransid=" & billID).ToString)
                        Assert.Equal("000000000000010.001", Scalar("SELECT contakarow FROM takas WHERE trtype='GOUT' AND billid='" & billID & "'").ToString)
                        Assert.Equal(10, CInt(Scalar("SELECT ubillid FROM takas WHERE trtype='GOUT'")))
                        Assert.Equal("0", Scalar("SELECT takacleared FROM billmaster WHERE trnasid=10").ToString)
