@@ -214,7 +214,7 @@ Public Class ReportProcedures2Tests
                     "INSERT INTO billmaster (trnasid,coid,menutype,billdate,voucherno,bill,billno,actrnasid,inv_type,taxble_amt,igst_amt,cgst_amt,sgst_amt,netamount) VALUES " &
                     "(1,1,201,'2024-05-10','1','S1','1',5,'Regular',1000,0,25,25,1050),(2,1,201,'2024-05-11','2','S2','2',6,'Regular',500,0,12.5,12.5,525)," &
                     "(3,1,201,'2024-05-12','3','S3','3',7,'Regular',300000,15000,0,0,315000),(4,1,201,'2024-06-01','4','S4','4',5,'Regular',80,0,2,2,84);" &
-                    "INSERT INTO btrans (trnasid,billtransid,itemcode,acc_value,cgst_amt,sgst_amt,igst_amt) VALUES (1,1,1,1000,25,25,0),(2,2,1,500,12.5,12.5,0),(3,3,1,300000,0,0,15000),(4,4,1,80,2,2,0);")
+                    "INSERT INTO btrans (trnasid,billtransid,itemcode,acc_value,cgst_amt_hsn,sgst_amt_hsn,igst_amt_hsn) VALUES (1,1,1,1000,25,25,0),(2,2,1,500,12.5,12.5,0),(3,3,1,300000,0,0,15000),(4,4,1,80,2,2,0);")
             InEnGb(Sub()
                        Using f As New GARRETRA.GST.xtraGSTR1(db.Name)
                            CType(ReportYearDb.Member(f, "CMB_COMPANY"), Control).Text = "TEST TRADERS"
