@@ -54,18 +54,18 @@ Partial Public Class salesfrm
                         ' adds nothing to either total.
                         Select Case .Item(lP, flxALCols.Behavior).ToString.ToUpper
                             Case "ADD", "VAT", "EXCISE", "CST", "EXCESS", "HEDUC", "EDUC", "STAX", "INTEREST", "IGST", "SGST", "CGST", "GCESS", "TCS"
-                                ' There are two running totals. The bill total takes a row only
-                                ' when CalWithBill displays 1. The gross total takes it only when
-                                ' PostInAC is unchecked. For example, with a line total of 1000
-                                ' and an ADD row of 50 that has CalWithBill 1 and PostInAC
+                                ' There are two running totals. The bill total takes every row,
+                                ' as every row posted in accounts goes to the party. The gross
+                                ' total takes it only when PostInAC is unchecked. For example,
+                                ' with a line total of 1000 and an ADD row of 50 that has PostInAC
                                 ' checked, the total is 1050 and the gross stays 1000.
-                                If Val(.GetDataDisplay(lP, flxALCols.CalWithBill)) = 1 Then dTotalAmount = dTotalAmount + Val(.Item(lP, flxALCols.ALAmount))
+                                dTotalAmount = dTotalAmount + Val(.Item(lP, flxALCols.ALAmount))
 
                                 isCheck = .GetCellCheck(lP, flxALCols.PostInAC)
                                 If isCheck <> CheckEnum.Checked Then dGrossAmount = dGrossAmount + Val(.Item(lP, flxALCols.ALAmount))
 
                             Case "LESS", "RGB", "RGP", "BROK", "BOXLESS"
-                                If Val(.GetDataDisplay(lP, flxALCols.CalWithBill)) = 1 Then dTotalAmount = dTotalAmount - Val(.Item(lP, flxALCols.ALAmount))
+                                dTotalAmount = dTotalAmount - Val(.Item(lP, flxALCols.ALAmount))
 
                                 isCheck = .GetCellCheck(lP, flxALCols.PostInAC)
                                 If isCheck <> CheckEnum.Checked Then dGrossAmount = dGrossAmount - Val(.Item(lP, flxALCols.ALAmount))

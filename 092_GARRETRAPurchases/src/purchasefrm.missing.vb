@@ -121,8 +121,9 @@ Partial Public Class purchasefrm
     ''' <summary>
     ''' Fills an add/less row from the master entry of its description, as the sales and grey purchase
     ''' pads do: its ids, behaviour, formula, source, rate (the party's TDS % for TDS, its discount for a
-    ''' DISC entry, else the master's when none is typed), remark, account, kind, calculation with the
-    ''' bill and the post-in-account tick. False when no entry has that description.
+    ''' DISC entry, else the master's, as the grey purchase sets it, also over a row that held another
+    ''' entry), remark, account, kind, calculation with the bill and the post-in-account tick. False
+    ''' when no entry has that description.
     ''' </summary>
     Private Function SearchAddLessDescription(ByVal ALDescription As String, ByVal mRow As Integer) As Boolean
         Dim found() As DataRow = AddLessDSet.Tables(0).Select("ALDescptn='" & Replace(ALDescription, "'", "''") & "'")
@@ -138,7 +139,7 @@ Partial Public Class purchasefrm
                 .Item(mRow, flxALCols.RateAmount) = _TDSPercentage
             ElseIf ALDescription.ToUpper.Contains("DISC") Then
                 .Item(mRow, flxALCols.RateAmount) = _DISC_PERC
-            ElseIf Val("" & .Item(mRow, flxALCols.RateAmount)) = 0 Then
+            Else
                 .Item(mRow, flxALCols.RateAmount) = m("RateAmount")
             End If
             .Item(mRow, flxALCols.Remarks) = m("ALRemark")
@@ -348,8 +349,9 @@ Partial Public Class purchasefrm
 
     ''' <summary>
     ''' Net amount = gross (the Amount total) with each add/less line added or taken off; lines
-    ''' posted in accounts and calculated with the bill stay out of the actual net amount. The
-    ''' company's round-off rounds both to whole rupees, the difference kept in mdDifference.
+    ''' posted in accounts stay out of the actual net amount, as each is posted to the party on its
+    ''' own, so the party is credited the net amount whether or not the line is calculated with the
+    ''' bill. The company's round-off rounds both to whole rupees, the difference kept in mdDifference.
     ''' </summary>
     Private Function CalculateNETAmount(ByVal ForceToALCalculation As Boolean) As Boolean
         NET_AMOUNT = 0 : ACTUAL_NET_AMOUNT = 0
@@ -367,7 +369,7 @@ Partial Public Class purchasefrm
                         Continue For
                     End If
                     net += amt
-                    If Not (.GetCellCheck(r, flxALCols.PostInAC) = CheckEnum.Checked AndAlso ("" & .Item(r, flxALCols.CalWithBill)) = "1") Then actual += amt
+                    If .GetCellCheck(r, flxALCols.PostInAC) <> CheckEnum.Checked Then actual += amt
                 Next
             End With
             mdDifference = 0
