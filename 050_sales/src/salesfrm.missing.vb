@@ -1210,6 +1210,16 @@ Partial Public Class salesfrm
         End If
     End Sub
 
+    ''' <summary>
+    ''' The voucher number reserved for the next bill (and an edit-mode reservation) is given back
+    ''' when the window closes, as the purchase pad does, so the next window takes that number.
+    ''' </summary>
+    Private Sub salesfrm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If conn Is Nothing OrElse conn.State <> ConnectionState.Open Then Exit Sub
+        Services.ReleaseVoucherReservation(CInt(Val("" & Me.Tag)), _DSerial, conn)
+        Services.ReleaseEditModeReserveations(CInt(Val("" & Me.Tag)), _DSerial, _mnuType, conn)
+    End Sub
+
     ' (from 049_salereturn/src/salereturnfrm.2.vb)
     ''' <summary>
     ''' ErrGeneratedIN names where the error arose and is shown in brackets above the message text.
