@@ -129,6 +129,9 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
                                 retval = "'" & 0 & "'"
                             End If
                         Case Else 'String
+                            ' A date kept in a text column (btrans.billdt) is written as the year's
+                            ' queries compare it, yyyy/MM/dd, as the pads write it.
+                            If TypeOf pColValue Is Date Then pColValue = CDate(pColValue).ToString("yyyy/MM/dd")
                             retval = "'" & pColValue.ToString.Replace("'", " ").Replace("\", " ") & "'"
                     End Select
                 End If
