@@ -145,9 +145,7 @@ Partial Public Class DataSaver
                     Case "ITEMRATE" : strColumnNames += "`" & dr("colname").ToString.ToUpper & "`=" & GetValueToSave(dr("colname"), ITEMRATE, dt) & ","
                     Case "ITEMSALERATE" : strColumnNames += "`" & dr("colname").ToString.ToUpper & "`=" & GetValueToSave(dr("colname"), ITEMSALERATE, dt) & ","
                     Case "CUT" : strColumnNames += "`" & dr("colname").ToString.ToUpper & "`=" & GetValueToSave(dr("colname"), CUT, dt) & ","
-                    Case "PER"
-                        PER = Mid(PER, 1, 1).ToUpper
-                        strColumnNames += "`" & dr("colname").ToString.ToUpper & "`=" & GetValueToSave(dr("colname"), PER, dt) & ","
+                    Case "PER" : strColumnNames += "`" & dr("colname").ToString.ToUpper & "`=" & GetValueToSave(dr("colname"), PER, dt) & ","
                     Case "QNAME" : strColumnNames += "`" & dr("colname").ToString.ToUpper & "`=" & GetValueToSave(dr("colname"), QNAME, dt) & ","
                     Case "DESG" : strColumnNames += "`" & dr("colname").ToString.ToUpper & "`=" & GetValueToSave(dr("colname"), DESG, dt) & ","
                     Case "RL_01" : strColumnNames += "`" & dr("colname").ToString.ToUpper & "`=" & GetValueToSave(dr("colname"), RL_01, dt) & ","

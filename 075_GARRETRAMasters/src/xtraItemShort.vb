@@ -431,8 +431,8 @@ Public Class xtraItemShort
                         .SetData(i, _fols.DESG, iRow("DESG"))
                         .SetData(i, _fols.GPNAME, iRow("SUBGRP"))
                         .SetData(i, _fols.HSNCODE, iRow("HSNCODE"))
-                        ' Stored unit codes map to the PER list. Any other value, including empty,
-                        ' shows as PCS.
+                        ' Stored unit codes map to the PER list; empty or P shows as PCS. A unit
+                        ' the Product master keeps (PCS, MTR...) shows, and is saved back, as it is.
                         Select Case iRow("PER").ToString().ToUpper
                             Case "M"
                                 .SetData(i, _fols.PER, "MTRS")
@@ -440,8 +440,10 @@ Public Class xtraItemShort
                                 .SetData(i, _fols.PER, "QTY")
                             Case "K"
                                 .SetData(i, _fols.PER, "KG")
-                            Case Else
+                            Case "", "P"
                                 .SetData(i, _fols.PER, "PCS")
+                            Case Else
+                                .SetData(i, _fols.PER, iRow("PER").ToString().ToUpper)
                         End Select
                         .SetData(i, _fols.CUT, Val(iRow("CUT")).ToString("0.000"))
                         .SetData(i, _fols.PACK, Val(iRow("PACK")).ToString("0"))
