@@ -187,14 +187,22 @@ Partial Public Class pretrnfrm
         Return mReturn
     End Function
     ''' <summary>
-    ''' Only Code, ItemName, SaleRate, Description and Stock stay visible, and all other bound
-    ''' columns are hidden. Their widths add up to 100+200+80+200+100 = 680, which fits the 700 list
-    ''' width.
+    ''' The company's own items, with the columns of the item lister (GetItemDesignLister, which
+    ''' lists each name once, of whichever company made it first). Only Code, ItemName, SaleRate,
+    ''' Description and Stock stay visible, and all other bound columns are hidden. Their widths add
+    ''' up to 100+200+80+200+100 = 680, which fits the 700 list width.
     ''' </summary>
     Private Sub RefreshItemList()
         Dim dtTemp As New DataTable
         Try
-            dtTemp = _Services.GetItemDesignLister(_COMPANYID, False, _CONN).Tables(0)
+            Using da As New MySqlDataAdapter("SELECT itemmaster.ItemName AS ItemName,itemmaster.itcode AS Code,itemmaster.ItemRate AS PurcRate,itemmaster.ItemSaleRate AS SaleRate,itemmaster.Cut,itemmaster.PER," &
+                    "itemmaster.pack,itemmaster.ItemDesc AS Description,itemmaster.RateIncOfVAT,itemmaster.ItemVatPer AS VATPerc,itemmaster.TrnasID,itemmaster.BATCHNO,itemmaster.HSNCODE," &
+                    "itemmaster.ADDLESS_ID,itemmaster.ADDLESS_AC_ID,itemmaster.ADDLESS_DESC,itemmaster.KIND,itemmaster.CAL_BILL_AMT,itemmaster.POST,itemmaster.SUBGRPID," &
+                    "ifnull((sum(btrans.pqty)-sum(btrans.sqty)),0) AS Stock FROM itemmaster left join btrans on (itemmaster.trnasid=btrans.itemcode) " &
+                    "WHERE (itemmaster.companyid=@co) GROUP BY itemmaster.TrnasID ORDER BY ItemName;", _CONN)
+                da.SelectCommand.Parameters.AddWithValue("@co", _COMPANYID)
+                da.Fill(dtTemp)
+            End Using
             flx_ItemList.Width = 700
             With flx_ItemList
                 .DataSource = dtTemp
