@@ -143,7 +143,8 @@ Public Class SalesPurchaseBillsTests
     ''' 10 x 200 with IGST 5 %, while btrans already holds lines '1' and '2' as the short purchase
     ''' numbers them), sale to ALPHA (10 x 100 + 4 x 250 with CGST and SGST) and sale to BETA (20 x 100
     ''' + 2 x 250). The purchase saves 6300 with its IGST line and postings and its lines under the
-    ''' savers' keys; Item Trial Balance leaves COTTON SAREE at 20 and SILK DUPATTA at 4; the stock
+    ''' savers' keys, dated 2061/12/15 as the year's queries compare them, so Product Stock shows it
+    ''' as inward; Item Trial Balance leaves COTTON SAREE at 20 and SILK DUPATTA at 4; the stock
     ''' report from accounts values the month's inward at 6000 and outward at 4500; GSTR-1 for
     ''' December lists the B2B invoice and the HSN sheet; e-Invoice PENDING lists the sale to ALPHA.
     ''' </summary>
@@ -194,6 +195,18 @@ Public Class SalesPurchaseBillsTests
                 Assert.Equal({"2100.000", "2500.000"}, Rows(YearDb, "SELECT netamount FROM billmaster WHERE menutype=201 ORDER BY trnasid").Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0), CultureInfo.InvariantCulture)).ToArray)
                 s.Close()
                 Assert.True(shown.All(Function(b) b.StartsWith("Print:") OrElse b.Contains("No printers are installed.")), String.Join(" | ", shown))
+
+                ' The purchase lines are dated as the year's queries compare them; Inventory Reports >
+                ' Product Stock shows the purchase as inward.
+                Assert.Equal({"2061/12/15", "2061/12/15"}, Rows(YearDb, "SELECT billdt FROM btrans WHERE billtransid=" & pid & " ORDER BY trnasid").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
+                IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "PROSTOK"))
+                Dim stock As New GARRETRA.Printing.xtraProStock(YearDb)
+                stock.xShow(main, 1, -17, IO.Path.GetTempPath(), "", 2)
+                ReportLayoutsTests.Btn(stock, "btnPreview").PerformClick()
+                Dim page As List(Of String) = ReportLayoutsTests.PageText(CType(ReportYearDb.Member(stock, "_xtraStokrep"), DevExpress.XtraReports.UI.XtraReport))
+                stock.Close()
+                ReportLayoutsTests.AssertRow(page, "COTTON SAREE", "", "0.00", "50.00", "30.00", "20.00")
+                ReportLayoutsTests.AssertRow(page, "SILK DUPATTA", "", "0.00", "10.00", "6.00", "4.00")
 
                 ' Final Reports > Item Trial Balance for the year.
                 Using t As New GARRETRA.Reports.Products.itmtrbalform(1, "2061-2062", YearDb, 2)
@@ -255,6 +268,95 @@ Public Class SalesPurchaseBillsTests
                     Assert.True(CBool(Run(ei, "LoadBills")))
                     Assert.Equal(3, CType(Member(ei, "FLX"), C1FlexGrid).Rows.Count)
                 End Using
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The same masters with the add/less entries' "Calculate output value with gross amount" box
+    ''' unticked (alcalwithbillamt '0', as the add/less master saves it by default): purchase BM-102
+    ''' from BETA (COTTON SAREE 50 x 80 + SILK DUPATTA 10 x 200, IGST 5 %) and a sale to ALPHA
+    ''' (10 x 100 + 4 x 250, CGST and SGST 2.5 %). Both pads take the tax into the bill's net, and
+    ''' the party is posted that net, the tax accounts their tax.
+    ''' </summary>
+    <Fact>
+    Public Sub BillsWithGstNotCalculatedWithTheBillPostTheirNetToTheParty()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                Exec(YearDb, "UPDATE addless_master SET alcalwithbillamt='0';")
+                main.AddMenuMaster_Transaction_MenuDropDown()
+
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                BillHeader(p, "B", "BETA MILLS", "BM-102")
+                ItemLine(p, Grid(p, "flx_Entry"), 1, "COTTON SAREE", "50", "80")
+                ItemLine(p, Grid(p, "flx_Entry"), 2, "SILK DUPATTA", "10", "200")
+                AddLessLine(Grid(p, "flx_AddLess"), 1, "IGST 5%")
+                Assert.Equal(6300.0, CDbl(Member(p, "NET_AMOUNT")))
+                CType(Member(p, "btn_Save"), Button).PerformClick()
+                p.Close()
+
+                Dim s As sales.salesfrm = Open(Of sales.salesfrm)(main, main.Sales_Trns, "&Sales")
+                BillHeader(s, "A", "ALPHA FABRICS", "")
+                ItemLine(s, Grid(s, "flx_Entry"), 1, "COTTON SAREE", "10", "100")
+                ItemLine(s, Grid(s, "flx_Entry"), 2, "SILK DUPATTA", "4", "250")
+                AddLessLine(Grid(s, "flx_AddLess"), 1, "CGST 2.5%")
+                AddLessLine(Grid(s, "flx_AddLess"), 2, "SGST 2.5%")
+                Assert.Equal(2100.0, CDbl(Member(s, "NET_AMOUNT")))
+                CType(Member(s, "btn_Save"), Button).PerformClick()
+                s.Close()
+
+                Dim bills As DataTable = Rows(YearDb, "SELECT trnasid, menutype, netamount FROM billmaster ORDER BY trnasid")
+                Assert.Equal(2, bills.Rows.Count)
+                For Each bill As DataRow In bills.Rows
+                    Dim posted As String() = Rows(YearDb, "SELECT actrnasid, sum(dramount)-sum(cramount) FROM garretra WHERE billid=" & bill("trnasid").ToString & " AND menutype=" & bill("menutype").ToString & " GROUP BY actrnasid ORDER BY actrnasid").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)))).ToArray
+                    If CInt(bill("menutype")) = 101 Then
+                        Assert.Equal(6300D, CDec(bill("netamount")))
+                        Assert.Equal({"2 6000.000", "21 -6300.000", "32 300.000"}, posted)
+                    Else
+                        Assert.Equal(2100D, CDec(bill("netamount")))
+                        Assert.Equal({"3 -2000.000", "20 2100.000", "30 -50.000", "31 -50.000"}, posted)
+                    End If
+                Next
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sales bills typed one window after another: each window takes the next number (1, then 2),
+    ''' as the number the first window reserved for its next bill is given back when it closes.
+    ''' </summary>
+    <Fact>
+    Public Sub EachNewSalesWindowTakesTheNumberAfterTheLastBill()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                For Each number As String In {"1", "2"}
+                    Dim s As sales.salesfrm = Open(Of sales.salesfrm)(main, main.Sales_Trns, "&Sales")
+                    Assert.Equal(number, CType(Member(s, "txt_VucherNo"), Control).Text)
+                    BillHeader(s, "A", "ALPHA FABRICS", "")
+                    ItemLine(s, Grid(s, "flx_Entry"), 1, "COTTON SAREE", "1", "100")
+                    CType(Member(s, "btn_Save"), Button).PerformClick()
+                    s.Close()
+                Next
+                Assert.Equal({"1 1", "2 2"}, Rows(YearDb, "SELECT voucherno, bill FROM billmaster WHERE menutype=201 ORDER BY trnasid").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & r(1).ToString).ToArray)
             End Using
         Finally
             Helper("CloseCompany", oldFetch, oldConn, oldCulture)
