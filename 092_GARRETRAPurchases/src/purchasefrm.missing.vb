@@ -130,6 +130,8 @@ Partial Public Class purchasefrm
         If found.Length = 0 Then Return False
         Dim m As DataRow = found(0)
         With flx_AddLess
+            ' A row that held another entry works its amount out anew, as a new row does.
+            If Val("" & .Item(mRow, flxALCols.TransID)) <> Val("" & m("TrnasID")) Then .Item(mRow, flxALCols.ALAmount) = 0
             .Item(mRow, flxALCols.TransID) = m("TrnasID")
             .Item(mRow, flxALCols.Description) = m("ALDescptn")
             .Item(mRow, flxALCols.Behavior) = m("ALBehavior")
