@@ -384,9 +384,11 @@ Partial Public Class salesfrm
                                 flx.Item(flx.Row, "UID") = flx.Item(flx.Row - 1, "UID")
                                 If RepeatItemRow(flx.Row) = 0 Then
                                     FocusToColumn()
-                                    ' SendKeys only queues Escape for the focused control, so
-                                    ' it is handled after this method returns.
-                                    System.Windows.Forms.SendKeys.Send("{ESC}")
+                                    ' The Escape that closes an editor the move may have opened
+                                    ' is queued to run after this method returns; as a call, for
+                                    ' SendKeys' {ESC} reaches the grid under Mono as stray keys
+                                    ' that start the new line's item cell with "~".
+                                    BeginInvoke(New MethodInvoker(Sub() flx.FinishEditing(True)))
                                 End If
                                 Select Case Me.EPT_STYLE_ENUM
                                     Case EnumEPTStyle.DesignSubList
@@ -404,7 +406,7 @@ Partial Public Class salesfrm
                                     flx.Item(flx.Row, "FOLD") = 100
                                 End If
                                 FocusToColumn()
-                                System.Windows.Forms.SendKeys.Send("{ESC}")
+                                BeginInvoke(New MethodInvoker(Sub() flx.FinishEditing(True)))
                             End If
 
                         End If
