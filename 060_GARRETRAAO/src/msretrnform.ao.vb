@@ -342,4 +342,212 @@ Partial Public Class msretrnform
     Private Sub msretrnform_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         AlignCtrls()
     End Sub
+
+    ' The window's controls joined to its own routines as the sale sibling msform joins them
+    ' (msform.4.vb grid AfterEdit, MoveToNextCol, AfterRowColChange, BeforeEdit; msform.7.vb
+    ' btn_save.Click, grid KeyDown; msform.ao.vb form KeyDown, close, account box Enter/Leave).
+
+    ''' <summary>
+    ''' Handles each column's follow-up after an edit and then moves the caret: the party is looked
+    ''' up in the account lister, the last column saves the row. The Finally block works the row's
+    ''' formulas and the totals out.
+    ''' </summary>
+    Private Sub flx_entry_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_entry.AfterEdit
+        Try
+            With flx_entry
+                Dim mx As Integer
+                Select Case .Cols(e.Col).Name.ToUpper
+                    Case "VOUCHER"
+                        If ValidateRow(e.Row, DFILEDS.VOUCHER) = True Then
+                            .Col = .Cols("PARTY").Index
+                            Exit Sub
+                        End If
+                    Case "PARTY"
+                        Dim frm As New accountLister.listerfrm, dtselect As New DataTable
+                        Try
+                            dtselect = frm.LoadLister(Me.MdiParent, accountLister.listerfrm.ListerEnum.MasterBase, .GetDataDisplay(e.Row, "PARTY"), "0", COMPANY_ID, CONN, 0, Val(txt_account.Tag), accountLister.listerfrm.BillEnum.All, "", accountLister.listerfrm.BillStatEnum.All, False, False, "", False, True, False)
+                            If dtselect.Rows.Count > 0 Then
+                                .SetData(e.Row, "PARTY", dtselect.Rows(0).Item("Account"))
+                                .SetData(e.Row, "AL_AC_ID", Val(dtselect.Rows(0).Item("TrnasID")))
+                                ShowACTips(True, .GetCellRect(.Row, .Col).Top + .Top + gp_entry.Top + .GetCellRect(.Row, .Col).Height + 3, .Cols("PARTY").Left + .Left + gp_entry.Left, Val(.GetDataDisplay(e.Row, "AL_AC_ID")))
+                            Else
+                                .SetData(e.Row, "PARTY", "")
+                                .SetData(e.Row, "AL_AC_ID", 0)
+                            End If
+                        Catch ex As Exception
+                            Exceptions(ex.Message, "Load Source Account Lister")
+                        Finally
+                            dtselect.Dispose()
+                            frm.Dispose()
+                        End Try
+                        If ValidateRow(e.Row, DFILEDS.PARTY) = True Then
+                            .Col = .Cols("DESIGN_IMG").Index
+                            Exit Sub
+                        End If
+                    Case "DESIGN_IMG"
+                        If ValidateRow(e.Row, DFILEDS.BILL) = False Then
+                            .Col = .Cols("BILLDT").Index
+                            Exit Sub
+                        End If
+                    Case "BILLDT"
+                        If ValidateRow(e.Row, DFILEDS.BILLDATE) = False Then
+                            Exit Sub
+                        End If
+                End Select
+                ' -1: last column of the last row, save and append a row; -2: last column of
+                ' another row, save and go to the next row's PARTY.
+                mx = MoveToNextCol(e.Row, e.Col)
+                If mx = -2 Then
+                    If SaveData(e.Row) = True Then
+                        .Focus()
+                        .Row = e.Row + 1
+                        .Col = .Cols("PARTY").Index
+                        Exit Sub
+                    Else
+                        Exit Sub
+                    End If
+                ElseIf mx = -1 Then
+                    If SaveData(e.Row) = True Then
+                        InsertNewRow(True)
+                        Exit Sub
+                    Else
+                        Exit Sub
+                    End If
+                Else
+                    .Col = mx
+                    Exit Sub
+                End If
+            End With
+        Catch ex As Exception
+            Exceptions(ex.Message, "AE")
+        Finally
+            EvaluatateFormulaAndTotals(e.Row)
+        End Try
+    End Sub
+    ''' <summary>
+    ''' -1 when the scan reaches the last column on the last row, -2 on any other row, otherwise the
+    ''' first visible column after mccol whose cell back color differs from BCKCOLOR.
+    ''' </summary>
+    Private Function MoveToNextCol(ByVal mcrow As Integer, ByVal mccol As Integer) As Integer
+        MoveToNextCol = 0
+        Try
+            With flx_entry
+                For ix As Integer = (mccol + 1) To .Cols.Count - 1
+                    If ix = .Cols.Count - 1 Then
+                        If mcrow = .Rows.Count - 1 Then
+                            MoveToNextCol = -1
+                        Else
+                            MoveToNextCol = -2
+                        End If
+                    ElseIf (.Cols(ix).Visible = False) Then
+                        MoveToNextCol = MoveToNextCol(ix, mcrow)
+                    Else
+                        Dim crange = .GetCellRange(mcrow, ix)
+                        If crange.StyleDisplay.BackColor <> BCKCOLOR Then
+                            MoveToNextCol = ix
+                            Exit For
+                        Else
+                            MoveToNextCol = MoveToNextCol(ix, mcrow)
+                        End If
+                    End If
+                Next
+            End With
+        Catch ex As Exception
+
+        End Try
+    End Function
+    Private Sub flx_entry_AfterRowColChange(sender As Object, e As C1.Win.C1FlexGrid.RangeEventArgs) Handles flx_entry.AfterRowColChange
+        If e.NewRange.r1 > 0 Then
+            Try
+                If (e.NewRange.c1 = flx_entry.Cols("BILLDT").Index) Then
+                    SendKeys.Send("{ENTER}")
+                End If
+                With flx_entry
+                    Using OGet As New GARRETRA.Options.GetOption(COMPANY_ID, AC_YEAR, CONN, "defaultsas")
+                        If OGet.CO_ALSW_AC_TIPS_ENTS = "1" Then
+                            If e.NewRange.r1 <> e.OldRange.r1 Then
+                                If Val(.GetDataDisplay(e.NewRange.r1, "AL_AC_ID")) > 0 Then
+                                    ShowACTips(True, .GetCellRect(.Row, .Col).Top + .Top + gp_entry.Top + .GetCellRect(.Row, .Col).Height + 3, .Cols("PARTY").Left + .Left + gp_entry.Left, Val(.GetDataDisplay(e.NewRange.r1, "AL_AC_ID")))
+                                Else
+                                    ShowACTips(False, 0, 0, 0)
+                                End If
+                            End If
+                        Else
+                            If e.NewRange.c1 = .Cols("PARTY").Index Then
+                                If Val(.GetDataDisplay(e.NewRange.r1, "AL_AC_ID")) > 0 Then
+                                    ShowACTips(True, .GetCellRect(.Row, .Col).Top + .Top + gp_entry.Top + .GetCellRect(.Row, .Col).Height + 3, .Cols("PARTY").Left + .Left + gp_entry.Left, Val(.GetDataDisplay(e.NewRange.r1, "AL_AC_ID")))
+                                Else
+                                    ShowACTips(False, 0, 0, 0)
+                                End If
+                            Else
+                                ShowACTips(False, 0, 0, 0)
+                            End If
+                        End If
+                    End Using
+                End With
+            Catch ex As Exception
+
+            End Try
+        End If
+    End Sub
+    ''' <summary>
+    ''' PARTY is always editable; other cells are refused when their column is a non-editable one
+    ''' (BCKCOLOR) or no party has been picked yet.
+    ''' </summary>
+    Private Sub flx_entry_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_entry.BeforeEdit
+        Try
+            With flx_entry
+                If e.Row = 0 Then Exit Sub
+                If e.Col <> .Cols("PARTY").Index Then
+                    If .Cols(e.Col).StyleDisplay.BackColor = BCKCOLOR Then
+                        e.Cancel = True
+                    ElseIf Val(.GetDataDisplay(e.Row, "AL_AC_ID")) = 0 Then
+                        e.Cancel = True
+                    End If
+                End If
+            End With
+        Catch ex As Exception
+            Exceptions(ex.Message, "BE")
+        End Try
+    End Sub
+    Private Sub btn_save_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_save.Click
+        SaveData(flx_entry.Row)
+    End Sub
+    Private Sub flx_entry_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles flx_entry.KeyDown
+        If e.KeyCode = Keys.Insert Then
+            InsertNewRow(False)
+        End If
+    End Sub
+    ''' <summary>
+    ''' F9 closes, Ctrl+S saves, F5 refreshes, Ctrl+P prints (KeyPreview is set in the designer).
+    ''' </summary>
+    Private Sub msretrnform_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If Not e.Control And e.KeyCode = Keys.F9 Then
+            btn_close.PerformClick()
+        ElseIf e.Control And e.KeyCode = Keys.S Then
+            btn_save.PerformClick()
+        ElseIf Not e.Control And e.KeyCode = Keys.F5 Then
+            btn_refresh.PerformClick()
+        ElseIf e.Control And e.KeyCode = Keys.P Then
+            btn_print.PerformClick()
+        End If
+    End Sub
+    Private Sub btn_close_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_close.Click
+        Me.Close()
+    End Sub
+    Private Sub btn_save_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_save.Enter, btn_close.Enter, btn_print.Enter, btn_refresh.Enter
+        DirectCast(sender, Button).ForeColor = Color.Red
+    End Sub
+    Private Sub btn_save_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_save.Leave, btn_close.Leave, btn_print.Leave, btn_refresh.Leave
+        DirectCast(sender, Button).ForeColor = Color.Black
+    End Sub
+    Private Sub txt_account_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_account.Enter
+        txt_account.SelectAll()
+        If Val(txt_account.Tag) > 0 Then
+            ShowACTips(True, gp_account.Top + txt_account.Top + txt_account.Height + 3, gp_account.Left + txt_account.Left, CInt(Val(txt_account.Tag)))
+        End If
+    End Sub
+    Private Sub txt_account_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_account.Leave
+        ShowACTips(False, 0, 0, 0)
+    End Sub
 End Class

@@ -4,7 +4,7 @@ Imports C1.Win.C1FlexGrid
 Imports Xunit
 
 ''' <summary>
-''' The account-only mill windows the main window opens for entry type 2: purchase (060 mpform),
+''' The account-only mill windows the main window opens for entry type 2: purchase (060 mpform), sales return (060 msretrnform),
 ''' purchase return (061 mprform), receipt (061 mrecform) and payment (061 mpayform), saved and
 ''' reopened against a scratch year database loaded from table.sql (MiscDb, MariaDB
 ''' 127.0.0.1:3310). The side each window books the party on is what sets it apart from its
@@ -50,7 +50,15 @@ Public Class MillAOTests
                  "INSERT INTO companymaster (trnasid, fromdt, todate) VALUES (" & CoID & ",'2026-04-01','2027-03-31');")
             Using parent As New Form With {.IsMdiContainer = True}
                 parent.Show()
-                Using Masters074Tests.CloseDialogsSoon()
+                Captions.Clear()
+                Dim t As New Timer With {.Interval = 200}
+                AddHandler t.Tick, Sub()
+                                       For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                           If d.Modal Then Captions.Add(d.Text) : d.Close()
+                                       Next
+                                   End Sub
+                t.Start()
+                Using t
                     check(parent)
                 End Using
             End Using
@@ -60,23 +68,54 @@ Public Class MillAOTests
         End Try
     End Sub
 
+    ''' <summary>The captions of the message boxes the timer closed during the check.</summary>
+    Private Shared ReadOnly Captions As New List(Of String)
+
+    ''' <summary>
+    ''' The template gets QTY and RATE before AMOUNT, which is worked out as QTY;*;RATE (not
+    ''' editable), and the accounts are the company's, as the account lister lists them.
+    ''' </summary>
+    Private Const QtyRatePad As String = "UPDATE inputdesign_child SET colorder='7', editable='0', colformula='QTY;*;RATE' WHERE trnasid=5;" &
+        "INSERT INTO inputdesign_child (trnasid, mastertransid, colorder, coltext, coldbfield, coldatatype, decimals, editable, showsum, colformula, showinbill, colwidth_800, colwidth_other, colcombo) VALUES" &
+        " (6,1,'5','qty','QTY','double','2','1','1','','1','80',80,'0'), (7,1,'6','rate','RATE','double','2','1','0','','1','80',80,'0');" &
+        "UPDATE accountmaster SET companyid=9317;"
+
+    ''' <summary>Types text into a cell through the grid's editor; the window's AfterEdit follows.</summary>
+    Private Shared Sub Type(ByVal g As C1FlexGrid, ByVal row As Integer, ByVal col As String, ByVal text As String)
+        Assert.True(g.StartEditing(row, g.Cols(col).Index))
+        g.Editor.Text = text
+        g.FinishEditing()
+    End Sub
+
+    ''' <summary>Ctrl+S as the form sees it (KeyPreview).</summary>
+    Private Shared Sub CtrlS(ByVal f As Form)
+        f.GetType.GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {New KeyEventArgs(Keys.Control Or Keys.S)})
+    End Sub
+
     Private Shared Sub EnterBill(ByVal g As C1FlexGrid, ByVal bill As String, ByVal amount As Double)
         g(1, "PARTY") = "ASHA MILLS" : g(1, "AL_AC_ID") = 3 : g(1, "DESIGN_IMG") = bill : g(1, "BILLDT") = "15/04/2026" : g(1, "AMOUNT") = amount
     End Sub
 
     <Fact>
-    Public Sub MillPurchase_CreditsTheParty_AndReopensFromItsVoucher()
+    Public Sub MillPurchase_TypedInTheGrid_RefusesAnEmptySave_CreditsTheParty_AndReopensFromItsVoucher()
         InYear(Sub(parent)
+                   Exec(Db, QtyRatePad)
                    Dim f As New GARRETRA.AO.mpform(Db, CoID, "20262027", 1, 1)
                    ' The main window passes the menu's tag fields as text.
                    f.ShowMeNow(parent, "5", "MILL PURCHASE", "MILL A/C", "9", 0)
                    Assert.Equal("New Purchase [Accounts Only] of MILL PURCHASE", f.Text)
-                   EnterBill(Grid(f), "P-1", 2500)
-                   Assert.True(Save(f, GetType(GARRETRA.AO.msretrnform), 1))
+                   CType(Member(f, "btn_save"), Button).PerformClick()
+                   Assert.EndsWith(" - Bill Validation", Assert.Single(Captions))
+                   Assert.Equal(0, Rows(Db, "SELECT * FROM billmaster").Rows.Count)
+                   ' "ASH" is looked up in the account lister; the rate, the row's last edit, saves it.
+                   Dim g As C1FlexGrid = Grid(f)
+                   Type(g, 1, "PARTY", "ASH") : Type(g, 1, "DESIGN_IMG", "P-1") : Type(g, 1, "BILLDT", "15/04/2026")
+                   Type(g, 1, "QTY", "20") : Type(g, 1, "RATE", "30")
+                   Assert.Equal("600.00", g.GetDataDisplay(1, "AMOUNT"))
                    Dim bill As DataRow = Rows(Db, "SELECT * FROM billmaster").Rows(0)
                    Assert.Equal({"1", "5", "3", "9"}, {bill("VoucherNo").ToString, bill("MenuType").ToString, bill("AcTrnasID").ToString, bill("mnuAcTransID").ToString})
-                   Assert.Equal({"0.00", "2500.00"}, Ledger(3))
-                   Assert.Equal({"2500.00", "0.00"}, Ledger(9))
+                   Assert.Equal({"0.00", "600.00"}, Ledger(3))
+                   Assert.Equal({"600.00", "0.00"}, Ledger(9))
                    f.Close()
 
                    Dim again As New GARRETRA.AO.mpform(Db, CoID, "20262027", 1, 1)
@@ -84,6 +123,29 @@ Public Class MillAOTests
                    Assert.Equal("Edit Purchase [Accounts Only] of MILL PURCHASE", again.Text)
                    Assert.Equal("P-1", Grid(again).GetDataDisplay(1, "DESIGN_IMG"))
                    again.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MillSalesReturn_CtrlS_RefusesAnEmptySave_AndCreditsTheParty()
+        InYear(Sub(parent)
+                   Exec(Db, QtyRatePad)
+                   Dim f As New GARRETRA.AO.msretrnform(Db, CoID, "20262027", 1, 1)
+                   f.ShowMeNow(parent, 702, "MILL SALES RETURN", "MILL A/C", 9, 0)
+                   CtrlS(f)
+                   Assert.EndsWith(" - Bill Validation", Assert.Single(Captions))
+                   Assert.Equal(0, Rows(Db, "SELECT * FROM billmaster").Rows.Count)
+                   ' The rate before the quantity: no edit reaches the row's end, Ctrl+S saves it.
+                   Dim g As C1FlexGrid = Grid(f)
+                   Type(g, 1, "PARTY", "ASH") : Type(g, 1, "DESIGN_IMG", "R-1") : Type(g, 1, "BILLDT", "15/04/2026")
+                   Type(g, 1, "RATE", "25") : Type(g, 1, "QTY", "10")
+                   Assert.Equal(0, Rows(Db, "SELECT * FROM billmaster").Rows.Count)
+                   CtrlS(f)
+                   Dim bill As DataRow = Rows(Db, "SELECT MenuType, AcTrnasID, NetAmount FROM billmaster").Rows(0)
+                   Assert.Equal({"702", "3", "250.00"}, {bill(0).ToString, bill(1).ToString, CDec(bill(2)).ToString("0.00", CultureInfo.InvariantCulture)})
+                   Assert.Equal({"250.00", "0.00"}, Ledger(9))
+                   Assert.Equal({"0.00", "250.00"}, Ledger(3))
+                   f.Close()
                End Sub)
     End Sub
 
