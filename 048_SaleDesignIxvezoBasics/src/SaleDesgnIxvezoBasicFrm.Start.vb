@@ -10,6 +10,8 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
         InitializeComponent()
         NET_AMOUNT = 0
         ACTUAL_NET_AMOUNT = 0
+        ' The design pictures (Masters > Designs) beside the program, as the other readers take them.
+        IMAGE_PATH = My.Application.Info.DirectoryPath & "\images\designs\"
         COMPANY_DESIMALS_FORMAT = "0"
         ROUNDOFF_NET_AMT = False
         ALLOW_DESPATCH_DETAILS = True

@@ -81,6 +81,23 @@ Public Class SaleDesignTests
         End Using
     End Function
 
+    ''' <summary>
+    ''' A design saved in Masters > Designs without a picture keeps the image name default.png; picked
+    ''' into a line, its picture is the blank placeholder shipped in images\designs beside the program.
+    ''' </summary>
+    <Fact>
+    Public Sub APickedDesignWithoutAPictureShowsThePlaceholder()
+        Using closer As Timer = CloseDialogsSoon(), frm As New SaleDesignIxvezoBasics.SaleDesgnIxvezoBasicFrm(Nothing, "defaultsas", 1, "2026-2027", 1, 0)
+            Assert.True(CBool(CallPrivate(frm, "InitilizeGrd")))
+            Dim entry = CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+            entry.Rows.Count = 2
+            entry.Cols(1).Name = "DESG" : entry.Cols(2).Name = "DESIGN_ID" : entry.Cols(3).Name = "DESIGN_IMG"
+            entry(1, 1) = "D101" : entry(1, 2) = 1 : entry(1, 3) = "default.png"
+            frm.DP_ADD_IMAGES(1)
+            Assert.Equal(1, CInt(Member(frm, "fsctrl").SelectedImageID))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SaleBillIsSavedUpdatedAndItsAddLessLineKept()
         Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
