@@ -415,11 +415,14 @@ Partial Public Class purchasefrm
         Try
             If flx_ItemList.Rows.Count < 2 OrElse flx_ItemList.Row < 1 Then Exit Sub
             Dim lr As Integer = flx_ItemList.Row, er As Integer = flx_Entry.Row
+            ' The editor's text is set after the copy: setting it refreshes the item list
+            ' (txt_GrdEditor_TextChanged), which would drop the picked row.
+            Dim itemName As String = Nothing
             With flx_Entry
                 For c As Integer = 1 To .Cols.Count - 1
                     Dim nm As String = .Cols(c).Name
                     Select Case nm.ToUpper
-                        Case "DESC1" : .Item(er, c) = flx_ItemList.Item(lr, "ItemName") : txt_GrdEditor.Text = .Item(er, c).ToString
+                        Case "DESC1" : .Item(er, c) = flx_ItemList.Item(lr, "ItemName") : itemName = .Item(er, c).ToString
                         Case "ITEMCODE" : .Item(er, c) = flx_ItemList.Item(lr, "TrnasID")
                         Case "TRNASID" ' the line's own key (btrans.trnasid), given when the bill is saved
                         Case "DESC2" : .Item(er, c) = flx_ItemList.Item(lr, "Description")
@@ -427,10 +430,12 @@ Partial Public Class purchasefrm
                         Case "RATE", "ACITEMRATE"
                             If Val(.Item(er, c)) = 0 Then .Item(er, c) = Format(Val(flx_ItemList.Item(lr, "PurcRate")), "0.00")
                         Case Else
-                            If flx_ItemList.Cols.Contains(nm) Then .Item(er, c) = flx_ItemList.Item(lr, nm)
+                            ' The line keeps its own value (a design typed on it) where the item has none.
+                            If flx_ItemList.Cols.Contains(nm) AndAlso Convert.ToString(flx_ItemList.Item(lr, nm)).Trim.Length > 0 Then .Item(er, c) = flx_ItemList.Item(lr, nm)
                     End Select
                 Next
             End With
+            If itemName IsNot Nothing Then txt_GrdEditor.Text = itemName
             ShowItemLister(False)
             EvaluatateFormulaAndTotals(er)
             CalculateNETAmount(True)
