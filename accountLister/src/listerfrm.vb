@@ -297,10 +297,13 @@ Public Class listerfrm
             where &= " AND (billmaster.menutype IN (SELECT menumaster.menutype FROM menumaster WHERE menumaster.trans_type = @transtype))"
             cmd.Parameters.AddWithValue("@transtype", transType)
         End If
+        ' A bill's balance as the pending bill list (xtraBillLister) takes it: the net and its
+        ' add/less less what was received or paid against it (recpayamount) and the return paid.
+        Const balance As String = "((billmaster.netamount + billmaster.tot_al) - billmaster.recpayamount - billmaster.rg_paid)"
         If pBillStat = BillStatEnum.Pending OrElse pBillType = BillEnum.NonAdjusted Then
-            where &= " AND (billmaster.act_recamt < billmaster.netamount)"
+            where &= " AND (" & balance & " > 0)"
         ElseIf pBillType = BillEnum.Paid Then
-            where &= " AND (billmaster.act_recamt >= billmaster.netamount)"
+            where &= " AND (" & balance & " <= 0)"
         End If
         Dim skip As New List(Of Object)
         For Each b As String In If(pSkipBills, "").Split(","c)
@@ -311,7 +314,7 @@ Public Class listerfrm
         If skip.Count > 0 Then where &= " AND (billmaster.bill NOT IN (" & InList(cmd, "sb", skip) & "))"
         cmd.CommandText = "SELECT billmaster.bill AS Bill, DATE_FORMAT(billmaster.billdate,'%Y-%m-%d') AS Dates, billmaster.voucherno AS Voucher," &
             " IFNULL(accountmaster.acname,'') AS Account, billmaster.netamount AS NetAmount," &
-            " (billmaster.netamount - billmaster.act_recamt) AS Pending, billmaster.challn AS Challn, billmaster.trnasid AS BillID," &
+            " " & balance & " AS Pending, billmaster.challn AS Challn, billmaster.trnasid AS BillID," &
             " billmaster.menutype AS MenuType, billmaster.eptid AS EptID, billmaster.actrnasid AS TrnasID," &
             " IFNULL(broker.acname,'') AS Broker_Name, billmaster.brokercode AS Broker_ID" &
             " FROM billmaster LEFT JOIN accountmaster ON (accountmaster.trnasid = billmaster.actrnasid)" &

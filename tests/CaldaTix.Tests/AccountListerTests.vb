@@ -58,10 +58,10 @@ Public Class AccountListerTests
             "(1, 'ALPHA SALES', 'A1', 1, 'sale'), (2, 'ALPHA PURCHASE', 'A2', 1, 'purc'), (3, 'ALPHA BROKER', 'A3', 1, 'brkr')," &
             "(4, 'ALPHA OTHERCO', 'A4', 3, 'sale'), (5, 'ALPHA MASTERCO', 'A5', 2, 'sale'), (6, 'BETA', 'B1', 1, ''), (7, 'BETA TRADERS', 'B2', 1, '');" &
             "INSERT INTO menumaster (trnasid, menutype, trans_type) VALUES (1, 100, 'OUTWARD'), (2, 200, 'INWARD');" &
-            "INSERT INTO billmaster (trnasid, bill, billdate, voucherno, coid, actrnasid, menutype, eptid, netamount, act_recamt) VALUES " &
-            "(11, 'S1', '2024-04-01', 1, 1, 1, 100, 7, 100, 0), (12, 'S2', '2024-04-02', 2, 1, 1, 100, 7, 100, 100)," &
-            "(13, 'S3', '2024-04-05', 3, 1, 1, 100, 7, 250, 50), (14, 'SP1', '2024-04-06', 4, 1, 1, 200, 7, 80, 0)," &
-            "(15, 'S5', '2024-04-07', 5, 1, 5, 100, 7, 90, 0), (16, 'S6', '2024-04-08', 6, 3, 1, 100, 7, 90, 0);")
+            "INSERT INTO billmaster (trnasid, bill, billdate, voucherno, coid, actrnasid, menutype, eptid, netamount, act_recamt, recpayamount) VALUES " &
+            "(11, 'S1', '2024-04-01', 1, 1, 1, 100, 7, 100, 100, 0), (12, 'S2', '2024-04-02', 2, 1, 1, 100, 7, 100, 100, 100)," &
+            "(13, 'S3', '2024-04-05', 3, 1, 1, 100, 7, 250, 250, 50), (14, 'SP1', '2024-04-06', 4, 1, 1, 200, 7, 80, 80, 0)," &
+            "(15, 'S5', '2024-04-07', 5, 1, 5, 100, 7, 90, 90, 0), (16, 'S6', '2024-04-08', 6, 3, 1, 100, 7, 90, 90, 0);")
         _closer = New Timer With {.Interval = 300}
         AddHandler _closer.Tick, Sub()
                                      For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
