@@ -457,16 +457,17 @@ Partial Public Class comfunc
     End Sub
 
     ''' <summary>
-    ''' The item's stock in the company from its bill rows (btrans, whose pcs and qty are kept in
-    ''' ppcs and pqty): what the purchase menus (100-199, opening stock -100) brought in less what the sale menus
-    ''' (201-299) took out, into pPieces and pQuantity. True when it was read.
+    ''' The item's stock in the company as Reports > Product Stock reads it from the bill rows
+    ''' (btrans): what every entry brought in (ppcs, pqty) less what it took out (spcs, sqty), rows
+    ''' dated 1979 (no date) left out, for an item kept in stock (itemmaster.stock), into pPieces
+    ''' and pQuantity. True when it was read; False for an item not kept in stock.
     ''' </summary>
     Public Function GetProductStockForSaleBill(ByRef pPieces As Integer, ByRef pQuantity As Double, ByVal pItemID As Integer, ByVal pCompanyID As Integer,
                                                ByVal mySqlConn As MySqlConnection) As Boolean
         Try
-            Dim dt As DataTable = GetParamTable("select ifnull(sum(case when menu_type between 100 and 199 or menu_type = -100 then ppcs when menu_type between 201 and 299 then -ppcs else 0 end),0) as pcs, " &
-                                                "ifnull(sum(case when menu_type between 100 and 199 or menu_type = -100 then pqty when menu_type between 201 and 299 then -pqty else 0 end),0) as qty " &
-                                                "from btrans where itemcode=@p0 and companyid=@p1;", mySqlConn, pItemID, pCompanyID)
+            Dim dt As DataTable = GetParamTable("select ifnull(sum(btrans.ppcs),0)-ifnull(sum(btrans.spcs),0) as pcs, ifnull(sum(btrans.pqty),0)-ifnull(sum(btrans.sqty),0) as qty " &
+                                                "from itemmaster left join btrans on (btrans.itemcode=itemmaster.trnasid and btrans.companyid=@p1 and year(btrans.billdt)<>1979) " &
+                                                "where (itemmaster.trnasid=@p0) and (itemmaster.stock='1') group by itemmaster.trnasid;", mySqlConn, pItemID, pCompanyID)
             If dt.Rows.Count > 0 Then
                 pPieces = CInt(Val(dt.Rows(0)("pcs").ToString))
                 pQuantity = Val(dt.Rows(0)("qty").ToString)
