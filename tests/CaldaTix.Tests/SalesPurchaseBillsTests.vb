@@ -363,6 +363,74 @@ Public Class SalesPurchaseBillsTests
     End Sub
 
     ''' <summary>
+    ''' The purchase pad with a DESIGN column before the item: a design typed on the line, then part
+    ''' of a name typed in the item column and its second match picked (Down, Enter): the line takes
+    ''' that item with its code and purchase rate and keeps its design.
+    ''' </summary>
+    <Fact>
+    Public Sub PurchasePadTakesTheSecondMatchOfATypedNameKeepingTheLinesDesign()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                Exec(YearDb, "INSERT INTO itemmaster (trnasid, itemname, itcode, itemrate, companyid, stock) VALUES (42,'COTTON SHIRTING','CS02',90,1,1);" &
+                     "INSERT INTO inputdesign_child (trnasid,mastertransid,colorder,coltext,coldbfield,coldatatype,decimals,editable,skip,showsum,colformula,showingformula,showinbill,colwidth_800,colwidth_other,colcombo,coltype) VALUES " &
+                     "(90,1,'0','DESIGN','DESG','varchar','0','1','0','0','','','1','100',110,'0','');")
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                BillHeader(p, "B", "BETA MILLS", "BM-103")
+                Dim entry As C1FlexGrid = Grid(p, "flx_Entry")
+                Type(entry, 1, entry.Cols("DESG").Index, "D101")
+                entry.Select(1, entry.Cols("DESC1").Index)
+                Assert.True(entry.StartEditing(1, entry.Cols("DESC1").Index))
+                entry.Editor.Text = "COTTON"
+                Run(p, "txt_GrdEditor_KeyDown", entry.Editor, New KeyEventArgs(Keys.Down))
+                Run(p, "txt_GrdEditor_KeyDown", entry.Editor, New KeyEventArgs(Keys.Enter))
+                entry.FinishEditing()
+                Assert.Equal({"COTTON SHIRTING", "42", "90.00", "D101"}, {"DESC1", "ITEMCODE", "RATE", "DESG"}.Select(Function(c) entry.GetDataDisplay(1, c)).ToArray)
+                Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The sales pad's stock of an item picked into a line, read as Product Stock reads it: a
+    ''' purchase of COTTON SAREE 50 less a sale of 10 (kept in spcs/sqty, as the sales pad saves its
+    ''' lines) shows 40 in the stock alert, and no "There is no stock." box.
+    ''' </summary>
+    <Fact>
+    Public Sub SalesPadShowsTheStockThatPurchasesAndSalesLeave()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                Exec(YearDb, "INSERT INTO btrans (trnasid, billtransid, itemcode, companyid, menu_type, billdt, ppcs, pqty, spcs, sqty) VALUES " &
+                     "('1',900,40,1,101,'2061/12/15',50,50,0,0),('2',901,40,1,201,'2061/12/15',0,0,10,10);")
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim s As sales.salesfrm = Open(Of sales.salesfrm)(main, main.Sales_Trns, "&Sales")
+                BillHeader(s, "A", "ALPHA FABRICS", "")
+                ItemLine(s, Grid(s, "flx_Entry"), 1, "COTTON SAREE", "5", "100")
+                Assert.Equal("Pcs:40 | Qty:40.00", Application.OpenForms.Cast(Of Form).Last(Function(f) f.Text = "Stock: COTTON SAREE").Controls(0).Text)
+                Assert.False(shown.Any(Function(b) b.Contains("There is no stock.")), String.Join(" | ", shown))
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Sales bills typed one window after another: each window takes the next number (1, then 2),
     ''' as the number the first window reserved for its next bill is given back when it closes.
     ''' </summary>
