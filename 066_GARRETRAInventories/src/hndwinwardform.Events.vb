@@ -88,31 +88,177 @@ Partial Public Class hndwinwardform
     End Sub
 
 #Region "Item name editor of the entry grid"
+    ' As the twin handwork outward's (067 hndwoutform): the item list is filled once (RefreshItemList)
+    ' and stays disabled; the editor keeps the focus, typing finds the item in the list, Up and Down
+    ' move in it, Enter takes the item into the line (SelectItem), Escape and leaving close it.
     Private Sub txt_GrdEditor_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles txt_GrdEditor.Enter
-        txt_GrdEditor.SelectAll()
-    End Sub
-
-    ''' <summary>Typing refreshes and shows the item list under the editor.</summary>
-    Private Sub txt_GrdEditor_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txt_GrdEditor.TextChanged
-        If LOADING OrElse Not txt_GrdEditor.Focused Then Exit Sub
-        RefreshItemList()
-        pnl_ItemList.Visible = True
-        pnl_ItemList.BringToFront()
-    End Sub
-
-    ''' <summary>Down moves into the item list, Escape closes it.</summary>
-    Private Sub txt_GrdEditor_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txt_GrdEditor.KeyDown
-        If e.KeyCode = Keys.Down AndAlso pnl_ItemList.Visible Then
-            e.Handled = True
-            flx_ItemList.Focus()
-        ElseIf e.KeyCode = Keys.Escape Then
-            e.Handled = True
-            pnl_ItemList.Visible = False
+        If txt_GrdEditor.TextLength > 0 Then
+            If flx_ItemList.Visible = False Then ShowItemLister(True)
         End If
     End Sub
 
-    Private Sub txt_GrdEditor_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles txt_GrdEditor.Leave
-        If Not flx_ItemList.Focused Then pnl_ItemList.Visible = False
+    Private Sub txt_GrdEditor_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txt_GrdEditor.TextChanged
+        If txt_GrdEditor.Text.Trim.Length <= 0 Then Exit Sub
+        With txt_GrdEditor
+            ' A leading comma searches the code column (1), plain text the item name (0); text that
+            ' matches nothing loses its last character.
+            If Mid(.Text.Trim, 1, 1) = "," Then
+                If flx_ItemList.Visible = False Then ShowItemLister(True)
+                flx_ItemList.Row = flx_ItemList.FindRow(.Text.Trim.Replace(",", ""), 1, 1, False, False, False)
+                If flx_ItemList.Row < 0 Then
+                    .Text = Mid(.Text, 1, .Text.Length - 1)
+                    .SelectionStart = .Text.Length
+                Else
+                    flx_ItemList.TopRow = flx_ItemList.Row
+                End If
+            Else
+                If flx_ItemList.Visible = False Then ShowItemLister(True)
+                flx_ItemList.Row = flx_ItemList.FindRow(.Text, 1, 0, False, False, False)
+                If flx_ItemList.Row < 0 Then
+                    If Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ITEMCODE")) = 0 Then
+                        .Text = Mid(.Text, 1, .Text.Length - 1)
+                        .SelectionStart = .Text.Length
+                    End If
+                Else
+                    flx_ItemList.TopRow = flx_ItemList.Row
+                End If
+            End If
+        End With
     End Sub
+
+    Private Sub txt_GrdEditor_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txt_GrdEditor.KeyDown
+        Select Case e.KeyCode
+            Case Keys.Up
+                e.Handled = True
+                If flx_ItemList.Row > 1 Then flx_ItemList.Row -= 1
+            Case Keys.Down
+                e.Handled = True
+                If flx_ItemList.Row < flx_ItemList.Rows.Count - 1 Then flx_ItemList.Row += 1
+            Case Keys.Enter
+                If flx_ItemList.Row > 0 Then
+                    If txt_GrdEditor.Text.Trim.Length > 0 Or flx_ItemList.Visible = True Then
+                        SelectItem()
+                    Else
+                        e.Handled = True
+                        ShowItemLister(True)
+                    End If
+                End If
+            Case Keys.PageDown
+                e.Handled = True
+                flx_ItemList.Col = flx_ItemList.Cols.Count - 1
+            Case Keys.PageUp
+                e.Handled = True
+                flx_ItemList.Col = 0
+            Case Keys.Escape
+                ShowItemLister(False)
+        End Select
+    End Sub
+
+    Private Sub txt_GrdEditor_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles txt_GrdEditor.Leave
+        ShowItemLister(False)
+    End Sub
+
+    ''' <summary>Shows the item list under the current cell of the item column (half the grid high), or hides it.</summary>
+    Private Sub ShowItemLister(ByVal mShow As Boolean)
+        Try
+            If mShow Then
+                pnl_ItemList.Height = flx_Entry.Height / 2
+                With flx_Entry
+                    pnl_ItemList.Top = .GetCellRect(.Row, .Col).Top + .Top + gp_entry.Top + 4 + .GetCellRect(.Row, .Col).Height
+                    pnl_ItemList.Left = .Cols.Item("desc1").Left + .Left + gp_entry.Left + .Left
+                End With
+                pnl_ItemList.Visible = mShow
+                pnl_ItemList.BringToFront()
+            Else
+                pnl_ItemList.Visible = mShow
+                pnl_ItemList.SendToBack()
+            End If
+        Catch ex As Exception
+            Exceptions(ex.Message, "ShowItemLister")
+        End Try
+    End Sub
+
+    ''' <summary>Takes the item of the list's current row into the current line of the entry grid.</summary>
+    Private Sub SelectItem()
+        Try
+            With flx_ItemList
+                If .Rows.Count < 1 Then Exit Sub
+                For i As Integer = 0 To flx_Entry.Cols.Count - 1
+                    Select Case flx_Entry.Cols(i).Name.ToUpper
+                        Case "desc1".ToUpper
+                            txt_GrdEditor.Text = .Item(.Row, "ItemName")
+                            flx_Entry.Item(flx_Entry.Row, "desc1") = .Item(.Row, "ItemName")
+                        Case "desc2".ToUpper
+                            flx_Entry.Item(flx_Entry.Row, "desc2") = .Item(.Row, "Description")
+                        Case "RateIncVat".ToUpper
+                            flx_Entry.Item(flx_Entry.Row, "RateIncVat") = IIf(Val(flx_ItemList.Item(flx_ItemList.Row, "RateIncOfVAT")) = 0, False, True)
+                        Case "VATPercentage".ToUpper
+                            flx_Entry.Item(flx_Entry.Row, "VATPercentage") = Format(.Item(.Row, "VATPerc"), "0.000")
+                        Case "Rate".ToUpper
+                            flx_Entry.Item(flx_Entry.Row, "Rate") = GetLastRate(.Item(.Row, "TrnasID"), .Item(.Row, "SaleRate"))
+                        Case "ItemCode".ToUpper
+                            flx_Entry.Item(flx_Entry.Row, "ItemCode") = .Item(.Row, "TrnasID")
+                        Case "cut".ToUpper
+                            If Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode")) = 0 Then flx_Entry.Item(flx_Entry.Row, "cut") = .Item(.Row, "cut")
+                        Case "per".ToUpper
+                            flx_Entry.Item(flx_Entry.Row, "per") = Mid(.Item(.Row, "per"), 1, 1)
+                        Case "itcode".ToUpper
+                            flx_Entry.Item(flx_Entry.Row, "itcode") = .Item(.Row, "code")
+                        Case "pack".ToUpper
+                            If Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode")) = 0 Then flx_Entry.Item(flx_Entry.Row, "pack") = .Item(.Row, "pack")
+                        Case "BATCHNO"
+                            flx_Entry.Item(flx_Entry.Row, "BATCHNO") = .Item(.Row, "BATCHNO")
+                        Case "HSNCODE"
+                            flx_Entry.Item(flx_Entry.Row, "HSNCODE") = .Item(.Row, "HSNCODE")
+                        Case "KIND"
+                            flx_Entry.Item(flx_Entry.Row, "KIND") = .Item(.Row, "KIND")
+                        Case "CAL_BILL_AMT"
+                            flx_Entry.Item(flx_Entry.Row, "CAL_BILL_AMT") = .Item(.Row, "CAL_BILL_AMT")
+                        Case "POST"
+                            flx_Entry.Item(flx_Entry.Row, "POST") = .Item(.Row, "POST")
+                        Case "AL_ID"
+                            flx_Entry.Item(flx_Entry.Row, "AL_ID") = .Item(.Row, "ADDLESS_ID")
+                        Case "AL_AC_ID"
+                            flx_Entry.Item(flx_Entry.Row, "AL_AC_ID") = .Item(.Row, "ADDLESS_AC_ID")
+                        Case "AL_DESC"
+                            flx_Entry.Item(flx_Entry.Row, "AL_DESC") = .Item(.Row, "ADDLESS_DESC")
+                    End Select
+                Next
+                Select Case Mid(.Item(.Row, "per"), 1, 1).ToUpper
+                    Case "P"
+                        If Not FindColumn("PCS") < 0 Then
+                            If Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode")) = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("PCS")) = .Item(.Row, "pack")
+                        End If
+                    Case Else
+                        If Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode")) = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("QTY")) = .Item(.Row, "pack")
+                End Select
+                If SearchColumns("DESG") Then flx_Entry.Item(flx_Entry.Row, "DESG") = TXT_LOT_DESG.Text
+                If SearchColumns("LOTNO") Then flx_Entry.Item(flx_Entry.Row, "LOTNO") = TXT_LOT_DESG.Text
+                ShowItemLister(False)
+                flx_Entry.Focus()
+            End With
+        Catch ex As Exception
+            Exceptions(ex.Message, "SelectItem")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The newest rate above zero of the item on a handwork outward bill (menu types 5201-5299) of
+    ''' the party in txt_Account; the item's list rate when there is none.
+    ''' </summary>
+    Private Function GetLastRate(ByVal itemcode As Integer, ByVal currentrate As Double) As Double
+        Dim pRate As Double = currentrate
+        Try
+            Using cmd As New MySqlCommand("select btrans.`RATE` from billmaster left join btrans on (btrans.`BILLTRANSID`=billmaster.`TrnasID`) where (btrans.`ITEMCODE`=@item) and (billmaster.`MenuType` between 5201 and 5299) and (btrans.`RATE`>0) and (billmaster.`AcTrnasID`=@ac) order by billmaster.`BillDate` desc limit 1;", CONN)
+                cmd.Parameters.AddWithValue("@item", itemcode)
+                cmd.Parameters.AddWithValue("@ac", CInt(Val(txt_Account.Tag)))
+                Dim r As Object = cmd.ExecuteScalar()
+                If r IsNot Nothing AndAlso Not IsDBNull(r) Then pRate = CDbl(r)
+            End Using
+        Catch ex As Exception
+            Exceptions(ex.Message, "GetLastRate")
+        End Try
+        Return pRate
+    End Function
 #End Region
 End Class

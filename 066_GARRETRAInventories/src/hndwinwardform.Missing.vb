@@ -78,6 +78,8 @@ Partial Public Class hndwinwardform
             REF_AC_NAME = Services.GetAccountName(REF_ACCOUNT, CONN, True)
             gp_vhlister.Text = "Pending Voucher Lister of " & REF_AC_NAME
             SetVoucherLister()
+            RefreshItemList()
+            ShowItemLister(False)
             PrepareToNewBill(REPEAT_PARTY_ACCOUNT)
             LOADING = False
             MyBase.Show()
@@ -140,20 +142,67 @@ Partial Public Class hndwinwardform
         SetGrdSrNos(flx)
     End Sub
 
-    ''' <summary>Fills the item list with the items whose name starts as the grid editor's text.</summary>
+    ''' <summary>
+    ''' Fills the item list with every item, as the twin handwork outward's: code, name, sale rate,
+    ''' description and stock shown, the other columns kept hidden for SelectItem.
+    ''' </summary>
     Private Sub RefreshItemList()
         Try
             Me.Cursor = Cursors.WaitCursor
-            Dim dt As DataTable = Services.GetItemMasterForLister(COMPANY_ID, Me.txtmsk_Date.Text, False, CONN, False, "", "", txt_GrdEditor.Text).Tables(0)
+            Dim dt As DataTable = Services.GetItemMasterForLister(COMPANY_ID, Me.txtmsk_Date.Text, False, CONN, False, "", "", "").Tables(0)
+            pnl_ItemList.Width = 900
             With flx_ItemList
                 .DataSource = Nothing
                 .DataSource = dt
+                For xc As Integer = 0 To .Cols.Count - 1
+                    Select Case .Cols(xc).Name.ToUpper
+                        Case "CODE" : .Cols(xc).Width = 100
+                        Case "ITEMNAME" : .Cols(xc).Width = 400
+                        Case "SALERATE" : .Cols(xc).Width = 80 : .Cols(xc).Format = COMPANY_DESIMALS_FORMAT
+                        Case "DESCRIPTION" : .Cols(xc).Width = 200
+                        Case "STOCK" : .Cols(xc).Width = 100 : .Cols(xc).Format = COMPANY_DESIMALS_FORMAT
+                        Case Else : .Cols(xc).Visible = False
+                    End Select
+                Next
             End With
         Catch ex As Exception
             Exceptions(ex.Message, "RefreshItemList")
         Finally
             Me.Cursor = Cursors.Default
         End Try
+    End Sub
+#End Region
+
+#Region "Layout"
+    ''' <summary>
+    ''' Lays the window out on every resize and on Load (once its boxes are scaled to the screen's
+    ''' font), as the twin handwork outward's AlignCtrl does (the
+    ''' designer leaves the notes, despatch, add/less and transaction boxes over the entry grid): the
+    ''' buttons at the bottom, the add/less and transaction boxes above them, the despatch box above
+    ''' those, the notes box right of the entry box, and the entry box filling the rest under the
+    ''' header boxes, its totals row at its foot.
+    ''' </summary>
+    Private Sub AlignCtrl()
+        Try
+            flx_ETotals.Height = 22
+            gp_ctrls.Left = 2 : gp_ctrls.Top = Me.ClientSize.Height - gp_ctrls.Height - 2
+            gp_addless.Left = 2 : gp_addless.Top = gp_ctrls.Top - gp_addless.Height - 1
+            gp_trans.Left = gp_addless.Left + gp_addless.Width + 2 : gp_trans.Top = gp_addless.Top
+            gp_entry.Left = 2 : gp_entry.Top = gp_pro.Top + gp_pro.Height + 1
+            gp_notes.Left = Me.ClientSize.Width - gp_notes.Width - 2 : gp_notes.Top = gp_entry.Top
+            gp_entry.Width = gp_notes.Left - gp_entry.Left - 2
+            gp_despatch.Left = 2 : gp_despatch.Top = gp_addless.Top - gp_despatch.Height - 1 : gp_despatch.Width = gp_entry.Width
+            gp_entry.Height = gp_despatch.Top - gp_entry.Top - 2
+            flx_Entry.Top = 20 : flx_Entry.Left = 3 : flx_Entry.Width = gp_entry.Width - flx_Entry.Left - 3
+            flx_ETotals.Top = gp_entry.Height - flx_ETotals.Height - 3 : flx_ETotals.Left = flx_Entry.Left : flx_ETotals.Width = flx_Entry.Width
+            flx_Entry.Height = flx_ETotals.Top - flx_Entry.Top - 2
+        Catch ex As Exception
+            Exceptions(ex.Message, "AlignCtrl")
+        End Try
+    End Sub
+
+    Private Sub hndwinwardform_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize, Me.Load
+        AlignCtrl()
     End Sub
 #End Region
 
@@ -320,6 +369,7 @@ Partial Public Class hndwinwardform
 
     Private Sub btn_Refresh_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Refresh.Click
         RefreshData()
+        RefreshItemList()
     End Sub
 
     ''' <summary>The buttons show in the form's highlight colour while they have the focus.</summary>

@@ -308,14 +308,15 @@ Public Class InventoryEntriesTests
     End Sub
 
     ''' <summary>
-    ''' Consumption (Inventories > Consumption, the job work pad of its default menu): the lines saved
-    ''' go out of stock, their pieces and quantity kept as SPcs/SQty.
+    ''' Consumption (Inventories > Consumption, the job work pad of its default menu): each line's item
+    ''' is typed in the item cell and taken from the item list (GR, Down to GREY CLOTH 60, Enter; CO,
+    ''' Enter); the lines saved go out of stock, their pieces and quantity kept as SPcs/SQty.
     ''' </summary>
     <Fact>
     Public Sub Consumption_TakesItsLinesOutOfStock()
         InYear(Db, True, Sub(shown)
                              MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname, accode, companyid) VALUES (14,'WEAVING SHED','WS1',1);" &
-                                         "INSERT INTO itemmaster (trnasid, itemname) VALUES (1,'GREY CLOTH 60'),(2,'COTTON SHIRTING');")
+                                         "INSERT INTO itemmaster (trnasid, itemname) VALUES (1,'GREY CLOTH 60'),(2,'COTTON SHIRTING'),(3,'GREEN SILK');")
                              Dim f As New GARRETRA.Inventories.consumform(Nothing, Db, 1, Year, 1, 4, 0)
                              Try
                                  f.ShowMeNow("CONSUMPTION", 3, 10201, "SALES A/C")
@@ -323,11 +324,24 @@ Public Class InventoryEntriesTests
                                  acc.Text = "WEAVING SHED" : acc.Tag = 14
                                  CType(MiscDb.Member(f, "txt_bill"), TextBox).Text = "CO-1"
                                  Dim g As C1FlexGrid = Grid(f, "flx_Entry")
-                                 g(1, "ITEMCODE") = "1" : g(1, "DESC1") = "GREY CLOTH 60" : g(1, "PCS") = 2 : g(1, "QTY") = 100 : g(1, "CONPCS") = 2 : g(1, "CONQTY") = 100 : g(1, "RATE") = 40
-                                 g.Rows.Add()
-                                 g(2, "ITEMCODE") = "2" : g(2, "DESC1") = "COTTON SHIRTING" : g(2, "PCS") = 1 : g(2, "QTY") = 50 : g(2, "CONPCS") = 1 : g(2, "CONQTY") = 50 : g(2, "RATE") = 65
+                                 Dim keyDown As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                 Dim pick = Sub(row As Integer, typed As String, keys As Keys())
+                                                g.Focus() : Application.DoEvents()
+                                                g.Select(row, g.Cols("DESC1").Index)
+                                                Assert.True(g.StartEditing(row, g.Cols("DESC1").Index))
+                                                g.Editor.Text = typed
+                                                For Each k As Keys In keys
+                                                    keyDown.Invoke(g.Editor, {New KeyEventArgs(k)})
+                                                Next
+                                                g.FinishEditing()
+                                            End Sub
+                                 pick(1, "GR", {Keys.Down, Keys.Enter})
+                                 g(1, "PCS") = 2 : g(1, "QTY") = 100 : g(1, "CONPCS") = 2 : g(1, "CONQTY") = 100 : g(1, "RATE") = 40
+                                 If g.Rows.Count < 3 Then g.Rows.Add()
+                                 pick(2, "CO", {Keys.Enter})
+                                 g(2, "PCS") = 1 : g(2, "QTY") = 50 : g(2, "CONPCS") = 1 : g(2, "CONQTY") = 50 : g(2, "RATE") = 65
                                  CType(MiscDb.Member(f, "btn_Save"), Button).PerformClick()
-                                 Assert.Equal({"0|0|2|100", "0|0|1|50"}, Values(Db, "SELECT CONCAT(ROUND(ppcs),'|',ROUND(pqty),'|',ROUND(spcs),'|',ROUND(sqty)) FROM btrans WHERE menu_type=10201 ORDER BY trnasid"))
+                                 Assert.Equal({"1|GREY CLOTH 60|0|0|2|100", "2|COTTON SHIRTING|0|0|1|50"}, Values(Db, "SELECT CONCAT(itemcode,'|',desc1,'|',ROUND(ppcs),'|',ROUND(pqty),'|',ROUND(spcs),'|',ROUND(sqty)) FROM btrans WHERE menu_type=10201 ORDER BY trnasid"))
                              Finally
                                  f.Close() : f.Dispose()
                              End Try
