@@ -129,9 +129,9 @@ Partial Public Class SalesOrderEntryForm
                     If FindColumn(.Cols(q).Name) <> 0 Then
                         If .Cols(q).Visible = True Then
                             Select Case .Cols(q).Name.ToUpper
-                                ' Cut and colour code are not summed, so the first sub-item row's
-                                ' value is used for the whole line.
-                                Case "CUT", "COLORCODE"
+                                ' Cut, colour code and rate are not summed, so the first sub-item
+                                ' row's value is used for the whole line.
+                                Case "CUT", "COLORCODE", "RATE"
                                     flx_Entry(flx_Entry.Row, .Cols(q).Name) = flxsubItem.GetDataDisplay(1, .Cols(q).Name)
                                 Case Else
                                     ' A blank total leaves the main grid value as it was, rather

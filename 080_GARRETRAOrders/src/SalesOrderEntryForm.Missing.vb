@@ -422,17 +422,24 @@ exitsub:
     End Sub
 
     ''' <summary>
-    ''' Opens the sub-item lister over the entry grid for the current line (a first sub line with
-    ''' the line's item when it has none), or closes it and goes back to the entry grid.
+    ''' Opens the sub-item lister over the entry grid with the current line's own sizes: those kept
+    ''' in its size description, else one first sub line of its item (InsertNewRowAtLast) at its rate,
+    ''' the totals of another line's sizes cleared; or closes it (its totals worked out) and goes back
+    ''' to the entry grid.
     ''' </summary>
     Private Sub ShowSubItemLister(ByVal mShow As Boolean, ByVal pRow As Integer)
         Try
             If mShow Then
                 If flx_Entry.Row < 1 Then Exit Sub
-                If flxsubItem.Rows.Count <= 1 Then
-                    Dim r As Integer = flxsubItem.Rows.Add.Index
-                    flxsubItem.Item(r, "desc1") = flx_Entry.GetDataDisplay(flx_Entry.Row, "desc1")
-                    SetGrdSrNos(flxsubItem)
+                For c As Integer = 0 To flxSubTotal.Cols.Count - 1
+                    flxSubTotal(0, c) = Nothing
+                Next
+                If flx_Entry.GetDataDisplay(flx_Entry.Row, "SIZEDESC").Trim.Length > 0 Then
+                    LoadSubListData(flx_Entry.Row)
+                Else
+                    flxsubItem.Rows.Count = 1
+                    InsertNewRowAtLast(flxsubItem)
+                    If FindColumn("RATE") >= 0 Then flxsubItem(1, "RATE") = flx_Entry(flx_Entry.Row, "RATE")
                 End If
                 gp_vhlister.Left = Math.Max(0, (Me.ClientSize.Width - gp_vhlister.Width) \ 2)
                 gp_vhlister.Visible = True
@@ -440,6 +447,11 @@ exitsub:
                 flxsubItem.Focus()
                 flxsubItem.Row = Math.Max(1, Math.Min(If(pRow > 0, pRow, 1), flxsubItem.Rows.Count - 1))
             Else
+                ' The sizes' totals, which OK hands to the line, are worked out from every sub line as
+                ' it stands (typing only works them out after the pieces).
+                For r As Integer = 1 To flxsubItem.Rows.Count - 1
+                    EvaluatateFormulaAndTotals(r, flxsubItem)
+                Next
                 gp_vhlister.Visible = False
                 gp_vhlister.SendToBack()
                 flx_Entry.Focus()

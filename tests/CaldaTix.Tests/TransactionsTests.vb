@@ -575,7 +575,7 @@ Public Class TransactionsTests
 
     ''' <summary>
     ''' Sale Order > GARMENT ORDER (entry type Garments) of RAM: COTTON SHIRTING 10 x 120 and SILK SAREE
-    ''' 4 x 650 picked in the item column's list, saved by Save and reopened by Previous.
+    ''' 4 x 650 (typed in its sizes) picked in the item column's list, saved by Save and reopened by Previous.
     ''' </summary>
     <Fact>
     Public Sub GarmentSaleOrderSavesItsLinesAndReopens()
@@ -592,8 +592,12 @@ Public Class TransactionsTests
                       TypeItem(f, grid, 1, "COTTON SHIRTING") : sizes.PerformClick()
                       Type(grid, 1, "PCS", "10") : Type(grid, 1, "QTY", "10") : Type(grid, 1, "RATE", "120")
                       If grid.Rows.Count < 3 Then grid.Rows.Add()
-                      TypeItem(f, grid, 2, "SILK SAREE") : sizes.PerformClick()
-                      Type(grid, 2, "PCS", "4") : Type(grid, 2, "QTY", "4") : Type(grid, 2, "RATE", "650")
+                      ' The second line opens its own sizes (SILK SAREE only); the rate typed in them is the line's on OK.
+                      TypeItem(f, grid, 2, "SILK SAREE")
+                      Dim subItems As C1FlexGrid = CType(Member(f, "flxsubItem"), C1FlexGrid)
+                      Assert.Equal({"SILK SAREE"}, Enumerable.Range(1, subItems.Rows.Count - 1).Select(Function(r) subItems.GetDataDisplay(r, "DESC1")).ToArray())
+                      Type(subItems, 1, "PCS", "4") : Type(subItems, 1, "QTY", "4") : Type(subItems, 1, "RATE", "650")
+                      CType(Member(f, "btnListOK"), Button).PerformClick()
                       CType(Member(f, "btn_Save"), Button).PerformClick()
                       Dim order As DataTable = Rows("SELECT trnasid, actrnasid, netamount FROM billmaster WHERE menutype=200002")
                       Assert.True(order.Rows.Count = 1, String.Join(" | ", shown))
