@@ -50,7 +50,8 @@ Public Module Enumerations
         PRINT_PREVIEW = PrintPreview
         ToPreview = PrintPreview
         PrintPriview = PrintPreview
-        DirectPrintingWithoutDesign = DirectPrint
+        ' The report windows' Preview (090 Interest Calculation): the preview, without the designer.
+        DirectPrintingWithoutDesign = PrintPreview
         ' The agency's names (055, 058): printing through the print path, and the preview.
         Printing = PrintDialog
         Preview = PrintPreview

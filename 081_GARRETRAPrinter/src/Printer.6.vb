@@ -797,6 +797,21 @@ Partial Public Class Printer
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End If
+            Case PRINTMODEL.PrintGstInputOutput
+                Dim _xtrGstInOut As New XtraReport
+                ' The bills the window's where and having keep (GSTR1_BILL), one row each.
+                _ReportDataTable = GetGSTR1_Bills()
+                If _ReportDataTable.Rows.Count > 0 Then
+                    _ReportDataSet = New DataSet("GST_INOUT")
+                    _ReportDataSet.Tables.Add(GetFinalReportData(_ReportDataTable, "GST_INOUT"))
+                    _ReportDataSet.WriteXml(_REPX_FILE_PATH & "\GST_INOUT.xml", XmlWriteMode.WriteSchema)
+                    _xtrGstInOut.DataSource = _ReportDataSet
+                    ' Without a layout file: a row per bill with its taxable value, taxes and bill value, summed at the end.
+                    If _REPX_FILE.Trim.Length = 0 Then ReportBands.AddBands(_xtrGstInOut, _ReportDataSet.Tables(0), {"REPTITLE"}, {"BNO", "BDATE", "PARTY", "PARTY_GSTIN", "TAMT", "IGST", "CGST", "SGST", "CESS", "NETAMT"})
+                    PrintComplete = PrintReport(parant, _xtrGstInOut, PrintMethods, GARRETRAPreview, ShowPrintDialog, Copies)
+                Else
+                    DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                End If
             Case PRINTMODEL.STOCK_ACCOUNTS
 
                 Dim _xtrStockAc As New repSTOCK_ACCOUNTS

@@ -312,6 +312,8 @@ Partial Public Class Printer
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\EWAYBILL"
                 Case PRINTMODEL.GSTR1SUM, PRINTMODEL.GSTR1_SUMMARY
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\GSTR1SUM"
+                Case PRINTMODEL.PrintGstInputOutput
+                    _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\GST_INOUT"
                 Case PRINTMODEL.JOBINV
                     _REPX_FILE_PATH = My.Application.Info.DirectoryPath & "\Reports\JOBINVOICE"
                 Case PRINTMODEL.TDS_CHALLAN, PRINTMODEL.TDS_CHALAN

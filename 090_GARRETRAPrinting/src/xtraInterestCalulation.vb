@@ -171,8 +171,10 @@ Public Class xtraInterestCalulation
             garretraPrinter.ReportParamSelectedCompanies = CMB_COMPANY.EditValue
             garretraPrinter.ReportParamTitle = TXT_REP_TITLE.Text
             garretraPrinter.ReportParamPeriod = GetPeriod()
-            garretraPrinter.ReportParamWhere = GetWhere()
-            garretraPrinter.ReportParamHaving = " having (billmaster.taxble_amt>0) "
+            ' The printer's bill list (GSTR1_BILL) takes a whole where clause, GetWhere's fragments
+            ' follow it; its having sees the bill's taxable value as TAMT.
+            garretraPrinter.ReportParamWhere = "where (1=1) " & GetWhere()
+            garretraPrinter.ReportParamHaving = " having (TAMT>0) "
             garretraPrinter.ReportProgressBar = PBAR_CTRL
             garretraPrinter.ReportParamSelectedCompanies = CMB_COMPANY.EditValue.ToString
             garretraPrinter.ReportParamEntryDateWise = False

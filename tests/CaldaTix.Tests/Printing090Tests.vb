@@ -60,4 +60,27 @@ Public Class Printing090Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub GstRegister_PreviewListsTheCompanysTaxedBills()
+        Using db As New P88YearDb("p88_gstinout_test")
+            ' A GST sale, an untaxed sale and another company's GST sale.
+            db.Exec("INSERT INTO menumaster (trnasid,menutype,menudesc,sw_gstr1) VALUES (2,201,'SALE','0');" &
+                    "INSERT INTO accountmaster (trnasid,acname,acexiseno) VALUES (6,'CUSTOMER','24AAAAA0000A1Z5');" &
+                    "INSERT INTO billmaster (trnasid,coid,menutype,billdate,voucherno,bill,actrnasid,taxble_amt,igst_amt,netamount) VALUES " &
+                    "(1,1,201,'2024-05-02','1','S1',6,1000,50,1050),(2,1,201,'2024-05-03','2','S2',6,0,0,300),(3,2,201,'2024-05-04','3','S3',6,700,35,735);")
+            ReportLayoutsTests.InYear(Sub(parent)
+                                          Using f As New GARRETRA.Printing.xtraInterestCalulation(db.Name)
+                                              f.xShow(parent, 1, 0, "2024-2025")
+                                              ReportLayoutsTests.Btn(f, "BTN_PREVIEW").PerformClick()
+                                              Dim rep = CType(ReportYearDb.Member(ReportYearDb.Member(f, "SASPREVIEW"), "_XtraReport"), DevExpress.XtraReports.UI.XtraReport)
+                                              Assert.NotNull(rep)
+                                              Dim page As List(Of String) = ReportLayoutsTests.PageText(rep)
+                                              ReportLayoutsTests.AssertRow(page, "S1", "02/05/2024", "CUSTOMER", "24AAAAA0000A1Z5", "1000.00", "50.00", "0.00", "0.00", "0.00", "1050.00")
+                                              Assert.DoesNotContain("S2", page)
+                                              Assert.DoesNotContain("S3", page)
+                                          End Using
+                                      End Sub)
+        End Using
+    End Sub
+
 End Class
