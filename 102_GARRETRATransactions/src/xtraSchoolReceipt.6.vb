@@ -157,13 +157,14 @@ Partial Public Class xtraSchoolReceipt
                                         End If
                                         If _DATASAVE.SaveStudentFeesReceiptTransaction(_voucherid, slipid, .GetDataDisplay(iRow, _fcolEntry.BillOrChqDate), .GetDataDisplay(iRow, _fcolEntry.TypeItem), _ATrnsID, slipamt, addlessamt, .GetDataDisplay(iRow, _fcolEntry.ALBehavior), _AlId, totaldays, _CONN, istudentrcpt) Then
                                             ' The book's account type decides the posting. Bank
-                                            ' and cash books write a ledger entry for this line.
+                                            ' and cash books write a ledger entry for this line:
+                                            ' the book Dr and the fee head Cr (LOOPCOUNT 2).
                                             ' Any other book type instead deletes all garretra rows
                                             ' with this voucher number, company and menu type.
                                             Select Case _Services.GetAccountTransactionType(studbookid, _CONN)
                                                 Case RaldaDor.Services.ACCOUNTTRTYPES.BANK, _
                                                      RaldaDor.Services.ACCOUNTTRTYPES.CASH
-                                                    If _DATASAVE.SaveGARRETRA(_voucherid, True, _MENUTYPE, _VCH_ID, "", TXT_CHQNO.Text, studbookid, _AlId, _ATrnsID, totaldays, slipamt, addlessamt, _COMPANYID, VCHDT, 0, 0, Narration, Narration, _USERID, _ACYEAR, _VCH_ID, "1", _CONN, istudentrcpt, True, "", RaldaDor.Services.ACCOUNTTRTYPES.LEDGER_ACCOUNTS, "", studboid, False) = False Then
+                                                    If _DATASAVE.SaveGARRETRA(_voucherid, True, _MENUTYPE, _VCH_ID, "", TXT_CHQNO.Text, studbookid, _AlId, _ATrnsID, totaldays, slipamt, addlessamt, _COMPANYID, VCHDT, 0, 0, Narration, Narration, _USERID, _ACYEAR, _VCH_ID, "1", _CONN, istudentrcpt, True, "", 2, "", studboid, False) = False Then
                                                         ' Leaves result False, so the click handler skips
                                                         ' the clearing, date and print steps. Lines saved
                                                         ' before this row are not undone here.

@@ -215,4 +215,33 @@ Public Class PaymentReceiptTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub SchoolFeeReceipt_EachFeeLinePostsCashDrAndItsFeeHeadCr()
+        InYear(Sub(parent)
+                   Exec("INSERT INTO accountmaster (trnasid, acname, accode, ac_tr_type) VALUES (7,'CASH','CA-01','CASH'),(8,'TUITION FEE','TF-01','OTHR'),(9,'EXAM FEE','EF-01','OTHR');" &
+                        "INSERT INTO addless_master (trnasid, aldescptn, albehavior, actrnasid) VALUES (1,'TUITION FEE','ADD',8),(2,'EXAM FEE','ADD',9);" &
+                        "INSERT INTO menumaster (trnasid, menutype, menudesc, actrnasid) VALUES (1,405,'FEES RECEIPT',7);" &
+                        "INSERT INTO student (trnasid, code, st_name, pr_std, division, roll_no, gr_no, fees_date) VALUES (1,'S1','ASHA','5','A','1','G1',CURDATE());" &
+                        "UPDATE companymaster SET fromdt=DATE_SUB(CURDATE(), INTERVAL 6 MONTH), todate=DATE_ADD(CURDATE(), INTERVAL 6 MONTH) WHERE trnasid=" & CoID, ScratchDb)
+                   Dim f As New GARRETRA.Transactions.xtraSchoolReceipt(ScratchDb)
+                   f.xShow(parent, CoID, 405, "2026-2027", 1)
+                   ReportLayoutsTests.Btn(f, "BTN_VHENTRY").PerformClick()
+                   ReportYearDb.Run(f, "GetStudentMasterData", 1)
+                   ' Tuition 2 months x 500, exam 300.
+                   Dim g As C1FlexGrid = CType(ReportYearDb.Member(f, "FLX_ENTRY"), C1FlexGrid)
+                   g.Rows.Count = 3
+                   For Each line In {({1, "TUITION FEE", 2, 500}), ({2, "EXAM FEE", 1, 300})}
+                       ReportYearDb.Run(f, "SetAddLessData", line(1), line(0))
+                       g(line(0), 3) = line(2) : g(line(0), 4) = line(3) : g(line(0), 5) = line(2) * line(3)
+                   Next
+                   ReportYearDb.Run(f, "SetTotal")
+                   ReportLayoutsTests.Btn(f, "BTN_SVAE").PerformClick()
+                   f.Close()
+
+                   Dim ledger As DataTable = Rows("SELECT AcTrnasID, DrAmount, CrAmount FROM garretra WHERE MenuType=405 ORDER BY TrnasID")
+                   Assert.Equal({"7 1000 0", "8 0 1000", "7 300 0", "9 0 300"},
+                                ledger.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & CDec(r(1)).ToString("0") & " " & CDec(r(2)).ToString("0")).ToArray)
+               End Sub)
+    End Sub
+
 End Class
