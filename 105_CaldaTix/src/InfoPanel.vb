@@ -27,7 +27,13 @@ Public Class InfoPanel
     ''' separators and empty captions. While no company is open the tree offers to open one.
     ''' </summary>
     Public Sub RefreshMenus()
-        If _mdi Is Nothing Then Exit Sub
+        ' Window > Close All closes the panel too; the main window's InfoPanel is then a new one,
+        ' which takes its place beside the main window again.
+        If _mdi Is Nothing Then
+            Dim main As MDI_frm_Main = Application.OpenForms.OfType(Of MDI_frm_Main)().FirstOrDefault()
+            If main IsNot Nothing Then ActivateMe(main)
+            Exit Sub
+        End If
         If InitializeApp.gblCompanyID = 0 Then
             lblInfo.Text = "No company open." & vbCrLf & My.Application.Info.Title
         Else
@@ -37,9 +43,18 @@ Public Class InfoPanel
         tvMenus.Nodes.Clear()
         If InitializeApp.gblCompanyID = 0 Then
             Dim openNode As TreeNode = tvMenus.Nodes.Add("OpenCompany", "Open Company")
-            ' The companies registered in defaultsas, one node each: "NAME [yyyy-yyyy]".
+            ' The companies registered in defaultsas, one node each: "NAME [yyyy-yyyy]". As in the
+            ' company lists (ControlBindings), an auditor given companies in User Management sees
+            ' only those.
+            Dim allowed As String = ""
+            If New GARRETRA.Common.comfunc().IsUserIsAuditor(InitializeApp.gblUserID, InitializeApp.mysql_conn) Then
+                Using privileges As New GARRETRA.Users.Privileges
+                    allowed = privileges.GetCompanyAllowedIDsOfUser(InitializeApp.gblUserID, InitializeApp.mysql_conn)
+                End Using
+            End If
             Dim companies As New DataTable
-            Using da As New MySql.Data.MySqlClient.MySqlDataAdapter("select coname, coayear from " & InitializeApp.gbl_DB_PREFIX & "defaultsas.existedcompanyinfo order by coayear desc, coname;", InitializeApp.mysql_conn)
+            Using da As New MySql.Data.MySqlClient.MySqlDataAdapter("select coname, coayear from " & InitializeApp.gbl_DB_PREFIX & "defaultsas.existedcompanyinfo where (@ids='' or find_in_set(coid, @ids)) order by coayear desc, coname;", InitializeApp.mysql_conn)
+                da.SelectCommand.Parameters.AddWithValue("@ids", allowed)
                 da.Fill(companies)
             End Using
             For Each co As DataRow In companies.Rows

@@ -92,6 +92,28 @@ Public Class MainWindowMenuTests
                     End Sub)
     End Sub
 
+    ''' <summary>Window > Close All closes the Home panel too; Close Company lists the companies in it again, an auditor's own only.</summary>
+    <Fact>
+    Public Sub HomePanelListsAnAuditorsOwnCompaniesAgainAfterCloseAllAndCloseCompany()
+        WithCompany(Sub(main, shown)
+                        Exec("defaultsas", "INSERT INTO existedcompanyinfo (trnasid, coname, coshtname, coid, coayear, databasenme, companynature) VALUES (90648,'MENU TRADERS','MT',2,'2064-2065','" & YearDb & "','TRADERS');" &
+                             "INSERT INTO usermster (uid, uname, ulogname, utype) VALUES (90649,'CLERK1','CLERK1','AUDITOR');" &
+                             "INSERT INTO usersub (trnasid, uid, keyid, addnew, trtype) VALUES (90649,90649,1,1,'COMP');")
+                        Try
+                            InitializeApp.gblUserID = 90649
+                            main.CloseAllForms()
+                            main.CloseCompanyToolStripMenuItem.PerformClick()
+                            Dim panel As InfoPanel = main.MdiChildren.OfType(Of InfoPanel).Single()
+                            Dim tree As TreeView = CType(ReportYearDb.Member(panel, "tvMenus"), TreeView)
+                            Dim companies As String() = tree.Nodes("OpenCompany").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
+                            Assert.Contains("MENU AGENCIES [2064-2065]", companies)
+                            Assert.DoesNotContain("MENU TRADERS [2064-2065]", companies)
+                        Finally
+                            Exec("defaultsas", "DELETE FROM usermster WHERE uid=90649; DELETE FROM usersub WHERE uid=90649;")
+                        End Try
+                    End Sub)
+    End Sub
+
     <Fact>
     Public Sub SchoolFeesListOffersTheDefaultReportOnItsFirstOpening()
         WithCompany(Sub(main, shown)
