@@ -1,6 +1,7 @@
 ''' <summary>
-''' Agency > Check Commission Data Errors: lists the commission challans (billmaster menu types
-''' 2201-2299, made from an agency payment's commission and linked to it by recdtrn_ag.BrkChlnID)
+''' Agency > Check Commission Data Errors: lists the open company's commission challans (billmaster
+''' menu types 2201-2299, made from an agency payment's commission, whose id they keep in BrkChlnID,
+''' and linked to it by recdtrn_ag.BrkChlnID; the sale challans of those menus are none of them)
 ''' whose commission is zero: no commission on the challan lines, a zero challan amount, or no
 ''' payment commission behind it. Deleting a ticked one removes the challan with its ctrans lines
 ''' and clears the payments' link to it, as the agency payment does when its commission goes to
@@ -13,7 +14,8 @@ Public Class xtraAGCommZeroDel
         MyBase.New(database, "Delete [Ctrl+D]")
     End Sub
 
-    Public Sub xShow(ByVal parant As Form)
+    Public Sub xShow(ByVal parant As Form, ByVal CompanyID As Integer)
+        _COMPANYID = CompanyID
         ShowWindow(parant, "Check Commission Data Errors [zero commission]")
     End Sub
 
@@ -24,8 +26,9 @@ Public Class xtraAGCommZeroDel
                      "IFNULL((SELECT SUM(recdtrn_ag.brok) FROM recdtrn_ag WHERE recdtrn_ag.brkchlnid=billmaster.TrnasID),0) AS PAY_COMM " &
                      "FROM billmaster LEFT JOIN accountmaster PARTY ON (PARTY.TrnasID=billmaster.AcTrnasID) " &
                      "WHERE (billmaster.MenuType BETWEEN 2201 AND 2299) AND (billmaster.BillDate BETWEEN @dtfrom AND @dtto) " &
+                     "AND (billmaster.CoID=@coid) AND ((billmaster.BrkChlnID<>0) OR billmaster.TrnasID IN (SELECT recdtrn_ag.brkchlnid FROM recdtrn_ag)) " &
                      "HAVING (COMM_AMT=0) OR (CHLN_AMT=0) OR (PAY_COMM=0) ORDER BY billmaster.BillDate, billmaster.TrnasID;",
-                     "@dtfrom", dtFrom, "@dtto", dtTo)
+                     "@coid", _COMPANYID, "@dtfrom", dtFrom, "@dtto", dtTo)
     End Function
 
     Protected Overrides Function ApplyRow(ByVal row As DataRow) As Boolean

@@ -429,7 +429,7 @@ Partial Public Class MDI_frm_Main
         ' This opens the agency screen named for zero-commission deletion. It has no open-form
         ' check, so repeated clicks stack windows.
         Dim objfrm As New GARRETRA.Agency.xtraAGCommZeroDel(service_fetch.GetConnectedDatabaseName)
-        objfrm.xShow(CType(Me, Form))
+        objfrm.xShow(CType(Me, Form), gblCompanyID)
         Cursor = Cursors.Default
         'TTSM_COMM_DERRORS_Click
     End Sub

@@ -98,8 +98,10 @@ Public Class MoreEntryWindowsTests
             Try
                 AddChallan(conn, 10, 0) : AddPayment(conn, 1, 1, 0, 10)
                 AddChallan(conn, 11, 100) : AddPayment(conn, 2, 1, 100, 11)
+                ' Sale challans of the same menu, no payment's: company 2's and company 1's own.
+                Exec(conn, "INSERT INTO billmaster (TrnasID, MenuType, CoID, Bill, BillDate, NetAmount) VALUES (12,2201,2,'S12',CURDATE(),650),(13,2201,1,'S13',CURDATE(),0);")
                 Dim frm As New GARRETRA.Agency.xtraAGCommZeroDel(ScratchDb)
-                frm.xShow(main)
+                frm.xShow(main, 1)
                 Assert.Equal(1, frm.LoadRows())
                 Assert.Equal(10, CInt(frm.Data.Rows(0)("CHLN_ID")))
                 frm.Data.Rows(0)("SEL") = True
