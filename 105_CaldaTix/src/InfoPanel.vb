@@ -27,13 +27,7 @@ Public Class InfoPanel
     ''' separators and empty captions. While no company is open the tree offers to open one.
     ''' </summary>
     Public Sub RefreshMenus()
-        ' Window > Close All closes the panel too; the main window's InfoPanel is then a new one,
-        ' which takes its place beside the main window again.
-        If _mdi Is Nothing Then
-            Dim main As MDI_frm_Main = Application.OpenForms.OfType(Of MDI_frm_Main)().FirstOrDefault()
-            If main IsNot Nothing Then ActivateMe(main)
-            Exit Sub
-        End If
+        If _mdi Is Nothing Then Exit Sub
         If InitializeApp.gblCompanyID = 0 Then
             lblInfo.Text = "No company open." & vbCrLf & My.Application.Info.Title
         Else
@@ -105,6 +99,14 @@ Public Class InfoPanel
             Dim item As ToolStripMenuItem = CType(node.Tag, ToolStripMenuItem)
             If item.Enabled AndAlso item.DropDownItems.Count = 0 Then item.PerformClick()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Window > Close All closes the windows the user opened; Home, the one child not counted as an
+    ''' open window, stays (without it no company could be opened). It closes with the main window.
+    ''' </summary>
+    Private Sub InfoPanel_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason = CloseReason.UserClosing Then e.Cancel = True
     End Sub
 
     Private Sub tvMenus_NodeMouseDoubleClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles tvMenus.NodeMouseDoubleClick
