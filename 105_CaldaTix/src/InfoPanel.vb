@@ -37,9 +37,18 @@ Public Class InfoPanel
         tvMenus.Nodes.Clear()
         If InitializeApp.gblCompanyID = 0 Then
             Dim openNode As TreeNode = tvMenus.Nodes.Add("OpenCompany", "Open Company")
-            ' The companies registered in defaultsas, one node each: "NAME [yyyy-yyyy]".
+            ' The companies registered in defaultsas, one node each: "NAME [yyyy-yyyy]". As in the
+            ' company lists (ControlBindings), an auditor given companies in User Management sees
+            ' only those.
+            Dim allowed As String = ""
+            If New GARRETRA.Common.comfunc().IsUserIsAuditor(InitializeApp.gblUserID, InitializeApp.mysql_conn) Then
+                Using privileges As New GARRETRA.Users.Privileges
+                    allowed = privileges.GetCompanyAllowedIDsOfUser(InitializeApp.gblUserID, InitializeApp.mysql_conn)
+                End Using
+            End If
             Dim companies As New DataTable
-            Using da As New MySql.Data.MySqlClient.MySqlDataAdapter("select coname, coayear from " & InitializeApp.gbl_DB_PREFIX & "defaultsas.existedcompanyinfo order by coayear desc, coname;", InitializeApp.mysql_conn)
+            Using da As New MySql.Data.MySqlClient.MySqlDataAdapter("select coname, coayear from " & InitializeApp.gbl_DB_PREFIX & "defaultsas.existedcompanyinfo where (@ids='' or find_in_set(coid, @ids)) order by coayear desc, coname;", InitializeApp.mysql_conn)
+                da.SelectCommand.Parameters.AddWithValue("@ids", allowed)
                 da.Fill(companies)
             End Using
             For Each co As DataRow In companies.Rows
@@ -90,6 +99,14 @@ Public Class InfoPanel
             Dim item As ToolStripMenuItem = CType(node.Tag, ToolStripMenuItem)
             If item.Enabled AndAlso item.DropDownItems.Count = 0 Then item.PerformClick()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Window > Close All closes the windows the user opened; Home, the one child not counted as an
+    ''' open window, stays (without it no company could be opened). It closes with the main window.
+    ''' </summary>
+    Private Sub InfoPanel_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason = CloseReason.UserClosing Then e.Cancel = True
     End Sub
 
     Private Sub tvMenus_NodeMouseDoubleClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles tvMenus.NodeMouseDoubleClick
