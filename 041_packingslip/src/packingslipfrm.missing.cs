@@ -76,6 +76,8 @@ namespace packingslip
         private const string DATA_SAVING_TABLE = "ctrans";
         private DataTable SchemaDataTable = new DataTable();
         private AddLessCols flxALCols;
+        /// <summary>Works out the entry pad's column formulas, as in the other entry pads.</summary>
+        private ExpressionEv.ComputeExpressions EvaluatEv = new ExpressionEv.ComputeExpressions();
 
         public packingslipfrm(Form parentform, string databasename, int CompanyID, string AcYear, int UserID, int EPTID, int REFERENCE_ACCOUNT)
         {
@@ -135,7 +137,7 @@ namespace packingslip
             btn_Next.Click += (s, e) => { BILL_MOVE_SELECTED_ACTION = "MOVE_NEXT"; MoveNext(); };
             btn_Previous.Click += (s, e) => { BILL_MOVE_SELECTED_ACTION = "MOVE_PREVIOUS"; MovePrevious(); };
             flx_Entry.KeyPress += flx_Entry_KeyPress;
-            flx_Entry.AfterEdit += (s, e) => GetTotals();
+            flx_Entry.AfterEdit += (s, e) => { EvaluateFormulas(e.Row); GetTotals(); };
             txt_MainAc.Validating += txt_MainAc_Validating;
             txt_Account.Validating += txt_MainAc_Validating;
             txt_Bill.Validating += txt_Bill_Validating;
@@ -325,6 +327,12 @@ namespace packingslip
             flx_Misc.Rows.Count = 2;
             flx_Misc.Rows.Fixed = 0;
             string[,] caps = { { "LR No.", "LR Date", "Case No.", "Transport" }, { "Weight", "Freight", "Cases", "Destination" } };
+            // The LR date cell is a date shown as dd/MM/yyyy, as the other entry windows style it:
+            // a date typed or set as text is kept as a date, which SaveInBillMaster formats.
+            CellStyle lrDate = flx_Misc.Styles.Add("LrDt");
+            lrDate.DataType = typeof(DateTime);
+            lrDate.Format = "dd/MM/yyyy";
+            flx_Misc.SetCellStyle(0, 3, lrDate);
             for (int r = 0; r < 2; r++)
                 for (int c = 0; c < 4; c++)
                 {
@@ -373,6 +381,30 @@ namespace packingslip
             {
                 Exceptions(ex.Message, "RefreshAllData");
                 return false;
+            }
+        }
+
+        /// <summary>
+        /// Works out the row's formula columns (the fourth part of a column's UserData, such as
+        /// QTY;*;RATE for the amount), as the other entry pads do after an edit.
+        /// </summary>
+        private void EvaluateFormulas(int mRow)
+        {
+            try
+            {
+                if (mRow < 1 || mRow >= flx_Entry.Rows.Count) return;
+                for (int c = 1; c < flx_Entry.Cols.Count; c++)
+                {
+                    string[] ud = Convert.ToString(flx_Entry.Cols[c].UserData).Split('|');
+                    if (ud.Length > 3 && ud[3].Trim().Length > 0)
+                        flx_Entry[mRow, c] = ud[3].Trim().ToUpper().StartsWith("IIF{")
+                            ? EvaluatEv.EvaluateMultipleDecisionExpression(flx_Entry, mRow, ud[3])
+                            : EvaluatEv.EvaluateExpression(flx_Entry, mRow, ud[3], "", 0.0, 0.0, false);
+                }
+            }
+            catch (Exception ex)
+            {
+                Exceptions(ex.Message, "EvaluateFormulas");
             }
         }
 
@@ -569,8 +601,9 @@ namespace packingslip
         }
 
         /// <summary>
-        /// A party typed in the account box is looked up by name in the accounts: its id goes to the
-        /// Tag (0 when there is none) and its panel is shown.
+        /// The first letter typed in the account box opens the account lister, as the other entry
+        /// windows do: the picked party fills the box, its id goes to the Tag and its panel is
+        /// shown. A longer text is looked up by name in the accounts (Tag 0 when there is none).
         /// </summary>
         private void txt_Account_TextChanged(object sender, EventArgs e)
         {
@@ -578,6 +611,17 @@ namespace packingslip
             txt_Account.Tag = 0;
             string name = txt_Account.Text.Trim();
             if (name.Length == 0) { ShowCurrentBalances(0, false); return; }
+            if (txt_Account.Text.Length == 1)
+            {
+                DataTable picked = new accountLister.listerfrm().LoadLister(MdiParent, accountLister.listerfrm.ListerEnum.Accounts, txt_Account.Text, "0", _CompanyID, conn, 0, Convert.ToString(Conversion.Val(txt_MainAc.Tag)));
+                if (picked.Rows.Count > 0)
+                {
+                    txt_Account.Text = Convert.ToString(picked.Rows[0]["Account"]);
+                    txt_Account.Tag = Convert.ToInt32(picked.Rows[0]["TrnasID"]);
+                    ShowCurrentBalances(Convert.ToInt32(txt_Account.Tag), true);
+                }
+                return;
+            }
             using (var cmd = new MySqlCommand("SELECT TrnasID FROM accountmaster WHERE (AcName=@name) LIMIT 1;", conn))
             {
                 cmd.Parameters.AddWithValue("@name", name);

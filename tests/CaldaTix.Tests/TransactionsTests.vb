@@ -525,6 +525,33 @@ Public Class TransactionsTests
     End Sub
 
     ''' <summary>
+    ''' Transactions > Packing Slip (a point made in Masters > Create Menus on the CHALLAN pad): RAM
+    ''' taken by the account lister on its first letter, COTTON SHIRTING 20 x 120 and SILK SAREE
+    ''' 5 x 650: the slip is saved with its LR date and the lines' amounts (the pad's QTY;*;RATE).
+    ''' </summary>
+    <Fact>
+    Public Sub PackingSlipSavesItsLinesWithTheirAmounts()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,parantmenu,trans_type,actrnasid,ref_account,templateid,shortentry,designwise,taka_wise,mtype,ewaygen,catlgorder,out_after_purch,chkacp,showasmenu,companyid,tultip,stktypes) VALUES " &
+                                   "(46,'PACKING SLIP',2000001,'T','Packing Slip','',3,0,3,'0','0','0','0','0','0','0','0','1',0,'','0');")
+                      main.AddMenuMaster_Transaction_MenuDropDown()
+                      Dim f As Form = OpenEntry(Of packingslip.packingslipfrm)(main, main.pckslipmnu, "PACKING SLIP", shown)
+                      Dim account As Control = CType(Member(f, "txt_Account"), Control)
+                      account.Text = "R"
+                      Assert.Equal("RAM TEXTILES", account.Text)
+                      Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
+                      Type(grid, 1, "DESC1", "COTTON SHIRTING") : Type(grid, 1, "QTY", "20") : Type(grid, 1, "RATE", "120")
+                      If grid.Rows.Count < 3 Then grid.Rows.Add()
+                      Type(grid, 2, "DESC1", "SILK SAREE") : Type(grid, 2, "QTY", "5") : Type(grid, 2, "RATE", "650")
+                      CType(Member(f, "btn_Save"), Button).PerformClick()
+                      Dim slip As DataTable = Rows("SELECT trnasid, actrnasid, lrdate FROM billmaster WHERE menutype=2000001")
+                      Assert.True(slip.Rows.Count = 1, String.Join(" | ", shown))
+                      Assert.Equal({20.0, Date.Today.ToOADate}, {CDbl(slip.Rows(0)("actrnasid")), CDate(slip.Rows(0)("lrdate")).ToOADate})
+                      Assert.Equal({2400.0, 3250.0}, Rows("SELECT amount FROM ctrans WHERE billtransid=" & slip.Rows(0)("trnasid").ToString & " ORDER BY itemcode").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))).ToArray())
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' The print dialog a saved sales bill opens, cancelled with its Cancel button (the form's
     ''' CancelButton): the dialog's own Click handler runs before the dialog closes, as in WinForms.
     ''' </summary>
