@@ -219,6 +219,13 @@ Partial Public Class greypfrm
     Private Function SetMiscInfoGrd() As Boolean
         Try
             LayoutMiscGrids(flx_Misc, flx_Misc_Defalt, _bckColor)
+            ' The LR date cell is a date shown as dd/MM/yyyy, as the other entry windows style it:
+            ' the date box's text that txtmsk_Date_Validating puts in it is kept as a date, which
+            ' SaveInBillMaster formats.
+            Dim lrDate As CellStyle = flx_Misc.Styles.Add("LrDt")
+            lrDate.DataType = GetType(Date)
+            lrDate.Format = "dd/MM/yyyy"
+            flx_Misc.SetCellStyle(0, 3, lrDate)
             Return True
         Catch ex As Exception
             Exceptions(ex.Message, "SetMiscInfoGrd")

@@ -198,4 +198,42 @@ Public Class PurchasesTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Two grey bills typed one after the other in one window, the date box left in each (its
+    ''' Validating puts the date box's text in the LR date cell): both are saved.
+    ''' </summary>
+    <Fact>
+    Public Sub TwoGreyPurchasesAreSavedInOneWindow()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Masters074Tests.NewYearDatabase(Db)
+        Masters074Tests.Exec("INSERT INTO " & Db & ".accountmaster (trnasid,acname,accode) VALUES (3,'RAJ WEAVERS','RW'),(5,'GREY PURCHASE','GP');" &
+                             "INSERT INTO " & Db & ".companymaster (trnasid,coname,fromdt,todate) VALUES (1,'KAPPA TRADERS','2024-04-01','2025-03-31');")
+        Try
+            Using Masters074Tests.CloseDialogsSoon()
+                Using f As New GARRETRA.Purchases.greypfrm(Nothing, Db, 1, "2024-2025", 1, 0)
+                    Masters074Tests.Run(f, "InitilizeGrd")
+                    EntryColumns(f, "taka", "takatransid")
+                    Masters074Tests.Run(f, "SetTakaGrd")
+                    Masters074Tests.Run(f, "SetMiscInfoGrd")
+                    Masters074Tests.Run(f, "SetMisc_DefaultGrd")
+                    CType(Masters074Tests.Member(f, "txtmsk_ChlnDate"), Control).Text = New Date(2024, 5, 6).ToString("d")
+                    CType(Masters074Tests.Member(f, "txtmsk_ChkrDate"), Control).Text = New Date(2024, 5, 6).ToString("d")
+                    Dim e As C1FlexGrid = Grid(f, "flx_Entry")
+                    For Each bill As String In {"G-1", "G-2"}
+                        Header(f, bill.Substring(2), bill, 102)
+                        Masters074Tests.Run(f, "txtmsk_Date_Validating", Masters074Tests.Member(f, "txtmsk_Date"), New ComponentModel.CancelEventArgs())
+                        If e.Rows.Count < 2 Then e.Rows.Count = 2
+                        e(1, "desc1") = "GREY 60X60" : e(1, "itemcode") = 11 : e(1, "qty") = 100 : e(1, "rate") = 20 : e(1, "amount") = 2000
+                        Masters074Tests.Run(f, "btn_Save_Click", Nothing, EventArgs.Empty)
+                    Next
+                End Using
+            End Using
+            Assert.Equal({"G-1", "G-2"}, Masters074Tests.Table("select bill from billmaster where menutype=102 order by trnasid", Db).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Masters074Tests.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
 End Class
