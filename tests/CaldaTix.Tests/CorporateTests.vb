@@ -128,4 +128,49 @@ Public Class CorporateTests
         End Using
     End Sub
 
+    ''' <summary>Two service rows, each with its line, are saved one after the other and come back when the order is opened again.</summary>
+    <Fact>
+    Public Sub WorkOrderWithTwoServiceRowsSavesAndReopensWithItsGrids()
+        Dim orderNo As String = "T" & Guid.NewGuid.ToString("N").Substring(0, 10).ToUpper
+        Using conn As MySqlConnection = NewYearDatabase()
+            Dim shown As New List(Of String)
+            Dim frm As New GARRETRA.Corporate.workorder(ScratchDb)
+            Try
+                Using CloseDialogsSoon(shown)
+                    Run(frm, "SetSdisGridCtrls") : Run(frm, "SetItemGridCtrls")
+                    Dim s As C1.Win.C1FlexGrid.C1FlexGrid = CType(Field(frm, "FLX_SHORTDIS"), C1.Win.C1FlexGrid.C1FlexGrid)
+                    Dim it As C1.Win.C1FlexGrid.C1FlexGrid = CType(Field(frm, "FLX_ITEMDIS"), C1.Win.C1FlexGrid.C1FlexGrid)
+                    Dim sc = Function(n As String) CInt(Field(frm, "_fcol_sdis").GetType.GetField(n).GetValue(Field(frm, "_fcol_sdis")))
+                    Dim ic = Function(n As String) CInt(Field(frm, "_fcol_items").GetType.GetField(n).GetValue(Field(frm, "_fcol_items")))
+                    FillMaster(frm, "ACME [SURAT]", orderNo)
+                    For n As Integer = 1 To 2
+                        s.Rows.Count = n + 1 : s.Row = n
+                        s(n, sc("srno")) = n : s(n, sc("serno")) = n : s(n, sc("dis")) = "SERVICE " & n : s(n, sc("unit")) = "NOS"
+                        s(n, sc("qty")) = 1 : s(n, sc("rate")) = 1000 * n : s(n, sc("gst_slab")) = "18" : s(n, sc("hsnc")) = 9987 : s(n, sc("ok")) = 1
+                        it.Rows.Count = 2
+                        it(1, ic("serno")) = n : it(1, ic("acod")) = "A" & n : it(1, ic("dis")) = "LINE " & n : it(1, ic("unit")) = "NOS"
+                        it(1, ic("qty")) = 1 : it(1, ic("rate")) = 1000 * n : it(1, ic("itemid")) = n : it(1, ic("ok")) = 1 : it(1, ic("id")) = ""
+                        Assert.True(CBool(Run(frm, "SaveData")), String.Join(" | ", shown))
+                        ' The order is now edited under its id, as after reopening it.
+                        Using cmd As New MySqlCommand("select id from defaultsas.cor_wo where wo_no='" & orderNo & "';", conn)
+                            CType(Field(frm, "TXT_VOUCHR"), Control).Tag = CInt(cmd.ExecuteScalar())
+                        End Using
+                    Next
+                    ' Opened again: both service rows, and the first one's line under it.
+                    s.Rows.Count = 1 : it.Rows.Count = 1
+                    Run(frm, "LoadWOData", orderNo)
+                    Assert.Equal({"SERVICE 1", "SERVICE 2"}, {s.GetDataDisplay(1, sc("dis")), s.GetDataDisplay(2, sc("dis"))})
+                    s.Row = 1 : Run(frm, "LoadSubGridData")
+                    Assert.Equal("LINE 1", it.GetDataDisplay(1, ic("dis")))
+                End Using
+                Assert.Empty(shown)
+            Finally
+                Exec(conn, "delete from defaultsas.cor_wo_sub where wo_id in (select id from defaultsas.cor_wo where wo_no='" & orderNo & "');" &
+                     "delete from defaultsas.cor_wo_shrt where wo_id in (select id from defaultsas.cor_wo where wo_no='" & orderNo & "');" &
+                     "delete from defaultsas.cor_wo where wo_no='" & orderNo & "';")
+                Exec(conn, "DROP DATABASE " & ScratchDb & ";")
+            End Try
+        End Using
+    End Sub
+
 End Class

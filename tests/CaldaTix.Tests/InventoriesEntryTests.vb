@@ -184,6 +184,26 @@ Public Class InventoriesEntryTests
                    f.Close()
                End Sub)
     End Sub
+    ''' <summary>Each line of the card is kept under its own key ("000000000001.001", ".002").</summary>
+    <Fact>
+    Public Sub CuttingCardSavesEveryLineOfTheLot()
+        InYear(Sub(parent, captions)
+                   Exec("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1,'ASHA CO','2026-04-01','2027-03-31');" &
+                        "INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID, Bill) VALUES (30,'1',1,3201,3,'MO1'), (40,'1',1,4101,3,'MI1');" &
+                        "INSERT INTO btrans (TRNASID, BILLTRANSID, COMPANYID, ITEMCODE, DESC1, RATE, LOTNO) VALUES (400,40,1,11,'GREY 60',12,'L7');" &
+                        "INSERT INTO takas (trnasid, billid, trtype, lotno, takarow, contakarow, cqty, qty, short) VALUES " &
+                        "(2,40,'MINW','L7','000000000040.001','000000000030.001',100,95,5), (3,40,'MINW','L7','000000000040.002','000000000030.002',50,48,2);", ScratchDb)
+                   Dim f As New GARRETRA.Inventories.xtraCutting(ScratchDb, 1, "20262027", 1, 0)
+                   f.xShow(parent, "CUTTING", 9, 801, "CUTTING BOOK")
+                   CType(Member(f, "TXT_PARTY"), Control).Tag = 3
+                   CType(Member(f, "CMB_LOT"), Control).Text = "L7"
+                   Invoke(f, "LoadLotData")
+                   Assert.True(CBool(Invoke(f, "SaveCuttingCardTrans", 1)))
+                   Assert.Equal("000000000001.001|95 000000000001.002|48", String.Join(" ", Rows("SELECT CONCAT(trnasid,'|',ROUND(qty)) FROM cutting_trans ORDER BY srno").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString)))
+                   Assert.Empty(captions)
+                   f.Close()
+               End Sub)
+    End Sub
     <Fact>
     Public Sub GeneralOutwardSavesItsLinesClearsTheSourceAndIsProcessedIntoASaleBill()
         InYear(Sub(parent, captions)

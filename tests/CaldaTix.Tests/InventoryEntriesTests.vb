@@ -127,6 +127,17 @@ Public Class InventoryEntriesTests
                                  Dim bill As String = Value(Db, "SELECT trnasid FROM billmaster WHERE menutype=2202")
                                  Assert.Equal({"GOUT|1|1|11|40", "GOUT|2|2|12|60"},
                                               Values(Db, "SELECT CONCAT(trtype,'|',ROUND(bsrno),'|',ROUND(takano),'|',itemcode,'|',ROUND(qty)) FROM takas WHERE billid='" & bill & "' ORDER BY bsrno"))
+                                 ' The Taka Register (pending, its default) lists the challan's two takas.
+                                 Using reg As New GARRETRA.Printing.xtraTakaReg(Db)
+                                     ReportYearDb.SetField(reg, "_COMPANYID", 1)
+                                     ReportYearDb.SetField(reg, "_REPX_PATH", IO.Path.GetTempPath())
+                                     ReportYearDb.SetField(reg, "_REPX_FILE", "")
+                                     ReportYearDb.Run(reg, "SetCtrls")
+                                     CType(ReportYearDb.Member(reg, "TXT_FRM_DT"), Control).Text = "01/04/2026"
+                                     CType(ReportYearDb.Member(reg, "TXT_TO_DT"), Control).Text = "31/03/2027"
+                                     CType(ReportYearDb.Member(reg, "CKD_CMB_COMP"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "1"
+                                     Assert.Equal({"1|SILK|40", "2|COTTON|60"}, reg.GetTakaRegister(False).Rows.Cast(Of DataRow).Select(Function(r) r("TAKA_NO").ToString & "|" & r("ITEM").ToString & "|" & CDbl(r("BAL_QTY"))).ToArray())
+                                 End Using
                              Finally
                                  frm.Close() : frm.Dispose()
                              End Try

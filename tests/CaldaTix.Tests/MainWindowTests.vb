@@ -116,4 +116,32 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    ''' <summary>The SHOW cell is a Boolean: a company hidden and shown again is visible in the company list.</summary>
+    <Fact>
+    Public Sub CompanyDataDialog_ACompanyHiddenAndShownAgainIsVisible()
+        Dim conn As MySqlConnection = NewYearDatabaseThroughTableBat()
+        Dim parent As New Form With {.IsMdiContainer = True}
+        Try
+            Exec(conn, "insert into companymaster (trnasid, coname) values (1, 'NORTH STAR'), (2, 'SOUTH WIND');" &
+                 "insert into defaultsas.existedcompanyinfo (trnasid, coname, coid, coayear, databasenme) values (90990, 'SOUTH WIND', 2, '2026-2027', '" & ScratchDb & "')")
+            parent.Show()
+            Dim dlg As New xfrmcochange(ScratchDb)
+            Using CloseDialogsSoon()
+                dlg.XShow(parent)
+                Dim view = CType(CType(dlg.Controls.Find("grcCtrl", True)(0), DevExpress.XtraGrid.GridControl).MainView, DevExpress.XtraGrid.Views.Grid.GridView)
+                Dim row As Integer = If(CInt(view.GetRowCellValue(0, "trnasid")) = 2, 0, 1)
+                view.SetRowCellValue(row, "visible", False)
+                view.SetRowCellValue(row, "visible", True)
+            End Using
+            Using cmd As New MySqlCommand("select concat(c.visible, '|', e.visible) from companymaster c join defaultsas.existedcompanyinfo e on (e.coid = c.trnasid) where e.trnasid = 90990", conn)
+                Assert.Equal("1|1", CStr(cmd.ExecuteScalar()))
+            End Using
+            dlg.Close()
+        Finally
+            parent.Close()
+            Exec(conn, "delete from defaultsas.existedcompanyinfo where trnasid = 90990")
+            DropScratch(conn)
+        End Try
+    End Sub
+
 End Class

@@ -50,7 +50,7 @@ Public NotInheritable Class ReportLayoutsDb
         "(11,'2026-08-01',7,8,1,501,0,500,0,'1','',1,'','1979-05-26'),(12,'2026-08-01',8,7,1,501,0,0,500,'1','',1,'','1979-05-26');" &
         "INSERT INTO logs (trnasid,actiondt,actdttime,userid,username,pcname,coid,coname,parentmenu,menutype,menuname,actiontype,docdt,reason) VALUES " &
         "(1,'2026/05/02','02/05/2026 10:15:00 AM',1,'ADMIN','PC1',1,'SIGMA TRADERS','Sales',201,'SALES','ADD','2026/05/02','ADD OF DOCUMENT ID 1'),(2,'2026/07/01','01/07/2026 11:00:00 AM',1,'ADMIN','PC1',1,'SIGMA TRADERS','Receipts',401,'CASH RECEIPT','ADD','2026/07/01','ADD OF DOCUMENT ID 1');" &
-        "INSERT INTO takatrans (trnasid,pur_billid,pur_utn,itemcode,companyid,pcs,mtrs,pur_balpcs,pur_balmtrs,pur_rate) VALUES (1,3,101,1,1,2,22,2,22,150),(2,3,102,1,1,2,18,2,18,150);" &
+        "INSERT INTO takas (trnasid,trtype,takarow,billid,itemcode,takano,pcs,qty,rate) VALUES (1,'GPUR','000000000003.001',3,1,101,2,22,150),(2,'GPUR','000000000003.002',3,1,102,2,18,150);" &
         "INSERT INTO cutting (trnasid,vhno,dates,lotno,design,itmid,partyid,coid,qty,pcs) VALUES (1,'4','2026-06-15','L-7','D-101',1,7,1,40,12);" &
         "INSERT INTO cutting_trans (trnasid,bilid,srno,dqty,qty,pcs,mshort,shrt_per) VALUES (1,1,1,22,21,6,1,4.55),(2,1,2,18,17.5,6,0.5,2.78);" &
         "INSERT INTO designmaster (trnasid,design,description,qualityid,rate,stock) VALUES (1,'D-101','FLORAL',1,120,15);" &

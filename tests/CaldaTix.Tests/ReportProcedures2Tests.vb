@@ -80,16 +80,18 @@ Public Class ReportProcedures2Tests
         End Using
     End Sub
 
-    ' Order 7 of party 5 (book 50): 10 pieces / 100 of COTTON on its challan lines; bill 11 of the
-    ' party for order 7 brings 4 / 40 on its bill lines. Order 8 is cleared; order 9 is of
-    ' another party, whose bill for "7" does not count against party 5's order.
+    ' Purchase order 7 of party 5 (book 50, a Purchase Order menu): 10 pieces / 100 of COTTON on
+    ' its challan lines; bill 11 of the party for order 7 brings 4 / 40 on its bill lines, challan
+    ' 15 (a purchase challan, no order) 2 / 20 on its challan lines. Order 8 is cleared; order 9 is
+    ' of another party, whose bill for "7" does not count against party 5's order.
     Private Const Orders As String =
         "INSERT INTO itemmaster (trnasid,itemname) VALUES (1,'COTTON');" &
         "INSERT INTO accountmaster (trnasid,acname) VALUES (5,'PARTY A'),(6,'PARTY B');" &
         "INSERT INTO billmaster (trnasid,coid,menutype,mnuactransid,billdate,voucherno,bill,actrnasid,orderno,takacleared) VALUES " &
-        "(10,1,151,50,'2024-05-10','1','7',5,0,'0'),(11,1,101,0,'2024-05-20','1','B1',5,7,'0')," &
-        "(12,1,151,50,'2024-05-11','2','8',5,0,'1'),(13,1,151,50,'2024-05-12','3','9',6,0,'0'),(14,1,101,0,'2024-05-21','2','B2',6,7,'0');" &
-        "INSERT INTO ctrans (trnasid,billtransid,itemcode,companyid,pcs,qty,rate) VALUES ('10','10','1',1,10,100,5),('12','12','1',1,3,30,5),('13','13','1',1,6,60,5);" &
+        "(10,1,100001,50,'2024-05-10','1','7',5,0,'0'),(11,1,101,0,'2024-05-20','1','B1',5,7,'0')," &
+        "(12,1,100001,50,'2024-05-11','2','8',5,0,'1'),(13,1,100001,50,'2024-05-12','3','9',6,0,'0'),(14,1,101,0,'2024-05-21','2','B2',6,7,'0')," &
+        "(15,1,1101,50,'2024-05-22','1','C1',5,7,'0');" &
+        "INSERT INTO ctrans (trnasid,billtransid,itemcode,companyid,pcs,qty,rate) VALUES ('10','10','1',1,10,100,5),('12','12','1',1,3,30,5),('13','13','1',1,6,60,5),('15','15','1',1,2,20,5);" &
         "INSERT INTO btrans (trnasid,billtransid,itemcode,companyid,pcs,qty) VALUES (11,11,1,1,4,40),(14,14,1,1,6,60);"
 
     <Fact>
@@ -102,11 +104,17 @@ Public Class ReportProcedures2Tests
                                                                    CType(ReportYearDb.Member(f, "CMB_FILTER"), DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex = 0
                                                                    CType(ReportYearDb.Member(f, "CHK_COMP_CHLN"), DevExpress.XtraEditors.CheckEdit).Checked = False
                                                                End Sub, "GetPurchaseOrderStock")
-                           ' Order 8 is cleared; bills 11 and 14 have no challan lines.
+                           ' Order 8 is cleared; bills 11 and 14 have no challan lines; challan 15 is no order.
                            Assert.Equal({"7", "9"}, t.Rows.Cast(Of DataRow).Select(Function(r) r("ORDER_NO").ToString).ToArray())
                            Assert.Equal({100.0, 40.0, 60.0}, {CDbl(t.Rows(0)("ORD_QTY")), CDbl(t.Rows(0)("DLV_QTY")), CDbl(t.Rows(0)("BALQTY"))})
                            Assert.Equal(6.0, CDbl(t.Rows(0)("BALPCS")))
                            Assert.Equal(0.0, CDbl(t.Rows(1)("DLV_QTY")))
+                           ' Against the challans: challan 15 lowers order 7 and is no order itself.
+                           CType(ReportYearDb.Member(f, "TABCTRL"), DevExpress.XtraTab.XtraTabControl).SelectedTabPageIndex = 0
+                           CType(ReportYearDb.Member(f, "CHK_COMP_CHLN"), DevExpress.XtraEditors.CheckEdit).Checked = True
+                           ReportYearDb.Run(f, "BTN_PREVIEW_Click", f, EventArgs.Empty)
+                           t = CType(ReportYearDb.Run(ReportYearDb.Member(f, "_Printer"), "GetPurchaseOrderStock"), DataTable)
+                           Assert.Equal({"7|20|80", "9|0|60"}, t.Rows.Cast(Of DataRow).Select(Function(r) r("ORDER_NO").ToString & "|" & CDbl(r("DLV_QTY")) & "|" & CDbl(r("BALQTY"))).ToArray())
                        End Using
                    End Sub)
         End Using
@@ -116,7 +124,7 @@ Public Class ReportProcedures2Tests
     Public Sub SalesOrderStock_AgainstTheSaleBills_PendingLeavesOutOrdersSentInFull()
         Using db As P88YearDb = NewDb("salesorder")
             ' Order 9 of party B is sent in full by its bill for order 9.
-            db.Exec(Orders & "UPDATE billmaster SET orderno = 9 WHERE trnasid = 14;")
+            db.Exec(Orders & "UPDATE billmaster SET orderno = 9 WHERE trnasid = 14; UPDATE billmaster SET menutype = 200001 WHERE menutype = 100001;")
             InEnGb(Sub()
                        Using f As New GARRETRA.Printing.xtraSalesOrderStock(db.Name)
                            Dim t As DataTable = PreviewRows(f, Sub()
@@ -128,6 +136,25 @@ Public Class ReportProcedures2Tests
                            Assert.Equal("7", t.Rows(0)("ORDER_NO").ToString)
                            Assert.Equal("PARTY A", t.Rows(0)("PARTY").ToString)
                            Assert.Equal(60.0, CDbl(t.Rows(0)("BALQTY")))
+                       End Using
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TdsRegister_ShowsTheBillOfEachDeduction_NoneForAJournal()
+        Using db As P88YearDb = NewDb("tdsreg")
+            ' BETA: 1 % on its purchase bill 2 of 6000; ALPHA: 2 % on 1500 in journal 1, whose
+            ' number is also the id of sale bill 1 (1000).
+            db.Exec("INSERT INTO accountmaster (trnasid,acname,ac_tr_type) VALUES (20,'TDS PAYABLE','TDSA'),(21,'BETA',''),(22,'ALPHA','');" &
+                    "INSERT INTO billmaster (trnasid,coid,menutype,billdate,voucherno,bill,actrnasid,netamount) VALUES (1,1,201,'2024-05-01','1','S1',22,1000),(2,1,101,'2024-05-10','1','P2',21,6000);" &
+                    "INSERT INTO garretra (trnasid,actrnasid,refactrnasid,companyid,acdate,menutype,billid,voucherno,bill,alrate,alonamount,dramount,cramount) VALUES " &
+                    "(1,20,21,1,'2024-05-10',101,2,'1','P2',1,6000,0,60),(2,20,22,1,'2024-05-12',501,1,'1','1',2,1500,0,30);")
+            InEnGb(Sub()
+                       Using f As New GARRETRA.Printing.xtraTDSRegister(db.Name)
+                           Dim t As DataTable = PreviewRows(f, Sub()
+                                                               End Sub, "GetTDSRegister")
+                           Assert.Equal({"BETA|6000", "ALPHA|0"}, t.Rows.Cast(Of DataRow).Select(Function(r) r("PARTY").ToString & "|" & CDbl(r("BILL_AMT"))).ToArray())
                        End Using
                    End Sub)
         End Using

@@ -253,8 +253,9 @@ Public Class ReportProceduresTests
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
                 ' A grey purchase of two takas, one of them since sent on (no balance left).
                 db.Exec("INSERT INTO accountmaster (trnasid,acname) VALUES (10,'WEAVER');INSERT INTO itemmaster (trnasid,itemname) VALUES (1,'GREY');" &
-                        "INSERT INTO billmaster (trnasid,coid,menutype,billdate,voucherno,bill,actrnasid,takacleared) VALUES (1,1,101,'2024-05-01','1','P1',10,'0');" &
-                        "INSERT INTO takatrans (trnasid,pur_billid,itemcode,pur_utn,pcs,mtrs,pur_balpcs,pur_balmtrs) VALUES (1,1,1,11,1,100,1,100),(2,1,1,12,1,90,0,0);")
+                        "INSERT INTO billmaster (trnasid,coid,menutype,billdate,voucherno,bill,actrnasid,takacleared) VALUES (1,1,101,'2024-05-01','1','P1',10,'0'),(2,1,3201,'2025-04-10','1','MO1',10,'0');" &
+                        "INSERT INTO takas (trnasid,trtype,takarow,contakarow,billid,itemcode,takano,pcs,qty) VALUES " &
+                        "(1,'GPUR','000000000001.001','',1,1,11,1,100),(2,'GPUR','000000000001.002','',1,1,12,1,90),(3,'GOUT','000000000002.001','000000000001.002',2,1,12,1,90);")
                 Using ReportYearDb.CloseDialogsSoon()
                     Using f As New GARRETRA.Printing.xtraTakaReg(db.Name)
                         ReportYearDb.SetField(f, "_COMPANYID", 1)

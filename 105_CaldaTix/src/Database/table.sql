@@ -63,7 +63,7 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `duedate` DATE NULL,
   `eptid` INT NOT NULL DEFAULT 0,
   `esrno` VARCHAR(150) NOT NULL DEFAULT '',
-  `eway_gen` VARCHAR(150) NOT NULL DEFAULT '',
+  `eway_gen` VARCHAR(150) NOT NULL DEFAULT '0',
   `ex_al_total` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `excng_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `excng_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
@@ -99,7 +99,7 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `orderdate` DATE NULL,
   `orderno` VARCHAR(150) NOT NULL DEFAULT '',
   `ortime` VARCHAR(150) NOT NULL DEFAULT '',
-  `others` VARCHAR(255) NULL,
+  `others` VARCHAR(255) NULL DEFAULT '0',
   `packing` VARCHAR(255) NULL,
   `packrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `pacrate` DECIMAL(15,3) NOT NULL DEFAULT 0,
@@ -111,15 +111,15 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `py_menu` INT NOT NULL DEFAULT 0,
   `py_recd_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `rate_lvl` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `rcm` VARCHAR(255) NULL,
+  `rcm` VARCHAR(255) NULL DEFAULT '0',
   `recd_amt_div` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `recd_chq` VARCHAR(150) NOT NULL DEFAULT '',
-  `recd_dt` DATE NULL,
+  `recd_dt` DATE NULL DEFAULT '1979-05-26',
   `recd_vh` VARCHAR(255) NULL,
   `recpayamount` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `refacid` INT NOT NULL DEFAULT 0,
   `remarks` VARCHAR(150) NOT NULL DEFAULT '',
-  `remv_flg` VARCHAR(150) NOT NULL DEFAULT '',
+  `remv_flg` VARCHAR(150) NOT NULL DEFAULT '0',
   `rg_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `rg_billno` VARCHAR(150) NOT NULL DEFAULT '',
   `rg_paid` INT NOT NULL DEFAULT 0,
@@ -131,12 +131,12 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `sgst_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `sgst_rate` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `shfted` INT NOT NULL DEFAULT 0,
-  `signrecd` VARCHAR(20) NOT NULL DEFAULT '',
+  `signrecd` VARCHAR(20) NOT NULL DEFAULT '0',
   `slipvoucher` INT NOT NULL DEFAULT 0,
-  `sms` VARCHAR(150) NOT NULL DEFAULT '',
+  `sms` VARCHAR(150) NOT NULL DEFAULT '0',
   `state_id` INT NOT NULL DEFAULT 0,
   `sync_id` INT NOT NULL DEFAULT 0,
-  `takacleared` VARCHAR(150) NOT NULL DEFAULT '',
+  `takacleared` VARCHAR(150) NOT NULL DEFAULT '0',
   `tarifno` VARCHAR(150) NOT NULL DEFAULT '',
   `tax_type` VARCHAR(150) NOT NULL DEFAULT '',
   `taxble_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
@@ -147,7 +147,7 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `tot_qty` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `tranportrcode` VARCHAR(150) NOT NULL DEFAULT '',
   `trnasid` INT NOT NULL DEFAULT 0,
-  `upd` VARCHAR(150) NOT NULL DEFAULT '',
+  `upd` VARCHAR(150) NOT NULL DEFAULT '0',
   `updatedon` DATETIME NULL,
   `updateduser` INT NOT NULL DEFAULT 0,
   `userid` INT NOT NULL DEFAULT 0,
@@ -432,7 +432,7 @@ CREATE TABLE IF NOT EXISTS `btrans` (
   `stdbarcd` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Standard Barcode ',
   `stock` DOUBLE NOT NULL DEFAULT 0 COMMENT 'Stock ',
   `suit` VARCHAR(255) NULL COMMENT 'Suit ',
-  `taka` VARCHAR(255) NULL COMMENT 'Taka ',
+  `taka` INT NULL DEFAULT 0 COMMENT 'Taka ',
   `takatransid` INT NOT NULL DEFAULT 0 COMMENT 'Taka Trans Id*',
   `tin` VARCHAR(255) NULL COMMENT 'Tin*',
   `trnasid` VARCHAR(150) NOT NULL DEFAULT '' COMMENT 'Trans Id*',
@@ -502,7 +502,7 @@ CREATE TABLE IF NOT EXISTS `companymaster` (
   `todate` DATE NULL,
   `trnasid` INT NOT NULL DEFAULT 0,
   `userid` INT NOT NULL DEFAULT 0,
-  `visible` INT NOT NULL DEFAULT 1,
+  `visible` TINYINT(1) NOT NULL DEFAULT 1,
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
@@ -651,7 +651,7 @@ CREATE TABLE IF NOT EXISTS `recdtrn` (
   `bno` VARCHAR(150) NOT NULL DEFAULT '',
   `chq_dt` DATE NULL,
   `chq_no` VARCHAR(150) NOT NULL DEFAULT '',
-  `chq_ret` VARCHAR(150) NOT NULL DEFAULT '',
+  `chq_ret` VARCHAR(150) NOT NULL DEFAULT '0',
   `chqret_vhid` INT NOT NULL DEFAULT 0,
   `clg_dt` DATE NULL,
   `coid` INT NOT NULL DEFAULT 0,
@@ -678,7 +678,7 @@ CREATE TABLE IF NOT EXISTS `recdtrn` (
   `transid` INT NOT NULL DEFAULT 0,
   `trnasid` INT NOT NULL DEFAULT 0,
   `txntype` VARCHAR(150) NOT NULL DEFAULT '',
-  `upd` VARCHAR(150) NOT NULL DEFAULT '',
+  `upd` VARCHAR(150) NOT NULL DEFAULT '0',
   `userid` INT NOT NULL DEFAULT 0,
   `voucherno` VARCHAR(150) NOT NULL DEFAULT '',
   PRIMARY KEY (`trnasid`)
@@ -719,7 +719,7 @@ CREATE TABLE IF NOT EXISTS `bill_add_less_trans` (
   `calwithbill` VARCHAR(255) NULL,
   `colname` VARCHAR(150) NOT NULL DEFAULT '',
   `companyid` INT NOT NULL DEFAULT 0,
-  `cyadj` VARCHAR(150) NOT NULL DEFAULT '',
+  `cyadj` VARCHAR(150) NOT NULL DEFAULT '0',
   `description` VARCHAR(150) NOT NULL DEFAULT '',
   `expression` VARCHAR(255) NULL,
   `gst_cess` DECIMAL(15,3) NOT NULL DEFAULT 0,
@@ -1491,7 +1491,7 @@ CREATE TABLE IF NOT EXISTS `yarnproduction` (
   `shadeno` VARCHAR(150) NOT NULL DEFAULT '',
   `srno` INT NOT NULL DEFAULT 0,
   `trnasid` INT NOT NULL DEFAULT 0,
-  `upd` VARCHAR(150) NOT NULL DEFAULT '',
+  `upd` VARCHAR(150) NOT NULL DEFAULT '0',
   `voucher` VARCHAR(255) NULL,
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
@@ -2015,7 +2015,7 @@ CREATE TABLE IF NOT EXISTS `cutting_trans` (
   `shrt_per` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `srno` INT NOT NULL DEFAULT 0,
   `takarow` VARCHAR(255) NULL,
-  `trnasid` INT NOT NULL DEFAULT 0,
+  `trnasid` VARCHAR(150) NOT NULL DEFAULT '',
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
@@ -5601,7 +5601,9 @@ END$$
 -- TDS register (081 Printer TDS_REGISTER, 088 xtraTDSRegister) and TDS challan (079
 -- xtraTDSChallan, which calls it as tds_regtr): one row per garretra posting to a TDS/TCS
 -- account that pWHERE keeps ("where ..." on garretra, accountmaster = the TDS account of the
--- posting, PARTY = the deductee, its reference account). The TDS amount is the posting's
+-- posting, PARTY = the deductee, its reference account). BILL_AMT is the net amount of the bill
+-- the deduction was posted on (garretra.BillID with the bill's own menu type); a journal's or a
+-- voucher's BillID is its own number, so such rows have none. The TDS amount is the posting's
 -- amount, its rate and the amount it is on are the add/less rate and base the bill wrote
 -- (alrate, alonamount), as Printer's GetTDSData reads them. DEDUCTEE is COMPANY when the 4th
 -- letter of the party's PAN is pPAN4COM or pPAN4FIRM (each given in quotes, e.g. 'C' / 'F': a
@@ -5633,7 +5635,7 @@ BEGIN
     'INNER JOIN accountmaster ON (garretra.AcTrnasID = accountmaster.TrnasID) ',
     'LEFT JOIN accountmaster PARTY ON (garretra.RefAcTrnasID = PARTY.TrnasID) ',
     'LEFT JOIN companymaster ON (garretra.CompanyID = companymaster.TrnasID) ',
-    'LEFT JOIN billmaster BILL ON (garretra.BillID = BILL.TrnasID) AND (garretra.BillID > 0) ',
+    'LEFT JOIN billmaster BILL ON (garretra.BillID = BILL.TrnasID) AND (garretra.MenuType = BILL.MenuType) AND (garretra.BillID > 0) ',
     IFNULL(pWHERE, ''), ' ', IFNULL(pHAVING, ''),
     ' ORDER BY accountmaster.AcName, garretra.AcDate, garretra.VoucherNo, garretra.TrnasID');
   PREPARE tds_stmt FROM @tds_sql;
@@ -5905,11 +5907,13 @@ BEGIN
   DEALLOCATE PREPARE cf_stmt;
 END$$
 
--- Taka register (088 xtraTakaReg): one row per taka (takatrans) of each bill that pWHERE keeps
--- (" WHERE ..." on billmaster): the takas a purchase bill brought in (pur_billid: pieces, metres,
--- what is still in stock as BAL_PCS / BAL_QTY), sent out on a mill outward (out_billid: the
--- balance still at the mill) or received back on a mill inward (in_billid: nothing left). The
--- window's "pending" filter is pHAVING "having (BAL_QTY<>0)".
+-- Taka register (088 xtraTakaReg): one row per taka (takas) of each bill that pWHERE keeps
+-- (" WHERE ..." on billmaster), as the taka entries write them (takas.billid = the entry's bill):
+-- the grey purchase's takas (trtype GPUR) as PURCHASE, those sent out (GOUT: the taka challan,
+-- the mill outward; GDIS, JOUT) as OUTWARD, those received (GINW, JIN) as INWARD. BAL_PCS /
+-- BAL_QTY is what is left of the taka: its pieces and metres less what the takas of other
+-- entries took of it (contakarow = its takarow; metres with their short). The window's
+-- "pending" filter is pHAVING "having (BAL_QTY<>0)".
 DROP PROCEDURE IF EXISTS `REP_TAKA_REG`$$
 CREATE PROCEDURE `REP_TAKA_REG`(IN pWHERE TEXT,
   IN pHAVING TEXT,
@@ -5922,28 +5926,22 @@ BEGIN
     'billmaster.MenuType AS MENU_TYPE, IFNULL(menumaster.MenuDesc, SPACE(1)) AS BOOK, billmaster.CoID AS CO_ID, ',
     'IFNULL(companymaster.CoShtName, SPACE(1)) AS CO_SHRT, billmaster.AcTrnasID AS PARTY_ID, IFNULL(PARTY.AcName, SPACE(1)) AS PARTY, ',
     'CONCAT(IFNULL(PARTY.AcName, SPACE(1)), ''_'', LPAD(billmaster.AcTrnasID, 10, ''0'')) AS PARTY_HEADER, ',
-    'takatrans.ItemCode AS ITEM_ID, IFNULL(itemmaster.ItemName, SPACE(1)) AS ITEM, takatrans.TrnasID AS TAKA_ID, ',
-    'CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN takatrans.Pur_UTN WHEN takatrans.Out_BillID = billmaster.TrnasID THEN takatrans.Out_UTN ',
-    'ELSE takatrans.Pur_UTN END AS TAKA_NO, ',
-    'CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN ''PURCHASE'' WHEN takatrans.Out_BillID = billmaster.TrnasID THEN ''OUTWARD'' ',
+    'CAST(takas.ItemCode AS SIGNED) AS ITEM_ID, IFNULL(itemmaster.ItemName, SPACE(1)) AS ITEM, takas.TrnasID AS TAKA_ID, ',
+    'CAST(IF(takas.TakaNo <> 0, takas.TakaNo, takas.Taka) AS SIGNED) AS TAKA_NO, ',
+    'CASE WHEN takas.TrType = ''GPUR'' THEN ''PURCHASE'' WHEN takas.TrType IN (''GOUT'', ''GDIS'', ''JOUT'') THEN ''OUTWARD'' ',
     'ELSE ''INWARD'' END AS ENTRY_TYPE, ',
-    'CAST(CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN takatrans.Pcs WHEN takatrans.Out_BillID = billmaster.TrnasID THEN takatrans.Out_Pcs ',
-    'ELSE takatrans.ConPcs END AS DOUBLE) AS PCS, ',
-    'CAST(CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN takatrans.Mtrs WHEN takatrans.Out_BillID = billmaster.TrnasID THEN takatrans.Out_Mtrs ',
-    'ELSE takatrans.ConQty END AS DOUBLE) AS QTY, ',
-    'CAST(CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN takatrans.Pur_BalPcs WHEN takatrans.Out_BillID = billmaster.TrnasID THEN takatrans.Out_Bal_Pcs ',
-    'ELSE 0 END AS DOUBLE) AS BAL_PCS, ',
-    'CAST(CASE WHEN takatrans.Pur_BillID = billmaster.TrnasID THEN takatrans.Pur_BalMtrs WHEN takatrans.Out_BillID = billmaster.TrnasID THEN takatrans.Out_Bal_Mtrs ',
-    'ELSE 0 END AS DOUBLE) AS BAL_QTY, ',
-    'CAST(takatrans.Short AS DOUBLE) AS SHORT, CAST(takatrans.Pur_Rate AS DOUBLE) AS RATE, takatrans.Weight AS WEIGHT, ',
+    'CAST(takas.Pcs AS DOUBLE) AS PCS, CAST(takas.Qty AS DOUBLE) AS QTY, ',
+    'CAST(takas.Pcs - IFNULL(USED.PCS, 0) AS DOUBLE) AS BAL_PCS, CAST(takas.Qty - IFNULL(USED.QTY, 0) AS DOUBLE) AS BAL_QTY, ',
+    'CAST(takas.Short AS DOUBLE) AS SHORT, CAST(takas.Rate AS DOUBLE) AS RATE, takas.Weight AS WEIGHT, ',
     '? AS REP_PERIOD, ? AS REP_TITLE ',
-    'FROM billmaster INNER JOIN takatrans ON (takatrans.Pur_BillID = billmaster.TrnasID OR takatrans.Out_BillID = billmaster.TrnasID ',
-    'OR takatrans.In_BillID = billmaster.TrnasID) ',
+    'FROM billmaster INNER JOIN takas ON (takas.BillID = billmaster.TrnasID) ',
+    'LEFT JOIN (SELECT ContakaRow AS TAKAROW, BillID AS USED_BY, SUM(Pcs) AS PCS, SUM(Qty + Short) AS QTY FROM takas ',
+    'WHERE (ContakaRow <> '''') GROUP BY ContakaRow, BillID) USED ON (USED.TAKAROW = takas.TakaRow) AND (USED.USED_BY <> takas.BillID) ',
     'LEFT JOIN accountmaster PARTY ON (PARTY.TrnasID = billmaster.AcTrnasID) ',
-    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = takatrans.ItemCode) ',
+    'LEFT JOIN itemmaster ON (itemmaster.TrnasID = takas.ItemCode) ',
     'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
     'LEFT JOIN companymaster ON (companymaster.TrnasID = billmaster.CoID) ',
-    IFNULL(pWHERE, ''), ' ', IFNULL(pHAVING, ''), ' ORDER BY billmaster.BillDate, billmaster.VoucherNo, billmaster.TrnasID, takatrans.TrnasID');
+    IFNULL(pWHERE, ''), ' ', IFNULL(pHAVING, ''), ' ORDER BY billmaster.BillDate, billmaster.VoucherNo, billmaster.TrnasID, takas.TrnasID');
   PREPARE tk_stmt FROM @tk_sql;
   EXECUTE tk_stmt USING @tk_period, @tk_title;
   DEALLOCATE PREPARE tk_stmt;
@@ -6171,7 +6169,8 @@ BEGIN
 END$$
 
 -- Order stock (087 xtraPurchaseOrderStock, xtraSalesOrderStock through the 081 Printer): one row
--- per order (a bill whose lines stand in ctrans, as the sale window reads an order) and item,
+-- per order (a bill of the report's order menus pORDER_MENUS, a condition on BILLMASTER.MenuType,
+-- whose lines stand in ctrans, as the order windows write them) and item,
 -- with what was ordered (ORD_PCS / ORD_QTY), what has come against it (DLV_PCS / DLV_QTY: the
 -- lines of pDLV_TBLE, ctrans the challans or btrans the bills, of the same party's bills whose
 -- orderno is the order's number) and the balance (BALPCS / BALQTY). The order lines go by the
@@ -6183,7 +6182,8 @@ CREATE PROCEDURE `REP_ORDER_STOCK_RUN`(IN ST_WHERE TEXT,
   IN ST_REP_TITLE VARCHAR(255),
   IN ST_HAVING TEXT,
   IN pLINE_ALIAS VARCHAR(20),
-  IN pDLV_TBLE VARCHAR(20))
+  IN pDLV_TBLE VARCHAR(20),
+  IN pORDER_MENUS TEXT)
 BEGIN
   SET @os_period = ST_PERIOD, @os_title = ST_REP_TITLE;
   SET @os_l = IF(LOWER(TRIM(IFNULL(pLINE_ALIAS, ''))) = 'btrans', 'btrans', 'ctrans');
@@ -6206,7 +6206,7 @@ BEGIN
     'FROM billmaster D INNER JOIN ', IF(LOWER(TRIM(IFNULL(pDLV_TBLE, ''))) = 'btrans', 'btrans', 'ctrans'), ' T ON (T.billtransid = D.TrnasID) ',
     'WHERE (D.OrderNo NOT IN ('''', ''0'')) GROUP BY D.AcTrnasID, D.OrderNo, T.itemcode) DLV ',
     'ON (DLV.D_PARTY = BILLMASTER.AcTrnasID) AND (DLV.D_ORDNO = BILLMASTER.Bill) AND (DLV.D_ITEM = ', @os_l, '.itemcode) ',
-    IF(TRIM(IFNULL(ST_WHERE, '')) = '', ' WHERE (0=0) ', ST_WHERE),
+    IF(TRIM(IFNULL(ST_WHERE, '')) = '', ' WHERE (0=0) ', ST_WHERE), ' AND (', pORDER_MENUS, ')',
     ' GROUP BY BILLMASTER.TrnasID, ', @os_l, '.itemcode ', IFNULL(ST_HAVING, ''),
     ' ORDER BY BILLMASTER.BillDate, BILLMASTER.VoucherNo, BILLMASTER.TrnasID, ITEM');
   PREPARE os_stmt FROM @os_sql;
@@ -6214,8 +6214,9 @@ BEGIN
   DEALLOCATE PREPARE os_stmt;
 END$$
 
--- Purchase order stock: the orders' lines go by ctrans (the window's item filter names
--- ctrans.ITEMCODE), the goods received come from CHLD_TBLE.
+-- Purchase order stock: the orders are the bills of the Purchase Order menus (100001-100099),
+-- their lines go by ctrans (the window's item filter names ctrans.ITEMCODE), the goods received
+-- come from CHLD_TBLE.
 DROP PROCEDURE IF EXISTS `REP_PURCHASE_ORDER`$$
 CREATE PROCEDURE `REP_PURCHASE_ORDER`(IN ST_WHERE TEXT,
   IN ST_PERIOD VARCHAR(255),
@@ -6223,12 +6224,14 @@ CREATE PROCEDURE `REP_PURCHASE_ORDER`(IN ST_WHERE TEXT,
   IN ST_HAVING TEXT,
   IN CHLD_TBLE VARCHAR(20))
 BEGIN
-  CALL REP_ORDER_STOCK_RUN(ST_WHERE, ST_PERIOD, ST_REP_TITLE, ST_HAVING, 'ctrans', CHLD_TBLE);
+  CALL REP_ORDER_STOCK_RUN(ST_WHERE, ST_PERIOD, ST_REP_TITLE, ST_HAVING, 'ctrans', CHLD_TBLE,
+    'BILLMASTER.MenuType BETWEEN 100001 AND 100099');
 END$$
 
--- Sales order stock: ST_CHILD_TBLE (btrans when set against the sale bills, else ctrans, the
--- challans) is where the goods sent come from and the name the window's item filter gives the
--- order lines.
+-- Sales order stock: the orders are the bills of the Sales Order menus (200001-200099) and of
+-- the Packing Slip menus (2000001-20000099), as the main window's Transactions menu opens them;
+-- ST_CHILD_TBLE (btrans when set against the sale bills, else ctrans, the challans) is where the
+-- goods sent come from and the name the window's item filter gives the order lines.
 DROP PROCEDURE IF EXISTS `REP_SALES_ORDER`$$
 CREATE PROCEDURE `REP_SALES_ORDER`(IN ST_WHERE TEXT,
   IN ST_PERIOD VARCHAR(255),
@@ -6236,7 +6239,8 @@ CREATE PROCEDURE `REP_SALES_ORDER`(IN ST_WHERE TEXT,
   IN ST_HAVING TEXT,
   IN ST_CHILD_TBLE VARCHAR(20))
 BEGIN
-  CALL REP_ORDER_STOCK_RUN(ST_WHERE, ST_PERIOD, ST_REP_TITLE, ST_HAVING, ST_CHILD_TBLE, ST_CHILD_TBLE);
+  CALL REP_ORDER_STOCK_RUN(ST_WHERE, ST_PERIOD, ST_REP_TITLE, ST_HAVING, ST_CHILD_TBLE, ST_CHILD_TBLE,
+    '(BILLMASTER.MenuType BETWEEN 200001 AND 200099) OR (BILLMASTER.MenuType BETWEEN 2000001 AND 20000099)');
 END$$
 
 -- Party item stock of a retail shop (087 xtraRetailPartyItemStock through the 081 Printer, and
@@ -6828,7 +6832,8 @@ BEGIN
 END$$
 
 -- GSTR-2 HSN summary (HSNSUM sheet): the purchase lines (btrans) ST_WHERE keeps, per HSN as
--- ST_GROUPBY groups them; returns (601-699) and debit notes (801-899) count against the purchases.
+-- ST_GROUPBY groups them, with the taxes the lines' HSN split writes (*_hsn), as GSTR-1's HSN
+-- summary reads them; returns (601-699) and debit notes (801-899) count against the purchases.
 -- TOTQTY is the pieces when ST_HSN_QTY is '0', else the quantity; UQC and HSNDESC from hsnmst.
 DROP PROCEDURE IF EXISTS `gstr2_hsn_item`$$
 CREATE PROCEDURE `gstr2_hsn_item`(IN ST_WHERE TEXT,
@@ -6842,10 +6847,10 @@ BEGIN
   SET @g2h_sql = CONCAT(
     'SELECT btrans.hsncode AS HSN, IFNULL(MAX(hsnmst.hsndesc), SPACE(1)) AS HSNDESC, IFNULL(MAX(hsnmst.uqc), SPACE(0)) AS UQC, ',
     'CAST(SUM(', @g2h_sg, IF(TRIM(IFNULL(ST_HSN_QTY, '')) = '0', ' * btrans.pcs', ' * btrans.qty'), ') AS DOUBLE) AS TOTQTY, ',
-    'CAST(ROUND(SUM(', @g2h_sg, ' * (btrans.acc_value + btrans.igst_amt + btrans.cgst_amt + btrans.sgst_amt + btrans.gst_cess)), 2) AS DOUBLE) AS TOTVAL, ',
-    'CAST(SUM(', @g2h_sg, ' * btrans.acc_value) AS DOUBLE) AS TAXBLEVAL, CAST(SUM(', @g2h_sg, ' * btrans.igst_amt) AS DOUBLE) AS IGST, ',
-    'CAST(SUM(', @g2h_sg, ' * btrans.cgst_amt) AS DOUBLE) AS CGST, CAST(SUM(', @g2h_sg, ' * btrans.sgst_amt) AS DOUBLE) AS SGST, ',
-    'CAST(SUM(', @g2h_sg, ' * btrans.gst_cess) AS DOUBLE) AS CESS, ? AS PERIOD, ? AS REPTITLE ',
+    'CAST(ROUND(SUM(', @g2h_sg, ' * (btrans.acc_value + btrans.igst_amt_hsn + btrans.cgst_amt_hsn + btrans.sgst_amt_hsn + btrans.gst_cess_hsn)), 2) AS DOUBLE) AS TOTVAL, ',
+    'CAST(SUM(', @g2h_sg, ' * btrans.acc_value) AS DOUBLE) AS TAXBLEVAL, CAST(SUM(', @g2h_sg, ' * btrans.igst_amt_hsn) AS DOUBLE) AS IGST, ',
+    'CAST(SUM(', @g2h_sg, ' * btrans.cgst_amt_hsn) AS DOUBLE) AS CGST, CAST(SUM(', @g2h_sg, ' * btrans.sgst_amt_hsn) AS DOUBLE) AS SGST, ',
+    'CAST(SUM(', @g2h_sg, ' * btrans.gst_cess_hsn) AS DOUBLE) AS CESS, ? AS PERIOD, ? AS REPTITLE ',
     'FROM btrans INNER JOIN billmaster ON (billmaster.TrnasID = btrans.billtransid) ',
     'LEFT JOIN accountmaster party ON (party.TrnasID = billmaster.AcTrnasID) ',
     'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
