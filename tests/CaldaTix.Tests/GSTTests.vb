@@ -392,6 +392,26 @@ Public Class GSTTests
         End Try
     End Sub
 
+    ''' <summary>The seeded sales carry no e-way flag, as the pads' Insert_Bill_Master leaves it: all three are listed.</summary>
+    <Fact>
+    Public Sub OnlineEWayListsTheSalesOfThePeriodWithNoEWayBill()
+        SeedGstBooks()
+        Try
+            Using Masters074Tests.CloseDialogsSoon()
+                Dim f As New GARRETRA.GST.xtraE_Way_Online(Db)
+                f.xShow(Nothing, 1, "2025-2026", 1)
+                CType(Masters074Tests.Member(f, "CMB_MENUS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "201"
+                CType(Masters074Tests.Member(f, "TXT_DT_FROM"), C1.Win.C1Input.C1DateEdit).Value = New Date(2025, 4, 1)
+                CType(Masters074Tests.Member(f, "TXT_DT_TO"), C1.Win.C1Input.C1DateEdit).Value = New Date(2025, 4, 30)
+                Assert.True(CBool(Masters074Tests.Run(f, "LoadBills")))
+                Assert.Equal(4, CType(Masters074Tests.Member(f, "FLX"), C1.Win.C1FlexGrid.C1FlexGrid).Rows.Count)
+                f.Close()
+            End Using
+        Finally
+            DropScratch()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub OnlineEWayMarksNothingGeneratedWhenThePortalCannotBeReached()
         SeedSalesBill()

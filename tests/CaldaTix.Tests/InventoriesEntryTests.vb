@@ -198,7 +198,10 @@ Public Class InventoriesEntryTests
                    CType(Member(f, "TXT_PARTY"), Control).Tag = 3
                    CType(Member(f, "CMB_LOT"), Control).Text = "L7"
                    Invoke(f, "LoadLotData")
-                   Assert.True(CBool(Invoke(f, "SaveCuttingCardTrans", 1)))
+                   ' A cut of 2.5 works out each line's pieces.
+                   CType(Member(f, "TXT_CUT"), Control).Text = "2.5"
+                   Invoke(f, "ChangeCut")
+                   Assert.True(CBool(Invoke(f, "SaveCuttingCardTrans", 1)), String.Join(" | ", captions))
                    Assert.Equal("000000000001.001|95 000000000001.002|48", String.Join(" ", Rows("SELECT CONCAT(trnasid,'|',ROUND(qty)) FROM cutting_trans ORDER BY srno").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString)))
                    Assert.Empty(captions)
                    f.Close()
@@ -252,6 +255,19 @@ Public Class InventoriesEntryTests
                    Dim copied As DataTable = Rows("SELECT ITEMCODE, PUR_BILL_ID FROM btrans WHERE billtransid=" & sale)
                    Assert.Equal(1, copied.Rows.Count)
                    Assert.Equal(id, CInt(copied.Rows(0)("PUR_BILL_ID")))
+                   Assert.Empty(captions)
+               End Sub)
+    End Sub
+    ''' <summary>A yarn production saved as its window saves it is offered to the carton entry (upd '0').</summary>
+    <Fact>
+    Public Sub YarnCartonFindsTheSavedYarnProduction()
+        InYear(Sub(parent, captions)
+                   Using conn As New MySqlConnection(ServerText & "database=" & ScratchDb)
+                       conn.Open()
+                       Assert.True(New GARRETRA.Common.DataSaver().SaveProductionMaster(0, New Date(2026, 5, 5), 1, 1, "S1", 20, "M1", 3, 5, 0, 1, 4, conn))
+                       ' One production found: the lister hands it over without showing itself.
+                       Assert.Equal(1, New GARRETRA.Listers.xtraYarnProdLister(conn).xShow(parent, 1, 5).Rows.Count)
+                   End Using
                    Assert.Empty(captions)
                End Sub)
     End Sub

@@ -106,6 +106,22 @@ Public Class MiscellaneousTests
                  End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Change Invoice Status loads a sale as the sales pad's Insert_Bill_Master writes it (no TDS in
+    ''' others, no receipt date): the amounts come up and Save is enabled.
+    ''' </summary>
+    <Fact>
+    Public Sub ChangeInvoiceStatusLoadsASaleOfTheSalesPad()
+        WithYear(Sub()
+                     H.Exec("INSERT INTO " & Db & ".billmaster (trnasid,coid,menutype,voucherno,bill,billdate,actrnasid,netamount,act_recamt) VALUES (1,1,201,'1','1','2026-12-15',5,900,900);")
+                     Using f As New GARRETRA.Miscellaneous.cbsfrm(Db)
+                         f.ShowMeNow(Nothing, 1, 2, "2026-2027")
+                         H.Run(f, "GetBillDetails", 1)
+                         Assert.Equal({"900", "0", "True"}, {Val(CType(H.Member(f, "txt_netamt"), Control).Text).ToString, Val(CType(H.Member(f, "TxtTDS"), Control).Text).ToString, CType(H.Member(f, "btn_Save"), Control).Enabled.ToString})
+                     End Using
+                 End Sub)
+    End Sub
+
     <Fact>
     Public Sub MissingVouchersListsTheGapsOfTheChosenBook()
         WithYear(Sub()

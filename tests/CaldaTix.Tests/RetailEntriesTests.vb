@@ -96,6 +96,15 @@ Public Class RetailEntriesTests
                                  Assert.Equal({"ALPHA FABRICS|0|450", "SALES RETURN A/C|450|0"},
                                               Values(Db, "SELECT CONCAT(a.acname,'|',ROUND(g.dramount),'|',ROUND(g.cramount)) FROM garretra g JOIN accountmaster a ON (a.trnasid=g.actrnasid) WHERE g.menutype=702 ORDER BY a.acname"))
                                  frm.Close()
+                                 ' Inventory Reports > Product Stock reads the returned lines (their TAKA a whole number).
+                                 IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "PROSTOK"))
+                                 Dim stock As New GARRETRA.Printing.xtraProStock(Db)
+                                 stock.xShow(parent, 1, -17, IO.Path.GetTempPath(), "", 2)
+                                 CType(ReportYearDb.Member(stock, "rbStkOn"), DevExpress.XtraEditors.RadioGroup).SelectedIndex = 1
+                                 ReportLayoutsTests.Btn(stock, "btnPreview").PerformClick()
+                                 Dim page As List(Of String) = ReportLayoutsTests.PageText(CType(ReportYearDb.Member(stock, "_xtraStokrep"), DevExpress.XtraReports.UI.XtraReport))
+                                 stock.Close()
+                                 ReportLayoutsTests.AssertRow(page, "COTTON SAREE", "", "0.00", "2.00", "0.00", "2.00")
                              End Using
                          End Sub)
     End Sub
