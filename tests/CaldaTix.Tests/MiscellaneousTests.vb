@@ -108,18 +108,41 @@ Public Class MiscellaneousTests
 
     ''' <summary>
     ''' Change Invoice Status loads a sale as the sales pad's Insert_Bill_Master writes it (no TDS in
-    ''' others, no receipt date): the amounts come up and Save is enabled.
+    ''' others, no receipt date) and saves it as paid (its status columns CNG_*).
     ''' </summary>
     <Fact>
-    Public Sub ChangeInvoiceStatusLoadsASaleOfTheSalesPad()
-        WithYear(Sub()
-                     H.Exec("INSERT INTO " & Db & ".billmaster (trnasid,coid,menutype,voucherno,bill,billdate,actrnasid,netamount,act_recamt) VALUES (1,1,201,'1','1','2026-12-15',5,900,900);")
-                     Using f As New GARRETRA.Miscellaneous.cbsfrm(Db)
-                         f.ShowMeNow(Nothing, 1, 2, "2026-2027")
-                         H.Run(f, "GetBillDetails", 1)
-                         Assert.Equal({"900", "0", "True"}, {Val(CType(H.Member(f, "txt_netamt"), Control).Text).ToString, Val(CType(H.Member(f, "TxtTDS"), Control).Text).ToString, CType(H.Member(f, "btn_Save"), Control).Enabled.ToString})
-                     End Using
-                 End Sub)
+    Public Sub ChangeInvoiceStatusLoadsAndSavesASaleOfTheSalesPad()
+        H.NewYearDatabase(Db)
+        ' The confirmation is answered Yes, the other boxes OK.
+        Dim shown As New List(Of String)
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each m As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                        shown.Add(m.Text & ": " & String.Join(" ", m.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(m)))))
+                                        m.DialogResult = If(m.Text.Contains("Confirm"), DialogResult.Yes, DialogResult.OK)
+                                    Next
+                                End Sub
+        answer.Start()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            H.Exec("INSERT INTO " & Db & ".billmaster (trnasid,coid,menutype,voucherno,bill,billdate,actrnasid,netamount,act_recamt) VALUES (1,1,201,'1','1','2026-12-15',5,900,900);")
+            Using f As New GARRETRA.Miscellaneous.cbsfrm(Db)
+                f.ShowMeNow(Nothing, 1, 2, "2026-2027")
+                ' Bill 1 typed and Enter, as the bill box loads it.
+                CType(H.Member(f, "txt_bill"), Control).Text = "1"
+                H.Run(f, "LoadBill")
+                Assert.Equal({"900", "0", "True"}, {Val(CType(H.Member(f, "txt_netamt"), Control).Text).ToString, Val(CType(H.Member(f, "TxtTDS"), Control).Text).ToString, CType(H.Member(f, "btn_Save"), Control).Enabled.ToString})
+                CType(H.Member(f, "chkstst"), CheckBox).Checked = True
+                CType(H.Member(f, "txtmsk_Date"), Control).Text = "15/12/2026"
+                H.Run(f, "ChangeStatus")
+            End Using
+            Assert.True(Values("select upd, date_format(recd_dt,'%Y-%m-%d') from billmaster")(0) = "1|2026-12-15", String.Join(" | ", shown))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            answer.Dispose()
+            H.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
     End Sub
 
     <Fact>
