@@ -184,6 +184,29 @@ Public Class InventoriesEntryTests
                    f.Close()
                End Sub)
     End Sub
+    ''' <summary>Each line of the card is kept under its own key ("000000000001.001", ".002").</summary>
+    <Fact>
+    Public Sub CuttingCardSavesEveryLineOfTheLot()
+        InYear(Sub(parent, captions)
+                   Exec("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1,'ASHA CO','2026-04-01','2027-03-31');" &
+                        "INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID, Bill) VALUES (30,'1',1,3201,3,'MO1'), (40,'1',1,4101,3,'MI1');" &
+                        "INSERT INTO btrans (TRNASID, BILLTRANSID, COMPANYID, ITEMCODE, DESC1, RATE, LOTNO) VALUES (400,40,1,11,'GREY 60',12,'L7');" &
+                        "INSERT INTO takas (trnasid, billid, trtype, lotno, takarow, contakarow, cqty, qty, short) VALUES " &
+                        "(2,40,'MINW','L7','000000000040.001','000000000030.001',100,95,5), (3,40,'MINW','L7','000000000040.002','000000000030.002',50,48,2);", ScratchDb)
+                   Dim f As New GARRETRA.Inventories.xtraCutting(ScratchDb, 1, "20262027", 1, 0)
+                   f.xShow(parent, "CUTTING", 9, 801, "CUTTING BOOK")
+                   CType(Member(f, "TXT_PARTY"), Control).Tag = 3
+                   CType(Member(f, "CMB_LOT"), Control).Text = "L7"
+                   Invoke(f, "LoadLotData")
+                   ' A cut of 2.5 works out each line's pieces.
+                   CType(Member(f, "TXT_CUT"), Control).Text = "2.5"
+                   Invoke(f, "ChangeCut")
+                   Assert.True(CBool(Invoke(f, "SaveCuttingCardTrans", 1)), String.Join(" | ", captions))
+                   Assert.Equal("000000000001.001|95 000000000001.002|48", String.Join(" ", Rows("SELECT CONCAT(trnasid,'|',ROUND(qty)) FROM cutting_trans ORDER BY srno").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString)))
+                   Assert.Empty(captions)
+                   f.Close()
+               End Sub)
+    End Sub
     <Fact>
     Public Sub GeneralOutwardSavesItsLinesClearsTheSourceAndIsProcessedIntoASaleBill()
         InYear(Sub(parent, captions)
@@ -232,6 +255,19 @@ Public Class InventoriesEntryTests
                    Dim copied As DataTable = Rows("SELECT ITEMCODE, PUR_BILL_ID FROM btrans WHERE billtransid=" & sale)
                    Assert.Equal(1, copied.Rows.Count)
                    Assert.Equal(id, CInt(copied.Rows(0)("PUR_BILL_ID")))
+                   Assert.Empty(captions)
+               End Sub)
+    End Sub
+    ''' <summary>A yarn production saved as its window saves it is offered to the carton entry (upd '0').</summary>
+    <Fact>
+    Public Sub YarnCartonFindsTheSavedYarnProduction()
+        InYear(Sub(parent, captions)
+                   Using conn As New MySqlConnection(ServerText & "database=" & ScratchDb)
+                       conn.Open()
+                       Assert.True(New GARRETRA.Common.DataSaver().SaveProductionMaster(0, New Date(2026, 5, 5), 1, 1, "S1", 20, "M1", 3, 5, 0, 1, 4, conn))
+                       ' One production found: the lister hands it over without showing itself.
+                       Assert.Equal(1, New GARRETRA.Listers.xtraYarnProdLister(conn).xShow(parent, 1, 5).Rows.Count)
+                   End Using
                    Assert.Empty(captions)
                End Sub)
     End Sub
