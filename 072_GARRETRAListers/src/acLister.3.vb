@@ -239,8 +239,10 @@ Partial Public Class acLister
                                                            "left join `accountmaster` broker on (broker.`trnasid` = accountmaster.`acbrokercode`) left join `hastemaster` on (hastemaster.trnasid = `accountmaster`.`hastecode`) left join " &
                                                            "`statemaster` on (accountmaster.acstate = `statemaster`.trnasid) left join `transportermaster` on (transportermaster.trnasid = `accountmaster`.trnsprtrcode)" &
                                                            " where (1=1) " & IIf(CompanyIDs.Trim.Length = 0, "", " and (accountmaster.companyid in (" & CompanyIDs & "))") & " and (accountmaster.trnasid<>" & _skipacid & ") " & " and (`accountmaster`.actype=3) " & WHERE & " order by party;"
-                Case ACCOUNTTYPES.TRANSPORTER
-                    ' Filters on the ac_tr_type code 'stud'.
+                Case ACCOUNTTYPES.TRANSPORTER, ACCOUNTTYPES.Student, ACCOUNTTYPES.TDS
+                    ' Filters on the ac_tr_type code 'stud' (students, as the Student Master saves
+                    ' them), or 'tdsa' for the TDS accounts. Transporters are rows of
+                    ' transportermaster (p_transport), no account type, and no caller asks for them.
                     strSQL = "select accountmaster.acgpname as grpname,concat(`accountmaster`.acname,' [' ,accountmaster.accode,']') as party,accountmaster.cityname as p_city," &
                                                            " trim(concat(accountmaster.acflatno,space(1),accountmaster.acstreetrd,space(1),accountmaster.acothers,space(1),accountmaster.`cityname`,space(1),upper(cast(ifnull(`statemaster`.stname,space(1)) as char))))" &
                                                            " as p_add,accountmaster.`acpan` as p_pan,accountmaster.`tran` as p_tan,accountmaster.`percentage` as p_per,accountmaster.`int_perc` as p_int_perc,accountmaster.`locked` as p_locked," &
@@ -252,7 +254,7 @@ Partial Public Class acLister
                                                            "accountmaster.acgrpid as pgrpid,ifnull(transportermaster.trnasid,0) as p_trnsp_id,ifnull(broker.trnasid,0) as p_brok_id, accountmaster.`acexiseno` as ctin,accountmaster.`acgsttin` as stin,accountmaster.locked,accountmaster.actds,accountmaster.pdisc,accountmaster.obal_acid from `accountmaster` left join `accountmaster` acgrp on (`accountmaster`.acgrpid = acgrp.trnasid) " &
                                                            "left join `accountmaster` broker on (broker.`trnasid` = accountmaster.`acbrokercode`) left join `hastemaster` on (hastemaster.trnasid = `accountmaster`.`hastecode`) left join " &
                                                            "`statemaster` on (accountmaster.acstate = `statemaster`.trnasid) left join `transportermaster` on (transportermaster.trnasid = `accountmaster`.trnsprtrcode)" &
-                                                           " where (1=1) " & IIf(CompanyIDs.Trim.Length = 0, "", " and (accountmaster.companyid in (" & CompanyIDs & "))") & " and (accountmaster.trnasid<>" & _skipacid & ") " & " and (`accountmaster`.ac_tr_type like 'stud') " & WHERE & " order by party;"
+                                                           " where (1=1) " & IIf(CompanyIDs.Trim.Length = 0, "", " and (accountmaster.companyid in (" & CompanyIDs & "))") & " and (accountmaster.trnasid<>" & _skipacid & ") " & IIf(_AccountTypes = ACCOUNTTYPES.TDS, " and (`accountmaster`.ac_tr_type like 'tdsa') ", " and (`accountmaster`.ac_tr_type like 'stud') ") & WHERE & " order by party;"
                 Case ACCOUNTTYPES.BUFCANB_NO
             End Select
 
