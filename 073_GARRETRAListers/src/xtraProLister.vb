@@ -294,7 +294,7 @@ Public Class xtraProLister
 
     Private Sub txtSearch_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearch.Enter
         ' Moves the caret past any preset text so typing appends instead of replacing it.
-        SendKeys.Send("{END}")
+        txtSearch.SelectionStart = txtSearch.Text.Length
     End Sub
 
     Private Sub txtSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyDown
@@ -496,7 +496,7 @@ Public Class xtraProLister
     End Sub
 
     Private Sub txtProduct_Enter(sender As Object, e As EventArgs) Handles txtProduct.Enter
-        SendKeys.Send("{END}")
+        txtProduct.SelectionStart = txtProduct.Text.Length
     End Sub
 
     ''' <summary>
