@@ -643,9 +643,10 @@ Namespace DevExpress.XtraEditors.Repository
         Friend Sub RaiseCheckStateChanged(sender As Object, e As EventArgs)
             RaiseEvent CheckStateChanged(sender, e)
         End Sub
+        ''' <summary>DisplayValueChecked / DisplayValueUnchecked, or the library's own Checked / Unchecked when they are empty.</summary>
         Public Overrides Function GetDisplayText(editValue As Object) As String
-            If ImageComboBoxItemCollection.ValuesEqual(editValue, ValueChecked) Then Return DisplayValueChecked
-            Return DisplayValueUnchecked
+            If ImageComboBoxItemCollection.ValuesEqual(editValue, ValueChecked) Then Return If(DisplayValueChecked = "", "Checked", DisplayValueChecked)
+            Return If(DisplayValueUnchecked = "", "Unchecked", DisplayValueUnchecked)
         End Function
     End Class
 

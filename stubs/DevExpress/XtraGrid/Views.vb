@@ -482,7 +482,10 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Function
         Friend Function DisplayText(col As GridColumn, v As Object, rowHandle As Integer) As String
             Dim text As String
-            If col IsNot Nothing AndAlso col.ColumnEdit IsNot Nothing AndAlso Not TypeOf col.ColumnEdit Is RepositoryItemCheckEdit Then
+            If col IsNot Nothing AndAlso col.ColumnEdit Is Nothing AndAlso col.ColumnType Is GetType(Boolean) Then
+                ' a Boolean field is shown by the grid's default check editor: Checked / Unchecked
+                text = New RepositoryItemCheckEdit().GetDisplayText(v)
+            ElseIf col IsNot Nothing AndAlso col.ColumnEdit IsNot Nothing Then
                 text = col.ColumnEdit.GetDisplayText(v)
             ElseIf col IsNot Nothing Then
                 text = col.DisplayFormat.GetDisplayText(v)
@@ -885,6 +888,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             AddHandler d.DataError, AddressOf OnDataError
             AddHandler d.SelectionChanged, AddressOf OnSelectionChanged
             AddHandler d.DataBindingComplete, AddressOf OnBindingComplete
+            AddHandler d.CellMouseDown, AddressOf OnCellMouseDown
+            AddHandler d.CellMouseUp, AddressOf OnCellMouseUp
         End Sub
         Protected Overrides Sub Unhook(d As DataGridView)
             MyBase.Unhook(d)
@@ -900,6 +905,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             RemoveHandler d.DataError, AddressOf OnDataError
             RemoveHandler d.SelectionChanged, AddressOf OnSelectionChanged
             RemoveHandler d.DataBindingComplete, AddressOf OnBindingComplete
+            RemoveHandler d.CellMouseDown, AddressOf OnCellMouseDown
+            RemoveHandler d.CellMouseUp, AddressOf OnCellMouseUp
         End Sub
         Private Sub OnBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs)
             If IsShown AndAlso Not _building Then MoveCurrentCell()
@@ -937,6 +944,26 @@ Namespace DevExpress.XtraGrid.Views.Base
         Private Sub OnEditorTextChanged(sender As Object, e As EventArgs)
             If Not IsShown OrElse Not IsEditing() OrElse Dgv.CurrentCell Is Nothing Then Return
             RaiseEvent CellValueChanging(Me, New CellValueChangedEventArgs(Dgv.CurrentCell.RowIndex, ColAt(Dgv.CurrentCell.ColumnIndex), DirectCast(sender, Control).Text))
+        End Sub
+        ' A click anywhere in a check cell toggles it, as the library's check editor does; the inner grid
+        ' toggles only a click on the glyph, so after the click a cell that kept its state is toggled.
+        Private _checkAtDown As Object
+        Private Sub OnCellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs)
+            If IsShown AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then _checkAtDown = Dgv(e.ColumnIndex, e.RowIndex).EditedFormattedValue
+        End Sub
+        Private Sub OnCellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs)
+            If Not IsShown OrElse e.Button <> MouseButtons.Left OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            Dim cell = TryCast(Dgv(e.ColumnIndex, e.RowIndex), DataGridViewCheckBoxCell)
+            If cell Is Nothing OrElse cell.ReadOnly Then Return
+            Dim atDown = _checkAtDown
+            Dgv.BeginInvoke(New MethodInvoker(
+                Sub()
+                    If Dgv.CurrentCell IsNot cell OrElse Not Object.Equals(cell.EditedFormattedValue, atDown) Then Return
+                    If Not Dgv.IsCurrentCellInEditMode AndAlso Not Dgv.BeginEdit(False) Then Return
+                    cell.EditingCellFormattedValue = Not Object.Equals(cell.EditedFormattedValue, True)
+                    Dgv.NotifyCurrentCellDirty(True)
+                    Dgv.CommitEdit(DataGridViewDataErrorContexts.Commit)
+                End Sub))
         End Sub
         Private Sub OnDirtyStateChanged(sender As Object, e As EventArgs)
             If IsShown AndAlso TypeOf Dgv.CurrentCell Is DataGridViewCheckBoxCell AndAlso Dgv.IsCurrentCellDirty Then Dgv.CommitEdit(DataGridViewDataErrorContexts.Commit)
