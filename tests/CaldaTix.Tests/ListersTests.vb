@@ -145,6 +145,31 @@ Public Class ListersTests
     End Sub
 
     <Fact>
+    Public Sub AccountLister_StudentAndTDSBoxesListTheAccountsOfTheirType()
+        ' The school fee receipt's student box asks for Student, All Transaction Entries' TDS A/C box for TDS.
+        Exec(_conn, "INSERT INTO accountmaster (trnasid, acname, accode, companyid, ac_tr_type) VALUES (7, 'ALPHA STUDENT', 'S1', 1, 'STUD'), (8, 'ALPHA TDS', 'T1', 2, 'TDSA');")
+        For Each pair In {Tuple.Create(Enumerations.ACCOUNTTYPES.Student, "7"), Tuple.Create(Enumerations.ACCOUNTTYPES.TDS, "8")}
+            Expect(GetType(acLister), "p_id", "")
+            Using f As New acLister(_conn)
+                f.xShow(Nothing, "ALPHA", pair.Item1, 0, 1, False)
+            End Using
+            Assert.Equal(New String() {pair.Item2}, _listed.ToArray())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ProductLister_OpenedOnTheFirstLetterKeepsItWhenTheRestIsTyped()
+        ' An item cell of the agency entries opens the lister on its first key (C); the next keys
+        ' typed in the open lister (OT) add to it.
+        Expect(GetType(xtraProLister), "itemcode", "")
+        _typed = "OT"
+        Using f As New xtraProLister(_conn, Enumerations.ProductManageMode.MASTER)
+            f.xShow(Nothing, "C", 1, 0, 0, Enumerations.RateType.PURCHASE, "0")
+        End Using
+        Assert.Equal(New String() {"1"}, _listed.ToArray())
+    End Sub
+
+    <Fact>
     Public Sub ProductLister_SaleRateComesFromTheRateLevelColumnOrElseTheSaleRate()
         Expect(GetType(xtraProLister), "itemcode", "btnOK")
         Dim picked As DataTable

@@ -105,17 +105,20 @@ Public Class ReportLayouts082Tests
     End Sub
 
     <Fact>
-    Public Sub GenerateBarcode_ProductTicked_PreviewsItsLabelWithoutLayout()
+    Public Sub GenerateBarcode_ProductsTicked_PreviewsTheirLabelsWithoutLayout()
         ReportLayoutsTests.InYear(
             Sub(parent)
                 Dim w As New GARRETRA.Printing.xtraGenBarcd(_Name)
                 w.XShow(parent, 1)
-                CType(ReportYearDb.Member(w, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView).SetRowCellValue(0, "SEL", "Checked")
+                ' Both products ticked in their SEL check cells.
+                Dim view As DevExpress.XtraGrid.Views.Grid.GridView = CType(ReportYearDb.Member(w, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
+                view.SetRowCellValue(0, "SEL", True) : view.SetRowCellValue(1, "SEL", True)
                 ReportLayoutsTests.Btn(w, "btnPrint").PerformClick()
                 Dim rep As XtraReport = CType(ReportYearDb.Member(w, "_barcode_xtra_itmcode"), XtraReport)
                 w.Close()
                 Dim p As List(Of String) = ReportLayoutsTests.PageText(rep)
                 ReportLayoutsTests.AssertRow(p, "BARCODE", "DESC1", "DESC2", "GRPNAME", "SRATE", "MRP", "C01", "COTTON", "PLAIN", " ", "150.00", "150")
+                Assert.Contains("SILK", p)
             End Sub)
     End Sub
 
