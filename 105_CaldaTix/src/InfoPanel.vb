@@ -39,7 +39,7 @@ Public Class InfoPanel
             Dim openNode As TreeNode = tvMenus.Nodes.Add("OpenCompany", "Open Company")
             ' The companies registered in defaultsas, one node each: "NAME [yyyy-yyyy]". As in the
             ' company lists (ControlBindings), an auditor given companies in User Management sees
-            ' only those.
+            ' only those, and a company hidden in Change Company Data is left out.
             Dim allowed As String = ""
             If New GARRETRA.Common.comfunc().IsUserIsAuditor(InitializeApp.gblUserID, InitializeApp.mysql_conn) Then
                 Using privileges As New GARRETRA.Users.Privileges
@@ -47,7 +47,7 @@ Public Class InfoPanel
                 End Using
             End If
             Dim companies As New DataTable
-            Using da As New MySql.Data.MySqlClient.MySqlDataAdapter("select coname, coayear from " & InitializeApp.gbl_DB_PREFIX & "defaultsas.existedcompanyinfo where (@ids='' or find_in_set(coid, @ids)) order by coayear desc, coname;", InitializeApp.mysql_conn)
+            Using da As New MySql.Data.MySqlClient.MySqlDataAdapter("select coname, coayear from " & InitializeApp.gbl_DB_PREFIX & "defaultsas.existedcompanyinfo where (visible=1) and (@ids='' or find_in_set(coid, @ids)) order by coayear desc, coname;", InitializeApp.mysql_conn)
                 da.SelectCommand.Parameters.AddWithValue("@ids", allowed)
                 da.Fill(companies)
             End Using

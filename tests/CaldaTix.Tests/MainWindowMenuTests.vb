@@ -97,6 +97,7 @@ Public Class MainWindowMenuTests
     Public Sub HomePanelListsAnAuditorsOwnCompaniesAgainAfterCloseAllAndCloseCompany()
         WithCompany(Sub(main, shown)
                         Exec("defaultsas", "INSERT INTO existedcompanyinfo (trnasid, coname, coshtname, coid, coayear, databasenme, companynature) VALUES (90648,'MENU TRADERS','MT',2,'2064-2065','" & YearDb & "','TRADERS');" &
+                             "INSERT INTO existedcompanyinfo (trnasid, coname, coshtname, coid, coayear, databasenme, companynature, visible) VALUES (90650,'HIDDEN AGENCIES','HA',1,'2064-2065','" & YearDb & "','AGENCY',0);" &
                              "INSERT INTO usermster (uid, uname, ulogname, utype) VALUES (90649,'CLERK1','CLERK1','AUDITOR');" &
                              "INSERT INTO usersub (trnasid, uid, keyid, addnew, trtype) VALUES (90649,90649,1,1,'COMP');")
                         Try
@@ -108,8 +109,9 @@ Public Class MainWindowMenuTests
                             Dim companies As String() = tree.Nodes("OpenCompany").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
                             Assert.Contains("MENU AGENCIES [2064-2065]", companies)
                             Assert.DoesNotContain("MENU TRADERS [2064-2065]", companies)
+                            Assert.DoesNotContain("HIDDEN AGENCIES [2064-2065]", companies)
                         Finally
-                            Exec("defaultsas", "DELETE FROM usermster WHERE uid=90649; DELETE FROM usersub WHERE uid=90649;")
+                            Exec("defaultsas", "DELETE FROM usermster WHERE uid=90649; DELETE FROM usersub WHERE uid=90649; DELETE FROM existedcompanyinfo WHERE trnasid=90650;")
                         End Try
                     End Sub)
     End Sub
