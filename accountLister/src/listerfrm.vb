@@ -384,7 +384,8 @@ Public Class listerfrm
                 If grdList.Rows.Count > 0 AndAlso Not grdList.Focused Then
                     Dim i As Integer = If(grdList.CurrentRow Is Nothing, 0, grdList.CurrentRow.Index + If(e.KeyCode = Keys.Down, 1, -1))
                     i = Math.Max(0, Math.Min(grdList.Rows.Count - 1, i))
-                    Dim firstShown As DataGridViewColumn = grdList.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+                    ' Mono's Columns.GetFirstColumn(Visible) finds none: the first visible column is looked up.
+                    Dim firstShown As DataGridViewColumn = grdList.Columns.Cast(Of DataGridViewColumn).FirstOrDefault(Function(c) c.Visible)
                     If firstShown IsNot Nothing Then grdList.CurrentCell = grdList.Rows(i).Cells(firstShown.Index)
                     e.Handled = True
                 End If
