@@ -653,11 +653,22 @@ Namespace DevExpress.XtraBars.Alerter
             AddHandler t.Tick, Sub(s, e)
                                    t.Stop()
                                    t.Dispose()
-                                   f.Close()
+                                   f.Dispose()
                                End Sub
+            ' The library's alert shows and goes without taking the focus. Mono focuses a form it
+            ' shows, so the focused control gets it back; and a form closed by Close moves the
+            ' focus through its owner (ending a grid's edit), so the alert is disposed instead.
+            Dim focused As Control = FocusedIn(owner)
             f.Show(owner)
+            If focused IsNot Nothing Then focused.Focus()
             t.Start()
         End Sub
+        Private Shared Function FocusedIn(c As Control) As Control
+            While c IsNot Nothing AndAlso Not c.Focused
+                c = c.Controls.Cast(Of Control)().FirstOrDefault(Function(x) x.ContainsFocus)
+            End While
+            Return c
+        End Function
     End Class
 
 End Namespace
