@@ -233,6 +233,9 @@ Namespace DevExpress.XtraTab
 
         Public Property SelectedTabPage As XtraTabPage
             Get
+                ' Mono keeps the selected index when a disposed control's pages are gone, and its
+                ' SelectedTab then throws: the library answers no page (SelectedTabPageIndex -1).
+                If MyBase.SelectedIndex >= MyBase.TabPages.Count Then Return Nothing
                 Return TryCast(MyBase.SelectedTab, XtraTabPage)
             End Get
             Set(value As XtraTabPage)
