@@ -20,6 +20,9 @@ Partial Public Class xtraSchoolReceipt
 #Region "Shortcut Keys [Special]"
 
     Private Sub xtraSchoolReceipt_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        ' The page the key was pressed on: F6 that generates on the selection page (and shows the
+        ' voucher page) is not taken again as Save [F6] of the voucher page.
+        Dim page As Integer = TAB_CTRL.SelectedTabPageIndex
 
         'CLOSE [F9]
         If e.Control = False And e.Shift = False And e.Alt = False And e.KeyCode = Keys.F9 Then
@@ -32,7 +35,7 @@ Partial Public Class xtraSchoolReceipt
         End If
 
         ' STUDENT SELECTION PAGE
-        If TAB_CTRL.SelectedTabPageIndex = 0 Then
+        If page = 0 Then
 
             'ENABLE LOAD [F5]
             If e.Control = False And e.Shift = False And e.Alt = False And e.KeyCode = Keys.F5 Then
@@ -59,7 +62,7 @@ Partial Public Class xtraSchoolReceipt
         End If
 
         ' VOUCHER ENTRY PAGE
-        If TAB_CTRL.SelectedTabPageIndex = 1 Then
+        If page = 1 Then
 
             'Enable SAVE [F6]
             If e.Control = False And e.Shift = False And e.Alt = False And e.KeyCode = Keys.F6 Then
@@ -104,7 +107,7 @@ Partial Public Class xtraSchoolReceipt
         End If
 
         'ENABLE BACK [Esc]
-        If TAB_CTRL.SelectedTabPageIndex = 2 Then
+        If page = 2 Then
             If e.Control = False And e.Shift = False And e.Alt = False And e.KeyCode = Keys.Escape Then
                 BTN_BACK.PerformClick()
             End If
