@@ -144,6 +144,8 @@ namespace packingslip
             txtmsk_Date.Validating += txtmsk_Date_Validating;
             txt_VucherNo.Validating += txt_VucherNo_Validating;
             txt_Account.TextChanged += txt_Account_TextChanged;
+            txt_Account.GotFocus += (s, e) => ShowCurrentBalances((int)Conversion.Val(txt_Account.Tag), true);
+            txt_Account.LostFocus += (s, e) => ShowCurrentBalances(0, false);
             cmb_co.SelectedIndexChanged += (s, e) => { if (cmb_co.SelectedItem is CompanyItem c) cmb_co.Tag = c.ID; };
             InsertRowAtLastToolStripMenuItem.Click += (s, e) => flx_Entry.Rows.Add();
             InsertRowAthereToolStripMenuItem.Click += (s, e) => { if (flx_Entry.Row > 0) flx_Entry.Rows.Insert(flx_Entry.Row); };
