@@ -104,6 +104,26 @@ Public Class AccountListerTests
         Assert.Equal(6, CInt(Pick(listerfrm.ListerEnum.Normal, "beta", 1).Rows(0)("TrnasID")))
     End Sub
 
+    ''' <summary>Two accounts start with B: Down from the search box goes to the second, Enter takes it.</summary>
+    <Fact>
+    Public Sub LoadLister_DownThenEnterTakesTheSecondRow()
+        _closer.Stop()
+        Using f As New listerfrm, presser As New Timer With {.Interval = 300}
+            Dim ticks As Integer = 0
+            AddHandler presser.Tick, Sub()
+                                      If Not f.Visible Then Return
+                                      ticks += 1
+                                      If ticks > 1 Then f.Close() : Return
+                                      For Each k As Keys In {Keys.Down, Keys.Enter}
+                                          GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {New KeyEventArgs(k)})
+                                      Next
+                                  End Sub
+            presser.Start()
+            Dim t As DataTable = f.LoadLister(Nothing, listerfrm.ListerEnum.Normal, "B", "0", 1, _conn)
+            Assert.Equal("BETA TRADERS", t.Rows(0)("Account"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub LoadLister_ListsThePartysUnpaidSaleBillsLeavingOutTheBillsAlreadyEntered()
         Using f As New listerfrm

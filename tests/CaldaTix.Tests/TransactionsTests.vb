@@ -551,6 +551,26 @@ Public Class TransactionsTests
                   End Sub)
     End Sub
 
+    ''' <summary>The packing slip's party panel shows for the picked party and goes when the party box is left.</summary>
+    <Fact>
+    Public Sub PackingSlipPartyPanelGoesWhenThePartyBoxIsLeft()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,parantmenu,trans_type,actrnasid,ref_account,templateid,shortentry,designwise,taka_wise,mtype,ewaygen,catlgorder,out_after_purch,chkacp,showasmenu,companyid,tultip,stktypes) VALUES " &
+                                   "(46,'PACKING SLIP',2000001,'T','Packing Slip','',3,0,3,'0','0','0','0','0','0','0','0','1',0,'','0');")
+                      main.AddMenuMaster_Transaction_MenuDropDown()
+                      Dim f As Form = OpenEntry(Of packingslip.packingslipfrm)(main, main.pckslipmnu, "PACKING SLIP", shown)
+                      Dim account As Control = CType(Member(f, "txt_Account"), Control)
+                      Dim panel As Control = CType(Member(f, "pnl_acinfo"), Control)
+                      account.Focus()
+                      account.Text = "R"
+                      Application.DoEvents()
+                      Assert.True(panel.Visible, "the panel shows the picked party")
+                      CType(Member(f, "txt_VucherNo"), Control).Focus()
+                      Application.DoEvents()
+                      Assert.False(panel.Visible)
+                  End Sub)
+    End Sub
+
     ''' <summary>
     ''' The print dialog a saved sales bill opens, cancelled with its Cancel button (the form's
     ''' CancelButton): the dialog's own Click handler runs before the dialog closes, as in WinForms.
