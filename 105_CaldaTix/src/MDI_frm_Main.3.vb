@@ -195,6 +195,10 @@ Partial Public Class MDI_frm_Main
             XtraMessageBox.Show("[ADD]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+    ''' <summary>An MDI window that is activated raises its Enter on Windows (where several fill their lists); Mono's Form never does, so it is raised here.</summary>
+    Private Sub MDI_frm_Main_MdiChildActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MdiChildActivate
+        If ActiveMdiChild IsNot Nothing AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then GetType(Control).GetMethod("OnEnter", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ActiveMdiChild, New Object() {EventArgs.Empty})
+    End Sub
     Private Sub MDI_frm_Main_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Tag = ""

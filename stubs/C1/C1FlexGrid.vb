@@ -2001,6 +2001,9 @@ Borders:
         Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
             MyBase.OnKeyPress(e)
             If e.Handled OrElse _suppressPress Then _suppressPress = False : Return
+            ' An Enter that KeyActionEnter leaves to the grid (None) starts editing the current cell, with its text, as
+            ' F2 does (the pads' KeyPress moves the cursor first, and the sales pad closes the editor this opens on a new line)
+            If e.KeyChar = ChrW(13) AndAlso KeyActionEnter = KeyActionEnum.None AndAlso Focused AndAlso Not _editing AndAlso _row >= 0 AndAlso _col >= 0 AndAlso Not IsCheckCell(_row, _col) Then BeginEdit(_row, _col, Nothing, False) : Return
             If _editing OrElse Char.IsControl(e.KeyChar) OrElse _row < 0 OrElse _col < 0 Then Return
             If CanEdit(_row, _col) AndAlso Not IsCheckCell(_row, _col) Then
                 If BeginEdit(_row, _col, e.KeyChar, False) Then e.Handled = True

@@ -461,4 +461,77 @@ Public Class SalesPurchaseBillsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A purchase line ended with Enter leaves the cursor on the next line's item cell; Enter there
+    ''' opens the cell's editor (the grid starts editing on an Enter its KeyActionEnter leaves to it),
+    ''' which takes the Enter the pad sends itself from the item column (purchasefrm KeyPress) instead
+    ''' of the grid for ever; the next item is typed there and the bill saves with both lines.
+    ''' </summary>
+    <Fact>
+    Public Sub EnterOnTheNextPurchaseLineOpensItsItemCellAndTheBillSaves()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                BillHeader(p, "B", "BETA MILLS", "BM-7")
+                Dim entry As C1FlexGrid = Grid(p, "flx_Entry")
+                ItemLine(p, entry, 1, "SILK DUPATTA", "10", "200")
+                Assert.Equal({2, entry.Cols("DESC1").Index}, {entry.Row, entry.Col})
+                entry.Focus()
+                Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+                For Each msg As Integer In {&H100, &H102} ' WM_KEYDOWN and WM_CHAR of Enter, as the grid receives them
+                    wndProc.Invoke(entry, New Object() {Message.Create(entry.Handle, msg, New IntPtr(13), IntPtr.Zero)})
+                Next
+                Assert.NotNull(entry.Editor)
+                ItemLine(p, entry, 2, "COTTON SAREE", "5", "80")
+                CType(Member(p, "btn_Save"), Button).PerformClick()
+                Assert.Equal({"40 5", "41 10"}, Rows(YearDb, "SELECT itemcode, pqty FROM btrans ORDER BY itemcode").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & " " & Convert.ToString(r(1), CultureInfo.InvariantCulture)).ToArray)
+                p.Close()
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Goods Inward (092 greypfrm) opened from its menu as the only window lists its items on the
+    ''' first letter typed in the item cell: it fills its item list when it is entered, which the main
+    ''' window raises for the MDI window it activates, as Windows does.
+    ''' </summary>
+    <Fact>
+    Public Sub GoodsInwardOpenedFirstListsItsItemsOnTheFirstLetter()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                main.AddMenuMaster_Inventories_MenuDropDown()
+                Dim g As GARRETRA.Purchases.greypfrm = Open(Of GARRETRA.Purchases.greypfrm)(main, main.tsm_inv_Purchase, "&Goods Inward")
+                Try
+                    Dim entry As C1FlexGrid = Grid(g, "flx_Entry")
+                    Assert.True(entry.StartEditing(1, entry.Cols("DESC1").Index, "S"c))
+                    Application.DoEvents()
+                    Assert.Equal("S", entry.Editor.Text)
+                    Dim list As C1FlexGrid = Grid(g, "flx_ItemList")
+                    Assert.Equal("SILK DUPATTA", list.GetDataDisplay(list.Row, "ItemName"))
+                Finally
+                    g.Close() ' while boxes are closed: closing it checks its order box, which shows one
+                End Try
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
 End Class
