@@ -116,9 +116,10 @@ Partial Public Class workorder
         ' with Yes as the default.
         If HLINK_ATCH_COPY.Tag.ToString.Trim.Length = 0 Then If DevExpress.XtraEditors.XtraMessageBox.Show("Do you want to add order copy?", My.Application.Info.Title, Windows.Forms.MessageBoxButtons.YesNo, Windows.Forms.MessageBoxIcon.Question, Windows.Forms.MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then AttachOrderCopy()
         If SaveData() = True Then
-            ' No is the default here. Yes reloads the saved order by its number and opens a new
-            ' service row; No clears the form.
-            If DevExpress.XtraEditors.XtraMessageBox.Show("Do you want to add amendments?", My.Application.Info.Title, Windows.Forms.MessageBoxButtons.YesNo, Windows.Forms.MessageBoxIcon.Question, Windows.Forms.MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then LoadWOData(Val(TXT_ORDERNO.Text)) : AddMainNewRow() Else ClearCtrls()
+            ' No is the default here. Yes reloads the saved order by its number (the text as typed,
+            ' e.g. WO-101, as LoadWorkOrderMaster matches wo_no) and opens a new service row; No
+            ' clears the form.
+            If DevExpress.XtraEditors.XtraMessageBox.Show("Do you want to add amendments?", My.Application.Info.Title, Windows.Forms.MessageBoxButtons.YesNo, Windows.Forms.MessageBoxIcon.Question, Windows.Forms.MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then LoadWOData(TXT_ORDERNO.Text) : AddMainNewRow() Else ClearCtrls()
         End If
     End Sub
     Private Sub ClearCtrls()

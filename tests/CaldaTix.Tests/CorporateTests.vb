@@ -128,43 +128,65 @@ Public Class CorporateTests
         End Using
     End Sub
 
-    ''' <summary>Two service rows, each with its line, are saved one after the other and come back when the order is opened again.</summary>
+    ''' <summary>
+    ''' Two service rows, each with its line, saved through Save: the first, then (Yes to "add
+    ''' amendments", which opens the order again by its number WO-...) the second; opened again, both
+    ''' rows come back with the slab as picked and the first row's line under it.
+    ''' </summary>
     <Fact>
     Public Sub WorkOrderWithTwoServiceRowsSavesAndReopensWithItsGrids()
-        Dim orderNo As String = "T" & Guid.NewGuid.ToString("N").Substring(0, 10).ToUpper
+        Dim orderNo As String = "WO-" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
         Using conn As MySqlConnection = NewYearDatabase()
             Dim shown As New List(Of String)
             Dim frm As New GARRETRA.Corporate.workorder(ScratchDb)
+            ' No order copy; Yes to amendments; any other box is kept and closed.
+            Dim answer As New System.Windows.Forms.Timer With {.Interval = 200}
+            AddHandler answer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                            If Not f.Modal Then Continue For
+                                            Dim text As String = CStr(f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f))
+                                            If text = "Do you want to add amendments?" Then
+                                                f.DialogResult = DialogResult.Yes
+                                            Else
+                                                If text <> "Do you want to add order copy?" Then shown.Add(f.Text & ": " & text)
+                                                f.DialogResult = DialogResult.No
+                                            End If
+                                        Next
+                                    End Sub
             Try
-                Using CloseDialogsSoon(shown)
-                    Run(frm, "SetSdisGridCtrls") : Run(frm, "SetItemGridCtrls")
-                    Dim s As C1.Win.C1FlexGrid.C1FlexGrid = CType(Field(frm, "FLX_SHORTDIS"), C1.Win.C1FlexGrid.C1FlexGrid)
-                    Dim it As C1.Win.C1FlexGrid.C1FlexGrid = CType(Field(frm, "FLX_ITEMDIS"), C1.Win.C1FlexGrid.C1FlexGrid)
-                    Dim sc = Function(n As String) CInt(Field(frm, "_fcol_sdis").GetType.GetField(n).GetValue(Field(frm, "_fcol_sdis")))
-                    Dim ic = Function(n As String) CInt(Field(frm, "_fcol_items").GetType.GetField(n).GetValue(Field(frm, "_fcol_items")))
-                    FillMaster(frm, "ACME [SURAT]", orderNo)
-                    For n As Integer = 1 To 2
-                        s.Rows.Count = n + 1 : s.Row = n
-                        s(n, sc("srno")) = n : s(n, sc("serno")) = n : s(n, sc("dis")) = "SERVICE " & n : s(n, sc("unit")) = "NOS"
-                        s(n, sc("qty")) = 1 : s(n, sc("rate")) = 1000 * n : s(n, sc("gst_slab")) = "18" : s(n, sc("hsnc")) = 9987 : s(n, sc("ok")) = 1
-                        it.Rows.Count = 2
-                        it(1, ic("serno")) = n : it(1, ic("acod")) = "A" & n : it(1, ic("dis")) = "LINE " & n : it(1, ic("unit")) = "NOS"
-                        it(1, ic("qty")) = 1 : it(1, ic("rate")) = 1000 * n : it(1, ic("itemid")) = n : it(1, ic("ok")) = 1 : it(1, ic("id")) = ""
-                        Assert.True(CBool(Run(frm, "SaveData")), String.Join(" | ", shown))
-                        ' The order is now edited under its id, as after reopening it.
-                        Using cmd As New MySqlCommand("select id from defaultsas.cor_wo where wo_no='" & orderNo & "';", conn)
-                            CType(Field(frm, "TXT_VOUCHR"), Control).Tag = CInt(cmd.ExecuteScalar())
-                        End Using
-                    Next
-                    ' Opened again: both service rows, and the first one's line under it.
-                    s.Rows.Count = 1 : it.Rows.Count = 1
-                    Run(frm, "LoadWOData", orderNo)
-                    Assert.Equal({"SERVICE 1", "SERVICE 2"}, {s.GetDataDisplay(1, sc("dis")), s.GetDataDisplay(2, sc("dis"))})
-                    s.Row = 1 : Run(frm, "LoadSubGridData")
-                    Assert.Equal("LINE 1", it.GetDataDisplay(1, ic("dis")))
+                answer.Start()
+                Run(frm, "SetSdisGridCtrls") : Run(frm, "SetItemGridCtrls")
+                Dim s As C1.Win.C1FlexGrid.C1FlexGrid = CType(Field(frm, "FLX_SHORTDIS"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Dim it As C1.Win.C1FlexGrid.C1FlexGrid = CType(Field(frm, "FLX_ITEMDIS"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Dim sc = Function(n As String) CInt(Field(frm, "_fcol_sdis").GetType.GetField(n).GetValue(Field(frm, "_fcol_sdis")))
+                Dim ic = Function(n As String) CInt(Field(frm, "_fcol_items").GetType.GetField(n).GetValue(Field(frm, "_fcol_items")))
+                FillMaster(frm, "ACME [SURAT]", orderNo)
+                ' The slabs of the GST(%) column are those of gstslbmst.
+                Assert.Contains("18", s.Cols(sc("gst_slab")).ComboList.Split("|"c))
+                s.Rows.Count = 2
+                For n As Integer = 1 To 2
+                    s.Row = n
+                    s(n, sc("srno")) = n : s(n, sc("serno")) = n : s(n, sc("dis")) = "SERVICE " & n : s(n, sc("unit")) = "NOS"
+                    s(n, sc("qty")) = 1 : s(n, sc("rate")) = 1000 * n : s(n, sc("gst_slab")) = "18" : s(n, sc("hsnc")) = 9987 : s(n, sc("ok")) = 1
+                    it.Rows.Count = 2
+                    it(1, ic("serno")) = n : it(1, ic("acod")) = "A" & n : it(1, ic("dis")) = "LINE " & n : it(1, ic("unit")) = "NOS"
+                    it(1, ic("qty")) = 1 : it(1, ic("rate")) = 1000 * n : it(1, ic("itemid")) = n : it(1, ic("ok")) = 1 : it(1, ic("id")) = ""
+                    Run(frm, "BTN_SAVE_Click", frm, EventArgs.Empty)
+                    ' Amendments: the order is open again under its id, with a new service row 2.
+                    If n = 1 Then Assert.Equal({"SERVICE 1", "3"}, {s.GetDataDisplay(1, sc("dis")), s.Rows.Count.ToString})
+                Next
+                ' Opened again: both service rows, and the first one's line under it.
+                Run(frm, "ClearCtrls")
+                Run(frm, "LoadWOData", orderNo)
+                Assert.Equal({"SERVICE 1|18", "SERVICE 2|18"}, {1, 2}.Select(Function(r) s.GetDataDisplay(r, sc("dis")) & "|" & s.GetDataDisplay(r, sc("gst_slab"))).ToArray())
+                s.Row = 1 : Run(frm, "LoadSubGridData")
+                Assert.Equal("LINE 1", it.GetDataDisplay(1, ic("dis")))
+                Using cmd As New MySqlCommand("select sum(gst_slb_id) from defaultsas.cor_wo_shrt where wo_id in (select id from defaultsas.cor_wo where wo_no='" & orderNo & "');", conn)
+                    Assert.Equal(36, CInt(cmd.ExecuteScalar()))
                 End Using
                 Assert.Empty(shown)
             Finally
+                answer.Dispose()
                 Exec(conn, "delete from defaultsas.cor_wo_sub where wo_id in (select id from defaultsas.cor_wo where wo_no='" & orderNo & "');" &
                      "delete from defaultsas.cor_wo_shrt where wo_id in (select id from defaultsas.cor_wo where wo_no='" & orderNo & "');" &
                      "delete from defaultsas.cor_wo where wo_no='" & orderNo & "';")

@@ -3048,6 +3048,10 @@ INSERT IGNORE INTO `statemaster` (`TrnasID`,`StName`,`ST_CODE`,`STCODE`) VALUES
 -- Default city and units, as 063 ucCleanData leaves a cleaned year database.
 INSERT IGNORE INTO `citymaster` (`TrnasID`,`CityName`,`UserID`,`CreatedOn`) VALUES (1,'SURAT',0,CURDATE());
 INSERT IGNORE INTO `unitmst` (`TrnasID`,`UNIT`) VALUES (1,'PCS'),(2,'MTS'),(3,'KGS');
+-- The GST slabs the product master and the work order's GST(%) column list (no window writes
+-- gstslbmst): each id is its rate, as itemmaster.gst_sgr, the slab id the product master keeps,
+-- is read as the GST percent.
+INSERT IGNORE INTO `gstslbmst` (`trnasid`,`slab`) VALUES (0,'0'),(5,'5'),(12,'12'),(18,'18'),(28,'28');
 
 -- Menu heads for the preference settings tree (frmPrefSettings: menu_parent 0, '&Transaction' /
 -- '&Inventory'), and the report types of the report designer: the ids and names of the cases in
