@@ -236,4 +236,37 @@ Public Class PurchasesTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A goods inward whose menu names the purchase order book as its reference account lists the
+    ''' pending order with its lines (ctrans, read under the columns of the window's entry pad), so
+    ''' the goods are taken in against the order.
+    ''' </summary>
+    <Fact>
+    Public Sub GoodsInwardListsTheLinesOfAPendingPurchaseOrder()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Masters074Tests.NewYearDatabase(Db)
+        Dim tabledata As String = CStr(GetType(Masters074Tests).GetMethod("DatabaseFile", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, {"tabledata.sql"}))
+        Masters074Tests.Exec("USE " & Db & ";" & IO.File.ReadAllText(tabledata) &
+                             "INSERT INTO accountmaster (trnasid,acname) VALUES (9,'MEHTA MILLS');" &
+                             "INSERT INTO billmaster (trnasid,menutype,voucherno,bill,actrnasid,mnuactransid,billdate) VALUES (3,100001,'1','1',9,2,'2024-05-06');" &
+                             "INSERT INTO ctrans (trnasid,billtransid,srno,itemcode,desc1,qty,rate,amount) VALUES ('000000000003.001','3',1,3,'COTTON',30,80,2400);")
+        Try
+            Using Masters074Tests.CloseDialogsSoon()
+                Using f As New GARRETRA.Purchases.greypfrm(Nothing, Db, 1, "2024-2025", 1, 0)
+                    Masters074Tests.Run(f, "InitilizeGrd")
+                    Masters074Tests.Run(f, "SetEntryPad", 3)
+                    SetField(f, "REFERENCE_ACCOUNT_ID", 2)
+                    Masters074Tests.Run(f, "SetVoucherLister")
+                    Assert.True(CBool(Masters074Tests.Run(f, "GetVoucherItems", 3, 1)))
+                    Dim items As C1FlexGrid = Grid(f, "flx_inw_items")
+                    Assert.Equal("COTTON|30", items(1, "desc1").ToString & "|" & Val(items(1, "qty")))
+                End Using
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Masters074Tests.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
 End Class
