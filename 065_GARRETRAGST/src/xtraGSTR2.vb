@@ -653,17 +653,18 @@ Public Class xtraGSTR2
         Dim totNilSGST As Double = 0
         Dim totNilCESS As Double = 0
 
-        ' The three queries share one select list and differ only in the menu-type filter. TOTVAL
+        ' The three queries share one select list and differ only in the menu-type filter; the taxes
+        ' are the lines' HSN split (*_HSN), as gstr2_hsn_item reads them. TOTVAL
         ' is rounded to whole units; for example, 1000.40 taxable plus 180.07 tax gives 1180.
         Try
             '*******Purchase and Job Inward*********
             sql = "select btrans.hsncode," _
-                & "round(sum(btrans.ACC_VALUE)+ifnull(sum(btrans.IGST_AMT),0)+ifnull(sum(btrans.CGST_AMT),0)+ifnull(sum(btrans.SGST_AMT),0)+ifnull(sum(btrans.GST_CESS),0),0) AS TOTVAL," _
+                & "round(sum(btrans.ACC_VALUE)+ifnull(sum(btrans.IGST_AMT_HSN),0)+ifnull(sum(btrans.CGST_AMT_HSN),0)+ifnull(sum(btrans.SGST_AMT_HSN),0)+ifnull(sum(btrans.GST_CESS_HSN),0),0) AS TOTVAL," _
                 & "ifnull(sum(btrans.ACC_VALUE),0) AS TAXBLEVAL," _
-                & "ifnull(sum(btrans.IGST_AMT),0) as IGST," _
-                & "ifnull(sum(btrans.CGST_AMT),0) as CGST," _
-                & "ifnull(sum(btrans.SGST_AMT),0) as SGST," _
-                & "ifnull(sum(btrans.GST_CESS),0) AS CESS" _
+                & "ifnull(sum(btrans.IGST_AMT_HSN),0) as IGST," _
+                & "ifnull(sum(btrans.CGST_AMT_HSN),0) as CGST," _
+                & "ifnull(sum(btrans.SGST_AMT_HSN),0) as SGST," _
+                & "ifnull(sum(btrans.GST_CESS_HSN),0) AS CESS" _
                 & " from billmaster" _
                 & " left join btrans on (billmaster.TrnasID=btrans.BILLTRANSID)" _
                 & " left join menumaster on (billmaster.menutype=menumaster.menutype)" _
@@ -685,12 +686,12 @@ Public Class xtraGSTR2
 
             '*******Export*********
             sql = "select btrans.hsncode," _
-                    & "round(sum(btrans.ACC_VALUE)+ifnull(sum(btrans.IGST_AMT),0)+ifnull(sum(btrans.CGST_AMT),0)+ifnull(sum(btrans.SGST_AMT),0)+ifnull(sum(btrans.GST_CESS),0),0) AS TOTVAL," _
+                    & "round(sum(btrans.ACC_VALUE)+ifnull(sum(btrans.IGST_AMT_HSN),0)+ifnull(sum(btrans.CGST_AMT_HSN),0)+ifnull(sum(btrans.SGST_AMT_HSN),0)+ifnull(sum(btrans.GST_CESS_HSN),0),0) AS TOTVAL," _
                     & "ifnull(sum(btrans.ACC_VALUE),0) AS TAXBLEVAL," _
-                    & "ifnull(sum(btrans.IGST_AMT),0) as IGST," _
-                    & "ifnull(sum(btrans.CGST_AMT),0) as CGST," _
-                    & "ifnull(sum(btrans.SGST_AMT),0) as SGST," _
-                    & "ifnull(sum(btrans.GST_CESS),0) AS CESS" _
+                    & "ifnull(sum(btrans.IGST_AMT_HSN),0) as IGST," _
+                    & "ifnull(sum(btrans.CGST_AMT_HSN),0) as CGST," _
+                    & "ifnull(sum(btrans.SGST_AMT_HSN),0) as SGST," _
+                    & "ifnull(sum(btrans.GST_CESS_HSN),0) AS CESS" _
                     & " from billmaster" _
                     & " left join btrans on (billmaster.TrnasID=btrans.BILLTRANSID)" _
                     & " left join menumaster on (billmaster.menutype=menumaster.menutype)" _
@@ -708,12 +709,12 @@ Public Class xtraGSTR2
 
             '*******NIL*********
             sql = "select btrans.hsncode," _
-                 & "round(sum(btrans.ACC_VALUE)+ifnull(sum(btrans.IGST_AMT),0)+ifnull(sum(btrans.CGST_AMT),0)+ifnull(sum(btrans.SGST_AMT),0)+ifnull(sum(btrans.GST_CESS),0),0) AS TOTVAL," _
+                 & "round(sum(btrans.ACC_VALUE)+ifnull(sum(btrans.IGST_AMT_HSN),0)+ifnull(sum(btrans.CGST_AMT_HSN),0)+ifnull(sum(btrans.SGST_AMT_HSN),0)+ifnull(sum(btrans.GST_CESS_HSN),0),0) AS TOTVAL," _
                  & "ifnull(sum(btrans.ACC_VALUE),0) AS TAXBLEVAL," _
-                 & "ifnull(sum(btrans.IGST_AMT),0) as IGST," _
-                 & "ifnull(sum(btrans.CGST_AMT),0) as CGST," _
-                 & "ifnull(sum(btrans.SGST_AMT),0) as SGST," _
-                 & "ifnull(sum(btrans.GST_CESS),0) AS CESS" _
+                 & "ifnull(sum(btrans.IGST_AMT_HSN),0) as IGST," _
+                 & "ifnull(sum(btrans.CGST_AMT_HSN),0) as CGST," _
+                 & "ifnull(sum(btrans.SGST_AMT_HSN),0) as SGST," _
+                 & "ifnull(sum(btrans.GST_CESS_HSN),0) AS CESS" _
                  & " from billmaster" _
                  & " left join btrans on (billmaster.TrnasID=btrans.BILLTRANSID)" _
                  & " left join menumaster on (billmaster.menutype=menumaster.menutype)" _

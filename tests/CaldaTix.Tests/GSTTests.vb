@@ -56,7 +56,7 @@ Public Class GSTTests
             "INSERT INTO btrans (trnasid,billtransid,srno,item,desc1,hsncode,pcs,qty,per,rate,amount,acc_value,cgst_rate,sgst_rate,igst_rate,cgst_amt,sgst_amt,igst_amt,igst_amt_hsn) VALUES " &
             "('1',10,1,'SAREE','SAREE','5407',2,10,'M',100,1000,1000,2.5,2.5,0,25,25,0,0),('2',11,1,'SAREE','SAREE','5407',100,3000,'M',100,300000,300000,0,0,5,0,0,15000,0)," &
             "('3',12,1,'SHIRT','SHIRT','6205',4,4,'P',500,2000,2000,0,0,12,0,0,240,0),('4',13,1,'SAREE','SAREE','5407',0,2,'M',100,200,200,2.5,2.5,0,5,5,0,0)," &
-            "('5',20,1,'YARN','YARN','5402',0,500,'K',10,5000,5000,0,0,5,0,0,250,250);" &
+            "('5',20,1,'YARN','YARN','5402',0,500,'K',10,5000,5000,0,0,5,0,0,0,250);" &
             "INSERT INTO bill_add_less_trans (trnasid,billtransid,srno,description,rateamount,onamount,amount,altransid,behavior) VALUES " &
             "(1,10,1,'CGST',2.5,1000,25,1,'CGST'),(2,10,2,'SGST',2.5,1000,25,2,'SGST'),(3,11,1,'IGST',5,300000,15000,3,'IGST'),(4,12,1,'IGST',12,2000,240,3,'IGST')," &
             "(5,13,1,'CGST',2.5,200,5,1,'CGST'),(6,13,2,'SGST',2.5,200,5,2,'SGST'),(7,20,1,'IGST',5,5000,250,3,'IGST');")
@@ -194,7 +194,7 @@ Public Class GSTTests
             Dim b2b = book.Sheets("b2b")
             Assert.Equal({"27AAACD1111K1Z2", "P55", "5", "5000", "250", "Inputs", "250"}, {CStr(b2b(4, 0).Value), CStr(b2b(4, 1).Value), CStr(b2b(4, 7).Value), CStr(b2b(4, 8).Value), CStr(b2b(4, 9).Value), CStr(b2b(4, 13).Value), CStr(b2b(4, 14).Value)})
             Assert.Null(book.Sheets("b2bur")(4, 1).Value)
-            ' The purchase line's IGST as its HSN split holds it.
+            ' The purchase line's IGST as its HSN split holds it (the pad leaves the line's own igst_amt 0).
             Assert.Equal({"5402", "5000", "250"}, {CStr(book.Sheets("hsnsum")(4, 0).Value), CStr(book.Sheets("hsnsum")(4, 5).Value), CStr(book.Sheets("hsnsum")(4, 6).Value)})
         Finally
             DropScratch()
