@@ -878,11 +878,13 @@ CREATE TABLE IF NOT EXISTS `ctrans` (
   `desc2` VARCHAR(150) NOT NULL DEFAULT '',
   `desg` VARCHAR(255) NULL,
   `desg_type` VARCHAR(150) NOT NULL DEFAULT '',
+  `design_img` VARCHAR(255) NULL,
   `disper` DOUBLE NOT NULL DEFAULT 0,
   `dou` VARCHAR(255) NULL,
   `dsublst` VARCHAR(255) NULL,
   `godown` VARCHAR(255) NULL,
   `gqty` DOUBLE NOT NULL DEFAULT 0,
+  `grpname` VARCHAR(150) NOT NULL DEFAULT '',
   `gst_cess` DOUBLE NOT NULL DEFAULT 0,
   `hsncode` VARCHAR(20) NOT NULL DEFAULT '',
   `in_bill_id` INT NOT NULL DEFAULT 0,
@@ -907,7 +909,9 @@ CREATE TABLE IF NOT EXISTS `ctrans` (
   `prate` DOUBLE NOT NULL DEFAULT 0,
   `pur_bill_id` INT NOT NULL DEFAULT 0,
   `qty` DOUBLE NOT NULL DEFAULT 0,
+  `qname` VARCHAR(150) NOT NULL DEFAULT '',
   `rate` DOUBLE NOT NULL DEFAULT 0,
+  `rateincvat` DOUBLE NOT NULL DEFAULT 0,
   `rrate` DOUBLE NOT NULL DEFAULT 0,
   `scs` VARCHAR(255) NULL,
   `short` DOUBLE NOT NULL DEFAULT 0,
@@ -928,6 +932,7 @@ CREATE TABLE IF NOT EXISTS `ctrans` (
   `vatpercentage` DOUBLE NOT NULL DEFAULT 0,
   `weight` DOUBLE NOT NULL DEFAULT 0,
   `wrate` DOUBLE NOT NULL DEFAULT 0,
+  `wtshrt` DOUBLE NOT NULL DEFAULT 0,
   PRIMARY KEY (`trnasid`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8;
 
@@ -3048,6 +3053,10 @@ INSERT IGNORE INTO `statemaster` (`TrnasID`,`StName`,`ST_CODE`,`STCODE`) VALUES
 -- Default city and units, as 063 ucCleanData leaves a cleaned year database.
 INSERT IGNORE INTO `citymaster` (`TrnasID`,`CityName`,`UserID`,`CreatedOn`) VALUES (1,'SURAT',0,CURDATE());
 INSERT IGNORE INTO `unitmst` (`TrnasID`,`UNIT`) VALUES (1,'PCS'),(2,'MTS'),(3,'KGS');
+-- The GST slabs the product master and the work order's GST(%) column list (no window writes
+-- gstslbmst): each id is its rate, as itemmaster.gst_sgr, the slab id the product master keeps,
+-- is read as the GST percent.
+INSERT IGNORE INTO `gstslbmst` (`trnasid`,`slab`) VALUES (0,'0'),(5,'5'),(12,'12'),(18,'18'),(28,'28');
 
 -- Menu heads for the preference settings tree (frmPrefSettings: menu_parent 0, '&Transaction' /
 -- '&Inventory'), and the report types of the report designer: the ids and names of the cases in
