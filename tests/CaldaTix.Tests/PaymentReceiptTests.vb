@@ -245,7 +245,7 @@ Public Class PaymentReceiptTests
     End Sub
 
     ''' <summary>
-    ''' The school fee receipt keyed as a user does: F5 lists a new student (no fee paid: 1979), F6
+    ''' The school fee receipt keyed as a user does: F5 lists a new student (its fee dates left to the schema's 1979 default, as the student master saves it), F6
     ''' generates the student's receipt with no box, F9 closes the window.
     ''' </summary>
     <Fact>
@@ -253,7 +253,7 @@ Public Class PaymentReceiptTests
         InYear(Sub(parent, shown)
                    Exec("INSERT INTO accountmaster (trnasid, acname, accode, ac_tr_type) VALUES (7,'CASH','CA-01','CASH');" &
                         "INSERT INTO menumaster (trnasid, menutype, menudesc, actrnasid) VALUES (1,405,'FEES RECEIPT',7);" &
-                        "INSERT INTO student (trnasid, code, st_name, pr_std, division, roll_no, gr_no, fees_date, lst_slp_dt) VALUES (1,'S1','ASHA','5','A','1','G1','1979-05-26','1979-05-26');" &
+                        "INSERT INTO student (trnasid, code, st_name, pr_std, division, roll_no, gr_no) VALUES (1,'S1','ASHA','5','A','1','G1');" &
                         "UPDATE companymaster SET fromdt=DATE_SUB(CURDATE(), INTERVAL 6 MONTH), todate=DATE_ADD(CURDATE(), INTERVAL 6 MONTH) WHERE trnasid=" & CoID, ScratchDb)
                    Dim f As New GARRETRA.Transactions.xtraSchoolReceipt(ScratchDb)
                    f.xShow(parent, CoID, 405, "2026-2027", 1)
