@@ -2127,12 +2127,13 @@ Borders:
         End Sub
 
         ''' <summary>Enter is raised when the focus comes into the grid from outside, as in WinForms. Mono raises a
-        ''' control's Enter also when the focus moves from it into one of its own children (the cell editor),
-        ''' which would run the program's grid-Enter code (e.g. the cursor sent back to the first column) in the
-        ''' middle of every edit.</summary>
+        ''' control's Enter also when the focus moves from it into one of its own children (the cell editor), and
+        ''' Leave and Enter again when its window is activated anew (a message box closed) while the focus stays
+        ''' in it, which would run the program's grid-Enter code (e.g. the cursor sent back to the first column)
+        ''' in the middle of every edit.</summary>
         Private _entered As Boolean
         Protected Overrides Sub OnEnter(e As EventArgs)
-            If _entered Then Return
+            If _entered OrElse ContainsFocus Then Return
             _entered = True
             MyBase.OnEnter(e)
         End Sub

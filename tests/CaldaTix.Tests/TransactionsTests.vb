@@ -599,7 +599,7 @@ Public Class TransactionsTests
                   End Sub)
     End Sub
 
-    ''' <summary>Sale Order > SALE ORDER of RAM (COTTON SHIRTING 10 x 120) saved with its order number left empty.</summary>
+    ''' <summary>Sale Order > SALE ORDER of RAM (COTTON SHIRTING 10 x 120, the pieces keyed past the stock) saved with its order number left empty.</summary>
     <Fact>
     Public Sub SaleOrderWithAnEmptyOrderNumberIsSaved()
         InCompany(Sub(main, shown)
@@ -610,7 +610,20 @@ Public Class TransactionsTests
                       Assert.Equal("", CType(Member(f, "txt_order"), Control).Text)
                       Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
                       TypeItem(f, grid, 1, "COTTON SHIRTING")
-                      Type(grid, 1, "PCS", "10") : Type(grid, 1, "QTY", "10") : Type(grid, 1, "RATE", "120")
+                      ' The pieces keyed in their cell and Enter: the no-stock box, then the cursor goes on to Qty.
+                      Assert.True(grid.StartEditing(1, grid.Cols("PCS").Index))
+                      grid.Editor.Text = "10"
+                      Run(grid, "Editor_KeyDown", grid.Editor, New KeyEventArgs(Keys.Enter))
+                      Application.DoEvents()
+                      Assert.Contains(shown, Function(b) b.Contains("There is no stock"))
+                      Assert.Equal("QTY", grid.Cols(grid.Col).Name.ToUpper)
+                      ' Under a window manager the box takes the focus and gives it back to the lines, and Mono raises
+                      ' their Leave and Enter while they keep it; the cursor stays on Qty (the grid's Enter handler
+                      ' sends it to the item column, where the quantity typed next landed).
+                      grid.Focus() : Application.DoEvents()
+                      Run(grid, "OnLeave", EventArgs.Empty) : Run(grid, "OnEnter", EventArgs.Empty)
+                      Assert.Equal("QTY", grid.Cols(grid.Col).Name.ToUpper)
+                      Type(grid, 1, "QTY", "10") : Type(grid, 1, "RATE", "120")
                       CType(Member(f, "btn_Save"), Button).PerformClick()
                       Assert.False(shown.Any(Function(b) b.Contains("Incorrect") OrElse b.Contains("[")), String.Join(" | ", shown))
                       Dim order As DataTable = Rows("SELECT trnasid, orderno, netamount FROM billmaster WHERE menutype=200001")
