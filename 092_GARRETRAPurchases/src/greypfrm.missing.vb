@@ -297,6 +297,9 @@ Partial Public Class greypfrm
                     Exit Sub
                 End If
             End If
+            ' Editing removes every item of the bill before the takas are written again, so the
+            ' takas go first and the lines and add/less after them.
+            SaveTakas(TAKAWISE_PURCHASE_ENABLED, billID)
             Dim saver As New DataSaver
             Dim ok As Boolean = saver.SaveBillTransactions(billID, flx_Entry, _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), CInt(Val(txt_Account.Tag)),
                                                            Val(flx_Misc_Defalt(2, 1)), True, Enumerations.ProductManageMode.NORMAL,
@@ -306,7 +309,6 @@ Partial Public Class greypfrm
                 Exceptions("Could not Save Bill Transactions.", "SaveBillTransactions")
                 Exit Sub
             End If
-            SaveTakas(TAKAWISE_PURCHASE_ENABLED, billID)
             SaveBillPosting(billID)
             _ComnFunc.WriteActionLog(MdiParent, _CompanyID, _UserID, billID, _mnuType, If(EditMode, Enumerations.LogActions.UPDATE, Enumerations.LogActions.ADD), conn)
             ' The ideal weight per 100 metres stays with the bill (LoadBillMaster reads it back).

@@ -237,6 +237,58 @@ Public Class PurchasesTests
     End Sub
 
     ''' <summary>
+    ''' A grey bill of two lines and a freight line, and a second bill, saved; the first reopened by
+    ''' Previous, a line's metres changed and Update: both lines stay with the change, the freight
+    ''' line too, and the other bill keeps its line.
+    ''' </summary>
+    <Fact>
+    Public Sub GreyPurchaseReopenedByPreviousIsUpdatedWithItsLines()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Masters074Tests.NewYearDatabase(Db)
+        Masters074Tests.Exec("INSERT INTO " & Db & ".accountmaster (trnasid,acname,accode) VALUES (3,'RAJ WEAVERS','RW'),(5,'GREY PURCHASE','GP');" &
+                             "INSERT INTO " & Db & ".companymaster (trnasid,coname,fromdt,todate) VALUES (1,'KAPPA TRADERS','2024-04-01','2025-03-31');")
+        Try
+            Using Masters074Tests.CloseDialogsSoon()
+                Using f As New GARRETRA.Purchases.greypfrm(Nothing, Db, 1, "2024-2025", 1, 0)
+                    Masters074Tests.Run(f, "InitilizeGrd")
+                    EntryColumns(f, "taka", "takatransid")
+                    Masters074Tests.Run(f, "SetTakaGrd")
+                    Masters074Tests.Run(f, "SetMiscInfoGrd")
+                    Masters074Tests.Run(f, "SetMisc_DefaultGrd")
+                    CType(Masters074Tests.Member(f, "txtmsk_ChlnDate"), Control).Text = New Date(2024, 5, 6).ToString("d")
+                    CType(Masters074Tests.Member(f, "txtmsk_ChkrDate"), Control).Text = New Date(2024, 5, 6).ToString("d")
+                    Dim e As C1FlexGrid = Grid(f, "flx_Entry")
+                    For Each bill As String In {"G-1", "G-2"}
+                        Header(f, bill.Substring(2), bill, 102)
+                        Masters074Tests.Run(f, "txtmsk_Date_Validating", Masters074Tests.Member(f, "txtmsk_Date"), New ComponentModel.CancelEventArgs())
+                        e.Rows.Count = If(bill = "G-1", 3, 2)
+                        e(1, "desc1") = "GREY 60X60" : e(1, "itemcode") = 11 : e(1, "qty") = 100 : e(1, "rate") = 20 : e(1, "amount") = 2000
+                        If bill = "G-1" Then
+                            e(2, "desc1") = "COTTON" : e(2, "itemcode") = 12 : e(2, "qty") = 50 : e(2, "rate") = 65 : e(2, "amount") = 3250
+                            Dim al As C1FlexGrid = Grid(f, "flx_AddLess")
+                            al(1, "Description") = "FREIGHT" : al(1, "ALTransID") = 7 : al(1, "Behavior") = "ADD" : al(1, "Amount") = 30
+                        End If
+                        Masters074Tests.Run(f, "btn_Save_Click", Nothing, EventArgs.Empty)
+                    Next
+                    Masters074Tests.Run(f, "btn_Previous_Click", Nothing, EventArgs.Empty)
+                    Masters074Tests.Run(f, "btn_Previous_Click", Nothing, EventArgs.Empty)
+                    Assert.Equal("G-1", CType(Masters074Tests.Member(f, "txt_Bill"), Control).Text)
+                    e(1, "qty") = 120
+                    Masters074Tests.Run(f, "EvaluatateFormulaAndTotals", 1, e)
+                    Masters074Tests.Run(f, "btn_Save_Click", Nothing, EventArgs.Empty)
+                End Using
+            End Using
+            Assert.Equal({"G-1 120 2400", "G-1 50 3250", "G-2 100 2000"},
+                         Masters074Tests.Table("select concat(b.bill,' ',t.qty,' ',t.amount) from btrans t join billmaster b on b.trnasid=t.billtransid order by b.bill,t.srno", Db).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+            Assert.Equal("G-1 FREIGHT", Masters074Tests.Table("select concat(b.bill,' ',a.description) from bill_add_less_trans a join billmaster b on b.trnasid=a.billtransid", Db).Rows(0)(0).ToString)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Masters074Tests.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A goods inward whose menu names the purchase order book as its reference account lists the
     ''' pending order with its lines (ctrans, read under the columns of the window's entry pad), so
     ''' the goods are taken in against the order.
