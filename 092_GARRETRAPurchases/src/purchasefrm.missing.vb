@@ -427,8 +427,7 @@ Partial Public Class purchasefrm
                         Case "TRNASID" ' the line's own key (btrans.trnasid), given when the bill is saved
                         Case "DESC2" : .Item(er, c) = flx_ItemList.Item(lr, "Description")
                         Case "VATPERCENTAGE" : .Item(er, c) = Format(Val(flx_ItemList.Item(lr, "VATPerc")), "0.00")
-                        Case "RATE", "ACITEMRATE"
-                            If Val(.Item(er, c)) = 0 Then .Item(er, c) = Format(Val(flx_ItemList.Item(lr, "PurcRate")), "0.00")
+                        Case "RATE", "ACITEMRATE" : .Item(er, c) = Format(Val(flx_ItemList.Item(lr, "PurcRate")), "0.00")
                         Case Else
                             ' The line keeps its own value (a design typed on it) where the item has none.
                             If flx_ItemList.Cols.Contains(nm) AndAlso Convert.ToString(flx_ItemList.Item(lr, nm)).Trim.Length > 0 Then .Item(er, c) = flx_ItemList.Item(lr, nm)

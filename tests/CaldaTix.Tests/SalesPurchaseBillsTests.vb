@@ -401,6 +401,39 @@ Public Class SalesPurchaseBillsTests
     End Sub
 
     ''' <summary>
+    ''' A purchase line's item picked again: COTTON SAREE typed at 100, then SILK DUPATTA (purchase
+    ''' rate 250) picked over it in the item column: the line takes SILK DUPATTA's code and its rate.
+    ''' </summary>
+    <Fact>
+    Public Sub PurchaseLineTakesTheRateOfTheItemPickedOverItsItem()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                Exec(YearDb, "UPDATE itemmaster SET itemrate=250 WHERE trnasid=41;")
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                BillHeader(p, "B", "BETA MILLS", "BM-104")
+                Dim entry As C1FlexGrid = Grid(p, "flx_Entry")
+                ItemLine(p, entry, 1, "COTTON SAREE", "5", "100")
+                entry.Select(1, entry.Cols("DESC1").Index)
+                Assert.True(entry.StartEditing(1, entry.Cols("DESC1").Index))
+                entry.Editor.Text = "SILK DUPATTA"
+                Run(p, "txt_GrdEditor_KeyDown", entry.Editor, New KeyEventArgs(Keys.Enter))
+                entry.FinishEditing()
+                Assert.Equal({"SILK DUPATTA", "41", "250.00"}, {"DESC1", "ITEMCODE", "RATE"}.Select(Function(c) entry.GetDataDisplay(1, c)).ToArray)
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The sales pad's stock of an item picked into a line, read as Product Stock reads it: a
     ''' purchase of COTTON SAREE 50 less a sale of 10 (kept in spcs/sqty, as the sales pad saves its
     ''' lines) shows 40 in the stock alert, and no "There is no stock." box.
