@@ -79,13 +79,14 @@ Partial Public Class saleordercatlog
         End If
     End Sub
 
-    ''' <summary>Another rate level prices the order's lines again.</summary>
+    ''' <summary>Another rate level prices the order's lines again (an order without lines has nothing to price).</summary>
     Private Sub CMB_RATE_LVL_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CMB_RATE_LVL.SelectedIndexChanged
         If LOADING Then Exit Sub
+        Dim priced As Boolean = False
         For r As Integer = 1 To flx_Entry.Rows.Count - 1
-            If Val(flx_Entry.GetDataDisplay(r, "ITEMCODE")) > 0 Then EvaluatateFormulaAndTotals(r)
+            If Val(flx_Entry.GetDataDisplay(r, "ITEMCODE")) > 0 Then EvaluatateFormulaAndTotals(r) : priced = True
         Next
-        CalculateNETAmount(True)
+        If priced Then CalculateNETAmount(True)
     End Sub
 #End Region
 

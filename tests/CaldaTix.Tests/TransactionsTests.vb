@@ -525,6 +525,34 @@ Public Class TransactionsTests
     End Sub
 
     ''' <summary>
+    ''' The catalogue order's party picked before any line (the pick sets the rate level) shows no
+    ''' box; a rate level changed with COTTON 12 and SILK 4 at their sale rates 100 and 50 prices the
+    ''' lines: 1400.
+    ''' </summary>
+    <Fact>
+    Public Sub CatalogueOrderPartyPickedBeforeItsLinesShowsNoBox()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,parantmenu,trans_type,actrnasid,ref_account,templateid,shortentry,designwise,taka_wise,mtype,ewaygen,catlgorder,out_after_purch,chkacp,showasmenu,companyid,tultip,stktypes) VALUES " &
+                                   "(44,'CATALOG ORDER',200002,'T','Sale Order','',3,0,3,'0','0','0','0','0','1','0','0','1',0,'','0');" &
+                                   "UPDATE itemmaster SET itemsalerate=IF(trnasid=30,100,50);")
+                      main.AddMenuMaster_Transaction_MenuDropDown()
+                      Dim f As Form = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
+                      Dim acc As Control = CType(Member(f, "txt_Account"), Control)
+                      acc.Text = "R"
+                      Assert.Equal("RAM TEXTILES", acc.Text)
+                      Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
+                      TypeItem(f, grid, 1, "COTTON SHIRTING")
+                      Type(grid, 1, "QTY", "12")
+                      If grid.Rows.Count < 3 Then grid.Rows.Add()
+                      TypeItem(f, grid, 2, "SILK SAREE")
+                      Type(grid, 2, "QTY", "4")
+                      CType(Member(f, "CMB_RATE_LVL"), ComboBox).SelectedIndex = 2
+                      Assert.Equal(1400.0, CDbl(Member(f, "NET_AMOUNT")))
+                      Assert.False(shown.Any(Function(b) b.Contains("Gross Amount")), String.Join(" | ", shown))
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Transactions > Packing Slip (a point made in Masters > Create Menus on the CHALLAN pad): RAM
     ''' taken by the account lister on its first letter, COTTON SHIRTING 20 x 120 and SILK SAREE
     ''' 5 x 650: the slip is saved with its LR date and the lines' amounts (the pad's QTY;*;RATE).
