@@ -167,6 +167,8 @@ namespace packingslip
         {
             if (e.Control && e.KeyCode == Keys.S) btn_Save.PerformClick();
             else if (!e.Control && e.KeyCode == Keys.F9) btn_Close.PerformClick();
+            else if (e.Control && e.KeyCode == Keys.Next) btn_Previous.PerformClick();
+            else if (e.Control && e.KeyCode == Keys.Prior) btn_Next.PerformClick();
         }
 
         private void Exceptions(string message, string where)
@@ -605,7 +607,8 @@ namespace packingslip
         /// <summary>
         /// The first letter typed in the account box opens the account lister, as the other entry
         /// windows do: the picked party fills the box, its id goes to the Tag and its panel is
-        /// shown. A longer text is looked up by name in the accounts (Tag 0 when there is none).
+        /// shown. A longer text is looked up by name in the accounts (Tag 0 when there is none), its
+        /// panel shown while the box has the focus (not for a slip loaded by Previous/Next).
         /// </summary>
         private void txt_Account_TextChanged(object sender, EventArgs e)
         {
@@ -631,7 +634,7 @@ namespace packingslip
                 if (o != null && !(o is DBNull))
                 {
                     txt_Account.Tag = Convert.ToInt32(o);
-                    ShowCurrentBalances(Convert.ToInt32(o), true);
+                    ShowCurrentBalances(Convert.ToInt32(o), txt_Account.Focused);
                 }
             }
         }

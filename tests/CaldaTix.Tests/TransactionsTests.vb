@@ -600,6 +600,30 @@ Public Class TransactionsTests
     End Sub
 
     ''' <summary>
+    ''' The packing slip's Ctrl+PgDn and Ctrl+PgUp, as its Previous and Next buttons name them, pressed
+    ''' with the focus out of the party box: from a new slip to RAM's slips 2 and 1 and back to 2, the
+    ''' party panel not shown over the entry rows.
+    ''' </summary>
+    <Fact>
+    Public Sub PackingSlipCtrlPgDnAndCtrlPgUpMoveToThePreviousAndNextSlip()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,parantmenu,trans_type,actrnasid,ref_account,templateid,shortentry,designwise,taka_wise,mtype,ewaygen,catlgorder,out_after_purch,chkacp,showasmenu,companyid,tultip,stktypes) VALUES " &
+                                   "(46,'PACKING SLIP',2000001,'T','Packing Slip','',3,0,3,'0','0','0','0','0','0','0','0','1',0,'','0');" &
+                                   "INSERT INTO billmaster (trnasid, voucherno, coid, menutype, actrnasid, mnuactransid, bill, billdate, upd) VALUES (1,1,1,2000001,20,3,'1',CURDATE(),'0'),(2,2,1,2000001,20,3,'2',CURDATE(),'0');")
+                      main.AddMenuMaster_Transaction_MenuDropDown()
+                      Dim f As Form = OpenEntry(Of packingslip.packingslipfrm)(main, main.pckslipmnu, "PACKING SLIP", shown)
+                      CType(Member(f, "txt_VucherNo"), Control).Focus()
+                      Dim moved As New List(Of String)
+                      For Each k As Keys In {Keys.PageDown, Keys.PageDown, Keys.PageUp}
+                          Run(f, "OnKeyDown", New KeyEventArgs(Keys.Control Or k))
+                          Application.DoEvents()
+                          moved.Add(CType(Member(f, "txt_Bill"), Control).Text & If(CType(Member(f, "pnl_acinfo"), Control).Visible, " panel", ""))
+                      Next
+                      Assert.Equal({"2", "1", "2"}, moved.ToArray)
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' The print dialog a saved sales bill opens, cancelled with its Cancel button (the form's
     ''' CancelButton): the dialog's own Click handler runs before the dialog closes, as in WinForms.
     ''' </summary>
