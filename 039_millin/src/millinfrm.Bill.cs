@@ -24,7 +24,7 @@ namespace millin
             try
             {
                 Services.ReleaseVoucherReservation((int)V(Tag), _DSerial, conn);
-                Services.ReleaseEditModeReserveations((int)V(txt_Bill.Tag), _DSerial, _mnuType, conn);
+                Services.ReleaseEditModeReserveations((int)V(Tag), _DSerial, _mnuType, conn);
                 EditMode = false;
                 NET_AMOUNT = 0;
                 ACTUAL_NET_AMOUNT = 0;
@@ -111,7 +111,7 @@ namespace millin
                 return;
             }
             Services.ReleaseVoucherReservation((int)V(Tag), _DSerial, conn);
-            Services.ReleaseEditModeReserveations((int)V(txt_Bill.Tag), _DSerial, _mnuType, conn);
+            Services.ReleaseEditModeReserveations((int)V(Tag), _DSerial, _mnuType, conn);
             txt_Bill.Tag = id;
             if (PrepareToLoadBill())
             {

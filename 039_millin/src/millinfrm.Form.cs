@@ -293,7 +293,7 @@ namespace millin
             try
             {
                 Services.ReleaseVoucherReservation((int)V(Tag), _DSerial, conn);
-                Services.ReleaseEditModeReserveations((int)V(txt_Bill.Tag), _DSerial, _mnuType, conn);
+                Services.ReleaseEditModeReserveations((int)V(Tag), _DSerial, _mnuType, conn);
             }
             catch (Exception)
             {

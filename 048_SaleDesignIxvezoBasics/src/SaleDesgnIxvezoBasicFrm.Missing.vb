@@ -164,6 +164,8 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                 Me.Close()
                 Exit Sub
             End If
+            Services.ReleaseVoucherReservation(Me.Tag, _DSerial, conn)
+            Services.ReleaseEditModeReserveations(Me.Tag, _DSerial, _mnuType, conn)
             EditMode = True
             If LoadBillMaster(CInt(billID)) AndAlso LoadBillTransactions(CInt(billID)) AndAlso LoadBillAddLessTrasactions(CInt(billID)) Then
                 txt_Bill.Tag = CInt(billID)

@@ -105,6 +105,8 @@ Partial Public Class salereturnfrm
                 Me.Close()
                 Exit Sub
             End If
+            Services.ReleaseVoucherReservation(Me.Tag, _DSerial, conn)
+            Services.ReleaseEditModeReserveations(Me.Tag, _DSerial, _mnuType, conn)
             txt_Bill.Tag = CInt(billID)
             If PrepareToLoadBill() Then
                 btn_Save.Text = "&Update [Ctrl+S]"

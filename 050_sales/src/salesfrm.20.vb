@@ -199,6 +199,8 @@ Partial Public Class salesfrm
                                                            conn, btn_Previous, btn_Next, Nothing, Nothing)
         ' A result of 0 or less means no earlier voucher, and the form is left as it is.
         If ReturnPvNo > 0 Then
+            Services.ReleaseVoucherReservation(Me.Tag, _DSerial, conn)
+            Services.ReleaseEditModeReserveations(Me.Tag, _DSerial, _mnuType, conn)
             txt_VucherNo.Text = ReturnPvNo
             txt_Bill.Tag = tempID
             ' EditMode follows whether the bill actually loaded.
@@ -210,6 +212,8 @@ Partial Public Class salesfrm
         Dim ReturnReceiptNo As Integer = _ComnFunc.MoveBetweenVouchers(tempID, MoveTo.Nextious, txt_VucherNo.Text, _mnuType, _CompanyID, Me.Tag, _DSerial, _
                                                           conn, btn_Previous, btn_Next, Nothing, Nothing)
         If ReturnReceiptNo > 0 Then
+            Services.ReleaseVoucherReservation(Me.Tag, _DSerial, conn)
+            Services.ReleaseEditModeReserveations(Me.Tag, _DSerial, _mnuType, conn)
             txt_VucherNo.Text = ReturnReceiptNo
             txt_Bill.Tag = tempID
             EditMode = PrepareToLoadBill()

@@ -118,7 +118,7 @@ Partial Public Class frmTakaInward
     Private Sub frmTakaInward_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         Try
             Services.ReleaseVoucherReservation(CInt(Val(Me.Tag)), _DSerial, conn)
-            Services.ReleaseEditModeReserveations(CInt(Val(txt_Bill.Tag)), _DSerial, _mnuType, conn)
+            Services.ReleaseEditModeReserveations(CInt(Val(Me.Tag)), _DSerial, _mnuType, conn)
         Catch ex As Exception
         Finally
             If conn IsNot Nothing AndAlso conn.State <> ConnectionState.Closed Then conn.Close()
@@ -713,7 +713,7 @@ Partial Public Class frmTakaInward
     Private Sub PrepareToNewBill(ByVal pRepeatParty As Boolean)
         Try
             Services.ReleaseVoucherReservation(CInt(Val(Me.Tag)), _DSerial, conn)
-            Services.ReleaseEditModeReserveations(CInt(Val(txt_Bill.Tag)), _DSerial, _mnuType, conn)
+            Services.ReleaseEditModeReserveations(CInt(Val(Me.Tag)), _DSerial, _mnuType, conn)
             EditMode = False
             NET_AMOUNT = 0 : ACTUAL_NET_AMOUNT = 0
             lbl_NetAmount.Text = "Amount : " & 0.ToString(COMPANY_DESIMALS_FORMAT)
@@ -786,7 +786,7 @@ Partial Public Class frmTakaInward
             Exit Sub
         End If
         Services.ReleaseVoucherReservation(CInt(Val(Me.Tag)), _DSerial, conn)
-        Services.ReleaseEditModeReserveations(CInt(Val(txt_Bill.Tag)), _DSerial, _mnuType, conn)
+        Services.ReleaseEditModeReserveations(CInt(Val(Me.Tag)), _DSerial, _mnuType, conn)
         txt_Bill.Tag = id
         If PrepareToLoadBill() Then
             btn_Save.Text = "&Update [Ctrl+S]"

@@ -6,7 +6,8 @@ Imports Xunit
 ''' The sales invoice (050 sales.salesfrm): a bill saved through the form's own SaveInBillMaster
 ''' (Insert_Bill_Master of table.sql) into a scratch year database loaded from table.sql, found
 ''' again by its number and voucher, its item rows written, copied to another company, and split among companies; the
-''' bill number rules of CheckDuplicateBillNumber and the menu settings the mill gate pass reads.
+''' bill number rules of CheckDuplicateBillNumber, the menu settings the mill gate pass reads, and a
+''' bill left by Previous opening again (its edit reservation given back).
 ''' MariaDB 127.0.0.1:3310 (db.sh) and the mysql client are needed; message boxes are closed by a
 ''' timer.
 ''' </summary>
@@ -189,6 +190,44 @@ Public Class SalesEntryTests
             End Using
         Finally
             Masters074Tests.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A bill once viewed opens again: the Sales pad (DefaultRowsTests' company) moves by Previous to
+    ''' bill 2 and on to bill 1, which gives bill 2's edit reservation back, so bill 2 opened again by its
+    ''' voucher number loads with no "under editing" box.
+    ''' </summary>
+    <Fact>
+    Public Sub BillLeftByPreviousOpensAgainWithoutTheUnderEditingBox()
+        Dim helper = Function(name As String, args As Object()) GetType(DefaultRowsTests).GetMethod(name, Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).Invoke(Nothing, args)
+        Dim oldFetch As RaldaDor.Services.Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Const YearDb As String = "garretra_defrows_20612062"
+        helper("LoadByTableBat", {})
+        MiscDb.Exec(YearDb, "INSERT INTO accountmaster (trnasid, acname, accode, acgpname, acgptype, actype, actypegrpid, companyid) VALUES (20,'ZEN FABRICS','SD1','SUNDRY DEBTORS','BALANCE SHEET',3,9,1);" &
+                            "INSERT INTO billmaster (trnasid, voucherno, bill, billno, coid, menutype, actrnasid, mnuactransid, billdate, lrdate, netamount) VALUES (1,1,'1',1,1,201,20,3,'2061-04-10','2061-04-10',500),(2,2,'2',2,1,201,20,3,'2061-04-11','2061-04-11',600);")
+        Try
+            Using CType(helper("BoxCloser", {shown}), Timer)
+                Dim main As MDI_frm_Main = CType(helper("OpenCompany", {}), MDI_frm_Main)
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                main.Sales_Trns.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "&Sales").PerformClick()
+                Dim f As sales.salesfrm = main.MdiChildren.OfType(Of sales.salesfrm).Single()
+                Dim bill As Control = CType(Masters074Tests.Member(f, "txt_Bill"), Control)
+                CType(Masters074Tests.Member(f, "btn_Previous"), Button).PerformClick()
+                Assert.Equal(2, CInt(Val(bill.Tag)))
+                CType(Masters074Tests.Member(f, "btn_Previous"), Button).PerformClick()
+                Assert.Equal(1, CInt(Val(bill.Tag)))
+                Assert.Equal("1", String.Join(",", MiscDb.Rows(YearDb, "SELECT billid FROM billreservation").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString)))
+                CType(Masters074Tests.Member(f, "txt_VucherNo"), Control).Text = "2"
+                Assert.True(CBool(Masters074Tests.Run(f, "PrepareToLoadExistedBill")))
+                Assert.Equal(2, CInt(Val(bill.Tag)))
+                Assert.False(shown.Any(Function(b) b.Contains("under editing")), String.Join(" | ", shown))
+            End Using
+        Finally
+            helper("CloseCompany", {oldFetch, oldConn, oldCulture})
         End Try
     End Sub
 

@@ -3111,7 +3111,7 @@ CREATE PROCEDURE `Delete_Bill_Reservation`(IN pTrnasID INT,
   IN pdrvSerial VARCHAR(150),
   IN pmnuType VARCHAR(20))
 BEGIN
-  DELETE FROM `billreservation` WHERE `billid` = pTrnasID AND `drvserial` = pdrvSerial AND `mnutype` = pmnuType;
+  DELETE FROM `billreservation` WHERE `trnasid` = pTrnasID AND `drvserial` = pdrvSerial AND `mnutype` = pmnuType;
 END$$
 
 DROP PROCEDURE IF EXISTS `Delete_VoucherReservation`$$
