@@ -257,6 +257,17 @@ Public Class ReportProcedures2Tests
                    End Sub)
         End Using
     End Sub
+    ''' <summary>GSTR-3B of company 1's year loaded as its Load button does, with the rates shown; its grid.</summary>
+    Private Shared Function Loaded3B(ByVal f As Form) As C1.Win.C1FlexGrid.C1FlexGrid
+        ReportYearDb.SetField(f, "_Companyid", 1)
+        ReportYearDb.SetField(f, "_AcYear", "2024-2025")
+        Assert.True(CBool(ReportYearDb.Run(f, "SetCtrls")))
+        CType(ReportYearDb.Member(f, "CMB_COMP"), Control).Text = "TEST TRADERS"
+        CType(ReportYearDb.Member(f, "CHK_SHOW_RATE"), DevExpress.XtraEditors.CheckEdit).Checked = True
+        ReportYearDb.Run(f, "LoadGSTLedgerBalance")
+        Return CType(ReportYearDb.Member(f, "FLX_3B"), C1.Win.C1FlexGrid.C1FlexGrid)
+    End Function
+
     <Fact>
     Public Sub Gst3B_ListsEachSaleBookWithTheTaxOfItsBillsPostedToTheGstAccounts_PerRate()
         Using db As P88YearDb = NewDb("gst3b")
@@ -269,13 +280,7 @@ Public Class ReportProcedures2Tests
                     "(1,31,1,'2024-05-10',201,1,25),(2,31,1,'2024-05-11',201,2,30),(3,31,1,'2024-05-12',201,3,5);")
             InEnGb(Sub()
                        Using f As New GARRETRA.GST.xtraGST3B(db.Name)
-                           ReportYearDb.SetField(f, "_Companyid", 1)
-                           ReportYearDb.SetField(f, "_AcYear", "2024-2025")
-                           Assert.True(CBool(ReportYearDb.Run(f, "SetCtrls")))
-                           CType(ReportYearDb.Member(f, "CMB_COMP"), Control).Text = "TEST TRADERS"
-                           CType(ReportYearDb.Member(f, "CHK_SHOW_RATE"), DevExpress.XtraEditors.CheckEdit).Checked = True
-                           ReportYearDb.Run(f, "LoadGSTLedgerBalance")
-                           Dim g As C1.Win.C1FlexGrid.C1FlexGrid = CType(ReportYearDb.Member(f, "FLX_3B"), C1.Win.C1FlexGrid.C1FlexGrid)
+                           Dim g As C1.Win.C1FlexGrid.C1FlexGrid = Loaded3B(f)
                            Dim books As List(Of Integer) = Enumerable.Range(1, g.Rows.Count - 1).Where(Function(r) g.GetDataDisplay(r, 0).StartsWith("SALES BOOK")).ToList()
                            ' Output block: one row per rate; RCM block: the reverse-charge bill.
                            Assert.Equal(3, books.Count)
@@ -286,6 +291,26 @@ Public Class ReportProcedures2Tests
                            Dim chart As DataTable = CType(ReportYearDb.Run(f, "GetGSTOutputData"), DataTable)
                            Assert.Equal(55.0, CDbl(chart.Select("GSTTYPE='CGST'")(0)("AMOUNT")))
                            Assert.Equal(10.0, CDbl(chart.Select("GSTTYPE='RCM'")(0)("AMOUNT")))
+                       End Using
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Gst3B_InputListsTheIgstOfThePurchasesOfTheShippedPurchaseMenu()
+        Using db As P88YearDb = NewDb("gst3bin")
+            ' The purchase menu as tabledata.sql ships it (sw_gstr1 left to the column); two
+            ' inter-state purchases posting IGST 300 and 190 to the input IGST account.
+            db.Exec("INSERT INTO menumaster (trnasid,menudesc,menutype,actrnasid) VALUES (1,'PURCHASE',101,30);" &
+                    "INSERT INTO accountmaster (trnasid,acname,ac_tr_type) VALUES (30,'PURCHASE BOOK',''),(32,'IGST INPUT','VATA');" &
+                    "INSERT INTO billmaster (trnasid,coid,menutype,mnuactransid,billdate,bill,rcm,taxble_amt,igst_amt,igst_rate) VALUES " &
+                    "(1,1,101,30,'2024-05-10','P1','0',6000,300,5),(2,1,101,30,'2024-05-11','P2','0',3800,190,5);" &
+                    "INSERT INTO garretra (trnasid,actrnasid,companyid,acdate,menutype,billid,dramount) VALUES (1,32,1,'2024-05-10',101,1,300),(2,32,1,'2024-05-11',101,2,190);")
+            InEnGb(Sub()
+                       Using f As New GARRETRA.GST.xtraGST3B(db.Name)
+                           Dim g As C1.Win.C1FlexGrid.C1FlexGrid = Loaded3B(f)
+                           Dim book As Integer = Enumerable.Range(1, g.Rows.Count - 1).Single(Function(r) g.GetDataDisplay(r, 0).StartsWith("PURCHASE BOOK"))
+                           Assert.Equal({"9800.00", "490.00"}, {g.GetDataDisplay(book, 2), g.GetDataDisplay(book, 3)})
                        End Using
                    End Sub)
         End Using

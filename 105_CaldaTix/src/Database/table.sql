@@ -588,7 +588,7 @@ CREATE TABLE IF NOT EXISTS `menumaster` (
   `shortentry` VARCHAR(20) NOT NULL DEFAULT '0',
   `showasmenu` VARCHAR(255) NULL DEFAULT '1',
   `stktypes` VARCHAR(255) NULL,
-  `sw_gstr1` VARCHAR(150) NOT NULL DEFAULT '',
+  `sw_gstr1` VARCHAR(150) NOT NULL DEFAULT '0',
   `taka_wise` VARCHAR(255) NULL DEFAULT '0',
   `templateid` INT NOT NULL DEFAULT 0,
   `trans_type` VARCHAR(150) NOT NULL DEFAULT '',
