@@ -588,7 +588,7 @@ CREATE TABLE IF NOT EXISTS `menumaster` (
   `shortentry` VARCHAR(20) NOT NULL DEFAULT '0',
   `showasmenu` VARCHAR(255) NULL DEFAULT '1',
   `stktypes` VARCHAR(255) NULL,
-  `sw_gstr1` VARCHAR(150) NOT NULL DEFAULT '',
+  `sw_gstr1` VARCHAR(150) NOT NULL DEFAULT '0',
   `taka_wise` VARCHAR(255) NULL DEFAULT '0',
   `templateid` INT NOT NULL DEFAULT 0,
   `trans_type` VARCHAR(150) NOT NULL DEFAULT '',
@@ -3111,7 +3111,7 @@ CREATE PROCEDURE `Delete_Bill_Reservation`(IN pTrnasID INT,
   IN pdrvSerial VARCHAR(150),
   IN pmnuType VARCHAR(20))
 BEGIN
-  DELETE FROM `billreservation` WHERE `billid` = pTrnasID AND `drvserial` = pdrvSerial AND `mnutype` = pmnuType;
+  DELETE FROM `billreservation` WHERE `trnasid` = pTrnasID AND `drvserial` = pdrvSerial AND `mnutype` = pmnuType;
 END$$
 
 DROP PROCEDURE IF EXISTS `Delete_VoucherReservation`$$
