@@ -89,6 +89,8 @@ Partial Public Class xtraSchoolReceipt
                 End If
                 ClearCtrls()
                 GenerateVoucher()
+                ' Yes to 'make more receipt vouchers' clicks BTN_VHENTRY, which a disabled button ignores.
+                BTN_VHENTRY.Enabled = True
                 SetNextStudent(True)
             End If
         End If

@@ -71,13 +71,16 @@ Public Class PaymentReceiptTests
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If f.Modal Then
                                        captions.Add(f.Text & " " & String.Join(" ", f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))))
-                                       f.Close()
+                                       If YesTo <> "" AndAlso captions.Last.Contains(YesTo) Then f.DialogResult = DialogResult.Yes Else f.Close()
                                    End If
                                Next
                            End Sub
         t.Start()
         Return t
     End Function
+
+    ''' <summary>Text of the box the timer answers Yes; the others it closes.</summary>
+    Private Shared YesTo As String = ""
 
     Private Shared Function Field(ByVal f As Form, ByVal name As String) As Object
         Return f.GetType.GetField("_" & name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
@@ -102,6 +105,7 @@ Public Class PaymentReceiptTests
             End Using
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            YesTo = ""
             Exec("DROP DATABASE IF EXISTS " & ScratchDb)
         End Try
     End Sub
@@ -265,6 +269,38 @@ Public Class PaymentReceiptTests
                    Assert.Empty(shown)
                    ReportYearDb.Run(f, "OnKeyDown", New KeyEventArgs(Keys.F9))
                    Assert.True(f.IsDisposed)
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The last ticked student's receipt saved with F6: Yes to "make more receipt vouchers?" goes
+    ''' back to the student list.
+    ''' </summary>
+    <Fact>
+    Public Sub SchoolFeeReceipt_YesToMakeMoreAfterTheLastStudentReturnsToTheStudentList()
+        InYear(Sub(parent, shown)
+                   Exec("INSERT INTO accountmaster (trnasid, acname, accode, ac_tr_type) VALUES (7,'CASH','CA-01','CASH'),(8,'TUITION FEE','TF-01','OTHR');" &
+                        "INSERT INTO addless_master (trnasid, aldescptn, albehavior, actrnasid) VALUES (1,'TUITION FEE','ADD',8);" &
+                        "INSERT INTO menumaster (trnasid, menutype, menudesc, actrnasid) VALUES (1,405,'FEES RECEIPT',7);" &
+                        "INSERT INTO student (trnasid, code, st_name, pr_std, division, roll_no, gr_no) VALUES (1,'S1','ASHA','5','A','1','G1');" &
+                        "UPDATE companymaster SET fromdt=DATE_SUB(CURDATE(), INTERVAL 6 MONTH), todate=DATE_ADD(CURDATE(), INTERVAL 6 MONTH) WHERE trnasid=" & CoID, ScratchDb)
+                   Dim f As New GARRETRA.Transactions.xtraSchoolReceipt(ScratchDb)
+                   f.xShow(parent, CoID, 405, "2026-2027", 1)
+                   For Each k As Keys In {Keys.F5, Keys.F6}
+                       ReportYearDb.Run(f, "OnKeyDown", New KeyEventArgs(k))
+                       Application.DoEvents()
+                   Next
+                   Dim g As C1FlexGrid = CType(ReportYearDb.Member(f, "FLX_ENTRY"), C1FlexGrid)
+                   g.Rows.Count = 2
+                   ReportYearDb.Run(f, "SetAddLessData", "TUITION FEE", 1)
+                   g(1, 3) = 1 : g(1, 4) = 500 : g(1, 5) = 500
+                   ReportYearDb.Run(f, "SetTotal")
+                   YesTo = "make more receipt vouchers?"
+                   ReportYearDb.Run(f, "OnKeyDown", New KeyEventArgs(Keys.F6))
+                   Assert.Contains(shown, Function(c) c.Contains(YesTo))
+                   Assert.Equal(1, Rows("SELECT * FROM garretra WHERE MenuType=405 AND AcTrnasID=7").Rows.Count)
+                   Assert.Equal(0, CType(ReportYearDb.Member(f, "TAB_CTRL"), DevExpress.XtraTab.XtraTabControl).SelectedTabPageIndex)
+                   f.Close()
                End Sub)
     End Sub
 
