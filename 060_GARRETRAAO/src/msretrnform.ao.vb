@@ -345,7 +345,7 @@ Partial Public Class msretrnform
 
     ' The window's controls joined to its own routines as the sale sibling msform joins them
     ' (msform.4.vb grid AfterEdit, MoveToNextCol, AfterRowColChange, BeforeEdit; msform.7.vb
-    ' btn_save.Click, grid KeyDown; msform.ao.vb form KeyDown, close, account box Enter/Leave).
+    ' btn_save.Click, grid KeyDown, RemoveRow; msform.ao.vb form KeyDown, close, account box Enter/Leave).
 
     ''' <summary>
     ''' Handles each column's follow-up after an edit and then moves the caret: the party is looked
@@ -517,7 +517,54 @@ Partial Public Class msretrnform
         If e.KeyCode = Keys.Insert Then
             InsertNewRow(False)
         End If
+        If e.Shift And e.KeyCode = Keys.Delete Then
+            If RemoveRow(flx_entry.Row) Then
+                MessageBox.Show("Data has been removed successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ' When the form was opened from the ledger, it closes after a successful removal.
+                If LOADED_FRM_LEDGER Then Close()
+            End If
+        End If
     End Sub
+    ''' <summary>
+    ''' Removes the row: a saved bill, after its confirmation (No by default), from billmaster,
+    ''' btrans and the ledger, each delete only if the one before it succeeded; a row never saved
+    ''' from the grid alone.
+    ''' </summary>
+    Private Function RemoveRow(ByVal mrow As Integer) As Boolean
+        Dim isReg As Boolean = False
+        Dim msg As String = ""
+        Try
+            If mrow > 0 Then
+                With flx_entry
+                    If Val(.GetDataDisplay(mrow, "BILLTRANSID")) > 0 Then
+                        msg = "This voucher [ " & .GetDataDisplay(mrow, "VOUCHER") & " ] already saved." + vbCrLf + "Are you sure you want to remove this Voucher?"
+                        If MessageBox.Show(msg, My.Application.Info.Title + " - Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
+                            If Services.ExecuteQuery("DELETE FROM billmaster WHERE TrnasID=" + Val(.GetDataDisplay(mrow, "BILLTRANSID")).ToString + ";", True, CONN) Then
+                                If Services.ExecuteQuery("DELETE FROM btrans WHERE BILLTRANSID=" + Val(.GetDataDisplay(mrow, "BILLTRANSID")).ToString + ";", True, CONN) Then
+                                    If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.SaleReturnEntry, Val(.GetDataDisplay(mrow, "BILLTRANSID")).ToString, MENU_TYPE, COMPANY_ID, 0, 0, CONN) Then
+                                        ShowACTips(False, 0, 0, 0)
+                                        .RemoveItem(mrow)
+                                        isReg = True
+                                    End If
+                                End If
+                            End If
+                        End If
+                    Else
+                        msg = "Are you sure you want to remove this Data Row?"
+                        If MessageBox.Show(msg, My.Application.Info.Title + " - Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                            ShowACTips(False, 0, 0, 0)
+                            .RemoveItem(mrow)
+                            isReg = True
+                        End If
+                    End If
+                End With
+            End If
+        Catch ex As Exception
+            isReg = False
+            Exceptions(ex.Message, "RemoveRow")
+        End Try
+        Return isReg
+    End Function
     ''' <summary>
     ''' F9 closes, Ctrl+S saves, F5 refreshes, Ctrl+P prints (KeyPreview is set in the designer).
     ''' </summary>

@@ -54,7 +54,9 @@ Public Class MillAOTests
                 Dim t As New Timer With {.Interval = 200}
                 AddHandler t.Tick, Sub()
                                        For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                           If d.Modal Then Captions.Add(d.Text) : d.Close()
+                                           If Not d.Modal Then Continue For
+                                           Captions.Add(d.Text)
+                                           If d.Text.EndsWith(" - Confirm Delete") Then d.DialogResult = DialogResult.Yes Else d.Close()
                                        Next
                                    End Sub
                 t.Start()
@@ -212,6 +214,24 @@ Public Class MillAOTests
                    Assert.Equal("DP", Rows(Db, "SELECT TypeItem FROM recdtrn_trans").Rows(0)(0).ToString)
                    Assert.Equal({"650.00", "0.00"}, Ledger(3))
                    Assert.Equal({"0.00", "650.00"}, Ledger(9))
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MillPurchase_ShiftDelOnASavedRow_ConfirmedRemovesTheBill()
+        InYear(Sub(parent)
+                   Exec(Db, QtyRatePad)
+                   Dim f As New GARRETRA.AO.mpform(Db, CoID, "20262027", 1, 1)
+                   f.ShowMeNow(parent, "5", "MILL PURCHASE", "MILL A/C", "9", 0)
+                   Dim g As C1FlexGrid = Grid(f)
+                   Type(g, 1, "PARTY", "ASH") : Type(g, 1, "DESIGN_IMG", "P-1") : Type(g, 1, "BILLDT", "15/04/2026")
+                   Type(g, 1, "QTY", "20") : Type(g, 1, "RATE", "30")
+                   Assert.Equal(1, Rows(Db, "SELECT * FROM billmaster").Rows.Count)
+                   g.Select(1, g.Cols("PARTY").Index)
+                   Run(g, "OnKeyDown", New KeyEventArgs(Keys.Shift Or Keys.Delete))
+                   Assert.Contains(Captions, Function(c) c.EndsWith(" - Confirm Delete"))
+                   Assert.Equal(0, Rows(Db, "SELECT TrnasID FROM billmaster UNION ALL SELECT BILLTRANSID FROM btrans UNION ALL SELECT TrnasID FROM garretra").Rows.Count)
                    f.Close()
                End Sub)
     End Sub
