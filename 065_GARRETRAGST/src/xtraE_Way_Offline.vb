@@ -95,14 +95,14 @@ Public Class xtraE_Way_Offline
     End Sub
 
     Private Sub SetJsonFilename()
-        Dim iPath As String = "c:\ewayjson\"
+        Dim iPath As String = "c:/ewayjson/"
 
         If Not Directory.Exists(iPath) Then
             Directory.CreateDirectory(iPath)
         End If
 
         ' The name carries only day and month, so every export on the same day reuses one file.
-        ' For example, an export on 5 March writes c:\ewayjson\EWB0503.json.
+        ' For example, an export on 5 March writes c:/ewayjson/EWB0503.json.
         _jSon_File = iPath & "EWB" & Now.Date.ToString("ddMM") & ".json"
 
         ' The delete clears any earlier file of the same name, because GenerateBulkJsonData

@@ -321,12 +321,12 @@ Public Class GSTTests
     <Fact>
     Public Sub OfflineEWayJsonIsBuiltFromASavedSalesBill()
         SeedSalesBill()
-        Dim json As String = IO.Path.Combine(IO.Path.GetTempPath(), "ewb_test.json")
+        Dim dir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        ' The form keeps its export under c:/ewayjson, which Mono makes relative to the current folder.
+        Dim json As String = IO.Path.Combine(dir, "c:/ewayjson", "EWB" & Now.ToString("ddMM") & ".json")
         Dim cwd As String = Environment.CurrentDirectory
         Try
-            ' The form keeps its export under c:\ewayjson, which Mono makes relative to the current folder.
-            Environment.CurrentDirectory = IO.Path.GetTempPath()
-            IO.File.Delete(json)
+            Environment.CurrentDirectory = dir
             Using Masters074Tests.CloseDialogsSoon()
                 Dim f As New GARRETRA.GST.xtraE_Way_Offline(Db)
                 f.xShow(Nothing, 1, "2024-2025", 1)
@@ -336,7 +336,6 @@ Public Class GSTTests
                 Assert.True(CBool(Masters074Tests.Run(f, "LoadBills")))
                 Dim flx = CType(Masters074Tests.Member(f, "FLX"), C1.Win.C1FlexGrid.C1FlexGrid)
                 Assert.Equal(2, flx.Rows.Count)
-                f.GetType.GetField("_jSon_File", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, json)
                 Assert.True(CBool(Masters074Tests.Run(f, "GenerateBulkJsonData")))
                 f.Close()
             End Using
@@ -357,9 +356,9 @@ Public Class GSTTests
             Assert.Equal("MTR", CStr(item("qtyUnit")))
             Assert.Equal(1000.0, CDbl(item("taxableAmount")))
             Assert.Equal(2.5, CDbl(item("cgstRate")))
+            IO.Directory.Delete(dir, True)
         Finally
             Environment.CurrentDirectory = cwd
-            IO.File.Delete(json)
             DropScratch()
         End Try
     End Sub
