@@ -35,7 +35,8 @@ Partial Public Class hndwinwardform
 
     ''' <summary>
     ''' A voucher (un)checked in the lister: the item lister is filled again with the items of all
-    ''' checked vouchers (rows of the read table by BILLTRANSID), each item checked.
+    ''' checked vouchers (rows of the read table by BILLTRANSID, the voucher's id as PUR_BILL_ID),
+    ''' each item checked.
     ''' </summary>
     Private Sub flx_inw_vhers_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_inw_vhers.AfterEdit
         Try
@@ -44,7 +45,7 @@ Partial Public Class hndwinwardform
             For r As Integer = flx_inw_vhers.Rows.Fixed To flx_inw_vhers.Rows.Count - 1
                 If IsChecked(flx_inw_vhers.Item(r, grdcol.SEL)) Then
                     Dim items As New DataTable
-                    Using da As New MySqlDataAdapter("SELECT * FROM " & IIf(_READ_TABLE = "BTRANS", "btrans", "ctrans").ToString & " WHERE BILLTRANSID=@id", CONN)
+                    Using da As New MySqlDataAdapter("SELECT T.BILLTRANSID AS PUR_BILL_ID, T.* FROM " & IIf(_READ_TABLE = "BTRANS", "btrans", "ctrans").ToString & " T WHERE BILLTRANSID=@id", CONN)
                         da.SelectCommand.Parameters.AddWithValue("@id", CInt(Val(flx_inw_vhers.Item(r, grdcol.BILL_ID))))
                         da.Fill(items)
                     End Using

@@ -208,13 +208,30 @@ Partial Public Class hndwinwardform
 
 #Region "Voucher lister"
     ''' <summary>
-    ''' Shows or hides the pending voucher lister; while it shows, the rest of the form is
+    ''' Shows (filled, as the twin handwork outward's, with the reference account's pending handwork
+    ''' outward vouchers) or hides the pending voucher lister; while it shows, the rest of the form is
     ''' disabled. pSelect enables the Select link; pFocusRef returns focus to the reference box on
     ''' hiding; pFilter is kept in the challan search box.
     ''' </summary>
     Private Sub ShowVoucherLister(ByVal pShow As Boolean, ByVal pSelect As Boolean, ByVal pFocusRef As Boolean, ByVal pFilter As String)
         ll_select.Enabled = pSelect
         If pShow Then
+            flx_inw_vhers.Rows.Count = 1 : flx_inw_items.Rows.Count = 1
+            Dim dt As New DataTable
+            Using da As New MySqlDataAdapter("SELECT billmaster.TrnasID AS BILL_ID, billmaster.BillDate AS CHDATE, billmaster.Bill AS CHALLNNO, billmaster.VoucherNo AS VOUCHER, billmaster.lotno AS DESIGN, COUNT(T.TRNASID) AS ITEMS, accountmaster.AcName AS PARTY, IFNULL(menumaster.menudesc,'') AS MENU, billmaster.AcTrnasID AS ACTRANSID FROM billmaster INNER JOIN " & IIf(_READ_TABLE = "BTRANS", "btrans", "ctrans").ToString & " T ON (T.BILLTRANSID=billmaster.TrnasID) INNER JOIN accountmaster ON (accountmaster.TrnasID=billmaster.AcTrnasID) LEFT JOIN menumaster ON (menumaster.menutype=billmaster.MenuType) WHERE (billmaster.CoID=@co) AND (billmaster.takacleared<>'1') AND (billmaster.AcTrnasID=@ac) AND (billmaster.MenuType BETWEEN 5201 AND 5299) GROUP BY billmaster.TrnasID ORDER BY billmaster.BillDate, billmaster.VoucherNo;", CONN)
+                da.SelectCommand.Parameters.AddWithValue("@co", COMPANY_ID)
+                da.SelectCommand.Parameters.AddWithValue("@ac", REF_ACCOUNT)
+                da.Fill(dt)
+            End Using
+            With flx_inw_vhers
+                For Each dr As DataRow In dt.Rows
+                    Dim r As Integer = .Rows.Add().Index
+                    .Item(r, grdcol.SRNO) = r : .Item(r, grdcol.SEL) = False : .Item(r, grdcol.CHDATE) = Format(dr("CHDATE"), "dd/MM/yyyy")
+                    .Item(r, grdcol.CHALLNNO) = dr("CHALLNNO") : .Item(r, grdcol.VOUHCER) = dr("VOUCHER") : .Item(r, grdcol.DESIGN) = dr("DESIGN")
+                    .Item(r, grdcol.ITEMS) = dr("ITEMS") : .Item(r, grdcol.PATYNAME) = dr("PARTY") : .Item(r, grdcol.MENU) = dr("MENU")
+                    .Item(r, grdcol.BILL_ID) = dr("BILL_ID") : .Item(r, grdcol.ACTRANSID) = dr("ACTRANSID")
+                Next
+            End With
             gp_vhlister.BringToFront()
             gp_vhlister.Visible = True
             If pFilter.Length > 0 Then TXT_SRCH_CHALN.Text = pFilter

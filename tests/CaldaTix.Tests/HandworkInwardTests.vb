@@ -59,7 +59,7 @@ Public Class HandworkInwardTests
         psi.RedirectStandardInput = True
         psi.RedirectStandardError = True
         Using p As Process = Process.Start(psi)
-            p.StandardInput.Write(IO.File.ReadAllText(DatabaseFile("table.sql")))
+            p.StandardInput.Write(IO.File.ReadAllText(DatabaseFile("table.sql")) & IO.File.ReadAllText(DatabaseFile("tabledata.sql")))
             p.StandardInput.Close()
             Dim err As String = p.StandardError.ReadToEnd()
             p.WaitForExit()
@@ -106,6 +106,65 @@ Public Class HandworkInwardTests
                 SetMember(f, "COMPANY_ID", 2) : bill.Tag = 0 : Invoke(f, "txt_VucherNo_Validating", Nothing, Nothing)
                 Assert.Equal("", errs.GetError(vh))
             Finally
+                Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb, conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Handwork inward (the default menu 6101 on the JOB WORK pad) with the job worker as the menu's
+    ''' reference account: Ctrl+Enter lists the job worker's handwork outward HO-1 of two lines, the
+    ''' voucher ticked brings its items, Escape takes them into the lines, the return is saved with
+    ''' HO-1 as their PUR_BILL_ID, and ITC-04 table 5A names HO-1 as its original challan.
+    ''' </summary>
+    <Fact>
+    Public Sub PendingOutwardIsTakenIntoTheReturnAndItc04NamesItsChallan()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = Masters074Tests.CloseDialogsSoon()
+            Try
+                Using cmd As New MySqlCommand("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1, 'ASHA CO', '2026-04-01', '2027-03-31');" &
+                                              "INSERT INTO accountmaster (trnasid, acname) VALUES (20, 'RAJU HANDWORK');" &
+                                              "INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID, Bill, BillDate) VALUES (11, '1', 1, 5201, 20, 'HO-1', '2026-05-02');" &
+                                              "INSERT INTO btrans (TRNASID, BILLTRANSID, COMPANYID, SRNO, MENU_TYPE, ITEMCODE, DESC1, PCS, QTY, SPCS, SQTY, PER) VALUES " &
+                                              "('11.1', 11, 1, 1, 5201, 5, 'SAREE', 4, 20, 4, 20, 'M'), ('11.2', 11, 1, 2, 5201, 6, 'DUPATTA', 2, 5, 2, 5, 'M');", conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+                Dim f As New GARRETRA.Inventories.hndwinwardform(Nothing, ScratchDb, 1, "20262027", 1, 4, 20)
+                f.ShowMeNow("HANDWORK INWARD", 2, 6101, "PURCHASE A/C")
+                Invoke(f, "prodcform_KeyDown", f, New KeyEventArgs(Keys.Control Or Keys.Return))
+                Dim vhers As C1.Win.C1FlexGrid.C1FlexGrid = CType(GetMember(f, "flx_inw_vhers"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Assert.Equal({"HO-1", "RAJU HANDWORK"}, {vhers.GetDataDisplay(1, 3), vhers.GetDataDisplay(1, 7)})
+                vhers(1, 1) = True
+                Invoke(f, "flx_inw_vhers_AfterEdit", vhers, New C1.Win.C1FlexGrid.RowColEventArgs(1, 1))
+                Invoke(f, "prodcform_KeyDown", f, New KeyEventArgs(Keys.Escape))
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(GetMember(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Assert.Equal({"SAREE", "DUPATTA"}, {grid.GetDataDisplay(1, "DESC1"), grid.GetDataDisplay(2, "DESC1")})
+                grid(1, "CONPCS") = 4 : grid(1, "CONQTY") = 20 : grid(2, "CONPCS") = 2 : grid(2, "CONQTY") = 5
+                CType(GetMember(f, "txt_Account"), TextBox).Text = "RAJU HANDWORK" : CType(GetMember(f, "txt_Account"), TextBox).Tag = 20
+                CType(GetMember(f, "txt_bill"), TextBox).Text = "HI-1"
+                CType(GetMember(f, "txtmsk_Date"), MaskedTextBox).Text = "10/05/2026"
+                CType(GetMember(f, "btn_Save"), Button).PerformClick()
+                f.Close()
+                Using cmd As New MySqlCommand("SELECT GROUP_CONCAT(pur_bill_id ORDER BY srno) FROM btrans WHERE menu_type=6101", conn)
+                    Assert.Equal("11,11", CStr(cmd.ExecuteScalar()))
+                End Using
+
+                Dim itc As New GARRETRA.GST.xtraITC04(ScratchDb)
+                itc.xShow(Nothing, 1, "2026-2027", 2)
+                CType(GetMember(itc, "CMB_MONTHS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "5"
+                CType(GetMember(itc, "CMB_INWARD"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "6101"
+                CType(GetMember(itc, "CHK_SHOW_ORIGINAL"), DevExpress.XtraEditors.CheckEdit).Checked = True
+                Dim book As New C1.C1Excel.C1XLBook
+                book.Sheets.Add("TABLE 5A")
+                Invoke(itc, "UpdateHandWorkData")
+                Assert.True(CBool(Invoke(itc, "GenerateExcelSheets", book, "TABLE 5A")))
+                itc.Close()
+                Assert.Equal({"HO-1", "HI-1"}, {CStr(book.Sheets("TABLE 5A")(6, 3).Value), CStr(book.Sheets("TABLE 5A")(6, 5).Value)})
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
                 Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb, conn)
                     cmd.ExecuteNonQuery()
                 End Using
