@@ -4,7 +4,7 @@
 Partial Public Class salesfrm
 
     ''' <summary>The buttons' keys: F9 closes, Ctrl+PgDn and Ctrl+PgUp go to the previous and next bill,
-    ''' F5 refreshes, Ctrl+S saves and Ctrl+P prints.</summary>
+    ''' F5 refreshes, Ctrl+S saves, Ctrl+P prints and F3 opens the bill's e-way details.</summary>
     Private Sub salesfrm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F9 Then
             Me.Close()
@@ -18,6 +18,8 @@ Partial Public Class salesfrm
             btn_Save.PerformClick()
         ElseIf e.KeyCode = Keys.P And e.Control Then
             btn_Print.PerformClick()
+        ElseIf e.KeyCode = Keys.F3 And Not e.Control Then
+            BTN_EWAY.PerformClick()
         End If
     End Sub
 

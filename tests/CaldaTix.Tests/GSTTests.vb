@@ -443,4 +443,34 @@ Public Class GSTTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' F3 in the sales pad opens the e-way details of the bill loaded, as its E-Way [F3] button names the
+    ''' key: a sale of a menu that makes e-way bills (DefaultRowsTests' company) loaded by Previous.
+    ''' </summary>
+    <Fact>
+    Public Sub SalesPadF3OpensTheEWayDetailsOfTheLoadedBill()
+        Dim helper = Function(name As String, args As Object()) GetType(DefaultRowsTests).GetMethod(name, BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, args)
+        Dim oldFetch As RaldaDor.Services.Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySql.Data.MySqlClient.MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        helper("LoadByTableBat", {})
+        MiscDb.Exec("garretra_defrows_20612062", "UPDATE menumaster SET ewaygen='1' WHERE menutype=201;" &
+                    "INSERT INTO accountmaster (trnasid, acname, accode, acgpname, acgptype, actype, actypegrpid, companyid) VALUES (20,'ZEN FABRICS','SD1','SUNDRY DEBTORS','BALANCE SHEET',3,9,1);" &
+                    "INSERT INTO billmaster (trnasid, voucherno, bill, billno, coid, menutype, actrnasid, delivery, mnuactransid, billdate, lrdate, netamount) VALUES (1,1,'1',1,1,201,20,20,3,'2061-04-10','2061-04-10',500);")
+        Try
+            Using CType(helper("BoxCloser", {shown}), Timer)
+                Dim main As MDI_frm_Main = CType(helper("OpenCompany", {}), MDI_frm_Main)
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                main.Sales_Trns.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "&Sales").PerformClick()
+                Dim f As sales.salesfrm = main.MdiChildren.OfType(Of sales.salesfrm).Single()
+                CType(Masters074Tests.Member(f, "btn_Previous"), Button).PerformClick()
+                Masters074Tests.Run(f, "OnKeyDown", New KeyEventArgs(Keys.F3))
+                Assert.Contains(shown, Function(b) b.StartsWith("e-Way Bill Details"))
+            End Using
+        Finally
+            helper("CloseCompany", {oldFetch, oldConn, oldCulture})
+        End Try
+    End Sub
+
 End Class
