@@ -345,13 +345,14 @@ Partial Public Class xtraGST3B
             GenerateInputBlockTotal(iOutputTotalRow)
 
             iRow = GenerateHeader("RCM")
+            Dim iRcmHeaderRow As Integer = iRow
             dtData.Reset()
             ' RCM rows are chosen by rcm=1 alone, with no menutype or sw_gstr1 condition. They
             ' never overlap the output or input blocks.
             sWhere = "(garretra.acdate between '" & sFromDate & "' and '" & sToDate & "') and (garretra.billid<>-100) and (garretra.companyid in (" & CStr(_Companyid) & ")) and (garretra.actrnasid in (" & sAccountIDs & ")) and (billmaster.rcm=1) "
             dtData = Get3BData(sWhere)
             If dtData.Rows.Count > 0 Then iRow = FillGrid(dtData, iRow, True, "03", False, "")
-            GenerateRCMBlockTotal(iRow)
+            GenerateRCMBlockTotal(iRcmHeaderRow)
             Generate3BTotal()
         Catch ex As Exception
             bResult = False

@@ -301,9 +301,8 @@ Partial Public Class xtraGST3B
                 .Item(lastrow, _flx3B.headtype) = "RC"
                 .Item(lastrow, _flx3B.ac) = "RCM - TOTAL"
                 For c As Integer = 1 To _flx3B.headtype - 1
-                    ' Starts at r - 1, two rows earlier than the input total's range, and runs to
-                    ' the row above the new total.
-                    For rr As Integer = r - 1 To lastrow - 1
+                    ' From the row below the RCM heading r to the row above the new total.
+                    For rr As Integer = r + 1 To lastrow - 1
                         total += Val(.GetDataDisplay(rr, c))
                     Next
                     .Item(lastrow, c) = total.ToString("0.00")

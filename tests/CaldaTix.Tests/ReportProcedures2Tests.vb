@@ -311,6 +311,9 @@ Public Class ReportProcedures2Tests
                            Dim g As C1.Win.C1FlexGrid.C1FlexGrid = Loaded3B(f)
                            Dim book As Integer = Enumerable.Range(1, g.Rows.Count - 1).Single(Function(r) g.GetDataDisplay(r, 0).StartsWith("PURCHASE BOOK"))
                            Assert.Equal({"9800.00", "490.00"}, {g.GetDataDisplay(book, 2), g.GetDataDisplay(book, 3)})
+                           ' No reverse-charge bill: the RCM block's total is nothing.
+                           Dim rcm As Integer = Enumerable.Range(1, g.Rows.Count - 1).Single(Function(r) g.GetDataDisplay(r, 0) = "RCM - TOTAL")
+                           Assert.Equal({"0.00", "0.00"}, {g.GetDataDisplay(rcm, 2), g.GetDataDisplay(rcm, 3)})
                        End Using
                    End Sub)
         End Using
