@@ -108,7 +108,8 @@ Partial Public Class comfunc
     ''' bill's header fields as the portal's JSON names them (userGstin ... mainHsnCode) and giving
     ''' the item's (itemNo ... cessRate). The e-way details saved with the bill (table eway) give the
     ''' supply, document, transport and vehicle kinds as their texts; the consignee is the delivery
-    ''' party when the bill has one, else the billed party.
+    ''' party when the bill has one, else the billed party. The entry pads keep a line's name in desc1
+    ''' and its tax rates in the HSN split (*_rate_hsn), which the line's item and rates fall back to.
     ''' </summary>
     Public Function GetEWayJSONData(ByVal pBillID As Integer, ByVal mySqlConn As MySqlConnection) As DataTable
         Dim dt As New DataTable
@@ -137,10 +138,11 @@ Partial Public Class comfunc
             "ifnull(billmaster.lrnumber,'') as transDocNo, ifnull(billmaster.lrdate,billmaster.billdate) as transDocDate," &
             "ifnull(eway.vheclno,'') as vehicleNo, ifnull(nullif(trim(eway.vhecltyp),''),'Regular') as vehicleType," &
             "ifnull((select nullif(trim(b.hsncode),'') from btrans b where (b.billtransid=billmaster.trnasid) order by b.srno limit 1),0) as mainHsnCode," &
-            "btrans.srno as itemNo, ifnull(btrans.item,'') as productName, ifnull(itemmaster.itemdesc,ifnull(btrans.item,'')) as productDesc," &
+            "btrans.srno as itemNo, ifnull(nullif(trim(btrans.item),''),btrans.desc1) as productName, ifnull(itemmaster.itemdesc,ifnull(btrans.item,'')) as productDesc," &
             "ifnull(nullif(trim(btrans.hsncode),''),0) as hsnCode, btrans.qty as quantity," &
             "upper(ifnull(nullif(trim(btrans.per),''),'OTH')) as qtyUnit, btrans.acc_value as taxableAmount," &
-            "btrans.sgst_rate as sgstRate, btrans.cgst_rate as cgstRate, btrans.igst_rate as igstRate, btrans.gst_cess_rate as cessRate " &
+            "greatest(btrans.sgst_rate,btrans.sgst_rate_hsn) as sgstRate, greatest(btrans.cgst_rate,btrans.cgst_rate_hsn) as cgstRate," &
+            "greatest(btrans.igst_rate,btrans.igst_rate_hsn) as igstRate, greatest(btrans.gst_cess_rate,btrans.gst_cess_rate_hsn) as cessRate " &
             "from billmaster inner join btrans on (btrans.billtransid=billmaster.trnasid) " &
             "left join itemmaster on (itemmaster.trnasid=btrans.itemcode) " &
             "left join eway on (eway.billid=billmaster.trnasid) " &

@@ -25,7 +25,7 @@ Public Class GSTTests
             "INSERT INTO companymaster (trnasid,coname,coexciseno,costate,cityname,copin,coshopno,costreetrd,fromdt,todate) VALUES (1,'ACME TEXTILES','" & CompanyGSTIN & "','GUJARAT','SURAT',395002,'12','RING ROAD','2024-04-01','2025-03-31');" &
             "INSERT INTO accountmaster (trnasid,acname,acexiseno,acstate,cityname,acpin,acflatno,acstreetrd) VALUES (7,'RAJ FABRICS','24AAAPR1234F1Z5','GUJARAT','AHMEDABAD','380001','5','MG ROAD');" &
             "INSERT INTO billmaster (trnasid,menutype,bill,voucherno,billdate,actrnasid,coid,taxble_amt,cgst_amt,sgst_amt,igst_amt,netamount,lrnumber,lrdate,eway_gen) VALUES (10,201,'101','1','2024-04-10',7,1,1000,25,25,0,1050,'LR9','2024-04-10','0');" &
-            "INSERT INTO btrans (trnasid,billtransid,srno,item,hsncode,qty,per,acc_value,cgst_rate,sgst_rate,igst_rate) VALUES ('1',10,1,'SAREE','5407',10,'mtr',1000,2.5,2.5,0);" &
+            "INSERT INTO btrans (trnasid,billtransid,srno,desc1,hsncode,qty,per,acc_value,cgst_rate_hsn,sgst_rate_hsn) VALUES ('1',10,1,'SAREE','5407',10,'mtr',1000,2.5,2.5);" &
             "INSERT INTO eway (billid,sup_type,sub_type,doc_type,transtype,eway_mode,distance,vhecltyp,vheclno) VALUES (10,'Outward','Supply','Tax Invoice','Regular','Road','120','Regular','GJ05AB1234');")
     End Sub
 
@@ -352,6 +352,7 @@ Public Class GSTTests
             Assert.Equal("R", CStr(bill("vehicleType")))
             Assert.Equal(1050.0, CDbl(bill("totInvValue")))
             Dim item As JToken = bill("itemList")(0)
+            Assert.Equal("SAREE", CStr(item("productName")))
             Assert.Equal(5407, CInt(item("hsnCode")))
             Assert.Equal("MTR", CStr(item("qtyUnit")))
             Assert.Equal(1000.0, CDbl(item("taxableAmount")))
