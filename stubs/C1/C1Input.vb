@@ -257,7 +257,7 @@ Namespace C1.Win.C1Input
                 Return _value
             End Get
             Set(v As Object)
-                If v Is Nothing Then v = DBNull.Value
+                If v Is Nothing OrElse ("".Equals(v) AndAlso EmptyAsNull AndAlso (DataType IsNot GetType(String) OrElse _dataType IsNot Nothing)) Then v = DBNull.Value
                 If _dataType Is Nothing AndAlso Not TypeOf v Is DBNull AndAlso DefaultDataType Is GetType(String) AndAlso Not TypeOf v Is String Then
                     _dataType = v.GetType()
                 End If

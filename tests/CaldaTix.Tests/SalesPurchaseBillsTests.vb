@@ -534,6 +534,39 @@ Public Class SalesPurchaseBillsTests
     End Sub
 
     ''' <summary>
+    ''' A purchase saved with the dhara cell left empty (BETA MILLS has no dhara; billmaster.dhara '')
+    ''' is loaded again by Previous with its line and party, with no error box: the dhara box takes
+    ''' the empty text as no value (EmptyAsNull), as it shows its NullText "0".
+    ''' </summary>
+    <Fact>
+    Public Sub PurchaseSavedWithAnEmptyDharaIsLoadedAgainByPrevious()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                BillHeader(p, "B", "BETA MILLS", "BM-9")
+                Dim entry As C1FlexGrid = Grid(p, "flx_Entry")
+                ItemLine(p, entry, 1, "SILK DUPATTA", "10", "200")
+                CType(Member(p, "btn_Save"), Button).PerformClick()
+                Assert.Equal("", Rows(YearDb, "SELECT dhara FROM billmaster WHERE menutype=101").Rows(0)(0).ToString)
+                CType(Member(p, "btn_Previous"), Button).PerformClick()
+                Assert.Equal({"BM-9", "BETA MILLS", "SILK DUPATTA", "10.00"}, {CType(Member(p, "txt_Bill"), Control).Text, CType(Member(p, "txt_Account"), Control).Text, entry.GetDataDisplay(1, "DESC1"), entry.GetDataDisplay(1, "QTY")})
+                Assert.False(shown.Any(Function(b) b.Contains("[")), String.Join(" | ", shown))
+                p.Close()
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Goods Inward (092 greypfrm) opened from its menu as the only window lists its items on the
     ''' first letter typed in the item cell: it fills its item list when it is entered, which the main
     ''' window raises for the MDI window it activates, as Windows does.
