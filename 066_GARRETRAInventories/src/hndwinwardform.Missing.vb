@@ -262,6 +262,7 @@ Partial Public Class hndwinwardform
             Next
             SetGrdSrNos(flx_Entry)
         End With
+        CalculateNETAmount(True)
         ShowVoucherLister(False, False, True, "")
     End Sub
 
@@ -315,6 +316,7 @@ Partial Public Class hndwinwardform
                 SetGrdSrNos(flx_Entry)
             End With
             LoadBillAddLessTrasactions(billID)
+            CalculateNETAmount(True)
         Catch ex As Exception
             Exceptions(ex.Message, "PrepareToLoadBill")
         Finally

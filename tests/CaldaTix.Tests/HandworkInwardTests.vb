@@ -128,8 +128,8 @@ Public Class HandworkInwardTests
                 Using cmd As New MySqlCommand("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1, 'ASHA CO', '2026-04-01', '2027-03-31');" &
                                               "INSERT INTO accountmaster (trnasid, acname) VALUES (20, 'RAJU HANDWORK');" &
                                               "INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID, Bill, BillDate) VALUES (11, '1', 1, 5201, 20, 'HO-1', '2026-05-02');" &
-                                              "INSERT INTO btrans (TRNASID, BILLTRANSID, COMPANYID, SRNO, MENU_TYPE, ITEMCODE, DESC1, PCS, QTY, SPCS, SQTY, PER) VALUES " &
-                                              "('11.1', 11, 1, 1, 5201, 5, 'SAREE', 4, 20, 4, 20, 'M'), ('11.2', 11, 1, 2, 5201, 6, 'DUPATTA', 2, 5, 2, 5, 'M');", conn)
+                                              "INSERT INTO btrans (TRNASID, BILLTRANSID, COMPANYID, SRNO, MENU_TYPE, ITEMCODE, DESC1, PCS, QTY, SPCS, SQTY, PER, RATE) VALUES " &
+                                              "('11.1', 11, 1, 1, 5201, 5, 'SAREE', 4, 20, 4, 20, 'M', 300), ('11.2', 11, 1, 2, 5201, 6, 'DUPATTA', 2, 5, 2, 5, 'M', 250);", conn)
                     cmd.ExecuteNonQuery()
                 End Using
                 Dim f As New GARRETRA.Inventories.hndwinwardform(Nothing, ScratchDb, 1, "20262027", 1, 4, 20)
@@ -142,6 +142,7 @@ Public Class HandworkInwardTests
                 Invoke(f, "prodcform_KeyDown", f, New KeyEventArgs(Keys.Escape))
                 Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(GetMember(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
                 Assert.Equal({"SAREE", "DUPATTA"}, {grid.GetDataDisplay(1, "DESC1"), grid.GetDataDisplay(2, "DESC1")})
+                Assert.Equal("7250.00", CType(GetMember(f, "txt_netamt"), Control).Text)
                 grid(1, "CONPCS") = 4 : grid(1, "CONQTY") = 20 : grid(2, "CONPCS") = 2 : grid(2, "CONQTY") = 5
                 CType(GetMember(f, "txt_Account"), TextBox).Text = "RAJU HANDWORK" : CType(GetMember(f, "txt_Account"), TextBox).Tag = 20
                 CType(GetMember(f, "txt_bill"), TextBox).Text = "HI-1"
@@ -163,6 +164,41 @@ Public Class HandworkInwardTests
                 Assert.True(CBool(Invoke(itc, "GenerateExcelSheets", book, "TABLE 5A")))
                 itc.Close()
                 Assert.Equal({"HO-1", "HI-1"}, {CStr(book.Sheets("TABLE 5A")(6, 3).Value), CStr(book.Sheets("TABLE 5A")(6, 5).Value)})
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+                Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb, conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A saved handwork inward HI-1 of two lines (20 x 300 and 5 x 250) reopened by Previous, a
+    ''' remark typed and saved again keeps its net amount 7250 in billmaster.
+    ''' </summary>
+    <Fact>
+    Public Sub ReturnReopenedByPreviousAndSavedKeepsItsNetAmount()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = Masters074Tests.CloseDialogsSoon()
+            Try
+                Using cmd As New MySqlCommand("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1, 'ASHA CO', '2026-04-01', '2027-03-31');" &
+                                              "INSERT INTO accountmaster (trnasid, acname) VALUES (20, 'RAJU HANDWORK');" &
+                                              "INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID, mnuAcTransID, Bill, BillDate, NetAmount) VALUES (12, '1', 1, 6101, 20, 2, 'HI-1', '2026-05-10', 7250);" &
+                                              "INSERT INTO btrans (TRNASID, BILLTRANSID, COMPANYID, SRNO, MENU_TYPE, ITEMCODE, DESC1, QTY, CONQTY, RATE, AMOUNT) VALUES " &
+                                              "('12.1', 12, 1, 1, 6101, 5, 'SAREE', 20, 20, 300, 6000), ('12.2', 12, 1, 2, 6101, 6, 'DUPATTA', 5, 5, 250, 1250);", conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+                Dim f As New GARRETRA.Inventories.hndwinwardform(Nothing, ScratchDb, 1, "20262027", 1, 4, 20)
+                f.ShowMeNow("HANDWORK INWARD", 2, 6101, "PURCHASE A/C")
+                CType(GetMember(f, "btn_Previous"), Button).PerformClick()
+                CType(GetMember(f, "txt_remarks"), TextBox).Text = "CHECKED"
+                CType(GetMember(f, "btn_Save"), Button).PerformClick()
+                f.Close()
+                Using cmd As New MySqlCommand("SELECT CONCAT(remarks, ' ', netamount) FROM billmaster WHERE TrnasID=12", conn)
+                    Assert.Equal("CHECKED 7250.000", CStr(cmd.ExecuteScalar()))
+                End Using
             Finally
                 Threading.Thread.CurrentThread.CurrentCulture = culture
                 Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb, conn)
