@@ -553,6 +553,37 @@ Public Class TransactionsTests
     End Sub
 
     ''' <summary>
+    ''' With Tools > Options "Sale enbl catlog" on, a catalogue order of COTTON 12 saved at rate level
+    ''' 3 and taken by Previous in a new window shows level 3, and its Update keeps rate_lvl 3.
+    ''' </summary>
+    <Fact>
+    Public Sub CatalogueOrderReopenedShowsAndKeepsItsRateLevel()
+        Exec("defaultsas", "DELETE FROM sasopt WHERE co_id=1 AND ac_year='" & AcYear & "'; INSERT INTO sasopt (co_id, ac_year, co_sale_enbl_catlog) VALUES (1,'" & AcYear & "','1');")
+        Try
+            InCompany(Sub(main, shown)
+                          Exec(YearDb, "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,parantmenu,trans_type,actrnasid,ref_account,templateid,shortentry,designwise,taka_wise,mtype,ewaygen,catlgorder,out_after_purch,chkacp,showasmenu,companyid,tultip,stktypes) VALUES " &
+                                       "(44,'CATALOG ORDER',200002,'T','Sale Order','',3,0,3,'0','0','0','0','0','1','0','0','1',0,'','0');")
+                          main.AddMenuMaster_Transaction_MenuDropDown()
+                          Dim f As Form = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
+                          CType(Member(f, "txt_Account"), Control).Text = "R"
+                          Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
+                          TypeItem(f, grid, 1, "COTTON SHIRTING")
+                          Type(grid, 1, "QTY", "12")
+                          CType(Member(f, "CMB_RATE_LVL"), ComboBox).SelectedIndex = 3
+                          CType(Member(f, "btn_Save"), Button).PerformClick()
+                          f.Close()
+                          f = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
+                          CType(Member(f, "btn_Previous"), Button).PerformClick()
+                          Assert.Equal("3", CType(Member(f, "CMB_RATE_LVL"), ComboBox).Text)
+                          CType(Member(f, "btn_Save"), Button).PerformClick()
+                          Assert.Equal(3.0, CDbl(Rows("SELECT rate_lvl FROM billmaster WHERE menutype=200002").Rows(0)(0)))
+                      End Sub)
+        Finally
+            Exec("defaultsas", "DELETE FROM sasopt WHERE co_id=1 AND ac_year='" & AcYear & "';")
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Transactions > Packing Slip (a point made in Masters > Create Menus on the CHALLAN pad): RAM
     ''' taken by the account lister on its first letter, COTTON SHIRTING 20 x 120 and SILK SAREE
     ''' 5 x 650: the slip is saved with its LR date and the lines' amounts (the pad's QTY;*;RATE).

@@ -113,7 +113,7 @@ CREATE TABLE IF NOT EXISTS `billmaster` (
   `printed` VARCHAR(150) NOT NULL DEFAULT '0',
   `py_menu` INT NOT NULL DEFAULT 0,
   `py_recd_amt` DECIMAL(15,3) NOT NULL DEFAULT 0,
-  `rate_lvl` DECIMAL(15,3) NOT NULL DEFAULT 0,
+  `rate_lvl` INT NOT NULL DEFAULT 0,
   `rcm` VARCHAR(255) NULL DEFAULT '0',
   `recd_amt_div` DECIMAL(15,3) NOT NULL DEFAULT 0,
   `recd_chq` VARCHAR(150) NOT NULL DEFAULT '',
