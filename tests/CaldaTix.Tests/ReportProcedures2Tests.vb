@@ -296,6 +296,24 @@ Public Class ReportProcedures2Tests
         End Using
     End Sub
 
+    ''' <summary>The 3B preview's rows name the company's GSTIN as the company window saves it (coexciseno).</summary>
+    <Fact>
+    Public Sub Gst3B_PreviewNamesTheCompanyGstinOfTheCompanyWindow()
+        Using db As P88YearDb = NewDb("gst3bgstin")
+            db.Exec("UPDATE companymaster SET coexciseno='24AAACA1111A1Z5' WHERE trnasid=1;" &
+                    "INSERT INTO accountmaster (trnasid,acname,ac_tr_type) VALUES (30,'SALES BOOK',''),(31,'CGST OUTPUT','VATA');" &
+                    "INSERT INTO billmaster (trnasid,coid,menutype,mnuactransid,billdate,bill,rcm,taxble_amt,cgst_amt,sgst_amt,cgst_rate,sgst_rate) VALUES (1,1,201,30,'2024-05-10','S1','0',1000,25,25,2.5,2.5);" &
+                    "INSERT INTO garretra (trnasid,actrnasid,companyid,acdate,menutype,billid,cramount) VALUES (1,31,1,'2024-05-10',201,1,25);")
+            InEnGb(Sub()
+                       Using f As New GARRETRA.GST.xtraGST3B(db.Name)
+                           Loaded3B(f)
+                           Dim t As DataTable = CType(ReportYearDb.Run(f, "Generate3BPrintData"), DataTable)
+                           Assert.Equal("24AAACA1111A1Z5", t.Rows(0)("COM_GSTIN").ToString)
+                       End Using
+                   End Sub)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Gst3B_InputListsTheIgstOfThePurchasesOfTheShippedPurchaseMenu()
         Using db As P88YearDb = NewDb("gst3bin")

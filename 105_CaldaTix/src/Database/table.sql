@@ -6421,7 +6421,7 @@ END$$
 -- bill book account, BOOK its name, MENU_TYPE) and, when ST_SHW_RATE is '1', per GST rate
 -- (GST_RATE: IGST + CGST + SGST rate of the bill; 0 otherwise), with the bills' taxable value
 -- (GST_ONAMT), IGST, CGST, SGST, CESS and their sum (GST_AMT); the company's name, GSTIN
--- (costatetin) and person, ST_YEAR as ACYEAR and ST_PERIOD as PERIOD.
+-- (coexciseno, as the company window saves it) and person, ST_YEAR as ACYEAR, ST_PERIOD as PERIOD.
 DROP PROCEDURE IF EXISTS `GST_3B_GRID`$$
 CREATE PROCEDURE `GST_3B_GRID`(IN ST_WHERE TEXT,
   IN ST_YEAR VARCHAR(50),
@@ -6435,7 +6435,7 @@ BEGIN
     'CAST(SUM(billmaster.taxble_amt) AS DOUBLE) AS GST_ONAMT, CAST(SUM(billmaster.igst_amt) AS DOUBLE) AS IGST, ',
     'CAST(SUM(billmaster.cgst_amt) AS DOUBLE) AS CGST, CAST(SUM(billmaster.sgst_amt) AS DOUBLE) AS SGST, CAST(SUM(billmaster.gst_cess) AS DOUBLE) AS CESS, ',
     'CAST(SUM(billmaster.igst_amt + billmaster.cgst_amt + billmaster.sgst_amt + billmaster.gst_cess) AS DOUBLE) AS GST_AMT, ',
-    'IFNULL(companymaster.costatetin, SPACE(1)) AS COM_GSTIN, IFNULL(companymaster.coperson, SPACE(1)) AS COM_PERSON, ',
+    'IFNULL(companymaster.coexciseno, SPACE(1)) AS COM_GSTIN, IFNULL(companymaster.coperson, SPACE(1)) AS COM_PERSON, ',
     'IFNULL(companymaster.coname, SPACE(1)) AS COM_NAME, ? AS ACYEAR, ? AS PERIOD ',
     'FROM billmaster LEFT JOIN accountmaster book ON (book.TrnasID = billmaster.mnuAcTransID) ',
     'LEFT JOIN menumaster ON (menumaster.MenuType = billmaster.MenuType) ',
