@@ -139,6 +139,13 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
         End Try
     End Sub
 
+    ''' <summary>The reservations held under the form's Tag (a viewed bill's, a new voucher's) are given back on closing, as the sales pad does.</summary>
+    Private Sub SaleDesgnIxvezoBasicFrm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If conn Is Nothing OrElse conn.State <> ConnectionState.Open Then Exit Sub
+        Services.ReleaseVoucherReservation(Me.Tag, _DSerial, conn)
+        Services.ReleaseEditModeReserveations(Me.Tag, _DSerial, _mnuType, conn)
+    End Sub
+
     Private Sub MoveNext()
         MoveToBill(">", "ASC")
     End Sub

@@ -26,6 +26,13 @@ Partial Public Class salereturnfrm
         End If
     End Sub
 
+    ''' <summary>The reservations held under the form's Tag (a viewed bill's, a new voucher's) are given back on closing, as the sales pad does.</summary>
+    Private Sub salereturnfrm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If conn Is Nothing OrElse conn.State <> ConnectionState.Open Then Exit Sub
+        Services.ReleaseVoucherReservation(Me.Tag, _DSerial, conn)
+        Services.ReleaseEditModeReserveations(Me.Tag, _DSerial, _mnuType, conn)
+    End Sub
+
     ''' <summary>Entering a masked date puts the caret at its start.</summary>
     Private Sub txtmsk_Date_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtmsk_Date.GotFocus, TXT_REFDT.GotFocus, txtmsk_LRdt.Enter
         SendKeys.Send("{HOME}")
