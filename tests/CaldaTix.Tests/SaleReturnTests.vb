@@ -190,4 +190,51 @@ Public Class SaleReturnTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A bill viewed and closed opens again (DefaultRowsTests' company): sale return 1 loaded by its
+    ''' voucher number, the window closed, leaves no billreservation row and loads again with no "under
+    ''' editing" box; a design-wise sale (a Sales menu of entry type 1, its pad with a design column) viewed
+    ''' by Previous and closed too.
+    ''' </summary>
+    <Fact>
+    Public Sub ReturnAndDesignSaleViewedAndClosedLeaveNoReservation()
+        Dim helper = Function(name As String, args As Object()) GetType(DefaultRowsTests).GetMethod(name, BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, args)
+        Dim oldFetch As RaldaDor.Services.Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Const YearDb As String = "garretra_defrows_20612062"
+        helper("LoadByTableBat", {})
+        MiscDb.Exec(YearDb, "INSERT INTO accountmaster (trnasid, acname, accode, acgpname, acgptype, actype, actypegrpid, companyid) VALUES (20,'ZEN FABRICS','SD1','SUNDRY DEBTORS','BALANCE SHEET',3,9,1);" &
+                            "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,actrnasid,templateid,shortentry,showasmenu) VALUES (30,'DESIGN SALE',202,'T',3,6,'1','1');" &
+                            "CREATE TEMPORARY TABLE t AS SELECT * FROM inputdesign_master WHERE trnasid=2; UPDATE t SET trnasid=6; INSERT INTO inputdesign_master SELECT * FROM t;" &
+                            "CREATE TEMPORARY TABLE c AS SELECT * FROM inputdesign_child WHERE MasterTransID=2 LIMIT 1; UPDATE c SET MasterTransID=6, trnasid=90, coldbfield='DESG', coltext='DESIGN', colorder=0;" &
+                            "INSERT INTO c SELECT * FROM inputdesign_child WHERE MasterTransID=2; UPDATE c SET MasterTransID=6, trnasid=trnasid+30 WHERE trnasid<90; INSERT INTO inputdesign_child SELECT * FROM c;" &
+                            "INSERT INTO billmaster (trnasid, voucherno, bill, challn, billno, coid, menutype, actrnasid, mnuactransid, billdate, lrdate, netamount) VALUES (1,1,'1','R1',1,1,701,20,6,'2061-04-10','2061-04-10',595),(2,2,'2','R2',2,1,701,20,6,'2061-04-11','2061-04-11',645),(3,1,'D1','D1',1,1,202,20,3,'2061-04-10','2061-04-10',500);")
+        Dim reserved = Function() CLng(MiscDb.Rows(YearDb, "SELECT COUNT(*) FROM billreservation").Rows(0)(0))
+        Try
+            Using CType(helper("BoxCloser", {shown}), Timer)
+                Dim main As MDI_frm_Main = CType(helper("OpenCompany", {}), MDI_frm_Main)
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                For i As Integer = 1 To 2
+                    main.SalesReturn_trans.DropDownItems(0).PerformClick()
+                    Dim f As salereturn.salereturnfrm = main.MdiChildren.OfType(Of salereturn.salereturnfrm).Single()
+                    CType(Masters074Tests.Member(f, "txt_VucherNo"), Control).Text = "1"
+                    Assert.True(CBool(Masters074Tests.Run(f, "PrepareToLoadExistedBill")), String.Join(" | ", shown))
+                    f.Close()
+                    Assert.Equal(0L, reserved())
+                Next
+                main.Sales_Trns.DropDownItems.Cast(Of ToolStripItem).First(Function(m) m.Text = "&Design Sale").PerformClick()
+                Dim d As SaleDesignIxvezoBasics.SaleDesgnIxvezoBasicFrm = main.MdiChildren.OfType(Of SaleDesignIxvezoBasics.SaleDesgnIxvezoBasicFrm).Single()
+                CType(Masters074Tests.Member(d, "btn_Previous"), Button).PerformClick()
+                Assert.Equal(3, CInt(Val(CType(Masters074Tests.Member(d, "txt_Bill"), Control).Tag)))
+                d.Close()
+                Assert.Equal(0L, reserved())
+                Assert.False(shown.Any(Function(b) b.Contains("under editing")), String.Join(" | ", shown))
+            End Using
+        Finally
+            helper("CloseCompany", {oldFetch, oldConn, oldCulture})
+        End Try
+    End Sub
+
 End Class
