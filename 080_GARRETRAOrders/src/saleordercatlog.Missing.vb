@@ -254,11 +254,15 @@ Partial Public Class saleordercatlog
                 Me.Close()
                 Exit Sub
             End If
+            Services.ReleaseVoucherReservation(Me.Tag, _DSerial, conn)
+            Services.ReleaseEditModeReserveations(Me.Tag, _DSerial, _mnuType, conn)
             EditMode = True
+            LOADING = True
             If LoadBillMaster(CInt(billID)) AndAlso LoadBillTransactions(CInt(billID)) AndAlso LoadBillAddLessTrasactions(CInt(billID)) Then
                 txt_Bill.Tag = CInt(billID)
                 btn_Save.Text = "&Update"
             End If
+            LOADING = False
         Catch ex As Exception
             Exceptions(ex.Message, "MoveToBill")
         End Try
@@ -302,7 +306,7 @@ Partial Public Class saleordercatlog
             RefreshAllData(EumRefresh.ItemList)
             RefreshExistedBills()
             ShowCurrentBalances(_mnuMasterAcID, False)
-            btn_Save.Text = "&Save"
+            btn_Save.Text = "&Save [Ctrl+S]"
             btn_Close.Text = "&Close"
             EditMode = False
             ' Reset together with EditMode so the next bill starts in new-entry mode.
