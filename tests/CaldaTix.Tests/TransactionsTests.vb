@@ -552,35 +552,85 @@ Public Class TransactionsTests
                   End Sub)
     End Sub
 
-    ''' <summary>
-    ''' With Tools > Options "Sale enbl catlog" on, a catalogue order of COTTON 12 saved at rate level
-    ''' 3 and taken by Previous in a new window shows level 3, and its Update keeps rate_lvl 3.
-    ''' </summary>
-    <Fact>
-    Public Sub CatalogueOrderReopenedShowsAndKeepsItsRateLevel()
+    ''' <summary>Transactions > Sale Order > CATALOG ORDER (a point of the sale order pad) with Tools > Options "Sale enbl catlog" on.</summary>
+    Private Shared Sub InCatalogueOrders(ByVal check As Action(Of MDI_frm_Main, List(Of String)))
         Exec("defaultsas", "DELETE FROM sasopt WHERE co_id=1 AND ac_year='" & AcYear & "'; INSERT INTO sasopt (co_id, ac_year, co_sale_enbl_catlog) VALUES (1,'" & AcYear & "','1');")
         Try
             InCompany(Sub(main, shown)
                           Exec(YearDb, "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,parantmenu,trans_type,actrnasid,ref_account,templateid,shortentry,designwise,taka_wise,mtype,ewaygen,catlgorder,out_after_purch,chkacp,showasmenu,companyid,tultip,stktypes) VALUES " &
                                        "(44,'CATALOG ORDER',200002,'T','Sale Order','',3,0,3,'0','0','0','0','0','1','0','0','1',0,'','0');")
                           main.AddMenuMaster_Transaction_MenuDropDown()
-                          Dim f As Form = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
-                          CType(Member(f, "txt_Account"), Control).Text = "R"
-                          Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
-                          TypeItem(f, grid, 1, "COTTON SHIRTING")
-                          Type(grid, 1, "QTY", "12")
-                          CType(Member(f, "CMB_RATE_LVL"), ComboBox).SelectedIndex = 3
-                          CType(Member(f, "btn_Save"), Button).PerformClick()
-                          f.Close()
-                          f = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
-                          CType(Member(f, "btn_Previous"), Button).PerformClick()
-                          Assert.Equal("3", CType(Member(f, "CMB_RATE_LVL"), ComboBox).Text)
-                          CType(Member(f, "btn_Save"), Button).PerformClick()
-                          Assert.Equal(3.0, CDbl(Rows("SELECT rate_lvl FROM billmaster WHERE menutype=200002").Rows(0)(0)))
+                          check(main, shown)
                       End Sub)
         Finally
             Exec("defaultsas", "DELETE FROM sasopt WHERE co_id=1 AND ac_year='" & AcYear & "';")
         End Try
+    End Sub
+
+    ''' <summary>An order of RAM typed in the catalogue order window (item, quantity and rate a line) at a rate level, and saved.</summary>
+    Private Shared Sub SaveCatalogueOrder(ByVal f As Form, ByVal level As Integer, ParamArray lines As String())
+        CType(Member(f, "txt_Account"), Control).Text = "R"
+        Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
+        For r As Integer = 1 To lines.Length
+            Dim line As String() = lines(r - 1).Split(";"c)
+            If grid.Rows.Count <= r Then grid.Rows.Add()
+            TypeItem(f, grid, r, line(0))
+            Type(grid, r, "QTY", line(1))
+            If line.Length > 2 Then Type(grid, r, "AcItemRate", line(2))
+        Next
+        CType(Member(f, "CMB_RATE_LVL"), ComboBox).SelectedIndex = level
+        CType(Member(f, "btn_Save"), Button).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' A catalogue order of COTTON 12 saved at rate level 3 and taken by Previous in a new window
+    ''' shows level 3, and its Update keeps rate_lvl 3.
+    ''' </summary>
+    <Fact>
+    Public Sub CatalogueOrderReopenedShowsAndKeepsItsRateLevel()
+        InCatalogueOrders(Sub(main, shown)
+                              Dim f As Form = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
+                              SaveCatalogueOrder(f, 3, "COTTON SHIRTING;12")
+                              f.Close()
+                              f = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
+                              CType(Member(f, "btn_Previous"), Button).PerformClick()
+                              Assert.Equal("3", CType(Member(f, "CMB_RATE_LVL"), ComboBox).Text)
+                              CType(Member(f, "btn_Save"), Button).PerformClick()
+                              Assert.Equal(3.0, CDbl(Rows("SELECT rate_lvl FROM billmaster WHERE menutype=200002").Rows(0)(0)))
+                          End Sub)
+    End Sub
+
+    ''' <summary>Two catalogue orders typed one after the other in one window are both saved with their lines.</summary>
+    <Fact>
+    Public Sub CatalogueOrderSecondOneTypedInTheSameWindowIsSaved()
+        InCatalogueOrders(Sub(main, shown)
+                              Dim f As Form = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
+                              SaveCatalogueOrder(f, 3, "COTTON SHIRTING;12;120")
+                              SaveCatalogueOrder(f, 1, "SILK SAREE;4;650")
+                              Assert.Equal({"1 30", "2 31"}, Rows("SELECT CONCAT(b.voucherno, ' ', c.itemcode) FROM billmaster b JOIN ctrans c ON c.billtransid=b.trnasid WHERE b.menutype=200002 ORDER BY b.voucherno").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Catalogue order 1 (level 3, 1440) reached by Previous after order 2 (level 1, 2600) shows its
+    ''' own amount and, updated unchanged, keeps it; the window then leaves no reservation behind.
+    ''' </summary>
+    <Fact>
+    Public Sub CatalogueOrderReachedByPreviousKeepsItsAmountAndLeavesNoReservation()
+        InCatalogueOrders(Sub(main, shown)
+                              For Each order As String In {"3 COTTON SHIRTING;12;120", "1 SILK SAREE;4;650"}
+                                  Dim o As Form = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
+                                  SaveCatalogueOrder(o, CInt(order.Substring(0, 1)), order.Substring(2))
+                                  o.Close()
+                              Next
+                              Dim f As Form = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
+                              CType(Member(f, "btn_Previous"), Button).PerformClick()
+                              CType(Member(f, "btn_Previous"), Button).PerformClick()
+                              Assert.Equal("Amount : 1440.00", CType(Member(f, "lbl_NetAmount"), Control).Text)
+                              CType(Member(f, "btn_Save"), Button).PerformClick()
+                              Assert.Equal(1440.0, CDbl(Rows("SELECT netamount FROM billmaster WHERE menutype=200002 AND voucherno=1").Rows(0)(0)))
+                              Assert.Equal(0, CInt(Rows("SELECT (SELECT COUNT(*) FROM billreservation) + (SELECT COUNT(*) FROM getvourcherno)").Rows(0)(0)))
+                          End Sub)
     End Sub
 
     ''' <summary>
