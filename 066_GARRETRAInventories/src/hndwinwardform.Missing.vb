@@ -275,7 +275,7 @@ Partial Public Class hndwinwardform
     ''' <summary>
     ''' Loads the bill whose TrnasID is in txt_bill.Tag: its header from billmaster, its items from
     ''' the read table (btrans or ctrans) into flx_Entry and its add/less rows; the form is then in
-    ''' edit mode.
+    ''' edit mode, its Previous / Next set for the bill.
     ''' </summary>
     Private Sub PrepareToLoadBill()
         Dim billID As Integer = CInt(Val(txt_bill.Tag))
@@ -317,6 +317,7 @@ Partial Public Class hndwinwardform
             End With
             LoadBillAddLessTrasactions(billID)
             CalculateNETAmount(True)
+            ManagePreNextButns()
         Catch ex As Exception
             Exceptions(ex.Message, "PrepareToLoadBill")
         Finally

@@ -207,4 +207,33 @@ Public Class HandworkInwardTests
             End Try
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Handwork inwards HI-1 and HI-2 saved: Previous twice reaches HI-1, and Next goes on to HI-2.
+    ''' </summary>
+    <Fact>
+    Public Sub InwardLoadedByPreviousGoesOnByNext()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = Masters074Tests.CloseDialogsSoon()
+            Try
+                Using cmd As New MySqlCommand("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1, 'ASHA CO', '2026-04-01', '2027-03-31');" &
+                                              "INSERT INTO accountmaster (trnasid, acname) VALUES (20, 'RAJU HANDWORK');" &
+                                              "INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID, mnuAcTransID, Bill, BillDate) VALUES " &
+                                              "(12, '1', 1, 6101, 20, 2, 'HI-1', '2026-05-10'), (13, '2', 1, 6101, 20, 2, 'HI-2', '2026-05-11');", conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+                Dim f As New GARRETRA.Inventories.hndwinwardform(Nothing, ScratchDb, 1, "20262027", 1, 4, 20)
+                f.ShowMeNow("HANDWORK INWARD", 2, 6101, "PURCHASE A/C")
+                CType(GetMember(f, "btn_Previous"), Button).PerformClick()
+                CType(GetMember(f, "btn_Previous"), Button).PerformClick()
+                Assert.Equal("HI-1", CType(GetMember(f, "txt_bill"), TextBox).Text)
+                CType(GetMember(f, "btn_Next"), Button).PerformClick()
+                Assert.Equal("HI-2", CType(GetMember(f, "txt_bill"), TextBox).Text)
+                f.Close()
+            Finally
+                Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb, conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Try
+        End Using
+    End Sub
 End Class
