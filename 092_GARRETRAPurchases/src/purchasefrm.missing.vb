@@ -33,8 +33,8 @@ Partial Public Class purchasefrm
         Me.Show()
     End Sub
 
-    ''' <summary>Releases this form's voucher reservations and closes its connection (once).</summary>
-    Private Sub purchasefrm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+    ''' <summary>Releases this form's voucher reservations and closes its connection (once), when the form has closed (after the focused box's Validating), as the grey purchase does.</summary>
+    Private Sub purchasefrm_FormClosing(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         If conn Is Nothing OrElse conn.State <> ConnectionState.Open Then Exit Sub
         Try
             Services.ReleaseVoucherReservation(Me.Tag, _DSerial, conn)

@@ -600,4 +600,40 @@ Public Class SalesPurchaseBillsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A saved purchase loaded by Previous, its quantity changed and updated (the focus back in the
+    ''' voucher number), then closed with F9: no box, and the update is kept.
+    ''' </summary>
+    <Fact>
+    Public Sub PurchaseClosedByF9AfterAnUpdateShowsNoBox()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                Masters()
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                BillHeader(p, "B", "BETA MILLS", "BM-41")
+                Dim entry As C1FlexGrid = Grid(p, "flx_Entry")
+                ItemLine(p, entry, 1, "SILK DUPATTA", "10", "200")
+                CType(Member(p, "btn_Save"), Button).PerformClick()
+                CType(Member(p, "btn_Previous"), Button).PerformClick()
+                Type(entry, 1, entry.Cols("QTY").Index, "12")
+                CType(Member(p, "btn_Save"), Button).PerformClick()
+                Assert.Same(Member(p, "txt_VucherNo"), p.ActiveControl)
+                shown.Clear()
+                Run(p, "purchasefrm_KeyDown", p, New KeyEventArgs(Keys.F9))
+                Application.DoEvents()
+                Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                Assert.Equal("12", Convert.ToString(Rows(YearDb, "SELECT pqty FROM btrans").Rows(0)(0), CultureInfo.InvariantCulture))
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
 End Class
