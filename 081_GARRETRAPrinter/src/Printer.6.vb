@@ -718,6 +718,13 @@ Partial Public Class Printer
                     _ReportDataSet.Tables.Add(_ReportDataTable)
                     _ReportDataSet.WriteXml(_REPX_FILE_PATH & "\GSTR3B.xml", XmlWriteMode.WriteSchema)
                     _xtrGstr3b.DataSource = _ReportDataSet
+                    ' Without a layout file: the books of each block in the window's order, and the month's GST balance (input less output) once.
+                    If _REPX_FILE.Trim.Length = 0 Then
+                        _ReportDataTable.Columns.Add("BLOCK", GetType(String), "IIF(GST_HEADER = '01', 'OUTPUT GST', IIF(GST_HEADER = '02', 'INPUT GST', 'RCM'))")
+                        ReportBands.AddBands(_xtrGstr3b, _ReportDataTable.TableName, {"COM_NAME", "COM_GSTIN|GSTIN: {0}", "PERIOD|GSTR-3B: {0}"}, {"BOOK", "GST_ONAMT|0.00|ASS. VALUE", "IGST|0.00", "CGST|0.00", "SGST|0.00", "CESS|0.00", "GST_AMT|0.00|TOT. GST"}, {}, "BLOCK",
+                                             {"GST BALANCE", "BAL_GST_ONAMT|0.00", "BAL_IGST|0.00", "BAL_CGST|0.00", "BAL_SGST|0.00", "BAL_CESS|0.00", "BAL_GST_AMT|0.00"})
+                        _xtrGstr3b.Bands.OfType(Of GroupHeaderBand)().First().GroupFields(0).SortOrder = XRColumnSortOrder.None
+                    End If
                     PrintComplete = PrintReport(parant, _xtrGstr3b, PrintMethods, GARRETRAPreview, ShowPrintDialog, Copies)
                 Else
                     DevExpress.XtraEditors.XtraMessageBox.Show("There is no data to print.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)

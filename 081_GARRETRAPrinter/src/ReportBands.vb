@@ -14,12 +14,13 @@ Public Module ReportBands
     ''' <summary>
     ''' Lays the bands out over the table pDataMember. pHeader: the lines above the captions, each a
     ''' field of the rows ("FIELD" or "FIELD|BOOK {0:0.00}") or, in quotes ('TRIAL BALANCE'), a text of
-    ''' its own; pFields: each field as "FIELD" or "FIELD|format" ("0.00", "dd/MM/yyyy"); pTotals: the
-    ''' fields summed; pGroup: a field whose value heads each group of rows (the rows are sorted by
-    ''' it, keeping their order within a group).
+    ''' its own; pFields: each field as "FIELD" or "FIELD|format" ("0.00", "dd/MM/yyyy"), or
+    ''' "FIELD|format|CAPTION"; pTotals: the fields summed; pGroup: a field whose value heads each group
+    ''' of rows (the rows are sorted by it, keeping their order within a group); pBalance: a name and the
+    ''' fields ("FIELD|format") of a balance that every row carries, shown once under the columns at the end.
     ''' </summary>
     Public Sub AddBands(ByVal pReport As XtraReport, ByVal pDataMember As String, ByVal pHeader As String(), ByVal pFields As String(),
-                        Optional ByVal pTotals As String() = Nothing, Optional ByVal pGroup As String = "")
+                        Optional ByVal pTotals As String() = Nothing, Optional ByVal pGroup As String = "", Optional ByVal pBalance As String() = Nothing)
         Dim fields As String()() = pFields.Select(Function(f) f.Split("|"c)).ToArray()
         Dim totals As String() = If(pTotals, New String() {})
         pReport.DataMember = pDataMember
@@ -33,7 +34,7 @@ Public Module ReportBands
         Next
 
         Dim pageHeader As New PageHeaderBand() With {.Name = "PageHeader", .HeightF = 20}
-        pageHeader.Controls.Add(RowTable("XrCaptions", width, fields.Select(Function(f) New XRTableCell() With {.Text = f(0).Trim("_"c).Replace("_", " "), .Weight = CellWeight(f)})))
+        pageHeader.Controls.Add(RowTable("XrCaptions", width, fields.Select(Function(f) New XRTableCell() With {.Text = If(f.Length > 2, f(2), f(0).Trim("_"c).Replace("_", " ")), .Weight = CellWeight(f)})))
         pageHeader.Controls(0).Font = New Font("Tahoma", 8.0!, FontStyle.Bold)
 
         Dim detail As New DetailBand() With {.Name = "Detail", .HeightF = 20}
@@ -49,6 +50,8 @@ Public Module ReportBands
             If totals.Length > 0 Then bands.Add(TotalBand(New GroupFooterBand() With {.Name = "GroupFooter1"}, "XrGroupTotals", pDataMember, width, fields, totals, SummaryRunning.Group))
         End If
         If totals.Length > 0 Then bands.Add(TotalBand(New ReportFooterBand() With {.Name = "ReportFooter"}, "XrTotals", pDataMember, width, fields, totals, SummaryRunning.Report))
+        If pBalance IsNot Nothing Then bands.Add(TotalBand(New ReportFooterBand() With {.Name = "ReportFooter"}, "XrBalance", pDataMember, width, pBalance.Select(Function(f) f.Split("|"c)).ToArray(),
+                                                           pBalance.Skip(1).Select(Function(f) f.Split("|"c)(0)).ToArray(), SummaryRunning.None, pBalance(0)))
         pReport.Bands.AddRange(bands.ToArray())
     End Sub
 
@@ -198,12 +201,12 @@ Public Module ReportBands
         Return cell
     End Function
 
-    ''' <summary>A footer band with the sums of the total fields under their columns.</summary>
+    ''' <summary>A footer band with pCaption and the sums of the total fields under their columns (SummaryRunning.None: the last row's values).</summary>
     Private Function TotalBand(ByVal pBand As Band, ByVal pName As String, ByVal pDataMember As String, ByVal pWidth As Single, ByVal pFields As String()(),
-                               ByVal pTotals As String(), ByVal pRunning As SummaryRunning) As Band
+                               ByVal pTotals As String(), ByVal pRunning As SummaryRunning, Optional ByVal pCaption As String = "TOTAL") As Band
         pBand.HeightF = 20
         pBand.Controls.Add(RowTable(pName, pWidth, pFields.Select(Function(f, i) If(pTotals.Contains(f(0)), BoundCell(pDataMember, f, pRunning),
-                                                                                      New XRTableCell() With {.Text = If(i = 0, "TOTAL", ""), .Weight = CellWeight(f)}))))
+                                                                                      New XRTableCell() With {.Text = If(i = 0, pCaption, ""), .Weight = CellWeight(f)}))))
         pBand.Controls(0).Font = New Font("Tahoma", 8.0!, FontStyle.Bold)
         Return pBand
     End Function
