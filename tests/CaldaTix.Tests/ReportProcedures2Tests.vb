@@ -314,6 +314,28 @@ Public Class ReportProcedures2Tests
         End Using
     End Sub
 
+    ''' <summary>3B Preview [F6] with no layout file: the company, GSTIN and period on top, each block's books with their amounts, the balance once and no sum of both blocks.</summary>
+    <Fact>
+    Public Sub Gst3B_PreviewShowsEachBlocksBooksAndTheBalanceOnce()
+        Using db As P88YearDb = NewDb("gst3bprev")
+            db.Exec("UPDATE companymaster SET coexciseno='24AAACA1111A1Z5' WHERE trnasid=1;" &
+                    "INSERT INTO menumaster (trnasid,menudesc,menutype,actrnasid) VALUES (1,'PURCHASE',101,31);" &
+                    "INSERT INTO accountmaster (trnasid,acname,ac_tr_type) VALUES (30,'SALES BOOK',''),(31,'PURCHASE BOOK',''),(32,'IGST','VATA');" &
+                    "INSERT INTO billmaster (trnasid,coid,menutype,mnuactransid,billdate,bill,rcm,taxble_amt,igst_amt,igst_rate) VALUES (1,1,201,30,'2024-05-10','S1','0',10000,500,5),(2,1,101,31,'2024-05-11','P1','0',6000,300,5);" &
+                    "INSERT INTO garretra (trnasid,actrnasid,companyid,acdate,menutype,billid,cramount,dramount) VALUES (1,32,1,'2024-05-10',201,1,500,0),(2,32,1,'2024-05-11',101,2,0,300);")
+            InEnGb(Sub()
+                       Using f As New GARRETRA.GST.xtraGST3B(db.Name)
+                           Loaded3B(f)
+                           ReportYearDb.Run(f, "BTN_FORM3B_Click", f, EventArgs.Empty)
+                           Dim texts As List(Of String) = ReportLayoutsTests.PageText(CType(ReportYearDb.Member(ReportYearDb.Member(f, "SASPREVIEW"), "_XtraReport"), DevExpress.XtraReports.UI.XtraReport))
+                           Assert.Equal(("TEST TRADERS|GSTIN: 24AAACA1111A1Z5|GSTR-3B: 01/04/24 to 31/03/25|BOOK|ASS. VALUE|IGST|CGST|SGST|CESS|TOT. GST|" &
+                                         "OUTPUT GST|SALES BOOK |10000.00|500.00|0.00|0.00|0.00|500.00|INPUT GST|PURCHASE BOOK |6000.00|300.00|0.00|0.00|0.00|300.00|" &
+                                         "GST BALANCE|-4000.00|-200.00|0.00|0.00|0.00|-200.00").Split("|"c), texts)
+                       End Using
+                   End Sub)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Gst3B_InputListsTheIgstOfThePurchasesOfTheShippedPurchaseMenu()
         Using db As P88YearDb = NewDb("gst3bin")
