@@ -182,7 +182,7 @@ Namespace DevExpress.XtraReports.UI
             End If
         End Sub
 
-        ''' <summary>Draws the controls of a band at the given top; returns how much taller the band grew (subreports).</summary>
+        ''' <summary>Draws the controls of a band at the given top; returns how much taller the band grew (table rows, subreports).</summary>
         Private Function RenderBand(b As Band, top As Single) As Single
             Dim grow = 0.0F
             For Each c In b.Controls
@@ -204,10 +204,12 @@ Namespace DevExpress.XtraReports.UI
                     Dim h = CSng(If(totalW = 0, rect.Height / Math.Max(1, t.Rows.Count), rect.Height * row.Weight / totalW))
                     Dim totalC = row.Cells.Sum(Function(x) x.Weight)
                     Dim x0 = rect.Left
+                    Dim texts As New List(Of Brick)
                     For Each cell In row.Cells
                         Dim w = CSng(If(totalC = 0, rect.Width / Math.Max(1, row.Cells.Count), rect.Width * cell.Weight / totalC))
                         If cell.Visible AndAlso cell.RaiseBeforePrint() Then
-                            AddText(cell, New RectangleF(x0, y, w, h))
+                            texts.Add(AddText(cell, New RectangleF(x0, y, w, h)))
+                            If cell.CanGrow Then h = Math.Max(h, TextHeight(texts.Last()))
                             For Each ch In cell.Controls
                                 RenderControl(ch, x0, y)
                             Next
@@ -215,8 +217,11 @@ Namespace DevExpress.XtraReports.UI
                         End If
                         x0 += w
                     Next
+                    ' the row grows to its tallest cell: each cell of it takes that height
+                    texts.ForEach(Sub(b) b.Bounds = New RectangleF(b.Bounds.Location, New SizeF(b.Bounds.Width, h)))
                     y += h
                 Next
+                grow = Math.Max(0, y - rect.Bottom)
             ElseIf TypeOf c Is XRLine Then
                 Dim l = DirectCast(c, XRLine)
                 _page.Bricks.Add(New Brick() With {.Kind = BrickKind.Line, .Bounds = rect, .ForeColor = l.ForeColor, .BorderWidth = l.LineWidth, .DashStyle = l.LineStyle})
@@ -267,10 +272,11 @@ Namespace DevExpress.XtraReports.UI
                 If Not t.Item1.Visible Then Continue For
                 sub1._row = t.Item2
                 If TypeOf t.Item1 Is DetailBand Then sub1._reportRows.Add(t.Item2) : sub1._pageRows.Add(t.Item2)
+                Dim grow = 0.0F
                 For Each c In t.Item1.Controls
-                    sub1.RenderControl(c, rect.Left, y)
+                    grow = Math.Max(grow, sub1.RenderControl(c, rect.Left, y))
                 Next
-                y += t.Item1.HeightF
+                y += t.Item1.HeightF + grow
             Next
             Return y - rect.Top
         End Function
@@ -294,6 +300,13 @@ Namespace DevExpress.XtraReports.UI
                 .BorderWidth = c.BorderWidth, .Alignment = c.TextAlignment, .Padding = c.Padding, .WordWrap = c.WordWrap OrElse c.Multiline}
             _page.Bricks.Add(b)
             Return b
+        End Function
+
+        ''' <summary>The height the text of a brick takes in its width, with its padding.</summary>
+        Private Shared Function TextHeight(b As Brick) As Single
+            Using bmp As New Bitmap(1, 1), g = Graphics.FromImage(bmp), f = PageRenderer.ToFormat(b.Alignment, b.WordWrap)
+                Return g.MeasureString(b.Text, If(b.Font, SystemFonts.DefaultFont), New SizeF(Math.Max(1, b.Bounds.Width - b.Padding.Left - b.Padding.Right), 100000), f).Height + b.Padding.Top + b.Padding.Bottom
+            End Using
         End Function
 
         ''' <summary>The text a control shows for the current row: its summary, its bound value, or its own text.</summary>
