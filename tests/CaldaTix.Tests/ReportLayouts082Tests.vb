@@ -46,9 +46,11 @@ Public Class ReportLayouts082Tests
     Implements IClassFixture(Of ReportLayouts082Db)
 
     Private ReadOnly _Name As String
+    Private ReadOnly _Db As P88YearDb
 
     Public Sub New(ByVal fixture As ReportLayouts082Db)
         _Name = fixture.Db.Name
+        _Db = fixture.Db
     End Sub
 
     Private Shared Function Page(ByVal w As Form, ByVal report As String) As List(Of String)
@@ -102,6 +104,29 @@ Public Class ReportLayouts082Tests
                 ReportLayoutsTests.AssertRow(p, "20/06/2026", "1", "CH-1", "BETA MILLS", "L-9", "COTTON", "4.00", "40.00", "10/07/2026", "1", "2", "18.00", "1.00", "21.00")
                 ReportLayoutsTests.AssertRow(p, "TOTAL", "", "", "", "", "", "4.00", "40.00", "", "", "2.00", "18.00", "1.00", "21.00")
             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MillOutstandingList_ALongPartyName_GrowsItsRowToAllItsLines_WithTheTotalBelow()
+        _Db.Exec("UPDATE accountmaster SET acname='BETA MILLS AND WEAVING WORKS PRIVATE LIMITED' WHERE trnasid=8;")
+        Try
+            ReportLayoutsTests.InYear(
+                Sub(parent)
+                    Dim w As New GARRETRA.Printing.xtraMillPendlst(_Name)
+                    w.XShow(parent, 1, 1)
+                    CType(ReportYearDb.Member(w, "mskTodt"), MaskedTextBox).Text = "31/03/2027"
+                    ReportLayoutsTests.Btn(w, "btnShow").PerformClick()
+                    Dim bricks As List(Of DevExpress.XtraPrinting.Brick) = CType(ReportYearDb.Member(w, "_xtraMillPendlstrepo"), XtraReport).PrintingSystem.Pages(0).Bricks
+                    w.Close()
+                    Dim party As DevExpress.XtraPrinting.Brick = bricks.First(Function(b) b.Text.StartsWith("BETA MILLS AND"))
+                    Dim total As DevExpress.XtraPrinting.Brick = bricks.First(Function(b) b.Text = "TOTAL")
+                    ' The name takes three lines or more in its cell: the row is that tall, and the totals stand right below it.
+                    Assert.True(party.Bounds.Height >= 3 * party.Font.Height, "Row height " & party.Bounds.Height)
+                    Assert.Equal(party.Bounds.Bottom, total.Bounds.Top)
+                End Sub)
+        Finally
+            _Db.Exec("UPDATE accountmaster SET acname='BETA MILLS' WHERE trnasid=8;")
+        End Try
     End Sub
 
     <Fact>
