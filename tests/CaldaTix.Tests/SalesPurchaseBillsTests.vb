@@ -18,6 +18,8 @@ Public Class SalesPurchaseBillsTests
 
     Private Const YearDb As String = "garretra_defrows_20612062"
 
+    Private Declare Function XSetInputFocus Lib "libX11" (ByVal display As IntPtr, ByVal w As IntPtr, ByVal revertTo As Integer, ByVal time As IntPtr) As Integer
+
     Private Shared Function Helper(ByVal name As String, ParamArray args As Object()) As Object
         Return GetType(DefaultRowsTests).GetMethod(name, BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, args)
     End Function
@@ -630,6 +632,44 @@ Public Class SalesPurchaseBillsTests
                 Application.DoEvents()
                 Assert.True(shown.Count = 0, String.Join(" | ", shown))
                 Assert.Equal("12", Convert.ToString(Rows(YearDb, "SELECT pqty FROM btrans").Rows(0)(0), CultureInfo.InvariantCulture))
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The purchase pad opened from the menu takes the keys at once (the tabbed-MDI manager's strip,
+    ''' which Mono's TabControl focuses when its tab changes, does not keep them): the keyboard's F9
+    ''' goes to the focused control, the pad closes and gives back its voucher reservation.
+    ''' </summary>
+    <Fact>
+    Public Sub PurchasePadOpenedFromTheMenuTakesF9AtOnce()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                ' The keyboard is the main window's, as a window manager gives it.
+                XSetInputFocus(CType(GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("DisplayHandle", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), IntPtr), main.Handle, 1, IntPtr.Zero)
+                Application.DoEvents()
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                Application.DoEvents()
+                Assert.Equal(1L, CLng(Rows(YearDb, "SELECT COUNT(*) FROM getvourcherno").Rows(0)(0)))
+                CType(Member(p, "txtmsk_Date"), Control).Text = "15/12/2061" ' today, in the company's year
+                Dim c As Control = main
+                While c IsNot Nothing AndAlso Not c.Focused
+                    c = c.Controls.Cast(Of Control).FirstOrDefault(Function(x) x.ContainsFocus)
+                End While
+                Assert.True(c IsNot Nothing AndAlso p.Contains(c), "the focus is on " & If(c Is Nothing, "nothing", c.GetType.Name & " " & c.Name))
+                Run(c, "WndProc", Message.Create(c.Handle, &H100, New IntPtr(Keys.F9), IntPtr.Zero))
+                Application.DoEvents()
+                Assert.True(p.IsDisposed)
+                Assert.Equal(0L, CLng(Rows(YearDb, "SELECT COUNT(*) FROM getvourcherno").Rows(0)(0)))
             End Using
         Finally
             Helper("CloseCompany", oldFetch, oldConn, oldCulture)

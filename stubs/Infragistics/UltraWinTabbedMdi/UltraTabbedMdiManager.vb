@@ -121,7 +121,11 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
             End If
             mStrip.Visible = True
             mSyncing = True
+            Dim focused As Control = child.ActiveControl ' Mono's TabControl takes the focus when its tab changes: it goes back to the child
             mStrip.SelectedTab = tab.Page
+            If mStrip.Focused Then
+                If focused IsNot Nothing Then focused.Focus() Else child.SelectNextControl(Nothing, True, True, True, True)
+            End If
             mSyncing = False
             RaiseEvent TabActivated(Me, New MdiTabEventArgs(tab))
         End Sub
