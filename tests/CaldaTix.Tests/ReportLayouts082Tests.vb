@@ -39,7 +39,8 @@ End Class
 ''' <summary>
 ''' The report windows of 082 whose report classes carry no layout (Brokerage List, Product Monthly
 ''' Analysis, Mill Outstanding List, Generate Barcode): with no layout file chosen, Show lays the report out over the
-''' rows it hands over (GARRETRA.Printer.ReportBands), with the company, title and period above them.
+''' rows it hands over (GARRETRA.Printer.ReportBands), with the company, title and period above them; and the
+''' Account Master List's preview as drawn at the preview's zoom.
 ''' </summary>
 <Collection("ReportLayouts")>
 Public Class ReportLayouts082Tests
@@ -128,6 +129,56 @@ Public Class ReportLayouts082Tests
             _Db.Exec("UPDATE accountmaster SET acname='BETA MILLS' WHERE trnasid=8;")
         End Try
     End Sub
+
+    <Fact>
+    Public Sub AccountMasterList_ASixFigureAmount_IsDrawnWholeOnItsOneLine_AtThePreviewsZoom()
+        ' SALES A/C's CR AMT becomes 2000 + 178500 = 180500.00, a text that fits its cell at scale 1 and is measured wider at the preview's 0.96.
+        _Db.Exec("UPDATE garretra SET cramount=178500 WHERE trnasid=6;")
+        Try
+            ReportLayoutsTests.InYear(
+                Sub(parent)
+                    IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "acmstlst"))
+                    Dim list As New GARRETRA.Printing.xtraMasterList(_Name)
+                    list.xShow(parent, 1, "TRADERS")
+                    ReportLayoutsTests.Btn(list, "btnPreview").PerformClick()
+                    Dim page As DevExpress.XtraPrinting.Page = CType(ReportYearDb.Member(list, "_xtraMasterListrepo"), XtraReport).PrintingSystem.Pages(0)
+                    list.Close()
+                    Dim cell As DevExpress.XtraPrinting.Brick = page.Bricks.First(Function(b) b.Text = "180500.00")
+                    Dim s As Single = 0.96F
+                    ' The page as the preview draws it at 100 %, and the amount alone drawn on one line at that scale.
+                    Dim drawn As Rectangle, whole As Rectangle
+                    Using bmp As New Bitmap(CInt(page.PageSize.Width * s) + 1, CInt(page.PageSize.Height * s) + 1), g As Graphics = Graphics.FromImage(bmp)
+                        g.Clear(Color.White)
+                        g.ScaleTransform(s, s)
+                        DevExpress.XtraPrinting.PageRenderer.Draw(g, page)
+                        Dim box As RectangleF = cell.Bounds
+                        drawn = Ink(bmp, Rectangle.FromLTRB(CInt(Math.Ceiling(box.Left * s)) + 2, CInt(Math.Ceiling(box.Top * s)) + 2, CInt(Math.Floor(box.Right * s)) - 1, CInt(Math.Floor(box.Bottom * s)) - 1))
+                    End Using
+                    Using bmp As New Bitmap(200, 50), g As Graphics = Graphics.FromImage(bmp)
+                        g.Clear(Color.White)
+                        g.ScaleTransform(s, s)
+                        g.DrawString(cell.Text, cell.Font, Brushes.Black, 10, 10)
+                        whole = Ink(bmp, New Rectangle(0, 0, 200, 50))
+                    End Using
+                    ' One line high (not "180500.0" over a cut "0"), and as wide as the whole amount.
+                    Assert.True(drawn.Height <= whole.Height + 1, "Ink " & drawn.ToString() & ", the amount on one line " & whole.ToString())
+                    Assert.True(drawn.Width >= whole.Width - 1, "Ink " & drawn.ToString() & ", the amount on one line " & whole.ToString())
+                End Sub)
+        Finally
+            _Db.Exec("UPDATE garretra SET cramount=2500 WHERE trnasid=6;")
+        End Try
+    End Sub
+
+    ''' <summary>The bounds of the dark pixels of bmp inside area.</summary>
+    Private Shared Function Ink(ByVal bmp As Bitmap, ByVal area As Rectangle) As Rectangle
+        Dim x0 As Integer = Integer.MaxValue, y0 As Integer = Integer.MaxValue, x1 As Integer = -1, y1 As Integer = -1
+        For x As Integer = area.Left To area.Right - 1
+            For y As Integer = area.Top To area.Bottom - 1
+                If bmp.GetPixel(x, y).GetBrightness() < 0.5 Then x0 = Math.Min(x0, x) : x1 = Math.Max(x1, x) : y0 = Math.Min(y0, y) : y1 = Math.Max(y1, y)
+            Next
+        Next
+        Return If(x1 < 0, Rectangle.Empty, Rectangle.FromLTRB(x0, y0, x1 + 1, y1 + 1))
+    End Function
 
     <Fact>
     Public Sub GenerateBarcode_ProductsTicked_PreviewsTheirLabelsWithoutLayout()
