@@ -639,6 +639,36 @@ Public Class SalesPurchaseBillsTests
     End Sub
 
     ''' <summary>
+    ''' The focused control, found from the main window down as the keyboard's keys go, once it is
+    ''' seen to be a box of the window in front (ActiveMdiChild) whose tab the strip highlights.
+    ''' </summary>
+    Private Shared Function InFront(ByVal main As MDI_frm_Main) As Control
+        Application.DoEvents()
+        Dim c As Control = main
+        While c IsNot Nothing AndAlso Not c.Focused
+            c = c.Controls.Cast(Of Control).FirstOrDefault(Function(x) x.ContainsFocus)
+        End While
+        Assert.Equal(main.ActiveMdiChild.Text, main.Controls.OfType(Of TabControl).Single.SelectedTab.Text)
+        Assert.True(c IsNot Nothing AndAlso c IsNot main.ActiveMdiChild AndAlso main.ActiveMdiChild.Contains(c), "the focus is on " & If(c Is Nothing, "nothing", c.GetType.Name & " " & c.Name))
+        Return c
+    End Function
+
+    Private Shared Sub Key(ByVal c As Control, ByVal k As Keys)
+        Run(c, "WndProc", Message.Create(c.Handle, &H100, New IntPtr(k), IntPtr.Zero))
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A click (WM_LBUTTONDOWN, WM_LBUTTONUP) on the strip's tab that bears the text.</summary>
+    Private Shared Sub ClickTab(ByVal main As MDI_frm_Main, ByVal text As String)
+        Dim strip As TabControl = main.Controls.OfType(Of TabControl).Single
+        Dim r As Drawing.Rectangle = strip.GetTabRect(strip.TabPages.IndexOf(strip.TabPages.Cast(Of TabPage).First(Function(t) t.Text = text)))
+        For Each m As Integer In {&H201, &H202}
+            Run(strip, "WndProc", Message.Create(strip.Handle, m, New IntPtr(1), New IntPtr((r.Y + 5) << 16 Or (r.X + 5))))
+        Next
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
     ''' The purchase pad opened from the menu takes the keys at once (the tabbed-MDI manager's strip,
     ''' which Mono's TabControl focuses when its tab changes, does not keep them): the keyboard's F9
     ''' goes to the focused control, the pad closes and gives back its voucher reservation.
@@ -661,19 +691,74 @@ Public Class SalesPurchaseBillsTests
                 Application.DoEvents()
                 Assert.Equal(1L, CLng(Rows(YearDb, "SELECT COUNT(*) FROM getvourcherno").Rows(0)(0)))
                 CType(Member(p, "txtmsk_Date"), Control).Text = "15/12/2061" ' today, in the company's year
-                Dim c As Control = main
-                While c IsNot Nothing AndAlso Not c.Focused
-                    c = c.Controls.Cast(Of Control).FirstOrDefault(Function(x) x.ContainsFocus)
-                End While
-                Assert.True(c IsNot Nothing AndAlso p.Contains(c), "the focus is on " & If(c Is Nothing, "nothing", c.GetType.Name & " " & c.Name))
-                Run(c, "WndProc", Message.Create(c.Handle, &H100, New IntPtr(Keys.F9), IntPtr.Zero))
-                Application.DoEvents()
+                Key(InFront(main), Keys.F9)
                 Assert.True(p.IsDisposed)
                 Assert.Equal(0L, CLng(Rows(YearDb, "SELECT COUNT(*) FROM getvourcherno").Rows(0)(0)))
             End Using
         Finally
             Helper("CloseCompany", oldFetch, oldConn, oldCulture)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' A pad closed by F9 gives the tab and the keys to the window now in front (Mono activates it
+    ''' without MdiChildActivate): the purchase pad under a sales pad; Home, clicked after the sales
+    ''' pad and before the purchase pad; then the sales pad, its tab clicked, closes by F9 too and
+    ''' the voucher reservations are all given back.
+    ''' </summary>
+    <Fact>
+    Public Sub ClosedPadLeavesTheTabAndTheKeysToTheWindowInFront()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Using CType(Helper("BoxCloser", shown), Timer) ' also while the pads close with the company
+            Try
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                XSetInputFocus(CType(GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("DisplayHandle", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), IntPtr), main.Handle, 1, IntPtr.Zero)
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                Dim s As sales.salesfrm = Open(Of sales.salesfrm)(main, main.Sales_Trns, "&Sales")
+                Key(InFront(main), Keys.F9)
+                Assert.Same(p, InFront(main).FindForm)
+                s = Open(Of sales.salesfrm)(main, main.Sales_Trns, "&Sales")
+                ClickTab(main, "Home")
+                ClickTab(main, p.Text)
+                Key(InFront(main), Keys.F9)
+                Assert.IsType(Of InfoPanel)(InFront(main).FindForm)
+                ClickTab(main, s.Text)
+                Key(InFront(main), Keys.F9)
+                Assert.True(p.IsDisposed AndAlso s.IsDisposed)
+                Assert.Equal(0L, CLng(Rows(YearDb, "SELECT COUNT(*) FROM getvourcherno").Rows(0)(0)))
+            Finally
+                Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>A click on the tab already highlighted leaves the keys in its pad: F9 closes it.</summary>
+    <Fact>
+    Public Sub ClickOnTheHighlightedTabLeavesTheKeysInItsPad()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Using CType(Helper("BoxCloser", shown), Timer) ' also while the pads close with the company
+            Try
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                XSetInputFocus(CType(GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("DisplayHandle", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), IntPtr), main.Handle, 1, IntPtr.Zero)
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                ClickTab(main, p.Text)
+                Key(InFront(main), Keys.F9)
+                Assert.True(p.IsDisposed)
+                Assert.Equal(0L, CLng(Rows(YearDb, "SELECT COUNT(*) FROM getvourcherno").Rows(0)(0)))
+            Finally
+                Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+            End Try
+        End Using
     End Sub
 
 End Class

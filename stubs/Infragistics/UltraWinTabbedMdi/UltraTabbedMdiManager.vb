@@ -58,6 +58,7 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
             mStrip.Height = 22
             mStrip.Visible = False
             AddHandler mStrip.SelectedIndexChanged, AddressOf Strip_SelectedIndexChanged
+            AddHandler mStrip.MouseUp, AddressOf Strip_SelectedIndexChanged ' a click on the selected tab changes no index
         End Sub
 
         Public Sub New(ByVal container As IContainer)
@@ -121,9 +122,9 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
             End If
             mStrip.Visible = True
             mSyncing = True
-            Dim focused As Control = child.ActiveControl ' Mono's TabControl takes the focus when its tab changes: it goes back to the child
+            Dim focused As Control = child.ActiveControl ' Mono's TabControl takes the focus when its tab changes or is clicked, and a child Mono activates when another closes has none: the child's box gets it
             mStrip.SelectedTab = tab.Page
-            If mStrip.Focused Then
+            If focused Is Nothing OrElse Not focused.ContainsFocus Then
                 If focused IsNot Nothing Then focused.Focus() Else child.SelectNextControl(Nothing, True, True, True, True)
             End If
             mSyncing = False
@@ -146,13 +147,14 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
             mStrip.TabPages.Remove(tab.Page)
             mSyncing = False
             mStrip.Visible = mTabs.Count > 0
+            If ActiveTab IsNot Nothing Then Parent_MdiChildActivate(mParent, e) ' Mono raises no MdiChildActivate for the child it activates when one closes
         End Sub
 
         Private Sub Strip_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
             If mSyncing OrElse mStrip.SelectedTab Is Nothing Then Return
             For Each t As MdiTab In mTabs
                 If t.Page Is mStrip.SelectedTab Then
-                    t.Form.Activate()
+                    If t.Form IsNot mParent.ActiveMdiChild Then t.Form.Activate() Else If mStrip.Focused Then Parent_MdiChildActivate(mParent, e)
                     Exit For
                 End If
             Next
