@@ -324,6 +324,39 @@ Public Class ReportProceduresTests
     End Sub
 
     <Fact>
+    Public Sub InvoiceRegister_AddLessNamedWithADot_ShowsItsAmountAndTotal_InItsColumn()
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Using db As P88YearDb = NewDb("invregdot")
+            Try
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+                ' S1: 1000 with CGST 2.5% of 25 added; the add/less column is "_CGST_2.5%".
+                db.Exec("INSERT INTO accountmaster (trnasid,acname) VALUES (10,'PARTY A');" &
+                        "INSERT INTO billmaster (trnasid,coid,menutype,billdate,voucherno,bill,actrnasid,netamount,upd) VALUES (1,1,201,'2024-05-01','1','S1',10,1025,'0');" &
+                        "INSERT INTO addless_master (trnasid,aldescptn) VALUES (1,'CGST 2.5%');" &
+                        "INSERT INTO bill_add_less_trans (trnasid,billtransid,altransid,amount,onamount,recpay_id) VALUES (1,1,1,25,1000,0);")
+                IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "INVREG"))
+                Using ReportYearDb.CloseDialogsSoon()
+                    Using f As New GARRETRA.Printing.xtraInvoiceReg(db.Name)
+                        ReportYearDb.SetField(f, "_COMPANYID", 1)
+                        ReportYearDb.SetField(f, "_REPX_PATH", IO.Path.GetTempPath())
+                        ReportYearDb.SetField(f, "_REPX_FILE", "")
+                        ReportYearDb.Run(f, "SetCtrls")
+                        CType(ReportYearDb.Member(f, "CKD_CMB_COMP"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "1"
+                        CType(ReportYearDb.Member(f, "rbFilters"), DevExpress.XtraEditors.RadioGroup).SelectedIndex = 3
+                        ReportYearDb.Run(f, "PrintCall", False)
+                        Dim page As List(Of String) = ReportLayoutsTests.PageText(CType(ReportYearDb.Member(f, "_xtraPaymntRegrepo"), DevExpress.XtraReports.UI.XtraReport))
+                        ReportLayoutsTests.AssertRow(page, "PARTY A", "1000.00", "25.00", "1000.00", "0.00", "1025.00")
+                        ReportLayoutsTests.AssertRow(page, "TOTAL", "", "", "", "", "1000.00", "25.00", "1000.00", "0.00", "1025.00")
+                        CloseConnection(f)
+                    End Using
+                End Using
+            Finally
+                Thread.CurrentThread.CurrentCulture = oldCulture
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ProductStockDetail_GivesOpeningInOutAndClosingPerItem_OfTheChosenProducts()
         Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
         Using db As P88YearDb = NewDb("stkdetail")

@@ -105,7 +105,8 @@ Namespace DevExpress.XtraReports.UI
                 Return If(p Is Nothing, Nothing, p.Value)
             End If
             Dim name = field
-            Dim dot = name.LastIndexOf("."c)
+            ' "PAYREG._CGST_2.5%": the data member ends at the first dot; the field's own name may hold one.
+            Dim dot = name.IndexOf("."c)
             If dot >= 0 Then name = name.Substring(dot + 1)
             Dim drv = TryCast(row, DataRowView)
             Dim dr = If(drv Is Nothing, TryCast(row, DataRow), drv.Row)
