@@ -169,6 +169,39 @@ Public Class ReportLayouts082Tests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AccountMasterList_TheBoldTotal_StaysInsideItsCell_AtEveryZoomStep()
+        ' CR AMT's TOTAL becomes 183500.00, in bold, a text that fits its cell at scale 1 and is measured wider at 83 %, 110 % and 121 %.
+        _Db.Exec("UPDATE garretra SET cramount=178500 WHERE trnasid=6;")
+        Try
+            ReportLayoutsTests.InYear(
+                Sub(parent)
+                    IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "acmstlst"))
+                    Dim list As New GARRETRA.Printing.xtraMasterList(_Name)
+                    list.xShow(parent, 1, "TRADERS")
+                    ReportLayoutsTests.Btn(list, "btnPreview").PerformClick()
+                    Dim page As DevExpress.XtraPrinting.Page = CType(ReportYearDb.Member(list, "_xtraMasterListrepo"), XtraReport).PrintingSystem.Pages(0)
+                    list.Close()
+                    Dim box As RectangleF = page.Bricks.First(Function(b) b.Text = "183500.00").Bounds
+                    ' The preview's zoom steps by Ctrl+wheel (x 1.1) from 68 % to 146 %, drawn as at the preview's 0.96 a 100 %.
+                    For n As Integer = -4 To 4
+                        Dim s As Single = CSng(Math.Pow(1.1, n)) * 0.96F
+                        Using bmp As New Bitmap(CInt(page.PageSize.Width * s) + 1, CInt(page.PageSize.Height * s) + 1), g As Graphics = Graphics.FromImage(bmp)
+                            g.Clear(Color.White)
+                            g.ScaleTransform(s, s)
+                            DevExpress.XtraPrinting.PageRenderer.Draw(g, page)
+                            ' Right of the left border's pixel the amount leaves a clear column (not struck by the border, over DR AMT's 7500.00), on one line.
+                            Dim inside As Rectangle = Rectangle.FromLTRB(CInt(Math.Floor(box.Left * s)) + 1, CInt(Math.Ceiling(box.Top * s)) + 2, CInt(Math.Floor(box.Right * s)) - 1, CInt(Math.Floor(box.Bottom * s)) - 1)
+                            Dim drawn As Rectangle = Ink(bmp, inside)
+                            Assert.True(drawn.Left > inside.Left AndAlso drawn.Height < inside.Height, "At " & s & ": ink " & drawn.ToString() & " between the borders " & inside.ToString())
+                        End Using
+                    Next
+                End Sub)
+        Finally
+            _Db.Exec("UPDATE garretra SET cramount=2500 WHERE trnasid=6;")
+        End Try
+    End Sub
+
     ''' <summary>The bounds of the dark pixels of bmp inside area.</summary>
     Private Shared Function Ink(ByVal bmp As Bitmap, ByVal area As Rectangle) As Rectangle
         Dim x0 As Integer = Integer.MaxValue, y0 As Integer = Integer.MaxValue, x1 As Integer = -1, y1 As Integer = -1
