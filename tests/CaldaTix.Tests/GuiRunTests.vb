@@ -248,4 +248,41 @@ Public Class GuiRunTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A window brought forward by a tab (another's, then its own) or by the closing of the window over
+    ''' it has the keys back in the box it was left in: the purchase pad's Challan goes on from "CH-5" to
+    ''' "CH-512"; the cash receipt under a cash payment closed by F9 has its voucher box.
+    ''' </summary>
+    <Fact>
+    Public Sub WindowBroughtForward_KeysGoOnInTheBoxItWasLeftIn()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Using CType(Helper("BoxCloser", shown), Timer) ' also while the windows close with the company
+            Try
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim p As GARRETRA.Purchases.purchasefrm = Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase")
+                Dim challan As Control = CType(Member(p, "txt_Challan"), Control)
+                challan.Focus()
+                KeyIn(challan, "CH-5")
+                Bills("ClickTab", main, "Home")
+                Bills("ClickTab", main, p.Text)
+                KeyIn(CType(Bills("InFront", main), Control), "1")
+                Bills("ClickTab", main, p.Text)
+                KeyIn(CType(Bills("InFront", main), Control), "2")
+                Assert.Equal("CH-512", challan.Text)
+                Open(Of GARRETRA.Transactions.xtraReceiptDetail)(main, main.Receipt_Trans, "&Cash Receipt")
+                Dim voucher As Object = Bills("InFront", main)
+                Open(Of GARRETRA.Transactions.xtraPaymentDetail)(main, main.Payment_Trans, "&Cash Payment")
+                Bills("Key", Bills("InFront", main), Keys.F9)
+                Assert.Same(voucher, Bills("InFront", main))
+            Finally
+                Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -9,6 +9,8 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
     Public Class MdiTab
         Private ReadOnly mForm As Form
         Friend ReadOnly Page As TabPage
+        Friend LastFocused As Control ' the form's control that last lost the focus, given it back when the form comes forward
+        Friend LastSelection As Point ' where its text was selected, if it is a text box
 
         Friend Sub New(ByVal f As Form, ByVal p As TabPage)
             mForm = f
@@ -52,6 +54,7 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
         Private ReadOnly mStrip As New TabControl()
         Private ReadOnly mTabs As New List(Of MdiTab)
         Private mSyncing As Boolean
+        Private mActive As Form ' the child last brought forward
 
         Public Sub New()
             mStrip.Dock = DockStyle.Top
@@ -107,7 +110,7 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
         End Function
 
         Private Sub Parent_MdiChildActivate(ByVal sender As Object, ByVal e As EventArgs)
-            Dim child As Form = mParent.ActiveMdiChild
+            Dim child As Form = If(mParent Is Nothing, Nothing, mParent.ActiveMdiChild)
             If child Is Nothing Then Return
             Dim tab As MdiTab = FindTab(child)
             If tab Is Nothing Then
@@ -116,19 +119,47 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
                 mTabs.Add(tab)
                 AddHandler child.TextChanged, AddressOf Child_TextChanged
                 AddHandler child.FormClosed, AddressOf Child_FormClosed
+                Watch(child)
                 mSyncing = True
                 mStrip.TabPages.Add(page)
                 mSyncing = False
             End If
             mStrip.Visible = True
             mSyncing = True
-            Dim focused As Control = child.ActiveControl ' Mono's TabControl takes the focus when its tab changes or is clicked, and a child Mono activates when another closes has none: the child's box gets it
+            ' Mono's TabControl takes the focus when its tab changes or is clicked, Mono clears the active control of a
+            ' child the focus leaves and gives a child it brings forward its first box: the box the child last lost the
+            ' focus from gets it back, unless the child stays in front with the focus in it
+            Dim focused As Control = child.ActiveControl
+            If child IsNot mActive OrElse Not child.ContainsFocus Then focused = If(tab.LastFocused, focused)
+            mActive = child
             mStrip.SelectedTab = tab.Page
             If focused Is Nothing OrElse Not focused.ContainsFocus Then
-                If focused IsNot Nothing Then focused.Focus() Else child.SelectNextControl(Nothing, True, True, True, True)
+                If focused Is Nothing OrElse Not focused.Focus() Then child.SelectNextControl(Nothing, True, True, True, True)
+                ' Mono raises Enter on it again (Windows does not when a window comes forward): its caret stays where it was
+                If focused Is tab.LastFocused AndAlso TypeOf focused Is TextBoxBase AndAlso focused.Focused Then DirectCast(focused, TextBoxBase).Select(tab.LastSelection.X, tab.LastSelection.Y)
             End If
             mSyncing = False
             RaiseEvent TabActivated(Me, New MdiTabEventArgs(tab))
+        End Sub
+
+        Private Sub Watch(ByVal c As Control)
+            AddHandler c.LostFocus, AddressOf Control_LostFocus
+            AddHandler c.ControlAdded, AddressOf Control_ControlAdded
+            For Each inner As Control In c.Controls
+                Watch(inner)
+            Next
+        End Sub
+
+        Private Sub Control_ControlAdded(ByVal sender As Object, ByVal e As ControlEventArgs)
+            Watch(e.Control)
+        End Sub
+
+        Private Sub Control_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+            Dim tab As MdiTab = FindTab(DirectCast(sender, Control).FindForm())
+            If tab Is Nothing OrElse TypeOf sender Is ContainerControl Then Return ' a box, not the form or a panel the focus passes
+            tab.LastFocused = DirectCast(sender, Control)
+            Dim box As TextBoxBase = TryCast(sender, TextBoxBase)
+            If box IsNot Nothing Then tab.LastSelection = New Point(box.SelectionStart, box.SelectionLength)
         End Sub
 
         Private Sub Child_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -147,14 +178,14 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
             mStrip.TabPages.Remove(tab.Page)
             mSyncing = False
             mStrip.Visible = mTabs.Count > 0
-            If ActiveTab IsNot Nothing Then Parent_MdiChildActivate(mParent, e) ' Mono raises no MdiChildActivate for the child it activates when one closes
+            If ActiveTab IsNot Nothing Then mParent.BeginInvoke(New EventHandler(AddressOf Parent_MdiChildActivate), mParent, e) ' Mono raises no MdiChildActivate for the child it activates when one closes, and focuses that child's first box after this
         End Sub
 
         Private Sub Strip_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
             If mSyncing OrElse mStrip.SelectedTab Is Nothing Then Return
             For Each t As MdiTab In mTabs
                 If t.Page Is mStrip.SelectedTab Then
-                    If t.Form IsNot mParent.ActiveMdiChild Then t.Form.Activate() Else If mStrip.Focused Then Parent_MdiChildActivate(mParent, e)
+                    If t.Form IsNot mParent.ActiveMdiChild Then t.Form.Activate() Else Parent_MdiChildActivate(mParent, e)
                     Exit For
                 End If
             Next
