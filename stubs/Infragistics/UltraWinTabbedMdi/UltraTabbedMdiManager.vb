@@ -110,7 +110,7 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
         End Function
 
         Private Sub Parent_MdiChildActivate(ByVal sender As Object, ByVal e As EventArgs)
-            Dim child As Form = If(mParent Is Nothing, Nothing, mParent.ActiveMdiChild)
+            Dim child As Form = mParent.ActiveMdiChild
             If child Is Nothing Then Return
             Dim tab As MdiTab = FindTab(child)
             If tab Is Nothing Then
@@ -178,7 +178,8 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
             mStrip.TabPages.Remove(tab.Page)
             mSyncing = False
             mStrip.Visible = mTabs.Count > 0
-            If ActiveTab IsNot Nothing Then mParent.BeginInvoke(New EventHandler(AddressOf Parent_MdiChildActivate), mParent, e) ' Mono raises no MdiChildActivate for the child it activates when one closes, and focuses that child's first box after this
+            ' Mono raises no MdiChildActivate for the child it activates when one closes, and focuses that child's first box after this
+            If ActiveTab IsNot Nothing Then mParent.BeginInvoke(New MethodInvoker(Sub() If ActiveTab IsNot Nothing Then Parent_MdiChildActivate(mParent, e)))
         End Sub
 
         Private Sub Strip_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
