@@ -251,7 +251,7 @@ Public Class GuiRunTests
     ''' <summary>
     ''' A window brought forward by a tab (another's, then its own) or by the closing of the window over
     ''' it has the keys back in the box it was left in: the purchase pad's Challan goes on from "CH-5" to
-    ''' "CH-512"; the cash receipt under a cash payment closed by F9 has its voucher box.
+    ''' "CH-5123" (the last key after a sales pad over it closed by F9); the cash receipt under a cash payment closed by F9 has its voucher box.
     ''' </summary>
     <Fact>
     Public Sub WindowBroughtForward_KeysGoOnInTheBoxItWasLeftIn()
@@ -274,6 +274,10 @@ Public Class GuiRunTests
                 Bills("ClickTab", main, p.Text)
                 KeyIn(CType(Bills("InFront", main), Control), "2")
                 Assert.Equal("CH-512", challan.Text)
+                Open(Of sales.salesfrm)(main, main.Sales_Trns, "&Sales") ' its tab the rightmost
+                Bills("Key", Bills("InFront", main), Keys.F9)
+                KeyIn(CType(Bills("InFront", main), Control), "3")
+                Assert.Equal("CH-5123", challan.Text)
                 Open(Of GARRETRA.Transactions.xtraReceiptDetail)(main, main.Receipt_Trans, "&Cash Receipt")
                 Dim voucher As Object = Bills("InFront", main)
                 Open(Of GARRETRA.Transactions.xtraPaymentDetail)(main, main.Payment_Trans, "&Cash Payment")

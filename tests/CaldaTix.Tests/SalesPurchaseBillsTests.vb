@@ -704,7 +704,7 @@ Public Class SalesPurchaseBillsTests
     ''' A pad closed by F9 gives the tab and the keys to the window now in front (Mono activates it
     ''' without MdiChildActivate): the purchase pad under a sales pad; Home, clicked after the sales
     ''' pad and before the purchase pad; then the sales pad, its tab clicked, closes by F9 too and
-    ''' the voucher reservations are all given back.
+    ''' the voucher reservations are all given back; so does the handwork outward, which disposes itself.
     ''' </summary>
     <Fact>
     Public Sub ClosedPadLeavesTheTabAndTheKeysToTheWindowInFront()
@@ -730,6 +730,10 @@ Public Class SalesPurchaseBillsTests
                 ClickTab(main, s.Text)
                 Key(InFront(main), Keys.F9)
                 Assert.True(p.IsDisposed AndAlso s.IsDisposed)
+                main.AddMenuMaster_Inventories_MenuDropDown()
+                main.inv_handwork_out_TS.DropDownItems(0).PerformClick()
+                Key(InFront(main), Keys.F9) ' the handwork outward closes by Dispose, without FormClosed
+                Assert.IsType(Of InfoPanel)(InFront(main).FindForm)
                 Assert.Equal(0L, CLng(Rows(YearDb, "SELECT COUNT(*) FROM getvourcherno").Rows(0)(0)))
             Finally
                 Helper("CloseCompany", oldFetch, oldConn, oldCulture)

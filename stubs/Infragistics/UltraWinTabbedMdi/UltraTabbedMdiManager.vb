@@ -119,6 +119,7 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
                 mTabs.Add(tab)
                 AddHandler child.TextChanged, AddressOf Child_TextChanged
                 AddHandler child.FormClosed, AddressOf Child_FormClosed
+                AddHandler child.Disposed, AddressOf Child_FormClosed ' a window that disposes itself raises no FormClosed
                 Watch(child)
                 mSyncing = True
                 mStrip.TabPages.Add(page)
@@ -155,6 +156,7 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
         End Sub
 
         Private Sub Control_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+            If mSyncing Then Return ' a box that loses the focus to the strip while the manager switches
             Dim tab As MdiTab = FindTab(DirectCast(sender, Control).FindForm())
             If tab Is Nothing OrElse TypeOf sender Is ContainerControl Then Return ' a box, not the form or a panel the focus passes
             tab.LastFocused = DirectCast(sender, Control)
@@ -167,11 +169,12 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
             If tab IsNot Nothing Then tab.Page.Text = tab.Form.Text
         End Sub
 
-        Private Sub Child_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+        Private Sub Child_FormClosed(ByVal sender As Object, ByVal e As EventArgs)
             Dim f As Form = DirectCast(sender, Form)
             Dim tab As MdiTab = FindTab(f)
             RemoveHandler f.TextChanged, AddressOf Child_TextChanged
             RemoveHandler f.FormClosed, AddressOf Child_FormClosed
+            RemoveHandler f.Disposed, AddressOf Child_FormClosed
             If tab Is Nothing Then Return
             mTabs.Remove(tab)
             mSyncing = True
