@@ -27,8 +27,11 @@ Partial Public Class hndwinwardform
     End Sub
 
     Private Sub prodcform_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        ' Ctrl+Enter toggles the voucher lister, but only when REF_ACCOUNT is above zero.
+        ' Ctrl+Enter toggles the voucher lister, but only when REF_ACCOUNT is above zero. Its key
+        ' press (KeyChar 13 under Mono) is dropped, so a box's Enter-to-Tab sends no Tab with Ctrl
+        ' held, which would bring the next window forward.
         If e.Control And Not e.Shift And Not e.Alt And e.KeyCode = Keys.Return Then
+            e.SuppressKeyPress = True
             If REF_ACCOUNT > 0 Then ShowVoucherLister(Not gp_vhlister.Visible, False, True, "")
         ElseIf Not e.Control And Not e.Shift And Not e.Alt And e.KeyCode = Keys.F9 Then
             btn_Close.PerformClick()

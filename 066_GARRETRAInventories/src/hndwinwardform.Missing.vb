@@ -238,11 +238,12 @@ Partial Public Class hndwinwardform
             flx_inw_vhers.Focus()
         Else
             gp_vhlister.SendToBack() : gp_vhlister.Visible = False
-            If pFocusRef Then txt_ref_vhno.Focus()
         End If
         For Each g As Control In New Control() {gp_pro, gp_vhr, gp_chlan, gp_entry, gp_ref_vhers, gp_ctrls, gp_despatch, gp_addless, gp_trans, gp_notes}
             g.Enabled = Not gp_vhlister.Visible
         Next
+        ' The reference box can take the focus only once its group is enabled again.
+        If Not pShow And pFocusRef Then txt_ref_vhno.Focus()
     End Sub
 
     ''' <summary>Copies the checked item rows of the lister into the entry grid and closes the lister.</summary>

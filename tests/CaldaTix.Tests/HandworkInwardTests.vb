@@ -113,6 +113,33 @@ Public Class HandworkInwardTests
         End Using
     End Sub
 
+    ''' <summary>Ctrl+Enter drops its key press (KeyChar 13 under Mono), so a box's Enter-to-Tab sends no Ctrl+Tab.</summary>
+    <Fact>
+    Public Sub CtrlEnterDropsItsKeyPress()
+        Dim e As New KeyEventArgs(Keys.Control Or Keys.Return)
+        Invoke(NewForm(), "prodcform_KeyDown", Nothing, e)
+        Assert.True(e.SuppressKeyPress)
+    End Sub
+
+    ''' <summary>The pending voucher lister opened by Ctrl+Enter and closed by Escape leaves the focus in the reference voucher box.</summary>
+    <Fact>
+    Public Sub ListerClosedLeavesTheFocusInTheReferenceBox()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = Masters074Tests.CloseDialogsSoon()
+            Try
+                Dim f As New GARRETRA.Inventories.hndwinwardform(Nothing, ScratchDb, 1, "20262027", 1, 4, 20)
+                f.ShowMeNow("HANDWORK INWARD", 2, 6101, "PURCHASE A/C")
+                Invoke(f, "prodcform_KeyDown", f, New KeyEventArgs(Keys.Control Or Keys.Return))
+                Invoke(f, "prodcform_KeyDown", f, New KeyEventArgs(Keys.Escape))
+                Assert.True(CType(GetMember(f, "txt_ref_vhno"), TextBox).Focused)
+                f.Close()
+            Finally
+                Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb, conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Handwork inward (the default menu 6101 on the JOB WORK pad) with the job worker as the menu's
     ''' reference account: Ctrl+Enter lists the job worker's handwork outward HO-1 of two lines, the
