@@ -1863,8 +1863,25 @@ Borders:
             If _editing AndAlso sender Is _editor Then RaiseEvent ChangeEdit(Me, EventArgs.Empty)
         End Sub
 
+        ''' <summary>Mono raises Leave also when the focus goes to the MDI parent's own controls (the tab strip) or to
+        ''' another of its windows, where Windows raises none: the edit then stays open for the focus to come back to
+        ''' it, and ends as a Leave would end it once the focus is back in the grid's form elsewhere.</summary>
         Private Sub Editor_Leave(sender As Object, e As EventArgs)
-            If _editing AndAlso sender Is _editor AndAlso Not _finishing Then FinishEditing(False)
+            If Not _editing OrElse sender IsNot _editor OrElse _finishing Then Return
+            Dim f = FindForm(), top = TryCast(TopLevelControl, ContainerControl)
+            If f Is Nothing OrElse top Is Nothing OrElse top Is f OrElse top.ActiveControl Is Nothing OrElse top.ActiveControl Is f OrElse
+               f.Contains(top.ActiveControl) OrElse top.ActiveControl.Contains(f) Then FinishEditing(False) : Return
+            RemoveHandler Application.Idle, AddressOf AwayEdit_Idle
+            AddHandler Application.Idle, AddressOf AwayEdit_Idle
+        End Sub
+
+        Private Sub AwayEdit_Idle(sender As Object, e As EventArgs)
+            If IsDisposed OrElse Not _editing OrElse _editor.ContainsFocus Then
+                RemoveHandler Application.Idle, AddressOf AwayEdit_Idle
+            ElseIf FindForm() IsNot Nothing AndAlso FindForm().ContainsFocus Then
+                RemoveHandler Application.Idle, AddressOf AwayEdit_Idle
+                FinishEditing(False)
+            End If
         End Sub
 
         Private Sub ToggleCheck(row As Integer, col As Integer)

@@ -285,4 +285,35 @@ Public Class GuiRunTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Inventories > Handwork Outward: "G" typed into the Item cell (its editor and item list open), the
+    ''' Home tab and the window's tab clicked, then "R": the cell's editor has it ("GR").
+    ''' </summary>
+    <Fact>
+    Public Sub HandworkOutward_ItemEditBackFromTheHomeTab_TakesTheNextKey()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Helper("LoadByTableBat")
+        Exec(YearDb, "INSERT INTO itemmaster (trnasid, itemname, companyid) VALUES (30,'GREY CLOTH 60',1);")
+        Using CType(Helper("BoxCloser", New List(Of String)), Timer)
+            Try
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                main.AddMenuMaster_Inventories_MenuDropDown()
+                main.inv_handwork_out_TS.DropDownItems(0).PerformClick()
+                Dim hw As Form = main.MdiChildren.Single(Function(c) c.GetType.Name = "hndwoutform")
+                Dim entry As C1FlexGrid = Grid(hw, "flx_Entry")
+                entry.Focus()
+                entry.Select(1, entry.Cols("DESC1").Index)
+                KeyIn(entry, "G")
+                Bills("ClickTab", main, "Home")
+                Bills("ClickTab", main, hw.Text)
+                KeyIn(CType(Bills("InFront", main), Control), "R")
+                Assert.Equal("GR", entry.Editor?.Text)
+            Finally
+                Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+            End Try
+        End Using
+    End Sub
+
 End Class
