@@ -27,11 +27,9 @@ Partial Public Class hndwinwardform
     End Sub
 
     Private Sub prodcform_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        ' Ctrl+Enter toggles the voucher lister, but only when REF_ACCOUNT is above zero. Its key
-        ' press (KeyChar 13 under Mono) is dropped, so a box's Enter-to-Tab sends no Tab with Ctrl
-        ' held, which would bring the next window forward.
+        ' Ctrl+Enter toggles the voucher lister, but only when REF_ACCOUNT is above zero.
         If e.Control And Not e.Shift And Not e.Alt And e.KeyCode = Keys.Return Then
-            e.SuppressKeyPress = True
+            e.SuppressKeyPress = True ' under Mono its KeyChar 13 made a box send Tab with Ctrl held, bringing the next window forward
             If REF_ACCOUNT > 0 Then ShowVoucherLister(Not gp_vhlister.Visible, False, True, "")
         ElseIf Not e.Control And Not e.Shift And Not e.Alt And e.KeyCode = Keys.F9 Then
             btn_Close.PerformClick()

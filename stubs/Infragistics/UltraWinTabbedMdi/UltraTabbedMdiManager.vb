@@ -175,7 +175,7 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
             RemoveHandler f.TextChanged, AddressOf Child_TextChanged
             RemoveHandler f.FormClosed, AddressOf Child_FormClosed
             RemoveHandler f.Disposed, AddressOf Child_FormClosed
-            If tab Is Nothing OrElse mParent Is Nothing OrElse mParent.Disposing Then Return ' children go with their parent
+            If tab Is Nothing OrElse mParent.Disposing Then Return ' children go with their parent
             mTabs.Remove(tab)
             mSyncing = True
             mStrip.TabPages.Remove(tab.Page)
