@@ -181,8 +181,16 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
             mStrip.TabPages.Remove(tab.Page)
             mSyncing = False
             mStrip.Visible = mTabs.Count > 0
-            ' Mono raises no MdiChildActivate for the child it activates when one closes, and focuses that child's first box after this
-            If ActiveTab IsNot Nothing Then mParent.BeginInvoke(New MethodInvoker(Sub() If ActiveTab IsNot Nothing Then Parent_MdiChildActivate(mParent, e)))
+            ' Mono raises no MdiChildActivate for the child it activates when one closes, and focuses that child's first box after this;
+            ' it also restacks the work area's scroll bars under the children, and would put the next window a tab brings forward
+            ' under them: activating the child it brought forward puts them back on top
+            If ActiveTab IsNot Nothing Then mParent.BeginInvoke(New MethodInvoker(Sub()
+                                                                                     If ActiveTab Is Nothing Then Return
+                                                                                     mSyncing = True
+                                                                                     If ActiveTab.Form IsNot mActive Then ActiveTab.Form.Activate()
+                                                                                     mSyncing = False
+                                                                                     Parent_MdiChildActivate(mParent, e)
+                                                                                 End Sub))
         End Sub
 
         Private Sub Strip_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
