@@ -825,7 +825,10 @@ Public Class TransactionsTests
                                                       chq.Text = "000777"
                                                       Run(f, "TXT_CHQNO_KeyPress", chq, New KeyPressEventArgs(ChrW(13)))
                                                       found = {CInt(Val(chq.Tag)).ToString, CType(Member(f, "TXT_PARTY_BNK"), Control).Text, CType(Member(f, "TXT_CHQ_AMT"), Control).Text}
-                                                      f.Close()
+                                                      ' Hidden, not closed: its FormClosing disposes it, and Mono's loop then waits for a WM_QUIT that a DoEvents
+                                                      ' can swallow; after the hide Mono raises FormClosing, and FormClosed (which re-enables the main window) once a result is set.
+                                                      AddHandler f.FormClosing, Sub() f.DialogResult = DialogResult.Cancel
+                                                      f.Hide()
                                                   End Sub
                           driver.Start()
                           _keepOpen = GetType(GARRETRA.Transactions.xrtaChequeReturn)
