@@ -140,6 +140,7 @@ Public Class StartTests
             Assert.False(main.tsm_inv_Purchase.Available)
             Assert.False(main.InventoryReportMenu.Available)
             InitializeApp.mysql_conn = Nothing
+            InitializeApp.gblCompanyNature = "" ' left AGENCY, the main window loaded next would run its agency timer (AGTMR_Tick: DoEvents) in every later test
         End Using
     End Sub
 
