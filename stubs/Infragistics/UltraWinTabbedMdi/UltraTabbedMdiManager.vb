@@ -121,6 +121,8 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
                 AddHandler child.FormClosed, AddressOf Child_FormClosed
                 AddHandler child.Disposed, AddressOf Child_FormClosed ' a window that disposes itself raises no FormClosed
                 Watch(child)
+                RemoveHandler child.Parent.Layout, AddressOf Client_Layout
+                AddHandler child.Parent.Layout, AddressOf Client_Layout
                 mSyncing = True
                 mStrip.TabPages.Add(page)
                 mSyncing = False
@@ -141,6 +143,16 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
             End If
             mSyncing = False
             RaiseEvent TabActivated(Me, New MdiTabEventArgs(tab))
+        End Sub
+
+        Private Sub Client_Layout(ByVal sender As Object, ByVal e As LayoutEventArgs)
+            ' Mono stacks the work area's scroll bars and size grip under its children when it adds one of them (the grip, the first
+            ' time both bars show): they stay hidden, and a window a tab brings forward goes under them. Mono's SizeScrollBars raises
+            ' them again without activating a child; a layout for a child that moves (or is scrolled) is left to Mono
+            Dim client As Control = DirectCast(sender, Control)
+            If TypeOf e.AffectedComponent Is Form AndAlso DirectCast(e.AffectedComponent, Form).Parent Is client Then Return
+            Dim raise As Reflection.MethodInfo = GetType(MdiClient).GetMethod("SizeScrollBars", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            If raise IsNot Nothing AndAlso client.IsHandleCreated Then client.BeginInvoke(New MethodInvoker(Sub() raise.Invoke(client, Nothing)))
         End Sub
 
         Private Sub Watch(ByVal c As Control)
