@@ -147,8 +147,8 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
 
         Private Sub Client_Layout(ByVal sender As Object, ByVal e As LayoutEventArgs)
             ' Mono stacks the work area's scroll bars and size grip under its children when it adds one of them (the grip, the first
-            ' time both bars show): they stay hidden, and a window a tab brings forward goes under them. Mono's SizeScrollBars raises
-            ' them again without activating a child; a layout for a child that moves (or is scrolled) is left to Mono
+            ' time both bars show) or drops a child: they stay hidden, and a window a tab brings forward goes under them. Mono's
+            ' SizeScrollBars raises them again without activating a child; a layout for a child that moves (or is scrolled) is left to Mono
             Dim client As Control = DirectCast(sender, Control)
             If TypeOf e.AffectedComponent Is Form AndAlso DirectCast(e.AffectedComponent, Form).Parent Is client Then Return
             Dim raise As Reflection.MethodInfo = GetType(MdiClient).GetMethod("SizeScrollBars", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
@@ -193,16 +193,8 @@ Namespace Infragistics.Win.UltraWinTabbedMdi
             mStrip.TabPages.Remove(tab.Page)
             mSyncing = False
             mStrip.Visible = mTabs.Count > 0
-            ' Mono raises no MdiChildActivate for the child it activates when one closes, and focuses that child's first box after this;
-            ' it also restacks the work area's scroll bars under the children, and would put the next window a tab brings forward
-            ' under them: activating the child it brought forward puts them back on top
-            If ActiveTab IsNot Nothing Then mParent.BeginInvoke(New MethodInvoker(Sub()
-                                                                                     If ActiveTab Is Nothing Then Return
-                                                                                     mSyncing = True
-                                                                                     If ActiveTab.Form IsNot mActive Then ActiveTab.Form.Activate()
-                                                                                     mSyncing = False
-                                                                                     Parent_MdiChildActivate(mParent, e)
-                                                                                 End Sub))
+            ' Mono raises no MdiChildActivate for the child it activates when one closes, and focuses that child's first box after this
+            If ActiveTab IsNot Nothing Then mParent.BeginInvoke(New MethodInvoker(Sub() If ActiveTab IsNot Nothing Then Parent_MdiChildActivate(mParent, e)))
         End Sub
 
         Private Sub Strip_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
