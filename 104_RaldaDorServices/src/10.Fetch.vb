@@ -547,7 +547,7 @@ Partial Public Class Fetch
             ' Rows are released only when the configured database name starts with "garretra", in any
             ' case. For example "GARRETRA2023" passes and "defaultsas" does not. A missing "database"
             ' key throws and goes to the Catch.
-            If Mid(dbConnBuildr("database").ToString, 1, 3).ToUpper() = "garretra".ToUpper() Then
+            If Mid(dbConnBuildr("database").ToString, 1, 8).ToUpper() = "garretra".ToUpper() Then
                 Using mysqlConn As New MySqlConnection(dbConnBuildr.ConnectionString)
                     mysqlConn.Open()
                     ' The serial is concatenated into the SQL, so it is escaped first. Nothing is

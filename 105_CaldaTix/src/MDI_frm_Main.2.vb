@@ -88,13 +88,14 @@ Partial Public Class MDI_frm_Main
             CloseAllForms()
             Try
                 _CONFIG = Nothing
+                ' Releases this machine's voucher and bill reservations while the service object is still set.
+                ReleaseServices()
                 service_fetch = Nothing
                 ' Marks the user as signed out in the user table, after all child forms are
                 ' closed.
                 UpdateUserStstus(False)
                 munMain.Dispose()
                 StasStrip.Dispose()
-                ReleaseServices()
                 GC.SuppressFinalize(Me)
             Catch ex As Exception
 

@@ -43,6 +43,23 @@ Public Class RaldaDorTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ReleaseServices_DeletesOnlyThisSerialsReservationsInAYearDatabase()
+        Const db As String = "garretra20932094"
+        NewYearDatabase(db)
+        Try
+            Exec(db, "INSERT INTO getvourcherno (trnasid, drvserial, vouchrno) VALUES (1,'MINE','1'),(2,'OTHER','2');" &
+                     "INSERT INTO billreservation (trnasid, drvserial) VALUES (1,'MINE'),(2,'OTHER');" &
+                     "INSERT INTO reservevh_agency (trnasid, drvserial) VALUES (1,'MINE'),(2,'OTHER');")
+            Call New Fetch(db).ReleaseServices("MINE")
+            For Each table As String In {"getvourcherno", "billreservation", "reservevh_agency"}
+                Assert.Equal("OTHER", String.Join(",", Rows(db, "SELECT drvserial FROM " & table).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString)))
+            Next
+        Finally
+            Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
 End Class
 
 <CollectionDefinition("ServerSettingsFile", DisableParallelization:=True)>
