@@ -9,20 +9,36 @@ RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tool
 export MONO_IOMAP=all
 # Tests run one at a time: libgdiplus and fontconfig under Mono are not thread-safe.
 # The results file decides: Mono may crash in native GUI code while the runner exits, after
-# every result has been written. A test that fails is run once more on its own (some of the
-# windows' message boxes are, rarely, not seen by the timer that closes them); it counts as
-# failed when it fails again.
+# every result has been written. It may also crash before (the finalizer frees a font that
+# libgdiplus has freed), and its crash reporter can then hang: the run is stopped, and when
+# it left no whole results file the tests run again, up to three times.
+run_tests() { # results file, then the runner's own options
+  for try in 1 2 3; do
+    rm -f "$1"
+    setsid xvfb-run -a mono "$RUNNER" bin/CaldaTix.Tests.dll -noshadow -parallel none -xml "$@" > bin/Runner.log 2>&1 &
+    local pid=$! waited=0
+    while kill -0 $pid 2>/dev/null && [ $waited -lt 30 ]; do
+      sleep 2; grep -q "Native Crash Reporting" bin/Runner.log && waited=$((waited + 2))
+    done
+    kill -9 -- -$pid 2>/dev/null
+    wait $pid; echo "test runner exit code: $?"
+    cat bin/Runner.log
+    python3 -c "import sys, xml.etree.ElementTree as E; E.parse(sys.argv[1])" "$1" 2>/dev/null && return
+    echo "no results from this run: the tests run again"
+  done
+}
+# A test that fails is run once more on its own (some of the windows' message boxes are,
+# rarely, not seen by the timer that closes them); it counts as failed when it fails again.
 set +e
 rm -f bin/TestResults.xml bin/Retry*.xml
-xvfb-run -a mono "$RUNNER" bin/CaldaTix.Tests.dll -noshadow -parallel none -xml bin/TestResults.xml
-echo "test runner exit code: $?"
+run_tests bin/TestResults.xml
 for t in $(python3 -c "
 import xml.etree.ElementTree as ET
 for t in ET.parse('bin/TestResults.xml').getroot().iter('test'):
     if t.get('result') == 'Fail': print(t.get('method') and t.get('type') + '.' + t.get('method') or t.get('name'))
 " | sort -u); do
   echo "again: $t"
-  xvfb-run -a mono "$RUNNER" bin/CaldaTix.Tests.dll -noshadow -parallel none -method "$t" -xml "bin/Retry.$t.xml"
+  run_tests "bin/Retry.$t.xml" -method "$t"
 done
 set -e
 python3 - <<'PY'
