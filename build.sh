@@ -9,11 +9,11 @@ RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tool
 export MONO_IOMAP=all
 # Tests run one at a time: libgdiplus and fontconfig under Mono are not thread-safe.
 # The results file decides: Mono may crash in native GUI code while the runner exits, after
-# every result has been written. It may also crash before (the finalizer frees a font that
-# libgdiplus has freed), and its crash reporter can then hang: the run is stopped, and when
-# it left no whole results file the tests run again, up to three times.
+# every result has been written. It may also crash before (libgdiplus frees a font or a text
+# layout twice), and its crash reporter can then hang: the run is stopped, and when it left
+# no whole results file the tests run again, up to five times.
 run_tests() { # results file, then the runner's own options
-  for try in 1 2 3; do
+  for try in 1 2 3 4 5; do
     rm -f "$1"
     setsid xvfb-run -a mono "$RUNNER" bin/CaldaTix.Tests.dll -noshadow -parallel none -xml "$@" > bin/Runner.log 2>&1 &
     local pid=$! waited=0
