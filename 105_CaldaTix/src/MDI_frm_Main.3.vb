@@ -220,6 +220,8 @@ Partial Public Class MDI_frm_Main
         ' Menu texts are set before the connection details are shown.
         Call frmInitializeComponent()
         Call GetConnectionInfo()
+        ' The signed-in user is marked online; FormClosing marks him offline again.
+        Call UpdateUserStstus(True)
 
         InfoPanel.ActivateMe(Me)
 

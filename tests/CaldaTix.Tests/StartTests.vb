@@ -28,6 +28,20 @@ Public Class StartTests
         Return t
     End Function
 
+    ''' <summary>
+    ''' admin's sign-in state, read on a connection of its own: uloggedin, whether a time is set, and
+    ''' the computer. With reset, he is first marked signed out.
+    ''' </summary>
+    Private Shared Function AdminStatus(Optional ByVal reset As Boolean = False) As String
+        Using conn As New MySqlConnection(ConnText)
+            conn.Open()
+            If reset Then Exec(conn, "UPDATE usermster SET uloggedin='0', uloggedtime='', upcname='' WHERE uid=2")
+            Using cmd As New MySqlCommand("SELECT CONCAT(uloggedin, '|', uloggedtime <> '', '|', upcname) FROM usermster WHERE uid=2", conn)
+                Return cmd.ExecuteScalar().ToString()
+            End Using
+        End Using
+    End Function
+
     <Fact>
     Public Sub BlockFlagStopsTheStartBeforeTheMainWindow()
         Using conn As New MySqlConnection(ConnText)
@@ -55,18 +69,22 @@ Public Class StartTests
     ''' <summary>
     ''' After the licence check SpScreen hands on to XtraSplash, which connects and shows its sign-in
     ''' page; there a wrong password keeps the main window closed, and admin's shipped password (the
-    ''' empty one) signs him in when focus leaves the box.
+    ''' empty one) signs him in when focus leaves the box. The main window that opens marks him
+    ''' online in usermster.
     ''' </summary>
     <Fact>
     Public Sub StartHandsOnToTheSignInPageWhereAdminSignsInWithTheShippedPassword()
         Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Dim oldFetch As RaldaDor.Services.Fetch = InitializeApp.service_fetch
+        ' A main window that no earlier test has shown, as at the program's start.
+        Global.CaldaTix.My.MyProject.Forms.MDI_frm_Main = Nothing
         Dim main As MDI_frm_Main = Global.CaldaTix.My.MyProject.Forms.MDI_frm_Main
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
         InitializeApp.gbl_NO_LOGIN = False
         InitializeApp.gblUserID = 0
         Using conn As New MySqlConnection(ConnText)
             conn.Open()
+            AdminStatus(True)
             InitializeApp.mysql_conn = conn
             Try
                 Call New SpScreen().ShowForm()
@@ -85,11 +103,14 @@ Public Class StartTests
                 pass.Text = "wrong"
                 pass.DoValidate()
                 Assert.False(main.Visible)
+                Assert.Equal("0|0|", AdminStatus())
                 pass.Text = ""
                 pass.DoValidate()
                 Assert.True(main.Visible)
                 Assert.False(splash.Visible)
+                Assert.Equal("1|1|" & Environment.MachineName, AdminStatus())
             Finally
+                AdminStatus(True)
                 main.Hide()
                 Global.CaldaTix.My.MyProject.Forms.XtraSplash = Nothing
                 ' XtraSplash replaced the connection and the Fetch with its own.
