@@ -1091,6 +1091,9 @@ Partial Public Class umanager
     End Function
 
     Private Sub txt_re_pass_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_re_pass.Validating
+        ' Mono raises Validating again for the box that keeps the focus whenever the main window is activated
+        ' (a closed message box activates it); Windows raises it only when the focus leaves the box.
+        If Me.ActiveControl Is txt_re_pass Then Exit Sub
         If String.Compare(Me.txt_pass.Text, Me.txt_re_pass.Text) <> 0 Then
             MessageBox.Show("Password could not be matched.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If

@@ -20,6 +20,10 @@ Partial Public Class salereturnfrm
         End Try
     End Function
     Private Sub txt_VucherNo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VucherNo.Validating
+        ' Mono raises Validating again for the box that keeps the focus whenever the main window is activated
+        ' (a closed message box activates it); Windows raises it only when the focus leaves the box. The save's
+        ' own call (e Nothing) still checks.
+        If e IsNot Nothing AndAlso Me.ActiveControl Is txt_VucherNo Then Exit Sub
         ' This is the id of another bill with the same voucher number, company and menu type. The
         ' bill being edited is excluded through txt_Bill.Tag. It becomes the bill to load if the
         ' user agrees.

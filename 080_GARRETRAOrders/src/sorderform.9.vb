@@ -426,6 +426,9 @@ GotoNextColoumn:
     ''' field.
     ''' </summary>
     Private Sub txt_VucherNo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VucherNo.Validating
+        ' Mono raises Validating for the focused box of a window it disposes (CloseMe has let go of Services then);
+        ' Windows does not validate a window that goes.
+        If Me.Disposing Then Exit Sub
         ' This looks up another voucher with the same number, company and menu type. It excludes
         ' the bill held in txt_bill.Tag, so an edited bill never clashes with itself.
         Dim BillTransIDUnderUpdate As Integer = Services.EntryExist("billmaster", _

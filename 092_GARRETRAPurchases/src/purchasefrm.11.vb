@@ -309,6 +309,9 @@ Partial Public Class purchasefrm
     ''' gets the zero message.
     ''' </summary>
     Private Sub txt_VucherNo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VucherNo.Validating
+        ' Mono raises Validating again for the box that keeps the focus whenever the main window is activated
+        ' (a closed message box activates it); Windows raises it only when the focus leaves the box.
+        If Me.ActiveControl Is txt_VucherNo Then Exit Sub
         Dim lBillID As Integer = Services.EntryExist("billmaster", "VoucherNo=" & Val(txt_VucherNo.Text) & " AND CoID=" & _CompanyID & " AND MenuType=" & _mnuType & _
                                                      " AND TrnasID<>" & Val(txt_Bill.Tag), conn, False)
         If txt_VucherNo.Text.Length = 0 Then
