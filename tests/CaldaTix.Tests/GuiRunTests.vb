@@ -12,7 +12,8 @@ Imports Xunit
 ''' typed into the date box, add/less descriptions typed into the list cell, the Insert key that gives
 ''' the add/less grid its next row, Ctrl+S on the purchase pad; the period boxes of Total Transactions;
 ''' the drop-down button of a checked list whose designer lists no buttons; a cash receipt reopened by
-''' its voucher number and Enter; the payment transfer grid's column editors hidden while no cell is edited.
+''' its voucher number and Enter; the payment transfer grid's column editors hidden while no cell is edited;
+''' the user manager's unmatched-password box shown once; a sale order closed by F9 from its voucher box.
 ''' </summary>
 <Collection("ProcedureScratchDb")>
 Public Class GuiRunTests
@@ -314,6 +315,83 @@ Public Class GuiRunTests
                 Bills("ClickTab", main, hw.Text)
                 KeyIn(CType(Bills("InFront", main), Control), "R")
                 Assert.Equal("GR", entry.Editor?.Text)
+            Finally
+                Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Tools > User Management, Ctrl+N, a new user whose re-entered password differs, Ctrl+S from the
+    ''' re-enter box: the one "Paswword could not be matched." box, not another "Password could not be
+    ''' matched." each time a closed box activates the main window; matched, Ctrl+S saves the user.
+    ''' </summary>
+    <Fact>
+    Public Sub UserManager_UnmatchedPasswordSaved_ShowsOneBox()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Using CType(Helper("BoxCloser", shown), Timer)
+            Try
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                main.stmi_userm.PerformClick()
+                Dim u As GARRETRA.Users.umanager = main.MdiChildren.OfType(Of GARRETRA.Users.umanager).Single()
+                Run(u, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.N))
+                For Each box As String() In {({"txt_name", "RAVI KUMAR"}), ({"txt_uname", "ravi_gui99"}), ({"txt_pass", "ravi123"}), ({"txt_re_pass", "ravi124"})}
+                    CType(Member(u, box(0)), Control).Text = box(1)
+                Next
+                Dim rePass As Control = CType(Member(u, "txt_re_pass"), Control)
+                rePass.Focus()
+                Run(u, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.S))
+                ' As each box goes, the window manager activates the main window and Mono sends it WM_ACTIVATE
+                ' (the test display has no window manager).
+                Dim activated As Integer = 0
+                Dim pumped As Stopwatch = Stopwatch.StartNew()
+                While pumped.ElapsedMilliseconds < 3000
+                    If shown.Count > activated Then
+                        activated = shown.Count
+                        Run(main, "WndProc", Message.Create(main.Handle, &H6, New IntPtr(1), IntPtr.Zero))
+                    End If
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(50)
+                End While
+                Assert.True(shown.Count = 1 AndAlso shown(0).Contains("Paswword could not be matched."), String.Join(vbLf, shown))
+                rePass.Text = "ravi123"
+                Run(u, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.S))
+                Application.DoEvents()
+                Assert.Contains("User data have been saved.", shown.Last())
+                Assert.Equal("RAVI KUMAR", Rows("defaultsas", "SELECT uname FROM usermster WHERE ulogname='ravi_gui99'").Rows(0)(0))
+            Finally
+                Exec("defaultsas", "DELETE FROM usersub WHERE uid IN (SELECT uid FROM usermster WHERE ulogname='ravi_gui99'); DELETE FROM usermster WHERE ulogname='ravi_gui99';")
+                Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Transactions > Sale Order: a sale order with "1" typed into its voucher box, closed by F9: the
+    ''' window is disposed and its tab is gone from the main window's tab strip.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleOrder_F9FromTheVoucherBox_DropsItsTab()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Helper("LoadByTableBat")
+        Using CType(Helper("BoxCloser", New List(Of String)), Timer)
+            Try
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                main.SaleOrderTS.DropDownItems(0).PerformClick()
+                Dim f As GARRETRA.Orders.sorderform = main.MdiChildren.OfType(Of GARRETRA.Orders.sorderform).Single()
+                Dim voucher As Control = CType(Member(f, "txt_VucherNo"), Control)
+                voucher.Focus()
+                KeyIn(voucher, "1")
+                Bills("Key", voucher, Keys.F9)
+                ' Disposed, among the main window's children, has a tab:
+                Assert.Equal({True, False, False}, {f.IsDisposed, main.MdiChildren.Contains(f), main.mdimngr.Tabs.Any(Function(t) t.Form Is f)})
             Finally
                 Helper("CloseCompany", oldFetch, oldConn, oldCulture)
             End Try
