@@ -13,7 +13,8 @@ Imports Xunit
 ''' the add/less grid its next row, Ctrl+S on the purchase pad; the period boxes of Total Transactions;
 ''' the drop-down button of a checked list whose designer lists no buttons; a cash receipt reopened by
 ''' its voucher number and Enter; the payment transfer grid's column editors hidden while no cell is edited;
-''' the user manager's unmatched-password box shown once; a sale order closed by F9 from its voucher box.
+''' the user manager's unmatched-password box and the purchase and sale return saves' boxes shown once; a sale
+''' order closed by F9 from its voucher box.
 ''' </summary>
 <Collection("ProcedureScratchDb")>
 Public Class GuiRunTests
@@ -321,6 +322,21 @@ Public Class GuiRunTests
         End Using
     End Sub
 
+    ''' <summary>For 3 s, as each box goes, the window manager activates the main window and Mono sends it
+    ''' WM_ACTIVATE (the test display has no window manager).</summary>
+    Private Shared Sub ActivateAfterEachBox(ByVal main As MDI_frm_Main, ByVal shown As List(Of String))
+        Dim activated As Integer = 0
+        Dim pumped As Stopwatch = Stopwatch.StartNew()
+        While pumped.ElapsedMilliseconds < 3000
+            If shown.Count > activated Then
+                activated = shown.Count
+                Run(main, "WndProc", Message.Create(main.Handle, &H6, New IntPtr(1), IntPtr.Zero))
+            End If
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+    End Sub
+
     ''' <summary>
     ''' Tools > User Management, Ctrl+N, a new user whose re-entered password differs, Ctrl+S from the
     ''' re-enter box: the one "Paswword could not be matched." box, not another "Password could not be
@@ -345,18 +361,7 @@ Public Class GuiRunTests
                 Dim rePass As Control = CType(Member(u, "txt_re_pass"), Control)
                 rePass.Focus()
                 Run(u, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.S))
-                ' As each box goes, the window manager activates the main window and Mono sends it WM_ACTIVATE
-                ' (the test display has no window manager).
-                Dim activated As Integer = 0
-                Dim pumped As Stopwatch = Stopwatch.StartNew()
-                While pumped.ElapsedMilliseconds < 3000
-                    If shown.Count > activated Then
-                        activated = shown.Count
-                        Run(main, "WndProc", Message.Create(main.Handle, &H6, New IntPtr(1), IntPtr.Zero))
-                    End If
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(50)
-                End While
+                ActivateAfterEachBox(main, shown)
                 Assert.True(shown.Count = 1 AndAlso shown(0).Contains("Paswword could not be matched."), String.Join(vbLf, shown))
                 rePass.Text = "ravi123"
                 Run(u, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.S))
@@ -365,6 +370,44 @@ Public Class GuiRunTests
                 Assert.Equal("RAVI KUMAR", Rows("defaultsas", "SELECT uname FROM usermster WHERE ulogname='ravi_gui99'").Rows(0)(0))
             Finally
                 Exec("defaultsas", "DELETE FROM usersub WHERE uid IN (SELECT uid FROM usermster WHERE ulogname='ravi_gui99'); DELETE FROM usermster WHERE ulogname='ravi_gui99';")
+                Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Purchase and sale return pads, voucher 1 saved: "1" typed over a new voucher's number, Ctrl+S from
+    ''' that box gives the save's boxes once (the sale return's save checks the number itself and asks to
+    ''' load it), not "Referred Voucher already existed" again each time a closed box activates the main window.
+    ''' </summary>
+    <Fact>
+    Public Sub VoucherPads_TakenNumberSaved_ShowTheSavesBoxesOnce()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Exec(YearDb, "INSERT INTO billmaster (trnasid, voucherno, bill, challn, billno, coid, menutype, billdate, lrdate) VALUES (1,1,'1','1',1,1,101,'2061-04-10','2061-04-10'),(2,1,'1','1',1,1,701,'2061-04-10','2061-04-10');")
+        Using CType(Helper("BoxCloser", shown), Timer)
+            Try
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                Dim pads As Form() = {Open(Of GARRETRA.Purchases.purchasefrm)(main, main.Purchase_Trns, "&Purchase"), Nothing}
+                main.SalesReturn_trans.DropDownItems(0).PerformClick()
+                pads(1) = main.MdiChildren.OfType(Of salereturn.salereturnfrm).Single()
+                Dim boxes As String()() = {({"Party account is not selected.", "Invalid entries found."}), ({"Referred Voucher already existed.", "Invalid entries found."})}
+                For i As Integer = 0 To 1
+                    pads(i).Activate()
+                    Dim voucher As Control = CType(Member(pads(i), "txt_VucherNo"), Control)
+                    CType(Member(pads(i), "txtmsk_Date"), Control).Text = "10/04/2061"
+                    voucher.Text = "1"
+                    voucher.Focus()
+                    shown.Clear()
+                    Run(pads(i), "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.S))
+                    ActivateAfterEachBox(main, shown)
+                    Assert.True(shown.Count = 2 AndAlso shown(0).Contains(boxes(i)(0)) AndAlso shown(1).Contains(boxes(i)(1)), String.Join(vbLf, shown))
+                Next
+            Finally
                 Helper("CloseCompany", oldFetch, oldConn, oldCulture)
             End Try
         End Using
