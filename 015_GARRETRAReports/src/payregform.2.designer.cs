@@ -99,6 +99,10 @@ namespace GARRETRA.Reports
 				{
 					result = result + " AND " + accountFilter;
 				}
+				if (groupFilter.Trim().Length > 0)
+				{
+					result = result + " AND " + groupFilter;
+				}
 				if (companyFilter.Trim().Length > 0)
 				{
 					result = result + " AND " + companyFilter;
@@ -216,7 +220,7 @@ namespace GARRETRA.Reports
 					{
 						if (Information.IsDate(txt_condition.Text))
 						{
-							result = " HAVING (" + cmb_con_fields.Text + " " + cmb_operator.Text + " '" + DateTime.Parse(txt_condition.Text).ToString("dd/MM/yyyy") + "') ";
+							result = " HAVING (" + cmb_con_fields.Text + " " + cmb_operator.Text + " '" + DateTime.Parse(txt_condition.Text).ToString("yyyy/MM/dd") + "') ";
 						}
 						else
 						{
