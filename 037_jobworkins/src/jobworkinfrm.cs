@@ -127,7 +127,7 @@ namespace jobworkins
                             _with2[Trow, "TAKA"] = pTAKAROW;
                             _with2[Trow, "desc1"] = dr["DESC1"];
                             _with2[Trow, "PUR_BILL_ID"] = dr["ubillid"];
-                            _with2[Trow, "OUT_BILL_ID"] = dr["ubillid"];
+                            _with2[Trow, "OUT_BILL_ID"] = dr["billid"];
                             // In this branch uid carries the takarow value, not the row's uid as
                             // in the per-piece grid.
                             _with2[Trow, "uid"] = dr["takarow"];
