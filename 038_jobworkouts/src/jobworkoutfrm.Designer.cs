@@ -309,7 +309,7 @@ namespace jobworkouts
 					CalculateNETAmount(false);
 				else if (e.Col == flxALCols.Description) // Description
 				{
-					if (Conversions.ToBoolean(Operators.OrObject(Operators.CompareObjectNotEqual(flx_AddLess[e.Row, e.Col], "", false), Information.IsNothing(flx_AddLess[e.Row, e.Col]))))
+					if (Conversions.ToBoolean(Operators.AndObject(Operators.CompareObjectNotEqual(flx_AddLess[e.Row, e.Col], "", false), !Information.IsNothing(flx_AddLess[e.Row, e.Col]))))
 					{
 						SearchAddLessDescription(Conversions.ToString(flx_AddLess[e.Row, flxALCols.Description]), e.Row);
 						if (!CalculateNETAmount(false))
