@@ -33,9 +33,9 @@ namespace millin
                             // For each received row, subtracts its PCS, qty and Short from the
                             // Rpcs/rqty/RShort counters of every btrans row with the same lot
                             // number whose bill belongs to the same account in menu types
-                            // 3201-3299 of this company. Null PCS, qty or Short values are
-                            // concatenated as empty text, which leaves the statement malformed.
-                            Services.ExecuteQuery("update btrans set Rpcs = Rpcs - " + dtbl.Rows[i]["PCS"] + ", rqty = rqty - " + dtbl.Rows[i]["qty"] + ", RShort = RShort - " + dtbl.Rows[i]["Short"] + " where lotno =  '" + global::MySql.Data.MySqlClient.MySqlHelper.EscapeString(dtbl.Rows[i]["lotno"].ToString()) + "'" + " and billtransid in ( select trnasid from billmaster where actrnasid = " + dtbl.Rows[i]["AcTrnasid"] + " and coid  = " + _CompanyID + " and menutype between 3201 and 3299) ;", true, MyConn);
+                            // 3201-3299 of this company. Null or empty PCS, qty or Short values
+                            // are taken as 0.
+                            Services.ExecuteQuery("update btrans set Rpcs = Rpcs - " + SqlNumber(dtbl.Rows[i]["PCS"]) + ", rqty = rqty - " + SqlNumber(dtbl.Rows[i]["qty"]) + ", RShort = RShort - " + SqlNumber(dtbl.Rows[i]["Short"]) + " where lotno =  '" + global::MySql.Data.MySqlClient.MySqlHelper.EscapeString(dtbl.Rows[i]["lotno"].ToString()) + "'" + " and billtransid in ( select trnasid from billmaster where actrnasid = " + dtbl.Rows[i]["AcTrnasid"] + " and coid  = " + _CompanyID + " and menutype between 3201 and 3299) ;", true, MyConn);
                             // Marks the outward bill referenced by out_bill_id with upd = '0'.
                             // This runs once per inward row, so several rows pointing at the same
                             // outward bill repeat the same update.
@@ -54,6 +54,13 @@ namespace millin
                     _ = global::System.Windows.Forms.MessageBox.Show((string)withBlock.Message, "DelData", global::System.Windows.Forms.MessageBoxButtons.OK);
                 }
             }
+        }
+
+        private static string SqlNumber(object value)
+        {
+            if (value == null || value is global::System.DBNull || value.ToString().Trim().Length == 0)
+                return "0";
+            return global::System.Convert.ToDouble(value, global::System.Globalization.CultureInfo.InvariantCulture).ToString(global::System.Globalization.CultureInfo.InvariantCulture);
         }
 
         private void gp_filters_Paint(object sender, global::System.Windows.Forms.PaintEventArgs e)
@@ -192,7 +199,10 @@ namespace millin
                             btn_lotd_ok.Visible = true;
                             txt_lotd_lot.ReadOnly = false;
                             txt_lotd_lot.BackColor = global::System.Drawing.Color.White;
+                            gp_lotd.Height = 102;
                             gp_lotd.Text = "Add/Show LOT Details";
+                            lbl_inw.Text = "Inwards";
+                            flx_lotd.Rows.Count = 1;
                             flx_lotd.Enabled = false;
                             txt_lotd_lot.Focus();
                         }
@@ -373,6 +383,7 @@ namespace millin
             }
             catch (global::System.Exception ex)
             {
+                Cursor = global::System.Windows.Forms.Cursors.Default;
                 Exceptions(ex.Message, "LoadInwardchaln");
             }
         }
@@ -408,9 +419,9 @@ namespace millin
             try
             {
                 // Consumed totals come from the entry grid at the moment of the call, so they must
-                // be computed after the grid holds its final rows. The doubles are formatted with
-                // the current culture, so a decimal comma would break the SQL.
-                SQL = "update billmaster set conpcs=" + conpcs + ",conqty=" + conqty + " where (TrnasID=" + billid + "); commit;";
+                // be computed after the grid holds its final rows. The double is formatted with
+                // the invariant culture, so the SQL always gets a decimal point.
+                SQL = "update billmaster set conpcs=" + conpcs + ",conqty=" + conqty.ToString(global::System.Globalization.CultureInfo.InvariantCulture) + " where (TrnasID=" + billid + "); commit;";
                 functionReturnValue = Services.ExecuteQuery(SQL, true, conn);
             }
             catch (global::System.Exception ex)
