@@ -209,6 +209,7 @@ namespace millin
         {
             string AlphaSep = "0";
             object CharMID;
+            int NumeralBillNo = 0;
             try
             {
                 int slen = txt_Bill.Text.Trim().Length;
@@ -217,6 +218,7 @@ namespace millin
                     CharMID = Strings.Mid(txt_Bill.Text.Trim(), i, 1);
                     if (Information.IsNumeric(RuntimeHelpers.GetObjectValue(CharMID))) AlphaSep = AlphaSep + Conversions.ToString(CharMID);
                 }
+                NumeralBillNo = int.Parse(AlphaSep);
             }
             catch (Exception exc)
             {
@@ -225,7 +227,7 @@ namespace millin
                 Exceptions(ex.Message, "GetNumeralBillNo");
                 ProjectData.ClearProjectError();
             }
-            return int.Parse(AlphaSep);
+            return NumeralBillNo;
         }
 
         double GetGrossAmt()
@@ -246,7 +248,7 @@ namespace millin
         {
             bool SaveBillTransactions = false;
             int i= 0;
-            DataRowCollection ROW = SchemaDataTable.Rows ;
+            DataRowCollection ROW = SchemaDataTable.Copy().Rows ;
             string[] TempStr = null;
             string ColumnName;
             string TrnasID= "";
@@ -259,6 +261,7 @@ namespace millin
                     cmd.CommandTimeout = conn.ConnectionTimeout ;
                     cmd.CommandType = CommandType.StoredProcedure;
                     int X , Y;
+                    bool Pruned = false;
                     for (X = 1; X <= flx_Entry.Rows.Count - 1; X++)
                     {
                         if(Conversion.Val( flx_Entry[X , "ItemCode"]) > 0)
@@ -286,7 +289,7 @@ namespace millin
                                     else if (
                                             string.Compare(temp_switchexpr, "dat".ToUpper(), false) == 0)
                                     {
-                                        cmd.Parameters.AddWithValue("p" + ColumnName, Strings.Format(DateTime.Parse("26/05/1979"), "yyyy/MM/dd"));
+                                        cmd.Parameters.AddWithValue("p" + ColumnName, Strings.Format(new DateTime(1979, 5, 26), "yyyy/MM/dd"));
                                     }
                                 }
                                 else
@@ -314,8 +317,9 @@ namespace millin
                                     }
                                 }
                             }
-                            if (X == 1)
+                            if (!Pruned)
                             {
+                                Pruned = true;
                                 int mx = cmd.Parameters.Count - 1;
                                 for (int n = 0; n <= mx; n++)
                                 {
@@ -376,7 +380,7 @@ namespace millin
                                     else if (
                                             string.Compare(temp_switchexpr, "dat".ToUpper(), false) == 0)
                                     {
-                                        cmd.Parameters.AddWithValue("p" + "" + ROW[p]["ColName"], Strings.Format(DateTime.Parse("26/05/1979"), "yyyy/MM/dd"));
+                                        cmd.Parameters.AddWithValue("p" + "" + ROW[p]["ColName"], Strings.Format(new DateTime(1979, 5, 26), "yyyy/MM/dd"));
                                     }
                                 }
                             }
