@@ -59,6 +59,7 @@ namespace millin
             {
                 ProjectData.SetProjectError(ex);
                 Exception ex1 = ex;
+                functionReturnValue = false;
                 Exceptions(ex1.Message, "ValidateEntries");
                 ProjectData.ClearProjectError();
             }
@@ -213,7 +214,22 @@ namespace millin
                                             PrepareToNewBill(REPEAT_PARTY_ACCOUNT);
                                         }
                                     }
+                                    else
+                                    {
+                                        System.Windows.Forms.MessageBox.Show("Could not save Bill Add/Less Data to Accounts.", My.MyProject.Application.Info.Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning);
+                                        Close();
+                                    }
                                 }
+                                else
+                                {
+                                    System.Windows.Forms.MessageBox.Show("Could not save Bill Data to Accounts.", My.MyProject.Application.Info.Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning);
+                                    Close();
+                                }
+                            }
+                            else
+                            {
+                                Exceptions("Could not update Bill Add/Less Transactions.", "SaveBillAddLessTransactions");
+                                Close();
                             }
                         }
                         else
@@ -457,7 +473,7 @@ namespace millin
                             salAdLessCmd.Parameters.AddWithValue("pRateAmount", flx_AddLess[rowA, flxALCols.RateAmount]);
                             salAdLessCmd.Parameters.AddWithValue("pOnAmount", flx_AddLess[rowA, flxALCols.OnAmount]);
                             salAdLessCmd.Parameters.AddWithValue("pAmount", flx_AddLess[rowA, flxALCols.ALAmount]);
-                            salAdLessCmd.Parameters.AddWithValue("pRemark", Interaction.IIf(Information.IsDBNull(flx_AddLess[rowA, flxALCols.Remarks]), "", Strings.Mid(Conversions.ToString(flx_AddLess[rowA, flxALCols.Remarks]), 1, 30)));
+                            salAdLessCmd.Parameters.AddWithValue("pRemark", Information.IsDBNull(flx_AddLess[rowA, flxALCols.Remarks]) ? "" : Strings.Mid(Conversions.ToString(flx_AddLess[rowA, flxALCols.Remarks]), 1, 30));
                             salAdLessCmd.Parameters.AddWithValue("pOutPutAmount", flx_AddLess[rowA, flxALCols.OutPut]);
                             salAdLessCmd.Parameters.AddWithValue("pALTransID", flx_AddLess[rowA, flxALCols.TransID]);
                             salAdLessCmd.Parameters.AddWithValue("pACTransID", flx_AddLess[rowA, flxALCols.ACTransID]);
@@ -535,7 +551,7 @@ namespace millin
                     var billClearingDetails = Services.GetGARRETRAClearingData(mBillMasterID, _CompanyID, conn, _mnuType).Split(';');
                     Cursor = Cursors.WaitCursor;
                     string narration;
-                    if (Information.IsDBNull(flx_Misc_Defalt[5, 1]) | Information.IsNothing(flx_Misc_Defalt[5, 1]) | flx_Misc_Defalt[5, 1].ToString().Trim().Length == 0)
+                    if (Information.IsDBNull(flx_Misc_Defalt[5, 1]) || Information.IsNothing(flx_Misc_Defalt[5, 1]) || flx_Misc_Defalt[5, 1].ToString().Trim().Length == 0)
                     {
                         narration = "";
                     }
