@@ -77,7 +77,7 @@ namespace millin
                     // qty, TP_DESC, next row.
                     if (FindColumn("TP_DESC") > 0)
                     {
-                        if (e.Col == f.Cols["TP_DESC"].Index)
+                        if (e.Col == f.Cols["TP_DESC"].Index && e.Row != f.Rows.Count - 1)
                         {
                             f.Row = e.Row + 1;
                             f.Col = f.Cols["qty"].Index - 1;
@@ -308,6 +308,7 @@ namespace millin
                 if (TXT_REF_AC.Text.Length == 0)
                 {
                     TXT_REF_AC.Tag = 0;
+                    REFERENCE_ACCOUNT_ID = 0;
                     return;
                 }
                 else if (TXT_REF_AC.Text.Length == 1)
