@@ -84,6 +84,7 @@ namespace packingslip
 			{
 				global::Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(_ex);
 				var ex = _ex;
+				ValidateEntriesRet = false;
 				Exceptions(ex.Message, "ValidateEntries");
 				global::Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
 			}
