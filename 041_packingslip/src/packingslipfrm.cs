@@ -27,6 +27,7 @@ namespace packingslip
             string[] SchemaInfo;
             string tmpstrCol, tmpColName;
             string tmpID = "";
+            bool schemaTrimmed = false;
 
             try
             {
@@ -63,7 +64,7 @@ namespace packingslip
                                     else if (string.Compare(dataType, "var".ToUpper()) == 0 | string.Compare(dataType, "cha".ToUpper()) == 0)
                                         withBlock.Parameters.AddWithValue("p" + tmpstrCol, "");
                                     else if (string.Compare(dataType, "dat".ToUpper()) == 0)
-                                        withBlock.Parameters.AddWithValue("p" + tmpstrCol, Strings.Format(DateTime.Parse("26/05/1979"), "yyyy/MM/dd"));
+                                        withBlock.Parameters.AddWithValue("p" + tmpstrCol, Strings.Format(new DateTime(1979, 5, 26), "yyyy/MM/dd"));
                                 }
                                 else
                                 {
@@ -84,8 +85,9 @@ namespace packingslip
                             // supplied are removed from SchemaDataTable's row collection. The
                             // removal changes the shared table itself, so any later caller sees
                             // only the columns the grid does not carry.
-                            if (i == 1)
+                            if (!schemaTrimmed)
                             {
+                                schemaTrimmed = true;
                                 int count1 = withBlock.Parameters.Count - 1;
                                 for (int u = 0; u <= count1; u++)
                                 {
@@ -490,8 +492,8 @@ namespace packingslip
                 if (pbillid <= 0)
                     return;
 
-                // The cursor is reset only inside the using block. If an exception occurs after
-                // the wait cursor is set, the cursor stays as a wait cursor.
+                // The cursor is reset inside the using block and again in the finally block, so
+                // an exception after the wait cursor is set still restores it.
                 this.Cursor = Cursors.WaitCursor;
                 using (printddialogfrm obj = new printddialogfrm(Enumerations.PRINTMODEL.SALECHALLAN, ""))
                 {
@@ -536,6 +538,7 @@ namespace packingslip
             }
             finally
             {
+                this.Cursor = Cursors.Default;
                 dt.Dispose();
             }
         }
