@@ -400,9 +400,10 @@ namespace GARRETRA.Agency
                     // Edit-mode reservations are also keyed by menu type, which xShow sets.
                     _Services.ReleaseEditModeReserveations(Conversions.ToInteger(Tag), _DSERIAL, _MENUTYPE, _CONN);
                     _COMN_SAVER = null;
-                    // DTBLE_ADDLESS is created in SetCtrls, so cleanup assumes SetCtrls has
-                    // already run.
-                    DTBLE_ADDLESS.Dispose();
+                    // DTBLE_ADDLESS is created in SetCtrls, so it is disposed only when SetCtrls
+                    // has already run.
+                    if (DTBLE_ADDLESS != null)
+                        DTBLE_ADDLESS.Dispose();
                     _Services.Dispose();
                     _Validator = null;
                     _Services = null;
