@@ -219,7 +219,7 @@ namespace GARRETRA.Agency
 								e.Handled = true;
 								xtraagbillister xtraagbillister4 = new xtraagbillister();
 								DataTable dataTable4 = checked(xtraagbillister4.xShow(this.MdiParent, this.TXT_PURC_BILL.Text, this._COMPANYID, (int)Math.Round(Conversion.Val((this.TXT_CUSTOMER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_CUSTOMER.Tag))), (int)Math.Round(Conversion.Val((this.TXT_SUPPLIER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_SUPPLIER.Tag))), DateTime.Parse(this.TXT_BIL_DT.Text), this._CONN, "", "", Conversions.ToBoolean(Interaction.IIf(Conversion.Val((this.TXT_BILNO.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag)) == 0.0, false, true)), false, false, false));
-								bool flag8 = dataTable4.Rows.Count > 0;
+								bool flag8 = !Information.IsNothing(dataTable4) && dataTable4.Rows.Count > 0;
 								if (flag8)
 								{
 									this.TXT_PURC_BILL.Text = Conversions.ToString(dataTable4.Rows[0]["BILL"]);
