@@ -407,10 +407,10 @@ namespace GARRETRA.Inventories
 			{
 				// This mode measures the balance in PCS instead of qty.
 				if (IsDubaiSettings())
-					Query = "select abs(btrans.`PCS`-ifnull(outp.`PCS`,0)) as bal from btrans left join btrans outp on (outp.`UID`=btrans.`TRNASID` and outp.TRNASID<>btrans.`TRNASID`) where (btrans.`BILLTRANSID`=" + Conversions.ToString(billid) + ") having (bal>0);";
+					Query = "select (btrans.`PCS`-ifnull((select sum(outp.`PCS`) from btrans outp where outp.`UID`=btrans.`TRNASID` and outp.TRNASID<>btrans.`TRNASID`),0)) as bal from btrans where (btrans.`BILLTRANSID`=" + Conversions.ToString(billid) + ") having (bal>0);";
 				else
 				{
-					Query = "select abs(btrans.`qty`-ifnull(outp.`qty`,0)) as bal from btrans left join btrans outp on (outp.`UID`=btrans.`TRNASID` and outp.TRNASID<>btrans.`TRNASID`) where (btrans.`BILLTRANSID`=" + Conversions.ToString(billid) + ") having (bal>0);";
+					Query = "select (btrans.`qty`-ifnull((select sum(outp.`qty`) from btrans outp where outp.`UID`=btrans.`TRNASID` and outp.TRNASID<>btrans.`TRNASID`),0)) as bal from btrans where (btrans.`BILLTRANSID`=" + Conversions.ToString(billid) + ") having (bal>0);";
 				}
 				if (Services.ExecuteQuery(Query, CONN).Tables[0].Rows.Count > 0) Retval = true;
 			}
