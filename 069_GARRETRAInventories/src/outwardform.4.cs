@@ -186,6 +186,7 @@ namespace GARRETRA.Inventories
             string myQuery = "";
             DataTable DT = new DataTable();
             int qCount = 0;
+            bool bUpdating = false;
             try
             {
                 // The wait cursor is reset in finally, so an error can't leave it showing.
@@ -193,13 +194,14 @@ namespace GARRETRA.Inventories
                 // Remaining stock per packing row is its own PCS and QTY minus the PCS and QTY of
                 // the pcktrans rows whose UID points back to it, with IFNULL turning "none sent"
                 // into 0. For example, 10 pcs with 4 already sent shows 6.
-                myQuery = "SELECT godown.godown as GODOWN,btrans.DESG,pcktrans.DESC1,pcktrans.COLORCODE,accountmaster.AcName AS PARTY, pcktrans.`CUT`,(pcktrans.PCS-IFNULL(OUTW.PCS,0)) AS PCS , (pcktrans.QTY-IFNULL(OUTW.QTY,0)) AS QTY,pcktrans.TrnasID as UID,pcktrans.* FROM designmaster LEFT JOIN btrans ON (designmaster.TRNASID = btrans.DESIGN_ID) LEFT JOIN `godown` ON (godown.`TrnasID`=cast(btrans.`DCD` as unsigned)) LEFT JOIN pcktrans ON (btrans.BILLTRANSID = pcktrans.BILLTRANSID) LEFT JOIN pcktrans OUTW ON (OUTW.UID = pcktrans.`TRNASID`) LEFT JOIN `billmaster` ON (btrans.BILLTRANSID = `billmaster`.TrnasID) LEFT JOIN `accountmaster` ON (`billmaster`.AcTrnasID = `accountmaster`.TrnasID) WHERE (designmaster.TRNASID =" + designid + ") and (godown.`TrnasID`=" + godownid + ");";
+                myQuery = "SELECT godown.godown as GODOWN,btrans.DESG,pcktrans.DESC1,pcktrans.COLORCODE,accountmaster.AcName AS PARTY, pcktrans.`CUT`,(pcktrans.PCS-IFNULL(OUTW.PCS,0)) AS PCS , (pcktrans.QTY-IFNULL(OUTW.QTY,0)) AS QTY,pcktrans.TrnasID as UID,pcktrans.* FROM designmaster LEFT JOIN btrans ON (designmaster.TRNASID = btrans.DESIGN_ID) LEFT JOIN `godown` ON (godown.`TrnasID`=cast(btrans.`DCD` as unsigned)) LEFT JOIN pcktrans ON (btrans.BILLTRANSID = pcktrans.BILLTRANSID) LEFT JOIN (SELECT UID, SUM(PCS) AS PCS, SUM(QTY) AS QTY FROM pcktrans GROUP BY UID) OUTW ON (OUTW.UID = pcktrans.`TRNASID`) LEFT JOIN `billmaster` ON (btrans.BILLTRANSID = `billmaster`.TrnasID) LEFT JOIN `accountmaster` ON (`billmaster`.AcTrnasID = `accountmaster`.TrnasID) WHERE (designmaster.TRNASID =" + designid + ") and (godown.`TrnasID`=" + godownid + ");";
                 DT = Services.ExecuteQuery(myQuery, CONN).Tables[0];
 
                 C1FlexGrid withBlock = flxsubItem;
                 // BeginUpdate stops the grid from redrawing for every cell write. It must be
-                // paired with EndUpdate, which is skipped if an exception occurs in between.
+                // paired with EndUpdate, which finally also calls if an exception occurs in between.
                 withBlock.BeginUpdate();
+                bUpdating = true;
                 // Row 0 is the header, so the grid holds one row per result plus one, and data
                 // starts at row 1. An empty result leaves only the header.
                 withBlock.Rows.Count = DT.Rows.Count + 1;
@@ -229,6 +231,7 @@ namespace GARRETRA.Inventories
                     }
                 }
 
+                bUpdating = false;
                 withBlock.EndUpdate();
                 withBlock.Select();
             }
@@ -238,6 +241,8 @@ namespace GARRETRA.Inventories
             }
             finally
             {
+                if (bUpdating)
+                    flxsubItem.EndUpdate();
                 DT.Dispose();
                 this.Cursor = Cursors.Default;
             }
