@@ -222,17 +222,17 @@ namespace GARRETRA.Inventories
             {
                 if (nextvh == true)
                 {
-                    // Filters on VoucherNo but sorts on TrnasID, so the row returned is the lowest
-                    // or highest TrnasID in the range, not the nearest voucher number.
+                    // Filters and sorts on VoucherNo, so the row returned is the nearest voucher
+                    // number in the chosen direction.
                     if (chkbx_moving.Checked == true)
-                        _str = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE AcTrnasID=" + Conversion.Val(txt_Account.Tag) + " AND VoucherNo>" + Conversion.Val(txt_VucherNo.Text) + " AND CoID=" + COMPANY_ID + " AND MenuType=" + MENU_TYPE + " ORDER BY TrnasID LIMIT 1;";
+                        _str = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE AcTrnasID=" + Conversion.Val(txt_Account.Tag) + " AND VoucherNo>" + Conversion.Val(txt_VucherNo.Text) + " AND CoID=" + COMPANY_ID + " AND MenuType=" + MENU_TYPE + " ORDER BY VoucherNo LIMIT 1;";
                     else
-                        _str = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" + Conversion.Val(txt_VucherNo.Text) + " AND CoID=" + COMPANY_ID + " AND MenuType=" + MENU_TYPE + " ORDER BY TrnasID LIMIT 1;";
+                        _str = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" + Conversion.Val(txt_VucherNo.Text) + " AND CoID=" + COMPANY_ID + " AND MenuType=" + MENU_TYPE + " ORDER BY VoucherNo LIMIT 1;";
                 }
                 else if (chkbx_moving.Checked == true)
-                    _str = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE  AcTrnasID=" + Conversion.Val(txt_Account.Tag) + " AND VoucherNo<" + Conversion.Val(txt_VucherNo.Text) + " AND CoID=" + COMPANY_ID + " AND MenuType=" + MENU_TYPE + " ORDER BY TrnasID DESC LIMIT 1;";
+                    _str = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE  AcTrnasID=" + Conversion.Val(txt_Account.Tag) + " AND VoucherNo<" + Conversion.Val(txt_VucherNo.Text) + " AND CoID=" + COMPANY_ID + " AND MenuType=" + MENU_TYPE + " ORDER BY VoucherNo DESC LIMIT 1;";
                 else
-                    _str = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" + Conversion.Val(txt_VucherNo.Text) + " AND CoID=" + COMPANY_ID + " AND MenuType=" + MENU_TYPE + " ORDER BY TrnasID DESC LIMIT 1;";
+                    _str = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" + Conversion.Val(txt_VucherNo.Text) + " AND CoID=" + COMPANY_ID + " AND MenuType=" + MENU_TYPE + " ORDER BY VoucherNo DESC LIMIT 1;";
                 using (var mCmd = new MySqlCommand(_str, CONN))
                 {
                     mdrD = mCmd.ExecuteReader();
@@ -461,9 +461,9 @@ namespace GARRETRA.Inventories
                         else
                             Exceptions("Could not remove the Bill Master Entries of this bill", "BILL :: BILLMASTR");
                     }
-                    else
-                        MessageBox.Show("The Bill reference key is empty or invalid.", My.MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                 }
+                else
+                    MessageBox.Show("The Bill reference key is empty or invalid.", My.MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning);
             }
         }
 
@@ -497,11 +497,17 @@ namespace GARRETRA.Inventories
             }
             finally
             {
-                // Commit runs in finally, so it is reached even after ExecuteNonQuery fails; if
-                // CreateCommand or BeginTransaction threw first, trans or scmd is still null here
-                // and this line throws out of the method.
-                trans.Commit();
-                scmd.Dispose();
+                // Commits only when the call succeeded and rolls back otherwise; if CreateCommand
+                // or BeginTransaction threw first, trans or scmd is still null and is skipped.
+                if (trans != null)
+                {
+                    if (rfunc)
+                        trans.Commit();
+                    else
+                        trans.Rollback();
+                }
+                if (scmd != null)
+                    scmd.Dispose();
                 Cursor = Cursors.Default;
             }
             return rfunc;
