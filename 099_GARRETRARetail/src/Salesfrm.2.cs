@@ -182,6 +182,7 @@ namespace GARRETRA.Retail
             }
             finally
             {
+                Cursor = Cursors.Default;
                 _TMPDT.Dispose();
             }
         }
@@ -231,10 +232,13 @@ namespace GARRETRA.Retail
                 grdPurchases.DataSource = null;
                 grdPurchases.DataSource = _TMPDT;
                 grdPurchases.MainView.PopulateColumns();
-                // When no bills are found, the total labels keep the values from the previous
-                // list.
+                // When no bills are found, the total labels are reset to zero.
                 if (_TMPDT.Rows.Count == 0)
+                {
+                    lbl_totQty.Text = "0.00";
+                    lbl_totAmt.Text = "0.00";
                     return;
+                }
                 // ID is only hidden, not removed; LoadBillfromDockPanel still reads it from the
                 // focused row.
                 GridView1.Columns["ID"].Visible = false;
@@ -259,7 +263,7 @@ namespace GARRETRA.Retail
             if (rbgrp_purchases.SelectedIndex == 0)
             {
                 var _with1 = DateAndTime.Now;
-                GetSalesBill(_with1.Date.ToString("dd/MM/yyyy"));
+                GetSalesBill(_with1.Date.ToString());
             }
             else
             {
@@ -285,7 +289,9 @@ namespace GARRETRA.Retail
             try
             {
                 var _with20 = GridView1;
-                // When no data row is focused, this lookup throws.
+                // When no data row is focused, nothing is loaded and the current bill stays.
+                if (_with20.GetFocusedDataRow() == null)
+                    return;
                 txtBNO.Tag = RuntimeHelpers.GetObjectValue(_with20.GetFocusedDataRow()["ID"]);
                 PrepareToLoadBill();
             }
@@ -312,10 +318,11 @@ namespace GARRETRA.Retail
             }
             catch (Exception ex)
             {
-                // Empty or non-numeric input ends up here and is ignored: the balance keeps its
-                // last value and focus is still allowed to leave.
+                // Empty or non-numeric input ends up here: the balance is cleared and focus is
+                // still allowed to leave.
                 ProjectData.SetProjectError(ex);
                 Exception _ex = ex;
+                lbl_balance.Text = "";
                 ProjectData.ClearProjectError();
             }
         }
