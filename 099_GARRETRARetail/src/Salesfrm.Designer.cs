@@ -220,7 +220,7 @@ namespace GARRETRA.Retail
 			{
 				new DevExpress.XtraEditors.Controls.RadioGroupItem(true, "Cash"),
 				new DevExpress.XtraEditors.Controls.RadioGroupItem(false, "Credit Card"),
-				new DevExpress.XtraEditors.Controls.RadioGroupItem(false, "Credit")
+				new DevExpress.XtraEditors.Controls.RadioGroupItem("Credit", "Credit")
 			});
 			((System.Windows.Forms.Control)rb_pymodes).Size = new System.Drawing.Size(342, 54);
 			((DevExpress.XtraEditors.BaseControl)rb_pymodes).StyleController = LayoutControl1;
