@@ -62,6 +62,9 @@ namespace GARRETRA.Retail
                                         flx_Entry.Col = e.Col;
                                         return;
                                     }
+
+                                    EvaluatateFormulaAndTotals(e.Row);
+                                    CalculateNETAmount(true);
                                 }
                                 else
                                 {
@@ -111,6 +114,9 @@ namespace GARRETRA.Retail
                                         flx_Entry.Col = e.Col;
                                         return;
                                     }
+
+                                    EvaluatateFormulaAndTotals(e.Row);
+                                    CalculateNETAmount(true);
                                 }
                                 else
                                 {
@@ -156,6 +162,9 @@ namespace GARRETRA.Retail
                                         flx_Entry.Col = e.Col;
                                         return;
                                     }
+
+                                    EvaluatateFormulaAndTotals(e.Row);
+                                    CalculateNETAmount(true);
                                 }
                                 else
                                 {
