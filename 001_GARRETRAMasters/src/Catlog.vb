@@ -263,7 +263,8 @@ Public Class Catlog
                             id = 1
                             ' The source is set before any SetCheck call because SetCheck matches
                             ' saved DISGIDs against whatever list the grid currently holds.
-                            If ItmWise = "0" Then CMB_SOURCE.SelectedIndex = 0 Else CMB_SOURCE.SelectedIndex = 1
+                            Dim newIdx As Integer = If(ItmWise = "0", 0, 1)
+                            If CMB_SOURCE.SelectedIndex = newIdx Then CMB_SOURCE_SelectedIndexChanged(CMB_SOURCE, EventArgs.Empty) Else CMB_SOURCE.SelectedIndex = newIdx
                         End If
                         SetCheck(dr("DISGID"), dr)
                     Next
@@ -331,8 +332,8 @@ Public Class Catlog
     ''' </summary>
     Private Sub flx_BeforeEdit(sender As Object, e As RowColEventArgs) Handles flx.BeforeEdit
         If e.Col = flxCols.SEL Then Exit Sub
-        If e.Col = flxCols.DISG Then e.Cancel = True
-        If e.Col = flxCols.COSTRATE Then e.Cancel = True
+        If e.Col = flxCols.DISG Then e.Cancel = True : Exit Sub
+        If e.Col = flxCols.COSTRATE Then e.Cancel = True : Exit Sub
         If flx.GetCellCheck(e.Row, flxCols.SEL) = CheckEnum.Checked Then
             e.Cancel = False
         Else
@@ -445,6 +446,7 @@ Public Class Catlog
                         If XtraMessageBox.Show("Catalogue has been saved. Do you want to add more as new?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
                             LoadCatlogList()
                             flx.Rows.Count = 1
+                            CMB_SOURCE_SelectedIndexChanged(CMB_SOURCE, EventArgs.Empty)
                             cmbCatlg.Text = ""
                             cmbCatlg.Tag = 0
                             btnDelete.Enabled = False
