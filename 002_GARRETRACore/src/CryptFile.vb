@@ -22,7 +22,13 @@ Public Class CryptFile
         Dim in_fs As New FileStream(SOURCE_FILE, FileMode.Open, FileAccess.Read)
 
         ' Create the output file.
-        Dim out_fs As New FileStream(CIPHER_FILE, FileMode.Create, FileAccess.Write)
+        Dim out_fs As FileStream = Nothing
+        Try
+            out_fs = New FileStream(CIPHER_FILE, FileMode.Create, FileAccess.Write)
+        Catch
+            in_fs.Close()
+            Throw
+        End Try
 
         ' Create a TripleDESCryptoServiceProvider object to
         ' perform the encryption/decryption.
@@ -69,6 +75,9 @@ Public Class CryptFile
             Dim error_message As String = _
                 My.Application.Info.Title & " - CryptFile"
             MessageBox.Show(ex.Message, error_message)
+            out_fs.Close()
+            File.Delete(CIPHER_FILE)
+            Throw
         Finally
             in_fs.Close()
             out_fs.Close()
@@ -83,7 +92,13 @@ Public Class CryptFile
         Dim in_fs As New FileStream(SOURCE_FILE, FileMode.Open, FileAccess.Read)
 
         ' Create the output file.
-        Dim out_fs As New FileStream(CIPHER_FILE, FileMode.Create, FileAccess.Write)
+        Dim out_fs As FileStream = Nothing
+        Try
+            out_fs = New FileStream(CIPHER_FILE, FileMode.Create, FileAccess.Write)
+        Catch
+            in_fs.Close()
+            Throw
+        End Try
 
         ' Create a TripleDESCryptoServiceProvider object to
         ' perform the encryption/decryption.
@@ -131,6 +146,9 @@ Public Class CryptFile
             Dim error_message As String = _
                 My.Application.Info.Title & " - CryptFile"
             MessageBox.Show(ex.Message, error_message)
+            out_fs.Close()
+            File.Delete(CIPHER_FILE)
+            Throw
         Finally
             ' Close the streams.
             in_fs.Close()

@@ -175,15 +175,24 @@ Public Class restorefrm
                 btn_restore.Enabled = False
 
                 ' decrypt file
-                Using xf As New CryptFile()
-                    lbl_msg.Text = "Reading backed-up file. Please wait.."
-                    ' DoEvents lets the label repaint before the blocking decrypt.
-                    Application.DoEvents()
-                    DUMPFILE = APP_PATH + "sbaks.sql"
-                    ' The decrypted output must land at APP_PATH + "sbaks.sql", the same path
-                    ' DUMPFILE holds and DoDump feeds to mysql.
-                    xf.DecryptFile(txt_file.Text, "sbaks.sql", APP_PATH)
-                End Using
+                Try
+                    Using xf As New CryptFile()
+                        lbl_msg.Text = "Reading backed-up file. Please wait.."
+                        ' DoEvents lets the label repaint before the blocking decrypt.
+                        Application.DoEvents()
+                        DUMPFILE = APP_PATH + "sbaks.sql"
+                        ' The decrypted output must land at APP_PATH + "sbaks.sql", the same path
+                        ' DUMPFILE holds and DoDump feeds to mysql.
+                        xf.DecryptFile(txt_file.Text, "sbaks.sql", APP_PATH)
+                    End Using
+                Catch ex As Exception
+                    ' CryptFile has shown the error and removed the partial file: nothing is restored.
+                    lbl_msg.Text = ""
+                    gp_main.Enabled = True
+                    btn_restore.Enabled = True
+                    Cursor = Cursors.Default
+                    Exit Sub
+                End Try
 
                 If DoDump(DUMPFILE) Then
                     ' The decrypted dump is deleted only after DoDump returns True, and a failed
