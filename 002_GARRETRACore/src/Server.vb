@@ -59,13 +59,16 @@ Public Class Server : Inherits ServerDispose
                 cnConnect = New DbConnectionStringBuilder()
                 preFix = SVR.GetDBPrefix.Trim
                 ' The name ends up starting with the prefix exactly once. Example: prefix "ab" and
-                ' name "ab_sales": Replace gives " _sales", Trim gives "_sales", and the result is
-                ' "ab_sales". Replace removes every occurrence of the prefix, including any inside
-                ' the name. The stored name is overwritten, so the next call strips the prefix and
+                ' name "ab_sales": the leading prefix is stripped, giving "_sales", and the result is
+                ' "ab_sales". Only a leading prefix is removed; any occurrence inside the name is
+                ' kept. The stored name is overwritten, so the next call strips the prefix and
                 ' adds it again.
                 If preFix.Length > 0 Then
-                    _DATABASENAME = preFix + _
-                        _DATABASENAME.Replace(preFix, " ").Trim
+                    Dim nameOnly As String = _DATABASENAME.Trim
+                    If nameOnly.StartsWith(preFix, StringComparison.Ordinal) Then
+                        nameOnly = nameOnly.Substring(preFix.Length).Trim
+                    End If
+                    _DATABASENAME = preFix + nameOnly
                 End If
                 With cnConnect
                     .Add("server", SVR.GetServer)
