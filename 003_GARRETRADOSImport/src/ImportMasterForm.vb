@@ -276,7 +276,7 @@ Partial Public Class ImportMasterForm
             DataGrid.DataSource = ds
 
             ' Display total number of records
-            Label2.Text = Label2.Text & "  [ " & DataGrid.Rows.Count.ToString & " records ]"
+            Label2.Text = Label2.Text & "  [ " & (DataGrid.Rows.Count - DataGrid.Rows.Fixed).ToString & " records ]"
             btn_import.Enabled = True
         Catch ex As Exception
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - Import DOS Data", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -306,7 +306,8 @@ Partial Public Class ImportMasterForm
             ImportProgress.Value = 0
             ImportProgress.Visible = True
             Application.DoEvents()
-            strSQL = "update companymaster set fromdt='" & DateTime.Parse("01/04/2017").ToString("yyyy/MM/dd") & "',todate='" & DateTime.Parse("31/03/2018").ToString("yyyy/MM/dd") & "'; commit;"
+            Dim startYear As Integer = CInt(Val(Mid(AC_YEAR, 1, 4)))
+            strSQL = "update companymaster set fromdt='" & New DateTime(startYear, 4, 1).ToString("yyyy/MM/dd") & "',todate='" & New DateTime(startYear + 1, 3, 31).ToString("yyyy/MM/dd") & "'; commit;"
             Services.ExecuteQuery(strSQL, True, CONN)
             strSQL = ""
             Using adapter As New MySqlDataAdapter("SELECT * FROM companymaster ORDER BY TrnasID;", CONN)
@@ -316,7 +317,7 @@ Partial Public Class ImportMasterForm
             DataGrid.DataSource = companyTable
             ImportProgress.Maximum = DataGrid.Rows.Count
             CONN.ChangeDatabase("defaultsas")
-            If Services.ExecuteQuery("DELETE FROM `existedcompanyinfo`;", True, CONN) Then
+            If Services.ExecuteQuery("DELETE FROM `existedcompanyinfo` WHERE DATABASENME='garretra" & AC_YEAR.Replace("-", "") & "';", True, CONN) Then
                 Using adapter As New MySqlDataAdapter("SHOW COLUMNS FROM `existedcompanyinfo`;", CONN)
                     adapter.Fill(TABLE_SCHEMA)
                 End Using
@@ -689,6 +690,7 @@ Partial Public Class ImportMasterForm
                 Application.DoEvents()
                 retVal = True
             Next
+            retVal = True
         Catch ex As Exception
             retVal = False
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - UpdAcCode", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -731,6 +733,7 @@ Partial Public Class ImportMasterForm
                     Application.DoEvents()
                     retVal = True
                 Next
+                retVal = True
             End If
         Catch ex As Exception
             retVal = False
@@ -1286,6 +1289,8 @@ Partial Public Class ImportMasterForm
                                                         colValues &= "'LESS',"
                                                     ElseIf cellValue = "A" Then
                                                         colValues &= "'ADD',"
+                                                    Else
+                                                        colValues &= "'',"
                                                     End If
                                                 Case Else
                                                     cellValue = validator.GetStringToSave(.GetDataDisplay(rowIdx, colIdx), CInt(GetSize(dataType)), True)
