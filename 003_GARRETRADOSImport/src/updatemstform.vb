@@ -17,7 +17,7 @@ Public Class updatemstform
         ' Add any initialization after the InitializeComponent() call.
         Services = New RaldaDor.Services.Fetch(database)
         ' This connection stays open for the dialog's whole life and is shared by every query.
-        ' Only CloseMe closes it.
+        ' CloseMe closes it, and so does disposing the dialog.
         CONN = New MySqlConnection(Services.GetConnectionString())
         CONN.Open()
 
@@ -39,6 +39,10 @@ Public Class updatemstform
             ' State is nonzero for any state other than Closed.
             If CONN.State Then CONN.Close()
         End Try
+    End Sub
+
+    Private Sub updatemstform_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If CONN IsNot Nothing AndAlso CONN.State <> ConnectionState.Closed Then CONN.Close()
     End Sub
 
     Private Sub updatemstform_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -194,8 +198,7 @@ Public Class updatemstform
     Private Sub WriteData(ByVal pdrow As DataRow)
         Dim SQL As String = ""
         Dim pcode As String = pdrow("code").ToString
-        ' Both AcOthers and CityName take the DBF CITY value. Because the code is matched with
-        ' LIKE, any % or _ in it acts as a wildcard.
+        ' Both AcOthers and CityName take the DBF CITY value. The code is matched exactly.
         Try
 
             '-update account master address and state where dos_ac_code matches the DOS MASTER code
@@ -205,7 +208,7 @@ Public Class updatemstform
                         "AcOthers='" & pdrow("CITY").ToString.Replace("'", " ").Replace("\", "/") & "'," & _
                         "CityName='" & pdrow("CITY").ToString.Replace("'", " ").Replace("\", "/") & "'," & _
                         "AcState=" & GetStateID(pdrow("STATE").ToString) & " " &
-                        "WHERE dos_ac_code LIKE '" & MySqlHelper.EscapeString(pcode) & "';"
+                        "WHERE dos_ac_code = '" & MySqlHelper.EscapeString(pcode) & "';"
             Services.ExecuteQuery(SQL, True, CONN)
 
         Catch ex As Exception
@@ -219,8 +222,8 @@ Public Class updatemstform
     Private Function GetStateID(ByVal pstate As String) As Integer
         Dim FID As Integer = 0
         Try
-            ' These are the same character replacements WriteState made when it stored the name.
-            pstate = pstate.Replace("'", " ").Replace("\", "/")
+            ' These are the same character replacements and 28-character cut WriteState made when it stored the name.
+            pstate = Mid(pstate.Replace("'", " ").Replace("\", "/"), 1, 28)
             FID = Services.EntryExist("statemaster", "StName", pstate, CONN, False)
 
         Catch ex As Exception
@@ -232,11 +235,11 @@ Public Class updatemstform
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         ' City mode needs no DBF folder, so checking the box enables Update on its own. Unchecking
-        ' it leaves the button as it was.
+        ' it enables the button only when a DBF folder has been picked.
         If CheckBox1.Checked Then
             btn_update.Enabled = True
         Else
-
+            btn_update.Enabled = (txt_folder.Text <> "")
         End If
     End Sub
 End Class

@@ -184,8 +184,10 @@ Partial Public Class MDI_frm_Main
         lfrm.SET_USER_TYPE = 0 : lfrm.SET_CURRENT_USER_ID = gblUserID
         If lfrm.LoadMeNow(Me) = True Then
             Me.Cursor = Cursors.WaitCursor
-            Dim ofrm As New GARRETRA.DOS.Import.updatemstform(service_fetch.GetConnectedDatabaseName)
-            ofrm.ShowMeNow(Me)
+            ' Disposing the dialog closes its database connection.
+            Using ofrm As New GARRETRA.DOS.Import.updatemstform(service_fetch.GetConnectedDatabaseName)
+                ofrm.ShowMeNow(Me)
+            End Using
             Me.Cursor = Cursors.Default
         End If
     End Sub
