@@ -41,6 +41,9 @@ Partial Public Class xtraLedger
         _REP_TAG = MenuTag
         _USERID = userid
         _ACYEAR = acyear
+        ' SetCtrls runs first because it resets tags, dates, buttons and combos that the account
+        ' loading below overwrites.
+        SetCtrls()
         ' A non-empty format file name is used as both the window and report title. Otherwise the
         ' generic title is used.
         If pFormatFile.Trim.Length > 0 Then
@@ -50,9 +53,6 @@ Partial Public Class xtraLedger
             Me.Text = "Agency Ledger"
             TXT_REP_TITLE.Text = "GENERAL LEDGER"
         End If
-        ' SetCtrls runs first because it resets tags, dates, buttons and combos that the account
-        ' loading below overwrites.
-        SetCtrls()
         LoadLedger(True)
         InitializeGrd()
         If AccountID = 0 Then
@@ -105,6 +105,10 @@ Partial Public Class xtraLedger
                     ' Focus is called after Show because a hidden control cannot take focus.
                     flxLedger.Focus()
                 End If
+            End If
+            If IntVal <= 0 Then
+                Me.Show()
+                TXT_ACCOUNT.Select()
             End If
         End If
         ' Runs after any ledger load in either branch.
