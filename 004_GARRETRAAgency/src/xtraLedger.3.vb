@@ -208,6 +208,7 @@ Partial Public Class xtraLedger
             ' A full stop (46) clears the chosen account and its id. Load stays off until a new
             ' account is picked.
             Case 46
+                e.Handled = True
                 Me.TXT_ACCOUNT.Text = ""
                 Me.TXT_ACCOUNT.Tag = 0
                 Me.btnLoad.Enabled = False
@@ -249,6 +250,7 @@ Partial Public Class xtraLedger
                 End If
                 Windows.Forms.SendKeys.Send("{TAB}")
         End Select
+        If Not listerForm.IsDisposed Then listerForm.Dispose()
     End Sub
     Private Sub TXT_ACCOUNT_Leave(sender As System.Object, e As System.EventArgs) Handles TXT_ACCOUNT.Leave
         ' Load is enabled only when Tag holds a positive account id. Val gives 0 for empty or
@@ -294,6 +296,7 @@ Partial Public Class xtraLedger
                 End If
                 Windows.Forms.SendKeys.Send("{TAB}")
         End Select
+        If Not listerForm.IsDisposed Then listerForm.Dispose()
     End Sub
     Private Sub TXT_FRM_DT_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) _
         Handles TXT_FRM_DT.KeyPress, TXT_TO_DT.KeyPress
@@ -374,7 +377,7 @@ Partial Public Class xtraLedger
                 For Each Column As DataColumn In HeaderTble.Columns
                     ' Every ledger row gets the same header values, taken from the first header
                     ' row only. Once the ledger has rows, HeaderTble must hold at least one row;
-                    ' otherwise Rows(0) throws and the table built so far is returned after the
+                    ' otherwise Rows(0) throws and the error is passed to the caller after the
                     ' message.
                     nRow(Column.ColumnName) = HeaderTble.Rows(0).Item(Column.ColumnName)
                 Next
@@ -396,6 +399,7 @@ Partial Public Class xtraLedger
             Next
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("[PopulateData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Throw
         Finally
             nRow = Nothing
             HeaderTble.Dispose()
