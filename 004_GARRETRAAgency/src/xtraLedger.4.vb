@@ -139,13 +139,13 @@ Partial Public Class xtraLedger
                 _dataHeadertable = _reportTble.DefaultView.ToTable(True, "AC_HEADER", "ACCOUNT", "AC_ADD_JOINED")
 
                 For Each dr As DataRow In _dataHeadertable.Rows
-                    _filterRow = _reportTble.Select("AC_HEADER='" & dr("AC_HEADER") & "'")
+                    _filterRow = _reportTble.Select("AC_HEADER='" & dr("AC_HEADER").ToString.Replace("'", "''") & "'")
                     If _filterRow.Length > 0 Then
                         If SetAccountHeader(_startrowIndex, _endrowIndex, dr("ACCOUNT").ToString & vbNewLine & dr("AC_ADD_JOINED").ToString) = True Then
                             If CMB_GRP_ON.Text <> "NONE" Then
                                 _dataTable = _reportTble.DefaultView.ToTable(True, CMB_GRP_ON.Text)
                                 For Each tdr As DataRow In _dataTable.Rows
-                                    _filterRow = _reportTble.Select("AC_HEADER='" & dr("AC_HEADER") & "' AND " & CMB_GRP_ON.Text & "='" & tdr(CMB_GRP_ON.Text) & "'")
+                                    _filterRow = _reportTble.Select("AC_HEADER='" & dr("AC_HEADER").ToString.Replace("'", "''") & "' AND " & CMB_GRP_ON.Text & "='" & tdr(CMB_GRP_ON.Text).ToString.Replace("'", "''") & "'")
                                     If _filterRow.Length > 0 Then
                                         If SetHeader(_startrowIndex, _endrowIndex, tdr(CMB_GRP_ON.Text)) = False Then Exit Function
                                         _startrowIndex = _endrowIndex
@@ -156,7 +156,7 @@ Partial Public Class xtraLedger
                                 Next
                             Else
                                 _tmpIndex = _startrowIndex
-                                _filterRow = _reportTble.Select("AC_HEADER='" & dr("AC_HEADER") & "'")
+                                _filterRow = _reportTble.Select("AC_HEADER='" & dr("AC_HEADER").ToString.Replace("'", "''") & "'")
                                 .Rows.Add(_filterRow.Length)
                                 For rI = 0 To _filterRow.Length - 1
                                     _tmpIndex += 1
@@ -199,6 +199,7 @@ Partial Public Class xtraLedger
             _returnValue = False
             XtraMessageBox.Show("[SetLedgerData]" & ControlChars.NewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
+            flxLedger.EndUpdate()
             _dataHeadertable = Nothing
             _dataTable = Nothing
             _filterRow = Nothing
