@@ -107,6 +107,8 @@ Partial Public Class xtraLedger
                 startrowIndex = rowCnt
                 .Item(rowCnt, .Cols("REFAC").Index) = "Sub Total"
                 Dim Damt, Camt, Balamnt As Double
+                AccountHeader = Replace(AccountHeader, "'", "''")
+                FilterColValue = Replace(FilterColValue & "", "'", "''")
                 Damt = Val(_reportTble.Compute("SUM(DRAMT)", "AC_HEADER='" & AccountHeader & "' AND " & FilterCol & "='" & FilterColValue & "'"))
                 Camt = Val(_reportTble.Compute("SUM(CRAMT)", "AC_HEADER='" & AccountHeader & "' AND " & FilterCol & "='" & FilterColValue & "'"))
                 ' Balance is debit minus credit for the header and filter value, e.g. Dr 500.00
@@ -142,6 +144,7 @@ Partial Public Class xtraLedger
                 startrowIndex = rowCnt
                 .Item(rowCnt, .Cols("REFAC").Index) = "Sub Total"
                 Dim Damt, Camt, Balamnt As Double
+                AccountHeader = Replace(AccountHeader, "'", "''")
                 Damt = Val(_reportTble.Compute("SUM(DRAMT)", "AC_HEADER='" & AccountHeader & "'"))
                 Camt = Val(_reportTble.Compute("SUM(CRAMT)", "AC_HEADER='" & AccountHeader & "'"))
                 Balamnt = Val(_reportTble.Compute("SUM(DRAMT)", "AC_HEADER='" & AccountHeader & "'")) - Val(_reportTble.Compute("SUM(CRAMT)", "AC_HEADER='" & AccountHeader & "'"))
@@ -185,6 +188,7 @@ Partial Public Class xtraLedger
         Try
             _xtraLedgerrepo = New xtraLedgerrepo
             _preDataSet = GetPreviewData()
+            If _preDataSet.Tables.Count = 0 Then Return Status
             ' The XML file is written before the row count check, so it is also written when there
             ' is nothing to print.
             _preDataSet.WriteXml(_REPX_PATH & "\AGLDGER.xml", CType(-1, XmlWriteMode))
