@@ -90,7 +90,7 @@ Partial Public Class xtraLedger
             Me.btnLoad.Enabled = False
             Me.btnLoadTrans.Enabled = False
         Catch ex As Exception
-
+            XtraMessageBox.Show("[btnPreview_Click]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -347,7 +347,7 @@ Partial Public Class xtraLedger
                 End If
             End With
         Catch ex As Exception
-
+            XtraMessageBox.Show("[btnLoadLedger_Click]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
     End Sub
