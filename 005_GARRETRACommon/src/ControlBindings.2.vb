@@ -36,7 +36,9 @@ Partial Public Class ControlBindings
             pChkListBox.DataSource = COMBDATATABLE
             pChkListBox.DisplayMember = "CONAME"
             pChkListBox.ValueMember = "ID"
-            pChkListBox.SetItemChecked(pCOMPANYID, True)
+            For i As Integer = 0 To COMBDATATABLE.Rows.Count - 1
+                If Convert.ToInt64(COMBDATATABLE.Rows(i)("ID")) = pCOMPANYID Then pChkListBox.SetItemChecked(i, True)
+            Next
             pChkListBox.CheckOnClick = True
             pChkListBox.HighlightedItemStyle = HighlightStyle.Skinned
         Catch ex As Exception
@@ -170,9 +172,11 @@ Partial Public Class ControlBindings
                         "GROUP BY itemmaster.`TRNASID` ORDER BY itemmaster.ITEMNAME; "
 
             End Select
-            Using COMBAdapter As New MySqlDataAdapter(SQL, pCONN)
-                COMBAdapter.Fill(COMBDATATABLE)
-            End Using
+            If SQL.Length > 0 Then
+                Using COMBAdapter As New MySqlDataAdapter(SQL, pCONN)
+                    COMBAdapter.Fill(COMBDATATABLE)
+                End Using
+            End If
 
             For Each dRow As DataRow In COMBDATATABLE.Rows
                 pCheckedCmb.Properties.Items.Add(dRow("ID"), dRow("ITEMNAME"), CheckState.Unchecked, True)
@@ -222,9 +226,11 @@ Partial Public Class ControlBindings
                     End If
 
             End Select
-            Using COMBAdapter As New MySqlDataAdapter(SQL, pCONN)
-                COMBAdapter.Fill(COMBDATATABLE)
-            End Using
+            If SQL.Length > 0 Then
+                Using COMBAdapter As New MySqlDataAdapter(SQL, pCONN)
+                    COMBAdapter.Fill(COMBDATATABLE)
+                End Using
+            End If
 
             For Each dRow As DataRow In COMBDATATABLE.Rows
                 pCheckedCmb.Properties.Items.Add(dRow("ID"), dRow("DESIGN"), CheckState.Unchecked, True)
