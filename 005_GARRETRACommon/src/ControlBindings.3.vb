@@ -87,6 +87,7 @@ Partial Public Class ControlBindings
             QryStr = "select coayear,databasenme from defaultsas.existedcompanyinfo group by coayear order by coayear;"
             ' BeginUpdate batches the item changes so the control does not redraw after every Add.
             checkedcombo.Properties.BeginUpdate()
+            Try
             checkedcombo.Properties.Items.Clear()
             checkedcombo.Properties.SeparatorChar = ","c
             Using DAapter As New MySql.Data.MySqlClient.MySqlDataAdapter(QryStr, mysqlconn)
@@ -95,7 +96,9 @@ Partial Public Class ControlBindings
             For Each ROW As DataRow In DT_Temp.Rows
                 Call checkedcombo.Properties.Items.Add(ROW.Item("databasenme"), CStr(ROW.Item("coayear")), CheckState.Unchecked, True)
             Next
-            checkedcombo.Properties.EndUpdate()
+            Finally
+                checkedcombo.Properties.EndUpdate()
+            End Try
             checkedcombo.Properties.HighlightedItemStyle = DevExpress.XtraEditors.HighlightStyle.Skinned
             checkedcombo.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
             checkedcombo.Properties.ShowDropDown = DevExpress.XtraEditors.Controls.ShowDropDown.SingleClick
