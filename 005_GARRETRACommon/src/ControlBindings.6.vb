@@ -264,7 +264,7 @@ Partial Public Class ControlBindings
                 .Properties.CaseSensitiveSearch = False
                 .Properties.HeaderClickMode = HeaderClickMode.AutoSearch
                 .Properties.ShowDropDown = Controls.ShowDropDown.SingleClick
-                .Properties.AutoSearchColumnIndex = 2
+                .Properties.AutoSearchColumnIndex = 1
                 .Properties.DropDownRows = 15
                 .Properties.UseCtrlScroll = True
                 .EnterMoveNextControl = True
