@@ -233,12 +233,12 @@ Partial Public Class ControlBindings
             'PARTIAL VIEW - ON TEXT EDITING SEARCH
             With pCmbEdit
 
-                .Properties.Items.Clear()
-                .Properties.BeginUpdate()
-
                 Using mysqlAdapt As New MySql.Data.MySqlClient.MySqlDataAdapter(strQuery, pCONN)
                     mysqlAdapt.Fill(dt)
                 End Using
+
+                .Properties.Items.Clear()
+                .Properties.BeginUpdate()
 
                 For Each row As DataRow In dt.Rows
                     .Properties.Items.Add(row("trnsname"))
@@ -437,7 +437,7 @@ Partial Public Class ControlBindings
             pLookup.Properties.HeaderClickMode = HeaderClickMode.ColumnSorting
             pLookup.Properties.ShowDropDown = ShowDropDown.SingleClick
 
-            pLookup.Properties.AutoSearchColumnIndex = 2
+            pLookup.Properties.AutoSearchColumnIndex = 1
 
             'SHOW ROW COUNTS
             pLookup.Properties.DropDownRows = 15
@@ -464,6 +464,8 @@ Partial Public Class ControlBindings
 
         Dim cmbItems As ComboBoxItemCollection = pCmbEdit.Properties.Items
         Dim dt As DataTable = New DataTable()
+
+        cmbItems.BeginUpdate()
 
         Try
 
