@@ -19,7 +19,7 @@ Partial Public Class ControlBindings : Inherits CtrlBindDispose
         Try
             batchcomboedit.Properties.SeparatorChar = ","c
             ' BeginUpdate holds redrawing while the list is cleared and refilled, until EndUpdate
-            ' after the loop.
+            ' in Finally.
             batchcomboedit.Properties.BeginUpdate()
             ' If the query then fails, the list has already been cleared and the control is left
             ' empty.
@@ -36,7 +36,6 @@ Partial Public Class ControlBindings : Inherits CtrlBindDispose
                 ' batch numbers directly.
                 batchcomboedit.Properties.Items.Add(dr("batchno"), dr("batchno"), CheckState.Unchecked, True)
             Next
-            batchcomboedit.Properties.EndUpdate()
             batchcomboedit.Properties.HighlightedItemStyle = HighlightStyle.Skinned
             ' The text box is hidden, so the value can only change by checking items. Free text
             ' can never enter it.
@@ -54,6 +53,7 @@ Partial Public Class ControlBindings : Inherits CtrlBindDispose
             ' The method name in brackets tells the user which list failed to load.
             MessageBox.Show("[SetBatchNumberCheckedComboEdit]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            batchcomboedit.Properties.EndUpdate()
             ' The table is only needed while the items are added.
             If Not IsNothing(dt) Then dt.Dispose()
         End Try
@@ -78,7 +78,6 @@ Partial Public Class ControlBindings : Inherits CtrlBindDispose
             For Each dr As DataRow In dt.Rows
                 brandcomboedit.Properties.Items.Add(dr("brand"), dr("brand"), CheckState.Unchecked, True)
             Next
-            brandcomboedit.Properties.EndUpdate()
             brandcomboedit.Properties.HighlightedItemStyle = HighlightStyle.Skinned
             brandcomboedit.Properties.TextEditStyle = TextEditStyles.HideTextEditor
             brandcomboedit.Properties.ShowDropDown = ShowDropDown.SingleClick
@@ -89,6 +88,7 @@ Partial Public Class ControlBindings : Inherits CtrlBindDispose
         Catch ex As Exception
             MessageBox.Show("[SetBrandCheckedComboEdit]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            brandcomboedit.Properties.EndUpdate()
             If Not IsNothing(dt) Then dt.Dispose()
         End Try
     End Sub
@@ -181,7 +181,7 @@ Partial Public Class ControlBindings : Inherits CtrlBindDispose
             ' The value that callers read back depends on this flag. It is gpname from itemmaster
             ' when False and trnasid from subitemgrp when True.
             If readsubitemmaster = False Then
-                cmd = "select distinct gpname from itemmaster order by `itemname`;"
+                cmd = "select distinct gpname from itemmaster order by `gpname`;"
             Else
                 cmd = "select trnasid,gpname from subitemgrp order by `gpname`;"
             End If
