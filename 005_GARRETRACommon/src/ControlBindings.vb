@@ -175,6 +175,7 @@ Partial Public Class ControlBindings
 			pCheckedCmb.Properties.SeparatorChar = ","c
 			pCheckedCmb.Properties.Items.Clear()
 			pCheckedCmb.Properties.BeginUpdate()
+			Try
 			' Auditors see only the companies they are allowed, spliced into IN (...), so the list
 			' must be comma-separated IDs. An empty list falls back to every visible company, the
 			' same as for other users.
@@ -205,7 +206,9 @@ Partial Public Class ControlBindings
 			Next
 			' EndUpdate pairs with BeginUpdate so the list repaints once after all items are
 			' added.
+			Finally
 			pCheckedCmb.Properties.EndUpdate()
+			End Try
 			' With SelectAll, every item is already checked as it is added, so no edit value is
 			' set. Otherwise an explicit companies string wins over the current company, and if
 			' there is neither, nothing is checked.
