@@ -253,6 +253,7 @@ Partial Public Class DataSaver
                 valueStr = Mid(valueStr, 1, valueStr.Length - 2) & ";"
                 SqlStr = insStr & vbCr & valueStr
                 result = _Services.ExecuteQuery(SqlStr, True, mysqlconn)
+                If result = False Then Exit For
                 Application.DoEvents()
             Next loopcntr
         Catch ex As Exception
