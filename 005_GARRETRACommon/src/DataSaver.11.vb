@@ -28,18 +28,20 @@ Partial Public Class DataSaver
         Dim mygroupid As Long = 0
         Dim refgroupid As Long = 0
         Dim acyear As String = ""
+        Dim txn As MySqlTransaction = Nothing
 
         Try
             ' Purchase entries are matched on billid and slips on slipid, always within the same
             ' menutype.
             If ispurchaseentry = True Then
                 qrystring = "select * from garretra_agency where (billid=" & billid & ") and (menutype=" & menutype & ") limit 1;"
-                delstring = "delete from garretra_agency where (billid=" & billid & ") and (menutype=" & menutype & "); commit;"
+                delstring = "delete from garretra_agency where (billid=" & billid & ") and (menutype=" & menutype & ");"
             Else
                 qrystring = "select * from garretra_agency where (slipid=" & slipid & ") and (menutype=" & menutype & ") limit 1;"
-                delstring = "delete from garretra_agency where (slipid=" & slipid & ") and (menutype=" & menutype & "); commit;"
+                delstring = "delete from garretra_agency where (slipid=" & slipid & ") and (menutype=" & menutype & ");"
             End If
             osdt = wclass.GetData(qrystring, mysql_conn, False)
+            txn = mysql_conn.BeginTransaction()
 
             ' When an entry already exists, the new pair reuses its tally status, account year and
             ' posting date. Without one, the account year comes from the database name and the
@@ -52,7 +54,9 @@ Partial Public Class DataSaver
                 ' Old rows are removed only when deletesave is set. Otherwise they stay and two
                 ' more rows are added for the same bill or slip.
                 If deletesave = True Then
-                    wclass.ExecuteQry(delstring, mysql_conn)
+                    Using DelCommand As MySqlCommand = New MySqlCommand(delstring, mysql_conn, txn)
+                        DelCommand.ExecuteNonQuery()
+                    End Using
                 End If
             Else
                 acyear = GetAccountYear(mysql_conn)
@@ -63,6 +67,7 @@ Partial Public Class DataSaver
 
             Using TxnCommand As MySqlCommand = New MySqlCommand("insert_garretra_agency", mysql_conn)
                 TxnCommand.CommandType = CommandType.StoredProcedure
+                TxnCommand.Transaction = txn
                 TxnCommand.CommandTimeout = mysql_conn.ConnectionTimeout
                 ' Two rows make the pair. Row 2 swaps the account and reference account and their
                 ' group ids, and mirrors the amounts so debit equals credit. With amount 500 and
@@ -139,11 +144,19 @@ Partial Public Class DataSaver
                     TxnCommand.Parameters.Clear()
                 Next
             End Using
+            txn.Commit()
             nresult = True
         Catch ex As Exception
             nresult = False
+            If Not IsNothing(txn) Then
+                Try
+                    txn.Rollback()
+                Catch
+                End Try
+            End If
             DevExpress.XtraEditors.XtraMessageBox.Show("[DataSaver - SaveInAgencyLedger]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            If Not IsNothing(txn) Then txn.Dispose()
             If Not IsNothing(osdt) Then osdt.Dispose()
             wclass = Nothing
         End Try
