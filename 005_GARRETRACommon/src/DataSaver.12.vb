@@ -48,6 +48,7 @@ Partial Public Class DataSaver
         Dim RESULT As Boolean = False
         Dim strSQL As String = ""
         Dim InsertSQL As String = ""
+        Dim DeleteSQL As String = ""
         Dim strValue As String = ""
         Dim _ID As Integer = 0
         Dim SchemaTable As New DataTable
@@ -85,8 +86,7 @@ Partial Public Class DataSaver
 
             If DELETEINSERT = True Then
 #Region "Delete"
-                strSQL = "delete from garretra where (VoucherNo=" & PVOUCHERNO & ") and (CompanyID=" & PCOMPANYID & ") and (MenuType=" & PMENUTYPE & "); commit;"
-                If _Services.ExecuteQuery(strSQL, True, MYSQLCONN) = False Then Exit Function
+                DeleteSQL = "delete from garretra where (VoucherNo=" & PVOUCHERNO & ") and (CompanyID=" & PCOMPANYID & ") and (MenuType=" & PMENUTYPE & ");" & vbCr
 #End Region 'Delete
             End If
 
@@ -289,11 +289,12 @@ Partial Public Class DataSaver
 
             strValue = Mid(strValue, 1, strValue.Length - 2) & "; commit;"
 
-            strSQL = InsertSQL & vbCr & strValue
+            strSQL = "start transaction;" & vbCr & DeleteSQL & InsertSQL & vbCr & strValue
 
 #End Region 'Insert
 
             RESULT = _Services.ExecuteQuery(strSQL, True, MYSQLCONN)
+            If RESULT = False Then _Services.ExecuteQuery("rollback;", True, MYSQLCONN)
 
         Catch ex As Exception
             RESULT = False
