@@ -19,6 +19,7 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
         Dim SQLStr1 As String = ""
         Dim SQLStr2 As String = ""
         Dim SQLStr3 As String = ""
+        Dim DeleteSQL As String = ""
 
 
         Dim SrNo As Integer = 0
@@ -54,11 +55,7 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
             If TRNASID = 0 Then
                 TRNASID = CInt(_Services.GetMaxNo("journaltrn", "TRNASID", "", mysqlconn))
             Else
-                SQLStr1 = "delete from journaltrn where (TrnasID=" + TRNASID.ToString + "); commit;"
-
-                If _Services.ExecuteQuery(SQLStr1, True, mysqlconn) = False Then
-                    Return Result
-                End If
+                DeleteSQL = "delete from journaltrn where (TrnasID=" + TRNASID.ToString + ");" + vbCr
 
             End If
             Result = TRNASID
@@ -91,9 +88,12 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
             SQLStr3 += ")," + vbCr
             SQLStr3 = Mid(SQLStr3, 1, SQLStr3.Length - 2) + ";"
 
-            SQLStr1 = SQLStr2 + vbCr + SQLStr3 + " commit;"
+            SQLStr1 = "start transaction;" + vbCr + DeleteSQL + SQLStr2 + vbCr + SQLStr3 + " commit;"
 
-            _Services.ExecuteQuery(SQLStr1, True, mysqlconn)
+            If _Services.ExecuteQuery(SQLStr1, True, mysqlconn) = False Then
+                _Services.ExecuteQuery("rollback;", True, mysqlconn)
+                Result = 0
+            End If
 
 
             Application.DoEvents()
@@ -258,7 +258,9 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
 
             SQLStr1 = SQLStr2 + vbCr + SQLStr3
 
-            _Services.ExecuteQuery(SQLStr1, True, mysqlconn)
+            If _Services.ExecuteQuery(SQLStr1, True, mysqlconn) = False Then
+                Result = 0
+            End If
 
 
             Application.DoEvents()
