@@ -92,7 +92,7 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
                     Case "TIN" 'Boolean
                         retval = "'0'"
                     Case "DAT" 'Date
-                        retval = "'" & Date.Parse("26/05/1979").ToString("yyyy/MM/dd") & "'"
+                        retval = "'" & New Date(1979, 5, 26).ToString("yyyy/MM/dd") & "'"
                     Case Else 'String (MariaDB gives a text default in quotes and no default as NULL, MySQL neither)
                         retval = "'" & If(row(0)("coldefault").ToString = "NULL", "", row(0)("coldefault").ToString.Trim("'"c)) & "'"
                 End Select
@@ -210,12 +210,11 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
         Dim retval As Integer = 0 : Dim qryString As String = ""
         Dim schemaTable As DataTable = New DataTable
         Dim colPart1 As String = "" : Dim colpart2 As String = ""
-        Dim vhNoChanged As Boolean = False
+        Dim vhNoChanged As Boolean = False : Dim delString As String = ""
         Try
             schemaTable = _Services.GetSchema("ddretmst_ag", mysqlconn.Database, mysqlconn).Tables(0)
             If TRNASID > 0 Then
-                qryString = "delete from ddretmst_ag where (TrnasID=" & TRNASID & ");"
-                If Not _Services.ExecuteQuery(qryString, True, mysqlconn) Then Return retval
+                delString = "start transaction; delete from ddretmst_ag where (TrnasID=" & TRNASID & ");"
             Else
                 TRNASID = _Services.GetMaxNo("ddretmst_ag", "TrnasID", "", mysqlconn)
                 If _Services.EntryExist("ddretmst_ag", "VHNO=" & VHNO & " and COID=" & COID, mysqlconn, False) > 0 Then
@@ -261,8 +260,11 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
             Next
             colPart1 = Mid(colPart1, 1, colPart1.Length - 1) & "); commit;"
 
-            qryString = colpart2 & vbCr & colPart1
-            If Not _Services.ExecuteQuery(qryString, True, mysqlconn) Then retval = 0
+            qryString = delString & vbCr & colpart2 & vbCr & colPart1
+            If Not _Services.ExecuteQuery(qryString, True, mysqlconn) Then
+                retval = 0
+                If delString <> "" Then _Services.ExecuteQuery("rollback;", True, mysqlconn)
+            End If
             If retval <> 0 And vhNoChanged Then
                 XtraMessageBox.Show("Voucher number has changed to " & VHNO & ".",
                            My.Application.Info.Title & " - Voucher Number Changed", MessageBoxButtons.OK, MessageBoxIcon.Information)
