@@ -95,6 +95,7 @@ Partial Public Class DataSaver
 
         Dim retval As Integer = 0
         Dim sqlTEXT As String = ""
+        Dim delTEXT As String = ""
         Dim mastTable As New DataTable
         Dim colNAME As String = ""
         Dim colVAL As String = ""
@@ -107,17 +108,15 @@ Partial Public Class DataSaver
         Try
             mastTable = _Services.GetSchema("terms_ag", mysqlconn.Database, mysqlconn).Tables(0)
             If TRNASID > 0 Then
-                sqlTEXT = "delete from terms_ag where (TrnasID=" & TRNASID & "); commit;"
-                If Not _Services.ExecuteQuery(sqlTEXT, True, mysqlconn) Then
-                    Exit Function
-                End If
+                delTEXT = "start transaction; delete from terms_ag where (TrnasID=" & TRNASID & ");" & vbCr
             Else
                 If TRNASID = -1 Then
                     'UPDATING EXISTING SUPPLIER DETAILS
                     If _Services.EntryExist("terms_ag", "SUP_ID=" & SUP_ID & " and CUST_ID=" & CUST_ID, mysqlconn, False) > 0 Then
                         sqlTEXT = "update terms_ag set TERMS='" & MySqlHelper.EscapeString(If(TERMS, "")) & "' where (SUP_ID=" & SUP_ID & ") and (CUST_ID=" & CUST_ID & "); commit;"
-                        _Services.ExecuteQuery(sqlTEXT, True, mysqlconn)
-                        retval = 1
+                        If _Services.ExecuteQuery(sqlTEXT, True, mysqlconn) Then
+                            retval = 1
+                        End If
                         Return retval
                     Else
                         TRNASID = _Services.GetMaxNo("terms_ag", "TrnasID", "", mysqlconn)
@@ -151,10 +150,10 @@ Partial Public Class DataSaver
                 End Select
             Next
             colVAL = Mid(colVAL, 1, colVAL.Length - 1) & "); commit;"
-            sqlTEXT = colNAME & vbCr & colVAL
+            sqlTEXT = delTEXT & colNAME & vbCr & colVAL
             If Not _Services.ExecuteQuery(sqlTEXT, True, mysqlconn) Then
                 retval = 0
-
+                If delTEXT <> "" Then _Services.ExecuteQuery("rollback;", True, mysqlconn)
             End If
 
         Catch ex As Exception
