@@ -140,7 +140,7 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
         Dim ValueStr As String = ""
         Dim THEYEAR As String = ""
         Try
-            If IsNothing(FROMDT) And IsNothing(TODATE) Then
+            If FROMDT = Date.MinValue And TODATE = Date.MinValue Then
                 THEYEAR = MYSQLCONN.Database.Replace("garretra", "")
                 THEYEAR = Mid(THEYEAR, 1, 4) + "-" + Mid(THEYEAR, 5, 8)
                 FROMDT = Date.Parse("01/04/" + THEYEAR.Split("-")(0))
