@@ -75,7 +75,7 @@ Partial Public Class DataSaver
                             str1 += GetDefaultColumnValue(dRow("colname").ToString, dt) & ","
                     End Select
                 Next
-                str1 = Mid(str1, 1, str1.Length - 1) & "); commit;"
+                str1 = Mid(str1, 1, str1.Length - 1) & ");" & If(inTransaction, "", " commit;")
                 query = str2 & vbCr & str1
                 If Not _Services.ExecuteQuery(query, True, mysqlconn) Then
                     returnID = 0
