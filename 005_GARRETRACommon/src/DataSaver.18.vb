@@ -83,7 +83,7 @@ Partial Public Class DataSaver
 
             iQRY = strColumnNames + vbCr + strValuesToSave
 
-            _Services.ExecuteQuery(iQRY, True, mysqlconn)
+            If Not _Services.ExecuteQuery(iQRY, True, mysqlconn) Then Success = 0
             Application.DoEvents()
         Catch ex As Exception
             Success = 0
