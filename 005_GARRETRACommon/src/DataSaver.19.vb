@@ -454,6 +454,7 @@ Partial Public Class DataSaver
                     End If
                 End If
             Next
+            willReturn = True
 
         Catch ex As Exception
             willReturn = False
