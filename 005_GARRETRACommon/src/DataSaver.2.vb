@@ -13,6 +13,7 @@ Partial Public Class DataSaver
         Dim strfinmst As String = ""
         Dim strfield As String = ""
         Dim strValues As String = ""
+        Dim strDel As String = ""
         Dim nextid As Integer = 0
         Dim dt_strucFinTran As New DataTable
         Try
@@ -20,8 +21,7 @@ Partial Public Class DataSaver
             dt_strucFinTran = _Services.GetSchema("accountmaster", mysqlconn.Database,
                                                   mysqlconn).Tables(0)
             If STUDNT_ID > 0 Then
-                strfinmst = "delete from accountmaster where (studnt_id=" & STUDNT_ID & "); commit;"
-                _Services.ExecuteQuery(strfinmst, True, mysqlconn)
+                strDel = "start transaction; delete from accountmaster where (studnt_id=" & STUDNT_ID & ");" & vbCr
             End If
             If TRNASID = 0 Then
                 TRNASID = _Services.GetMaxNo("accountmaster", "TRNASID", "", mysqlconn)
@@ -247,11 +247,20 @@ Partial Public Class DataSaver
             strValues = Mid(strValues, 1, strValues.Length - 1)
             strValues += ")," & vbCr
             strValues = Mid(strValues, 1, strValues.Length - 2) + ";"
-            strfinmst = strfield & vbCr & strValues
+            strfinmst = strDel & strfield & vbCr & strValues & If(strDel <> "", " commit;", "")
             ret = _Services.ExecuteQuery(strfinmst, True, mysqlconn)
+            If Not ret AndAlso strDel <> "" Then
+                _Services.ExecuteQuery("rollback;", True, mysqlconn)
+            End If
             Application.DoEvents()
         Catch ex As Exception
             ret = False
+            If strDel <> "" Then
+                Try
+                    _Services.ExecuteQuery("rollback;", True, mysqlconn)
+                Catch
+                End Try
+            End If
             XtraMessageBox.Show("[DataSaver - SaveShortAccountMaster]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             dt_strucFinTran.Dispose()
