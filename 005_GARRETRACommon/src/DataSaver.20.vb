@@ -142,6 +142,7 @@ Partial Public Class DataSaver
             If TRNASID <> 0 Then
                 sqlstr = "delete from pcard where (trnasid=" & TRNASID & ");commit;"
                 If _commonfnc.ExecuteQry(sqlstr, mysqlconn) = False Then
+                    TRNASID = 0
                     Exit Try
                 End If
             Else
@@ -218,7 +219,9 @@ Partial Public Class DataSaver
 
             QryValues = Mid(QryValues, 1, QryValues.Length - 1) & ("); commit;")
             sqlstr = QryCreated & vbCr & QryValues
-            _Services.ExecuteQuery(sqlstr, True, mysqlconn)
+            If _Services.ExecuteQuery(sqlstr, True, mysqlconn) = False Then
+                TRNASID = 0
+            End If
         Catch ex As Exception
             TRNASID = 0
             XtraMessageBox.Show("[DataSaver : SavePatientCard]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
