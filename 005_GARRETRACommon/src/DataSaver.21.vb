@@ -21,7 +21,7 @@ Partial Public Class DataSaver
             If TRNASID Then
                 strQuery = "delete from diagnosis where (trnasid=" & TRNASID & ");commit;"
                 If _commonfnc.ExecuteQry(strQuery, mysqlconn) = False Then
-                    Return TRNASID
+                    Return 0
                 End If
             Else
                 TRNASID = _Services.GetMaxNo("diagnosis", "trnasid", "", mysqlconn)
@@ -65,7 +65,7 @@ Partial Public Class DataSaver
             InsStatVal = Mid(InsStatVal, 1, InsStatVal.Length - 1) & "); commit;"
             strQuery = InsStat & vbCr _
                                 & InsStatVal
-            _Services.ExecuteQuery(strQuery, True, mysqlconn)
+            If _Services.ExecuteQuery(strQuery, True, mysqlconn) = False Then TRNASID = 0
         Catch ex As Exception
             TRNASID = 0
             XtraMessageBox.Show("[DataSaver : SaveDiagnosisSlip]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -127,11 +127,11 @@ Partial Public Class DataSaver
         Dim tmpField As DataRow
         Try
             If DeleteInsert Then
-                strQuery = "delete from recdtrn; commit;"
-                If _Services.ExecuteQuery(strQuery, True, mysqlconn) = False Then Return TRNASID
+                strQuery = "delete from recdtrn where (TrnasID=" & TRNASID & "); commit;"
+                If _Services.ExecuteQuery(strQuery, True, mysqlconn) = False Then Return 0
             ElseIf TRNASID > 0 Then
                 strQuery = "delete from recdtrn where (TrnasID=" & TRNASID & "); commit;"
-                If _Services.ExecuteQuery(strQuery, True, mysqlconn) = False Then Return TRNASID
+                If _Services.ExecuteQuery(strQuery, True, mysqlconn) = False Then Return 0
             End If
             If TRNASID = 0 Then
                 TRNASID = _Services.GetMaxNo("recdtrn", "TRNASID", "", mysqlconn)
@@ -206,7 +206,7 @@ Partial Public Class DataSaver
             InsStatVal = Mid(InsStatVal, 1, InsStatVal.Length - 1) & "); commit;"
             strQuery = InsStat & vbCr _
                                 & InsStatVal
-            _Services.ExecuteQuery(strQuery, True, mysqlconn)
+            If _Services.ExecuteQuery(strQuery, True, mysqlconn) = False Then TRNASID = 0
         Catch ex As Exception
             TRNASID = 0
             XtraMessageBox.Show("[DataSaver : SaveReceiptPayment]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
