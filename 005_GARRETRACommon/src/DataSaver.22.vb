@@ -182,7 +182,7 @@ SkipToEnd:
                 da1.Fill(columns)
             End Using
             acccode = GetAccountCode(partyid, mySqlConn)
-            sql = "delete from barcodes where (billtransid=" & billid & "); commit;"
+            sql = "start transaction; delete from barcodes where (billtransid=" & billid & ");"
             If _Services.ExecuteQuery(sql, True, mySqlConn) Then
                 For Each rw1 As DataRow In dt.Rows
                     bcod = rw1.Item("SRNO") & "." & rw1.Item("QTY")
@@ -277,11 +277,16 @@ SkipToEnd:
                     Next
                     q2 = Mid(q2, 1, q2.Length - 2)
                     sql = q1 & q2 & ";"
-                    _Services.ExecuteQuery(sql, True, mySqlConn)
+                    If _Services.ExecuteQuery(sql, True, mySqlConn) = False Then
+                        _Services.ExecuteQuery("rollback;", True, mySqlConn)
+                        Exit Function
+                    End If
                 Next
+                _Services.ExecuteQuery("commit;", True, mySqlConn)
             End If
             SaveNormalBarcode = True
         Catch ex As Exception
+            _Services.ExecuteQuery("rollback;", True, mySqlConn)
             XtraMessageBox.Show("[DataSaver : SaveNormalBarcode]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             dt.Dispose()
