@@ -18,6 +18,7 @@ Partial Public Class DataSaver
                             ByVal FEES_FRM As String, ByVal FEES_TO As String, ByVal QTR As String, ByVal PR_STD As String, ByVal SUDENT_ID As Integer, ByVal mysqlConn As MySqlConnection) As Integer
 
         Dim rtnslipno As Integer = 0
+        Dim delQry As String = ""
         Dim SqlQry As String = ""
         Dim dtSchema As New DataTable
         Dim clnsordCols As String = ""
@@ -27,8 +28,7 @@ Partial Public Class DataSaver
             dtSchema = _Services.GetSchema("recdtrn", mysqlConn.Database, mysqlConn).Tables(0)
 
             If TRNASID > 0 Then
-                SqlQry = "delete from recdtrn where (trnasid=" & TRNASID & "); commit;"
-                _Services.ExecuteQuery(SqlQry, True, mysqlConn)
+                delQry = "start transaction; delete from recdtrn where (trnasid=" & TRNASID & ");" & vbCr
             Else
                 TRNASID = _Services.GetMaxNo("recdtrn", "trnasid", "", mysqlConn)
             End If
@@ -93,13 +93,15 @@ Partial Public Class DataSaver
 
             Next
             clnsordCols = Mid(clnsordCols, 1, clnsordCols.Length - 1) & "); commit;"
-            SqlQry = SqlCols & vbCr & clnsordCols
+            SqlQry = delQry & SqlCols & vbCr & clnsordCols
 
             If Not _Services.ExecuteQuery(SqlQry, True, mysqlConn) Then
                 rtnslipno = 0
+                If delQry <> "" Then _Services.ExecuteQuery("rollback;", True, mysqlConn)
             End If
         Catch ex As Exception
             rtnslipno = 0
+            If delQry <> "" Then _Services.ExecuteQuery("rollback;", True, mysqlConn)
             DevExpress.XtraEditors.XtraMessageBox.Show("[DataSaver - SaveStudentFeesReceipt]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
         Return rtnslipno
@@ -180,10 +182,10 @@ Partial Public Class DataSaver
         Dim clnsordCols As String = ""
         Dim SqlCols As String = ""
         Dim clcTrnasID As Integer = 0
+        Dim delQry As String = ""
         Try
             Try
-                SqlQry = "delete from sync where (vhno=" & VHNO & ") and (coid=" & COID & ") and (menutype=" & MENUTYPE & ") and (SYNC_ID=" & SYNC_ID & "); commit;"
-                _Services.ExecuteQuery(SqlQry, True, mysqlConn)
+                delQry = "start transaction; delete from sync where (vhno=" & VHNO & ") and (coid=" & COID & ") and (menutype=" & MENUTYPE & ") and (SYNC_ID=" & SYNC_ID & ");" & vbCr
 
                 dtSchema = _Services.GetSchema("sync", mysqlConn.Database, mysqlConn).Tables(0)
                 clcTrnasID = _Services.GetMaxNo("sync", "trnasid", "", mysqlConn)
@@ -218,10 +220,12 @@ Partial Public Class DataSaver
                     End Select
                 Next
                 clnsordCols = Mid(clnsordCols, 1, clnsordCols.Length - 1) & "); commit;"
-                SqlQry = SqlCols & vbCr & clnsordCols
+                SqlQry = delQry & SqlCols & vbCr & clnsordCols
                 rtn = _Services.ExecuteQuery(SqlQry, True, mysqlConn)
+                If Not rtn Then _Services.ExecuteQuery("rollback;", True, mysqlConn)
             Catch ex As Exception
                 rtn = False
+                If delQry <> "" Then _Services.ExecuteQuery("rollback;", True, mysqlConn)
                 DevExpress.XtraEditors.XtraMessageBox.Show("[SaveSync]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Finally
