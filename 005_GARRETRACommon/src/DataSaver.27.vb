@@ -23,6 +23,9 @@ Partial Public Class DataSaver
             ' This lookup runs for every table type. For types other than BILLMASTER nothing else
             ' happens, and False is returned.
             REMOTEID = IsDataExistInRemoteServer(t, VHNO, COID, MENUTYPE, TRNASID, RemoteConn)
+            If REMOTEID < 0 Then
+                Return False
+            End If
             Select Case t
                 Case SYNC_TBLE.BILLMASTER
                     Select Case e
@@ -379,9 +382,9 @@ Partial Public Class DataSaver
                     End If
             End Select
         Catch ex As Exception
-            ' On any error this returns 0, which SyncTable reads as "no remote copy": an update
-            ' then inserts a new copy and a delete just clears the queue entry.
-            intRet = 0
+            ' On any error this returns -1, which SyncTable reads as a failed sync: nothing is
+            ' written or deleted and the queue entry is kept.
+            intRet = -1
             XtraMessageBox.Show("[IsDataExistInRemoteServer]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             dt.Dispose()
