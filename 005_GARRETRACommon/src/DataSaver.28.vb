@@ -39,7 +39,7 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
     End Function
 
     Public Function SaveItemwiseGSTData(coid As Integer, d As DataTable, mysqlConn As MySqlConnection) As Boolean
-        Dim blnsaved As Boolean = False
+        Dim blnsaved As Boolean = True
         Try
             For Each r As DataRow In d.Rows
                 If Not SaveGSTItemwiseData(coid, r, mysqlConn) Then
@@ -193,6 +193,7 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
 
         Catch ex As Exception
             XtraMessageBox.Show("[SaveSalesManMaster]" + vbNewLine + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ExistTrnasId = 0
         Finally
             If Not IsNothing(newTable) Then newTable.Dispose()
         End Try
@@ -207,8 +208,8 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
         Dim qheader As String = ""
         Try
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-            query = "delete from defaultsas.email where (coid=" & COID & "); commit;"
-            _Services.ExecuteQuery(query, True, mysqlConn)
+            query = "start transaction; delete from defaultsas.email where (coid=" & COID & ");"
+            Dim deleteQuery As String = query
             newTable = _Services.GetSchema("email", "defaultsas", mysqlConn).Tables(0)
             query = ""
             valuesstring = ""
@@ -242,11 +243,12 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
                 End Select
             Next
             valuesstring = Mid(valuesstring, 1, valuesstring.Length - 1) & "); commit;"
-            query = qheader & vbCr & valuesstring
+            query = deleteQuery & vbCr & qheader & vbCr & valuesstring
             saved = _Services.ExecuteQuery(query, True, mysqlConn)
         Catch ex As Exception
             XtraMessageBox.Show("[SaveEmailSettings]" + vbNewLine + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If Not saved Then _Services.ExecuteQuery("rollback;", True, mysqlConn)
             If Not IsNothing(newTable) Then newTable.Dispose()
             System.Windows.Forms.Cursor.Current = Cursors.Default
         End Try
