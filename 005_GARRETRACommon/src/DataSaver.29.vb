@@ -30,6 +30,7 @@ Partial Public Class DataSaver
     Public Function SaveDoctors(ByVal TRNASID As Integer, ByVal ACNAME As String, ByVal DEPARTMENT As String, ByVal AMT As Double, ByVal REFERENCE As String, ByVal mysqlConn As MySqlConnection) As Integer
         SaveDoctors = 0
         Dim strsql As String = ""
+        Dim deleteCmd As String = ""
         Dim dtschema As DataTable = New DataTable
         Dim colnames As String = ""
         Dim values As String = ""
@@ -38,8 +39,7 @@ Partial Public Class DataSaver
         Try
             Cursor.Current = Cursors.WaitCursor
             If TRNASID <> 0 Then
-                strsql = "delete from accountmaster where (trnasid=" & TRNASID & "); commit;"
-                _Services.ExecuteQuery(strsql, True, mysqlConn)
+                deleteCmd = "delete from accountmaster where (trnasid=" & TRNASID & ");" & vbCr
             Else
                 TRNASID = _Services.GetMaxNo("accountmaster", "TrnasID", "", mysqlConn)
             End If
@@ -75,9 +75,10 @@ Partial Public Class DataSaver
             Next
             values = Mid(values, 1, values.Length - 1) & "); commit;"
 
-            strsql = insertCmd & vbCr & values
+            strsql = "start transaction;" & vbCr & deleteCmd & insertCmd & vbCr & values
 
             If Not _Services.ExecuteQuery(strsql, True, mysqlConn) Then
+                _Services.ExecuteQuery("rollback;", True, mysqlConn)
                 SaveDoctors = 0
             End If
         Catch ex As Exception
@@ -91,6 +92,7 @@ Partial Public Class DataSaver
     Public Function SaveDiagnosis(ByVal TRNASID As Integer, ByVal ACNAME As String, ByVal DEPARTMENT As String, ByVal AMT As Double, ByVal mysqlConn As MySqlConnection) As Integer
         SaveDiagnosis = 0
         Dim strsql As String = ""
+        Dim deleteCmd As String = ""
         Dim dtschema As DataTable = New DataTable
         Dim colnames As String = ""
         Dim values As String = ""
@@ -99,8 +101,7 @@ Partial Public Class DataSaver
         Try
             Cursor.Current = Cursors.WaitCursor
             If TRNASID <> 0 Then
-                strsql = "delete from accountmaster where (trnasid=" & TRNASID & "); commit;"
-                _Services.ExecuteQuery(strsql, True, mysqlConn)
+                deleteCmd = "delete from accountmaster where (trnasid=" & TRNASID & ");" & vbCr
             Else
                 TRNASID = _Services.GetMaxNo("accountmaster", "TrnasID", "", mysqlConn)
             End If
@@ -134,9 +135,10 @@ Partial Public Class DataSaver
             Next
             values = Mid(values, 1, values.Length - 1) & "); commit;"
 
-            strsql = insertCmd & vbCr & values
+            strsql = "start transaction;" & vbCr & deleteCmd & insertCmd & vbCr & values
 
             If Not _Services.ExecuteQuery(strsql, True, mysqlConn) Then
+                _Services.ExecuteQuery("rollback;", True, mysqlConn)
                 SaveDiagnosis = 0
             End If
         Catch ex As Exception
@@ -150,6 +152,7 @@ Partial Public Class DataSaver
     Public Function SaveDiagnosisTest(ByVal TRNASID As Integer, ByVal DISGNOID As Integer, ByVal DCD As String, ByVal DIAG As String, ByVal AMOUNT As Double, ByVal mysqlConn As MySqlConnection) As Integer
         SaveDiagnosisTest = 0
         Dim strsql As String = ""
+        Dim deleteCmd As String = ""
         Dim dtschema As DataTable = New DataTable
         Dim colnames As String = ""
         Dim values As String = ""
@@ -158,8 +161,7 @@ Partial Public Class DataSaver
         Try
             Cursor.Current = Cursors.WaitCursor
             If TRNASID <> 0 Then
-                strsql = "delete from diag_items where (trnasid=" & TRNASID & "); commit;"
-                _Services.ExecuteQuery(strsql, True, mysqlConn)
+                deleteCmd = "delete from diag_items where (trnasid=" & TRNASID & ");" & vbCr
             Else
                 TRNASID = _Services.GetMaxNo("diag_items", "trnasid", "", mysqlConn)
             End If
@@ -193,9 +195,10 @@ Partial Public Class DataSaver
             Next
             values = Mid(values, 1, values.Length - 1) & "); commit;"
 
-            strsql = insertCmd & vbCr & values
+            strsql = "start transaction;" & vbCr & deleteCmd & insertCmd & vbCr & values
 
             If Not _Services.ExecuteQuery(strsql, True, mysqlConn) Then
+                _Services.ExecuteQuery("rollback;", True, mysqlConn)
                 SaveDiagnosisTest = 0
             End If
         Catch ex As Exception
