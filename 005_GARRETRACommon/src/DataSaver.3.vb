@@ -96,7 +96,7 @@ Partial Public Class DataSaver
                             mvaluesToSave += GetValueToSave(dr("colname"), pLRNumber, Schema) + ","
                         End If
                     Case "LRDATE"
-                        If IsDBNull(pLRNumber) Then
+                        If IsDBNull(pLRDate) Then
                             mvaluesToSave += GetValueToSave(dr("colname"), "26/05/1979", Schema) + ","
                         Else
                             mvaluesToSave += GetValueToSave(dr("colname"), pLRDate, Schema) + ","
