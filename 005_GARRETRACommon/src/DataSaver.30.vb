@@ -166,6 +166,7 @@ Partial Public Class DataSaver
 
                 insertcol = Strings.Mid(insertcol, 1, insertcol.Length - 1)
                 insertcol &= ") values ("
+                flag = True
                 For i As Integer = 0 To arr.Length - 1
                     insertval = ""
                     sino += 1
@@ -222,7 +223,7 @@ Partial Public Class DataSaver
                     insertval = Strings.Mid(insertval, 1, insertval.Length - 1)
                     insertval &= "); commit;"
                     sql = insertcol & vbCr & insertval
-                    flag = _Services.ExecuteQuery(sql, True, mySqlConn)
+                    flag = _Services.ExecuteQuery(sql, True, mySqlConn) AndAlso flag
                 Next
             Else
                 flag = True
