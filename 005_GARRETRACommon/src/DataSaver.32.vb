@@ -83,6 +83,7 @@ Partial Public Class DataSaver
         Dim machinemasterstr As String = ""
         Dim insertstring As String = ""
         Dim tActiveGNo As Integer = 0
+        Dim deletestr As String = ""
 
         Try
 
@@ -90,7 +91,7 @@ Partial Public Class DataSaver
 
             If trnsactionid > 0 Then
                 tActiveGNo = trnsactionid
-                _Services.ExecuteQuery("delete from machine_master where trnasid=" & trnsactionid & "; commit;", True, mysqlConn)
+                deletestr = "start transaction; delete from machine_master where trnasid=" & trnsactionid & ";" & vbCr
             Else
                 tActiveGNo = _Services.GetMaxNo("machine_master", "trnasid", "", mysqlConn)
             End If
@@ -127,7 +128,7 @@ Partial Public Class DataSaver
 
             insertstring = Mid(insertstring, 1, insertstring.Length) & "); commit;"
 
-            machinemaststr = insertstring & vbCr & machinemasterstr
+            machinemaststr = deletestr & insertstring & vbCr & machinemasterstr
 
             returnres = _Services.ExecuteQuery(machinemaststr, True, mysqlConn)
 
@@ -137,6 +138,7 @@ Partial Public Class DataSaver
             XtraMessageBox.Show("[DataSaver : SavePurchaserData]" & vbNewLine & ex.Message, My.Application.Info.Title,
                                 MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
+            If Not returnres AndAlso deletestr <> "" Then _Services.ExecuteQuery("rollback;", True, mysqlConn)
             masterdt.Dispose()
         End Try
 
