@@ -116,7 +116,7 @@ Partial Public Class DataSaver
                     Case "ALIAS_MOBILE"
                         strQryField += "`" & pDRow("colname").ToString.ToUpper & "`=" & GetValueToSave(pDRow("colname"), ALIAS_MOBILE, pdt) & ","
                     Case "ORDERDATE"
-                        If IsNothing(ORDERDATE) Then
+                        If ORDERDATE = Date.MinValue Then
                             strQryField += "`" & pDRow("colname").ToString.ToUpper & "`=" & GetValueToSave(pDRow("colname"), "26/05/1979", pdt) & ","
                         Else
                             strQryField += "`" & pDRow("colname").ToString.ToUpper & "`=" & GetValueToSave(pDRow("colname"), ORDERDATE, pdt) & ","
