@@ -33,6 +33,7 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
         Dim _Itemcode As Integer = 0
         Dim _Desc1 As String = ""
         Dim _Per As String = ""
+        Dim _PartyItems As New List(Of Tuple(Of Integer, String, Double, String, Double, Double))
 
         Dim _IsGridColumnExisted As Boolean = IsColumnExistedGrid("sel", pDataGrd)
         Dim _IsGridCellCheckOn As Boolean = False
@@ -131,6 +132,7 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
                             _Field = Mid(_Field, 1, _Field.Length - 1)
                             _Data = Mid(_Data, 1, _Data.Length - 1)
                             _SQLQuery = _SQLQuery & "insert into `" & DataWriteTable & "` (" & _Field & ") values (" & _Data & ");" & vbCrLf
+                            _PartyItems.Add(Tuple.Create(_Itemcode, _Desc1, _PParty_Disc, _Per, _Rate, _Disp_Per))
                         End If
                     Next
                 End With
@@ -142,7 +144,11 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
                         '----------------- Update shorting party wise item after SAVE. ---------------
                         Select Case pProductManageMode
                             Case Enumerations.ProductManageMode.PARTYWISE
-                                If PartyGrpid > 0 Then UpdateShortPartywiseItem(PartyGrpid, _Itemcode, _Desc1, _PParty_Disc, _Per, _Rate, _Disp_Per, mysqlconn)
+                                If PartyGrpid > 0 Then
+                                    For Each _it In _PartyItems
+                                        UpdateShortPartywiseItem(PartyGrpid, _it.Item1, _it.Item2, _it.Item3, _it.Item4, _it.Item5, _it.Item6, mysqlconn)
+                                    Next
+                                End If
                         End Select
 
                     End If
