@@ -3,6 +3,7 @@ Imports DevExpress.XtraEditors
 Imports C1.Win.C1FlexGrid
 Imports System.Windows.Forms
 Imports GARRETRA.Core
+Imports System.Collections.Generic
 
 Partial Public Class DataSaver
     Inherits DtaSaverDispose
@@ -32,6 +33,7 @@ Partial Public Class DataSaver
         Dim ItemCode As Integer = 0
         Dim Desc1 As String = ""
         Dim Product As String = ""
+        Dim ShortItems As New List(Of Tuple(Of Integer, String, Double, String, Double, Double))
 
         Try
 
@@ -41,7 +43,7 @@ Partial Public Class DataSaver
 
             'Have to say first delete all items
             'Then add all the items
-            str_Qry = "delete from ctrans where (BILLTRANSID=" & pBILLID & ");COMMIT;"
+            str_Qry = "START TRANSACTION;delete from ctrans where (BILLTRANSID=" & pBILLID & ");"
             If _Services.ExecuteQuery(str_Qry, True, mysqlconn) = True Then
 
                 str_Qry = ""
@@ -139,6 +141,7 @@ Partial Public Class DataSaver
 
                             str_Qry = str_Qry & "INSERT INTO CTRANS (" & Inswhf & ")" & _
                                      " VALUES (" & insval & ");" & vbCrLf
+                            ShortItems.Add(Tuple.Create(ItemCode, Desc1, Pqty, Product, Rate, disAmt))
                         End If
                     Next
                 End With
@@ -157,16 +160,20 @@ Partial Public Class DataSaver
                                 'update the party's item shortlist
                                 If PartyGrpid > 0 Then
 
-                                    UpdateShortPartywiseItem(PartyGrpid, _
-                                                             ItemCode, Desc1, Pqty, _
-                                                             Product, Rate, disAmt, _
-                                                             mysqlconn)
+                                    For Each si As Tuple(Of Integer, String, Double, String, Double, Double) In ShortItems
+                                        UpdateShortPartywiseItem(PartyGrpid, _
+                                                                 si.Item1, si.Item2, si.Item3, _
+                                                                 si.Item4, si.Item5, si.Item6, _
+                                                                 mysqlconn)
+                                    Next
 
                                 End If
 
                         End Select
 
                     End If
+                Else
+                    Success = _Services.ExecuteQuery("COMMIT;", True, mysqlconn)
                 End If
 
             End If
@@ -177,6 +184,7 @@ Partial Public Class DataSaver
             XtraMessageBox.Show("[DataSaver - SaveChallanTransactions 1]" & vbCrLf & ex.Message,
                                 My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
+            If Not Success Then _Services.ExecuteQuery("ROLLBACK;", True, mysqlconn)
             tblNames = Nothing
             dtTRANS.Dispose()
             dtCons.Dispose()
