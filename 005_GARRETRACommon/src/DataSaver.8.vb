@@ -16,10 +16,11 @@ Partial Public Class DataSaver
         Dim tmpVal As String = ""
         Dim hftable As New DataTable
         Dim itemid As Integer = 0
+        Dim delSql As String = ""
         Try
             Cursor.Current = Cursors.WaitCursor
-            sSql = "delete from ctrans where (BILLTRANSID=" & pbillid & ");COMMIT;"
-            If _Services.ExecuteQuery(sSql, True, mysqlconn) = True Then
+            delSql = "START TRANSACTION;" + vbCrLf + "delete from ctrans where (BILLTRANSID=" & pbillid & ");" + vbCrLf
+            If delSql <> "" Then
 
                 If pproductmanagemode = Enumerations.ProductManageMode.ADD_IF_NOT_EXISTS Then
                     itemid = _Services.EntryExist("itemmaster", "ITEMNAME='" & Replace(Replace(CStr(itemname), "\", "\\"), "'", "''") & "'", mysqlconn, False)
@@ -30,7 +31,7 @@ Partial Public Class DataSaver
                     End If
                 End If
 
-                sSql = ""
+                sSql = delSql
                 fields = ""
                 values = ""
                 hftable = _Services.GetSchema("ctrans", mysqlconn.Database, mysqlconn).Tables(0)
@@ -96,6 +97,9 @@ Partial Public Class DataSaver
                 sSql = sSql & "INSERT INTO CTRANS (" & fields & ") VALUES (" & values & ");" + vbCrLf
                 sSql = Mid$(sSql, 1, sSql.Length - 1) & "COMMIT;"
                 retval = _Services.ExecuteQuery(sSql, True, mysqlconn)
+                If retval = False Then
+                    _Services.ExecuteQuery("ROLLBACK;", True, mysqlconn)
+                End If
             End If
 
             System.Windows.Forms.Application.DoEvents()
