@@ -26,6 +26,7 @@ Partial Public Class DataSaver
 
                 With AddLessGrd
                     If .Rows.Count > 1 Then
+                        Success = True
 
                         For I As Integer = 1 To .Rows.Count - 1
                             If .GetDataDisplay(I, "Description").Trim().Length > 0 And Val(.GetDataDisplay(I, "ALTransID")) > 0 Then
@@ -74,9 +75,9 @@ Partial Public Class DataSaver
                                 strSQL = "INSERT INTO BILL_ADD_LESS_TRANS (" & strFields & ") VALUES (" & strValues & ");" & vbNewLine
                                 strSQL = Mid(strSQL, 1, strSQL.Length - 1) & "COMMIT;"
 
-                                Success = _Services.ExecuteQuery(strSQL, True, mysqlconn)
+                                If Not _Services.ExecuteQuery(strSQL, True, mysqlconn) Then Success = False
                             Else
-                                Success = True
+                                ' row has no description or add/less id; nothing to save
                             End If
                         Next
                     Else
