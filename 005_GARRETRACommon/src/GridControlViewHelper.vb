@@ -213,6 +213,7 @@ Public Class GridControlViewHelper
             Next
             InitializeGridView(grid_view_entry)
             grid_view_entry.EndUpdate()
+            isok = True
 
         Catch ex As Exception
             isok = False
@@ -220,7 +221,6 @@ Public Class GridControlViewHelper
         Finally
             row_foundobj = Nothing
             dt = Nothing
-            comn_func = Nothing
         End Try
 
         Return isok
@@ -485,6 +485,7 @@ Public Class GridControlViewHelper
 
             InitializeGridView(grid_view_al)
             grid_view_al.EndUpdate()
+            isok = True
 
         Catch ex As Exception
             XtraMessageBox.Show("[GenerateAddLessView]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
