@@ -156,7 +156,12 @@ Public Class SASIMS
             Next
             fs.Close()
         Catch ex As Exception
-            WriteControlPanelSettings()
+            If IO.File.Exists(_CPLFile) Then
+                Dim sMessage As String = "[SASIMS - GetCPanelElementValue]" & vbCrLf & ex.Message
+                XtraMessageBox.Show(sMessage, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Else
+                WriteControlPanelSettings()
+            End If
         Finally
             If Not IsNothing(fs) Then
                 fs.Dispose()
@@ -211,7 +216,10 @@ Public Class SASIMS
         Try
             If IO.File.Exists(ImagePath) Then
                 mStream = New IO.FileStream(ImagePath, IO.FileMode.Open, IO.FileAccess.Read)
-                PicEdit.Image = System.Drawing.Image.FromStream(mStream)
+                Dim memStream As New IO.MemoryStream
+                mStream.CopyTo(memStream)
+                memStream.Position = 0
+                PicEdit.Image = System.Drawing.Image.FromStream(memStream)
             End If
         Catch ex As Exception
             XtraMessageBox.Show("[LoadImage]" & vbCrLf, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -397,7 +405,7 @@ Public Class SASIMS
                     Case "TIN"       '//FOR TINYINT
                         RetValue = "'0'"
                     Case "DAT"
-                        RetValue = "'" & Date.Parse("26/05/1979").ToString("yyyy/MM/dd") & "'"
+                        RetValue = "'" & New Date(1979, 5, 26).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "'"
                     Case Else
                         RetValue = "'" & dtRow(0)("coldefault").ToString & "'"
                 End Select
@@ -516,9 +524,7 @@ Public Class SASIMS
             sVLUE = "("
 
             If ID > 0 Then
-                If Not ExecuteQuery("delete from usermst where (id=" & ID & "); commit;", mySqlConn) Then
-                    Return 0
-                End If
+                Query = "start transaction; delete from usermst where (id=" & ID & "); "
             Else
                 ID = GetMaxNo("usermst", "id", mySqlConn)
             End If
@@ -543,8 +549,9 @@ Public Class SASIMS
             sVLUE = Mid(sVLUE, 1, sVLUE.Length - 1)
             sVLUE &= ")," & vbCr
             sVLUE = Mid(sVLUE, 1, sVLUE.Length - 2) & "; commit;"
-            Query = sSQK & vbCr & sVLUE
+            Query &= sSQK & vbCr & sVLUE
             If Not ExecuteQuery(Query, mySqlConn) Then
+                ExecuteQuery("rollback;", mySqlConn)
                 RetID = 0
             End If
         Catch ex As Exception
@@ -633,9 +640,7 @@ Public Class SASIMS
             If TRNASID = 0 Then
                 TRNASID = GetMaxNo("itemmaster", "TRNASID", mySQLConn)
             Else
-                If Not ExecuteQuery("delete from itemmaster where (TRNASID=" & TRNASID & "); commit;", mySQLConn) Then
-                    Return 0
-                End If
+                SQRY = "start transaction; delete from itemmaster where (TRNASID=" & TRNASID & "); "
             End If
             RETNID = TRNASID
             'BUILD SQK
@@ -704,8 +709,9 @@ Public Class SASIMS
                 End Select
             Next
             sVLUE = Mid(sVLUE, 1, sVLUE.Length - 1) & "); commit;"
-            SQRY = sSQK & vbCr & sVLUE
+            SQRY &= sSQK & vbCr & sVLUE
             If Not ExecuteQuery(SQRY, mySQLConn) Then
+                ExecuteQuery("rollback;", mySQLConn)
                 RETNID = 0
             End If
 
@@ -753,10 +759,11 @@ Public Class SASIMS
         Dim StructureTable As New DataTable
         Try
             StructureTable = GetSchema(mysqlconn.Database, "billmaster", mysqlconn)
+            RetValue = True
             For Each dRow As DataRow In StructureTable.Rows
                 If dRow("colname").ToString.Substring(0, 1) = "_" Then
                     Query = "update billmaster set " & dRow("colname") & "=0 where (trnasid=" & billid & "); commit;"
-                    ExecuteQuery(Query, mysqlconn)
+                    If Not ExecuteQuery(Query, mysqlconn) Then RetValue = False
                 End If
             Next
         Catch ex As Exception
