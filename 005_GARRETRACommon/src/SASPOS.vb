@@ -190,6 +190,7 @@ Public Class SASPOS
             Next
             _fStream.Close()
         Catch ex As Exception
+            If IsNothing(_fStream) = False Then _fStream.Dispose()
             WriteControlPanelSettings()
         Finally
             If IsNothing(_fStream) = False Then _fStream.Dispose()
@@ -244,7 +245,10 @@ Public Class SASPOS
         Try
             If System.IO.File.Exists(ImagePath) Then
                 _fs = New System.IO.FileStream(ImagePath, IO.FileMode.Open, IO.FileAccess.Read)
-                PicEdit.Image = Image.FromStream(_fs)
+                Dim _ms As New System.IO.MemoryStream()
+                _fs.CopyTo(_ms)
+                _ms.Position = 0
+                PicEdit.Image = Image.FromStream(_ms)
             End If
         Catch ex As Exception
             XtraMessageBox.Show("[LoadImage]" & vbCrLf &
@@ -460,7 +464,7 @@ Public Class SASPOS
                     Case "TIN"
                         _validValue = "'0'"
                     Case "DAT"
-                        _validValue = "'" & DateTime.Parse("26/05/1979").ToString("yyyy/MM/dd") & "'"
+                        _validValue = "'" & New DateTime(1979, 5, 26).ToString("yyyy/MM/dd") & "'"
                     Case Else   '-----For All Other Data Type Columns
                         _validValue = "'" & _oRows(0).Item("coldefault").ToString & "'"
                 End Select
@@ -630,7 +634,7 @@ Public Class SASPOS
             '-----Preparing Values Query
             _values = "("
             If ID > 0 Then
-                If ExecuteQuery("delete from usermst where (id=" & ID & "); commit;", mySqlConn) = False Then Exit Function
+                _sql = "start transaction; delete from usermst where (id=" & ID & "); "
             Else
                 ID = GetMaxNo("usermst", "id", mySqlConn)
             End If
@@ -652,8 +656,11 @@ Public Class SASPOS
             _values = Mid(_values, 1, _values.Length - 2) & "; commit;"
 
             '-----Execute Query
-            _sql = _insert & vbCr & _values
-            If ExecuteQuery(_sql, mySqlConn) = False Then _result = 0
+            _sql = _sql & _insert & vbCr & _values
+            If ExecuteQuery(_sql, mySqlConn) = False Then
+                _result = 0
+                ExecuteQuery("rollback;", mySqlConn)
+            End If
         Catch ex As Exception
             _result = 0
             XtraMessageBox.Show("[SASPOS - SaveUserMaster]" & vbCrLf &
@@ -734,7 +741,7 @@ Public Class SASPOS
             If TRNASID = 0 Then
                 TRNASID = GetMaxNo("itemmaster", "TRNASID", mySQLConn)
             Else
-                If ExecuteQuery("delete from itemmaster where (TRNASID=" & TRNASID & "); commit;", mySQLConn) = False Then Exit Function
+                _sql = "start transaction; delete from itemmaster where (TRNASID=" & TRNASID & "); "
             End If
 
             _insert = "insert into `itemmaster` ("
@@ -775,8 +782,9 @@ Public Class SASPOS
             _values = _values & "); commit;"
 
             '-----Execute Query
-            _sql = _insert & vbCr & _values
+            _sql = _sql & _insert & vbCr & _values
             _result = ExecuteQuery(_sql, mySQLConn)
+            If _result = False Then ExecuteQuery("rollback;", mySQLConn)
         Catch ex As Exception
             _result = False
             XtraMessageBox.Show("[SASPOS - SaveProductMaster]" & vbCrLf &
@@ -820,10 +828,11 @@ Public Class SASPOS
 
         Try
             _tbl = GetSchema(mysqlconn.Database, "billmaster", mysqlconn)
+            _result = True
             For Each _row As DataRow In _tbl.Rows
                 If _row("colname").ToString.Substring(0, 1) = "_" Then
                     _sql = "update billmaster set " & _row("colname") & "=0 where (trnasid=" & billid & "); commit;"
-                    ExecuteQuery(_sql, mysqlconn)
+                    If ExecuteQuery(_sql, mysqlconn) = False Then _result = False
                 End If
             Next
         Catch ex As Exception
