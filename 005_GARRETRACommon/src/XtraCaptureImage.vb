@@ -148,7 +148,9 @@ Public Class XtraCaptureImage
             Splash = garretraComon.ShowProgressPanel(Me)
             ' Cleared first, so a cancelled or failed browse leaves no image and no source file.
             imgFileName = ""
+            Dim oldImg As Image = picEdit.Image
             picEdit.Image = Nothing
+            If oldImg IsNot Nothing Then oldImg.Dispose()
 
             Using bi As New XtraOpenFileDialog
                 bi.InitialDirectory = System.Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
@@ -161,7 +163,9 @@ Public Class XtraCaptureImage
                     imgFileName = bi.FileName
 
                     Using bis As New IO.FileStream(imgFileName, IO.FileMode.Open, IO.FileAccess.Read)
-                        picEdit.Image = System.Drawing.Image.FromStream(bis)
+                        Using tmpImg As Image = System.Drawing.Image.FromStream(bis)
+                            picEdit.Image = New Bitmap(tmpImg)
+                        End Using
                     End Using
 
                     result = True
@@ -193,7 +197,9 @@ Public Class XtraCaptureImage
                     ' Snapshots are always JPEG and replace any existing file without the
                     ' duplicate prompt.
                     imgOutputName = imgOutputNameOriginal & ".jpg"
-                    CameraCtrl.TakeSnapshot.Save(Path.Combine(imgLocation, imgOutputName), ImageFormat.Jpeg)
+                    Using snap As Image = CameraCtrl.TakeSnapshot
+                        snap.Save(Path.Combine(imgLocation, imgOutputName), ImageFormat.Jpeg)
+                    End Using
                     result = True
 
                 Case 1
