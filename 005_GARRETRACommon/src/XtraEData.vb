@@ -135,7 +135,7 @@ Public Class XtraEData
         If (e.Shift = False And e.Control = False And e.Alt = False And e.KeyCode = Keys.F9) Then
             btnClose.PerformClick()
         End If
-        If (e.Shift = False And e.Control = True And e.Alt = False And e.KeyCode = Keys.F8) Then
+        If (e.Shift = False And e.Control = True And e.Alt = False And e.KeyCode = Keys.F8 And lnkResetEInv.Enabled = True) Then
             Me.ResetEInvoiceIrn()
         End If
     End Sub
