@@ -151,6 +151,8 @@ Public Class XtraSubItems
                 Case flxcol.pcs
                     If Val(.GetDataDisplay(e.Row, e.Col)) <= 0 Then
                         XtraMessageBox.Show("Invalid entry of pices.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        .Item(e.Row, e.Col) = Nothing
+                        FlxGrid.Row = e.Row : FlxGrid.Col = flxcol.pcs
                     Else
                         ' After the last row (200), focus moves to the OK button instead of a next
                         ' row.
@@ -235,12 +237,12 @@ Public Class XtraSubItems
                 Next
             End With
             ' A zero total returns False, so the OK button leaves the dialog open and resets the
-            ' totals.
+            ' pieces total.
             If ipcs > 0 Then
                 totPiecs = ipcs : totDesignString = tempdata
                 strg = True
             Else
-                totPiecs = 0 : totDesignString = ""
+                totPiecs = 0
             End If
         Catch ex As Exception
             XtraMessageBox.Show("[CalculatePcsTotal]" + vbCrLf + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
