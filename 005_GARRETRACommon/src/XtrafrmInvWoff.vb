@@ -321,7 +321,7 @@ Public Class XtrafrmInvWoff
             btnSave.Enabled = False
             With Me.flxGridInvoices
                 For r As Integer = 1 To .Rows.Count - 1
-                    totadj += .Item(r, flxCol.rgnoteadjamt)
+                    If .Item(r, flxCol.rgnoteadjamt) > 0 Then totadj += .Item(r, flxCol.rgnoteadjamt)
                 Next
             End With
             Me.txtTotalAdjAmt.EditValue = totadj
