@@ -7,6 +7,17 @@ Public Class frmExportLedgerCloud
     Private Const mstrMoudleName As String = "frmExportLedgerCloud"
     Private Services As Fetch
     Private conn As MySqlConnection
+    Private mblnPostFailed As Boolean
+
+    Private Sub frmExportLedgerCloud_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If Not IsNothing(conn) Then
+            conn.Close()
+        End If
+    End Sub
+
+    Private Function JsonText(ByVal value As Object) As String
+        Return Convert.ToString(value).Replace("\", "\\").Replace("""", "\""")
+    End Function
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         Me.Close()
@@ -56,6 +67,9 @@ Public Class frmExportLedgerCloud
         Dim abcd As String
         Dim drVal As DataRow
         Try
+            If conn.State <> ConnectionState.Open Then
+                conn.Open()
+            End If
 
             ' A zero debit gives the negated credit, so DrAmount 0 and CrAmount 250 yield -250.
             ' The empty and zero columns fill fields the service receives but this ledger has no
@@ -117,12 +131,12 @@ Public Class frmExportLedgerCloud
                 abcd = abcd + "{" & vbCr
                 abcd = abcd & """trnasid"":""" & drVal.Item("trnasid") & """" & "," & vbCr
                 abcd = abcd & """ckey"":""" & drVal.Item("ckey") & """" & "," & vbCr
-                abcd = abcd & """co_name"":""" & drVal.Item("co_name") & """" & "," & vbCr
-                abcd = abcd & """ac_name"":""" & drVal.Item("ac_name") & """" & "," & vbCr
+                abcd = abcd & """co_name"":""" & JsonText(drVal.Item("co_name")) & """" & "," & vbCr
+                abcd = abcd & """ac_name"":""" & JsonText(drVal.Item("ac_name")) & """" & "," & vbCr
                 abcd = abcd & """trn_dt"":""" & drVal.Item("trn_dt") & """" & "," & vbCr
-                abcd = abcd & """vno"":""" & drVal.Item("vno") & """" & "," & vbCr
-                abcd = abcd & """bcqno"":""" & drVal.Item("bcqno") & """" & "," & vbCr
-                abcd = abcd & """book"":""" & drVal.Item("book") & """" & "," & vbCr
+                abcd = abcd & """vno"":""" & JsonText(drVal.Item("vno")) & """" & "," & vbCr
+                abcd = abcd & """bcqno"":""" & JsonText(drVal.Item("bcqno")) & """" & "," & vbCr
+                abcd = abcd & """book"":""" & JsonText(drVal.Item("book")) & """" & "," & vbCr
                 ' Every value, numeric ones included, is written as a quoted JSON string.
                 abcd = abcd & """amt"":""" & drVal.Item("amt") & """" & "," & vbCr
                 abcd = abcd & """lst_flg"":""" & drVal.Item("lst_flg") & """" & "," & vbCr
@@ -160,8 +174,11 @@ Public Class frmExportLedgerCloud
             pbAccStatus.Value = 0
 
             ' Failures are reported inside PostWebRequest_GST, which then returns an empty string.
+            mblnPostFailed = False
             PostWebRequest_GST("https://ledger-cloud.example/mobapp_api/ledger/InsertLedger.php", abcd)
-            MsgBox("Sucessfully posted...")
+            If Not mblnPostFailed Then
+                MsgBox("Sucessfully posted...")
+            End If
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "btnExport_Click - frmExportLedgerCloud")
@@ -206,6 +223,7 @@ Public Class frmExportLedgerCloud
 
         Catch ex As Exception
             strResult = ""
+            mblnPostFailed = True
             MessageBox.Show("[PostWebRequest_GST]" & vbNewLine & ex.Message, My.Application.Info.Title & " [WebService]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If Not IsNothing(reader) Then
