@@ -189,7 +189,9 @@ Public Class sasabrd
         Try
             If IO.File.Exists(ImagePath) Then
                 fStream = New IO.FileStream(ImagePath, IO.FileMode.Open, IO.FileAccess.Read)
-                PicEdit.Image = Drawing.Image.FromStream(fStream)
+                Using img As Drawing.Image = Drawing.Image.FromStream(fStream)
+                    PicEdit.Image = New Drawing.Bitmap(img)
+                End Using
             End If
         Catch ex As Exception
             XtraMessageBox.Show("[LoadImage]" & vbNewLine, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -244,6 +246,7 @@ Public Class sasabrd
                 End If
             End Using
         Catch ex As Exception
+            GetMaxNo = 0
             XtraMessageBox.Show("[Common - GetMaxNo]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If Not IsNothing(dataReader) Then dataReader.Close()
@@ -320,7 +323,7 @@ Public Class sasabrd
                     Case "TIN"
                         GetDefaultColumnValue = "'0'"
                     Case "DAT"
-                        GetDefaultColumnValue = "'" & DateTime.Parse("26/05/1979").ToString("yyyy/MM/dd") & "'"
+                        GetDefaultColumnValue = "'" & New DateTime(1979, 5, 26).ToString("yyyy/MM/dd") & "'"
                     Case Else
                         GetDefaultColumnValue = "'" & R(0)("coldefault").ToString & "'"
                 End Select
@@ -373,6 +376,7 @@ Public Class sasabrd
             Cursor.Current = Cursors.WaitCursor
             mySqlConn.ChangeDatabase("common")
             schemaTable = GetSchema(mySqlConn.Database, "usermst", mySqlConn)
+            If schemaTable.Rows.Count = 0 Then Exit Function
             pStr = "INSERT INTO `usermst` ("
             For Each R As System.Data.DataRow In schemaTable.Rows
                 pStr += "`" & R("colname").ToString.ToUpper & "`,"
@@ -381,9 +385,10 @@ Public Class sasabrd
             vStr = "("
 
             If ID > 0 Then ' Delete all previous entries
-                If Not ExecuteQuery("delete from usermst where (id=" & ID & "); commit;", mySqlConn) Then Exit Function
+                pStr = "start transaction; delete from usermst where (id=" & ID & ");" & vbCr & pStr
             Else
                 ID = GetMaxNo("usermst", "id", mySqlConn)
+                If ID = 0 Then Exit Function
             End If
             SaveUserMaster = ID
             For Each R As System.Data.DataRow In schemaTable.Rows
@@ -406,7 +411,10 @@ Public Class sasabrd
             vStr = vStr & ")," & vbCr
             vStr = Mid(vStr, 1, vStr.Length - 2) & "; commit;"
             Query = pStr & vbCr & vStr
-            If Not ExecuteQuery(Query, mySqlConn) Then SaveUserMaster = 0
+            If Not ExecuteQuery(Query, mySqlConn) Then
+                SaveUserMaster = 0
+                ExecuteQuery("rollback;", mySqlConn)
+            End If
         Catch ex As Exception
             SaveUserMaster = 0
             XtraMessageBox.Show("[Common - SaveUserMaster]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -467,6 +475,7 @@ Public Class sasabrd
         Try
             Cursor.Current = Cursors.WaitCursor
             schemaTable = GetSchema(mySqlConn.Database, "estmst", mySqlConn)
+            If schemaTable.Rows.Count = 0 Then Exit Function
             pStr = "INSERT INTO `estmst` ("
             For Each R As System.Data.DataRow In schemaTable.Rows
                 pStr += "`" & R("colname").ToString.ToUpper & "`,"
@@ -475,9 +484,10 @@ Public Class sasabrd
             vStr = "("
 
             If ID > 0 Then ' Delete all previous entries
-                If Not ExecuteQuery("delete from estmst where (id=" & ID & "); commit;", mySqlConn) Then Exit Function
+                pStr = "start transaction; delete from estmst where (id=" & ID & ");" & vbCr & pStr
             Else
                 ID = GetMaxNo("estmst", "id", mySqlConn)
+                If ID = 0 Then Exit Function
             End If
             SaveEstablishment = ID
             For Each R As System.Data.DataRow In schemaTable.Rows
@@ -532,7 +542,10 @@ Public Class sasabrd
             vStr = vStr & ")," & vbCr
             vStr = Mid(vStr, 1, vStr.Length - 2) & "; commit;"
             Query = pStr & vbCr & vStr
-            If Not ExecuteQuery(Query, mySqlConn) Then SaveEstablishment = 0
+            If Not ExecuteQuery(Query, mySqlConn) Then
+                SaveEstablishment = 0
+                ExecuteQuery("rollback;", mySqlConn)
+            End If
         Catch ex As Exception
             SaveEstablishment = 0
             XtraMessageBox.Show("[Common - SaveEstablishment]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
