@@ -445,7 +445,6 @@ Public Class xtraEwayDetails
     End Sub
 
     Private Sub BTN_CANCEL_Click(sender As Object, e As EventArgs) Handles BTN_CANCEL.Click
-        SaveData()
         Me.Close()
     End Sub
 End Class
