@@ -356,7 +356,7 @@ Public Class xtraItemSub
 #End Region
 
     Private Sub FLX_SITMS_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FLX_SITMS.BeforeEdit
-        If FLX_SITMS.Col = _fCol.COLOR Then
+        If e.Col = _fCol.COLOR_ID Then
             e.Cancel = True
             FLX_SITMS.Col = _fCol.PPCS
         End If
