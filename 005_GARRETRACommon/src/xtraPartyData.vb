@@ -60,7 +60,7 @@ Public Class xtraPartyData
             End If
         Catch ex As Exception
             ' Returns False, so the dialog stays open.
-            _DTBLE = Nothing
+            _DTBLE.Rows.Clear()
             DevExpress.XtraEditors.XtraMessageBox.Show("[SetData]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
