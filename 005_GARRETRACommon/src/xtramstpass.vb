@@ -25,6 +25,7 @@ Public Class xtramstpass
             XtraMessageBox.Show("[Show]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
+        cancelbyuser = _cancelbyuser
         Return _PASSWD_OK
 
     End Function
