@@ -42,6 +42,7 @@ Public Class frmGodown
 
 #Region " Class Public Methond "
     Public Sub XShow(ByVal parant As Form)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Godown"
         InitializeCtrls()
         Me.Show(parant)
