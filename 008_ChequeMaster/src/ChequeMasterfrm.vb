@@ -108,6 +108,11 @@ Public Class ChequeMasterfrm
                 If LoadChequeMaster() Then
                     btn_Save.Text = "Update [Ctrl+S]"
                     btn_Close.Text = "Cancel [F9]"
+                Else
+                    Me.Tag = 0
+                    txtLstUsedChq.Clear()
+                    btn_Save.Text = "Save [Ctrl+S]"
+                    btn_Close.Text = "Close [F9]"
                 End If
                 ' The TAB moves focus off the combo box, which raises its Validating check on the
                 ' chosen bank.
@@ -361,6 +366,7 @@ Public Class ChequeMasterfrm
             cmb_BankName.Text = ""
             txt_Chq_Se_to.Clear()
             txt_Chq_Se_From.Clear()
+            txtLstUsedChq.Clear()
             cmb_BankName.Focus()
             btn_Save.Text = "Save [Ctrl+S]"
             btn_Close.Text = "Close [F9]"
