@@ -37,6 +37,7 @@ Public Class XtraFormula
     Const WM_NCLBUTTONUP As Long = &HA0
     Const WM_MOVING As Long = &H216
     Const WM_SIZE As Long = &H5
+    Const WM_EXITSIZEMOVE As Long = &H232
 
     Protected Overrides Sub DefWndProc(ByRef m As System.Windows.Forms.Message)
 
@@ -45,6 +46,7 @@ Public Class XtraFormula
 
         If m.Msg = WM_NCLBUTTONDOWN Then MouseDown = True
         If m.Msg = WM_NCLBUTTONUP Then MouseDown = False
+        If m.Msg = WM_EXITSIZEMOVE Then MouseDown = False
 
         If MouseDown Then
             If (m.Msg = WM_MOVING) Then 'window being moved
@@ -141,6 +143,7 @@ Public Class XtraFormula
 
     End Sub
     Private Sub btn_Cancel_Click(sender As Object, e As EventArgs) Handles btn_Cancel.Click
+        ExpressionReturn = ""
         Me.Close()
     End Sub
     ''' <summary>
@@ -315,7 +318,7 @@ Public Class XtraFormula
             ' ignoring case and surrounding spaces.
             If Not IsNumeric(mFieldAry(k)) Then
                 For field_index As Integer = 0 To lstBox.Items.Count - 1
-                    If mFieldAry(k).ToString.ToUpper.Trim = lstBox.Items(field_index).ToString.ToUpper.Trim Then
+                    If CStr(mFieldAry(k)).ToUpper.Trim = lstBox.Items(field_index).ToString.ToUpper.Trim Then
                         IsExpressionVeryfied = True
                         Exit For
                     Else
@@ -397,10 +400,9 @@ endVerify:
             Else
                 With _Flx
                     For i As Integer = 1 To .Rows.Count - 1
-                        ' The caption's last character is dropped before the case-insensitive
-                        ' compare. An empty caption gives Mid$ a length of -1, which throws and
-                        ' shows the warning below.
-                        If Mid$(.GetDataDisplay(i, RepfGrd.FiledName), 1, .GetDataDisplay(i, RepfGrd.FiledName).Length - 1).Trim.ToUpper = FldName.Trim.ToUpper Then
+                        ' The whole caption is compared case-insensitively, ignoring surrounding
+                        ' spaces.
+                        If .GetDataDisplay(i, RepfGrd.FiledName).Trim.ToUpper = FldName.Trim.ToUpper Then
                             ' The database name comes back trimmed and upper-cased. When nothing
                             ' matches, the result is "".
                             ReturnFldName = .GetDataDisplay(i, RepfGrd.DBFiledName).Trim.ToUpper
