@@ -61,6 +61,7 @@ Public Class GetOption
             ' become "p_defaultsas".
             databaseName = DB_PREFIX + databaseName.Replace(DB_PREFIX, " ").Trim()
         End If
+        DATABASE = databaseName
 
     End Sub
     Private Function GetValue(ByVal pField As String) As String
@@ -73,7 +74,7 @@ Public Class GetOption
             ' SQL text. Every caller in this class passes a fixed literal. The company id is an
             ' Integer, so its ToString holds digits and an optional minus sign only. The year is
             ' bound as @acyear.
-            strSql = "select " & pField & " from defaultsas.sasopt where (co_id=" & COMPANY_ID.ToString & ") and (ac_year=@acyear);"
+            strSql = "select " & pField & " from " & DATABASE & ".sasopt where (co_id=" & COMPANY_ID.ToString & ") and (ac_year=@acyear);"
             ' With no connection supplied, a private connection is opened and closed for this one
             ' read. With a supplied connection, Fill opens and closes it if it is closed, and
             ' leaves it open if the caller already opened it.
@@ -98,7 +99,7 @@ Public Class GetOption
             ' match, strVal stays "", which callers get back the same as an option that is present
             ' but blank.
             For Each mdr As DataRow In mdt.Rows
-                strVal = mdr(pField)
+                strVal = If(IsDBNull(mdr(pField)), "", CStr(mdr(pField)))
             Next
         Catch ex As Exception
             ' A failed read also returns "", so callers cannot tell a database error from an empty
@@ -110,6 +111,7 @@ Public Class GetOption
             If Not IsNothing(mdt) Then
                 mdt.Dispose()
             End If
+            objSvc.Dispose()
             objSvc = Nothing
         End Try
         ' Values come back trimmed and upper-cased. Callers must compare against upper-case text.
