@@ -153,7 +153,7 @@ Public Class appoptfrm
 
             If dt.Rows.Count > 0 Then
                 For Each c As DataColumn In dt.Columns
-                    SetValue(c.ColumnName, dt.Rows(0)(c))
+                    SetValue(c.ColumnName, dt.Rows(0)(c).ToString())
                 Next
             End If
 
@@ -266,7 +266,7 @@ Public Class appoptfrm
                 .Item(mRow, grdcol_trns.caption) = pcaption
                 .Item(mRow, grdcol_trns.fld) = pfldName
                 .Item(mRow, grdcol_trns.type) = pType
-                .Item(mRow, grdcol_trns.fldSize) = pDBFieldType.Split("(")(1).Split(")")(0)
+                .Item(mRow, grdcol_trns.fldSize) = If(pDBFieldType.Contains("("), pDBFieldType.Split("(")(1).Split(")")(0), "")
                 .Item(mRow, grdcol_trns.modules) = GetModuleName(pModule)
 
                 Select Case pType.ToUpper()
@@ -446,7 +446,7 @@ Public Class appoptfrm
             End If
         ElseIf flx_trns.GetDataDisplay(e.Row, grdcol_trns.caption).ToUpper = "ALLOW EDITING OR DELETING EINVOICE OR EWB-GENERATED DOCUMENTS" Then
             If flx_trns.GetCellCheck(e.Row, grdcol_trns.value) = CheckEnum.Checked Then
-
+                release_einvoice_lock = True
             Else
                 release_einvoice_lock = False
             End If
@@ -592,8 +592,6 @@ Public Class appoptfrm
     Private Sub btn_ok_Click(sender As Object, e As EventArgs) Handles btn_ok.Click
         If SaveOptions() = True Then
             MessageBox.Show("Options have been saved.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Me.Close()
-        Else
             Me.Close()
         End If
     End Sub
@@ -768,9 +766,9 @@ Public Class appoptfrm
         Dim SQLQuery As String = ""
 
         Try
-            SQLQuery = "select trnasid from " + DATABASE + ".logs where (actiontype='" & actiontype & "');"
+            SQLQuery = "select actiontype from " + DATABASE + ".logs where (coid=" & COMPANYID.ToString & ") and (actiontype in ('ENABLED EINV EWB','DISABLED EINV EWB')) order by trnasid desc limit 1;"
             dt = Services.ExecuteQuery(SQLQuery, CONN).Tables(0)
-            RetVal = If(dt.Rows.Count > 0, True, False)
+            RetVal = If(dt.Rows.Count > 0 AndAlso dt.Rows(0)("actiontype").ToString = actiontype, True, False)
         Catch ex As Exception
             Exceptions(ex.Message, "LogEntryFound")
         Finally
@@ -791,7 +789,7 @@ Public Class appoptfrm
                             RetVal = "'0'"
                         End If
                     Case Else
-                        RetVal = "'" + MySqlHelper.EscapeString(Mid(.GetDataDisplay(mRow, grdcol_trns.value), 1, Val(.GetDataDisplay(mRow, grdcol_trns.fldSize))).Replace("'", "`")) + "'"
+                        RetVal = "'" + MySqlHelper.EscapeString(If(Val(.GetDataDisplay(mRow, grdcol_trns.fldSize)) > 0, Mid(.GetDataDisplay(mRow, grdcol_trns.value), 1, Val(.GetDataDisplay(mRow, grdcol_trns.fldSize))), .GetDataDisplay(mRow, grdcol_trns.value)).Replace("'", "`")) + "'"
                 End Select
             End With
         Catch ex As Exception
@@ -970,11 +968,14 @@ Public Class appoptfrm
         Try
             Me.Cursor = Cursors.WaitCursor
 
-            SQLQuery = "DELETE FROM MESSAGING WHERE COID=" & COMPANYID & ";"
-            Services.ExecuteQuery(SQLQuery, True, CONN)
-
             ECmde = CONN.CreateCommand
             ETrans = CONN.BeginTransaction
+
+            SQLQuery = "DELETE FROM MESSAGING WHERE COID=" & COMPANYID & ";"
+            ECmde.Transaction = ETrans
+            ECmde.CommandTimeout = CONN.ConnectionTimeout
+            ECmde.CommandText = SQLQuery
+            ECmde.ExecuteNonQuery()
 
             ECmde.CommandTimeout = CONN.ConnectionTimeout
             ECmde.CommandType = CommandType.StoredProcedure
@@ -1006,14 +1007,15 @@ Public Class appoptfrm
                 .ExecuteNonQuery()
             End With
 
+            ETrans.Commit()
             RetVal = True
 
         Catch ex As Exception
             RetVal = False
+            If Not IsNothing(ETrans) Then ETrans.Rollback()
             Exceptions(ex.Message, "SaveMessaging")
         Finally
-            ETrans.Commit()
-            ECmde.Dispose()
+            If Not IsNothing(ECmde) Then ECmde.Dispose()
             Me.Cursor = Cursors.Default
         End Try
 
