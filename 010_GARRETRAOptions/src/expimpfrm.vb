@@ -251,6 +251,7 @@ Public Class expimpfrm
         Dim coln As String = ""
         Dim vaue As String = ""
         Dim LINE As String = ""
+        Dim tran As MySqlTransaction = Nothing
 
         Dim sql As String = ""
         Try
@@ -261,6 +262,7 @@ Public Class expimpfrm
             ' settings database first. The Finally block switches it back to DATABASE for the
             ' shared connection.
             CONN.ChangeDatabase(Services.GetDBPrefix & "defaultsas")
+            tran = CONN.BeginTransaction()
             'Delete GARRETRA OPTION
             If Services.ExecuteQuery("DELETE FROM SASOPT WHERE CO_ID=" & COMPANY_ID.ToString & " AND AC_YEAR='" & MySqlHelper.EscapeString(If(AC_YEAR, "")) & "';", True, CONN) Then
                 'Read FILE & CAPTURE THE FIELDS AND VALUES
@@ -317,12 +319,13 @@ Public Class expimpfrm
                 coln = Mid(coln, 1, coln.Length - 1)
                 vaue = Mid(vaue, 1, vaue.Length - 1)
                 sql = "INSERT INTO SASOPT (" & coln & ") VALUES (" & vaue & ");"
-                Using cmd As New MySqlCommand(sql, CONN)
+                Using cmd As New MySqlCommand(sql, CONN, tran)
                     For i As Integer = 0 To paramValues.Count - 1
                         cmd.Parameters.AddWithValue("@p" & i.ToString, paramValues(i))
                     Next
                     cmd.ExecuteNonQuery()
                 End Using
+                tran.Commit()
                 Import = True
             Else
                 MessageBox.Show("Could not replace the settings.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -333,6 +336,7 @@ Public Class expimpfrm
             Import = False
             MessageBox.Show(ex.Message, My.Application.Info.Title + "  [Import]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
+            If tran IsNot Nothing Then tran.Dispose()
             CONN.ChangeDatabase(DATABASE)
             Me.Cursor = Cursors.Default
         End Try
@@ -342,6 +346,7 @@ Public Class expimpfrm
         Dim sql As String = ""
 
         Dim DTBLESETT As New DataTable
+        Dim tran As MySqlTransaction = Nothing
         Dim coln As String = ""
         Dim vaue As String = ""
         Try
@@ -349,6 +354,7 @@ Public Class expimpfrm
 
             Me.Cursor = Cursors.WaitCursor
             CONN.ChangeDatabase(Services.GetDBPrefix & "defaultsas")
+            tran = CONN.BeginTransaction()
             If Services.ExecuteQuery("DELETE FROM SASOPT WHERE CO_ID=" & COMPANY_ID.ToString & " AND AC_YEAR='" & MySqlHelper.EscapeString(If(AC_YEAR, "")) & "';", True, CONN) Then
 
                 sql = "SHOW FULL COLUMNS FROM SASOPT;"
@@ -372,6 +378,7 @@ Public Class expimpfrm
                 vaue = Mid(vaue, 1, vaue.Length - 1)
                 sql = "INSERT INTO SASOPT (" & coln & ") VALUES (" & vaue & ");"
                 ResetSettings = Services.ExecuteQuery(sql, True, CONN)
+                If ResetSettings Then tran.Commit()
             Else
                 MessageBox.Show("Could not replace the settings.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 ResetSettings = False
@@ -381,6 +388,7 @@ Public Class expimpfrm
             MessageBox.Show(ex.Message, My.Application.Info.Title + "  [ResetSettings]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             DTBLESETT.Dispose()
+            If tran IsNot Nothing Then tran.Dispose()
             CONN.ChangeDatabase(DATABASE)
             Me.Cursor = Cursors.Default
         End Try
