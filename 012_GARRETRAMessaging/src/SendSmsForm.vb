@@ -203,7 +203,7 @@ Public Class SendSmsForm
             Using mda As New MySql.Data.MySqlClient.MySqlDataAdapter(sql, Me.CONN)
                 mda.Fill(dtble)
             End Using
-            ' With no unsent rows the grid keeps whatever it showed before and the function
+            ' With no unsent rows the grid is emptied and the function
             ' returns False.
             If dtble.Rows.Count > 0 Then
                 With ItemGrid
@@ -244,6 +244,8 @@ Public Class SendSmsForm
                     txt_msg.Text = ItemGrid.GetDataDisplay(1, grdcol.msg)
                 End With
                 successfull = True
+            Else
+                ItemGrid.Rows.Count = 1
             End If
         Catch ex As Exception
             successfull = False
@@ -300,8 +302,8 @@ Public Class SendSmsForm
             lbl_pro_text.Text = "Preparing..."
             With ItemGrid
                 .Col = grdcol.[Select]
-                ' The maximum is counted once here, while the ticks are read again row by row
-                ' inside the loop.
+                ' The maximum is counted here and raised inside the loop when more rows are
+                ' ticked while sending, since the ticks are read again row by row.
                 probar.Maximum = GetCheckedItems()
                 For r As Integer = 1 To .Rows.Count - 1
                     If .GetCellCheck(r, grdcol.[Select]) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
@@ -338,6 +340,7 @@ Public Class SendSmsForm
                                     .Item(r, grdcol.status) = "OK"
                             End Select
                         End Using
+                        probar.Maximum = Math.Max(probar.Maximum, probar.Value + 1)
                         probar.Value += 1
                         Application.DoEvents()
                     End If
