@@ -256,7 +256,7 @@ Public Class ComputeExpressions
                                         If StrAry(j).Trim.Length > 0 Then
                                             If j = 0 Then Exps = "("
                                             Select Case StrAry(j).Trim
-                                                Case "/"
+                                                Case "/", "/@"
                                                     Exps = Exps & ")/("
                                                 Case "+", "-", "*"
                                                     Exps = Exps & StrAry(j).Trim()
@@ -997,7 +997,7 @@ Public Class ComputeExpressions
                         If IsNothing(AlGrd(i, 10)) = False Then
                             If IsNothing(AlGrd(i, 1)) = False Or AlGrd(i, 1) <> "" Then
                                 If AlGrd(i, 1).ToString.ToUpper = ExpressionFldName.ToUpper Then
-                                    mFuncReturnValue = CStr(AlGrd(mRow, 6))
+                                    mFuncReturnValue = CStr(AlGrd(i, 6))
                                     Exit For
                                 End If
                             End If
