@@ -101,15 +101,16 @@ Public Class tdslmtform
         Try
             ' A loaded record is replaced by deleting it and inserting it again under the same
             ' TrnasID.
-            If pTdsLimtId > 0 Then
-                service.ExecuteQuery("DELETE FROM tdslimit WHERE TrnasID=" & pTdsLimtId & " AND CompanyID=" & coid & ";", conn)
-            End If
             MyCommand = conn.CreateCommand
             MyTrans = conn.BeginTransaction
             MyCommand.CommandTimeout = conn.ConnectionTimeout
+            MyCommand.Transaction = MyTrans
+            If pTdsLimtId > 0 Then
+                MyCommand.CommandText = "DELETE FROM tdslimit WHERE TrnasID=" & pTdsLimtId & " AND CompanyID=" & coid & ";"
+                MyCommand.ExecuteNonQuery()
+            End If
             MyCommand.CommandType = CommandType.StoredProcedure
             MyCommand.CommandText = "Insert_TdsLimit"
-            MyCommand.Transaction = MyTrans
             With MyCommand
                 ' Only a new entry (id 0) takes a number from GetMaxNo. A replaced record keeps
                 ' its id.
@@ -130,13 +131,14 @@ Public Class tdslmtform
                 .Parameters.AddWithValue("pTdToDate", Format(Date.Parse(msktxtTo_Date.Text), "yyyy-MM-dd"))
                 .ExecuteNonQuery()
             End With
+            MyTrans.Commit()
         Catch ex As Exception
             ' A return of 0 tells Btn_Save_Click that the save failed.
             pTdsLimtId = 0
+            If MyTrans IsNot Nothing Then MyTrans.Rollback()
             Exceptions(ex.Message, "saveTdsLimit")
         Finally
-            MyTrans.Commit()
-            MyCommand.Dispose()
+            If MyCommand IsNot Nothing Then MyCommand.Dispose()
         End Try
         Return pTdsLimtId
     End Function
@@ -200,6 +202,12 @@ Public Class tdslmtform
         Dim data As New DataTable
         sql1 = "SELECT * FROM tdslimit WHERE tdslimit.AcTrID=" & Acid & " AND tdslimit.CompanyID =" & compid & ";"
         Try
+            grpboxTds_Limit.Tag = 0
+            Me.TxtCertif_No.Text = ""
+            Me.NumTds_Amount.Text = 0
+            Me.NumTds_Rate.Text = 0
+            Me.msktxtFrom_Date.Text = Format(Now.Date, "dd/MM/yyyy")
+            Me.msktxtTo_Date.Text = "31/03" + AcYear.Split("-")(1)
             Using da As New MySqlDataAdapter(sql1, conn)
                 da.Fill(data)
                 For Each row As DataRow In data.Rows
