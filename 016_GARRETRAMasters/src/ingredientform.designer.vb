@@ -22,6 +22,7 @@ Partial Class ingredientform
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ingredientform))
         Me.gp_item = New Infragistics.Win.Misc.UltraGroupBox()
         Me.cmb_items = New System.Windows.Forms.ComboBox()
@@ -30,7 +31,7 @@ Partial Class ingredientform
         Me.flx_incred = New C1.Win.C1FlexGrid.C1FlexGrid()
         Me.btn_close = New System.Windows.Forms.Button()
         Me.btn_Save = New System.Windows.Forms.Button()
-        Me.errpr = New System.Windows.Forms.ErrorProvider()
+        Me.errpr = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.btn_del = New System.Windows.Forms.Button()
         CType(Me.gp_item, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.gp_item.SuspendLayout()
