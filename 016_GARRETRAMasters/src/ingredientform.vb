@@ -446,9 +446,10 @@ Public Class ingredientform
         If SaveData() Then
             If MessageBox.Show("Ingredients have been saved successfully." & vbNewLine & "Do you have more entries?",
                            My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                ' Clears the grid back to the header row only. Tag keeps the previous parent until
-                ' another item is selected.
+                ' Clears the grid back to the header row only and clears the parent selection, so
+                ' Tag goes back to 0 until an item is selected again.
                 flx_incred.Rows.Count = 1
+                cmb_items.SelectedIndex = -1
                 cmb_items.Focus()
             Else
                 CloseMe()
