@@ -13,8 +13,8 @@ Partial Public Class compmstform
     ''' <summary>
     ''' Deletes every agent receipt/payment slip of COMPANY_ID one at a time, header row first and
     ''' then its detail rows by SlipID. It returns True when the company has no slips or when at
-    ''' least one slip had both deletes succeed. The flag is never reset to False, so a later failed
-    ''' slip does not change a True result.
+    ''' least one slip had both deletes succeed and no detail delete failed. A failed detail delete
+    ''' rolls back that slip's header delete, stops the loop and returns False.
     ''' </summary>
     Private Function DeleteAGReceiptPayData() As Boolean
         DeleteAGReceiptPayData = False
@@ -35,6 +35,10 @@ Partial Public Class compmstform
                             ' deleted even though the Catch returns False.
                             Services.ExecuteQuery("COMMIT;", True, conn)
                             DeleteAGReceiptPayData = True
+                        Else
+                            Services.ExecuteQuery("ROLLBACK;", True, conn)
+                            DeleteAGReceiptPayData = False
+                            Exit For
                         End If
                     End If
                 Next
@@ -54,7 +58,8 @@ Partial Public Class compmstform
     ''' <summary>
     ''' Same pattern as DeleteAGReceiptPayData for journals: the journaltrn header row is deleted
     ''' first, then its journaltrn_trans rows by MasterTransID, with one COMMIT per journal. It
-    ''' returns True if there are no journals or if any journal completed.
+    ''' returns True if there are no journals or if any journal completed and no detail delete
+    ''' failed. A failed detail delete rolls back that journal's header delete and returns False.
     ''' </summary>
     Private Function DeleteJournalData() As Boolean
         DeleteJournalData = False
@@ -74,6 +79,10 @@ Partial Public Class compmstform
                         If Services.ExecuteQuery(strstr, True, conn) Then
                             Services.ExecuteQuery("COMMIT;", True, conn)
                             DeleteJournalData = True
+                        Else
+                            Services.ExecuteQuery("ROLLBACK;", True, conn)
+                            DeleteJournalData = False
+                            Exit For
                         End If
                     End If
                 Next
