@@ -51,7 +51,7 @@ Partial Public Class compmstform
                 Me.txtDesignation.Text = IIf(IsDBNull(rDr.Item("destination")), "", rDr.Item("destination"))
                 ' Keeps only the first four characters as the year. A stored value shorter than
                 ' four characters throws, which the Catch handles.
-                Me.cmb_coyear.Text = IIf(IsDBNull(rDr.Item("CoAYear")), Now.Date.Year, rDr.Item("CoAYear").ToString.Substring(0, 4))
+                Me.cmb_coyear.Text = If(IsDBNull(rDr.Item("CoAYear")), Now.Date.Year.ToString, rDr.Item("CoAYear").ToString.Substring(0, 4))
                 Me.txt_Mobile.Text = IIf(IsDBNull(rDr.Item("CoMobile")), "", rDr.Item("CoMobile")).ToString.Trim
                 Me.txt_FactAddr.Text = IIf(IsDBNull(rDr.Item("CoFactAdd")), "", rDr.Item("CoFactAdd")).ToString.Trim
                 Me.txt_Email.Text = IIf(IsDBNull(rDr.Item("CoEmail")), "", rDr.Item("CoEmail")).ToString.Trim
@@ -308,16 +308,16 @@ Partial Public Class compmstform
             If dtBillData.Rows.Count > 0 Then
                 For Each rDr As DataRow In dtBillData.Rows
                     SQLQuery = "delete from billmaster where (TrnasID=" & rDr.Item("TrnasID") & ");"
-                    ' A bill whose delete fails is skipped and the loop moves on. The result is
-                    ' True if at least one bill got through all four deletes, or if there were no
-                    ' bills at all.
-                    If ExecuteQuery(SQLQuery, True, conn) = False Then Continue For
+                    ' A failed delete ends the loop and returns False. The result is True only
+                    ' if every bill got through all four deletes, or if there were no bills at
+                    ' all.
+                    If ExecuteQuery(SQLQuery, True, conn) = False Then Return False
                     SQLQuery = "delete from btrans where (BILLTRANSID=" & rDr.Item("TrnasID") & ");"
-                    If ExecuteQuery(SQLQuery, True, conn) = False Then Continue For
+                    If ExecuteQuery(SQLQuery, True, conn) = False Then Return False
                     SQLQuery = "delete from ctrans where (BILLTRANSID=" & rDr.Item("TrnasID") & ");"
-                    If ExecuteQuery(SQLQuery, True, conn) = False Then Continue For
+                    If ExecuteQuery(SQLQuery, True, conn) = False Then Return False
                     SQLQuery = "delete from takas where (billid=" & rDr.Item("TrnasID") & ");"
-                    If ExecuteQuery(SQLQuery, True, conn) = False Then Continue For
+                    If ExecuteQuery(SQLQuery, True, conn) = False Then Return False
 
                     ' Commits after each bill, so bills finished before a later failure stay
                     ' deleted.
@@ -350,12 +350,12 @@ Partial Public Class compmstform
             If dtReceiptPaymentData.Rows.Count > 0 Then
                 For Each rDr As DataRow In dtReceiptPaymentData.Rows
                     SQLQuery = "delete from recdtrn where (TrnasID=" & rDr.Item("TrnasID") & ");"
-                    ' Same rule as DeleteBillData: a failed slip is skipped, and the result is
-                    ' True if any slip completed or none existed.
-                    If ExecuteQuery(SQLQuery, True, conn) = False Then Continue For
+                    ' Same rule as DeleteBillData: a failed slip ends the loop with False, and
+                    ' the result is True only if every slip completed or none existed.
+                    If ExecuteQuery(SQLQuery, True, conn) = False Then Return False
 
                     SQLQuery = "delete from recdtrn_trans where (SlipID=" & rDr.Item("TrnasID") & ");"
-                    If ExecuteQuery(SQLQuery, True, conn) = False Then Continue For
+                    If ExecuteQuery(SQLQuery, True, conn) = False Then Return False
 
                     ExecuteQuery("COMMIT;", True, conn)
                     DeleteReceiptPayData = True
