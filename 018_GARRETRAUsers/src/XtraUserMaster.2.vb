@@ -173,7 +173,10 @@ Partial Public Class XtraUserMaster
         Return ok
     End Function
     Private Sub XtraUserMaster_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        CloseMe()
+        sascore = Nothing
+        usermanage = Nothing
+        services = Nothing
+        If Not IsNothing(mysqlConn) Then mysqlConn.Dispose()
     End Sub
 
     Private Sub SetUserImage(userimage As String, imagecontrol As PictureEdit)
@@ -187,8 +190,11 @@ Partial Public Class XtraUserMaster
                 Else
                     HLinkUserImgDel.Enabled = True
                 End If
-                Using fsa As New FileStream(path, FileMode.Open)
-                    imagecontrol.Image = Image.FromStream(fsa)
+                Using fsa As New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.Read)
+                    Dim msa As New MemoryStream()
+                    fsa.CopyTo(msa)
+                    msa.Position = 0
+                    imagecontrol.Image = Image.FromStream(msa)
                     fsa.Close()
                 End Using
             End If
