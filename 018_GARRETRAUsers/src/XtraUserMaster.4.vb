@@ -109,7 +109,9 @@ Partial Public Class XtraUserMaster
                     ' FileMode.Open throws if the file has gone. The error is reported by the
                     ' Catch below, and the current picture stays unchanged.
                     Using fls As New IO.FileStream(opf.FileName, IO.FileMode.Open)
-                        PicUser.Image = Image.FromStream(fls)
+                        Using img As Image = Image.FromStream(fls)
+                            PicUser.Image = New Bitmap(img)
+                        End Using
                         fls.Close()
                     End Using
                     image_file = opf.FileName
@@ -140,7 +142,9 @@ Partial Public Class XtraUserMaster
                 ' No is the default button, so pressing Enter keeps the picture.
                 If XtraMessageBox.Show("Are you sure you want to remove the user image?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                     PicUser.Tag = ""
+                    image_file = ""
                     SetUserImage("", PicUser)
+                    HLinkUserImgDel.Enabled = False
                 End If
             End If
         Catch ex As Exception
