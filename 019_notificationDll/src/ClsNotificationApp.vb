@@ -144,7 +144,7 @@ Public Class ClsNotificationApp
             Dim ErrorData As String = ""
             Dim objFtp As New FTP()
             If objFtp.UploadFileToFTP(m_FtpURL & "/" & FileNameWithOutPath, f_FileFullPath, m_FtpUserName, m_FtpPassword, ErrorData) = False Then
-                ErrorData += f_FileFullPath & vbNewLine & ErrorData
+                ErrorData = f_FileFullPath & vbNewLine & ErrorData
                 Throw New Exception("Error In Upload File For Send WhatsApp." & vbNewLine & "Error: " & ErrorData)
             End If
 
@@ -362,6 +362,7 @@ Public Class ClsNotificationApp
             End If
 
             Dim i As Integer = 0
+            f_ErrorData = ""
             For Each num In f_MobileNo
                 Try
                     i = i + 1
@@ -387,6 +388,7 @@ Public Class ClsNotificationApp
                                 End If
                             End If
                         Catch ex As Exception
+                            f_ErrorData += num + " : " + ex.Message() + vbNewLine
 
                         End Try
                         'CHECK FOR ATTAHMENT FILE 
@@ -456,6 +458,7 @@ Public Class ClsNotificationApp
                                 End If
                             End If
                         Catch ex As Exception
+                            f_ErrorData += row("MobileNo").ToString() + " : " + ex.Message() + vbNewLine
 
                         End Try
                         'CHECK FOR ATTAHMENT FILE 
