@@ -23,6 +23,7 @@ Public Class FTP
                 If Response__ftp.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
                     Return False 'Directory already exists
                 End If
+                Return False 'Server refused the request with another status
             Catch Ex__1 As Exception
                 MsgBox("Error While Creating Folder On FTP Server." & vbNewLine & "Error: " & Ex.Message, MsgBoxStyle.Exclamation, "Error:FtpFolderCreate")
                 Return False 'Some other error occured, at this point possible permission error
@@ -43,15 +44,18 @@ Public Class FTP
             ' Binary mode keeps the file bytes unchanged.
             Request__Ftp.UseBinary = True
             Request__Ftp.Method = WebRequestMethods.Ftp.UploadFile
-            Dim ResFs As FileStream = File.OpenRead(SourcePath)
-            ' Reads the whole file into memory; an empty file gives a zero-length array.
-            Dim ByteArr As Byte() = New Byte(ResFs.Length - 1) {}
-            ResFs.Read(ByteArr, 0, ByteArr.Length)
-            ResFs.Close()
-            Dim Stream As Stream = Request__Ftp.GetRequestStream()
-            Stream.WriteTimeout = 9999999 'Long As You Want In MilliSeconds
-            Stream.Write(ByteArr, 0, ByteArr.Length)
-            Stream.Close()
+            Dim ByteArr As Byte()
+            Using ResFs As FileStream = File.OpenRead(SourcePath)
+                ' Reads the whole file into memory; an empty file gives a zero-length array.
+                ByteArr = New Byte(ResFs.Length - 1) {}
+                ResFs.Read(ByteArr, 0, ByteArr.Length)
+                ResFs.Close()
+            End Using
+            Using Stream As Stream = Request__Ftp.GetRequestStream()
+                Stream.WriteTimeout = 9999999 'Long As You Want In MilliSeconds
+                Stream.Write(ByteArr, 0, ByteArr.Length)
+                Stream.Close()
+            End Using
             Return True
         Catch Ex As Exception
             MsgBox("File : " & SourcePath & vbNewLine & vbNewLine & "Error While Upload File To FTP Server." & vbNewLine & "Error: " & Ex.Message, MsgBoxStyle.Exclamation, "Error:UploadFileToFTP")
