@@ -184,7 +184,7 @@ Partial Public Class frmFinalLedger
                     For Each dc As DataColumn In sumTable.Columns
                         Select Case dc.ColumnName.ToUpper
                             Case "TRNDT"
-                                dRow(dc.ColumnName) = Date.Parse(dRowX.Item(dc.ColumnName)).ToString("dd/MM/yyyy")
+                                dRow(dc.ColumnName) = Date.Parse(dRowX.Item(dc.ColumnName))
                             Case "CRAMT"
                                 dRow(dc.ColumnName) = Math.Abs(Val(dRowX.Item(dc.ColumnName)))
                             Case Else
@@ -229,7 +229,7 @@ Partial Public Class frmFinalLedger
             ' An empty layout name keeps the report's built-in layout.
             If cmbLayouts.Text.Trim.Length > 0 Then _finalLedger.LoadLayout(_LayOutPath & "\" & cmbLayouts.Text)
 
-            _finalLedger.DataSource = pdSet
+            _finalLedger.DataSource = pdSet.Copy()
             ' Binding the preview to the report's printing system before CreateDocument lets the
             ' control show the document as it is generated.
             pCtrl.PrintingSystem = _finalLedger.PrintingSystem
@@ -401,6 +401,7 @@ Partial Public Class frmFinalLedger
             UpdateLpage = False
             XtraMessageBox.Show("[UpdateLpage]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            If _tr IsNot Nothing Then _tr.Close()
             _tr = Nothing
             aTrnsID = Nothing
         End Try
