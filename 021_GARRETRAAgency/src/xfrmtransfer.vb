@@ -181,10 +181,10 @@ Public Class xfrmtransfer
                                         adjid = Val(drp.Item("payid"))
                                         sql = "delete from recdtrn_ag where (trnasid=" & adjid & ") and (mnutype in (3001,3002)); commit;"
                                         sql &= " delete from recdtrn_trans_ag where (slipid=" & adjid & "); commit;"
-                                        sql &= " delete from garretra_agency where (slipid=" & billid & ") and (menutype in (3001,3002)); commit; "
+                                        sql &= " delete from garretra_agency where (slipid=" & adjid & ") and (menutype in (3001,3002)); commit; "
                                         If _Services.ExecuteQuery(sql, True, _CONN) = False Then
                                             DeleteUnadjustedBills = False
-                                            Exit For
+                                            Exit Function
                                         End If
                                     Next
                                 End If
@@ -492,7 +492,7 @@ Public Class xfrmtransfer
                     End If
 
                     qry = cols & vals & "; commit;"
-                    ExecuteSQL(qry)
+                    If ExecuteSQL(qry) = False Then Exit Function
                     Application.DoEvents()
 
 #Region "Saved the GARRETRA account"
@@ -555,7 +555,7 @@ Public Class xfrmtransfer
                         End If
                     End If
 
-                    oldbidcount = 0
+                    If c = 1 Then oldbidcount = 0
                     For Each dr As DataRow In tbrecdtrns.Rows
                         For Each dc As DataColumn In tbrecdtrns.Columns
                             ' rowcount is not reset between slips, so one column list serves the
@@ -584,7 +584,7 @@ Public Class xfrmtransfer
                                 Case Else
                                     Select Case Mid(dc.DataType.Name.ToUpper, 1, 3)
                                         Case "INT", "DOU", "DES"
-                                            itms &= dr.Item(dc).ToString & ","
+                                            itms &= If(IsDBNull(dr.Item(dc)), "NULL", dr.Item(dc).ToString) & ","
                                         Case "DAT"
                                             itms &= "'" & Date.Parse(dr.Item(dc).ToString).ToString("yyyy/MM/dd") & "',"
                                         Case Else
@@ -613,7 +613,7 @@ Public Class xfrmtransfer
                     oldids = Mid(oldids, 1, oldids.Length - 1)
                 End If
 
-                If vals.Contains(",") = True Then
+                If stmintrns.Contains(",") = True Then
                     stmintrns = Mid(stmintrns, 1, stmintrns.Trim.Length - 1)
                 End If
 
@@ -621,15 +621,14 @@ Public Class xfrmtransfer
                 ' payment lines that the slips settle.
                 If stmintrns.Trim.Length > 0 Then
                     qry = cols & stmintrns & "; commit;"
-                    ExecuteSQL(qry)
+                    If ExecuteSQL(qry) = False Then Exit Function
 
                     '-------------------------------- RECDTRN_TRANS_AG (BROKER) ---------------------------------
 
                     If oldids.Trim.Length > 0 Then
                         If WriteRectransTrans(oldids) = True Then
-
+                            WriteRectrans = True
                         End If
-                        WriteRectrans = True
                     Else
                         WriteRectrans = True
                     End If
@@ -999,11 +998,14 @@ Public Class xfrmtransfer
         Dim itms() As String
         Try
             If billentry = True Then
-                ' Val reads only the leading number of the string, so "12,15" gives 12.
-                iid = Val(ids)
-                sql = "delete from garretra_agency where (garretra_agency.menutype=10001) and (garretra_agency.billid=" & iid & ") and (garretra_agency.acyear='-26051979'); "
-                sql &= "delete from garretra_agency where (garretra_agency.menutype=10001) and (garretra_agency.billid=" & (iid * -1) & ") and (garretra_agency.acyear='-26051979'); commit;"
-                _COMN.ExecuteQry(sql, _CONN)
+                ' Each id of the comma list is deleted in turn.
+                itms = ids.Split(","c)
+                For x As Integer = 0 To itms.Length - 1
+                    iid = Val(itms(x))
+                    sql = "delete from garretra_agency where (garretra_agency.menutype=10001) and (garretra_agency.billid=" & iid & ") and (garretra_agency.acyear='-26051979'); "
+                    sql &= "delete from garretra_agency where (garretra_agency.menutype=10001) and (garretra_agency.billid=" & (iid * -1) & ") and (garretra_agency.acyear='-26051979'); commit;"
+                    _COMN.ExecuteQry(sql, _CONN)
+                Next
             Else
                 If ids.Contains(",") = True Then
                     itms = ids.Split(","c)
