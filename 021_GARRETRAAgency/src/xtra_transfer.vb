@@ -536,14 +536,17 @@ Public Class xtra_transfer
                         If IsInvoiceExisted(dr("id"), dr("bill"), "") = 0 Then
                             ' new_slipid and new_slipno receive the imported invoice's new id and
                             ' "O" number, which the vouchers then use as the main invoice.
-                            If SaveBillMaster(dr("id"), dr("bill"), new_slipid, new_slipno) = True Then
-                                flag = ManagePartPaymentVouchers(dr("id"), new_slipid, new_slipno)
+                            If SaveBillMaster(dr("id"), dr("bill"), new_slipid, new_slipno) = False OrElse ManagePartPaymentVouchers(dr("id"), new_slipid, new_slipno) = False Then
+                                flag = False
+                                Exit Try
                             End If
                         End If
 
                         PBar_Process.PerformStep()
                         Application.DoEvents()
                     Next
+
+                    flag = True
                 Else
                     flag = True
                 End If
@@ -634,7 +637,7 @@ Public Class xtra_transfer
 
         Try
             str_Sql = "select trnasid from billmaster where (old_billid=" + running_billid.ToString + ") and (py_menu=" + menu_type.ToString + ");"
-            dt = comn_func.GetData(str_Sql, mysql_conn_old, False)
+            dt = comn_func.GetData(str_Sql, mysql_conn_new, False)
             If dt.Rows.Count > 0 Then
                 running_billid = dt.Rows(0)("trnasid")
             Else
@@ -787,7 +790,7 @@ Public Class xtra_transfer
                     flag = True
                 End If
             Else
-                flag = True
+                flag = False
             End If
 
         Catch ex As Exception
@@ -999,8 +1002,9 @@ Public Class xtra_transfer
                         ' stored, which SavePaymentMaster returns through actual_slip_id.
                         running_slipid = actual_slip_id
 
-                        If SavePaymentTransactions(new_slipid, running_slipid, main_billid, main_billno) = True Then
-                            flag = SavePaymentAccountTransactions(new_slipid, running_slipid, main_billid, main_billno)
+                        If SavePaymentTransactions(new_slipid, running_slipid, main_billid, main_billno) = False OrElse SavePaymentAccountTransactions(new_slipid, running_slipid, main_billid, main_billno) = False Then
+                            flag = False
+                            Exit Try
                         End If
                     Else
                         ' A voucher header that could not be copied does not stop the loop.
@@ -1008,6 +1012,8 @@ Public Class xtra_transfer
                     End If
                 End If
             Next
+
+            flag = True
 
         Catch ex As Exception
             flag = False
@@ -1728,6 +1734,7 @@ Public Class xtra_transfer
             str_Sql = "select billmaster.trnasid as id,billmaster.menutype,ifnull(btrans.pur_bill_id,-1) sbillid from billmaster left join btrans on (billmaster.trnasid=btrans.pur_bill_id) where (billmaster.menutype between 2201 And 2299) and (billmaster.billdate between '" & Date.Parse(DtFromDate.Text).ToString("yyyy/MM/dd") & "' and '" & Date.Parse(DtToDate.Text).ToString("yyyy/MM/dd") & "') group by billmaster.trnasid having sbillid=-1 order by billmaster.trnasid;"
             dt = comn_func.GetData(str_Sql, mysql_conn_old, False)
             PBar_Process.Properties.Maximum = dt.Rows.Count
+            flag = True
             For Each dr As DataRow In dt.Rows
                 row_no = row_no + 1
                 Lbl_ProcessMsgs.Text = "Importing pending challans..."
@@ -1835,7 +1842,7 @@ Public Class xtra_transfer
                     End If
                 End If
             Else
-                flag = True
+                flag = False
             End If
 
         Catch ex As Exception
