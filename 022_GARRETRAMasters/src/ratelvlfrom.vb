@@ -19,8 +19,8 @@ Public Class ratelvlfrom
 
 
     ''' <summary>
-    ''' One connection is opened here and shared by every query for the life of the form. CloseMe
-    ''' closes it.
+    ''' One connection is opened here and shared by every query for the life of the form. CloseMe,
+    ''' or closing the form, closes it.
     ''' </summary>
     Public Sub New(ByVal databasename As String)
         InitializeComponent()
@@ -135,6 +135,10 @@ Public Class ratelvlfrom
 
     Private Sub ingredientform_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
+    End Sub
+
+    Private Sub ratelvlfrom_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If CONN.State Then CONN.Close()
     End Sub
 
     Private Function LoadRateLevels(ByVal parentid As Integer) As Boolean
@@ -355,9 +359,9 @@ Public Class ratelvlfrom
             ' Because of the leading separator, the first entry is blank, so "|A|B" splits into
             ' "", "A", "B".
             complist = flx_levels.Cols(grdcol.level).ComboList.Split("|")
-            If previouslevel.Trim.Length = 1 Then
+            If previouslevel.Trim.Length = 0 Then
                 ' Skips the blank first entry when one is present and takes the first real level.
-                If complist.Length > 0 Then nextlevel = IIf(complist(0).Trim.Length = 0, complist(1), complist(0))
+                If complist.Length > 1 OrElse complist(0).Trim.Length > 0 Then nextlevel = If(complist(0).Trim.Length = 0, complist(1), complist(0))
             Else
                 ' Finds the row above's level and returns the one after it. If that level is the
                 ' last one or is not in the list, the result is empty, which leaves the cell blank
