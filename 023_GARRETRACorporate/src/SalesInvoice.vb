@@ -124,13 +124,14 @@ Public Class SalesInvoice
         Try
             ' The database name is wrapped in backticks, with any backtick inside it doubled, so
             ' it stays a single identifier. The left join keeps work orders whose client has no
-            ' account row. Grouping by client gives one root node per distinct client name.
-            sqlstring = "select clintmst.acname as client,cor_wo.client_id as clint_id from defaultsas.cor_wo cor_wo left join `" & If(database_name, "").Replace("`", "``") & "`.accountmaster clintmst on (clintmst.trnasid=cor_wo.client_id) group by client order by client;"
+            ' account row. Grouping by client id gives one root node per distinct client.
+            sqlstring = "select clintmst.acname as client,cor_wo.client_id as clint_id from defaultsas.cor_wo cor_wo left join `" & If(database_name, "").Replace("`", "``") & "`.accountmaster clintmst on (clintmst.trnasid=cor_wo.client_id) group by cor_wo.client_id,clintmst.acname order by client;"
             dtable = comon_func.GetData(sqlstring, mysql_conn, False)
             With Me.TreeListCtrl
                 ' Updates are suspended while nodes are appended, so the tree redraws once at
                 ' EndUpdate.
                 .BeginUpdate()
+                Try
                 For Each drow As DataRow In dtable.Rows
                     tlistNode = .AppendNode(Nothing, child_loc)
                     tlistNode.SetValue("client", drow("client"))
@@ -140,10 +141,13 @@ Public Class SalesInvoice
                     child_loc += 1
                     tlistNode = Nothing
                 Next
+                Finally
                 .EndUpdate()
+                End Try
             End With
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("[PolulateTreeList]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Sub
     ''' <summary>
