@@ -102,7 +102,7 @@ Partial Public Class workorder
             ' Column 1 stays hidden, and column 0 is the only column the user sees.
             FLX_LISTER.Cols(1).Caption = "WorkOrder"
             FLX_LISTER.Cols(1).Visible = False
-            FLX_LISTER.Cols(1).Width = FLX_LISTER.Width - 20
+            FLX_LISTER.Cols(0).Width = FLX_LISTER.Width - 20
 
             ret_bool = True
         Catch ex As Exception
