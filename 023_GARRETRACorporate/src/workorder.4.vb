@@ -174,6 +174,7 @@ Partial Public Class workorder
             ' need the short row id. SaveData is True only when all three steps succeed.
             wo_id = SaveMasterData()
             If wo_id > 0 Then
+                TXT_VOUCHR.Tag = wo_id
                 short_id = SaveShortGridData(wo_id)
                 If short_id.Trim.Length > 0 Then SaveData = SaveSubItemGridData(wo_id, short_id)
             End If
@@ -282,6 +283,7 @@ Partial Public Class workorder
                     cmd.Parameters.AddWithValue("@db_name", database_name.ToLower)
                     cmd.Parameters.AddWithValue("@ac_year", ac_year)
                     cmd.ExecuteNonQuery()
+                    flx(row_ind, _fcol_sdis.id) = SaveShortGridData
                 End Using
             End If
 
