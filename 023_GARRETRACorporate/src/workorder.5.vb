@@ -13,13 +13,14 @@ Partial Public Class workorder
         Dim id_str As String = ""
         Dim srno As Integer = 0
         Try
-            ' All rows of this summary line are deleted and committed before any insert runs. The
+            ' All rows of this summary line are deleted before any insert runs, in one transaction
+            ' with the inserts that is committed only after every row is written. The
             ' grid is then written back in full, so grid rows removed by DeleteRow disappear from
             ' the table here.
-            qrystr = "delete from defaultsas.cor_wo_sub where (wo_id=" & wo_id & ") and (wo_shrt_id='" & MySqlHelper.EscapeString(If(wo_short_id, "")) & "'); commit;"
+            qrystr = "start transaction; delete from defaultsas.cor_wo_sub where (wo_id=" & wo_id & ") and (wo_shrt_id='" & MySqlHelper.EscapeString(If(wo_short_id, "")) & "');"
             comon_func.ExecuteQry(qrystr, mysql_conn)
 
-            qrystr = "insert into defaultsas.cor_wo_sub (id,wo_id,wo_shrt_id,srno,service_no,act_code,description,unit,qty,rate,amt,item_id) values (@id,@wo_id,@wo_shrt_id,@srno,@service_no,@act_code,@description,@unit,@qty,@rate,@amt,@item_id); commit;"
+            qrystr = "insert into defaultsas.cor_wo_sub (id,wo_id,wo_shrt_id,srno,service_no,act_code,description,unit,qty,rate,amt,item_id) values (@id,@wo_id,@wo_shrt_id,@srno,@service_no,@act_code,@description,@unit,@qty,@rate,@amt,@item_id);"
             Insert_cmd = New MySql.Data.MySqlClient.MySqlCommand
             With Insert_cmd
                 .CommandText = qrystr
@@ -37,6 +38,10 @@ Partial Public Class workorder
                             ' three digits. For example, "W1" and 7 give "W1-007", while 1234
                             ' prints in full as "W1-1234".
                             id_str = wo_short_id & "-" & srno.ToString("000")
+                            Do While IsSubIdTaken(id_str)
+                                srno = srno + 1
+                                id_str = wo_short_id & "-" & srno.ToString("000")
+                            Loop
                         Else
                             ' Rows that already have an id keep it and take srno from the grid.
                             ' After DeleteRow renumbers, the id suffix and srno can therefore
@@ -64,9 +69,11 @@ Partial Public Class workorder
                     End If
                 Next
             End With
+            comon_func.ExecuteQry("commit;", mysql_conn)
             retval = True
         Catch ex As Exception
             retval = False
+            comon_func.ExecuteQry("rollback;", mysql_conn)
             DevExpress.XtraEditors.XtraMessageBox.Show("[SaveSubItemGridData]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If IsNothing(Insert_cmd) = False Then
@@ -74,6 +81,14 @@ Partial Public Class workorder
             End If
         End Try
         Return retval
+    End Function
+    Private Function IsSubIdTaken(ByVal id_str As String) As Boolean
+        For lopctr As Integer = 1 To Me.FLX_ITEMDIS.Rows.Count - 1
+            If Me.FLX_ITEMDIS.GetDataDisplay(lopctr, _fcol_items.id).Trim = id_str Then
+                Return True
+            End If
+        Next
+        Return IsNothing(comon_func.IsEntryExist("defaultsas.cor_wo_sub", "id", "id='" & MySqlHelper.EscapeString(id_str) & "'", mysql_conn)) = False
     End Function
     Private Function ValidateMaster() As Boolean
         Dim retval As Boolean = False
