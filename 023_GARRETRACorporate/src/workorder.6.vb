@@ -94,7 +94,7 @@ Partial Public Class workorder
 #Region "NEW BLOCK"
     Private Sub FLX_SHORTDIS_AfterRowColChange(sender As Object, e As RangeEventArgs) Handles FLX_SHORTDIS.AfterRowColChange
         ' Moving to a main data row drops all item rows, leaving only the header.
-        If e.NewRange.r1 > 0 Then
+        If e.NewRange.r1 > 0 AndAlso e.NewRange.r1 <> e.OldRange.r1 Then
             FLX_ITEMDIS.Rows.Count = 1
         End If
     End Sub
@@ -192,7 +192,7 @@ Partial Public Class workorder
                             End With
                         End If
                     Case Keys.Enter
-                        LoadWOData(FLX_LISTER.GetDataDisplay(FLX_LISTER.Row, 1))
+                        LoadWOData(If(FLX_LISTER.Row > 0, FLX_LISTER.GetDataDisplay(FLX_LISTER.Row, 1), TXT_ORDERNO.Text.Trim))
                     ' Any other key closes the list; the text change that follows searches again.
                     Case Else
                         ShowWOList(False)
