@@ -22,6 +22,7 @@ Partial Class CartonForm
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.cmb_Denier = New System.Windows.Forms.ComboBox()
         Me.cmb_Colour = New System.Windows.Forms.ComboBox()
         Me.Label8 = New System.Windows.Forms.Label()
@@ -55,7 +56,7 @@ Partial Class CartonForm
         Me.btn_Refresh = New System.Windows.Forms.Button()
         Me.btn_DenierSave = New System.Windows.Forms.Button()
         Me.btn_Close = New System.Windows.Forms.Button()
-        Me.ErrProvdr = New System.Windows.Forms.ErrorProvider()
+        Me.ErrProvdr = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.btnPrint = New System.Windows.Forms.Button()
         Me.GroupBox1.SuspendLayout()
         CType(Me.TXT_PRO_VHNO,System.ComponentModel.ISupportInitialize).BeginInit
