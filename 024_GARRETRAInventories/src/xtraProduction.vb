@@ -255,6 +255,7 @@ Public Class xtraProduction
                     .Item(NewRow, _FCOL.netwt) = "0.000"
                     .Item(NewRow, _FCOL.transid) = "0"
                 Else
+                    NewRow = .Row
                     If ValidateEntry(.Row) Then
                         NewRow = .Rows.Add.Index
                         ' A new row inherits party, party id and machine from the row above it.
@@ -382,13 +383,14 @@ Public Class xtraProduction
     End Sub
 
     Private Sub flx_KeyPress(sender As Object, e As KeyPressEventArgs) Handles FLX.KeyPress
+        Dim _lis As GARRETRA.Listers.acLister = Nothing
 
         Try
             With FLX
                 Select Case .Col
 
                     Case _FCOL.party
-                        Dim _lis As New GARRETRA.Listers.acLister(_CONN)
+                        _lis = New GARRETRA.Listers.acLister(_CONN)
 
                         ' A letter key opens the party lister seeded with that letter. Enter or
                         ' Space (13 and 32 in ASCII) opens it with the cell's current text.
@@ -421,6 +423,7 @@ Public Class xtraProduction
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("[Activate Lister]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If Not IsNothing(_lis) Then _lis.Dispose()
             Call GenerateSrNo()
         End Try
     End Sub
@@ -521,8 +524,8 @@ Public Class xtraProduction
             If TBLE.Rows.Count > 0 Then
                 With FLX
                     ' The grid is resized to the header plus the loaded rows, which replaces any
-                    ' rows being edited. If nothing is found, the grid is left as it was and
-                    ' Delete stays disabled.
+                    ' rows being edited. If nothing is found while a loaded voucher is shown, the
+                    ' grid is reset to one blank row and Delete is disabled.
                     .Rows.Count = TBLE.Rows.Count + 1 : .BeginUpdate()
                     For Each r As DataRow In TBLE.Rows
                         iSno = iSno + 1
@@ -541,6 +544,8 @@ Public Class xtraProduction
                     ' Delete is enabled only once an existing voucher has been loaded.
                     BTN_DELETE.Enabled = True : .EndUpdate()
                 End With
+            ElseIf BTN_DELETE.Enabled Then
+                BTN_DELETE.Enabled = False : FLX.Rows.Count = 1 : Call InsertNewRow()
             End If
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("[LoadVoucher]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
