@@ -77,7 +77,9 @@ Public Class syncform
             DumpSchema = False
             MessageBox.Show(exp.Message, My.Application.Info.Title & " [DumpSchema]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
-            File.Delete(schemafile)
+            If (tmpfile.Length > 0) Then
+                File.Delete(tmppath & tmpfile)
+            End If
         End Try
     End Function
 #End Region
@@ -439,6 +441,7 @@ Public Class syncform
     Private Function UpdateSchema() As Boolean
         UpdateSchema = False
         Dim res As Boolean = False
+        Dim anyfailed As Boolean = False
         Dim chg As Integer = 0
 
         Try
@@ -469,6 +472,7 @@ Public Class syncform
                         ' closed before the next database starts.
                         ss = New SyncSchema(live_core.GetConnectionString, .GetDataDisplay(i, grdcol.dbname), txt_loca.Text, pbar_subtrans, lbl_subtrans)
                         res = ss.Synchronize
+                        If (res = False) Then anyfailed = True
                         ss.CloseConnections()
                         chg = ss.Changes
                         ' Shows "Up to Date" for 0 changes, otherwise e.g. "3 Update(s) done".
@@ -478,7 +482,7 @@ Public Class syncform
                     End If
                 Next
             End With
-            Return res
+            Return res AndAlso Not anyfailed
 
         Catch exp As Exception
             UpdateSchema = False
