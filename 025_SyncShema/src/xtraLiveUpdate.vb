@@ -221,18 +221,21 @@ Public Class xtraLiveUpdate
                                     '8.Then Update Database Tables/Structures
                                     If UpdateDatabaseStructure() = True Then
 
-                                        '9.Update final version
-                                        live_core.UpdateDatabaseUpdateInfo(Lbl_db_new_version.Text)
-                                        '10.Close all database connections
-                                        FinalizeUpdate()
-                                        UPDATED = True
+                                        '9.Close all database connections
+                                        If FinalizeUpdate() = True Then
+                                            '10.Update final version
+                                            live_core.UpdateDatabaseUpdateInfo(Lbl_db_new_version.Text)
+                                            UPDATED = True
 
-                                        '11.Greet!!!
-                                        DevExpress.XtraEditors.XtraMessageBox.Show("Product updated successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                        Me.Close()
+                                            '11.Greet!!!
+                                            DevExpress.XtraEditors.XtraMessageBox.Show("Product updated successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Me.Close()
+                                        End If
                                     End If
                                 End If
                             End If
+                        Else
+                            StartService()
                         End If
                     End If
                 End If
@@ -338,6 +341,7 @@ Public Class xtraLiveUpdate
             ret_val = live_core.ZipFolder(mysql_data_dir, backup_zip, "Backuping data: ", Pbar_ctrl, Lbl_Main_Process, Lbl_Percentge)
         Catch ex As Exception
             ret_val = False
+            DevExpress.XtraEditors.XtraMessageBox.Show(String.Format("[BackUpMySqlData]{0}{1}", vbNewLine, ex.Message), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ShowHideMainProcess(False, "", False)
         End Try
@@ -390,6 +394,7 @@ Public Class xtraLiveUpdate
             ret_val = live_core.ExtractZipToFolder(target_dir, downloaded_update_file, "Updating product: ", Pbar_ctrl, Lbl_Main_Process, Lbl_Percentge)
         Catch ex As Exception
             ret_val = False
+            DevExpress.XtraEditors.XtraMessageBox.Show(String.Format("[UpdateProduct]{0}{1}", vbNewLine, ex.Message), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.CloseBox = True
             Btn_Cancel.Enabled = True
