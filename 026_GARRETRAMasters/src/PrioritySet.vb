@@ -190,7 +190,7 @@ Public Class PrioritySet
             With flxPriority
                 ' The valid range is 1 to the number of data rows, because row 0 is the header.
                 ' For example, 5 descriptions give Rows.Count = 6, so 1 to 5 is accepted.
-                If Priority > .Rows.Count - 1 Or Priority = 0 Then
+                If Priority > .Rows.Count - 1 Or Priority < 1 Then
                     MessageBox.Show("Invalid Index. Index should be less than or equal to " & .Rows.Count - 1 & ".")
                     btn_SetPr.Enabled = False
                     Exit Sub
@@ -224,6 +224,7 @@ Public Class PrioritySet
                 End Using
             End With
         Catch ex As Exception
+            UpdateIndex = False
             Exceptions(ex.Message, "UpdateIndex")
         Finally
             SetMainProcess(False)
