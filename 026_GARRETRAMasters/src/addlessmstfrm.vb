@@ -419,8 +419,8 @@ Public Class addlessmstfrm
     End Function
 
     ''' <summary>
-    ''' Updates an existing record. ShowOrder and CompanyID are not sent. Whether it succeeds or
-    ''' fails, the Finally block returns both captions to new-entry mode.
+    ''' Updates an existing record. ShowOrder and CompanyID are not sent. When it succeeds, the
+    ''' Finally block returns both captions to new-entry mode.
     ''' </summary>
     Private Function UpdateAddLessDetails(ByVal mALTransID As Integer) As Boolean
 
@@ -464,8 +464,8 @@ Public Class addlessmstfrm
         Finally
             btn_ItemSave.Enabled = True
             btn_Close.Enabled = True
-            btn_ItemSave.Text = "&Save [Ctrl+S]"
-            btn_Close.Text = "&Close [F9]"
+            If (UpdateAddLessDetails) Then btn_ItemSave.Text = "&Save [Ctrl+S]"
+            If (UpdateAddLessDetails) Then btn_Close.Text = "&Close [F9]"
             Cursor = Cursors.Default
         End Try
     End Function
