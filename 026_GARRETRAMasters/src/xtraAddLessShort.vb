@@ -50,13 +50,12 @@ Public Class xtraAddLessShort
         _Services = New Fetch(databasename)
         _CONN = New MySqlConnection(_Services.GetConnectionString)
 
-        ' If the connection cannot be opened, the reason is shown to the user and the form is
-        ' closed.
+        ' If the connection cannot be opened, the reason is shown to the user and xShow closes
+        ' the form instead of showing it.
         Try
             _CONN.Open()
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("[Connection Open]" & vbCrLf & ex.Message, My.Application.Info.Title, Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Me.Close()
         End Try
     End Sub
     'Secure Closing
@@ -208,7 +207,7 @@ Public Class xtraAddLessShort
 
         ' The form is shown only if the grid setup succeeds. Column widths are recalculated after
         ' Show and again on every Resize.
-        If SetCtrl() Then
+        If _CONN.State = ConnectionState.Open AndAlso SetCtrl() Then
             TXT_SERACH.Text = ""
             Call Me.Show()
             SetColWidth()
@@ -550,9 +549,9 @@ Public Class xtraAddLessShort
         Try
             If DevExpress.XtraEditors.XtraMessageBox.Show("Are you sure you want to delete this Add/Less?", My.Application.Info.Title & " - Confirm Delete", Windows.Forms.MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                 With FLX
-                    ' Each selected row is deleted only if no bill transaction refers to it.
+                    ' The current row is deleted only if no bill transaction refers to it.
                     ' DeleteData reports the result of the last delete that was run.
-                    For Each iRow As Row In .Rows.Selected
+                    For Each iRow As Row In New Row() {.Rows(.Row)}
                         iAddLessID = Val(FLX.GetDataDisplay(iRow.Index, _fols.TRNASID))
                         If SearchItemtransactions(iAddLessID) Then
 
