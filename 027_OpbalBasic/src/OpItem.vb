@@ -186,10 +186,10 @@ Public Class OpItem
         Dim iTrnasID As Integer = 0
         Dim sSql As String = ""
         Dim m_comFunc As New comfunc
-        ' The first four characters of _AcYear are taken as the starting year. The day/month order
-        ' of these strings relies on the current culture when parsed.
-        Dim fmSdate As String = DateTime.Parse("01/04/" & Mid(_AcYear, 1, 4)).ToString("yyyy/MM/dd")
-        Dim toEdate As String = DateTime.Parse("31/03/" & Mid(_AcYear, 1, 4)).ToString("yyyy/MM/dd")
+        ' The first four characters of _AcYear are taken as the starting year. These strings are
+        ' read as day/month, whatever the current culture.
+        Dim fmSdate As String = DateTime.ParseExact("01/04/" & Mid(_AcYear, 1, 4), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy/MM/dd")
+        Dim toEdate As String = DateTime.ParseExact("31/03/" & Mid(_AcYear, 1, 4), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy/MM/dd")
         Try
             If m_comFunc.GetAppWorkZone = 2 Then
                 fmSdate = Date.Parse("01/01/" & Mid(_AcYear, 1, 4)).ToString("yyyy/MM/dd")
@@ -210,20 +210,21 @@ Public Class OpItem
             Else
                 sSql = "INSERT INTO itemopeningmst (TrnasID, ItemId, OpMeters,OpPieces,CompanyID,AcDate,AcYear,AMOUNT,WEIGHT) VALUES (" & _
                        Services.GetMaxNo("itemopeningmst", "TrnasID", "", conn) & "," & iItemID & "," & Math.Abs(Val(numMeters.Text)) & "," & _
-                       Math.Abs(Val(numPieces.Text)) & "," & _CoId & ",'" & fmSdate & "','" & _AcYear & "'," & Val(TXT_AMT.Text) & "," & Val(TXT_WEIGHT.Text) & ");"
+                       Math.Abs(Val(numPieces.Text)) & "," & _CoId & ",'" & fmSdate & "','" & _AcYear & "'," & Val(TXT_AMT.Text) & "," & Math.Abs(Val(TXT_WEIGHT.Text)) & ");"
             End If
             If sSql.Trim.Length > 0 Then
                 ' The old BTRANS row is removed only after the itemopeningmst write succeeds.
                 ' Every save therefore replaces it with a new row under a fresh negative id,
                 ' rather than updating it in place.
                 If Services.ExecuteQuery(sSql, True, conn) = True Then
+                    Dim iBillTransID As Integer = GetNextOpeningID()
+                    If iBillTransID = 0 Then Return False
                     Dim iOld_BTrnasID As String = GetOpeningBtran(iItemID)
                     If iOld_BTrnasID.Trim.Length > 0 Then
                         sSql = "delete from BTRANS where (TRNASID='" & iOld_BTrnasID & "'); commit;"
                         Services.ExecuteQuery(sSql, True, conn)
                     End If
 
-                    Dim iBillTransID As Integer = GetNextOpeningID()
                     ' BTRANS keys are the bill id zero-padded to 11 digits plus ".001". For
                     ' iBillTransID = -3 this gives "-00000000003.001", because Format$ keeps the
                     ' minus sign ahead of the padding.
@@ -268,7 +269,7 @@ Public Class OpItem
     End Function
 
     Private Function GetNextOpeningID() As Integer
-        ' -1 is also what comes back if the query throws, so a failed lookup reuses -1.
+        ' 0 comes back if the query throws, so a failed lookup can be told apart from a valid id.
         Dim iNextID As Integer = -1
         Dim dtb As New DataTable
         ' Opening rows take negative BILLTRANSIDs counting down from -1. With existing ids -1 and
@@ -279,6 +280,7 @@ Public Class OpItem
             dtb = Services.ExecuteQuery(sSql, conn).Tables(0)
             If dtb.Rows.Count > 0 Then iNextID = Val(dtb.Rows(0).Item("id")) - 1
         Catch ex As Exception
+            iNextID = 0
             Exceptions(ex.Message, "GetNextOpeningID")
         Finally
             dtb.Dispose()
