@@ -236,10 +236,10 @@ Public Class OpbalBasic
                 ' The posting date is the company period start, with the time dropped by the
                 ' yyyy-MM-dd round trip. The Dr/Cr side comes from optDr, and the existing TrnasID
                 ' is passed along with the carried-over clearing values.
-                iReturn = Services.SaveGARRETRATransaction(0, -100, "OpBal", -1, iACID, _CoId, -1, CDate(Format(Date.Parse(strPeriodStart), "yyyy-MM-dd")), Val(Me.numAmount.Text), 0, "", CDate(Format(Date.Parse("26/05/1979"), "yyyy-MM-dd")), 0, 0, 0, "Opening Balance Entry", sDetails(2), _UserID, sDetails(1), Date.Parse(sDetails(0)), "G", 0, 0, stmtAMt, 0, 0, _AcYear, Me.optDr.Checked, conn, iEntryExist, True, 1, True, 0, Me.txt_bacno.Text.Trim.ToUpper, "BILL", "", "", "0", Date.MinValue, False, 0)
+                iReturn = Services.SaveGARRETRATransaction(0, -100, "OpBal", -1, iACID, _CoId, -1, CDate(Format(Date.Parse(strPeriodStart), "yyyy-MM-dd")), Val(Me.numAmount.Text), 0, "", CDate(Format(New Date(1979, 5, 26), "yyyy-MM-dd")), 0, 0, 0, "Opening Balance Entry", sDetails(2), _UserID, sDetails(1), Date.Parse(sDetails(0)), "G", 0, 0, stmtAMt, 0, 0, _AcYear, Me.optDr.Checked, conn, iEntryExist, True, 1, True, 0, Me.txt_bacno.Text.Trim.ToUpper, "BILL", "", "", "0", Date.MinValue, False, 0)
 
             Else
-                iReturn = Services.SaveGARRETRATransaction(0, -100, "OpBal", -1, iACID, _CoId, -1, CDate(Format(Date.Parse(strPeriodStart), "yyyy-MM-dd")), Val(Me.numAmount.Text), 0, "", CDate(Format(Date.Parse("26/05/1979"), "yyyy-MM-dd")), 0, 0, 0, "Opening Balance Entry", "0", _UserID, "", Date.Parse("26/05/1979"), "G", 0, 0, stmtAMt, 0, 0, _AcYear, Me.optDr.Checked, conn, 0, True, 1, True, 0, Me.txt_bacno.Text.Trim.ToUpper, "BILL", "", "", "0", Date.MinValue, False, 0)
+                iReturn = Services.SaveGARRETRATransaction(0, -100, "OpBal", -1, iACID, _CoId, -1, CDate(Format(Date.Parse(strPeriodStart), "yyyy-MM-dd")), Val(Me.numAmount.Text), 0, "", CDate(Format(New Date(1979, 5, 26), "yyyy-MM-dd")), 0, 0, 0, "Opening Balance Entry", "0", _UserID, "", New Date(1979, 5, 26), "G", 0, 0, stmtAMt, 0, 0, _AcYear, Me.optDr.Checked, conn, 0, True, 1, True, 0, Me.txt_bacno.Text.Trim.ToUpper, "BILL", "", "", "0", Date.MinValue, False, 0)
 
             End If
 
@@ -313,7 +313,7 @@ Public Class OpbalBasic
         Try
             ' No is the default button, so a stray Enter does not delete.
             If MessageBox.Show("Are you sure you want to delete this opening entry?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
-                sQry = "delete from garretra where (BillID=-100) and (AcTrnasID=" & Val(txtAccountName.Tag) & ") and (RefAcTrnasID=-1);"
+                sQry = "delete from garretra where (BillID=-100) and (AcTrnasID=" & Val(txtAccountName.Tag) & ") and (MenuType=-1) and (CompanyID=" & _CoId & ");"
 
                 If Services.ExecuteQuery(sQry, True, conn) Then
                     MessageBox.Show("Opening entry has been removed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
