@@ -96,6 +96,7 @@ Public Class frmcolormst
                     lcDa.Fill(dt)
                 End Using
                 .BeginUpdate()
+                .Clear()
                 For Each row As DataRow In dt.Rows
                     ' Each item keeps the colour text for display and the TrnasID as its ID, which
                     ' SelectedIndexChanged copies into Tag.
@@ -113,6 +114,7 @@ Public Class frmcolormst
 
     End Sub
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
+        If btnClose.Text.ToUpper <> "CANCEL [F9]" Then cmbColour.Tag = 0
         If validateEntries() Then
             ' cmbColour.Tag holds the TrnasID of the loaded colour. A value of 0 means a new
             ' colour, so the save inserts, while any other value updates that row.
@@ -122,6 +124,7 @@ Public Class frmcolormst
                 lcTransId = _Services.GetMaxNo("colormst", "TrnasID", "", _CONN)
                 lcSql = "insert into colormst (TrnasID,color,colorno,rate) values (" + lcTransId.ToString + ",'" + MySqlHelper.EscapeString(cmbColour.Text.Trim) + "',' '," + CStr(Val(Me.txtColorRate.Text)) + "); commit;"
                 If _Services.ExecuteQuery(lcSql, True, _CONN) Then
+                    SetColourCombobox()
                     btnClose.Text = "Close [F9]"
                     cmbColour.Tag = 0
                     cmbColour.Text = ""
@@ -132,6 +135,7 @@ Public Class frmcolormst
             Else
                 lcSql = "update colormst set color='" + MySqlHelper.EscapeString(cmbColour.Text.Trim) + "',rate=" + CStr(Val(Me.txtColorRate.Text)) + "  where (TrnasID=" + lcTransId.ToString + "); commit;"
                 If _Services.ExecuteQuery(lcSql, True, _CONN) Then
+                    SetColourCombobox()
                     btnClose.Text = "Close [F9]"
                     cmbColour.Tag = 0
                     cmbColour.Text = ""
@@ -150,7 +154,7 @@ Public Class frmcolormst
 
             ' The row being edited is left out through TrnasID<>Tag, so saving an edited colour
             ' under its own name passes. With Tag 0, every row is checked.
-            If _Services.EntryExist("colormst", "color='" & MySqlHelper.EscapeString(cmbColour.Text) & "' AND TrnasID<>" & Val(cmbColour.Tag), _CONN, False) > 0 Then
+            If _Services.EntryExist("colormst", "color='" & MySqlHelper.EscapeString(cmbColour.Text.Trim) & "' AND TrnasID<>" & Val(cmbColour.Tag), _CONN, False) > 0 Then
                 XtraMessageBox.Show("Colour already exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 cmbColour.Focus()
             Else
@@ -291,6 +295,7 @@ Public Class frmcolormst
                 ' Tag identifies the row to remove. The confirmation defaults to No.
                 If _Services.ExecuteQuery("Delete from colormst where (TrnasID=" + CStr(Val(cmbColour.Tag)) + ")", True, _CONN) = True Then
                     XtraMessageBox.Show("Colour has been deleted successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    SetColourCombobox()
                     btnClose.Text = "Close [F9]"
                     cmbColour.Tag = 0
                     cmbColour.Text = ""
