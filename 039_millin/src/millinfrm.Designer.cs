@@ -155,6 +155,11 @@ namespace millin
                                     Close();
                                 }
                             }
+                            else
+                            {
+                                Exceptions("Could not save Bill Add/Less Transactions.", "SaveBillAddLessTransactions");
+                                Close();
+                            }
                         }
                         else
                         {
