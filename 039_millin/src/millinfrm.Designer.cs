@@ -565,7 +565,7 @@ namespace millin
                         narration = Strings.Mid(flx_Misc_Defalt[5, 1].ToString(), 1, 30);
                     }
 
-                    functionReturnValue = Services.SaveGARRETRATransaction(Conversions.ToInteger(txt_VucherNo.Text), mBillMasterID, txt_Bill.Text, Conversions.ToInteger(txt_Account.Tag), _mnuMasterAcID, _CompanyID, _mnuType, DateTime.Parse(txtmsk_Date.Text), ACTUAL_NET_AMOUNT, (int)Math.Round(Conversion.Val(flx_Misc_Defalt[3, 1])), "", DateTime.Parse("26/05/1979"), (int)Math.Round(GetTotalPcs()), GetTotalQty(), 0, narration, billClearingDetails[2], _UserID, billClearingDetails[1], DateTime.Parse(billClearingDetails[0]), "0", 0, 0, 0, _BrokerCode, _EPTemplateID, _AcYear, false, conn, 0, false, 0, false, Conversions.ToDouble(Interaction.IIf(SINGLE_ACCOUNT_POSTING, NET_AMOUNT, 0)), "", "BILL", "", "", "0", default, false, 0);
+                    functionReturnValue = Services.SaveGARRETRATransaction(Conversions.ToInteger(txt_VucherNo.Text), mBillMasterID, txt_Bill.Text, Conversions.ToInteger(txt_Account.Tag), _mnuMasterAcID, _CompanyID, _mnuType, DateTime.Parse(txtmsk_Date.Text), ACTUAL_NET_AMOUNT, (int)Math.Round(Conversion.Val(flx_Misc_Defalt[3, 1])), "", new DateTime(1979, 5, 26), (int)Math.Round(GetTotalPcs()), GetTotalQty(), 0, narration, billClearingDetails[2], _UserID, billClearingDetails[1], DateTime.Parse(billClearingDetails[0]), "0", 0, 0, 0, _BrokerCode, _EPTemplateID, _AcYear, false, conn, 0, false, 0, false, Conversions.ToDouble(Interaction.IIf(SINGLE_ACCOUNT_POSTING, NET_AMOUNT, 0)), "", "BILL", "", "", "0", default, false, 0);
                 }
             }
             catch (System.Exception ex)
