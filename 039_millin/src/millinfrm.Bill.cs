@@ -602,8 +602,8 @@ namespace millin
                     bool withBill = flx_AddLess.GetDataDisplay(i, flxALCols.CalWithBill) != "0";
                     ok = Services.SaveGARRETRATransaction((int)V(txt_VucherNo.Text), mBillMasterID, txt_Bill.Text, (int)V(txt_Account.Tag),
                         (int)V(flx_AddLess[i, flxALCols.ACTransID]), _CompanyID, _mnuType, DateTime.Parse(txtmsk_Date.Text),
-                        V(flx_AddLess[i, flxALCols.ALAmount]), (int)V(flx_Misc_Defalt[3, 1]), "", DateTime.Parse("26/05/1979"), 0,
-                        0, 0, "Add/Less Entry of Bill " + txt_Bill.Text, "0", _UserID, "", DateTime.Parse("26/05/1979"), "0",
+                        V(flx_AddLess[i, flxALCols.ALAmount]), (int)V(flx_Misc_Defalt[3, 1]), "", new DateTime(1979, 5, 26), 0,
+                        0, 0, "Add/Less Entry of Bill " + txt_Bill.Text, "0", _UserID, "", new DateTime(1979, 5, 26), "0",
                         (int)V(flx_AddLess[i, flxALCols.TransID]), V(flx_AddLess[i, flxALCols.RateAmount]), V(flx_AddLess[i, flxALCols.OnAmount]),
                         _BrokerCode, _EPTemplateID, _AcYear, debit, conn, 0, withBill && SINGLE_ACCOUNT_POSTING, withBill && SINGLE_ACCOUNT_POSTING ? 1 : 0);
                 }
