@@ -165,7 +165,7 @@ namespace packingslip
                                     else if (string.Compare(dataType, "var".ToUpper()) == 0 | string.Compare(dataType, "cha".ToUpper()) == 0)
                                         withBlock.Parameters.AddWithValue("p" + tmpdatarow[u]["ColName"], "");
                                     else if (string.Compare(dataType, "dat".ToUpper()) == 0)
-                                        withBlock.Parameters.AddWithValue("p" + tmpdatarow[u]["ColName"], Strings.Format(DateTime.Parse("26/05/1979"), "yyyy/MM/dd"));
+                                        withBlock.Parameters.AddWithValue("p" + tmpdatarow[u]["ColName"], Strings.Format(new DateTime(1979, 5, 26), "yyyy/MM/dd"));
                                 }
                             }
                             // Parameters are cleared after each row so the same command can be
