@@ -190,6 +190,7 @@ namespace millin
                                 gp_lotd.Height = 102;
                                 gp_lotd.Text = "Add/Show LOT Details";
                                 lbl_inw.Text = "Inwards";
+                                flx_lotd.Rows.Count = 1;
                                 flx_lotd.Enabled = false;
                                 txt_lotd_lot.Focus();
                             }
