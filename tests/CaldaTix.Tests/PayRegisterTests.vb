@@ -63,4 +63,30 @@ Public Class PayRegisterTests
         End Try
     End Sub
 
+    ''' <summary>A party group picked in the account filter lists only the bills of that group's parties.</summary>
+    <Fact>
+    Public Sub PartyGroupFilterListsOnlyTheBillsOfTheGroupsParties()
+        Exec("DROP DATABASE IF EXISTS " & Db & "; CREATE DATABASE " & Db & ";" &
+             "CREATE TABLE " & Db & ".accountmaster (TrnasID INT, accode VARCHAR(10), AcName VARCHAR(50), AcFlatNo VARCHAR(20), AcStreetRd VARCHAR(20), CityName VARCHAR(20), AcPhone VARCHAR(20), mobile VARCHAR(20), AcBrokerCode INT, AreaCode INT, AcState INT, AcGrpID INT);" &
+             "CREATE TABLE " & Db & ".billmaster (TrnasID INT, CoID INT, MenuType INT, BillDate DATE, VoucherNo VARCHAR(10), Bill VARCHAR(10), AcTrnasID INT, BrokerCode INT, HasteCode VARCHAR(10), NetAmount DECIMAL(12,2), RecPayAmount DECIMAL(12,2), Upd VARCHAR(1));" &
+             "INSERT INTO " & Db & ".accountmaster VALUES (20,'G1','RAM GROUP','','','SURAT','','',0,0,0,0),(7,'R1','RAM TRADERS','','','SURAT','','',0,0,0,20),(8,'S1','SITA TEXTILES','','','SURAT','','',0,0,0,0);" &
+             "INSERT INTO " & Db & ".billmaster VALUES (1,1,10001,'2024-05-01','1','B1',7,0,'',1000,0,'0'),(2,1,10001,'2024-05-02','2','B2',8,0,'',500,0,'0');")
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Try
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+            Using f As New GARRETRA.Reports.payregform(Db)
+                CType(Member(f, "txt_frm_dt"), DevExpress.XtraEditors.TextEdit).Text = "01/04/2024"
+                CType(Member(f, "txt_to_dt"), DevExpress.XtraEditors.TextEdit).Text = "31/03/2025"
+                CType(Member(f, "cmb_gp1"), DevExpress.XtraEditors.ComboBoxEdit).Text = "NONE"
+                CType(Member(f, "cmb_gp2"), DevExpress.XtraEditors.ComboBoxEdit).Text = "NONE"
+                CType(Member(f, "cmb_account"), DevExpress.XtraEditors.ComboBoxEdit).Text = "Party Group"
+                CType(Member(f, "txt_account"), DevExpress.XtraEditors.LookUpEdit).EditValue = 20
+                Assert.Equal(New String() {"B1"}, Show(f, "Whole").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("BILL_NO"))).ToArray())
+            End Using
+        Finally
+            Thread.CurrentThread.CurrentCulture = oldCulture
+            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+        End Try
+    End Sub
+
 End Class
