@@ -262,6 +262,45 @@ Public Class InventoryEntriesTests
                           End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Job work inward lot-wise of the whole job card: its line points at the outward bill, which
+    ''' is then marked cleared.
+    ''' </summary>
+    <Fact>
+    Public Sub JobWorkInward_LotWise_LinksTheOutwardBillAndClearsTheJobCard()
+        InYear(Db, False, Sub(shown)
+                              MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname, accode, companyid) VALUES (2,'SALES A/C','S1',1),(3,'RAM JOB WORKS','R1',1);")
+                              Dim outId As Integer
+                              Using outf As New jobworkouts.jobworkoutfrm(Nothing, Db, 1, Year, 1, 0)
+                                  MiscDb.SetField(outf, "_mnyType", 120)
+                                  CType(MiscDb.Member(outf, "txt_MainAc"), Control).Tag = 2
+                                  CType(MiscDb.Member(outf, "txt_Account"), Control).Tag = 3
+                                  CType(MiscDb.Member(outf, "txt_job"), Control).Text = "JC-1"
+                                  CType(MiscDb.Member(outf, "txt_VucherNo"), Control).Text = "1"
+                                  CType(MiscDb.Member(outf, "txt_Bill"), Control).Text = "1"
+                                  CType(MiscDb.Member(outf, "txtmsk_Date"), Control).Text = Today()
+                                  Dim g As C1FlexGrid = Grid(outf, "flx_Entry")
+                                  Dim r As Integer = g.Rows.Add().Index
+                                  g(r, "desc1") = "SILK" : g(r, "ITEMCODE") = 11 : g(r, "pcs") = 10 : g(r, "RATE") = 25
+                                  outId = CInt(MiscDb.Run(outf, "SaveBill"))
+                              End Using
+                              Using inf As New jobworkins.jobworkinfrm(Nothing, Db, 1, Year, 1, 0)
+                                  MiscDb.SetField(inf, "_mnyType", 121)
+                                  MiscDb.SetField(inf, "REFERENCE_ACCOUNT_ID", 2)
+                                  MiscDb.SetField(inf, "TAKAWISE_ENTRY", False)
+                                  CType(MiscDb.Member(inf, "txt_Account"), Control).Tag = 3
+                                  CType(MiscDb.Member(inf, "txt_VucherNo"), Control).Text = "1"
+                                  CType(MiscDb.Member(inf, "txt_Bill"), Control).Text = "IN-1"
+                                  CType(MiscDb.Member(inf, "txtmsk_Date"), Control).Text = Today()
+                                  MiscDb.Run(inf, "ShowLots")
+                                  MiscDb.Run(inf, "GetTAKAs", 1, "JC-1", True)
+                                  Assert.True(CInt(MiscDb.Run(inf, "SaveBill")) > 0)
+                              End Using
+                              Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                              Assert.Equal({outId & "|1"}, Values(Db, "SELECT CONCAT(b.out_bill_id,'|',m.takacleared) FROM btrans b JOIN billmaster m ON (m.trnasid=" & outId & ") WHERE b.menu_type=121"))
+                          End Sub)
+    End Sub
+
     ''' <summary>Design inward of COTTON SAREE: D101 5 pcs and D102 3 pcs are both saved.</summary>
     <Fact>
     Public Sub DesignInward_SavesEveryDesignLine()
