@@ -204,6 +204,43 @@ Public Class MillTests
                End Sub)
     End Sub
 
+    ''' <summary>A bill whose first grid row is left empty saves the line of its second row.</summary>
+    <Fact>
+    Public Sub MillInward_Save_TakesALineBelowAnEmptyFirstRow()
+        InYear(Sub()
+                   SeedTemplate()
+                   Dim alter As New List(Of String)
+                   Using c As New MySqlConnection(ServerText & "database=" & ScratchDb)
+                       c.Open()
+                       Using cmd As New MySqlCommand("SELECT table_name, column_name FROM information_schema.columns WHERE table_schema=@d AND data_type='decimal' AND table_name IN ('btrans','billmaster','takas')", c)
+                           cmd.Parameters.AddWithValue("@d", ScratchDb)
+                           Using rd As MySqlDataReader = cmd.ExecuteReader()
+                               While rd.Read()
+                                   alter.Add("ALTER TABLE `" & rd.GetString(0) & "` MODIFY `" & rd.GetString(1) & "` DOUBLE NOT NULL DEFAULT 0;")
+                               End While
+                           End Using
+                       End Using
+                   End Using
+                   Exec(String.Join("", alter), ScratchDb)
+                   Dim f As New millin.millinfrm(Nothing, ScratchDb, 1, "2026-2027", 1, 1)
+                   Try
+                       f.ShowMeNow("MILL INWARD", 9, 4101, "MILL INWARD A/C", 0, 0, 0)
+                       Dim g As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                       CType(Member(f, "txt_Account"), TextBox).Tag = 5
+                       CType(Member(f, "txt_Bill"), TextBox).Text = "MI-8"
+                       If g.Rows.Count < 3 Then g.Rows.Count = 3
+                       g(2, "TAKA") = 2 : g(2, "LOTNO") = "L2" : g(2, "DESC1") = "GREY" : g(2, "ItemCode") = 4 : g(2, "PCS") = 1 : g(2, "QTY") = 50 : g(2, "RATE") = 3
+                       Run(f, "EvaluatateFormulaAndTotals", 2, g)
+                       Run(f, "CalculateNETAmount", False)
+                       Run(f, "btn_Save_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal("L2|50", Scalar("SELECT CONCAT(b.lotno,'|',ROUND(b.qty)) FROM btrans b JOIN billmaster m ON (m.trnasid=b.billtransid)").ToString)
+                   Finally
+                       f.Close()
+                       f.Dispose()
+                   End Try
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub TakaInward_LotDetails_GiveTheChallanItsLot()
         InYear(Sub()
