@@ -181,7 +181,7 @@ Partial Public Class pReturnTaka
                 If e.Col = flxALCols.PostInAC Then
                     CalculateNETAmount(True)
                 ElseIf e.Col = flxALCols.Description Then
-                    If .Item(e.Row, e.Col) <> "" Or IsNothing(.Item(e.Row, e.Col)) Then
+                    If .Item(e.Row, e.Col) <> "" And Not IsNothing(.Item(e.Row, e.Col)) Then
                         ' After the description lookup, a failed net recalculation sends focus
                         ' back to Description. Otherwise focus jumps two columns ahead.
                         SearchAddLessDescription(.Item(e.Row, flxALCols.Description), e.Row)
