@@ -23,7 +23,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                 If e.Col = flxALCols.PostInAC Then
                     CalculateNETAmount(False)
                 ElseIf e.Col = flxALCols.Description Then
-                    If .Item(e.Row, e.Col) <> "" Or IsNothing(.Item(e.Row, e.Col)) Then
+                    If .Item(e.Row, e.Col) <> "" And Not IsNothing(.Item(e.Row, e.Col)) Then
                         SearchAddLessDescription(.Item(e.Row, flxALCols.Description), e.Row)
                         ' When the net amount cannot be calculated, focus returns to Description
                         ' and the navigation below is skipped, so the user stays on the row that
