@@ -223,7 +223,7 @@ Partial Public Class frmTakaInward
                 If e.Col = flxALCols.PostInAC Then
                     CalculateNETAmount(False)
                 ElseIf e.Col = flxALCols.Description Then
-                    If .Item(e.Row, e.Col) <> "" Or IsNothing(.Item(e.Row, e.Col)) Then
+                    If .Item(e.Row, e.Col) <> "" And Not IsNothing(.Item(e.Row, e.Col)) Then
                         ' The typed description is looked up to fill the row, and the net amount
                         ' is recalculated. If the calculation fails, focus returns to Description.
                         SearchAddLessDescription(CStr(.Item(e.Row, flxALCols.Description)), e.Row, False)
