@@ -196,7 +196,7 @@ Partial Public Class Purchasefrm
                 If e.Col = flxALCols.PostInAC Then
                     CalculateNETAmount(True)
                 ElseIf e.Col = flxALCols.Description Then
-                    If .Item(e.Row, e.Col) <> "" Or IsNothing(.Item(e.Row, e.Col)) Then
+                    If .Item(e.Row, e.Col) <> "" And Not IsNothing(.Item(e.Row, e.Col)) Then
                         SearchAddLessDescription(.Item(e.Row, flxALCols.Description), e.Row)
                         ' When CalculateNETAmount reports failure, focus goes back to Description
                         ' so the row can be corrected.
