@@ -232,7 +232,7 @@ Partial Public Class salereturnfrm
                 If e.Col = flxALCols.PostInAC Then
                     CalculateNETAmount(False)
                 ElseIf e.Col = flxALCols.Description Then
-                    If .Item(e.Row, e.Col) <> "" Or IsNothing(.Item(e.Row, e.Col)) = True Then
+                    If .Item(e.Row, e.Col) <> "" And IsNothing(.Item(e.Row, e.Col)) = False Then
                         SearchAddLessDescription(.Item(e.Row, flxALCols.Description), e.Row)
                         ' When the net amount cannot be recalculated, the cursor returns to
                         ' Description so the row can be corrected.
