@@ -237,7 +237,7 @@ Partial Public Class saleordercatlog
                 ElseIf e.Col = flxALCols.Description Then
                     ' Non-empty text is matched against the listed descriptions. Empty text is
                     ' rejected and focus stays on Description.
-                    If .Item(e.Row, e.Col) <> "" Or IsNothing(.Item(e.Row, e.Col)) = True Then
+                    If .Item(e.Row, e.Col) <> "" And IsNothing(.Item(e.Row, e.Col)) = False Then
                         Call SearchAddLessDescription(.Item(e.Row, flxALCols.Description), e.Row)
                         If CalculateNETAmount(False) = False Then
                             .Col = flxALCols.Description
