@@ -21,7 +21,7 @@ Partial Public Class salesfrm
                 If e.Col = flxALCols.PostInAC Then
                     CalculateNETAmount(True)
                 ElseIf e.Col = flxALCols.Description Then
-                    If .Item(e.Row, e.Col) <> "" Or IsNothing(.Item(e.Row, e.Col)) = True Then
+                    If .Item(e.Row, e.Col) <> "" And IsNothing(.Item(e.Row, e.Col)) = False Then
                         SearchAddLessDescription(.Item(e.Row, flxALCols.Description), e.Row)
 
                         ''If behaviour is RGP then call LIster
