@@ -238,7 +238,7 @@ Partial Public Class greypfrm
                 If e.Col = flxALCols.PostInAC Then
                     CalculateNETAmount(False)
                 ElseIf e.Col = flxALCols.Description Then
-                    If .Item(e.Row, e.Col) <> "" Or IsNothing(.Item(e.Row, e.Col)) = True Then
+                    If .Item(e.Row, e.Col) <> "" And IsNothing(.Item(e.Row, e.Col)) = False Then
                         Call SearchAddLessDescription(.Item(e.Row, flxALCols.Description), e.Row)
                         ' If the recalculation fails, focus goes back to Description, so the row
                         ' must be corrected before moving on.
