@@ -333,6 +333,30 @@ Public Class MillTests
                End Sub)
     End Sub
 
+    ''' <summary>A packing slip whose first grid row is left empty saves the line of its second row.</summary>
+    <Fact>
+    Public Sub PackingSlip_SaveLines_TakesALineBelowAnEmptyFirstRow()
+        InYear(Sub()
+                   Exec("ALTER TABLE ctrans MODIFY qty DOUBLE NOT NULL DEFAULT 0;", ScratchDb)
+                   Dim f As New packingslip.packingslipfrm(Nothing, ScratchDb, 1, "2026-2027", 1, 0, 9)
+                   Try
+                       Dim svc As Object = Member(f, "Services")
+                       SetMember(f, "SchemaDataTable", CType(svc.GetSchema("ctrans", ScratchDb, Member(f, "conn")), DataSet).Tables(0))
+                       CType(Member(f, "txtmsk_Date"), MaskedTextBox).Text = "01/05/2026"
+                       Dim g As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                       g.Cols.Count = 4
+                       g.Cols(0).Name = "SrNo" : g.Cols(1).Name = "ItemCode" : g.Cols(2).Name = "DESC1" : g.Cols(3).Name = "QTY"
+                       g.Rows.Count = 3
+                       g(2, "SrNo") = 2 : g(2, "ItemCode") = 4 : g(2, "DESC1") = "SHIRT" : g(2, "QTY") = 10
+                       Assert.True(CBool(Run(f, "SaveBillTransactions", 60)))
+                       Assert.Equal("SHIRT|10", Scalar("SELECT CONCAT(desc1,'|',ROUND(qty)) FROM ctrans WHERE billtransid=60").ToString)
+                   Finally
+                       f.Close()
+                       f.Dispose()
+                   End Try
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub PreviousYearImport_GenerateMenus_AddsEachImportMenuOnce()
         InYear(Sub()
