@@ -339,23 +339,22 @@ Partial Public Class hndwinwardform
         Dim SQLCmd As String = ""
         Dim nextvchrReader As MySqlDataReader = Nothing
         Try
-            ' The search takes the voucher with the lowest TrnasID among the higher voucher
-            ' numbers (or the highest TrnasID among the lower ones). It is not ordered by voucher
-            ' number itself.
+            ' The search takes the lowest of the higher voucher numbers (or the highest of the
+            ' lower ones).
             If nextvh Then
                 If chkbx_moving.Checked = True Then
                     SQLCmd = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE AcTrnasID=" & Val(txt_Account.Tag) & " AND VoucherNo>" & _
-                        Val(txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID & " AND MenuType=" & MENU_TYPE & " ORDER BY TrnasID LIMIT 1;"
+                        Val(txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID & " AND MenuType=" & MENU_TYPE & " ORDER BY VoucherNo LIMIT 1;"
                 Else
-                    SQLCmd = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" & Val(txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID & " AND MenuType=" & MENU_TYPE & " ORDER BY TrnasID LIMIT 1;"
+                    SQLCmd = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" & Val(txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID & " AND MenuType=" & MENU_TYPE & " ORDER BY VoucherNo LIMIT 1;"
                 End If
             Else
                 If chkbx_moving.Checked = True Then
                     SQLCmd = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE  AcTrnasID=" & Val(txt_Account.Tag) & " AND VoucherNo<" & _
-                        Val(txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID & " AND MenuType=" & MENU_TYPE & " ORDER BY TrnasID DESC LIMIT 1;"
+                        Val(txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID & " AND MenuType=" & MENU_TYPE & " ORDER BY VoucherNo DESC LIMIT 1;"
                 Else
                     SQLCmd = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" & Val(txt_VucherNo.Text).ToString & _
-                        " AND CoID=" & COMPANY_ID & " AND MenuType=" & MENU_TYPE & " ORDER BY TrnasID DESC LIMIT 1;"
+                        " AND CoID=" & COMPANY_ID & " AND MenuType=" & MENU_TYPE & " ORDER BY VoucherNo DESC LIMIT 1;"
                 End If
             End If
             Using cmd As New MySqlCommand(SQLCmd, CONN)
