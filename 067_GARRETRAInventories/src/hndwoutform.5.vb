@@ -129,11 +129,10 @@ Partial Public Class hndwoutform
         Dim mySDR As MySqlDataReader = Nothing
         Try
             If nextvh = True Then 'Find the Next Voucher ID
-                ' Ascending TrnasID order picks, among all higher voucher numbers, the row with
-                ' the smallest TrnasID rather than the next voucher number.
-                SqlStr = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" & Val(txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY TrnasID LIMIT 1;"
+                ' Ascending VoucherNo order picks the next voucher number.
+                SqlStr = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" & Val(txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY VoucherNo LIMIT 1;"
             Else 'Find the Previous Voucher ID
-                SqlStr = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" & Val(txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY TrnasID DESC LIMIT 1;"
+                SqlStr = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" & Val(txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY VoucherNo DESC LIMIT 1;"
             End If
 
             Using mySCMD As New MySqlCommand(SqlStr, CONN)
