@@ -202,16 +202,16 @@ Partial Public Class SalesOrderEntryForm
         Try
             If nextvh Then 'NEXT
                 If chkbx_moving.Checked Then
-                    ' Rows are filtered by VoucherNo but ordered by TrnasID. With the moving box
-                    ' checked, only orders of the same account are considered.
-                    SQLx = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE AcTrnasID=" & Val(Me.txt_Account.Tag) & " AND VoucherNo>" & Val(Me.txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY TrnasID LIMIT 1;"
-                Else : SQLx = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" & Val(Me.txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY TrnasID LIMIT 1;"
+                    ' Rows are filtered and ordered by VoucherNo. With the moving box checked,
+                    ' only orders of the same account are considered.
+                    SQLx = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE AcTrnasID=" & Val(Me.txt_Account.Tag) & " AND VoucherNo>" & Val(Me.txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY VoucherNo LIMIT 1;"
+                Else : SQLx = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" & Val(Me.txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY VoucherNo LIMIT 1;"
                 End If
             Else 'previous
                 If chkbx_moving.Checked Then
-                    SQLx = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE  AcTrnasID=" & Val(Me.txt_Account.Tag) & " AND VoucherNo<" & Val(Me.txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY TrnasID DESC LIMIT 1;"
+                    SQLx = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE  AcTrnasID=" & Val(Me.txt_Account.Tag) & " AND VoucherNo<" & Val(Me.txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY VoucherNo DESC LIMIT 1;"
                 Else
-                    SQLx = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" & Val(Me.txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY TrnasID DESC LIMIT 1;"
+                    SQLx = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" & Val(Me.txt_VucherNo.Text).ToString & " AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY VoucherNo DESC LIMIT 1;"
                 End If
             End If
             Using CMD As New MySqlCommand(SQLx, CONN)
