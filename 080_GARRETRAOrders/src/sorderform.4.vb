@@ -194,7 +194,7 @@ Partial Public Class sorderform
 
     ''' <summary>
     ''' Passing True finds the next later voucher and False finds the previous one. Rows are ordered
-    ''' by TrnasID, not by VoucherNo. On a match, txt_VucherNo is overwritten and TrnasID is
+    ''' by VoucherNo. On a match, txt_VucherNo is overwritten and TrnasID is
     ''' returned. The function returns 0 when nothing is found or on error, and the text is then
     ''' left unchanged.
     ''' </summary>
@@ -207,18 +207,18 @@ Partial Public Class sorderform
             If (nextvh = True) Then
                 If (chkbx_moving.Checked = True) Then
                     mQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE AcTrnasID=" & Val(txt_Account.Tag) & " AND VoucherNo>" & Val(txt_VucherNo.Text).ToString & " " &
-                             "AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY TrnasID LIMIT 1;"
+                             "AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY VoucherNo LIMIT 1;"
                 Else
                     mQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" & Val(txt_VucherNo.Text).ToString & " " &
-                             "AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY TrnasID LIMIT 1;"
+                             "AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY VoucherNo LIMIT 1;"
                 End If
             Else
                 If (chkbx_moving.Checked = True) Then
                     mQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE  AcTrnasID=" & Val(txt_Account.Tag) & " AND VoucherNo<" & Val(txt_VucherNo.Text).ToString & " " &
-                             "AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY TrnasID DESC LIMIT 1;"
+                             "AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY VoucherNo DESC LIMIT 1;"
                 Else
                     mQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" & Val(txt_VucherNo.Text).ToString & " " &
-                             "AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY TrnasID DESC LIMIT 1;"
+                             "AND CoID=" & COMPANY_ID.ToString & " AND MenuType=" & MENU_TYPE.ToString & " ORDER BY VoucherNo DESC LIMIT 1;"
                 End If
             End If
             Using cmd As New MySqlCommand(mQuery, CONN)
