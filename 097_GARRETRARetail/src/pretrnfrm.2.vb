@@ -239,17 +239,17 @@ Partial Public Class pretrnfrm
         Try
             If nextvh Then
                 If Me.SelectMoveCheck.Checked = True Then
-                    ' Rows are filtered on VoucherNo but ordered on TrnasID, so the step lands on
-                    ' the adjacent voucher only while TrnasID rises with VoucherNo.
-                    query = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE AcTrnasID=@AcTrnasID AND VoucherNo>" & Val(Me.VoucherNoEdit.Text).ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString & " ORDER BY TrnasID LIMIT 1;"
+                    ' Rows are filtered and ordered on VoucherNo, so the step lands on the
+                    ' adjacent voucher.
+                    query = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE AcTrnasID=@AcTrnasID AND VoucherNo>" & Val(Me.VoucherNoEdit.Text).ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString & " ORDER BY VoucherNo LIMIT 1;"
                 Else
-                    query = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" & Val(Me.VoucherNoEdit.Text).ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString & " ORDER BY TrnasID LIMIT 1;"
+                    query = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" & Val(Me.VoucherNoEdit.Text).ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString & " ORDER BY VoucherNo LIMIT 1;"
                 End If
             Else
                 If Me.SelectMoveCheck.Checked = True Then
-                    query = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE  AcTrnasID=@AcTrnasID AND VoucherNo<" & Val(Me.VoucherNoEdit.Text).ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString & " ORDER BY TrnasID DESC LIMIT 1;"
+                    query = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE  AcTrnasID=@AcTrnasID AND VoucherNo<" & Val(Me.VoucherNoEdit.Text).ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString & " ORDER BY VoucherNo DESC LIMIT 1;"
                 Else
-                    query = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" & Val(Me.VoucherNoEdit.Text).ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString & " ORDER BY TrnasID DESC LIMIT 1;"
+                    query = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" & Val(Me.VoucherNoEdit.Text).ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString & " ORDER BY VoucherNo DESC LIMIT 1;"
                 End If
             End If
             Using cmd As New MySqlCommand(query, Me._CONN)
