@@ -286,19 +286,18 @@ Partial Public Class Purchasefrm
 
             If nextvh = True Then
                 If chkbxSelMve.Checked = True Then
-                    ' Rows are filtered by VoucherNo but ordered by TrnasID. The row taken is the
-                    ' lowest TrnasID after the current voucher, or the highest before it in the
-                    ' descending queries.
-                    sqlQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE AcTrnasID=@party AND VoucherNo>" & Val(txtVHNO.Text).ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString & " ORDER BY TrnasID LIMIT 1;"
+                    ' Rows are filtered and ordered by VoucherNo. The row taken is the nearest
+                    ' voucher after the current one, or before it in the descending queries.
+                    sqlQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE AcTrnasID=@party AND VoucherNo>" & Val(txtVHNO.Text).ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString & " ORDER BY VoucherNo LIMIT 1;"
                 Else
-                    sqlQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" & Val(txtVHNO.Text).ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString & " ORDER BY TrnasID LIMIT 1;"
+                    sqlQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo>" & Val(txtVHNO.Text).ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString & " ORDER BY VoucherNo LIMIT 1;"
                 End If
 
             Else
                 If chkbxSelMve.Checked = True Then
-                    sqlQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE  AcTrnasID=@party AND VoucherNo<" & Val(txtVHNO.Text).ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString & " ORDER BY TrnasID DESC LIMIT 1;"
+                    sqlQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE  AcTrnasID=@party AND VoucherNo<" & Val(txtVHNO.Text).ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString & " ORDER BY VoucherNo DESC LIMIT 1;"
                 Else
-                    sqlQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" & Val(txtVHNO.Text).ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString & " ORDER BY TrnasID DESC LIMIT 1;"
+                    sqlQuery = "SELECT TrnasID,VoucherNo FROM BILLMASTER WHERE VoucherNo<" & Val(txtVHNO.Text).ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString & " ORDER BY VoucherNo DESC LIMIT 1;"
                 End If
 
             End If
