@@ -224,7 +224,7 @@ namespace GARRETRA.Retail
         {
             int nextID = 0;
             string sql = "SELECT TrnasID,VoucherNo FROM billmaster WHERE " + (chkbxSelMve.Checked ? "AcTrnasID=@party AND " : "") +
-                         "VoucherNo" + (nextvh ? ">" : "<") + "@vh AND CoID=@coid AND MenuType=@mt ORDER BY TrnasID" + (nextvh ? "" : " DESC") + " LIMIT 1;";
+                         "VoucherNo" + (nextvh ? ">" : "<") + "@vh AND CoID=@coid AND MenuType=@mt ORDER BY VoucherNo" + (nextvh ? "" : " DESC") + " LIMIT 1;";
             try
             {
                 using (var cmd = new MySqlCommand(sql, _CONN))
