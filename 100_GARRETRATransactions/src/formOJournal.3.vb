@@ -20,12 +20,12 @@ Partial Public Class formOJournal
         Dim rr As MySqlDataReader = Nothing
         Try
             If nextvh Then
-                ' Voucher numbers filter the rows, but the pick is by TrnasID order. The lowest
-                ' TrnasID among higher voucher numbers wins. Val gives 0 for a blank or
+                ' Voucher numbers filter and order the rows (as numbers, VoucherNo being text).
+                ' The lowest of the higher voucher numbers wins. Val gives 0 for a blank or
                 ' non-numeric box, so Next then searches from the start.
-                sql = "SELECT TrnasID,VoucherNo FROM journaltrn WHERE VoucherNo>" & Val(txtVoucher.Text).ToString & " AND CompanyID=" & COMPANYID.ToString & " AND mnuType=" & _MNU_TYPE & " ORDER BY TrnasID LIMIT 1;"
+                sql = "SELECT TrnasID,VoucherNo FROM journaltrn WHERE VoucherNo>" & Val(txtVoucher.Text).ToString & " AND CompanyID=" & COMPANYID.ToString & " AND mnuType=" & _MNU_TYPE & " ORDER BY VoucherNo+0 LIMIT 1;"
             Else
-                sql = "SELECT TrnasID,VoucherNo FROM journaltrn WHERE VoucherNo<" & Val(txtVoucher.Text).ToString & " AND CompanyID=" & COMPANYID.ToString & " AND mnuType=" & _MNU_TYPE & " ORDER BY TrnasID DESC LIMIT 1;"
+                sql = "SELECT TrnasID,VoucherNo FROM journaltrn WHERE VoucherNo<" & Val(txtVoucher.Text).ToString & " AND CompanyID=" & COMPANYID.ToString & " AND mnuType=" & _MNU_TYPE & " ORDER BY VoucherNo+0 DESC LIMIT 1;"
             End If
             Using cmd As New MySqlCommand(sql, CONN)
                 rr = cmd.ExecuteReader
