@@ -462,10 +462,11 @@ Partial Public Class hndwinwardform
         Catch ex As Exception
             Exceptions(ex.Message, "UpdateEPTColumns # Hidden Call")
         Finally
-            ' The commit runs in Finally, so it is attempted whether or not the procedure
-            ' succeeded.
-            Trans.Commit()
-            Cmd.Dispose()
+            ' Commits only when the procedure succeeded and rolls back otherwise.
+            If Trans IsNot Nothing Then
+                If retBool Then Trans.Commit() Else Trans.Rollback()
+            End If
+            If Cmd IsNot Nothing Then Cmd.Dispose()
             Me.Cursor = Cursors.Default
         End Try
         Return retBool
