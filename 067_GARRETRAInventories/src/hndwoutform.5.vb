@@ -314,8 +314,10 @@ Partial Public Class hndwoutform
             retBool = True
         Catch ex As Exception : Exceptions(ex.Message, "UpdateEPTColumns # Hidden Call")
         Finally
-            sqlTR.Commit()
-            myCMD.Dispose()
+            If sqlTR IsNot Nothing Then
+                If retBool Then sqlTR.Commit() Else sqlTR.Rollback()
+            End If
+            If myCMD IsNot Nothing Then myCMD.Dispose()
             Me.Cursor = Cursors.Default
         End Try
         Return retBool
