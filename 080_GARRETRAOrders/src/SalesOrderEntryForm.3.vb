@@ -401,7 +401,11 @@ Partial Public Class SalesOrderEntryForm
         Catch ex As Exception
             Exceptions(ex.Message, "UpdateEPTColumns # Hidden Call")
         Finally
-            TRN.Commit() : CMD.Dispose() : Cursor = Cursors.Default
+            If TRN IsNot Nothing Then
+                If bool Then TRN.Commit() Else TRN.Rollback()
+            End If
+            If CMD IsNot Nothing Then CMD.Dispose()
+            Cursor = Cursors.Default
         End Try
         Return bool
     End Function
