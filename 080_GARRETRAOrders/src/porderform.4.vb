@@ -386,8 +386,10 @@ Partial Public Class porderform
         Catch ex As Exception
             Exceptions(ex.Message, "UpdateEPTColumns # Hidden Call")
         Finally
-            trans.Commit()
-            cmd.Dispose()
+            If trans IsNot Nothing Then
+                If resp Then trans.Commit() Else trans.Rollback()
+            End If
+            If cmd IsNot Nothing Then cmd.Dispose()
             Me.Cursor = Cursors.Default
         End Try
         Return resp
