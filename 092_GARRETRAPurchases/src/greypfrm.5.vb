@@ -474,7 +474,9 @@ Partial Public Class greypfrm
         Catch ex As Exception
             Exceptions(ex.Message, "UpdateEPTColumns # Hidden Call")
         Finally
-            If sqlTrans IsNot Nothing Then sqlTrans.Commit()
+            If sqlTrans IsNot Nothing Then
+                If UpdateEPTColumns Then sqlTrans.Commit() Else sqlTrans.Rollback()
+            End If
             If SQLCmd IsNot Nothing Then SQLCmd.Dispose()
             Cursor = Cursors.Default
         End Try
