@@ -35,8 +35,10 @@ Partial Public Class purchasefrm
         Catch ex As Exception
             Exceptions(ex.Message, "UpdateEPTColumns # Hidden Call")
         Finally
-            trn.Commit()
-            cmd.Dispose()
+            If trn IsNot Nothing Then
+                If UpdateEPTColumns Then trn.Commit() Else trn.Rollback()
+            End If
+            If cmd IsNot Nothing Then cmd.Dispose()
             Cursor = Cursors.Default
         End Try
         Return UpdateEPTColumns
