@@ -258,6 +258,56 @@ Public Class InventoriesEntryTests
                    Assert.Empty(captions)
                End Sub)
     End Sub
+    ''' <summary>
+    ''' General outward: an inward line of 50 m taken by two outward lines (20 m and 30 m) is no
+    ''' more pending, one taken by 20 m only still is.
+    ''' </summary>
+    <Fact>
+    Public Sub GeneralOutwardCountsEveryOutwardLineAgainstTheInwardLine()
+        InYear(Sub(parent, captions)
+                   Exec("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1,'ASHA CO','2026-04-01','2027-03-31');" &
+                        "INSERT INTO btrans (TRNASID, BILLTRANSID, COMPANYID, ITEMCODE, QTY, UID) VALUES " &
+                        "(100,10,1,5,50,''), (200,20,1,5,50,''), (300,30,1,5,20,'100'), (301,31,1,5,30,'100'), (302,31,1,5,20,'200');", ScratchDb)
+                   Dim f As New GARRETRA.Inventories.outwardform(parent, ScratchDb, 1, "20262027", 1, 0, 0)
+                   Assert.False(CBool(Invoke(f, "GetBalance", 10)))
+                   Assert.True(CBool(Invoke(f, "GetBalance", 20)))
+                   f.Dispose()
+               End Sub)
+    End Sub
+
+    ''' <summary>A packing row of 10 pieces sent out 4 and 3 in two outward entries is listed once, with 3 left.</summary>
+    <Fact>
+    Public Sub GeneralOutwardPackingListShowsWhatTwoOutwardsLeft()
+        InYear(Sub(parent, captions)
+                   Exec("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1,'ASHA CO','2026-04-01','2027-03-31');" &
+                        "INSERT INTO godown (trnasid, godown) VALUES (2,'MAIN');" &
+                        "INSERT INTO designmaster (trnasid, design) VALUES (7,'D7');" &
+                        "INSERT INTO btrans (TRNASID, BILLTRANSID, COMPANYID, DESIGN_ID, DCD, DESG) VALUES (100,10,1,7,'2','D7');" &
+                        "INSERT INTO pcktrans (trnasid, billtransid, pcs, qty, uid) VALUES (1,10,10,50,0), (2,30,4,20,1), (3,31,3,15,1);", ScratchDb)
+                   Dim f As New GARRETRA.Inventories.outwardform(parent, ScratchDb, 1, "20262027", 1, 0, 0)
+                   Dim list As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "flxsubItem"), C1.Win.C1FlexGrid.C1FlexGrid)
+                   list.Cols.Count = 2 : list.Cols(1).Name = "PCS"
+                   Invoke(f, "LoadSubItemData", 7, 2)
+                   Assert.Equal(2, list.Rows.Count)
+                   Assert.Equal(3.0, Val(list.GetDataDisplay(1, "PCS")))
+                   f.Dispose()
+               End Sub)
+    End Sub
+
+    ''' <summary>Next from outward voucher 1 goes to voucher 2, though voucher 3 was saved before it.</summary>
+    <Fact>
+    Public Sub GeneralOutwardNextGoesToTheFollowingVoucherNumber()
+        InYear(Sub(parent, captions)
+                   Exec("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1,'ASHA CO','2026-04-01','2027-03-31');" &
+                        "INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID) VALUES (10,'1',1,8201,3), (11,'3',1,8201,3), (12,'2',1,8201,3);", ScratchDb)
+                   Dim f As New GARRETRA.Inventories.outwardform(parent, ScratchDb, 1, "20262027", 1, 0, 0)
+                   SetMember(f, "MENU_TYPE", 8201)
+                   CType(Member(f, "txt_VucherNo"), TextBox).Text = "1"
+                   Assert.Equal(12, CInt(Invoke(f, "GetNextVoucherID", True)))
+                   Assert.Equal("2", CType(Member(f, "txt_VucherNo"), TextBox).Text)
+                   f.Dispose()
+               End Sub)
+    End Sub
     ''' <summary>A yarn production saved as its window saves it is offered to the carton entry (upd '0').</summary>
     <Fact>
     Public Sub YarnCartonFindsTheSavedYarnProduction()
