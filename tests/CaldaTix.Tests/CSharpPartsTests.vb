@@ -172,6 +172,34 @@ Public Class CSharpPartsTests
     End Sub
 
     ''' <summary>
+    ''' In a month-first culture the day list shows today's bill and its total; a day without bills
+    ''' then shows a total of 0.
+    ''' </summary>
+    <Fact>
+    Public Sub RetailSaleDayListShowsTodaysBillsAndClearsTheTotalOnAnEmptyDay()
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                Using cmd As New MySqlCommand("INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, Bill, NetAmount, CreatedOn) VALUES (5,7,1,300,'S-7',250,CURDATE());", conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+                Using frm As New GARRETRA.Retail.Salesfrm(ScratchDb, 1, "2024-2025", 1, 0)
+                    SetField(frm, "_MENU_TYPE", 300)
+                    Dim total = CType(Member(frm, "lbl_totAmt"), DevExpress.XtraLayout.SimpleLabelItem)
+                    Invoke(frm, "rbgrp_purchases_SelectedIndexChanged", Nothing, EventArgs.Empty)
+                    Assert.Equal("250.00", total.Text)
+                    Invoke(frm, "GetSalesBill", New Date(2024, 5, 15).ToString())
+                    Assert.Equal("0.00", total.Text)
+                End Using
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+                DropDatabase()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Job work: an outward job card of 10 pieces is listed for the inward; receiving 4 leaves 6
     ''' pending and the card open; receiving the other 6 clears the card so it is no more listed.
     ''' </summary>
