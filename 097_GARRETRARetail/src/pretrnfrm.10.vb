@@ -171,7 +171,7 @@ Partial Public Class pretrnfrm
                             If SaveGARRETRABillTransactions(mno, "@") Then
                                 If SaveGARRETRAAddLessTransactions(mno) Then
                                     rbgrp_purchases.SelectedIndex = 0
-                                    GetPReturnBill(Now.Date.ToString("dd/MM/yyyy"))
+                                    GetPReturnBill(Now.Date.ToString())
                                     ManagePreNextButns()
                                     ' Only a new bill clears the form for the next entry; after an
                                     ' update the loaded bill stays on screen.
@@ -189,7 +189,7 @@ Partial Public Class pretrnfrm
                             If SaveGARRETRABillTransactions(mno, "@") Then
                                 If SaveGARRETRAAddLessTransactions(mno) Then
                                     rbgrp_purchases.SelectedIndex = 0
-                                    GetPReturnBill(Now.Date.ToString("dd/MM/yyyy"))
+                                    GetPReturnBill(Now.Date.ToString())
                                     ManagePreNextButns()
                                 End If
                             End If
