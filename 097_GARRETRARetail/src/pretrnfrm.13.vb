@@ -294,7 +294,7 @@ Partial Public Class pretrnfrm
                                     ' Reached only when the header, item line, charge and ledger
                                     ' deletions each reported success, in that order. Each step
                                     ' runs only after the one before it succeeds.
-                                    GetPReturnBill(Now.Date.ToString(("dd/MM/yyyy")))
+                                    GetPReturnBill(Now.Date.ToString())
 
                                     ' BillNoEdit still holds the removed bill's number here,
                                     ' because the form is reset only afterwards.
