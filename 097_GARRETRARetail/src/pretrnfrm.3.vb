@@ -24,9 +24,7 @@ Partial Public Class pretrnfrm
             Me.dtEdit.EditValue = Now.Date.Date
             ' The return date is fixed to today and cannot be changed on this screen.
             Me.dtEdit.Enabled = False
-            ' The "/" in a custom .NET date format becomes the current culture's date separator,
-            ' so GetPReturnBill may not receive slashes on every machine.
-            GetPReturnBill(Now.Date.ToString("dd/MM/yyyy")) 'Display previous ret bill
+            GetPReturnBill(Now.Date.ToString()) 'Display previous ret bill
 
             'FlexGrid : Entry
 
