@@ -168,9 +168,10 @@ Partial Public Class pretrnfrm
             Me.grdPurchases.DataSource = Nothing
             Me.grdPurchases.DataSource = dt
             Me.grdPurchases.MainView.PopulateColumns()
-            ' With no rows, the columns are not hidden and the total labels keep their previous
-            ' values.
+            ' With no rows, the columns are not hidden and the total labels are reset to zero.
             If dt.Rows.Count = 0 Then
+                Me.lbl_totQty.Text = "0.00"
+                Me.lbl_totAmt.Text = "0.00"
                 Exit Sub
             End If
             Me.GridView1.Columns("ID").Visible = False
@@ -189,7 +190,7 @@ Partial Public Class pretrnfrm
         Me.dtEdit.Enabled = Me.rbgrp_purchases.SelectedIndex
         If Me.rbgrp_purchases.SelectedIndex = 0 Then
             Dim dt As Date = Now()
-            GetPReturnBill(dt.Date.ToString("dd/MM/yyyy"))
+            GetPReturnBill(dt.Date.ToString())
         Else
             GetPReturnBill(Me.dtEdit.EditValue)
         End If
@@ -207,8 +208,8 @@ Partial Public Class pretrnfrm
     Private Sub LoadBillfromDockPanel()
         Try
             With Me.GridView1
-                ' Clicking where no row is focused makes GetFocusedDataRow return Nothing.
-                ' Indexing it then throws, and the catch resets Tag to 0.
+                ' Clicking where no row is focused loads nothing, and the current bill stays.
+                If .GetFocusedDataRow() Is Nothing Then Exit Sub
                 Me.BillNoEdit.Tag = .GetFocusedDataRow()("ID")
                 PrepareToLoadBill()
             End With
