@@ -220,11 +220,12 @@ Partial Public Class Purchasefrm
 
     ''' <summary>
     ''' GetFocusedDataRow returns Nothing when no row is focused, for example on an empty grid. The
-    ''' handler then resets Tag to 0 so no stale bill id remains.
+    ''' handler then loads nothing, and the bill on screen keeps its id.
     ''' </summary>
     Private Sub LoadBillfromDockPanel()
         Try
             With GridView1
+                If .GetFocusedDataRow() Is Nothing Then Exit Sub
                 txtBNO.Tag = .GetFocusedDataRow()("ID")
             End With
             PrepareToLoadBill()
