@@ -55,7 +55,8 @@ Partial Public Class xtraPurchdetails
             Me._Services.ReleaseVoucherReservation(CInt(Me.Tag), _DSERIAL, _CONN)
             _Services.ReleaseEditModeReserveations(CInt(Tag), _DSERIAL, _MENUTYPE, _CONN)
             Me._COMN_SAVER = Nothing
-            Me.DTBLE_ADDLESS.Dispose()
+            ' DTBLE_ADDLESS is created in SetCtrls, which has not run when the connection fails.
+            If Me.DTBLE_ADDLESS IsNot Nothing Then Me.DTBLE_ADDLESS.Dispose()
             Me._Services.Dispose()
             Me._Validator = Nothing
             Me._Services = Nothing
