@@ -14,6 +14,7 @@ Partial Public Class DataSaver
 
 
         Dim sqlTEXT As String = ""
+        Dim delTEXT As String = ""
         Dim mastTable As New DataTable
         Dim colNAME As String = ""
         Dim colVAL As String = ""
@@ -29,11 +30,7 @@ Partial Public Class DataSaver
         Try
             mastTable = _Services.GetSchema("notepad", mysqlconn.Database, mysqlconn).Tables(0)
             If TRNASID > 0 Then
-                sqlTEXT = "delete from notepad where (TrnasID=" & TRNASID & ");"
-                If Not _Services.ExecuteQuery(sqlTEXT, True, mysqlconn) Then
-                    Return retval
-
-                End If
+                delTEXT = "start transaction; delete from notepad where (TrnasID=" & TRNASID & ");" & vbCr
             Else
                 TRNASID = _Services.GetMaxNo("notepad", "TrnasID", "", mysqlconn)
                 If _Services.EntryExist("notepad", "VHNO=" & VHNO & " and COID=" & COID, mysqlconn, False) > 0 Then
@@ -72,9 +69,10 @@ Partial Public Class DataSaver
                 End Select
             Next
             colVAL = Mid(colVAL, 1, colVAL.Length - 1) & "); commit;"
-            sqlTEXT = colNAME & vbCr & colVAL
+            sqlTEXT = delTEXT & colNAME & vbCr & colVAL
             If Not _Services.ExecuteQuery(sqlTEXT, True, mysqlconn) Then
                 retval = 0
+                If delTEXT <> "" Then _Services.ExecuteQuery("rollback;", True, mysqlconn)
             End If
 
             If retval <> 0 And HasLetterNoChanged Then
@@ -174,6 +172,7 @@ Partial Public Class DataSaver
         Dim retval As Integer = 0
 
         Dim sqlTEXT As String = ""
+        Dim delTEXT As String = ""
         Dim mastTable As New DataTable
         Dim colNAME As String = ""
         Dim colVAL As String = ""
@@ -186,11 +185,7 @@ Partial Public Class DataSaver
         Try
             mastTable = _Services.GetSchema("rg_dispatch", mysqlconn.Database, mysqlconn).Tables(0)
             If TRNASID > 0 Then
-                sqlTEXT = "delete from rg_dispatch where (TrnasID=" & TRNASID & ");"
-                If Not _Services.ExecuteQuery(sqlTEXT, True, mysqlconn) Then
-                    TRNASID = 0
-                    Exit Function
-                End If
+                delTEXT = "start transaction; delete from rg_dispatch where (TrnasID=" & TRNASID & ");" & vbCr
             Else
                 TRNASID = _Services.GetMaxNo("rg_dispatch", "TrnasID", "", mysqlconn)
 
@@ -264,9 +259,10 @@ Partial Public Class DataSaver
                 End Select
             Next
             colVAL = Mid(colVAL, 1, colVAL.Length - 1) & "); commit;"
-            sqlTEXT = colNAME & vbCr & colVAL
+            sqlTEXT = delTEXT & colNAME & vbCr & colVAL
             If Not _Services.ExecuteQuery(sqlTEXT, True, mysqlconn) Then
                 retval = 0
+                If delTEXT <> "" Then _Services.ExecuteQuery("rollback;", True, mysqlconn)
             End If
 
             If retval <> 0 And HasVoucherNoChanged Then
