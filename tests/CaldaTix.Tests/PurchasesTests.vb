@@ -321,4 +321,36 @@ Public Class PurchasesTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A party-wise bill of two items saved through DataSaver.SaveBillTransactions: the party group's
+    ''' shortlist takes the rate of each item, not only the last one's.
+    ''' </summary>
+    <Fact>
+    Public Sub PartyWiseBillUpdatesTheShortlistRateOfEachItem()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Masters074Tests.NewYearDatabase(Db)
+        Try
+            Masters074Tests.Exec("INSERT INTO " & Db & ".party_item_trans (trnasid,acgrpid,itemcode,rates) VALUES (1,7,'11',0),(2,7,'12',0);")
+            Dim g As New C1FlexGrid
+            Dim names As String() = {"srno", "desc1", "itemcode", "qty", "rate"}
+            g.Cols.Count = names.Length
+            For c As Integer = 0 To names.Length - 1
+                g.Cols(c).Name = names(c)
+            Next
+            g.Rows.Count = 3
+            g(1, "desc1") = "GREY POPLIN" : g(1, "itemcode") = 11 : g(1, "qty") = 10 : g(1, "rate") = 40
+            g(2, "desc1") = "WHITE LAWN" : g(2, "itemcode") = 12 : g(2, "qty") = 5 : g(2, "rate") = 65
+            Using closer As IDisposable = Masters074Tests.CloseDialogsSoon(), c As New MySql.Data.MySqlClient.MySqlConnection(MiscDb.ServerText & "database=" & Db)
+                c.Open()
+                Assert.True(New GARRETRA.Common.DataSaver().SaveBillTransactions(1, g, 1, 101, New Date(2024, 5, 6), 3, 0, True,
+                                                                                 GARRETRA.Common.Enumerations.ProductManageMode.PARTYWISE, 7, c, "btrans"))
+            End Using
+            Assert.Equal({40D, 65D}, Masters074Tests.Table("select rates from party_item_trans order by trnasid", Db).Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Masters074Tests.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
 End Class
