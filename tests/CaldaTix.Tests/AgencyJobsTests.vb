@@ -595,4 +595,29 @@ Public Class AgencyJobsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A slip's agency ledger pair saved again over itself (deletesave) with an empty cheque date, which
+    ''' the ledger saver cannot read: the save fails and the slip keeps the pair it had.
+    ''' </summary>
+    <Fact>
+    Public Sub AgencyLedger_SlipSavedAgainThatFails_KeepsItsPair()
+        Const Db As String = "agjobs_ledger_test"
+        NewYearDatabase(Db, "table.sql")
+        Exec(Db, Accounts)
+        Dim boxes As New List(Of String)
+        Try
+            WithWindow(boxes, Sub(parent)
+                                  Using conn As New MySqlConnection(ServerText & "database=" & Db)
+                                      conn.Open()
+                                      Dim saver As New GARRETRA.Common.DataSaver()
+                                      Assert.True(saver.SaveInAgencyLedger(False, True, True, 1, 0, "", 9, 7, 1, 1001, "15/12/2026", 500, 0, "", "15/12/2026", 0, 0, 0, "", 1, "", "", 0, 0, 0, 0, 0, "", 5, conn))
+                                      Assert.False(saver.SaveInAgencyLedger(False, True, True, 1, 0, "", 9, 7, 1, 1001, "15/12/2026", 600, 0, "", "", 0, 0, 0, "", 1, "", "", 0, 0, 0, 0, 0, "", 5, conn))
+                                  End Using
+                              End Sub)
+            Assert.Equal(2L, CLng(Exec(Db, "select count(*) from garretra_agency where slipid=5 and dramount+cramount=500")))
+        Finally
+            Exec("", "DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
 End Class
