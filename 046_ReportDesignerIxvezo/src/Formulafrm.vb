@@ -25,6 +25,7 @@ Public Class Formulafrm
     Const WM_NCLBUTTONUP As Long = &HA0
     Const WM_MOVING As Long = &H216
     Const WM_SIZE As Long = &H5
+    Const WM_EXITSIZEMOVE As Long = &H232
 
 
     Private _OpacityResize As Double = 0.5
@@ -38,7 +39,7 @@ Public Class Formulafrm
     Protected Overrides Sub DefWndProc(ByRef m As System.Windows.Forms.Message)
         If m.Msg = WM_NCLBUTTONDOWN Then
             IsMovingOrResizing = True
-        ElseIf m.Msg = WM_NCLBUTTONUP Then
+        ElseIf m.Msg = WM_NCLBUTTONUP Or m.Msg = WM_EXITSIZEMOVE Then
             IsMovingOrResizing = False
         End If
 
@@ -169,6 +170,7 @@ Public Class Formulafrm
     End Sub
 
     Private Sub btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancel.Click
+        ExpressionReturn = ""
         Me.Close()
 
     End Sub
@@ -353,7 +355,7 @@ Public Class Formulafrm
         For loopX As Integer = 0 To mFieldAry.GetUpperBound(0)
             If IsNumeric(mFieldAry(loopX)) = False Then
                 For lstcount As Integer = 0 To lstBox.Items.Count - 1
-                    If mFieldAry(loopX).ToString.ToUpper.Trim = lstBox.Items(lstcount).ToString.ToUpper.Trim Then
+                    If CStr(mFieldAry(loopX)).ToUpper.Trim = lstBox.Items(lstcount).ToString.ToUpper.Trim Then
                         IsFieldExists = True
 
                         Exit For
