@@ -290,6 +290,7 @@ Public Class SASIMS
                 End If
             End Using
         Catch ex As Exception
+            retORn = 0
             Dim sMessage As String = "[SASIMS - GetMaxNo]" & vbCrLf & ex.Message
             XtraMessageBox.Show(sMessage, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -527,6 +528,7 @@ Public Class SASIMS
                 Query = "start transaction; delete from usermst where (id=" & ID & "); "
             Else
                 ID = GetMaxNo("usermst", "id", mySqlConn)
+                If ID = 0 Then Return 0
             End If
             RetID = ID
             For Each dRow As DataRow In schemaTable.Rows
@@ -639,6 +641,7 @@ Public Class SASIMS
             sVLUE = ""
             If TRNASID = 0 Then
                 TRNASID = GetMaxNo("itemmaster", "TRNASID", mySQLConn)
+                If TRNASID = 0 Then Return 0
             Else
                 SQRY = "start transaction; delete from itemmaster where (TRNASID=" & TRNASID & "); "
             End If
