@@ -330,6 +330,7 @@ Public Class SASPOS
                 End If
             End Using
         Catch ex As Exception
+            Maxnum = 0
             XtraMessageBox.Show("[SASPOS - GetMaxNo]" & vbCrLf &
                                  ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -637,6 +638,7 @@ Public Class SASPOS
                 _sql = "start transaction; delete from usermst where (id=" & ID & "); "
             Else
                 ID = GetMaxNo("usermst", "id", mySqlConn)
+                If ID = 0 Then Exit Function
             End If
 
             _result = ID        '-----To Send Back Defined New ID
@@ -740,6 +742,7 @@ Public Class SASPOS
             '-----Get the New Primary ItemMaster ID
             If TRNASID = 0 Then
                 TRNASID = GetMaxNo("itemmaster", "TRNASID", mySQLConn)
+                If TRNASID = 0 Then Exit Function
             Else
                 _sql = "start transaction; delete from itemmaster where (TRNASID=" & TRNASID & "); "
             End If
