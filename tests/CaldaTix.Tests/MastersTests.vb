@@ -269,6 +269,45 @@ Public Class MastersTests
     End Sub
 
     <Fact>
+    Public Sub ChequeBook_BankWithoutABookAfterALoadedOne_IsSavedAsANewBook()
+        Const db As String = "mst_cheque_new_test"
+        Exec("DROP DATABASE IF EXISTS " & db & "; CREATE DATABASE " & db & ";" &
+             "CREATE TABLE " & db & ".accountmaster (TrnasID INT, AcName VARCHAR(50), AC_TR_TYPE VARCHAR(20));" &
+             "INSERT INTO " & db & ".accountmaster VALUES (10,'HDFC','BANK'),(11,'SBI','BANK');" &
+             "CREATE TABLE " & db & ".chequemaster (TrnasID INT, BankAcID INT, AccountNo VARCHAR(20), Chq_Serial_Starts INT, Chq_Serial_Ends INT, Current_Chq_No INT, CompanyID INT);" &
+             "INSERT INTO " & db & ".chequemaster VALUES (1,10,'',1001,1050,1020,1);" &
+             "CREATE PROCEDURE " & db & ".Insert_ChequeMaster(pTrnasID INT, pBankAcID INT, pAccountNo VARCHAR(150), pChq_Serial_Starts DECIMAL(15,3), pChq_Serial_Ends DECIMAL(15,3), pCurrent_Chq_No DECIMAL(15,3), pCompanyID INT) " &
+             "INSERT INTO chequemaster VALUES (pTrnasID, pBankAcID, pAccountNo, pChq_Serial_Starts, pChq_Serial_Ends, pCurrent_Chq_No, pCompanyID);" &
+             "CREATE PROCEDURE " & db & ".Update_ChequeMaster(pBankAcID INT, pAccountNo VARCHAR(150), pChq_Serial_Starts DECIMAL(15,3), pChq_Serial_Ends DECIMAL(15,3), pCurrent_Chq_No DECIMAL(15,3), pTrnasID INT) " &
+             "UPDATE chequemaster SET BankAcID = pBankAcID, AccountNo = pAccountNo, Chq_Serial_Starts = pChq_Serial_Starts, Chq_Serial_Ends = pChq_Serial_Ends, Current_Chq_No = pCurrent_Chq_No WHERE TrnasID = pTrnasID;")
+        Try
+            Using CloseDialogsSoon()
+                Using f As New ChequeMaster.ChequeMasterfrm()
+                    f.ShowMeNow(Nothing, db, 1)
+                    Dim bank As ComboBox = CType(Member(f, "cmb_BankName"), ComboBox)
+                    Dim enter As New KeyEventArgs(Keys.Enter)
+                    ' HDFC's book is loaded, then SBI, which has none, is chosen and given a book.
+                    bank.SelectedIndex = 0
+                    Run(f, "cmb_BankName_KeyDown", bank, enter)
+                    bank.SelectedIndex = 1
+                    Run(f, "cmb_BankName_KeyDown", bank, enter)
+                    CType(Member(f, "txt_Chq_Se_From"), TextBox).Text = "2001"
+                    CType(Member(f, "txt_Chq_Se_to"), TextBox).Text = "2050"
+                    Run(f, "btn_Save_Click", f, EventArgs.Empty)
+                    Dim rows As DataTable = Table("SELECT BankAcID, Chq_Serial_Starts, Current_Chq_No FROM " & db & ".chequemaster ORDER BY TrnasID")
+                    Assert.Equal(2, rows.Rows.Count)
+                    Assert.Equal(10, CInt(rows.Rows(0)("BankAcID")))
+                    Assert.Equal(1001, CInt(rows.Rows(0)("Chq_Serial_Starts")))
+                    Assert.Equal(11, CInt(rows.Rows(1)("BankAcID")))
+                    Assert.Equal(0, CInt(rows.Rows(1)("Current_Chq_No")))
+                End Using
+            End Using
+        Finally
+            Exec("DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TdsLimit_SavesTrimmedCertificate_ResaveReplacesUnderItsId_ZeroAmountIsRefused()
         Const db As String = "mst_tdslimit_test"
         Exec("DROP DATABASE IF EXISTS " & db & "; CREATE DATABASE " & db & ";" &
