@@ -269,7 +269,7 @@ Public Class sndbillform
                 Using dap As New MySql.Data.MySqlClient.MySqlDataAdapter(ssql, CONN)
                     dap.Fill(dTBLE)
                 End Using
-                ' On an empty result the grid is left as it was, and False is returned.
+                ' On an empty result the grid is emptied, and False is returned.
                 If dTBLE.Rows.Count > 0 Then
                     .Redraw = False
                     ' One extra row is added for the fixed header row.
@@ -304,6 +304,8 @@ Public Class sndbillform
                     Next
                     .Redraw = True
                     GetUnsentItems = True
+                Else
+                    .Rows.Count = 1
                 End If
 
 
@@ -363,8 +365,8 @@ Public Class sndbillform
                 lbl_pro_text.Text = "Preparing..."
                 With flx
                     .Col = grdcol.sel
-                    ' The total is counted once, before the loop, so edits made while sending do
-                    ' not change the maximum.
+                    ' The total is counted here and raised inside the loop when more rows are
+                    ' ticked while sending, since the ticks are read again row by row.
                     probar.Maximum = GetCheckedItems()
                     For rw As Integer = 1 To .Rows.Count - 1
                         If .GetCellCheck(rw, grdcol.sel) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
@@ -415,6 +417,7 @@ Public Class sndbillform
                             ' The PDF is deleted after every attempt, whether or not the send
                             ' succeeded.
                             IO.File.Delete("C:\" & flx.GetDataDisplay(rw, grdcol.billno) + ".PDF")
+                            probar.Maximum = Math.Max(probar.Maximum, probar.Value + 1)
                             probar.Value += 1
                             Application.DoEvents()
                         End If
