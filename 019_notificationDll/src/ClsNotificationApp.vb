@@ -192,7 +192,7 @@ Public Class ClsNotificationApp
             Dim ErrorData As String = ""
             Dim objFtp As New FTP()
             If objFtp.UploadFileToFTP(m_FtpURL & "/" & FileNameWithOutPath, f_FileFullPath, m_FtpUserName, m_FtpPassword, ErrorData) = False Then
-                ErrorData += f_FileFullPath & vbNewLine & ErrorData
+                ErrorData = f_FileFullPath & vbNewLine & ErrorData
                 Throw New Exception("Error In Upload File For Send WhatsApp." & vbNewLine & "Error: " & ErrorData)
             End If
 
@@ -357,7 +357,7 @@ Public Class ClsNotificationApp
             Dim ErrorData As String = ""
             Dim objFtp As New FTP()
             If objFtp.UploadFileToFTP(m_FtpURL & "/" & FileNameWithOutPath, f_FileFullPath, m_FtpUserName, m_FtpPassword, ErrorData) = False Then
-                ErrorData += f_FileFullPath & vbNewLine & ErrorData
+                ErrorData = f_FileFullPath & vbNewLine & ErrorData
                 Throw New Exception("Error In Upload File For Send WhatsApp." & vbNewLine & "Error: " & ErrorData)
             End If
 
@@ -428,11 +428,12 @@ Public Class ClsNotificationApp
             Dim ErrorData As String = ""
             Dim objFtp As New FTP()
             If objFtp.UploadFileToFTP(m_FtpURL & "/" & FileNameWithOutPath, f_FileFullPath, m_FtpUserName, m_FtpPassword, ErrorData) = False Then
-                ErrorData += f_FileFullPath & vbNewLine & ErrorData
+                ErrorData = f_FileFullPath & vbNewLine & ErrorData
                 Throw New Exception("Error In Upload File For Send WhatsApp." & vbNewLine & "Error: " & ErrorData)
             End If
 
             Dim i As Integer = 0
+            f_ErrorData = ""
             For Each row As DataRow In f_DtMobileNoAndMessage.Rows
                 Try
                     i = i + 1
