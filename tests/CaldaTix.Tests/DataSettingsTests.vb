@@ -68,6 +68,33 @@ Public Class DataSettingsTests
     End Sub
 
     <Fact>
+    Public Sub ImportThatFailsKeepsTheSettings()
+        Const db As String = "data_settings_imfail"
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "data_settings_" & Guid.NewGuid.ToString("N") & ".sassetting")
+        Dim seen As New List(Of String)
+        MiscDb.NewYearDatabase(db)
+        Try
+            MiscDb.Exec("defaultsas", "DELETE FROM sasopt WHERE co_id=902; INSERT INTO sasopt (id, co_id, ac_year, msg_enbl_sms) VALUES (90902, 902, '2091-2092', '1');")
+            IO.File.WriteAllLines(file, {"[SASOPT]", "#ZETA", "@2091-2092", "msg_enbl_sms='0'", "option_of_a_later_version='1'"})
+            Using YesToAll(seen)
+                Using f As New GARRETRA.Options.expimpfrm(db)
+                    MiscDb.SetField(f, "COMPANY_ID", 902)
+                    MiscDb.SetField(f, "AC_YEAR", "2091-2092")
+                    CType(MiscDb.Member(f, "txt_imp_path"), Control).Text = file
+                    Assert.False(CBool(MiscDb.Run(f, "Import")))
+                End Using
+            End Using
+            Dim rows As DataTable = MiscDb.Rows("defaultsas", "SELECT msg_enbl_sms FROM sasopt WHERE co_id=902 AND ac_year='2091-2092'")
+            Assert.Equal(1, rows.Rows.Count)
+            Assert.Equal("1", rows.Rows(0)(0).ToString)
+        Finally
+            MiscDb.Exec("defaultsas", "DELETE FROM sasopt WHERE co_id=902;")
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+            If IO.File.Exists(file) Then IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EntryPadsExportedFromOneYearComeBackWithTheirColumns()
         Dim src As String = "data_pads_src", dst As String = "data_pads_dst"
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "data_pads_" & Guid.NewGuid.ToString("N"))

@@ -137,6 +137,17 @@ Public Class ExpressionEvTests
     End Sub
 
     <Fact>
+    Public Sub AddLessFormulaReadsTheAmountOfTheNamedRow()
+        Dim al As New C1FlexGrid()
+        al.Cols.Count = 12
+        al.Rows.Count = 3
+        al(1, 1) = "CGST" : al(1, 6) = 90 : al(1, 10) = 1
+        al(2, 1) = "SGST" : al(2, 6) = 0
+        Dim ev As New ComputeExpressions()
+        Assert.Equal(180.0, ev.EvaluateExpression(al, 0, 0, "CGST;*;2", 2, "Formula", False))
+    End Sub
+
+    <Fact>
     Public Sub AddLessFormulaLooksUpSourceGridThenAddLessRowsAbove()
         Dim source As New C1FlexGrid()
         source.Cols.Count = 2

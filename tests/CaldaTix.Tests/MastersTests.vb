@@ -348,4 +348,31 @@ Public Class MastersTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TdsLimit_ResaveWithABlankDateKeepsTheSavedLimit()
+        Const db As String = "mst_tdslimit_blank"
+        Exec("DROP DATABASE IF EXISTS " & db & "; CREATE DATABASE " & db & ";" &
+             "CREATE TABLE " & db & ".tdslimit (TrnasID INT, CompanyID INT, UserID INT, AcTrID INT, CertNo VARCHAR(60), TdAmount DOUBLE, TdRate DOUBLE, TdFromDate DATE, TdToDate DATE);" &
+             "CREATE PROCEDURE " & db & ".Insert_TdsLimit(pTrnasID INT, pCompanyID INT, pUserID INT, pAcTrID INT, pCertNo VARCHAR(60), pTdAmount DOUBLE, pTdRate DOUBLE, pTdFromDate DATE, pTdToDate DATE) " &
+             "INSERT INTO tdslimit VALUES (pTrnasID, pCompanyID, pUserID, pAcTrID, pCertNo, pTdAmount, pTdRate, pTdFromDate, pTdToDate);" &
+             "INSERT INTO " & db & ".tdslimit VALUES (1, 1, 1, 15, 'AB12', 5000, 1, '2024-04-01', '2025-03-31');")
+        Try
+            Using CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.tdslmtform(db)
+                    SetField(f, "coid", 1)
+                    SetField(f, "AcYear", "2024-2025")
+                    CType(Member(f, "TxtAccount_Name"), TextBox).Tag = 15
+                    CType(Member(f, "NumTds_Amount"), Control).Text = "6000"
+                    CType(Member(f, "NumTds_Rate"), Control).Text = "1"
+                    CType(Member(f, "msktxtFrom_Date"), MaskedTextBox).Text = ""
+                    CType(Member(f, "msktxtTo_Date"), MaskedTextBox).Text = "31/03/2025"
+                    Assert.Equal(0, CInt(Run(f, "saveTdsLimit", 1)))
+                    Assert.Equal(5000.0, CDbl(Table("SELECT TdAmount FROM " & db & ".tdslimit WHERE TrnasID=1").Rows(0)(0)))
+                End Using
+            End Using
+        Finally
+            Exec("DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
 End Class

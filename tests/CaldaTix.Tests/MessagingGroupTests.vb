@@ -115,4 +115,15 @@ Public Class MessagingGroupTests
                   End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Refresh_AfterTheQueueWasSentElsewhere_EmptiesTheGrid()
+        WithQueue("(2,8,'BINA',1,'9800000008','due 2','US','SMS')",
+                  Sub(f, grid)
+                      Assert.Equal(2, grid.Rows.Count)
+                      Exec("UPDATE " & Db & ".smssend SET mstat='SD';")
+                      f.GetType.GetMethod("btn_refresh_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, EventArgs.Empty})
+                      Assert.Equal(1, grid.Rows.Count)
+                  End Sub)
+    End Sub
+
 End Class
