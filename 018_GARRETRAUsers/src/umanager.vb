@@ -739,8 +739,10 @@ Partial Public Class umanager
                     .Multiselect = False
                     .Filter = "PNG files (*.png)|*.png|JPEG files (*.jpg)|*.jpg|Bitmap files (*.bmp)|*.bmp|Icon files (*.ico)|*.ico"
                     If .ShowDialog() = Windows.Forms.DialogResult.OK Then
-                        Using stm As New FileStream(.FileName, FileMode.Open)
-                            Me.pic_user.Image = Image.FromStream(stm)
+                        Using stm As New FileStream(.FileName, FileMode.Open, FileAccess.Read)
+                            Using img As Image = Image.FromStream(stm)
+                                Me.pic_user.Image = New Bitmap(img)
+                            End Using
                         End Using
                         IMG_FILE = .FileName
                     End If
