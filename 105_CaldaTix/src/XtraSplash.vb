@@ -246,8 +246,10 @@ Public Class XtraSplash
             If Not System.IO.File.Exists(user_image_path) Then
                 PICEDIT_USER.Image = My.Resources.person_icon
             Else
-                Using f As System.IO.FileStream = New System.IO.FileStream(user_image_path, System.IO.FileMode.Open)
-                    Me.PICEDIT_USER.Image = System.Drawing.Image.FromStream(f)
+                Using f As System.IO.FileStream = New System.IO.FileStream(user_image_path, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
+                    Using img As System.Drawing.Image = System.Drawing.Image.FromStream(f)
+                        Me.PICEDIT_USER.Image = New System.Drawing.Bitmap(img)
+                    End Using
                 End Using
             End If
 
