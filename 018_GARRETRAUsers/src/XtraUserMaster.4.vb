@@ -108,7 +108,7 @@ Partial Public Class XtraUserMaster
                 If opf.ShowDialog = Windows.Forms.DialogResult.OK Then
                     ' FileMode.Open throws if the file has gone. The error is reported by the
                     ' Catch below, and the current picture stays unchanged.
-                    Using fls As New IO.FileStream(opf.FileName, IO.FileMode.Open)
+                    Using fls As New IO.FileStream(opf.FileName, IO.FileMode.Open, IO.FileAccess.Read)
                         Using img As Image = Image.FromStream(fls)
                             PicUser.Image = New Bitmap(img)
                         End Using
