@@ -58,4 +58,25 @@ Public Class Masters028Tests
             M.Exec("DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ColourPickedFromTheListThenRetypedIsSavedAsANewColour()
+        M.NewYearDatabase(Db)
+        Try
+            M.Exec("INSERT INTO " & Db & ".colormst (trnasid,color,colorno,rate) VALUES (1,'RED',' ',5);")
+            Using M.CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.frmcolormst(Db)
+                    f.XShow(Nothing)
+                    Dim colour As DevExpress.XtraEditors.ComboBoxEdit = CType(M.Member(f, "cmbColour"), DevExpress.XtraEditors.ComboBoxEdit)
+                    ' Picked, not loaded with Enter, then a new name typed over it.
+                    colour.SelectedIndex = 0
+                    colour.Text = "GREEN"
+                    M.Run(f, "btnSave_Click", Nothing, EventArgs.Empty)
+                    Assert.Equal({"GREEN", "RED"}, M.Table("select color from colormst order by color", Db).Rows.Cast(Of DataRow).Select(Function(r) r("color").ToString).ToArray())
+                End Using
+            End Using
+        Finally
+            M.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
 End Class
