@@ -53,4 +53,26 @@ Public Class Masters022Tests
             M.Exec("DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ARowAddedBelowALevelTakesTheNextLevel()
+        M.NewYearDatabase(Db)
+        Try
+            M.Exec("INSERT INTO " & Db & ".itemmaster (trnasid,itemname,per,itemsalerate,itcode) VALUES (1,'CAKE','PCS',50,'C01');" &
+                   "INSERT INTO " & Db & ".item_rlvl (trnasid,itemcode,rlevel,screen,per,rate) VALUES (1,2,'A','BUN','PCS',5),(2,2,'B','BUN','PCS',6);")
+            Using M.CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.ratelvlfrom(Db)
+                    f.ShowMeNow(Nothing, 1)
+                    Dim items As ComboBox = CType(M.Member(f, "cmb_items"), ComboBox)
+                    Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(M.Member(f, "flx_levels"), C1.Win.C1FlexGrid.C1FlexGrid)
+                    items.SelectedIndex = items.FindStringExact("CAKE")
+                    Assert.Equal("A", grid.GetDataDisplay(1, 1))
+                    M.Run(f, "InsertRow")
+                    Assert.Equal("B", grid.GetDataDisplay(2, 1))
+                End Using
+            End Using
+        Finally
+            M.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
 End Class
