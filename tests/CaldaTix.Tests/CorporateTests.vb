@@ -195,4 +195,23 @@ Public Class CorporateTests
         End Using
     End Sub
 
+    ''' <summary>Moving to another column of the same service row keeps the lines typed under it.</summary>
+    <Fact>
+    Public Sub MovingAlongAServiceRowKeepsItsLines()
+        Using conn As MySqlConnection = NewYearDatabase()
+            Dim frm As New GARRETRA.Corporate.workorder(ScratchDb)
+            Try
+                Run(frm, "SetSdisGridCtrls") : Run(frm, "SetItemGridCtrls")
+                Dim s As C1.Win.C1FlexGrid.C1FlexGrid = CType(Field(frm, "FLX_SHORTDIS"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Dim it As C1.Win.C1FlexGrid.C1FlexGrid = CType(Field(frm, "FLX_ITEMDIS"), C1.Win.C1FlexGrid.C1FlexGrid)
+                s.Rows.Count = 2 : s.Row = 1 : s.Col = 1
+                it.Rows.Count = 3
+                s.Col = 2
+                Assert.Equal(3, it.Rows.Count)
+            Finally
+                Exec(conn, "DROP DATABASE " & ScratchDb & ";")
+            End Try
+        End Using
+    End Sub
+
 End Class
