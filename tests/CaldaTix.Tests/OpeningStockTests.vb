@@ -119,4 +119,34 @@ Public Class OpeningStockTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Account opening balance (027 OpbalBasic): deleting an account's opening entry in one company
+    ''' leaves the same account's opening entry of another company.
+    ''' </summary>
+    <Fact>
+    Public Sub DeletingAnOpeningEntryLeavesTheOtherCompanysEntry()
+        Const db As String = "misc_opbal_test"
+        NewYearDatabase(db)
+        Exec(db, "INSERT INTO garretra (trnasid,billid,menutype,actrnasid,refactrnasid,companyid,dramount) VALUES (1,-100,-1,5,-1,1,100),(2,-100,-1,5,-1,2,200);")
+        ' Yes to the confirmation; the closing note is answered the same way.
+        Dim yes As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler yes.Tick, Sub()
+                                 For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If d.Modal AndAlso d.IsHandleCreated Then d.BeginInvoke(Sub() d.DialogResult = DialogResult.Yes)
+                                 Next
+                             End Sub
+        Try
+            Using f As New OpbalBasic.OpbalBasic(db)
+                SetField(f, "_CoId", 1)
+                CType(Member(f, "txtAccountName"), Control).Tag = 5
+                yes.Start()
+                Run(f, "BTN_DELETE_Click", Nothing, EventArgs.Empty)
+            End Using
+            Assert.Equal({"2"}, Rows(db, "SELECT companyid FROM garretra WHERE billid=-100").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+        Finally
+            yes.Dispose()
+            Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
 End Class
