@@ -56,10 +56,11 @@ Public Class GetOption
         End Using
         ' An empty or all-blank prefix leaves databaseName unchanged.
         If DB_PREFIX.Trim().Length > 0 Then
-            ' Replace removes every occurrence of the prefix, then the trimmed remainder gets
-            ' exactly one prefix in front. With prefix "p_", both "defaultsas" and "p_defaultsas"
-            ' become "p_defaultsas".
-            databaseName = DB_PREFIX + databaseName.Replace(DB_PREFIX, " ").Trim()
+            ' A leading prefix is removed, then the trimmed remainder gets exactly one prefix in
+            ' front. With prefix "p_", both "defaultsas" and "p_defaultsas" become "p_defaultsas".
+            databaseName = databaseName.Trim()
+            If databaseName.StartsWith(DB_PREFIX, StringComparison.Ordinal) Then databaseName = databaseName.Substring(DB_PREFIX.Length).Trim()
+            databaseName = DB_PREFIX + databaseName
         End If
         DATABASE = databaseName
 
