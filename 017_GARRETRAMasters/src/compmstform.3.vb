@@ -336,10 +336,10 @@ Partial Public Class compmstform
                 End If
 
                 If dbPrefix.Trim.Length > 0 Then
-                    ' Replace removes every occurrence of the prefix, and Trim drops the spaces
-                    ' left behind. So "<prefix>garretra20232024" is stored as "garretra20232024",
-                    ' matching the unprefixed name searched for above.
-                    dbname = DatabaseName.Replace(dbPrefix, " ").Trim
+                    ' Only a leading prefix is removed. So "<prefix>garretra20232024" is stored as
+                    ' "garretra20232024", matching the unprefixed name searched for above.
+                    dbname = DatabaseName.Trim
+                    If dbname.StartsWith(dbPrefix.Trim, StringComparison.Ordinal) Then dbname = dbname.Substring(dbPrefix.Trim.Length).Trim
                 Else
                     dbname = DatabaseName.Trim
                 End If
