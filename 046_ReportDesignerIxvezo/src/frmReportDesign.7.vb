@@ -270,7 +270,9 @@ Partial Public Class frmReportDesign
 
                     cQuery = " select rep_tag from " & strPrefix & "defaultsas.repdsg_master" & " where trnasId = " & pReptypeid.ToString & ";"
                     If strPrefix.Length > 0 Then
-                        _DatabaseName = strPrefix & _DatabaseName.Replace(strPrefix, " ").Trim()
+                        _DatabaseName = _DatabaseName.Trim()
+                        If _DatabaseName.StartsWith(strPrefix, StringComparison.Ordinal) Then _DatabaseName = _DatabaseName.Substring(strPrefix.Length).Trim()
+                        _DatabaseName = strPrefix & _DatabaseName
                     End If
 
                     oConn.ChangeDatabase(_DatabaseName.Trim())
