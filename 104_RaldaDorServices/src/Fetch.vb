@@ -33,7 +33,7 @@ Partial Public Class Fetch
             defaltFont = DevExpress.Utils.AppearanceObject.DefaultFont
             DevExpress.Utils.AppearanceObject.DefaultFont = New Drawing.Font("Tahoma", 9, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
 
-            If (tmpPrefix.Length > 0) Then DatabaseName = DatabaseName.Replace(tmpPrefix, "").Trim
+            If (tmpPrefix.Length > 0) AndAlso DatabaseName.Trim.StartsWith(tmpPrefix, StringComparison.Ordinal) Then DatabaseName = DatabaseName.Trim.Substring(tmpPrefix.Length).Trim
 
             Me.dbConnBuildr = New DbConnectionStringBuilder()
             With Me.dbConnBuildr
@@ -137,10 +137,12 @@ Partial Public Class Fetch
     Public Sub ResetDBPrefix(OldPrefix As String, NewPrefix As String)
         Try
             Dim mDBName As String = dbConnBuildr("database").ToString
-            ' The old prefix becomes a space that Trim removes, for example "a_sales" becomes
-            ' "sales" and then "b_sales" with the new prefix "b_". An empty or Nothing OldPrefix
-            ' makes Replace throw, and the empty Catch leaves the database name unchanged.
-            mDBName = mDBName.Replace(OldPrefix, " ").Trim
+            ' A leading old prefix is removed, for example "a_sales" becomes "sales" and then
+            ' "b_sales" with the new prefix "b_". An empty or Nothing OldPrefix leaves the
+            ' database name unchanged.
+            If OldPrefix.Length = 0 Then Exit Sub
+            If mDBName.StartsWith(OldPrefix, StringComparison.Ordinal) Then mDBName = mDBName.Substring(OldPrefix.Length)
+            mDBName = mDBName.Trim
             dbConnBuildr("database") = (NewPrefix.Trim & mDBName).Trim
         Catch ex As Exception
 
