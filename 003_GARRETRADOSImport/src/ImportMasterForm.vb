@@ -340,7 +340,7 @@ Partial Public Class ImportMasterForm
                                             If IsDate(cellValue) Then
                                                 cellValue = DateTime.Parse(cellValue).ToString("yyyy/MM/dd")
                                             Else
-                                                cellValue = DateTime.Parse("26/05/1979").ToString("yyyy/MM/dd")
+                                                cellValue = New DateTime(1979, 5, 26).ToString("yyyy/MM/dd")
                                             End If
                                             colValues = colValues & "'" & cellValue & "',"
                                         Case Else
@@ -884,7 +884,7 @@ Partial Public Class ImportMasterForm
                                             If IsDate(cellValue) Then
                                                 cellValue = DateTime.Parse(cellValue).ToString("yyyy/MM/dd")
                                             Else
-                                                cellValue = DateTime.Parse("26/05/1979").ToString("yyyy/MM/dd")
+                                                cellValue = New DateTime(1979, 5, 26).ToString("yyyy/MM/dd")
                                             End If
                                             colValues = colValues & "'" & cellValue & "',"
                                         Case Else
@@ -982,7 +982,7 @@ Partial Public Class ImportMasterForm
                                             If IsDate(cellValue) Then
                                                 cellValue = DateTime.Parse(cellValue).ToString("yyyy/MM/dd")
                                             Else
-                                                cellValue = DateTime.Parse("26/05/1979").ToString("yyyy/MM/dd")
+                                                cellValue = New DateTime(1979, 5, 26).ToString("yyyy/MM/dd")
                                             End If
                                             colValues = colValues & "'" & cellValue & "',"
                                         Case Else
@@ -1087,7 +1087,7 @@ Partial Public Class ImportMasterForm
                                             If IsDate(cellValue) Then
                                                 cellValue = DateTime.Parse(cellValue).ToString("yyyy/MM/dd")
                                             Else
-                                                cellValue = DateTime.Parse("26/05/1979").ToString("yyyy/MM/dd")
+                                                cellValue = New DateTime(1979, 5, 26).ToString("yyyy/MM/dd")
                                             End If
                                             colValues = colValues & "'" & cellValue.Trim & "',"
                                         Case Else
@@ -1171,7 +1171,7 @@ Partial Public Class ImportMasterForm
                                             If IsDate(cellValue) Then
                                                 cellValue = DateTime.Parse(cellValue).ToString("yyyy/MM/dd")
                                             Else
-                                                cellValue = DateTime.Parse("26/05/1979").ToString("yyyy/MM/dd")
+                                                cellValue = New DateTime(1979, 5, 26).ToString("yyyy/MM/dd")
                                             End If
                                             colValues = colValues & "'" & cellValue.Trim & "',"
                                         Case Else
@@ -1265,7 +1265,7 @@ Partial Public Class ImportMasterForm
                                             If IsDate(cellValue) Then
                                                 cellValue = DateTime.Parse(cellValue).ToString("yyyy/MM/dd")
                                             Else
-                                                cellValue = DateTime.Parse("26/05/1979").ToString("yyyy/MM/dd")
+                                                cellValue = New DateTime(1979, 5, 26).ToString("yyyy/MM/dd")
                                             End If
                                             colValues = colValues & "'" & cellValue.Trim & "',"
                                         Case Else
@@ -1384,7 +1384,7 @@ Partial Public Class ImportMasterForm
                                         If IsDate(cellValue) Then
                                             cellValue = DateTime.Parse(cellValue).ToString("yyyy/MM/dd")
                                         Else
-                                            cellValue = DateTime.Parse("26/05/1979").ToString("yyyy/MM/dd")
+                                            cellValue = New DateTime(1979, 5, 26).ToString("yyyy/MM/dd")
                                         End If
                                         colValues = colValues & "'" & cellValue & "',"
                                     Case Else
