@@ -263,6 +263,7 @@ Partial Public Class xtraLedger
         Dim keyAscii As Integer = Asc(e.KeyChar.ToString.ToUpper)
         Select Case keyAscii
             Case 46
+                e.Handled = True
                 Me.TXT_REFERENCE.Text = ""
                 Me.TXT_REFERENCE.Tag = 0
             Case 65 To 90
