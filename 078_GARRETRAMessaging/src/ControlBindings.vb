@@ -2136,7 +2136,7 @@ Public Class ControlBindings
             pLookup.Properties.CaseSensitiveSearch = False
             pLookup.Properties.HeaderClickMode = HeaderClickMode.ColumnSorting
             pLookup.Properties.ShowDropDown = ShowDropDown.SingleClick
-            pLookup.Properties.AutoSearchColumnIndex = 2
+            pLookup.Properties.AutoSearchColumnIndex = 1
             pLookup.Properties.DropDownRows = 15
             pLookup.Properties.UseCtrlScroll = True
             pLookup.EnterMoveNextControl = True
