@@ -1266,7 +1266,7 @@ Public Class ControlBindings
 
             pCheckedCmb.Properties.SeparatorChar = ","c
 
-            SQLCMD = "Select DISTINCT GPNAME from itemmaster order by `ITEMNAME`;"
+            SQLCMD = "Select DISTINCT GPNAME from itemmaster order by `GPNAME`;"
 
             Using daItems As New MySqlDataAdapter(SQLCMD, pCONN)
                 daItems.Fill(ItemTab)
