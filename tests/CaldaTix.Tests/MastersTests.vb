@@ -206,6 +206,40 @@ Public Class MastersTests
     End Sub
 
     <Fact>
+    Public Sub Catalogue_LoadingASecondCatalogueOfTheSameSourceDropsTheFirstOnesTicks()
+        Const db As String = "mst_catlog2_test"
+        Exec("DROP DATABASE IF EXISTS " & db & "; CREATE DATABASE " & db & ";" &
+             "CREATE TABLE " & db & ".designmaster (TRNASID INT, DESIGN VARCHAR(50), CATTYPE VARCHAR(20), COSTRATE DOUBLE, RATE DOUBLE);" &
+             "CREATE TABLE " & db & ".catlog (TrnasID INT, CAT VARCHAR(50), CATYPE VARCHAR(20), USERID INT, ITMWISE VARCHAR(1));" &
+             "CREATE TABLE " & db & ".catlogtrans (TrnasID INT, CATID INT, DISGID INT, COSTRATE DOUBLE, RATE DOUBLE, SEL VARCHAR(1));" &
+             "INSERT INTO " & db & ".designmaster VALUES (1,'ROSE','SAREE',100,150),(2,'LILY','SAREE',80,120);" &
+             "INSERT INTO " & db & ".catlog VALUES (4,'SUMMER','SAREE',1,'0'),(5,'WINTER','SAREE',1,'0');" &
+             "INSERT INTO " & db & ".catlogtrans VALUES (1,4,1,100,155,'1'),(2,5,2,80,125,'1');")
+        Try
+            Using CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.Catlog(db)
+                    Run(f, "InializeCtrl")
+                    Run(f, "LoadDesign")
+                    Dim flx As C1FlexGrid = CType(Member(f, "flx"), C1FlexGrid)
+                    Dim cat As DevExpress.XtraEditors.ComboBoxEdit = CType(Member(f, "cmbCatlg"), DevExpress.XtraEditors.ComboBoxEdit)
+                    cat.Text = "SUMMER"
+                    Run(f, "LoadCatlgData")
+                    cat.Text = "WINTER"
+                    Run(f, "LoadCatlgData")
+                    ' Only WINTER's design is ticked; SUMMER's tick and rate are gone.
+                    Assert.Equal("LILY", flx.GetDataDisplay(1, 2))
+                    Assert.Equal(CheckEnum.Checked, flx.GetCellCheck(1, 1))
+                    Assert.Equal("ROSE", flx.GetDataDisplay(2, 2))
+                    Assert.Equal(CheckEnum.Unchecked, flx.GetCellCheck(2, 1))
+                    Assert.Equal(150.0, CDbl(flx(2, 5)))
+                End Using
+            End Using
+        Finally
+            Exec("DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CompanyGroup_NameIsRequiredAndUniqueUnderItsCompany()
         Const db As String = "mst_cogroup_test"
         Exec("DROP DATABASE IF EXISTS " & db & "; CREATE DATABASE " & db & ";" &
