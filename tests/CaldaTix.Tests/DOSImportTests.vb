@@ -65,4 +65,41 @@ Public Class DOSImportTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SetCompanyMaster_UsesTheYearsDatesAndKeepsOtherYearsInTheCompanyRegistry()
+        Const db As String = "msg_dosarrange_test"
+        Exec("DROP DATABASE IF EXISTS " & db & "; CREATE DATABASE " & db & ";" &
+             "CREATE TABLE " & db & ".companymaster (TrnasID INT, CONAME VARCHAR(50), COSHTNAME VARCHAR(20), fromdt DATE, todate DATE);" &
+             "INSERT INTO " & db & ".companymaster VALUES (1,'ASHA TEXTILES','ASHA',NULL,NULL);" &
+             "CREATE TABLE " & db & ".registry AS SELECT * FROM defaultsas.existedcompanyinfo;" &
+             "INSERT INTO defaultsas.existedcompanyinfo (trnasid, coname, coid, coayear, databasenme) VALUES (9901,'OLD YEAR CO',1,'20232024','garretra20232024');")
+        Try
+            Using t As New Timer With {.Interval = 200}, f As New GARRETRA.DOS.Import.ImportMasterForm(db)
+                ' An error box would stop the run: it is closed, and the result is False.
+                AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(m) m.Modal).ToList().ForEach(Sub(m) m.Close())
+                t.Start()
+                f.GetType.GetField("AC_YEAR", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, "20242025")
+                ' The grid as LoadMeNow sets it up.
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "DataGrid"), C1.Win.C1FlexGrid.C1FlexGrid)
+                grid.Rows.Count = 1 : grid.Rows.Fixed = 1 : grid.Cols.Count = 0
+                Assert.True(CBool(f.GetType.GetMethod("SetCompanyMaster", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)))
+            End Using
+            Using conn As New MySqlConnection(ConnText)
+                conn.Open()
+                Using cmd As New MySqlCommand("SELECT DATE_FORMAT(fromdt,'%Y-%m-%d'), DATE_FORMAT(todate,'%Y-%m-%d') FROM " & db & ".companymaster", conn)
+                    Using r As MySqlDataReader = cmd.ExecuteReader()
+                        r.Read()
+                        Assert.Equal("2024-04-01", r.GetString(0))
+                        Assert.Equal("2025-03-31", r.GetString(1))
+                    End Using
+                End Using
+                Using cmd As New MySqlCommand("SELECT COUNT(*) FROM defaultsas.existedcompanyinfo WHERE (trnasid=9901) OR (coname='ASHA TEXTILES' AND databasenme='garretra20242025')", conn)
+                    Assert.Equal(2L, CLng(cmd.ExecuteScalar()))
+                End Using
+            End Using
+        Finally
+            Exec("DELETE FROM defaultsas.existedcompanyinfo; INSERT INTO defaultsas.existedcompanyinfo SELECT * FROM " & db & ".registry; DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
 End Class
