@@ -574,9 +574,11 @@ Public Class ControlBindings
 
             End Select
 
-            Using daItems As New MySqlDataAdapter(SQLCMD, pCONN)
-                daItems.Fill(ItemTab)
-            End Using
+            If SQLCMD.Length > 0 Then
+                Using daItems As New MySqlDataAdapter(SQLCMD, pCONN)
+                    daItems.Fill(ItemTab)
+                End Using
+            End If
 
             For Each drow As DataRow In ItemTab.Rows
                 pCheckedCmb.Properties.Items.Add(drow("ID"), CStr(drow("ITEMNAME")), CheckState.Unchecked, True)
@@ -623,9 +625,11 @@ Public Class ControlBindings
 
             End Select
 
-            Using daItems As New MySqlDataAdapter(SQLCMD, pCONN)
-                daItems.Fill(ItemTab)
-            End Using
+            If SQLCMD.Length > 0 Then
+                Using daItems As New MySqlDataAdapter(SQLCMD, pCONN)
+                    daItems.Fill(ItemTab)
+                End Using
+            End If
 
             For Each drow As DataRow In ItemTab.Rows
                 pCheckedCmb.Properties.Items.Add(drow("ID"), CStr(drow("DESIGN")), CheckState.Unchecked, True)
