@@ -1989,12 +1989,12 @@ Public Class ControlBindings
             DBMenu = "select trnsname from transportermaster group by trnsname order by trnsname;"
 
             With pCmbEdit
-                .Properties.Items.Clear()
-                .Properties.BeginUpdate()
-
                 Using dMENU As New MySqlDataAdapter(DBMenu, pCONN)
                     dMENU.Fill(DTBLE)
                 End Using
+
+                .Properties.Items.Clear()
+                .Properties.BeginUpdate()
 
                 For Each drow As DataRow In DTBLE.Rows
                     .Properties.Items.Add(drow("trnsname"))
@@ -2154,6 +2154,8 @@ Public Class ControlBindings
 
         Dim compItems As DevExpress.XtraEditors.Controls.ComboBoxItemCollection = pCmbEdit.Properties.Items
         Dim DTbl As New DataTable
+
+        compItems.BeginUpdate()
 
         Try
 
