@@ -61,7 +61,7 @@ Public Class XtraMenuProperty
         ept_id = 0
         Try
 
-            Me.Cursor = Cursors.Default
+            Me.Cursor = Cursors.WaitCursor
 
             For Each item As DataRow In Services.GetMenuWithEPT(pMenuType, conn).Rows
                 Me.Text = item("MenuDesc") & " - Menu Point Properties"
