@@ -105,11 +105,12 @@ Public Class xtraStkType
                     Exit Function
                 Else
                     'GET THE NEXT MAX NO.
-                    _STKTYP_ID = _SERVICES.GetMaxNo("stktype", "TrnasID", "", _CONN)
+                    Dim newId As Integer = _SERVICES.GetMaxNo("stktype", "TrnasID", "", _CONN)
                     ' The module value is not escaped, but it can only be one of the fixed words
                     ' above or empty.
-                    eSql = "insert into stktype (TrnasID,stktypes,module) values (" & _STKTYP_ID & ",'" & MySqlHelper.EscapeString(_STOCKTYPE) & "','" & _Module & "');"
+                    eSql = "insert into stktype (TrnasID,stktypes,module) values (" & newId & ",'" & MySqlHelper.EscapeString(_STOCKTYPE) & "','" & _Module & "');"
                     IsSaved = _SERVICES.ExecuteQuery(eSql, True, _CONN)
+                    If IsSaved Then _STKTYP_ID = newId
                 End If
 
             Else
