@@ -88,6 +88,12 @@ Public Class frmsize
         End Try
     End Sub
 
+    Private Sub frmsize_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If Not IsNothing(_CONN) Then
+            If _CONN.State <> ConnectionState.Closed Then _CONN.Close()
+        End If
+    End Sub
+
     ''' <summary>
     ''' Fills cmbSize with the sizes of the group whose TrnasID is in cmbGrpName.Tag. While that Tag
     ''' is still 0, only rows with GPID=0 are listed. Each item is an ItemData2 pairing SIZE with
@@ -148,7 +154,7 @@ Public Class frmsize
             If cmbSize.Text.Trim.Length = 0 Then
                 XtraMessageBox.Show("Invalid Product Size.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 cmbSize.Focus()
-            ElseIf _Services.EntryExist("sizemst", "SIZE='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(cmbSize.Text) & "' AND gpid=" & cmbGrpName.Tag & " and TrnasID<>" & cmbSize.Tag, _CONN, False) > 0 Then
+            ElseIf _Services.EntryExist("sizemst", "SIZE='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(Mid$(cmbSize.Text, 1, 5).ToUpper.Trim) & "' AND gpid=" & cmbGrpName.Tag & " and TrnasID<>" & cmbSize.Tag, _CONN, False) > 0 Then
                 XtraMessageBox.Show("Product Size already exist with this group.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 cmbSize.Focus()
             Else
@@ -219,7 +225,7 @@ Public Class frmsize
             cmdStr = "Delete from sizemst where TrnasID=" & pID & ";"
             bResult = _Services.ExecuteQuery(cmdStr, True, _CONN)
         Catch ex As Exception
-            bResult = True
+            bResult = False
             XtraMessageBox.Show("[DeleteSize]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
         Return bResult
