@@ -35,7 +35,7 @@ Partial Public Class xtraCutting
         ' The service returns one semicolon-separated string: voucher number, card number, then an
         ' integer id kept in Me.Tag. Integer.Parse throws if the third part is not a whole number.
         Dim RTN() As String = _Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.CuttingReport, _DSERIAL, _MENU_TYPE, _COMPANYID, _CONN, 0).Split(";")
-        If RTN.Length > 0 Then
+        If RTN.Length > 2 Then
             TXT_VHNO.Text = RTN(0)
             TXT_CARDNO.Text = RTN(1)
             Me.Tag = Integer.Parse(RTN(2))
@@ -331,6 +331,8 @@ Partial Public Class xtraCutting
 
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            CMB_LOT.Properties.EndUpdate()
+            Me.Cursor = Cursors.Default
             DevExpress.XtraEditors.XtraMessageBox.Show("[GetPartyLOTNumbers]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
