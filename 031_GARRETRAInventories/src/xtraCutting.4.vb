@@ -350,7 +350,7 @@ Partial Public Class xtraCutting
 
     Private Sub TXT_CUT_SHRT_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TXT_CUT_SHRT.KeyPress
         If Asc(e.KeyChar) = Keys.Enter Then
-            If FLX.Rows.Count > 0 Then
+            If FLX.Rows.Count > 1 Then
                 ' Enter jumps to the fold of the first data row.
                 FLX.Row = 1
                 FLX.Col = _fcol.fold
@@ -390,6 +390,7 @@ Partial Public Class xtraCutting
                     .Item(iRow, _fcol.seconds) = 0
                     .Item(iRow, _fcol.outcut) = 0
                 End If
+                If Not bValid Then CalculateFinish(iRow)
             End With
         Catch ex As Exception
             XtraMessageBox.Show("[ValidateRow]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
