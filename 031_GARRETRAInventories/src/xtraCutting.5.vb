@@ -43,6 +43,7 @@ Partial Public Class xtraCutting
         Catch ex As Exception
             XtraMessageBox.Show("[PrintCall]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            Me.Cursor = Cursors.Default
             dt.Dispose()
         End Try
     End Sub
@@ -234,7 +235,7 @@ Partial Public Class xtraCutting
                 ' same.
                 qry = "delete from cutting where (trnasid=" & masterid & ");delete " &
                         "from cutting_trans where (bilid=" & masterid & ");"
-                If Not _COMNFNC.ExecuteQry(qry, _CONN) Then Return masterid
+                If Not _COMNFNC.ExecuteQry(qry, _CONN) Then Return 0
             Else
                 ' A new card takes its trnasid from GetMaxNo on the cutting table.
                 masterid = _Services.GetMaxNo("cutting", "trnasid", "", _CONN)
