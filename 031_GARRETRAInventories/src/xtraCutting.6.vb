@@ -158,7 +158,7 @@ Partial Public Class xtraCutting
                                     TXT_PRODUCT.Text = mrow("SCREEN")
                                     TXT_PRODUCT.Tag = Val(mrow("ITMID"))
 
-                                    TXT_GRY_QUAL.Text = Val(mrow("GREYQUAL"))
+                                    TXT_GRY_QUAL.Text = mrow("GREYQUAL").ToString()
                                     TXT_GRY_QUAL.Tag = Val(mrow("GREYITMID"))
 
                                     TXT_CUT.Text = Val(mrow("CUT")).ToString("0.00")
