@@ -225,15 +225,15 @@ Public Class Core
             ' OpenRead throws into the Catch.
             If using_encrypted_script = True Then script_file = DecryptFile(script_file)
 
-            ' Each switch is joined to its value as one argument, as in -uname. mysql only takes
-            ' the password from -p when it is attached; with a space it would prompt and take the
-            ' next word as the database.
-            arg = QuoteArgument("-h" + GetServer.ToLower) + " " + QuoteArgument("-u" + GetUser) + " " + QuoteArgument("-p" + Password) + " " + QuoteArgument("-P" + GetPort.ToString) + " " + QuoteArgument(database_name)
+            ' Each switch is joined to its value as one argument, as in -uname. The password is
+            ' handed to mysql through the MYSQL_PWD environment variable, not as an argument.
+            arg = QuoteArgument("-h" + GetServer.ToLower) + " " + QuoteArgument("-u" + GetUser) + " " + QuoteArgument("-P" + GetPort.ToString) + " " + QuoteArgument(database_name)
 
             Using proc As New Process
                 proc.StartInfo.FileName = mysql_base_dir + "\mysql.exe"
                 proc.StartInfo.Arguments = arg
                 proc.StartInfo.UseShellExecute = False
+                proc.StartInfo.EnvironmentVariables("MYSQL_PWD") = Password
                 proc.StartInfo.CreateNoWindow = True
                 proc.StartInfo.RedirectStandardOutput = False
                 ' The script is fed through standard input because UseShellExecute is False, so
@@ -541,7 +541,7 @@ Public Class Core
                 Me.progressbar_control.PerformStep()
                 ' Math.Round rounds halves to even: 37 of 120 gives 30.8, shown as 31%, while 1 of
                 ' 8 gives 12.5, shown as 12%.
-                Me.progress_percent_text.Text = Math.Round(Me.progressbar_control.EditValue / Me.progressbar_control.Properties.Maximum * 100).ToString + "%"
+                If Not IsNothing(Me.progress_percent_text) Then Me.progress_percent_text.Text = Math.Round(Me.progressbar_control.EditValue / Me.progressbar_control.Properties.Maximum * 100).ToString + "%"
 
             End If
         End If
@@ -566,7 +566,7 @@ Public Class Core
                 Application.DoEvents()
                 item.Extract(destination_folder)
                 If Not IsNothing(progressBar) Then progressBar.PerformStep()
-                If Not IsNothing(progressPercentageLabel) Then progressPercentageLabel.Text = Math.Round(progressBar.EditValue / progressBar.Properties.Maximum * 100, 0).ToString + "%"
+                If Not IsNothing(progressPercentageLabel) AndAlso Not IsNothing(progressBar) Then progressPercentageLabel.Text = Math.Round(progressBar.EditValue / progressBar.Properties.Maximum * 100, 0).ToString + "%"
                 Application.DoEvents()
             Next
             ExtractZipToFolder = True
