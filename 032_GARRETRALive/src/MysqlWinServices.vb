@@ -52,6 +52,7 @@ Public Class MysqlWinServices
             End If
             regkeys = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services")
             For Each strkey In regkeys.GetSubKeyNames()
+                If Not IsNothing(regkey) Then regkey.Close()
                 regkey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\" & strkey)
                 regvalue = regkey.GetValue("ImagePath")
                 If Not IsNothing(regvalue) Then
@@ -61,7 +62,7 @@ Public Class MysqlWinServices
 
                     idx = regvalue.ToString.ToLower.IndexOf("\mysql\")
                     If idx > 0 Then
-                        tmp_path = regvalue.ToString.Substring(0, idx + 1)
+                        tmp_path = regvalue.ToString.Substring(0, idx + 1).TrimStart(""""c)
                         If tmp_path.ToLower = app_working_path.ToLower Then
                             GetMySqlServiceName = strkey
                             Exit For
