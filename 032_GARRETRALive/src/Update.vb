@@ -261,13 +261,16 @@ Public Class Update
             Exit Sub
         End Try
 
-        Dim sourceStream = response.GetResponseStream()
+        Dim sourceStream As Stream = Nothing
+        Dim localStream As FileStream = Nothing
+        Try
+        sourceStream = response.GetResponseStream()
 
         Dim currentDownload = 0L
         Dim totalDownload = response.ContentLength
         ChangeTexts(totalDownload, 0, 0, 0)
 
-        Dim localStream = New FileStream(update_file, FileMode.Create)
+        localStream = New FileStream(update_file, FileMode.Create)
         Dim totalWrite = 0L
         Dim localStopWatch = New Stopwatch()
         Dim speed = -1.0
@@ -283,7 +286,7 @@ Public Class Update
             Dim buffer = New Byte(4095) {}
             Dim thisWrite = sourceStream.Read(buffer, 0, buffer.Length)
             totalWrite += thisWrite
-            Dim perc = CShort(totalWrite * 100 / totalDownload)
+            Dim perc = If(totalDownload > 0, CShort(totalWrite * 100 / totalDownload), 0S)
             ChangeTexts(totalDownload, totalWrite, perc, speed)
 
             If thisWrite = 0 Then Exit Do
@@ -298,10 +301,12 @@ Public Class Update
                 speedCounter = 0
             End If
         Loop
-        sourceStream.Close()
-        response.Dispose()
-        localStream.Close()
-        localStream.Dispose()
+        Finally
+            If sourceStream IsNot Nothing Then sourceStream.Close()
+            response.Dispose()
+            If localStream IsNot Nothing Then localStream.Close()
+            If localStream IsNot Nothing Then localStream.Dispose()
+        End Try
 
         If Bck_Worker.CancellationPending Then
             File.Delete(update_file)
