@@ -87,16 +87,20 @@ Public Class XtraUpdInstaller
     Private Sub CloseMe()
 
         Try
+            Dim busy As Boolean = False
             If Not IsNothing(BCKGNDWRKR) Then
-                If BCKGNDWRKR.IsBusy Then
+                busy = BCKGNDWRKR.IsBusy
+                If busy Then
                     BCKGNDWRKR.CancelAsync()
 
                 End If
                 BCKGNDWRKR.Dispose()
             End If
 
-            Dispose(True)
-            GC.SuppressFinalize(Me)
+            If Not busy Then
+                Dispose(True)
+                GC.SuppressFinalize(Me)
+            End If
         Catch ex As Exception
 
         End Try
@@ -154,6 +158,7 @@ Public Class XtraUpdInstaller
         Dim filesize As Long = CLng(download.ContentLength)
         Dim changetextssafely As ChangeTextsSafe = New ChangeTextsSafe(AddressOf ChangeTexts)
 
+        Try
         MyBase.Invoke(changetextssafely, New Object() {filesize, 0, 0, 0})
         outFile = New System.IO.FileStream(Me.destination_file, IO.FileMode.Create)
 
@@ -172,7 +177,7 @@ Public Class XtraUpdInstaller
                 Dim length As Integer = download.GetResponseStream().Read(buffer, 0, 4096)
                 totalbytesfetched += length
 
-                Dim percentage As Short = CShort((totalbytesfetched * 100) / filesize)
+                Dim percentage As Short = If(filesize > 0, CShort((totalbytesfetched * 100) / filesize), CShort(0))
 
                 MyBase.Invoke(changetextssafely, New Object() {filesize, totalbytesfetched, percentage, speed})
                 If length = 0 Then
@@ -191,10 +196,14 @@ Public Class XtraUpdInstaller
             End If
         End While
 
-        download.GetResponseStream().Close()
-        download.Dispose()
-        outFile.Close()
-        outFile.Dispose()
+        Finally
+            If Not IsNothing(outFile) Then
+                outFile.Close()
+                outFile.Dispose()
+            End If
+            download.GetResponseStream().Close()
+            download.Dispose()
+        End Try
 
         If BCKGNDWRKR.CancellationPending Then
             File.Delete(Me.destination_file)
