@@ -145,7 +145,7 @@ Public Class DesignMasterForm
                                           "Are you sure you want to close?", My.Application.Info.Title & " - Confirm close", _
                                           MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
 
-                        picdesgn.Image.Dispose()
+                        If picdesgn.Image IsNot Nothing Then picdesgn.Image.Dispose()
                         System.IO.File.Delete(My.Application.Info.DirectoryPath & "\images\designs\" & txt_imgpath.Text)
                         Me.Close()
                     Else
@@ -306,7 +306,7 @@ Public Class DesignMasterForm
                     Call LoadColours()
                     IncreaseDesign()
                 Else
-                    btn_close.PerformClick()
+                    Me.Close()
                 End If
             End If
         Else
@@ -317,7 +317,7 @@ Public Class DesignMasterForm
                     Call LoadColours()
                     IncreaseDesign()
                 Else
-                    btn_close.PerformClick()
+                    Me.Close()
                 End If
             End If
         End If
@@ -383,11 +383,12 @@ Public Class DesignMasterForm
             cmd.Parameters.AddWithValue("pFBRC_TYPE", CMB_FAB_TYPE.Text.Trim.ToUpper)
             cmd.Parameters.AddWithValue("pSTOCK", Val(txtStock.Text))
             cmd.ExecuteNonQuery()
+            tran.Commit()
             SaveDesign = True
         Catch ex As Exception
+            If tran IsNot Nothing Then tran.Rollback()
             Call Exceptions(ex.Message, "SaveDesign")
         Finally
-            tran.Commit()
             cmd.Dispose()
             Me.Cursor = Cursors.Default
         End Try
@@ -438,11 +439,12 @@ Public Class DesignMasterForm
             cmd.Parameters.AddWithValue("pFBRC_TYPE", CMB_FAB_TYPE.Text.Trim.ToUpper)
             cmd.Parameters.AddWithValue("pSTOCK", Val(txtStock.Text))
             cmd.ExecuteNonQuery()
+            tran.Commit()
             UpdateDesign = True
         Catch ex As Exception
+            If tran IsNot Nothing Then tran.Rollback()
             Call Exceptions(ex.Message, "UpdateDesign")
         Finally
-            tran.Commit()
             cmd.Dispose()
             Me.Cursor = Cursors.Default
         End Try
@@ -663,13 +665,13 @@ Public Class DesignMasterForm
                 ' The record's own image is shown when its file exists, otherwise default.png. The
                 ' user is warned only when neither file exists.
                 If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\images\designs\" + ro("IMAGE")) Then
-                    Dim sr As New System.IO.FileStream(My.Application.Info.DirectoryPath & "\images\designs\" + ro("IMAGE"), System.IO.FileMode.Open)
-                    picdesgn.Image = Image.FromStream(sr)
-                    sr.Dispose()
+                    Using sr As New System.IO.FileStream(My.Application.Info.DirectoryPath & "\images\designs\" + ro("IMAGE"), System.IO.FileMode.Open)
+                        picdesgn.Image = Image.FromStream(sr)
+                    End Using
                 ElseIf System.IO.File.Exists(My.Application.Info.DirectoryPath & "\images\designs\" & "default.png") Then
-                    Dim sr As New System.IO.FileStream(My.Application.Info.DirectoryPath & "\images\designs\" & "default.png", System.IO.FileMode.Open)
-                    picdesgn.Image = Image.FromStream(sr)
-                    sr.Dispose()
+                    Using sr As New System.IO.FileStream(My.Application.Info.DirectoryPath & "\images\designs\" & "default.png", System.IO.FileMode.Open)
+                        picdesgn.Image = Image.FromStream(sr)
+                    End Using
                 Else
                     MessageBox.Show("Design image does not exist. It maybe renamed, moved or deleted.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     picdesgn.Image = Nothing
