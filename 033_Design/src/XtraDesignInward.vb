@@ -419,7 +419,7 @@ Public Class XtraDesignInward
                 design_id = Val(.GetDataDisplay(row_index, entry_col.desgid))
 
                 For i = 1 To (.Rows.Count - 1)
-                    If Not i = row_index Then
+                    If Not i = row_index AndAlso design_no.Length > 0 Then
                         If .GetDataDisplay(i, entry_col.desgno).ToUpper.Trim = design_no Then
                             dup = True
                             DevExpress.XtraEditors.XtraMessageBox.Show("Duplicate design number.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
@@ -546,6 +546,7 @@ Public Class XtraDesignInward
                     ' grid, then clears the entries.
                     GetVoucherNo()
                     ClearDesigns()
+                    CmbProduct_SelectedIndexChanged(CmbProduct, EventArgs.Empty)
                 End If
                 TxtDate.Select()
             End If
@@ -628,7 +629,7 @@ Public Class XtraDesignInward
         Dim reader As DataTable = New DataTable()
 
         Try
-            Me.Cursor = Cursors.Default
+            Me.Cursor = Cursors.WaitCursor
             CmbProduct.Tag = GetProductIDOfVoucher()
             If CmbProduct.Tag > 0 Then
                 ' Tag is set before LoadDesigns so that its change to CmbProduct.Text does not
