@@ -319,6 +319,7 @@ Public Class WebService
                 errorString = "Error: Invalid JSON"
             End If
         Catch ex As Exception
+            errorString = "Error: " & ex.Message
             DevExpress.XtraEditors.XtraMessageBox.Show("[FetchGSTINDataOnline]" & vbCrLf & ex.Message, My.Application.Info.Title & " [WebService]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             jobject = Nothing
@@ -372,7 +373,7 @@ Public Class WebService
         Dim access_token As String = ""
         Try
             access_token = GetGSTAccessToken()
-            If Not access_token.Contains("Error") Then
+            If access_token.Trim.Length > 0 AndAlso Not access_token.Contains("Error") Then
                 gst_api_uri = "https://commonapi.mastersindia.co/commonapis/countapi" & "?action=count"
                 jsonResponseString = GetWebRequest_GST(gst_api_uri, access_token)
                 If jsonResponseString.Trim.Length > 0 Then
@@ -382,7 +383,7 @@ Public Class WebService
                     errorString = "Error: Request failed/rejected"
                 End If
             Else
-                errorString = access_token
+                errorString = If(access_token.Trim.Length > 0, access_token, "Error: Access token not received")
             End If
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("[GetGSTTotalHitCount]" & vbCrLf & ex.Message, My.Application.Info.Title & " [WebService]", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -434,12 +435,12 @@ Public Class WebService
             End If
             If Not IsNothing(jobj.SelectToken("pradr.addr.city")) Then
                 If jobj.SelectToken("pradr.addr.city").ToString.Trim.Length = 0 Then
-                    newRow("city") = jobj.SelectToken("pradr.addr.dst").ToString.Trim.ToUpper
+                    newRow("city") = newRow("dst")
                 Else
                     newRow("city") = jobj.SelectToken("pradr.addr.city").ToString.Trim.ToUpper
                 End If
             Else
-                newRow("city") = jobj.SelectToken("pradr.addr.dst").ToString.Trim.ToUpper
+                newRow("city") = newRow("dst")
             End If
             newRow("flno") = jobj.SelectToken("pradr.addr.flno").ToString.Trim.ToUpper
             newRow("lt") = jobj.SelectToken("pradr.addr.lt").ToString.Trim.ToUpper
