@@ -138,6 +138,10 @@ Public Class frmImport
                             End If
 
                         Next
+                        If sInsert = "" Then
+                            lFinish = False
+                            MessageBox.Show("No Data are found....", "GARRETRA Message")
+                        End If
 
                     Else
                         If Me.txtPath.Text <> "" Then
