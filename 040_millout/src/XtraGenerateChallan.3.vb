@@ -375,8 +375,8 @@ Partial Public Class XtraGenerateChallan
     Private Sub GetTotalPiecesMeters(singlechallan As Boolean, gridcolumnindex As Integer, ByRef pieces As Integer, ByRef meters As Double)
         Try
             ' Totals are reset first because the caller reuses the same variables on every pass.
-            ' If a cell fails to convert, the message is shown and the partial totals are still
-            ' returned.
+            ' If a cell fails to convert, the message is shown and the exception is passed on to
+            ' the caller.
             pieces = 0 : meters = 0
             With FlxTakas
                 If singlechallan Then
@@ -398,6 +398,7 @@ Partial Public Class XtraGenerateChallan
             End With
         Catch ex As Exception
             XtraMessageBox.Show("[GetTotalPiecesMeters]" + vbNewLine + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Sub
     ''' <summary>
