@@ -32,6 +32,7 @@ Public Class PartyGroup
     End Sub
 
     Public Sub ShowMeNow(ByVal ParentFrm As Form, ByVal DataBaseName As String, ByVal CompanyID As Integer)
+        Dim Shown As Boolean = False
         'New Services
         Services = New RaldaDor.Services.Fetch(DataBaseName)
 
@@ -58,6 +59,7 @@ Public Class PartyGroup
                     Me.MdiParent = ParentFrm
                     ShowProcess(False)
                     Me.Show()
+                    Shown = True
                 End If
             Else
                 MessageBox.Show("Failed to initialize Entry Pad. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -65,6 +67,8 @@ Public Class PartyGroup
         Else
             MessageBox.Show("Failed to Align Controls. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
+        ' The close handler runs only for a shown form, so close the connection here otherwise.
+        If Not Shown AndAlso conn.State = ConnectionState.Open Then conn.Close()
     End Sub
 
     Private Sub PartyGroup_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
@@ -362,9 +366,11 @@ Public Class PartyGroup
             Else
                 mCellRange = Me.flx_Entry.GetCellRange(e.Row, flxEcols.SrNo, e.Row, flxEcols.GroupAccount)
                 mCellRange.Style = NoErrStyle
-                ' Tag holds the Id stored by cmb_GpAccount_SelectedIndexChanged for the picked
-                ' item.
-                flx_Entry.Item(e.Row, flxEcols.GroupAcID) = cmb_GpAccount.Tag
+                ' GroupAcID takes the Id of the picked account, or of the listed account whose
+                ' name matches the typed text (accounts of two companies may share a name).
+                Dim GpIndex As Integer = cmb_GpAccount.SelectedIndex
+                If GpIndex < 0 OrElse String.Compare(cmb_GpAccount.Items(GpIndex).ToString(), cmb_GpAccount.Text.Trim(), True) <> 0 Then GpIndex = cmb_GpAccount.FindStringExact(cmb_GpAccount.Text.Trim())
+                flx_Entry.Item(e.Row, flxEcols.GroupAcID) = DirectCast(cmb_GpAccount.Items(GpIndex), ItemData2).Id
                 If flx_Entry.Row = flx_Entry.Rows.Count - 1 Then
                     Call btn_Save.Focus()
                 End If
@@ -385,6 +391,7 @@ Public Class PartyGroup
 
     Private Function UpdateData(Optional Ctrl_S_Call As Boolean = False) As Boolean
         Dim Success As Boolean = False
+        Dim Failed As Boolean = False
 
         Cursor = Cursors.WaitCursor
         With Me.flx_Entry
@@ -395,9 +402,10 @@ Public Class PartyGroup
                 ' loaded.
                 If .Item(Rows, flxEcols.GroupAcID) <> -1 Then
                     If .Item(Rows, flxEcols.GroupAcID) <> .Item(Rows, flxEcols.OldGpID) Then
-                        ' Success keeps only the result of the last row sent. If no row has
+                        ' Success stays False once any row fails. If no row has
                         ' changed, it stays False and no confirmation appears.
-                        Success = UpdateMasterGroups(Rows)
+                        If Not UpdateMasterGroups(Rows) Then Failed = True
+                        Success = Not Failed
                     End If
 
                 End If ' If .Item(Rows, .GroupID) ...
@@ -418,7 +426,7 @@ Public Class PartyGroup
             btn_Save.Enabled = True
         End With
         Cursor = Cursors.Default
-        Return Success
+        Return Not Failed
     End Function
     Private Function UpdateMasterGroups(mRow As Integer, Optional Restore As Boolean = False) As Boolean
         Dim Success As Boolean = False
@@ -448,8 +456,9 @@ Public Class PartyGroup
     End Function
 
     Private Sub cmb_GpAccount_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_GpAccount.SelectedIndexChanged
+        If cmb_GpAccount.SelectedIndex < 0 Then Exit Sub
         Dim Locacc As ItemData2 = DirectCast(cmb_GpAccount.Items(cmb_GpAccount.SelectedIndex), ItemData2)
-        ' Tag holds the picked account's Id for AfterEdit to store in GroupAcID.
+        ' Tag holds the picked account's Id.
         cmb_GpAccount.Tag = Locacc.Id
     End Sub
 
@@ -488,9 +497,9 @@ Public Class PartyGroup
     End Function
 
     Private Sub btn_OK_Click(sender As Object, e As EventArgs) Handles btn_Save.Click
-        ' The form closes whatever the save result.
+        ' The form closes unless a row failed to save.
         Dim Returnd As Boolean = UpdateData()
-        Me.Close()
+        If Returnd Then Me.Close()
     End Sub
 
     Private Sub tmr_Save_Tick(sender As Object, e As EventArgs) Handles tmr_Save.Tick
