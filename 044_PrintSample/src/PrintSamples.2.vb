@@ -213,7 +213,7 @@ Partial Public Class PrintSamples
                                 ElseIf tVal3(1) = "SP" Then
                                     tVal = CStr(dtSalePurchDetSumm(j)(tVal3(0)))
                                 ElseIf tVal3(1) = "AC" Then
-                                    tVal = dtAccount(j)(tVal3(0)).ToString
+                                    tVal = dtAccount(0)(tVal3(0)).ToString
                                 Else
                                     tVal = dtAddLess(j)(tVal3(0)).ToString
                                 End If
@@ -355,12 +355,12 @@ Partial Public Class PrintSamples
                         strVoc += Chr(20) & Chr(27) & "w" & "0"
                     ElseIf strExtract(nRec).StartsWith("PRN_ELITE") Then
                         strVoc += Chr(27) & "M"
+                    ElseIf strExtract(nRec).StartsWith("PRN_NORMAL_EL") Then
+                        strVoc += Chr(27) & "P"
                     ElseIf strExtract(nRec).StartsWith("PRN_NORMAL_E") Then
                         strVoc += Chr(20)
                     ElseIf strExtract(nRec).StartsWith("PRN_ENLARGE") Then
                         strVoc += Chr(27) & Chr(14)
-                    ElseIf strExtract(nRec).StartsWith("PRN_NORMAL_EL") Then
-                        strVoc += Chr(27) & "P"
                     ElseIf strExtract(nRec).StartsWith("BACKSPACE") Then
                         strVoc += Chr(8)
                     ElseIf strExtract(nRec).StartsWith("RUPEESTOWORD") Then
@@ -409,16 +409,16 @@ Partial Public Class PrintSamples
                         ' With six or more arguments, arguments 4 and 5 choose a slice of the
                         ' amount in words, so a long phrase can be split across lines. For
                         ' example, with 50 characters of words, start 40 and end 80 prints
-                        ' characters 40 to 50 and then Space(10).
-                        If strRupee.Length > 4 Then
+                        ' characters 40 to 50 and then Space(30).
+                        If strRupee.Length > 5 Then
                             Dim strRupeeVal As Integer = RupeesToWord(Val(tVal), "", "").ToString.Length
                             ' A start beyond the end of the words prints only blanks, so the line
                             ' keeps its width.
                             If Val(strRupee(4)) > strRupeeVal Then
                                 strVoc += Space(Val(strRupee(5)) - Val(strRupee(4)))
                             Else
-                                If Val(strRupee(5)) > strRupeeVal - Val(strRupee(4)) Then
-                                    strVoc += MIVOTOR.Class1.SubString(RupeesToWord(Val(tVal), "", "").ToString, Val(strRupee(4)), strRupeeVal) + Space(strRupeeVal - Val(strRupee(4)))
+                                If Val(strRupee(5)) > strRupeeVal Then
+                                    strVoc += MIVOTOR.Class1.SubString(RupeesToWord(Val(tVal), "", "").ToString, Val(strRupee(4)), strRupeeVal) + Space(Val(strRupee(5)) - strRupeeVal)
                                 Else
                                     strVoc += MIVOTOR.Class1.SubString(RupeesToWord(Val(tVal), "", "").ToString, Val(strRupee(4)), Val(strRupee(5)))
                                 End If
