@@ -58,7 +58,7 @@ Partial Public Class PrintSamples
                             End If
                         ElseIf sName(i).StartsWith("SUBSTR") Then
                             sPrint = sNames(1).Split(",")
-                            If sName(i).StartsWith("""") Then
+                            If sPrint(0).StartsWith("""") Then
                                 sfld = sPrint(0).Substring(1, sPrint(0).Length - 2)
                             Else
                                 ' The second argument picks the table. Master-type sources (M, JM,
@@ -140,59 +140,58 @@ Partial Public Class PrintSamples
                             sPadStr = sfld
                         ElseIf sName(i).StartsWith("PADR") Then
                             sPrint = sNames(1).Split(",")
-                            If sName(i).StartsWith("""") Then
+                            If sPrint(0).StartsWith("""") Then
                                 sfld = sPrint(0).Substring(1, sPrint(0).Length - 2)
                             Else
                                 If sPrint(1) = "M" Then
-                                    sfld = dtMasters(0).Item(sPrint(0))
+                                    sfld = dtMasters(0).Item(sPrint(0)) & ""
                                 ElseIf sPrint(1) = "TD" Then
-                                    sfld = dtTransDetails(j).Item(sPrint(0))
+                                    sfld = dtTransDetails(j).Item(sPrint(0)) & ""
                                     nDetail = 1
                                 ElseIf sPrint(1) = "ID" Then
-                                    sfld = dtInvDetails(j)(sPrint(0))
+                                    sfld = dtInvDetails(j)(sPrint(0)) & ""
                                     nDetail = 2
                                 ElseIf sPrint(1) = "S" Then
-                                    sfld = dtSubPurDet(j)(sPrint(0))
+                                    sfld = dtSubPurDet(j)(sPrint(0)) & ""
                                 ElseIf sPrint(1) = "OS" Then
-                                    sfld = dtSubOutwardDet(j)(sPrint(0))
+                                    sfld = dtSubOutwardDet(j)(sPrint(0)) & ""
                                 ElseIf sPrint(1) = "IS" Then
-                                    sfld = dtSubInwardDet(j)(sPrint(0))
+                                    sfld = dtSubInwardDet(j)(sPrint(0)) & ""
                                 ElseIf sPrint(1) = "JM" Then
-                                    sfld = dtJourMst(0).Item(sPrint(0))
+                                    sfld = dtJourMst(0).Item(sPrint(0)) & ""
                                 ElseIf sPrint(1) = "JD" Then
-                                    sfld = dtJourDet(j)(sPrint(0))
+                                    sfld = dtJourDet(j)(sPrint(0)) & ""
                                 ElseIf sPrint(1) = "SP" Then
-                                    sfld = dtSalePurchDetSumm(j)(sPrint(0))
+                                    sfld = dtSalePurchDetSumm(j)(sPrint(0)) & ""
                                 ElseIf sPrint(1) = "PD" Then
-                                    sfld = dtProduction(0)(sPrint(0))
+                                    sfld = dtProduction(0)(sPrint(0)) & ""
                                 ElseIf sPrint(1) = "AC" Then
-                                    sfld = dtAccount(0)(sPrint(0))
+                                    sfld = dtAccount(0)(sPrint(0)) & ""
                                 ElseIf sPrint(1) = "RM" Then
-                                    sfld = dtRecPayMst(0)(sPrint(0))
+                                    sfld = dtRecPayMst(0)(sPrint(0)) & ""
                                 ElseIf sPrint(1) = "RD" Then
-                                    sfld = dtRecPayDet(j)(sPrint(0))
+                                    sfld = dtRecPayDet(j)(sPrint(0)) & ""
                                     nDetail = 3
                                 Else
-                                    sfld = dtAddLess(j)(sPrint(0))
+                                    sfld = dtAddLess(j)(sPrint(0)) & ""
                                 End If
                             End If
-                            ' DBNull prints as empty, and blank mode drops the value, so only
-                            ' padding of the given width is added.
+                            ' DBNull prints as empty (& "" turns it into ""), and blank mode drops
+                            ' the value, so only padding of the given width is added.
                             WindowBasedfunct &= Padr(IIf(sfld is Global.System.DBNull.Value, "", IIf(lBlank, "", sfld)), Val(sPrint(2).Replace(")", "")))
                         Else
                             sPrint = sNames(1).Split(",")
-                            If sName(i).StartsWith("""") Then
+                            If sPrint(0).StartsWith("""") Then
                                 sfld = sPrint(0).Substring(1, sPrint(0).Length - 2)
                             Else
                                 If sPrint(1) = "M" Then
                                     ' The PADL branch converts every value with ToString. Here
-                                    ' invoice details are selected by D; ID falls through to
-                                    ' dtAddLess.
+                                    ' invoice details are selected by D or ID.
                                     sfld = dtMasters(0).Item(sPrint(0)).ToString
                                 ElseIf sPrint(1) = "TD" Then
                                     sfld = dtTransDetails(j).Item(sPrint(0)).ToString
                                     nDetail = 1
-                                ElseIf sPrint(1) = "D" Then
+                                ElseIf sPrint(1) = "D" OrElse sPrint(1) = "ID" Then
                                     sfld = dtInvDetails(j)(sPrint(0)).ToString
                                     nDetail = 2
                                 ElseIf sPrint(1) = "S" Then
@@ -225,7 +224,7 @@ Partial Public Class PrintSamples
                     ElseIf sName(i).StartsWith("STR") Then
                         sPrint = sName(i).Split("(")
                         sNames = sPrint(1).Split(",")
-                        If sName(i).StartsWith("""") Then
+                        If sNames(0).StartsWith("""") Then
                             sfld = sNames(0).Substring(1, sNames(0).Length - 2)
                         Else
                             If sNames(0).StartsWith("&") Then
@@ -336,9 +335,13 @@ Partial Public Class PrintSamples
                         ' so a trailing ")" does not change the width.
                         If sNames.Length = 3 Then
                             ' Blank mode prints spaces of the width, and DBNull formats as 0.
-                            WindowBasedfunct += IIf(lBlank, Padr("", Val(sNames(2))),
-                                                    Class1.Str(Val(IIf(sfld Is System.DBNull.Value, 0,
-                                                                IIf(lBlank, "", sfld))), Val(sNames(2).Replace(")", "")), 0))
+                            If sNames(1) = "A" AndAlso dtAddLess.Rows.Count = 0 Then
+                                WindowBasedfunct &= Padr("", Val(sNames(2)))
+                            Else
+                                WindowBasedfunct += IIf(lBlank, Padr("", Val(sNames(2))),
+                                                        Class1.Str(Val(IIf(sfld Is System.DBNull.Value, 0,
+                                                                    IIf(lBlank, "", sfld))), Val(sNames(2).Replace(")", "")), 0))
+                            End If
                         Else
                             ' Source A with an empty add/less table prints blanks of the given
                             ' width instead of a number.
@@ -372,7 +375,7 @@ Partial Public Class PrintSamples
                         WindowBasedfunct &= "¢PRN_NORMAL_DBL¢"
                     ElseIf sName(i).StartsWith("PRN_ELITE") Then
                         WindowBasedfunct &= "¢PRN_ELITE¢"
-                    ElseIf sName(i).StartsWith("PRN_NORMAL_E") Then
+                    ElseIf sName(i).StartsWith("PRN_NORMAL_E") AndAlso Not sName(i).StartsWith("PRN_NORMAL_EL") Then
                         WindowBasedfunct &= "¢PRN_NORMAL_E¢"
                     ElseIf sName(i).StartsWith("PRN_ENLARGE") Then
                         WindowBasedfunct &= "¢PRN_ENLARGE¢"
@@ -384,24 +387,24 @@ Partial Public Class PrintSamples
                     ElseIf sName(i).StartsWith("RUPEESTOWORD") Then
                         sPrint = sName(i).Split("(")
                         sNames = sPrint(1).Split(",")
-                        If sName(i).StartsWith("""") Then
+                        If sNames(0).StartsWith("""") Then
                             sfld = sNames(0).Substring(1, sNames(0).Length - 2)
                         Else
                             ' For M only the first character of the source is compared, so any
                             ' source code beginning with M reads the master row.
                             If sNames(1).Substring(0, 1) = "M" Then
                                 sfld = dtMasters(0).Item(sNames(0))
-                            ElseIf sNames(1).Substring(0, 1) = "TD" Then
+                            ElseIf sNames(1) = "TD" Then
                                 sfld = dtTransDetails(j).Item(sNames(0))
                                 nDetail = 1
-                            ElseIf sNames(1).Substring(0, 1) = "ID" Then
-                                sfld = dtTransDetails(j).Item(sNames(0))
+                            ElseIf sNames(1) = "ID" Then
+                                sfld = dtInvDetails(j)(sNames(0))
                                 nDetail = 2
                             ElseIf sNames(1) = "S" Then
                                 sfld = dtSubPurDet(j)(sNames(0))
-                            ElseIf sNames(1).Substring(0, 1) = "OS" Then
+                            ElseIf sNames(1) = "OS" Then
                                 sfld = dtSubOutwardDet(j)(sNames(0))
-                            ElseIf sNames(1).Substring(0, 1) = "IS" Then
+                            ElseIf sNames(1) = "IS" Then
                                 sfld = dtSubInwardDet(j)(sNames(0))
                             ElseIf sNames(1) = "SP" Then
                                 sfld = dtSalePurchDetSumm(j)(sNames(0))
@@ -423,16 +426,16 @@ Partial Public Class PrintSamples
                             End If
                         End If
                         ' With more than four arguments, the fifth is a start position and the
-                        ' sixth a length into the amount in words. If the start lies past the end
-                        ' of the words, only spaces of the start's count are printed. If the
-                        ' length runs past the end, the text is filled out with spaces.
+                        ' sixth an end position into the amount in words. If the start lies past the
+                        ' end of the words, only spaces of the start's count are printed. If the
+                        ' end position runs past the end, the text is filled out with spaces to it.
                         If sNames.Length > 4 Then
                             Dim nLenRup As Integer = Class1.RupeesToWord(Val(sfld), "", "").ToString.Length
                             If Val(sNames(4)) > nLenRup Then
                                 WindowBasedfunct &= Space(Val(sNames(4)))
                             Else
-                                If Val(sNames(5)) > (nLenRup - Val(sNames(4))) Then
-                                    WindowBasedfunct &= Class1.SubString(Class1.RupeesToWord(Val(sfld), "", "").ToString, Val(sNames(4)), nLenRup) & Space(nLenRup - Val(sNames(4)))
+                                If Val(sNames(5)) > nLenRup Then
+                                    WindowBasedfunct &= Class1.SubString(Class1.RupeesToWord(Val(sfld), "", "").ToString, Val(sNames(4)), nLenRup) & Space(Val(sNames(5)) - nLenRup)
                                 Else
                                     WindowBasedfunct &= Class1.SubString(Class1.RupeesToWord(Val(sfld), "", "").ToString, Val(sNames(4)), Val(sNames(5)))
                                 End If
