@@ -45,7 +45,7 @@ Partial Public Class PrintSamples
 				If (Not schemaRow("FieldDesc").ToString().Contains("*") OrElse schemaRow("ColName").ToString().StartsWith("SRNO")) Then
 					' The menu caption is FieldDesc without its last character, while the tooltip
 					' keeps the full text.
-					oToolStripItem = tsm_SubDetails.DropDownItems.Add(Mid(schemaRow("FieldDesc"), 1, schemaRow("FieldDesc").ToString().Length - 1),
+					oToolStripItem = tsm_SubDetails.DropDownItems.Add(If(schemaRow("FieldDesc").ToString().Length > 0, Mid(schemaRow("FieldDesc"), 1, schemaRow("FieldDesc").ToString().Length - 1), schemaRow("ColName").ToString()),
 				Nothing, AddressOf Me.tsm_Subdrpdwn_Click)
 					' Builds the expression inserted into the layout text, chosen by column type.
 					' For an INT column Pcs this gives "str(Pcs,OS,7)", for a DOUBLE column Rate
