@@ -21,7 +21,7 @@ Partial Public Class PrintSamples
                 ' The tag is the expression inserted into the layout. INT columns print 7 wide,
                 ' DOUBLE columns print 7 wide with 2 decimals, and anything else is padded to 10.
                 ' DataType holds the .NET type name set by GetSchema.
-                lprint.Tag = IIf(oRow("DataType").ToString.ToUpper = "INT", "str(" + oRow("ColName") + ",SP,7)",
+                lprint.Tag = IIf(oRow("DataType").ToString.ToUpper.Contains("INT"), "str(" + oRow("ColName") + ",SP,7)",
                                  IIf(oRow("DataType").ToString.ToUpper = "DOUBLE", "str(" + oRow("ColName") + ",SP,7,2)", "Padr(" + oRow("ColName").ToString + ",SP,10)"))
                 lprint.ToolTipText = oRow("ColName")
             Next
@@ -216,7 +216,7 @@ Partial Public Class PrintSamples
                                         ' other value adds it. dAmt carries over from row to row,
                                         ' so each printed total includes every earlier charge and
                                         ' discount on top of the detail sum.
-                                        dAmt = dAmt + (IIf(dtAddLess.Rows(nRow)("BEHAVIOR") = "-", -1, 1) * dtAddLess.Rows(nRow)("Amount"))
+                                        If y = 0 Then dAmt = dAmt + (IIf(dtAddLess.Rows(nRow)("BEHAVIOR") = "-", -1, 1) * dtAddLess.Rows(nRow)("Amount"))
                                         Dim cSumline As String = WindowBasedConverts(cTemp.Split(Chr(10))(y), nRow, "AddLess Details", oPrint)
                                         Dim lineString As String = ""
                                         Dim ilinecount As Integer = 0
@@ -506,7 +506,7 @@ Partial Public Class PrintSamples
                                 " and a.LotNo = @cLotNo and a.itemcode = @nItemcode " +
                                 " group by a.takarow, a.`trnasid`, a.`itemcode`, " +
                                 " cast(substr(a.`takarow`,(length(a.`takarow`) - 2),3) as unsigned),  a.`pqty` + ifnull(a.`short`,0), a.`qty`, " +
-                                " a.`billid`, a.`lotno` ORDER BY ""taka rowno"";"
+                                " a.`billid`, a.`lotno` ORDER BY cast(substr(a.`takarow`,(length(a.`takarow`) - 2),3) as unsigned);"
         Try
 
             Using da As New MySqlDataAdapter([cStr], mysqlconn)
