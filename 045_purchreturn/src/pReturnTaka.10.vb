@@ -51,7 +51,7 @@ Partial Public Class pReturnTaka
                                 If DCL.ColumnName.ToUpper = "SrNo".ToUpper Then
                                     ' Serial numbers get a leading zero below 10 and a trailing
                                     ' dot, so 7 shows as "07." and 12 as "12.".
-                                    .Item(iRow, iCol) = IIf(IsDBNull(DR.Item(DCL.ColumnName)) = True, 0, IIf(DR.Item(DCL.ColumnName) < 10, "0" & DR.Item(DCL.ColumnName) & ".", DR.Item(DCL.ColumnName) & "."))
+                                    .Item(iRow, iCol) = If(IsDBNull(DR.Item(DCL.ColumnName)) = True, CObj(0), If(DR.Item(DCL.ColumnName) < 10, "0" & DR.Item(DCL.ColumnName) & ".", DR.Item(DCL.ColumnName) & "."))
                                 ElseIf DCL.ColumnName.ToUpper = "PostInAccount".ToUpper Then
                                     ' "1" is checked and "-1" shows no check box with a shaded
                                     ' cell. Any other value is unchecked.
@@ -106,6 +106,7 @@ Partial Public Class pReturnTaka
             Call Exceptions(ex.Message, "LoadBillAddLessTrasactions")
         Finally
             CellRange = Nothing
+            Me.flx_AddLess.Redraw = True
             DS.Dispose()
             DT.Dispose()
             DR = Nothing
@@ -189,6 +190,7 @@ Partial Public Class pReturnTaka
             End If
 
         Catch ex As Exception
+            bRetValue = False
             Call Exceptions(ex.Message, "ValidateEntries")
         End Try
 
