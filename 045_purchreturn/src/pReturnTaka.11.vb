@@ -138,7 +138,7 @@ Partial Public Class pReturnTaka
                             .AddWithValue("pRateAmount", flx_AddLess(n, flxALCols.RateAmount))
                             .AddWithValue("pOnAmount", flx_AddLess(n, flxALCols.OnAmount))
                             .AddWithValue("pAmount", flx_AddLess(n, flxALCols.ALAmount))
-                            .AddWithValue("pRemark", IIf(IsDBNull(flx_AddLess(n, flxALCols.Remarks)), "", Mid(flx_AddLess(n, flxALCols.Remarks), 1, 30)))
+                            .AddWithValue("pRemark", If(IsDBNull(flx_AddLess(n, flxALCols.Remarks)), "", Mid(flx_AddLess(n, flxALCols.Remarks), 1, 30)))
                             .AddWithValue("pOutPutAmount", flx_AddLess(n, flxALCols.OutPut))
                             .AddWithValue("pALTransID", flx_AddLess(n, flxALCols.TransID))
                             .AddWithValue("pACTransID", flx_AddLess(n, flxALCols.ACTransID))
@@ -173,7 +173,7 @@ Partial Public Class pReturnTaka
             saved = False
             Exceptions(ex.Message, "SaveBillAddLessTransactions")
         Finally
-            Addcmd.Dispose()
+            If Addcmd IsNot Nothing Then Addcmd.Dispose()
             Me.Cursor = Cursors.Default
         End Try
         Return saved
