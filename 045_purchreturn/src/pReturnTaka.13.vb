@@ -76,11 +76,16 @@ Partial Public Class pReturnTaka
                                         accountLister.listerfrm.BillEnum.AllBills, "",
                                         accountLister.listerfrm.BillStatEnum.Normal, True,
                                         False, "", False, True, False)
-                ' With no match, the typed text and the old Tag stay unchanged and focus does not
+                ' With no match, the typed text stays, the Tag is reset to 0 and focus does not
                 ' tab on.
                 If tbl.Rows.Count > 0 Then
                     ' Only the first matching row is taken.
-                    txt_sbill.Text = tbl.Rows(0).Item("Bill")
+                    RemoveHandler txt_sbill.TextChanged, AddressOf txt_sbill_TextChanged
+                    Try
+                        txt_sbill.Text = tbl.Rows(0).Item("Bill")
+                    Finally
+                        AddHandler txt_sbill.TextChanged, AddressOf txt_sbill_TextChanged
+                    End Try
                     txt_sbill.Tag = tbl.Rows(0).Item("Billid")
                     ' A bill already entered in the add/less grid is never overwritten.
                     If flx_Misc_Defalt.GetDataDisplay(5, 1).Trim.Length = 0 Then
@@ -90,6 +95,8 @@ Partial Public Class pReturnTaka
                     ' The Tab is queued, so it is handled after the Finally block has focused
                     ' flx_Entry.
                     SendKeys.Send("{TAB}")
+                Else
+                    txt_sbill.Tag = 0
                 End If
             Catch ex As Exception
                 ' The error is shown and swallowed, and the text box keeps its current text and
