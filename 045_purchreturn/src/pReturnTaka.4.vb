@@ -353,6 +353,7 @@ Partial Public Class pReturnTaka
                 pnl_dout_taka.Visible = False
             End If
         Catch ex As Exception
+            Exceptions(ex.Message, "ShowTakaManul")
 
         Finally
             vtakaTbl.Dispose()
