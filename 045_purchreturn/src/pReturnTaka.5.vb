@@ -421,16 +421,15 @@ Partial Public Class pReturnTaka
 
 
     Private Sub MCalendar_DateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs)
-        ' The time part is dropped. Date.Parse reads the dd/MM/yyyy text with the current culture,
-        ' so the day and month only come back correctly where that culture puts the day first.
-        _SelectedDate = Date.Parse(Format(e.End.Date, "dd/MM/yyyy"))
+        ' The time part is dropped.
+        _SelectedDate = e.End.Date
 
     End Sub
 
     Private Sub MCalendar_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs)
         MCalendar.SendToBack()
         MCalendar.Visible = False
-        _SelectedDate = Date.Parse(Format(e.End.Date, "dd/MM/yyyy"))
+        _SelectedDate = e.End.Date
         txtmsk_Date.Text = _SelectedDate
         txtmsk_Date.Focus()
 
@@ -476,7 +475,7 @@ Partial Public Class pReturnTaka
                 pnl_ItemList.Height = CInt(flx_Entry.Height / 2)
                 With flx_Entry
                     pnl_ItemList.Top = .GetCellRect(.Row, .Col).Top + .Top + gpBx_Entry.Top + .GetCellRect(.Row, .Col).Height
-                    pnl_ItemList.Left = .Cols("desc1").Left + .Left + (gpBx_Entry.Left) + .Left
+                    pnl_ItemList.Left = .Cols("desc1").Left + .Left + (gpBx_Entry.Left)
 
                 End With
 
