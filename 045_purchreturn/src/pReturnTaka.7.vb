@@ -271,7 +271,7 @@ Partial Public Class pReturnTaka
 
                 For LCount = 1 To .Rows.Count - 1
                     ' Case-insensitive match on the ItemName column.
-                    If .Item(LCount, "ItemName").ToString.ToUpper = ItemName.ToUpper Then
+                    If Not IsNothing(.Item(LCount, "ItemName")) AndAlso .Item(LCount, "ItemName").ToString.ToUpper = ItemName.ToUpper Then
                         Exist = True
                         Exit For
                     End If
