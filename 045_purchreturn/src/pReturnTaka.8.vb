@@ -192,6 +192,7 @@ Partial Public Class pReturnTaka
             Else
                 ShowMessageIfReservered = False
                 MessageBox.Show("Referred Bill does not exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                txt_Bill.Tag = 0
             End If
             ' Loading runs only when a bill ID was taken from a free reservation. The form
             ' switches to update mode only when the full load succeeds.
