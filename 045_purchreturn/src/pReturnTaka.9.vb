@@ -64,7 +64,7 @@ Partial Public Class pReturnTaka
                     ' The flag is False only while txt_sbill is being filled and is set back to
                     ' True right after. Anything that reads it during that change sees False.
                     SHOW_ITEM_LISTER = False
-                    txt_sbill.Text = dr("rg_billno")
+                    txt_sbill.Text = IIf(IsDBNull(dr("rg_billno")), "", dr("rg_billno"))
                     txt_sbill.Tag = Val(dr("rgmstid"))
                     SHOW_ITEM_LISTER = True
                     If TAKAWISE_ENTRY = True Then
@@ -142,7 +142,7 @@ Partial Public Class pReturnTaka
                             If dc.ColumnName.ToUpper = "SrNo".ToUpper Then
                                 ' Serial numbers become two-digit labels, e.g. 7 gives "07." and
                                 ' 12 gives "12.". A null gives 0.
-                                .Item(picrow, pictakaColumn) = IIf(IsDBNull(dr(dc.ColumnName)), 0, IIf(dr(dc.ColumnName) < 10, "0" & dr(dc.ColumnName) & ".", dr(dc.ColumnName) & "."))
+                                .Item(picrow, pictakaColumn) = If(IsDBNull(dr(dc.ColumnName)), CObj(0), If(dr(dc.ColumnName) < 10, "0" & dr(dc.ColumnName) & ".", dr(dc.ColumnName) & "."))
                             ElseIf dc.DataType Is GetType(System.Int32) Then
                                 .Item(picrow, pictakaColumn) = Format(IIf(IsDBNull(dr(dc.ColumnName)), 0, dr(dc.ColumnName)), "0")
                             ElseIf dc.DataType Is GetType(System.Double) Then
@@ -174,6 +174,7 @@ Partial Public Class pReturnTaka
             ' Runs even when loading fails, keeping the amount label right-aligned in the header
             ' box.
             lbl_NetAmount.Left = gpBx_Head_1.Width - lbl_NetAmount.Width
+            flx_Entry.Redraw = True
             ds.Dispose() : dt.Dispose() : dr = Nothing
         End Try
     End Function
