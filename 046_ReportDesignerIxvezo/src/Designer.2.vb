@@ -30,7 +30,7 @@ Partial Public Class Designer
     End Sub
 
     ''' <summary>
-    ''' Opens a MySQL connection while the form is built. Nothing here catches errors, so if Fetch
+    ''' Opens a MySQL connection while the form is built. Errors are passed on to the caller, so if Fetch
     ''' or Open throws, the exception leaves New and no form is returned.
     ''' </summary>
     Public Sub New(ByVal DatabaseName As String)
@@ -49,7 +49,12 @@ Partial Public Class Designer
         conn.Open()
         ' The working schema is the prefix from Services followed by "defaultsas", e.g. prefix
         ' "abc" gives "abcdefaultsas".
-        conn.ChangeDatabase(Services.GetDBPrefix + "defaultsas")
+        Try
+            conn.ChangeDatabase(Services.GetDBPrefix + "defaultsas")
+        Catch
+            conn.Close()
+            Throw
+        End Try
         ' Set only after the connection has opened. If Open or ChangeDatabase throws, this line is
         ' never reached.
         _DatabaseName = DatabaseName
