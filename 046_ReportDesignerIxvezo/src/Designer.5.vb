@@ -412,6 +412,7 @@ Partial Public Class Designer
         Catch ex As Exception
             Exceptions(ex.Message, "LoadReportsFields")
         Finally
+            _flex.Redraw = True
             Me.Cursor = Cursors.Default
         End Try
 
