@@ -22,6 +22,7 @@ Partial Public Class Designer
   Private Function SaveReport_Template() As Boolean
     Dim mok As Boolean = False
     Dim mTransID As Integer = 0 'Master record Id
+    Dim trans As MySqlTransaction = Nothing
 
     Try
       Cursor = Cursors.WaitCursor
@@ -47,9 +48,11 @@ Partial Public Class Designer
 
 
 
+      trans = conn.BeginTransaction()
       Using Command As New MySqlCommand("insert_rep_dsg", conn)
 
         Command.CommandType = CommandType.StoredProcedure
+        Command.Transaction = trans
 
 
         ' A new template, or a copy saved under another name, gets a fresh id. Storing it in mRec
@@ -138,6 +141,7 @@ Partial Public Class Designer
 
       Using ChildCmd As New MySqlCommand("Insert_rep_dsg_child", conn)
         ChildCmd.CommandType = CommandType.StoredProcedure
+        ChildCmd.Transaction = trans
         ' Row 0 is skipped, and every later row is considered for saving.
         For i = 1 To _flex.Rows.Count - 1
 
@@ -177,6 +181,8 @@ Partial Public Class Designer
             ChildCmd.Parameters.AddWithValue("psuppress1", IIf(_flex.GetCellCheck(i, FlxCols.supress1) = CheckEnum.Checked, "1", "0"))
             ChildCmd.Parameters.AddWithValue("psuppress2", IIf(_flex.GetCellCheck(i, FlxCols.supress2) = CheckEnum.Checked, "1", "0"))
             ChildCmd.Parameters.AddWithValue("psummary", IIf(_flex.GetCellCheck(i, FlxCols.Summary) = CheckEnum.Checked, "1", "0"))
+            ' RepParam holds whether the row prints as a column (frmReportDesign reads it as Visible,
+            ' LoadReport ticks the box on N), so a parameter-only row stores N.
             ChildCmd.Parameters.AddWithValue("pRepParam", IIf(_flex.GetCellCheck(i, FlxCols.RepParam) = CheckEnum.Checked, "N", "Y"))
             ChildCmd.Parameters.AddWithValue("pShowCol", IIf(_flex.GetCellCheck(i, FlxCols.ShowCol) = CheckEnum.Checked, "Y", "N"))
             ChildCmd.Parameters.AddWithValue("pVisible", IIf(_flex.GetCellCheck(i, FlxCols.Visible) = CheckEnum.Checked, "Y", "N"))
@@ -195,6 +201,7 @@ Partial Public Class Designer
 
         Next
         ' This is reached only after every selected row has been inserted.
+        trans.Commit()
         mok = True
 
       End Using
@@ -202,6 +209,7 @@ Partial Public Class Designer
       Call Exceptions(ex.Message, "SaveReport_Template")
     Finally
       Cursor = Cursors.Default
+      If trans IsNot Nothing Then trans.Dispose()
     End Try
 
     Return mok
