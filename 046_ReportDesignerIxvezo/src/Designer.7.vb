@@ -17,8 +17,13 @@ Partial Public Class Designer
                                 ' A duplicate caption is cleared and its row taken off the
                                 ' preview. Exiting here skips the preview rename and the ShowCol
                                 ' step below.
+                                If .GetDataDisplay(e.Row, FlxCols.ColumnNo) <> "" Then
+                                    flxPreview.Cols.Remove(CInt(.Item(e.Row, FlxCols.ColumnNo)) - 1)
+                                    .Item(e.Row, FlxCols.ColumnNo) = ""
+                                End If
                                 .Item(e.Row, e.Col) = ""
                                 .SetCellCheck(e.Row, FlxCols.ShowCol, CheckEnum.Unchecked)
+                                Call SetColumnNumber()
                                 ' Puts the cursor back on the caption column so the user can type
                                 ' another caption.
                                 .Col = e.Col
@@ -33,7 +38,7 @@ Partial Public Class Designer
                     For J As Integer = 0 To flxPreview.Cols.Count - 1
                         ' ColumnNo holds the 1-based position of the row's preview column, so
                         ' preview index J matches ColumnNo J + 1.
-                        If .Item(e.Row, FlxCols.ColumnNo) = J + 1 Then
+                        If .GetDataDisplay(e.Row, FlxCols.ColumnNo) <> "" AndAlso .Item(e.Row, FlxCols.ColumnNo) = J + 1 Then
                             flxPreview.Item(0, J) = .Item(e.Row, FlxCols.ColumnText).ToString.ToUpper
                         End If
                     Next
@@ -303,15 +308,15 @@ Partial Public Class Designer
                 Else
                     ' Formula and ContSum open only when InsertPress is "YES". FieldText stays
                     ' locked while InsertPress is empty. Groups needs ShowCol checked.
-                    Select Case .Col
+                    Select Case e.Col
                         Case FlxCols.Formula
-                            If .Item(.Row, FlxCols.InsertPress) = "YES" Then
+                            If .Item(e.Row, FlxCols.InsertPress) = "YES" Then
                                 e.Cancel = False
                             Else
                                 e.Cancel = True
                             End If
                         Case FlxCols.FieldText
-                            If .Item(.Row, FlxCols.InsertPress) Is Nothing Then
+                            If .Item(e.Row, FlxCols.InsertPress) Is Nothing Then
                                 e.Cancel = True
                             End If
                         Case FlxCols.Groups
@@ -319,7 +324,7 @@ Partial Public Class Designer
                                 e.Cancel = True
                             End If
                         Case FlxCols.ContSum
-                            If .Item(.Row, FlxCols.InsertPress) = "YES" Then
+                            If .Item(e.Row, FlxCols.InsertPress) = "YES" Then
                                 e.Cancel = False
                             Else
                                 e.Cancel = True
