@@ -170,7 +170,7 @@ Partial Public Class Designer
 
                 Dim row1 As Integer = .Rows.Add().Index
                 ' The counter numbers the generated names EXPRESSION_1, EXPRESSION_2 and so on.
-                ' Deleting an expression row lowers it again.
+                ' Deleting the highest-numbered expression row lowers it again.
                 iExpCount = iExpCount + 1
 
                 .Item(row1, FlxCols.ColWidth) = 100
@@ -192,7 +192,7 @@ Partial Public Class Designer
                 ' them.
                 If (.Item(.Row, FlxCols.InsertPress)) = "YES" Then
                     If MessageBox.Show("Are you sure you want to delete this Expression Row?", My.Application.Info.Title & " - Confirm delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
-                        iExpCount = iExpCount - 1
+                        If (.Item(.Row, FlxCols.FieldText)) = "EXPRESSION_" & iExpCount.ToString Then iExpCount = iExpCount - 1
                         .RemoveItem(.Row)
                     End If
                 End If
@@ -303,7 +303,7 @@ Partial Public Class Designer
     Private Sub SetFont(ByVal textFont As String, ByVal lblfont As Label)
         If textFont.ToString.Split(";").Length > 0 Then
             Dim sfontName As String = ""
-            Dim sfontsize As Integer
+            Dim sfontsize As Single
             Dim sfontstyle As FontStyle
             For C = 0 To textFont.ToString.Split(";").Length - 1
                 If C = 0 Then
@@ -383,7 +383,7 @@ Partial Public Class Designer
         Dim frm As New frmLetterFormat
         frm._DatabaseName = _DatabaseName
         frm.dTable = dTable
-        frm.MdiParent = Me.Parent
+        frm.MdiParent = Me.MdiParent
         frm.Show()
     End Sub
 
