@@ -51,6 +51,7 @@ Public Class DirectReport
         ' Grid updates are batched between BeginInit and EndInit, so EndInit below has to stay
         ' paired with this call.
         oGrid.BeginInit()
+        Try
         ' These arrays are sized here, and InitializeTotalVariable sizes and zeroes them again at
         ' the start of each report or group.
         ReDim aTotal(nTotCol)
@@ -84,9 +85,11 @@ Public Class DirectReport
         Else
             GenerateSimpleRegister()
         End If
-        oGrid.EndInit()
-        Donil(oReportCursor)
-        Donil(opBar)
+        Finally
+            oGrid.EndInit()
+            Donil(oReportCursor)
+            Donil(opBar)
+        End Try
     End Sub
 
     ''' <summary>
@@ -849,8 +852,9 @@ Public Class DirectReport
     End Function
 
     ''' <summary>
-    ''' Writes one total line into the current row: accumulator divided by divisor for every column
-    ''' whose type is not 0. The parameter shadows the field of the same name, so bTotal to fTotal
+    ''' Writes one total line into the current row: accumulator divided by divisor, or 0 when the
+    ''' divisor is 0, for every column whose type is not 0. The parameter shadows the field of the
+    ''' same name, so bTotal to fTotal
     ''' are printed through here too.
     ''' </summary>
     Public Sub PutTotal(ByVal aTotal()() As String)
@@ -859,7 +863,7 @@ Public Class DirectReport
         For I = 0 To nTotCol - 1
             cColName = oGrid.Columns(I).Title
             If aColInfo(I)(1) <> 0 Then
-                ReportObject.Fields(oGrid.Columns(I).Title, aTotal(I)(0) / aTotal(I)(1), True, 0, "Sub.Tot.")
+                ReportObject.Fields(oGrid.Columns(I).Title, If(aTotal(I)(1) = 0, 0, aTotal(I)(0) / aTotal(I)(1)), True, 0, "Sub.Tot.")
             End If
         Next
     End Sub
