@@ -22,7 +22,7 @@ Public Class Formulafrm
     ''' to trigger.
     ''' </summary>
     Const WM_NCLBUTTONDOWN As Long = &HA1
-    Const WM_NCLBUTTONUP As Long = &HA0
+    Const WM_NCLBUTTONUP As Long = &HA2
     Const WM_MOVING As Long = &H216
     Const WM_SIZE As Long = &H5
     Const WM_EXITSIZEMOVE As Long = &H232
@@ -123,6 +123,7 @@ Public Class Formulafrm
     Private _OmitRow As Integer = 0
     Private _Expression_Normal As String
     Private Services As Fetch
+    Private _VerifiedText As String
 
 
 
@@ -202,7 +203,7 @@ Public Class Formulafrm
 
         Services = New Fetch(DatabaseName)
 
-        Me.ShowDialog()
+        If Me.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then ExpressionReturn = ""
         Return ExpressionReturn
     End Function
     ''' <summary>
@@ -286,6 +287,7 @@ Public Class Formulafrm
         If MyString.Length = 0 Then
             btn_Insert.Enabled = True
             ExpressionReturn = " | "
+            _VerifiedText = MyString
             Return
 
         End If
@@ -294,6 +296,7 @@ Public Class Formulafrm
         If Mid(MyString, 1, 4).ToUpper = "IIF{" Then
             btn_Insert.Enabled = True
             ExpressionReturn = MyString.Replace(",", ";") & "|" & MyString
+            _VerifiedText = MyString
             Return
         End If
 
@@ -308,7 +311,7 @@ Public Class Formulafrm
                 SplitFieldName(CntrVar) = FieldNameStr
             Else
                 ' A leading operator has no field before it, so it is rejected here.
-                If loopX = 1 Then
+                If loopX = 1 OrElse FieldNameStr = "" Then
                     MsgBox("Expression not valid.", MsgBoxStyle.Critical, _MsgboxTitle)
                     Return
                 End If
@@ -329,6 +332,7 @@ Public Class Formulafrm
             ' VerifyExpression has just reset ExpressionReturn, so this gives, for "A+B*2",
             ' "A;+;B;*;2;|A+B*2".
             ExpressionReturn = ExpressionReturn & "|" & _Expression_Normal
+            _VerifiedText = MyString
             MsgBox("Expression has verified.", MsgBoxStyle.Information, _MsgboxTitle)
         End If
 
@@ -535,6 +539,7 @@ Public Class Formulafrm
     End Sub
 
     Private Sub btn_Insert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Insert.Click
+        If txtExpression.Text = _VerifiedText Then Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
     Public Sub New()
