@@ -50,6 +50,17 @@ Public Class FrmRptPrint
         oPrint.WriteLine("", "N")
         Dim cUnderLine As String = ""
         Dim nWidth As Integer = 0
+        ' Column headings use the same widths and spacing as the data rows.
+        For jj As Integer = 0 To oGrid.ColumnCount - 1
+            If oGrid.Columns(jj).Visible Then
+                If oGrid.GetColumnDataType(oGrid.Columns(jj).Name) = "N" Then
+                    cUnderLine = cUnderLine & " " & Padl(oGrid.Columns(jj).HeaderText, CInt(oGrid.Columns(jj).Width / 10))
+                Else
+                    cUnderLine += IIf(jj > 0, " ", "") + Padr(oGrid.Columns(jj).HeaderText, CInt(oGrid.Columns(jj).Width / 10))
+                End If
+            End If
+        Next
+        nWidth = Len(cUnderLine)
         nPrintPageCtr += 1
         oPrint.PrintLine("=", IIf(lCondensePrint, nWidth, nWidth), IIf(lCondensePrint, "S", "N"))
         nPrintPageCtr += 1
@@ -91,7 +102,7 @@ Public Class FrmRptPrint
             End If
             oPrint.WriteLine(cPrint, IIf(lCondensePrint, "S", "N"))
             ' Checked after writing, so the row that reaches 60 still prints on this page.
-            If nPrintPageCtr >= 60 Then
+            If nPrintPageCtr >= 60 AndAlso ii < oGrid.Rows.Count - 1 Then
                 oPrint.PageEject(0)
                 nPrintPageCtr = 1
                 PrintReportHeader()
