@@ -95,9 +95,9 @@ Public Class RptTShapeLedger
                     "       'Opening Balance' Party, 0 AC_CODE, `@AG_REFNAME` RefName,  " &
                     "        AG_CODE, case a.`CR_AMT` when 0 then (-1 * a.`DR_AMT`) else (1 * a.`CR_AMT`) end   " &
                     "                  - ifnull(" &
-                    "( select  sum(a.`DR_AMT`) - sum(a.`CR_AMT`)  " &
-                    "                          from `register` a  " &
-                    "                          where a.menu_type <> 'OP' and  BillDate <  '" + CDate(Me.oSDate.Text).ToString("yyyy-MM-dd") + "' and a.`AG_Code` in  " + RefIn + " ),0) CR_AMT," &
+                    "( select  sum(b.`DR_AMT`) - sum(b.`CR_AMT`)  " &
+                    "                          from `register` b  " &
+                    "                          where b.menu_type <> 'OP' and  b.BillDate <  '" + CDate(Me.oSDate.Text).ToString("yyyy-MM-dd") + "' and b.`AG_Code` = a.`AG_Code` ),0) CR_AMT," &
                     " 0 DR_AMT, 'OP' Code from `register` a  " &
                     "where a.menu_type = 'OP' and a.`AG_Code` in  " + RefIn +
                     " union All " +
@@ -115,7 +115,7 @@ Public Class RptTShapeLedger
                     " 0 DR_AMT, 'CR' Code " +
                     " FROM    register CrRegister  " +
                     "              WHERE    (CRRegister.CR_AMT > 0) AND    CRRegister.Menu_Type <> 'OP' and   (CRRegister.AG_CODE in  " + RefIn + "  )  and CRRegister.BILLDATE between '" + CDate(Me.oSDate.Text).ToString("yyyy-MM-dd") + "' and '" + CDate(Me.oEDate.Text).ToString("yyyy-MM-dd") + "'  " +
-                    "  order by Code Desc, BillDate, Bills,Voucher_No"
+                    "  order by RefName, Code Desc, BillDate, Bills,Voucher_No"
                 RefCmd.CommandText = _Str
                 Using Da As New MySqlDataAdapter(RefCmd)
                     Da.Fill(_dt)
@@ -302,6 +302,10 @@ Public Class RptTShapeLedger
         Services = New RaldaDor.Services.Fetch(databaseName)
         Conn = New MySqlConnection(Services.GetConnectionString)
         Conn.Open()
+    End Sub
+
+    Private Sub RptTShapeLedger_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        If Conn IsNot Nothing Then Conn.Dispose()
     End Sub
 
 End Class
