@@ -132,9 +132,9 @@ Public Class SlReport
         '* CREATE COLUMN 
         If xDataType = "N" Then
             ' A numeric column is Decimal only when its format ends with coDecimalFormat. With two
-            ' company decimals, "#,##0.00" gives Decimal and "#,##0" gives Integer. The format
-            ' must be at least as long as coDecimalFormat, or Substring throws.
-            If cFormat.Substring(cFormat.Length - coDecimalFormat.Length) = coDecimalFormat Then
+            ' company decimals, "#,##0.00" gives Decimal and "#,##0" gives Integer. A shorter
+            ' format, including the empty default, gives Integer.
+            If cFormat.EndsWith(coDecimalFormat) Then
                 col1 = New Xceed.Grid.Column(cColName, GetType(Decimal))
             Else
                 col1 = New Xceed.Grid.Column(cColName, GetType(Integer))
@@ -443,7 +443,7 @@ Public Class SlReport
                 oDosPrint.Rows(nRowIndex)("BOLDVALUE") = nBoldValue
             End If
 
-            If TypeName(xValue) <> "Nothing" OrElse TypeName(xValue) IsNot DBNull.Value Then
+            If TypeName(xValue) <> "Nothing" AndAlso xValue IsNot DBNull.Value Then
 
                 If oDosPrint.Rows.Count = 0 Then
                     oDosPrint.Rows.Add()
@@ -669,7 +669,7 @@ Public Class SlReport
         DosPrint.dttable = dttable
         DosPrint.nLetterPrint = lLetter
         DosPrint.nNo = _nNo
-        DosPrint.lDate = _nNo <> 0
+        DosPrint.lDate = _lDate
         DosPrint.blncmd12 = blncmd12
         DosPrint.blnPrintIndex = _blnIndexPrint
         DosPrint.Show()
@@ -800,9 +800,9 @@ Public Class SlReport
             frmA.SetCaption("Updating Report Settings....")
             Dim nWdth As Integer = 0
             Dim cCol As String
-            ' This method picks the repdsg tables when cRptCaption is empty, while LoadSettings
-            ' picks them when cRptParamFrmName is set.
-            If cRptCaption = "" Then
+            ' Like LoadSettings, this method picks the repdsg tables when cRptParamFrmName is
+            ' set.
+            If cRptParamFrmName <> "" Then
                 cSql = " select b.`col_wdth` as Width, b.`Visible`, b.`col_position` SrNo, " & _
                            " b.`Org_wdth` as OrgWidth, b.`col_head` title, b.fld_name as ColName " & _
                            " from " & Services.GetDBPrefix() & "defaultsas.`repdsg_master` a " & _
@@ -900,7 +900,7 @@ Public Class SlReport
         Else
 
             Dim o As New SaveFileDialog
-            o.Filter = "XML Spreadsheet (*.xml)|*.xml|PDF files (*.pdf)|*.pdf|Excel files (*.xlsx)|*.xlsx"
+            o.Filter = "PDF files (*.pdf)|*.pdf"
 
             o.FilterIndex = 1
             o.RestoreDirectory = True
@@ -934,6 +934,7 @@ Public Class SlReport
     End Sub
     Private Sub PrepareForm()
 
+        cbSearch.Items.Clear()
         For Each col As Xceed.Grid.Column In Me.oGrid.Columns
             cbSearch.Items.Add(col.FieldName)
 
@@ -1244,7 +1245,7 @@ Public Class SlReport
         pBar.Visible = True
         pBar.Minimum = 1
         pBar.Maximum = oDosPrint.Rows.Count
-        pBar.Value = 1
+        pBar.Value = pBar.Minimum
         pBar.Step = 1
 
         ' Sheet layout: row 1 holds the MDI parent's title, row 2 the caption, row 3 the headers,
