@@ -53,7 +53,7 @@ Public Class Spreadsheet
         End If
         FpSpread1.ActiveSheet.ColumnHeader.Columns(nTotCol).Visible = IsVisible
         ' Width is given in units of ten pixels. Date columns are forced to 12, which gives 120.
-        FpSpread1.ActiveSheet.ColumnHeader.Columns(nTotCol).Width = nWidth * 10
+        If nWidth > 0 Then FpSpread1.ActiveSheet.ColumnHeader.Columns(nTotCol).Width = nWidth * 10
         nTotCol += 1
     End Sub
 
@@ -89,13 +89,20 @@ Public Class Spreadsheet
     ''' </summary>
     Public Sub Fields(ByVal cColName As String, ByVal xValue As Object, Optional lBold As Boolean = False)
         If TypeName(xValue) = "Date" Then
-            FpSpread1.ActiveSheet.Cells(nRowIndex, FpSpread1.ActiveSheet.Columns(cColName).Index).Text = Format(CDate(xValue), "dd/MM/yyyy")
+            FpSpread1.ActiveSheet.Cells(nRowIndex, ColIndex(cColName)).Text = Format(CDate(xValue), "dd/MM/yyyy")
         Else
 
-            FpSpread1.ActiveSheet.Cells(nRowIndex, FpSpread1.ActiveSheet.Columns(cColName).Index).Text = xValue.ToString()
+            FpSpread1.ActiveSheet.Cells(nRowIndex, ColIndex(cColName)).Text = xValue.ToString()
         End If
 
     End Sub
+
+    Private Function ColIndex(ByVal cColName As String) As Integer
+        For i As Integer = 0 To nTotCol - 1
+            If CStr(FpSpread1.ActiveSheet.ColumnHeader.Columns(i).Tag) = cColName Then Return i
+        Next
+        Return FpSpread1.ActiveSheet.Columns(cColName).Index
+    End Function
 
     Public Sub AutoLineFill(Optional ByVal cPrintChar As String = "-")
 
@@ -115,7 +122,7 @@ Public Class Spreadsheet
         FpSpread1.ActiveSheet.Cells(nRowIndex, 0).ForeColor = Color.Navy
         FpSpread1.ActiveSheet.Cells(nRowIndex, 0).BackColor = System.Drawing.Color.FromArgb(CType(CType(232, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(255, Byte), Integer))
         FpSpread1.ActiveSheet.Cells(nRowIndex, 0).Font = New Font("Verdana", 10.0!, FontStyle.Bold, GraphicsUnit.Point)
-        FpSpread1.ActiveSheet.AddSpanCell(nRowIndex, 0, 1, FpSpread1.ActiveSheet.ColumnCount - 1)
+        FpSpread1.ActiveSheet.AddSpanCell(nRowIndex, 0, 1, FpSpread1.ActiveSheet.ColumnCount)
 
     End Sub
 
@@ -128,8 +135,8 @@ Public Class Spreadsheet
     End Sub
 
 
-    Private Sub oPrint_Click(sender As Object, e As EventArgs)
-
+    Private Sub oPrint_Click(sender As Object, e As EventArgs) Handles oRptPrint.Click
+        PrintToolStripButton_Click(sender, e)
     End Sub
 
     Private Sub PrintToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -147,7 +154,7 @@ Public Class Spreadsheet
         Dim pInfo As New PrintInfo()
         ' Sends the sheet to a PDF file instead of a printer.
         pInfo.PrintToPdf = True
-        pInfo.PdfFileName = "C:\Report.pdf"
+        pInfo.PdfFileName = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Report_" & Now.ToString("yyyyMMdd_HHmmss") & ".pdf")
 
         Me.FpSpread1.Sheets(0).PrintInfo = pInfo
         Me.FpSpread1.PrintSheet(0)
