@@ -98,6 +98,7 @@ Public Class fmrReportSettings
             ' The form is hidden, not closed, so the instance stays usable by its owner.
             Me.Hide()
         Catch ex As Exception
+            MsgBox("Report Settings could not be saved: " & ex.Message, MessageBoxButtons.OK, My.Application.Info.Title, MessageBoxIcon.Error)
         End Try
     End Sub
 
