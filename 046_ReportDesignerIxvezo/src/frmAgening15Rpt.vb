@@ -55,7 +55,9 @@ Public Class frmAgening15Rpt
             ' pickers strip and LoadReport appends after IN.
             strComp = "( " & pCompanyid & " )"
         Catch ex As Exception
-
+            MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Conn.Close()
+            Exit Sub
         End Try
         Me.Show()
     End Sub
@@ -454,19 +456,19 @@ Public Class frmAgening15Rpt
                             sqlstr &= " a.acdate between '" & CDate(txtToDate.Text).AddDays(-15).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).ToString("yyyy-MM-dd") & "'"
                         ElseIf t = 1 Then
                             'get here 15 - 30 days
-                            sqlstr &= " a.acdate between '" & CDate(txtToDate.Text).AddDays(-30).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).AddDays(-15).ToString("yyyy-MM-dd") & "'"
+                            sqlstr &= " a.acdate >= '" & CDate(txtToDate.Text).AddDays(-30).ToString("yyyy-MM-dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(-15).ToString("yyyy-MM-dd") & "'"
                         ElseIf t = 2 Then
                             'get here 30 - 45 days
-                            sqlstr &= " a.acdate between '" & CDate(txtToDate.Text).AddDays(-45).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).AddDays(-30).ToString("yyyy-MM-dd") & "'"
+                            sqlstr &= " a.acdate >= '" & CDate(txtToDate.Text).AddDays(-45).ToString("yyyy-MM-dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(-30).ToString("yyyy-MM-dd") & "'"
                         ElseIf t = 3 Then
                             'get here 45 - 60 days
-                            sqlstr &= " a.acdate between '" & CDate(txtToDate.Text).AddDays(-60).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).AddDays(-45).ToString("yyyy-MM-dd") & "'"
+                            sqlstr &= " a.acdate >= '" & CDate(txtToDate.Text).AddDays(-60).ToString("yyyy-MM-dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(-45).ToString("yyyy-MM-dd") & "'"
                         ElseIf t = 4 Then
                             'get here 60 - 90 days
-                            sqlstr &= " a.acdate between '" & CDate(txtToDate.Text).AddDays(-90).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).AddDays(-60).ToString("yyyy-MM-dd") & "'"
+                            sqlstr &= " a.acdate >= '" & CDate(txtToDate.Text).AddDays(-90).ToString("yyyy-MM-dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(-60).ToString("yyyy-MM-dd") & "'"
                         ElseIf t = 5 Then
                             'get here 90 - 120 days
-                            sqlstr &= " a.acdate between '" & CDate(txtToDate.Text).AddDays(-120).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).AddDays(-90).ToString("yyyy-MM-dd") & "'"
+                            sqlstr &= " a.acdate >= '" & CDate(txtToDate.Text).AddDays(-120).ToString("yyyy-MM-dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(-90).ToString("yyyy-MM-dd") & "'"
                         ElseIf t = 6 Then
                             ' Open-ended window: every entry dated before To date minus 120 days,
                             ' including entries before the From date.
@@ -510,19 +512,19 @@ Public Class frmAgening15Rpt
                                 End If
                             ElseIf t = 1 Then
                                 ' _Tot_Val is the part of this party's balance already placed in
-                                ' earlier buckets. When it is positive, the bucket gets balance
-                                ' minus this window's debits minus the earlier buckets if that is
-                                ' above zero, else balance minus the earlier buckets. With balance
+                                ' earlier buckets. When it is positive, the bucket gets this
+                                ' window's debits if they are below balance minus the earlier
+                                ' buckets, else balance minus the earlier buckets. With balance
                                 ' 1000, 15 Days 400 and 300 debits in this window, the bucket gets
-                                ' 1000 - 300 - 400 = 300. With 700 debits it gets 1000 - 400 =
+                                ' 300. With 700 debits it gets 1000 - 400 =
                                 ' 600.
                                 If _Tot_Val > 0 Then
                                     If (r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal) > 0 Then
-                                        rptstk.Fields("15 to 30", r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal, False, 0, "Sub.Tot.")
-                                        _30days_SunVal = r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal
-                                        _30days_TotVal += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal
-                                        Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal
-                                        _Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal
+                                        rptstk.Fields("15 to 30", dtNew.Rows(0)("DrAmt"), False, 0, "Sub.Tot.")
+                                        _30days_SunVal = dtNew.Rows(0)("DrAmt")
+                                        _30days_TotVal += dtNew.Rows(0)("DrAmt")
+                                        Tot_Val += dtNew.Rows(0)("DrAmt")
+                                        _Tot_Val += dtNew.Rows(0)("DrAmt")
                                     Else
                                         rptstk.Fields("15 to 30", r("Balance") - _15days_SunVal, False, 0, "Sub.Tot.")
                                         _30days_SunVal = r("Balance") - _15days_SunVal
@@ -550,11 +552,11 @@ Public Class frmAgening15Rpt
                             ElseIf t = 2 Then
                                 If _Tot_Val > 0 Then
                                     If (r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal) > 0 Then
-                                        rptstk.Fields("30 to 45", r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal, False, 0, "Sub.Tot.")
-                                        _45days_SunVal = r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal
-                                        _45days_TotVal += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal
-                                        Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal
-                                        _Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal
+                                        rptstk.Fields("30 to 45", dtNew.Rows(0)("DrAmt"), False, 0, "Sub.Tot.")
+                                        _45days_SunVal = dtNew.Rows(0)("DrAmt")
+                                        _45days_TotVal += dtNew.Rows(0)("DrAmt")
+                                        Tot_Val += dtNew.Rows(0)("DrAmt")
+                                        _Tot_Val += dtNew.Rows(0)("DrAmt")
                                     Else
                                         rptstk.Fields("30 to 45", r("Balance") - _15days_SunVal - _30days_SunVal, False, 0, "Sub.Tot.")
                                         _45days_SunVal = r("Balance") - _15days_SunVal - _30days_SunVal
@@ -580,11 +582,11 @@ Public Class frmAgening15Rpt
                             ElseIf t = 3 Then
                                 If _Tot_Val > 0 Then
                                     If (r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal) > 0 Then
-                                        rptstk.Fields("45 to 60", r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal, False, 0, "Sub.Tot.")
-                                        _60days_SunVal = r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal
-                                        _60days_TotVal += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal
-                                        Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal
-                                        _Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal
+                                        rptstk.Fields("45 to 60", dtNew.Rows(0)("DrAmt"), False, 0, "Sub.Tot.")
+                                        _60days_SunVal = dtNew.Rows(0)("DrAmt")
+                                        _60days_TotVal += dtNew.Rows(0)("DrAmt")
+                                        Tot_Val += dtNew.Rows(0)("DrAmt")
+                                        _Tot_Val += dtNew.Rows(0)("DrAmt")
                                     Else
                                         rptstk.Fields("45 to 60", r("Balance") - _15days_SunVal - _30days_SunVal - _45days_SunVal, False, 0, "Sub.Tot.")
                                         _60days_SunVal = r("Balance") - _15days_SunVal - _30days_SunVal - _45days_SunVal
@@ -610,11 +612,11 @@ Public Class frmAgening15Rpt
                             ElseIf t = 4 Then
                                 If _Tot_Val > 0 Then
                                     If (r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal) > 0 Then
-                                        rptstk.Fields("60 to 90", r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal, False, 0, "Sub.Tot.")
-                                        _90days_SunVal = r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal
-                                        _90days_TotVal += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal
-                                        Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal
-                                        _Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal
+                                        rptstk.Fields("60 to 90", dtNew.Rows(0)("DrAmt"), False, 0, "Sub.Tot.")
+                                        _90days_SunVal = dtNew.Rows(0)("DrAmt")
+                                        _90days_TotVal += dtNew.Rows(0)("DrAmt")
+                                        Tot_Val += dtNew.Rows(0)("DrAmt")
+                                        _Tot_Val += dtNew.Rows(0)("DrAmt")
                                     Else
                                         rptstk.Fields("60 to 90", r("Balance") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal, False, 0, "Sub.Tot.")
                                         _90days_SunVal = r("Balance") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal
@@ -640,11 +642,11 @@ Public Class frmAgening15Rpt
                             ElseIf t = 5 Then
                                 If _Tot_Val > 0 Then
                                     If (r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal) > 0 Then
-                                        rptstk.Fields("90 to 120", r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal, False, 0, "Sub.Tot.")
-                                        _120days_SunVal = r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal
-                                        _120days_TotVal += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal
-                                        Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal
-                                        _Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal
+                                        rptstk.Fields("90 to 120", dtNew.Rows(0)("DrAmt"), False, 0, "Sub.Tot.")
+                                        _120days_SunVal = dtNew.Rows(0)("DrAmt")
+                                        _120days_TotVal += dtNew.Rows(0)("DrAmt")
+                                        Tot_Val += dtNew.Rows(0)("DrAmt")
+                                        _Tot_Val += dtNew.Rows(0)("DrAmt")
                                     Else
                                         rptstk.Fields("90 to 120", r("Balance") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal, False, 0, "Sub.Tot.")
                                         _120days_SunVal = r("Balance") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal
@@ -670,11 +672,11 @@ Public Class frmAgening15Rpt
                             ElseIf t = 6 Then
                                 If _Tot_Val > 0 Then
                                     If (r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal - _120days_SunVal) > 0 Then
-                                        rptstk.Fields("Above 120", r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal - _120days_SunVal, False, 0, "Sub.Tot.")
-                                        _above120Day_SunVal = r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal - _120days_SunVal
-                                        _above120Day_TotVal += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal - _120days_SunVal
-                                        Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal - _120days_SunVal
-                                        _Tot_Val += r("Balance") - dtNew.Rows(0)("DrAmt") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal - _120days_SunVal
+                                        rptstk.Fields("Above 120", dtNew.Rows(0)("DrAmt"), False, 0, "Sub.Tot.")
+                                        _above120Day_SunVal = dtNew.Rows(0)("DrAmt")
+                                        _above120Day_TotVal += dtNew.Rows(0)("DrAmt")
+                                        Tot_Val += dtNew.Rows(0)("DrAmt")
+                                        _Tot_Val += dtNew.Rows(0)("DrAmt")
                                     Else
                                         rptstk.Fields("Above 120", r("Balance") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal - _120days_SunVal, False, 0, "Sub.Tot.")
                                         _above120Day_SunVal = r("Balance") - _15days_SunVal - _30days_SunVal - _45days_SunVal - _60days_SunVal - _90days_SunVal - _120days_SunVal
