@@ -52,14 +52,15 @@ Public Class frmAgeningRpt
             ' the global date. The To date defaults to today.
             txtFromDate.Text = DateTime.Parse("01-04-" & _GolbalDate.Substring(0, 4)).ToString("dd-MM-yyyy")
             txtToDate.Text = Now.Date.Date.ToString("dd-MM-yyyy")
-            ' Rows(0) throws when the company id has no row. The empty Catch swallows that, and
-            ' because hasPrivilege is already True the form is still shown.
+            ' Rows(0) throws when the company id has no row. The Catch reports that and keeps the
+            ' company filter, and because hasPrivilege is already True the form is still shown.
             lblCompany.Text = CStr(Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0)(0))
             ' The default company filter is stored in the same "( id )" shape that the selection
             ' lists use. LoadReport appends it straight after "in".
             strComp = "( " & pCompanyid & " )"
         Catch ex As Exception
-
+            strComp = "( " & pCompanyid & " )"
+            MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         If Not hasPrivilege Then Conn.Close() : Exit Sub
         Me.Show()
@@ -169,10 +170,10 @@ Public Class frmAgeningRpt
         GridList1.Visible = True : GridList1.Tag = CType(sender, Button).Text
         Me.GridList1.Top = Panel1.Top - 2 : Me.GridList1.Left = Panel1.Left - 2
         Me.GridList1.Width = Panel1.Width - 2 : Me.GridList1.Height = Panel1.Height - 5
-        If GridList1.flx.Cols.Count >= 3 Then GridList1.flx.Cols(3).Width = 200
-        ' The Back button is placed relative to the form's own bounds, near the lower-right
+        If GridList1.flx.Cols.Count > 3 Then GridList1.flx.Cols(3).Width = 200
+        ' The Back button is placed relative to the form's client area, near the lower-right
         ' corner.
-        btnBack.Visible = True : btnBack.Top = Me.Bottom - 100 : btnBack.Left = Me.Right - 200
+        btnBack.Visible = True : btnBack.Top = Me.ClientSize.Height - 100 : btnBack.Left = Me.ClientSize.Width - 200
         ' The OK and Cancel buttons are hidden while the grid is open, so a report cannot be
         ' started mid-selection. btnBack_Click shows them again.
         btnBack.BringToFront() : btnOk.Visible = False : btnCancel.Visible = False
@@ -374,17 +375,17 @@ Public Class frmAgeningRpt
                         If i = 0 Then
                             strQuery = strQuery & " a.acdate between '" & CDate(txtToDate.Text).AddDays(-30).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).ToString("yyyy-MM-dd") & "'"
                         ElseIf i = 1 Then
-                            strQuery = strQuery & " a.acdate between '" & CDate(txtToDate.Text).AddDays(-60).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).AddDays(-30).ToString("yyyy-MM-dd") & "'"
+                            strQuery = strQuery & " a.acdate >= '" & CDate(txtToDate.Text).AddDays(-60).ToString("yyyy-MM-dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(-30).ToString("yyyy-MM-dd") & "'"
                         ElseIf i = 2 Then
-                            strQuery = strQuery & " a.acdate between '" & CDate(txtToDate.Text).AddDays(-90).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).AddDays(-60).ToString("yyyy-MM-dd") & "'"
+                            strQuery = strQuery & " a.acdate >= '" & CDate(txtToDate.Text).AddDays(-90).ToString("yyyy-MM-dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(-60).ToString("yyyy-MM-dd") & "'"
                         ElseIf i = 3 Then
-                            strQuery = strQuery & " a.acdate between '" & CDate(txtToDate.Text).AddDays(-120).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).AddDays(-90).ToString("yyyy-MM-dd") & "'"
+                            strQuery = strQuery & " a.acdate >= '" & CDate(txtToDate.Text).AddDays(-120).ToString("yyyy-MM-dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(-90).ToString("yyyy-MM-dd") & "'"
                         ElseIf i = 4 Then
-                            strQuery = strQuery & " a.acdate between '" & CDate(txtToDate.Text).AddDays(-150).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).AddDays(-120).ToString("yyyy-MM-dd") & "'"
+                            strQuery = strQuery & " a.acdate >= '" & CDate(txtToDate.Text).AddDays(-150).ToString("yyyy-MM-dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(-120).ToString("yyyy-MM-dd") & "'"
                         ElseIf i = 5 Then
-                            strQuery = strQuery & " a.acdate between '" & CDate(txtToDate.Text).AddDays(-180).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).AddDays(-150).ToString("yyyy-MM-dd") & "'"
+                            strQuery = strQuery & " a.acdate >= '" & CDate(txtToDate.Text).AddDays(-180).ToString("yyyy-MM-dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(-150).ToString("yyyy-MM-dd") & "'"
                         ElseIf i = 6 Then
-                            strQuery = strQuery & " a.acdate between '" & CDate(txtToDate.Text).AddDays(-210).ToString("yyyy-MM-dd") & "' and '" & CDate(txtToDate.Text).AddDays(-180).ToString("yyyy-MM-dd") & "'"
+                            strQuery = strQuery & " a.acdate >= '" & CDate(txtToDate.Text).AddDays(-210).ToString("yyyy-MM-dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(-180).ToString("yyyy-MM-dd") & "'"
                         ElseIf i = 7 Then
                             ' The last bucket takes everything dated before To date minus 210
                             ' days, with no lower limit.
@@ -641,10 +642,10 @@ Public Class frmAgeningRpt
                 TXT_DAY2.Text = 0 : TXT_DAY3.Text = 0 : TXT_DAY4.Text = 0 : TXT_DAY5.Text = 0 : TXT_DAY6.Text = 0
             Else
                 TXT_DAY2.Text = Val(TXT_DAY1.Text) * 2
-                TXT_DAY3.Text = Val(TXT_DAY1.Text) * 4
-                TXT_DAY4.Text = Val(TXT_DAY1.Text) * 2
-                TXT_DAY5.Text = Val(TXT_DAY1.Text) * 2
-                TXT_DAY6.Text = Val(TXT_DAY1.Text) * 2
+                TXT_DAY3.Text = Val(TXT_DAY1.Text) * 3
+                TXT_DAY4.Text = Val(TXT_DAY1.Text) * 4
+                TXT_DAY5.Text = Val(TXT_DAY1.Text) * 5
+                TXT_DAY6.Text = Val(TXT_DAY1.Text) * 6
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Day One Change")
