@@ -39,6 +39,7 @@ Partial Public Class frmAgeningRpt180Days
                         Exit Sub
                     End If
                 Catch ex As Exception
+                    Throw
                 End Try
             End Using
 
@@ -60,6 +61,8 @@ Partial Public Class frmAgeningRpt180Days
             strComp = "( " & pCompanyid & " )"
 
         Catch ex As Exception
+            MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         Finally
             If Not IsNothing(Conn) Then
                 ' ConnectionState.Closed is 0, so any other state counts as true and the
@@ -67,8 +70,8 @@ Partial Public Class frmAgeningRpt180Days
                 If Conn.State Then Conn.Close()
             End If
         End Try
-        ' The form is shown even if a step above threw. Only a missing privilege returns before
-        ' this line.
+        ' The form is shown only when every step above succeeded. A missing privilege or a failed
+        ' step returns before this line.
         Me.Show()
     End Sub
     Private Sub btnAccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccount.Click
@@ -187,7 +190,7 @@ Partial Public Class frmAgeningRpt180Days
         GridList1.Left = Me.Panel1.Left - 2
         GridList1.Width = Me.Panel1.Width - 2
         GridList1.Height = Me.Panel1.Height - 5
-        If GridList1.flx.Cols.Count >= 3 Then GridList1.flx.Cols(3).Width = 200
+        If GridList1.flx.Cols.Count > 3 Then GridList1.flx.Cols(3).Width = 200
         btnBack.Visible = True
         btnBack.Top = Me.Bottom - 100
         btnBack.Left = Me.Right - 200
