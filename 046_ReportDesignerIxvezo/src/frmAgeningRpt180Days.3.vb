@@ -19,8 +19,8 @@ Partial Public Class frmAgeningRpt180Days
         Dim balFilter As String = ""
 
         Try
-            ' The choice picks debit balances (> 0), credit balances (< 0) or any nonzero net. The
-            ' same filter is applied again to every range query.
+            ' The choice picks debit balances (> 0), credit balances (< 0) or any nonzero net. Each
+            ' range query keeps any range with a nonzero net movement.
             If rbGreaterZero.Checked Then
                 balFilter = "(balance>0)"
             ElseIf rdSmallerZero.Checked Then
@@ -68,6 +68,8 @@ Partial Public Class frmAgeningRpt180Days
                 Dim gr3 As Double = 0
                 Dim gr4 As Double = 0
                 Dim gr5 As Double = 0
+                Dim gr6 As Double = 0
+                Dim gr7 As Double = 0
 
                 Dim grTotal As Double = 0
 
@@ -159,6 +161,7 @@ Partial Public Class frmAgeningRpt180Days
                     Dim TrdDayAmt As Double = 0
                     Dim FrthDayAmt As Double = 0
                     Dim FftDayAmt As Double = 0
+                    Dim SxtDayAmt As Double = 0
 
                     Dim cAmt As Double = 0
 
@@ -213,7 +216,7 @@ Partial Public Class frmAgeningRpt180Days
                         SQL += IIf(strComp <> "", " and (c.trnasid in " & strComp & ") ", "")
                         SQL += IIf(strAcGrpType <> "", " and (b.ActypeGrpID in " & strAcGrpType & ") ", "")
                         SQL += " group by b.trnasid "
-                        SQL += " having " & balFilter
+                        SQL += " having (balance<>0) "
                         SQL += " order by b.acname"
 
                         ' Each party costs seven queries, so 200 parties make 1,400 round trips.
@@ -591,10 +594,29 @@ Partial Public Class frmAgeningRpt180Days
 
                                 End If
 
+                            ElseIf z = 5 Or z = 6 Then
+
+                                ' The two oldest ranges take the range's movement, at most what is
+                                ' left of the balance after colH0, colH1, colH4, colH5 and colH6.
+                                Dim rangeAmt As Double = Math.Abs(TempSubSataTable.Rows(0)(If(rdSmallerZero.Checked, "CrAmt", "DrAmt")))
+                                Dim leftAmt As Double = Math.Abs(FRow("Balance")) - Math.Abs(FstDayAmt) - Math.Abs(ScdDayAmt) - Math.Abs(FrthDayAmt) - Math.Abs(FftDayAmt) - SxtDayAmt
+                                If leftAmt > 0 Then
+                                    Dim placedAmt As Double = Math.Min(rangeAmt, leftAmt)
+                                    If z = 5 Then
+                                        aglist.Fields(colH6, placedAmt, False, 0, "Sub.Tot.")
+                                        SxtDayAmt = placedAmt
+                                        gr6 += placedAmt
+                                    Else
+                                        aglist.Fields(colH7, placedAmt, False, 0, "Sub.Tot.")
+                                        gr7 += placedAmt
+                                    End If
+                                    grTotal += placedAmt
+                                End If
+
                             End If
 
                             ' This runs after every range that returns a row, including z = 5 and
-                            ' z = 6, which have no branch above. It rewrites the combined columns
+                            ' z = 6. It rewrites the combined columns
                             ' from the running amounts. A party row therefore ends with colH2 =
                             ' colH0 + colH1 and colH3 = colH4 + colH5, the same sums the totals
                             ' row uses. Example: colH0 4,000 and colH1 3,000 give 7,000 below
@@ -621,6 +643,8 @@ Partial Public Class frmAgeningRpt180Days
                 aglist.Fields(colH1, gr2, True, 0, "Sub.Tot.")
                 aglist.Fields(colH4, gr4, True, 0, "Sub.Tot.")
                 aglist.Fields(colH5, gr5, True, 0, "Sub.Tot.")
+                aglist.Fields(colH6, gr6, True, 0, "Sub.Tot.")
+                aglist.Fields(colH7, gr7, True, 0, "Sub.Tot.")
 
                 aglist.Fields(colH2, (gr1 + gr2), True, 0, "Sub.Tot.")
                 aglist.Fields(colH3, (gr4 + gr5), True, 0, "Sub.Tot.")
