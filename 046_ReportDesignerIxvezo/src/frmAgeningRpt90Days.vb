@@ -48,6 +48,8 @@ Public Class frmAgeningRpt90Days
             lblCompany.Text = Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0)(0)
             strComp = "( " & pCompanyid & " )"
         Catch ex As Exception
+            MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         Finally
             If Not IsNothing(Conn) Then
                 If Conn.State <> ConnectionState.Closed Then Conn.Close()
@@ -263,13 +265,13 @@ Public Class frmAgeningRpt90Days
                     If IsDBExisted(str_db_name) = True Then
                         str_selected_db = str_db_name & ".accountmaster"
                         bResult = GenerateTempTable(str_db_name, addtemptable)
-                        If bResult = True Then
-                            Call LoadReport("temp", str_selected_db)
-                        End If
                     End If
                     year_firstno = year_firstno + 1
                     year_secondno = year_secondno + 1
                 Next
+                If bResult = True Then
+                    Call LoadReport("temp", str_selected_db)
+                End If
 
             Else
                 Call LoadReport("garretra")
@@ -291,6 +293,8 @@ Public Class frmAgeningRpt90Days
                 If GenerateTempTable = True Then
                     sqlscript = "insert into temp select * from garretra; commit;"
                     sqlscript = sqlscript & "insert into temp select * from " & newdbname & "." & "garretra where (billid<>-100); commit;"
+                Else
+                    Exit Function
                 End If
             Else
                 sqlscript = sqlscript & "insert into temp select * from " & newdbname & "." & "garretra where (billid<>-100); commit;"
