@@ -33,8 +33,8 @@ Public Class frmAgeningRptAllComp180Days
     End Sub
     ''' <summary>
     ''' Opens its own connection for the privilege check and the defaults, and closes it in Finally.
-    ''' Without the privilege the form is never shown. Any other error is swallowed, and the form is
-    ''' shown with whatever defaults were already set.
+    ''' Without the privilege the form is never shown. Any other error, in the privilege check too,
+    ''' is shown in a message and the form is not shown.
     ''' </summary>
     Public Sub LoadMe(ByVal parent As Form, ByVal pCompanyid As Integer, ByVal prepid As Integer, ByVal GolbalDate As String, ByVal gblUserID As Integer)
         Dim strSQL As String = ""
@@ -70,6 +70,8 @@ Public Class frmAgeningRptAllComp180Days
             ' "3,7".
             strComp = "( " & pCompanyid & " )"
         Catch ex As Exception
+            MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         Finally
             ' The picker handlers later fill through this closed connection. DataAdapter.Fill
             ' opens a closed connection and closes it again afterwards.
@@ -649,14 +651,14 @@ Public Class frmAgeningRptAllComp180Days
                             End If
 
                             ' Each window query is limited to the party of the outer row, so the
-                            ' account filter is not repeated here. The company filter, the
-                            ' schedule filter and the sign condition from the first query are
-                            ' repeated.
+                            ' account filter is not repeated here. The company filter and the
+                            ' schedule filter are repeated. Balance here is a size, so only a
+                            ' nonzero window is kept; the sign condition applies to the first query.
                             strSQL = strSQL & " and (b.trnasid = '" & dr("trnasid").ToString & "') " &
                                         IIf(strComp <> "", " and (c.trnasid in " & strComp & ") ", "") &
                                         IIf(strAcGrpType <> "", " and (b.ActypeGrpID in " & strAcGrpType & ") ", "") &
                                         " group by b.trnasid " &
-                                        " having " & strCondtion & " "
+                                        " having (balance<>0) "
 
                             If Not counter = dtYear.Rows.Count - 1 Then
                                 strSQL = strSQL & " UNION ALL "
