@@ -31,7 +31,7 @@ Partial Public Class frmAgeningRptAllComp90Days
         Dim sqlDb() As String
 
 
-        Dim tmpdateFrom As Integer = CDate(txtFromDate.Text).Year
+        Dim tmpdateFrom As Integer = CDate(txtFromDate.Text).Year - If(CDate(txtFromDate.Text).Month > 3, 0, 1)
         Dim tmpdateTo As Integer = CDate(txtToDate.Text).Year
 
         Dim Y As Integer = 0
@@ -69,7 +69,7 @@ Partial Public Class frmAgeningRptAllComp90Days
             ' LoadMe; this strips them, leaving "5".
             Dim ids As String = strAccount.Substring(2, strAccount.Length - 4)
             Dim dt1 As New DataTable
-            strQry = "select a.`TrnasID`, a.`AcName`, a.acFlatNo Address1, a.acstreetrd Address2, a.AcOthers Address3,a.CityName, a.AcCode from accountmaster a  " & _
+            strQry = "select a.`TrnasID`, a.`AcName`, a.acFlatNo Address1, a.acstreetrd Address2, a.AcOthers Address3,a.CityName, a.AcCode from " & sqlDb(a - 1) & ".accountmaster a  " & _
                               "  where a.trnasId in (" & ids & ") order by 2;"
             Using da As New MySqlDataAdapter(strQry, Conn)
                 da.Fill(dt1)
@@ -192,6 +192,8 @@ Partial Public Class frmAgeningRptAllComp90Days
             ' the Substring calls expect.
             strComp = "( " & pCompanyid & " )"
         Catch ex As Exception
+            MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
 
         Finally
             If Not IsNothing(Conn) Then
@@ -318,7 +320,7 @@ Partial Public Class frmAgeningRptAllComp90Days
                 Dim sqlDb() As String
 
 
-                Dim tmpdateFrom As Integer = CDate(txtFromDate.Text).Year
+                Dim tmpdateFrom As Integer = CDate(txtFromDate.Text).Year - If(CDate(txtFromDate.Text).Month > 3, 0, 1)
                 Dim tmpdateTo As Integer = CDate(txtToDate.Text).Year
 
                 Dim Y As Integer = 0
