@@ -29,6 +29,7 @@ Partial Public Class frmAgeningRptAllComp90Days
                 isSuccess = Services.ExecuteQuery(query, True)
             End If
         Catch ex As Exception
+            isSuccess = False
             MessageBox.Show("Message : " + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return isSuccess
