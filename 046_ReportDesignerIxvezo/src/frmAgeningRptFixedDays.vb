@@ -27,6 +27,7 @@ Public Class frmAgeningRptFixedDays
 
     Dim iCompanyid%
     Dim _GolbalDate$
+    Private bReportRunning As Boolean = False
 
     Sub New(ByVal databaseName$)
         InitializeComponent()
@@ -66,15 +67,17 @@ Public Class frmAgeningRptFixedDays
             txtToDate.Text = (Now.Date).Date.ToString("dd-MM-yyyy")
 
            
-            ' Rows(0) throws when the company id is not found. The Catch below swallows it, and
-            ' the form is still shown.
+            ' Rows(0) throws when the company id is not found. The Catch below reports it, and
+            ' the form is not shown.
             lblCompany.Text = CType(Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0)(0), String)
             ' Preselects the logged-in company in the "( id )" form that the Substring calls and
             ' the report SQL expect.
             strComp = "( " & pCompanyid & " )"
            
         Catch ex As Exception
-
+            MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Conn.Close()
+            Exit Sub
         End Try
         Me.Show()
     End Sub
@@ -255,6 +258,7 @@ Public Class frmAgeningRptFixedDays
         End If
     End Sub
     Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles btnOk.Click
+        If bReportRunning Then Exit Sub
         Dim sql As String = ""
         Try
             ' Val reads only the leading number: "30abc" gives 30, while empty, text or negative
@@ -440,6 +444,7 @@ Public Class frmAgeningRptFixedDays
                 rpt.AddColumn("PhoneNo", "PhoneNo", "C", 50, "", True, MIVOTOR.Class1.SummaryOption.None, SlReport.TEXTALIGN.NONE, SlReport.PRINTTYPE.NONE)
                 rpt.AddColumn("Email", "Email", "C", 50, "", True, MIVOTOR.Class1.SummaryOption.None, SlReport.TEXTALIGN.NONE, SlReport.PRINTTYPE.NONE)
 
+                bReportRunning = True
                 pBar.Visible = True
                 pBar.Minimum = 1
                 pBar.Maximum = rs.Rows.Count
@@ -489,7 +494,7 @@ Public Class frmAgeningRptFixedDays
                                      " left join companymaster c on a.CompanyID = c.trnasid " &
                                     " where "
                         If intFlag = 0 Then 'Normal
-                            sql += " (a.acdate between '" & CType(txtToDate.Text, Date).AddDays(bAppendDays).ToString("yyyy/MM/dd") & "' and  '" & CType(txtToDate.Text, Date).ToString("yyyy/MM/dd") & "' ) "
+                            sql += " (a.acdate between '" & CType(txtToDate.Text, Date).AddDays(bAppendDays + 1).ToString("yyyy/MM/dd") & "' and  '" & CType(txtToDate.Text, Date).ToString("yyyy/MM/dd") & "' ) "
                         ElseIf intFlag = 1 Then 'Less
                             sql += " (a.acdate <= '" & CType(txtToDate.Text, Date).AddDays(bAppendDays).ToString("yyyy/MM/dd") & "') "
                         End If
@@ -668,11 +673,16 @@ Public Class frmAgeningRptFixedDays
         Catch ex As Exception
             MessageBox.Show(ex.Message, "LoadReport")
         Finally
+            bReportRunning = False
             rs.Clear()
             rs.Dispose()
         End Try
     End Sub
     Private Sub frmAgeningRptFixedDays_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If bReportRunning Then
+            e.Cancel = True
+            Exit Sub
+        End If
         ' The connection opened in the constructor lives for the whole form and is released only
         ' here.
         If Not IsNothing(Conn) AndAlso Conn.State <> ConnectionState.Closed Then
