@@ -97,7 +97,6 @@ Public Class frmBalanceSheetdouble
             Dim oReport As New SlReport(dtname.ToUpper, iCompanyId, conn)
             Dim nExp As Decimal = 0.0
             Dim nInc As Decimal = 0.0
-            Dim lStr As Boolean = True
             Dim lNewRow As Boolean
 
             ' An empty selection leaves the company filter out, so every company's entries are
@@ -204,20 +203,6 @@ Public Class frmBalanceSheetdouble
                     For ctr1 = 0 To mDtIncome.Columns.Count - 1
                         mDtExpInc.Rows(ctr)(mDtIncome.Columns(ctr1).ColumnName) = mDtIncome.Rows(ctr)(ctr1)
                     Next
-                Else
-                    ' Only the first empty left-hand slot gets the extra line. There is no such
-                    ' slot when the debit table has as many rows as the credit table or more.
-                    If lStr = True Then
-                        If nNo = 1 Then
-                            mDtExpInc.Rows(ctr)("IncAcName") = "CLOSING STOCK"
-                            mDtExpInc.Rows(ctr)("IncTotCredit") = txtStock.Text
-                        Else
-                            mDtExpInc.Rows(ctr)("IncAcName") = "GROSS PROFIT TRADING A/C"
-                            mDtExpInc.Rows(ctr)("IncTotCredit") = nGrsProfit
-                        End If
-
-                        lStr = False
-                    End If
                 End If
 
                 lNewRow = True
@@ -374,7 +359,7 @@ Public Class frmBalanceSheetdouble
 
                                     If mDtIncome.Rows(ctr)("IncShowSumery") = 0 Then
                                         RowCount = RowCount + 1
-                                        If oReport.oGrid.DataRows.Count - 1 > RowCount Then
+                                        If oReport.oGrid.DataRows.Count - 1 >= RowCount Then
                                             oReport.nRowIndex += 1
                                         Else
                                             oReport.InsertRow()
@@ -392,9 +377,14 @@ Public Class frmBalanceSheetdouble
 
                 ' The last right-hand group's subtotal is written here. The loop closes a group
                 ' only when a following row starts a new one.
-                If mDtExpence.Rows.Count - 1 > 0 Then
-                    If mDtExpence.Rows(mDtExpence.Rows.Count - 1)("ExpShowSumery") = 0 Then
-                        oReport.InsertRow()
+                If mDtIncome.Rows.Count - 1 >= 0 Then
+                    If mDtIncome.Rows(mDtIncome.Rows.Count - 1)("IncShowSumery") = 0 Then
+                        RowCount = RowCount + 1
+                        If oReport.oGrid.DataRows.Count - 1 >= RowCount Then
+                            oReport.nRowIndex += 1
+                        Else
+                            oReport.InsertRow()
+                        End If
                     End If
                 Else
                     oReport.InsertRow()
