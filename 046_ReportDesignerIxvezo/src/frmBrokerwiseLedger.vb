@@ -238,8 +238,8 @@ Public Class frmBrokerwiseLedger
         Dim SlReport As New SlReport(dtName, iCompanyid, conn)
         Dim Ref As String = ""
         Dim Part As String = ""
-        Dim ncntbank As Integer = 0
-        Dim ncntSave As Integer = 0
+        Dim ncntbank As Decimal = 0
+        Dim ncntSave As Decimal = 0
         Dim namt As Double = 0.0
         Dim sAccGroup As String = ""
         Dim spercent As String = ""
@@ -282,8 +282,8 @@ Public Class frmBrokerwiseLedger
             ' straight into IN, so they must keep their "( ... )" form.
             sSql = " SELECT d.AcName as broker, concat( B.`AcName`, ' [',b.accode,']') as AcName,  cast(A.`VoucherNo` as char) as `VoucherNo`, A.`AcDate`, " & _
 "         A.`Bill`,C.ACNAME AS REF, " & _
-"        cast(A.`DrAmount` as DECIMAL) as `DrAmount`, " & _
-"        cast( A.`CrAmount` as DECIMAL) as  `CrAmount`,A.`BillID`,A.`VoucherNo` `Voucher`, " & _
+"        cast(A.`DrAmount` as DECIMAL(65," & (coDecimalFormat.Length - 2) & ")) as `DrAmount`, " & _
+"        cast( A.`CrAmount` as DECIMAL(65," & (coDecimalFormat.Length - 2) & ")) as  `CrAmount`,A.`BillID`,A.`VoucherNo` `Voucher`, " & _
 "         A.`MenuType`,'' Code,b.AcGpName, A.`AcTrnasID`, a.CompanyId, a.bcd  " & _
 " FROM GARRETRA A  LEFT JOIN `accountmaster` B ON A.`AcTrnasID` = B.`TrnasID` " & _
 " LEFT JOIN `accountmaster` C ON A.`RefAcTrnasID` = C.`TrnasID` " & _
