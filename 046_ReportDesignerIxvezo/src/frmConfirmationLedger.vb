@@ -227,7 +227,7 @@ Public Class frmConfirmationLedger
         & "LEFT OUTER JOIN accountmaster a on a.trnasid = garretra.AcTrnasID " _
         & "LEFT OUTER JOIN accountmaster BrokerAcMastr ON " _
         & " (garretra.bcd = BrokerAcMastr.TrnasID) " _
-        & " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) " _
+        & " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) " _
                 & "        WHERE " _
         & "CASE WHEN garretra.BillId = -100 then DATE_SUB(garretra.AcDate,INTERVAL 1 DAY) else garretra.AcDate end  < '" & CDate(txtFromDate.Text).ToString("yyyy-MM-dd") & "'" _
         & IIf(strAccount <> "", " and garretra.AcTrnasID in " & strAccount & "", "") _
@@ -252,7 +252,7 @@ Public Class frmConfirmationLedger
         & "LEFT OUTER JOIN accountmaster a on a.trnasid = garretra.AcTrnasID " _
         & "LEFT OUTER JOIN accountmaster BrokerAcMastr ON " _
         & "(garretra.bcd = BrokerAcMastr.TrnasID)  " _
-        & " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) " _
+        & " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) " _
         & "WHERE Garretra.billid  <> -100 " _
         & IIf(strAccount <> "", " and garretra.AcTrnasID in " & strAccount & "", "") _
         & IIf(strSchedule <> "", " and a.actypegrpid in " & strSchedule & "", "") _
@@ -348,8 +348,9 @@ Public Class frmConfirmationLedger
                             rpt.Fields("BillNo/ChqNo", .Rows(idx).Item("Bill"), False, 0, "Sub.Tot.")
                             rpt.Fields("SlipNo", CStr(Val(.Rows(idx).Item("Slips"))), False, 0, "Sub.Tot.")
                             ' Rows that carry the fixed opening ClearingDate leave the cell empty.
-                            ' All other rows print their clearing date.
-                            If .Rows(idx).Item("ClearingDate") <> "26-05-1979" Then rpt.Fields("ClearingDate", .Rows(idx).Item("ClearingDate"), False, 0, "Sub.Tot.")
+                            ' Rows without a clearing date also leave it empty. All other rows
+                            ' print their clearing date.
+                            If Not IsDBNull(.Rows(idx).Item("ClearingDate")) AndAlso CDate(.Rows(idx).Item("ClearingDate")) <> New Date(1979, 5, 26) Then rpt.Fields("ClearingDate", .Rows(idx).Item("ClearingDate"), False, 0, "Sub.Tot.")
                             rpt.Fields("RefAccount", .Rows(idx).Item("RefAcName"), False, 0, "Sub.Tot.")
                             rpt.Fields("Debit", CDec(.Rows(idx).Item("DrAmount")), False, 0, "Sub.Tot.")
                             mTotDR += .Rows(idx).Item("DrAmount")
@@ -363,9 +364,9 @@ Public Class frmConfirmationLedger
                             mBalance += .Rows(idx).Item("DrAmount") - .Rows(idx).Item("CrAmount")
                             mGrandDr += .Rows(idx).Item("DrAmount")
                             mGrandCr += .Rows(idx).Item("CrAmount")
-                            ' Only the displayed balance is rounded to 2 places. mBalance itself
-                            ' keeps full precision.
-                            rpt.Fields("Balance", Math.Round(mBalance, 2), False, 0, "Sub.Tot.")
+                            ' Only the displayed balance is rounded to the company's decimals.
+                            ' mBalance itself keeps full precision.
+                            rpt.Fields("Balance", Math.Round(mBalance, coDecimalFormat.Length - 2), False, 0, "Sub.Tot.")
                             ' Totals for an account are written when the next row belongs to
                             ' another account. The last account gets its totals after the loop, so
                             ' each account gets them exactly once.
@@ -384,7 +385,7 @@ Public Class frmConfirmationLedger
                                     rpt.Fields("RefAccount", mClosing, True, 0, "")
                                     rpt.Fields("Debit", mTotDR, True, 0, "")
                                     rpt.Fields("Credit", mTotCR, True, 0, "")
-                                    rpt.Fields("Balance", Math.Round(mBalance, 2), True, 0, "")
+                                    rpt.Fields("Balance", Math.Round(mBalance, coDecimalFormat.Length - 2), True, 0, "")
                                 End If
                             End If
                         Next
@@ -405,7 +406,7 @@ Public Class frmConfirmationLedger
                     rpt.Fields("RefAccount", mClosing, True, 0, "")
                     rpt.Fields("Debit", mTotDR, True, 0, "")
                     rpt.Fields("Credit", mTotCR, True, 0, "")
-                    rpt.Fields("Balance", Math.Round(mBalance, 2), True, 0, "")
+                    rpt.Fields("Balance", Math.Round(mBalance, coDecimalFormat.Length - 2), True, 0, "")
 
                 End With
 
@@ -432,10 +433,15 @@ Public Class frmConfirmationLedger
                 rpt.dtLetter.Rows.Add(New Object() {})
                 rpt.lLetter = True
 
-                ' Requires dtLetter to have a row, which exists only when LoadMe found a report
-                ' setting.
-                rpt.dtLetter.Rows(0).Item(0) = dtLetter.Rows(0).Item(0)
-                rpt.dtLetter.Rows(0).Item(1) = dtLetter.Rows(0).Item(1)
+                ' dtLetter has a row only when LoadMe found a report setting. Without it the
+                ' header and footer are empty text.
+                If dtLetter.Rows.Count > 0 Then
+                    rpt.dtLetter.Rows(0).Item(0) = dtLetter.Rows(0).Item(0)
+                    rpt.dtLetter.Rows(0).Item(1) = dtLetter.Rows(0).Item(1)
+                Else
+                    rpt.dtLetter.Rows(0).Item(0) = ""
+                    rpt.dtLetter.Rows(0).Item(1) = ""
+                End If
 
                 pBar.ResetText()
                 rpt.cRptCaption = "Confirmation Ledger"
@@ -641,8 +647,8 @@ Public Class frmConfirmationLedger
             dTable1.Dispose()
         End If
         GridListValid(sender)
-        ' After the picker has opened, nCompid is 0. LoadReport then joins company b on TrnasID 0
-        ' for Company, Signatures and Person.
+        ' After the picker has opened, nCompid is 0. LoadReport joins company b on iCompanyid
+        ' for Company, Signatures and Person, so this does not affect them.
         nCompid = 0
     End Sub
 
