@@ -30,8 +30,8 @@ Public Class frmCumulativeLedger
     End Sub
 
     Public Sub LoadMe(ByVal parent As System.Windows.Forms.Form, ByVal pCompanyid As Integer, ByVal prepid As Integer, ByVal GolbalDate As String, ByVal golbalUser As Integer)
-        ' The empty Catch swallows any failure in setup, such as the company lookup, and the form
-        ' is still shown.
+        ' A failure in setup, such as the company lookup, is reported and the form is not
+        ' shown.
         Try
             Using m_privilege As New GARRETRA.Users.Privileges
                 If Not m_privilege.GetStandardPrivilege(golbalUser, GARRETRA.Users.Privileges.StdPrivilegesTypeEnum.ptCreateReport, conn) Then
@@ -58,6 +58,9 @@ Public Class frmCumulativeLedger
             ' becomes "3,7". The report starts filtered to the current company.
             strComp = "( " & pCompanyid & " )"
         Catch ex As Exception
+            MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            conn.Close()
+            Exit Sub
         Finally
 
         End Try
@@ -298,6 +301,20 @@ Public Class frmCumulativeLedger
                             ' The balance is always rounded to 2 places, whatever coDecimalFormat
                             ' is.
                             _Rpt.Fields("Balance", System.Math.Round(SubBal, 2), False, 0, "Sub.Tot.")
+                            ' RefAddress is built by concatenating IFNULL parts. When the
+                            ' counter-account has no address it holds only spaces, and an address
+                            ' row is added only when Alltrim leaves text. Opening rows carry ''
+                            ' and never get one.
+                            Dim addr As String = .Rows(i)("RefAddress")
+                            If addr IsNot System.DBNull.Value Then
+                                If MIVOTOR.Class1.Alltrim(addr) <> "" Then
+                                    _Rpt.InsertRow()
+
+                                    _Rpt.Fields("Account", AcName, False, 0, "Sub.Tot.")
+                                    _Rpt.Fields("RefAccount", "Address : " & addr, False, 0, "Sub.Tot.")
+
+                                End If
+                            End If
                             ' An account's total rows are written when the next row has a
                             ' different Account. The last account has no next row, so its totals
                             ' are written after the loop.
@@ -324,20 +341,6 @@ Public Class frmCumulativeLedger
                                     _Rpt.Fields("Debit", SubDebit, True, 0, "")
                                     _Rpt.Fields("Credit", SubCredit, True, 0, "")
                                     _Rpt.Fields("Balance", System.Math.Round(SubBal, 2), True, 0, "")
-                                End If
-                            End If
-                            ' RefAddress is built by concatenating IFNULL parts. When the
-                            ' counter-account has no address it holds only spaces, and an address
-                            ' row is added only when Alltrim leaves text. Opening rows carry ''
-                            ' and never get one.
-                            Dim addr As String = .Rows(i)("RefAddress")
-                            If addr IsNot System.DBNull.Value Then
-                                If MIVOTOR.Class1.Alltrim(addr) <> "" Then
-                                    _Rpt.InsertRow()
-
-                                    _Rpt.Fields("Account", AcName, False, 0, "Sub.Tot.")
-                                    _Rpt.Fields("RefAccount", "Address : " & addr, False, 0, "Sub.Tot.")
-
                                 End If
                             End If
                         Next
@@ -509,5 +512,9 @@ Public Class frmCumulativeLedger
         If e.KeyCode = Keys.Escape OrElse e.KeyCode = Keys.F9 Then
             btnBack_Click(btnBack, Nothing)
         End If
+    End Sub
+
+    Private Sub frmCumulativeLedger_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        conn.Dispose()
     End Sub
 End Class
