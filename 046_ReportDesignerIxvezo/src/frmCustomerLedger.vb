@@ -32,6 +32,10 @@ Public Class frmCustomerLedger
     ''' </summary>
     Public dtLetter As New DataTable
 
+    Private Sub frmCustomerLedger_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
+        conn.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Esc and F9 both close the picker overlay. This works while a child control has focus only
     ''' because KeyPreview is True in the designer.
@@ -52,16 +56,15 @@ Public Class frmCustomerLedger
         dtname = databaseName
         coDecimalFormat = "0.00"
         Services = New RaldaDor.Services.Fetch(databaseName)
-        ' The connection opens here and stays open. In the shown code it is closed only when the
-        ' privilege check in LoadMe fails.
+        ' The connection opens here and stays open. It is closed when the privilege check or the
+        ' setup in LoadMe fails, and disposed when the form closes.
         conn = New MySqlConnection(Services.GetConnectionString)
         conn.Open()
     End Sub
 
     ''' <summary>
     ''' Sets the defaults and shows the form as an MDI child. Any exception in the setup is
-    ''' swallowed by the empty Catch, and the form is still shown with whatever was set before the
-    ''' failure.
+    ''' reported, the connection is closed and the form is not shown.
     ''' </summary>
     Public Sub LoadMe(ByVal parent As Form, ByVal pCompanyid As Integer, ByVal prepid As Integer, ByVal GolbalDate As String, ByVal golbalUser As Integer)
         Dim command As String = ""
@@ -88,7 +91,7 @@ Public Class frmCustomerLedger
             ' the day comes first.
             txtFromDate.Text = Date.Parse("01-04-" & _GolbalDate.Substring(0, 4)).ToString("dd-MM-yyyy")
             txtToDate.Text = Now.Date.Date.ToString("dd-MM-yyyy")
-            ' Throws if the company id has no row. The empty Catch below then hides it.
+            ' Throws if the company id has no row. The Catch below then reports it.
             lblCompany.Text = (Services.ExecuteQuery("select CoName from CompanyMaster where Trnasid = " & pCompanyid).Tables(0).Rows(0).Item(0))
             ' Starts the company filter in the same "( id )" form that ArrayToStrList values are
             ' later stripped from.
@@ -96,8 +99,7 @@ Public Class frmCustomerLedger
             dtLetter.Columns.Clear()
             dtLetter.Columns.Add("LetterHeader", Type.GetType("System.String"))
             dtLetter.Columns.Add("LetterFooter", Type.GetType("System.String"))
-            ' nCompid is both passed to the company picker and joined as company b in the report
-            ' query. btnCompany_Click sets it to 0.
+            ' nCompid is passed to the company picker. btnCompany_Click sets it to 0.
             nCompid = CInt(pCompanyid)
             dtLetter.Rows.Clear()
             ' The caption is matched literally against the stored rptcaption text, spelling
@@ -112,7 +114,9 @@ Public Class frmCustomerLedger
                 dtLetter.Rows(0).Item(1) = IIf(dtReportRef.Rows(0).Item("LetterFooter") Is DBNull.Value, "", dtReportRef.Rows(0).Item("LetterFooter"))
             End If
         Catch ex As Exception
-
+            MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            conn.Close()
+            Return
         Finally
             dtReportRef.Dispose()
         End Try
@@ -243,7 +247,7 @@ Public Class frmCustomerLedger
                       " left JOIN companymaster ON (garretra.CompanyID = companymaster.TrnasID) LEFT OUTER JOIN accountmaster GroupAcMatr ON " & _
                       " (garretra.RefGCODE = GroupAcMatr.TrnasID) LEFT OUTER JOIN accountmaster a on a.trnasid = garretra.AcTrnasID LEFT OUTER JOIN accountmaster BrokerAcMastr ON " & _
                       " (garretra.bcd = BrokerAcMastr.TrnasID) " & _
-                      " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) " & _
+                      " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) " & _
                       "        WHERE CASE WHEN garretra.BillId = -100 then DATE_SUB(garretra.AcDate,INTERVAL 1 DAY) else garretra.AcDate end " & _
                       " < '" & CDate(txtFromDate.Text).ToString("yyyy-MM-dd") & "'" & _
                       IIf(strAccount <> "", " and garretra.AcTrnasID in " & strAccount, "") & _
@@ -269,7 +273,7 @@ Public Class frmCustomerLedger
                       "ON (garretra.CompanyID = companymaster.TrnasID) LEFT OUTER JOIN accountmaster GroupAcMatr ON " & _
                       "(garretra.RefGCODE = GroupAcMatr.TrnasID) LEFT OUTER JOIN accountmaster a on a.trnasid = garretra.AcTrnasID LEFT OUTER JOIN accountmaster BrokerAcMastr ON " & _
                       "(garretra.bcd = BrokerAcMastr.TrnasID) " & _
-                      " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) " & _
+                      " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) " & _
                       "WHERE Garretra.billid " & " <> -100 " & _
                       IIf(strAccount <> "", " and garretra.AcTrnasID in " & strAccount, "") & _
                        IIf(strSchedule <> "", " and a.actypegrpid in " & strSchedule, "") & _
@@ -528,8 +532,8 @@ Public Class frmCustomerLedger
             dtable1.Dispose()
         End If
         GridListValid(sender)
-        ' The company id is cleared after the picker has opened once, so later runs and the b join
-        ' in the report query see 0.
+        ' The company id is cleared after the picker has opened once, so later openings of the
+        ' picker see 0.
         nCompid = 0
     End Sub
 
