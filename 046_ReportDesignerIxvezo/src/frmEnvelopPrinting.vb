@@ -62,4 +62,10 @@ Public Class frmEnvelopPrinting
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
+
+    Private Sub frmEnvelopPrinting_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' The main window shows this form with ShowDialog and never disposes it, so the
+        ' connection is closed when the form closes; Load's Fill opens it again on a new showing.
+        conn.Close()
+    End Sub
 End Class
