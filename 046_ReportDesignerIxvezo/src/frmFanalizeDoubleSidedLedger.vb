@@ -163,7 +163,6 @@ Public Class frmFanalizeDoubleSidedLedger
         Dim CreditLastTot As Decimal = 0
         Dim DebitLastTot As Decimal = 0
         Dim grandOpening As Decimal = 0
-        Dim bFisrtFlg As Boolean = True
         Dim SomeRowIndex As Integer = 0
         Dim drLastTotal As Decimal = 0
         Dim crLastTotal As Decimal = 0
@@ -203,16 +202,16 @@ Public Class frmFanalizeDoubleSidedLedger
             strSql &= " LEFT OUTER JOIN accountmaster GroupAcMatr ON " &
                       " (garretra.RefGCODE = GroupAcMatr.TrnasID) LEFT OUTER JOIN accountmaster a on a.trnasid = garretra.AcTrnasID LEFT OUTER JOIN accountmaster BrokerAcMastr ON " &
                       " (garretra.bcd = BrokerAcMastr.TrnasID) " &
-                      " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) " &
+                      " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) " &
                       "        WHERE CASE WHEN garretra.BillId = -100 then DATE_SUB(garretra.AcDate,INTERVAL 1 DAY) else garretra.AcDate end  < '" & CDate(txtFromDate.Text).ToString("yyyy-MM-dd") & "'"
             ' The filters use the stored bracketed lists directly. An empty string means no filter
             ' on that field.
             strSql &= IIf(strAccount <> "", " and garretra.AcTrnasID in " & strAccount, "")
             strSql &= IIf(strSchedule <> "", " and a.actypegrpid in " & strSchedule, "")
             strSql &= IIf(strComp <> "", " AND garretra.CompanyID in " & strComp, "")
-            ' HAVING keeps only groups whose computed CrAmount is 0. Every opening row therefore
-            ' reaches the fill loop with CrAmount 0 and lands on the debit side.
-            strSql &= " group by a.AcName,companymaster.CoAYear , garretra.AcYear,garretra.AcTrnasID  having case when sum(garretra.DrAmount) - sum(garretra.CrAmount) < 0 then sum(garretra.CrAmount) - sum(garretra.DrAmount) else 0 end = 0  "
+            ' Every group is kept. A debit net reaches the fill loop on the debit side and a
+            ' credit net on the credit side.
+            strSql &= " group by a.AcName,companymaster.CoAYear , garretra.AcYear,garretra.AcTrnasID  "
             ' Both SELECTs must keep exactly 45 columns in the same order, because UNION ALL pairs
             ' them by position and ORDER BY uses column numbers.
             strSql &= " Union All SELECT  cast(concat('To,',accountmaster.AcName) as Char)  AS RefAcName, companymaster.CoName,companymaster.CoShtName, a.AcName as Account,a.AcFlatno Address1, a.AcStreetrd Address2, a.AcOthers Address3, ifnull(a.CityName,'') CityName,a.`AcPAN`, "
@@ -227,7 +226,7 @@ Public Class frmFanalizeDoubleSidedLedger
             strSql &= "ON (garretra.CompanyID = companymaster.TrnasID) LEFT OUTER JOIN accountmaster GroupAcMatr ON "
             strSql &= "(garretra.RefGCODE = GroupAcMatr.TrnasID) LEFT OUTER JOIN accountmaster a on a.trnasid = garretra.AcTrnasID LEFT OUTER JOIN accountmaster BrokerAcMastr ON "
             strSql &= "(garretra.bcd = BrokerAcMastr.TrnasID) "
-            strSql &= " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) "
+            strSql &= " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) "
             ' BillId -100 entries never appear as period lines. They only feed the opening above.
             strSql &= "WHERE Garretra.billid  <> -100 "
             strSql &= IIf(strAccount <> "", " and garretra.AcTrnasID in " & strAccount, "")
@@ -274,9 +273,9 @@ Public Class frmFanalizeDoubleSidedLedger
                 If dtTemp.Rows.Count > 0 Then
                     If dtTemp.Rows.Count > 0 Then
                         For i As Integer = 0 To dtTemp.Rows.Count - 1
-                            ' A change of Account starts a new block. The running totals and
-                            ' bFisrtFlg are reset, and someChem saves the report row index where
-                            ' this account's block begins.
+                            ' A change of Account starts a new block. The running totals are
+                            ' reset, and someChem saves the index of the last report row before
+                            ' this account's block.
                             If Account <> IIf(dtTemp.Rows(i)("Account") Is DBNull.Value, "", dtTemp.Rows(i)("Account")) Then
                                 Account = IIf(dtTemp.Rows(i)("Account") Is DBNull.Value, "", dtTemp.Rows(i)("Account"))
                                 SlR.AutoWord("Account : " & Account, "Autoword", 1)
@@ -287,11 +286,11 @@ Public Class frmFanalizeDoubleSidedLedger
                                 crntot = 0
                                 lBal = 0
                                 drntot = 0
-                                bFisrtFlg = True
-                                someChem = SlR.nRowIndex
+                                someChem = SlR.oGrid.DataRows.Count - 1
+                                AcRowId = someChem + 1
                             End If
 
-                            ' Each credit inserts a new row. AcRowId counts the rows created, and
+                            ' Each credit inserts a new row. AcRowId counts the report's rows, and
                             ' the debit side uses that count to decide whether a row already
                             ' exists.
                             If dtTemp.Rows(i)("CrAmount") > 0 Then
@@ -317,11 +316,10 @@ Public Class frmFanalizeDoubleSidedLedger
                                 SlR.Fields("Credit", CDec(dtTemp.Rows(i)("CrAmount")), False, 0, "Sub.Tot.")
                                 AcRowId += 1
                             Else
-                                ' The first debit of a block goes back to someChem, so debits fill
-                                ' the rows the credits created, starting from the top.
-                                If bFisrtFlg = True Then
-                                    SlR.nRowIndex = someChem
-                                End If
+                                ' Each debit goes on from someChem, the row of the block's last
+                                ' debit, so debits fill the rows the credits created, starting from
+                                ' the top.
+                                SlR.nRowIndex = someChem
 
                                 ' The debit stays on an existing row while the index is below
                                 ' AcRowId - 1. Only beyond that is a new row inserted, with the
@@ -330,6 +328,7 @@ Public Class frmFanalizeDoubleSidedLedger
                                     SlR.nRowIndex += 1
                                 Else
                                     SlR.InsertRow()
+                                    AcRowId += 1
                                     SlR.Fields("Account", dtTemp.Rows(i)("Account"), False, 0, "Sub.Tot.")
                                     SlR.Fields("Address1", dtTemp.Rows(i)("Address1"), False, 0, "Sub.Tot.")
                                     SlR.Fields("Address2", dtTemp.Rows(i)("Address2"), False, 0, "Sub.Tot.")
@@ -349,13 +348,9 @@ Public Class frmFanalizeDoubleSidedLedger
                                 SlR.Fields("BillNo/ChqNo", dtTemp.Rows(i)("Bill"), False, 0, "Sub.Tot.")
                                 SlR.Fields("RefAccount", dtTemp.Rows(i)("RefAcName"), False, 0, "Sub.Tot.")
                                 SlR.Fields("Debit", CDec(dtTemp.Rows(i)("DrAmount")), False, 0, "Sub.Tot.")
-                                ' An opening row leaves bFisrtFlg True, so the next debit restarts
-                                ' at someChem. The opening also counts as a row in AcRowId.
-                                If dtTemp.Rows(i)("RefAcName") <> "Opening" Then
-                                    bFisrtFlg = False
-                                Else
-                                    AcRowId += 1
-                                End If
+                                ' After any debit, including an opening, the next debit continues
+                                ' from the current row.
+                                someChem = SlR.nRowIndex
                             End If
                         Next i
                     End If
@@ -468,8 +463,7 @@ Public Class frmFanalizeDoubleSidedLedger
             dt1.Dispose()
         End If
         GridListValid(sender)
-        ' nCompid is also concatenated into the report query's join on companymaster b, so its
-        ' value there is 0.
+        ' The report query's join on companymaster b uses iCompanyid, not nCompid.
         nCompid = 0
     End Sub
     Private Sub btnSchedule_Click(sender As Object, e As EventArgs) Handles btnSchedule.Click
