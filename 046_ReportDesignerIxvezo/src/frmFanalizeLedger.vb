@@ -40,16 +40,19 @@ Public Class frmFanalizeLedger
     ''' </summary>
     Public Sub LoadMe(ByVal parent As Form, ByVal pCompanyid As Integer, ByVal prepid As Integer, ByVal GolbalDate As String, ByVal golbalUser As Integer)
         Dim msg As String = ""
+        Dim privilegeChecked As Boolean = False
         Try
             Using pv As New GARRETRA.Users.Privileges
                 ' On refusal, Exit Sub leaves before Me.Show, so the form is never shown. The
-                ' shared connection is closed only on this path.
+                ' shared connection is closed on this path, when the lookup throws, and when the
+                ' form closes.
                 If pv.GetStandardPrivilege(golbalUser, GARRETRA.Users.Privileges.StdPrivilegesTypeEnum.FinancialReportings, conn) = False Then
                     MessageBox.Show("You don't have any permission to access this option.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     conn.Close()
                     Exit Sub
                 End If
             End Using
+            privilegeChecked = True
             iCompanyid = pCompanyid
             MdiParent = parent
             Me.Text = "Report Parameters"
@@ -71,7 +74,11 @@ Public Class frmFanalizeLedger
             ' form that LoadReport and btnCompany_Click strip.
             strComp = "( " & pCompanyid & " )"
         Catch ex As Exception
-
+            If Not privilegeChecked Then
+                MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                conn.Close()
+                Exit Sub
+            End If
         Finally
         End Try
         Me.Show()
@@ -221,7 +228,7 @@ Public Class frmFanalizeLedger
                                           " (garretra.RefGCODE = GroupAcMatr.TrnasID) LEFT OUTER JOIN accountmaster a on a.trnasid = garretra.AcTrnasID " & _
                                           "LEFT OUTER JOIN accountmaster BrokerAcMastr ON " & _
                                           " (garretra.bcd = BrokerAcMastr.TrnasID) " & _
-                                          " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) " & _
+                                          " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) " & _
                        "        WHERE CASE WHEN garretra.BillId = -100 then DATE_SUB(garretra.AcDate,INTERVAL 1 DAY) else garretra.AcDate end  < '" + CDate(txtFromDate.Text).ToString("yyyy-MM-dd") + "'" + _
                        IIf(strAccount <> "", " and garretra.AcTrnasID in " & strAccount, "") & _
                        IIf(strSchedule <> "", " and a.actypegrpid in " & strSchedule, "") & _
@@ -237,7 +244,7 @@ Public Class frmFanalizeLedger
                                     "left JOIN companymaster ON (garretra.CompanyID = companymaster.TrnasID) LEFT OUTER JOIN accountmaster GroupAcMatr ON " & _
                                    "(garretra.RefGCODE = GroupAcMatr.TrnasID) LEFT OUTER JOIN accountmaster a on (a.trnasid = garretra.AcTrnasID) LEFT OUTER JOIN accountmaster BrokerAcMastr ON " & _
                                     "(garretra.bcd = BrokerAcMastr.TrnasID) " & _
-                     " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) " & _
+                     " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) " & _
                      "WHERE Garretra.billid  <> -100 " & _
                      IIf(strAccount <> "", " and garretra.AcTrnasID in " & strAccount, "") & _
                         IIf(strSchedule <> "", " and a.actypegrpid in " & strSchedule, "") & _
@@ -603,7 +610,7 @@ Public Class frmFanalizeLedger
         End If
         GridListValid(sender)
         ' nCompid is passed to LoadCursor above and is always 0 after this handler. The report
-        ' query joins company b on that value.
+        ' query joins company b on iCompanyid.
         nCompid = 0
     End Sub
 
@@ -653,5 +660,10 @@ Public Class frmFanalizeLedger
         If e.KeyCode = Keys.Escape OrElse e.KeyCode = Keys.F9 Then
             btnBack_Click(btnBack, Nothing)
         End If
+    End Sub
+
+    Private Sub frmFanalizeLedger_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        conn.Close()
+        conn.Dispose()
     End Sub
 End Class
