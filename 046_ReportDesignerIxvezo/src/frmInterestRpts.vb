@@ -136,6 +136,9 @@ Public Class frmInterestRpts
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
+    Private Sub frmInterestRpts_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        conn.Close()
+    End Sub
     Private Sub LoadReport()
         Dim strMySQL As String = ""
         Dim ds As New DataSet
@@ -259,8 +262,15 @@ Public Class frmInterestRpts
                 End If
                 NewDataView = New DataView(ds.Tables(0))
                 ' An empty strfilter gives "Account,AcDate". Sorting by Account first keeps each
-                ' account's rows together, which the account-change test in the loop needs.
-                NewDataView.Sort = "Account," & strfilter & IIf(strfilter = "", "AcDate", ",AcDate")
+                ' account's rows together, which the account-change test in the loop needs. Simple
+                ' interest runs each balance up to the next row's date, so it keeps the rows in date
+                ' order; Product interest runs every row to the To date, so its rows are grouped by
+                ' the filter.
+                If rbPartywise.Checked Then
+                    NewDataView.Sort = "Account,AcDate" & IIf(strfilter = "", "", "," & strfilter)
+                Else
+                    NewDataView.Sort = "Account," & strfilter & IIf(strfilter = "", "AcDate", ",AcDate")
+                End If
                 NewDataTable = NewDataView.ToTable
             End If
 
@@ -457,8 +467,9 @@ Public Class frmInterestRpts
 
                                 ' A positive interest or product goes to the debit side, and zero
                                 ' or negative goes to the credit side as its absolute value. Each
-                                ' Int figure is the row's Int.Amt or Pro.Bal value times the rate
-                                ' percent. It is rounded to 2 places row by row before summing, so
+                                ' Int figure is the row's Int.Amt value, which already carries the
+                                ' rate, or its Pro.Bal value times the rate percent. It is rounded
+                                ' to 2 places row by row before summing, so
                                 ' the totals are sums of rounded figures and can differ from
                                 ' rounding a summed product.
                                 If intPeriodAmount > 0 Then
@@ -468,10 +479,10 @@ Public Class frmInterestRpts
                                         RX.Fields("Cr.Product", 0D, False, 0, "Sub.Tot.")
                                         RX.Fields("Dr.Product", intPeriodAmount, False, 0, "Sub.Tot.")
                                         RX.Fields("Cr.Int", 0D, False, 0, "Sub.Tot.")
-                                        RX.Fields("Dr.Int", CDec(Math.Round(intPeriodAmount * CDbl(txtRate.Text) * 0.01, 2)), False, 0, "Sub.Tot.")
+                                        RX.Fields("Dr.Int", CDec(Math.Round(intPeriodAmount * CDbl(IIf(rbPartywise.Checked, 100, txtRate.Text)) * 0.01, 2)), False, 0, "Sub.Tot.")
                                     End If
                                     TotalDebitProductAmount = TotalDebitProductAmount + intPeriodAmount
-                                    TotalDebitIntAmount = TotalDebitIntAmount + Math.Round(intPeriodAmount * CDbl(txtRate.Text) * 0.01, 2)
+                                    TotalDebitIntAmount = TotalDebitIntAmount + Math.Round(intPeriodAmount * CDbl(IIf(rbPartywise.Checked, 100, txtRate.Text)) * 0.01, 2)
                                     TotalCreditProductAmount = TotalCreditProductAmount + 0
                                     TotalCreditIntAmount = TotalCreditIntAmount + 0
                                 Else
@@ -479,13 +490,13 @@ Public Class frmInterestRpts
 
                                         RX.Fields("Cr.Product", Math.Abs(intPeriodAmount), False, 0, "Sub.Tot.")
                                         RX.Fields("Dr.Product", 0D, False, 0, "Sub.Tot.")
-                                        RX.Fields("Cr.Int", CDec(Math.Round(Math.Abs(intPeriodAmount) * CDbl(txtRate.Text) * 0.01, 2)), False, 0, "Sub.Tot.")
+                                        RX.Fields("Cr.Int", CDec(Math.Round(Math.Abs(intPeriodAmount) * CDbl(IIf(rbPartywise.Checked, 100, txtRate.Text)) * 0.01, 2)), False, 0, "Sub.Tot.")
                                         RX.Fields("Dr.Int", 0D, False, 0, "Sub.Tot.")
                                     End If
                                     TotalDebitProductAmount = TotalDebitProductAmount + 0
                                     TotalDebitIntAmount = TotalDebitIntAmount + 0
                                     TotalCreditProductAmount = TotalCreditProductAmount + Math.Abs(intPeriodAmount)
-                                    TotalCreditIntAmount = TotalCreditIntAmount + Math.Round(Math.Abs(intPeriodAmount) * CDbl(txtRate.Text) * 0.01, 2)
+                                    TotalCreditIntAmount = TotalCreditIntAmount + Math.Round(Math.Abs(intPeriodAmount) * CDbl(IIf(rbPartywise.Checked, 100, txtRate.Text)) * 0.01, 2)
                                 End If
                                 If cboReportType.SelectedIndex = 0 Then
                                     ' The debit and credit interest sums reset per account, so
@@ -567,14 +578,14 @@ Public Class frmInterestRpts
                                 ' TDS applies only when the threshold is non-zero and the
                                 ' account's net interest so far is strictly larger in magnitude; a
                                 ' threshold of 0 switches it off. Example: threshold 5000, TDS 10
-                                ' and net interest 6000 give 600. The test runs on every row, so
-                                ' TotalTDSAmount adds the figure once for each row past the
-                                ' threshold. A net credit interest gives a negative amount.
+                                ' and net interest 6000 give 600. The test runs on every row, and
+                                ' TotalTDSAmount keeps the latest figure, as the net interest is
+                                ' already cumulative. A net credit interest gives a negative amount.
                                 If CDec(txtAboveTDSAmount.Text) <> 0 AndAlso Math.Abs(CDec(txtAboveTDSAmount.Text)) < Math.Abs(TotalDebitIntAmount - TotalCreditIntAmount) Then
                                     If cboReportType.SelectedIndex = 0 Then
                                         RX.Fields("TDSAmount", (TotalDebitIntAmount - TotalCreditIntAmount) * (CDec(txtTDSPercentege.Text) / 100), False, 0, "Sub.Tot.")
                                     End If
-                                    TotalTDSAmount = TotalTDSAmount + ((TotalDebitIntAmount - TotalCreditIntAmount) * (CDec(txtTDSPercentege.Text) / 100))
+                                    TotalTDSAmount = ((TotalDebitIntAmount - TotalCreditIntAmount) * (CDec(txtTDSPercentege.Text) / 100))
                                 Else
                                     If cboReportType.SelectedIndex = 0 Then
                                         RX.Fields("TDSAmount", 0D, False, 0, "Sub.Tot.")
@@ -607,7 +618,7 @@ Public Class frmInterestRpts
                                     RX.Fields(BalanceLable, TotalPeriodAmount, True, 0, "")
 
                                     If chkCrDr.Checked Then
-                                        If GroupFinalAmount > 0 Then
+                                        If FinalTotalPeriodAmount_Dr > 0 Then
                                             RX.Fields("Dr.Amt", FinalTotalPeriodAmount_Dr, True, 0, "")
                                             RX.Fields("Cr.Amt", 0D, True, 0, "")
                                         Else
@@ -728,8 +739,8 @@ Public Class frmInterestRpts
                     RX.InsertRow()
 
 
-                    ' In this class conn is closed only on the denied-privilege path in LoadMe;
-                    ' this guard reopens it before it is passed to GetAccountName.
+                    ' In this class conn is closed on the denied-privilege path in LoadMe and when
+                    ' the form closes; this guard reopens it before it is passed to GetAccountName.
                     If conn.State = ConnectionState.Closed Then conn.Open()
 
                     ' IIf evaluates both branches, so GetAccountName runs here even when rows
@@ -753,7 +764,7 @@ Public Class frmInterestRpts
                     RX.Fields(BalanceLable, TotalPeriodAmount, True, 0, "")
 
                     If chkCrDr.Checked Then
-                        If GroupFinalAmount > 0 Then
+                        If FinalTotalPeriodAmount_Dr > 0 Then
                             RX.Fields("Dr.Amt", FinalTotalPeriodAmount_Dr, True, 0, "")
                             RX.Fields("Cr.Amt", 0D, True, 0, "")
                         Else
@@ -771,13 +782,12 @@ Public Class frmInterestRpts
                     End If
 
                     ' Grand total row. Debit and Credit come from sums that are never reset.
-                    ' Balance and the Debit/Credit Balance label come from AccountTotal, which
-                    ' resets at each account and so holds only the last account's balance.
+                    ' Balance and the Debit/Credit Balance label come from their difference.
                     RX.InsertRow()
                     Dim BalanceBameen As String
 
                     ' A zero balance is labelled Debit.
-                    If AccountTotal >= 0 Then
+                    If AccountDrTotal - AccountCrTotal >= 0 Then
                         BalanceBameen = " Debit Balance "
                     Else
                         BalanceBameen = " Credit Balance "
@@ -797,11 +807,11 @@ Public Class frmInterestRpts
                     End If
                     RX.Fields("Debit", AccountDrTotal, True, 0, "")
                     RX.Fields("Credit", AccountCrTotal, True, 0, "")
-                    RX.Fields("Balance", Math.Round(AccountTotal, 2), True, 0, "")
+                    RX.Fields("Balance", Math.Round(AccountDrTotal - AccountCrTotal, 2), True, 0, "")
                     RX.Fields(BalanceLable, TotalAmountDr, True, 0, "")
 
                     If chkCrDr.Checked Then
-                        If GroupFinalAmount > 0 Then
+                        If TotalAmountCr > 0 Then
                             RX.Fields("Dr.Amt", TotalAmountCr, True, 0, "")
                             RX.Fields("Cr.Amt", 0D, True, 0, "")
                         Else
