@@ -249,10 +249,10 @@ Public Class frmItemLegder
         Dim dti As New DataTable
         Dim sp As New SlReport(dtName, iCompanyid, conn)
         Dim acname As String = ""
-        Dim cnt As Integer = 0
-        ' cnt and rupee are the running debit and credit totals of the current account. Because
-        ' they are Integer, each amount added to them is rounded to a whole number.
-        Dim rupee As Integer = 0
+        Dim cnt As Decimal = 0
+        ' cnt and rupee are the running debit and credit totals of the current account. They
+        ' are Decimal, so each amount added to them keeps its fractional part.
+        Dim rupee As Decimal = 0
         Dim Basedebit As Double = 0
         Dim AcGpType As String = ""
         Dim Dunnult As String = ""
@@ -284,7 +284,7 @@ Public Class frmItemLegder
             sp.AddColumn("Refrence", "Refrence", "C", 60, "", True, MIVOTOR.Class1.SummaryOption.None, SlReport.TEXTALIGN.NONE, SlReport.PRINTTYPE.NONE)
             sp.AddColumn("DrAmount", "DrAmount", "N", 12, "########" & coDecimalFormat, True, MIVOTOR.Class1.SummaryOption.None, SlReport.TEXTALIGN.NONE, SlReport.PRINTTYPE.NONE)
             sp.AddColumn("CrAmount", "CrAmount", "N", 12, "########" & coDecimalFormat, True, MIVOTOR.Class1.SummaryOption.None, SlReport.TEXTALIGN.NONE, SlReport.PRINTTYPE.NONE)
-            sp.AddColumn("Side", "CrAmount", "N", 5, "####0", True, MIVOTOR.Class1.SummaryOption.None, SlReport.TEXTALIGN.NONE, SlReport.PRINTTYPE.NONE)
+            sp.AddColumn("Side", "Side", "N", 5, "####0", True, MIVOTOR.Class1.SummaryOption.None, SlReport.TEXTALIGN.NONE, SlReport.PRINTTYPE.NONE)
             If strAccount <> "" Then
                 aclist = strAccount.Substring(2, strAccount.Length - 4)
             End If
@@ -293,12 +293,12 @@ Public Class frmItemLegder
             ' Voucher, MenuType, Code, AcGpName, AcTrnasID, CompanyId, CoShtName. Every branch
             ' must keep the same 15 columns in the same order. Code tells the branches apart: ''
             ' marks voucher entries from GARRETRA, 'A' marks bill item lines, 'Bold' marks bill totals
-            ' and 'Transport' marks the transport line of a bill. CAST AS DECIMAL with no
-            ' precision is DECIMAL(10,0) in MySQL, so the amounts arrive as whole numbers.
+            ' and 'Transport' marks the transport line of a bill. The voucher amounts are cast
+            ' with the company's decimal places, so their fractional parts are kept.
             s1 = " SELECT concat( B.`AcName`, ' [',b.accode,']') as AcName, " & _
                  " cast(A.`VoucherNo` as char) as `VoucherNo`, A.`AcDate`, " & _
-                 "        A.`Bill`,C.ACNAME AS REF, cast(A.`DrAmount` as DECIMAL) as `DrAmount`, " & _
-                 "       cast( A.`CrAmount` as DECIMAL) as  `CrAmount`,A.`BillID`,A.`VoucherNo` `Voucher`, " & _
+                 "        A.`Bill`,C.ACNAME AS REF, cast(A.`DrAmount` as DECIMAL(65," & (coDecimalFormat.Length - 2) & ")) as `DrAmount`, " & _
+                 "       cast( A.`CrAmount` as DECIMAL(65," & (coDecimalFormat.Length - 2) & ")) as  `CrAmount`,A.`BillID`,A.`VoucherNo` `Voucher`, " & _
                  "        A.`MenuType`,'' Code,b.AcGpName, A.`AcTrnasID`, a.CompanyId,g.`CoShtName`  " & _
                  " FROM GARRETRA A " & _
                  " LEFT JOIN `accountmaster` B ON A.`AcTrnasID` = B.`TrnasID` " & _
@@ -414,9 +414,9 @@ Public Class frmItemLegder
                         rupee = 0
                         dtsum.Clear()
                         If conn.State = ConnectionState.Closed Then conn.Open()
-                        ' The opening balance is computed for the form's own company (iCompanyid),
-                        ' not for the companies picked in the list.
-                        dtsum = GetOpeningBalance(acids, iCompanyid)
+                        ' The opening balance is computed for this row's company (coids), picked
+                        ' in the list.
+                        dtsum = GetOpeningBalance(acids, coids)
 
                         If dtsum.Rows.Count > 0 Then
                             If acname <> Services.GetAccountName(acids, conn, True) Then
