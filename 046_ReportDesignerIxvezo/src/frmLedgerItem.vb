@@ -317,7 +317,7 @@ Public Class frmLedgerItem
                                 " ) x " & _
                                 " group by x.ItemName " & _
                                 " union all " & _
-                                " SELECT cast(DATE_FORMAT(d.billDate, '%d-%m-%Y') as Char) AcDate, ifnull(b.itemname, '') as itemname, a.AcName Ref, " & _
+                                " SELECT cast(DATE_FORMAT(d.billDate, '%Y-%m-%d') as Char) AcDate, ifnull(b.itemname, '') as itemname, a.AcName Ref, " & _
                                 "        case when (ifNull(c.`PPCS`,0) - ifNull(c.`SPCS`,0)) > 0  then " & _
                                 "        (ifNull(c.`PPCS`,0) - ifNull(c.`SPCS`,0)) else 0 end DbPcs, " & _
                                 "        case when (ifNull(c.`PQTY`,0) - ifNull(c.`SQTY`,0)) > 0 then " & _
@@ -355,10 +355,10 @@ Public Class frmLedgerItem
                     End If
                     slRep.InsertRow()
                     slRep.Fields("ItemName", dt.Rows(i)("ItemName"), False, 0, "")
-                    slRep.Fields("Date", dt.Rows(i)("AcDate"), False, 0, "Sub.Tot.")
+                    slRep.Fields("Date", If(CStr(dt.Rows(i)("AcDate")) = "", "", ParseDay(CStr(dt.Rows(i)("AcDate")), "yyyy-MM-dd").ToString("dd-MM-yyyy")), False, 0, "Sub.Tot.")
                     ' Side is the number of days from the row's date to the day after To. For
-                    ' example, a row on 28-03 with To 31-03 gives 4.
-                    slRep.Fields("Side", CInt(DateDiff(DateInterval.Day, CDate(dt.Rows(i)("AcDate")), CDate(txtTo.Text).AddDays(1))), False, 0, "Sub.Tot.")
+                    ' example, a row on 28-03 with To 31-03 gives 4. Opening rows have no date.
+                    If CStr(dt.Rows(i)("AcDate")) <> "" Then slRep.Fields("Side", CInt(DateDiff(DateInterval.Day, ParseDay(CStr(dt.Rows(i)("AcDate")), "yyyy-MM-dd"), CDate(txtTo.Text).AddDays(1))), False, 0, "Sub.Tot.")
                     slRep.Fields("Refrence", dt.Rows(i)("Ref"), False, 0, "Sub.Tot.")
                     slRep.Fields("DrPcs", CInt(dt.Rows(i)("DrPcs")), False, 0, "Sub.Tot.")
                     slRep.Fields("DrMtrs", CDec(dt.Rows(i)("DrMtrs")), False, 0, "Sub.Tot.")
@@ -405,7 +405,7 @@ Public Class frmLedgerItem
                 gnCrPcs += nCrPcs
                 gnCrMtrs += nCrMtrs
                 slRep.InsertRow()
-                slRep.Fields("ItemName", itemName, True, 0, "")
+                slRep.Fields("ItemName", "Grand Total", True, 0, "")
 
                 slRep.Fields("DrPcs", gnDrPcs, True, 0, "")
                 slRep.Fields("DrMtrs", CDec(gnDrMtrs), True, 0, "")
@@ -436,6 +436,10 @@ Public Class frmLedgerItem
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
+
+    Private Function ParseDay(ByVal text As String, ByVal pattern As String) As Date
+        Return Date.ParseExact(text, pattern, System.Globalization.CultureInfo.InvariantCulture)
+    End Function
 
     Private Sub frmLedgerItem_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Escape OrElse e.KeyCode = Keys.F9 Then
