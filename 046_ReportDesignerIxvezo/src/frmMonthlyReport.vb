@@ -89,6 +89,8 @@ Public Class frmMonthlyReport
             End If
             If respurch.Contains(",") Then
                 respurch = Mid(respurch, 1, respurch.Length - 1)
+            Else
+                respurch = "NULL"
             End If
 
             ' Four parts are merged per year and month. The first is the opening balance (BillId
@@ -265,6 +267,10 @@ Public Class frmMonthlyReport
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         Me.Close()
+    End Sub
+
+    Private Sub frmMonthlyReport_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        conn.Dispose()
     End Sub
     ''' <summary>
     ''' The privilege is checked before the form is shown. On refusal the connection is closed and
