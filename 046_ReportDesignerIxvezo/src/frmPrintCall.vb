@@ -118,26 +118,29 @@ Public Class frmPrintCall
                 If Format <> "" Then
                     For ctr As Integer = 1 To Copies
                         Dim oJVSlip As New PrintSamples(_DatabaseName)
-                        ' Row 0 holds the from serial and row 1 the to serial, both as typed.
-                        oJVSlip.dtBetween.Columns.Add()
-                        oJVSlip.dtBetween.Columns(0).Caption = "SRNO"
-                        oJVSlip.dtBetween.Rows.Add()
-                        oJVSlip.dtBetween.Rows(0).Item(0) = txtFrom.Text
-                        oJVSlip.dtBetween.Rows.Add()
-                        oJVSlip.dtBetween.Rows(1).Item(0) = txtTo.Text
+                        Try
+                            ' Row 0 holds the from serial and row 1 the to serial, both as typed.
+                            oJVSlip.dtBetween.Columns.Add()
+                            oJVSlip.dtBetween.Columns(0).Caption = "SRNO"
+                            oJVSlip.dtBetween.Rows.Add()
+                            oJVSlip.dtBetween.Rows(0).Item(0) = txtFrom.Text
+                            oJVSlip.dtBetween.Rows.Add()
+                            oJVSlip.dtBetween.Rows(1).Item(0) = txtTo.Text
 
-                        ' A format without an opening parenthesis prints nothing and shows no
-                        ' message.
-                        If Format.ToString.Split("(").Length > 1 Then
+                            ' A format without an opening parenthesis prints nothing and shows no
+                            ' message.
+                            If Format.ToString.Split("(").Length > 1 Then
 
-                            ' Format is read as Name(Arg): for Bill(A4) the first argument is A4,
-                            ' with the closing parenthesis cut off, and the second is Bill. A
-                            ' trnasid with no menumaster row makes Rows(0) throw, and the outer
-                            ' handler reports it.
-                            oJVSlip.ShowMe(Format.ToString.Split("(")(1).Substring(0, Format.ToString.Split("(")(1).Length - 1), Format.ToString.Split("(")(0),
-                            CStr(Services.ExecuteQuery("select menutype from menumaster where trnasid = '" & cmbModule.Tag.ToString & "'").Tables(0).Rows(0)(0)), CInt(_CompanyID), 1, True)
-                        End If
-                        oJVSlip.Dispose()
+                                ' Format is read as Name(Arg): for Bill(A4) the first argument is A4,
+                                ' with the closing parenthesis cut off, and the second is Bill. A
+                                ' trnasid with no menumaster row makes Rows(0) throw, and the outer
+                                ' handler reports it.
+                                oJVSlip.ShowMe(Format.ToString.Split("(")(1).Substring(0, Format.ToString.Split("(")(1).Length - 1), Format.ToString.Split("(")(0),
+                                CStr(Services.ExecuteQuery("select menutype from menumaster where trnasid = '" & cmbModule.Tag.ToString & "'").Tables(0).Rows(0)(0)), CInt(_CompanyID), 1, True)
+                            End If
+                        Finally
+                            oJVSlip.Dispose()
+                        End Try
                     Next
 
                 Else
@@ -171,6 +174,10 @@ Public Class frmPrintCall
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         Me.Close()
+    End Sub
+
+    Private Sub frmPrintCall_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        Conn.Dispose()
     End Sub
 
     Private Sub cmbType_SelectedValueChanged(sender As Object, e As EventArgs) Handles cmbType.SelectedValueChanged
