@@ -62,7 +62,7 @@ Partial Public Class frmReportDesign
 
                     ' The query kind is compared without regard to case. An unknown kind adds no
                     ' control, but the column can still feed grouping.
-                    If dTable.Rows(i).Item("quries") <> "" Then
+                    If dTable.Rows(i).Item("quries").ToString <> "" Then
                         If UCase(dTable.Rows(i).Item("quries")) = "SELECTION" OrElse UCase(dTable.Rows(i).Item("quries")) = "DISTINCT" Then
                             Dim mnid As String = ""
                             ' MenuId can be DBNull because of the left join and the CASE
@@ -81,11 +81,11 @@ Partial Public Class frmReportDesign
                             Likes(CStr(dTable.Rows(i).Item("col_head")), i, CStr(dTable.Rows(i).Item("OrgField")))
                         End If
                     End If
-                    If CBool(dTable.Rows(i).Item("Groups")) Then
+                    If Not dTable.Rows(i).Item("Groups") Is DBNull.Value AndAlso CBool(dTable.Rows(i).Item("Groups")) Then
                         groups(CStr(dTable.Rows(i).Item("col_head")))
                     End If
 
-                    If Not dTable.Rows(i).Item("show_sum") Is Nothing OrElse UCase(dTable.Rows(i).Item("show_sum")) <> "" OrElse UCase(dTable.Rows(i).Item("show_sum")) <> "NOTHING" Then
+                    If Not dTable.Rows(i).Item("show_sum") Is DBNull.Value AndAlso UCase(dTable.Rows(i).Item("show_sum")) <> "" AndAlso UCase(dTable.Rows(i).Item("show_sum")) <> "NOTHING" Then
                         cnt = cnt + 1
                     End If
                 Next
@@ -236,13 +236,13 @@ Partial Public Class frmReportDesign
             iCtr += 1
             ReDim Preserve aSumm(iCtr - 1)
             aSumm(iCtr - 1) = {"cmbGrpOn2", "", "COMBO"}
+            AddHandler cmbGrpOn1.Validating, AddressOf cmbGrpOn_TextChange
+            AddHandler cmbGrpOn2.Validating, AddressOf cmbGrpOn_TextChange
+            AddHandler cmbGrpOn1.SelectedIndexChanged, AddressOf cmbGrp_TextCh
+            AddHandler cmbGrpOn2.SelectedIndexChanged, AddressOf cmbGrp_TextCh
         End If
         cmbGrpOn1.Items.Add(cCol)
-        AddHandler cmbGrpOn1.Validating, AddressOf cmbGrpOn_TextChange
         cmbGrpOn2.Items.Add(cCol)
-        AddHandler cmbGrpOn2.Validating, AddressOf cmbGrpOn_TextChange
-        AddHandler cmbGrpOn1.SelectedIndexChanged, AddressOf cmbGrp_TextCh
-        AddHandler cmbGrpOn2.SelectedIndexChanged, AddressOf cmbGrp_TextCh
     End Sub
     ''' <summary>
     ''' Runs on Validating, so the choice is stored when focus leaves the combo. The entry is found
@@ -252,6 +252,7 @@ Partial Public Class frmReportDesign
         For i As Integer = 0 To aSumm.Length - 1
             If Not aSumm(i) Is Nothing Then
                 If aSumm(i)(0) = CType(sender, ComboBox).Tag Then
+                    lFlag = True
                     If sel <> "" Then
                         For k As Int32 = 0 To sel.Split(",").Length - 1
                             If sel.Split(",")(k) = CType(sender, ComboBox).Text Then
