@@ -110,15 +110,16 @@ Partial Public Class frmReportDesign
     End Sub
     ''' <summary>
     ''' Finds entries by column name in item 0 and stores the From box name and value. Dates are
-    ''' rewritten as yyyy-MMM-dd.
+    ''' rewritten as yyyy-MMM-dd; an empty From date stays empty, which leaves the range out of the
+    ''' report's filter.
     ''' </summary>
     Private Sub AccGrp_Validate(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
-
+        Try
         For i As Int32 = 0 To aSumm.Length - 1
             If aSumm(i) IsNot Nothing Then
                 If aSumm(i)(0) = CType(sender, txt).Tag Then
                     aSumm(i)(1) = CType(sender, txt).Name
-                    If CType(sender, txt).TextAs = txt.TxtAs.DATES Then
+                    If CType(sender, txt).TextAs = txt.TxtAs.DATES AndAlso CType(sender, txt).Text <> "" Then
                         aSumm(i)(2) = CDate(CType(sender, txt).Text).ToString("yyyy-MMM-dd")
                     Else
                         aSumm(i)(2) = CType(sender, txt).Text
@@ -126,10 +127,14 @@ Partial Public Class frmReportDesign
                 End If
             End If
         Next
+        Catch ex As Exception
+            MessageBox.Show("Invalid date selection.", My.Application.Info.Title, MessageBoxButtons.OK)
+            e.Cancel = True
+        End Try
     End Sub
     ''' <summary>
-    ''' Same as AccGrp_Validate, but for the To box (items 3 and 4). A text that is not a date only
-    ''' shows a message, because e.Cancel is never set.
+    ''' Same as AccGrp_Validate, but for the To box (items 3 and 4). A text that is not a date
+    ''' shows a message and cancels the validation.
     ''' </summary>
     Private Sub AccGrp_Validate1(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
         Try
@@ -147,6 +152,7 @@ Partial Public Class frmReportDesign
             Next
         Catch ex As Exception
             MessageBox.Show("Invalid date selection.", My.Application.Info.Title, MessageBoxButtons.OK)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub Selection(ByVal cColumn As String, ByVal j As Int32, ByVal AcGrp As String, ByVal selected As String, ByVal SelDist As String, ByVal fldname As String, Optional ByVal OrgField As String = "", Optional ByVal MenuId As String = "")
