@@ -529,7 +529,7 @@ Partial Public Class frmReportDesign
                                             End If
                                             oslreport.Fields(dTable.Rows(nF).Item("col_head"), dDetailTable.Rows(nC).Item(dTable.Rows(nF).Item("fld_name")), False, 0, "Sub.Tot.")
                                         End If
-                                        oslreport.Fields(dTable.Rows(nF).Item("col_head"), dDetailTable.Rows(nC).Item(dTable.Rows(nF).Item("fld_name")), False, 0, "Sub.Tot.")
+                                        If bNewRow = True Then oslreport.Fields(dTable.Rows(nF).Item("col_head"), dDetailTable.Rows(nC).Item(dTable.Rows(nF).Item("fld_name")), False, 0, "Sub.Tot.")
                                     End If
                                 End If
                             End If
@@ -775,7 +775,7 @@ Partial Public Class frmReportDesign
                                 Else
                                     oValue = oValue
                                 End If
-                                If dTable.Columns("col_head").Caption = "OP BAL" Then
+                                If dTable.Rows(nF).Item("col_head").ToString = "OP BAL" Then
                                     If chkSummary.Checked = True Then
                                         bNewRow = False
                                         For intP As Int32 = 0 To sel.Split(",").Length - 1
@@ -785,7 +785,7 @@ Partial Public Class frmReportDesign
                                             End If
                                         Next
                                     End If
-                                    If bNewRow = True Then oslreport.Fields(dTable.Rows(nF).Item("col_head"), CInt(IIf(dTable.Columns("col_head").Caption = "OP BAL", nContSum, IIf(oValue < 0, 0, oValue))), False, 0, "Sub.Tot.")
+                                    If bNewRow = True Then oslreport.Fields(dTable.Rows(nF).Item("col_head"), CInt(IIf(dTable.Rows(nF).Item("col_head").ToString = "OP BAL", nContSum, IIf(oValue < 0, 0, oValue))), False, 0, "Sub.Tot.")
                                 Else
                                     Dim bShowValue As Boolean = True
                                     If Not (dTable.Rows(nF)("fld_name") Like "EXPRESSION_*") AndAlso dTable.Rows(nF)("col_head") <> "SRNO" Then
@@ -864,17 +864,17 @@ Partial Public Class frmReportDesign
                                                         Dim sngValue As Double = 0
                                                         For intI As Int32 = 0 To oslreport.oGrid.DataRows.Count - 1
                                                             If tempsubtot = oslreport.oGrid.DataRows.Item(intI).Cells(strColhead1).Value AndAlso Temp = oslreport.oGrid.DataRows.Item(intI).Cells(strColhead).Value Then
-                                                                If oslreport.oGrid.DataRows.Item(intI).Cells(intP).Font.Bold = False Then
-                                                                    If oslreport.oGrid.DataRows.Item(intI).Cells(intP).Value Is Nothing OrElse oslreport.oGrid.DataRows.Item(intI).Cells(intP).Value Is DBNull.Value Then
+                                                                If oslreport.oGrid.DataRows.Item(intI).Cells(CStr(dTable.Rows(intP).Item("col_head"))).Font.Bold = False Then
+                                                                    If oslreport.oGrid.DataRows.Item(intI).Cells(CStr(dTable.Rows(intP).Item("col_head"))).Value Is Nothing OrElse oslreport.oGrid.DataRows.Item(intI).Cells(CStr(dTable.Rows(intP).Item("col_head"))).Value Is DBNull.Value Then
                                                                         sngValue += 0
                                                                     Else
-                                                                        sngValue += Val(oslreport.oGrid.DataRows.Item(intI).Cells(intP).Value)
+                                                                        sngValue += Val(oslreport.oGrid.DataRows.Item(intI).Cells(CStr(dTable.Rows(intP).Item("col_head"))).Value)
                                                                     End If
                                                                 End If
 
                                                             End If
                                                         Next
-                                                        If oslreport.oGrid.Columns(intP).DataType.Name.Substring(0, 3).ToUpper = "INT" Then
+                                                        If oslreport.oGrid.Columns(CStr(dTable.Rows(intP).Item("col_head"))).DataType.Name.Substring(0, 3).ToUpper = "INT" Then
                                                             oslreport.Fields(dTable.Rows(intP).Item("col_head"), CInt(sngValue), True, 0, "Sub.Tot.")
                                                         Else
                                                             oslreport.Fields(dTable.Rows(intP).Item("col_head"), sngValue, True, 0, "Sub.Tot.")
@@ -895,7 +895,7 @@ Partial Public Class frmReportDesign
                                                             End If
                                                         Next
                                                         If oslreport.oGrid.Columns(intP).DataType.Name.Substring(0, 3).ToUpper = "INT" Then
-                                                            oslreport.Fields(dTable.Rows(intP).Item("col_head"), CInt(sngValue / iCounter), True, 0, "Sub.Tot.")
+                                                            oslreport.Fields(dTable.Rows(intP).Item("col_head"), CInt(If(iCounter = 0, 0, sngValue / iCounter)), True, 0, "Sub.Tot.")
                                                         Else
                                                             oslreport.Fields(dTable.Rows(intP).Item("col_head"), sngValue / iCounter, True, 0, "Sub.Tot.")
                                                         End If
@@ -1008,9 +1008,9 @@ Partial Public Class frmReportDesign
                                                                 End If
                                                             Next
                                                             If oslreport.oGrid.Columns(intCol).DataType.Name.Substring(0, 3).ToUpper = "INT" Then
-                                                                oslreport.Fields(dTable.Rows(intCol).Item("col_head"), CInt(sngValue / iCounter), True, 1, "Sub.Tot.")
+                                                                oslreport.Fields(dTable.Rows(intP).Item("col_head"), CInt(If(iCounter = 0, 0, sngValue / iCounter)), True, 1, "Sub.Tot.")
                                                             Else
-                                                                oslreport.Fields(dTable.Rows(intCol).Item("col_head"), sngValue / iCounter, True, 1, "Sub.Tot.")
+                                                                oslreport.Fields(dTable.Rows(intP).Item("col_head"), sngValue / iCounter, True, 1, "Sub.Tot.")
                                                             End If
                                                             bRowinserted = True
                                                         ElseIf UCase(dTable.Rows(intP).Item("show_sum")) = "COUNT" Then
@@ -1093,15 +1093,15 @@ Partial Public Class frmReportDesign
                                             For intI As Int32 = 0 To oslreport.oGrid.DataRows.Count - 1
                                                 If Not oslreport.oGrid.DataRows.Item(intI).Cells(strColhead1).Value Is Nothing Then
                                                     If tempsubtot = oslreport.oGrid.DataRows.Item(intI).Cells(strColhead1).Value.ToString AndAlso Temp = oslreport.oGrid.DataRows.Item(intI).Cells(strColhead).Value Then
-                                                        If oslreport.oGrid.DataRows.Item(intI).Cells(intP).Value Is Nothing OrElse oslreport.oGrid.DataRows.Item(intI).Cells(intP).Value Is DBNull.Value Then
+                                                        If oslreport.oGrid.DataRows.Item(intI).Cells(CStr(dTable.Rows(intP).Item("col_head"))).Value Is Nothing OrElse oslreport.oGrid.DataRows.Item(intI).Cells(CStr(dTable.Rows(intP).Item("col_head"))).Value Is DBNull.Value Then
                                                             sngValue += 0
                                                         Else
-                                                            sngValue += Val(oslreport.oGrid.DataRows.Item(intI).Cells(intP).Value)
+                                                            sngValue += Val(oslreport.oGrid.DataRows.Item(intI).Cells(CStr(dTable.Rows(intP).Item("col_head"))).Value)
                                                         End If
                                                     End If
                                                 End If
                                             Next
-                                            If oslreport.oGrid.Columns(intP).DataType.Name.Substring(0, 3).ToUpper = "INT" Then
+                                            If oslreport.oGrid.Columns(CStr(dTable.Rows(intP).Item("col_head"))).DataType.Name.Substring(0, 3).ToUpper = "INT" Then
                                                 oslreport.Fields(dTable.Rows(intP).Item("col_head"), CInt(sngValue), True, 2, "Sub.Tot.")
                                             Else
                                                 oslreport.Fields(dTable.Rows(intP).Item("col_head"), sngValue, True, 2, "Sub.Tot.")
@@ -1139,7 +1139,7 @@ Partial Public Class frmReportDesign
                                                 End If
                                             Next
                                             If oslreport.oGrid.Columns(intP).DataType.Name.Substring(0, 3).ToUpper = "INT" Then
-                                                oslreport.Fields(dTable.Rows(intP).Item("col_head"), CInt(sngValue / iCounter), True, 2, "Sub.Tot.")
+                                                oslreport.Fields(dTable.Rows(intP).Item("col_head"), CInt(If(iCounter = 0, 0, sngValue / iCounter)), True, 2, "Sub.Tot.")
                                             Else
                                                 oslreport.Fields(dTable.Rows(intP).Item("col_head"), sngValue / iCounter, True, 2, "Sub.Tot.")
                                             End If
@@ -1257,8 +1257,8 @@ Partial Public Class frmReportDesign
                                                         End If
                                                     End If
                                                 Next
-                                                If oslreport.oGrid.Columns(intP).DataType.Name.Substring(0, 3).ToUpper = "INT" Then
-                                                    oslreport.Fields(dTable.Rows(intP).Item("col_head"), CInt(sngValue / iCounter), True, 1, "Sub.Tot.")
+                                                If oslreport.oGrid.Columns(ncolno).DataType.Name.Substring(0, 3).ToUpper = "INT" Then
+                                                    oslreport.Fields(dTable.Rows(intP).Item("col_head"), CInt(If(iCounter = 0, 0, sngValue / iCounter)), True, 1, "Sub.Tot.")
                                                 Else
                                                     oslreport.Fields(dTable.Rows(intP).Item("col_head"), sngValue / iCounter, True, 1, "Sub.Tot.")
                                                 End If
@@ -1403,7 +1403,7 @@ Partial Public Class frmReportDesign
                     For intP As Integer = 0 To aSumm.Length - 1
                         If aSumm(intP)(0) = "cmbGrpOn" AndAlso aSumm(intP)(1) <> "" Then
                             strpara += "," + StrConv(aSumm(intP)(1), VbStrConv.ProperCase) + "wise "
-                        ElseIf aSumm(intP)(0).ToUpper Like "*DATE*" Then
+                        ElseIf aSumm(intP)(0).ToUpper Like "*DATE*" AndAlso aSumm(intP)(2) <> "" Then
                             strpara += ", " + StrConv(aSumm(intP)(0), VbStrConv.ProperCase) + " From " + CDate(aSumm(intP)(2)).ToString("dd-MM-yyyy") + " To " + CDate(aSumm(intP)(4)).ToString("dd-MM-yyyy")
                         End If
                     Next
