@@ -116,7 +116,7 @@ Partial Public Class frmReportDesign
             For LoopIdx = 0 To FieldName.Split(",").Length - 1
                 For rowidx = 0 To dTable.Rows.Count - 1
                     If FieldName.Split(",")(LoopIdx).ToString.ToUpper = dTable.Rows(rowidx)("fld_name").ToString.ToUpper Then
-                        If Not (dTable.Rows(rowidx)("SUPPRESS2") AndAlso dTable.Rows(rowidx)("SUPPRESS1")) AndAlso dTable.Rows(rowidx)("summary").ToString.ToUpper = "1" Then
+                        If Not (dTable.Rows(rowidx)("SUPPRESS2") OrElse dTable.Rows(rowidx)("SUPPRESS1")) AndAlso dTable.Rows(rowidx)("summary").ToString.ToUpper = "1" Then
                             ReDim Preserve fieldnames(cntr)
 
                             oDt.Columns.Add(FieldName.Split(",")(LoopIdx), IIf(dTable.Rows(rowidx)("DataType").ToString.ToUpper = "DECIMAL" OrElse dTable.Rows(rowidx)("DataType").ToString.ToUpper = "DOUBLE" OrElse dTable.Rows(rowidx)("DataType").ToString.ToUpper = "EXPR", GetType(System.Double), GetType(System.Int32)))
@@ -126,7 +126,7 @@ Partial Public Class frmReportDesign
                                 Dim CmpColOnHead As String = ""
                                 Dim CmpColHead As Integer
                                 For CmpColHead = 0 To fname.Split(",").Length - 1
-                                    CmpColOnHead = CmpColOnHead & fname.Split(",")(CmpColHead).ToString & " = '" & oDt.Rows(CmpCnt).Item(fname.Split(",")(CmpColHead)).ToString & "'"
+                                    CmpColOnHead = CmpColOnHead & fname.Split(",")(CmpColHead).ToString & " = '" & oDt.Rows(CmpCnt).Item(fname.Split(",")(CmpColHead)).ToString.Replace("'", "''") & "'"
                                     If Not CmpColHead = fname.Split(",").Length - 1 Then
                                         CmpColOnHead = CmpColOnHead & " and "
                                     End If
@@ -143,7 +143,8 @@ Partial Public Class frmReportDesign
                                     Dim ssss As Object
                                     For TestArr = 0 To dTable.Rows(rowidx)("db_expr").ToString.Split(";").Length - 2
                                         If Val(dTable.Rows(rowidx)("db_expr").ToString.Split(";")(TestArr)) <= 0 Then
-                                            ssss = SourceTable.Rows(CmpCnt)(dTable.Rows(rowidx)("db_expr").ToString.Split(";")(TestArr))
+                                            Dim oGrpRows() As System.Data.DataRow = SourceTable.Select(CmpColOnHead)
+                                            ssss = If(oGrpRows.Length > 0, oGrpRows(0)(dTable.Rows(rowidx)("db_expr").ToString.Split(";")(TestArr)), SourceTable.Rows(CmpCnt)(dTable.Rows(rowidx)("db_expr").ToString.Split(";")(TestArr)))
                                         Else
                                             ssss = Val(dTable.Rows(rowidx)("db_expr").ToString.Split(";")(TestArr))
                                         End If
@@ -210,7 +211,7 @@ Partial Public Class frmReportDesign
     End Sub
 
     Sub LedgerZoom()
-        If Me.oZoomReport.oGrid.Columns.IndexOf("AC CODE") > 0 Then
+        If Me.oZoomReport.oGrid.Columns.IndexOf("AC CODE") >= 0 Then
             If Me.oZoomReport.oGrid.CurrentRow.ToString() = "Xceed.Grid.DataRow" Then
                 Dim strCode As String = Me.oZoomReport.getRowValue("AC CODE").ToString().Trim()
                 If strCode = "" Then
@@ -240,6 +241,7 @@ Partial Public Class frmReportDesign
         Dim dTbl As New DataTable
         Dim dtRepOrignalId As New DataTable
         Dim strPrefix As String = ""
+        Dim bDbChanged As Boolean = False
 
         Using Services As New RaldaDor.Services.Fetch("defaultsas")
             strPrefix = Services.GetDBPrefix
@@ -276,6 +278,7 @@ Partial Public Class frmReportDesign
                     End If
 
                     oConn.ChangeDatabase(_DatabaseName.Trim())
+                    bDbChanged = True
 
                 End If
                 If strSelect.Contains("ô") = True Then
@@ -293,6 +296,7 @@ Partial Public Class frmReportDesign
                 End Using
 
                 If _DatabaseName <> "" Then
+                    bDbChanged = False
                     oConn.ChangeDatabase(strPrefix & "defaultsas")
                 End If
             Else
@@ -301,6 +305,9 @@ Partial Public Class frmReportDesign
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "GetReportTypeSchema")
+            If bDbChanged Then
+                oConn.ChangeDatabase(strPrefix & "defaultsas")
+            End If
         Finally
 
         End Try
