@@ -267,6 +267,7 @@ Partial Public Class frmReportDesign
                 ' Close here because the form is never shown, so FormClosed will not run to close
                 ' the connection.
                 conn.Close()
+                Services.Dispose()
                 Return
             End If
         End Using
