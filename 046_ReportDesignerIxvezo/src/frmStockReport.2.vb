@@ -59,7 +59,7 @@ Partial Public Class frmStockReport
 
         ' The from-date is 1 April of the year in the first four characters of the global date, so
         ' "2024..." gives "01-04-2024". A global date shorter than four characters throws here.
-        txtFrom.Text = Date.Parse("01-04-" & _GolbalDate.Substring(0, 4)).ToString("dd-MM-yyyy")
+        txtFrom.Text = Date.ParseExact("01-04-" & _GolbalDate.Substring(0, 4), "dd-MM-yyyy", CultureInfo.InvariantCulture).ToString("dd-MM-yyyy")
         txtTo.Text = Date.Now.Date.Date.ToString("dd-MM-yyyy")
 
         Me.ShowInTaskbar = False
@@ -167,6 +167,14 @@ Partial Public Class frmStockReport
                 ' The connection may have been closed by an earlier path, so it is reopened before
                 ' the writes.
                 If conn.State = ConnectionState.Closed Then conn.Open()
+
+                ' Every quantity is read before anything is removed, so bad text leaves the saved rows as they are.
+                For Each numText As String In {txtOpgMillPcs.Text, txtOpgMillMtr.Text, txtOpgMillAmt.Text,
+                                               txtOpgGryPcs.Text, txtOpgGryMtr.Text, txtOpgGryAmt.Text,
+                                               txtOpgFinPcs.Text, txtOpgFinMtr.Text, txtOpgFinAmt.Text,
+                                               txtOpgJobPcs.Text, txtOpgJobMtr.Text, txtOpgJobAmt.Text}
+                    SqlNumber(numText)
+                Next
 
                 ' All rows for the company are removed first. After the four inserts the table
                 ' holds exactly one row per kind: Mill, Grey, Finish and Job.
