@@ -318,7 +318,7 @@ from ( "
                     oSLReport.AddColumn("Outward", "Outward", "N", 10, "#####" & coDecimalFormat)
                     oSLReport.AddColumn("Balance", "Balance", "N", 10, "#####" & coDecimalFormat)
                     oSLReport.AddColumn("BalanceAmt", "BalanceAmt", "N", 12, "########" & coDecimalFormat)
-                ElseIf rbJobStock.Checked Then
+                ElseIf rbJobStock.Checked AndAlso (rbPcs.Checked OrElse rbMeters.Checked OrElse rbKG.Checked) Then
                     oSLReport.AddColumn("Op.Bal", "Op.Bal", "N", 10, "#####" & coDecimalFormat)
                     oSLReport.AddColumn("Op.BalAmt", "Op.BalAmt", "N", 12, "########" & coDecimalFormat)
                     oSLReport.AddColumn("Inward", "Inward", "N", 10, "#####" & coDecimalFormat)
@@ -438,10 +438,10 @@ from ( "
                                 cnt += .Rows(i).Item("dPcs")
                                 oSLReport.Fields("AvgRate", Math.Abs(.Rows(i).Item("dQAmt") / IIf(.Rows(i).Item("dPcs") = 0, 1, .Rows(i).Item("dPcs"))))
                                 If Math.Abs(.Rows(i).Item("dQAmt") / IIf(.Rows(i).Item("dPcs") = 0, 1, .Rows(i).Item("dPcs"))) = 0 Then oSLReport.Fields("AvgRate", Math.Abs(.Rows(i).Item("conQAmt") / IIf(.Rows(i).Item("conPcs") = 0, 1, .Rows(i).Item("conPcs"))))
-                                oSLReport.Fields("OutwardAmt", CDec(.Rows(i).Item("conPAmt")))
-                                OutwardAmount += .Rows(i).Item("conPAmt")
+                                oSLReport.Fields("OutwardAmt", CDec(.Rows(i).Item("dPAmt")))
+                                OutwardAmount += .Rows(i).Item("dPAmt")
                                 oSLReport.Fields("Balance", CInt(dOpgQty))
-                                dOpgAmt += .Rows(i).Item("conPAmt") - .Rows(i).Item("conPAmt")
+                                dOpgAmt += .Rows(i).Item("dPAmt") - .Rows(i).Item("conPAmt")
                             Else
                                 oSLReport.Fields("Inward", CInt(.Rows(i).Item("PPcs")))
                                 CloseinwardAmt += .Rows(i).Item("PPcs")
@@ -506,8 +506,8 @@ from ( "
                                 ' inward meters. Other stock adds inward meters and subtracts
                                 ' outward meters.
                                 If rbMillStock.Checked Then
-                                    oSLReport.Fields("Shortage", Math.Round(CDec(.Rows(i).Item("SShort")), 2))
-                                    dOpgQty += .Rows(i).Item("SQty") - .Rows(i).Item("SShort") - .Rows(i).Item("PQty")
+                                    oSLReport.Fields("Shortage", Math.Round(CDec(.Rows(i).Item("short")), 2))
+                                    dOpgQty += .Rows(i).Item("SQty") - .Rows(i).Item("short") - .Rows(i).Item("PQty")
                                 Else
                                     dOpgQty += .Rows(i).Item("PQty") - .Rows(i).Item("SQty")
                                 End If
@@ -561,8 +561,8 @@ from ( "
                                 oSLReport.Fields("InwardAmt", CDec(.Rows(i).Item("PQAmt")))
                                 InwardAmount += .Rows(i).Item("PQAmt")
                                 If rbMillStock.Checked Then
-                                    oSLReport.Fields("Shortage", Math.Round(CDec(.Rows(i).Item("SShort")), 2))
-                                    dOpgQty += .Rows(i).Item("SQty") - .Rows(i).Item("SShort") - .Rows(i).Item("PQty")
+                                    oSLReport.Fields("Shortage", Math.Round(CDec(.Rows(i).Item("short")), 2))
+                                    dOpgQty += .Rows(i).Item("SQty") - .Rows(i).Item("short") - .Rows(i).Item("PQty")
                                 Else
                                     dOpgQty += .Rows(i).Item("PQty") - .Rows(i).Item("SQty")
                                 End If
