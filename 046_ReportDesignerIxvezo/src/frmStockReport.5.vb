@@ -250,6 +250,9 @@ Partial Public Class frmStockReport
             ElseIf GridList1.Tag = "Quality" Then
                 StrQty = MIVOTOR.Class1.ArrayToStrList(CType(sender, GridList).GetValue())
                 btnQuality_Click(btnQuality, Nothing)
+            ElseIf GridList1.Tag = btnAccount.Text Then
+                StrAcc = MIVOTOR.Class1.ArrayToStrList(CType(sender, GridList).GetValue())
+                btnAccount_Click(btnAccount, Nothing)
             End If
         End If
     End Sub
