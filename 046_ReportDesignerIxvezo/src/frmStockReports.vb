@@ -163,13 +163,20 @@ Public Class frmStockReports
 
                 ' A save replaces all of the company's openings with exactly three rows: Mill,
                 ' Grey and Finish.
-                Services.ExecuteQuery("Delete from OpeningMst where CompanyId = " & iCompanyid, True, conn)
+                Dim tran As MySqlTransaction = conn.BeginTransaction()
+                Try
+                    Services.ExecuteQuery("Delete from OpeningMst where CompanyId = " & iCompanyid, True, conn)
 
-                InsertOpening("Mill", txtOpgMillPcs.Text, txtOpgMillMtr.Text, txtOpgMillAmt.Text)
+                    InsertOpening("Mill", txtOpgMillPcs.Text, txtOpgMillMtr.Text, txtOpgMillAmt.Text)
 
-                InsertOpening("Grey", txtOpgGryPcs.Text, txtOpgGryMtr.Text, txtOpgGryAmt.Text)
+                    InsertOpening("Grey", txtOpgGryPcs.Text, txtOpgGryMtr.Text, txtOpgGryAmt.Text)
 
-                InsertOpening("Finish", txtOpgFinPcs.Text, txtOpgFinMtr.Text, txtOpgFinAmt.Text)
+                    InsertOpening("Finish", txtOpgFinPcs.Text, txtOpgFinMtr.Text, txtOpgFinAmt.Text)
+                    tran.Commit()
+                Catch
+                    tran.Rollback()
+                    Throw
+                End Try
 
                 ' Openings are saved before the report is built, so they stay saved even when the
                 ' report finds no rows or stops on an error.
@@ -546,7 +553,7 @@ Public Class frmStockReports
                             End If
                             Slr.Fields("Outward", CDec(.Rows(i)("SQty")), False, 0, "Sub.Tot.")
                             Slr.Fields("OutwardAmt", CDec(.Rows(i)("SQAmt")), False, 0, "Sub.Tot.")
-                            tOutwAmt = tOutwAmt + .Rows(i)("SPAmt")
+                            tOutwAmt = tOutwAmt + .Rows(i)("SQAmt")
                             tOutQty = tOutQty + .Rows(i)("SQty")
                             Slr.Fields("Balance", CDec(OPbalPcs), False, 0, "Sub.Tot.")
                             If rbMillStock.Checked Then
@@ -561,8 +568,8 @@ Public Class frmStockReports
                             ' opening metres. Example: opening 10000 for 100 m, then a row with
                             ' PQAmt 5000, PQty 50 and SQty 30. AvgRt becomes 150, the rate is
                             ' (10000 + 5000) / 150 = 100, outward is 3000 and the balance is
-                            ' 12000. AvgRt only grows by inward metres; outward metres never
-                            ' reduce it.
+                            ' 12000. AvgRt then drops by the outward metres, leaving
+                            ' 120.
                             Slr.Fields("Op.Bal", CDec(OPbalPcs), False, 0, "Sub.Tot.")
                             Slr.Fields("Inward", CDec(.Rows(i)("PQAmt")), False, 0, "Sub.Tot.")
                             AvgRt = AvgRt + .Rows(i)("PQty")
@@ -571,6 +578,7 @@ Public Class frmStockReports
                             ' right-hand side is evaluated before OPbalPcs is assigned.
                             Slr.Fields("Outward", CDec(Math.Abs((OPbalPcs + .Rows(i)("PQAmt")) / IIf(AvgRt = 0, 1, AvgRt)) * .Rows(i)("SQty")), False, 0, "Sub.Tot.")
                             OPbalPcs = OPbalPcs + (.Rows(i)("PQAmt") - (Math.Abs((OPbalPcs + .Rows(i)("PQAmt")) / IIf(AvgRt = 0, 1, AvgRt)) * .Rows(i)("SQty")))
+                            AvgRt = AvgRt - .Rows(i)("SQty")
                             Slr.Fields("Balance", CDec(OPbalPcs), False, 0, "Sub.Tot.")
                         End If
                     End With
