@@ -52,9 +52,14 @@ Public Class frmTrailBalance
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         Dim ods As New DataSet
-        ' Both boxes hold dd-MM-yyyy text and CDate parses it with the current culture; this call
-        ' sits outside any Try.
-        ods = Services.GetAccountDebitCreditTotals(CDate(txtFrom.Text), CDate(txtTo.Text), iCompanyId, Nothing)
+        ' Both boxes hold dd-MM-yyyy text and are parsed day first, independent of the current
+        ' culture; an invalid date is reported and nothing is run.
+        Try
+            ods = Services.GetAccountDebitCreditTotals(Date.ParseExact(txtFrom.Text, "d-M-yyyy", System.Globalization.CultureInfo.InvariantCulture), Date.ParseExact(txtTo.Text, "d-M-yyyy", System.Globalization.CultureInfo.InvariantCulture), iCompanyId, Nothing)
+        Catch ex As Exception
+            Exceptions(ex.Message, "btnOk_Click")
+            Exit Sub
+        End Try
         GetTrialBal(ods)
         ods.Dispose()
     End Sub
@@ -75,7 +80,7 @@ Public Class frmTrailBalance
         oRd.AddColumn("Creditors", "Creditors", "N", 12, "########0.00", True, MIVOTOR.Class1.SummaryOption.SubTotal, SlReport.TEXTALIGN.NONE, SlReport.PRINTTYPE.NONE)
         oRd.AddColumn("Debitors", "Debitors", "N", 12, "########0.00", True, MIVOTOR.Class1.SummaryOption.SubTotal, SlReport.TEXTALIGN.NONE, SlReport.PRINTTYPE.NONE)
 
-        Dim Tbl As New DataTable, TotalBal As Integer = 0
+        Dim Tbl As New DataTable, TotalBal As Double = 0
 
 
         Try
@@ -106,7 +111,7 @@ Public Class frmTrailBalance
 
                     ' The opening balance is taken as of the From date, using the first four
                     ' characters of the row's AcYear as the year.
-                    oTblBal = Services.GetOpeningBalance(CDate(txtFrom.Text), CInt(Tbl.Rows(i).Item("AcTrnasID")), CInt((Tbl.Rows(i).Item("AcYear").ToString.Substring(0, 4))), CInt(Tbl.Rows(i).Item("CompanyID")), Nothing)
+                    oTblBal = Services.GetOpeningBalance(Date.ParseExact(txtFrom.Text, "d-M-yyyy", System.Globalization.CultureInfo.InvariantCulture), CInt(Tbl.Rows(i).Item("AcTrnasID")), CInt((Tbl.Rows(i).Item("AcYear").ToString.Substring(0, 4))), CInt(Tbl.Rows(i).Item("CompanyID")), Nothing)
 
                     For j As Integer = 0 To oTblBal.Rows.Count - 1
                         .Fields("Opening", CDbl(Format(Val(oTblBal.Rows(j).Item(1)), "0.00")), False, 0, "Sub.Tot.")
