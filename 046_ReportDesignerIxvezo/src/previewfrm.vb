@@ -118,22 +118,22 @@ Public Class previewfrm
                         ' PrintCompAddr is 1.
                         CType(.Body.Cell(2, 0), C1.C1PrintDocument.DocumentElementWithRO).RenderText.Text = _
                                                    IIf(dttable.Rows(0).Item("PrintCompAddr") = 1, dtComp.Rows(0).Item("Address1") & dtComp.Rows(0).Item("Address2") & _
-                                                                                                  IIf(dtComp.Rows(0).Item("CoPan") = "", "", "  Pan No : " & dtComp.Rows(0).Item("CoPan")) & _
-                                                                                                  IIf(dtComp.Rows(0).Item("CoPhone") = "", "", " Phone No: " & dtComp.Rows(0).Item("CoPhone")), "")
+                                                                                                  IIf(dtComp.Rows(0).Item("CoPan").ToString = "", "", "  Pan No : " & dtComp.Rows(0).Item("CoPan")) & _
+                                                                                                  IIf(dtComp.Rows(0).Item("CoPhone").ToString = "", "", " Phone No: " & dtComp.Rows(0).Item("CoPhone")), "")
                         CType(.Body.Cell(3, 0), C1.C1PrintDocument.DocumentElementWithRO).RenderText.Text = grdXced.ReportSettings.Title.ToUpper
                     Else
                         CType(.Body.Cell(0, 0), C1.C1PrintDocument.DocumentElementWithRO).RenderText.Text = dtComp.Rows(0).Item("CoName")
                         If dttable IsNot Nothing Then
                             CType(.Body.Cell(1, 0), C1.C1PrintDocument.DocumentElementWithRO).RenderText.Text = _
                                                            IIf(dttable.Rows(0).Item("PrintCompAddr") = 1, dtComp.Rows(0).Item("Address1") & dtComp.Rows(0).Item("Address2") & _
-                                                                                                          IIf(dtComp.Rows(0).Item("CoPan") = "", "", "  Pan No : " & dtComp.Rows(0).Item("CoPan")) & _
-                                                                                                          IIf(dtComp.Rows(0).Item("CoPhone") = "", "", " Phone No: " & dtComp.Rows(0).Item("CoPhone")), "")
+                                                                                                          IIf(dtComp.Rows(0).Item("CoPan").ToString = "", "", "  Pan No : " & dtComp.Rows(0).Item("CoPan")) & _
+                                                                                                          IIf(dtComp.Rows(0).Item("CoPhone").ToString = "", "", " Phone No: " & dtComp.Rows(0).Item("CoPhone")), "")
                         Else
                             ' Without a settings table, the address line is always printed.
                             CType(.Body.Cell(1, 0), C1.C1PrintDocument.DocumentElementWithRO).RenderText.Text = _
                                                            dtComp.Rows(0).Item("Address1") & dtComp.Rows(0).Item("Address2") & _
-                                                             IIf(dtComp.Rows(0).Item("CoPan") = "", "", "  Pan No : " & dtComp.Rows(0).Item("CoPan")) & _
-                                                             IIf(dtComp.Rows(0).Item("CoPhone") = "", "", " Phone No: " & dtComp.Rows(0).Item("CoPhone"))
+                                                             IIf(dtComp.Rows(0).Item("CoPan").ToString = "", "", "  Pan No : " & dtComp.Rows(0).Item("CoPan")) & _
+                                                             IIf(dtComp.Rows(0).Item("CoPhone").ToString = "", "", " Phone No: " & dtComp.Rows(0).Item("CoPhone"))
                         End If
                         CType(.Body.Cell(2, 0), C1.C1PrintDocument.DocumentElementWithRO).RenderText.Text = grdXced.ReportSettings.Title.ToUpper
                     End If
@@ -412,7 +412,7 @@ Public Class previewfrm
             With RTble_Details
 
                 .Body.Rows.Clear()
-                For iRows As Integer = 0 To grdXced.DataRows.Count - 2
+                For iRows As Integer = 0 To grdXced.DataRows.Count - 1
                     nRepRow = .Body.Rows.Add
                     For iCols As Integer = 0 To grdXced.Columns.Count - 1
                         If grdXced.Columns(iCols).Visible Then
@@ -520,7 +520,7 @@ Public Class previewfrm
             With RTble_Details
                 'Clearing the Old Data
                 .Body.Rows.Clear()
-                For iRows As Integer = 0 To grdXced.DataRows.Count - 2
+                For iRows As Integer = 0 To grdXced.DataRows.Count - 1
                     If pGroupName1 <> "" Then
 
                         If CType(grdXced.DataRows.Item(iRows), Xceed.Grid.CellRow).Cells(pFiledName).Value Is Nothing Then
