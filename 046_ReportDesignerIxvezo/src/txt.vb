@@ -302,7 +302,8 @@ Public Class txt
                     lIsValid = False
                 End If
                 If lIsValid = True Then
-                    If IsDate(cDay & "-" & cMonth & "-" & cYear) = False Then
+                    Dim dParsed As Date
+                    If Date.TryParseExact(cDay & "-" & cMonth & "-" & cYear, "dd-M-yyyy", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, dParsed) = False Then
                         lIsValid = False
                     Else
                         ' A month taken from the current date has no leading zero, so 3 becomes 03
