@@ -97,12 +97,8 @@ Partial Public Class SaleChallanForm
                                 Else
                                     '========================= QUOTATION RATE =========================
 
-                                    If Val(flx_Entry.Item(flx_Entry.Row, "Rate")) = 0 Then
-
-                                        flx_Entry.Item(flx_Entry.Row, "Rate") = Format(Val(itempriceData(0)), "0.000")
-                                        flx_Entry.Item(flx_Entry.Row, "AcItemRate") = Format(Val(itempriceData(0)), "0.000")
-
-                                    End If
+                                    flx_Entry.Item(flx_Entry.Row, "Rate") = Format(Val(itempriceData(0)), "0.000")
+                                    flx_Entry.Item(flx_Entry.Row, "AcItemRate") = Format(Val(itempriceData(0)), "0.000")
                                 End If
 
                             Case "ItemCode".ToUpper
@@ -182,7 +178,7 @@ Partial Public Class SaleChallanForm
                                 flx_Entry.Item(flx_Entry.Row, "SIZES") = .Item(.Row, "SIZES")
 
                             Case "COLOR".ToUpper
-                                flx_Entry.Item(flx_Entry.Row, "COLOUR") = .Item(.Row, "COLOR")
+                                flx_Entry.Item(flx_Entry.Row, "COLOR") = .Item(.Row, "COLOR")
 
                             Case "BRAND".ToUpper
                                 flx_Entry.Item(flx_Entry.Row, "BRAND") = .Item(.Row, "BRAND")
