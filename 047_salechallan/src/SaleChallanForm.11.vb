@@ -74,7 +74,8 @@ Partial Public Class SaleChallanForm
 
                     If APP_OPTIONS.CO_ADD_NW_ITM_SALECH_ENT = "0" Then
 
-                        flx_ItemList.Row = FindDataRow(txt_GrdEditor.Text)
+                        Dim dataRow As Integer = FindDataRow(txt_GrdEditor.Text)
+                        flx_ItemList.Row = If(dataRow > 0, dataRow, -1)
 
                         ' When the current entry row already has an item code, the found row is
                         ' selected but not scrolled to the top.
