@@ -86,9 +86,10 @@ Partial Public Class SaleChallanForm
 
 
             Call GetBillBroker(txt_Bill.Tag)
-            ' A zero REFACID means no reference account: the tag is 0 and the text is left as it
-            ' was.
-            If Val(dr.Item("REFACID")) = 0 Then
+            ' A zero or null REFACID means no reference account: the tag is 0 and the text is
+            ' cleared.
+            If Val(IIf(IsDBNull(dr.Item("REFACID")), 0, dr.Item("REFACID"))) = 0 Then
+               TXT_REFAC.Text = ""
                TXT_REFAC.Tag = 0
             Else
                TXT_REFAC.Text = Services.GetAccountName(CInt(Val(dr.Item("REFACID"))), Nothing, True)
