@@ -109,12 +109,13 @@ Partial Public Class SaleChallanForm
 
                 .ExecuteNonQuery()
             End With
+            tran.Commit()
         Catch ex As Exception
             ' Reset so the caller gets 0 on failure.
             iNo = 0
+            If tran IsNot Nothing Then tran.Rollback()
             Exceptions(ex.Message, "SaveInBillMaster")
         Finally
-            tran.Commit()
             Cmd.Dispose()
             ShowProcess(False, "")
             Cursor = Cursors.Default
@@ -141,7 +142,7 @@ Partial Public Class SaleChallanForm
                 End Using
             End If
         Catch ex As Exception
-
+            iNo = 0
             Exceptions(ex.Message, "GetHateCode")
         End Try
         Return iNo
