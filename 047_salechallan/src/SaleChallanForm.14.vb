@@ -59,8 +59,12 @@ Partial Public Class SaleChallanForm
     Private Sub LoadCatalogItems()
         Dim val As ItemData2
 
-        val = CategoryComboBox.Items(CategoryComboBox.SelectedIndex)
-        CategoryComboBox.Tag = val.b
+        If CategoryComboBox.SelectedIndex < 0 Then
+            CategoryComboBox.Tag = 0
+        Else
+            val = CategoryComboBox.Items(CategoryComboBox.SelectedIndex)
+            CategoryComboBox.Tag = val.b
+        End If
 
         ' Tag holds the chosen catalogue id, and SetDesignList reads it back through Tag.
         If CategoryComboBox.Tag = 0 Then
@@ -81,6 +85,7 @@ Partial Public Class SaleChallanForm
     End Sub
     Private Sub cmbCat_Type_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbCat_Type.SelectedIndexChanged
         LoadCatlog()
+        CategoryComboBox.Tag = 0
         SetDesignList()
     End Sub
     Private Sub SetDesignList()
@@ -413,6 +418,8 @@ Partial Public Class SaleChallanForm
                     Next
                 Else
                     MessageBox.Show("There is no Carton stock in this LOT.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    rowidx = 1
+                    .Rows.Count = rowidx + 1
                     .Item(rowidx, "desc1") = ""
                     .Item(rowidx, "ITEMCODE") = 0
                 End If
