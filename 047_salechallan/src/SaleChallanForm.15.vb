@@ -192,9 +192,9 @@ Partial Public Class SaleChallanForm
                 ITEMWISE_VAT_POSTING = True
                 ITEMWISE_VAT_TABLE.Clear()
 
-                ' Distinct rows give one entry per rate and add/less combination; the totals below
+                ' Distinct rows give one entry per rate; the totals below
                 ' are then summed over every row with that rate.
-                vVATTable1 = vVATTable.DefaultView.ToTable(True, "VATPERCENTAGE", "AL_DESC", "KIND", "CAL_BILL_AMT", "POST", "AL_ID", "AL_AC_ID")
+                vVATTable1 = vVATTable.DefaultView.ToTable(True, "VATPERCENTAGE")
                 For Each nRow In vVATTable1.Rows
                     vVATSUM = 0 'vVATSum=vatamt
                     vVATNET = 0 'vVATNet=grossamt
@@ -315,8 +315,12 @@ Partial Public Class SaleChallanForm
             ret = False
             Exceptions(ex.Message, "SaveItemwise_AL")
         Finally
-            ' The commit runs whether or not a row failed, so rows already executed are kept.
-            Tran.Commit()
+            ' The commit runs only when every row succeeded; otherwise all rows are rolled back.
+            If ret Then
+                Tran.Commit()
+            Else
+                Tran.Rollback()
+            End If
             Comm.Dispose()
             Cursor = Cursors.Default
         End Try
