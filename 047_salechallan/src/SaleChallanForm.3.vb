@@ -55,6 +55,7 @@ Partial Public Class SaleChallanForm
         Catch ex As Exception
             Me.Exceptions(ex.Message, "GetSaleOrders")
         Finally
+            flx_purbills.Redraw = True
             ShowProcess(False, "")
             Cursor = Cursors.Default
         End Try
