@@ -192,14 +192,14 @@ Partial Public Class SaleChallanForm
                     End If
                 Next
 
-                ' If the next column is already the last visible index, the search stops with
-                ' -1.
-                If mCol = mColCount - 1 Then
+                ' If the next column is past the last column and this is not the last row, the
+                ' search stops with -1.
+                If mCol > .Cols.Count - 1 AndAlso currentRow < .Rows.Count - 1 Then
                     Return rtnCol
                 End If
 
 
-                For i = mCol To mColCount - 1
+                For i = mCol To .Cols.Count - 1
                     If .Cols(i).Visible = True Then
                         If .GetCellRange(currentRow, i, currentRow, i).StyleDisplay.BackColor <> _bckColor Then
                             rtnCol = i
@@ -306,7 +306,7 @@ Partial Public Class SaleChallanForm
             With Me.flx_Entry
                 ' The carton list holds only unissued stock (upd='0'), so a number missing
                 ' from it is treated as already issued and the duplicate scan is skipped.
-                If .Cols("CARTON_NO").ComboList.Contains(.GetDataDisplay(mRow, "CARTON_NO")) = False Then
+                If .GetDataDisplay(mRow, "CARTON_NO") = "" OrElse Array.IndexOf(.Cols("CARTON_NO").ComboList.Split("|"c), .GetDataDisplay(mRow, "CARTON_NO")) < 0 Then
                     rtnStatus = True
                     MessageBox.Show("Carton already issued.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     GoTo NextGrid
