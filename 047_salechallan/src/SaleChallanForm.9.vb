@@ -43,6 +43,7 @@ Partial Public Class SaleChallanForm
                                 ' A new row is added after each returned record, so the grid
                                 ' always ends with a blank row and CurrentRow points at it. If
                                 ' the lister returns no rows, CurrentRow stays at e.Row.
+                                EvaluatateFormulaAndTotals(CurrentRow)
                                 CurrentRow = .Rows.Add().Index
                             Next
                             .Row = CurrentRow
