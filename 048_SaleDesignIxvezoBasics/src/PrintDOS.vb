@@ -22,10 +22,11 @@ Public Class PrintDOS
     Public Sub GenTextFile(ByVal Entryflx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal AddLessFlx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal dsCompany As DataSet, ByVal dsAccount As DataSet, _
                             ByVal sBillNo As String, ByVal sBillDate As String, ByVal sChallan As String, ByVal dNEtAMOUNT As String, Optional ByVal IsPrePrintedForms As Boolean = False, Optional ByVal dsMiscInfo As DataSet = Nothing)
         sBill = sBillNo : sBDate = sBillDate : sChallan = sChallan
-        ' This runs before the Try. A bill date that DateTime.Parse rejects, a missing dsMiscInfo,
+        ' This runs before the Try. A bill date that DateTime.Parse rejects,
         ' or a PAYDAYS value that does not convert to a number throws to the caller instead of
         ' showing the message box. A PAYDAYS of 30 puts the due date 30 days after the bill date.
-        Dim sDueDate As Date = DateTime.Parse(sBDate).AddDays(GetMiscData("PAYDAYS", dsMiscInfo))
+        ' Without dsMiscInfo the due date is the bill date.
+        Dim sDueDate As Date = DateTime.Parse(sBDate).AddDays(If(dsMiscInfo Is Nothing, "0", GetMiscData("PAYDAYS", dsMiscInfo)))
         Dim sr As StreamReader
         ' Pre-printed forms read BPRT.prt, otherwise BPRT1.prt, and both are parsed by the same
         ' code. The reader is opened before the Try, so a missing file throws to the caller.
@@ -36,7 +37,13 @@ Public Class PrintDOS
         End If
         ' The same fixed file is overwritten on every call. The print script at the end is handed
         ' this path.
-        Dim ws As New StreamWriter("C:\SaleBill.prn")
+        Dim ws As StreamWriter
+        Try
+            ws = New StreamWriter("C:\SaleBill.prn")
+        Catch
+            sr.Dispose()
+            Throw
+        End Try
         ' Counts lines written so far. 08 records use it to pad to an absolute line.
         Dim ln As Integer = 0
         Dim FormatArr() As String : Dim sLine As String : Dim DataString As String
@@ -319,7 +326,7 @@ Public Class PrintDOS
                                 ws.WriteLine(DataString)
                                 ln += 1
                                 DataString = ""
-                                FormatArr = Mid(ItemDesc, 4, ItemLine.Length - 1).Split("+")
+                                FormatArr = Mid(ItemDesc, 4, ItemDesc.Length - 1).Split("+")
                                 For iCnt As Integer = 0 To FormatArr.Length - 1
                                     If FormatArr(iCnt).Contains("^") Then
                                         Dim FldArr() As String = FormatArr(iCnt).Split("\")
@@ -340,7 +347,7 @@ Public Class PrintDOS
                                             ' Pass 2 prints 11-20, leaves 5 and pads the value.
                                             ' Pass 3 prints 21-30 and ends the loop. That is three
                                             ' printed lines.
-                                            Do While Not tokenLength < 0
+                                            Do While tokenLength > 0
                                                 ' Each wrapped line starts again from the template's
                                                 ' second segment (index 1), whatever it holds.
                                                 DataString = FormatArr(1)
@@ -751,7 +758,7 @@ Public Class PrintDOS
             Catch ex As System.ComponentModel.Win32Exception
                 ' Catching Win32Exception here keeps a failed launch from reaching the outer
                 ' handler.
-                MessageBox.Show("Win32Exception caught! Win32 error = {0}" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(String.Format("Win32Exception caught! Win32 error = {0}", ex.NativeErrorCode) & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 ProInfo = Nothing : txtprint.Dispose()
             End Try
@@ -870,9 +877,9 @@ Public Class PrintDOS
         For Each dr As DataRow In dsMisc.Tables(0).Rows
             If dr.IsNull(fldName.Trim) = False Then
                 If IsDate(dr(fldName.Trim)) Then
-                    ' Only the first 10 characters of the text form are kept. This holds just the
-                    ' date part only when the culture's short date is 10 characters long.
-                    GetMiscData = Mid(dr(fldName.Trim).ToString, 1, 10)
+                    ' Only the first 10 characters of the text form are kept. Date values use the
+                    ' culture's short date text.
+                    GetMiscData = Mid(If(TypeOf dr(fldName.Trim) Is Date, CDate(dr(fldName.Trim)).ToShortDateString, dr(fldName.Trim).ToString), 1, 10)
                 Else
                     GetMiscData = dr(fldName.Trim).ToString
                 End If
