@@ -119,7 +119,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                 ' Single-digit serials get a leading zero and a trailing dot, e.g.
                                 ' 7 becomes "07." and 12 becomes "12.". A null serial stays 0 with
                                 ' no dot.
-                                .Item(m, n) = IIf(IsDBNull(dtRow(dtColumn.ColumnName)), 0, IIf(dtRow(dtColumn.ColumnName) < 10, "0" & dtRow(dtColumn.ColumnName) & ".", dtRow(dtColumn.ColumnName) & "."))
+                                .Item(m, n) = If(IsDBNull(dtRow(dtColumn.ColumnName)), CObj(0), CObj(If(dtRow(dtColumn.ColumnName) < 10, "0" & dtRow(dtColumn.ColumnName) & ".", dtRow(dtColumn.ColumnName) & ".")))
                             Else
                                 .Item(m, n) = IIf(IsDBNull(dtRow(dtColumn.ColumnName)), 0, dtRow(dtColumn.ColumnName))
                             End If
@@ -135,6 +135,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                 LoadBillTransactions = True
             End With
         Catch ex As Exception
+            flx_Entry.Redraw = True
             Exceptions(ex.Message, "LoadBillTransactions")
         Finally
             ds.Dispose()
@@ -190,7 +191,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                             n = CompareEPTColumns(flx_AddLess, dtColumn.ColumnName)
                             If n >= 0 Then
                                 If dtColumn.ColumnName.ToUpper = "SrNo".ToUpper Then
-                                    .Item(m, n) = IIf(IsDBNull(dtRow(dtColumn.ColumnName)), 0, IIf(dtRow(dtColumn.ColumnName) < 10, "0" & dtRow(dtColumn.ColumnName) & ".", dtRow(dtColumn.ColumnName) & "."))
+                                    .Item(m, n) = If(IsDBNull(dtRow(dtColumn.ColumnName)), CObj(0), CObj(If(dtRow(dtColumn.ColumnName) < 10, "0" & dtRow(dtColumn.ColumnName) & ".", dtRow(dtColumn.ColumnName) & ".")))
                                 ElseIf dtColumn.ColumnName.ToUpper = "PostInAccount".ToUpper Then
                                     ' "1" shows a ticked box and "-1" shows no box with a shaded
                                     ' cell. Any other value shows an empty box.
