@@ -44,6 +44,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                 ValidateEntries = True
             End If
         Catch ex As Exception
+            ValidateEntries = False
             Exceptions(ex.Message, "ValidateEntries")
         End Try
     End Function
