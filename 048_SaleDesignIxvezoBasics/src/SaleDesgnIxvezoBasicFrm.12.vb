@@ -25,6 +25,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                 CmdTransInsert.CommandType = CommandType.StoredProcedure
                 With CmdTransInsert
                     Dim i_FgRows As Integer
+                    Dim bSchemaPruned As Boolean = False
                     For i_FgRows = 1 To flx_Entry.Rows.Count - 1
                         ' Row 0 is the header row. Rows without a positive item code are skipped.
                         If (Val(flx_Entry.Item(i_FgRows, "ItemCode")) > 0) Then
@@ -45,7 +46,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                     ElseIf ColName = "var".ToUpper Or ColName = "cha".ToUpper Then
                                         .Parameters.AddWithValue("p" & CmdTrans, "")
                                     ElseIf ColName = "dat".ToUpper Then
-                                        .Parameters.AddWithValue("p" & CmdTrans, Format(Date.Parse("26/05/1979"), "yyyy/MM/dd"))
+                                        .Parameters.AddWithValue("p" & CmdTrans, Format(New Date(1979, 5, 26), "yyyy/MM/dd"))
                                     End If
                                 Else
                                     ' Desc1 is cut to 30 characters and Desc2 to 90.
@@ -58,10 +59,11 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                     End If
                                 End If
                             Next
-                            ' This runs only on the first grid row. It drops from the schema list
+                            ' This runs only on the first saved grid row. It drops from the schema list
                             ' every column already added from the grid, so the loop below adds
                             ' only the missing columns and no parameter name is added twice.
-                            If i_FgRows = 1 Then
+                            If Not bSchemaPruned Then
+                                bSchemaPruned = True
                                 For Il As Integer = 0 To .Parameters.Count - 1
                                     ' Strips the leading "p" to get back the column name.
                                     ColName = Mid(.Parameters(Il).ParameterName, 2, .Parameters(Il).ParameterName.Length).Trim.ToUpper
@@ -110,7 +112,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                         ElseIf ColName = "var".ToUpper Or ColName = "cha".ToUpper Then
                                             .Parameters.AddWithValue("p" & SchemaRows(Il).Item("ColName"), "")
                                         ElseIf ColName = "dat".ToUpper Then
-                                            .Parameters.AddWithValue("p" & SchemaRows(Il).Item("ColName"), Format(Date.Parse("26/05/1979"), "yyyy/MM/dd"))
+                                            .Parameters.AddWithValue("p" & SchemaRows(Il).Item("ColName"), Format(New Date(1979, 5, 26), "yyyy/MM/dd"))
                                         End If
                                 End Select
                             Next
@@ -239,19 +241,19 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                                          "", "", "0", Date.MinValue, False, 0)
             Else
                 Dim vATAMOUNT As Double = 0
-                Dim amount As Double = 0
+                Dim amount As Double = ACTUAL_NET_AMOUNT
                 Dim mDrow As DataRow
                 For Each mDrow In ITEMWISE_VAT_TABLE.Rows
-                    ' Each matching row overwrites amount instead of adding to it, so only the
-                    ' last row with CAL_BILL_AMT "1" counts. If no row matches, amount stays 0.
+                    ' Each row with CAL_BILL_AMT "1" adjusts amount by its VAT. If no row
+                    ' matches, amount stays ACTUAL_NET_AMOUNT.
                     ' For example, with ACTUAL_NET_AMOUNT 1180 and VATAMT 180 on an ADD row, 1000
                     ' is posted.
                     If mDrow("CAL_BILL_AMT").ToString = "1" Then
 
                         If mDrow("KIND").ToString.ToUpper = "ADD" Then
-                            amount = ACTUAL_NET_AMOUNT - Val(mDrow("VATAMT"))
+                            amount = amount - Val(mDrow("VATAMT"))
                         Else
-                            amount = ACTUAL_NET_AMOUNT + Val(mDrow("VATAMT"))
+                            amount = amount + Val(mDrow("VATAMT"))
                         End If
                     End If
                 Next
