@@ -11,6 +11,9 @@ Imports GARRETRA.Studio.Impex.clsUserRights
 Partial Public Class pReturnTaka
     Inherits System.Windows.Forms.Form
 
+    Private ReadOnly _entryRegularFont As New Font("Tahoma", 8, FontStyle.Regular)
+    Private ReadOnly _entryBoldFont As New Font("Tahoma", 8, FontStyle.Bold)
+
     ' Grd AddLess
 
 #Region "Grd Flexgrid Events"
@@ -42,7 +45,7 @@ Partial Public Class pReturnTaka
 
     Private Sub flx_Entry_LeaveEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
         Dim BlackFont As CellStyle = flx_Entry.Styles.Add("Black")
-        Dim myBoldFont As New Font("Tahoma", 8, FontStyle.Regular)
+        Dim myBoldFont As Font = _entryRegularFont
         BlackFont.ForeColor = Black
         BlackFont.Font = myBoldFont
         flx_Entry.SetCellStyle(e.Row, e.Col, BlackFont)
@@ -54,7 +57,7 @@ Partial Public Class pReturnTaka
     ''' </summary>
     Private Sub flx_Entry_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
         Dim RedFont As CellStyle
-        Dim myBoldFont As New Font("Tahoma", 8, FontStyle.Bold)
+        Dim myBoldFont As Font = _entryBoldFont
         RedFont = flx_Entry.Styles.Add("Red")
         RedFont.ForeColor = Red
         RedFont.Font = myBoldFont
