@@ -3,6 +3,9 @@ Imports System.IO
 Partial Public Class SaleDesgnIxvezoBasicFrm
     Inherits System.Windows.Forms.Form
 
+    Private ReadOnly _entryRegularFont As New Font("Tahoma", 8, FontStyle.Regular)
+    Private ReadOnly _entryBoldFont As New Font("Tahoma", 8, FontStyle.Bold)
+
     Private Sub ShowAccountLister(ByVal mShow As Boolean, Optional ByVal Delivery As Boolean = False)
         Try
 
@@ -364,7 +367,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
 
     Private Sub flx_Entry_LeaveEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_Entry.LeaveEdit
         Dim cs As C1.Win.C1FlexGrid.CellStyle = flx_Entry.Styles.Add("Black")
-        Dim redFont As Font = New Font("Tahoma", 8, FontStyle.Regular)
+        Dim redFont As Font = _entryRegularFont
         cs.ForeColor = Color.Black
         cs.Font = redFont
         flx_Entry.SetCellStyle(e.Row, e.Col, cs)
@@ -374,7 +377,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
     ''' The cell being edited is drawn red and bold. LeaveEdit restores black regular text.
     ''' </summary>
     Private Sub flx_Entry_StartEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_Entry.StartEdit
-        Dim redFont As Font = New Font("Tahoma", 8, FontStyle.Bold)
+        Dim redFont As Font = _entryBoldFont
         Dim cs As C1.Win.C1FlexGrid.CellStyle = flx_Entry.Styles.Add("Red")
         cs.ForeColor = Color.Red
         cs.Font = redFont
