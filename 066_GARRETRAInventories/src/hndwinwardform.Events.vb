@@ -166,7 +166,7 @@ Partial Public Class hndwinwardform
                 pnl_ItemList.Height = flx_Entry.Height / 2
                 With flx_Entry
                     pnl_ItemList.Top = .GetCellRect(.Row, .Col).Top + .Top + gp_entry.Top + 4 + .GetCellRect(.Row, .Col).Height
-                    pnl_ItemList.Left = .Cols.Item("desc1").Left + .Left + gp_entry.Left + .Left
+                    pnl_ItemList.Left = .Cols.Item("desc1").Left + .Left + gp_entry.Left
                 End With
                 pnl_ItemList.Visible = mShow
                 pnl_ItemList.BringToFront()
