@@ -43,7 +43,7 @@ Partial Public Class SalesOrderEntryForm
                 Me.pnl_ItemList.Height = CType(Me.flx_Entry.Height / 2, Integer)
                 With Me.flx_Entry
                     Me.pnl_ItemList.Top = CType(.GetCellRect(.Row, .Col).Top + .Top + Me.gp_entry.Top + 4 + .GetCellRect(.Row, .Col).Height, Integer)
-                    Me.pnl_ItemList.Left = CType(.Cols("desc1").Left + .Left + Me.gp_entry.Left + .Left, Integer)
+                    Me.pnl_ItemList.Left = CType(.Cols("desc1").Left + .Left + Me.gp_entry.Left, Integer)
                     Me.pnl_ItemList.Visible = mShow
                     Me.pnl_ItemList.BringToFront()
                 End With
