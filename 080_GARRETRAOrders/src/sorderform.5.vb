@@ -277,15 +277,15 @@ Partial Public Class sorderform
                     If BARCODE_ENTRY = False Then
                         If FindColumn("itcode") <> 0 Then
                             If CType(flx_Entry.Cols("itcode"), RowCol).Visible Then
-                                pnl_ItemList.Left = flx_Entry.Cols("itcode").Left + flx_Entry.Left + gp_entry.Left + .Left
+                                pnl_ItemList.Left = flx_Entry.Cols("itcode").Left + flx_Entry.Left + gp_entry.Left
                             Else
-                                pnl_ItemList.Left = flx_Entry.Cols("desc1").Left + flx_Entry.Left + gp_entry.Left + .Left
+                                pnl_ItemList.Left = flx_Entry.Cols("desc1").Left + flx_Entry.Left + gp_entry.Left
                             End If
                         Else
-                            pnl_ItemList.Left = flx_Entry.Cols("desc1").Left + flx_Entry.Left + gp_entry.Left + .Left
+                            pnl_ItemList.Left = flx_Entry.Cols("desc1").Left + flx_Entry.Left + gp_entry.Left
                         End If
                     Else
-                        pnl_ItemList.Left = flx_Entry.Cols("itcode").Left + flx_Entry.Left + gp_entry.Left + .Left
+                        pnl_ItemList.Left = flx_Entry.Cols("itcode").Left + flx_Entry.Left + gp_entry.Left
                     End If
                 End With
                 pnl_ItemList.Visible = mShow
