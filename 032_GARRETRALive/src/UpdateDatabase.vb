@@ -320,8 +320,9 @@ Public Class UpdateDatabase
             Using proc As New Process
                 proc.StartInfo.FileName = bin_dir & "\mysql_upgrade.exe"
                 proc.StartInfo.Arguments = QuoteArg("-h" & live_core.GetServer) & " " & QuoteArg("-u" & live_core.GetUser) & " " &
-                                           QuoteArg("-p" & live_core.Password) & " " & QuoteArg("-P" & live_core.GetPort)
+                                           QuoteArg("-P" & live_core.GetPort)
                 proc.StartInfo.UseShellExecute = False
+                proc.StartInfo.EnvironmentVariables("MYSQL_PWD") = live_core.Password
                 proc.StartInfo.CreateNoWindow = True
                 proc.Start()
                 proc.WaitForExit()
