@@ -760,10 +760,9 @@ Public Class SyncSchema
             Application.DoEvents()
             Arg = " -h" & QuoteArg(sConn.GetServer.ToLower) & _
                         " -u" & QuoteArg(sConn.GetUser) & _
-                        " -p" & QuoteArg(sConn.Password) & _
                         " -P" & sConn.GetPort.ToString & _
                         " " & QuoteArg(DEST_DB)
-            UpdateRoutines = DOSShell(sMySqlPath & "\mysql.exe", Arg, SOURCE_SP_FILE)
+            UpdateRoutines = DOSShell(sMySqlPath & "\mysql.exe", Arg, SOURCE_SP_FILE, sConn.Password)
         Catch ex As Exception
             UpdateRoutines = False
             MessageBox.Show(ex.Message, My.Application.Info.Title & " [UpdateRoutines] ", _
@@ -781,7 +780,7 @@ Public Class SyncSchema
     Private Function QuoteArg(ByVal value As String) As String
         Return """" & ("" & value).Replace("""", "\""") & """"
     End Function
-    Private Function DOSShell(ByVal fileName As String, ByVal arg As String, ByVal inputFile As String) As Boolean
+    Private Function DOSShell(ByVal fileName As String, ByVal arg As String, ByVal inputFile As String, ByVal password As String) As Boolean
         DOSShell = False
         Dim pStart As New System.Diagnostics.Process
         Dim p As New System.Diagnostics.Process
@@ -790,6 +789,7 @@ Public Class SyncSchema
             p.StartInfo.FileName = fileName
             p.StartInfo.Arguments = arg
             p.StartInfo.UseShellExecute = False
+            p.StartInfo.EnvironmentVariables("MYSQL_PWD") = password
             p.StartInfo.CreateNoWindow = True
             p.StartInfo.RedirectStandardOutput = False
             p.StartInfo.RedirectStandardInput = True
