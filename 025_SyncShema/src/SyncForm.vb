@@ -27,6 +27,7 @@ Public Class syncform
             inprocess.StartInfo.FileName = If(IO.Path.DirectorySeparatorChar = "\"c, "cmd.exe", "setsid")
             inprocess.StartInfo.Arguments = If(IO.Path.DirectorySeparatorChar = "\"c, " /c " & arg, "-w /bin/sh -c '" & arg.Replace("\", "/").Replace(".exe ", " ").Replace("'", "'\''") & "'")
             inprocess.StartInfo.UseShellExecute = False
+            inprocess.StartInfo.EnvironmentVariables("MYSQL_PWD") = live_core.Password
             inprocess.StartInfo.CreateNoWindow = True
             inprocess.StartInfo.RedirectStandardOutput = False
             inprocess.Start()
@@ -71,7 +72,7 @@ Public Class syncform
             ' Cmd's "<" feeds the decrypted file to the mysql client in BASE_DIR, loading it into
             ' pdatabase, which is why DOSShell goes through cmd.exe /c. The temp folder passes
             ' through GetShortDOSPath because the command does not quote the path.
-            mcommand = BASE_DIR & "\mysql.exe  -h" & live_core.GetServer.ToLower & " -u" & live_core.GetUser & " --password=" & live_core.Password & " -P" & live_core.GetPort.ToString & " " & pdatabase & "<" & live_core.GetShortDOSPath(tmppath) & tmpfile
+            mcommand = BASE_DIR & "\mysql.exe  -h" & live_core.GetServer.ToLower & " -u" & live_core.GetUser & " -P" & live_core.GetPort.ToString & " " & pdatabase & "<" & live_core.GetShortDOSPath(tmppath) & tmpfile
             DumpSchema = DOSShell(mcommand)
         Catch exp As Exception
             DumpSchema = False
