@@ -284,7 +284,7 @@ Public NotInheritable Class GARRETRA_Splash
                     service_name = ""
                     ' Any exception while reading one service's key ends the whole scan: the Catch
                     ' shows a message and returns False.
-                    service_img_path = CStr(key.OpenSubKey(srvController.ServiceName).GetValue("ImagePath"))
+                    service_img_path = CStr(key.OpenSubKey(srvController.ServiceName).GetValue("ImagePath")).Replace(Chr(34), "")
                     If service_img_path.ToLower.Contains("mysql\bin\mysqld.exe") Then
                         If srvController.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
                             Loging("service_img_path", service_img_path)
