@@ -48,4 +48,32 @@ Public Class SizeMasterTests
         End Try
     End Sub
 
+    ''' <summary>A size that is stored as its first five letters is a duplicate of the stored one.</summary>
+    <Fact>
+    Public Sub ASizeThatCutsToAStoredSizeIsADuplicate()
+        Const db As String = "misc_size_dup_test"
+        NewYearDatabase(db)
+        Exec(db, "INSERT INTO sizemst (trnasid, size, gpid) VALUES (1, 'XLARG', 5);")
+        Dim f As New GARRETRA.Retail.frmsize(db)
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If d.Modal Then d.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Try
+            CType(Member(f, "cmbGrpName"), ComboBoxEdit).Tag = 5
+            Dim size As ComboBoxEdit = CType(Member(f, "cmbSize"), ComboBoxEdit)
+            size.Tag = 0
+            size.Text = "xlarge"
+            Assert.False(CBool(Run(f, "validateEntries")))
+        Finally
+            closer.Dispose()
+            CType(Member(f, "_CONN"), MySql.Data.MySqlClient.MySqlConnection).Close()
+            f.Dispose()
+            Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
 End Class
