@@ -207,6 +207,24 @@ Public Class InventoriesEntryTests
                    f.Close()
                End Sub)
     End Sub
+    ''' <summary>A saved card opened again shows its grey quality by name.</summary>
+    <Fact>
+    Public Sub CuttingCardOpenedAgainShowsItsGreyQualityName()
+        InYear(Sub(parent, captions)
+                   Exec("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1,'ASHA CO','2026-04-01','2027-03-31');" &
+                        "INSERT INTO accountmaster (trnasid, acname) VALUES (3,'SHREE PROCESS'), (9,'CUTTING BOOK');" &
+                        "INSERT INTO cutting (trnasid, coid, menutype, vhno, cardno, bookid, partyid, dates, design, screen, lotno, greyqual, greyitmid, cut, cutshrt, cut_chrge, cst_basic, mrgin, dhara, box, packing) " &
+                        "VALUES (1,1,801,'1','1',9,3,'2026-05-04','D1','SHIRT','L7','GREY 60',11,'2.5','0','0','0','0','0','0','0');" &
+                        "INSERT INTO cutting_trans (trnasid, bilid, srno, qty, pcs, cut, fold, seconds, outcut) VALUES ('000000000001.001',1,1,95,38,'2.5','95','0','0');", ScratchDb)
+                   Dim f As New GARRETRA.Inventories.xtraCutting(ScratchDb, 1, "20262027", 1, 0)
+                   f.xShow(parent, "CUTTING", 9, 801, "CUTTING BOOK")
+                   CType(Member(f, "TXT_VHNO"), Control).Text = "1"
+                   Assert.True(CBool(Invoke(f, "LoadCuttingReport")), String.Join(" | ", captions))
+                   Assert.Equal("GREY 60", CType(Member(f, "TXT_GRY_QUAL"), Control).Text)
+                   Assert.Empty(captions)
+                   f.Close()
+               End Sub)
+    End Sub
     <Fact>
     Public Sub GeneralOutwardSavesItsLinesClearsTheSourceAndIsProcessedIntoASaleBill()
         InYear(Sub(parent, captions)
