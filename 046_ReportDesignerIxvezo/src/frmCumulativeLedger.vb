@@ -298,9 +298,8 @@ Public Class frmCumulativeLedger
                             SubBal += (.Rows(i)("DrAmount") - .Rows(i)("CrAmount"))
                             RgDrTotalBal += (.Rows(i)("DrAmount"))
                             RgCrTotalBal += (.Rows(i)("CrAmount"))
-                            ' The balance is always rounded to 2 places, whatever coDecimalFormat
-                            ' is.
-                            _Rpt.Fields("Balance", System.Math.Round(SubBal, 2), False, 0, "Sub.Tot.")
+                            ' The balance is rounded to the company's decimal places.
+                            _Rpt.Fields("Balance", System.Math.Round(SubBal, coDecimalFormat.Length - 2), False, 0, "Sub.Tot.")
                             ' RefAddress is built by concatenating IFNULL parts. When the
                             ' counter-account has no address it holds only spaces, and an address
                             ' row is added only when Alltrim leaves text. Opening rows carry ''
@@ -340,7 +339,7 @@ Public Class frmCumulativeLedger
                                     _Rpt.Fields("RefAccount", BalanceType, True, 0, "")
                                     _Rpt.Fields("Debit", SubDebit, True, 0, "")
                                     _Rpt.Fields("Credit", SubCredit, True, 0, "")
-                                    _Rpt.Fields("Balance", System.Math.Round(SubBal, 2), True, 0, "")
+                                    _Rpt.Fields("Balance", System.Math.Round(SubBal, coDecimalFormat.Length - 2), True, 0, "")
                                 End If
                             End If
                         Next
@@ -365,7 +364,7 @@ Public Class frmCumulativeLedger
                     _Rpt.Fields("RefAccount", BalanceType, True, 0, "")
                     _Rpt.Fields("Debit", SubDebit, True, 0, "")
                     _Rpt.Fields("Credit", SubCredit, True, 0, "")
-                    _Rpt.Fields("Balance", System.Math.Round(SubBal, 2), True, 0, "")
+                    _Rpt.Fields("Balance", System.Math.Round(SubBal, coDecimalFormat.Length - 2), True, 0, "")
                 End With
 
 
