@@ -375,7 +375,7 @@ Public Class frmCustomerLedger
                             ' account. For example, opening Dr 100 then Cr 30 shows 100, then 70.
                             garretra += .Rows(i).Item("DrAmount") - .Rows(i).Item("CrAmount")
                             dbtotal1 += .Rows(i).Item("DrAmount") : crtotal1 += .Rows(i).Item("CrAmount")
-                            RepObj.Fields("Balance", Math.Round(garretra, 2), False, 0, "Sub.Tot.")
+                            RepObj.Fields("Balance", Math.Round(garretra, coDecimalFormat.Length - 2), False, 0, "Sub.Tot.")
 
                             ' Totals are written when the next row belongs to another account. The
                             ' last account has no next row, so its totals are written after the
@@ -402,7 +402,7 @@ Public Class frmCustomerLedger
                                     RepObj.Fields("RefAccount", garretra5, True, 0, "")
                                     RepObj.Fields("Debit", garretra1, True, 0, "")
                                     RepObj.Fields("Credit", garretra2, True, 0, "")
-                                    RepObj.Fields("Balance", Math.Round(garretra, 2), True, 0, "")
+                                    RepObj.Fields("Balance", Math.Round(garretra, coDecimalFormat.Length - 2), True, 0, "")
                                 End If
                             End If
 
@@ -429,7 +429,7 @@ Public Class frmCustomerLedger
                     RepObj.Fields("RefAccount", garretra5, True, 0, "")
                     RepObj.Fields("Debit", garretra1, True, 0, "")
                     RepObj.Fields("Credit", garretra2, True, 0, "")
-                    RepObj.Fields("Balance", Math.Round(garretra, 2), True, 0, "")
+                    RepObj.Fields("Balance", Math.Round(garretra, coDecimalFormat.Length - 2), True, 0, "")
                 End With
                 ' The hidden columns still carry their values for grouping and for use by the
                 ' report. They are only not displayed.
