@@ -360,9 +360,10 @@ Public Class frmFanalizeLedger
                             oReporting.Fields("Debit", CDec(.Rows(i)("DrAmount")), False, , "Sub.Tot.")
                             totCrAmount += .Rows(i)("CrAmount")
                             totDrAmount += .Rows(i)("DrAmount")
-                            ' The running balance is debit minus credit, rounded to 2 places on
-                            ' each row. For example, an opening Dr 100 followed by Cr 30 gives 70.
-                            Tbal += Math.Round(.Rows(i)("DrAmount") - .Rows(i)("CrAmount"), 2)
+                            ' The running balance is debit minus credit, rounded to the company's
+                            ' decimal places on each row. For example, an opening Dr 100 followed
+                            ' by Cr 30 gives 70.
+                            Tbal += Math.Round(.Rows(i)("DrAmount") - .Rows(i)("CrAmount"), coDecimalFormat.Length - 2)
                             oReporting.Fields("Balance", Tbal, False, , "Sub.Tot.")
 
                             ' The query wraps Narration in ifnull, so this comparison never meets
