@@ -247,11 +247,11 @@ Public Class frmDoubleSidedLedger
                 "LEFT OUTER JOIN accountmaster GroupAcMatr ON " & _
                 " (garretra.RefGCODE = GroupAcMatr.TrnasID) " & _
                 "LEFT OUTER JOIN accountmaster a on a.trnasid = garretra.AcTrnasID "
-            ' The Company, Signatures and Person columns come from the nCompid row, not from each
-            ' entry's company.
+            ' The Company, Signatures and Person columns come from the form's company row
+            ' (iCompanyid), not from each entry's company.
             str += "LEFT OUTER JOIN accountmaster BrokerAcMastr ON " & _
                 " (garretra.bcd = BrokerAcMastr.TrnasID) " & _
-                " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) "
+                " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) "
             ' A row with BillId -100 is tested as if dated one day earlier. Such a row on the From
             ' date therefore counts toward the opening balance, not the period.
             str += "        WHERE CASE WHEN garretra.BillId = -100 then DATE_SUB(garretra.AcDate,INTERVAL 1 DAY) else garretra.AcDate end  < '" & CDate(txtFromDate.Text).ToString("yyyy-MM-dd") & "'" & _
@@ -276,7 +276,7 @@ Public Class frmDoubleSidedLedger
         "ON (garretra.CompanyID = companymaster.TrnasID) LEFT OUTER JOIN accountmaster GroupAcMatr ON " & _
         "(garretra.RefGCODE = GroupAcMatr.TrnasID) LEFT OUTER JOIN accountmaster a on a.trnasid = garretra.AcTrnasID LEFT OUTER JOIN accountmaster BrokerAcMastr ON " & _
         "(garretra.bcd = BrokerAcMastr.TrnasID) " & _
-        " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) "
+        " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) "
             ' BillId -100 rows are left out of the period rows, so they only ever affect the
             ' opening balance.
             str += "WHERE Garretra.billid  <> -100 " & _
@@ -307,7 +307,7 @@ Public Class frmDoubleSidedLedger
                "LEFT OUTER JOIN accountmaster a on a.trnasid = garretra.AcTrnasID "
             str += "LEFT OUTER JOIN accountmaster BrokerAcMastr ON " & _
                " (garretra.bcd = BrokerAcMastr.TrnasID)  " & _
-               " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) "
+               " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) "
             str += "        WHERE CASE WHEN garretra.BillId = -100 then DATE_SUB(garretra.AcDate,INTERVAL 1 DAY) else garretra.AcDate end  < '" & CDate(txtFromDate.Text).ToString("yyyy-MM-dd") & "'" & _
                            IIf(strAccount <> "", " and garretra.AcTrnasID in " & strAccount, "") & _
        IIf(strSchedule <> "", " and a.actypegrpid in " & strSchedule, "") & _
@@ -330,7 +330,7 @@ Public Class frmDoubleSidedLedger
        "ON (garretra.CompanyID = companymaster.TrnasID) LEFT OUTER JOIN accountmaster GroupAcMatr ON " & _
        "(garretra.RefGCODE = GroupAcMatr.TrnasID) LEFT OUTER JOIN accountmaster a on a.trnasid = garretra.AcTrnasID LEFT OUTER JOIN accountmaster BrokerAcMastr ON " & _
        "(garretra.bcd = BrokerAcMastr.TrnasID) " & _
-       " left JOIN companymaster b ON (" & nCompid & " = b.TrnasID) "
+       " left JOIN companymaster b ON (" & iCompanyid & " = b.TrnasID) "
             str += "WHERE Garretra.billid  <> -100 " & _
        " and garretra.CrAmount <> 0 " & _
         IIf(strAccount <> "", " and garretra.AcTrnasID in " & strAccount, "") & _
@@ -578,10 +578,9 @@ Public Class frmDoubleSidedLedger
                                     RpSlRpt.Fields("CityName", .Rows(v)("CityName"), False, 0, "Sub.Tot.")
                                     RpSlRpt.Fields("RefAccount", sBalance, True, 0, "")
 
-                                    ' The amount is rounded to 2 places whatever decimal count the
-                                    ' company uses. The column format still comes from
-                                    ' coDecimalFormat.
-                                    RpSlRpt.Fields("Debit", Math.Abs(Math.Round(dTotAmt, 2)), True, 0, "")
+                                    ' The amount is rounded to the company's decimal places, the
+                                    ' same as the column format from coDecimalFormat.
+                                    RpSlRpt.Fields("Debit", Math.Abs(Math.Round(dTotAmt, coDecimalFormat.Length - 2)), True, 0, "")
                                 End If
                                 If Not (dTotAmt < 0) Then
                                     sBalance = " To Balance C/D "
@@ -607,7 +606,7 @@ Public Class frmDoubleSidedLedger
                                     RpSlRpt.Fields("Person", .Rows(v)("Person"), False, 0, "Sub.Tot.")
                                     RpSlRpt.Fields("Signatures", .Rows(v)("Signatures"), False, 0, "Sub.Tot.")
                                     RpSlRpt.Fields("CityName", .Rows(v)("CityName"), False, 0, "Sub.Tot.")
-                                    RpSlRpt.Fields("Credit", Math.Abs(Math.Round(dTotAmt, 2)), True, 0, "")
+                                    RpSlRpt.Fields("Credit", Math.Abs(Math.Round(dTotAmt, coDecimalFormat.Length - 2)), True, 0, "")
                                 End If
                                 RpSlRpt.AutoLineFill("=")
                                 pBar.ResetText()
@@ -770,14 +769,14 @@ Public Class frmDoubleSidedLedger
                     RpSlRpt.Fields("Account", IIf(dtBk.Rows.Count > 0, sAccount, ""), False, 0, "Sub.Tot.")
                     RpSlRpt.Fields("RefAccount", sBalance, True, 0, "")
 
-                    RpSlRpt.Fields("Debit", Math.Abs(Math.Round(dTotAmt, 2)), True, 0, "")
+                    RpSlRpt.Fields("Debit", Math.Abs(Math.Round(dTotAmt, coDecimalFormat.Length - 2)), True, 0, "")
                 End If
                 If Not (dTotAmt < 0) Then
                     sBalance = " To Balance C/D "
 
                     RpSlRpt.Fields("Account", IIf(dtBk.Rows.Count > 0, sAccount, ""), False, 0, "Sub.Tot.")
                     RpSlRpt.Fields("RefAccounts", sBalance, True, 0, "")
-                    RpSlRpt.Fields("Credit", Math.Abs(Math.Round(dTotAmt, 2)), True, 0, "")
+                    RpSlRpt.Fields("Credit", Math.Abs(Math.Round(dTotAmt, coDecimalFormat.Length - 2)), True, 0, "")
 
                 End If
                 RpSlRpt.AutoLineFill("=")
@@ -798,15 +797,20 @@ Public Class frmDoubleSidedLedger
                 RpSlRpt.HideColumn("CityName")
                 pBar.ResetText()
                 ' The letter header and footer are copied into the report from dtLetter row 0,
-                ' which LoadMe or the letter editor provides.
+                ' which LoadMe or the letter editor provides. Without it they are empty text.
                 RpSlRpt.dtLetter.Columns.Clear()
                 RpSlRpt.dtLetter.Columns.Add("LetterHeader", Type.GetType("System.String"))
                 RpSlRpt.dtLetter.Columns.Add("LetterFooter", Type.GetType("System.String"))
                 RpSlRpt.dtLetter.Rows.Clear()
                 RpSlRpt.dtLetter.Rows.Add()
                 RpSlRpt.lLetter = True
-                RpSlRpt.dtLetter.Rows(0)(0) = dtLetter.Rows(0)(0)
-                RpSlRpt.dtLetter.Rows(0)(1) = dtLetter.Rows(0)(1)
+                If dtLetter.Rows.Count > 0 Then
+                    RpSlRpt.dtLetter.Rows(0)(0) = dtLetter.Rows(0)(0)
+                    RpSlRpt.dtLetter.Rows(0)(1) = dtLetter.Rows(0)(1)
+                Else
+                    RpSlRpt.dtLetter.Rows(0)(0) = ""
+                    RpSlRpt.dtLetter.Rows(0)(1) = ""
+                End If
                 RpSlRpt.cRptCaption = "Double Sided Ledger"
                 RpSlRpt.cRptCaption2 = "Confirmation Double Sided Ledger Report"
                 RpSlRpt.ShowReport(Me.MdiParent, 0, True, False)
@@ -905,8 +909,7 @@ Public Class frmDoubleSidedLedger
         End If
 
         GridListValid(sender)
-        ' nCompid is used only on the first opening of the company list. After that it is 0, and
-        ' the report's Company, Signatures and Person joins find no row.
+        ' nCompid is used only on the first opening of the company list. After that it is 0.
         nCompid = 0
     End Sub
 
