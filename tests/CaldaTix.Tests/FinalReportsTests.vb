@@ -252,6 +252,21 @@ Public Class FinalReportsTests
     End Sub
 
     <Fact>
+    Public Sub ConfirmationLedger_ShowsAnEntryWithoutAClearingDate()
+        Using db As New DeltaYearDb("garretra_finals_cln")
+            ' ALPHA's receipt without a clearing date, as the DOS entries import writes it.
+            DeltaYearDb.Exec("UPDATE " & db.Name & ".garretra SET clearingdate = NULL WHERE trnasid = 8;")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim rpt = LedgerOfAlpha(parent, New ReportDesignerIxvezo.frmConfirmationLedger(db.Name))
+                         Assert.Contains("1000", DeltaYearDb.Column(rpt, "Balance").Select(Function(x) Val(x).ToString))
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DoubleSidedLedger_ShowsWithTheLetterFormatANewYearShips()
         Using db As New DeltaYearDb("garretra_finals_dl")
             InGB(Sub()
@@ -295,6 +310,30 @@ Public Class FinalReportsTests
     End Sub
 
     <Fact>
+    Public Sub FanalizeDoubleSidedLedger_CarriesACreditOpening_AndSetsEachDebitBesideACredit()
+        Using db As New DeltaYearDb("garretra_finals_fdl")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmFanalizeDoubleSidedLedger(db.Name)
+                         f.LoadMe(parent, 1, 0, "2026-2027", 2)
+                         CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-05-2026"
+                         CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "31-03-2027"
+                         ReportYearDb.SetField(f, "strAccount", "( 7,8 )")
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim rpt = DeltaYearDb.Reports(parent).Single
+                         Dim lines = Enumerable.Range(0, DeltaYearDb.Column(rpt, "Debit").Count).Select(Function(i) Val(DeltaYearDb.Column(rpt, "Debit")(i)) & "|" & DeltaYearDb.Column(rpt, "RefAccounts")(i) & "|" & Val(DeltaYearDb.Column(rpt, "Credit")(i))).Where(Function(l) l <> "0||0").ToList()
+                         ' BETA's purchase of 6000 before May is its credit opening. Each side runs
+                         ' down from the top of its account: ALPHA's sale 2000 beside its receipt
+                         ' 1500, BETA's sale 2500 beside the opening and the payment 3000 beside
+                         ' the journal 500.
+                         Assert.Equal({"2000|To,CASH|1500", "500||0", "2500|Opening|6000", "3000|To,ALPHA FABRICS|500"}, lines.ToArray())
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CumulativeLedger_KeepsEachAccountInOneBlock()
         Using db As New DeltaYearDb("garretra_finals_cu")
             InGB(Sub()
@@ -330,6 +369,77 @@ Public Class FinalReportsTests
                          Dim interest = DeltaYearDb.Column(rpt, "Int.Amt")
                          Assert.Equal("1.64", interest(DeltaYearDb.Column(rpt, "VouchNo").IndexOf("2")))
                          Assert.All(interest.Where(Function(x) x <> ""), Sub(x) Assert.Equal(Math.Round(CDec(x), 2), CDec(x)))
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InterestReport_WithTheDrCrSplit_ChargesTheRateOnce()
+        Using db As New DeltaYearDb("garretra_finals_ir2")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmInterestRpts(db.Name)
+                         f.LoadMe(parent, 1, 0, "2026-2027", 2)
+                         CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-04-2026"
+                         CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "31-03-2027"
+                         CType(ReportYearDb.Member(f, "chkCrDr"), CheckBox).Checked = True
+                         ReportYearDb.SetField(f, "strAccount", "( 7 )")
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim rpt = DeltaYearDb.Reports(parent).Single
+                         ' Sale 2's interest of 1.64 at 1 % already carries the rate: its Dr.Int is
+                         ' the same 1.64.
+                         Dim row As Integer = DeltaYearDb.Column(rpt, "VouchNo").IndexOf("2")
+                         Assert.Equal("1.64", DeltaYearDb.Column(rpt, "Int.Amt")(row))
+                         Assert.Equal(1.64D, CDec(DeltaYearDb.Column(rpt, "Dr.Int")(row)))
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LedgerItem_WithAnOpeningStock_ListsEachItemsLinesInDateOrder()
+        Using db As New DeltaYearDb("garretra_finals_li")
+            ' COTTON SAREE's opening stock of 4 pieces.
+            DeltaYearDb.Exec("INSERT INTO " & db.Name & ".itemopeningmst (trnasid,itemid,oppieces,opmeters,companyid) VALUES (1,1,'4',4,1);")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmLedgerItem(db.Name, "2026-2027", "1", parent, 2)
+                         f.LoadMe()
+                         CType(ReportYearDb.Member(f, "txtFrom"), Control).Text = "01-04-2026"
+                         CType(ReportYearDb.Member(f, "txtTo"), Control).Text = "31-03-2027"
+                         ReportYearDb.Run(f, "Button1_Click", Nothing, EventArgs.Empty)
+                         Dim rpt = DeltaYearDb.Reports(parent).Single
+                         Dim items = DeltaYearDb.Column(rpt, "ItemName")
+                         Dim dates = DeltaYearDb.Column(rpt, "Date")
+                         Dim refs = DeltaYearDb.Column(rpt, "Refrence")
+                         Dim saree = Enumerable.Range(0, items.Count).Where(Function(i) items(i) = "COTTON SAREE").ToList()
+                         ' The opening first, then the purchase of 15 April before the sale of 2 May.
+                         Assert.Equal("Opening", refs(saree(0)).Trim)
+                         Assert.Equal({"15-04-2026", "02-05-2026"}, saree.Select(Function(i) dates(i)).Where(Function(d) d <> "").ToArray())
+                         Assert.Contains("Grand Total", items)
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MonthlyReport_OfAPeriodWithSalesOnly_ShowsTheMonthsSales()
+        Using db As New DeltaYearDb("garretra_finals_mr")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmMonthlyReport(db.Name, 1, "2026-2027", 2)
+                         f.MdiParent = parent
+                         f.LoadMe()
+                         ' From May the purchase account has no entries; only the sales account nets.
+                         CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-05-2026"
+                         CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "31-03-2027"
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim rpt = DeltaYearDb.Reports(parent).Single
+                         Assert.Equal(4500D, DeltaYearDb.ValueBeside(rpt, "Months", "05 May", "SalesTot"))
                      End Using
                  End Sub)
         End Using
