@@ -73,12 +73,9 @@ Partial Public Class saleordercatlog
                                     End If
                                 End If
                             Else
-                                ' A quotation rate fills the line only when Rate is still zero, so
-                                ' a rate already on the line is kept.
-                                If Val(Me.flx_Entry.Item(Me.flx_Entry.Row, "Rate")) = 0 Then
-                                    Me.flx_Entry.Item(Me.flx_Entry.Row, "Rate") = Format(Val(DET(0)), "0.000")
-                                    Me.flx_Entry.Item(Me.flx_Entry.Row, "AcItemRate") = Format(Val(DET(0)), "0.000")
-                                End If
+                                ' A quotation rate replaces the rate of an earlier item on the line.
+                                Me.flx_Entry.Item(Me.flx_Entry.Row, "Rate") = Format(Val(DET(0)), "0.000")
+                                Me.flx_Entry.Item(Me.flx_Entry.Row, "AcItemRate") = Format(Val(DET(0)), "0.000")
                             End If
                         Case "ItemCode".ToUpper
                             Me.flx_Entry.Item(Me.flx_Entry.Row, "ItemCode") = .Item(.Row, "TrnasID")
@@ -133,7 +130,7 @@ Partial Public Class saleordercatlog
                         Case "SIZES"
                             Me.flx_Entry.Item(Me.flx_Entry.Row, "SIZES") = .Item(.Row, "SIZES")
                         Case "COLOR"
-                            Me.flx_Entry.Item(Me.flx_Entry.Row, "COLOUR") = .Item(.Row, "COLOR")
+                            Me.flx_Entry.Item(Me.flx_Entry.Row, "COLOR") = .Item(.Row, "COLOR")
                         Case "BRAND"
                             Me.flx_Entry.Item(Me.flx_Entry.Row, "BRAND") = .Item(.Row, "BRAND")
                         Case "MTRDTAIL"
