@@ -140,7 +140,7 @@ Partial Public Class saleordercatlog
             btn_Previous.Top = btn_Next.Top
             btn_Previous.Left = btn_Next.Left - btn_Previous.Width - 3
             BTN_BARCOD.Top = btn_Next.Top
-            BTN_BARCOD.Left = btn_Previous.Left - btn_Previous.Width - 3
+            BTN_BARCOD.Left = btn_Previous.Left - BTN_BARCOD.Width - 3
 
 
             pnl_MainProcess.Left = gpBx_Entry.Left
