@@ -219,7 +219,7 @@ Partial Public Class sorderform
             btn_copyImage.Left = btn_Previous.Left - btn_copyImage.Width - 2
 
             BTN_BARCOD.Top = btn_copyImage.Top
-            BTN_BARCOD.Left = btn_copyImage.Left - btn_copyImage.Width - 3
+            BTN_BARCOD.Left = btn_copyImage.Left - BTN_BARCOD.Width - 3
 
             ' The bottom strips are stacked upwards from the form's bottom edge: controls, then
             ' others, then despatch.
