@@ -393,7 +393,7 @@ Partial Public Class purchasefrm
             btn_copybill.Top = btn_Previous.Top
             btn_copybill.Left = btn_Previous.Left - btn_copybill.Width - 3
             BTN_BARCOD.Top = btn_copybill.Top
-            BTN_BARCOD.Left = btn_copybill.Left - btn_copybill.Width - 3
+            BTN_BARCOD.Left = btn_copybill.Left - BTN_BARCOD.Width - 3
 
             pnl_MainProcess.Left = gpBx_Entry.Left
             pnl_MainProcess.Top = btn_Save.Top - 5
