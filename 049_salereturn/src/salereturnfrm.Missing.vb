@@ -342,8 +342,8 @@ Partial Public Class salereturnfrm
                                     .Item(rowIndx, colIndx) = ""
                                 Case 7
                                     objrange = .GetCellRange(rowIndx, colIndx)
-                                    sty_CaseNo.DataType = GetType(String)
-                                    sty_CaseNo.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
+                                    sty_Trans.DataType = GetType(String)
+                                    sty_Trans.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
                                     objrange.Style = sty_Trans
                                     .Item(rowIndx, colIndx) = ""
                             End Select
@@ -369,8 +369,8 @@ Partial Public Class salereturnfrm
                                     .Item(rowIndx, colIndx) = ""
                                 Case 7
                                     objrange = .GetCellRange(rowIndx, colIndx)
-                                    sty_Fright.DataType = GetType(String)
-                                    sty_Fright.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
+                                    sty_Desty.DataType = GetType(String)
+                                    sty_Desty.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
                                     objrange.Style = sty_Desty
                                     .Item(rowIndx, colIndx) = ""
                             End Select
