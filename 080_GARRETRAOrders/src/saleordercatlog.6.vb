@@ -282,7 +282,7 @@ Partial Public Class saleordercatlog
                 ' A carton missing from the combo list built by SetCartonList is not among the
                 ' cartons with upd='0', so it is reported as issued. A True result means the
                 ' carton is rejected.
-                If .Cols("CARTON_NO").ComboList.Contains(.GetDataDisplay(mRow, "CARTON_NO")) = False Then
+                If .GetDataDisplay(mRow, "CARTON_NO") = "" OrElse Array.IndexOf(.Cols("CARTON_NO").ComboList.Split("|"c), .GetDataDisplay(mRow, "CARTON_NO")) < 0 Then
                     CheckCartonSelected = True
                     MessageBox.Show("Carton already issued.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Function
