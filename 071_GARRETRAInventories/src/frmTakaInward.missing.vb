@@ -255,8 +255,8 @@ Partial Public Class frmTakaInward
                 For i As Integer = 0 To .Cols.Count - 1
                     If .Cols(i).Visible Then TotVisibleCols += 1
                 Next
-                If NewCol = TotVisibleCols - 1 Then Return NextCol
-                For i As Integer = NewCol To TotVisibleCols - 1
+                If NewCol > .Cols.Count - 1 AndAlso currentRow < .Rows.Count - 1 Then Return NextCol
+                For i As Integer = NewCol To .Cols.Count - 1
                     If .Cols(i).Visible Then
                         If .GetCellRange(currentRow, i, currentRow, i).StyleDisplay.BackColor <> _bckColor Then Return i
                     End If
