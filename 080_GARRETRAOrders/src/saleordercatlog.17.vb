@@ -90,13 +90,14 @@ Partial Public Class saleordercatlog
                 .ExecuteNonQuery()
 
             End With
+            mTrans.Commit()
         Catch ex As Exception
             ' The caller reads a return of 0 as a failed save. Otherwise it gets the id that was
             ' passed to the procedure.
             pTrnasID = 0
+            If mTrans IsNot Nothing Then mTrans.Rollback()
             Exceptions(ex.Message, "SaveInBillMaster")
         Finally
-            mTrans.Commit()
             mCmd.Dispose()
             ShowProcess(False, "")
             Me.Cursor = Cursors.Default
@@ -124,6 +125,7 @@ Partial Public Class saleordercatlog
             End If
 
         Catch ex As Exception
+            lCode = 0
             Exceptions(ex.Message, "GetHateCode")
         End Try
         Return lCode
