@@ -134,9 +134,8 @@ Partial Public Class saleordercatlog
                 ' Clear empties the rows but keeps the columns added above.
                 ITEMWISE_VAT_TABLE.Clear()
 
-                ' Distinct over these columns, so the same percentage with a different description
-                ' or head gives separate entries.
-                VatTable = GroupTable.DefaultView.ToTable(True, "VATPERCENTAGE", "AL_DESC", "KIND", "CAL_BILL_AMT", "POST", "AL_ID", "AL_AC_ID")
+                ' One entry per percentage; the totals below sum every row of that percentage.
+                VatTable = GroupTable.DefaultView.ToTable(True, "VATPERCENTAGE")
 
                 For Each intCtr As DataRow In VatTable.Rows
 
@@ -268,7 +267,11 @@ Partial Public Class saleordercatlog
             SaveItemwise_AL = False
             Exceptions(ex.Message, "SaveItemwise_AL")
         Finally
-            iTrans.Commit()
+            If SaveItemwise_AL Then
+                iTrans.Commit()
+            Else
+                iTrans.Rollback()
+            End If
             iCmd.Dispose()
             Cursor = Cursors.Default
         End Try
