@@ -265,7 +265,11 @@ Partial Public Class salereturnfrm
             SaveItemwise_AL = False
             Exceptions(ex.Message, "SaveItemwise_AL")
         Finally
-            SettTrans.Commit()
+            If SaveItemwise_AL Then
+                SettTrans.Commit()
+            Else
+                SettTrans.Rollback()
+            End If
             SettCmd.Dispose()
             Me.Cursor = Cursors.Default
         End Try
