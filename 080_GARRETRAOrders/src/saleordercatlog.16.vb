@@ -166,6 +166,7 @@ Partial Public Class saleordercatlog
                 _Result = True
             End If
         Catch ex As Exception
+            _Result = False
             Exceptions(ex.Message, "ValidateEntries")
         End Try
         Return _Result
