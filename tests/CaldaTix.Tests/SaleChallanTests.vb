@@ -162,6 +162,32 @@ Public Class SaleChallanTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ItemwiseVATOfOneRateWithTwoAddLessLinesIsSummedOnce()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                Dim frm = NewChallan("itemcode", "desc1", "VATPERCENTAGE", "GROSSAMT", "VATAMT", "KIND", "CAL_BILL_AMT", "AL_ID", "AL_AC_ID", "AL_DESC")
+                Dim entry = CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                ' Two 5% rows, each with its own add/less line: gross 1000 and 500, VAT 50 and 25.
+                Dim rows()() As Object = {New Object() {11, "SILK", 5, 1000, 50, "VAT", "1", 4, 9, "VAT 5%"},
+                                          New Object() {12, "COTTON", 5, 500, 25, "VAT", "1", 5, 10, "OUTPUT VAT 5%"}}
+                For r As Integer = 0 To 1
+                    For c As Integer = 0 To rows(r).Length - 1
+                        entry(r + 1, c + 1) = rows(r)(c)
+                    Next
+                Next
+                CallPrivate(frm, "VATSummery")
+                Dim vat = CType(Member(frm, "ITEMWISE_VAT_TABLE"), DataTable)
+                Assert.Equal(1, vat.Rows.Count)
+                Assert.Equal(1500.0, CDbl(vat.Rows(0)("GROSSAMT")))
+                Assert.Equal(75.0, CDbl(vat.Rows(0)("VATAMT")))
+                frm.Dispose()
+            Finally
+                DropDatabase()
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>
     ''' A challan of the Sale Challan menu (2201, book account 3, CHALLAN pad 3 of tabledata.sql)
     ''' typed on the screen is saved with Ctrl+S into billmaster and its lines into ctrans; opened
