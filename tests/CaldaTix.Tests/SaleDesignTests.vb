@@ -154,4 +154,34 @@ Public Class SaleDesignTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub BillLinesAreSavedWhenTheFirstGridRowHoldsNoItem()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                Dim frm As New SaleDesignIxvezoBasics.SaleDesgnIxvezoBasicFrm(Nothing, ScratchDb, 1, "2024-2025", 1, 0)
+                CType(Member(frm, "txtmsk_Date"), MaskedTextBox).Text = "06/05/2024"
+                ' A cleared first line, then an item line of 3 pieces, 12.5 metres.
+                Dim entry = CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                entry.Cols.Count = 4 : entry.Rows.Count = 3
+                entry.Cols(0).Name = "srno" : entry.Cols(1).Name = "ITEMCODE" : entry.Cols(2).Name = "pcs" : entry.Cols(3).Name = "qty"
+                entry(1, 0) = 1 : entry(1, 1) = 0 : entry(1, 2) = 0 : entry(1, 3) = 0
+                entry(2, 0) = 2 : entry(2, 1) = 11 : entry(2, 2) = 3 : entry(2, 3) = 12.5
+                Dim services = CType(Member(frm, "Services"), RaldaDor.Services.Fetch)
+                SetField(frm, "SchemaDataTable", services.GetSchema("btrans", ScratchDb, CType(Member(frm, "conn"), MySqlConnection)).Tables(0))
+
+                Assert.True(CBool(CallPrivate(frm, "SaveBillTransactions", 5)))
+                Assert.Equal(1L, CLng(Scalar(conn, "SELECT COUNT(*) FROM btrans WHERE billtransid=5")))
+                Assert.Equal(12.5D, CDec(Scalar(conn, "SELECT sqty FROM btrans WHERE billtransid=5")))
+                frm.Dispose()
+            Finally
+                Using c As New MySqlConnection(ServerText)
+                    c.Open()
+                    Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb & ";", c)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                End Using
+            End Try
+        End Using
+    End Sub
+
 End Class
