@@ -296,10 +296,9 @@ ExitMe:
             LBL_MSG.Text = "Taking backup of " & acyear & ". Please wait..."
             Application.DoEvents()
             ' cmd.exe does the ">" redirect into the temp file. Double quotes are stripped from
-            ' server, user and password so none can end its quoted argument early. The password
-            ' goes as --password="...": an empty one after -p would leave -p alone, and mysqldump
-            ' would prompt for it while the hidden window waits.
-            strCmd = "" & _BASE_DIR_PATH & "\mysqldump --opt --skip-triggers --routines  -h""" & _Services.GetServer.ToLower.Replace("""", "") & """ -u""" & _Services.GetUser.Replace("""", "") & """ --password=""" & _Services.Password.Replace("""", "") & """ -P" & _Services.GetPort.ToString & " " & dbname & ">" & barg & ""
+            ' server and user so neither can end its quoted argument early. The password goes to
+            ' mysqldump through MYSQL_PWD (DOSShell), not on the command line.
+            strCmd = "" & _BASE_DIR_PATH & "\mysqldump --opt --skip-triggers --routines  -h""" & _Services.GetServer.ToLower.Replace("""", "") & """ -u""" & _Services.GetUser.Replace("""", "") & """ -P" & _Services.GetPort.ToString & " " & dbname & ">" & barg & ""
             If DOSShell(strCmd) = True Then
                 LBL_MSG.Text = "Copying backed-up file. Please wait.."
                 Application.DoEvents()
@@ -337,6 +336,7 @@ ExitMe:
             proc.StartInfo.FileName = If(IO.Path.DirectorySeparatorChar = "\"c, "cmd.exe", "setsid")
             proc.StartInfo.Arguments = If(IO.Path.DirectorySeparatorChar = "\"c, " /c " & arg, "-w /bin/sh -c '" & arg.Replace("\", "/").Replace(".exe ", " ").Replace("'", "'\''") & "'")
             proc.StartInfo.UseShellExecute = False
+            proc.StartInfo.EnvironmentVariables("MYSQL_PWD") = _Services.Password
             proc.StartInfo.CreateNoWindow = True 'not visible
             proc.StartInfo.RedirectStandardOutput = False
             proc.Start()
