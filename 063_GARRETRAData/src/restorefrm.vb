@@ -222,7 +222,6 @@ Public Class restorefrm
             ' call the saved file
             myarg = BASE_DIR & "\mysql -h" & Services.GetServer.ToLower & _
                     " -u""" & Services.GetUser & """" & _
-                    " --password=""" & Services.Password & """" & _
                     " -P" & Services.GetPort.ToString & _
                     " """ & cmb_dbs.Text & """" & _
                     " < " & pdumpfile
@@ -252,6 +251,7 @@ Public Class restorefrm
                 .StartInfo.Arguments = If(IO.Path.DirectorySeparatorChar = "\"c, " /c " & arg, "-w /bin/sh -c '" & arg.Replace("\", "/").Replace(".exe ", " ").Replace("'", "'\''") & "'")
                 ' CreateNoWindow only takes effect when UseShellExecute is False.
                 .StartInfo.UseShellExecute = False
+                .StartInfo.EnvironmentVariables("MYSQL_PWD") = Services.Password
                 .StartInfo.CreateNoWindow = True
                 .StartInfo.RedirectStandardOutput = False
                 .Start()
