@@ -182,6 +182,7 @@ Public Class updschemaform
                 ' arguments.
                 .StartInfo.Arguments = If(IO.Path.DirectorySeparatorChar = "\"c, " /c " & arg, "-w /bin/sh -c '" & arg.Replace("\", "/").Replace(".exe ", " ").Replace("'", "'\''") & "'")
                 .StartInfo.UseShellExecute = False
+                .StartInfo.EnvironmentVariables("MYSQL_PWD") = Services.Password
                 .StartInfo.CreateNoWindow = True
                 .StartInfo.RedirectStandardOutput = False
                 .Start()
@@ -301,7 +302,7 @@ Public Class updschemaform
             ' The backup holds data only: -t leaves out CREATE TABLE and --no-create-db leaves out
             ' CREATE DATABASE. The schema script can then rebuild the tables and this file refills
             ' them. Because of --databases, the file still carries a USE statement for pDBName.
-            cmd_line = BASE_DIR & "\mysqldump -Q -t --no-create-db  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " --password=" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " --databases " & QuoteArg(pDBName) + " > " & QuoteArg(bckfile)
+            cmd_line = BASE_DIR & "\mysqldump -Q -t --no-create-db  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " -P" & Services.GetPort.ToString & " --databases " & QuoteArg(pDBName) + " > " & QuoteArg(bckfile)
             status = DOSShell(cmd_line)
         Catch ex As Exception
             status = False
@@ -319,13 +320,13 @@ Public Class updschemaform
                 Application.DoEvents()
                 ' -d with --routines gives table definitions plus stored routines, no rows.
                 ' Triggers are skipped.
-                cmd_line = BASE_DIR & "\mysqldump.exe -d --opt --skip-triggers --routines  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " --password=" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " > " & QuoteArg(pdumpfile)
+                cmd_line = BASE_DIR & "\mysqldump.exe -d --opt --skip-triggers --routines  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " > " & QuoteArg(pdumpfile)
             Else
                 Label1.Text = "Dumping Database Routines [" & pDBName & "] Please wait.."
                 Application.DoEvents()
                 ' This pass writes only routine definitions: no tables, no database statement, no
                 ' data.
-                cmd_line = BASE_DIR & "\mysqldump.exe --skip-triggers --routines --no-create-info --no-create-db --no-data  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " --password=" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " > " & QuoteArg(pdumpfile)
+                cmd_line = BASE_DIR & "\mysqldump.exe --skip-triggers --routines --no-create-info --no-create-db --no-data  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " > " & QuoteArg(pdumpfile)
             End If
             status = DOSShell(cmd_line)
         Catch ex As Exception
@@ -346,7 +347,7 @@ Public Class updschemaform
                 lbl_pro_text.Text = "Updating Database Schema/Structure [" & pDBName & "] Please wait.."
                 Application.DoEvents()
 
-                cmd_line = BASE_DIR & "\mysql.exe  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " --password=" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " < " & QuoteArg(txt_sql_file.Text)
+                cmd_line = BASE_DIR & "\mysql.exe  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " < " & QuoteArg(txt_sql_file.Text)
 
                 status = DOSShell(cmd_line)
             Else
@@ -366,7 +367,7 @@ Public Class updschemaform
             Application.DoEvents()
             ' This loads the data-only backup into the tables that the schema script has just
             ' rebuilt.
-            cmd_line = BASE_DIR & "\mysql.exe  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " --password=" & QuoteArg(Services.Password) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " < " & QuoteArg(bckfile)
+            cmd_line = BASE_DIR & "\mysql.exe  -h" & QuoteArg(Services.GetServer.ToLower) & " -u" & QuoteArg(Services.GetUser) & " -P" & Services.GetPort.ToString & " " & QuoteArg(pDBName) + " < " & QuoteArg(bckfile)
 
             status = DOSShell(cmd_line)
         Catch ex As Exception
