@@ -200,7 +200,6 @@ Public Class newyearform
             cont = BASE_DIR & "\mysqldump.exe -d  " & _
                 "-h" & Services.GetServer.ToLower & " " & _
                 "-u" & Services.GetUser & " " & _
-                "--password=""" & Services.Password.Replace("""", "") & """ " & _
                 "-P" & Services.GetPort.ToString & " " & _
                 SOURCE_YEAR_DB & " --routines > " & SQL_FILE
 
@@ -227,7 +226,6 @@ Public Class newyearform
             cont = BASE_DIR & "\mysql.exe" & _
                   " -h" & Services.GetServer.ToLower & " " & _
                   "-u" & Services.GetUser & " " & _
-                  "--password=""" & Services.Password.Replace("""", "") & """ " & _
                   "-P" & Services.GetPort.ToString & " " & _
                   NEW_YEAR_DB & " < " & SQL_FILE
 
@@ -256,6 +254,7 @@ Public Class newyearform
                 .StartInfo.FileName = If(IO.Path.DirectorySeparatorChar = "\"c, "cmd.exe", "setsid")
                 .StartInfo.Arguments = If(IO.Path.DirectorySeparatorChar = "\"c, " /c " & arg, "-w /bin/sh -c '" & arg.Replace("\", "/").Replace(".exe ", " ").Replace("'", "'\''") & "'")
                 .StartInfo.UseShellExecute = False
+                .StartInfo.EnvironmentVariables("MYSQL_PWD") = Services.Password
                 .StartInfo.CreateNoWindow = True
                 .StartInfo.RedirectStandardOutput = False
                 .Start()
