@@ -380,11 +380,11 @@ Partial Public Class frmStockReport
                                 If Math.Abs(.Rows(i).Item("dQAmt") / IIf(.Rows(i).Item("dPcs") = 0, 1, .Rows(i).Item("dPcs"))) = 0 Then
                                     oPl.Fields("AvgRate", Math.Abs(.Rows(i).Item("conQAmt") / IIf(.Rows(i).Item("conPcs") = 0, 1, .Rows(i).Item("conPcs"))), False, 0, "Sub.Tot.")
                                 End If
-                                oPl.Fields("OutwardAmt", CDec(.Rows(i).Item("conPAmt")), False, 0, "Sub.Tot.")
-                                mOpgOWPAmt += .Rows(i).Item("conPAmt")
+                                oPl.Fields("OutwardAmt", CDec(.Rows(i).Item("dPAmt")), False, 0, "Sub.Tot.")
+                                mOpgOWPAmt += .Rows(i).Item("dPAmt")
 
                                 oPl.Fields("Balance", CInt(mOpgBlc), False, 0, "Sub.Tot.")
-                                mOpgAmtBlc = mOpgAmtBlc + (.Rows(i).Item("conPAmt") - .Rows(i).Item("conPAmt"))
+                                mOpgAmtBlc = mOpgAmtBlc + (.Rows(i).Item("dPAmt") - .Rows(i).Item("conPAmt"))
 
                             Else
                                 ' ----------- For INWARD ------------
@@ -779,11 +779,11 @@ Partial Public Class frmStockReport
                                 If Math.Abs(.Rows(j).Item("dQAmt") / IIf(.Rows(j).Item("dPcs") = 0, 1, .Rows(j).Item("dPcs"))) = 0 Then
                                     oPl.Fields("AvgRate", Math.Abs(.Rows(j).Item("conQAmt") / IIf(.Rows(j).Item("conPcs") = 0, 1, .Rows(j).Item("conPcs"))), False, 0, "Sub.Tot.")
                                 End If
-                                oPl.Fields("OutwardAmt", CDec(.Rows(j).Item("conPAmt")), False, 0, "Sub.Tot.")
-                                mOpgOWPAmt += .Rows(j).Item("conPAmt")
+                                oPl.Fields("OutwardAmt", CDec(.Rows(j).Item("dPAmt")), False, 0, "Sub.Tot.")
+                                mOpgOWPAmt += .Rows(j).Item("dPAmt")
 
                                 oPl.Fields("Balance", CInt(mOpgBlc), False, 0, "Sub.Tot.")
-                                mOpgAmtBlc = mOpgAmtBlc + (.Rows(j).Item("conPAmt") - .Rows(j).Item("conPAmt"))
+                                mOpgAmtBlc = mOpgAmtBlc + (.Rows(j).Item("dPAmt") - .Rows(j).Item("conPAmt"))
 
                             Else
                                 ' ----------- For INWARD ------------
