@@ -240,7 +240,7 @@ Partial Public Class frmStockReport
                 ' Opening values come from the text boxes for the selected stock type and unit.
                 ' Text that is not a number makes CDbl or CDec throw, and the report stops in the
                 ' Catch block. mOpgBlc is the running balance, mOpgAmtBlc its running value, and
-                ' mOpgMtr the running inward quantity used by the amount layout.
+                ' mOpgMtr the running quantity in stock used by the amount layout.
                 mOpgBlc = 0
                 mOpgAmtBlc = 0
                 mOpgMtr = 0
@@ -590,15 +590,16 @@ Partial Public Class frmStockReport
                                 ' side.
                                 oPl.Fields("Outward", CDec(Math.Abs((mOpgBlc + .Rows(i).Item("conQAmt")) / IIf(mOpgMtr = 0, 1, mOpgMtr)) * .Rows(i).Item("sQty")), False, 0, "Sub.Tot.")
                                 mOpgBlc = mOpgBlc + (.Rows(i).Item("conQAmt") - (Math.Abs((mOpgBlc + .Rows(i).Item("conQAmt")) / IIf(mOpgMtr = 0, 1, mOpgMtr)) * .Rows(i).Item("sQty")))
+                                mOpgMtr -= .Rows(i).Item("sQty")
                             Else
                                 ' ----------- For INWARD ------------
                                 oPl.Fields("Inward", CDec(.Rows(i).Item("PQAmt")), False, 0, "Sub.Tot.")
                                 ' mOpgMtr takes this row's inward quantity before the rate is
-                                ' worked out, so the divisor includes it. Outward quantities are
-                                ' never taken off it.
+                                ' worked out, so the divisor includes it; the row's outward
+                                ' quantity is taken off it afterwards.
                                 mOpgMtr += .Rows(i).Item("PQty")
                                 ' Outward value = (value balance + this row's inward value) /
-                                ' running inward quantity * SQty, with a zero quantity replaced by
+                                ' running quantity * SQty, with a zero quantity replaced by
                                 ' 1 so the division never fails. E.g. balance 10000, mOpgMtr 200,
                                 ' PQAmt 5000, PQty 100: mOpgMtr becomes 300, the rate is 15000 /
                                 ' 300 = 50, and SQty 80 gives outward 4000.
@@ -608,6 +609,7 @@ Partial Public Class frmStockReport
                                 ' the two expressions the same. In the example above the balance
                                 ' becomes 10000 + 5000 - 4000 = 11000.
                                 mOpgBlc = mOpgBlc + (.Rows(i).Item("PQAmt") - (Math.Abs((mOpgBlc + .Rows(i).Item("PQAmt")) / IIf(mOpgMtr = 0, 1, mOpgMtr)) * .Rows(i).Item("SQty")))
+                                mOpgMtr -= .Rows(i).Item("SQty")
                             End If
                             oPl.Fields("Balance", CDec(mOpgBlc), False, 0, "Sub.Tot.")
                         End If
@@ -898,12 +900,14 @@ Partial Public Class frmStockReport
                                 mOpgMtr += .Rows(j).Item("conQty")
                                 oPl.Fields("Outward", CDec(Math.Abs((mOpgBlc + .Rows(j).Item("conQAmt")) / IIf(mOpgMtr = 0, 1, mOpgMtr)) * .Rows(j).Item("dQty")), False, 0, "Sub.Tot.")
                                 mOpgBlc = mOpgBlc + (.Rows(j).Item("conQAmt") - (Math.Abs((mOpgBlc + .Rows(j).Item("conQAmt")) / IIf(mOpgMtr = 0, 1, mOpgMtr)) * .Rows(j).Item("dQty")))
+                                mOpgMtr -= .Rows(j).Item("dQty")
                             Else
                                 ' ----------- For INWARD ------------
                                 oPl.Fields("Inward", CDec(.Rows(j).Item("PQAmt")), False, 0, "Sub.Tot.")
                                 mOpgMtr += .Rows(j).Item("PQty")
                                 oPl.Fields("Outward", CDec(Math.Abs((mOpgBlc + .Rows(j).Item("PQAmt")) / IIf(mOpgMtr = 0, 1, mOpgMtr)) * .Rows(j).Item("SQty")), False, 0, "Sub.Tot.")
                                 mOpgBlc = mOpgBlc + (.Rows(j).Item("PQAmt") - (Math.Abs((mOpgBlc + .Rows(j).Item("PQAmt")) / IIf(mOpgMtr = 0, 1, mOpgMtr)) * .Rows(j).Item("SQty")))
+                                mOpgMtr -= .Rows(j).Item("SQty")
                                 oPl.Fields("Balance", CDec(mOpgBlc), False, 0, "Sub.Tot.")
                             End If
                         End If
