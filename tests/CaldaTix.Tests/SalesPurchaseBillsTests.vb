@@ -765,4 +765,37 @@ Public Class SalesPurchaseBillsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Final Reports > Stock Report from Accounts (DOS) saves the stock openings before each run:
+    ''' finish stock with 7 opening pieces is saved, then a run with 9 pieces and the job amount box
+    ''' left empty stops at its message and leaves the 7 pieces saved.
+    ''' </summary>
+    <Fact>
+    Public Sub StockReportRunWithAnEmptyOpeningBoxKeepsTheSavedOpenings()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                CType(Member(main, "StockFromAccountsToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+                Dim sr As ReportDesignerIxvezo.frmStockReport = main.MdiChildren.OfType(Of ReportDesignerIxvezo.frmStockReport).Single()
+                SetField(sr, "strings", "(2,3)")
+                CType(Member(sr, "rbFinishStock"), RadioButton).Checked = True
+                CType(Member(sr, "txtOpgFinPcs"), Control).Text = "7"
+                CType(Member(sr, "Button1"), Button).PerformClick()
+                CType(Member(sr, "txtOpgFinPcs"), Control).Text = "9"
+                CType(Member(sr, "txtOpgJobAmt"), Control).Text = ""
+                CType(Member(sr, "Button1"), Button).PerformClick()
+                Assert.Equal({"Finish 7.000", "Grey 0.000", "Job 0.000", "Mill 0.000"},
+                             Rows(YearDb, "SELECT opening, oppcs FROM openingmst WHERE companyid=1 ORDER BY opening").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)))).ToArray)
+                sr.Close()
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
 End Class
