@@ -425,11 +425,11 @@ Partial Public Class PrintSamples
                                 sfld = dtAddLess(j)(sNames(0))
                             End If
                         End If
-                        ' With more than four arguments, the fifth is a start position and the
+                        ' With six or more arguments, the fifth is a start position and the
                         ' sixth an end position into the amount in words. If the start lies past the
                         ' end of the words, only spaces of the start's count are printed. If the
                         ' end position runs past the end, the text is filled out with spaces to it.
-                        If sNames.Length > 4 Then
+                        If sNames.Length > 5 Then
                             Dim nLenRup As Integer = Class1.RupeesToWord(Val(sfld), "", "").ToString.Length
                             If Val(sNames(4)) > nLenRup Then
                                 WindowBasedfunct &= Space(Val(sNames(4)))
