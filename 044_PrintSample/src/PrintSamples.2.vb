@@ -60,7 +60,7 @@ Partial Public Class PrintSamples
                             ' table: M, JM, RM, PD and AC read row 0, while the detail sources
                             ' read row j. An unlisted code reads the add/less table at row j.
                             strRupee = strParam(1).Split(",")
-                            If strExtract(nRec).StartsWith("""") Then
+                            If strRupee(0).StartsWith("""") Then
                                 tVal = strRupee(0).Substring(1, strRupee(0).Length - 2)
                             Else
                                 If strRupee(1) = "M" Then
@@ -137,7 +137,7 @@ Partial Public Class PrintSamples
                             tVal1 = tVal
                         ElseIf strExtract(nRec).StartsWith("PADR") Then
                             tVal3 = strParam(1).Split(",")
-                            If strExtract(nRec).StartsWith("""") Then
+                            If tVal3(0).StartsWith("""") Then
                                 tVal = tVal3(0).Substring(1, tVal3(0).Length - 2)
                             Else
                                 If tVal3(1) = "M" Then
@@ -182,7 +182,7 @@ Partial Public Class PrintSamples
                             strVoc += IIf(strSelect.Contains("CENTER_PRINT"), MIVOTOR.Class1.Alltrim(IIf(tVal Is DBNull.Value, "", IIf(lBlank = True, "", tVal))), Padr(IIf(tVal Is DBNull.Value, "", IIf(lBlank = True, "", tVal)), Val(tVal3(2).Replace(")", ""))))
                         Else
                             tVal3 = strParam(1).Split(",")
-                            If strExtract(nRec).StartsWith("""") Then
+                            If tVal3(0).StartsWith("""") Then
                                 tVal = tVal3(0).Substring(1, tVal3(0).Length - 2)
                             Else
                                 If tVal3(1) = "M" Then
@@ -227,7 +227,7 @@ Partial Public Class PrintSamples
                         strParam = strExtract(nRec).Split("(")
                         tVal3 = strParam(1).Split(",")
 
-                        If strExtract(nRec).StartsWith("""") Then
+                        If tVal3(0).StartsWith("""") Then
                             tVal = tVal3(0).Substring(1, tVal3(0).Length - 2)
                         ElseIf tVal3(0).StartsWith("&") Then
                             If tVal3(1) = "M" Then
@@ -366,7 +366,7 @@ Partial Public Class PrintSamples
                     ElseIf strExtract(nRec).StartsWith("RUPEESTOWORD") Then
                         strParam = strExtract(nRec).Split("(")
                         strRupee = strParam(1).Split(",")
-                        If strExtract(nRec).StartsWith("""") Then
+                        If strRupee(0).StartsWith("""") Then
                             tVal = strRupee(0).Substring(1, strRupee(0).Length - 2)
                         Else
                             If strRupee(1) = "M" Then
