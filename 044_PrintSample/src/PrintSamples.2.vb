@@ -143,42 +143,43 @@ Partial Public Class PrintSamples
                                 If tVal3(1) = "M" Then
                                     tVal = MIVOTOR.Class1.Alltrim(dtMasters(0)(tVal3(0)))
                                 ElseIf tVal3(1) = "TD" Then
-                                    tVal = dtTransDetails(j)(tVal3(0))
+                                    tVal = dtTransDetails(j)(tVal3(0)) & ""
                                     nDetail = 1
                                 ElseIf tVal3(1) = "ID" Then
-                                    tVal = dtInvDetails(j)(tVal3(0))
+                                    tVal = dtInvDetails(j)(tVal3(0)) & ""
                                     nDetail = 2
                                 ElseIf tVal3(1) = "S" Then
-                                    tVal = dtSubPurDet(j)(tVal3(0))
+                                    tVal = dtSubPurDet(j)(tVal3(0)) & ""
                                 ElseIf tVal3(1) = "OS" Then
-                                    tVal = dtSubOutwardDet(j)(tVal3(0))
+                                    tVal = dtSubOutwardDet(j)(tVal3(0)) & ""
                                 ElseIf tVal3(1) = "IS" Then
-                                    tVal = dtSubInwardDet(j)(tVal3(0))
+                                    tVal = dtSubInwardDet(j)(tVal3(0)) & ""
                                 ElseIf tVal3(1) = "JM" Then
-                                    tVal = dtJourMst(0)(tVal3(0))
+                                    tVal = dtJourMst(0)(tVal3(0)) & ""
                                 ElseIf tVal3(1) = "JD" Then
-                                    tVal = dtJourDet(j)(tVal3(0))
+                                    tVal = dtJourDet(j)(tVal3(0)) & ""
                                 ElseIf tVal3(1) = "RM" Then
-                                    tVal = dtRecPayMst(0)(tVal3(0))
+                                    tVal = dtRecPayMst(0)(tVal3(0)) & ""
                                 ElseIf tVal3(1) = "PD" Then
-                                    tVal = dtProduction(0)(tVal3(0))
+                                    tVal = dtProduction(0)(tVal3(0)) & ""
                                 ElseIf tVal3(1) = "SP" Then
-                                    tVal = dtSalePurchDetSumm(j)(tVal3(0))
+                                    tVal = dtSalePurchDetSumm(j)(tVal3(0)) & ""
                                 ElseIf tVal3(1) = "AC" Then
-                                    tVal = dtAccount(0)(tVal3(0))
+                                    tVal = dtAccount(0)(tVal3(0)) & ""
                                 ElseIf tVal3(1) = "RD" Then
                                     If j >= 0 Then
-                                        tVal = dtRecPayDet(j)(tVal3(0))
+                                        tVal = dtRecPayDet(j)(tVal3(0)) & ""
                                     Else
                                         tVal = ""
                                     End If
                                     nDetail = 3
                                 Else
-                                    tVal = dtAddLess(j)(tVal3(0))
+                                    tVal = dtAddLess(j)(tVal3(0)) & ""
                                 End If
                             End If
-                            ' Blank mode prints spaces of the field width instead of the value, so
-                            ' the columns do not shift.
+                            ' A null field reads as empty (& "" turns DBNull into ""). Blank mode
+                            ' prints spaces of the field width instead of the value, so the columns
+                            ' do not shift.
                             strVoc += IIf(strSelect.Contains("CENTER_PRINT"), MIVOTOR.Class1.Alltrim(IIf(tVal Is DBNull.Value, "", IIf(lBlank = True, "", tVal))), Padr(IIf(tVal Is DBNull.Value, "", IIf(lBlank = True, "", tVal)), Val(tVal3(2).Replace(")", ""))))
                         Else
                             tVal3 = strParam(1).Split(",")
