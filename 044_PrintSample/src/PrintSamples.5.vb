@@ -50,7 +50,7 @@ Partial Public Class PrintSamples
 					' Builds the expression inserted into the layout text, chosen by column type.
 					' For an INT column Pcs this gives "str(Pcs,OS,7)", for a DOUBLE column Rate
 					' "str(Rate,OS,7,2)", and for anything else "Padr(Col,OS,10)".
-					oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper = "INT",
+					oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper Like "INT*",
 										 "str(" & schemaRow("ColName") & ",OS,7)", IIf(schemaRow("DataType").ToString().ToUpper = "DOUBLE",
 										 "str(" & schemaRow("ColName") & ",OS,7,2)", "Padr(" & schemaRow("ColName").ToString() & ",OS,10)"))
 					oToolStripItem.ToolTipText = schemaRow("FieldDesc")
@@ -84,7 +84,7 @@ Partial Public Class PrintSamples
 					End If
 					oToolStripItem = tsm_SubInwardDetails.DropDownItems.Add(strFieldName,
 					Nothing, AddressOf Me.tsm_Subdrpdwn_Click)
-					oToolStripItem.Tag = IIf(schemaRow("datatype").ToString().ToUpper = "INT",
+					oToolStripItem.Tag = IIf(schemaRow("datatype").ToString().ToUpper Like "INT*",
 										 "str(" & schemaRow("colname") & ",is,7)", IIf(schemaRow("datatype").ToString().ToUpper = "DOUBLE",
 										 "str(" & schemaRow("colname") & ",is,7,2)", "padr(" & schemaRow("colname").ToString() & ",is,10)"))
 					oToolStripItem.ToolTipText = schemaRow("fielddesc")
@@ -111,7 +111,7 @@ Partial Public Class PrintSamples
 					End If
 					oToolStripItem = tsm_SubOutwardDetails.DropDownItems.Add(strFieldName,
 					Nothing, AddressOf Me.tsm_Subdrpdwn_Click)
-					oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper = "INT",
+					oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper Like "INT*",
 										 "str(" & schemaRow("ColName") & ",OS,7)", IIf(schemaRow("DataType").ToString().ToUpper = "DOUBLE",
 										 "str(" & schemaRow("ColName") & ",OS,7,2)", "Padr(" & schemaRow("ColName").ToString() & ",OS,10)"))
 					oToolStripItem.ToolTipText = schemaRow("FieldDesc")
@@ -264,9 +264,9 @@ Partial Public Class PrintSamples
 				If Not schemaRow("FieldDesc").ToString().Contains("*") Then
 					oToolStripItem = tsm_RecipetMaster.DropDownItems.Add(schemaRow("ColName"),
 					Nothing, AddressOf Me.tsm_AddLessdrpdwn_Click)
-					' This compares with = "INT", so only an exact INT type gets str(...,7). Any
-					' other integer type name falls through to Padr.
-					oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper = "INT",
+					' DataType is the .NET type name (Int32, Int64...), so integer columns are
+					' matched by the INT prefix and get str(...,7).
+					oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper Like "INT*",
 										 "str(" & schemaRow("ColName") & ",RM,7)", IIf(schemaRow("DataType").ToString().ToUpper = "DOUBLE",
 										 "str(" & schemaRow("ColName") & ",RM,7,2)", "Padr(" & schemaRow("ColName").ToString() & ",RM,10)"))
 					oToolStripItem.ToolTipText = schemaRow("ColName")
@@ -286,7 +286,7 @@ Partial Public Class PrintSamples
 				If Not schemaRow("FieldDesc").ToString().Contains("*") Then
 					oToolStripItem = tsm_ReceiptPaymentDetails.DropDownItems.Add(schemaRow("ColName"),
 					Nothing, AddressOf Me.tsm_AddLessdrpdwn_Click)
-					oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper = "INT",
+					oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper Like "INT*",
 										 "str(" & schemaRow("ColName") & ",RD,7)", IIf(schemaRow("DataType").ToString().ToUpper = "DOUBLE",
 										 "str(" & schemaRow("ColName") & ",RD,7,2)", "Padr(" & schemaRow("ColName").ToString() & ",RD,10)"))
 					oToolStripItem.ToolTipText = schemaRow("ColName")
@@ -316,7 +316,7 @@ Partial Public Class PrintSamples
 					If Not schemaRow("FieldDesc").ToString().Contains("*") Then
 						oToolStripItem = tsm_ProductionMst.DropDownItems.Add(schemaRow("ColName"),
 						Nothing, AddressOf Me.tsm_AddLessdrpdwn_Click)
-						oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper = "INT",
+						oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper Like "INT*",
 											 "str(" & schemaRow("ColName") & ",PD,7)", IIf(schemaRow("DataType").ToString().ToUpper = "DOUBLE",
 											 "str(" & schemaRow("ColName") & ",PD,7,2)", "Padr(" & schemaRow("ColName").ToString() & ",PD,10)"))
 						oToolStripItem.ToolTipText = schemaRow("ColName")
@@ -337,7 +337,7 @@ Partial Public Class PrintSamples
 				If Not schemaRow("FieldDesc").ToString().Contains("*") Then
 					oToolStripItem = tsm_AccountMst.DropDownItems.Add(schemaRow("ColName"),
 					Nothing, AddressOf Me.tsm_AddLessdrpdwn_Click)
-					oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper = "INT",
+					oToolStripItem.Tag = IIf(schemaRow("DataType").ToString().ToUpper Like "INT*",
 										 "str(" & schemaRow("ColName") & ",AC,7)", IIf(schemaRow("DataType").ToString().ToUpper = "DOUBLE",
 										 "str(" & schemaRow("ColName") & ",AC,7,2)", "Padr(" & schemaRow("ColName").ToString() & ",AC,10)"))
 					oToolStripItem.ToolTipText = schemaRow("ColName")
