@@ -385,7 +385,7 @@ Partial Public Class Fetch
                         " Where a.billId   = " + "'" + (nTransid.ToString()) + "' " + _
                       " and a.LotNo = @cLotNo" + _
                       " and a.itemcode = " + "'" + (nItemcode.ToString()) + "' " + _
-                        " ORDER BY ""taka rowno"";"
+                        " ORDER BY cast(substr(a.`takarow`,(length(a.`takarow`) - 2),3) as unsigned);"
     Try
       Using da As New MySqlDataAdapter(Qry, mysqlconn)
         da.SelectCommand.Parameters.AddWithValue("@cLotNo", If(cLotNo, ""))
