@@ -357,6 +357,7 @@ Public Class WebService
                 errorString = "Error: Invalid JSON"
             End If
         Catch ex As Exception
+            errorString = "Error: " & ex.Message
             DevExpress.XtraEditors.XtraMessageBox.Show("[FetchTrackReturnDataOnline]" & vbCrLf & ex.Message, My.Application.Info.Title & " [WebService]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             jobject = Nothing
