@@ -324,6 +324,25 @@ Public Class InventoryEntriesTests
                           End Sub)
     End Sub
 
+    ''' <summary>After a design inward is saved, the next voucher lists the product's designs, open for entry.</summary>
+    <Fact>
+    Public Sub DesignInward_AfterASave_TheNextVoucherListsTheProductsDesigns()
+        InYear(Db, False, Sub(shown)
+                              MiscDb.Exec(Db, "INSERT INTO itemmaster (trnasid, itemname) VALUES (1,'COTTON SAREE');")
+                              Using parent As New Form
+                                  Dim f As New Design.XtraDesignInward(Db)
+                                  f.XShow(parent, 1)
+                                  Dim g As C1FlexGrid = CType(f.Controls.Find("FlxEntry", True)(0), C1FlexGrid)
+                                  g(1, 1) = "D101" : g(1, 3) = 5
+                                  MiscDb.Run(f, "FlxEntry_AfterEdit", g, New RowColEventArgs(1, 3))
+                                  CType(f.Controls.Find("BtnSave", True)(0), Object).PerformClick()
+                                  Assert.True(g.Enabled)
+                                  Assert.Equal("D101", g.GetDataDisplay(1, 1))
+                                  f.Close()
+                              End Using
+                          End Sub)
+    End Sub
+
     ''' <summary>
     ''' Taka inward on the challan pad a new menu is given (no lot column): the pad gets the lot
     ''' column the entry reads, so the save shows no box, keeps the line's lot and brings the lot's
