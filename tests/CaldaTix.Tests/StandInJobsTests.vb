@@ -252,6 +252,27 @@ Public Class StandInJobsTests
     End Sub
 
     <Fact>
+    Public Sub PartyGroup_GroupTypedAfterAnotherWasPicked_SavesTheTypedGroup()
+        Const db As String = "garretra_stubpgrp_20612062"
+        InYear(db, "INSERT INTO accountmaster (trnasid, acname, acgrpid, citycode, acstate) VALUES (7,'ALPHA FABRICS',7,1,24),(8,'BETA MILLS',8,1,24),(9,'GAMMA GROUP',9,1,24);",
+               Sub(shown)
+                   Dim f As New PartyGroup.PartyGroup
+                   f.ShowMeNow(Nothing, db, 1)
+                   Dim grid As C1FlexGrid = Ctl(Of C1FlexGrid)(f, "flx_Entry")
+                   Dim combo As ComboBox = Ctl(Of ComboBox)(f, "cmb_GpAccount")
+                   Dim r As Integer = Enumerable.Range(1, grid.Rows.Count - 1).First(Function(i) grid.GetDataDisplay(i, 4) = "7")
+                   grid.Select(r, 3)
+                   grid.StartEditing(r, 3)
+                   ' BETA MILLS is picked from the list, then GAMMA GROUP typed over it.
+                   combo.SelectedIndex = combo.FindStringExact("BETA MILLS")
+                   combo.Text = "GAMMA GROUP "
+                   grid.FinishEditing()
+                   Ctl(Of Button)(f, "btn_Save").PerformClick()
+                   Assert.Equal("9", MiscDb.Rows(db, "SELECT acgrpid FROM accountmaster WHERE trnasid = 7").Rows(0)(0).ToString)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AgencyPayment_CompanyListRefilledWhenACustomerIsPicked_KeepsItsCompany()
         Const db As String = "garretra_stubagpay_20612062"
         InYear(db, Company & "INSERT INTO companymaster (trnasid, coname) VALUES (2,'STUB AGENCIES');",
