@@ -47,6 +47,7 @@ Public Class DirectReport
         opBar.SetCaption("Generating Report....")
         opBar.Show()
         oGrid.BeginInit()
+        Try
         ' Every level array exists before any generator runs. Each generator reinitialises only
         ' the levels it uses.
         ReDim aTotal(nTotCol)
@@ -79,9 +80,11 @@ Public Class DirectReport
             GenerateSimpleRegister()
         End If
         ' All rows, totals and grouping are added between BeginInit and EndInit.
-        oGrid.EndInit()
-        Donil(oReportCursor)
-        Donil(opBar)
+        Finally
+            oGrid.EndInit()
+            Donil(oReportCursor)
+            Donil(opBar)
+        End Try
     End Sub
 
     ''' <summary>
