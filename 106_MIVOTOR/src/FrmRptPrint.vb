@@ -42,6 +42,17 @@ Public Class FrmRptPrint
 
         Dim cPrint As String = ""
         Dim iJ As Integer = 0
+        ' Column headings use the same widths and spacing as the data rows.
+        For iCol As Integer = 0 To oGrid.ColumnCount - 1
+            If oGrid.Columns(iCol).Visible = True Then
+                If oGrid.GetColumnDataType(oGrid.Columns(iCol).Name) = "N" Then
+                    cPrint += " " & Class1.Padl(oGrid.Columns(iCol).HeaderText, oGrid.Columns(iCol).Width / 10)
+                Else
+                    cPrint += IIf(iCol > 0, " ", "") + Class1.Padr(oGrid.Columns(iCol).HeaderText, oGrid.Columns(iCol).Width / 10)
+                End If
+            End If
+        Next
+        iJ = Len(cPrint)
         nPrintPageCtr += 1
         Call oPrint.PrintLine("=", IIf(lCondensePrint = True, iJ, iJ), IIf(lCondensePrint = True, "S", "N"))
 
@@ -81,7 +92,7 @@ Public Class FrmRptPrint
             Call oPrint.WriteLine(xAutoWord, IIf(lCondensePrint = True, "S", "N"))
             ' Ejects once 60 lines are counted; with the 7-line header this leaves 52 data rows
             ' per page.
-            If nPrintPageCtr >= 60 Then
+            If nPrintPageCtr >= 60 AndAlso iCount < oGrid.Rows.Count - 1 Then
                 Call oPrint.PageEject(0)
                 nPrintPageCtr = 1
                 Call PrintReportHeader()
