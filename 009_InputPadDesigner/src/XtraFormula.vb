@@ -34,7 +34,7 @@ Public Class XtraFormula
     Dim _OpacityOriginal As Double
 
     Const WM_NCLBUTTONDOWN As Long = &HA1
-    Const WM_NCLBUTTONUP As Long = &HA0
+    Const WM_NCLBUTTONUP As Long = &HA2
     Const WM_MOVING As Long = &H216
     Const WM_SIZE As Long = &H5
     Const WM_EXITSIZEMOVE As Long = &H232
@@ -98,6 +98,7 @@ Public Class XtraFormula
     Dim ExpressionReturn As String ' can contain IIF statement as well
     Dim _PressedKey As String
     Dim _OmitRow As Integer = 0
+    Dim _VerifiedText As String
     Dim _Expression_Normal As String
     Private Services As RaldaDor.Services.Fetch
 
@@ -147,8 +148,8 @@ Public Class XtraFormula
         Me.Close()
     End Sub
     ''' <summary>
-    ''' Blocks until the dialog closes, then returns whatever ExpressionReturn holds at that moment,
-    ''' or "" if nothing was ever verified. A whitespace-only ExistedFormula is ignored.
+    ''' Blocks until the dialog closes, then returns the expression verified as it stands when OK is
+    ''' pressed, or "" otherwise. A whitespace-only ExistedFormula is ignored.
     ''' </summary>
     Public Function ShowMeNow(Flx As C1FlexGrid, OmitRow As Integer, DatabaseName As String, Optional ExistedFormula As String = "") As String
         Me.Text = "Formula Editor"
@@ -168,7 +169,7 @@ Public Class XtraFormula
         SetValue()
         LoadListBox()
         Services = New RaldaDor.Services.Fetch(DatabaseName)
-        Me.ShowDialog()
+        If Me.ShowDialog() <> DialogResult.OK Then ExpressionReturn = ""
         Return ExpressionReturn
     End Function
     ''' <summary>
@@ -255,12 +256,14 @@ Public Class XtraFormula
             ' An empty expression still enables OK and returns " | ", an empty database part and
             ' an empty caption part.
             ExpressionReturn = " | "
+            _VerifiedText = CompleteExpression
             Exit Sub
         ElseIf Mid$(CompleteExpression, 1, 4).ToUpper = "IIF{" Then
             btn_Insert.Enabled = True
             ' Conditional expressions skip field checking. Commas become ';' in the part before
             ' '|', so "IIF{A>0,A,0}" returns "IIF{A>0;A;0}|IIF{A>0,A,0}".
             ExpressionReturn = CompleteExpression.Replace(",", ";") & "|" & CompleteExpression
+            _VerifiedText = CompleteExpression
             Exit Sub
         End If
 
@@ -277,7 +280,7 @@ Public Class XtraFormula
             Else
                 ' A leading operator is rejected here. A trailing one is rejected in
                 ' VerifyExpression.
-                If k = 1 Then ' Means expression starts with Math operator
+                If k = 1 OrElse OperatorName = "" Then ' Means expression starts with Math operator, or has two in a row
                     XtraMessageBox.Show("Expression not valid.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
@@ -295,6 +298,7 @@ Public Class XtraFormula
             ' token, and this appends '|' and the caption form. For example, "Qty*2" gives "<db
             ' name of Qty>;*;2;|Qty*2".
             ExpressionReturn = ExpressionReturn & "|" & _Expression_Normal
+            _VerifiedText = CompleteExpression
             XtraMessageBox.Show("Expression verified.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         End If
@@ -488,6 +492,7 @@ endVerify:
         End Try
     End Sub
     Private Sub btn_Insert_Click(sender As Object, e As EventArgs) Handles btn_Insert.Click
+        If txtExpression.Text = _VerifiedText Then Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
 
