@@ -116,6 +116,26 @@ Public Class ReportDesignerTests
     End Sub
 
     <Fact>
+    Public Sub EmptyRegisterGivesZeroGrandTotals()
+        Dim conn = NewScratch({})
+        Dim t = CloseDialogsSoon()
+        Try
+            Dim oReport As ReportDesignerIxvezo.SlReport = Nothing
+            Dim oJob = NewJob(conn, RowsSql, oReport)
+            oJob.GenerateSimpleRegister()
+
+            ' No data rows, only the total line: every total reads 0.
+            Assert.Equal(1, oReport.oGrid.DataRows.Count)
+            For Each cCol In {"AMOUNT", "AVGAMT", "CNT"}
+                Assert.Equal("0", Convert.ToString(oReport.oGrid.DataRows(0).Cells(cCol).Value))
+            Next
+        Finally
+            t.Stop()
+            DropScratch(conn)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub GroupedRegisterGivesASubtotalPerPartyThenTheGrandTotalAndGroupsTheGrid()
         Dim conn = NewScratch({New Object() {"A", 10D}, New Object() {"A", 20D}, New Object() {"B", 5D}})
         Dim t = CloseDialogsSoon()
