@@ -124,4 +124,42 @@ Public Class DesignedReportsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The designer's formula box (046 Formulafrm) on a field list of one shown field QTY: a formula
+    ''' verified and then left by the close box returns nothing, so the formula cell stays as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub FormulaBoxClosedAfterVerify_ReturnsNoFormula()
+        Dim flex As New C1FlexGrid()
+        flex.Cols.Count = 16
+        flex.Rows.Count = 2
+        flex(1, 1) = "QTY"
+        flex(1, 12) = "Decimal"
+        flex.SetCellCheck(1, 9, CheckEnum.Checked)
+        Dim box As ReportDesignerIxvezo.Formulafrm = Nothing
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If TypeOf f Is ReportDesignerIxvezo.Formulafrm Then
+                                           If box Is Nothing Then
+                                               box = CType(f, ReportDesignerIxvezo.Formulafrm)
+                                               box.BeginInvoke(New Action(Sub()
+                                                                              CType(ReportYearDb.Member(box, "txtExpression"), RichTextBox).Text = "QTY*2"
+                                                                              Invoke(box, "btn_Verify_Click", box, EventArgs.Empty)
+                                                                              box.Close()
+                                                                          End Sub))
+                                           End If
+                                       ElseIf f.Modal Then
+                                           f.Close()
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            Assert.Equal("", New ReportDesignerIxvezo.Formulafrm().ShowMeNow(flex, 0, "defaultsas"))
+            Assert.NotNull(box)
+        Finally
+            timer.Dispose()
+        End Try
+    End Sub
 End Class
