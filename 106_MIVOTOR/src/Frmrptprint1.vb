@@ -210,8 +210,8 @@ Public Class FrmRptPrint1 : Inherits ParamDlg
                 oPrint.WriteLine(cTmpAutoWord, IIf(Me.lCondensePrint, "S", "N"))
             End If
             ' After 60 counted lines the page is ejected, and the counter restarts at 1 before the
-            ' header is printed again.
-            If (nPrintPageCtr >= 60) Then
+            ' header is printed again; after the last row the closing eject in ReportOK is enough.
+            If (nPrintPageCtr >= 60) AndAlso nRowCtr < Me.oDosPrint.Rows.Count - 2 Then
                 oPrint.PageEject(0)
                 nPrintPageCtr = 1
                 PrintReportHeader()
