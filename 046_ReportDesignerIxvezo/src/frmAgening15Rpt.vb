@@ -204,8 +204,8 @@ Public Class frmAgening15Rpt
         GridList1.Height = Panel1.Height - 5
 
         btnBack.Visible = True
-        btnBack.Top = Me.Bottom - 100
-        btnBack.Left = Me.Right - 200
+        btnBack.Top = Me.ClientSize.Height - 100
+        btnBack.Left = Me.ClientSize.Width - 200
         btnBack.BringToFront()
         btnOk.Visible = False
         btnCancel.Visible = False
