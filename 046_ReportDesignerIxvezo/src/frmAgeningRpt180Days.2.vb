@@ -192,8 +192,8 @@ Partial Public Class frmAgeningRpt180Days
         GridList1.Height = Me.Panel1.Height - 5
         If GridList1.flx.Cols.Count > 3 Then GridList1.flx.Cols(3).Width = 200
         btnBack.Visible = True
-        btnBack.Top = Me.Bottom - 100
-        btnBack.Left = Me.Right - 200
+        btnBack.Top = Me.ClientSize.Height - 100
+        btnBack.Left = Me.ClientSize.Width - 200
         btnBack.BringToFront()
         btnOk.Visible = False : btnCancel.Visible = False
         GridList1.BringToFront()
@@ -344,6 +344,7 @@ Partial Public Class frmAgeningRpt180Days
             End If
 
         Catch ex As Exception
+            GenerateTempTable = False
             MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
