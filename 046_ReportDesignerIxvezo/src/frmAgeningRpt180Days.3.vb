@@ -192,21 +192,21 @@ Partial Public Class frmAgeningRpt180Days
                         If z = 0 Then
                             ' The ranges count back from the To date only; the From date is not
                             ' applied here. With To = 30 June, Day1 = 30 and Day2 = 60, z = 0 is
-                            ' 31 May to 30 June and z = 1 is 1 May to 31 May. z = 2 and z = 6 have
+                            ' 31 May to 30 June and z = 1 is 1 May to 30 May. z = 2 and z = 6 have
                             ' no lower bound and reach back to the earliest entry.
                             SQL += " (a.acdate between '" & Format(CDate(txtToDate.Text).AddDays(rgDay1), "yyyy/MM/dd") & "' and '" & Format(CDate(txtToDate.Text), "yyyy/MM/dd") & "') "
                         ElseIf z = 1 Then
-                            SQL += " (a.acdate between '" & Format(CDate(txtToDate.Text).AddDays(rgDay2), "yyyy/MM/dd") & "' and '" & Format(CDate(txtToDate.Text).AddDays(rgDay1), "yyyy/MM/dd") & "') "
+                            SQL += " (a.acdate >= '" & Format(CDate(txtToDate.Text).AddDays(rgDay2), "yyyy/MM/dd") & "' and a.acdate < '" & Format(CDate(txtToDate.Text).AddDays(rgDay1), "yyyy/MM/dd") & "') "
                         ElseIf z = 2 Then
-                            SQL += " (a.acdate <= '" & Format(CDate(txtToDate.Text).AddDays(rgDay2), "yyyy/MM/dd") & "') "
+                            SQL += " (a.acdate < '" & Format(CDate(txtToDate.Text).AddDays(rgDay2), "yyyy/MM/dd") & "') "
                         ElseIf z = 3 Then
-                            SQL += " (a.acdate between '" & Format(CDate(txtToDate.Text).AddDays(rgDay3), "yyyy/MM/dd") & "' and '" & Format(CDate(txtToDate.Text).AddDays(rgDay2), "yyyy/MM/dd") & "') "
+                            SQL += " (a.acdate >= '" & Format(CDate(txtToDate.Text).AddDays(rgDay3), "yyyy/MM/dd") & "' and a.acdate < '" & Format(CDate(txtToDate.Text).AddDays(rgDay2), "yyyy/MM/dd") & "') "
                         ElseIf z = 4 Then
-                            SQL += " (a.acdate between '" & Format(CDate(txtToDate.Text).AddDays(rgDay4), "yyyy/MM/dd") & "' and '" & Format(CDate(txtToDate.Text).AddDays(rgDay3), "yyyy/MM/dd") & "') "
+                            SQL += " (a.acdate >= '" & Format(CDate(txtToDate.Text).AddDays(rgDay4), "yyyy/MM/dd") & "' and a.acdate < '" & Format(CDate(txtToDate.Text).AddDays(rgDay3), "yyyy/MM/dd") & "') "
                         ElseIf z = 5 Then
-                            SQL += " (a.acdate between '" & Format(CDate(txtToDate.Text).AddDays(rgDay5), "yyyy/MM/dd") & "' and '" & Format(CDate(txtToDate.Text).AddDays(rgDay4), "yyyy/MM/dd") & "') "
+                            SQL += " (a.acdate >= '" & Format(CDate(txtToDate.Text).AddDays(rgDay5), "yyyy/MM/dd") & "' and a.acdate < '" & Format(CDate(txtToDate.Text).AddDays(rgDay4), "yyyy/MM/dd") & "') "
                         ElseIf z = 6 Then
-                            SQL += " (a.acdate <= '" & Format(CDate(txtToDate.Text).AddDays(rgDay5), "yyyy/MM/dd") & "') "
+                            SQL += " (a.acdate < '" & Format(CDate(txtToDate.Text).AddDays(rgDay5), "yyyy/MM/dd") & "') "
                         End If
 
                         ' Only the party id is bound as a parameter. strAccount is not repeated
