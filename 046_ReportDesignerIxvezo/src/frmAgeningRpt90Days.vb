@@ -177,12 +177,12 @@ Public Class frmAgeningRpt90Days
         GridList1.Left = Panel1.Left - 2
         GridList1.Width = Panel1.Width - 2
         GridList1.Height = Panel1.Height - 5
-        If GridList1.flx.Cols.Count >= 3 Then
+        If GridList1.flx.Cols.Count > 3 Then
             GridList1.flx.Cols(3).Width = 200
         End If
         btnBack.Visible = True
-        btnBack.Top = Me.Bottom - 100
-        btnBack.Left = Me.Right - 200
+        btnBack.Top = Me.ClientSize.Height - 100
+        btnBack.Left = Me.ClientSize.Width - 200
         btnBack.BringToFront()
 
         btnOk.Visible = False
@@ -301,6 +301,7 @@ Public Class frmAgeningRpt90Days
             End If
             GenerateTempTable = Services.ExecuteQuery(sqlscript, True)
         Catch ex As Exception
+            GenerateTempTable = False
             MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -427,20 +428,20 @@ Public Class frmAgeningRpt90Days
                         If (i = 0) Then
                             sql = sql & " (a.acdate between '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo1).ToString("yyyy/MM/dd") & "' and '" & CDate(txtToDate.Text).ToString("yyyy/MM/dd") & "') "
                         ElseIf (i = 1) Then
-                            sql = sql & " (a.acdate between '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo2).ToString("yyyy/MM/dd") & "' and '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo1).ToString("yyyy/MM/dd") & "') "
+                            sql = sql & " (a.acdate >= '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo2).ToString("yyyy/MM/dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo1).ToString("yyyy/MM/dd") & "') "
                         ElseIf (i = 2) Then
-                            sql = sql & " (a.acdate <= '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo2).ToString("yyyy/MM/dd") & "') "
+                            sql = sql & " (a.acdate < '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo2).ToString("yyyy/MM/dd") & "') "
                         ElseIf (i = 3) Then
-                            sql = sql & " (a.acdate between '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo3).ToString("yyyy/MM/dd") & "' and '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo2).ToString("yyyy/MM/dd") & "') "
+                            sql = sql & " (a.acdate >= '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo3).ToString("yyyy/MM/dd") & "' and a.acdate < '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo2).ToString("yyyy/MM/dd") & "') "
                         ElseIf (i = 4) Then
-                            sql = sql & " (a.acdate <= '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo3).ToString("yyyy/MM/dd") & "') "
+                            sql = sql & " (a.acdate < '" & CDate(txtToDate.Text).AddDays(nIntervalDateNo3).ToString("yyyy/MM/dd") & "') "
                         End If
 
                         sql = sql + (" and (b.trnasid = '" & dr("trnasid").ToString & "') " + _
                               IIf(strComp <> "", " and (c.trnasid in " & strComp & ") ", "") + _
                               IIf(strAcGrpType <> "", " and (b.ActypeGrpID in " & strAcGrpType & ") ", "") + _
                               " group by b.trnasid " + _
-                              " having " + con + " order by b.acname")
+                              " having (balance<>0) order by b.acname")
 
                         Using da As New MySqlDataAdapter(sql, Conn)
                             da.Fill(dt_Temp)
