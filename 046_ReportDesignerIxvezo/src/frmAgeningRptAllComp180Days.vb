@@ -199,12 +199,12 @@ Public Class frmAgeningRptAllComp180Days
         GridList1.Left = Panel1.Left - 2
         GridList1.Width = Panel1.Width - 2
         GridList1.Height = Panel1.Height - 5
-        If GridList1.flx.Cols.Count >= 3 Then
+        If GridList1.flx.Cols.Count > 3 Then
             GridList1.flx.Cols(3).Width = 200
         End If
         btnBack.Visible = True
-        btnBack.Top = Me.Bottom - 100
-        btnBack.Left = Me.Right - 200
+        btnBack.Top = Me.ClientSize.Height - 100
+        btnBack.Left = Me.ClientSize.Width - 200
         btnBack.BringToFront()
 
         btnOk.Visible = False
@@ -371,6 +371,7 @@ Public Class frmAgeningRptAllComp180Days
 
             Exit Function
         Catch ex As Exception
+            GenerateTempTable = False
             MessageBox.Show("Message : " & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -601,11 +602,11 @@ Public Class frmAgeningRptAllComp180Days
                     ''Require 7 times loop for 7 periods.
                     Dim inum As Integer = 0
                     ' Seven date windows, counted back from the To date T, with D1..D5 taken from
-                    ' TXT_DAY1..TXT_DAY5. Window 0 is T-D1 to T, 1 is T-D2 to T-D1, 2 is on or
-                    ' before T-D2, 3 is T-D3 to T-D2, 4 is T-D4 to T-D3, 5 is T-D5 to T-D4, and 6
-                    ' is on or before T-D5. BETWEEN includes both ends, so a posting dated exactly
-                    ' on a boundary day falls in both neighbouring windows. None of the windows
-                    ' uses the From date.
+                    ' TXT_DAY1..TXT_DAY5. Window 0 is T-D1 to T, 1 is T-D2 up to the day before
+                    ' T-D1, 2 is before T-D2, 3 is T-D3 up to the day before T-D2, 4 and 5 the same
+                    ' one step older, and 6 is before T-D5. Only window 0 includes both ends, so a
+                    ' posting on a boundary day falls in only one of its neighbouring windows. None
+                    ' of the windows uses the From date.
                     While inum <= 6
 
                         dtNew = New DataTable
@@ -637,17 +638,17 @@ Public Class frmAgeningRptAllComp180Days
                             If inum = 0 Then
                                 strSQL = strSQL & " (a.acdate between '" & CDate(CDate(txtToDate.Text).AddDays(pr1BELOWNDAY)).ToString("yyyy/MM/dd") & "' and '" & CDate(txtToDate.Text).ToString("yyyy/MM/dd") & "') "
                             ElseIf inum = 1 Then
-                                strSQL = strSQL & " (a.acdate between '" & CDate(CDate(txtToDate.Text).AddDays(pr2BELOWNDAY)).ToString("yyyy/MM/dd") & "' and '" & CDate(CDate(txtToDate.Text).AddDays(pr1BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
+                                strSQL = strSQL & " (a.acdate >= '" & CDate(CDate(txtToDate.Text).AddDays(pr2BELOWNDAY)).ToString("yyyy/MM/dd") & "' and a.acdate < '" & CDate(CDate(txtToDate.Text).AddDays(pr1BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
                             ElseIf inum = 2 Then
-                                strSQL = strSQL & " (a.acdate <= '" & CDate(CDate(txtToDate.Text).AddDays(pr2BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
+                                strSQL = strSQL & " (a.acdate < '" & CDate(CDate(txtToDate.Text).AddDays(pr2BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
                             ElseIf inum = 3 Then
-                                strSQL = strSQL & " (a.acdate between '" & CDate(CDate(txtToDate.Text).AddDays(pr3BELOWNDAY)).ToString("yyyy/MM/dd") & "' and '" & CDate(CDate(txtToDate.Text).AddDays(pr2BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
+                                strSQL = strSQL & " (a.acdate >= '" & CDate(CDate(txtToDate.Text).AddDays(pr3BELOWNDAY)).ToString("yyyy/MM/dd") & "' and a.acdate < '" & CDate(CDate(txtToDate.Text).AddDays(pr2BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
                             ElseIf inum = 4 Then
-                                strSQL = strSQL & " (a.acdate between '" & CDate(CDate(txtToDate.Text).AddDays(pr4BELOWNDAY)).ToString("yyyy/MM/dd") & "' and '" & CDate(CDate(txtToDate.Text).AddDays(pr3BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
+                                strSQL = strSQL & " (a.acdate >= '" & CDate(CDate(txtToDate.Text).AddDays(pr4BELOWNDAY)).ToString("yyyy/MM/dd") & "' and a.acdate < '" & CDate(CDate(txtToDate.Text).AddDays(pr3BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
                             ElseIf inum = 5 Then
-                                strSQL = strSQL & " (a.acdate between '" & CDate(CDate(txtToDate.Text).AddDays(pr5BELOWNDAY)).ToString("yyyy/MM/dd") & "' and '" & CDate(CDate(txtToDate.Text).AddDays(pr4BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
+                                strSQL = strSQL & " (a.acdate >= '" & CDate(CDate(txtToDate.Text).AddDays(pr5BELOWNDAY)).ToString("yyyy/MM/dd") & "' and a.acdate < '" & CDate(CDate(txtToDate.Text).AddDays(pr4BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
                             ElseIf inum = 6 Then
-                                strSQL = strSQL & " (a.acdate <= '" & CDate(CDate(txtToDate.Text).AddDays(pr5BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
+                                strSQL = strSQL & " (a.acdate < '" & CDate(CDate(txtToDate.Text).AddDays(pr5BELOWNDAY)).ToString("yyyy/MM/dd") & "') "
                             End If
 
                             ' Each window query is limited to the party of the outer row, so the
