@@ -282,15 +282,15 @@ Partial Public Class frmAgeningRptAllComp90Days
                                 If subC = 0 Then
                                     sSql += " (a.acdate between '" & CDate(CDate(txtToDate.Text).AddDays(iDiff1)).ToString("yyyy/MM/dd") & "' and '" & CDate(txtToDate.Text).ToString("yyyy/MM/dd") & "') "
                                 ElseIf subC = 1 Then
-                                    sSql += " (a.acdate between '" & CDate(CDate(txtToDate.Text).AddDays(iDiff2)).ToString("yyyy/MM/dd") & "' and '" & CDate(CDate(txtToDate.Text).AddDays(iDiff1)).ToString("yyyy/MM/dd") & "') "
+                                    sSql += " (a.acdate >= '" & CDate(CDate(txtToDate.Text).AddDays(iDiff2)).ToString("yyyy/MM/dd") & "' and a.acdate < '" & CDate(CDate(txtToDate.Text).AddDays(iDiff1)).ToString("yyyy/MM/dd") & "') "
                                 ElseIf subC = 2 Then
-                                    sSql += " (a.acdate <= '" & CDate(CDate(txtToDate.Text).AddDays(iDiff2)).ToString("yyyy/MM/dd") & "') "
+                                    sSql += " (a.acdate < '" & CDate(CDate(txtToDate.Text).AddDays(iDiff2)).ToString("yyyy/MM/dd") & "') "
                                 ElseIf subC = 3 Then
-                                    sSql += " (a.acdate between '" & CDate(CDate(txtToDate.Text).AddDays(iDiff3)).ToString("yyyy/MM/dd") & "' and '" & CDate(CDate(txtToDate.Text).AddDays(iDiff2)).ToString("yyyy/MM/dd") & "') "
+                                    sSql += " (a.acdate >= '" & CDate(CDate(txtToDate.Text).AddDays(iDiff3)).ToString("yyyy/MM/dd") & "' and a.acdate < '" & CDate(CDate(txtToDate.Text).AddDays(iDiff2)).ToString("yyyy/MM/dd") & "') "
                                 ElseIf subC = 4 Then
-                                    sSql += " (a.acdate between '" & CDate(CDate(txtToDate.Text).AddDays(iDiff4)).ToString("yyyy/MM/dd") & "' and '" & CDate(CDate(txtToDate.Text).AddDays(iDiff3)).ToString("yyyy/MM/dd") & "') "
+                                    sSql += " (a.acdate >= '" & CDate(CDate(txtToDate.Text).AddDays(iDiff4)).ToString("yyyy/MM/dd") & "' and a.acdate < '" & CDate(CDate(txtToDate.Text).AddDays(iDiff3)).ToString("yyyy/MM/dd") & "') "
                                 ElseIf subC = 5 Then
-                                    sSql += " (a.acdate <= '" & CDate(CDate(txtToDate.Text).AddDays(iDiff4)).ToString("yyyy/MM/dd") & "') "
+                                    sSql += " (a.acdate < '" & CDate(CDate(txtToDate.Text).AddDays(iDiff4)).ToString("yyyy/MM/dd") & "') "
                                 End If
 
                                 ' The per-party query is filtered by @trnasid instead of
