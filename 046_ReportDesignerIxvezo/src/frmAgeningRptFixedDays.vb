@@ -222,12 +222,12 @@ Public Class frmAgeningRptFixedDays
         GridList1.Left = Panel1.Left - 2
         GridList1.Width = Panel1.Width - 2
         GridList1.Height = Panel1.Height - 5
-        If GridList1.flx.Cols.Count >= 3 Then
+        If GridList1.flx.Cols.Count > 3 Then
             GridList1.flx.Cols(3).Width = 200
         End If
         btnBack.Visible = True
-        btnBack.Top = Me.Bottom - 100
-        btnBack.Left = Me.Right - 200
+        btnBack.Top = Me.ClientSize.Height - 100
+        btnBack.Left = Me.ClientSize.Width - 200
         btnBack.BringToFront()
         btnOk.Visible = False
         btnCancel.Visible = False
