@@ -198,8 +198,8 @@ Public Class frmRG23DRpt
         GridList1.Width = Me.Panel1.Width - 2
         GridList1.Height = Me.Panel1.Height - 5
         btnBack.Visible = True
-        btnBack.Top = Me.Bottom - 100
-        btnBack.Left = Me.Right - 200
+        btnBack.Top = Me.ClientSize.Height - 100
+        btnBack.Left = Me.ClientSize.Width - 200
         btnBack.BringToFront()
         ' OK and Cancel stay hidden while the picker is open; btnBack_Click shows them again.
         btnOk.Visible = False
