@@ -221,6 +221,56 @@ Public Class FinalReportsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FinalAccounts_WithMoreCreditThanDebitAccounts_CountTheStockAndTheGrossProfitOnce()
+        Using db As New DeltaYearDb("garretra_finals_fa2")
+            ' A purchase return of 300 from BETA and 100 interest received in cash: more
+            ' credit-balance accounts than debit-balance ones in the trading and the P&L account.
+            DeltaYearDb.Exec("INSERT INTO " & db.Name & ".accountmaster (trnasid,acname,accode,acgpname,acgptype,actype,actypegrpid) VALUES (20,'INTEREST RECEIVED','II1','INDIRECT INCOMES','PROFIT & LOSS',2,5);" &
+                             "INSERT INTO " & db.Name & ".garretra (trnasid,rectype,voucherno,billid,bill,companyid,acdate,postingdate,menutype,actrnasid,refactrnasid,dramount,cramount,clearingdate) VALUES " &
+                             "(13,1,'1',4,'PR-1',1,'2026-06-20','2026-06-20',601,8,5,300,0,'1979-05-26'),(14,1,'1',4,'PR-1',1,'2026-06-20','2026-06-20',601,5,8,0,300,'1979-05-26')," &
+                             "(15,1,'2',1,'',1,'2026-06-25','2026-06-25',401,1,20,100,0,'1979-05-26'),(16,1,'2',1,'',1,'2026-06-25','2026-06-25',401,20,1,0,100,'1979-05-26');")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmBalanceSheetdouble(parent, db.Name, 1, 1)
+                         CType(ReportYearDb.Member(f, "txtDate"), Control).Text = "31-03-2027"
+                         CType(ReportYearDb.Member(f, "txtStock"), Control).Text = "2400"
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim r = DeltaYearDb.Reports(parent)
+                         ' Sales 4500, the return 300 and the stock 2400 against purchases 6000; the
+                         ' gross profit and the interest make the net profit.
+                         Assert.Equal(1200D, DeltaYearDb.ValueBeside(r(0), "DESCRIPTION", "Gross Profit to P/L A/C.", "AMOUNT"))
+                         Assert.Equal(1300D, DeltaYearDb.ValueBeside(r(1), "DESCRIPTION", "Net Profit", "AMOUNT"))
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The 15-day ageing report of ALPHA FABRICS (1000 Dr) to 17 June: the 500 debited on 10 June
+    ''' lies in the last 15 days, the 1500 received on 1 June in the next window and the rest of the
+    ''' 2000 sale of 2 May in 45 to 60 days.
+    ''' </summary>
+    <Fact>
+    Public Sub AgeingReport15Days_PutsTheRestOfTheBalanceInTheWindowOfItsDebit()
+        Using db As New DeltaYearDb("garretra_finals_ag")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmAgening15Rpt(db.Name)
+                         f.LoadMe(parent, 1, 0, "2026-2027", 2)
+                         CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-04-2026"
+                         CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "17-06-2026"
+                         ReportYearDb.SetField(f, "strAccount", "( 7 )")
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim rpt = DeltaYearDb.Reports(parent).Single
+                         Assert.Equal({500D, 0D, 0D, 500D}, {"15 Days", "15 to 30", "30 to 45", "45 to 60"}.Select(Function(c) DeltaYearDb.ValueBeside(rpt, "Party", "ALPHA FABRICS", c)).ToArray())
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Opens a ledger window of 046 for ALPHA FABRICS over the year as the menu does, presses OK
     ''' and returns the report it shows.
