@@ -920,7 +920,7 @@ Public Class frmStockReports
         GridList1.Width = TabPage1.Width - 2
         GridList1.Height = TabPage1.Height - 35
 
-        If GridList1.flx.Cols.Count >= 3 Then
+        If GridList1.flx.Cols.Count > 3 Then
             GridList1.flx.Cols(3).Width = 200
         End If
 
