@@ -500,8 +500,8 @@ Public Class frmItemLegder
                                 cnt = 0
                                 rupee = 0
                                 dts.Clear()
-                                s1 = " SELECT B.`AcName`, C.ACNAME AS REF, cast(sum(A.`DrAmount`) as DECIMAL) as `DrAmount`, " & _
-                                     " cast( sum(A.`CrAmount`) as DECIMAL) as  `CrAmount` " & _
+                                s1 = " SELECT B.`AcName`, C.ACNAME AS REF, cast(sum(A.`DrAmount`) as DECIMAL(65," & (coDecimalFormat.Length - 2) & ")) as `DrAmount`, " & _
+                                     " cast( sum(A.`CrAmount`) as DECIMAL(65," & (coDecimalFormat.Length - 2) & ")) as  `CrAmount` " & _
                                      " FROM GARRETRA A " & _
                                      " LEFT JOIN `accountmaster` B ON A.`AcTrnasID` = B.`TrnasID` " & _
                                      " LEFT JOIN `accountmaster` C ON A.`RefAcTrnasID` = C.`TrnasID` " & _
@@ -614,8 +614,8 @@ Public Class frmItemLegder
                     cnt = 0
                     rupee = 0
                     dts.Clear()
-                    s1 = " SELECT B.`AcName`, C.ACNAME AS REF, cast(sum(A.`DrAmount`) as DECIMAL) as `DrAmount`, " & _
-                         " cast( sum(A.`CrAmount`) as DECIMAL) as  `CrAmount` " & _
+                    s1 = " SELECT B.`AcName`, C.ACNAME AS REF, cast(sum(A.`DrAmount`) as DECIMAL(65," & (coDecimalFormat.Length - 2) & ")) as `DrAmount`, " & _
+                         " cast( sum(A.`CrAmount`) as DECIMAL(65," & (coDecimalFormat.Length - 2) & ")) as  `CrAmount` " & _
                          " FROM GARRETRA A " & _
                          " LEFT JOIN `accountmaster` B ON A.`AcTrnasID` = B.`TrnasID` " & _
                          " LEFT JOIN `accountmaster` C ON A.`RefAcTrnasID` = C.`TrnasID` " & _
