@@ -196,11 +196,12 @@ Partial Public Class msform
 
                 End With
             End If
+            tr.Commit()
         Catch ex As Exception
             mBILLTRANSID = 0
+            If tr IsNot Nothing Then tr.Rollback()
             Exceptions(ex.Message, "SaveInBillMaster")
         Finally
-            tr.Commit()
             cmd.Dispose()
             Me.Cursor = Cursors.Default
         End Try
