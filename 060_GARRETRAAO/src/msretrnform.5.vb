@@ -249,11 +249,12 @@ Partial Public Class msretrnform
                     .ExecuteNonQuery()
                 End With
             End If
+            TRN.Commit()
         Catch ex As Exception
             TrID = 0
+            If TRN IsNot Nothing Then TRN.Rollback()
             Call Exceptions(ex.Message, "SaveInBillMaster")
         Finally
-            TRN.Commit()
             mCmd.Dispose()
             Me.Cursor = Cursors.Default
         End Try
