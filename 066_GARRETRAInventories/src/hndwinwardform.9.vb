@@ -93,12 +93,13 @@ Partial Public Class hndwinwardform
                 .ExecuteNonQuery()
 
             End With
+            trn.Commit()
         Catch ex As Exception
             ' A return of 0 is how callers can tell the header was not saved.
             BillmasterID = 0
+            If trn IsNot Nothing Then trn.Rollback()
             Exceptions(ex.Message, "SaveInBillMaster")
         Finally
-            trn.Commit()
             cmd.Dispose()
             Me.Cursor = Cursors.Default
         End Try
@@ -113,8 +114,8 @@ Partial Public Class hndwinwardform
         Dim cmd As MySqlCommand = Nothing
         Dim trn As MySqlTransaction = Nothing
         Try
-            ' An ID of 0 or less starts no command and no transaction, which is why Finally checks
-            ' both for Nothing.
+            ' An ID of 0 or less starts no command and no transaction, which is why Catch and
+            ' Finally check them for Nothing.
             If BillMasterTransID > 0 Then
                 Me.Cursor = Cursors.WaitCursor
                 cmd = CONN.CreateCommand
@@ -174,14 +175,13 @@ Partial Public Class hndwinwardform
                     ReturnValue = True
 
                 End With
+                trn.Commit()
             End If
         Catch ex As Exception
             ReturnValue = False
+            If trn IsNot Nothing Then trn.Rollback()
             Exceptions(ex.Message, "UpdateBillMaster")
         Finally
-            If trn IsNot Nothing Then
-                trn.Commit()
-            End If
             If cmd IsNot Nothing Then
                 cmd.Dispose()
             End If
@@ -390,11 +390,12 @@ Partial Public Class hndwinwardform
 
                 Next
             End With
+            trn.Commit()
         Catch ex As Exception
             ReturnValue = False
+            If trn IsNot Nothing Then trn.Rollback()
             Exceptions(ex.Message, "SaveBillTransactions")
         Finally
-            trn.Commit()
             cmd.Dispose()
             colInfo = Nothing
             SCHEMA_INFOS = Nothing
