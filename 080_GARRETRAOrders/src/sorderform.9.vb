@@ -90,13 +90,14 @@ Partial Public Class sorderform
                 .Parameters.AddWithValue("pact_recamt", GetNETAMOUNT)
                 .ExecuteNonQuery()
             End With
+            Tr.Commit()
 
         Catch ex As Exception
             ' A return value of 0 means the insert failed. Callers must not save lines against it.
             NewBillMasterTransID = 0
+            If Tr IsNot Nothing Then Tr.Rollback()
             Exceptions(ex.Message, "SaveInBillMaster")
         Finally
-            Tr.Commit()
             CMD.Dispose()
             Cursor = Cursors.Default
         End Try
@@ -169,12 +170,13 @@ Partial Public Class sorderform
                 .ExecuteNonQuery()
                 UpdateBillMaster = True
             End With
+            Tr.Commit()
 
         Catch ex As Exception
             UpdateBillMaster = False
+            If Tr IsNot Nothing Then Tr.Rollback()
             Exceptions(ex.Message, "UpdateBillMaster")
         Finally
-            Tr.Commit()
             CMD.Dispose()
             Cursor = Cursors.Default
         End Try
