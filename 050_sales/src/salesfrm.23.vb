@@ -359,11 +359,12 @@ Partial Public Class salesfrm
                 ' would add a second set with the same names.
                 cmd.Parameters.Clear()
             Next
+            tns.Commit()
 
         Catch ex As Exception
+            If tns IsNot Nothing Then tns.Rollback()
             Exceptions(ex.Message, "SaveSubLists")
         Finally
-            tns.Commit()
             cmd.Dispose()
         End Try
     End Sub
