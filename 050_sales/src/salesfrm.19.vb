@@ -177,22 +177,23 @@ Partial Public Class salesfrm
                 End With
                 _RetVal = True
             End With
+            tran.Commit()
 
         Catch ex As Exception
             _RetVal = False
+            If tran IsNot Nothing Then tran.Rollback()
             Exceptions(ex.Message, "UpdateBillMaster")
         Finally
-            tran.Commit()
             cmd.Dispose()
             Cursor = Cursors.Default
         End Try
 
         ' FREIGHT is a Double, so this stores its text form in the String field.
         If _FRIEGHT.Trim.Length = 0 Then _FRIEGHT = FREIGHT
-        ' Runs only when an add/less table was read and for an existing bill. It runs after and
-        ' outside the procedure's transaction, and the freight text is escaped before it is placed
-        ' in the SQL.
-        If (ZeroTotal = False) Then
+        ' Runs only when the update succeeded, an add/less table was read and for an existing bill.
+        ' It runs after and outside the procedure's transaction, and the freight text is escaped
+        ' before it is placed in the SQL.
+        If (ZeroTotal = False) AndAlso _RetVal Then
             If BillMasterTransID <> 0 Then
                 Dim str1 As String = ""
                 str1 = "update billmaster set PACKING=" & PACKING & ",PATTI=" & PATTI & ",CHATTAI=" & CHATTAI & ",BARDAN=" & BARDAN & ",BETHAN=" & BETHAN & ",PLASTIC=" & PLASTIC & ",HAMALI=" & HAMALI & ",MUKADAMI=" & MUKADAMI & ",POSTAGE=" & POSTAGE & ",OTHERS=" & OTHERS & ",FREIGHT='" & MySqlHelper.EscapeString(_FRIEGHT) & "',EX_AL_TOTAL=" & TOTAL & " where (TrnasID=" & BillMasterTransID & "); commit;"
