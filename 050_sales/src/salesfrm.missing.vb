@@ -117,12 +117,13 @@ Partial Public Class salesfrm
                 .Parameters.AddWithValue("pact_recamt", NET_AMOUNT)
                 .ExecuteNonQuery()
             End With
+            trans.Commit()
         Catch ex As Exception
             SaveInBillMaster = 0
+            If trans IsNot Nothing Then trans.Rollback()
             Exceptions(ex.Message, "SaveInBillMaster")
 
         Finally
-            trans.Commit()
             insertCmd.Dispose()
             ShowProcess(False, "")
             Me.Cursor = Cursors.Default
@@ -415,14 +416,13 @@ Partial Public Class salesfrm
                     End If
                 Next
             End With
+            sqlTran.Commit()
 
         Catch ex As Exception
             isSuccess = False
+            If sqlTran IsNot Nothing Then sqlTran.Rollback()
             Exceptions(ex.Message, "SaveBillAddLessTransactions")
         Finally
-            ' Commit sits in Finally. Rows inserted before an exception are committed too, and
-            ' isSuccess still returns False.
-            sqlTran.Commit()
             sqlComm.Dispose()
             Me.Cursor = Cursors.Default
         End Try
