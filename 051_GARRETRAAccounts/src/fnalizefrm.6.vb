@@ -82,11 +82,12 @@ Partial Public Class fnalizefrm
             rs.Parameters.AddWithValue("pbillcheq", "FINAL")
             rs.Parameters.AddWithValue("pAUTO_POST", "0")
             rs.ExecuteNonQuery()
+            trn.Commit()
         Catch ex As Exception
             mnuid = 0
+            If trn IsNot Nothing Then trn.Rollback()
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - SaveMasterData", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Exclamation)
         Finally
-            trn.Commit()
             rs.Dispose()
         End Try
         SaveMasterData = mnuid
@@ -127,11 +128,12 @@ Partial Public Class fnalizefrm
             rs.Parameters.AddWithValue("pcrremark", "")
             rs.ExecuteNonQuery()
             blnFlag = True
+            trn.Commit()
         Catch ex As Exception
             blnFlag = False
+            If trn IsNot Nothing Then trn.Rollback()
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - SaveMasterData", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Exclamation)
         Finally
-            trn.Commit()
             rs.Dispose()
         End Try
         SaveTransactionData = blnFlag
