@@ -235,12 +235,12 @@ Partial Public Class xtraFinalize
             CMD_Insert.Parameters.AddWithValue("pAUTO_POST", "0")
 
             CMD_Insert.ExecuteNonQuery()
+            TRAN.Commit()
         Catch ex As Exception
             SaveJVMasterData = 0
+            If TRAN IsNot Nothing Then TRAN.Rollback()
             XtraMessageBox.Show("[SaveJVMasterData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            ' Commit runs on both the success path and the failure path.
-            TRAN.Commit()
             CMD_Insert.Dispose()
         End Try
 
@@ -290,12 +290,13 @@ Partial Public Class xtraFinalize
 
             CMD_Insert.ExecuteNonQuery()
             SaveJVTransactionData = True
+            TRAN.Commit()
 
         Catch ex As Exception
             SaveJVTransactionData = False
+            If TRAN IsNot Nothing Then TRAN.Rollback()
             XtraMessageBox.Show("[SaveJVTransactionData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            TRAN.Commit()
             CMD_Insert.Dispose()
         End Try
     End Function
