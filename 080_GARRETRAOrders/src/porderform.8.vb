@@ -330,14 +330,13 @@ Partial Public Class porderform
 
                 .ExecuteNonQuery()
             End With
+            TRN.Commit()
 
         Catch ex As Exception
             SaveInBillMaster = 0
+            If TRN IsNot Nothing Then TRN.Rollback()
             Exceptions(ex.Message, "SaveInBillMaster")
         Finally
-            ' This runs after a failed insert as well as after a successful one, so keep the
-            ' returned 0, not the state of the transaction, as the failure signal for callers.
-            TRN.Commit()
             CMD.Dispose()
             Me.Cursor = Cursors.Default
         End Try
@@ -415,13 +414,14 @@ Partial Public Class porderform
                     .ExecuteNonQuery()
                     UpdateBillMaster = True
                 End With
+                TRN.Commit()
             End If
         Catch ex As Exception
             UpdateBillMaster = False
+            If TRN IsNot Nothing Then TRN.Rollback()
             Exceptions(ex.Message, "UpdateBillMaster")
         Finally
             ' TRN and CMD stay Nothing when the ID check fails, hence the guards.
-            If TRN IsNot Nothing Then TRN.Commit()
             If CMD IsNot Nothing Then CMD.Dispose()
             Me.Cursor = Cursors.Default
         End Try
