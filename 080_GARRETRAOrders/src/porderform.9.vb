@@ -208,15 +208,14 @@ Partial Public Class porderform
                     End If
                 Next
             End With
+            tn.Commit()
 
 
         Catch ex As Exception
             SaveBillTransactions = False
+            If tn IsNot Nothing Then tn.Rollback()
             Exceptions(ex.Message, "SaveBillTransactions")
         Finally
-            ' The commit runs in Finally, so line items executed before a failure stay committed;
-            ' the False return is the only sign the save stopped partway.
-            tn.Commit()
             cmd.Dispose()
             rowCollection = Nothing
             bilDoped = Nothing
