@@ -303,11 +303,12 @@ Partial Public Class saleordercatlog
                 End If
             Next
             CMD = Nothing
+            myTransaction.Commit()
         Catch ex As Exception
             Success = False
+            If myTransaction IsNot Nothing Then myTransaction.Rollback()
             Exceptions(ex.Message, "SaveBillTransactions [" & DATA_SAVING_TABLE & "]")
         Finally
-            myTransaction.Commit()
             myCMD.Dispose()
             DR = Nothing
             myArrCol = Nothing
