@@ -159,12 +159,13 @@ Partial Public Class salereturnfrm
                 .Parameters.AddWithValue("pact_recamt", NET_AMOUNT)
                 .ExecuteNonQuery()
             End With
+            trans.Commit()
         Catch ex As Exception
             SaveInBillMaster = 0
+            If trans IsNot Nothing Then trans.Rollback()
             Exceptions(ex.Message, "SaveInBillMaster")
 
         Finally
-            trans.Commit()
             insertCmd.Dispose()
             ShowProcess(False, "")
             Me.Cursor = Cursors.Default
