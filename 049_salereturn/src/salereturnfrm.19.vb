@@ -299,14 +299,13 @@ Partial Public Class salereturnfrm
                     End If
                 Next
             End With
+            sqlTran.Commit()
 
         Catch ex As Exception
             isSuccess = False
+            If sqlTran IsNot Nothing Then sqlTran.Rollback()
             Exceptions(ex.Message, "SaveBillAddLessTransactions")
         Finally
-            ' Commit sits in Finally. Rows inserted before an exception are committed too, and
-            ' isSuccess still returns False.
-            sqlTran.Commit()
             sqlComm.Dispose()
             Me.Cursor = Cursors.Default
         End Try
