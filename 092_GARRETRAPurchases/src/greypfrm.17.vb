@@ -391,12 +391,13 @@ Partial Public Class greypfrm
 
                 .ExecuteNonQuery()
             End With
+            trnx.Commit()
 
         Catch ex As Exception
             mReturn = 0
+            If trnx IsNot Nothing Then trnx.Rollback()
             Exceptions(ex.Message, "SaveInBillMaster")
         Finally
-            trnx.Commit()
             cmd.Dispose()
             ShowProcess(False, "")
             Me.Cursor = Cursors.Default
