@@ -133,14 +133,13 @@ Partial Public Class purchasefrm
                 .ExecuteNonQuery()
 
             End With
+            mtrans.Commit()
         Catch ex As Exception
             mvhnoID = 0
+            If mtrans IsNot Nothing Then mtrans.Rollback()
             Exceptions(ex.Message, "SaveInBillMaster")
 
         Finally
-            ' The transaction is committed here whether or not the insert succeeded, while the
-            ' returned ID tells the caller the outcome: 0 means the save failed.
-            mtrans.Commit()
             cmdToExecute.Dispose()
             ShowProcess(False, "")
             Cursor = Cursors.Default
