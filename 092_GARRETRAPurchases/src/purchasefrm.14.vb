@@ -105,11 +105,12 @@ Partial Public Class purchasefrm
                 .ExecuteNonQuery()
                 UpdateBillMaster = True
             End With
+            UpdateMasterTrans.Commit()
         Catch ex As Exception
             UpdateBillMaster = False
+            If UpdateMasterTrans IsNot Nothing Then UpdateMasterTrans.Rollback()
             Exceptions(ex.Message, "UpdateBillMaster")
         Finally
-            UpdateMasterTrans.Commit()
             UpdateMasterCommand.Dispose()
             Cursor = Cursors.Default
         End Try
