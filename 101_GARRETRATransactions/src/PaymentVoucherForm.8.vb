@@ -208,10 +208,11 @@ Partial Public Class PaymentVoucherForm
             sCmd.Parameters.AddWithValue("pTrnasID", billid)
             sCmd.Parameters.AddWithValue("pRG_AMT", RG_AMT)
             sCmd.ExecuteNonQuery()
+            sTrans.Commit()
         Catch ex As Exception
+            If sTrans IsNot Nothing Then sTrans.Rollback()
             Exceptions(ex.Message, "UpdatePending")
         Finally
-            sTrans.Commit()
             sCmd.Dispose()
         End Try
     End Sub
