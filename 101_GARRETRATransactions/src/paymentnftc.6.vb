@@ -192,10 +192,11 @@ Partial Public Class paymentnftc
             MySQLcmnd.Parameters.AddWithValue("pTrnasID", billid)
             MySQLcmnd.Parameters.AddWithValue("pRG_AMT", RG_AMT)
             MySQLcmnd.ExecuteNonQuery()
+            MyTran.Commit()
         Catch ex As Exception
+            If MyTran IsNot Nothing Then MyTran.Rollback()
             Exceptions(ex.Message, "UpdatePending")
         Finally
-            MyTran.Commit()
             MySQLcmnd.Dispose()
         End Try
     End Sub
