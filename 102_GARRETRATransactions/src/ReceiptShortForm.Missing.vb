@@ -1150,10 +1150,11 @@ Partial Public Class ReceiptShortForm
             sCmd.Parameters.AddWithValue("pTrnasID", billid)
             sCmd.Parameters.AddWithValue("pRG_AMT", RG_AMT)
             sCmd.ExecuteNonQuery()
+            sTrans.Commit()
         Catch ex As Exception
+            If sTrans IsNot Nothing Then sTrans.Rollback()
             Exceptions(ex.Message, "UpdatePending")
         Finally
-            sTrans.Commit()
             sCmd.Dispose()
         End Try
     End Sub
