@@ -132,6 +132,46 @@ Public Class SalesEntryTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The add/less rows of a saved bill, the second one with its rate left blank (rateamount takes
+    ''' no NULL), so its insert fails: the save reports failure and none of the bill's add/less rows
+    ''' is left behind, not even the first that went in before the failure.
+    ''' </summary>
+    <Fact>
+    Public Sub AddLessSaveFailingOnItsSecondRowLeavesNoAddLessRow()
+        Masters074Tests.NewYearDatabase(Db)
+        Try
+            Using Masters074Tests.CloseDialogsSoon()
+                Using f As sales.salesfrm = NewSalesForm()
+                    SetBill(f, "7", "a/0007")
+                    Dim id As Integer = SaveMaster(f, 3)
+                    Assert.True(id > 0)
+                    ' The add/less grid as InitilizeGrd lays it out (flxALCols 0..15).
+                    Dim alCols() As String = {"SrNo", "Description", "PostInAC", "RateAmount", "OnAmount", "ALAmount", "OutPut", "Remarks", "TransID", "ACTransID", "Expression", "Behavior", "CalWithBill", "Kind", "SourceVal", "recpay_id"}
+                    Dim colsField As Reflection.FieldInfo = f.GetType.GetField("flxALCols", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                    Dim al As ValueType = CType(colsField.GetValue(f), ValueType)
+                    For i As Integer = 0 To alCols.Length - 1
+                        al.GetType.GetField(alCols(i), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).SetValue(al, i)
+                    Next
+                    colsField.SetValue(f, al)
+                    Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(Masters074Tests.Member(f, "flx_AddLess"), C1.Win.C1FlexGrid.C1FlexGrid)
+                    grid.Cols.Count = alCols.Length : grid.Rows.Count = 3
+                    Dim rows()() As Object = {New Object() {1, "CGST", "", 9, 1000, 90, 90, "", 21, 31, "", "CGST", "", "", 0, 0},
+                                              New Object() {2, "FREIGHT", "", Nothing, 1000, 50, 50, "", 23, 33, "", "ADD", "", "", 0, 0}}
+                    For r As Integer = 0 To 1
+                        For c As Integer = 0 To alCols.Length - 1
+                            grid(r + 1, c) = rows(r)(c)
+                        Next
+                    Next
+                    Assert.False(CBool(Masters074Tests.Run(f, "SaveBillAddLessTransactions", id, 0)))
+                    Assert.Equal(0, Masters074Tests.Table("select trnasid from bill_add_less_trans where billtransid=" & id, Db).Rows.Count)
+                End Using
+            End Using
+        Finally
+            Masters074Tests.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub BillNumberRule_EmptyIsInvalid_FreeIsZero()
         Masters074Tests.NewYearDatabase(Db)
