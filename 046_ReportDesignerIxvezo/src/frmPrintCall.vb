@@ -119,27 +119,27 @@ Public Class frmPrintCall
                     For ctr As Integer = 1 To Copies
                         Dim oJVSlip As New PrintSamples(_DatabaseName)
                         Try
-                            ' Row 0 holds the from serial and row 1 the to serial, both as typed.
-                            oJVSlip.dtBetween.Columns.Add()
-                            oJVSlip.dtBetween.Columns(0).Caption = "SRNO"
-                            oJVSlip.dtBetween.Rows.Add()
-                            oJVSlip.dtBetween.Rows(0).Item(0) = txtFrom.Text
-                            oJVSlip.dtBetween.Rows.Add()
-                            oJVSlip.dtBetween.Rows(1).Item(0) = txtTo.Text
+                        ' Row 0 holds the from serial and row 1 the to serial, both as typed.
+                        oJVSlip.dtBetween.Columns.Add()
+                        oJVSlip.dtBetween.Columns(0).Caption = "SRNO"
+                        oJVSlip.dtBetween.Rows.Add()
+                        oJVSlip.dtBetween.Rows(0).Item(0) = txtFrom.Text
+                        oJVSlip.dtBetween.Rows.Add()
+                        oJVSlip.dtBetween.Rows(1).Item(0) = txtTo.Text
 
-                            ' A format without an opening parenthesis prints nothing and shows no
-                            ' message.
-                            If Format.ToString.Split("(").Length > 1 Then
+                        ' A format without an opening parenthesis prints nothing and shows no
+                        ' message.
+                        If Format.ToString.Split("(").Length > 1 Then
 
-                                ' Format is read as Name(Arg): for Bill(A4) the first argument is A4,
-                                ' with the closing parenthesis cut off, and the second is Bill. A
-                                ' trnasid with no menumaster row makes Rows(0) throw, and the outer
-                                ' handler reports it.
-                                oJVSlip.ShowMe(Format.ToString.Split("(")(1).Substring(0, Format.ToString.Split("(")(1).Length - 1), Format.ToString.Split("(")(0),
-                                CStr(Services.ExecuteQuery("select menutype from menumaster where trnasid = '" & cmbModule.Tag.ToString & "'").Tables(0).Rows(0)(0)), CInt(_CompanyID), 1, True)
-                            End If
+                            ' Format is read as Name(Arg): for Bill(A4) the first argument is A4,
+                            ' with the closing parenthesis cut off, and the second is Bill. A
+                            ' trnasid with no menumaster row makes Rows(0) throw, and the outer
+                            ' handler reports it.
+                            oJVSlip.ShowMe(Format.ToString.Split("(")(1).Substring(0, Format.ToString.Split("(")(1).Length - 1), Format.ToString.Split("(")(0),
+                            CStr(Services.ExecuteQuery("select menutype from menumaster where trnasid = '" & cmbModule.Tag.ToString & "'").Tables(0).Rows(0)(0)), CInt(_CompanyID), 1, True)
+                        End If
                         Finally
-                            oJVSlip.Dispose()
+                        oJVSlip.Dispose()
                         End Try
                     Next
 

@@ -120,7 +120,7 @@ Partial Public Class frmReportDesign
                 If aSumm(i)(0) = CType(sender, txt).Tag Then
                     aSumm(i)(1) = CType(sender, txt).Name
                     If CType(sender, txt).TextAs = txt.TxtAs.DATES AndAlso CType(sender, txt).Text <> "" Then
-                        aSumm(i)(2) = Date.ParseExact(CType(sender, txt).Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MMM-dd")
+                        aSumm(i)(2) = CDate(CType(sender, txt).Text).ToString("yyyy-MMM-dd")
                     Else
                         aSumm(i)(2) = CType(sender, txt).Text
                     End If
@@ -143,7 +143,7 @@ Partial Public Class frmReportDesign
                     If aSumm(i)(0) = CType(sender, txt).Tag Then
                         aSumm(i)(3) = CType(sender, txt).Name
                         If CType(sender, txt).TextAs = txt.TxtAs.DATES Then
-                            aSumm(i)(4) = Date.ParseExact(CType(sender, txt).Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MMM-dd")
+                            aSumm(i)(4) = CDate(CType(sender, txt).Text).ToString("yyyy-MMM-dd")
                         Else
                             aSumm(i)(4) = CType(sender, txt).Text
                         End If

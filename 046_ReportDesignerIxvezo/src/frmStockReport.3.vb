@@ -62,12 +62,12 @@ Partial Public Class frmStockReport
             ' The WHERE starts with (1=1) so each filter can be added with a leading "and". With
             ' all companies ticked there is no CoID filter.
             If chkAllCompany.Checked = False Then strSql &= " and (b.CoID=" & iCompanyid & ") "
-            ' The dates are read day first (dd-MM-yyyy) from the text boxes and sent as yyyy-MM-dd,
-            ' which MySQL reads as a date; BETWEEN includes both the from and to days. Text that
-            ' is no such date throws and ends in the Catch block. StrAcc, like strs, strings, StrMill
+            ' The dates are parsed with CDate from the text boxes and sent as yyyy-MM-dd, which
+            ' MySQL reads as a date; BETWEEN includes both the from and to days. Text that CDate
+            ' cannot parse throws and ends in the Catch block. StrAcc, like strs, strings, StrMill
             ' and StrJob below, is pasted after "in", so it must already hold a bracketed list
             ' such as (3,7). Blank or spaces means no filter.
-            strSql += " and " + cstrs & IIf(StrAcc.Trim.Length <> 0, " and (b.mnuAcTransID in " & StrAcc & ") ", "") + " and (b.billdate between '" & Date.ParseExact(txtFrom.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "' and '" & Date.ParseExact(txtTo.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "') "
+            strSql += " and " + cstrs & IIf(StrAcc.Trim.Length <> 0, " and (b.mnuAcTransID in " & StrAcc & ") ", "") + " and (b.billdate between '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "') "
             If rbGreyStock.Checked Then
                 ' Only the list for the selected stock type narrows the accounts; the other lists
                 ' are ignored.
@@ -120,7 +120,7 @@ Partial Public Class frmStockReport
             ' Same company, account, date and stock-type filters as the detail query, so the
             ' summary covers the same bills.
             If chkAllCompany.Checked = False Then strSql &= " and b.`CoID` = " & iCompanyid
-            strSql += " and " + cstrs & IIf(StrAcc.Trim.Length <> 0, " and (b.`mnuAcTransID` in " & StrAcc & ") ", "") + " and (b.billdate between '" & Date.ParseExact(txtFrom.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "' and '" & Date.ParseExact(txtTo.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "') "
+            strSql += " and " + cstrs & IIf(StrAcc.Trim.Length <> 0, " and (b.`mnuAcTransID` in " & StrAcc & ") ", "") + " and (b.billdate between '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "') "
             If rbGreyStock.Checked Then
                 strSql += IIf(strs.Trim.Length <> 0, " and (b.`mnuAcTransID` in " & strs & ") ", "")
             ElseIf rbFinishStock.Checked Then
@@ -926,7 +926,7 @@ Partial Public Class frmStockReport
                 ' second caption are shown as dd-MM-yyyy, unlike the yyyy-MM-dd sent to MySQL.
                 oPl.cRptCaption = IIf(rbGreyStock.Checked, "Grey", IIf(rbFinishStock.Checked, "Finish", IIf(rbJobStock.Checked = True, "Job", "Mill"))) & " Stock Report"
                 ' A non-empty StrQty adds "Qualitywise" to the second caption.
-                oPl.cRptCaption2 = IIf(rbGreyStock.Checked, "Grey", IIf(rbFinishStock.Checked, "Finish", IIf(rbJobStock.Checked = True, "Job", "Mill"))) & " Stock Report, " & IIf(StrQty <> "", " Qualitywise, ", "") & "From " & Date.ParseExact(txtFrom.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("dd-MM-yyyy") & " to " & Date.ParseExact(txtTo.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("dd-MM-yyyy")
+                oPl.cRptCaption2 = IIf(rbGreyStock.Checked, "Grey", IIf(rbFinishStock.Checked, "Finish", IIf(rbJobStock.Checked = True, "Job", "Mill"))) & " Stock Report, " & IIf(StrQty <> "", " Qualitywise, ", "") & "From " & CDate(txtFrom.Text).ToString("dd-MM-yyyy") & " to " & CDate(txtTo.Text).ToString("dd-MM-yyyy")
                 oPl.ShowReport(Me.Tag, 0, True, False)
             Else
                 ' Shown when no bill in the range matches the filters.

@@ -104,8 +104,8 @@ from ( "
 
                 ' Bills with menutype 3201–3299 or 4101–4199 match this list and the second half's
                 ' list as well. UNION ALL keeps both rows, so such a bill is summed once for each
-                ' half whose account list admits it. BETWEEN includes both end dates. The text boxes
-                ' are read day first (dd-MM-yyyy), whatever the current culture.
+                ' half whose account list admits it. BETWEEN includes both end dates. CDate parses
+                ' the text boxes with the current culture.
                 strSql = strSql & " AND ( billmaster.menutype BETWEEN 101 AND 199
                               OR billmaster.menutype BETWEEN 201 AND 299
                               OR billmaster.menutype BETWEEN 601 AND 699
@@ -113,7 +113,7 @@ from ( "
                               OR billmaster.menutype BETWEEN 3201 AND 3299
                               OR billmaster.menutype BETWEEN 4101 AND 4199
                               OR billmaster.menutype BETWEEN 5201 AND 5299 )
-                    and (billmaster.billdate between '" & Date.ParseExact(txtFrom.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "' and '" & Date.ParseExact(txtTo.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "') 
+                    and (billmaster.billdate between '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "') 
                     group by billmaster.billdate,
                        `accountmaster`.`acname`,
                        `billmaster`.`TrnasID`
@@ -154,7 +154,7 @@ from ( "
 
                 strSql = strSql & " AND ( billmaster.menutype BETWEEN 3201 AND 3299
                               OR billmaster.menutype BETWEEN 4101 AND 4199 )
-                    and (billmaster.billdate between '" & Date.ParseExact(txtFrom.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "' and '" & Date.ParseExact(txtTo.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "') 
+                    and (billmaster.billdate between '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "') 
                         group by billmaster.billdate,
                        `accountmaster`.`acname`,
                        `billmaster`.`TrnasID` "
@@ -193,7 +193,7 @@ from ( "
 
                 strSql = strSql & " And ( billmaster.menutype between 4201 And 4299 Or billmaster.menutype between 6101 And 6199 Or
                           billmaster.menutype between 8201 And 8299 Or billmaster.menutype between 7101 And 7199)
-                    and (billmaster.billdate between '" & Date.ParseExact(txtFrom.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "' and '" & Date.ParseExact(txtTo.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "') 
+                    and (billmaster.billdate between '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "') 
                     group by billmaster.billdate,
                        `accountmaster`.`acname`,
                        `billmaster`.`TrnasID`
@@ -243,7 +243,7 @@ from ( "
                                 billmaster.menutype between 6101 And 6199 Or
                                 billmaster.menutype between 3201 And 3299 Or
                                 billmaster.menutype between 10101 And 10199)
-                            and (billmaster.billdate between '" & Date.ParseExact(txtFrom.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "' and '" & Date.ParseExact(txtTo.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd") & "') 
+                            and (billmaster.billdate between '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "') 
                     group by billmaster.billdate,
                        `accountmaster`.`acname`,
                        `billmaster`.`TrnasID`"
@@ -620,7 +620,7 @@ from ( "
                 oSLReport.cRptCaption = IIf(rbGreyMillStock.Checked, "Grey && Mill ", IIf(rbFinishJobStock.Checked, "Finish && Job", "Mill")) & " Stock Report"
                 ' A non-empty StrQty adds "Qualitywise" to the caption. Dates are shown day-first
                 ' here, while the query used yyyy-MM-dd.
-                oSLReport.cRptCaption2 = IIf(rbGreyMillStock.Checked, "Grey && Mill ", IIf(rbFinishJobStock.Checked, "Finish && Job", "Mill")) & " Stock Report, " & IIf(StrQty <> "", " Qualitywise, ", "") & "From " & Date.ParseExact(txtFrom.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("dd-MM-yyyy") & " to " & Date.ParseExact(txtTo.Text, "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture).ToString("dd-MM-yyyy")
+                oSLReport.cRptCaption2 = IIf(rbGreyMillStock.Checked, "Grey && Mill ", IIf(rbFinishJobStock.Checked, "Finish && Job", "Mill")) & " Stock Report, " & IIf(StrQty <> "", " Qualitywise, ", "") & "From " & CDate(txtFrom.Text).ToString("dd-MM-yyyy") & " to " & CDate(txtTo.Text).ToString("dd-MM-yyyy")
 
                 oSLReport.ShowReport(Me.Tag)
 
