@@ -59,7 +59,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                                                                              flx.Item(i, flxALCols.OnAmount),
                                                                                              _BrokerCode,
                                                                                              _EPTemplateID, _AcYear, True, conn,
-                                                                                             0, False, 0, False, 0, "", "BILL", "", "", "0", Date.MinValue, False, 0)
+                                                                                             0, False, 0, False, 0, "", "BILL", "", "", "0", Date.MinValue, False, 0) And SaveGARRETRAAddLessTransactions
                                 Else
                                     ' Same as the call above except for the single-account posting
                                     ' arguments.
@@ -87,7 +87,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                                                                              flx.Item(i, flxALCols.OnAmount),
                                                                                              _BrokerCode,
                                                                                              _EPTemplateID, _AcYear, True, conn,
-                                                                                             0, SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0), False, 0, "", "BILL", "", "", "0", Date.MinValue, False, 0)
+                                                                                             0, SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0), False, 0, "", "BILL", "", "", "0", Date.MinValue, False, 0) And SaveGARRETRAAddLessTransactions
                                 End If
 
                             ' TDS rows post exactly like less rows. The only difference from the
@@ -118,7 +118,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                                                                              flx.Item(i, flxALCols.OnAmount),
                                                                                              _BrokerCode,
                                                                                              _EPTemplateID, _AcYear, False, conn,
-                                                                                             0, False, 0, False, 0, "", "BILL", "", "", "0", Date.MinValue, False, 0)
+                                                                                             0, False, 0, False, 0, "", "BILL", "", "", "0", Date.MinValue, False, 0) And SaveGARRETRAAddLessTransactions
                                 Else
                                     ' Same as the call above except for the single-account posting
                                     ' arguments.
@@ -146,7 +146,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                                                                              flx.Item(i, flxALCols.OnAmount),
                                                                                              _BrokerCode,
                                                                                              _EPTemplateID, _AcYear, False, conn,
-                                                                                             0, SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0), False, 0, "", "BILL", "", "", "0", Date.MinValue, False, 0)
+                                                                                             0, SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0), False, 0, "", "BILL", "", "", "0", Date.MinValue, False, 0) And SaveGARRETRAAddLessTransactions
                                 End If
 
                         End Select
