@@ -62,7 +62,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                     pnl_ItemList.Top = .GetCellRect(.Row, .Col).Top + .Top + gpBx_Entry.Top + .GetCellRect(.Row, .Col).Height
 
 
-                    pnl_ItemList.Left = .Cols("DESG").Left + .Left + gpBx_Entry.Left + flx_Entry.Left
+                    pnl_ItemList.Left = .Cols("DESG").Left + .Left + gpBx_Entry.Left
 
                 End With
                 pnl_ItemList.Visible = mShow
@@ -177,6 +177,8 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                             txt_delivery.Tag = .Item(.Row, "TrnasID")
                             txt_delivery.Text = .Item(.Row, "Reference")
                         End With
+
+                        ShowAccountLister(False)
                 End Select
             End With
 
@@ -259,11 +261,14 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                             If id = 0 Then
                                 ' IMAGE_PATH is joined by plain concatenation, so it must already
                                 ' end with a path separator.
-                                Dim fs As New System.IO.FileStream(IMAGE_PATH + .GetDataDisplay(currentRow, "DESIGN_IMG").Trim(), IO.FileMode.Open)
-                                Dim img As Image = Image.FromStream(fs)
+                                Dim img As Image
+                                Using fs As New System.IO.FileStream(IMAGE_PATH + .GetDataDisplay(currentRow, "DESIGN_IMG").Trim(), IO.FileMode.Open)
+                                    Using src As Image = Image.FromStream(fs)
+                                        img = New Bitmap(src)
+                                    End Using
+                                End Using
                                 fsctrl.AddImage(New Filmstrip.FilmstripImage(.GetDataDisplay(currentRow, "DESIGN_ID"), img, .GetDataDisplay(currentRow, "DESG")))
                                 id = Val(.GetDataDisplay(currentRow, "DESIGN_ID"))
-                                fs.Dispose()
                             End If
                         End If
                     End If
@@ -296,7 +301,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
     Private Sub MOVE_BETWEEN_ROWS(currentrow As Integer)
         With Me.flx_Entry
             If Val(.GetDataDisplay(currentrow, "DESIGN_ID")) > 0 Then
-                If Not fsctrl.ImagesCollection.Length < currentrow Then
+                If CHECK_IMAGE_EXISTANCE(Val(.GetDataDisplay(currentrow, "DESIGN_ID"))) > 0 Then
                     fsctrl.SelectedImageID = Val(.GetDataDisplay(currentrow, "DESIGN_ID"))
                 End If
             End If
