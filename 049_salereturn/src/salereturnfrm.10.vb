@@ -434,14 +434,14 @@ Partial Public Class salereturnfrm
     Handles MCalendar.DateChanged
         ' Keeps the last date moved to in the calendar. The Enter key in MCalendar_KeyPress
         ' commits this date.
-        _SelectedDate = Date.Parse(Format(e.End.Date, "dd/MM/yyyy"))
+        _SelectedDate = e.End.Date
     End Sub
 
     Private Sub MCalendar_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) _
     Handles MCalendar.DateSelected
         MCalendar.SendToBack() : MCalendar.Visible = False
-        ' Formatting and parsing the date again keeps only the date part and drops any time.
-        _SelectedDate = Date.Parse(Format(e.End.Date, "dd/MM/yyyy"))
+        ' Taking the Date part keeps only the date and drops any time.
+        _SelectedDate = e.End.Date
         txtmsk_Date.Text = CStr(_SelectedDate)
         txtmsk_Date.Focus()
     End Sub
@@ -495,9 +495,9 @@ Partial Public Class salereturnfrm
                     ' The panel lines up under the description column, or under the item code
                     ' column in barcode mode.
                     If BARCODE_ENTRY = False Then
-                        pnl_ItemList.Left = .Cols("desc1").Left + .Left + gpBx_Entry.Left + .Left
+                        pnl_ItemList.Left = .Cols("desc1").Left + .Left + gpBx_Entry.Left
                     Else
-                        pnl_ItemList.Left = .Cols("itcode").Left + .Left + gpBx_Entry.Left + .Left
+                        pnl_ItemList.Left = .Cols("itcode").Left + .Left + gpBx_Entry.Left
                     End If
                 End With
                 pnl_ItemList.Visible = mShow
