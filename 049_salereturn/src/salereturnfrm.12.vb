@@ -33,7 +33,7 @@ Partial Public Class salereturnfrm
             ' used as the search text, minus its last three characters; "SHIRT XL" becomes
             ' "SHIRT".
             If (flx_Entry.Row > 1 AndAlso txt_GrdEditor.Text.Trim.Length = 0 AndAlso flx_Entry.GetDataDisplay(flx_Entry.Row - 1,
-                                       "desc1").Trim.Length > 1) Then
+                                       "desc1").Trim.Length > 2) Then
                 item = Mid(flx_Entry.GetDataDisplay(flx_Entry.Row - 1, "desc1"), 1, flx_Entry.GetDataDisplay(flx_Entry.Row - 1, "desc1").Length - 3)
                 _ItemList = Services.GetItemMasterForLister(_CompanyID, txtmsk_Date.Text, Me.BARCODE_ENTRY, conn, False, "", "", item).Tables(0)
             Else
@@ -349,7 +349,6 @@ Partial Public Class salereturnfrm
                             .Item(mRow, flxALCols.CalWithBill) = foundRows(0)("ALCalWithBillAmt")
                         End If
 
-                        .Item(mRow, flxALCols.CalWithBill) = foundRows(0)("ALCalWithBillAmt")
                         ' The whole amount column is made read-only, not just this row.
                         .Cols(flxALCols.ALAmount).Style = .Styles("NonEditable")
                         crg = Nothing
