@@ -81,7 +81,7 @@ Partial Public Class salereturnfrm
                 ' As with delivery, the broker name goes in the cell and the broker ID in the
                 ' row's UserData.
                 flx_Misc_Defalt.Rows(0).UserData = IIf(IsDBNull(RowItem("brokerid")), 0, RowItem("brokerid"))
-                RcmCheckBox.Checked = IIf(RowItem("RCM") = "1", True, False)
+                RcmCheckBox.Checked = (Not IsDBNull(RowItem("RCM")) AndAlso RowItem("RCM") = "1")
 
                 TXT_TARIF.Text = IIf(IsDBNull(RowItem("TARIFNO")), Space(1), RowItem("TARIFNO"))
 
@@ -193,14 +193,15 @@ Partial Public Class salereturnfrm
 
                             ' The serial is padded and given a trailing dot: 7 becomes "07." and
                             ' 12 becomes "12.".
-                            FlxGrd(RowIndex, ColIndex) = IIf(IsDBNull(RowItem(Column.ColumnName)), 0, IIf(RowItem(Column.ColumnName) < 10, "0" & RowItem(Column.ColumnName) & ".", RowItem(Column.ColumnName) & "."))
+                            FlxGrd(RowIndex, ColIndex) = If(IsDBNull(RowItem(Column.ColumnName)), CObj(0), IIf(RowItem(Column.ColumnName) < 10, "0" & RowItem(Column.ColumnName) & ".", RowItem(Column.ColumnName) & "."))
 
                         ElseIf IsDate(RowItem(Column.ColumnName)) Then
 
-                            ' Any value that reads as a date keeps only its first 10 characters,
-                            ' which drops the time part. This test comes before the QTY, PCS and
-                            ' RATE checks, so it takes priority.
-                            FlxGrd(RowIndex, ColIndex) = Mid(RowItem(Column.ColumnName), 1, 10)
+                            ' Any value that reads as a date drops its time part; a date value is
+                            ' shown as its short date, other text keeps its first 10 characters.
+                            ' This test comes before the QTY, PCS and RATE checks, so it takes
+                            ' priority.
+                            FlxGrd(RowIndex, ColIndex) = If(TypeOf RowItem(Column.ColumnName) Is Date, CDate(RowItem(Column.ColumnName)).ToShortDateString(), Mid(RowItem(Column.ColumnName), 1, 10))
 
                         ElseIf Column.ColumnName.ToUpper = "QTY".ToUpper Then
                             ' The loaded quantity is also kept in XQTY, next to the editable
