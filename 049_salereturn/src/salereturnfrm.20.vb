@@ -7,11 +7,12 @@ Partial Public Class salereturnfrm
 	'Multiple Call of Execute Purpose Purpose Aug 18, 2017
 
 	''' <summary>
-	''' Posts every ticked add/less row of the bill to the accounts. Success ends up holding the
-	''' result of the last row posted, or False if any step throws.
+	''' Posts every ticked add/less row of the bill to the accounts. Returns False if any row
+	''' fails to post or any step throws.
 	''' </summary>
 	Private Function SaveGARRETRAAddLessTransactions(ByVal mBillMasterID As Int32) As Boolean
 		Dim Success As Boolean = True
+		Dim AllPosted As Boolean = True
 
 		Dim GARRETRAForAddLess() As String
 		Dim REVERSE_CHARGE_TAX_ACID As Long = 0
@@ -130,6 +131,7 @@ Partial Public Class salereturnfrm
 									End If
 
 							End Select
+							If Not Success Then AllPosted = False
 
 						End If
 					End If
@@ -145,7 +147,7 @@ Partial Public Class salereturnfrm
 			' Runs on every path, including the early return, so the wait cursor never stays on.
 			Me.Cursor = Cursors.Default
 		End Try
-		Return Success
+		Return Success AndAlso AllPosted
 	End Function
 
 
