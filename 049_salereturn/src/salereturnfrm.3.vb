@@ -33,16 +33,15 @@ Partial Public Class salereturnfrm
         Dim TOtalCols As Integer = 0
         Try
             With flxGrd
-                ' Counts visible columns only. The count then bounds the scan below as a column
-                ' index.
+                ' Records one past the index of the last visible column. That value then bounds
+                ' the scan below as a column index.
                 For C As Integer = 0 To .Cols.Count - 1
                     If .Cols(C).Visible = True Then
-                        TOtalCols = TOtalCols + 1
+                        TOtalCols = C + 1
                     End If
                 Next
-                ' The last index in range is never returned. For example, with 6 visible columns
-                ' and currentCol 4, NextCounter is 5 and the result is -1.
-                If NextCounter = TOtalCols - 1 Then
+                ' Returns -1 at once when currentCol lies past the last column.
+                If NextCounter > .Cols.Count Then
                     Return ColCounter
                 End If
                 For Col As Integer = NextCounter To TOtalCols - 1
