@@ -577,7 +577,7 @@ Partial Public Class salereturnfrm
                 ' the check above.
                 Select Case LISTERTYPE.Trim.ToUpper
                     Case "DEFAULT", "ITEM AND DESIGN"
-                        If flx_Entry.Cols("DESC1").Style.BackColor <> _bckColor Then flx_Entry.Cols("DESC1").Editor = txt_GrdEditor
+                        If BARCODE_ENTRY = False AndAlso flx_Entry.Cols("DESC1").Style.BackColor <> _bckColor Then flx_Entry.Cols("DESC1").Editor = txt_GrdEditor
                         If BARCODE_ENTRY = False Then
                             If flx_Entry.Cols("desc1").Style.BackColor <> _bckColor Then flx_Entry.Cols("desc1").Editor = txt_GrdEditor
                         Else
