@@ -20,7 +20,7 @@ Partial Public Class salereturnfrm
         Dim dt As New DataTable
         With flx_Entry
             Try
-                If FindColumn("ITCODE") Then
+                If FindColumn("ITCODE") >= 0 Then
                     dt = Services.ExecuteQuery("SELECT ITCODE FROM ITEMMASTER ORDER BY ITCODE;", conn).Tables(0)
                     For Each row As DataRow In dt.Rows
                         listStr = listStr & row("ITCODE") & "|"
