@@ -46,6 +46,7 @@ Public Class XtraMillGP
     ''' without being displayed.
     ''' </summary>
     Public Sub XShow(ByVal parant As Form)
+        If Me.IsDisposed Then Return
         Me.MdiParent = parant
 
         If (CommonSettings()) Then
