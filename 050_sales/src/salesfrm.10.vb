@@ -61,11 +61,11 @@ Exit Function
                                     RemoveSublistEntry(flx.GetDataDisplay(mrSearchBox.Index, "taka"))
                             End Select
                         ElseIf flx.Name.ToUpper = "flx_AddLess".ToUpper Then
-                            If .GetDataDisplay(flx.Row, flxALCols.Behavior).ToUpper.Trim = "RGP" Then
+                            If .GetDataDisplay(mrSearchBox.Index, flxALCols.Behavior).ToUpper.Trim = "RGP" Then
                                 ' No is the default button, so a stray Enter keeps the adjusted
                                 ' bill attached.
                                 If MessageBox.Show("Adjusted RG will be stand as pending." & vbCrLf & "Are you sure?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
-                                    ReleaseRG(flx.Row)
+                                    ReleaseRG(mrSearchBox.Index)
                                 Else
                                     .Redraw = True
                                     ' Jumping out of the Try still runs the Finally block, so
@@ -210,7 +210,7 @@ ExitThisSub:
     End Sub
 
     Private Sub MCalendar_DateChanged(sender As Object, e As DateRangeEventArgs)
-        _SelectedDate = Date.Parse(Format(e.End.Date, "dd/MM/yyyy"))
+        _SelectedDate = e.End.Date
     End Sub
 
     Private Sub btn_Close_Enter(sender As Object, e As EventArgs) Handles btn_Close.Enter
@@ -240,9 +240,9 @@ ExitThisSub:
                 ' The popup lines up with the description column, or with the item code column
                 ' during barcode entry.
                 If BARCODE_ENTRY = False Then
-                    pnl_ItemList.Left = Me.flx_Entry.Cols("desc1").Left + Me.flx_Entry.Left + gpBx_Entry.Left + flx_Entry.Left
+                    pnl_ItemList.Left = Me.flx_Entry.Cols("desc1").Left + Me.flx_Entry.Left + gpBx_Entry.Left
                 Else
-                    pnl_ItemList.Left = Me.flx_Entry.Cols("itcode").Left + Me.flx_Entry.Left + gpBx_Entry.Left + flx_Entry.Left
+                    pnl_ItemList.Left = Me.flx_Entry.Cols("itcode").Left + Me.flx_Entry.Left + gpBx_Entry.Left
                 End If
                 pnl_ItemList.Visible = mShow
                 pnl_ItemList.BringToFront()
