@@ -432,7 +432,7 @@ Partial Public Class salesfrm
             With flx_ItemList
                 For ii As Integer = 1 To .Rows.Count - 1
 
-                    If .Item(ii, "ItemName").ToString().ToUpper() = ItemName.ToUpper Then
+                    If Convert.ToString(.Item(ii, "ItemName")).ToUpper() = ItemName.ToUpper Then
                         bchk = True
                         Exit For
                     End If
