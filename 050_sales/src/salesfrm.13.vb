@@ -69,6 +69,7 @@ Partial Public Class salesfrm
             Me.RefreshAllData(EumRefresh.All)
 
         Catch ex As Exception
+            LOADING = False
             Exceptions(ex.Message, "LoadBillfromVhBill")
         End Try
     End Sub
