@@ -269,6 +269,7 @@ Partial Public Class salesfrm
                                     Case "desc1".ToUpper
                                         flx_Entry.Item(flx_Entry.Row, "desc1") = .Item(.Row, "ItemName")
                                     Case "ItemCode".ToUpper
+                                        lastTransId = .Item(.Row, "TrnasID")
                                         flx_Entry.Item(flx_Entry.Row, "ItemCode") = .Item(.Row, "TrnasID")
                                     Case "desc2".ToUpper
                                         If flx_Entry.GetDataDisplay(flx_Entry.Row, "desc2").Trim.Length = 0 Then
@@ -388,6 +389,7 @@ Partial Public Class salesfrm
                                             If CType(flx_Entry.Item(flx_Entry.Row, "DESG"), Object).ToString.Trim.Length = 0 Then
                                                 flx_Entry.Item(flx_Entry.Row, "DESG") = .Item(.Row, "DESG")
                                             End If
+                                        Else
                                             flx_Entry.Item(flx_Entry.Row, "DESG") = .Item(.Row, "DESG")
                                         End If
                                     Case "GST_SGR"
