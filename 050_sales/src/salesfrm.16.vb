@@ -99,8 +99,8 @@ Partial Public Class salesfrm
                 flx_Misc.Item(0, 1) = IIf(IsDBNull(DR.Item("LRNumber")), "", DR.Item("LRNumber"))
                 ' Keeps only the first 10 characters of the stored LR date. The masked box below
                 ' gets the same text.
-                flx_Misc.Item(0, 3) = (Mid((DR.Item("LRDate")), 1, 10))
-                txtmsk_LRdt.Text = Mid((DR.Item("LRDate")), 1, 10)
+                flx_Misc.Item(0, 3) = (Mid(IIf(IsDBNull(DR.Item("LRDate")), "", DR.Item("LRDate")), 1, 10))
+                txtmsk_LRdt.Text = Mid(IIf(IsDBNull(DR.Item("LRDate")), "", DR.Item("LRDate")), 1, 10)
                 flx_Misc.Item(1, 7) = IIf(IsDBNull(DR.Item("Destination")), "", DR.Item("Destination"))
                 flx_Misc_Defalt.Item(2, 1) = IIf(IsDBNull(DR.Item("Dhara")), "", DR.Item("Dhara"))
                 flx_Misc_Defalt.Item(3, 1) = IIf(IsDBNull(DR.Item("PayDays")), "", DR.Item("PayDays"))
@@ -190,9 +190,9 @@ Partial Public Class salesfrm
                 ' For example, RecPayAmount 500 with upd "1" reads "Recd. 500.00 on <date> |
                 ' Paid".
                 If Not Status_Amount = 0 Then
-                    ll_status.Text = "Recd. " & Val(DR.Item("RecPayAmount")).ToString("0.00") & " on " & receive_realise & " | " + IIf(DR.Item("upd") = "1", "Paid", "Pending")
+                    ll_status.Text = "Recd. " & Val(DR.Item("RecPayAmount")).ToString("0.00") & " on " & receive_realise & " | " + IIf(DR.Item("upd").ToString() = "1", "Paid", "Pending")
                 Else
-                    If DR.Item("upd") = "1" Then
+                    If DR.Item("upd").ToString() = "1" Then
                         ll_status.Text = "No any receipt; Paid!!!"
                     Else
                         ll_status.Text = "Not received, Pending"
