@@ -85,7 +85,7 @@ Partial Public Class salesfrm
 
                                 ' Pads the serial number to two digits and adds a dot: 5 becomes
                                 ' "05." and 12 becomes "12.". A null value gives 0.
-                                .Item(rowIndex, mIndex) = IIf(IsDBNull(ldrow(ldcolumn.ColumnName)), 0, IIf(ldrow(ldcolumn.ColumnName) < 10, "0" & ldrow(ldcolumn.ColumnName) & ".", ldrow(ldcolumn.ColumnName) & "."))
+                                .Item(rowIndex, mIndex) = If(IsDBNull(ldrow(ldcolumn.ColumnName)), CObj(0), IIf(ldrow(ldcolumn.ColumnName) < 10, "0" & ldrow(ldcolumn.ColumnName) & ".", ldrow(ldcolumn.ColumnName) & "."))
                             ElseIf IsDate(ldrow(ldcolumn.ColumnName)) Then
                                 ' Checked before the QTY, PCS and RATE branches, so any value that
                                 ' parses as a date keeps only its first 10 characters.
@@ -127,6 +127,7 @@ Partial Public Class salesfrm
         Catch ex As Exception
             Exceptions(ex.Message, "LoadBillTransactions")
         Finally
+            flx_Entry.Redraw = True
             ds.Dispose()
             dt.Dispose()
             ldrow = Nothing
@@ -155,10 +156,10 @@ Partial Public Class salesfrm
                     Next
 
                 Else
-                    ' With a single ID and no ';', row mrow is coloured when any grid row's
-                    ' TRNASID equals trnsid.
+                    ' With a single ID and no ';', row mrow is coloured when that ID equals
+                    ' trnsid.
                     For cntr As Integer = 1 To flx_Entry.Rows.Count - 1
-                        If flx_Entry.GetDataDisplay(cntr, "TRNASID") = trnsid Then
+                        If BTRANS_TRANS_IDS = trnsid Then
                             flx_Entry.GetCellRange(mrow, 1, mrow, flx_Entry.Cols.Count - 1).StyleNew.ForeColor = Color.Red
                             Exit For
                         End If
@@ -256,7 +257,7 @@ Partial Public Class salesfrm
                             If mIndex >= 0 Then
                                 If ldcolumn.ColumnName.ToUpper = "SrNo".ToUpper Then
 
-                                    .Item(rowIndex, mIndex) = IIf(IsDBNull(ldrow(ldcolumn.ColumnName)), 0, IIf(ldrow(ldcolumn.ColumnName) < 10, "0" & ldrow(ldcolumn.ColumnName) & ".", ldrow(ldcolumn.ColumnName) & "."))
+                                    .Item(rowIndex, mIndex) = If(IsDBNull(ldrow(ldcolumn.ColumnName)), CObj(0), IIf(ldrow(ldcolumn.ColumnName) < 10, "0" & ldrow(ldcolumn.ColumnName) & ".", ldrow(ldcolumn.ColumnName) & "."))
 
                                 ElseIf ldcolumn.ColumnName.ToUpper = "PostInAccount".ToUpper Then
 
@@ -380,6 +381,7 @@ Partial Public Class salesfrm
             End If
 
         Catch ex As Exception
+            ValidateEntries = False
             Exceptions(ex.Message, "ValidateEntries")
         End Try
     End Function
