@@ -283,17 +283,17 @@ Partial Public Class salesfrm
                                                         If pFoundRow = 0 Then pFoundRow = i
                                                         ' Pcs is only carried over when the current row has
                                                         ' a positive count.
-                                                        If pPcs > 0 Then .Item(pFoundRow, "Pcs") = .Item(i, "Pcs") + pPcs
+                                                        If pPcs > 0 AndAlso pFoundRow = i Then .Item(pFoundRow, "Pcs") = .Item(i, "Pcs") + pPcs
                                                         ' The first matching row is the target. For example,
                                                         ' a found row with Qty 5 and a current row with Qty
                                                         ' 3 gives 8.
-                                                        .Item(pFoundRow, "Qty") = .Item(i, "Qty") + pQty
+                                                        If pFoundRow = i Then .Item(pFoundRow, "Qty") = .Item(i, "Qty") + pQty
                                                         MergeStatus = True
                                                     End If
                                                 Else
                                                     If pFoundRow = 0 Then pFoundRow = i
-                                                    If pPcs > 0 Then .Item(pFoundRow, "Pcs") = .Item(i, "Pcs") + pPcs
-                                                    .Item(pFoundRow, "Qty") = .Item(i, "Qty") + pQty
+                                                    If pPcs > 0 AndAlso pFoundRow = i Then .Item(pFoundRow, "Pcs") = .Item(i, "Pcs") + pPcs
+                                                    If pFoundRow = i Then .Item(pFoundRow, "Qty") = .Item(i, "Qty") + pQty
                                                     MergeStatus = True
                                                 End If
                                             End If
@@ -315,9 +315,9 @@ Partial Public Class salesfrm
                                 If IsNothing(.Item(pCurrentRow, "ItemCode")) = False Then
                                     If .Item(i, "itemcode") = pItemcode2 Then
                                         If pFoundRow = 0 Then pFoundRow = i
-                                        ' In bundle mode each matching row adds one bundle to the
+                                        ' In bundle mode the current row adds one bundle to the
                                         ' first match. For example, bundle 2 becomes 3.
-                                        .Item(pFoundRow, "bundle") = .Item(pFoundRow, "bundle") + 1
+                                        If pFoundRow = i Then .Item(pFoundRow, "bundle") = .Item(pFoundRow, "bundle") + 1
                                         MergeStatus = True
                                     End If
                                 End If
