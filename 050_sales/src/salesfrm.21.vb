@@ -13,9 +13,10 @@ Partial Public Class salesfrm
     ''' <returns>False if exceptions and true when everything is OK.</returns>
     ''' <remarks></remarks>
     Private Function SaveGARRETRAItemwise_AL(ByVal mBillMasterID As Integer) As Boolean
-        ' Starts True so a bill with no rows to post succeeds. Each posting call overwrites it, so
-        ' the result is that of the last posted row.
+        ' Starts True so a bill with no rows to post succeeds. Each posting call overwrites it, and
+        ' any posted row that fails makes the result False.
         SaveGARRETRAItemwise_AL = True
+        Dim mPostFailed As Boolean = False
         Try
             ' Only the exact value "NO" skips posting; any other value, including an empty one,
             ' posts.
@@ -56,8 +57,10 @@ Partial Public Class salesfrm
                                                            False, 0, "", "ITEM", "", _GODWN, "0", Date.MinValue, False, 0)
                                 End If
                         End Select
+                        If Not SaveGARRETRAItemwise_AL Then mPostFailed = True
                     End If
                 Next
+                If mPostFailed Then SaveGARRETRAItemwise_AL = False
             End With
         Catch ex As Exception
             ' Any failure, including a bad date in txtmsk_Date or an account Tag that does not
