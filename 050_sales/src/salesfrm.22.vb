@@ -152,9 +152,9 @@ Partial Public Class salesfrm
         Dim dtsale As New DataTable
         Try
 
-            ' A row comes back only while the challan quantity minus the summed billed quantity is
-            ' above zero. With 50 on the challan and 30 billed, balqty is 20, so a row is returned
-            ' and the challan counts as not cleared.
+            ' A row comes back for each challan line whose quantity minus its summed billed
+            ' quantity is above zero. With 50 on a line and 30 billed, balqty is 20, so a row is
+            ' returned and the challan counts as not cleared.
             Query = "select billmaster.`trnasid` as id," & _
                           "billmaster.`VoucherNo` AS VHNO," & _
                           "billmaster.`Bill` AS BNO," & _
@@ -165,7 +165,7 @@ Partial Public Class salesfrm
                           "left join btrans on (ctrans.trnasid = btrans.uid) " & _
                           "left join `accountmaster` on (BILLMASTER.`AcTrnasID`=accountmaster.`TrnasID`) " & _
                           "where (billmaster.trnasid=" & Val(billid) & ") and (billmaster.`menutype` between 2200 and 2299)  " & _
-                          "group by billmaster.`trnasid` having (balqty>0);"
+                          "group by billmaster.`trnasid`, ctrans.`trnasid` having (balqty>0);"
             dtsale = Services.ExecuteQuery(Query, conn).Tables(0)
             If dtsale.Rows.Count > 0 Then
                 Return False
