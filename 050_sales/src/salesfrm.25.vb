@@ -162,6 +162,7 @@ Partial Public Class salesfrm
     End Sub
     Private Sub cmb_cop_co_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_cop_co.SelectedIndexChanged
         With cmb_cop_co
+            If .SelectedIndex < 0 Then Exit Sub
             Dim Item As ItemData2 = .Items(.SelectedIndex)
             ' Tag holds the company id that the voucher and bill queries filter on.
             cmb_cop_co.Tag = Item.b
@@ -171,6 +172,7 @@ Partial Public Class salesfrm
     End Sub
     Private Sub cmb_cop_menu_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_cop_menu.SelectedIndexChanged
         With cmb_cop_menu
+            If .SelectedIndex < 0 Then Exit Sub
             Dim Item As ItemData2 = .Items(.SelectedIndex)
             cmb_cop_menu.Tag = Item.b
             Label2.Tag = Item.Name
