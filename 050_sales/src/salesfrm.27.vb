@@ -234,6 +234,7 @@ Partial Public Class salesfrm
         Finally
             If Not IsNothing(dtab) Then dtab.Dispose()
         End Try
+        Return _stock
     End Function
     Private Sub BTN_EWAY_Click(sender As Object, e As EventArgs) Handles BTN_EWAY.Click
         ' Val gives 0 when the tag is empty, so SetEWay then opens nothing.
