@@ -174,7 +174,7 @@ Partial Public Class salesfrm
 
                                     Case 7
                                         pCellRange = .GetCellRange(row, col)
-                                        With caseNoStyle
+                                        With tran_style
                                             .DataType = GetType(String)
                                             .TextAlign = TextAlignEnum.LeftCenter
                                         End With
@@ -221,7 +221,7 @@ Partial Public Class salesfrm
                                         'Col=6 Skipped
                                     Case 7
                                         pCellRange = .GetCellRange(row, col)
-                                        With fright_Style
+                                        With desty_Style
                                             .DataType = GetType(String)
                                             .TextAlign = TextAlignEnum.LeftCenter
                                         End With
