@@ -287,7 +287,7 @@ Partial Public Class salesfrm
                                 End If
 
 
-                                If Not SearchColumns("GRYBILID") Then
+                                If Not SearchColumns("SUPP_ID") Then
                                     .Cols.Count = .Cols.Count + 1
                                     flx_ETotals.Cols.Count = flx_ETotals.Cols.Count + 1
                                     nRc = nRc + 1
