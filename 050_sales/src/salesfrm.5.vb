@@ -255,7 +255,7 @@ TAB_DESC1:
                                 Case -3 'PLess Then Current Column
                                     .Row = e.Row + 1
                             End Select
-                            .Col = NextCol
+                            If NextCol >= 0 Then .Col = NextCol
 
                             ' Skips auto fill and barcode merging for unique barcodes.
                             Exit Sub
@@ -334,6 +334,13 @@ TAB_DESC1:
                     ' to 200099.
                     If REFERENCE_ACC_TYPE >= 200001 AndAlso REFERENCE_ACC_TYPE <= 200099 Then
                         GetStock(e.Row)
+                    End If
+                    '============== Just For Cloth Sale (a row with no unit picked yet keeps its qty)
+                    If SearchColumns("UNITS") And SearchColumns("CHKMTRS") And SearchColumns("CHKKG") AndAlso .GetDataDisplay(e.Row, "UNITS").Trim.Length > 0 Then
+                        Dim MTRS As Double = Val(.GetDataDisplay(e.Row, "CHKMTRS"))
+                        Dim KG As Double = Val(.GetDataDisplay(e.Row, "CHKKG"))
+                        Dim MyUnit As Units = CType([Enum].Parse(GetType(Units), .GetDataDisplay(e.Row, "UNITS")), Units)
+                        .Item(e.Row, "qty") = _ComnFunc.UnitCalculation(MTRS, KG, MyUnit, Val(.GetDataDisplay(e.Row, "pcs")))
                     End If
                 ElseIf .Cols(e.Col).Name.Trim.ToUpper = "QTY" Then
                     ' In slab mode the rate comes from the party's quantity slab, and the
