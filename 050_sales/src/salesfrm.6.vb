@@ -57,7 +57,7 @@ Partial Public Class salesfrm
             If mtblUniqBar.Rows.Count > 0 Then
                 ' The grid row is filled from the first matching master row only.
                 flx_Entry(mRow, "DESIGN_ID") = Val(mtblUniqBar.Rows(0).Item("TRNASID"))
-                flx_Entry(mRow, "DESG") = Val(mtblUniqBar.Rows(0).Item("DESIGN"))
+                flx_Entry(mRow, "DESG") = mtblUniqBar.Rows(0).Item("DESIGN").ToString
                 ' PER keeps only the first letter of the master value, upper-cased.
                 flx_Entry(mRow, "PER") = Mid(mtblUniqBar.Rows(0).Item("PER"), 1, 1).ToUpper
                 flx_Entry(mRow, "ACITEMRATE") = Val(mtblUniqBar.Rows(0).Item("RATE"))
@@ -109,8 +109,8 @@ Partial Public Class salesfrm
         Try
             ' Stock is summed per company, one message line each.
             mquery = "SELECT companymaster.`CoName` AS COMPANY, btrans.`DESG` AS DESIGN, " _
-                & "(sum(btrans.`PPCS`)-sum(btrans.`SPCS`)) as PCS," _
-                & "(sum(btrans.`PQTY`)-sum(btrans.`SQTY`)) as QTY " _
+                & "(sum(btrans.`PPCS`)-sum(ifnull(btrans.`SPCS`, 0))) as PCS," _
+                & "(sum(btrans.`PQTY`)-sum(ifnull(btrans.`SQTY`, 0))) as QTY " _
                 & "FROM `btrans` LEFT JOIN `companymaster` ON (btrans.`COMPANYID`=companymaster.`TrnasID`) " _
                 & "where (btrans.`DESG` like '" & MySqlHelper.EscapeString(If(desgno, "")) & "') GROUP BY  companymaster.`TrnasID` ORDER BY companymaster.`TrnasID`;"
             mtblStock = Services.ExecuteQuery(mquery, conn).Tables(0)
@@ -424,7 +424,7 @@ Partial Public Class salesfrm
                             End If
 
                         Else
-                            mQuery = "SELECT CONCAT(designmaster.DESIGN,(CASE WHEN IFNULL(itemmaster.ITEMNAME,'')='' THEN '' ELSE CONCAT('-',itemmaster.ITEMNAME) END)) AS `DESIGN` FROM CATLOG INNER JOIN designmaster ON (catlog.DISGID = designmaster.TRNASID) INNER JOIN itemmaster ON (itemmaster.TRNASID=designmaster.QUALITYID) WHERE (CAT='" & MySqlHelper.EscapeString(If(cmbCat.Text, "")) & "') ORDER BY DESIGN;"
+                            mQuery = "SELECT CONCAT(designmaster.DESIGN,(CASE WHEN IFNULL(itemmaster.ITEMNAME,'')='' THEN '' ELSE CONCAT('-',itemmaster.ITEMNAME) END)) AS `DESIGN` FROM CATLOG INNER JOIN catlogtrans ON (catlog.TrnasID = catlogtrans.CATID) INNER JOIN designmaster ON (catlogtrans.DISGID = designmaster.TRNASID) INNER JOIN itemmaster ON (itemmaster.TRNASID=designmaster.QUALITYID) WHERE (catlog.CAT='" & MySqlHelper.EscapeString(If(cmbCat.Text, "")) & "') ORDER BY DESIGN;"
                         End If
                         mtblDesign = Services.ExecuteQuery(mQuery, conn).Tables(0)
                         For Each mRow As DataRow In mtblDesign.Rows
