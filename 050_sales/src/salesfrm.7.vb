@@ -104,8 +104,12 @@ Partial Public Class salesfrm
 
             With flx_Entry
                 Me.Cursor = Cursors.WaitCursor
+                ' Runs before the column pass, so the qty written here reaches this row's formulas
+                ' and the totals.
+                CalculateFold(mRow)
                 For iCol As Integer = 1 To .Cols.Count - 1
                     If .Cols(iCol).Visible = True Then
+                        strFormula = Nothing
                         If IsNothing(.Cols(iCol).UserData) = False Then
                             ' UserData holds "|"-separated parts. Part 1 = "0" zeroes Amount when
                             ' Rate is 0, part 2 = "1" marks a totalled column, and part 3 is the
@@ -173,7 +177,7 @@ Partial Public Class salesfrm
                                 flx_ETotals.Item(0, iCol) = Format(Val(flx_ETotals.Item(0, iCol)) + Val(.Item(iRow, iCol)), flx_ETotals.Cols(iCol).Format)
                             Next
                         Else
-                            If strFormula(2) = "1" Then
+                            If strFormula IsNot Nothing AndAlso strFormula(2) = "1" Then
                                 flx_ETotals.Item(0, iCol) = 0.0
                                 For iRow As Integer = 1 To .Rows.Count - 1
                                     ' Rows with RG checked are left out of the total. Without an
@@ -195,9 +199,6 @@ Partial Public Class salesfrm
                     End If
                 Next
 
-                ' Runs after the column pass, so the qty written here reaches this row's formulas
-                ' only on the next evaluation.
-                CalculateFold(mRow)
             End With
         Catch ex As Exception
             Exceptions(ex.Message, "EvaluatateFormulaAndTotals")
@@ -219,9 +220,9 @@ Partial Public Class salesfrm
         Try
             With flx_Entry
                 Netrate = Val(.GetDataDisplay(iRow, "rate"))
-                ' The bill date and the cutoff literals are all read with Date.Parse under the
+                ' The bill date and the later cutoff literals are read with Date.Parse under the
                 ' current culture. An unparsable bill date throws, and the plain rate is returned.
-                If Date.Parse(txtmsk_Date.Text) < Date.Parse("01/07/2017") Then
+                If Date.Parse(txtmsk_Date.Text) < New Date(2017, 7, 1) Then
                     If SearchColumns("VATPERCENTAGE") = True Then
                         Rate = Val(.GetDataDisplay(iRow, "rate"))
                         VatPercentage = Val(.GetDataDisplay(iRow, "VATPERCENTAGE"))
