@@ -144,23 +144,25 @@ Partial Public Class salesfrm
                                 lbl_NetAmount.Text = "DHRS: " & dTotalAmount.ToString(COMPANY_DESIMALS_FORMAT) & "   $:" & dolltotalamount.ToString(COMPANY_DESIMALS_FORMAT)
                                 dGrossAmount = Val(dGrossAmount.ToString(COMPANY_DESIMALS_FORMAT))
                                 NET_AMOUNT = Val(dTotalAmount.ToString(COMPANY_DESIMALS_FORMAT))
+                                dRoundOffAmount = NET_AMOUNT
                                 ACTUAL_NET_AMOUNT = dGrossAmount
                             Case "INDIAN RUPEE"
                                 Dim dolltotalamount As Double = (dTotalAmount / Val(txt_encng.Text))
-                                dGrossAmount = dTotalAmount * CDbl(Val(txt_encng.Text).ToString(COMPANY_DESIMALS_FORMAT))
+                                dGrossAmount = dTotalAmount
 
                                 dRoundOffAmount = dTotalAmount
                                 mdDifference = (dRoundOffAmount - dTotalAmount)
-                                ' In this branch the total is multiplied by the rate. For example,
-                                ' 100 at a rate of 83 shows as RS. 8300.
-                                dRoundOffAmount = (dRoundOffAmount * Val(txt_encng.Text))
+                                ' In this branch the total stays in rupees and is divided by the rate
+                                ' for the dollar figure. For example, 8300 at a rate of 83 shows as $100.
+                                dRoundOffAmount = Val(dRoundOffAmount.ToString(COMPANY_DESIMALS_FORMAT))
 
-                                lbl_NetAmount.Text = "RS. : " & dRoundOffAmount.ToString(COMPANY_DESIMALS_FORMAT) & "   $:" & dTotalAmount.ToString(COMPANY_DESIMALS_FORMAT)
+                                lbl_NetAmount.Text = "RS. : " & dTotalAmount.ToString(COMPANY_DESIMALS_FORMAT) & "   $:" & dolltotalamount.ToString(COMPANY_DESIMALS_FORMAT)
                             Case Else
                                 dGrossAmount = dTotalAmount
                                 lbl_NetAmount.Text = "USD : " & dTotalAmount.ToString(COMPANY_DESIMALS_FORMAT)
                                 dGrossAmount = CDbl(dGrossAmount.ToString(COMPANY_DESIMALS_FORMAT))
                                 NET_AMOUNT = CDbl(dTotalAmount.ToString(COMPANY_DESIMALS_FORMAT))
+                                dRoundOffAmount = NET_AMOUNT
                                 ACTUAL_NET_AMOUNT = dGrossAmount
                         End Select
                         dGrossAmount = Val((dGrossAmount + mdDifference).ToString(COMPANY_DESIMALS_FORMAT))
