@@ -689,6 +689,7 @@ Public Class xtraLREntry
             Dim EDITSLS As New salesfrm(Me.MdiParent, Me._Services.GetConnectedDatabaseName, _COID, _ACYEAR, _USERID, eptid, i, _CONATURE, False)
             EDITSLS.EditMeNow(mtype, vno, True, True, "", False, "0")
         Catch ex As Exception
+            DevExpress.XtraEditors.XtraMessageBox.Show("[BTN_OPEN_Click]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.Cursor = Cursors.Default
         End Try
