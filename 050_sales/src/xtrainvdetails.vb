@@ -188,22 +188,25 @@ Public Class xtrainvdetails
                 ' the header row.
                 .Rows.Count = DtData.Rows.Count + 1
                 .BeginUpdate()
-                For Each dr As DataRow In DtData.Rows
-                    i += 1
-                    .Item(i, _fcol.id) = dr("id")
+                Try
+                    For Each dr As DataRow In DtData.Rows
+                        i += 1
+                        .Item(i, _fcol.id) = dr("id")
 
-                    .Item(i, _fcol.amt) = Val(dr("amt")).ToString("0.00")
-                    .Item(i, _fcol.bno) = dr("bno")
-                    .Item(i, _fcol.dt) = Date.Parse(CStr(dr("bdt"))).ToString("dd/MM/yyyy")
-                    .Item(i, _fcol.party) = dr("party")
+                        .Item(i, _fcol.amt) = Val(dr("amt")).ToString("0.00")
+                        .Item(i, _fcol.bno) = dr("bno")
+                        .Item(i, _fcol.dt) = Date.Parse(CStr(dr("bdt"))).ToString("dd/MM/yyyy")
+                        .Item(i, _fcol.party) = dr("party")
 
-                    ' The total adds the same Val values that fill the rows, so it matches the
-                    ' grid. It starts at zero on every load.
-                    tot = tot + Val(dr("amt"))
+                        ' The total adds the same Val values that fill the rows, so it matches the
+                        ' grid. It starts at zero on every load.
+                        tot = tot + Val(dr("amt"))
 
 
-                Next
-                .EndUpdate()
+                    Next
+                Finally
+                    .EndUpdate()
+                End Try
                 TXT_TOTAL.Text = tot.ToString("0.00")
 
             End With
