@@ -48,7 +48,7 @@ Partial Public Class fnalizefrm
             SetComapnyHead(flx_TRD, BS_ROW1)
 
             ' Gives one row per distinct GRP_NAME and SCHD pair. A group that carries two SCHD
-            ' values is visited twice, and each visit selects all of that group's rows.
+            ' values is visited twice, and each visit selects only that group's rows with that SCHD.
             pblTable = pdTble.DefaultView.ToTable(True, "GRP_NAME", "SCHD")
 
             _TOT1 = 0
@@ -69,7 +69,7 @@ Partial Public Class fnalizefrm
                     ' Quotes in the group name are doubled so the filter expression stays valid.
                     ' Negative balances go to this side and positive ones to the other, so rows
                     ' with a zero balance appear on neither.
-                    _DRCRS = pdTble.Select("GRP_NAME='" & DrCrRow.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND BAL<0", "SCHD,ACCOUNT")
+                    _DRCRS = pdTble.Select("GRP_NAME='" & DrCrRow.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & DrCrRow.Item("SCHD").ToString.Replace("'", "''") & "' AND BAL<0", "SCHD,ACCOUNT")
 
                     If _DRCRS.Length > 0 Then
                         'group header
@@ -114,7 +114,7 @@ Partial Public Class fnalizefrm
 
                 For Each DrCrRow In pblTable.Rows
                     _CRTOT = 0
-                    _DRCRS = pdTble.Select("GRP_NAME='" & DrCrRow.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
+                    _DRCRS = pdTble.Select("GRP_NAME='" & DrCrRow.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & DrCrRow.Item("SCHD").ToString.Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
 
                     If _DRCRS.Length > 0 Then
                         'group header
@@ -156,7 +156,7 @@ Partial Public Class fnalizefrm
                             WriteDrSubTotal(flx_TRD, BS_ROW1, _CRTOT)
                         ElseIf DrCrRow.Item("SCHD").ToString.ToUpper = "BA" Then
                             _TOT += 1
-                            WriteDrGroupHeader(flx_BS, BS_ROW1, DrCrRow.Item("GRP_NAME").ToString, DrCrRow.Item("SCHD"))
+                            WriteDrGroupHeader(flx_TRD, BS_ROW1, DrCrRow.Item("GRP_NAME").ToString, DrCrRow.Item("SCHD"))
                             For IGRPS As Integer = 0 To _DRCRS.Length - 1
 
                                 If BS_ROW1 = (.Rows.Count - 1) Then
@@ -320,7 +320,7 @@ Partial Public Class fnalizefrm
 
                 For Each DrCrRow In pblTable.Rows
                     _DRTOT = 0
-                    _DRCRS = pdTble.Select("GRP_NAME='" & DrCrRow.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND BAL<0", "SCHD,ACCOUNT")
+                    _DRCRS = pdTble.Select("GRP_NAME='" & DrCrRow.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & DrCrRow.Item("SCHD").ToString.Replace("'", "''") & "' AND BAL<0", "SCHD,ACCOUNT")
 
                     If _DRCRS.Length > 0 Then
                         'group header
@@ -358,7 +358,7 @@ Partial Public Class fnalizefrm
 
                 For Each DrCrRow In pblTable.Rows
                     _CRTOT = 0
-                    _DRCRS = pdTble.Select("GRP_NAME='" & DrCrRow.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
+                    _DRCRS = pdTble.Select("GRP_NAME='" & DrCrRow.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & DrCrRow.Item("SCHD").ToString.Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
 
                     If _DRCRS.Length > 0 Then
                         'group header
@@ -398,7 +398,7 @@ Partial Public Class fnalizefrm
                             WriteDrSubTotal(flx_PL, BS_ROW1, _CRTOT)
                         ElseIf DrCrRow.Item("SCHD").ToString.ToUpper = "BA" Then
                             _TOT += 1
-                            WriteDrGroupHeader(flx_BS, BS_ROW1, DrCrRow.Item("GRP_NAME").ToString, DrCrRow.Item("SCHD"))
+                            WriteDrGroupHeader(flx_PL, BS_ROW1, DrCrRow.Item("GRP_NAME").ToString, DrCrRow.Item("SCHD"))
                             For IGRPS As Integer = 0 To _DRCRS.Length - 1
 
                                 If BS_ROW1 = (.Rows.Count - 1) Then
