@@ -69,6 +69,7 @@ Partial Public Class fnalizefrm
                             WriteDrSubTotal(flx_BS, H_Row, total_amt)
                         Else
                             For iRow As Integer = 0 To dr.Length - 1
+                                If iRow > 0 Then H_Row = .Rows.Add().Index
                                 WriteDrSide(flx_BS, H_Row, dr(iRow), True)
                                 total_amt = total_amt + Math.Abs(Val(dr(iRow)("BAL")))
                             Next
