@@ -419,6 +419,8 @@ Partial Public Class fnalizefrm
         Catch ex As Exception
             DONE = False
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - FinalizeProfitLoss", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            ShowProcess(False, "")
         End Try
         Return DONE
     End Function
