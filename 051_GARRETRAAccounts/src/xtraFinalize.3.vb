@@ -286,6 +286,7 @@ Public Sub ShowMeNow(ByVal parent As Form, ByVal coid As Integer, ByVal userd As
 
         Catch ex As Exception
         Finally
+            If Not IsNothing(AC) Then AC.Dispose()
             AC = Nothing
             obj = Nothing
         End Try
