@@ -37,7 +37,7 @@ Partial Public Class xtraFinalize
 
             End Select
         Catch ex As Exception
-            SetData = True
+            SetData = False
             XtraMessageBox.Show("[SetData]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If DT IsNot Nothing Then DT.Dispose()
