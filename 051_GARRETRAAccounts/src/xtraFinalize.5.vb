@@ -134,7 +134,7 @@ Partial Public Class xtraFinalize
                         ElseIf _gRw.Item("SCHD").ToString.ToUpper = "BA" Then
                             '_______________________________________________________BALANCE SHEET
                             _TotGrp += 1
-                            WriteDrGroupHeader(flx_BS, _Rw, _gRw.Item("GRP_NAME").ToString, _gRw.Item("SCHD"))
+                            WriteDrGroupHeader(flx_PL, _Rw, _gRw.Item("GRP_NAME").ToString, _gRw.Item("SCHD"))
                             For i = 0 To _CrRows.Length - 1
                                 If _Rw = .Rows.Count - 1 Then
                                     _Rw = .Rows.Add.Index
@@ -162,7 +162,7 @@ Partial Public Class xtraFinalize
                 .Item(_Rw, grdcols.particular1) = "TOTAL"
                 .Item(_Rw, grdcols.particular2) = "TOTAL"
                 .Item(_Rw, grdcols.type) = "GRNDTOTAL"
-                .Item(_Rw, grdcols.amount1) = _CrTot.ToString(COMPANY_DESIMALS_FORMAT) : .Item(_Rw, grdcols.amount2) = _TotDr.ToString(COMPANY_DESIMALS_FORMAT)
+                .Item(_Rw, grdcols.amount1) = _TotDr.ToString(COMPANY_DESIMALS_FORMAT) : .Item(_Rw, grdcols.amount2) = _CrTot.ToString(COMPANY_DESIMALS_FORMAT)
                 ' Totals are compared on their displayed text, so differences finer than
                 ' COMPANY_DESIMALS_FORMAT are ignored. With "0.00", 100.004 and 100.001 both show
                 ' 100.00 and count as balanced. Val stops at the first character it can't parse,
