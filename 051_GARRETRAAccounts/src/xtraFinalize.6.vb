@@ -295,10 +295,10 @@ Partial Public Class xtraFinalize
         mQry = "delete from final where (co_id=" & COMPANY_ID.ToString & ");"
         Try
             If common.ExecuteQry(mQry, CONN) = False Then Exit Function
-            ' Val stops at the first character it cannot read, so stock text "1,250.50" is saved
-            ' as 1.
+            ' Thousands separators are removed before Val reads the stock text, so "1,250.50" is
+            ' saved as 1250.5.
             mQry = "insert into final (co_id,cl_acid,tm_acid,cap_acid,pl_acid,stock) values " & _
-                    "(" & COMPANY_ID.ToString & "," & Val(TXT_STK_AC.Tag).ToString & "," & Val(TXT_TRD_AC.Tag).ToString & "," & Val(TXT_CAP_AC.Tag).ToString & "," & Val(TXT_PL_AC.Tag).ToString & "," & Val(TXT_STOCK.Text).ToString & "); commit;"
+                    "(" & COMPANY_ID.ToString & "," & Val(TXT_STK_AC.Tag).ToString & "," & Val(TXT_TRD_AC.Tag).ToString & "," & Val(TXT_CAP_AC.Tag).ToString & "," & Val(TXT_PL_AC.Tag).ToString & "," & Val(TXT_STOCK.Text.Replace(",", "")).ToString & "); commit;"
             SaveFinalCodes = common.ExecuteQry(mQry, CONN)
         Catch ex As Exception
             SaveFinalCodes = False
@@ -387,7 +387,7 @@ Partial Public Class xtraFinalize
                 ValidateAC = True
                 BTN_FINAL.Enabled = True
             Else
-                TXT_FOM_DT.Focus()
+                TXT_TO_DATE.Focus()
                 BTN_FINAL.Enabled = False
             End If
         Catch ex As Exception
