@@ -140,7 +140,7 @@ Partial Public Class ledgerform
                                     CalculateTotals(.GetDataDisplay(.Row, grdcol.PARTY_ID))
                                 End If
                             Else
-                                .SetCellCheck(.Row, .Col, CheckEnum.Checked)
+                                .SetCellCheck(.Row, grdcol.TICK, CheckEnum.Checked)
                             End If
                         End If
                     End With
@@ -180,6 +180,7 @@ Partial Public Class ledgerform
                 End Select
             End If
         Catch ex As Exception
+            Exceptions(ex.Message, "flx_ledger_KeyDown")
         Finally
             flx_ledger.Enabled = True
         End Try
