@@ -151,6 +151,7 @@ Partial Public Class ledgerform
 
     Private Sub PrintLedgerDetailsDos()
         Dim lTotCR, lTotDB, lTotAmtCR, lTotAmtDB As Double
+        Dim lPageCR, lPageDB As Double
         Dim lTotAmtBAL As Double
         Dim REMARKS1 As String = ""
 
@@ -203,15 +204,19 @@ Partial Public Class ledgerform
                         End If
                         lTotAmtCR = lTotAmtCR + Val(.Item(I, grdcol.CREDIT))
                         lTotAmtDB = lTotAmtDB + Val(.Item(I, grdcol.DEBIT))
+                        lPageCR = lPageCR + Val(.Item(I, grdcol.CREDIT))
+                        lPageDB = lPageDB + Val(.Item(I, grdcol.DEBIT))
                         lTotAmtBAL = Val(.Item(I, grdcol.BALANCE))
                     End If
 
                     ' Every grid row counts as one line, including PST rows, which print nothing.
                     nPrintPageCtr += 1
-                    ' Each page holds 55 counted lines. The page figures are the running totals
-                    ' since the first row, because lTotAmtDB and lTotAmtCR are never reset here.
+                    ' Each page holds 55 counted lines. The page figures cover only the rows on
+                    ' this page, because lPageDB and lPageCR are reset after each footer.
                     If nPrintPageCtr > 55 Then
-                        oPrint.WriteLine(Chr(27) + Chr(15) + "TOTAL CREDIT & DEBIT IN THIS PAGE NO : " + Class1.Str(nPageNo, 5, 0) + Space(38) + Class1.Str(lTotAmtDB, 12, 2) + " " + Class1.Str(lTotAmtCR, 12, 2) + Chr(18), "N")
+                        oPrint.WriteLine(Chr(27) + Chr(15) + "TOTAL CREDIT & DEBIT IN THIS PAGE NO : " + Class1.Str(nPageNo, 5, 0) + Space(38) + Class1.Str(lPageDB, 12, 2) + " " + Class1.Str(lPageCR, 12, 2) + Chr(18), "N")
+                        lPageDB = 0
+                        lPageCR = 0
                         nPageNo += 1
                         ' The count restarts at 0, and PrintHeaderDos then adds the lines of the
                         ' shorter later-page header.
