@@ -104,6 +104,7 @@ Partial Public Class ledgerform
                 End If
             End If
         Catch ex As Exception
+            Exceptions(ex.Message, "SearchText")
         Finally
             Me.Cursor = Cursors.Default
         End Try
