@@ -357,8 +357,8 @@ Partial Public Class ledgerform
         Dim TRNS_TYPE As Integer = Val(flx_ledger.GetDataDisplay(flx_ledger.Row, grdcol.MENU_TYPE))
         Dim CompanyID As Integer = Val(flx_ledger.GetDataDisplay(flx_ledger.Row, grdcol.CO_ID))
         Dim BILL_ID_SELECTED As Integer = Val(flx_ledger.GetDataDisplay(flx_ledger.Row, grdcol.BILL_ID))
-        ' DeleteValidations checks only the current row's type, bill and company. The loop below
-        ' deletes every selected row.
+        ' DeleteValidations checks the current row's type, bill and company here. The loop below
+        ' checks each selected row again and deletes only the rows that pass.
         If Not DeleteValidations(TRNS_TYPE, BILL_ID_SELECTED, CompanyID) Then Exit Sub
 
         If MessageBox.Show("All selected voucher(s) will be deleted from accounts." & vbCrLf & "Do you want to delete the data permanently?", My.Application.Info.Title & " - Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
@@ -374,6 +374,7 @@ Partial Public Class ledgerform
                     VHNO = Val(.GetDataDisplay(R.Index, grdcol.VH_NO))
                     COID = Val(.GetDataDisplay(R.Index, grdcol.CO_ID))
                     BILLID = Val(.GetDataDisplay(R.Index, grdcol.BILL_ID))
+                    If Val(.GetDataDisplay(R.Index, grdcol.GARRETRA_TRAND_ID)) <= 0 OrElse Not DeleteValidations(MTYPE, BILLID, COID) Then Continue For
                     ' Each selected row gets its own delete and commit. If a later row fails, the
                     ' rows before it stay deleted.
                     sqlstr = "delete from garretra where (VoucherNo=" & VHNO & ") and (CompanyID=" & COID & ") and (MenuType=" & MTYPE & "); commit;"
