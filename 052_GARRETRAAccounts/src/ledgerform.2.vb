@@ -91,8 +91,11 @@ Partial Public Class ledgerform
                     If _COMM_ACIDS.Contains(",") Then
                         _COMM_ACIDS = Mid(_COMM_ACIDS, 1, _COMM_ACIDS.Length - 1)
                     End If
-                    ' Unlike GetPartyGroups, an empty result leaves cmb_acc.Tag as it was.
                     cmb_acc.Tag = _COMM_ACIDS
+                Else
+                    ' A group with no accounts gives the id 0, which no account has, so no ledger
+                    ' loads (an empty Tag would load every account).
+                    cmb_acc.Tag = "0"
                 End If
 
             End Using
