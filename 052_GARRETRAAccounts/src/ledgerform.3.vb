@@ -128,6 +128,7 @@ Partial Public Class ledgerform
 
         Dim ROW_COUNTER As Integer = 0
         Dim SORT_FIELD As String = ""
+        Dim BODY_WRITTEN As Boolean = True
 
         Try
             Me.Cursor = Cursors.WaitCursor
@@ -191,14 +192,17 @@ Partial Public Class ledgerform
                     ' opening write fails, the loop stops and the grid keeps the parties written
                     ' so far.
                     If WriteLedger(DTBLE_OPENING.Select("PARTY_ID='" & DTROW_UNIQUE.Item("PARTY_ID") & "'"), True) = True Then
-                        InitializeLedger = WriteLedger(DTBLE_GENERATED_LEDGER.Select("PARTY_ID='" & DTROW_UNIQUE.Item("PARTY_ID") & "'"), False)
+                        If Not WriteLedger(DTBLE_GENERATED_LEDGER.Select("PARTY_ID='" & DTROW_UNIQUE.Item("PARTY_ID") & "'"), False) Then
+                            BODY_WRITTEN = False
+                        End If
                     Else
                         InitializeLedger = False
+                        If MULT_AC_SELECT Then cmb_acc.EndUpdate()
                         Exit Function
                     End If
                 Next
 
-                InitializeLedger = True
+                InitializeLedger = BODY_WRITTEN
 
 
                 'If Descending order by date then only sort the flex and set the Desc balance 
