@@ -309,6 +309,8 @@ Partial Public Class ledgerform
                 ' date is passed.
                 If frmdt.Trim.Length > 0 Then
                     MAIN_AC_IDS = acids
+                    mtxt_frmdt.Text = frmdt
+                    If todt.Trim.Length > 0 Then mtxt_todt.Text = todt
                     Dim accdt As New DataTable
                     Try
                         ' A single id selects that account and its group; a comma list switches to
@@ -316,8 +318,8 @@ Partial Public Class ledgerform
                         If MAIN_AC_IDS.Contains(",") = False Then
                             MULT_AC_SELECT = False
                             accdt = Services.GetAccountMaster(Val(acids), COMPANY_ID, CONN).Tables(0)
-                            ' If the account is not found, the empty Catch leaves the combos as
-                            ' they were, and the show still runs.
+                            ' If the account is not found, the Catch reports the error and the
+                            ' show does not run.
                             cmb_acc.Text = accdt.Rows(0).Item("AcName")
 
                             For c As Integer = 0 To cmbACGroup.Items.Count - 1
@@ -330,6 +332,8 @@ Partial Public Class ledgerform
                             MULT_AC_SELECT = True
                         End If
                     Catch ex As Exception
+                        Exceptions(ex.Message, "LoadMeNow")
+                        Exit Sub
                     Finally
                         accdt.Dispose()
                     End Try
