@@ -165,13 +165,13 @@ Partial Public Class ledgerform
                     .Rows.Count = cnt.Rows.Count + 1
                     Application.DoEvents()
                     ' Transport details are taken from the first item row only. A DBNull here
-                    ' fails the conversion and the load reports failure.
-                    txt_lr.Text = cnt.Rows(0).Item("LR")
+                    ' shows as an empty box.
+                    txt_lr.Text = cnt.Rows(0).Item("LR").ToString
                     txt_lrdt.Text = Mid(cnt.Rows(0).Item("LRDT").ToString, 1, 10)
-                    txt_transport.Text = cnt.Rows(0).Item("TRANSPORT")
-                    txt_broker.Text = cnt.Rows(0).Item("BROKER")
-                    txt_caseno.Text = cnt.Rows(0).Item("CASENO")
-                    TXT_DESTI.Text = cnt.Rows(0).Item("DEVL_TO")
+                    txt_transport.Text = cnt.Rows(0).Item("TRANSPORT").ToString
+                    txt_broker.Text = cnt.Rows(0).Item("BROKER").ToString
+                    txt_caseno.Text = cnt.Rows(0).Item("CASENO").ToString
+                    TXT_DESTI.Text = cnt.Rows(0).Item("DEVL_TO").ToString
                     For Each rw As DataRow In cnt.Rows
                         ColSrI = ColSrI + 1
                         For Each Col As DataColumn In cnt.Columns
@@ -181,9 +181,9 @@ Partial Public Class ledgerform
                                     ' "007".
                                     .Item(ColSrI, Col.ColumnName) = Val(rw.Item(Col)).ToString("000")
                                 ElseIf Col.DataType.ToString.ToUpper.Contains("DATE") Then
-                                    ' Keeps only the first 10 characters of the value's text,
-                                    ' dropping the time part from a date-time string.
-                                    .Item(ColSrI, Col.ColumnName) = Mid(rw.Item(Col).ToString, 1, 10)
+                                    ' Shows only the date part of a date-time value; other values
+                                    ' keep the first 10 characters of their text.
+                                    .Item(ColSrI, Col.ColumnName) = If(TypeOf rw.Item(Col) Is Date, CDate(rw.Item(Col)).ToShortDateString(), Mid(rw.Item(Col).ToString, 1, 10))
                                 Else
                                     .Item(ColSrI, Col.ColumnName) = rw.Item(Col)
                                 End If
@@ -252,6 +252,7 @@ Partial Public Class ledgerform
                     txt_transport.Clear()
                     txt_broker.Clear()
                     txt_caseno.Clear()
+                    TXT_DESTI.Clear()
                 End With
                 GoTo EndI
             End If
