@@ -188,8 +188,7 @@ Partial Public Class ledgerform
                     .Items.Add(drw("CoAYear").ToString)
                     cmb_acyear.Items.Add(drw("CoAYear").ToString)
                 Next
-                .EndUpdate()
-                cmb_acyear.EndUpdate()
+
                 ' FindStringExact gives -1 when the default year is absent, which leaves the list
                 ' with nothing selected.
                 .SelectedIndex = .FindStringExact(DEFAULT_YEAR)
@@ -198,6 +197,8 @@ Partial Public Class ledgerform
         Catch ex As Exception
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - GetDatabasesYear", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            cmb_year.EndUpdate()
+            cmb_acyear.EndUpdate()
             cmb_year.Enabled = True
             CONN.ChangeDatabase(DEFAULT_DATABASE)
         End Try
@@ -266,6 +267,7 @@ Partial Public Class ledgerform
         Catch ex As Exception
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - LoadCompanies", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            flx_co.Redraw = True
             DT.Dispose()
             cmb_year.Enabled = True
             CONN.ChangeDatabase(DEFAULT_DATABASE)
