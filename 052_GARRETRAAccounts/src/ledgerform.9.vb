@@ -55,8 +55,8 @@ Partial Public Class ledgerform
             btn_close.Top = Me.Height - btn_close.Height - 5 : btn_close.Left = Me.Width - btn_close.Width - 5
             btn_print.Left = btn_close.Left - btn_print.Width - 3 : btn_print.Top = btn_close.Top
             btn_export.Left = btn_print.Left - btn_export.Width - 3 : btn_export.Top = btn_close.Top
-            btn_fixing.Left = btn_export.Left - btn_show.Width - 3 : btn_fixing.Top = btn_close.Top
-            btn_show.Left = btn_fixing.Left - btn_fixing.Width - 3 : btn_show.Top = btn_close.Top
+            btn_fixing.Left = btn_export.Left - btn_fixing.Width - 3 : btn_fixing.Top = btn_close.Top
+            btn_show.Left = btn_fixing.Left - btn_show.Width - 3 : btn_show.Top = btn_close.Top
             btnRecon.Left = btn_show.Left - btnRecon.Width - 3 : btnRecon.Top = btn_close.Top
 
 
