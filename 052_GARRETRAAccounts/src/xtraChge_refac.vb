@@ -283,6 +283,7 @@ Public Class xtraChge_refac
         Finally
             If Not IsNothing(dt) Then dt.Dispose()
         End Try
+        Throw New InvalidOperationException("Unable to determine the account column for this transaction.")
     End Function
 
     Private Function UpdateGARRETRA(ByVal newid As Integer) As Boolean
