@@ -62,10 +62,10 @@ Partial Public Class trbalfrm
             BTN_GRPCHNG.Left = BTN_JORNL.Left - BTN_GRPCHNG.Width - 2
             BTN_GRPCHNG.Top = btn_Close.Top
 
-            BTN_LOAD_LDGER.Left = BTN_GRPCHNG.Left - BTN_GRPCHNG.Width - 2
+            BTN_LOAD_LDGER.Left = BTN_GRPCHNG.Left - BTN_LOAD_LDGER.Width - 2
             BTN_LOAD_LDGER.Top = btn_Close.Top
 
-            BTN_SET_CHCKED.Left = BTN_LOAD_LDGER.Left - BTN_LOAD_LDGER.Width - 2
+            BTN_SET_CHCKED.Left = BTN_LOAD_LDGER.Left - BTN_SET_CHCKED.Width - 2
             BTN_SET_CHCKED.Top = BTN_LOAD_LDGER.Top
 
 
@@ -332,6 +332,7 @@ Partial Public Class trbalfrm
                             lbl_names.Text = trRows(0)("ACCOUNT").ToString.ToUpper
                         End If
                     Else
+                        bal = 0
                         If opBal <> 0 Then
                             GenerateTrialBalance(opRows(0)("ACGROUP").ToString, CInt(Val(opRows(0)("ACGROUPID"))), opRows(0)("ACCOUNT").ToString, CInt(Val(opRows(0)("ACID"))), opBal, bal, 0, 0, opRows(0)("ACCODE").ToString, opRows(0)("PAN").ToString, opRows(0)("CITY").ToString, opRows(0)("MOBILE").ToString, CInt(opRows(0)("ACTYPE")))
                         End If
@@ -351,6 +352,7 @@ Partial Public Class trbalfrm
         Catch ex As Exception
             Exceptions(ex.Message, "UpdateTotals")
         Finally
+            flxtrbal.Redraw = True
             ShowProcess(False, "")
             Me.Cursor = Cursors.Default
         End Try
@@ -547,6 +549,7 @@ Partial Public Class trbalfrm
             EnableCtrl(False)
             BTN_JORNL.Enabled = False
             BTN_GRPCHNG.Enabled = False
+            BTN_LOAD_LDGER.Enabled = False
 
             flxtrbal.Cols(bgrdCols.perc).Visible = CHK_SHOW_SPERC.Checked
             flxtrbal.Cols(bgrdCols.city).Visible = SHOW_CITY.Checked
@@ -584,6 +587,7 @@ Partial Public Class trbalfrm
         Finally
             EnableCtrl(True)
             flxtrbal.Redraw = True
+            ShowProcess(False, "")
             Me.Cursor = Cursors.Default
         End Try
     End Sub
