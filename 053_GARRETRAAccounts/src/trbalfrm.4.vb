@@ -48,7 +48,7 @@ Partial Public Class trbalfrm
             Else
                 ' Only the exact placeholder text cancels the load; any other text, blank
                 ' included, runs the search.
-                If criteria = "You can use * to detailed search..." Then Exit Sub
+                If criteria = "YOU CAN USE * TO DETAILED SEARCH" Then Exit Sub
                 ' Each "*" becomes the SQL "%" wildcard and no other wildcard is added, so "*BANK"
                 ' matches names ending in BANK and "CASH*" matches names starting with CASH.
                 If criteria.Contains("*") Then
@@ -190,7 +190,7 @@ Partial Public Class trbalfrm
         If ValidateAcGpSelection() Then
             Call ShowHideFilters()
             ' The default is saved before btn_show is clicked.
-            If chkbx_setdefault.Checked Then Call UpdateGrpSetting()
+            If chkbx_setdefault.Enabled AndAlso chkbx_setdefault.Checked Then Call UpdateGrpSetting()
             btn_show.PerformClick()
         Else
             MessageBox.Show("There is no Account Group selected to view." & vbCrLf &
