@@ -27,14 +27,14 @@ Partial Public Class trbalfrm
                             ' Detail layout is code 9, name 30, then opening, debit, credit and
                             ' balance at 12 each, with one space before credit and before balance:
                             ' 89 columns in all.
-                            oPrint.WriteLine(Padr(Alltrim(.Item(iRow, bgrdCols.acode)), 9) & Padr(Alltrim(.Item(iRow, bgrdCols.AccName)), 30) & IIf(.Item(iRow, bgrdCols.Opening) IsNot Nothing, Str(.Item(iRow, bgrdCols.Opening), 12, 2), Space(12)) & IIf(.Item(iRow, bgrdCols.Debit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Debit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Credit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Credit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Opening) IsNot Nothing, Str(.Item(iRow, bgrdCols.Balance), 12, 2), Space(12)), "B")
+                            oPrint.WriteLine(Padr(Alltrim(.Item(iRow, bgrdCols.acode)), 9) & Padr(Alltrim(.Item(iRow, bgrdCols.AccName)), 30) & IIf(.Item(iRow, bgrdCols.Opening) IsNot Nothing, Str(.Item(iRow, bgrdCols.Opening), 12, 2), Space(12)) & IIf(.Item(iRow, bgrdCols.Debit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Debit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Credit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Credit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Balance) IsNot Nothing, Str(.Item(iRow, bgrdCols.Balance), 12, 2), Space(12)), "B")
                         ' Heading rows print only the code cell, padded to 40, in bold.
                         ElseIf .GetDataDisplay(iRow, bgrdCols.types).ToUpper = "H" Then
                             oPrint.WriteLine(Padr(Alltrim(.Item(iRow, bgrdCols.acode)), 40), "B")
                         Else
                             ' A row with no amount cells set prints bold. Any row with an amount
                             ' prints normal.
-                            oPrint.WriteLine(Padr(Alltrim(.Item(iRow, bgrdCols.acode)), 9) & Padr(Alltrim(.Item(iRow, bgrdCols.AccName)), 30) & IIf(.Item(iRow, bgrdCols.Opening) IsNot Nothing, Str(.Item(iRow, bgrdCols.Opening), 12, 2), Space(12)) & IIf(.Item(iRow, bgrdCols.Debit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Debit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Credit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Credit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Opening) IsNot Nothing, Str(.Item(iRow, bgrdCols.Balance), 12, 2), Space(12)), IIf(.Item(iRow, bgrdCols.Opening) Is Nothing AndAlso .Item(iRow, bgrdCols.Debit) Is Nothing AndAlso .Item(iRow, bgrdCols.Credit) Is Nothing AndAlso .Item(iRow, bgrdCols.Balance) Is Nothing, "B", "N"))
+                            oPrint.WriteLine(Padr(Alltrim(.Item(iRow, bgrdCols.acode)), 9) & Padr(Alltrim(.Item(iRow, bgrdCols.AccName)), 30) & IIf(.Item(iRow, bgrdCols.Opening) IsNot Nothing, Str(.Item(iRow, bgrdCols.Opening), 12, 2), Space(12)) & IIf(.Item(iRow, bgrdCols.Debit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Debit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Credit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Credit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Balance) IsNot Nothing, Str(.Item(iRow, bgrdCols.Balance), 12, 2), Space(12)), IIf(.Item(iRow, bgrdCols.Opening) Is Nothing AndAlso .Item(iRow, bgrdCols.Debit) Is Nothing AndAlso .Item(iRow, bgrdCols.Credit) Is Nothing AndAlso .Item(iRow, bgrdCols.Balance) Is Nothing, "B", "N"))
                         End If
                     Else
                         If Alltrim(.Item(iRow, bgrdCols.types)) = "ST" Then
@@ -74,7 +74,7 @@ Partial Public Class trbalfrm
         With flxtot
             Dim iRow As Integer = 0
             If cmb_types.Text = "Detail" Then
-                oPrint.WriteLine(Padr(Alltrim(""), 9) & Padr(Alltrim(""), 30) & IIf(.Item(iRow, bgrdCols.Opening) IsNot Nothing, Str(.Item(iRow, bgrdCols.Opening), 12, 2), Space(12)) & IIf(.Item(iRow, bgrdCols.Debit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Debit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Credit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Credit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Opening) IsNot Nothing, Str(.Item(iRow, bgrdCols.Balance), 12, 2), Space(12)), "B")
+                oPrint.WriteLine(Padr(Alltrim(""), 9) & Padr(Alltrim(""), 30) & IIf(.Item(iRow, bgrdCols.Opening) IsNot Nothing, Str(.Item(iRow, bgrdCols.Opening), 12, 2), Space(12)) & IIf(.Item(iRow, bgrdCols.Debit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Debit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Credit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Credit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Balance) IsNot Nothing, Str(.Item(iRow, bgrdCols.Balance), 12, 2), Space(12)), "B")
             Else
                 oPrint.WriteLine(Padr(Alltrim(""), 9) & Padr(Alltrim(""), 40) & IIf(.Item(iRow, bgrdCols.Debit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Debit), 12, 2), Space(12)) & " " & IIf(.Item(iRow, bgrdCols.Credit) IsNot Nothing, Str(.Item(iRow, bgrdCols.Credit), 12, 2), Space(12)), "B")
             End If
