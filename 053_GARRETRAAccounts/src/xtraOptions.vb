@@ -335,9 +335,14 @@ Public Class xtraOptions
             Try
                 ' One progress step per account updated.
                 .PBAR_GRP.EditValue = 0 : .PBAR_GRP.Properties.Maximum = _MasterDTble.Rows.Count
-                ' The lookup matches on name alone, so an existing group with this name is reused
-                ' whatever its type.
+                ' The lookup matches on name alone, as SaveAccountGroupMaster does, so a name that
+                ' exists under another type is refused rather than given the chosen type.
                 GRPID = _Services.EntryExist("acgroupmaster", "AcGpName='" & MySqlHelper.EscapeString(acgpname) & "'", _CONN, False)
+                If GRPID > 0 AndAlso Val(_Services.EntryExist("acgroupmaster", "AcGpType", "TrnasID", GRPID.ToString, _CONN).ToString) <> .CMB_NGRP_TYPE.SelectedIndex + 1 Then
+                    XtraMessageBox.Show("Group " & acgpname & " already exists under another type.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    .CMB_NGRP.Select() : .CMB_NGRP.Focus()
+                    Return False
+                End If
                 If GRPID <= 0 Then GRPID = _DATASAVE.SaveAccountGroupMaster(acgpname, .CMB_NGRP_TYPE.SelectedIndex + 1, "", "00", _CONN)
                 If GRPID > 0 Then
                     Select Case .CMB_NGRP_TYPE.SelectedIndex
@@ -428,6 +433,7 @@ Public Class xtraOptions
             Catch ex As Exception
 
             Finally
+                If Lster IsNot Nothing Then Lster.Dispose()
                 Lster = Nothing
                 mtb = Nothing
             End Try
@@ -460,9 +466,11 @@ Public Class xtraOptions
 
         Dim acid As Integer = Val(TXT_JRNL_AC.Tag)
         Dim contracid As Integer = 0
-        Dim ENTDATE As Date = Date.Parse(TXT_JV_DATE.Text)
-        Dim invoicenostr As String = "JV" & ENTDATE.ToString("ddMMyy")
+        Dim ENTDATE As Date
+        Dim invoicenostr As String = ""
         Try
+            ENTDATE = Date.Parse(TXT_JV_DATE.Text)
+            invoicenostr = "JV" & ENTDATE.ToString("ddMMyy")
 
             With FLX_JOURNAL
 
@@ -493,14 +501,20 @@ Public Class xtraOptions
                         If isDebit Then
                             If _DATASAVE.SaveJournaltransactions(TRID, "", contracid, acid, IIf(isDebit, "0", "1"), Balance, 0, 0, 0, 0, 0, "", _CONN, 0, 0, 1, "", 0, True, "") Then
                                 If _DATASAVE.SaveGARRETRA(TRID, isDebit, _MENUTYPE, invoiceno, "", "", contracid, acid, 0, 0, 0, Balance, _COMPANYID, ENTDATE, 0, 0, "", "", _USERID, _ACYEAR, invoicenostr, "1", _CONN, True, True, "", 2, "", 0, False) Then retvalue = True Else retvalue = False : Exit For
+                            Else
+                                retvalue = False : Exit For
                             End If
                         Else
                             If _DATASAVE.SaveJournaltransactions(TRID, "", acid, contracid, IIf(isDebit, "0", "1"), Balance, 0, 0, 0, 0, 0, "", _CONN, 0, 0, 1, "", 0, True, "") Then
                                 If _DATASAVE.SaveGARRETRA(TRID, isDebit, _MENUTYPE, invoiceno, "", "", contracid, acid, 0, 0, 0, Balance, _COMPANYID, ENTDATE, 0, 0, "", "", _USERID, _ACYEAR, invoicenostr, "1", _CONN, True, True, "", 2, "", 0, False) Then retvalue = True Else retvalue = False : Exit For
+                            Else
+                                retvalue = False : Exit For
                             End If
                         End If
+                    Else
+                        retvalue = False : Exit For
                     End If
-                    ' Advances for every row, including rows whose voucher was not saved.
+                    ' Advances once for every row whose voucher was saved.
                     PBAR_JV.EditValue += 1 : Application.DoEvents()
 
                 Next
@@ -509,8 +523,7 @@ Public Class xtraOptions
             retvalue = False
             XtraMessageBox.Show("[SaveJournal]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' Reflects the last row that reached SaveGARRETRA. An earlier failure there stops the
-        ' loop.
+        ' A failed save at any step stops the loop and returns False.
         Return retvalue
     End Function
 
