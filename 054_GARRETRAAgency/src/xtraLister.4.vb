@@ -144,10 +144,12 @@ Partial Public Class xtraLister
     Private Sub cmbState_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cmbState.SelectedIndexChanged
         ' Tag holds the value btnSave_Click sends for the state. Typed text that matches no item
         ' leaves the previous Tag in place.
+        If cmbState.SelectedIndex < 0 Then Return
         Dim itm As ItemData2 = cmbState.Properties.Items(cmbState.SelectedIndex)
         cmbState.Tag = itm.b
     End Sub
     Private Sub cmbCompany_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cmbCompany.SelectedIndexChanged
+        If cmbCompany.SelectedIndex < 0 Then Return
         Dim itm As ItemData2 = cmbCompany.Properties.Items(cmbCompany.SelectedIndex)
         cmbCompany.Tag = itm.b
     End Sub
@@ -396,6 +398,7 @@ Partial Public Class xtraLister
             ' The account name has not changed, so TextChanged does not fire. The code is rebuilt
             ' here because the group and its prefix have changed.
             txtCode.Text = _Validator.GetAccode(_Validator.GenerateACCode(txtAcGroups.Text, txtAccount.Text, _CONN, lblAcGrp.Tag), 6)
+            lblAcCode.Tag = GetCodeNumericPart(txtCode.Text)
             btnAcGrpBack.PerformClick()
         Else
             ' The group type is the combo position plus one, so the first entry saves as 1. If
@@ -406,6 +409,7 @@ Partial Public Class xtraLister
                 txtAcGroups.Tag = DT.Rows(0)("TrnasID")
                 lblAcGrp.Tag = DT.Rows(0)("AcCd")
                 txtCode.Text = _Validator.GetAccode(_Validator.GenerateACCode(txtAcGroups.Text, txtAccount.Text, _CONN, lblAcGrp.Tag), 6)
+                lblAcCode.Tag = GetCodeNumericPart(txtCode.Text)
                 btnAcGrpBack.PerformClick()
             End If
 
