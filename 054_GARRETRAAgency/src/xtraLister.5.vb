@@ -122,6 +122,7 @@ Partial Public Class xtraLister
                     ' row cnt-1.
                     .Rows.Count = 1
                     .BeginUpdate()
+                    Try
                     .Rows.Add(MT.Rows.Count)
                     For Each ROW As DataRow In MT.Rows
                         cnt = cnt + 1
@@ -143,7 +144,9 @@ Partial Public Class xtraLister
                         dramt = dramt + Val(ROW.Item("DRAMT"))
                         cramt = cramt + Val(ROW.Item("CRAMT"))
                     Next
-                    .EndUpdate()
+                    Finally
+                        .EndUpdate()
+                    End Try
                     flxTotal.Item(0, flxLCol.DRAMT) = dramt.ToString("0.00")
                     flxTotal.Item(0, flxLCol.CRAMT) = cramt.ToString("0.00")
                     ' Equals the last running balance, since both start at 0 and sum the same
