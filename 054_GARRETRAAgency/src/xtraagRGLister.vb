@@ -173,7 +173,7 @@ Public Class xtraagRGLister
         Try
             dst.Reset()
 
-            dst = GetRGPaidData(TXT_RGNO_SEARCH.Text)
+            dst = GetRGPaidData(SearchText)
 
             With flxLister
                 .DataSource = Nothing
@@ -289,7 +289,13 @@ Public Class xtraagRGLister
                 For c = 0 To .Cols.Count - 1
                     ' Values are taken as the grid displays them, so formatted columns such as AMT
                     ' arrive in their displayed form.
-                    rw(.Cols(c).Name) = .GetDataDisplay(.Row, c)
+                    ' An empty cell of a typed column such as the LR date stays empty, since its
+                    ' empty display text cannot be stored there; text columns keep "".
+                    If (.Item(.Row, c) Is Nothing OrElse IsDBNull(.Item(.Row, c))) AndAlso .Cols(c).DataType IsNot GetType(String) Then
+                        rw(.Cols(c).Name) = DBNull.Value
+                    Else
+                        rw(.Cols(c).Name) = .GetDataDisplay(.Row, c)
+                    End If
                 Next
 
                 _dTble.Rows.Add(rw)
