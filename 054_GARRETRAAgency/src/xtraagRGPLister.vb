@@ -242,6 +242,7 @@ Public Class xtraagRGPLister
                     Next
                     _dTble.Rows.Add(newRow)
                 Else
+                    _dTble = Nothing
                     MessageBox.Show("Invalid data selection or there is no DD.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
@@ -278,6 +279,7 @@ Public Class xtraagRGPLister
         If e.Control = False And e.Shift = False And e.Alt = False Then
             If e.KeyCode = Keys.Enter Then
                 BTN_SELECT.PerformClick()
+                e.SuppressKeyPress = True
             End If
         End If
         If e.Control = False And e.Shift = False And e.Alt = False Then
