@@ -240,7 +240,7 @@ Public Class xtraagbillister
 
             Using da As New MySql.Data.MySqlClient.MySqlDataAdapter(sql, _CONN)
                 da.SelectCommand.CommandTimeout = _CONN.ConnectionTimeout
-                da.SelectCommand.Parameters.AddWithValue("@SearchText", SearchText)
+                da.SelectCommand.Parameters.AddWithValue("@SearchText", SearchText & "%")
                 da.Fill(Tbl)
             End Using
         Catch ex As Exception
