@@ -268,7 +268,9 @@ Public Class xtraagddlister
                     For intCtr As Integer = 0 To .Cols.Count - 1
                         ' Values are taken as display text, so DDAMT arrives through the "0.00"
                         ' format, e.g. 1500 as "1500.00", before being stored in the typed column.
-                        aRows(.Cols(intCtr).Name) = .GetDataDisplay(.Row, intCtr)
+                        ' An empty cell of a typed column such as CUST_ID stays empty, since its
+                        ' empty display text cannot be stored there; text columns keep "".
+                        aRows(.Cols(intCtr).Name) = If(IsDBNull(.Item(.Row, intCtr)) AndAlso .Cols(intCtr).DataType IsNot GetType(String), CObj(DBNull.Value), .GetDataDisplay(.Row, intCtr))
                     Next
 
                     _dTble.Rows.Add(aRows)
@@ -310,6 +312,7 @@ Public Class xtraagddlister
         ' KeyPreview sends these keys to the form first, so F9 cancels from any control.
         If e.Control = False And e.Shift = False And e.Alt = False Then
             If e.KeyCode = Keys.Enter Then
+                e.SuppressKeyPress = True
                 BTN_SELECT.PerformClick()
             End If
         End If
