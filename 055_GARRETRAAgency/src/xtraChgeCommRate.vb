@@ -405,7 +405,7 @@ Public Class xtraChgeCommRate
                                 Return_Value = False
                                 ' Stopping here leaves every earlier row already changed, because
                                 ' each statement commits on its own and nothing is rolled back.
-                                Exit For
+                                Return False
                             End If
                         Else
                             .GetCellRange(row, 1, row, .Cols.Count - 1).StyleNew.ForeColor = Color.Red
@@ -667,6 +667,7 @@ Public Class xtraChgeCommRate
 
                         .Item(rowinc, _flxCol.srno) = rowinc.ToString("000")
                         .Item(rowinc, _flxCol.sel) = False
+                        .Item(rowinc, _flxCol.selxl) = False
 
                         .Item(rowinc, _flxCol.com) = row("COM_SHRT")
                         .Item(rowinc, _flxCol.chlndt) = Date.Parse(row("CHLN_DATE")).ToString("dd/MM/yyyy")
@@ -865,8 +866,8 @@ Public Class xtraChgeCommRate
 
             ' The file path is fixed, so each export overwrites the last one. Process.Start opens
             ' it with the program associated with .xls.
-            _XL.Save("c:\jdoe.xls")
-            Process.Start("c:\jdoe.xls")
+            _XL.Save(IO.Path.Combine(IO.Path.GetTempPath(), "jdoe.xls"))
+            Process.Start(IO.Path.Combine(IO.Path.GetTempPath(), "jdoe.xls"))
         Catch ex As Exception
             Return_Value = False
             XtraMessageBox.Show("[GenerateXL]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Hand)
