@@ -292,10 +292,14 @@ Partial Public Class xtraDDR
                            "(trnasid=" & iBillID & ") and (menutype=10001); commit;"
                     If _Services.ExecuteQuery(sQry, True, _CONN) = True Then
                         ' Every agency row that shares the bill's slip number is marked untallied.
-                        ' An empty slip number from GetSlipNo still runs this update, matching
-                        ' slips=''.
-                        sQry = "update garretra_agency set tallied='0' where (slips='" & MySqlHelper.EscapeString(GetSlipNo(iBillID)) & "'); commit;"
-                        bRet = _Services.ExecuteQuery(sQry, True, _CONN)
+                        ' An empty slip number from GetSlipNo skips this update.
+                        Dim sSlipNo As String = GetSlipNo(iBillID)
+                        If sSlipNo.Trim.Length > 0 Then
+                            sQry = "update garretra_agency set tallied='0' where (slips='" & MySqlHelper.EscapeString(sSlipNo) & "'); commit;"
+                            bRet = _Services.ExecuteQuery(sQry, True, _CONN)
+                        Else
+                            bRet = True
+                        End If
                     Else
                         XtraMessageBox.Show("Couldn't update received amount in bill.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     End If
