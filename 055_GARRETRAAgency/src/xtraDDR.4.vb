@@ -13,7 +13,7 @@ Partial Public Class xtraDDR
         Try
             If Val(TXT_PAY_VH.Tag) = 0 Then
                 DevExpress.XtraEditors.XtraMessageBox.Show("Invalid Payment Voucher.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                TXT_VHNO.Focus()
+                TXT_PAY_VH.Focus()
             ElseIf Val(TXT_VHNO.Text) <= 0 Then
                 DevExpress.XtraEditors.XtraMessageBox.Show("Invalid DD Return Voucher.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 TXT_VHNO.Focus()
