@@ -221,7 +221,7 @@ Public Class xtraPostClear
                     "FROM `postreg` " &
                         "left join `accountmaster` CUST ON (`postreg`.partyid = CUST.TrnasID) " &
                         "left join `accountmaster` SUPP ON (`postreg`.supplierid = SUPP.TrnasID) " &
-                    "where (payid=0 or payid=" & _PAYID & ")  order by postreg.edate,SUPPLR;"
+                    "where `postreg`.supplierid in (" & pGrp & ") and (payid=0 or payid=" & _PAYID & ")  order by postreg.edate,SUPPLR;"
 
             Using da As New MySqlDataAdapter(sql, _CONN)
                 da.Fill(dt)
