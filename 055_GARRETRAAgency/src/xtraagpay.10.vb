@@ -366,7 +366,7 @@ Partial Public Class xtraagpay
                 ' Advance receipts skip the bill and payment checks.
                 If AdvanceToggle.IsOn = False Then
                     _result = IsAnyEntriesExisted()
-                    _result = GetPrimaryBillID()
+                    If _result Then _result = GetPrimaryBillID()
                 Else
                     _result = True
                 End If
