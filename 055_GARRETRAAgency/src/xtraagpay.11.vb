@@ -10,6 +10,7 @@ Partial Public Class xtraagpay
     Private Function SaveMasterData(ByRef pVoucher As Integer, ByVal pTransid As Integer) As Integer
         ' Computed before the Try, so a failure here is not caught by this method's handler.
         Dim pRGADV = GetAveragePaymentDays()
+        Dim trans As MySqlTransaction = Nothing
         Try
             ' A zero transaction id means a new voucher; any other value edits that record.
             If pTransid = 0 Then
@@ -31,13 +32,16 @@ Partial Public Class xtraagpay
             Else
                 ' On edit, both the header and its detail rows are deleted before the procedure
                 ' re-inserts them under the same transaction id.
-                _SERVICES.ExecuteQuery("delete from recdtrn_ag where (trnasid=" & pTransid & "); commit;", True, _CONN)
-                _SERVICES.ExecuteQuery("delete from recdtrn_trans_ag where (slipid=" & pTransid & "); commit;", True, _CONN)
+                trans = _CONN.BeginTransaction()
+                Using delCmd As New MySqlCommand("delete from recdtrn_ag where (trnasid=" & pTransid & "); delete from recdtrn_trans_ag where (slipid=" & pTransid & ");", _CONN, trans)
+                    delCmd.ExecuteNonQuery()
+                End Using
             End If
             ' The form keeps the saved transaction id in this tag.
             TXT_DATE.Tag = pTransid
             VoucherNumberEdit.Text = CStr(pVoucher)
             Using cmd As New MySqlCommand("Insert_recdtrn_ag", _CONN)
+                cmd.Transaction = trans
                 cmd.CommandTimeout = _CONN.ConnectionTimeout
                 cmd.CommandType = CommandType.StoredProcedure
                 cmd.Parameters.AddWithValue("pTrnasID", pTransid)
@@ -93,6 +97,7 @@ Partial Public Class xtraagpay
                 cmd.Parameters.AddWithValue("prgadv_voucher", IIf(AdvanceToggle.IsOn, 1, 0))
                 cmd.Parameters.AddWithValue("pavgdays", pRGADV)
                 cmd.ExecuteNonQuery()
+                If trans IsNot Nothing Then trans.Commit()
 
             End Using
 
@@ -100,6 +105,12 @@ Partial Public Class xtraagpay
             ' Zero tells the caller the save failed. pVoucher keeps any number already assigned
             ' above.
             pTransid = 0
+            If trans IsNot Nothing Then
+                Try
+                    trans.Rollback()
+                Catch
+                End Try
+            End If
             XtraMessageBox.Show("[SaveMasterData]" + vbNewLine + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
         Return pTransid
