@@ -352,7 +352,7 @@ Partial Public Class xtraagpay
                         ' UI events can also run before the next row is processed.
                         PROBAR.PerformStep()
                         Application.DoEvents()
-                        success = True
+                        success = Not halt
                     Next
 
                 End With
