@@ -271,7 +271,7 @@ Partial Public Class xtraagpay
                 Next
             End With
 
-            done = True
+            done = False
             ' Clearing the bill sets upd to 0. If no received row exists, act_recamt falls back to
             ' the bill's net amount.
             If removevh = True Then
