@@ -300,6 +300,7 @@ Partial Public Class xtraagpay
                                                 End If
                                             End If
                                         Catch ex As Exception
+                                            XtraMessageBox.Show("[Load RGP Lister]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                         Finally
                                             dt = Nothing
                                             rg_rgp.Dispose()
@@ -308,7 +309,7 @@ Partial Public Class xtraagpay
                                     Else
                                         .Col = fcolent.lrno
                                     End If
-                                ElseIf .GetDataDisplay(e.Row, fcolent.ALBehavior).ToUpper = "RGP" Then
+                                ElseIf .GetDataDisplay(e.Row, fcolent.ALBehavior).ToUpper = "RG-EXCESS" Then
                                     .Col = fcolent.lrno
                                 Else
                                     .Col = fcolent.remTerms
