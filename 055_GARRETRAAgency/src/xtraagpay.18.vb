@@ -225,14 +225,15 @@ Partial Public Class xtraagpay
                 Dim strSlipno As String = txt_slip.Text, trnsid As Long = 0
                 Try
                     ' Only the first voucher with this slip number is loaded. No match does
-                    ' nothing, and errors are ignored silently.
+                    ' nothing, and errors are shown in a message.
                     strQuery = "select trnasid from recdtrn_ag where (SlipNo='" & strSlipno.Replace("\", "\\").Replace("'", "''") & "');"
                     dt = _COMNFUNC.GetData(strQuery, _CONN, False)
                     If dt.Rows.Count > 0 Then
                         trnsid = dt.Rows(0).Item("trnasid")
                         LoadVoucher(trnsid, True)
                     End If
-                Catch
+                Catch ex As Exception
+                    XtraMessageBox.Show("[txt_slip_KeyDown]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Finally
                     If IsNothing(dt) = False Then dt.Dispose()
                 End Try
