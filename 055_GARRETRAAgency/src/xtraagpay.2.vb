@@ -293,6 +293,7 @@ Partial Public Class xtraagpay
         Finally
             ' The cursor goes back to default whether the load succeeded, found nothing or failed.
             dt.Dispose()
+            flx_entry.Redraw = True
             Cursor = Cursors.Default
         End Try
         Return res
