@@ -242,9 +242,9 @@ Partial Public Class xtraagpay
                 .Cols(fcolent.vhno).DataType = GetType(Integer)
                 .Cols(fcolent.vhno).Format = "0"
                 .Cols(fcolent.old_val).DataType = GetType(Double)
-                .Cols(fcolent.vhno).Format = "0.00"
+                .Cols(fcolent.old_val).Format = "0.00"
                 .Cols(fcolent.save_flg).DataType = GetType(Integer)
-                .Cols(fcolent.vhno).Format = "0"
+                .Cols(fcolent.save_flg).Format = "0"
                 .Rows(0).Height = 36
 
                 .Cols(fcolent.bchq).StyleNew.TextAlign = TextAlignEnum.LeftCenter
