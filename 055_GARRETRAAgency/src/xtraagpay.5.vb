@@ -204,9 +204,9 @@ Partial Public Class xtraagpay
                     If (J = mrow) Then
 
                     Else
-                        ' CDbl throws on a non-numeric type id, which ends the scan and returns
-                        ' the bills gathered so far.
-                        If CDbl(.GetDataDisplay(J, fcolent.typeid)) = 0 Then
+                        ' Val reads a blank or non-numeric type id as 0, as GetPrimeryBillRow does,
+                        ' so the scan covers every row.
+                        If Val(.GetDataDisplay(J, fcolent.typeid)) = 0 Then
                             bills = bills & "'" & .GetDataDisplay(J, fcolent.bchq) & "',"
 
                         End If
