@@ -122,6 +122,7 @@ Partial Public Class xtraagpay
             SetBillDays()
             LoadPreviousTrans = True
         Catch ex As Exception
+            flx_entry.Redraw = True
             XtraMessageBox.Show("[LoadPreviousTrans]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Function
