@@ -38,17 +38,17 @@ Partial Public Class xtraagpay
                     flx.Rows(flx.Row).Selected = True
 
                     For Each r As Row In flx.Rows.Selected
-                        If Val(flx.GetDataDisplay(flx.Row, fcolent.typeid)) = 0 Then
+                        If Val(flx.GetDataDisplay(r.Index, fcolent.typeid)) = 0 Then
                             bIndex = FindBillRow(Val(flx.GetDataDisplay(r.Index, fcolent.billid)))
                             If bIndex > 0 Then flx_bills.Rows.Remove(bIndex)
                             ' A removed bill row's id is kept in _DELETED_BILL_IDS. Add/less rows
                             ' are not added to it.
-                            _DELETED_BILL_IDS.Add(Val(flx.GetDataDisplay(flx.Row, fcolent.billid)))
-                        ElseIf Val(flx.GetDataDisplay(flx.Row, fcolent.typeid)) > 0 Then
-                            If flx.GetDataDisplay(flx.Row, fcolent.ALBehavior).ToUpper = "RGP" Then
+                            _DELETED_BILL_IDS.Add(Val(flx.GetDataDisplay(r.Index, fcolent.billid)))
+                        ElseIf Val(flx.GetDataDisplay(r.Index, fcolent.typeid)) > 0 Then
+                            If flx.GetDataDisplay(r.Index, fcolent.ALBehavior).ToUpper = "RGP" Then
                                 ' RGP rows are recorded for later handling only when
                                 ' _RGPVH_TO_RGPAID is set.
-                                If _RGPVH_TO_RGPAID Then _DELETED_RGPAID_BILL_IDS.Add(Val(flx.GetDataDisplay(flx.Row, fcolent.rgpid)))
+                                If _RGPVH_TO_RGPAID Then _DELETED_RGPAID_BILL_IDS.Add(Val(flx.GetDataDisplay(r.Index, fcolent.rgpid)))
 
                             End If
                         End If
@@ -117,7 +117,7 @@ Partial Public Class xtraagpay
         Try
             With flx_entry
                 For i As Integer = 1 To .Rows.Count - 1
-                    If .GetDataDisplay(i, fcolent.typeid) = 0 Then
+                    If Val(.GetDataDisplay(i, fcolent.typeid)) = 0 Then
                         If i <> mRow Then
                             ' The grid value passes through Val, so only its numeric part is
                             ' compared. A grid "0123" matches billno "123" but not "0123".
@@ -286,6 +286,9 @@ Partial Public Class xtraagpay
         Next
         If ValidateEntry() Then
             If Val(flx_entry.Tag) = 0 Then GetPrimaryBillID()
+            Dim ddAdjText As String = TXT_DD_ADJ_AMT.Text
+            Dim ddBalText As String = TXT_DD_BAL.Text
+            Dim transTag As Object = TXT_DATE.Tag
             Try
                 ' These buttons are disabled while saving so the save cannot be started twice.
                 ' Finally always turns them back on.
@@ -316,6 +319,12 @@ Partial Public Class xtraagpay
                 ' A pid of 0 means the master record was not saved, and nothing further is
                 ' written.
                 pid = Me.SaveMasterData(voucherNo, Val(TXT_DATE.Tag)) 'Entry id from Master
+                If pid = 0 Then
+                    ' Nothing was saved, so a new voucher stays new for the next save.
+                    TXT_DATE.Tag = transTag
+                    TXT_DD_ADJ_AMT.Text = ddAdjText
+                    TXT_DD_BAL.Text = ddBalText
+                End If
                 If pid <> 0 Then
                     slipno = txt_slip.Text
                     ' Each later step runs only if the one before it returned True. No step here
@@ -364,6 +373,8 @@ Partial Public Class xtraagpay
                     End If
                 End If
             Catch ex As Exception
+                TXT_DD_ADJ_AMT.Text = ddAdjText
+                TXT_DD_BAL.Text = ddBalText
                 XtraMessageBox.Show("[Save Data]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Finally
                 Me.Cursor = Cursors.Default
