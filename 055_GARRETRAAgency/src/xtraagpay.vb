@@ -113,7 +113,7 @@ Partial Public Class xtraagpay
         ' is chosen.
         TXT_CUSTOMER.Tag = 0 'set customr id @0 prevent erroring
         TXT_SUPPLIER.Tag = 0 'set ledger id @0 prevent erroring
-        _LOAD_FRM_LEDGER = True
+        _LOAD_FRM_LEDGER = LOAD_FROM_LEDGER
         ' _EDITMODE is set to True only here. The RG dispatch path never sets it, so it stays
         ' False there.
         _EDITMODE = True
@@ -193,20 +193,20 @@ Partial Public Class xtraagpay
                     pCoID = Val(dt.Rows(0)("COID"))
                     pBillID = Val(dt.Rows(0)("DLR_BILID"))
                     ' A NULL VHDT or DLR_LRDT makes CDate throw here. The catch below then
-                    ' reports it and the form stays open.
+                    ' reports it and closes the form.
                     pDisDate = CDate(dt.Rows(0)("VHDT"))
                     pUser = Val(dt.Rows(0)("USERID"))
                     ' The LR number from the dispatch row replaces the one passed in. A blank
-                    ' one becomes "OFF.DEL.", and that value then fills the transport, the LR
+                    ' one becomes "OFF.DEL.", and that value then fills the LR
                     ' number and the remark.
                     pLRNo = CStr(dt.Rows(0)("DLR_LRNO"))
                     pTransptr = CStr(dt.Rows(0)("TRANSPORT"))
                     pPcs = Val(dt.Rows(0)("PCS"))
                     Dim pDlrLrDT As DateTime = CDate(dt.Rows(0)("DLR_LRDT"))
                     _RG_DISP_AMT = Val(dt.Rows(0)("RGAMT"))
-                    pTransptr = pTransport.Trim
+                    pTransptr = pTransptr.Trim
                     If pLRNo.Trim.Length = 0 Then pLRNo = "OFF.DEL."
-                    _RG_DISP_TRNSPRT = pLRNo
+                    _RG_DISP_TRNSPRT = pTransptr
                     _RG_DISP_LRNO = pLRNo
                     _RG_DISP_LRDT = DateTime.Parse(pDlrLrDT).ToString("dd/MM/yyyy")
                     ' The remark is the LR number, " DT:" and the LR date with a two-digit
@@ -248,6 +248,11 @@ Partial Public Class xtraagpay
         Catch ex As Exception
             XtraMessageBox.Show("[LoadFromRGDispatch]" & vbNewLine _
                                 & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            ' A form already shown stays open; one that never came up is closed with its connection.
+            If Not Me.Visible Then
+                CloseMe()
+                Me.Close()
+            End If
         Finally
             dt.Dispose()
         End Try
