@@ -37,6 +37,7 @@ Public Class xtraMultiTerms
     ''' Always opens in new mode. The company id is passed to the listers when they are opened.
     ''' </summary>
     Public Sub xShow(ByVal parant As Form, ByVal CompanyID As Integer)
+        If Me.IsDisposed Then Exit Sub
         _COMPANYID = CompanyID
         Me.Text = "Multiple Terms - New"
         BTN_DELETE.Enabled = False
@@ -107,6 +108,7 @@ Public Class xtraMultiTerms
             Me.Text = "Multiple Terms - New"
             BTN_CLOSE.Text = "Close [F9]"
             TXT_TERMS.Text = ""
+            TXT_TERMS.Tag = 0
             TXT_SUPP.Select()
             TXT_SUPP.Focus()
         Catch ex As Exception
@@ -265,6 +267,7 @@ Public Class xtraMultiTerms
                     SendKeys.Send("{TAB}")
                 End If
         End Select
+        If Val(TXT_SUPP.Tag) > 0 AndAlso Val(TXT_CUST.Tag) > 0 Then BTN_SAVE.Enabled = True
     End Sub
     Private Sub TXT_CUST_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TXT_CUST.KeyPress
         ' The customer box follows the same key rules as the supplier box, using customer
@@ -328,6 +331,7 @@ Public Class xtraMultiTerms
                     SendKeys.Send("{TAB}")
                 End If
         End Select
+        If Val(TXT_SUPP.Tag) > 0 AndAlso Val(TXT_CUST.Tag) > 0 Then BTN_SAVE.Enabled = True
     End Sub
     ''' <summary>
     ''' Returns the id of the first record for the current supplier-customer pair. It returns 0 when
