@@ -150,7 +150,7 @@ Public Class xtraPostRegister
         .Cols(_flxColSumm.courier).Caption = "Courier"
         .Cols(_flxColSumm.count).Caption = "Count"
 
-        .Cols(_flxCol.courier).StyleNew.TextAlign = TextAlignEnum.LeftCenter
+        .Cols(_flxColSumm.courier).StyleNew.TextAlign = TextAlignEnum.LeftCenter
         .Cols(_flxCol.srno).Width = 40
         .Cols(_flxColSumm.courier).Width = 278
         .Cols(_flxColSumm.count).Width = 90
@@ -480,6 +480,7 @@ Public Class xtraPostRegister
             End If
           Case _flxCol.courier
             .Col = _flxCol.courierno
+            If Not IsNothing(.Rows(e.Row).UserData) Then RemoveCourierCount(.Rows(e.Row).UserData.ToString)
             AddCourierCount(e.Row)
           Case _flxCol.courierno
             If ValidateEntry(e.Row) = True Then
@@ -684,8 +685,8 @@ Public Class xtraPostRegister
 
   ''' <summary>
   ''' Deletes every postreg row for the entry date, then inserts each qualifying grid row as a new
-  ''' record. The delete and each insert commit separately, so a failure partway leaves the day
-  ''' holding only the rows inserted before it.
+  ''' record. The delete and the inserts run in one transaction committed at the end, so a failure
+  ''' partway rolls the day back to its saved rows.
   ''' </summary>
   Private Function SaveData() As Boolean
     ' Becomes True only when an insert runs. A grid with no qualifying rows still deletes the
@@ -695,12 +696,13 @@ Public Class xtraPostRegister
     Dim strSQLCMN As String = ""
     Dim strValues As String = ""
     Dim lID As Long = 0
+    Dim bFailed As Boolean = False
 
 
     Try
       Me.Cursor = Cursors.WaitCursor
 
-      strSQL = "delete from postreg where (edate='" & DateTime.Parse(TXT_DT.Text).ToString("yyyy/MM/dd") & "'); commit;"
+      strSQL = "start transaction; delete from postreg where (edate='" & DateTime.Parse(TXT_DT.Text).ToString("yyyy/MM/dd") & "');"
       If _Services.ExecuteQuery(strSQL, True, _CONN) Then
         With FLX_ENTRY
           For i As Integer = 1 To .Rows.Count - 1
@@ -716,9 +718,10 @@ Public Class xtraPostRegister
                                     DateTime.Parse(.GetDataDisplay(i, _flxCol.chqdt)).ToString("yyyy/MM/dd") & "','" & MySqlHelper.EscapeString(.GetDataDisplay(i, _flxCol.bank)) & "'," &
                                     Val(.GetDataDisplay(i, _flxCol.supplierid)) & ",'" & MySqlHelper.EscapeString(.GetDataDisplay(i, _flxCol.bno)) & "','" &
                                    MySqlHelper.EscapeString(.GetDataDisplay(i, _flxCol.paybookno)) & "'," & Val(.GetDataDisplay(i, _flxCol.payvhid)) & ",'" & MySqlHelper.EscapeString(.GetDataDisplay(i, _flxCol.remark).ToUpper.Trim) & "');"
-                strSQL = strSQLCMN & strValues & " commit;"
+                strSQL = strSQLCMN & strValues
                 If Not _Services.ExecuteQuery(strSQL, True, _CONN) Then
                   SaveData = False
+                  bFailed = True
                   Exit For
                 Else
                   SaveData = True
@@ -734,9 +737,10 @@ Public Class xtraPostRegister
                                   DateTime.Parse(.GetDataDisplay(i, _flxCol.chqdt)).ToString("yyyy/MM/dd") & "','" & MySqlHelper.EscapeString(.GetDataDisplay(i, _flxCol.bank)) & "'," &
                                   Val(.GetDataDisplay(i, _flxCol.supplierid)) & ",'" & MySqlHelper.EscapeString(.GetDataDisplay(i, _flxCol.bno)) & "','" &
                                  MySqlHelper.EscapeString(.GetDataDisplay(i, _flxCol.paybookno)) & "'," & Val(.GetDataDisplay(i, _flxCol.payvhid)) & ",'" & MySqlHelper.EscapeString(.GetDataDisplay(i, _flxCol.remark).ToUpper.Trim) & "');"
-              strSQL = strSQLCMN & strValues & " commit;"
+              strSQL = strSQLCMN & strValues
               If Not _Services.ExecuteQuery(strSQL, True, _CONN) Then
                 SaveData = False
+                bFailed = True
                 Exit For
               Else
                 SaveData = True
@@ -747,9 +751,16 @@ Public Class xtraPostRegister
             Application.DoEvents()
           Next
         End With
+        If Not _Services.ExecuteQuery(If(bFailed, "rollback;", "commit;"), True, _CONN) Then SaveData = False
+      Else
+        _Services.ExecuteQuery("rollback;", True, _CONN)
       End If
     Catch ex As Exception
       SaveData = False
+      Try
+        _Services.ExecuteQuery("rollback;", True, _CONN)
+      Catch
+      End Try
       DevExpress.XtraEditors.XtraMessageBox.Show("[SaveData]" & vbCrLf & ex.Message, My.Application.Info.Title, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
     Finally
       Me.Cursor = Cursors.Default
@@ -910,6 +921,7 @@ Public Class xtraPostRegister
           .Item(mRow, _flxColSumm.count) = 1
         End If
       End With
+      FLX_ENTRY.Rows(iRow).UserData = strKey
     Catch ex As Exception
       DevExpress.XtraEditors.XtraMessageBox.Show("[AddCourierCount]" & vbCrLf & ex.Message, My.Application.Info.Title, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
     Finally
@@ -917,6 +929,27 @@ Public Class xtraPostRegister
       FLX_SUMM.EndUpdate()
     End Try
 
+  End Sub
+
+  Private Sub RemoveCourierCount(ByVal strKey As String)
+    Dim mRow As Integer = 0
+    Try
+      With FLX_SUMM
+        mRow = .FindRow(strKey, 1, _flxColSumm.courier, False, True, False)
+        If mRow > 0 Then
+          If Val(.GetDataDisplay(mRow, _flxColSumm.count)) > 1 Then
+            .Item(mRow, _flxColSumm.count) = Val(.GetDataDisplay(mRow, _flxColSumm.count)) - 1
+          Else
+            .Rows.Remove(mRow)
+            For i As Integer = 1 To .Rows.Count - 1
+              .Item(i, _flxColSumm.srno) = i.ToString("00")
+            Next
+          End If
+        End If
+      End With
+    Catch ex As Exception
+      DevExpress.XtraEditors.XtraMessageBox.Show("[RemoveCourierCount]" & vbCrLf & ex.Message, My.Application.Info.Title, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
+    End Try
   End Sub
 
   ''' <summary>
@@ -930,7 +963,7 @@ Public Class xtraPostRegister
         If .Cols(_flxCol.tags).Visible = True Then Exit Sub
         Select Case .Col
           Case _flxCol.cust
-            Dim _lstrLister As New xtraLister(_CONN, False)
+            Using _lstrLister As New xtraLister(_CONN, False)
             Select Case Asc(e.KeyChar.ToString.ToUpper)
 
               Case 65 To 90
@@ -952,8 +985,9 @@ Public Class xtraPostRegister
 
                 _lstrLister.Dispose()
             End Select
+            End Using
           Case _flxCol.supplier
-            Dim _lstrLister As New xtraLister(_CONN, False)
+            Using _lstrLister As New xtraLister(_CONN, False)
             Select Case Asc(e.KeyChar.ToString.ToUpper)
 
               Case 65 To 90
@@ -973,6 +1007,7 @@ Public Class xtraPostRegister
                 End If
                 _lstrLister.Dispose()
             End Select
+            End Using
           Case Else
         End Select
       End With
