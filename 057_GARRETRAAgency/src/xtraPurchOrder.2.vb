@@ -81,6 +81,7 @@ Partial Public Class xtraPurchOrder
                 TXT_BILNO.SelectAll()
                 TXT_BILNO.Focus()
         End Select
+        If Not XP.IsDisposed Then XP.Dispose()
 
     End Sub
 #End Region
@@ -101,9 +102,9 @@ Partial Public Class xtraPurchOrder
                 CMBTerms.Properties.BeginUpdate()
                 If xTable.Rows.Count > 0 Then
                     With CMBTerms
-                        ' With a default term, existing items are kept and the default is added.
-                        ' Without one, the list is cleared first.
-                        If defaultTerm.Trim.Length = 0 Then .Properties.Items.Clear() Else .Properties.Items.Add(defaultTerm)
+                        ' The list is cleared first; a default term, if given, is added first.
+                        .Properties.Items.Clear()
+                        If defaultTerm.Trim.Length > 0 Then .Properties.Items.Add(defaultTerm)
                         For Each R As DataRow In xTable.Rows
                             ' Skips stored terms equal to the default, ignoring case and
                             ' surrounding spaces, so it does not appear twice.
