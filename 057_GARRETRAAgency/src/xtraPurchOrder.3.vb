@@ -208,7 +208,7 @@ Partial Public Class xtraPurchOrder
                                         bValEntry = False
                                         XtraMessageBox.Show("Product amount not valid.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                         .Row = iRowIdx
-                                        If IsColumnExisted("rate") = True Then
+                                        If IsColumnExisted("rate") = False Then
                                             .Col = iColIdx
                                         Else
                                             .Col = .Cols("rate").Index
