@@ -44,9 +44,9 @@ Partial Public Class xtraPurchOrder
                 txtRemarks.Text = IIf(IsDBNull(drBill("Remarks")), "", drBill("Remarks"))
                 CMBTerms.Text = IIf(IsDBNull(drBill("TERMS")), "", drBill("TERMS"))
 
-                cmbTransp.Text = drBill("TrnsName")
-                TXT_DHARA.Text = drBill("dhara")
-                TXT_SDAYS.Text = drBill("paydays")
+                cmbTransp.Text = IIf(IsDBNull(drBill("TrnsName")), "", drBill("TrnsName"))
+                TXT_DHARA.Text = IIf(IsDBNull(drBill("dhara")), 0, drBill("dhara"))
+                TXT_SDAYS.Text = IIf(IsDBNull(drBill("paydays")), 0, drBill("paydays"))
                 TXT_NET_AMT.Text = Format(Val(IIf(IsDBNull(drBill("NetAmount")), 0, drBill("NetAmount"))), COMPANY_DESIMALS_FORMAT)
                 ' The amount is formatted and then parsed back, so NET_AMOUNT equals the displayed
                 ' value. With a two-decimal format, 1234.567 becomes 1234.57.
@@ -217,6 +217,7 @@ Partial Public Class xtraPurchOrder
             _EDITMODE = False
             If LoadBillMaster(CInt(TXT_BILNO.Tag)) Then
                 If LoadBillTransactions(CInt(TXT_BILNO.Tag)) Then
+                    LoadBillAddLessTrasactions(CInt(TXT_BILNO.Tag))
                     _EDITMODE = True
                     ManagePreNextButns()
                     TXT_BILNO.Focus()
@@ -348,6 +349,8 @@ Partial Public Class xtraPurchOrder
                     ' Only the first matching bill is used. Add/less rows load only after the
                     ' master and the items both load.
                     Dim BILL_ID As Integer = Val(dtBill.Rows(0).Item("TrnasID"))
+                    _Services.ReleaseVoucherReservation(CInt(Me.Tag), _DSERIAL, _CONN)
+                    _Services.ReleaseEditModeReserveations(Me.Tag, _DSERIAL, _MENUTYPE, _CONN)
                     If LoadBillMaster(BILL_ID) Then
                         If LoadBillTransactions(BILL_ID) Then
                             LoadBillAddLessTrasactions(BILL_ID)
@@ -355,7 +358,7 @@ Partial Public Class xtraPurchOrder
                     End If
                 End If
             Catch ex As Exception
-
+                XtraMessageBox.Show("[TXT_VHNO_KeyPress]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 dtBill.Dispose()
             End Try
