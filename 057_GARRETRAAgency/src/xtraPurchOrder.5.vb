@@ -73,7 +73,7 @@ Partial Public Class xtraPurchOrder
         Dim KeyAscii As Integer = Asc(e.KeyChar.ToString.ToUpper)
         Dim DT As DataTable
         ' A period clears the broker and resets its ID to 0.
-        If KeyAscii = 46 Then TXT_BROKER.Text = "" : TXT_BROKER.Tag = 0 : Exit Sub
+        If KeyAscii = 46 Then e.Handled = True : TXT_BROKER.Text = "" : TXT_BROKER.Tag = 0 : Lister.Dispose() : Exit Sub
         ' A letter opens the lister seeded with that letter; Handled keeps it out of the text box.
         If KeyAscii >= 65 And KeyAscii <= 90 Then
             e.Handled = True
@@ -105,9 +105,10 @@ Partial Public Class xtraPurchOrder
                     TXT_BROKER.Text = DT.Rows(0)("PARTY")
                     TXT_BROKER.Tag = DT.Rows(0)("P_ID")
                 End If
-                Lister.Dispose()
             End If
+            Lister.Dispose()
             flxEntry.Select() : flxEntry.Focus() : Exit Sub
         End If
+        Lister.Dispose()
     End Sub
 End Class
