@@ -211,7 +211,7 @@ Partial Public Class xtraPurchase
                 ' what remains of the grid width.
                 For i = 0 To .Cols.Count - 1
                     If .Cols(i).Visible = False Then Continue For
-                    If i = flxcols.cust And i = flxcols.supp Then Continue For
+                    If i = flxcols.cust Or i = flxcols.supp Then Continue For
                     flxwid = flxwid + .Cols(i).Width
                 Next
                 .Cols(flxcols.cust).Width = (.Width - (flxwid / 2) - 20)
