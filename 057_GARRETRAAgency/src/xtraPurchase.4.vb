@@ -32,6 +32,7 @@ Partial Public Class xtraPurchase
                         Else
                             flxEntry.Col = flxcols.com
                         End If
+                        Exit Sub
                     End If
                 Else
                     XtraMessageBox.Show("Its not a valid customer.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -96,9 +97,9 @@ Partial Public Class xtraPurchase
                 End If
 
         End Select
-        ' Runs for every edited column except the failed-dispatch case above. It replaces any
-        ' column chosen inside the cases. -2 moves to the customer column of the next row, and -1
-        ' appends a row.
+        ' Runs for every edited column except the failed-dispatch case and an accepted customer
+        ' above. It replaces any column chosen inside the other cases. -2 moves to the customer
+        ' column of the next row, and -1 appends a row.
         Dim nxtcol As Integer = 0
         With flxEntry
             nxtcol = MoveToNextCol(e.Row, e.Col)
