@@ -38,9 +38,9 @@ Partial Public Class xtraPurchase
                 SetBillCount()
             Else
                 XtraMessageBox.Show(msktxt_EDate.Text & " is not a valid date or date format.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                ' An invalid date is replaced with today, but the bill count is not refreshed for
-                ' it.
+                ' An invalid date is replaced with today, and the bill count is refreshed for it.
                 msktxt_EDate.Text = Now.Date.ToString("dd/MM/yyyy")
+                SetBillCount()
             End If
             ' Focus moves on after Enter whether or not the date was valid.
             SendKeys.Send("{TAB}")
@@ -226,6 +226,13 @@ Partial Public Class xtraPurchase
 
                     If XtraMessageBox.Show("Are you sure you want to delete this bill?", My.Application.Info.Title & " - Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                         Dim Query As String = ""
+                        ' A slip with no payment entry found by IsPaymentVoucherMade is deleted,
+                        ' together with its lines, only once the user has confirmed.
+                        If _pendingSlipID <> 0 Then
+                            Query = "delete from recdtrn_ag where TrnasID=" & _pendingSlipID & ";" & vbCrLf &
+                                        "delete from recdtrn_trans_ag where SlipID=" & _pendingSlipID & ";"
+                            If Not _Services.ExecuteQuery(Query, True, _CONN) Then Exit Sub
+                        End If
                         Query = "delete from billmaster where (TrnasID=" & nID & ");"
                         ' The grid row is removed and the count refreshed only when both deletes
                         ' report success. If the second delete fails, the bill is already gone
@@ -250,6 +257,8 @@ Partial Public Class xtraPurchase
         End Try
     End Sub
 
+    Private _pendingSlipID As Integer = 0
+
     Private Function IsPaymentVoucherMade(ByVal pbillid As Integer) As Boolean
         Dim flag As Boolean = False
         Dim Query As String = ""
@@ -257,6 +266,7 @@ Partial Public Class xtraPurchase
         Dim nslipid As Integer = 0
 
         Try
+            _pendingSlipID = 0
             ' Only the first slip referencing this bill through Broker is examined.
             Query = "select * from recdtrn_trans_ag where (Broker='" & pbillid & "') limit 1;"
             dT = _Services.ExecuteQuery(Query, _CONN).Tables(0)
@@ -271,21 +281,16 @@ Partial Public Class xtraPurchase
                 If dT.Rows.Count > 0 Then
                     flag = True
                 Else
-                    ' A slip with no such entry is deleted here, together with its lines, as a
-                    ' side effect of this check. This happens before the user confirms the bill
-                    ' delete.
-                    Query = "delete from recdtrn_ag where TrnasID=" & nslipid & ";" & vbCrLf &
-                                "delete from recdtrn_trans_ag where SlipID=" & nslipid & ";"
-                    flag = _Services.ExecuteQuery(Query, True, _CONN)
-                    ' The delete result is inverted. A successful delete returns False and lets
-                    ' the bill delete go on, while a failed one returns True and blocks it.
-                    flag = Not flag
+                    ' A slip with no such entry is remembered here and deleted, together with its
+                    ' lines, by RemoveRow after the user confirms the bill delete.
+                    _pendingSlipID = nslipid
+                    flag = False
                 End If
             End If
         Catch ex As Exception
-            ' Any error returns False, so the caller goes on to the delete prompt after the error
-            ' message.
-            flag = False
+            ' Any error returns True, so the caller does not go on to the delete prompt after the
+            ' error message.
+            flag = True
             XtraMessageBox.Show("[IsPaymentVoucherMade]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             dT.Dispose()
