@@ -132,6 +132,7 @@ Partial Public Class xtraPurchase
             CANCEL_AUTO_UPDATE = True
             If Not IsNothing(dt) Then dt.Dispose()
             frm = Nothing
+            btnSave.Enabled = True
             btnClose.Enabled = True
             Application.DoEvents()
         End Try
