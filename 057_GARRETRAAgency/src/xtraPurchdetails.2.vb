@@ -31,8 +31,8 @@ Partial Public Class xtraPurchdetails
         _Validator = New GARRETRA.Validators.verify
         _Services = New RaldaDor.Services.Fetch(databaseName)
         _CONN = New MySqlConnection(_Services.GetConnectionString)
-        ' If the connection cannot open, the form cleans up from inside the constructor, but the
-        ' caller still receives the object.
+        ' If the connection cannot open, the form cleans up from inside the constructor, and
+        ' xShow then does nothing.
         Try
             _CONN.Open()
         Catch ex As Exception
@@ -45,7 +45,7 @@ Partial Public Class xtraPurchdetails
     ''' <summary>
     ''' Reservations are released through _Services and _CONN, so they must come before _Services is
     ''' disposed and before Finally closes the connection. Any exception skips the rest of the
-    ''' cleanup, but Finally still closes the connection.
+    ''' cleanup, but Finally still disposes the services, closes the connection and disposes the form.
     ''' </summary>
     Private Sub CloseMe()
         Try
@@ -64,8 +64,12 @@ Partial Public Class xtraPurchdetails
             Me.Dispose(True)
             GC.SuppressFinalize(Me)
         Catch ex As Exception
-
+            XtraMessageBox.Show("[CloseMe]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If IsNothing(Me._Services) = False Then
+                Me._Services.Dispose()
+                Me._Services = Nothing
+            End If
             If IsNothing(_CONN) = False Then
                 ' State 0 is ConnectionState.Closed, so an already closed connection is left
                 ' alone.
@@ -73,10 +77,14 @@ Partial Public Class xtraPurchdetails
                     _CONN.Close()
                 End If
             End If
+            If Not Me.IsDisposed Then
+                Me.Dispose(True)
+            End If
         End Try
     End Sub
 
     Public Sub xShow(ByVal parant As Form, ByVal companyid As Integer, ByVal userid As Integer, ByVal menutype As Integer, ByVal acyear As String, Optional ByVal billid As Integer = 0)
+        If IsDisposed Then Exit Sub
         MdiParent = parant
         _COMPANYID = companyid
         _USERID = userid
