@@ -206,9 +206,9 @@ Partial Public Class xtraPurchdetails
                                         XtraMessageBox.Show("Product amount not valid.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                         .Row = irow
                                         If IsColumnExisted("rate") = True Then
-                                            .Col = i
-                                        Else
                                             .Col = .Cols("rate").Index
+                                        Else
+                                            .Col = i
                                         End If
                                         .Focus()
                                         Exit Try
