@@ -57,10 +57,10 @@ Partial Public Class xtraPurchdetails
                 CMBTerms.Text = IIf(IsDBNull(dr("TERMS")), "", dr("TERMS"))
 
 
-                cmbTransp.Text = dr("TrnsName")
-                TXT_DHARA.Text = dr("dhara")
-                TXT_SDAYS.Text = dr("paydays")
-                TXT_ORDER.Text = dr("OrderNo")
+                cmbTransp.Text = IIf(IsDBNull(dr("TrnsName")), "", dr("TrnsName"))
+                TXT_DHARA.Text = IIf(IsDBNull(dr("dhara")), 0, dr("dhara"))
+                TXT_SDAYS.Text = IIf(IsDBNull(dr("paydays")), 0, dr("paydays"))
+                TXT_ORDER.Text = IIf(IsDBNull(dr("OrderNo")), "", dr("OrderNo"))
 
                 TXT_NET_AMT.Text = Format(Val(IIf(IsDBNull(dr("NetAmount")), 0, dr("NetAmount"))), COMPANY_DESIMALS_FORMAT)
                 ' Rounding through the company format keeps NET_AMOUNT equal to the text shown.
@@ -375,8 +375,10 @@ Partial Public Class xtraPurchdetails
                 If ptable.Rows.Count > 0 Then 'Record Found Then
                     Dim pBillNo As Integer = Val(ptable.Rows(0)("TrnasID"))
                     ' Loads without PrepareToLoadBill, so _EDITMODE and the previous/next buttons
-                    ' keep their earlier state. A failed lookup query shows no message, while the
+                    ' keep their earlier state. A failed lookup query shows a message, and the
                     ' load functions report their own errors.
+                    _Services.ReleaseVoucherReservation(Me.Tag, _DSERIAL, _CONN)
+                    _Services.ReleaseEditModeReserveations(Me.Tag, _DSERIAL, _MENUTYPE, _CONN)
                     If LoadBillMaster(pBillNo) Then
                         If LoadBillTransactions(pBillNo) Then
                             If LoadBillAddLessTrasactions(pBillNo) Then
@@ -390,6 +392,7 @@ Partial Public Class xtraPurchdetails
 
                 End If
             Catch ex As Exception
+                XtraMessageBox.Show("[TXT_VHNO_KeyPress]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 ptable.Dispose()
             End Try
