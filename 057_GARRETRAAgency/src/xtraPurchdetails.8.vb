@@ -71,6 +71,7 @@ Partial Public Class xtraPurchdetails
             Case 46
                 TXT_BROKER.Text = ""
                 TXT_BROKER.Tag = 0
+                faclister.Dispose()
 
             Case 65 To 90
                 ' Marking the key handled keeps the typed letter out of the box; it only seeds the
@@ -88,7 +89,7 @@ Partial Public Class xtraPurchdetails
                 flxEntry.Focus()
             Case 32  ' space bar
                 e.Handled = True
-                Dt = faclister.xShow(Me.MdiParent, TXT_CUSTOMER.Text, Enumerations.ACCOUNTTYPES.BROKER, 0, _COMPANYID, True, 0)
+                Dt = faclister.xShow(Me.MdiParent, TXT_BROKER.Text, Enumerations.ACCOUNTTYPES.BROKER, 0, _COMPANYID, True, 0)
                 If Not IsNothing(Dt) Then
                     TXT_BROKER.Text = Dt.Rows(0)("PARTY")
                     TXT_BROKER.Tag = Dt.Rows(0)("P_ID")
@@ -97,17 +98,19 @@ Partial Public Class xtraPurchdetails
                 flxEntry.Select()
                 flxEntry.Focus()
             Case 13
-                If Val(TXT_CUSTOMER.Tag) = 0 Then
+                If Val(TXT_BROKER.Tag) = 0 Then
                     e.Handled = True
-                    Dt = faclister.xShow(Me.MdiParent, TXT_CUSTOMER.Text, Enumerations.ACCOUNTTYPES.BROKER, 0, _COMPANYID, True, 0)
+                    Dt = faclister.xShow(Me.MdiParent, TXT_BROKER.Text, Enumerations.ACCOUNTTYPES.BROKER, 0, _COMPANYID, True, 0)
                     If Not IsNothing(Dt) Then
                         TXT_BROKER.Text = Dt.Rows(0)("PARTY")
                         TXT_BROKER.Tag = Dt.Rows(0)("P_ID")
                     End If
-                    faclister.Dispose()
                 End If
+                faclister.Dispose()
                 flxEntry.Select()
                 flxEntry.Focus()
+            Case Else
+                faclister.Dispose()
         End Select
     End Sub
     Private Sub TXT_ORDER_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TXT_ORDER.KeyPress
