@@ -185,7 +185,7 @@ Public Class xtrabilllist
                             .Item(i, flxcols.tranport) = drw("TRANPORT")
                             '''billid added
                             .Item(i, flxcols.billid) = Val(drw("ID"))
-                            .Item(i, flxcols.duedt) = Val(drw("Dhara"))
+                            .Item(i, flxcols.dhara) = Val(drw("Dhara"))
                             .Item(i, flxcols.sdays) = Val(drw("PayDays"))
                             .Item(i, flxcols.duedt) = drw("duedate")
                         Next
@@ -201,7 +201,7 @@ Public Class xtrabilllist
             Else
                 If dtb.Rows.Count > 0 Then
                     ' A single match is returned straight away; the list is never shown for it.
-                    If dtb.Rows.Count = 1 Then
+                    If dtb.Rows.Count = 1 AndAlso billno = "" Then
                         _BILLID = dtb.Rows(0)("ID")
                         ' Returns False, so xShow skips ShowDialog and returns the ID set above.
                         ' The Finally block still runs.
@@ -225,7 +225,7 @@ Public Class xtrabilllist
                                 .Item(i, flxcols.tranport) = drw("TRANPORT")
                                 '''billid added
                                 .Item(i, flxcols.billid) = Val(drw("ID"))
-                                .Item(i, flxcols.duedt) = Val(drw("Dhara"))
+                                .Item(i, flxcols.dhara) = Val(drw("Dhara"))
                                 .Item(i, flxcols.sdays) = Val(drw("PayDays"))
                                 .Item(i, flxcols.duedt) = drw("duedate")
                             Next
