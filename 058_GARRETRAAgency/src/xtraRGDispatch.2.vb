@@ -48,6 +48,8 @@ Partial Public Class xtraRGDispatch
 
     Public Sub xShow(ByVal parant As System.Windows.Forms.Form, ByVal pCompanyID As Integer, ByVal pUser As Integer, ByVal acYear As String)
 
+        If Me.IsDisposed Then Exit Sub
+
         MdiParent = parant
 
         Me.Text = "RG Dispatch [Agency]"
