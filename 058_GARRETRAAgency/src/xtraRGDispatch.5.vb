@@ -290,6 +290,10 @@ ClearRG:
                                                            My.Application.Info.Title,
                                                             MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Call ClearCtrls()
+            Else
+                ' ExecuteQuery has shown the error; the button comes back so the delete can be
+                ' tried again.
+                BTN_DEL.Enabled = True
             End If
         End If
     End Sub
