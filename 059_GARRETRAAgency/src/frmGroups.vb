@@ -18,7 +18,7 @@ Public Class frmGroups
     Private grdcols As grdcol
 
     ''' <summary>
-    ''' The connection stays open for the life of the dialog and is closed in FormClosing.
+    ''' The connection stays open for the life of the dialog and is closed in FormClosing, or in LoadMe when the dialog is not shown.
     ''' </summary>
     Sub New(ByVal databaseName As String)
         InitializeComponent()
@@ -67,6 +67,8 @@ Public Class frmGroups
             ' highlight the current group.
             Me.txt_search.Text = currentGrp
             Me.ShowDialog(parant)
+        Else
+            CONN.Close()
         End If
     End Sub
     Public Property GetAccountGrupName() As String
