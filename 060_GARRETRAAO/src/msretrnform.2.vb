@@ -128,8 +128,10 @@ Partial Public Class msretrnform
             Results = DTBLE_BTRANS_SCHEMA.Select("FIELD='" & colname & "'")
             If Results.Length > 0 Then
                 ' Takes the number inside the parentheses, so "varchar(50)" gives 50. A type
-                ' without parentheses throws here, which is reported, and 0 is returned.
-                RetunValue = CInt(Results(0)("TYPE").ToString().Split("("c)(1).Split(")"c)(0))
+                ' without parentheses returns 0.
+                If Results(0)("TYPE").ToString().Contains("(") Then
+                    RetunValue = CInt(Results(0)("TYPE").ToString().Split("("c)(1).Split(")"c)(0))
+                End If
             End If
         Catch ex As Exception
             RetunValue = 0
@@ -174,9 +176,11 @@ Partial Public Class msretrnform
                         RetunValue = "'" & Date.Parse(.GetDataDisplay(mRow, colname)).ToString("yyyy/MM/dd") & "'"
                     Case Else
                         ' Text is cut to the column's length and apostrophes become backticks so
-                        ' the quoted literal is not ended early. A size of 0 cuts the text to an
-                        ' empty string.
-                        RetunValue = "'" & Mid(.GetDataDisplay(mRow, colname), 1, GetFieldSize(colname)).Replace("'", "`") & "'"
+                        ' the quoted literal is not ended early. Backslashes are doubled. A size
+                        ' of 0 leaves the text uncut.
+                        Dim fieldSize As Integer = GetFieldSize(colname)
+                        Dim fieldText As String = .GetDataDisplay(mRow, colname)
+                        RetunValue = "'" & If(fieldSize > 0, Mid(fieldText, 1, fieldSize), fieldText).Replace("\", "\\").Replace("'", "`") & "'"
                 End Select
             End With
         Catch ex As Exception
