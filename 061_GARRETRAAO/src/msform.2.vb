@@ -162,9 +162,11 @@ Partial Public Class msform
             If rows.Length > 0 Then
                 InfoType = rows(0)("TYPE").ToString
                 ' Takes the text between the first parentheses, so "varchar(50)" gives 50. A type
-                ' with no parentheses, such as "date", makes the index fail, so the error box is
-                ' shown and 0 is returned.
-                size = CInt(InfoType.Split("(")(1).Split(")")(0))
+                ' with no single length in parentheses, such as "date", "text" or "decimal(10,2)",
+                ' gives 0.
+                If InfoType.Contains("(") Then
+                    Integer.TryParse(InfoType.Split("(")(1).Split(")")(0), size)
+                End If
             End If
         Catch ex As Exception
             size = 0
@@ -215,8 +217,10 @@ Partial Public Class msform
                     Case Else
                         ' The text is cut to the column size first, then each single quote becomes
                         ' a backtick so it cannot end the quoted literal: "it's" becomes 'it`s'.
-                        ' If the size lookup returned 0, the value becomes ''.
-                        cval = "'" + (Mid(.GetDataDisplay(mRow, colname), 1, GetFieldSize(colname))).Replace("'", "`") + "'"
+                        ' Each backslash is doubled. If the size lookup returned 0, the text is not cut.
+                        Dim fsize As Integer = GetFieldSize(colname)
+                        If fsize <= 0 Then fsize = Integer.MaxValue
+                        cval = "'" + (Mid(.GetDataDisplay(mRow, colname), 1, fsize)).Replace("\", "\\").Replace("'", "`") + "'"
 
                 End Select
 
