@@ -143,7 +143,7 @@ Partial Public Class msform
                     flx_ETotals.Cols(mTmp).Name = flx_entry.Cols(mTmp).Name
                     flx_ETotals.Cols(mTmp).Visible = flx_entry.Cols(mTmp).Visible
                 End If
-                mTmp += 1
+                mTmp = flx_entry.Cols.Count
                 flx_entry.Cols.Count += 1
                 flx_ETotals.Cols.Count += 1
                 flx_entry(0, mTmp) = "POST"
