@@ -147,8 +147,8 @@ Partial Public Class msform
         Return Res
     End Function
     ''' <summary>
-    ''' Each amount is written only when its column exists. A failure here is reported but not
-    ''' returned, so SaveData carries on.
+    ''' Each amount is written only when its column exists. A failure here is reported and raised
+    ''' again, so SaveData stops.
     ''' </summary>
     Private Sub UpdatePending(ByVal mrow As Integer, ByVal billid As Integer)
         Dim SQry As String = ""
@@ -169,6 +169,7 @@ Partial Public Class msform
             End With
         Catch ex As Exception
             Exceptions(ex.Message, "UpdatePending")
+            Throw
         End Try
     End Sub
     ''' <summary>
