@@ -28,6 +28,7 @@ Partial Public Class xtraAgConfig
         End Try
     End Sub
     Sub xShow(ByVal parant As Form, ByVal UserID As Integer)
+        If Me.IsDisposed Then Exit Sub
         _PARANTFRM = parant
         Me.Text = "Configuration [Agency]"
         ' These start disabled; only the CHK_DET_PUCH CheckedChanged handler enables CMB_EPT and
