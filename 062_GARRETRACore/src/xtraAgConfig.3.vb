@@ -303,6 +303,7 @@ Partial Public Class xtraAgConfig : Inherits DevExpress.XtraEditors.XtraForm
                 .CHK_AG_SHOW_RDDIS.Checked = CBool(_READER.GetTagText(Enumerations.ConfigTags.AG_SHOW_RDDIS, Enumerations.SASMODULES._COMMON, "", _CONN))
                 .CHK_CUST_GRP_PAY.Checked = CBool(_READER.GetTagText(Enumerations.ConfigTags.AG_CUST_GRP_PAY, Enumerations.SASMODULES._COMMON, "", _CONN))
                 .CHK_AG_CLEAR_BILL_PAYDEL.Checked = CBool(_READER.GetTagText(Enumerations.ConfigTags.AG_CLEAR_BILL_PAYDEL, Enumerations.SASMODULES._COMMON, "", _CONN))
+                .CHK_COMM_DEL_ZERO.Checked = CBool(_READER.GetTagText(Enumerations.ConfigTags.COMM_DEL_ZERO, Enumerations.SASMODULES._COMMON, "", _CONN))
             End With
 
 
