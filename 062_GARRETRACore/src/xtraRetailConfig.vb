@@ -28,6 +28,7 @@ Public Class xtraRetailConfig
     End Sub
 
     Public Sub xShow(ByVal parant As System.Windows.Forms.Form)
+        If _READER Is Nothing OrElse Me.IsDisposed Then Exit Sub
         Me.Text = "Configuration [Retailers]"
         '
         CMB_DEV_SALE.SelectedIndex = 1
