@@ -25,6 +25,7 @@ Public Class FluDesgDevOption
         End Try
     End Sub
     Public Sub XShow(ByVal parent As Form, ByVal CompanyID As Integer)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "GARRETRA Developer Options"
         Me.company_id = CompanyID
         AccordionCtrl.OptionsMinimizing.State = AccordionControlState.Minimized
