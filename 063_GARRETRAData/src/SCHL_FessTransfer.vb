@@ -323,6 +323,10 @@ Public Class SCHL_FessTransfer
 
                     ' A master row is saved even if its detail copy fails afterwards.
                     newid = SaveMasterTran(pId, menutype)
+                    If newid = 0 Then
+                        Import = False
+                        Exit Function
+                    End If
 
                     If pId > 0 Then
                         If SaveDetailTran(newid, pId) = True Then
