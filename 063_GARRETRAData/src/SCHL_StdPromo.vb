@@ -182,7 +182,7 @@ Public Class SCHL_StdPromo
                 If Not Me.TXT_NEW_STD.Text.Trim.ToUpper = "LEFT" Then
                     ' Only a name other than LEFT must be unused, so any number of classes can be
                     ' moved into LEFT.
-                    If _COMN.IsEntryExist("student", "trnasid", "pr_std", Me.TXT_NEW_STD.Text, _CONN, "") > 0 Then
+                    If _COMN.IsEntryExist("student", "trnasid", "pr_std", Me.TXT_NEW_STD.Text.Trim, _CONN, "") > 0 Then
                         DevExpress.XtraEditors.XtraMessageBox.Show("Standard alredy in use.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
@@ -215,6 +215,7 @@ Public Class SCHL_StdPromo
     Private Function Promote() As Boolean
         Dim qry As String = ""
         Dim STID As Integer = 0
+        Dim ids As String = ""
         Try
             Me.Cursor = Cursors.WaitCursor
             Me.BTN_PROMO.Enabled = False
@@ -225,13 +226,15 @@ Public Class SCHL_StdPromo
                     ' holds the key that LoadStudents copied from trnasid.
                     STID = CInt(.Item(x, _fcols.stdid))
 
-                    qry = "update student set pr_std='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(Me.TXT_NEW_STD.Text.Trim) & "' where (trnasid=" & STID & "); commit;"
-
-                    If Not _COMN.ExecuteQry(qry, _CONN) Then
-                        Return False
-                    End If
+                    ids = ids & If(ids.Length > 0, ",", "") & STID.ToString()
 
                 Next
+
+                qry = "update student set pr_std='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(Me.TXT_NEW_STD.Text.Trim) & "' where (trnasid in (" & ids & ")); commit;"
+
+                If Not _COMN.ExecuteQry(qry, _CONN) Then
+                    Return False
+                End If
 
 
                 Return True
