@@ -140,10 +140,10 @@ Public Class SQLExeform
 
         Try
 
-            ' Any text whose upper-cased form contains "SELECT " goes to the grid without a
+            ' Any text whose trimmed, upper-cased form starts with "SELECT " goes to the grid without a
             ' prompt. "SELECT" followed by a tab or line break does not match, so that text takes
             ' the confirmed ExecuteNonQuery path.
-            If txt_sql.Text.ToUpper.Contains("SELECT ") Then
+            If txt_sql.Text.TrimStart.ToUpper.StartsWith("SELECT ") Then
                 'run sql
 
                 Try
