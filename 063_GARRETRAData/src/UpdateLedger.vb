@@ -12,6 +12,7 @@ Public Class UpdateLedger
     Dim _CTRLBIND As GARRETRA.Common.ControlBindings
     Dim _DATATBLE As DataTable
     Dim _USERID As Integer
+    Dim _UPDATING As Boolean = False
 
     Sub New(ByVal databasename As String)
         InitializeComponent()
@@ -35,6 +36,7 @@ Public Class UpdateLedger
     ''' lists before the dialog appears.
     ''' </summary>
     Sub xShow(ByVal parant As Form, ByVal companyid As Integer, ByVal userid As Integer)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Update Ledger"
         _CompanyID = companyid
         _USERID = userid
@@ -79,8 +81,13 @@ Public Class UpdateLedger
     End Sub
     ''' <summary>
     ''' Every way of closing the form goes through CloseMe, so the connection is released.
+    ''' Closing is refused while an update is running.
     ''' </summary>
     Private Sub xtraDelTrans_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If _UPDATING Then
+            e.Cancel = True
+            Exit Sub
+        End If
         CloseMe()
     End Sub
 #End Region
@@ -183,6 +190,7 @@ Public Class UpdateLedger
         Dim _SinglePost As Boolean = False
         Dim _BILLEXTRACTS As New DataTable
         Try
+            _UPDATING = True
             BTN_UPDATE.Enabled = False
             BTN_CHECK.Enabled = False
             Me.Refresh()
@@ -260,6 +268,7 @@ Public Class UpdateLedger
             ' run again before another update.
             BTN_UPDATE.Enabled = False
             BTN_CHECK.Enabled = True
+            _UPDATING = False
             PBAR.EditValue = 0
             LBL_MSG.Text = ""
             LBL_COUNTER.Text = ""
