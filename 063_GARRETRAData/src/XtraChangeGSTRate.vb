@@ -76,11 +76,13 @@ Public Class XtraChangeGSTRate
             ' The table holds at most one rate row, always with id 1, so every row is deleted
             ' before the insert. Invariant culture keeps the decimal point a period whatever the
             ' user's locale, so 12.5 is written as 12.5 and not 12,5.
-            query = "delete from gstrates; commit; insert into gstrates (trnasid,cdate,orate,nrate) values (1,'" + DateTime.Parse(txt_date.Text).ToString("yyyy/MM/dd") + "'," & Val(txt_old_perc.EditValue).ToString(Globalization.CultureInfo.InvariantCulture) & "," & Val(txt_new_perc.EditValue).ToString(Globalization.CultureInfo.InvariantCulture) & "); commit;"
+            query = "start transaction; delete from gstrates; insert into gstrates (trnasid,cdate,orate,nrate) values (1,'" + DateTime.Parse(txt_date.Text).ToString("yyyy/MM/dd") + "'," & Val(txt_old_perc.EditValue).ToString(Globalization.CultureInfo.InvariantCulture) & "," & Val(txt_new_perc.EditValue).ToString(Globalization.CultureInfo.InvariantCulture) & "); commit;"
             ' When this returns False the form stays open, so the user can retry.
             If comn_func.ExecuteQry(query, mysql_conn) Then
                 XtraMessageBox.Show("Updated successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
+            Else
+                comn_func.ExecuteQry("rollback;", mysql_conn)
             End If
         End If
 
