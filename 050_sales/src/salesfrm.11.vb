@@ -432,6 +432,7 @@ Partial Public Class salesfrm
         Catch ex As Exception
             Exceptions(ex.Message, "RefreshItemList")
         Finally
+            If LISTERTYPE.ToUpper = "ITEM AND DESIGN" Then ShowProcess(False, "")
             Me.Cursor = Cursors.Default
         End Try
     End Sub
