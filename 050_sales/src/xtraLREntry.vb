@@ -75,6 +75,7 @@ Public Class xtraLREntry
     ''' Show the form on the screen
     ''' </summary>
     Public Sub xShow(ByVal parant As Form, ByVal CompanyID As Integer, acyear As String, ByVal userid As Integer, ByVal conature As String)
+        If Me.IsDisposed Then Return
         Me.MdiParent = parant
         Me.Text = "LR Entry"
         _COID = CompanyID
