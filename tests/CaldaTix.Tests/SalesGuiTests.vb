@@ -112,4 +112,46 @@ Public Class SalesGuiTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' With Tools > Options "Sale enbl excng dlg" on and a sale exchange rate of 83 (the currency left
+    ''' empty, so the pad deals in dollars) and the pad's round-off off, a bill of 10 at 50 saves its net
+    ''' amount, 500.
+    ''' </summary>
+    <Fact>
+    Public Sub BillWithAnExchangeRateSavesItsNetAmount()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim shown As New List(Of String)
+        Helper("LoadByTableBat")
+        Exec("garretra_defrows_20612062", "INSERT INTO accountmaster (trnasid, acname, accode, acgpname, acgptype, actype, actypegrpid, companyid) VALUES (20,'ZEN FABRICS','SD1','SUNDRY DEBTORS','BALANCE SHEET',3,9,1);" &
+                     "INSERT INTO itemmaster (trnasid, itemname, companyid) VALUES (30,'COTTON',1);")
+        Exec("defaultsas", "DELETE FROM sasopt WHERE co_id=1 AND ac_year='2061-2062'; INSERT INTO sasopt (co_id, ac_year, co_sale_enbl_excng_dlg, co_sale_excng_rate) VALUES (1,'2061-2062','1','83');")
+        Try
+            Using CType(Helper("BoxCloser", shown), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                main.AddMenuMaster_Transaction_MenuDropDown()
+                main.Sales_Trns.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "&Sales").PerformClick()
+                Dim f As sales.salesfrm = main.MdiChildren.OfType(Of sales.salesfrm).Single()
+                CType(Member(f, "txt_Account"), Control).Text = "Z"
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Assert.True(grid.StartEditing(1, grid.Cols("DESC1").Index))
+                grid.Editor.Text = "COTTON"
+                Run(f, "txt_GrdEditor_KeyDown", grid.Editor, New KeyEventArgs(Keys.Enter))
+                grid.FinishEditing()
+                For Each cell As String() In {New String() {"QTY", "10"}, New String() {"RATE", "50"}}
+                    grid(1, grid.Cols(cell(0)).Index) = cell(1)
+                    Run(grid, "OnAfterEdit", New C1.Win.C1FlexGrid.RowColEventArgs(1, grid.Cols(cell(0)).Index))
+                Next
+                CType(Member(f, "btn_Save"), Button).PerformClick()
+                Dim bill As DataTable = Rows("garretra_defrows_20612062", "SELECT netamount FROM billmaster WHERE menutype=201")
+                Assert.True(bill.Rows.Count = 1, String.Join(" | ", shown))
+                Assert.Equal(500.0, CDbl(bill.Rows(0)("netamount")))
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+            Exec("defaultsas", "DELETE FROM sasopt WHERE co_id=1 AND ac_year='2061-2062';")
+        End Try
+    End Sub
+
 End Class
