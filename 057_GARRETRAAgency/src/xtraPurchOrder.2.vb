@@ -20,6 +20,7 @@ Partial Public Class xtraPurchOrder
             Case 46 ''dot
                 ' A dot clears the chosen customer, and Save stays disabled until a customer is
                 ' picked again.
+                e.Handled = True
                 TXT_CUSTOMER.Text = ""
                 TXT_CUSTOMER.Tag = 0
                 Me.btnSave.Enabled = False
