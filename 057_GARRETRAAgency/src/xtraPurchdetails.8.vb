@@ -69,6 +69,7 @@ Partial Public Class xtraPurchdetails
         Dim chrAsc As Integer = Asc(e.KeyChar.ToString.ToUpper)
         Select Case chrAsc
             Case 46
+                e.Handled = True
                 TXT_BROKER.Text = ""
                 TXT_BROKER.Tag = 0
                 faclister.Dispose()
