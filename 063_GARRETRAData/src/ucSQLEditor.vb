@@ -43,9 +43,9 @@ Public Class ucSQLEditor
             _Splash = Comn.ShowProgressPanel(Me)
             ' Lets the progress panel paint before the query blocks the UI thread.
             Application.DoEvents()
-            ' Only text containing lowercase "select " with a trailing space is run; any other
+            ' Only text starting with lowercase "select " with a trailing space is run; any other
             ' statement leaves the grid and message unchanged.
-            If _sql.Contains("select ") Then
+            If _sql.TrimStart.StartsWith("select ") Then
                 _dbtable = Comn.GetData(_sql, _MysqlConn, False)
                 LblMsg.Text = _dbtable.Rows.Count & " record(s) found"
                 ' Clearing the columns lets the grid rebuild them from the new table's schema.
