@@ -49,6 +49,7 @@ Public Class SCHL_FessTransfer
     ''' The form is shown only when SetCtrls succeeds. The column widths are set after Show.
     ''' </summary>
     Public Sub xShow(ByVal parant As Form, ByVal Companyid As Integer)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Import Pending Fees"
         Me.MdiParent = parant
         _Companyid = Companyid
