@@ -24,6 +24,7 @@ Public Class SCHL_StdPromo
         End Try
     End Sub
     Sub xShow(ByVal parant As Form)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Student Promotion"
         Me.MdiParent = parant
         If SetCtrls() Then
