@@ -20,6 +20,7 @@ Public Class XtraChangeGSTRate
     End Sub
 
     Public Sub XShow(parent As Form)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Update GST Rate (%)"
         ' If the defaults cannot be set, the form is disposed without being shown.
         If SetCtrls() Then
