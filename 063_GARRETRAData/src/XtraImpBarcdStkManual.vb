@@ -63,6 +63,7 @@ Public Class XtraImpBarcdStkManual
 
 #Region "Show Form"
     Public Sub ShowMe(ByVal parent As Form, ByVal companyid As Integer)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Import Barcode Stock - Manual"
         'Update class attribute
         _companyid = companyid
