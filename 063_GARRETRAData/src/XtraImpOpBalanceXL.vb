@@ -33,6 +33,7 @@ Public Class XtraImpOpBalanceXL
         End Try
     End Sub
     Public Sub XShow(parent As Form, companyid As Integer, userid As Integer)
+        If Me.IsDisposed Then Exit Sub
         Me.MdiParent = parent
         Me.Text = "Import Opening Balance from Excel"
         company_id = companyid
