@@ -50,6 +50,7 @@ Public Class XtraImpReceiptXL
     ''' reads the grid width after layout.
     ''' </summary>
     Public Sub XShow(ByVal parent As Form, ByVal companyid As Integer, ByVal userid As Integer)
+        If Me.IsDisposed Then Exit Sub
         Me.MdiParent = parent
         Me.Text = "Import Receipt from Excel"
         company_id = companyid
