@@ -80,6 +80,7 @@ Public Class XtraImpSalesXL
     Public Sub XShow(ByVal parent As Form, _
                      ByVal companyid As Integer, _
                      ByVal userid As Integer)
+        If Me.IsDisposed Then Exit Sub
 
         Me.MdiParent = parent
         Me.Text = "Import Sales Invoice from Excel"
