@@ -65,6 +65,7 @@ Public Class XtraManageDocs
     End Sub
 
     Public Sub XShowMe(ByVal parent As Form, ByVal companyid As Integer, ByVal userid As Integer, ByVal acyear As String)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Manage Documents"
         Me.MdiParent = parent
         _companyid = companyid
