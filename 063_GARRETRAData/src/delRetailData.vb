@@ -71,6 +71,7 @@ Public Class delRetailData
     End Sub
 
     Public Sub xShow(ByVal parant As Form, ByVal pCompanyID As Integer)
+        If Me.IsDisposed Then Exit Sub
 
         Me.Text = "Re-Arrange Company Data"
         _COMPNAYID = pCompanyID
