@@ -58,6 +58,7 @@ Public Class xtraMangeSChallan
     End Sub
 
     Public Sub xShow(ByVal parant As Form, ByVal CompanyID As Integer, ByVal acyear As String)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Manage Sales Challan"
         _COID = CompanyID
         _ACYEAR = acyear
