@@ -32,6 +32,7 @@ Public Class xtraRepairAcMstEMP
     End Sub
 
     Sub xShow(ByVal parent As Form, ByVal CompanyID As Integer)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Repair Account Master (Imported MDB Data Only)"
         _COMPANYID = CompanyID
         LBL_COMP.Text = "Repair Account Master of " & _CONN.Database
