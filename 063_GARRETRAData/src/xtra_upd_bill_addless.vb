@@ -22,6 +22,7 @@ Public Class xtra_upd_bill_addless
     End Sub
 
     Public Sub xShow(ByVal parent As Form)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Update Invoice Tax Values [All Companies]"
         PBAR.EditValue = 0
         LBL_MSG.Text = ""
