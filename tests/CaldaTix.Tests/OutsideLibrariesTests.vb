@@ -235,6 +235,31 @@ Public Class OutsideLibrariesTests
     End Sub
 
     ''' <summary>
+    ''' The Execute SQL window (063): a DELETE whose condition holds a sub-select is a script, not
+    ''' a query, so it too waits for the Yes of the confirm box (closed here) and deletes nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub ExecuteSqlEditor_DeleteWithASubSelectNeedsAYes()
+        Const Db As String = "outlib_sqlsub_test"
+        Exec("DROP DATABASE IF EXISTS " & Db & "; CREATE DATABASE " & Db & ";" &
+             "CREATE TABLE " & Db & ".t (name VARCHAR(20), qty INT); INSERT INTO " & Db & ".t VALUES ('ROSE',5),('LILY',2);" &
+             "CREATE TABLE " & Db & ".u (name VARCHAR(20)); INSERT INTO " & Db & ".u VALUES ('ROSE');")
+        Try
+            Using CloseDialogsSoon()
+                Using f As New GARRETRA.Data.SQLExeform(Db)
+                    f.ShowMeNow(Nothing)
+                    Dim editor As Infragistics.Win.UltraWinEditors.UltraTextEditor = CType(Member(f, "txt_sql"), Infragistics.Win.UltraWinEditors.UltraTextEditor)
+                    editor.Text = "DELETE FROM t WHERE name IN (SELECT name FROM u)"
+                    editor.Controls.OfType(Of Button)().Single().PerformClick()
+                    Assert.Equal(2L, CLng(Exec("SELECT COUNT(*) FROM t", Db)))
+                End Using
+            End Using
+        Finally
+            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The report window's normal export (046 SlReport, Excel interop): the file dialog is
     ''' answered with a .xlsx name (as a user types it) and the workbook written there reads back
     ''' as a workbook: the main window's title on row 1, the headers of the shown columns on row 3
