@@ -292,6 +292,40 @@ Public Class AgencyPurchaseTests
     End Sub
 
     ''' <summary>
+    ''' Shift+Delete on a saved bill of the short entry whose receipt slip has no agency payment
+    ''' asks first; answered No, the bill and the slip with its lines all stay.
+    ''' </summary>
+    <Fact>
+    Public Sub ShortEntry_DeleteAnsweredNo_KeepsTheBillsReceiptSlip()
+        Const Db As String = "agpurch_shortdel_test"
+        NewYearDatabase(Db)
+        Exec("INSERT INTO companymaster (TrnasID,CoName,fromdt,todate) VALUES (1,'AGENCY','2026-04-01','2027-03-31');" &
+             "INSERT INTO billmaster (TrnasID,VoucherNo,CoID,MenuType,Bill) VALUES (5,7,1,10001,'B-5');" &
+             "INSERT INTO recdtrn_ag (TrnasID) VALUES (9);" &
+             "INSERT INTO recdtrn_trans_ag (TrnasID,SlipID,Broker) VALUES (1,9,'5');", Db)
+        Try
+            Using CloseDialogsSoon()
+                Using f As New GARRETRA.Agency.xtraPurchase(Db)
+                    SetField(f, "_COMPANYID", 1)
+                    SetField(f, "_MENUTYPE", 10001)
+                    Assert.True(CBool(Run(f, "InitializeGrid")))
+                    Dim grid As C1FlexGrid = CType(Prop(f, "flxEntry"), C1FlexGrid)
+                    Dim c As Object = Member(f, "flxcols")
+                    grid.Rows.Count = 2
+                    grid(1, Col(c, "billid")) = 5
+                    grid.Row = 1
+                    Run(f, "RemoveRow")
+                    Assert.Equal(1L, CLng(Exec("SELECT COUNT(*) FROM billmaster WHERE TrnasID=5", Db)))
+                    Assert.Equal(1L, CLng(Exec("SELECT COUNT(*) FROM recdtrn_ag WHERE TrnasID=9", Db)))
+                    Assert.Equal(1L, CLng(Exec("SELECT COUNT(*) FROM recdtrn_trans_ag WHERE SlipID=9", Db)))
+                End Using
+            End Using
+        Finally
+            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The purchase order saves its items under the order's menu type with no agency ledger
     ''' rows (an order posts nothing), marks the order cleared when asked, and opens again with
     ''' its items and cleared mark.
