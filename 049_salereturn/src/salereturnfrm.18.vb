@@ -193,6 +193,7 @@ Partial Public Class salereturnfrm
                 End If
             End If
         Catch ex As Exception
+            GetTransporterCode = 0
             Exceptions(ex.Message, "GetTransporterCode")
         End Try
     End Function
@@ -214,6 +215,7 @@ Partial Public Class salereturnfrm
                 End If
             End If
         Catch ex As Exception
+            GetHateCode = 0
             Exceptions(ex.Message, "GetHateCode")
         End Try
     End Function
