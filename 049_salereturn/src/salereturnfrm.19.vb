@@ -33,6 +33,7 @@ Partial Public Class salereturnfrm
         Dim drColl As DataRowCollection = SchemaDataTable.Rows
         Dim strtransid As String = ""
         Dim bSaved As Boolean = False
+        Dim bPruned As Boolean = False
 
         Try
 
@@ -123,9 +124,10 @@ Partial Public Class salereturnfrm
                                 ' Runs once, on the first saved row only. It removes from drColl
                                 ' every schema column the grid already supplied, so drColl keeps
                                 ' just the btrans columns the grid lacks. Later rows reuse that
-                                ' shorter list. The pruning runs only if grid row 1 is itself
-                                ' saved.
-                                If iMainLoop = 1 Then
+                                ' shorter list. The pruning runs on the first row that is saved,
+                                ' whichever grid row it is.
+                                If Not bPruned Then
+                                    bPruned = True
                                     For i As Integer = 0 To .Parameters.Count - 1
                                         strValue = Mid(.Parameters(i).ParameterName, 2, .Parameters(i).ParameterName.Length).Trim.ToUpper
 
@@ -268,7 +270,7 @@ Partial Public Class salereturnfrm
                         .Parameters.AddWithValue("pAmount", flx_AddLess.Item(iSubLoop, flxALCols.ALAmount))
                         ' A null remark is saved as "", and any other remark is cut to its first
                         ' 30 characters.
-                        .Parameters.AddWithValue("pRemark", IIf(IsDBNull(flx_AddLess.Item(iSubLoop, flxALCols.Remarks)), "", Mid(flx_AddLess.Item(iSubLoop, flxALCols.Remarks), 1, 30)))
+                        .Parameters.AddWithValue("pRemark", If(IsDBNull(flx_AddLess.Item(iSubLoop, flxALCols.Remarks)), "", Mid(flx_AddLess.Item(iSubLoop, flxALCols.Remarks), 1, 30)))
                         .Parameters.AddWithValue("pOutPutAmount", flx_AddLess.Item(iSubLoop, flxALCols.OutPut))
                         .Parameters.AddWithValue("pALTransID", flx_AddLess.Item(iSubLoop, flxALCols.TransID))
                         .Parameters.AddWithValue("pACTransID", flx_AddLess.Item(iSubLoop, flxALCols.ACTransID))
@@ -306,7 +308,7 @@ Partial Public Class salereturnfrm
             If sqlTran IsNot Nothing Then sqlTran.Rollback()
             Exceptions(ex.Message, "SaveBillAddLessTransactions")
         Finally
-            sqlComm.Dispose()
+            If sqlComm IsNot Nothing Then sqlComm.Dispose()
             Me.Cursor = Cursors.Default
         End Try
         Return isSuccess
