@@ -373,7 +373,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
     End Sub
 
     ''' <summary>
-    ''' Builds ITEMWISE_VAT_TABLE as one row per tax rate from the item grid. Tax-free lines are
+    ''' Builds ITEMWISE_VAT_TABLE as one row per tax rate and add/less head from the item grid. Tax-free lines are
     ''' collected under their own TAX_LESS row. ITEMWISE_VAT_POSTING is set only when at least one
     ''' grid line carries tax: a bill of tax-free lines alone posts its net amount.
     ''' </summary>
@@ -513,10 +513,14 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                 For Each vrow As DataRow In vdro.Rows
                     GROSSAMT = 0
                     VATAMt = 0
-                    ' The filter matches on rate alone, so the totals cover every line at that
-                    ' rate. For example, two 5% lines with gross 100 and 200 and tax 5 and 10 give
+                    ' The filter matches on all key columns, so the totals cover every line at that
+                    ' rate and head. For example, two 5% lines with gross 100 and 200 and tax 5 and 10 give
                     ' 300 and 15.
-                    VSFilter = vdt.Select("VATPERCENTAGE='" & vrow("VATPERCENTAGE") & "'")
+                    VSFilter = vdt.Select("VATPERCENTAGE='" & vrow("VATPERCENTAGE") & "' AND AL_ID=" & vrow("AL_ID") &
+                        " AND AL_AC_ID=" & vrow("AL_AC_ID") &
+                        " AND AL_DESC='" & vrow("AL_DESC").ToString.Replace("'", "''") &
+                        "' AND KIND='" & vrow("KIND").ToString.Replace("'", "''") &
+                        "' AND POST='" & vrow("POST").ToString.Replace("'", "''") & "'")
                     If VSFilter.Length > 0 Then
                         For VatFCTR As Integer = 0 To VSFilter.Length - 1
                             GROSSAMT = GROSSAMT + Val(VSFilter(VatFCTR)("GROSSAMT"))
