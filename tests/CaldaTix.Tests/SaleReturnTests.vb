@@ -191,6 +191,60 @@ Public Class SaleReturnTests
     End Sub
 
     ''' <summary>
+    ''' The item-wise VAT summary of a return: two 5% lines under different add/less heads (gross 100
+    ''' and 200, tax 5 and 10) give one row per head with that head's own totals.
+    ''' </summary>
+    <Fact>
+    Public Sub ItemwiseVATIsSummedPerHeadAtOneRate()
+        Using closer As Timer = CloseDialogsSoon(), frm As New salereturn.salereturnfrm(Nothing, "defaultsas", 1, "2026-2027", 1, 0)
+            Dim entry = CType(Masters074Tests.Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+            Dim names() As String = {"SrNo", "DESC1", "ITEMCODE", "VATPERCENTAGE", "GROSSAMT", "VATAMT", "AL_ID", "AL_AC_ID", "AL_DESC", "KIND"}
+            entry.Cols.Count = names.Length : entry.Rows.Count = 3
+            For i As Integer = 0 To names.Length - 1 : entry.Cols(i).Name = names(i) : Next
+            entry(1, "DESC1") = "COTTON" : entry(1, "ITEMCODE") = 11 : entry(1, "VATPERCENTAGE") = 5 : entry(1, "GROSSAMT") = 100 : entry(1, "VATAMT") = 5
+            entry(1, "AL_ID") = 31 : entry(1, "AL_AC_ID") = 91 : entry(1, "AL_DESC") = "VAT 5%" : entry(1, "KIND") = "VAT"
+            entry(2, "DESC1") = "SILK" : entry(2, "ITEMCODE") = 12 : entry(2, "VATPERCENTAGE") = 5 : entry(2, "GROSSAMT") = 200 : entry(2, "VATAMT") = 10
+            entry(2, "AL_ID") = 32 : entry(2, "AL_AC_ID") = 92 : entry(2, "AL_DESC") = "CST 5%" : entry(2, "KIND") = "VAT"
+            Masters074Tests.Run(frm, "VATSummery")
+            Dim vat = CType(Masters074Tests.Member(frm, "ITEMWISE_VAT_TABLE"), DataTable)
+            Assert.Equal(2, vat.Rows.Count)
+            Assert.Equal(100.0, CDbl(vat.Select("AL_ID=31")(0)("GROSSAMT")))
+            Assert.Equal(5.0, CDbl(vat.Select("AL_ID=31")(0)("VATAMT")))
+            Assert.Equal(200.0, CDbl(vat.Select("AL_ID=32")(0)("GROSSAMT")))
+            Assert.Equal(10.0, CDbl(vat.Select("AL_ID=32")(0)("VATAMT")))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The lines of a return are saved when its first grid row was left without a description.
+    ''' </summary>
+    <Fact>
+    Public Sub ReturnLinesAreSavedWhenTheFirstGridRowHoldsNoItem()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                Dim frm As New salereturn.salereturnfrm(Nothing, ScratchDb, 1, "2024-2025", 1, 0)
+                CType(Masters074Tests.Member(frm, "txtmsk_Date"), MaskedTextBox).Text = "06/05/2024"
+                ' A cleared first line, then an item line of 3 pieces, 12.5 metres.
+                Dim entry = CType(Masters074Tests.Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Dim names() As String = {"srno", "desc1", "ITEMCODE", "pcs", "qty"}
+                entry.Cols.Count = names.Length : entry.Rows.Count = 3
+                For i As Integer = 0 To names.Length - 1 : entry.Cols(i).Name = names(i) : Next
+                entry(1, 0) = 1 : entry(1, 1) = "" : entry(1, 2) = 0 : entry(1, 3) = 0 : entry(1, 4) = 0
+                entry(2, 0) = 2 : entry(2, 1) = "COTTON" : entry(2, 2) = 11 : entry(2, 3) = 3 : entry(2, 4) = 12.5
+                Dim services = CType(Masters074Tests.Member(frm, "Services"), RaldaDor.Services.Fetch)
+                frm.GetType().GetField("SchemaDataTable", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, services.GetSchema("btrans", ScratchDb, CType(Masters074Tests.Member(frm, "conn"), MySqlConnection)).Tables(0))
+
+                Assert.True(CBool(Masters074Tests.Run(frm, "SaveBillTransactions", 5, 0, 0, 0)))
+                Assert.Equal(1L, CLng(Scalar(conn, "SELECT COUNT(*) FROM btrans WHERE billtransid=5")))
+                Assert.Equal(12.5D, CDec(Scalar(conn, "SELECT pqty FROM btrans WHERE billtransid=5")))
+                frm.Dispose()
+            Finally
+                DropScratch()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A bill viewed and closed opens again (DefaultRowsTests' company): sale return 1 loaded by its
     ''' voucher number, the window closed, leaves no billreservation row and loads again with no "under
     ''' editing" box; a design-wise sale (a Sales menu of entry type 1, its pad with a design column) viewed
