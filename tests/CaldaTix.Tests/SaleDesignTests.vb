@@ -98,6 +98,31 @@ Public Class SaleDesignTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The item-wise VAT summary of a bill: two 5% lines under different add/less heads (gross 100
+    ''' and 200, tax 5 and 10) give one row per head with that head's own totals.
+    ''' </summary>
+    <Fact>
+    Public Sub ItemwiseVATIsSummedPerHeadAtOneRate()
+        Using closer As Timer = CloseDialogsSoon(), frm As New SaleDesignIxvezoBasics.SaleDesgnIxvezoBasicFrm(Nothing, "defaultsas", 1, "2026-2027", 1, 0)
+            Dim entry = CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+            Dim names() As String = {"SrNo", "DESC1", "ITEMCODE", "VATPERCENTAGE", "GROSSAMT", "VATAMT", "AL_ID", "AL_AC_ID", "AL_DESC", "KIND"}
+            entry.Cols.Count = names.Length : entry.Rows.Count = 3
+            For i As Integer = 0 To names.Length - 1 : entry.Cols(i).Name = names(i) : Next
+            entry(1, "DESC1") = "COTTON" : entry(1, "ITEMCODE") = 11 : entry(1, "VATPERCENTAGE") = 5 : entry(1, "GROSSAMT") = 100 : entry(1, "VATAMT") = 5
+            entry(1, "AL_ID") = 31 : entry(1, "AL_AC_ID") = 91 : entry(1, "AL_DESC") = "VAT 5%" : entry(1, "KIND") = "VAT"
+            entry(2, "DESC1") = "SILK" : entry(2, "ITEMCODE") = 12 : entry(2, "VATPERCENTAGE") = 5 : entry(2, "GROSSAMT") = 200 : entry(2, "VATAMT") = 10
+            entry(2, "AL_ID") = 32 : entry(2, "AL_AC_ID") = 92 : entry(2, "AL_DESC") = "CST 5%" : entry(2, "KIND") = "VAT"
+            CallPrivate(frm, "VATSummery")
+            Dim vat = CType(Member(frm, "ITEMWISE_VAT_TABLE"), DataTable)
+            Assert.Equal(2, vat.Rows.Count)
+            Assert.Equal(100.0, CDbl(vat.Select("AL_ID=31")(0)("GROSSAMT")))
+            Assert.Equal(5.0, CDbl(vat.Select("AL_ID=31")(0)("VATAMT")))
+            Assert.Equal(200.0, CDbl(vat.Select("AL_ID=32")(0)("GROSSAMT")))
+            Assert.Equal(10.0, CDbl(vat.Select("AL_ID=32")(0)("VATAMT")))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SaleBillIsSavedUpdatedAndItsAddLessLineKept()
         Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
