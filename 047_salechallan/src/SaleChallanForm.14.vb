@@ -119,7 +119,7 @@ Partial Public Class SaleChallanForm
                     End If
                 Else
                     squery = "SELECT CONCAT(designmaster.DESIGN,(CASE WHEN IFNULL(itemmaster.ITEMNAME,'')='' THEN '' ELSE CONCAT('-',itemmaster.ITEMNAME) END)) AS `DESIGN` " &
-                             "FROM CATLOG INNER JOIN designmaster ON (catlog.DISGID = designmaster.TRNASID) INNER JOIN itemmaster ON (itemmaster.TRNASID=designmaster.QUALITYID) " &
+                             "FROM CATLOG INNER JOIN catlogtrans ON (catlog.TrnasID = catlogtrans.CATID) INNER JOIN designmaster ON (catlogtrans.DISGID = designmaster.TRNASID) INNER JOIN itemmaster ON (itemmaster.TRNASID=designmaster.QUALITYID) " &
                              "WHERE (catlog.CATYPE='" & MySqlHelper.EscapeString(cmbCat_Type.Text) & "') AND (CAT='" & MySqlHelper.EscapeString(CategoryComboBox.Text) & "') ORDER BY DESIGN;"
                 End If
 
