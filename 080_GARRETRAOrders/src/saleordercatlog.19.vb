@@ -107,7 +107,7 @@ Partial Public Class saleordercatlog
                     End If
                 Else
                     CMD_STR = "SELECT CONCAT(designmaster.DESIGN,(CASE WHEN IFNULL(itemmaster.ITEMNAME,'')='' THEN '' ELSE CONCAT('-',itemmaster.ITEMNAME) END)) AS `DESIGN` FROM CATLOG" &
-                    " INNER JOIN designmaster ON (catlog.DISGID = designmaster.TRNASID) INNER JOIN itemmaster ON (itemmaster.TRNASID=designmaster.QUALITYID) WHERE (CATLOG.CAT='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(TXT_CATLOG.Text) & "') ORDER BY DESIGN;"
+                    " INNER JOIN catlogtrans ON (catlog.TrnasID = catlogtrans.CATID) INNER JOIN designmaster ON (catlogtrans.DISGID = designmaster.TRNASID) INNER JOIN itemmaster ON (itemmaster.TRNASID=designmaster.QUALITYID) WHERE (CATLOG.CAT='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(TXT_CATLOG.Text) & "') ORDER BY DESIGN;"
                 End If
                 _dt = Services.ExecuteQuery(CMD_STR, conn).Tables(0)
                 For Each _DR As DataRow In _dt.Rows
