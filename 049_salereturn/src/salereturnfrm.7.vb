@@ -308,6 +308,7 @@ Partial Public Class salereturnfrm
         Try
             _ComnFunc.GSTItemwiseManage(_ITEMWISE_GST, txtmsk_Date.Text, flx_Entry, mRow, _CompanyID, Val(txt_Account.Tag), conn, mItemCode, cmb_invtype.Text, state_code)
             With flx_Entry
+                CalculateFold(mRow)
                 ' Columns are evaluated left to right, so a formula reads the values of columns to
                 ' its left already recalculated in this pass.
                 For count As Integer = 1 To (.Cols.Count - 1)
@@ -371,7 +372,6 @@ Partial Public Class salereturnfrm
                         End If
                     End If
                 Next
-                CalculateFold(mRow)
                 _ComnFunc.GSTItemwiseManage(_ITEMWISE_GST, txtmsk_Date.Text, flx_Entry, mRow, _CompanyID, Val(txt_Account.Tag), conn, mItemCode, cmb_invtype.Text, state_code)
             End With
         Catch ex As Exception
