@@ -12,6 +12,7 @@ Partial Public Class saleordercatlog
         Try
             With flx_Entry
                 Me.Cursor = Cursors.WaitCursor
+                CalculateFold(mRow)
                 ' Columns are evaluated left to right. A formula therefore sees this pass's values
                 ' for earlier columns but the previous values for later ones.
                 For mCount As Int32 = 1 To .Cols.Count - 1
@@ -90,9 +91,6 @@ Partial Public Class saleordercatlog
                         End If
                     End If
                 Next mCount
-                ' Fold runs after the totals loop, so a qty it changes is not in the totals from
-                ' this pass.
-                CalculateFold(mRow)
             End With
         Catch ex As Exception
             ' Errors are reported here and not rethrown.
