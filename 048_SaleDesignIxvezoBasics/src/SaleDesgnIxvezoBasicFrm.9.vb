@@ -178,7 +178,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
         Try
             With flx_designList
                 For I As Integer = 1 To .Rows.Count - 1
-                    If .Item(I, "ItemName").ToString.ToUpper = ItemName.ToUpper Then
+                    If Convert.ToString(.Item(I, "ItemName")).ToUpper = ItemName.ToUpper Then
                         exists = True
                         Exit For
                     End If
