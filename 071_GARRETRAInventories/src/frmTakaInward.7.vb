@@ -274,7 +274,7 @@ Partial Public Class frmTakaInward
                 For i As Integer = 1 To .Rows.Count - 1 Step 1
                     ' The comparison ignores case. An empty ItemName cell throws on ToString,
                     ' which is caught, and the function then returns False.
-                    If .Item(i, "ItemName").ToString.ToUpper = ItemName.ToUpper Then
+                    If Convert.ToString(.Item(i, "ItemName")).ToUpper = ItemName.ToUpper Then
                         Return True
                     End If
                 Next
