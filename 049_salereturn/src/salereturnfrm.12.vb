@@ -398,7 +398,7 @@ Partial Public Class salereturnfrm
         Try
             With flx_ItemList
                 For I As Integer = 1 To .Rows.Count - 1
-                    If .Item(I, "ItemName").ToString.ToUpper = ItemName.ToUpper Then
+                    If Convert.ToString(.Item(I, "ItemName")).ToUpper = ItemName.ToUpper Then
                         Exist = True
                         Exit For
                     End If
