@@ -318,7 +318,7 @@ Partial Public Class saleordercatlog
             With flx_ItemList
                 ' Row 0 is the header. The comparison ignores case.
                 For i = 1 To .Rows.Count - 1
-                    If .Item(i, "ItemName").ToString.ToUpper = ItemName.ToUpper Then
+                    If Convert.ToString(.Item(i, "ItemName")).ToUpper = ItemName.ToUpper Then
                         CheckItemQualityExistance = True
                         Exit For
                     End If
