@@ -389,7 +389,7 @@ Partial Public Class greypfrm
         For rw As Integer = 1 To .Rows.Count - 1
           ' Matching ignores case. An empty ItemName cell raises an error that the catch reports,
           ' and the result stays False.
-          If .Item(rw, "ItemName").ToString.ToUpper = ItemName.ToUpper Then
+          If Convert.ToString(.Item(rw, "ItemName")).ToUpper = ItemName.ToUpper Then
             CheckItemQualityExistance = True
             Exit For
           End If
