@@ -20,8 +20,8 @@ Partial Public Class xtraFinalize
     ''' amount2 and is posted first; the debit side uses amount1 and follows. Every voucher is
     ''' posted against the trading account. Party id -1 is replaced by the stock account, 200000000
     ''' by the P&amp;L account, and any other value is used as the account id itself. Returns False
-    ''' only when an exception escapes; a GenerateJV that returns False neither stops the loop nor
-    ''' changes the result.
+    ''' when an exception escapes or when a GenerateJV returns False, which also stops the
+    ''' remaining postings.
     ''' </summary>
     Private Function FinalizeTrading() As Boolean
         FinalizeTrading = False
@@ -39,11 +39,11 @@ Partial Public Class xtraFinalize
                     If .GetDataDisplay(r, grdcols.crpartyid).Trim.Length Then
                         Select Case Val(.GetDataDisplay(r, grdcols.crpartyid))
                             Case -1
-                                GenerateJV(STK_AC, TRD_AC, True, Val(.GetDataDisplay(r, grdcols.amount2)), "Auto TR Finalization")
+                                If Not GenerateJV(STK_AC, TRD_AC, True, Val(.GetDataDisplay(r, grdcols.amount2)), "Auto TR Finalization") Then Exit Function
                             Case 200000000
-                                GenerateJV(PL_AC, TRD_AC, True, Val(.GetDataDisplay(r, grdcols.amount2)), "Auto TR Finalization")
+                                If Not GenerateJV(PL_AC, TRD_AC, True, Val(.GetDataDisplay(r, grdcols.amount2)), "Auto TR Finalization") Then Exit Function
                             Case Else
-                                GenerateJV(Val(.GetDataDisplay(r, grdcols.crpartyid)), TRD_AC, True, Val(.GetDataDisplay(r, grdcols.amount2)), "Auto TR Finalization")
+                                If Not GenerateJV(Val(.GetDataDisplay(r, grdcols.crpartyid)), TRD_AC, True, Val(.GetDataDisplay(r, grdcols.amount2)), "Auto TR Finalization") Then Exit Function
                         End Select
                     End If
                 Next
@@ -52,11 +52,11 @@ Partial Public Class xtraFinalize
                     If .GetDataDisplay(r, grdcols.drpartyid).Trim.Length Then
                         Select Case Val(.GetDataDisplay(r, grdcols.drpartyid))
                             Case -1
-                                GenerateJV(STK_AC, TRD_AC, False, Val(.GetDataDisplay(r, grdcols.amount1)), "Auto TR Finalization")
+                                If Not GenerateJV(STK_AC, TRD_AC, False, Val(.GetDataDisplay(r, grdcols.amount1)), "Auto TR Finalization") Then Exit Function
                             Case 200000000
-                                GenerateJV(PL_AC, TRD_AC, False, Val(.GetDataDisplay(r, grdcols.amount1)), "Auto TR Finalization")
+                                If Not GenerateJV(PL_AC, TRD_AC, False, Val(.GetDataDisplay(r, grdcols.amount1)), "Auto TR Finalization") Then Exit Function
                             Case Else
-                                GenerateJV(Val(.GetDataDisplay(r, grdcols.drpartyid)), TRD_AC, False, Val(.GetDataDisplay(r, grdcols.amount1)), "Auto TR Finalization")
+                                If Not GenerateJV(Val(.GetDataDisplay(r, grdcols.drpartyid)), TRD_AC, False, Val(.GetDataDisplay(r, grdcols.amount1)), "Auto TR Finalization") Then Exit Function
                         End Select
                     End If
                 Next
@@ -87,9 +87,9 @@ Partial Public Class xtraFinalize
                             Case Is < 0
                                 'ignore
                             Case 200000000
-                                GenerateJV(CAP_AC, PL_AC, True, Val(.GetDataDisplay(r, grdcols.amount2)), "Auto P&L Finalization")
+                                If Not GenerateJV(CAP_AC, PL_AC, True, Val(.GetDataDisplay(r, grdcols.amount2)), "Auto P&L Finalization") Then Exit Function
                             Case Else
-                                GenerateJV(Val(.GetDataDisplay(r, grdcols.crpartyid)), PL_AC, True, Val(.GetDataDisplay(r, grdcols.amount2)), "Auto P&L Finalization")
+                                If Not GenerateJV(Val(.GetDataDisplay(r, grdcols.crpartyid)), PL_AC, True, Val(.GetDataDisplay(r, grdcols.amount2)), "Auto P&L Finalization") Then Exit Function
                         End Select
                     End If
                 Next
@@ -100,9 +100,9 @@ Partial Public Class xtraFinalize
                             Case Is < 0
                                 'ignore
                             Case 200000000
-                                GenerateJV(CAP_AC, PL_AC, False, Val(.GetDataDisplay(r, grdcols.amount1)), "Auto P&L Finalization")
+                                If Not GenerateJV(CAP_AC, PL_AC, False, Val(.GetDataDisplay(r, grdcols.amount1)), "Auto P&L Finalization") Then Exit Function
                             Case Else
-                                GenerateJV(Val(.GetDataDisplay(r, grdcols.drpartyid)), PL_AC, False, Val(.GetDataDisplay(r, grdcols.amount1)), "Auto P&L Finalization")
+                                If Not GenerateJV(Val(.GetDataDisplay(r, grdcols.drpartyid)), PL_AC, False, Val(.GetDataDisplay(r, grdcols.amount1)), "Auto P&L Finalization") Then Exit Function
                         End Select
                     End If
                 Next
@@ -117,8 +117,8 @@ Partial Public Class xtraFinalize
     ''' <summary>
     ''' Deletes every journaltrn master with mnutype 500 for this company, then its lines, then the
     ''' garretra rows with menutype 500. With no such masters it returns True without touching
-    ''' anything. Otherwise the result is True once any one row gets through all three deletes; a
-    ''' later row that fails does not reset it.
+    ''' anything. Otherwise the result is True only when every row gets through all three deletes;
+    ''' the first row that fails stops the loop and the result is False.
     ''' </summary>
     Private Function RemoveData() As Boolean
         RemoveData = False
@@ -135,6 +135,7 @@ Partial Public Class xtraFinalize
 
             If dt.Rows.Count > 0 Then
                 For Each r As DataRow In dt.Rows
+                    RemoveData = False
                     ' The master goes first and its lines second; each statement carries its own
                     ' commit, so a stop partway leaves the earlier deletes in place.
                     sql = "delete from journaltrn where trnasid=" & r("trnasid").ToString & "; commit;"
@@ -149,6 +150,7 @@ Partial Public Class xtraFinalize
                             End If
                         End If
                     End If
+                    If Not RemoveData Then Exit For
                 Next
             Else
                 RemoveData = True
@@ -241,7 +243,7 @@ Partial Public Class xtraFinalize
             If TRAN IsNot Nothing Then TRAN.Rollback()
             XtraMessageBox.Show("[SaveJVMasterData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            CMD_Insert.Dispose()
+            If Not IsNothing(CMD_Insert) Then CMD_Insert.Dispose()
         End Try
 
     End Function
@@ -297,7 +299,7 @@ Partial Public Class xtraFinalize
             If TRAN IsNot Nothing Then TRAN.Rollback()
             XtraMessageBox.Show("[SaveJVTransactionData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            CMD_Insert.Dispose()
+            If Not IsNothing(CMD_Insert) Then CMD_Insert.Dispose()
         End Try
     End Function
 
