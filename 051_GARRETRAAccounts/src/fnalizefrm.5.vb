@@ -323,12 +323,12 @@ Partial Public Class fnalizefrm
 
                         Select Case Val(.GetDataDisplay(I, grdcols.crpartyid))
                             Case -1 'Stock
-                                GenerateJV(STOCK_AC_ID, TRADING_AC_ID, True, Val(.GetDataDisplay(I, grdcols.amount2)), "Auto TR Finalization")
+                                If Not GenerateJV(STOCK_AC_ID, TRADING_AC_ID, True, Val(.GetDataDisplay(I, grdcols.amount2)), "Auto TR Finalization") Then Return False
 
                             Case 200000000 'Profit and Loss
-                                GenerateJV(PL_AC_ID, TRADING_AC_ID, True, Val(.GetDataDisplay(I, grdcols.amount2)), "Auto TR Finalization")
+                                If Not GenerateJV(PL_AC_ID, TRADING_AC_ID, True, Val(.GetDataDisplay(I, grdcols.amount2)), "Auto TR Finalization") Then Return False
                             Case Else
-                                GenerateJV(Val(.GetDataDisplay(I, grdcols.crpartyid)), TRADING_AC_ID, True, Val(.GetDataDisplay(I, grdcols.amount2)), "Auto TR Finalization")
+                                If Not GenerateJV(Val(.GetDataDisplay(I, grdcols.crpartyid)), TRADING_AC_ID, True, Val(.GetDataDisplay(I, grdcols.amount2)), "Auto TR Finalization") Then Return False
                         End Select
                     End If
                     pbar.Value += 1
@@ -341,11 +341,11 @@ Partial Public Class fnalizefrm
                     If .GetDataDisplay(I, grdcols.drpartyid).Trim.Length <> 0 Then
                         Select Case Val(.GetDataDisplay(I, grdcols.drpartyid))
                             Case -1 'Stock
-                                GenerateJV(STOCK_AC_ID, TRADING_AC_ID, False, Val(.GetDataDisplay(I, grdcols.amount1)), "Auto TR Finalization")
+                                If Not GenerateJV(STOCK_AC_ID, TRADING_AC_ID, False, Val(.GetDataDisplay(I, grdcols.amount1)), "Auto TR Finalization") Then Return False
                             Case 200000000 'Profit and Loss
-                                GenerateJV(PL_AC_ID, TRADING_AC_ID, False, Val(.GetDataDisplay(I, grdcols.amount1)), "Auto TR Finalization")
+                                If Not GenerateJV(PL_AC_ID, TRADING_AC_ID, False, Val(.GetDataDisplay(I, grdcols.amount1)), "Auto TR Finalization") Then Return False
                             Case Else
-                                GenerateJV(Val(.GetDataDisplay(I, grdcols.drpartyid)), TRADING_AC_ID, False, Val(.GetDataDisplay(I, grdcols.amount1)), "Auto TR Finalization")
+                                If Not GenerateJV(Val(.GetDataDisplay(I, grdcols.drpartyid)), TRADING_AC_ID, False, Val(.GetDataDisplay(I, grdcols.amount1)), "Auto TR Finalization") Then Return False
                         End Select
                     End If
                     pbar.Value += 1
@@ -387,9 +387,9 @@ Partial Public Class fnalizefrm
                         Select Case Val(.GetDataDisplay(I, grdcols.crpartyid))
                             Case Is < 0
                             Case 200000000 'Profit and Loss
-                                GenerateJV(CAP_AC_ID, PL_AC_ID, True, Val(.GetDataDisplay(I, grdcols.amount2)), "Auto PL Finalization")
+                                If Not GenerateJV(CAP_AC_ID, PL_AC_ID, True, Val(.GetDataDisplay(I, grdcols.amount2)), "Auto PL Finalization") Then Return False
                             Case Else
-                                GenerateJV(Val(.GetDataDisplay(I, grdcols.crpartyid)), PL_AC_ID, True, Val(.GetDataDisplay(I, grdcols.amount2)), "Auto PL Finalization")
+                                If Not GenerateJV(Val(.GetDataDisplay(I, grdcols.crpartyid)), PL_AC_ID, True, Val(.GetDataDisplay(I, grdcols.amount2)), "Auto PL Finalization") Then Return False
                         End Select
                     End If
                     pbar.Value += 1
@@ -403,9 +403,9 @@ Partial Public Class fnalizefrm
                         Select Case Val(.GetDataDisplay(I, grdcols.drpartyid))
                             Case Is < 0
                             Case 200000000 'Profit and Loss
-                                GenerateJV(CAP_AC_ID, PL_AC_ID, False, Val(.GetDataDisplay(I, grdcols.amount1)), "Auto PL Finalization")
+                                If Not GenerateJV(CAP_AC_ID, PL_AC_ID, False, Val(.GetDataDisplay(I, grdcols.amount1)), "Auto PL Finalization") Then Return False
                             Case Else
-                                GenerateJV(Val(.GetDataDisplay(I, grdcols.drpartyid)), PL_AC_ID, False, Val(.GetDataDisplay(I, grdcols.amount1)), "Auto PL Finalization")
+                                If Not GenerateJV(Val(.GetDataDisplay(I, grdcols.drpartyid)), PL_AC_ID, False, Val(.GetDataDisplay(I, grdcols.amount1)), "Auto PL Finalization") Then Return False
                         End Select
                     End If
                     pbar.Value += 1
@@ -427,8 +427,9 @@ Partial Public Class fnalizefrm
     ''' <summary>
     ''' Finds the journaltrn rows with mnutype 500 for this company. For each one it deletes the
     ''' master, then its journaltrn_trans lines, then the garretra rows with menutype 500. Each
-    ''' delete runs only if the one before it succeeded. done becomes True once any row completes
-    ''' all three, and also when there is nothing to remove.
+    ''' delete runs only if the one before it succeeded. done is True only when every row completes
+    ''' all three, the first row that fails stops the loop, and done is True when there is nothing
+    ''' to remove.
     ''' </summary>
     Private Function RemoveData() As Boolean
         Dim done As Boolean = False
@@ -447,6 +448,7 @@ Partial Public Class fnalizefrm
                 pbar.Value = dt.Rows.Count
 
                 For Each DR As System.Data.DataRow In dt.Rows
+                    done = False
                     SQL_QUERY = "delete from journaltrn where trnasid=" & DR.Item("trnasid").ToString & "; commit;"
                     If Services.ExecuteQuery(SQL_QUERY, True, CONN) Then
                         SQL_QUERY = "delete from journaltrn_trans where mastertransid=" & DR.Item("trnasid").ToString & "; commit;"
@@ -462,6 +464,7 @@ Partial Public Class fnalizefrm
                     pbar.Value -= 1
                     lbl_pro_msg.Text = "Removing..."
                     System.Windows.Forms.Application.DoEvents()
+                    If Not done Then Exit For
                 Next
 
             Else
