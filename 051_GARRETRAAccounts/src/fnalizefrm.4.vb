@@ -39,7 +39,7 @@ Partial Public Class fnalizefrm
                     ' A negative BAL puts an account on the liability side. Quotes are doubled so
                     ' a group name like Owner's Capital becomes Owner''s Capital and does not end
                     ' the filter string early.
-                    dr = pdTble.Select("GRP_NAME='" & dr1("GRP_NAME").ToString.Replace("'", "''") & "' AND BAL<0", "SCHD,ACCOUNT")
+                    dr = pdTble.Select("GRP_NAME='" & dr1("GRP_NAME").ToString.Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & dr1("SCHD").ToString.Replace("'", "''") & "' AND BAL<0", "SCHD,ACCOUNT")
                     If dr.Length > 0 Then
                         H_Row = .Rows.Add().Index
                         ' Remembers the first row written by the liability pass, so the asset pass
@@ -89,7 +89,7 @@ Partial Public Class fnalizefrm
                 For Each dr1 As DataRow In dTble.Rows
 
                     total_amt = 0
-                    cr = pdTble.Select("GRP_NAME='" & dr1("GRP_NAME").ToString.Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
+                    cr = pdTble.Select("GRP_NAME='" & dr1("GRP_NAME").ToString.Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & dr1("SCHD").ToString.Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
                     If cr.Length > 0 Then
 
 
