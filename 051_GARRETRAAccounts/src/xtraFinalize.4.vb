@@ -163,7 +163,7 @@ Partial Public Class xtraFinalize
                     BALANCE = 0
                     ' Apostrophes are doubled because the group name sits inside a quoted
                     ' DataTable filter expression.
-                    mCR = pdTble.Select("GRP_NAME='" & R.Item("GRP_NAME").ToString().Replace("'", "''") & "' AND BAL<0", " SCHD,ACCOUNT")
+                    mCR = pdTble.Select("GRP_NAME='" & R.Item("GRP_NAME").ToString().Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & R.Item("SCHD").ToString().Replace("'", "''") & "' AND BAL<0", " SCHD,ACCOUNT")
 
 
 
@@ -218,7 +218,7 @@ Partial Public Class xtraFinalize
 
 
                     DR_BALANCE = 0
-                    mDR = pdTble.Select("GRP_NAME='" & R.Item("GRP_NAME").ToString().Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
+                    mDR = pdTble.Select("GRP_NAME='" & R.Item("GRP_NAME").ToString().Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & R.Item("SCHD").ToString().Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
 
                     If mDR.Length > 0 Then
                         ' RowIndx now acts as a flag. The first debit group is written on the
