@@ -55,7 +55,7 @@ Partial Public Class xtraFinalize
                     ' Single quotes are doubled so a group name with an apostrophe doesn't break
                     ' the DataTable filter expression. Sorting by schedule, then account, fixes
                     ' the ledger order.
-                    _GrpRows = pdTble.Select("GRP_NAME='" & _gRw.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND BAL<0", "SCHD,ACCOUNT")
+                    _GrpRows = pdTble.Select("GRP_NAME='" & _gRw.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & _gRw.Item("SCHD").ToString.Replace("'", "''") & "' AND BAL<0", "SCHD,ACCOUNT")
                     If _GrpRows.Length > 0 Then
                         _Rw = .Rows.Add.Index
                         If _rwBegin = 0 Then _rwBegin = _Rw
@@ -97,7 +97,7 @@ Partial Public Class xtraFinalize
                 For Each _gRw As DataRow In _PGrps.Rows
                     '_______________________________________________________LEDGER ACCOUNTS FOR PROFIT
                     _TOTCR = 0
-                    _CrRows = pdTble.Select("GRP_NAME='" & _gRw.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
+                    _CrRows = pdTble.Select("GRP_NAME='" & _gRw.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & _gRw.Item("SCHD").ToString.Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
                     If _CrRows.Length > 0 Then
                         ' From here _rwBegin is a flag. The first positive group writes on the
                         ' starting row itself, and each later group moves down one row first.
@@ -279,7 +279,7 @@ Partial Public Class xtraFinalize
                     _crtot = 0
                     ' Negative balances for the left column; single quotes are doubled for the
                     ' filter expression.
-                    _GrpRows = pdTble.Select("GRP_NAME='" & _gRw.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND BAL<0", "SCHD,ACCOUNT")
+                    _GrpRows = pdTble.Select("GRP_NAME='" & _gRw.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & _gRw.Item("SCHD").ToString.Replace("'", "''") & "' AND BAL<0", "SCHD,ACCOUNT")
                     If _GrpRows.Length > 0 Then
                         _Rw = .Rows.Add.Index
                         If _rwBegin = 0 Then _rwBegin = _Rw
@@ -320,7 +320,7 @@ Partial Public Class xtraFinalize
 
                 For Each _gRw As DataRow In _BGrps.Rows
                     _drtot = 0
-                    _CrRows = pdTble.Select("GRP_NAME='" & _gRw.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
+                    _CrRows = pdTble.Select("GRP_NAME='" & _gRw.Item("GRP_NAME").ToString.Replace("'", "''") & "' AND ISNULL(SCHD,'')='" & _gRw.Item("SCHD").ToString.Replace("'", "''") & "' AND BAL>0", "SCHD,ACCOUNT")
                     If _CrRows.Length > 0 Then
                         ' After the first positive group, each group starts one row below the last
                         ' written one.
