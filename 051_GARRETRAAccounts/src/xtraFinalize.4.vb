@@ -294,8 +294,8 @@ Partial Public Class xtraFinalize
                     System.Windows.Forms.Application.DoEvents()
                 Next
 
-                ' In the grand total row, amount1 carries the credit total and amount2 the debit
-                ' total.
+                ' In the grand total row, amount1 carries the debit total and amount2 the credit
+                ' total, each under its own column.
                 INDEX = .Rows.Add().Index
 
                 .Item(INDEX, grdcols.particular1) = "TOTAL"
@@ -303,8 +303,8 @@ Partial Public Class xtraFinalize
                 .Item(INDEX, grdcols.particular2) = "TOTAL"
                 .Item(INDEX, grdcols.type) = "GRNDTOTAL"
 
-                .Item(INDEX, grdcols.amount1) = BALANCE2.ToString(COMPANY_DESIMALS_FORMAT)
-                .Item(INDEX, grdcols.amount2) = DR_BALANCE2.ToString(COMPANY_DESIMALS_FORMAT)
+                .Item(INDEX, grdcols.amount1) = DR_BALANCE2.ToString(COMPANY_DESIMALS_FORMAT)
+                .Item(INDEX, grdcols.amount2) = BALANCE2.ToString(COMPANY_DESIMALS_FORMAT)
 
                 ' The totals are compared after formatting to the company's decimals, so a
                 ' difference smaller than the shown precision is not flagged.
