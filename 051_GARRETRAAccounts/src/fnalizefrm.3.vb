@@ -193,8 +193,8 @@ Partial Public Class fnalizefrm
                 .Item(BS_ROW1, grdcols.particular2) = "Total"
                 .Item(BS_ROW1, grdcols.type) = "GRNDTOTAL"
 
-                .Item(BS_ROW1, grdcols.amount1) = _TOT1.ToString(COMPANY_DESIMALS_FORMAT)
-                .Item(BS_ROW1, grdcols.amount2) = _TOT2.ToString(COMPANY_DESIMALS_FORMAT)
+                .Item(BS_ROW1, grdcols.amount1) = _TOT2.ToString(COMPANY_DESIMALS_FORMAT)
+                .Item(BS_ROW1, grdcols.amount2) = _TOT1.ToString(COMPANY_DESIMALS_FORMAT)
 
                 ' Compares the formatted text rather than the raw Doubles, so the two totals are
                 ' judged after rounding to the company's decimal format.
@@ -432,8 +432,8 @@ Partial Public Class fnalizefrm
                 .Item(BS_ROW1, grdcols.particular2) = "Total"
                 .Item(BS_ROW1, grdcols.type) = "GRNDTOTAL"
 
-                .Item(BS_ROW1, grdcols.amount1) = _TOT1.ToString(COMPANY_DESIMALS_FORMAT)
-                .Item(BS_ROW1, grdcols.amount2) = _TOT2.ToString(COMPANY_DESIMALS_FORMAT)
+                .Item(BS_ROW1, grdcols.amount1) = _TOT2.ToString(COMPANY_DESIMALS_FORMAT)
+                .Item(BS_ROW1, grdcols.amount2) = _TOT1.ToString(COMPANY_DESIMALS_FORMAT)
 
                 If Val(.GetDataDisplay(BS_ROW1, grdcols.amount1)) <> Val(.GetDataDisplay(BS_ROW1, grdcols.amount2)) Then
                     MessageBox.Show("Difference in your Balance Sheet. Check your Trial Balance.")
