@@ -198,6 +198,38 @@ Public Class FinalReportsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A second PURCHASE ACCOUNTS group under its own schedule holds FREIGHT INWARD (100 paid in
+    ''' cash): the trading account lists each purchase account once, so purchases 6100 and the
+    ''' gross profit 800 balance sales 4500 and the stock 2400.
+    ''' </summary>
+    <Fact>
+    Public Sub FinalizeAccounts_AGroupNameUnderTwoSchedules_ListsEachAccountOnce()
+        Using db As New DeltaYearDb("garretra_finals_fzs")
+            DeltaYearDb.Exec("INSERT INTO " & db.Name & ".acgroupmaster (trnasid,acgpname,acgptype,accd,`schedule`,`show`,showsumery) VALUES (20,'PURCHASE ACCOUNTS',1,'PF','15','1','1');" &
+                             "INSERT INTO " & db.Name & ".accountmaster (trnasid,acname,accode,acgpname,acgptype,actype,actypegrpid) VALUES (21,'FREIGHT INWARD','FI1','PURCHASE ACCOUNTS','TRADING ACCOUNT',1,20);" &
+                             "INSERT INTO " & db.Name & ".garretra (trnasid,rectype,voucherno,billid,bill,companyid,acdate,postingdate,menutype,actrnasid,refactrnasid,dramount,cramount,clearingdate) VALUES " &
+                             "(13,1,'2',1,'',1,'2026-06-15','2026-06-15',301,21,1,100,0,'1979-05-26'),(14,1,'2',1,'',1,'2026-06-15','2026-06-15',301,1,21,0,100,'1979-05-26');")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New GARRETRA.Accounts.xtraFinalize(db.Name, "TRADERS")
+                         f.ShowMeNow(parent, 1, 2, "2026-2027")
+                         CType(ReportYearDb.Member(f, "TXT_STOCK"), Control).Text = "2400"
+                         CType(ReportYearDb.Member(f, "BTN_LOAD"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                         CType(ReportYearDb.Member(f, "TABCTRL_DATA"), DevExpress.XtraTab.XtraTabControl).SelectedTabPageIndex = 0
+                         CType(ReportYearDb.Member(f, "BTN_PRINT"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                         Dim rep = ReportYearDb.Member(ReportYearDb.Member(f, "SASPRE_TRDAC"), "_XtraReport")
+                         Assert.NotNull(rep)
+                         Dim page = ReportLayoutsTests.PageText(CType(rep, DevExpress.XtraReports.UI.XtraReport))
+                         Assert.Equal(1, page.Where(Function(s) s = "FREIGHT INWARD").Count)
+                         ReportLayoutsTests.AssertRow(page, "TOTAL", "6900.00", "TOTAL", "6900.00")
+                         f.Close()
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub FinalAccounts_CarryTheGrossProfitIntoAPLAccountWithoutIndirectAccounts()
         Using db As New DeltaYearDb("garretra_finals_fa")
