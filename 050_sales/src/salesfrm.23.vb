@@ -52,10 +52,10 @@ Partial Public Class salesfrm
             If billids IsNot Nothing Then billids = Regex.Replace(billids, "[^0-9,.\s-]", "")
 
             ' Bills are grouped by rate. Only add/less rows whose description ends in LESS are
-            ' joined, and a bill with none contributes 0 through IFNULL. Example: rate 2, gross
-            ' 1000, less 50 gives AMOUNT 950.
+            ' joined, summed to one row per bill, and a bill with none contributes 0 through
+            ' IFNULL. Example: rate 2, gross 1000, less 50 gives AMOUNT 950.
             Ssql = "SELECT billmaster.Dhara AS DHARA,SUM(billmaster.GAmt) as REAL_GROSS,SUM(IFNULL(bill_add_less_trans.`OutPutAmount`,billmaster.GAmt)) AS GROSS, SUM(IFNULL(bill_add_less_trans.`amount`,0)) AS LESS, (SUM(billmaster.GAmt)-SUM(IFNULL(bill_add_less_trans.`amount`,0))) AS AMOUNT " &
-                    "FROM billmaster LEFT OUTER JOIN `bill_add_less_trans` ON (billmaster.TrnasID = `bill_add_less_trans`.BillTransID AND bill_add_less_trans.`Description` like '%LESS') " &
+                    "FROM billmaster LEFT OUTER JOIN (SELECT BillTransID, SUM(`amount`) AS `amount`, MIN(`OutPutAmount`) AS `OutPutAmount` FROM `bill_add_less_trans` WHERE `Description` like '%LESS' GROUP BY BillTransID) AS `bill_add_less_trans` ON (billmaster.TrnasID = `bill_add_less_trans`.BillTransID) " &
                     "WHERE (billmaster.TrnasID IN (" & billids & ")) " &
                     "GROUP BY billmaster.`Dhara`;"
 
@@ -312,6 +312,7 @@ Partial Public Class salesfrm
                     .Redraw = True
                 End With
                 SetSubLstTot()
+                Cursor = Cursors.Default
 
             End If
         ElseIf e.KeyCode = Keys.Escape Then
@@ -331,14 +332,16 @@ Partial Public Class salesfrm
         Dim tns As MySqlTransaction = Nothing
 
         Try
-            If Update = True Then
-                ' In update mode all existing sub rows of the bill are deleted first; this runs
-                ' before the transaction begins.
-                Services.ExecuteQuery("DELETE FROM btransub WHERE BILLID=" & pbillid & ";", True, conn)
-            End If
-
             cmd = conn.CreateCommand
             tns = conn.BeginTransaction
+            cmd.Transaction = tns
+
+            If Update = True Then
+                ' In update mode all existing sub rows of the bill are deleted first, inside the
+                ' same transaction.
+                cmd.CommandText = "DELETE FROM btransub WHERE BILLID=" & pbillid & ";"
+                cmd.ExecuteNonQuery()
+            End If
 
 
             cmd.CommandTimeout = conn.ConnectionTimeout
@@ -365,7 +368,7 @@ Partial Public Class salesfrm
             If tns IsNot Nothing Then tns.Rollback()
             Exceptions(ex.Message, "SaveSubLists")
         Finally
-            cmd.Dispose()
+            If cmd IsNot Nothing Then cmd.Dispose()
         End Try
     End Sub
 
