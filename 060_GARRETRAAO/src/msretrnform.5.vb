@@ -79,7 +79,9 @@ Partial Public Class msretrnform
         Finally
             temp = Nothing
         End Try
-        Return Integer.Parse(RetBNO)
+        Dim BillNo As Integer = 0
+        Integer.TryParse(RetBNO, BillNo)
+        Return BillNo
     End Function
     Private Function SaveInBillMaster(ByVal mrow As Integer, ByRef voucher As Integer) As Integer
         Dim TrID As Integer
@@ -115,7 +117,7 @@ Partial Public Class msretrnform
                     .Parameters.AddWithValue("pDhara", 0)
                     .Parameters.AddWithValue("pPayDays", 0)
                     If FindColumn("REMARK") >= 0 Then
-                        .Parameters.AddWithValue("pRemarks", Mid(flx_entry.GetDataDisplay(mrow, "DESIGN_IMG"), 1, 30))
+                        .Parameters.AddWithValue("pRemarks", Mid(flx_entry.GetDataDisplay(mrow, "REMARK"), 1, 30))
                     Else
                         .Parameters.AddWithValue("pRemarks", "")
                     End If
@@ -197,7 +199,7 @@ Partial Public Class msretrnform
                     .Parameters.AddWithValue("pDhara", 0)
                     .Parameters.AddWithValue("pPayDays", 0)
                     If FindColumn("REMARK") >= 0 Then
-                        .Parameters.AddWithValue("pRemarks", Mid(flx_entry.GetDataDisplay(mrow, "DESIGN_IMG"), 1, 30))
+                        .Parameters.AddWithValue("pRemarks", Mid(flx_entry.GetDataDisplay(mrow, "REMARK"), 1, 30))
                     Else
                         .Parameters.AddWithValue("pRemarks", "")
                     End If
@@ -272,12 +274,14 @@ Partial Public Class msretrnform
         Dim vSql As String = ""
         Dim Pcs As Integer = 0
         Dim QTY As Double = 0
+        Dim TRN As MySqlTransaction = Nothing
+        Dim mCmd As MySqlCommand = Nothing
         Try
             If EXTRN.Trim.Length = 0 Then
                 STRNASID = Format(BILLID, Replace(Space(12), " ", "0")) & "." & Format(SRNO, Replace(Space(3), " ", "0"))
                 flx_entry(mrow, "TRNASID") = STRNASID
             Else
-                Services.ExecuteQuery("DELETE FROM BTRANS WHERE BILLTRANSID=" & BILLID & ";commit;", True, CONN)
+                'existing rows are deleted below in the same transaction as the insert
             End If
             With flx_entry
                 For ctr = 0 To .Cols.Count - 1
@@ -299,12 +303,25 @@ Partial Public Class msretrnform
                 QTY = 0
             End If
             vStr = Mid(vStr, 1, vStr.Length - 1) & "," & Pcs & "," & QTY & "," & MENU_TYPE
-            vSql = "INSERT INTO BTRANS (" & ColStr & ") VALUES (" & vStr & ");commit;"
-            Success = Services.ExecuteQuery(vSql, True, CONN)
+            vSql = "INSERT INTO BTRANS (" & ColStr & ") VALUES (" & vStr & ")"
+            mCmd = CONN.CreateCommand
+            TRN = CONN.BeginTransaction
+            mCmd.CommandTimeout = CONN.ConnectionTimeout
+            mCmd.Transaction = TRN
+            If EXTRN.Trim.Length > 0 Then
+                mCmd.CommandText = "DELETE FROM BTRANS WHERE BILLTRANSID=" & BILLID
+                mCmd.ExecuteNonQuery()
+            End If
+            mCmd.CommandText = vSql
+            mCmd.ExecuteNonQuery()
+            TRN.Commit()
+            Success = True
         Catch ex As Exception
             Success = False
+            If TRN IsNot Nothing Then TRN.Rollback()
             Call Exceptions(ex.Message, "SaveData")
         Finally
+            If mCmd IsNot Nothing Then mCmd.Dispose()
         End Try
         Return Success
     End Function
