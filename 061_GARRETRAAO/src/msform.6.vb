@@ -46,7 +46,7 @@ Partial Public Class msform
                     .Parameters.AddWithValue("pPayDays", 0)
 
                     If Not FindColumn("REMARK") < 0 Then
-                        .Parameters.AddWithValue("pRemarks", Mid(flx_entry.GetDataDisplay(mrow, "DESIGN_IMG"), 1, 30))
+                        .Parameters.AddWithValue("pRemarks", Mid(flx_entry.GetDataDisplay(mrow, "REMARK"), 1, 30))
                     Else
                         .Parameters.AddWithValue("pRemarks", "")
                     End If
@@ -136,7 +136,7 @@ Partial Public Class msform
                     .Parameters.AddWithValue("pDhara", 0)
                     .Parameters.AddWithValue("pPayDays", 0)
                     If Not FindColumn("REMARK") < 0 Then
-                        .Parameters.AddWithValue("pRemarks", Mid(flx_entry.GetDataDisplay(mrow, "DESIGN_IMG"), 1, 30))
+                        .Parameters.AddWithValue("pRemarks", Mid(flx_entry.GetDataDisplay(mrow, "REMARK"), 1, 30))
                     Else
                         .Parameters.AddWithValue("pRemarks", "")
                     End If
@@ -227,6 +227,8 @@ Partial Public Class msform
         Dim szQuery As String = ""
         Dim mPCS As Integer = 0
         Dim mQTY As Double = 0.0
+        Dim tr As MySql.Data.MySqlClient.MySqlTransaction = Nothing
+        Dim cmd As MySql.Data.MySqlClient.MySqlCommand = Nothing
 
         Try
 
@@ -235,8 +237,6 @@ Partial Public Class msform
                 tTrnasID = Format(mbilltransid, Replace(Space(12), " ", "0")) & "." & Format(mSrNo, Replace(Space(3), " ", "0"))
                 flx_entry(mrow, "TRNASID") = tTrnasID
 
-            Else
-                Services.ExecuteQuery("DELETE FROM BTRANS WHERE BILLTRANSID=" & mbilltransid & ";", True, CONN)
             End If
 
             With flx_entry
@@ -260,15 +260,29 @@ Partial Public Class msform
 
                 tvalues = Mid(tvalues, 1, tvalues.Length - 1) & "," & mPCS & "," & mQTY & "," & MENU_TYPE
 
-                szQuery = "INSERT INTO BTRANS (" & tfields & ") VALUES (" & tvalues & ");commit;"
+                szQuery = "INSERT INTO BTRANS (" & tfields & ") VALUES (" & tvalues & ")"
             End With
 
-            tres = Services.ExecuteQuery(szQuery, True, CONN)
+            ' The old rows of a saved bill are deleted in the same transaction as the insert.
+            cmd = CONN.CreateCommand
+            tr = CONN.BeginTransaction
+            cmd.CommandTimeout = CONN.ConnectionTimeout
+            cmd.Transaction = tr
+            If mtrnasid.Trim.Length > 0 Then
+                cmd.CommandText = "DELETE FROM BTRANS WHERE BILLTRANSID=" & mbilltransid
+                cmd.ExecuteNonQuery()
+            End If
+            cmd.CommandText = szQuery
+            cmd.ExecuteNonQuery()
+            tr.Commit()
+            tres = True
 
         Catch ex As Exception
             tres = False
+            If tr IsNot Nothing Then tr.Rollback()
             Exceptions(ex.Message, "SaveData")
         Finally
+            If cmd IsNot Nothing Then cmd.Dispose()
         End Try
         Return tres
     End Function
