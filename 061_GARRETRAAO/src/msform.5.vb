@@ -191,8 +191,10 @@ Partial Public Class msform
         Finally
             CTRL = Nothing
         End Try
-        ' Parse sits outside the Try, so more digits than an Integer holds raise to the caller.
-        Return Integer.Parse(RNO)
+        ' More digits than an Integer holds give 0.
+        Dim BillNo As Integer = 0
+        Integer.TryParse(RNO, BillNo)
+        Return BillNo
     End Function
     ''' <summary>
     ''' Keeps every non-digit and upper-cases the result, so "inv-0042a" gives "INV-A". A null input
