@@ -440,14 +440,16 @@ Partial Public Class msretrnform
                             MoveToNextCol = -2
                         End If
                     ElseIf (.Cols(ix).Visible = False) Then
-                        MoveToNextCol = MoveToNextCol(ix, mcrow)
+                        MoveToNextCol = MoveToNextCol(mcrow, ix)
+                        Exit For
                     Else
                         Dim crange = .GetCellRange(mcrow, ix)
                         If crange.StyleDisplay.BackColor <> BCKCOLOR Then
                             MoveToNextCol = ix
                             Exit For
                         Else
-                            MoveToNextCol = MoveToNextCol(ix, mcrow)
+                            MoveToNextCol = MoveToNextCol(mcrow, ix)
+                            Exit For
                         End If
                     End If
                 Next
