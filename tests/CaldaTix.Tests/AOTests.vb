@@ -154,6 +154,41 @@ Public Class AOTests
     End Sub
 
     <Fact>
+    Public Sub Sale_PadThatHoldsTheActualRateColumn_OpensAndSaves()
+        InYear(Sub(parent, captions)
+                   Exec("INSERT INTO inputdesign_child (trnasid, mastertransid, colorder, coltext, coldbfield, coldatatype, decimals, editable, showsum, colformula, showinbill, colwidth_800, colwidth_other, colcombo) VALUES" &
+                        " (6,1,'6','actual rate','ACITEMRATE','double','3','0','0','','0','60',60,'0');", ScratchDb)
+                   Dim f As New GARRETRA.AO.msform(ScratchDb, CoID, "20262027", 1, 1)
+                   f.ShowMeNow(parent, 2, "SALES", "SALES A/C", 9, 0)
+                   Assert.False(f.IsDisposed)
+                   Dim g As C1FlexGrid = Grid(f)
+                   Assert.True(g.Cols.Contains("POST") AndAlso g.Cols.Contains("BCD"))
+                   g(1, "PARTY") = "ASHA TEXTILES" : g(1, "AL_AC_ID") = 3 : g(1, "DESIGN_IMG") = "B-8" : g(1, "AMOUNT") = 900
+                   g(1, "BILLDT") = "15/03/2026"
+                   Assert.True(CBool(Run(f, "SaveData", 1)))
+                   Assert.Equal("B-8", Row("SELECT * FROM billmaster")("Bill").ToString)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaleReturn_WithARemarkColumn_KeepsTheRemarkOnTheBill()
+        InYear(Sub(parent, captions)
+                   Exec("INSERT INTO inputdesign_child (trnasid, mastertransid, colorder, coltext, coldbfield, coldatatype, decimals, editable, showsum, colformula, showinbill, colwidth_800, colwidth_other, colcombo) VALUES" &
+                        " (6,1,'6','remark','REMARK','varchar','0','1','0','','1','150',150,'0');", ScratchDb)
+                   Dim f As New GARRETRA.AO.msretrnform(ScratchDb, CoID, "20262027", 1, 1)
+                   f.ShowMeNow(parent, 9, "SALE RETURN", "SALES A/C", 9, 0)
+                   Dim g As C1FlexGrid = Grid(f)
+                   g(1, "PARTY") = "ASHA TEXTILES" : g(1, "AL_AC_ID") = 3 : g(1, "DESIGN_IMG") = "R-4" : g(1, "AMOUNT") = 300
+                   g(1, "BILLDT") = "15/04/2026" : g(1, "REMARK") = "DAMAGED ROLLS"
+                   Assert.True(CBool(Run(f, "SaveData", 1)))
+                   Dim bill As DataRow = Row("SELECT * FROM billmaster")
+                   Assert.Equal({"R-4", "DAMAGED ROLLS"}, {bill("Bill").ToString, bill("Remarks").ToString})
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SaleReturn_BillNumberOfTheSamePartyTwice_IsRefusedInGridAndAgainstSavedBills()
         InYear(Sub(parent, captions)
                    Exec("INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID, Bill) VALUES (70, 5, " & CoID & ", 9, 3, 'R-2');", ScratchDb)
