@@ -216,6 +216,7 @@ Partial Public Class ledgerform
 	End Sub
 	Private Sub PrintLedgerDetailsWin()
 		Dim dCr, dDr, dTotCr, dTotDr As Double
+		Dim dPageCr, dPageDr As Double
 		dTotCr = 0 : dTotDr = 0 : dCr = 0 : dDr = 0
 		Dim nBalance As Double = 0
 		Dim sRemarks = ""
@@ -257,16 +258,19 @@ Partial Public Class ledgerform
 					End If
 					dCr = dCr + Val(.Item(i, grdcol.CREDIT))
 					dDr = dDr + Val(.Item(i, grdcol.DEBIT))
+					dPageCr = dPageCr + Val(.Item(i, grdcol.CREDIT))
+					dPageDr = dPageDr + Val(.Item(i, grdcol.DEBIT))
 					' The closing balance is the BALANCE of the last entry row, not a sum.
 					nBalance = Val(.Item(i, grdcol.BALANCE))
 
 				End If
 				oPrints.nLine += 1
 				nPrintPageCtr += 1
-				' dDr and dCr are never reset, so each page line shows the running total up to
-				' that page. The header is printed again after every eject.
+				' The page line shows the rows of this page only (dPageDr and dPageCr restart after
+				' it). The header is printed again after every eject.
 				If nPrintPageCtr > 45 Then
-					oPrints.printText("TOTAL CREDIT & DEBIT IN THIS PAGE NO : " + Str(nPageNo, 5, 0) + Space(8) + Str(dDr, 12, 2) + " " + Str(dCr, 12, 2), oPrints.nLine, 1, True, 8)
+					oPrints.printText("TOTAL CREDIT & DEBIT IN THIS PAGE NO : " + Str(nPageNo, 5, 0) + Space(8) + Str(dPageDr, 12, 2) + " " + Str(dPageCr, 12, 2), oPrints.nLine, 1, True, 8)
+					dPageDr = 0 : dPageCr = 0
 					oPrints.nLine += 1
 					nPageNo += 1
 					nPrintPageCtr = 0
