@@ -38,6 +38,8 @@ Public Class XtraLedger
                        ByVal acyear As String,
                        Optional ByVal accountid As Integer = 0)
 
+        If Me.IsDisposed Then Exit Sub
+
         Me.Text = "Account Ledger"
 
         MdiParent = parent
