@@ -115,4 +115,67 @@ Public Class LedgerTests
         End Try
     End Sub
 
+    Private Shared Function FormField(Of T)(ByVal f As Form, ByVal name As String) As T
+        Return CType(f.GetType.GetField("_" & name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), T)
+    End Function
+
+    Private Shared Function BodyRows(ByVal g As C1FlexGrid) As List(Of Integer)
+        Return Enumerable.Range(1, g.Rows.Count - 1).Where(Function(r) g.GetDataDisplay(r, g.Cols("E_TYPE").Index) = "BODY").ToList()
+    End Function
+
+    <Fact>
+    Public Sub Ledger_OpenedForAnAccountAndPeriod_StartsAtThatPeriod()
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        Try
+            NewYearDatabase()
+            Using parent As New Form With {.IsMdiContainer = True}
+                parent.Show()
+                Using CloseDialogsSoon(New List(Of String))
+                    Dim f As New GARRETRA.Accounts.ledgerform(ScratchDb, "")
+                    ' From 1 June the bill of 10 May is before the period: it is in the opening balance of 1 June.
+                    f.LoadMeNow(parent, CoID, "2031-2032", 1, "3", "01/06/2031", "31/03/2032", False)
+                    Dim g As C1FlexGrid = FormField(Of C1FlexGrid)(f, "flx_ledger")
+                    Dim body As List(Of Integer) = BodyRows(g)
+                    Assert.Equal({"01/06/2031", "10/06/2031"}, body.Select(Function(r) g.GetDataDisplay(r, g.Cols("DATE").Index)).ToArray())
+                    Assert.Equal(600D, CDec(g.GetDataDisplay(body(1), g.Cols("BALANCE").Index)))
+                    f.Close()
+                End Using
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Exec("DROP DATABASE IF EXISTS " & ScratchDb)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ledger_ShownForAnAccountGroupWithNoAccounts_ListsNoEntries()
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        Try
+            NewYearDatabase()
+            Exec("INSERT INTO acgroupmaster (trnasid, acgpname, acgptype) VALUES (7,'EMPTY GROUP',3);", ScratchDb)
+            Using parent As New Form With {.IsMdiContainer = True}
+                parent.Show()
+                Using CloseDialogsSoon(New List(Of String))
+                    Dim f As New GARRETRA.Accounts.ledgerform(ScratchDb, "")
+                    f.LoadMeNow(parent, CoID, "2031-2032", 1, "3", "01/04/2031", "31/03/2032", False)
+                    Dim g As C1FlexGrid = FormField(Of C1FlexGrid)(f, "flx_ledger")
+                    Assert.Equal(2, BodyRows(g).Count)
+
+                    ' The account is cleared and a group without accounts is chosen.
+                    FormField(Of ComboBox)(f, "cmb_acc").Text = ""
+                    Dim grp As ComboBox = FormField(Of ComboBox)(f, "cmbACGroup")
+                    grp.SelectedIndex = Enumerable.Range(0, grp.Items.Count).First(Function(i) grp.Items(i).ToString = "EMPTY GROUP")
+                    FormField(Of Button)(f, "btn_show").PerformClick()
+                    Assert.Empty(BodyRows(g))
+                    f.Close()
+                End Using
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Exec("DROP DATABASE IF EXISTS " & ScratchDb)
+        End Try
+    End Sub
+
 End Class
