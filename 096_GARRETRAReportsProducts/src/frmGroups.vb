@@ -9,7 +9,7 @@ Public Class frmGroups
 	Private Services As RaldaDor.Services.Fetch
 	Private CONN As MySqlClient.MySqlConnection
 	''' <summary>
-	''' The connection opened here stays open while the dialog is up and is closed in FormClosing.
+	''' The connection opened here stays open while the dialog is up and is closed in FormClosing, or in LoadMe when the dialog is not shown.
 	''' </summary>
 	Public Sub New(ByVal databaseName As String)
 		InitializeComponent()
@@ -61,6 +61,8 @@ Public Class frmGroups
 			' the current group.
 			txt_search.Text = currentGrp
 			Me.ShowDialog(parant)
+		Else
+			CONN.Close()
 		End If
 	End Sub
 	Public Property GetAccountGrupName As String
