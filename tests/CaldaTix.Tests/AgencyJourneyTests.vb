@@ -171,4 +171,83 @@ Public Class AgencyJourneyTests
                  End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The same payment typed again on the window (SELECT BILL B-1, PAYMENT D1 of 997.5), the DD
+    ''' figures brought forward with each save (AdvPost_MTCDA 1), the DD 10000 with 3000 adjusted
+    ''' before: a first save with the DD date left blank fails and saves nothing, and the save once the
+    ''' date is typed stores the voucher with 3997.5 adjusted and 6002.5 left, not the payment twice
+    ''' nor the figures of an edit.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentSavedAgainAfterAFailedSave_AddsThePaymentToTheDDOnce()
+        Exec("defaultsas", "INSERT INTO config (coid,tagid,tagname,tagvalue,module) VALUES (0," & CInt(GARRETRA.Common.Enumerations.ConfigTags.AdvPost_MTCDA) & ",'AdvPost_MTCDA','1','AgencyJourneyTests');")
+        Try
+            WithBill(Sub(parent)
+                         Dim pay As GARRETRA.Agency.xtraagpay = TypedPayment(parent)
+                         CType(Member(pay, "TXT_DD_AMT"), Control).Text = "10000"
+                         CType(Member(pay, "TXT_DD_ADJ_AMT"), Control).Text = "3000"
+                         CType(Member(pay, "TXT_DD_BAL"), Control).Text = "7000"
+                         Dim ddDate As Control = CType(Member(pay, "TXT_DD_DATE"), Control)
+                         ddDate.Text = ""
+                         Run(pay, "btn_save_Click", Nothing, EventArgs.Empty)
+                         Assert.Equal(0, Rows(Db, "SELECT * FROM recdtrn_ag").Rows.Count)
+                         ddDate.Text = "20/05/2093"
+                         Run(pay, "btn_save_Click", Nothing, EventArgs.Empty)
+                         pay.Close()
+                         Dim saved As DataTable = Rows(Db, "SELECT DDADJAMT,DDBALAMT FROM recdtrn_ag")
+                         Assert.Equal(1, saved.Rows.Count)
+                         Assert.Equal("3997.500|6002.500", saved.Rows(0)(0).ToString & "|" & saved.Rows(0)(1).ToString)
+                     End Sub)
+        Finally
+            Exec("defaultsas", "DELETE FROM config WHERE module='AgencyJourneyTests';")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The saved payment opened again and saved with its DD date left blank: the save fails, and the
+    ''' voucher stays as it was, its header and both lines; saved once the date is typed, it is
+    ''' still the one voucher with its two lines.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedPaymentEditedWithABlankDDDate_KeepsTheVoucher()
+        WithBill(Sub(parent)
+                     Dim pay As GARRETRA.Agency.xtraagpay = TypedPayment(parent)
+                     Run(pay, "btn_save_Click", Nothing, EventArgs.Empty)
+                     Dim id As Integer = CInt(Rows(Db, "SELECT TrnasID FROM recdtrn_ag").Rows(0)(0))
+                     Assert.True(CBool(Run(pay, "LoadVoucher", id, False)))
+                     Dim ddDate As Control = CType(Member(pay, "TXT_DD_DATE"), Control)
+                     ddDate.Text = ""
+                     Run(pay, "btn_save_Click", Nothing, EventArgs.Empty)
+                     Assert.Equal(1, Rows(Db, "SELECT * FROM recdtrn_ag").Rows.Count)
+                     Assert.Equal(2, Rows(Db, "SELECT * FROM recdtrn_trans_ag WHERE SlipID=" & id).Rows.Count)
+                     ddDate.Text = "20/05/2093"
+                     Run(pay, "btn_save_Click", Nothing, EventArgs.Empty)
+                     pay.Close()
+                     Assert.Equal(id.ToString, String.Join(",", Rows(Db, "SELECT TrnasID FROM recdtrn_ag").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString)))
+                     Assert.Equal(2, Rows(Db, "SELECT * FROM recdtrn_trans_ag WHERE SlipID=" & id).Rows.Count)
+                 End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The payment window opened from its menu with bill B-1 of the mill to the customer and a
+    ''' PAYMENT D1 of 997.5 typed as the user does, not saved yet.
+    ''' </summary>
+    Private Shared Function TypedPayment(ByVal parent As Form) As GARRETRA.Agency.xtraagpay
+        Dim pay As New GARRETRA.Agency.xtraagpay(Db)
+        pay.xShow(parent, GARRETRA.Common.Enumerations.TransactionType.AG_Payment, "2093-2094", 2, False, 1)
+        CType(Member(pay, "TXT_CUSTOMER"), Control).Tag = 31
+        CType(Member(pay, "TXT_SUPPLIER"), Control).Tag = 21
+        CType(Member(pay, "TXT_DATE"), Control).Text = "20/05/2093"
+        Dim grid As C1FlexGrid = CType(Member(pay, "flx_entry"), C1FlexGrid)
+        Dim fc As Object = Member(pay, "fcolent")
+        Dim edit = Sub(r As Integer, n As String, v As Object)
+                       If grid.Rows.Count <= r Then grid.Rows.Count = r + 1
+                       grid(r, CInt(Member(fc, n))) = v
+                       Run(pay, "flx_entry_AfterEdit", grid, New RowColEventArgs(r, CInt(Member(fc, n))))
+                   End Sub
+        edit(1, "type", "SELECT BILL") : edit(1, "bchq", "B-1")
+        edit(2, "type", "PAYMENT") : edit(2, "bchq", "D1") : edit(2, "amt", 997.5)
+        Return pay
+    End Function
+
 End Class
