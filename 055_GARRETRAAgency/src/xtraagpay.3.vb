@@ -58,6 +58,7 @@ Partial Public Class xtraagpay
             ' Totals are recomputed after every row is loaded.
             SetBillInfoTotals()
         Catch ex As Exception
+            flx_bills.Redraw = True
             XtraMessageBox.Show("[LoadBillInfo]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
