@@ -334,6 +334,7 @@ Public Class xtraagRGLister
         If e.Control = False And e.Shift = False And e.Alt = False And e.KeyCode = 13 Then
 
             BTN_SELECT.PerformClick()
+            e.SuppressKeyPress = True
         End If
 
         ' 120 is the F9 key code, matching the Cancel [F9] caption.
