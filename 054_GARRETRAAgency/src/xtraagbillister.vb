@@ -299,6 +299,7 @@ Public Class xtraagbillister
         End If
         If Not e.Control And Not e.Shift And Not e.Alt And e.KeyCode = Keys.Enter Then
             btnOK.PerformClick()
+            e.SuppressKeyPress = True
         End If
     End Sub
 
