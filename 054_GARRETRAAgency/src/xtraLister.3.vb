@@ -83,6 +83,7 @@ Partial Public Class xtraLister
                     .Styles.Normal.Border.Color = Color.LightGray
                     .DataSource = Nothing
                     .BeginUpdate()
+                    Try
                     ' Row 0 is the header row. With no fixed columns, column 0 is the first data
                     ' column, which SetGrdCols relies on.
                     .Rows.Count = 1
@@ -111,7 +112,9 @@ Partial Public Class xtraLister
 
                     ' This must run after binding, because it works on the bound column names.
                     SetGrdCols()
-                    .EndUpdate()
+                    Finally
+                        .EndUpdate()
+                    End Try
                 End With
             End If
         Catch ex As Exception
