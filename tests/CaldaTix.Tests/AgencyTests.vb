@@ -174,4 +174,43 @@ Public Class AgencyTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub RGListerOpenedOnATypedNumberListsThatVoucher_PickWithoutLRDateIsReturned()
+        ' The RG dispatch opens the lister on the key typed in its voucher box; the voucher picked
+        ' there has no LR date.
+        NewYearDatabase(Db)
+        Exec("INSERT INTO companymaster (TrnasID, CoName) VALUES (1, 'AGENCY ONE');" &
+             "INSERT INTO accountmaster (TrnasID, AcName, accode) VALUES (7, 'MILL', 'M1'), (9, 'SHOP', 'S1');" &
+             "INSERT INTO billmaster (TrnasID, CoID, MenuType, VoucherNo, BillDate, NetAmount, takacleared, mnuAcTransID, AcTrnasID) VALUES (21, 1, 10010, '5', '2024-05-01', 1000, '0', 7, 9), (22, 1, 10010, '6', '2024-05-02', 400, '0', 7, 9);" &
+             "INSERT INTO btrans (TrnasID, BILLTRANSID, PCS, QTY, DESC1) VALUES (1, 21, 10, 10, 'SAREE'), (2, 22, 4, 4, 'SAREE');", Db)
+        Dim picked As Boolean = False
+        Dim picker As New System.Windows.Forms.Timer With {.Interval = 300}
+        AddHandler picker.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If TypeOf f Is GARRETRA.Agency.xtraagRGLister AndAlso f.Visible AndAlso Not picked Then
+                                            picked = True
+                                            Dim lister As Form = f
+                                            lister.BeginInvoke(New Action(Sub() CType(Member(lister, "BTN_SELECT"), DevExpress.XtraEditors.SimpleButton).PerformClick()))
+                                        ElseIf f.Modal AndAlso Not TypeOf f Is GARRETRA.Agency.xtraagRGLister Then
+                                            f.Close()
+                                        End If
+                                    Next
+                                End Sub
+        Try
+            Using conn As New MySqlConnection(ServerText & "database=" & Db)
+                conn.Open()
+                picker.Start()
+                Using lister As New GARRETRA.Agency.xtraagRGLister(conn)
+                    Dim dt As DataTable = lister.xShow(Nothing, "6", 0, 0, 0, 1)
+                    Assert.Equal("6", CStr(dt?.Rows(0)("VHNO")))
+                    Assert.Equal("MILL [M1]", CStr(dt.Rows(0)("SUPP")))
+                    Assert.True(IsDBNull(dt.Rows(0)("LRDT")))
+                End Using
+            End Using
+        Finally
+            picker.Dispose()
+            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+        End Try
+    End Sub
+
 End Class
