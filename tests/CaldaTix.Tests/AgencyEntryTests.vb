@@ -344,4 +344,36 @@ Public Class AgencyEntryTests
             Exec("DROP DATABASE IF EXISTS " & Db & ";")
         End Try
     End Sub
+    ''' <summary>
+    ''' A DD returned on a bill whose agency row has no slip number untallies nothing by slip, so
+    ''' the agency rows of other bills without a slip stay tallied.
+    ''' </summary>
+    <Fact>
+    Public Sub DDReturn_BillWithoutSlip_OtherBillsRowsStayTallied()
+        Const Db As String = "agentry_ddr_noslip_test"
+        NewYearDatabase(Db)
+        Exec("INSERT INTO recdtrn_trans_ag (TrnasID,SlipID,BillID,BillOrCheqNo,BillOrChqDate,TypeID,DrAmount) VALUES (101,5,40,'D1','2024-05-10',-1,3000);" &
+             "INSERT INTO garretra_agency (TrnasID,BillID,ChequeNo,ChequeDate,ALCode,SlipID,MenuType,Slips,Tallied) VALUES " &
+             "(1,40,'D1','2024-05-10',-1,5,3002,'','1'),(2,40,'','2024-05-01',0,0,10001,'','1'),(3,41,'','2024-05-02',0,0,10001,'','1');" &
+             "INSERT INTO billmaster (TrnasID,MenuType,recpayamount,upd) VALUES (40,10001,3000,'0'),(41,10001,800,'0');", Db)
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Try
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+            Using CloseDialogsSoon()
+                Using f As New GARRETRA.Agency.xtraDDR(Db)
+                    Dim dd As Control = CType(Member(f, "TXT_DD_NO"), Control)
+                    dd.Text = "D1" : dd.Tag = 101
+                    CType(Member(f, "TXT_DDDT"), Control).Text = "10/05/2024"
+                    CType(Member(f, "TXT_PAY_VH"), Control).Tag = 5
+                    CType(Member(f, "TXT_BIL_NO"), Control).Tag = 40
+                    Assert.True(CBool(Run(f, "UpdateEntryVouchers")))
+                End Using
+            End Using
+            Assert.Equal("1", Exec("SELECT Tallied FROM garretra_agency WHERE TrnasID=3;", Db).ToString)
+        Finally
+            Thread.CurrentThread.CurrentCulture = oldCulture
+            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+        End Try
+    End Sub
+
 End Class
