@@ -473,4 +473,43 @@ Public Class AgencyPurchaseTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Saving a day whose grid holds a row that cannot be saved (its cheque date is no date) keeps
+    ''' the day's rows saved before, instead of leaving the day with only the rows ahead of it.
+    ''' </summary>
+    <Fact>
+    Public Sub PostRegister_SaveFailingPartway_KeepsTheDaysSavedRows()
+        Const Db As String = "agpurch_post_fail_test"
+        NewYearDatabase(Db)
+        Exec("INSERT INTO accountmaster (TrnasID,AcName,AcCode) VALUES (21,'MILL','M1'),(31,'SHOP','S1');" &
+             "INSERT INTO postreg (TrnasID,edate,partyid,supplierid,chqamt,chqno,chqdt) VALUES (1,'2026/06/12',31,21,500,'900','2026/06/12');", Db)
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Try
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+            Using parent As New Form With {.IsMdiContainer = True}
+                parent.Show()
+                Using CloseDialogsSoon()
+                    Dim f As New GARRETRA.Agency.xtraPostRegister(Db)
+                    f.xShow(parent)
+                    CType(Prop(f, "TXT_DT"), Object).Value = "12/06/2026"
+                    Dim grid As C1FlexGrid = CType(Prop(f, "FLX_ENTRY"), C1FlexGrid)
+                    Dim c As Object = Member(f, "_flxCol")
+                    grid.Rows.Count = 3
+                    For r As Integer = 1 To 2
+                        grid(r, Col(c, "custid")) = 31 : grid(r, Col(c, "supplierid")) = 21
+                        grid(r, Col(c, "chqamt")) = 750 : grid(r, Col(c, "chqno")) = "00" & r
+                    Next
+                    grid(1, Col(c, "chqdt")) = "12/06/2026"
+                    grid(2, Col(c, "chqdt")) = "NO DATE"
+                    Assert.False(CBool(Run(f, "SaveData")))
+                    Assert.Equal("900", CStr(Exec("SELECT GROUP_CONCAT(chqno) FROM postreg", Db)))
+                    f.Close()
+                End Using
+            End Using
+        Finally
+            Thread.CurrentThread.CurrentCulture = oldCulture
+            Exec("DROP DATABASE IF EXISTS " & Db & ";")
+        End Try
+    End Sub
+
 End Class
