@@ -145,8 +145,8 @@ Public Class OutsideLibrariesTests
     ''' <summary>
     ''' The commission-rate window's XL button writes the challans ticked under XL to a workbook
     ''' (C1XLBook): the upper-case header of the visible columns without the tick, SrNo and Rate
-    ''' columns, the names as typed, the amounts as numbers; unticked rows stay out. The file name
-    ''' is the fixed "c:\jdoe.xls", so it lands in the working folder here. Read back with NPOI.
+    ''' columns, the names as typed, the amounts as numbers; unticked rows stay out. The file is
+    ''' jdoe.xls in the temporary folder. Read back with NPOI.
     ''' </summary>
     <Fact>
     Public Sub CommissionRateXL_WritesTheTickedChallansToAWorkbook()
@@ -158,6 +158,7 @@ Public Class OutsideLibrariesTests
         Try
             Directory.CreateDirectory(Path.Combine(dir, "c:"))
             Environment.CurrentDirectory = dir
+            File.Delete(Path.Combine(Path.GetTempPath(), "jdoe.xls"))
             Using CloseDialogsSoon()
                 Using f As New GARRETRA.Agency.xtraChgeCommRate(Db)
                     f.GetType.GetField("_COMPNAYID", Flags).SetValue(f, 1)
@@ -174,8 +175,7 @@ Public Class OutsideLibrariesTests
                     Run(f, "GenerateXL")
                 End Using
             End Using
-            Dim book As String = Path.Combine(dir, "c:", "jdoe.xls")
-            If Not File.Exists(book) Then book = Path.Combine(dir, "c:\jdoe.xls")
+            Dim book As String = Path.Combine(Path.GetTempPath(), "jdoe.xls")
             Using s As New FileStream(book, FileMode.Open, FileAccess.Read)
                 Dim sheet As NPOI.SS.UserModel.ISheet = NPOI.SS.UserModel.WorkbookFactory.Create(s).GetSheetAt(0)
                 Dim header As New List(Of String)
