@@ -240,8 +240,8 @@ Partial Public Class xtraRGDispatch
 
             TXT_PRL_LRNO.Text = d.Rows(0)("LRNO")
             TXT_DLR_LRNO.Text = d.Rows(0)("LRNO")
-            TXT_PRL_LRDT.Text = d.Rows(0)("LRDT")
-            TXT_DLR_LRDT.Text = d.Rows(0)("LRDT")
+            TXT_PRL_LRDT.Text = d.Rows(0)("LRDT").ToString
+            TXT_DLR_LRDT.Text = d.Rows(0)("LRDT").ToString
             TXT_PRL_TRANSPRT.Text = d.Rows(0)("TRANPRT")
             CMB_DLR_TRANPORT.Text = d.Rows(0)("TRANPRT")
             TXT_PRL_ITEMS.Text = d.Rows(0)("ITEM")
