@@ -352,6 +352,7 @@ Partial Public Class acLister
         txtAccount.SelectionStart = txtAccount.Text.Length
     End Sub
     Private Sub cmbState_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbState.SelectedIndexChanged
+        If cmbState.SelectedIndex < 0 Then Return
         Dim _Value As ItemData2 = CType(cmbState.Properties.Items(cmbState.SelectedIndex), ItemData2)
         cmbState.Tag = _Value.b
     End Sub
