@@ -469,6 +469,7 @@ Public Class xtraInwProcess
     End Sub
 
     Private Sub cmbCompany_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbCompany.SelectedIndexChanged
+        If cmbCompany.SelectedIndex < 0 Then Exit Sub
         With CType(cmbCompany.Properties.Items(cmbCompany.SelectedIndex), ItemData2)
             cmbCompany.Tag = .b
         End With
