@@ -440,6 +440,7 @@ Public Class xtraOutSend
     ''' the bill.
     ''' </summary>
     Private Sub cmbMenu_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbMenu.SelectedIndexChanged
+        If cmbMenu.SelectedIndex < 0 Then Return
         Dim strminfo As ItemData5 = cmbMenu.Properties.Items(cmbMenu.SelectedIndex)
         cmbMenu.Tag = strminfo.ItemDataID
         txtMenuAc.Text = strminfo.ItemDataExtra2
@@ -448,6 +449,7 @@ Public Class xtraOutSend
         SetVoucherBill()
     End Sub
     Private Sub cmbCompany_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbCompany.SelectedIndexChanged
+        If cmbCompany.SelectedIndex < 0 Then Return
         Dim strminfo As ItemData2 = cmbCompany.Properties.Items(cmbCompany.SelectedIndex)
         cmbCompany.Tag = strminfo.b
         SetVoucherBill()
