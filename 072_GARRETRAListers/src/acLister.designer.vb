@@ -970,8 +970,7 @@ Partial Class acLister
         Me.cmbPartyGrp.Properties.DropDownRows = 15
         Me.cmbPartyGrp.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.ImageComboBoxItem() {New DevExpress.XtraEditors.Controls.ImageComboBoxItem("", Nothing, -1), New DevExpress.XtraEditors.Controls.ImageComboBoxItem("", Nothing, -1), New DevExpress.XtraEditors.Controls.ImageComboBoxItem("", Nothing, -1), New DevExpress.XtraEditors.Controls.ImageComboBoxItem("", Nothing, -1)})
         Me.cmbPartyGrp.Properties.LargeImages = Me.ImgList
-        Me.cmbPartyGrp.Properties.SmallImages = "ImgList [System.Windows.Forms.ImageList] Images.Count: 2, ImageSize: {Width=24, H" &
-    "eight=24}"
+        Me.cmbPartyGrp.Properties.SmallImages = Me.ImgList
         Me.cmbPartyGrp.Size = New System.Drawing.Size(334, 22)
         Me.cmbPartyGrp.TabIndex = 2
         '
