@@ -205,6 +205,11 @@ Public Class AgencyTests
                     Assert.Equal("6", CStr(dt?.Rows(0)("VHNO")))
                     Assert.Equal("MILL [M1]", CStr(dt.Rows(0)("SUPP")))
                     Assert.True(IsDBNull(dt.Rows(0)("LRDT")))
+                    ' The dispatch window takes the picked voucher whole (its customer comes after the LR date).
+                    Using d As New GARRETRA.Agency.xtraRGDispatch(Db)
+                        Run(d, "SetListerData", dt)
+                        Assert.Equal("|SHOP [S1]", CType(Member(d, "TXT_PRL_LRDT"), Control).Text & "|" & CType(Member(d, "TXT_CUSTOMER"), Control).Text)
+                    End Using
                 End Using
             End Using
         Finally
