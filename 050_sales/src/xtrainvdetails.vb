@@ -189,21 +189,21 @@ Public Class xtrainvdetails
                 .Rows.Count = DtData.Rows.Count + 1
                 .BeginUpdate()
                 Try
-                    For Each dr As DataRow In DtData.Rows
-                        i += 1
-                        .Item(i, _fcol.id) = dr("id")
+                For Each dr As DataRow In DtData.Rows
+                    i += 1
+                    .Item(i, _fcol.id) = dr("id")
 
-                        .Item(i, _fcol.amt) = Val(dr("amt")).ToString("0.00")
-                        .Item(i, _fcol.bno) = dr("bno")
-                        .Item(i, _fcol.dt) = Date.Parse(CStr(dr("bdt"))).ToString("dd/MM/yyyy")
-                        .Item(i, _fcol.party) = dr("party")
+                    .Item(i, _fcol.amt) = Val(dr("amt")).ToString("0.00")
+                    .Item(i, _fcol.bno) = dr("bno")
+                    .Item(i, _fcol.dt) = Date.Parse(CStr(dr("bdt"))).ToString("dd/MM/yyyy")
+                    .Item(i, _fcol.party) = dr("party")
 
-                        ' The total adds the same Val values that fill the rows, so it matches the
-                        ' grid. It starts at zero on every load.
-                        tot = tot + Val(dr("amt"))
+                    ' The total adds the same Val values that fill the rows, so it matches the
+                    ' grid. It starts at zero on every load.
+                    tot = tot + Val(dr("amt"))
 
 
-                    Next
+                Next
                 Finally
                     .EndUpdate()
                 End Try
