@@ -280,8 +280,12 @@ Public Class XtraImpBarcdStkManual
                             End If
                         End If
                     Else
-                        ' Not found in either year ends silently with no message. The Finally
+                        ' Not found in either year shows a message and resets the box. The Finally
                         ' block still runs, so EndUpdate stays paired with BeginUpdate.
+                        XtraMessageBox.Show("Barcode not found." & Environment.NewLine & "This barcode doesn't exist or invalid.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                        txtBarcode.Text = 0
+                        txtBarcode.SelectAll()
+                        txtBarcode.Focus()
                         Exit Sub
                     End If
                 End If
@@ -309,8 +313,13 @@ Public Class XtraImpBarcdStkManual
                         flxData(crntbarcodes, _flxcol.curntQty) = row("curntqty")
                         ' STOCK is the counted quantity plus this scan. curntqty is always the
                         ' literal 1 from the query, so a stored cqty of 3 shows 4 here, and that 4
-                        ' is what gets saved.
-                        flxData(crntbarcodes, _flxcol.stkQty) = row("manulqty") + row("curntqty")
+                        ' is what gets saved. A bill copied from the previous year starts at this
+                        ' scan alone, matching the single line stored for it.
+                        If datafoundinprevdb Then
+                            flxData(crntbarcodes, _flxcol.stkQty) = row("curntqty")
+                        Else
+                            flxData(crntbarcodes, _flxcol.stkQty) = row("manulqty") + row("curntqty")
+                        End If
                         flxData(crntbarcodes, _flxcol.billId) = row("billid")
                         flxData(crntbarcodes, _flxcol.rate) = row("rate")
                     Next
@@ -738,7 +747,7 @@ Public Class XtraImpBarcdStkManual
     Private Sub txtSearchBarcode_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtSearchBarcode.KeyDown
         If e.Shift = False And e.Control = False And e.Alt = False And e.KeyCode = Keys.Enter Then
             'This ubar is the integer value of ubarcode
-            SearchUbarInGrid(txtSearchBarcode.Text, True)
+            SearchUbarInGrid(Val(txtSearchBarcode.Text), True)
         End If
     End Sub
 #End Region
