@@ -14,6 +14,7 @@ Public Class XtraImpOpBalanceXL
     Private bck_color As System.Drawing.Color
     Private verification As GARRETRA.Validators.verify
     Private Reccol As XtraImpOpBalanceXL.Reccols
+    Private is_loading As Boolean = False
 #End Region
 #Region "Intialization_Part"
     Public Sub New(ByVal databasename As String)
@@ -158,6 +159,11 @@ Public Class XtraImpOpBalanceXL
         End Try
     End Sub
     Private Sub XtraImpSalesXL_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' The form stays open until a running load has finished.
+        If is_loading Then
+            e.Cancel = True
+            Exit Sub
+        End If
         Call CloseMe()
     End Sub
     Private Sub TXT_XL_PATH_ButtonClick(sender As Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles TXT_XL_PATH.ButtonClick
@@ -321,7 +327,13 @@ Public Class XtraImpOpBalanceXL
 #Region "Save Data to Database"
     Private Sub BTN_LOAD_Click(sender As Object, e As EventArgs) Handles BTN_LOAD.Click
         ' Save stays disabled until a load has succeeded.
-        BTN_SAVE.Enabled = LoadOpeningBalance()
+        If is_loading Then Exit Sub
+        is_loading = True
+        Try
+            BTN_SAVE.Enabled = LoadOpeningBalance()
+        Finally
+            is_loading = False
+        End Try
     End Sub
     Private Sub XtraImpSalesXL_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.Alt = False And e.Control = False And e.Shift = False And e.KeyCode = Keys.F9 Then
