@@ -565,6 +565,7 @@ Public Class XtraImpReceiptXL
                 If SaveReceiptTransactions(recdtrn_id, i_chqdt, remarks, i_chqno, trn_amount) Then
                     If SaveReceiptAccountTransactions(recdtrn_id, book_id, party_id, vhno, i_chqdt, remarks, i_chqno, trn_amount) Then ic = True
                 End If
+                If Not ic Then DeleteReceiptMaster(recdtrn_id)
             End If
             If ic Then
                 For i As Integer = 1 To .Rows.Count - 1
@@ -576,7 +577,7 @@ Public Class XtraImpReceiptXL
                             ' Each bill is marked with its own row amount from the sheet, not with
                             ' a share of the cheque amount.
                             i_rcdamount = .Item(i, Reccol.amount)
-                            If UpdateBillUpd(i_billid, i_chqdt, i_chqno, i_rcdamount) Then ic = True
+                            If Not UpdateBillUpd(i_billid, i_chqdt, i_chqno, i_rcdamount) Then ic = False
                         End If
                     End If
                     PBAR_CTRL.PerformStep()
@@ -605,6 +606,7 @@ Public Class XtraImpReceiptXL
             ' A fresh number is reserved at save time, replacing the one shown at load. The same
             ' number fills voucherno, slipno and slip.
             GenerateNewReceiptNo(vhno)
+            If vhno <= 0 Then Return 0
             TXT_NEW_VHNO.Text = vhno
             sql = "insert into recdtrn " _
                 & "(trnasid,voucherno,slipno,mnutype,mnuactransid,actransid,companyid,transdate,userid,createdon,amount,remarks,row_id,slip,bno,chq_no,chq_dt) " _
@@ -708,6 +710,17 @@ Public Class XtraImpReceiptXL
         End Try
         Return ic
     End Function
+    Private Sub DeleteReceiptMaster(ByVal recdtrn_id As Long)
+        Try
+            Using recd_del As New MySql.Data.MySqlClient.MySqlCommand("delete from recdtrn_trans where (slipid=@trnasid); delete from recdtrn where (trnasid=@trnasid); commit;", mysql_conn)
+                recd_del.CommandTimeout = mysql_conn.ConnectionTimeout
+                recd_del.Parameters.AddWithValue("@trnasid", recdtrn_id)
+                recd_del.ExecuteNonQuery()
+            End Using
+        Catch ex As Exception
+            DevExpress.XtraEditors.XtraMessageBox.Show("[DeleteReceiptMaster]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
     ''' <summary>
     ''' Returns as soon as the first checked row is found. An empty grid returns False.
     ''' </summary>
