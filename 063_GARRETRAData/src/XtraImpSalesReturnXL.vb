@@ -399,6 +399,7 @@ Public Class XtraImpSalesReturnXL
         Catch ex As Exception
             XtraMessageBox.Show("[GenerateNewInvoiceNo]" & ControlChars.NewLine & ex.Message, My.Application.Info.Title, _
             MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Throw
         Finally
             arr_str = Nothing
         End Try
@@ -1072,6 +1073,7 @@ concludion:
 
                     ' SaveBillMaster fills invoice_net_amt, order_no and taxable_amt through ByRef
                     ' parameters. The calls after it depend on those values.
+                    bln_retval = False
                     bill_id = SaveBillMaster(row_index, invoice_net_amt, party_id, order_no, taxable_amt)
 
                     If bill_id > 0 Then
@@ -1081,7 +1083,7 @@ concludion:
                                     If SaveAddLessAccountTransactions(CInt(bill_id), row_index, party_id) = True Then
                                         ' Runs only after all five posting steps succeed for the
                                         ' row.
-                                        Call ChangeSalesInvoiceStatus(order_no, party_id, CInt(bill_id), taxable_amt)
+                                        If ChangeSalesInvoiceStatus(order_no, party_id, CInt(bill_id), taxable_amt) = False Then Exit For
                                         bln_retval = True
                                     Else
                                         Exit For
@@ -1095,6 +1097,8 @@ concludion:
                         Else
                             Exit For
                         End If
+                    Else
+                        Exit For
                     End If
                 End If
                 Call PBAR_CTRL.PerformStep()
@@ -1523,6 +1527,7 @@ concludion:
                 altransactionid, rateamount, onamount, amount, company_id, tdate, _
                 0, 0, remarks.Trim.ToUpper, remarks.Trim.ToUpper, user_id, "", "", "0", _
                 mysql_conn, False, True, "", 2, "", 0, False)
+                If bln_retval = False Then Return False
 
             Next
             bln_retval = True
