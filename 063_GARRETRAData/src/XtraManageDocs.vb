@@ -619,13 +619,14 @@ Public Class XtraManageDocs
                     ' Rows flagged 1 are locked or referenced by another document. BeforeEdit and
                     ' SelectDataRow read this flag to stop such rows from being checked, and
                     ' RemoveDocument only deletes checked rows.
-                    If SetDocumentFlag(mrow.Item("billid"), mrow.Item("menutype")) = 1 Then
+                    If SetDocumentFlag(mrow.Item("billid"), mrow.Item("menutype"), mrow.Item("coid")) = 1 Then
                         .Item(rowindex, _flxcol.flag) = 1
                         ' Colouring starts at column 1, so the checkbox column keeps its normal
                         ' colour while the rest of the row is greyed.
                         .GetCellRange(rowindex, 1, rowindex, .Cols.Count - 1).StyleNew.ForeColor = Drawing.Color.Gray
                     Else
                         .Item(rowindex, _flxcol.flag) = 0
+                        .GetCellRange(rowindex, 1, rowindex, .Cols.Count - 1).Style = Nothing
                     End If
                 Next
                 ok = True
@@ -819,11 +820,11 @@ Public Class XtraManageDocs
     ''' skips the remaining checks once a reason is found. After an exception the message is shown
     ''' and the value set so far is returned.
     ''' </summary>
-    Private Function SetDocumentFlag(billid As Integer, menutype As Integer) As Integer
+    Private Function SetDocumentFlag(billid As Integer, menutype As Integer, coid As Integer) As Integer
         Dim flagvalue As Integer = 0
         Dim sqlstring As String = ""
         Try
-            If garretraComon.IsVoucherLocked(billid, mysqlConn, _companyid, _acyear, False) = True Then
+            If garretraComon.IsVoucherLocked(billid, mysqlConn, coid, _acyear, False) = True Then
                 flagvalue = 1
                 Exit Try
             End If
