@@ -15,6 +15,7 @@ Public Class agpendtransfer
     'STRING VARIABLE
     Private PACKET_QRY As String
     Private PACKET_COUNT As Integer
+    Private PACKET_FAILED As Boolean = False
 #End Region
 
 #Region "New..."
@@ -72,6 +73,9 @@ Public Class agpendtransfer
             End With
             ' A new secondary connection is made on every Detach click, and CloseMe closes only
             ' the latest one.
+            If Not IsNothing(CONN_SLAVE) Then
+                If CONN_SLAVE.State <> ConnectionState.Closed Then CONN_SLAVE.Close()
+            End If
             CONN_SLAVE = New MySql.Data.MySqlClient.MySqlConnection(dbConnBuildr.ConnectionString)
             CONN_SLAVE.Open()
             FuncResult = True
@@ -157,6 +161,9 @@ Public Class agpendtransfer
             Me.Cursor = Cursors.WaitCursor
             ShowProcess(True, "Preparing...")
             probar.Maximum = DTBLE_PAID.Rows.Count
+            PACKET_QRY = ""
+            PACKET_COUNT = 0
+            PACKET_FAILED = False
             For Each Dr As DataRow In DTBLE_PAID.Rows
                 SetDetachFlag(Dr("BILL_ID"))
                 probar.Value += 1
@@ -169,6 +176,7 @@ Public Class agpendtransfer
             Else
                 FuncResult = True
             End If
+            If PACKET_FAILED Then FuncResult = False
         Catch ex As Exception
             FuncResult = False
             MessageBox.Show(ex.Message, My.Application.Info.Title & " [ReadData]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -230,7 +238,7 @@ Public Class agpendtransfer
             End If
             'EXECUTE QUERY
             If PACKET_COUNT >= 400 Then
-                Servives.ExecuteQuery(PACKET_QRY, True, CONN)
+                If Not Servives.ExecuteQuery(PACKET_QRY, True, CONN) Then PACKET_FAILED = True
                 PACKET_COUNT = 0
                 PACKET_QRY = ""
             End If
@@ -359,8 +367,13 @@ Public Class agpendtransfer
                         If IsDBNull(pValue) Then pValue = 0
                         FuncResult = pValue
                     Case "DAT"
-                        If IsDBNull(pValue) Then pValue = Date.Parse("dd/MM/yyyy").ToString
-                        FuncResult = "'" & Date.Parse(pValue.ToString).ToString("yyyy/MM/dd") & "'"
+                        If IsDBNull(pValue) Then
+                            FuncResult = "NULL"
+                        ElseIf dRows(n)("type").ToString.ToUpper.StartsWith("DATETIME") Then
+                            FuncResult = "'" & Date.Parse(pValue.ToString).ToString("yyyy/MM/dd HH:mm:ss") & "'"
+                        Else
+                            FuncResult = "'" & Date.Parse(pValue.ToString).ToString("yyyy/MM/dd") & "'"
+                        End If
                     Case "TIN"
                         If IsDBNull(pValue) Then
                             pValue = "0"
