@@ -14,6 +14,7 @@ Public Class detachform
     ''' </summary>
     Dim PACKET_QRY As String
     Dim PACKET_COUNT As Integer
+    Dim FLAG_FAILED As Boolean
     Public Sub New(ByVal databasename As String)
         InitializeComponent()
         PACKET_QRY = ""
@@ -55,6 +56,7 @@ Public Class detachform
                 .Add("Pooling", False)
                 .Add("connection timeout", 300)
             End With
+            If Not IsNothing(CONN_SLAVE) Then If CONN_SLAVE.State <> ConnectionState.Closed Then CONN_SLAVE.Close()
             CONN_SLAVE = New MySqlConnection(dbConnBuildr.ConnectionString)
             CONN_SLAVE.Open()
             SetSlaveServer = True
@@ -155,6 +157,7 @@ Public Class detachform
         Try
             Me.Cursor = Cursors.WaitCursor
             ShowProcess(True, "Preparing...")
+            FLAG_FAILED = False
             ' The bar counts one step per paid bill.
             probar.Maximum = DTBLE_PAID.Rows.Count
             For Each ROW As DataRow In DTBLE_PAID.Rows
@@ -163,6 +166,7 @@ Public Class detachform
                 lbl_pro.Text = "Seeking detachable records  [ " & probar.Value.ToString & " / " & probar.Maximum.ToString & " ]"
                 Application.DoEvents()
             Next
+            If FLAG_FAILED Then Exit Function
             If PACKET_QRY.Trim.Length > 0 Then GetPayData = Servives.ExecuteQuery(PACKET_QRY, True, CONN) Else GetPayData = True
         Catch ex As Exception
             GetPayData = False
@@ -212,8 +216,12 @@ Public Class detachform
             ' Flag updates are sent in batches once 400 statements have built up; the buffer
             ' carries across bills, so one batch can mix several bills. GetPayData sends whatever
             ' is left after the last bill.
-            If PACKET_COUNT >= 400 Then Servives.ExecuteQuery(PACKET_QRY, True, CONN) : PACKET_COUNT = 0 : PACKET_QRY = ""
+            If PACKET_COUNT >= 400 Then
+                If Not Servives.ExecuteQuery(PACKET_QRY, True, CONN) Then FLAG_FAILED = True
+                PACKET_COUNT = 0 : PACKET_QRY = ""
+            End If
         Catch ex As Exception
+            FLAG_FAILED = True
             MessageBox.Show(ex.Message, My.Application.Info.Title & " [SetDetachFlag]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             DTBLE.Dispose()
@@ -327,17 +335,23 @@ Public Class detachform
             ROWS = DTBLE_SCHEMA.Select("field='" & pColumnName & "'")
             For I As Integer = 0 To ROWS.Length - 1
                 ' The type is matched on its first three letters. DOU and INT are written
-                ' unquoted, DAT as 'yyyy/MM/dd', and TIN as '0' or '1'. Every other type, BIGINT
+                ' unquoted, DAT as 'yyyy/MM/dd' (with the time for DATETIME) or NULL, and TIN as
+                ' '0' or '1'. Every other type, BIGINT
                 ' and DECIMAL included, is quoted as text.
                 Select Case Mid(ROWS(I).Item("type").ToString.ToUpper, 1, 3)
                     Case "DOU", "INT"
                         ' NULL numbers are written as 0 and NULL text as an empty string, so NULLs
-                        ' are not kept on the secondary server.
+                        ' of these types are not kept on the secondary server.
                         If IsDBNull(pValue) Then pValue = 0
                         ConvertType = pValue
                     Case "DAT"
-                        If IsDBNull(pValue) Then pValue = Date.Parse("dd/MM/yyyy").ToString
-                        ConvertType = "'" & Date.Parse(pValue).ToString("yyyy/MM/dd") & "'"
+                        If IsDBNull(pValue) Then
+                            ConvertType = "NULL"
+                        ElseIf ROWS(I).Item("type").ToString.ToUpper.StartsWith("DATETIME") Then
+                            ConvertType = "'" & Date.Parse(pValue).ToString("yyyy/MM/dd HH:mm:ss") & "'"
+                        Else
+                            ConvertType = "'" & Date.Parse(pValue).ToString("yyyy/MM/dd") & "'"
+                        End If
                     Case "TIN"
                         If IsDBNull(pValue) Then
                             pValue = "0"
