@@ -48,25 +48,32 @@ Public Class maintenceform
         Me.Close()
     End Sub
     ''' <summary>
-    ''' The result is the value of the last query that assigned it. The report setup and menu steps
+    ''' The result is False when any query that assigned it failed. The report setup and menu steps
     ''' never change it, so running only those leaves it False and keeps the form open.
     ''' </summary>
     Private Function ReleaseData() As Boolean
         Dim returns As Boolean = False
+        Dim failed As Boolean = False
         Try
             ' No is the default button, so pressing Enter does not start the reset.
             If MessageBox.Show("This process will reset the auto voucher incrementing services, bill and user related services." & vbCrLf & "Are you sure you want to reset these services?", My.Application.Info.Title & " - Confirm reset", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                 btn_release.Enabled = False : btn_cancel.Enabled = False
-                If chk_bill_resv.Checked = True Then returns = Services.ExecuteQuery("DELETE FROM billreservation WHERE (CompanyID=" & COMPANY_ID.ToString & ");", True, CONN)
+                If chk_bill_resv.Checked = True Then
+                    returns = Services.ExecuteQuery("DELETE FROM billreservation WHERE (CompanyID=" & COMPANY_ID.ToString & ");", True, CONN)
+                    If Not returns Then failed = True
+                End If
                 If chk_vh_resv.Checked = True Then
                     returns = Services.ExecuteQuery("DELETE FROM getvourcherno WHERE (CoID=" & COMPANY_ID.ToString & ");", True, CONN)
+                    If Not returns Then failed = True
                     ' This delete has no company filter, so it clears agency reservations for
                     ' every company.
                     returns = Services.ExecuteQuery("DELETE FROM reservevh_agency;", True, CONN)
+                    If Not returns Then failed = True
                 End If
                 ' This has no WHERE clause, so every user in the shared defaultsas schema is
                 ' marked as logged out.
                 If chk_usr_lgin.Checked = True Then returns = Services.ExecuteQuery("UPDATE " & Services.GetDBPrefix & "defaultsas.usermster SET uloggedin='0'", True, CONN)
+                If failed Then returns = False
                 ' Only report setups with rep_frm_id = 0 are removed.
                 If chk_rem_repo.Checked = True Then Services.ExecuteQuery("DELETE FROM " & Services.GetDBPrefix & "defaultsas.rep_setup WHERE (rep_frm_id=0);", True, CONN)
                 If chkResetOldMenus.Checked = True Then GenerateMenus()
