@@ -349,9 +349,10 @@ Public Class syncform
             If Val(flxnewyr.GetDataDisplay(rowno, grdcol.id)) < 0 Then
                 oldid = Val(flx_oldyr.GetDataDisplay(1, "ID"))
                 newid = AddNew(oldid)
+                If newid = 0 Then Exit Function
                 ' When the generated id equals the old one, no references need moving.
                 If oldid <> newid Then
-                    MergeAccounts_OLD(oldid, newid)
+                    If Not MergeAccounts_OLD(oldid, newid) Then Exit Function
                 End If
             Else
                 oldid = Val(flx_oldyr.GetDataDisplay(1, "ID"))
@@ -362,11 +363,12 @@ Public Class syncform
                 SQL = "DELETE FROM accountmaster WHERE TrnasID=" & TrID & ";"
                 Services.ExecuteQuery(SQL, True, CONN)
                 newid = AddNew(oldid)
+                If newid = 0 Then Exit Function
                 If oldid <> newid Then
-                    MergeAccounts_OLD(oldid, newid)
+                    If Not MergeAccounts_OLD(oldid, newid) Then Exit Function
                     ' Previous-year references move first, on CONN_PREYR. Current-year references
                     ' to the deleted account follow, on CONN.
-                    MergeAccounts_NEW(TrID, newid)
+                    If Not MergeAccounts_NEW(TrID, newid) Then Exit Function
                 End If
             End If
             Synchronize = True
@@ -431,8 +433,7 @@ Public Class syncform
     ''' Copies the previous-year row for oldacid into the current-year table under the id from
     ''' GenerateID. The column list and types come from the previous-year table, so the current-year
     ''' table must have every one of those columns. If oldacid matches no row, nothing is inserted,
-    ''' but the id is still returned. The result is 0 only when the read throws before an id is
-    ''' generated.
+    ''' but the id is still returned. The result is 0 when the read or the insert fails.
     ''' </summary>
     Private Function AddNew(oldacid As Integer) As Integer
         AddNew = 0
@@ -459,10 +460,14 @@ Public Class syncform
                 If colName.Contains(",") Then colName = Mid(colName, 1, colName.Length - 1)
                 If colValue.Contains(",") Then colValue = Mid(colValue, 1, colValue.Length - 1)
                 SQL = "INSERT INTO accountmaster (" & colName & ") VALUES (" & colValue & ");"
-                Services.ExecuteQuery(SQL, True, CONN)
+                If Services.ExecuteQuery(SQL, True, CONN) = False Then
+                    AddNew = 0
+                    Exit For
+                End If
             Next
 
         Catch ex As Exception
+            AddNew = 0
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - Synchronize [AddNew]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             DT.Dispose()
@@ -495,11 +500,11 @@ Public Class syncform
                     Case "INT", "DOU"
                         colValue = colValue & 0 & ","
                     Case "DAT"
-                        colValue = colValue & "'" & Date.Parse("26/05/1979").ToString("yyyy/MM/dd") & "',"
+                        colValue = colValue & "'" & New Date(1979, 5, 26).ToString("yyyy/MM/dd") & "',"
                     Case "TIN", "BOO"
                         colValue = colValue & "'" & "0" & "',"
                     Case Else
-                        If CDbl(GetSize(GetDataType(pdCol.ColumnName))) = 1 Then
+                        If Val(GetSize(GetDataType(pdCol.ColumnName))) = 1 Then
                             colValue = colValue & "'0" & "',"
                         Else
                             colValue = colValue & "'" & "" & "',"
@@ -519,11 +524,11 @@ Public Class syncform
                         Else
                             colValue = colValue & "'" & Date.Parse("26/05/1979").ToString("yyyy/MM/dd") & "',"
                         End If
-                    ' Only text equal to "TRUE" in any case becomes '1'. Everything else,
-                    ' including "1" or 5, becomes '0'.
+                    ' Text equal to "TRUE" in any case becomes '1' and "FALSE" becomes '0'.
+                    ' Any other value, such as 5, is written as its own text.
                     Case "TIN", "BOO"
                         'bool
-                        colValue = colValue & "'" & IIf(pdRow.Item(pdCol).ToString.ToUpper = "TRUE", "1", "0") & "',"
+                        colValue = colValue & "'" & IIf(pdRow.Item(pdCol).ToString.ToUpper = "TRUE", "1", IIf(pdRow.Item(pdCol).ToString.ToUpper = "FALSE", "0", MySqlHelper.EscapeString(pdRow.Item(pdCol).ToString))) & "',"
                     Case Else
                         ' The value is quoted and passed through MySqlHelper.EscapeString, so
                         ' quotes in names or addresses do not end the literal.
