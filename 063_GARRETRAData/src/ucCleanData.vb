@@ -130,10 +130,12 @@ Public Class ucCleanData
         Dim database As String = ""
         Dim splash As IOverlaySplashScreenHandle = Nothing
         Dim pCurrentDb As String = _MysqlConn.Database
+        Dim anyFailed As Boolean = False
+        Dim currentDropped As Boolean = False
         Try
             splash = Comn.ShowProgressPanel(Me)
             ' Leave the current database before dropping any, so the connection never points at a
-            ' database being removed. The Finally block switches back to pCurrentDb.
+            ' database being removed. The Finally block switches back to pCurrentDb unless it was dropped.
             _MysqlConn.ChangeDatabase("mysql")
             With flxAcYears
                 For rw As Integer = 1 To .Rows.Count - 1
@@ -148,19 +150,24 @@ Public Class ucCleanData
                         qry = "delete from defaultsas.existedcompanyinfo where (databasenme='" & MySqlHelper.EscapeString(database) & "'); commit;"
                         If Comn.ExecuteQry(qry, _MysqlConn) Then
                             qry = "drop database `" & database.Replace("`", "``") & "`;"
-                            ' Each success overwrites the return value, so it reflects the last
-                            ' drop attempted.
+                            ' Each success overwrites the return value; any failed delete or
+                            ' drop makes the method return False after the loop.
                             RemoveAccountingYear = Comn.ExecuteQry(qry, _MysqlConn)
+                            If Not RemoveAccountingYear Then anyFailed = True
+                            If RemoveAccountingYear AndAlso String.Equals(database, pCurrentDb, StringComparison.OrdinalIgnoreCase) Then currentDropped = True
+                        Else
+                            anyFailed = True
                         End If
                     End If
                 Next
             End With
+            If anyFailed Then RemoveAccountingYear = False
         Catch ex As Exception
             RemoveAccountingYear = False
             XtraMessageBox.Show("[RemoveAccountingYear]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Txt_Process.Text = ""
-            _MysqlConn.ChangeDatabase(pCurrentDb)
+            If Not currentDropped Then _MysqlConn.ChangeDatabase(pCurrentDb)
             Comn.CloseProgressPanel(splash)
         End Try
     End Function
@@ -289,6 +296,8 @@ Public Class ucCleanData
     Private Sub BtnRemoveYear_Click(sender As Object, e As EventArgs) Handles BtnRemoveYear.Click
         If XtraMessageBox.Show("Are you sure you want to remove?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
             If RemoveAccountingYear() Then XtraMessageBox.Show("Accounting year(s) removed successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+            LoadAccountingYear()
+            BtnRemoveYear.Enabled = IsAnyYearSelected()
         End If
     End Sub
 End Class
