@@ -57,7 +57,7 @@ Public Class uceInvEWBCounter
 
             Dt = Comn.GetData(qrystr, _MysqlConn, False)
             If Dt.Rows.Count > 0 Then
-                Txt_TotalCount.Text = Dt.Rows(0)("max_value") : Txt_Date.Text = Dt.Rows(0)("ext_date")
+                Txt_TotalCount.Text = Dt.Rows(0)("max_value").ToString() : Txt_Date.Text = Dt.Rows(0)("ext_date").ToString()
             Else
                 ' With no row yet, one is inserted, because the updates in SaveData have no WHERE
                 ' and change only existing rows.
