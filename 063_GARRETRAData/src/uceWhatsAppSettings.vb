@@ -200,8 +200,7 @@ Public Class uceWhatsAppSettings
     End Function
 
     Private Function ShowOpenFileDialog() As String
-        ' Cancelling returns an empty string, which clears the field. The empty path then fails
-        ' the Directory.Exists check.
+        ' Cancelling returns an empty string, and the callers then keep the field as it is.
         Dim result As String = ""
         Try
             Using folderDiag As New XtraFolderBrowserDialog
@@ -221,11 +220,13 @@ Public Class uceWhatsAppSettings
     End Function
 
     Private Sub BtnEdtKeyFolder_ButtonClick(sender As Object, e As Controls.ButtonPressedEventArgs) Handles BtnEdtKeyFolder.ButtonClick
-        BtnEdtKeyFolder.Text = ShowOpenFileDialog()
+        Dim selPath As String = ShowOpenFileDialog()
+        If selPath.Length > 0 Then BtnEdtKeyFolder.Text = selPath
     End Sub
 
     Private Sub BtnEdtDocFolder_ButtonClick(sender As Object, e As Controls.ButtonPressedEventArgs) Handles BtnEdtDocFolder.ButtonClick
-        BtnEdtDocFolder.Text = ShowOpenFileDialog()
+        Dim selPath As String = ShowOpenFileDialog()
+        If selPath.Length > 0 Then BtnEdtDocFolder.Text = selPath
     End Sub
 
     Private Sub HLinkMessageFormat_Click(sender As Object, e As EventArgs) Handles HLinkMessageFormat.Click
