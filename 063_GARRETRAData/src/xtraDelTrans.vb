@@ -240,6 +240,19 @@ Public Class xtraDelTrans
                             "WHERE (journaltrn.AUTO_POST='1') AND (mnuType=" & chkCmbMenus.Tag & ") AND (CompanyID=" & _CompanyID & ") " & _
                             "GROUP BY MONTH_HEAD ORDER BY MONTH_HEAD ) " & _
                             "GROUP BY MONTH_HEAD ORDER BY MONTH_HEAD;"
+            ElseIf _m = 3002 Then
+                _SQL = "SELECT " & _
+                            "UPPER(CAST(MONTHNAME(recdtrn_ag.`TransDate`) AS CHAR)) AS `MONTHS`," & _
+                            "DATE_FORMAT(recdtrn_ag.`TransDate`,'%Y%m') as MONTH_HEAD," & _
+                            "MIN(recdtrn_ag.`VoucherNo`) AS `FIRST VHNO`, MAX(recdtrn_ag.`VoucherNo`) AS `LAST VHNO` " & _
+                            "FROM recdtrn_ag " & _
+                            "WHERE (recdtrn_ag.AUTO_POST='1') AND (mnuType=" & chkCmbMenus.Tag & ") AND (CompanyID=" & _CompanyID & ") AND " & _
+                            "DATE_FORMAT(recdtrn_ag.`TransDate`,'%Y%m') IN " & _
+                            "(SELECT DATE_FORMAT(recdtrn_ag.`TransDate`,'%Y%m') as MONTH_HEAD " & _
+                            "FROM recdtrn_ag " & _
+                            "WHERE (recdtrn_ag.AUTO_POST='1') AND (mnuType=" & chkCmbMenus.Tag & ") AND (CompanyID=" & _CompanyID & ") " & _
+                            "GROUP BY MONTH_HEAD ORDER BY MONTH_HEAD ) " & _
+                            "GROUP BY MONTH_HEAD ORDER BY MONTH_HEAD;"
             Else
                 _SQL = "SELECT " & _
                             "UPPER(CAST(MONTHNAME(billmaster.`BillDate`) AS CHAR)) AS `MONTHS`," & _
@@ -335,6 +348,7 @@ Public Class xtraDelTrans
     End Sub
     Private Function RemoveEntries() As Boolean
         Dim _b As Boolean = False
+        Dim _failed As Boolean = False
         Dim _SQL As String = ""
         Dim _data As New DataTable
 
@@ -541,10 +555,10 @@ Public Class xtraDelTrans
                             Next
                         End If
                     End If
-                    ' Runs the batch built for this source row. The function returns the result of
-                    ' the last batch executed, so one failed row followed by a successful one
-                    ' still reports success.
-                    _b = _Services.ExecuteQuery(_SQL, True, _CONN)
+                    ' Runs the batch built for this source row. The function returns success only
+                    ' if every batch executed succeeded.
+                    If Not _Services.ExecuteQuery(_SQL, True, _CONN) Then _failed = True
+                    _b = Not _failed
                     pbar.PerformStep()
                     ' Lets the progress bar repaint during the loop, which runs on the UI thread.
                     Application.DoEvents()
