@@ -89,7 +89,7 @@ Partial Class xtraHSNUpdate
         Me.RB_UPD.Properties.Appearance.Options.UseBackColor = True
         Me.RB_UPD.Properties.Appearance.Options.UseFont = True
         Me.RB_UPD.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
-        Me.RB_UPD.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(CType(True, Object), "&Products"), New DevExpress.XtraEditors.Controls.RadioGroupItem(CType(False, Object), "Change &HSN && GST"), New DevExpress.XtraEditors.Controls.RadioGroupItem(CType(False, Object), "&Replace HSN")})
+        Me.RB_UPD.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(CType(True, Object), "&Products"), New DevExpress.XtraEditors.Controls.RadioGroupItem(CType(False, Object), "Change &HSN && GST"), New DevExpress.XtraEditors.Controls.RadioGroupItem(CType("Replace HSN", Object), "&Replace HSN")})
         Me.RB_UPD.Size = New System.Drawing.Size(450, 27)
         Me.RB_UPD.TabIndex = 0
         '
