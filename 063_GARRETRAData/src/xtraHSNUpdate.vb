@@ -512,7 +512,7 @@ Public Class xtraHSNUpdate
             XtraMessageBox.Show("[UpdateBillHSNTaxData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If Not IsNothing(dt) Then dt.Dispose()
-            BTN_MNU_UPD.Enabled = False
+            BTN_MNU_UPD.Enabled = True
             Me.Cursor = Cursors.Default
         End Try
         Return ret_val
@@ -545,6 +545,7 @@ Public Class xtraHSNUpdate
                 ' are.
                 quer = "update btrans set hsncode='" & newh & "' where (billtransid='" & bill_id & "') and (hsncode='" & oldh & "'); commit; "
                 ret_val = comon_func.ExecuteQry(quer, mysql_conn)
+                If ret_val = False Then Exit For
                 quer = "update itemmaster set hsncode='" & newh & "' where (trnasid=" & item_id & "); commit;"
                 ret_val = comon_func.ExecuteQry(quer, mysql_conn)
                 PBAR.PerformStep()
