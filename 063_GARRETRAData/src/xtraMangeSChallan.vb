@@ -262,6 +262,7 @@ Public Class xtraMangeSChallan
                     .Focus()
                 End With
             Else
+                FLX.Rows.Count = 1
                 XtraMessageBox.Show("There is no challan entries in selected menu.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         Catch ex As Exception
