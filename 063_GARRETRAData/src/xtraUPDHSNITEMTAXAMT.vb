@@ -12,6 +12,7 @@ Public Class xtraUPDHSNITEMTAXAMT
     Dim _Validate As GARRETRA.Validators.verify
     Dim _FRMDATE As String
     Dim _TODATE As String
+    Dim _Busy As Boolean
 
     Public Sub New(ByVal databasename As String)
 
@@ -59,6 +60,10 @@ Public Class xtraUPDHSNITEMTAXAMT
     ''' The connection is released however the dialog ends.
     ''' </summary>
     Private Sub xtraUPDHSNITEMTAXAMT_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If _Busy Then
+            e.Cancel = True
+            Exit Sub
+        End If
         CloseMe()
     End Sub
 
@@ -67,6 +72,7 @@ Public Class xtraUPDHSNITEMTAXAMT
     ''' dates and fills both lists first.
     ''' </summary>
     Public Sub xShow(ByVal parant As Form, ByVal coid As Integer)
+        If IsNothing(_Validate) Then Exit Sub
         Me.Text = "Update HSN-wise Tax Amount"
         _COID = coid
         ' These yyyy/MM/dd strings become the BETWEEN literals in the query.
@@ -117,6 +123,7 @@ Public Class xtraUPDHSNITEMTAXAMT
     End Function
 
     Private Sub BTN_UPDATE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_UPDATE.Click
+        If _Busy Then Exit Sub
         If ValidateEntry() Then
             If XtraMessageBox.Show("Are you sure you want to update?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
                 If UpdateHSN() Then
@@ -137,6 +144,7 @@ Public Class xtraUPDHSNITEMTAXAMT
         Dim rCount As Integer = 0
         Dim rID As Integer = 0
         Try
+            _Busy = True
             PBAR.EditValue = 0
             ' The checked combos' EditValue strings go straight into IN (...), so each must be a
             ' comma-separated list of values. The date range keeps bills inside the company
@@ -172,6 +180,7 @@ Public Class xtraUPDHSNITEMTAXAMT
             UpdateHSN = False
             XtraMessageBox.Show("[UpdateHSN]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            _Busy = False
             If Not IsNothing(DT) Then
                 DT.Dispose()
             End If
