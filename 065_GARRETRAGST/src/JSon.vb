@@ -309,7 +309,6 @@ Salida:
             qry1 = Mid(qry1, 1, qry1.Length - 1) & "); "
             qry = qry2 & vbCr & qry1
             xRetValue = ComonFunctions.ExecuteQry(qry, mysqlConn)
-            xRetValue = True
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("[JSon:SaveDataJSon]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -572,11 +571,11 @@ Salida:
                 jsonstring &= Space(2) & """seller_details"":" & vbCr
                 jsonstring &= Space(2) & "{" & vbCr
                 jsonstring &= Space(4) & """gstin"":""" & mrow("seller_gstin") & """," & vbCr
-                jsonstring &= Space(4) & """legal_name"":""" & mrow("seller_legal_name") & """," & vbCr
-                jsonstring &= Space(4) & """trade_name"":""" & mrow("seller_trade_name") & """," & vbCr
-                jsonstring &= Space(4) & """address1"":""" & mrow("seller_address1") & """," & vbCr
-                jsonstring &= Space(4) & """address2"":""" & mrow("seller_address2") & """," & vbCr
-                jsonstring &= Space(4) & """location"":""" & mrow("seller_location") & """," & vbCr
+                jsonstring &= Space(4) & """legal_name"":""" & JsonText(mrow("seller_legal_name")) & """," & vbCr
+                jsonstring &= Space(4) & """trade_name"":""" & JsonText(mrow("seller_trade_name")) & """," & vbCr
+                jsonstring &= Space(4) & """address1"":""" & JsonText(mrow("seller_address1")) & """," & vbCr
+                jsonstring &= Space(4) & """address2"":""" & JsonText(mrow("seller_address2")) & """," & vbCr
+                jsonstring &= Space(4) & """location"":""" & JsonText(mrow("seller_location")) & """," & vbCr
                 ' Pincodes and amounts are written unquoted, so they must be non-null numbers. An
                 ' empty value leaves "pincode":, which is invalid JSON.
                 jsonstring &= Space(4) & """pincode"":" & mrow("seller_pincode") & "," & vbCr
@@ -588,11 +587,11 @@ Salida:
                 jsonstring &= Space(2) & """buyer_details"":" & vbCr
                 jsonstring &= Space(2) & "{" & vbCr
                 jsonstring &= Space(4) & """gstin"":""" & mrow("buyer_gstin") & """," & vbCr
-                jsonstring &= Space(4) & """legal_name"":""" & mrow("buyer_legal_name") & """," & vbCr
-                jsonstring &= Space(4) & """trade_name"":""" & mrow("buyer_trade_name") & """," & vbCr
-                jsonstring &= Space(4) & """address1"":""" & mrow("buyer_address1") & """," & vbCr
-                jsonstring &= Space(4) & """address2"":""" & mrow("buyer_address2") & """," & vbCr
-                jsonstring &= Space(4) & """location"":""" & mrow("buyer_location") & """," & vbCr
+                jsonstring &= Space(4) & """legal_name"":""" & JsonText(mrow("buyer_legal_name")) & """," & vbCr
+                jsonstring &= Space(4) & """trade_name"":""" & JsonText(mrow("buyer_trade_name")) & """," & vbCr
+                jsonstring &= Space(4) & """address1"":""" & JsonText(mrow("buyer_address1")) & """," & vbCr
+                jsonstring &= Space(4) & """address2"":""" & JsonText(mrow("buyer_address2")) & """," & vbCr
+                jsonstring &= Space(4) & """location"":""" & JsonText(mrow("buyer_location")) & """," & vbCr
                 jsonstring &= Space(4) & """pincode"":" & mrow("buyer_pincode") & "," & vbCr
                 jsonstring &= Space(4) & """place_of_supply"":""" & mrow("buyer_place_of_supply") & """," & vbCr
                 jsonstring &= Space(4) & """state_code"":""" & mrow("buyer_state_code") & """," & vbCr
@@ -734,7 +733,8 @@ Salida:
                 ' Backslashes are doubled before quotes are escaped. Otherwise the backslash added
                 ' for each quote would itself be doubled. For example, a"b\c becomes a\"b\\c.
                 product_description = product_description.Replace("\", "\\").Replace("""", "\""")
-                ' Only product_description is escaped. Every other string value is written as-is
+                ' Only product_description and the seller and buyer names and addresses are
+                ' escaped. Every other string value is written as-is
                 ' between quotes, so these values must contain no double quote, backslash or line
                 ' break, or the body is not valid JSON.
                 jsonstring &= Space(4) & """product_description"":""" & product_description & """," & vbCr
@@ -798,6 +798,11 @@ Salida:
             myLic = Nothing
         End Try
         Return xRetValue
+    End Function
+
+    Private Function JsonText(ByVal value As Object) As String
+        Dim quoted As String = JsonConvert.ToString(Convert.ToString(value))
+        Return quoted.Substring(1, quoted.Length - 2)
     End Function
 #End Region
 
