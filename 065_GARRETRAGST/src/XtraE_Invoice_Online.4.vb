@@ -243,7 +243,7 @@ Partial Public Class XtraE_Invoice_Online
 
     ''' <summary>
     ''' Both tables are filled from stored procedures keyed by the bill id. On error a message is
-    ''' shown and the tables keep whatever was loaded.
+    ''' shown and the error is passed on to the caller.
     ''' </summary>
     Private Sub GetData(ByVal billid As Integer, ByRef inv_dtble As DataTable, ByRef item_dtble As DataTable)
         Try
@@ -263,6 +263,7 @@ Partial Public Class XtraE_Invoice_Online
             End Using
         Catch ex As Exception
             XtraMessageBox.Show("[GetData]" + vbCrLf + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Sub
     Private Function ValidateInvoices(ByVal billid As Integer, ByVal rowindex As Integer) As Boolean
@@ -309,8 +310,8 @@ Partial Public Class XtraE_Invoice_Online
                 If row("user_gstin").ToString.Trim.Length < 15 Then _ret_val += "♦ Invalid seller GSTIN" + vbCrLf
                 ' Val turns blank or non-numeric text into 0, so it counts as invalid. For
                 ' example, Val("560001") is 560001 and Val("") is 0. The seller pin code is
-                ' compared directly, without Val.
-                If row("seller_pincode") = 0 Then _ret_val += "♦ Invalid seller pin code" + vbCrLf
+                ' read as text first, so a null value also counts as 0.
+                If Val(row("seller_pincode").ToString) = 0 Then _ret_val += "♦ Invalid seller pin code" + vbCrLf
                 If row("seller_state_code").ToString.Trim.Length = 0 Then _ret_val += "♦ Invalid seller state code" + vbCrLf
 
                 ' Any buyer value shorter than 15 characters is rejected unless it is "URP" in any
@@ -341,6 +342,7 @@ Partial Public Class XtraE_Invoice_Online
             Next
         Catch ex As Exception
             XtraMessageBox.Show("[ValidateItems]" + vbCrLf + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
         Return _ret_val
     End Function
