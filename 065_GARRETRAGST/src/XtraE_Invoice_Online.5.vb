@@ -42,16 +42,18 @@ Partial Public Class XtraE_Invoice_Online
 
             With FLX
 
-                PBAR.EditValue = 0
-                ' Row 0 is the grid header, so the data rows run from 1 to Count - 1.
-                PBAR.Properties.Maximum = .Rows.Count - 1
+                Me.Invoke(New MethodInvoker(Sub()
+                                                PBAR.EditValue = 0
+                                                ' Row 0 is the grid header, so the data rows run from 1 to Count - 1.
+                                                PBAR.Properties.Maximum = FLX.Rows.Count - 1
+                                            End Sub))
 
-                For I As Integer = 1 To .Rows.Count - 1
+                For I As Integer = 1 To ReadOnUi(Function() FLX.Rows.Count) - 1
 
-                    If .GetCellCheck(I, _fcol.sel) = CheckEnum.Checked Then
+                    If ReadOnUi(Function() FLX.GetCellCheck(I, _fcol.sel)) = CheckEnum.Checked Then
                         ' Only rows that are both checked and visible are sent, so rows hidden by
                         ' a filter are skipped even if checked.
-                        If .Rows(I).IsVisible = True Then
+                        If ReadOnUi(Function() FLX.Rows(I).IsVisible) = True Then
 
                             ' Reset clears columns as well as rows, so GetData fills a fresh
                             ' schema for each invoice.
@@ -63,15 +65,17 @@ Partial Public Class XtraE_Invoice_Online
                             Me.Invoke(Delegate_GetWebResponse, "Generating... " & _Process_Counter.ToString & " of " & _Total_Processes.ToString, 0)
 
                             '<Populate the dt datatable here> For each invoice. 
-                            GetData(.Item(I, _fcol.billid), dt, dtcomp)
+                            GetData(ReadOnUi(Function() FLX.Item(I, _fcol.billid)), dt, dtcomp)
 
                             tmpJSonString = objJSon.GenerateEInvoiceJSonString(dt, dtcomp, _production_api)
 
                             ' Keeps the request JSON with its row in the cell's UserData, so the
                             ' payload stays with the row even when the service rejects it.
-                            .GetCellRange(I, _fcol.json).StyleNew.UserData = tmpJSonString
+                            Me.Invoke(New MethodInvoker(Sub() FLX.GetCellRange(I, _fcol.json).StyleNew.UserData = tmpJSonString))
 
                             dtret = web_service.GenerateEInvoice(tmpJSonString, _production_api)
+                            Me.Invoke(New MethodInvoker(Sub()
+                            With FLX
                             For Each dr As DataRow In dtret.Rows
                                 ' Any status other than "success" (any letter case) is treated as
                                 ' an error row.
@@ -121,6 +125,8 @@ Partial Public Class XtraE_Invoice_Online
                                     Me.Invoke(Delegate_GetWebResponse, "", 0)
                                 End If
                             Next
+                            End With
+                                                        End Sub))
 
                         End If
                     End If
@@ -141,6 +147,11 @@ Partial Public Class XtraE_Invoice_Online
         End Try
 
     End Sub
+
+    'Runs a read of the form's controls on the UI thread and returns its result
+    Private Function ReadOnUi(Of T)(ByVal reader As Func(Of T)) As T
+        Return CType(Me.Invoke(reader), T)
+    End Function
 
     'To be called from the DoWork procedure of the background worker component
     Public Sub ShowProgressMsg_Delegate(ByVal b As Boolean)
