@@ -70,7 +70,7 @@ Public Class XtraStatement1A
         ctrl_bind.SetMenuCheckedCmbList(Me.CHK_CMB_JOBMENU, mysql_conn, MENUTYPES.INWARD_JOB, _USERID, False, False)
         ' All job-work menus are checked by default.
         Me.CHK_CMB_JOBMENU.CheckAll()
-        MyBase.ShowDialog(Me.MdiParent)
+        MyBase.ShowDialog(parent)
     End Sub
 
     ''' <summary>
@@ -386,9 +386,10 @@ Public Class XtraStatement1A
                 MySqlDataAdapter1.Fill(sql_dt)
             End Using
         Catch ex As Exception
-            ' On error the message is shown and an empty table is returned. The caller then writes
-            ' no rows for that part and still reports success.
+            ' On error the message is shown and the error is passed on. The caller then treats
+            ' that sheet as failed.
             XtraMessageBox.Show("[GetData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
         Return sql_dt
     End Function
@@ -432,6 +433,7 @@ Public Class XtraStatement1A
             ret_val += "and (" & GetPurchaseMenusTypes(get_purchase, for_annexture_b) & ")"
         Catch ex As Exception
             XtraMessageBox.Show("[GetWhere]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
         Return ret_val
     End Function
