@@ -374,6 +374,7 @@ Public Class xtraE_Way_Offline
 
             ' Row 0 is the fixed header that holds the select-all checkbox, so data rows run from
             ' 1 to the count.
+            FLX.Rows.Count = 1
             FLX.Rows.Count = dt.Rows.Count + 1
 
             If dt.Rows.Count > 0 Then
@@ -484,8 +485,8 @@ Public Class xtraE_Way_Offline
                         UpdateEWay(e.Row)
                         .Col = e.Col + 1
                     Case _fcol.ewaydt
+                        UpdateEWay(e.Row)
                         If Not e.Row = .Rows.Count - 1 Then
-                            UpdateEWay(e.Row)
                             .Row = e.Row + 1
                             .Col = _fcol.lrno
                         Else
@@ -703,6 +704,7 @@ xB:
         Dim data As String = ""
         Dim lastInvNo As Integer = GetSelectedItemCount()
         Dim currInvNo As Integer = 0
+        Dim wroteInv As Boolean = False
 
         Try
             Cursor = Cursors.WaitCursor
@@ -738,6 +740,8 @@ xB:
 
                         If dt.Rows.Count > 0 Then
 
+                            If wroteInv Then _StreamWrite.WriteLine(Space(8) & ",")
+                            wroteInv = True
                             data = Space(8) & "{"
                             _StreamWrite.WriteLine(data)
 
@@ -747,15 +751,10 @@ xB:
                             If Not WriteInvoiceMasterData(dt) Then GoTo xE
                             If Not WriteInvoiceTransacrtionData(dt) Then GoTo xE
 
-                            ' lastInvNo counts the checked rows before the loop, so the comma
-                            ' after each bill object depends on that count. With 3 checked rows,
-                            ' the first two close with "}," and the third with "}". Only checked
-                            ' rows advance currInvNo.
-                            If lastInvNo > currInvNo Then
-                                data = Space(8) & "},"
-                            Else
-                                data = Space(8) & "}"
-                            End If
+                            ' Each bill object closes with "}". The comma between objects is
+                            ' written before the next bill that has data, so bills that return
+                            ' no rows leave no stray comma.
+                            data = Space(8) & "}"
                             _StreamWrite.WriteLine(data)
 
                         End If
@@ -821,13 +820,13 @@ xE:
                 data = Space(15) & """fromGstin"":""" & item("fromGstin").ToString.Trim & ""","
                 _StreamWrite.WriteLine(data)
 
-                data = Space(15) & """fromTrdName"":""" & item("fromTrdName") & ""","
+                data = Space(15) & """fromTrdName"":""" & JsonText(item("fromTrdName")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """fromAddr1"":""" & item("fromAddr1") & ""","
+                data = Space(15) & """fromAddr1"":""" & JsonText(item("fromAddr1")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """fromAddr2"":""" & item("fromAddr2") & ""","
+                data = Space(15) & """fromAddr2"":""" & JsonText(item("fromAddr2")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """fromPlace"":""" & item("fromPlace") & ""","
+                data = Space(15) & """fromPlace"":""" & JsonText(item("fromPlace")) & ""","
                 _StreamWrite.WriteLine(data)
                 data = Space(15) & """fromPincode"":" & item("fromPincode") & ","
                 _StreamWrite.WriteLine(data)
@@ -838,13 +837,13 @@ xE:
 
                 data = Space(15) & """toGstin"":""" & item("toGstin") & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """toTrdName"":""" & item("toTrdName").ToString.Trim & ""","
+                data = Space(15) & """toTrdName"":""" & JsonText(item("toTrdName").ToString.Trim) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """toAddr1"":""" & item("toAddr1") & ""","
+                data = Space(15) & """toAddr1"":""" & JsonText(item("toAddr1")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """toAddr2"":""" & item("toAddr2") & ""","
+                data = Space(15) & """toAddr2"":""" & JsonText(item("toAddr2")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """toPlace"":""" & item("toPlace") & ""","
+                data = Space(15) & """toPlace"":""" & JsonText(item("toPlace")) & ""","
                 _StreamWrite.WriteLine(data)
                 data = Space(15) & """toPincode"":" & item("toPincode") & ","
                 _StreamWrite.WriteLine(data)
@@ -926,9 +925,9 @@ xE:
 
                 data = Space(32) & """itemNo"":" & item("itemNo") & ","
                 _StreamWrite.WriteLine(data)
-                data = Space(32) & """productName"":""" & item("productName") & ""","
+                data = Space(32) & """productName"":""" & JsonText(item("productName")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(32) & """productDesc"":""" & item("productDesc") & ""","
+                data = Space(32) & """productDesc"":""" & JsonText(item("productDesc")) & ""","
                 _StreamWrite.WriteLine(data)
                 data = Space(32) & """hsnCode"":" & item("hsnCode") & ","
                 _StreamWrite.WriteLine(data)
@@ -971,6 +970,10 @@ xE:
         Return retval
     End Function
 
+    Private Function JsonText(ByVal value As Object) As String
+        Return value.ToString.Replace("\", "\\").Replace("""", "\""")
+    End Function
+
     Private Sub FLX_DoubleClick(sender As Object, e As EventArgs) Handles FLX.DoubleClick
         OpenInvoice()
     End Sub
@@ -987,6 +990,7 @@ xE:
         ' All values come from hidden columns of the current row. The ept column holds
         ' menumaster.TemplateID and is passed as the menu type, while mnutype is passed to
         ' EditMeNow.
+        If FLX.Row < FLX.Rows.Fixed Then Exit Sub
         Dim billID As Integer = CInt(FLX.GetDataDisplay(FLX.Row, _fcol.billid))
         Dim mnuType As Integer = CInt(FLX.GetDataDisplay(FLX.Row, _fcol.ept))
         Dim mnuEditType As Integer = CInt(FLX.GetDataDisplay(FLX.Row, _fcol.mnutype))
