@@ -664,7 +664,7 @@ Public Class xtraE_Way_Online
                             ' A False result stops the whole batch, so the remaining checked rows
                             ' are not sent. False comes from an error reply, an unparsable reply,
                             ' or a missing "results.message".
-                            If Deserialize_JSON(e_way_gen_response, invoicenumber, billid, fwdrow) Then
+                            If CBool(Me.Invoke(New Func(Of Boolean)(Function() Deserialize_JSON(e_way_gen_response, invoicenumber, billid, fwdrow)))) Then
                                 If _production_api Then
                                     ' The hit counter is raised only for a successful reply
                                     ' against the production endpoint. The returned count is shown
@@ -674,7 +674,7 @@ Public Class xtraE_Way_Online
                                 End If
                                 ' Each bill is printed or exported right after its own generation,
                                 ' inside the loop, not after the batch.
-                                Call Print_eway_bill(billid)
+                                Me.Invoke(New Action(Sub() Print_eway_bill(billid)))
                             Else
                                 Me.Invoke(Delegate_GetWebResponse, New Object() {"[Deserialization Failed]", 0})
                                 Exit For
@@ -705,10 +705,10 @@ Public Class xtraE_Way_Online
             ' key.
             If eway_status.ToLower.Contains("ewaybillno") Then
                 Deserialize_JSON = True
-                ewayno = json_object.SelectToken("results.message.ewayBillNo").ToString
-                ewaydate = json_object.SelectToken("results.message.ewayBillDate").ToString
-                validupto = json_object.SelectToken("results.message.validUpto").ToString
-                alert = json_object.SelectToken("results.message.alert").ToString
+                ewayno = Convert.ToString(json_object.SelectToken("results.message.ewayBillNo"))
+                ewaydate = Convert.ToString(json_object.SelectToken("results.message.ewayBillDate"))
+                validupto = Convert.ToString(json_object.SelectToken("results.message.validUpto"))
+                alert = Convert.ToString(json_object.SelectToken("results.message.alert"))
                 ' The database is written only when a bill number came back. A reply that passes
                 ' the key test with an empty number changes neither grid nor tables.
                 If ewayno.Trim.Length > 0 Then
@@ -909,7 +909,6 @@ Public Class xtraE_Way_Online
                 sqlstr = "update billmaster set eway_gen='1' where (trnasid=" & bill_id & "); commit;"
                 Update_eway_data = _COMON.ExecuteQry(sqlstr, _CONN)
             End If
-            Update_eway_data = True
         Catch ex As Exception
             XtraMessageBox.Show("[Update_eway_data]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Function
