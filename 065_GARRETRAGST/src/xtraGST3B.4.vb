@@ -112,22 +112,22 @@ Partial Public Class xtraGST3B
                         Else
                             ' Stored negated so that the block totals, which add every row,
                             ' subtract these entries.
-                            .Item(lastrow, _flx3B.accvlue) = Val(row.Item("GST_ONAMT")) * -1.ToString("0.00")
-                            .Item(lastrow, _flx3B.igst) = Val(row.Item("IGST")) * -1.ToString("0.00")
-                            .Item(lastrow, _flx3B.cgst) = Val(row.Item("CGST")) * -1.ToString("0.00")
-                            .Item(lastrow, _flx3B.sgst) = Val(row.Item("SGST")) * -1.ToString("0.00")
-                            .Item(lastrow, _flx3B.cess) = Val(row.Item("CESS")) * -1.ToString("0.00")
-                            .Item(lastrow, _flx3B.totgst) = Val(row.Item("GST_AMT")) * -1.ToString("0.00")
+                            .Item(lastrow, _flx3B.accvlue) = (Val(row.Item("GST_ONAMT")) * -1).ToString("0.00")
+                            .Item(lastrow, _flx3B.igst) = (Val(row.Item("IGST")) * -1).ToString("0.00")
+                            .Item(lastrow, _flx3B.cgst) = (Val(row.Item("CGST")) * -1).ToString("0.00")
+                            .Item(lastrow, _flx3B.sgst) = (Val(row.Item("SGST")) * -1).ToString("0.00")
+                            .Item(lastrow, _flx3B.cess) = (Val(row.Item("CESS")) * -1).ToString("0.00")
+                            .Item(lastrow, _flx3B.totgst) = (Val(row.Item("GST_AMT")) * -1).ToString("0.00")
 
                         End If
                     Else
                         ' ShowAsDeducted negates every row regardless of menu type.
-                        .Item(lastrow, _flx3B.accvlue) = Val(row.Item("GST_ONAMT")) * -1.ToString("0.00")
-                        .Item(lastrow, _flx3B.igst) = Val(row.Item("IGST")) * -1.ToString("0.00")
-                        .Item(lastrow, _flx3B.cgst) = Val(row.Item("CGST")) * -1.ToString("0.00")
-                        .Item(lastrow, _flx3B.sgst) = Val(row.Item("SGST")) * -1.ToString("0.00")
-                        .Item(lastrow, _flx3B.cess) = Val(row.Item("CESS")) * -1.ToString("0.00")
-                        .Item(lastrow, _flx3B.totgst) = Val(row.Item("GST_AMT")) * -1.ToString("0.00")
+                        .Item(lastrow, _flx3B.accvlue) = (Val(row.Item("GST_ONAMT")) * -1).ToString("0.00")
+                        .Item(lastrow, _flx3B.igst) = (Val(row.Item("IGST")) * -1).ToString("0.00")
+                        .Item(lastrow, _flx3B.cgst) = (Val(row.Item("CGST")) * -1).ToString("0.00")
+                        .Item(lastrow, _flx3B.sgst) = (Val(row.Item("SGST")) * -1).ToString("0.00")
+                        .Item(lastrow, _flx3B.cess) = (Val(row.Item("CESS")) * -1).ToString("0.00")
+                        .Item(lastrow, _flx3B.totgst) = (Val(row.Item("GST_AMT")) * -1).ToString("0.00")
 
                     End If
                 Next
@@ -334,14 +334,15 @@ Partial Public Class xtraGST3B
             With FLX_3B
                 For c As Integer = 1 To .Cols.Count - 1
                     For r As Integer = 1 To .Rows.Count - 1
-                        ' Only the value from the last "OF" row and the last "IF" row in each
-                        ' column is kept, because these assign rather than add.
+                        ' Only the value from the last "OF", "IF" and "RC" row in each column
+                        ' is kept, because these assign rather than add.
                         If .GetDataDisplay(r, _flx3B.headtype).ToUpper = "OF" Then outputtotal = Val(.GetDataDisplay(r, c))
                         If .GetDataDisplay(r, _flx3B.headtype).ToUpper = "IF" Then inputtotal = Val(.GetDataDisplay(r, c))
+                        If .GetDataDisplay(r, _flx3B.headtype).ToUpper = "RC" Then rcmtotal = Val(.GetDataDisplay(r, c))
                     Next
-                    ' Net balance is input minus output, per column. For example, input IGST
-                    ' 1200.00 and output IGST 1500.00 give -300.00, so a negative result means
-                    ' output tax exceeds input tax.
+                    ' Net balance is input minus output and reverse charge, per column. For
+                    ' example, input IGST 1200.00 and output IGST 1500.00 give -300.00, so a
+                    ' negative result means output tax exceeds input tax.
                     total3b = inputtotal - (outputtotal + rcmtotal)
                     FLX_3B_TOT.Item(0, c) = total3b.ToString("0.00")
                     FLX_3B_TOT.Cols.Item(c).StyleFixedNew.TextAlign = TextAlignEnum.RightCenter
