@@ -87,11 +87,20 @@ Partial Public Class xtraGSTR1
     End Sub
 
     ''' <summary>
-    ''' Every close path, whether the button or the window itself, goes through CloseMe.
+    ''' Every close path, whether the button or the window itself, releases the references and the connection here; the form is disposed once the close completes.
     ''' </summary>
     Private Sub xtraGSTR1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
-        Call CloseMe()
+        _Services = Nothing
+        _COMON = Nothing
+        _CTRLBIND = Nothing
+        _VALIDATOR = Nothing
+
+        xlStyleNormal = Nothing
+        xlStyleDouble = Nothing
+        xlStyleDate = Nothing
+
+        If Not IsNothing(_CONN) Then _CONN.Dispose()
 
     End Sub
 
