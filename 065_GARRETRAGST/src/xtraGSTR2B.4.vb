@@ -245,6 +245,10 @@ Partial Public Class xtraGSTR2B
 
                 regorodatxval = dtbleSummmary.Rows(0).Item("tot_taxval")
 
+            Else
+                regorodadoc = 0
+                regorodatxbleval = 0
+                regorodatxval = 0
             End If
             GridViewSum.SetRowCellValue(4, "nodocs", regorodadoc)
             GridViewSum.SetRowCellValue(4, "taxableval", regorodatxbleval)
@@ -318,6 +322,10 @@ Partial Public Class xtraGSTR2B
 
                 regorodatxval = dtbleSummmary.Rows(0).Item("tot_taxval")
 
+            Else
+                regorodadoc = 0
+                regorodatxbleval = 0
+                regorodatxval = 0
             End If
             GridViewSum.SetRowCellValue(10, "nodocs", regorodadoc)
             GridViewSum.SetRowCellValue(10, "taxableval", regorodatxbleval)
@@ -386,6 +394,10 @@ Partial Public Class xtraGSTR2B
 
                 regorodatxval = dtbleSummmary.Rows(0).Item("tot_taxval")
 
+            Else
+                regorodadoc = 0
+                regorodatxbleval = 0
+                regorodatxval = 0
             End If
             GridViewSum.SetRowCellValue(16, "nodocs", regorodadoc)
             GridViewSum.SetRowCellValue(16, "taxableval", regorodatxbleval)
