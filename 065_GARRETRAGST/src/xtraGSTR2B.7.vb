@@ -97,8 +97,8 @@ Partial Public Class xtraGSTR2B
                     dvw = dtble_PR.DefaultView
                     dvw.RowFilter = "doc_type='Regular' and flg=3"
                 Case 4
-                    ' Rows 4 and 10 reload saved statement rows from the database instead of
-                    ' filtering dtble_PR.
+                    ' Rows 4, 10 and 16 reload saved statement rows from the database instead
+                    ' of filtering dtble_PR.
                     dvw = dataSaver.Get2BXLView(mnth, company_id, "Regular", 0, mysqlConn).DefaultView
                 Case 5
                     dvw = dtble_PR.DefaultView
@@ -121,8 +121,7 @@ Partial Public Class xtraGSTR2B
                     dvw = dtble_PR.DefaultView
                     dvw.RowFilter = "doc_type='Debit Note' and flg=1"
                 Case 16
-                    dvw = dtble_PR.DefaultView
-                    dvw.RowFilter = "doc_type='Credit Note' and flg=0"
+                    dvw = dataSaver.Get2BXLView(mnth, company_id, "Debit Note", 0, mysqlConn).DefaultView
                 Case 17
                     dvw = dtble_PR.DefaultView
                     dvw.RowFilter = "doc_type='Debit Note' and flg=0"
