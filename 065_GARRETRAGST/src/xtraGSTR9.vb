@@ -159,6 +159,10 @@ Public Class xtraGSTR9
         End Try
     End Sub
     Private Sub xtraGSTR9_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If Me.bckgrnd_worker.IsBusy Then
+            e.Cancel = True
+            Exit Sub
+        End If
         CloseMe()
     End Sub
 
@@ -321,8 +325,9 @@ Public Class xtraGSTR9
 
             ' The document belongs to the UI thread, so the reload is invoked rather than called.
             Me.Invoke(Me.New_SpreadSheet)
+            excel_book = CType(Me.Invoke(New Func(Of DevExpress.Spreadsheet.IWorkbook)(Function() Me.SpreadSheetCtrl.Document)), DevExpress.Spreadsheet.IWorkbook)
 
-            If Not IsNothing(Me.SpreadSheetCtrl.Document) Then
+            If Not IsNothing(excel_book) Then
                 '======================[Setting the Masters Data]
                 ar_fisyr = Me._acyear.Split("-")
                 st_fsyr_ystart = ar_fisyr(0)
@@ -333,9 +338,14 @@ Public Class xtraGSTR9
                 st_gstnno = Me._comn.GetCompanyGSTIN(Me._coid, Me._conn)
 
                 'My Excel WorkBook is "Document"
-                excel_book = Me.SpreadSheetCtrl.Document
+                Dim sheet_list As New List(Of DevExpress.Spreadsheet.Worksheet)
+                Me.Invoke(New MethodInvoker(Sub()
+                                                For Each ws As DevExpress.Spreadsheet.Worksheet In excel_book.Worksheets
+                                                    sheet_list.Add(ws)
+                                                Next
+                                            End Sub))
                 '---------------------------------------------------------
-                For Each excel_sheet In excel_book.Worksheets
+                For Each excel_sheet In sheet_list
                     ' GetGSTRData clears and resets d, so it must be a live DataTable for every
                     ' sheet.
                     If Not IsNothing(d) Then d.Dispose()
