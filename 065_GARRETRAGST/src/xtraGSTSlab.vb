@@ -118,13 +118,13 @@ Public Class xtraGSTSlab
                         ' Val reads the leading number and gives 0 for text that is not numeric,
                         ' so 9 shows as "9.00" and a blank rate as "0.00".
                         TXT_SPER.Text = Val(myData.Rows(0)("RateAmount")).ToString("0.00")
-                        TXT_SAC.Text = myData.Rows(0)("AcName")
+                        TXT_SAC.Text = myData.Rows(0)("AcName").ToString()
                     Case "CMB_CGST"
                         TXT_CPER.Text = Val(myData.Rows(0)("RateAmount")).ToString("0.00")
-                        TXT_CAC.Text = myData.Rows(0)("AcName")
+                        TXT_CAC.Text = myData.Rows(0)("AcName").ToString()
                     Case "CMB_IGST"
                         TXT_IPER.Text = Val(myData.Rows(0)("RateAmount")).ToString("0.00")
-                        TXT_IAC.Text = myData.Rows(0)("AcName")
+                        TXT_IAC.Text = myData.Rows(0)("AcName").ToString()
                 End Select
             End If
         Catch ex As Exception
