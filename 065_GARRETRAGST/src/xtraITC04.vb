@@ -453,6 +453,7 @@ GoExit:
         Catch ex As Exception
             _Return = False
             XtraMessageBox.Show("[UpdateMfgJWTransaction]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             If Not IsNothing(_dt) Then
                 _dt.Dispose()
@@ -500,6 +501,7 @@ GoExit:
         Catch ex As Exception
             _Return = False
             XtraMessageBox.Show("[UpdateJWMfgTransaction]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             If Not IsNothing(_dt) Then
                 _dt.Dispose()
@@ -610,6 +612,7 @@ GoExit:
             End If
         Catch ex As Exception
             XtraMessageBox.Show("[GenerateExcel]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
         Return dt
     End Function
