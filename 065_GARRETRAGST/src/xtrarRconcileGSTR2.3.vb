@@ -27,9 +27,11 @@ Partial Public Class xtrarRconcileGSTR2
             CloseMe()
         End If
     End Sub
+    Private _isClosing As Boolean = False
     ''' <summary>
     ''' Shared teardown, used both when setup fails and when the form is closing. The empty Catch
-    ''' swallows disposal errors, so the Finally block still reaches the connection.
+    ''' swallows disposal errors, so the Finally block still reaches the connection. When the form
+    ''' is closing, the close sequence disposes the form itself.
     ''' </summary>
     Private Sub CloseMe()
         Try
@@ -37,8 +39,10 @@ Partial Public Class xtrarRconcileGSTR2
             _COMON = Nothing
             _CTRLBIND = Nothing
             _VALIDATOR = Nothing
-            Me.Dispose(True)
-            GC.SuppressFinalize(Me)
+            If Not _isClosing Then
+                Me.Dispose(True)
+                GC.SuppressFinalize(Me)
+            End If
         Catch ex As Exception
         Finally
             ' The connection is closed and disposed only when it exists and is not already closed.
@@ -51,6 +55,8 @@ Partial Public Class xtrarRconcileGSTR2
         End Try
     End Sub
     Private Sub xtraGST2JsonCompare_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.Cancel Then Exit Sub
+        _isClosing = True
         CloseMe()
     End Sub
 
