@@ -221,6 +221,7 @@ Partial Public Class xtrarRconcileGSTR2
                     ' matches the grid row.
                     .Rows.Count = dt.Rows.Count + 1
                     .BeginUpdate()
+                    Try
                     For Each drow In dt.Rows
                         i += 1
                         .Item(i, _fcol.srno) = i
@@ -273,10 +274,13 @@ Partial Public Class xtrarRconcileGSTR2
                         PBAR.PerformStep()
                         Application.DoEvents()
                     Next
+                    Finally
                     .EndUpdate()
+                    End Try
                 End With
                 retval = True
             Else
+                FLX_GSTR1.Rows.Count = FLX_GSTR1.Rows.Fixed
                 XtraMessageBox.Show("There is no GSTR-1 data.",
                                     My.Application.Info.Title,
                                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -324,6 +328,7 @@ Partial Public Class xtrarRconcileGSTR2
                 With FLX_GSTR2
                     .Rows.Count = dt.Rows.Count + 1
                     .BeginUpdate()
+                    Try
                     For Each drow In dt.Rows
                         i += 1
                         .Item(i, _fcolgst2.srno) = i
@@ -379,10 +384,13 @@ Partial Public Class xtrarRconcileGSTR2
                         PBAR.PerformStep()
                         Application.DoEvents()
                     Next
+                    Finally
                     .EndUpdate()
+                    End Try
                 End With
                 retval = True
             Else
+                FLX_GSTR2.Rows.Count = FLX_GSTR2.Rows.Fixed
                 XtraMessageBox.Show("There is no GSTR-2 data.",
                                     My.Application.Info.Title,
                                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
