@@ -499,6 +499,7 @@ ExitPoint:
                 ' checksum to store.
                 If checksum_gstr1.Trim.Length > 0 Then
                     With FLX_GSTR1
+                        Dim alreadyMatched As Boolean = FLX_GSTR2.GetCellCheck(gstr2_row, _fcolgst2.sel) = CheckEnum.Checked AndAlso .GetCellCheck(gstr1_row, _fcol.sel) = CheckEnum.Checked
                         FLX_GSTR2.GetCellRange(gstr2_row, 1, gstr2_row, _fcolgst2.rsn).StyleNew.ForeColor = Color.Green
                         FLX_GSTR2.SetCellCheck(gstr2_row, _fcolgst2.sel, CheckEnum.Checked)
                         FLX_GSTR2.Item(gstr2_row, _fcolgst2.chksum) = checksum_gstr1
@@ -507,7 +508,7 @@ ExitPoint:
                         .SetCellCheck(gstr1_row, _fcol.sel, CheckEnum.Checked)
 
 
-                        _MATCHED += 1
+                        If Not alreadyMatched Then _MATCHED += 1
                     End With
                     LBL_COUNTER.Text = _MATCHED
                 Else
