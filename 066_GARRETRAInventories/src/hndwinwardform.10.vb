@@ -90,6 +90,7 @@ Partial Public Class hndwinwardform
             FunRet = False
             Exceptions(ex.Message, "LoadBillAddLessTrasactions")
         Finally
+            flx_AddLess.Redraw = True
             rng = Nothing
             DstAddLess.Dispose()
             dtAdLe.Dispose()
