@@ -92,10 +92,9 @@ Partial Public Class hndwinwardform
                         If bRow.Item("Editable") = "0" Then
                             flx_Entry.Cols(i).StyleNew.BackColor = _BCKCOLOR
                         End If
-                        ' The list is set on the column named "Item", not on column i, so that
-                        ' column must already be named when this runs.
+                        ' The list is set on column i, the field flagged as a combo.
                         If bRow.Item("colcombo") = "1" Then
-                            .Cols("Item").ComboList = GetColCmbList(bRow.Item("ColDBField"))
+                            .Cols(i).ComboList = GetColCmbList(bRow.Item("ColDBField"))
                         End If
 
                         ' Integer.Parse throws on a blank or non-numeric decimals value. Control
@@ -306,6 +305,7 @@ Partial Public Class hndwinwardform
             ' setup step.
             Exceptions(ex.Message, "SetEntryPad")
         Finally
+            flx_Entry.Redraw = True
             bTable.Dispose()
         End Try
         Return retVal
