@@ -83,7 +83,8 @@ Partial Public Class hndwinwardform
                             Exit Sub
 
                         Catch ex As Exception
-
+                            Exceptions(ex.Message, "AE")
+                            Exit Sub
                         Finally
 
                             slViewer = Nothing
