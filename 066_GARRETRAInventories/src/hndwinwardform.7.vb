@@ -5,7 +5,7 @@ Partial Public Class hndwinwardform
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Uses only the first row whose behavior is TDS. Returns 0 when there is none.
+    ''' Uses only the first row in use (TransID above 0) whose behavior is TDS. Returns 0 when there is none.
     ''' </summary>
     Private Function GetTDSAmount() As Double
 
@@ -15,7 +15,7 @@ Partial Public Class hndwinwardform
 
                 For mRow = 1 To .Rows.Count - 1
 
-                    If Not IsNothing(.Item(mRow, flxALCols.Behavior)) Then
+                    If Not IsNothing(.Item(mRow, flxALCols.Behavior)) AndAlso Val(.Item(mRow, flxALCols.TransID)) > 0 Then
 
                         If .Item(mRow, flxALCols.Behavior).ToString.ToUpper = "TDS".ToUpper Then
 
@@ -262,7 +262,7 @@ Partial Public Class hndwinwardform
                     ' Columns shaded with _BCKCOLOR are read-only and are left untouched.
                     If flx_Entry.Cols(mCol).StyleDisplay.BackColor = _BCKCOLOR Then Exit Sub
                     Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If flx_Entry.Cols(mCol).DataType Is GetType(String) Then
                             ' Clearing the item description also clears its item code, so the two
                             ' never disagree.
@@ -283,7 +283,7 @@ Partial Public Class hndwinwardform
                     If Me.flx_AddLess.Rows.Count <= 1 Then Exit Sub
                     If flx_AddLess.Cols(mCol).StyleDisplay.BackColor = _BCKCOLOR Then Exit Sub
                     Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If flx_AddLess.Cols(mCol).DataType Is GetType(String) Then
                             ' Clearing the description also zeros TransID and ACTransID, so the
                             ' row is treated as unused when the net amount is calculated.
