@@ -198,9 +198,9 @@ Partial Public Class hndwinwardform
     End Sub
 
     Private Sub txt_MainAc_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_MainAc.KeyPress, txt_Account.KeyPress, txt_VucherNo.KeyPress, txtmsk_Date.KeyPress, txt_bill.KeyPress, txt_ref_vhno.KeyPress, txtmsk_chDate.KeyPress, txt_challan.KeyPress, TXT_LOT_DESG.KeyPress
-        ' Enter is turned into Tab to move to the next field. txt_Account is also handled by
+        ' Enter is turned into Tab to move to the next field. For txt_Account this is left to
         ' txt_Account_KeyPress, which acts on the same key.
-        If Asc(e.KeyChar) = 13 Then SendKeys.Send("{TAB}")
+        If Asc(e.KeyChar) = 13 AndAlso sender IsNot txt_Account Then SendKeys.Send("{TAB}")
     End Sub
 
     Private Sub txt_MainAc_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_MainAc.TextChanged
