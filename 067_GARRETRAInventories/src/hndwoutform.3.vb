@@ -36,9 +36,12 @@ Partial Public Class hndwoutform
                 gp_ref_vhers.Visible = True
                 gp_vhlister.Left = (Me.Width - gp_vhlister.Width) / 2 : gp_vhlister.Top = (Me.Height - gp_vhlister.Height) / 2
                 gp_ref_vhers.Top = gp_pro.Top : gp_ref_vhers.Left = Me.Width - gp_ref_vhers.Width - 2
-                ' When the reference panel is shown, the challan panel sits directly to its left
-                ' in both layouts.
-                gp_chlan.Top = gp_ref_vhers.Top : gp_chlan.Left = gp_ref_vhers.Left - gp_chlan.Width
+                ' When the reference panel is shown, the other top panel sits directly to its left.
+                If _DESIGNWISE = True Then
+                    gp_pro.Top = gp_ref_vhers.Top : gp_pro.Left = gp_ref_vhers.Left - gp_pro.Width
+                Else
+                    gp_chlan.Top = gp_ref_vhers.Top : gp_chlan.Left = gp_ref_vhers.Left - gp_chlan.Width
+                End If
             End If
             If _DESIGNWISE = True Then
                 gp_vhr.Top = gp_chlan.Top : gp_vhr.Left = gp_chlan.Left + gp_chlan.Width + 4
