@@ -265,7 +265,7 @@ Partial Public Class hndwoutform
             ' any combo column is built.
             With Services.GetColComboList(_WRITE_TABLE, pfldName, CONN, MENU_TYPE)
                 For Each dr As DataRow In .Rows
-                    GetColCmbList = GetColCmbList + dr.Item(pfldName) + "|"
+                    GetColCmbList = GetColCmbList & dr.Item(pfldName).ToString() & "|"
                 Next dr
             End With
         Catch ex As Exception
