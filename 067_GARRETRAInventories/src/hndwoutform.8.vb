@@ -31,8 +31,8 @@ Partial Public Class hndwoutform
                 txt_bill.Text = IIf(IsDBNull(Dr("Bill")), "", Dr("Bill"))
                 txt_bill.Tag = IIf(IsDBNull(Dr("TrnasID")), 0, Dr("TrnasID"))
 
-                ToolTipCtrl.SetTitle(Me.txt_Account, Dr("party_address"))
-                ToolTipCtrl.SetToolTip(Me.txt_Account, Dr("party_other_info"))
+                ToolTipCtrl.SetTitle(Me.txt_Account, IIf(IsDBNull(Dr("party_address")), "", Dr("party_address")))
+                ToolTipCtrl.SetToolTip(Me.txt_Account, IIf(IsDBNull(Dr("party_other_info")), "", Dr("party_other_info")))
 
                 txtmsk_Date.Text = IIf(IsDBNull(Dr("BillDate")), "", Dr("BillDate"))
                 txt_netamt.Text = CDec(IIf(IsDBNull(Dr("netamount")), 0, Dr("netamount"))).ToString(COMPANY_DESIMALS_FORMAT)
