@@ -95,6 +95,7 @@ Partial Public Class hndwoutform : Inherits System.Windows.Forms.Form
             _retval = False
             Exceptions(ex.Message, "GetVoucherItems")
         Finally
+            flx_inw_items.Redraw = True
             _dt.Dispose()
             Me.Cursor = Cursors.Default
         End Try
@@ -384,6 +385,7 @@ Partial Public Class hndwoutform : Inherits System.Windows.Forms.Form
         Catch ex As Exception
             Exceptions(ex.Message, "PrintCall")
         Finally
+            Me.Cursor = Cursors.Default
             _dt.Dispose()
         End Try
     End Sub
