@@ -33,6 +33,7 @@ Public Class xtraInwProcess
     Dim _EPTTABLE As DataTable
     Dim _MAIN_PARTY_CHLN_INWARD As Boolean = False
     Dim Sret As Object
+    Dim _SAVING As Boolean = False
     Public Sub New(ByVal databasename As String)
 
         ' This call is required by the designer.
@@ -85,6 +86,7 @@ Public Class xtraInwProcess
         ' load error also lands in the Else branch.
         If GetBalanceItems() Then
             Me.ShowDialog(parant)
+            CloseMe()
         Else
             XtraMessageBox.Show("There are no pending items found to further processes.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             CloseMe()
@@ -167,14 +169,14 @@ Public Class xtraInwProcess
                     flx.Cols(mCol).Caption = "XCQTY"
                     flx.Cols(mCol).Width = 30
                     flx.Cols(mCol).Name = "XCQTY"
-                    flx.Cols(mCol).DataType = GetType(Integer)
+                    flx.Cols(mCol).DataType = GetType(Double)
                     flx.Cols(mCol).Visible = False
 
                     ' DESC1 takes the width the other visible columns leave, less 20 pixels. With
                     ' the 559-pixel grid and SEL 30, SRNO 45 and four 80-wide columns visible,
                     ' DESC1 gets 559 - 395 - 20 = 144.
                     totWid = 0
-                    For ic As Integer = 0 To .Cols.Count - 1
+                    For ic As Integer = 0 To flx.Cols.Count - 1
                         If flx.Cols(ic).Visible Then
                             If flx.Cols(ic).Name.ToUpper <> "DESC1" Then
                                 totWid = totWid + flx.Cols(ic).Width
@@ -519,7 +521,9 @@ Public Class xtraInwProcess
         Return selected
     End Function
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
+        If _SAVING Then Exit Sub
         If Me.CheckItemsSelected() Then
+            _SAVING = True
             Dim dTable As New DataTable
             Dim str As String = ""
             ' DoEvents lets the loading picture paint before the database calls block the UI
@@ -527,7 +531,7 @@ Public Class xtraInwProcess
             LayoutControlItem11.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always   ' picProcess
             Application.DoEvents()
             ' Header and lines are written by separate calls; if SavetransactionData fails, the
-            ' header row from SaveData stays and the dialog remains open.
+            ' header row from SaveData is removed again and the dialog remains open.
             If SaveData() Then
                 If SavetransactionData() Then
                     ' The success message needs at least one menu point row for this menu type to
@@ -538,10 +542,14 @@ Public Class xtraInwProcess
                     XtraMessageBox.Show(str, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     dTable.Dispose()
                     Me.Close()
+                Else
+                    RemoveData(_BILLID)
+                    _BILLID = 0
                 End If
             End If
             LayoutControlItem11.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never  'picProcess
             Application.DoEvents()
+            _SAVING = False
         Else
             XtraMessageBox.Show("There is no item selected.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
