@@ -271,6 +271,8 @@ Partial Public Class ppfab_production
                     .Item(i, pro_col.qty) = 0
                     .Item(i, pro_col.rate) = 0
                     .Item(i, pro_col.amt) = 0
+                    .Item(i, pro_col.per) = ""
+                    .Item(i, pro_col.rmks) = ""
                     .Item(i, pro_col.item_id) = 0
                     ' Each production row gets its own row number as pro_row_id and a zero
                     ' con_row_id. The consumption grid below does the reverse, so a row id tells
@@ -295,6 +297,8 @@ Partial Public Class ppfab_production
                     .Item(i, pro_col.qty) = 0
                     .Item(i, pro_col.rate) = 0
                     .Item(i, pro_col.amt) = 0
+                    .Item(i, pro_col.per) = ""
+                    .Item(i, pro_col.rmks) = ""
                     .Item(i, pro_col.item_id) = 0
                     .Item(i, pro_col.pro_row_id) = 0
                     .Item(i, pro_col.con_row_id) = i
@@ -316,8 +320,9 @@ Partial Public Class ppfab_production
             If Not IsNothing(dTble_Consume) Then dTble_Consume.Dispose()
             If Not IsNothing(dTble_Pro_Rolls) Then dTble_Pro_Rolls.Dispose()
             If Not IsNothing(dTble_Con_Rolls) Then dTble_Con_Rolls.Dispose()
-            ' This disposes the form while it is still handling its own FormClosing event.
-            Me.Dispose(True)
+            ' The form is disposed only after its own FormClosing event has finished. A form that
+            ' was never shown (SetControls failed) has no handle to post to and is disposed at once.
+            If Me.IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(Sub() Me.Dispose(True))) Else Me.Dispose(True)
             GC.SuppressFinalize(Me)
         Catch ex As Exception
         Finally
