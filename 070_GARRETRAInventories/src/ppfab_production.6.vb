@@ -12,6 +12,8 @@ Partial Public Class ppfab_production
         Dim item_id As Integer = 0
         Dim pro_trasns_tr_id As String = ""
         Dim pro_id As Integer = 0
+        Dim row_saved As Boolean = False
+        Dim all_rows_saved As Boolean = True
         Try
             Dim del_qry As String = ""
             ' Each delete commits on its own, so all production, consumption and roll lines of
@@ -35,6 +37,7 @@ Partial Public Class ppfab_production
                             ' An empty return means the insert failed and a message was already
                             ' shown, so the row's consumption and rolls are not attempted.
                             pro_trasns_tr_id = SaveProductionTransactions(production_master_id, r)
+                            row_saved = False
                             If pro_trasns_tr_id.Trim.Length > 0 Then
                                 ' Consumption returns False when this row has no consumption
                                 ' lines. In that case neither roll table is written for the row.
@@ -43,12 +46,14 @@ Partial Public Class ppfab_production
                                         If SaveConsumptionRolls(production_master_id, pro_id) Then
                                             ' re turns True once any row completes all four steps
                                             ' and is only set back to False by an exception. A
-                                            ' later row that fails does not clear it.
+                                            ' later row that fails clears all_rows_saved instead.
+                                            row_saved = True
                                             re = True
                                         End If
                                     End If
                                 End If
                             End If
+                            If Not row_saved Then all_rows_saved = False
                         End If
                     Else
                         ' The first row with a blank item ends the loop, so rows below a blank row
@@ -62,7 +67,7 @@ Partial Public Class ppfab_production
             re = False
             XtraMessageBox.Show("[SaveTransactions]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
-        Return re
+        Return re AndAlso all_rows_saved
     End Function
     Private Function SaveProductionTransactions(ByVal production_master_id As Integer, ByVal rowindex As Integer) As String
         Dim transaction_id As String = ""
