@@ -16,17 +16,19 @@ Partial Public Class ppfab_production
         Try
             ' The default button is No, so pressing Enter on the prompt keeps the voucher.
             If DevExpress.XtraEditors.XtraMessageBox.Show("Are you sure you want to delete this voucher?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
-                ' All four deletes go in one batch, and each one is committed on its own. If a
-                ' later statement fails, the earlier deletes stay in the database.
-                Qrystr = "delete from ppfab_pro_mst where (trnasid=" & mst_id & "); commit;" & _
-                               "delete from ppfab_pro_trans where (pro_mst_id=" & mst_id & "); commit;" & _
-                               "delete from ppfab_pro_rolls where (pro_mst_id=" & mst_id & "); commit;" & _
+                ' All four deletes go in one batch inside a single transaction, committed once at
+                ' the end. If a statement fails, the transaction is rolled back.
+                Qrystr = "start transaction; delete from ppfab_pro_mst where (trnasid=" & mst_id & ");" & _
+                               "delete from ppfab_pro_trans where (pro_mst_id=" & mst_id & ");" & _
+                               "delete from ppfab_pro_rolls where (pro_mst_id=" & mst_id & ");" & _
                                "delete from ppfab_con_rolls where (pro_mst_id=" & mst_id & "); commit;"
                 If comn_func.ExecuteQry(Qrystr, mysql_conn) Then
                     DevExpress.XtraEditors.XtraMessageBox.Show("Voucher has been deleted successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     ' The form is reset only when the query reports success. After a failure the
                     ' voucher stays on screen.
                     PrepareToNewVoucher()
+                Else
+                    comn_func.ExecuteQry("rollback;", mysql_conn)
                 End If
             Else
                 TxtVoucher.Select()
@@ -103,9 +105,11 @@ Partial Public Class ppfab_production
     Private Sub DeleteConsumptionRow()
         Dim row_no As Integer = FlxConsumption.Row
         Dim item_id As Integer = 0
+        Dim pro_row_id As Integer = 0
         Try
             If row_no > 0 Then
                 item_id = CType(FlxConsumption.Item(row_no, pro_col.item_id), Integer)
+                pro_row_id = CType(FlxProduction.Item(FlxProduction.Row, pro_col.pro_row_id), Integer)
                 ' Warning Of Deletion Of Row..
                 If DevExpress.XtraEditors.XtraMessageBox.Show("Are you sure you want to delete this consumption row?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                     ' First Accept Changes In Original Consume Datatable
@@ -113,9 +117,9 @@ Partial Public Class ppfab_production
 
                     'Remove Concerned Rows From Datatable... 
                     For Each dRow As DataRow In dTble_Consume.Rows
-                        ' The match is on item_id only, so this item's records are removed under
-                        ' every production row.
-                        If dRow("item_id") = item_id Then dRow.Delete()
+                        ' The match is on item_id and the current production row, so only this
+                        ' item's records under that production row are removed.
+                        If dRow("item_id") = item_id AndAlso dRow("pro_row_id") = pro_row_id Then dRow.Delete()
                     Next
 
                     'Accept Changes In Consume Datatable... Now Sure Consume Datatable Contains All Rows Except Those WHo's Item Id Is Passed..
