@@ -616,7 +616,7 @@ Public Class ppfab_rolls
             End If
             ' Runs after every edit in both modes, so net weight and totals follow gross weight
             ' changes.
-            CalculateRowValue(e.Row)
+            CalculateRowValue(Math.Max(e.Row, 1))
         End With
     End Sub
 
@@ -636,7 +636,8 @@ Public Class ppfab_rolls
                     Else
                         .SetCellCheck(0, flxCol.sel, CheckEnum.Unchecked)
                     End If
-                    CheckSelectedRows()
+                    BtnSave.Enabled = CheckSelectedRows()
+                    CalculateRowValue(1)
                 End With
             End If
         Catch ex As Exception
@@ -737,6 +738,7 @@ Public Class ppfab_rolls
                 TxtTotalKG.EditValue = ttlnet_wt
             End With
         Catch ex As Exception
+            XtraMessageBox.Show("[CalculateRowValue]" + vbNewLine + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
