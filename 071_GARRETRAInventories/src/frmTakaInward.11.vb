@@ -26,6 +26,7 @@ Partial Public Class frmTakaInward
             If EditMode Then
                 Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.TakaEntries, pbillid, 0, conn, 0)
             End If
+            Services.ExecuteQuery("start transaction;", True, conn)
 
 
             Using cmdSaveTakas As New MySqlCommand("insert_takas", conn)
@@ -136,12 +137,13 @@ Partial Public Class frmTakaInward
                 End If
 
             End Using
+            ' The commit runs only after every taka was inserted. On an error any partial inserts
+            ' are rolled back; the removal above has already been committed by RemoveItemsFromBill.
+            Services.ExecuteQuery("commit;", True, conn)
         Catch ex As Exception
             Exceptions(ex.Message, "SaveTakas")
+            Services.ExecuteQuery("rollback;", True, conn)
         Finally
-            ' This commit runs in Finally, so it runs whether or not the loop threw, and rows
-            ' inserted before an error are committed along with the rest.
-            Services.ExecuteQuery("commit;", True, conn)
             ShowProcess(False, "")
             Me.Cursor = Cursors.Default
         End Try
@@ -238,6 +240,7 @@ Partial Public Class frmTakaInward
         Dim strColumnName, strDataType As String
         Dim strUniqueID As String = ""
         Dim ColumnList As New ArrayList
+        Dim schemaPruned As Boolean = False
 
         Try
             Me.Cursor = Cursors.WaitCursor
@@ -292,11 +295,12 @@ Partial Public Class frmTakaInward
                                 End If
                             Next
 
-                            ' Only on the first grid row, every column the grid already supplies
+                            ' Only on the first saved grid row, every column the grid already supplies
                             ' is dropped from the schema list. What remains are the btrans columns
                             ' the grid lacks, which the loop below fills with bill-level values or
                             ' type defaults.
-                            If mRow = 1 Then
+                            If Not schemaPruned Then
+                                schemaPruned = True
                                 For cnt = 0 To cmdBillTransaction.Parameters.Count - 1
                                     strDataType = Mid(cmdBillTransaction.Parameters(cnt).ParameterName, 2, cmdBillTransaction.Parameters(cnt).ParameterName.Length).Trim.ToUpper
                                     ctr = 0
