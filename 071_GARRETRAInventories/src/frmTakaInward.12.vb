@@ -153,6 +153,7 @@ Partial Public Class frmTakaInward
                     If txt_search.Text.Trim.Length = 0 Then
                         Me.lbl_msg.Text = (.Rows.Count - 1).ToString + " Item(s) found."
                     Else
+                        Me.lbl_msg.Text = FindItems(txt_search.Text, fLOT.LOT).ToString + " Item(s) found."
                     End If
                     Me.btn_o_ok.Enabled = True
                     .Row = mRow
@@ -257,7 +258,11 @@ Partial Public Class frmTakaInward
                 ' SHORT = conqty - qty and SHRT_PER = SHORT / conqty * 100, e.g. 100 and 97.5 give
                 ' 2.5 and "2.500".
                 .Item(e.Row, "SHORT") = Val(.GetDataDisplay(e.Row, "conqty")) - Val(.GetDataDisplay(e.Row, "qty"))
-                .Item(e.Row, "SHRT_PER") = Format(Val(.GetDataDisplay(e.Row, "SHORT")) / Val(.GetDataDisplay(e.Row, "conqty")) * 100, "0.000")
+                If Val(.GetDataDisplay(e.Row, "conqty")) <> 0 Then
+                    .Item(e.Row, "SHRT_PER") = Format(Val(.GetDataDisplay(e.Row, "SHORT")) / Val(.GetDataDisplay(e.Row, "conqty")) * 100, "0.000")
+                Else
+                    .Item(e.Row, "SHRT_PER") = Format(0, "0.000")
+                End If
                 If e.Col = .Cols("qty").Index Then
                     ' A zero qty unticks the roll and any other qty ticks it.
                     If Val(.GetDataDisplay(e.Row, e.Col)) = 0 Then
