@@ -267,7 +267,7 @@ Partial Public Class frmTakaInward
                         For j As Integer = 0 To .Count - 1
 
                             ' Subtracts this inward row's own pieces, metres and short from every
-                            ' 3201–3299 dispatch row of the same lot for the account, mirroring
+                            ' 3200–3299 dispatch row of the same lot for the account, mirroring
                             ' how EditUpdate writes one total to each. Rpcs 10 less an inward row
                             ' of 4 leaves 6.
                             Services.ExecuteQuery("update btrans set " & _
@@ -277,7 +277,7 @@ Partial Public Class frmTakaInward
                                                   " where lotno =  '" & MySqlHelper.EscapeString(dttrans.Rows(j).Item("lotno").ToString) & "'" & _
                                                   " and billtransid in ( select trnasid from billmaster where actrnasid = " & dttrans.Rows(j).Item("AcTrnasid") & _
                                                   " and coid  = " & _CompanyID & _
-                                                  " and menutype between 3201 and 3299) ;", True, conn1)
+                                                  " and menutype between 3200 and 3299) ;", True, conn1)
 
                             ' The dispatch bill this inward row points to is reopened with upd =
                             ' '0' whatever balance remains on it.
