@@ -115,6 +115,7 @@ Partial Public Class frmTakaInward
             Exceptions(ex.Message, "LoadLOTInward")
         Finally
             DTOutward.Dispose()
+            flx_lotd.Redraw = True
             Me.Cursor = Cursors.Default
         End Try
     End Sub
@@ -210,6 +211,8 @@ Partial Public Class frmTakaInward
             End If
         Catch ex As Exception
             Exceptions(ex.Message, "LoadInwardchaln")
+        Finally
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
     Private Sub flx_lotd_DoubleClick(sender As Object, e As EventArgs)
