@@ -179,11 +179,11 @@ Partial Public Class frmTakaInward
 
 
                 .Cols(flxALCols.SrNo).Width = 50
-                ' The width of Description (or Remarks) depends on the screen width. Screens from
+                ' The width of Description depends on the screen width. Screens from
                 ' 1024 up to 1099 get a narrower Description, and any width outside the two ranges
                 ' gets 591.
                 If (_ScreenWidth >= 800 And _ScreenWidth < 1000) Then
-                    .Cols(flxALCols.Remarks).Width = 128
+                    .Cols(flxALCols.Description).Width = 128
                 ElseIf (_ScreenWidth >= 1024 And _ScreenWidth < 1100) Then
                     .Cols(flxALCols.Description).Width = 262
                 Else
@@ -318,6 +318,8 @@ Partial Public Class frmTakaInward
                 .Cols(flxALCols.CalWithBill).Visible = flx_AddLess.Cols(flxALCols.CalWithBill).Visible
                 .Cols(flxALCols.Kind).Visible = flx_AddLess.Cols(flxALCols.Kind).Visible
                 .Cols(flxALCols.SourceVal).Visible = flx_AddLess.Cols(flxALCols.SourceVal).Visible
+                .Cols(flxALCols.Remarks).Visible = flx_AddLess.Cols(flxALCols.Remarks).Visible
+                .Cols(flxALCols.recpay_id).Visible = flx_AddLess.Cols(flxALCols.recpay_id).Visible
                 ' As with the entry totals, this grid is display only.
                 .Enabled = False
             End With
