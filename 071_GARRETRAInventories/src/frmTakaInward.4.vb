@@ -115,7 +115,7 @@ Partial Public Class frmTakaInward
                             Else
                                 .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, .Item(mRow - 1, flxALCols.OutPut), .Item(mRow, flxALCols.ALAmount), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), mStr.Length), COMPANY_DESIMALS_FORMAT)
                             End If
-                            mValue = True
+                            If mRow > 1 OrElse Val(flx_ETotals.Item(0, "Amount")) <> 0 Then mValue = True
                         Case "On Quantity".ToUpper
                             If Val(flx_AddLess.GetDataDisplay(mRow, flxALCols.OnAmount)) <= 0 Then
                                 .Item(mRow, flxALCols.OnAmount) = GetTotalQty()
@@ -135,7 +135,7 @@ Partial Public Class frmTakaInward
                             Else
                                 .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, .Item(mRow - 1, flxALCols.OutPut), .Item(mRow, flxALCols.ALAmount), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), mStr.Length), COMPANY_DESIMALS_FORMAT)
                             End If
-                            mValue = True
+                            If mRow > 1 OrElse Val(flx_ETotals.Item(0, "Amount")) <> 0 Then mValue = True
                         ' Unlike the other bases, "Amount" needs a gross amount on every row, not
                         ' only on row 1.
                         Case "Amount".ToUpper
@@ -171,8 +171,9 @@ Partial Public Class frmTakaInward
                             Else
                                 If Val(flx_AddLess.GetDataDisplay(mRow, flxALCols.OnAmount)) <= 0 Then
                                     .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, .Item(mRow - 1, flxALCols.OutPut), .Item(mRow, flxALCols.ALAmount), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), mStr.Length), COMPANY_DESIMALS_FORMAT)
-                                End If
+                                Else
                                 .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, flx_ETotals.Item(0, "Amount"), .Item(mRow, flxALCols.ALAmount), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), mStr.Length), COMPANY_DESIMALS_FORMAT)
+                                End If
                                 mValue = True
                             End If
                         Case Else
