@@ -49,12 +49,11 @@ Partial Public Class frmTakaInward
         Try
             Me.Cursor = Cursors.WaitCursor
             CopiedString = ""
-            ' The row is stored as the text of columns 1 onward, each followed by ';', and column
-            ' 0 is skipped. For three columns this gives "a;b;", which PasteRow splits into "a",
-            ' "b" and an empty tail. A cell holding ';' splits into extra parts and moves later
-            ' values one column to the right.
+            ' The row is stored as the text of columns 1 onward, each followed by a null character,
+            ' and column 0 is skipped. PasteRow splits it back into one part per column and an
+            ' empty tail.
             For num As Integer = 1 To flx_Entry.Cols.Count - 1
-                CopiedString = CopiedString & flx_Entry(flx_Entry.Row, num) & ";"
+                CopiedString = CopiedString & flx_Entry(flx_Entry.Row, num) & ControlChars.NullChar
             Next
         Catch ex As Exception
             Exceptions(ex.Message, "CopyRow")
@@ -71,7 +70,7 @@ Partial Public Class frmTakaInward
                     Me.Cursor = Cursors.WaitCursor
 
                     Dim CopyArray() As String
-                    CopyArray = CopiedString.Split(";"c)
+                    CopyArray = CopiedString.Split(ControlChars.NullChar)
 
                     Dim mRow As C1.Win.C1FlexGrid.Row
                     ' With data rows present, the copy goes in at the current row and pushes that
@@ -94,7 +93,7 @@ Partial Public Class frmTakaInward
                     Me.Cursor = Cursors.WaitCursor
 
                     Dim CopyArray() As String
-                    CopyArray = CopiedString.Split(";"c)
+                    CopyArray = CopiedString.Split(ControlChars.NullChar)
 
                     Dim mRow As C1.Win.C1FlexGrid.Row
                     mRow = flx_Entry.Rows.Add()
@@ -126,7 +125,7 @@ Partial Public Class frmTakaInward
                     If Me.flx_Entry.Cols(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
 
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 And mCol > 0 Then
                         ' String columns are cleared to empty text, and all others to 0.
                         If Me.flx_Entry.Cols(mCol).DataType Is GetType(String) Then
                             If flx_Entry.Cols(mCol).Name = "Desc1" Then
@@ -425,16 +424,14 @@ Partial Public Class frmTakaInward
 #End Region
 
     Private Sub MCalendar_DateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MCalendar.DateChanged
-        ' e.End is the last date of the selected range. Formatting day-first and then reading with
-        ' Date.Parse gives back the same date only when the current culture reads day before
-        ' month.
-        _SelectedDate = Date.Parse(Format(e.End.Date, "dd/MM/yyyy"))
+        ' e.End is the last date of the selected range.
+        _SelectedDate = e.End.Date
     End Sub
 
     Private Sub MCalendar_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MCalendar.DateSelected
         MCalendar.SendToBack()
         MCalendar.Visible = False
-        _SelectedDate = Date.Parse(Format(e.End.Date, "dd/MM/yyyy"))
+        _SelectedDate = e.End.Date
         ' The date becomes text in the current culture's short date format, which the mask of
         ' txtmsk_Date has to accept.
         txtmsk_Date.Text = _SelectedDate
