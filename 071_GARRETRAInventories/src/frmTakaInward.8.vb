@@ -324,7 +324,7 @@ Partial Public Class frmTakaInward
                         If rwColumn.ColumnName.ToUpper = "SrNo".ToUpper Then
                             ' Serial numbers get a trailing dot and, below 10, a leading zero,
                             ' e.g. 7 shows as "07." and 12 as "12.". A null shows as 0.
-                            .Item(intRow, intCol) = IIf(IsDBNull(rwProduct.Item(rwColumn.ColumnName)), 0, IIf(rwProduct.Item(rwColumn.ColumnName) < 10, "0" & rwProduct.Item(rwColumn.ColumnName) & ".", rwProduct.Item(rwColumn.ColumnName) & "."))
+                            .Item(intRow, intCol) = If(IsDBNull(rwProduct.Item(rwColumn.ColumnName)), CObj(0), IIf(rwProduct.Item(rwColumn.ColumnName) < 10, "0" & rwProduct.Item(rwColumn.ColumnName) & ".", rwProduct.Item(rwColumn.ColumnName) & "."))
                         ElseIf rwColumn.DataType Is GetType(System.Int32) Then
                             ' Integers are shown with no decimals and doubles with three, e.g. 2.5
                             ' as "2.500". Nulls show as 0 in every branch.
