@@ -171,6 +171,7 @@ Partial Public Class frmTakaInward
             flx = flx_Misc
             flx = Nothing
         Catch ex As Exception
+            ValidateEntries = False
             Exceptions(ex.Message, "ValidateEntries")
         End Try
     End Function
