@@ -113,6 +113,8 @@ Public Class UC_Activity
         ' which puts the caret after the prefilled text.
         SendKeys.Send("{END}")
         Me.ShowDialog(parent)
+        MyBase.Dispose(True)
+        GC.SuppressFinalize(Me)
         Return Me.return_data
     End Function
     Private Sub SetGrdColWidth()
@@ -246,8 +248,6 @@ Public Class UC_Activity
     End Function
     Private Sub UC_Activity_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         comon_func = Nothing
-        MyBase.Dispose(True)
-        GC.SuppressFinalize(Me)
     End Sub
 
     Private Sub FLX_LIST_DoubleClick(sender As Object, e As EventArgs) Handles FLX_LIST.DoubleClick
