@@ -294,7 +294,6 @@ Partial Public Class acLister
                 SetGrdCols()
 
 
-                .EndUpdate()
             End With
         Catch ex As Exception
             retval = 0
@@ -302,6 +301,7 @@ Partial Public Class acLister
             ' whatever state it had reached before the exception.
             XtraMessageBox.Show("[SearchText]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            flxLister.EndUpdate()
             dst.Dispose()
         End Try
         Return retval
