@@ -45,7 +45,13 @@ Partial Public Class acLister
             Else
                 ' With no group chosen, the account's own name is added as a new item with value
                 ' 0. Add returns its index, which is then selected.
-                cmbPartyGrp.SelectedIndex = cmbPartyGrp.Properties.Items.Add(New DevExpress.XtraEditors.Controls.ImageComboBoxItem(txtAccount.Text.ToUpper(), 0, 1))
+                ' An item with the same name and value 0 is reused when already present.
+                Dim NEWIDX As Integer = -1
+                For I As Integer = 0 To cmbPartyGrp.Properties.Items.Count - 1
+                    If Val(cmbPartyGrp.Properties.Items(I).Value) = 0 AndAlso cmbPartyGrp.Properties.Items(I).Description = txtAccount.Text.ToUpper() Then NEWIDX = I
+                Next
+                If NEWIDX < 0 Then NEWIDX = cmbPartyGrp.Properties.Items.Add(New DevExpress.XtraEditors.Controls.ImageComboBoxItem(txtAccount.Text.ToUpper(), 0, 1))
+                cmbPartyGrp.SelectedIndex = NEWIDX
             End If
         End If
     End Sub
