@@ -32,19 +32,19 @@ Public Class manageAccountLister
                     ' nothing was chosen, and only the first row is read.
                     Dim dtable As DataTable = ac.xShow(ParantFrm, str, AccountType, SkipAccountID, CompanyID, ShowAddNew, 0, "")
                     If Not IsNothing(dtable) Then
-                        TextEditor.Text = dtable.Rows(0).Item("PARTY")
+                        TextEditor.Text = dtable.Rows(0).Item("PARTY").ToString
                         TextEditor.Tag = dtable.Rows(0).Item("P_ID")
-                        If Not IsNothing(TEXTBOX_FOR_CITY) Then TEXTBOX_FOR_CITY.Text = dtable.Rows(0).Item("P_CITY")
+                        If Not IsNothing(TEXTBOX_FOR_CITY) Then TEXTBOX_FOR_CITY.Text = dtable.Rows(0).Item("P_CITY").ToString
                         ' In edit mode, broker, broker city, transport, haste and destination keep
                         ' their saved values; only the party and its city are replaced.
                         If Not EditMode Then
-                            If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Text = dtable.Rows(0).Item("P_BROKER_CODE")
-                            If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Tag = Val(dtable.Rows(0).Item("P_BROK_ID"))
-                            If Not IsNothing(TEXTBOX_FOR_BROKER_CITY) Then TEXTBOX_FOR_BROKER_CITY.Text = dtable.Rows(0).Item("P_BROK_CITY")
-                            If Not IsNothing(TRANSPORT_CMBO) Then TRANSPORT_CMBO.Text = dtable.Rows(0).Item("P_TRANSPORT")
-                            If Not IsNothing(HASTE_CMBO) Then HASTE_CMBO.Text = dtable.Rows(0).Item("P_HASTE")
+                            If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Text = dtable.Rows(0).Item("P_BROKER_CODE").ToString
+                            If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Tag = Val(dtable.Rows(0).Item("P_BROK_ID").ToString)
+                            If Not IsNothing(TEXTBOX_FOR_BROKER_CITY) Then TEXTBOX_FOR_BROKER_CITY.Text = dtable.Rows(0).Item("P_BROK_CITY").ToString
+                            If Not IsNothing(TRANSPORT_CMBO) Then TRANSPORT_CMBO.Text = dtable.Rows(0).Item("P_TRANSPORT").ToString
+                            If Not IsNothing(HASTE_CMBO) Then HASTE_CMBO.Text = dtable.Rows(0).Item("P_HASTE").ToString
                             ' The destination defaults to the party's own city.
-                            If Not IsNothing(DESTINATION_CMBO) Then DESTINATION_CMBO.Text = dtable.Rows(0).Item("P_CITY")
+                            If Not IsNothing(DESTINATION_CMBO) Then DESTINATION_CMBO.Text = dtable.Rows(0).Item("P_CITY").ToString
                         End If
                     End If
                     ac.Dispose()
@@ -62,16 +62,16 @@ Public Class manageAccountLister
                     End If
                     Dim dtable As DataTable = ac.xShow(ParantFrm, str, AccountType, SkipAccountID, CompanyID, ShowAddNew, 0, "")
                     If Not IsNothing(dtable) Then
-                        TextEditor.Text = dtable.Rows(0).Item("PARTY")
+                        TextEditor.Text = dtable.Rows(0).Item("PARTY").ToString
                         TextEditor.Tag = dtable.Rows(0).Item("P_ID")
-                        If Not IsNothing(TEXTBOX_FOR_CITY) Then TEXTBOX_FOR_CITY.Text = dtable.Rows(0).Item("P_CITY")
+                        If Not IsNothing(TEXTBOX_FOR_CITY) Then TEXTBOX_FOR_CITY.Text = dtable.Rows(0).Item("P_CITY").ToString
                         If Not EditMode Then
-                            If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Text = dtable.Rows(0).Item("P_BROKER_CODE")
-                            If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Tag = Val(dtable.Rows(0).Item("P_BROK_ID"))
-                            If Not IsNothing(TEXTBOX_FOR_BROKER_CITY) Then TEXTBOX_FOR_BROKER_CITY.Text = dtable.Rows(0).Item("P_BROK_CITY")
-                            If Not IsNothing(TRANSPORT_CMBO) Then TRANSPORT_CMBO.Text = dtable.Rows(0).Item("P_TRANSPORT")
-                            If Not IsNothing(HASTE_CMBO) Then HASTE_CMBO.Text = dtable.Rows(0).Item("P_HASTE")
-                            If Not IsNothing(DESTINATION_CMBO) Then DESTINATION_CMBO.Text = dtable.Rows(0).Item("P_CITY")
+                            If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Text = dtable.Rows(0).Item("P_BROKER_CODE").ToString
+                            If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Tag = Val(dtable.Rows(0).Item("P_BROK_ID").ToString)
+                            If Not IsNothing(TEXTBOX_FOR_BROKER_CITY) Then TEXTBOX_FOR_BROKER_CITY.Text = dtable.Rows(0).Item("P_BROK_CITY").ToString
+                            If Not IsNothing(TRANSPORT_CMBO) Then TRANSPORT_CMBO.Text = dtable.Rows(0).Item("P_TRANSPORT").ToString
+                            If Not IsNothing(HASTE_CMBO) Then HASTE_CMBO.Text = dtable.Rows(0).Item("P_HASTE").ToString
+                            If Not IsNothing(DESTINATION_CMBO) Then DESTINATION_CMBO.Text = dtable.Rows(0).Item("P_CITY").ToString
                         End If
                     End If
                     ac.Dispose()
@@ -87,18 +87,18 @@ Public Class manageAccountLister
                             SendKeys.Send("{TAB}")
                         Else
                             Dim ac As New acLister(mySQLConn)
-                            Dim dtable As DataTable = ac.xShow(ParantFrm, str, AccountType, SkipAccountID, CompanyID, ShowAddNew, 0, "")
+                            Dim dtable As DataTable = ac.xShow(ParantFrm, TextEditor.Text.Trim, AccountType, SkipAccountID, CompanyID, ShowAddNew, 0, "")
                             If Not IsNothing(dtable) Then
-                                TextEditor.Text = dtable.Rows(0).Item("PARTY")
+                                TextEditor.Text = dtable.Rows(0).Item("PARTY").ToString
                                 TextEditor.Tag = dtable.Rows(0).Item("P_ID")
-                                If Not IsNothing(TEXTBOX_FOR_CITY) Then TEXTBOX_FOR_CITY.Text = dtable.Rows(0).Item("P_CITY")
+                                If Not IsNothing(TEXTBOX_FOR_CITY) Then TEXTBOX_FOR_CITY.Text = dtable.Rows(0).Item("P_CITY").ToString
                                 If Not EditMode Then
-                                    If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Text = dtable.Rows(0).Item("P_BROKER_CODE")
-                                    If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Tag = Val(dtable.Rows(0).Item("P_BROK_ID"))
-                                    If Not IsNothing(TEXTBOX_FOR_BROKER_CITY) Then TEXTBOX_FOR_BROKER_CITY.Text = dtable.Rows(0).Item("P_BROK_CITY")
-                                    If Not IsNothing(TRANSPORT_CMBO) Then TRANSPORT_CMBO.Text = dtable.Rows(0).Item("P_TRANSPORT")
-                                    If Not IsNothing(HASTE_CMBO) Then HASTE_CMBO.Text = dtable.Rows(0).Item("P_HASTE")
-                                    If Not IsNothing(DESTINATION_CMBO) Then DESTINATION_CMBO.Text = dtable.Rows(0).Item("P_CITY")
+                                    If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Text = dtable.Rows(0).Item("P_BROKER_CODE").ToString
+                                    If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Tag = Val(dtable.Rows(0).Item("P_BROK_ID").ToString)
+                                    If Not IsNothing(TEXTBOX_FOR_BROKER_CITY) Then TEXTBOX_FOR_BROKER_CITY.Text = dtable.Rows(0).Item("P_BROK_CITY").ToString
+                                    If Not IsNothing(TRANSPORT_CMBO) Then TRANSPORT_CMBO.Text = dtable.Rows(0).Item("P_TRANSPORT").ToString
+                                    If Not IsNothing(HASTE_CMBO) Then HASTE_CMBO.Text = dtable.Rows(0).Item("P_HASTE").ToString
+                                    If Not IsNothing(DESTINATION_CMBO) Then DESTINATION_CMBO.Text = dtable.Rows(0).Item("P_CITY").ToString
                                 End If
                             End If
                             ac.Dispose()
@@ -115,18 +115,18 @@ Public Class manageAccountLister
                                 SendKeys.Send("{TAB}")
                             Else
                                 Dim ac As New acLister(mySQLConn)
-                                Dim dtable As DataTable = ac.xShow(ParantFrm, str, AccountType, SkipAccountID, CompanyID, ShowAddNew, 0, "")
+                                Dim dtable As DataTable = ac.xShow(ParantFrm, TextEditor.Text.Trim, AccountType, SkipAccountID, CompanyID, ShowAddNew, 0, "")
                                 If Not IsNothing(dtable) Then
-                                    TextEditor.Text = dtable.Rows(0).Item("PARTY")
+                                    TextEditor.Text = dtable.Rows(0).Item("PARTY").ToString
                                     TextEditor.Tag = dtable.Rows(0).Item("P_ID")
-                                    If Not IsNothing(TEXTBOX_FOR_CITY) Then TEXTBOX_FOR_CITY.Text = dtable.Rows(0).Item("P_CITY")
+                                    If Not IsNothing(TEXTBOX_FOR_CITY) Then TEXTBOX_FOR_CITY.Text = dtable.Rows(0).Item("P_CITY").ToString
                                     If Not EditMode Then
-                                        If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Text = dtable.Rows(0).Item("P_BROKER_CODE")
-                                        If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Tag = Val(dtable.Rows(0).Item("P_BROK_ID"))
-                                        If Not IsNothing(TEXTBOX_FOR_BROKER_CITY) Then TEXTBOX_FOR_BROKER_CITY.Text = dtable.Rows(0).Item("P_BROK_CITY")
-                                        If Not IsNothing(TRANSPORT_CMBO) Then TRANSPORT_CMBO.Text = dtable.Rows(0).Item("P_TRANSPORT")
-                                        If Not IsNothing(HASTE_CMBO) Then HASTE_CMBO.Text = dtable.Rows(0).Item("P_HASTE")
-                                        If Not IsNothing(DESTINATION_CMBO) Then DESTINATION_CMBO.Text = dtable.Rows(0).Item("P_CITY")
+                                        If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Text = dtable.Rows(0).Item("P_BROKER_CODE").ToString
+                                        If Not IsNothing(BROKER_TEXTEDIT) Then BROKER_TEXTEDIT.Tag = Val(dtable.Rows(0).Item("P_BROK_ID").ToString)
+                                        If Not IsNothing(TEXTBOX_FOR_BROKER_CITY) Then TEXTBOX_FOR_BROKER_CITY.Text = dtable.Rows(0).Item("P_BROK_CITY").ToString
+                                        If Not IsNothing(TRANSPORT_CMBO) Then TRANSPORT_CMBO.Text = dtable.Rows(0).Item("P_TRANSPORT").ToString
+                                        If Not IsNothing(HASTE_CMBO) Then HASTE_CMBO.Text = dtable.Rows(0).Item("P_HASTE").ToString
+                                        If Not IsNothing(DESTINATION_CMBO) Then DESTINATION_CMBO.Text = dtable.Rows(0).Item("P_CITY").ToString
                                     End If
                                 End If
                                 ac.Dispose()
