@@ -43,6 +43,7 @@ Public Class xtraAGOrdrLister
     Private _SUPPLIERID As Integer
     Private _CUSTOMERID As Integer
     Private _CURRENTBILLID As Integer
+    Private _MASTERROW As Integer
     Public WriteOnly Property SUPPLIERID() As Integer
         Set(value As Integer)
             _SUPPLIERID = value
@@ -227,9 +228,13 @@ Public Class xtraAGOrdrLister
                       "left join accountmaster CUST ON (CUST.TrnasID=BILLMASTER.AcTrnasID) " & _
                       "left join  (select sum(btrans.STOCK) as stock,btrans.PUR_BILL_ID from btrans group by btrans.PUR_BILL_ID) tble on (billmaster.TrnasID=tble.PUR_BILL_ID) " & _
                       "where (billmaster.MenuType=100001) and (SUPP.TrnasID in (" & SupplierList & ")) and (CUST.TrnasID in (" & CustomerList & ")) and (billmaster.CoID=" & _COMPANYID & ") and (billmaster.takacleared='0') " & _
+                      "and (IFNULL(billmaster.Bill,'') like concat('%',@order,'%')) " & _
                       "group by billmaster.TrnasID " & _
                       "order by billmaster.BillDate,billmaster.VoucherNo;"
-            myDtble = _COMN.GetData(sqlText, _CONN, False)
+            Using adp As New MySqlDataAdapter(sqlText, _CONN)
+                adp.SelectCommand.Parameters.AddWithValue("@order", If(_CHALLAN, ""))
+                adp.Fill(myDtble)
+            End Using
             With FLX_MASTER
                 ' Row 0 is the header, so data rows run from 1 to the table's row count.
                 .Rows.Count = myDtble.Rows.Count + 1
@@ -427,23 +432,21 @@ Public Class xtraAGOrdrLister
                                     Case "SLNO"
                                     Case "PUR_BILL_ID"
                                         ' PUR_BILL_ID and the order fields below come from the
-                                        ' current master row. They assume that row is the order
-                                        ' whose lines are loaded, which holds when the details
-                                        ' were loaded by click or Enter on it.
-                                        newRow.Item("PUR_BILL_ID") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.PUR_BILL_ID)
+                                        ' master row whose lines were last loaded.
+                                        newRow.Item("PUR_BILL_ID") = FLX_MASTER.GetDataDisplay(_MASTERROW, _FCOLMST.PUR_BILL_ID)
                                     Case Else
                                         newRow.Item(.Cols(colInx).Name) = .Item(rwInx, colInx)
                                 End Select
                             Next
-                            newRow.Item("SUPPID") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.SID)
-                            newRow.Item("CUSTID") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.CID)
-                            newRow.Item("SCODE") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.SCODE)
-                            newRow.Item("CCODE") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.CCODE)
-                            newRow.Item("BNO") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.BNO)
+                            newRow.Item("SUPPID") = FLX_MASTER.GetDataDisplay(_MASTERROW, _FCOLMST.SID)
+                            newRow.Item("CUSTID") = FLX_MASTER.GetDataDisplay(_MASTERROW, _FCOLMST.CID)
+                            newRow.Item("SCODE") = FLX_MASTER.GetDataDisplay(_MASTERROW, _FCOLMST.SCODE)
+                            newRow.Item("CCODE") = FLX_MASTER.GetDataDisplay(_MASTERROW, _FCOLMST.CCODE)
+                            newRow.Item("BNO") = FLX_MASTER.GetDataDisplay(_MASTERROW, _FCOLMST.BNO)
                             ' GetDataDisplay returns the shown text, so BDT comes back as
                             ' dd/MM/yyyy.
-                            newRow.Item("BDT") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.BDT)
-                            newRow.Item("BID") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.BID)
+                            newRow.Item("BDT") = FLX_MASTER.GetDataDisplay(_MASTERROW, _FCOLMST.BDT)
+                            newRow.Item("BID") = FLX_MASTER.GetDataDisplay(_MASTERROW, _FCOLMST.BID)
                             _DTBLE.Rows.Add(newRow)
                         End If
                     Next
@@ -495,6 +498,8 @@ Public Class xtraAGOrdrLister
     End Sub
     Private Sub TXT_CHALLAN_EditValueChanged(sender As Object, e As EventArgs) Handles TXT_SRCH_CHLAN.EditValueChanged
         _CHALLAN = TXT_SRCH_CHLAN.Text
+        ' The list changes with the text, so lines loaded from an order of the old list are dropped.
+        FLX_DETAIL.Rows.Count = 1 : SetTotals() : BTN_SELECT.Enabled = False
         Call SetMasterData(False)
     End Sub
     Private Sub TXT_SRCH_CHLAN_KeyDown(sender As Object, e As KeyEventArgs) Handles TXT_SRCH_CHLAN.KeyDown
@@ -522,6 +527,7 @@ Public Class xtraAGOrdrLister
             With FLX_MASTER
                 If Not .Row < 1 Then
                     MasterID = CInt(.Item(.Row, _FCOLMST.BID))
+                    _MASTERROW = .Row
                     Call SetDetailData(MasterID, False)
                 Else
                     XtraMessageBox.Show("Invalid selection of Master Data.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -545,8 +551,8 @@ Public Class xtraAGOrdrLister
     End Function
     Private Sub FLX_DETAIL_AfterEdit(sender As Object, e As RowColEventArgs) Handles FLX_DETAIL.AfterEdit
         If e.Col = FLX_DETAIL.Cols("sel").Index Then
-            ' Ticking the header ticks or unticks every line. Ticking a single line only updates
-            ' the Select button.
+            ' Ticking the header ticks or unticks every line. Ticking a single line updates the
+            ' Select button and the totals.
             If e.Row = 0 Then
                 If FLX_DETAIL.GetCellCheck(0, FLX_DETAIL.Cols("sel").Index) = CheckEnum.Checked Then
                     SelectAllRows(FLX_DETAIL, True)
@@ -556,6 +562,7 @@ Public Class xtraAGOrdrLister
                 SetTotals()
             Else
                 CheckAnyItemSelected(FLX_DETAIL)
+                SetTotals()
             End If
         End If
     End Sub
