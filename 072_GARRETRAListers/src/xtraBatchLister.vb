@@ -189,7 +189,7 @@ Public Class xtraBatchLister
                     .Item(curr, _fcol.batch) = rw("batchno")
                     ' Only month and year are stored, so day 1 is supplied to build a date that is
                     ' shown as full month name and year.
-                    .Item(curr, _fcol.expiry) = Date.Parse("01/" & rw("exp_mnt") & "/" & rw("exp_year")).ToString("MMMM yyyy")
+                    .Item(curr, _fcol.expiry) = Date.ParseExact("01/" & rw("exp_mnt") & "/" & rw("exp_year"), New String() {"d/M/yyyy", "d/M/yy"}, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None).ToString("MMMM yyyy")
                     .Item(curr, _fcol.prate) = Val(rw("rate")).ToString("0.00")
                     .Item(curr, _fcol.srate) = Val(rw("srate")).ToString("0.00")
                     .Item(curr, _fcol.stock) = Val(rw("stok")).ToString("0.00")
