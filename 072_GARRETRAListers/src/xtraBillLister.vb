@@ -360,8 +360,8 @@ Public Class xtraBillLister
                     .SetCellCheck(r, _fcol.SEL, CheckEnum.Unchecked)
                     .Item(r, _fcol.VHNO) = xRow("VHNO")
                     .Item(r, _fcol.BNO) = xRow("BNO")
-                    ' GenerateData parses this text back with DateTime.Parse, so the current
-                    ' culture must read dd/MM/yyyy as day first.
+                    ' GenerateData parses this text back with the same dd/MM/yyyy pattern and
+                    ' the current culture.
                     .Item(r, _fcol.BDT) = DateTime.Parse(CType(xRow("BDT"), String)).ToString("dd/MM/yyyy")
                     .Item(r, _fcol.BAMT) = Val(xRow("BAMT")).ToString("0.00")
                     .Item(r, _fcol.RECDAMT) = Val(xRow("RECDAMT")).ToString("0.00")
@@ -631,7 +631,7 @@ LoadPendingBillsEnds:
                     CRROW = .NewRow
                     CRROW("VHNO") = FLX.GetDataDisplay(FLX.Row, _fcol.VHNO)
                     CRROW("BNO") = FLX.GetDataDisplay(FLX.Row, _fcol.BNO)
-                    CRROW("BDT") = DateTime.Parse(FLX.GetDataDisplay(FLX.Row, _fcol.BDT))
+                    CRROW("BDT") = DateTime.ParseExact(FLX.GetDataDisplay(FLX.Row, _fcol.BDT), "dd/MM/yyyy", Globalization.CultureInfo.CurrentCulture)
                     CRROW("BAMT") = FLX.GetDataDisplay(FLX.Row, _fcol.BAMT)
                     CRROW("RECDAMT") = FLX.GetDataDisplay(FLX.Row, _fcol.RECDAMT)
                     CRROW("RGAMT") = FLX.GetDataDisplay(FLX.Row, _fcol.RGAMT)
@@ -652,7 +652,7 @@ LoadPendingBillsEnds:
                             CRROW = .NewRow
                             CRROW("VHNO") = FLX.GetDataDisplay(k, _fcol.VHNO)
                             CRROW("BNO") = FLX.GetDataDisplay(k, _fcol.BNO)
-                            CRROW("BDT") = DateTime.Parse(FLX.GetDataDisplay(k, _fcol.BDT))
+                            CRROW("BDT") = DateTime.ParseExact(FLX.GetDataDisplay(k, _fcol.BDT), "dd/MM/yyyy", Globalization.CultureInfo.CurrentCulture)
                             CRROW("BAMT") = FLX.GetDataDisplay(k, _fcol.BAMT)
                             CRROW("RECDAMT") = FLX.GetDataDisplay(k, _fcol.RECDAMT)
                             CRROW("RGAMT") = FLX.GetDataDisplay(k, _fcol.RGAMT)
@@ -665,6 +665,7 @@ LoadPendingBillsEnds:
                             CRROW("QTY") = FLX.GetDataDisplay(k, _fcol.QTY)
                             CRROW("TOT_AL") = FLX.GetDataDisplay(k, _fcol.TOTAL)
                             CRROW("TDS") = FLX.GetDataDisplay(k, _fcol.TDS)
+                            CRROW("RMK") = FLX.GetDataDisplay(k, _fcol.RMK)
                             .Rows.Add(CRROW)
                         End If
                     Next
@@ -679,7 +680,7 @@ LoadPendingBillsEnds:
         End Try
     End Function
     ''' <summary>
-    ''' Sums BAL over the ticked rows. Example: 1200.50 + 799.50 gives "2000.00", and the button
+    ''' Sums BAL (BAMT for part vouchers) over the ticked rows. Example: 1200.50 + 799.50 gives "2000.00", and the button
     ''' becomes OK. A total of 0 turns it back to Cancel.
     ''' </summary>
     Private Sub CalculateTotal()
@@ -688,7 +689,7 @@ LoadPendingBillsEnds:
             With FLX
                 For k As Integer = 1 To .Rows.Count - 1
                     If .GetCellCheck(k, _fcol.SEL) = CheckEnum.Checked Then
-                        xTotal += Val(.GetDataDisplay(k, _fcol.BAL))
+                        xTotal += Val(.GetDataDisplay(k, If(_BILLTYPE = BILLTYPE.PART, _fcol.BAMT, _fcol.BAL)))
                     End If
                 Next
             End With
