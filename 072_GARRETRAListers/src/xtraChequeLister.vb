@@ -294,11 +294,11 @@ Public Class xtraChequeLister
                 ROWDATA = _DATATABLE.NewRow()
                 ROWDATA("MNUTYPE") = FLX.Item(SELECTEDROW, _fcol.MNUTYPE)
                 ROWDATA("VHNO") = FLX.Item(SELECTEDROW, _fcol.VHNO)
-                ' The grid holds dates as dd/MM/yyyy text, and the Date column converts that text
-                ' on assignment.
-                ROWDATA("VHDT") = FLX.Item(SELECTEDROW, _fcol.VHDT)
+                ' The grid holds dates as dd/MM/yyyy text, and that text is parsed with the same
+                ' pattern before assignment.
+                ROWDATA("VHDT") = DateTime.ParseExact(CStr(FLX.Item(SELECTEDROW, _fcol.VHDT)), "dd/MM/yyyy", System.Globalization.CultureInfo.CurrentCulture)
                 ROWDATA("CHQNO") = FLX.Item(SELECTEDROW, _fcol.CHQNO)
-                ROWDATA("CHQDT") = FLX.Item(SELECTEDROW, _fcol.CHQDT)
+                ROWDATA("CHQDT") = DateTime.ParseExact(CStr(FLX.Item(SELECTEDROW, _fcol.CHQDT)), "dd/MM/yyyy", System.Globalization.CultureInfo.CurrentCulture)
                 ROWDATA("CHQAMT") = FLX.Item(SELECTEDROW, _fcol.CHQAMT)
                 ROWDATA("BANK") = FLX.Item(SELECTEDROW, _fcol.BANK)
                 ROWDATA("PARTY") = FLX.Item(SELECTEDROW, _fcol.PARTY)
