@@ -298,7 +298,12 @@ Public Class xtraMachineMasterLister
                         ' Callers can therefore read trnasid and the operator ids by name. Values
                         ' are display text, converted to each column's type as they are assigned.
                         _dTble.Columns.Add(.Cols(i).Name, .Cols(i).DataType)
-                        DefaultRow(.Cols(i).Name) = .GetDataDisplay(_currentrow, .Cols(i).Name)
+                        Dim cellText As String = .GetDataDisplay(_currentrow, .Cols(i).Name)
+                        If String.IsNullOrEmpty(cellText) AndAlso .Cols(i).DataType IsNot GetType(String) Then
+                            DefaultRow(.Cols(i).Name) = DBNull.Value
+                        Else
+                            DefaultRow(.Cols(i).Name) = cellText
+                        End If
                     Next
                     _dTble.Rows.Add(DefaultRow)
                     rtnVal = True
