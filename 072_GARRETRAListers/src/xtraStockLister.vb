@@ -138,6 +138,7 @@ Public Class xtraStockLister
         ' Setting the text below runs TXT_CHALLAN_EditValueChanged when the value changes, which
         ' fills the master grid quietly (StartUp False).
         If SetControls() Then
+            If TXT_SRCH_CHLAN.Text = Challan Then SetMasterData(False)
             TXT_SRCH_CHLAN.Text = Challan
             Me.ShowDialog(ParantForm)
         Else
@@ -284,8 +285,8 @@ Public Class xtraStockLister
             End Select
             Select Case _CHECKCOLUMN
                 Case GARRETRA.Common.Enumerations.LSTCHECKINGCOLUMN.COUNT
-                    ' One child row is joined per consuming line.
-                    strCtrl = "left join " & ChildInpTable & " child on (parent.billtransid=child.pur_bill_id and child.billtransid<>" & _CURRENTBILLID & ") "
+                    ' Consumed pcs and qty are summed per source bill before the join.
+                    strCtrl = "left join (select sum(jchild.pcs) as pcs,sum(jchild.qty) as qty,jchild.pur_bill_id from " & ChildInpTable & " jchild where (jchild.billtransid<>" & _CURRENTBILLID & ") group by jchild.pur_bill_id) child on (child.pur_bill_id=parent.billtransid) "
                 Case GARRETRA.Common.Enumerations.LSTCHECKINGCOLUMN.DPCS
                     ' Consumed pcs and qty are summed per source bill before the join, so each
                     ' bill meets at most one child row.
@@ -391,7 +392,7 @@ Public Class xtraStockLister
                         Case GARRETRA.Common.Enumerations.LSTCHECKINGCOLUMN.DPCS
                             ' DPCS matches consuming lines per source line (child.uid =
                             ' parent.trnasid) instead of per bill.
-                            strCtrl = "left join " & ChildInpTable & " child on (parent.trnasid=child.uid and child.billtransid<>" & _CURRENTBILLID & ") "
+                            strCtrl = "left join (select sum(jchild.pcs) as pcs,sum(jchild.qty) as qty,sum(jchild.weight) as weight,jchild.uid from " & ChildInpTable & " jchild where (jchild.billtransid<>" & _CURRENTBILLID & ") group by jchild.uid) child on (parent.trnasid=child.uid) "
                     End Select
                 Case GARRETRA.Common.Enumerations.LSTCHECKINGTABLE.STK
                     InpTable = "btrans"
@@ -400,7 +401,7 @@ Public Class xtraStockLister
                         Case GARRETRA.Common.Enumerations.LSTCHECKINGCOLUMN.COUNT
                             strCtrl = "left join " & ChildInpTable & " child on (parent.billtransid=child.pur_bill_id and child.billtransid<>" & _CURRENTBILLID & ") "
                         Case GARRETRA.Common.Enumerations.LSTCHECKINGCOLUMN.DPCS
-                            strCtrl = "left join " & ChildInpTable & " child on (parent.trnasid=child.uid and child.billtransid<>" & _CURRENTBILLID & ") "
+                            strCtrl = "left join (select sum(jchild.pcs) as pcs,sum(jchild.qty) as qty,sum(jchild.weight) as weight,jchild.uid from " & ChildInpTable & " jchild where (jchild.billtransid<>" & _CURRENTBILLID & ") group by jchild.uid) child on (parent.trnasid=child.uid) "
                     End Select
             End Select
             ' Item summary collapses a bill's lines into one row per itemcode, with summed pcs,
@@ -570,10 +571,18 @@ Public Class xtraStockLister
                     .RemoveItem(rw.Index)
                 Next
             End With
+            SetTotals()
         Catch ex As Exception
             XtraMessageBox.Show("[RemoveDetailData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+
+    Private Function FindMasterRow(ByVal billid As Object) As Integer
+        For r As Integer = 1 To FLX_MASTER.Rows.Count - 1
+            If Val(FLX_MASTER.Item(r, _FCOLMST.ID)) = Val(billid) Then Return r
+        Next
+        Return FLX_MASTER.Row
+    End Function
 
     ''' <summary>
     ''' Builds _DTBLE from checked detail lines. The cursor must be on a data row (Row &gt; 0),
@@ -619,16 +628,16 @@ Public Class xtraStockLister
                                         rw(.Cols(scntr).Name) = .Item(cntr, scntr)
                                 End Select
                             Next
-                            ' Bill-level fields come from the master row under the cursor and are
-                            ' the same for every returned line.
-                            rw("ACID") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.ACID)
-                            rw("PNAME") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.PNAME)
-                            rw("BNO") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.BNO)
-                            rw("BDT") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.BDT)
-                            rw("Remarks") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.REMARK)
-                            rw("broker") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.BROKER)
-                            rw("brokid") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.BROKERID)
-                            rw("transport") = FLX_MASTER.GetDataDisplay(FLX_MASTER.Row, _FCOLMST.TRANSPORT)
+                            ' Bill-level fields come from the master row of the line's own bill.
+                            Dim mRow As Integer = FindMasterRow(.Item(cntr, "billid"))
+                            rw("ACID") = FLX_MASTER.GetDataDisplay(mRow, _FCOLMST.ACID)
+                            rw("PNAME") = FLX_MASTER.GetDataDisplay(mRow, _FCOLMST.PNAME)
+                            rw("BNO") = FLX_MASTER.GetDataDisplay(mRow, _FCOLMST.BNO)
+                            rw("BDT") = FLX_MASTER.GetDataDisplay(mRow, _FCOLMST.BDT)
+                            rw("Remarks") = FLX_MASTER.GetDataDisplay(mRow, _FCOLMST.REMARK)
+                            rw("broker") = FLX_MASTER.GetDataDisplay(mRow, _FCOLMST.BROKER)
+                            rw("brokid") = FLX_MASTER.GetDataDisplay(mRow, _FCOLMST.BROKERID)
+                            rw("transport") = FLX_MASTER.GetDataDisplay(mRow, _FCOLMST.TRANSPORT)
 
                             _DTBLE.Rows.Add(rw)
                         End If
@@ -690,7 +699,10 @@ Public Class xtraStockLister
 
     Private Sub TXT_CHALLAN_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TXT_SRCH_CHLAN.EditValueChanged
         _CHALLAN = TXT_SRCH_CHLAN.Text
-        ' Re-queries on every text change.
+        ' Re-queries on every text change. Ticks are reset, so listed lines are dropped too.
+        FLX_DETAIL.Rows.Count = 1
+        SetTotals()
+        BTN_SELECT.Enabled = False
         SetMasterData(False)
     End Sub
 
@@ -806,7 +818,13 @@ Public Class xtraStockLister
     Private Sub FLX_MASTER_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FLX_MASTER.AfterEdit
         If e.Col = _FCOLMST.SEL Then
             If e.Row = 0 Then
-                SelectAllRows(FLX_MASTER, IIf(FLX_MASTER.GetCellCheck(e.Row, e.Col) = 0, False, True))
+                Dim selAll As Boolean = (FLX_MASTER.GetCellCheck(e.Row, e.Col) = 1)
+                For r As Integer = 1 To FLX_MASTER.Rows.Count - 1
+                    If (FLX_MASTER.GetCellCheck(r, _FCOLMST.SEL) = 1) <> selAll Then
+                        If selAll Then SetDetailData(FLX_MASTER.Item(r, _FCOLMST.ID)) Else RemoveDetailData(FLX_MASTER.Item(r, _FCOLMST.ID))
+                    End If
+                Next
+                SelectAllRows(FLX_MASTER, selAll)
             Else
                 If FLX_MASTER.GetCellCheck(e.Row, _FCOLMST.SEL) = 1 Then
                     If FLX_MASTER.Rows.Count > 0 Then SelectMasterData(False)
