@@ -163,6 +163,7 @@ Public Class xtraYarnProdLister
         Dim sql As String = ""
         Dim dtable As New DataTable
         Dim i As Integer = 0
+        Dim inUpdate As Boolean = False
 
         Try
 
@@ -187,6 +188,7 @@ Public Class xtraYarnProdLister
             With FLX
 
                 .BeginUpdate()
+                inUpdate = True
                 ' One extra row for the fixed header.
                 .Rows.Count = dtable.Rows.Count + 1
 
@@ -196,7 +198,7 @@ Public Class xtraYarnProdLister
 
                     FLX(i, _fcol.VOUCHER) = dr.Item("VOUCHER")
                     ' The date is kept in the grid as dd/MM/yyyy text.
-                    FLX(i, _fcol.EDATE) = DateTime.Parse(dr.Item("EDATE")).ToString("dd/MM/yyyy")
+                    FLX(i, _fcol.EDATE) = DateTime.Parse(dr.Item("EDATE")).ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                     FLX(i, _fcol.QUAL) = dr.Item("QUAL")
                     FLX(i, _fcol.PARTY) = dr.Item("PARTY")
                     FLX(i, _fcol.COLOUR) = dr.Item("COLOUR")
@@ -211,6 +213,7 @@ Public Class xtraYarnProdLister
                 Next
 
                 .EndUpdate()
+                inUpdate = False
 
             End With
 
@@ -225,6 +228,8 @@ Public Class xtraYarnProdLister
             ret = dtable.Rows.Count > 1
         Catch ex As Exception
             ret = False
+            FLX.Rows.Count = 1
+            If inUpdate Then FLX.EndUpdate()
             XtraMessageBox.Show("[LoadProductionData]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' The rows are already copied into the grid, so the table is no longer needed.
@@ -305,7 +310,7 @@ Public Class xtraYarnProdLister
 
                 dr("VOUCHER") = FLX(sel_row, _fcol.VOUCHER)
                 ' The grid cells hold formatted text, which is stored here into the typed columns.
-                dr("EDATE") = FLX(sel_row, _fcol.EDATE)
+                dr("EDATE") = DateTime.ParseExact(CStr(FLX(sel_row, _fcol.EDATE)), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                 dr("QUAL") = FLX(sel_row, _fcol.QUAL)
                 dr("PARTY") = FLX(sel_row, _fcol.PARTY)
                 dr("COLOUR") = FLX(sel_row, _fcol.COLOUR)
