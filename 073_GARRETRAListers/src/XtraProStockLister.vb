@@ -287,6 +287,7 @@ Public Class XtraProStockLister
             End With
             SelectProducts = True
         Catch ex As Exception
+            outputDataTable = Nothing
             XtraMessageBox.Show("[SelectProducts]" & vbCrLf & ex.Message, _
                             My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
