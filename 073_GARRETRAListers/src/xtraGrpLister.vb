@@ -75,7 +75,7 @@ Public Class xtraGrpLister
                 ' A second call on the same instance would add duplicate names and throw.
                 _datatable.Columns.Add(col.ColumnName, col.DataType)
                 Select Case col.ColumnName
-                    Case "ITEMCODE", "ITM_SUB_GRP", "ITCODE", "HSNCODE", "GST_SGR", "ITEMVATPER", "RLPERC"
+                    Case "ITEMCODE", "ITM_SUB_GRP", "ITCODE", "HSNCODE", "GST_SGR", "ITEMVATPER", "RLPERC", "rlperc"
                         GridView1.Columns(col.ColumnName).Visible = False
                     Case "RATE"
                         If _ShowRetail = True Then
