@@ -87,9 +87,13 @@ Public Class xtraProLister
         btnSelect.Text = "Select [F8]"
         InitializeGrd()
         lblMessage.Text = ""
-        ' Assigning the text raises TextChanged, which runs SearchText, so the list is already
-        ' filled when the dialog opens.
-        txtSearch.Text = pSearchText.Trim
+        ' Assigning the text raises TextChanged, which runs SearchText; when the text is already
+        ' the same, SearchText is called directly, so the list is filled when the dialog opens.
+        If txtSearch.Text = pSearchText.Trim Then
+            SearchText()
+        Else
+            txtSearch.Text = pSearchText.Trim
+        End If
 
         Me.Size = New Size(900, 391)
 
@@ -564,8 +568,7 @@ Public Class xtraProLister
     End Sub
 
     ''' <summary>
-    ''' Both modes list from itemmaster. A rate type of COST matches no case here, leaving lSql
-    ''' empty.
+    ''' Both modes list from itemmaster. A rate type of COST lists the sale rate, as SALE does.
     ''' </summary>
     Private Sub LoadProductMaster()
         Dim lSql As String = ""
@@ -575,7 +578,7 @@ Public Class xtraProLister
                 Case Enumerations.ProductManageMode.MASTER
 
                     Select Case _RateType
-                        Case Enumerations.RateType.SALE
+                        Case Enumerations.RateType.SALE, Enumerations.RateType.COST
                             lSql = "select TRNASID,ITEMNAME,ITEMSALERATE as RATE,CUT,PER,ITCODE from itemmaster where (ITEMNAME like '" & MySqlHelper.EscapeString(Me.txtProduct.Text) & "%') order by ITEMNAME;"
                         Case Enumerations.RateType.PURCHASE
                             lSql = "select TRNASID,ITEMNAME,ITEMRATE as RATE,CUT,PER,ITCODE from itemmaster where (ITEMNAME like '" & MySqlHelper.EscapeString(Me.txtProduct.Text) & "%') order by ITEMNAME;"
@@ -584,7 +587,7 @@ Public Class xtraProLister
                     End Select
                 Case Enumerations.ProductManageMode.PARTY_GRP_WISE
                     Select Case _RateType
-                        Case Enumerations.RateType.SALE
+                        Case Enumerations.RateType.SALE, Enumerations.RateType.COST
                             lSql = "select TRNASID,ITEMNAME,ITEMSALERATE as RATE,CUT,PER,ITCODE from itemmaster where (ITEMNAME like '" & MySqlHelper.EscapeString(Me.txtProduct.Text) & "%') order by ITEMNAME;"
                         Case Enumerations.RateType.PURCHASE
                             lSql = "select TRNASID,ITEMNAME,ITEMRATE as RATE,CUT,PER,ITCODE from itemmaster where (ITEMNAME like '" & MySqlHelper.EscapeString(Me.txtProduct.Text) & "%') order by ITEMNAME;"
@@ -645,9 +648,9 @@ Public Class xtraProLister
 
     Private Sub SelectExistedProduct(ByVal mrow As Integer)
         ' The name and id come from mrow. Code, cut, rate and unit come from the row whose TRNASID
-        ' matches the grid's current row, found by FindRow below.
+        ' matches the TRNASID of mrow, found by FindRow below.
         Dim crow As Integer = mrow
-        Dim pActcode As Integer = Val(flxProducts.GetDataDisplay(Me.flxProducts.Row, "TRNASID"))
+        Dim pActcode As Integer = Val(flxProducts.GetDataDisplay(mrow, "TRNASID"))
 
         Try
             If crow >= 1 Then
@@ -734,8 +737,8 @@ Public Class xtraProLister
 
     ''' <summary>
     ''' Case-insensitive full match of the product name from row 1, where foundRow is -1 when none
-    ''' is found. It returns False when no row matches or the matched TRNASID is 0, and True
-    ''' otherwise in both modes.
+    ''' is found. It returns False when no row matches, the matched TRNASID is 0 or the lookup
+    ''' fails, and True otherwise in both modes.
     ''' </summary>
     Private Function IsItemExisted(ByRef foundRow As Integer) As Boolean
         Dim rVal As Boolean = True
@@ -766,6 +769,7 @@ Public Class xtraProLister
 
 
         Catch ex As Exception
+            rVal = False
             XtraMessageBox.Show("[IsItemExisted]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             lDt.Dispose()
