@@ -190,6 +190,7 @@ Public Class XtraOpbal_Single
         Dim tallied As String = ""
         Dim slips As String = ""
         Dim clearing_data() As String
+        Dim trans As MySqlTransaction = Nothing
         Try
             ' An opening balance entry is the garretra row with menutype -1 and billid -100 for
             ' this account and company. LoadOpeningBalance filters on the same markers, so the two
@@ -205,15 +206,18 @@ Public Class XtraOpbal_Single
                 tallied = clearing_data(2)
                 ' The entry is replaced by delete and reinsert under the same trnasid, so
                 ' CMB_ACCOUNT.Tag stays valid for delete.
-                sqls = "delete from garretra where (trnasid=" & dbid & "); commit;"
-                comon_fun.ExecuteQry(sqls, mysql_conn)
+                sqls = "delete from garretra where (trnasid=" & dbid & ");"
+                trans = mysql_conn.BeginTransaction()
+                Using dcmd As New MySqlCommand(sqls, mysql_conn, trans)
+                    dcmd.ExecuteNonQuery()
+                End Using
             Else
                 ' With no existing entry, the new trnasid comes from GetMaxNo on garretra.
                 dbid = CInt(comon_fun.GetMaxNo("garretra", "trnasid", mysql_conn, ""))
             End If
 
             sqls = "insert into garretra (trnasid,menutype,billid,rectype,actrnasid,refactrnasid,dramount,cramount,companyid,acdate,acyear,clearingdate,slips,tallied,rpbills) values (@trnasid,@menutype,@billid,@rectype,@actrnasid,@refactrnasid,@dramount,@cramount,@companyid,@acdate,@acyear,@clearingdate,@slips,@tallied,@rpbills); commit; "
-            Using cmd As New MySqlCommand(sqls, mysql_conn)
+            Using cmd As New MySqlCommand(sqls, mysql_conn, trans)
                 cmd.Parameters.AddWithValue("@trnasid", dbid)
                 cmd.Parameters.AddWithValue("@menutype", -1)
                 cmd.Parameters.AddWithValue("@billid", -100)
@@ -237,10 +241,18 @@ Public Class XtraOpbal_Single
                 cmd.Parameters.AddWithValue("@rpbills", TXT_BNK_ACNO.Text.Trim)
                 cmd.ExecuteNonQuery()
             End Using
+            If Not IsNothing(trans) Then trans.Commit()
             state = True
         Catch ex As Exception
+            If Not IsNothing(trans) Then
+                Try
+                    trans.Rollback()
+                Catch
+                End Try
+            End If
             DevExpress.XtraEditors.XtraMessageBox.Show("[SaveOpeningBalance]" & ControlChars.NewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If Not IsNothing(trans) Then trans.Dispose()
             clearing_data = Nothing
         End Try
         Return state
@@ -312,6 +324,8 @@ Public Class XtraOpbal_Single
     ''' </summary>
     Private Sub CMB_ACCOUNT_Validating(sender As Object, e As CancelEventArgs) Handles CMB_ACCOUNT.Validating
         Dim account_id As Integer = 0
+        CMB_ACCOUNT.Tag = 0
+        BTN_DELE.Enabled = False
         account_id = IsAccountExist()
         If account_id > 0 Then
             LoadOpeningBalance(account_id)
