@@ -344,6 +344,9 @@ Partial Public Class XtraSetPurchaser
         Dim PurhserID As Integer = GetPurhcaserID(Me.FLX.GetDataDisplay(iRow, Me.flxcol.purhser))
         ' Val gives 0 when the hidden partyid cell is empty or not numeric.
         Dim PartyID As Integer = Val(Me.FLX.GetDataDisplay(iRow, Me.flxcol.partyid))
+        If PurhserID = 0 Then
+            Exit Function
+        End If
 
         Try
 
