@@ -292,7 +292,7 @@ Partial Public Class xtraMaster
                 Dim str = "delete from accountmaster where (trnasid=" & accountMasterid & "); commit;"
                 If _COMN.ExecuteQry(str, _CONN) = True Then SetBrowseData()
             End If
-        Else
+        ElseIf accountMasterid > 0 Then
             XtraMessageBox.Show("Transactions found. This account can't be deleted.", My.Application.Info.Title,
                                 MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -325,6 +325,7 @@ Partial Public Class xtraMaster
             retval = True
         Catch ex As Exception
             retval = False
+            accountMasterid = 0
             XtraMessageBox.Show("[UpdatePartyGroupData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return retval
