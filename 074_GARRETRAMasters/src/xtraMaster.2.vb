@@ -79,8 +79,11 @@ Partial Public Class xtraMaster
                 ' Only agent entry sets Enter on the account box to move to the next control.
                 TXT_ACCOUNT.EnterMoveNextControl = True
                 _COMN.SetEntryEditorColumnWidth(FLX_ACLST, _flxCol.add)
-                TXT_GSTIN.SelectAll()
-                TXT_GSTIN.Focus()
+                ' Focus only succeeds on a visible control, so it is set once the dialog is shown.
+                AddHandler Me.Shown, Sub(s As Object, e As EventArgs)
+                                         TXT_GSTIN.SelectAll()
+                                         TXT_GSTIN.Focus()
+                                     End Sub
                 ' ShowDialog blocks until the form closes, so agent mode returns only after entry
                 ' ends. The caller gets _DTBLE_AGENT_DATA as it stands then.
                 Me.ShowDialog(parant)
