@@ -111,6 +111,7 @@ Partial Public Class xtraMaster
         Else
             ' The hit count is recorded only when the return lookup succeeds.
             _WebService.SetGSTHitCount(_CONN)
+            e.Result = True
         End If
     End Sub
 
@@ -140,7 +141,7 @@ Partial Public Class xtraMaster
                 For Each _DC As DataColumn In _dTble.Columns
                     Select Case _DC.ColumnName.ToLower
                         Case "dof"
-                            _DROW(_DC.ColumnName) = Date.Parse(_DR(_DC.ColumnName)).ToString("dd/MM/yyyy")
+                            _DROW(_DC.ColumnName) = Date.Parse(_DR(_DC.ColumnName))
                         Case "ret_prd"
                             _DROW(_DC.ColumnName) = GetTrackReturnPeriod(_DR(_DC.ColumnName))
                         Case "status"
@@ -203,11 +204,11 @@ Partial Public Class xtraMaster
         Dim RPD As String = ""
         Try
 
-            ' Only the first two characters, the month, are used to build the displayed month
-            ' name. On failure the message is shown and an empty string is returned.
+            ' The first two characters, the month, and the next four, the year, are used to build
+            ' the displayed month name. On failure the message is shown and an empty string is returned.
+            RPD = Mid(ret_prd, 3, 4)
             ret_prd = Mid(ret_prd, 1, 2)
-            RPD = "01" + "/" + ret_prd + "/" + "2019"
-            RPD = Date.Parse(RPD).ToString("MMMM, yyyy")
+            RPD = DateSerial(CInt(RPD), CInt(ret_prd), 1).ToString("MMMM, yyyy")
             RTP = RPD
 
         Catch ex As Exception
@@ -256,8 +257,8 @@ Partial Public Class xtraMaster
 
     Private Sub BckgrndWkr_Track_Return_WorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Me.Invoke(ShowProgress, {False, True})
-        ' This runs when the worker finishes, after the track progress indicator is hidden.
-        LoadTrackedReturnData()
+        ' This runs when the worker finishes with a fetched table, after the track progress indicator is hidden.
+        If e.Error Is Nothing AndAlso Not e.Cancelled AndAlso Object.Equals(e.Result, True) Then LoadTrackedReturnData()
     End Sub
 
 
