@@ -10,6 +10,8 @@ Imports GARRETRA.Listers
 Partial Public Class xtraMaster
     Inherits DevExpress.XtraEditors.XtraForm
 
+    Private _headerFont As Font
+
     ''' <summary>
     ''' Loads one account with its group, city and state, and shows "party | city | state" as a
     ''' summary. The rows are kept in _dTble, which FillOfflineData reads later, so this must run
@@ -124,7 +126,8 @@ Partial Public Class xtraMaster
                 .FocusedColumn = .Columns("party")
 
                 For Each gcol As GridColumn In .Columns
-                    gcol.AppearanceHeader.Font = New Font(Me.Font.FontFamily, 9, FontStyle.Bold, GraphicsUnit.Point)
+                    If _headerFont Is Nothing Then _headerFont = New Font(Me.Font.FontFamily, 9, FontStyle.Bold, GraphicsUnit.Point)
+                    gcol.AppearanceHeader.Font = _headerFont
                     gcol.AppearanceHeader.TextOptions.HAlignment = HorzAlignment.Center
                     Select Case gcol.FieldName.ToLower
                         Case "gstin"
@@ -173,7 +176,7 @@ Partial Public Class xtraMaster
                                     MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
 
                 For Each dRow As DataRow In _dTble.Rows
-                    TXT_GSTIN.Text = dRow("gstin")
+                    TXT_GSTIN.Text = dRow("gstin").ToString
                     TXT_ACCOUNT.Text = dRow("party")
                     TXT_PARTYGRP.Text = dRow("partygrp")
                     ' Val gives 0 when the stored group id isn't numeric.
@@ -190,7 +193,7 @@ Partial Public Class xtraMaster
                     TXT_PHONE.Text = dRow("partyph").ToString.Trim
                     TXT_ADHAR.Text = dRow("partyadhar").ToString.Trim
                     TXT_EMAIL.Text = dRow("partyemail").ToString.Trim
-                    TXT_PAN.Text = ExtractPANFromGSTIN(dRow("gstin"), dRow("partypan"))
+                    TXT_PAN.Text = ExtractPANFromGSTIN(dRow("gstin").ToString, dRow("partypan").ToString)
                     TXT_TAN.Text = dRow("partytan").ToString.Trim
                     ' Relabels the close button as Cancel, since the form now holds unsaved data.
                     BTN_CLOSE.Text = "Cancel [F9]"
@@ -266,6 +269,7 @@ Partial Public Class xtraMaster
 
                 With FLX_PCK_PERC
                     .BeginUpdate()
+                    Try
 
                     ' Clears row 1 onward, from the sel column to the last column, so no rates
                     ' from the previous account remain.
@@ -291,7 +295,9 @@ Partial Public Class xtraMaster
                     ' The Tag is set only after a full fill, so a load that fails is retried on
                     ' the next call.
                     GBOX_PCK_PERC.Tag = accountMasterid
-                    .EndUpdate()
+                    Finally
+                        .EndUpdate()
+                    End Try
                 End With
             End If
 
@@ -325,6 +331,7 @@ Partial Public Class xtraMaster
 
                 With FLX_DHARA
                     .BeginUpdate()
+                    Try
 
                     .Clear(C1.Win.C1FlexGrid.ClearFlags.Content, 1, _grdcolsubs.sel, .Rows.Count - 1, .Cols.Count - 1)
 
@@ -343,10 +350,12 @@ Partial Public Class xtraMaster
                         End If
                     Next
 
-                    .EndUpdate()
                     ' As with packing rates, the Tag is set only after the grid is filled, so a
                     ' failed load is retried on the next call.
                     GBOX_DHARA.Tag = accountMasterid
+                    Finally
+                        .EndUpdate()
+                    End Try
                 End With
             End If
 
