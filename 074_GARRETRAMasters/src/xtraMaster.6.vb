@@ -61,10 +61,13 @@ Partial Public Class xtraMaster
                     _BLOCK_CLICK = False
                 End If
 
+            Else
+                ClearCtrls()
+                Exit Function
             End If
 
-            ' trnasid is the key, so at most one row is expected. With no rows, no field is
-            ' filled, yet the steps below still switch the form to edit mode and return True.
+            ' trnasid is the key, so at most one row is expected. With no rows, the form is
+            ' cleared above and the function returns False.
             For Each R In dtMaster.Rows
                 TXT_GSTIN.Text = R.Item("acexiseno").ToString.Trim
                 CMB_ACGRP.Text = R.Item("partyacgrp").ToString.Trim
@@ -271,8 +274,8 @@ Partial Public Class xtraMaster
             sSQL = "select gstin from transportermaster where (trnsname='" & MySqlHelper.EscapeString(sTemp) & "');"
             dt = _COMN.GetData(sSQL, _CONN, False)
             If dt.Rows.Count > 0 Then
-                ' A NULL gstin raises an error here, and the box keeps its previous value.
-                TXT_TRNASP_GSTIN.Text = dt.Rows(0).Item("gstin")
+                ' A NULL gstin leaves the box empty.
+                TXT_TRNASP_GSTIN.Text = dt.Rows(0).Item("gstin").ToString
             Else
                 ' An unknown or empty transporter name clears the GSTIN.
                 TXT_TRNASP_GSTIN.Text = ""
