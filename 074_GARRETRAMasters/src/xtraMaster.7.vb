@@ -120,7 +120,7 @@ Partial Public Class xtraMaster
         If LNK_CHKONLINE.Enabled = True Then
             If _COMN.ValidateGSTIN(TXT_GSTIN.Text) = True Then
                 ' A GSTIN that is already fetched is not sent again.
-                If HitCheck() = False Then
+                If Not (_dTble IsNot Nothing AndAlso _dTble.Rows.Count > 0 AndAlso _dTble.Columns.Contains("gstin") AndAlso TXT_GSTIN.Text.Trim.ToUpper = _dTble.Rows(0).Item("gstin").ToString.ToUpper.Trim) Then
                     ' RunWorkerAsync throws when the worker is already busy, so a click during a
                     ' running lookup is ignored.
                     If BckgrndWkr_GSTIN.IsBusy = False Then
