@@ -426,8 +426,8 @@ Public Class xtraOpeningBal
                     .Item(_newRow, _fols.AMOUNT) = 0
                     .Item(_newRow, _fols.SCHEDULE) = "00"
                     ' Rows.Add appends at the end, so a new row takes its DR/CR and group from the
-                    ' row above it.
-                    If Not _newRow = .Rows.Count - 1 Then
+                    ' row above it, unless that row is the header.
+                    If _newRow - 1 < .Rows.Fixed Then
                         .Item(_newRow, _fols.DRCR) = "DR"
                         .Item(_newRow, _fols.GRPNAME) = ""
                     Else
@@ -525,6 +525,7 @@ Public Class xtraOpeningBal
             BTN_ADD.Enabled = True
             BTN_CANCEL.Enabled = True
             BTN_CANCEL.PerformClick()
+            BTN_REFRESH.Enabled = True
             BTN_REFRESH.PerformClick()
             Application.DoEvents()
         End If
