@@ -230,13 +230,13 @@ Public Class xtraPurcDetils
                     If Date.Parse(_DT.Rows(0)("frmdt")) = Date.Parse("1979/05/26") Then
                         Me.TXT_DT_FROM.Value = _Verify.GetCompanyPediodStart(_CompanyID, _CONN, 0, "")
                     Else
-                        Me.TXT_DT_FROM.Value = Date.Parse(_DT.Rows(0)("frmdt")).ToString("dd/MM/yyyy")
+                        Me.TXT_DT_FROM.Value = Date.Parse(_DT.Rows(0)("frmdt"))
                     End If
 
                     If Date.Parse(_DT.Rows(0)("todt")) = Date.Parse("1979/05/26") Then
                         Me.TXT_DT_TO.Value = _Verify.GetCompanyPediodEnd(_CompanyID, _CONN, 0, "")
                     Else
-                        Me.TXT_DT_TO.Value = Date.Parse(_DT.Rows(0)("todt")).ToString("dd/MM/yyyy")
+                        Me.TXT_DT_TO.Value = Date.Parse(_DT.Rows(0)("todt"))
                     End If
 
                     _CTRLBIND.SetPurchaserComboList(CMB_PURCHSR, _CONN, _mstid)
@@ -246,6 +246,10 @@ Public Class xtraPurcDetils
                     ' passes.
                     Me.CMB_PURCHSR.SelectedIndex = 0
                     Me.CMB_PURCHSR.Tag = 0
+                Else
+                    TXT_CURNT_PURCR.Text = ""
+                    TXT_CURNT_PURCR.Tag = 0
+                    TXT_CUNT_PERC.Text = 0
                 End If
             Else
                 Me.ClearCtrls()
