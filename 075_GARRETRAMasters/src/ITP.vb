@@ -22,7 +22,7 @@ Partial Public Class itemproduct
     Private Sub NumEdtVATPerc_Validating(sender As Object, e As CancelEventArgs) Handles NumEdtVATPerc.Validating
         ' Val reads the leading number of the text, so "12.5" gives 12.5 and an empty or
         ' non-numeric entry gives 0. The accepted range is above 0 up to 100 inclusive.
-        If Val(NumEdtVATPerc.Text) = 0 Then
+        If Val(NumEdtVATPerc.Text) <= 0 Then
             ErrProvdr.SetError(NumEdtVATPerc, "Invalid VAT Percentage.")
             Dim dg As DialogResult = MessageBox.Show("VAT percentage is not valid. Zero can't be applied." & vbNewLine & "Do you want to disable the VAT on this Item?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
             Select Case dg
@@ -91,9 +91,9 @@ Partial Public Class itemproduct
                 MessageBox.Show("Could not delete this Item/Quality. It is transacting with Bills.", My.Application.Info.Title & " - Could not delete", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             End If
         Catch ex As Exception
-            ' On any error the result stays True, so btn_delete still asks for confirmation and
-            ' runs the delete.
-            SearchItemtransactions = True
+            ' On any error the result is False, so btn_delete does not ask for confirmation or
+            ' run the delete.
+            SearchItemtransactions = False
             Exceptions(ex.Message, "SearchItemtransactions")
         End Try
     End Function
@@ -152,7 +152,7 @@ Partial Public Class itemproduct
                         Dim maxid As Integer = Services.GetMaxNo("subitemgrp", "TrnasID", "", conn)
                         ' Group and sub-group names are trimmed, upper-cased and escaped before
                         ' they go into the SQL text.
-                        strSubGrp = "INSERT INTO SUBITEMGRP (TrnasID,GPNAME,SUBGPNAME) VALUES (" & maxid & ",'" & MySqlHelper.EscapeString(cmb_IT_GpName.Text.ToUpper.Trim) & "','" & MySqlHelper.EscapeString(cmb_subgroup.Text.ToUpper.Trim) & "'); commit;"
+                        strSubGrp = "INSERT INTO SUBITEMGRP (TrnasID,GPNAME,SUBGPNAME) VALUES (" & maxid & ",'" & MySqlHelper.EscapeString(cmb_subgroup.Text.ToUpper.Trim) & "','" & MySqlHelper.EscapeString(cmb_IT_GpName.Text.ToUpper.Trim) & "'); commit;"
                         AddSubGroup = Services.ExecuteQuery(strSubGrp, True, conn)
                         If AddSubGroup = True Then cmb_subgroup.Tag = maxid
                     Else
@@ -217,26 +217,27 @@ Partial Public Class itemproduct
             ' Each left join leaves the btrans or ctrans column null when the item has no matching
             ' row, so notex falls through to -1 and HAVING keeps only items used by no bill and no
             ' challan. An unused item yields exactly one row. A used item may yield several, but
-            ' all of them are filtered out. item_sub links are not part of this test.
-            sql = "select itemmaster.trnasid as id,ifnull(ctrans.itemcode,ifnull(btrans.itemcode,-1)) as notex from itemmaster left join btrans on (btrans.itemcode=itemmaster.trnasid) left join ctrans on (ctrans.itemcode=itemmaster.trnasid) having (notex = -1);"
+            ' all of them are filtered out. Items linked in item_sub as parent or ingredient are
+            ' left out by the where clause.
+            sql = "select itemmaster.trnasid as id,ifnull(ctrans.itemcode,ifnull(btrans.itemcode,-1)) as notex from itemmaster left join btrans on (btrans.itemcode=itemmaster.trnasid) left join ctrans on (ctrans.itemcode=itemmaster.trnasid) where not exists (select 1 from item_sub where item_sub.parent_itm_id=itemmaster.trnasid or item_sub.item_id=itemmaster.trnasid) having (notex = -1);"
             dt = Services.ExecuteQuery(sql, conn).Tables(0)
             If dt.Rows.Count > 0 Then
                 ino = 0
                 tot = dt.Rows.Count
                 Cursor = Cursors.WaitCursor
-                ' Each delete is a separate statement with its own commit, and its result is not
-                ' checked. Rows deleted before an error stay deleted. Example: with 3 unused items
+                ' Each delete is a separate statement with its own commit, and a failed delete ends
+                ' the run with False. Rows deleted before an error stay deleted. Example: with 3 unused items
                 ' the button reads "Deleting 1/3", "Deleting 2/3", "Deleting 3/3".
                 For Each dr As DataRow In dt.Rows
                     ino += 1
                     DEL_UNUSED.Text = "Deleting " & ino.ToString & "/" & tot.ToString
                     sql = "delete from itemmaster where (trnasid=" & dr!id & "); commit;"
-                    Services.ExecuteQuery(sql, True, conn)
+                    If Services.ExecuteQuery(sql, True, conn) = False Then Exit Function
                     ' DoEvents lets the button text repaint between deletes, and it also lets
                     ' other input through while the loop runs.
                     Application.DoEvents()
                 Next
-                ' True is returned once the loop ends, whatever each delete returned.
+                ' True is returned only when every delete succeeded.
                 DdelNotInUseItems = True
             Else
                 ' With nothing to delete the result stays False, so the caller shows no success
