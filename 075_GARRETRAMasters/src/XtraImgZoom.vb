@@ -8,6 +8,10 @@ Public Class XtraImgZoom
         picEdit.Image = img
         ' Blocks until the dialog closes, with parent as its owner.
         ShowDialog(parent)
+
+        Dispose(True)
+
+        GC.SuppressFinalize(Me)
     End Sub
 
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
@@ -16,10 +20,6 @@ Public Class XtraImgZoom
 
     Private Sub XtraImgZoom_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         picEdit = Nothing
-
-        Dispose(True)
-
-        GC.SuppressFinalize(Me)
     End Sub
 
     Private Sub XtraImgZoom_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
