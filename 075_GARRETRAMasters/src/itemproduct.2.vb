@@ -131,6 +131,8 @@ Partial Public Class itemproduct
         _CompanyID = CompanyID
         ItemCode = 0
 
+        _appopt = New GetOption(_CompanyID, _ACYear, conn, "defaultsas")
+
         Me.MdiParent = ParentFrm
         Me.Show()
         ' Called after Show so Form Load has already created the datasets and run RefreshData
@@ -290,7 +292,7 @@ Partial Public Class itemproduct
             ' declined zero-VAT prompt is never turned back into a pass.
             If _appopt.CO_ITMGRP_LISTER = "1" Then
                 If IsItemExistInGroup() Then
-                    MessageBox.Show("Product already exist in specified Group.", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Error)
+                    MessageBox.Show("Product already exist in specified Group.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     valTest = False
                 End If
             End If
