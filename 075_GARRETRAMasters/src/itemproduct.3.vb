@@ -114,7 +114,7 @@ Partial Public Class itemproduct
                 cmd.CommandType = CommandType.StoredProcedure
 
                 ' The ID is taken before the insert and becomes the return value; if this lookup
-                ' throws, the function returns 0.
+                ' or the insert throws, the function returns 0.
                 SaveItemMaster = Services.GetMaxNo("itemmaster", "TRNASID", "", conn)
 
                 cmd.Parameters.AddWithValue("pTRNASID", SaveItemMaster)
@@ -183,6 +183,7 @@ Partial Public Class itemproduct
 
         Catch ex As Exception
             Exceptions(ex.Message, "SaveItemMaster")
+            SaveItemMaster = 0
         Finally
             Cursor = Cursors.Default
         End Try
@@ -381,6 +382,7 @@ Partial Public Class itemproduct
         Catch ex As Exception
             Exceptions(ex.Message, "LoadItems")
         Finally
+            cmb_Items.EndUpdate()
             dRow = Nothing
             Cursor = Cursors.Default
         End Try
