@@ -62,6 +62,7 @@ Partial Public Class itemproduct
 
                         If Row.Item("addless_desc").ToString.Trim.Length > 0 Then
                             cmb_al_desc.SelectedIndex = cmb_al_desc.FindStringExact(Row.Item("addless_desc").ToString)
+                            NumEdtVATPerc.Value = IIf(IsDBNull(Row.Item("ItemVatPer")), 0, Row.Item("ItemVatPer"))
                             ' These assignments come after the selection above, so the stored
                             ' add/less settings replace the ones copied from the list entry.
                             ADDLESS_AC_ID = Row.Item("addless_ac_id")
@@ -100,9 +101,9 @@ Partial Public Class itemproduct
                     End If
 
                     cmb_IT_GpName.Text = IIf(IsDBNull(Row.Item("GpName")), "", Row.Item("GpName"))
-                    cmb_subgroup.Text = Row.Item("GPNAME")
+                    cmb_subgroup.Text = Row.Item("GPNAME").ToString
                     cmb_subgroup.Tag = Row.Item("SUBGRPID")
-                    cmb_subgroup.SelectedIndex = cmb_subgroup.FindStringExact(Row.Item("GPNAME"))
+                    cmb_subgroup.SelectedIndex = cmb_subgroup.FindStringExact(Row.Item("GPNAME").ToString)
 
                     NumEditCut.Text = IIf(IsDBNull(Row.Item("cut")), 0, Row.Item("cut"))
                     cmb_PER.Text = IIf(IsDBNull(Row.Item("PER")), "", Row.Item("PER"))
@@ -312,7 +313,7 @@ Partial Public Class itemproduct
             Dummy = Dummy & Format(j, "000")
             Do Until i = 0
                 ' Cut back to the prefix on each pass so that only one counter is ever appended.
-                Dummy = Microsoft.VisualBasic.Left(Dummy, 2)
+                Dummy = Microsoft.VisualBasic.Left(Dummy, Math.Min(2, str.Length))
                 Dummy = Dummy & Format(j, "000")
                 i = Services.EntryExist("itemmaster", "itcode", Dummy, conn, False)
                 ' A negative result ends the search as if the code were free.
@@ -418,6 +419,7 @@ Partial Public Class itemproduct
     End Sub
 
     Private Sub cmb_al_desc_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_al_desc.SelectedIndexChanged
+        If cmb_al_desc.SelectedIndex < 0 Then Exit Sub
         Dim oAL As ADDLESS_ITEMS = cmb_al_desc.Items(cmb_al_desc.SelectedIndex)
         ADDLESS_ID = oAL.ID
         ADDLESS_AC_ID = oAL.AC_ID
