@@ -66,6 +66,7 @@ Public Class xrtaRateSlabs
             Me.Dispose(True)
             GC.SuppressFinalize(Me)
         Catch ex As Exception
+        Finally
             If Not IsNothing(_CONN) Then
                 If _CONN.State <> ConnectionState.Closed Then _CONN.Close()
             End If
@@ -140,9 +141,6 @@ Public Class xrtaRateSlabs
         ' The character code is matched against Keys values. A-Z are 65-90, Return is 13 and Space
         ' is 32, and upper-casing lets lower-case letters match too.
         Select Case Asc(e.KeyChar.ToString.ToUpper)
-            Case Keys.Delete
-                TXT_ACCOUNT.Text = ""
-                TXT_ACCOUNT.Tag = 0
             Case Keys.A To Keys.Z
                 e.Handled = True
                 Dim Dt As DataTable
@@ -323,11 +321,11 @@ Public Class xrtaRateSlabs
                             ' TrnasID is fetched again for each row, after the previous insert has
                             ' been committed.
                             TrnasID = _Services.GetMaxNo("slabs", "TrnasID", "", _CONN)
-                            fGram = Val(.GetDataDisplay(i, _fcol.fGrm))
-                            tGram = Val(.GetDataDisplay(i, _fcol.tGram))
-                            Rate = Val(.GetDataDisplay(i, _fcol.rate))
+                            fGram = Convert.ToDouble(.GetData(i, _fcol.fGrm))
+                            tGram = Convert.ToDouble(.GetData(i, _fcol.tGram))
+                            Rate = Convert.ToDouble(.GetData(i, _fcol.rate))
 
-                            qrystr = "insert into slabs (TrnasID,acid,coid,fgram,tgram,rate) values (" & TrnasID & "," & AccountID & "," & _COMPANY_ID & "," & fGram & "," & tGram & "," & Rate & "); commit;"
+                            qrystr = "insert into slabs (TrnasID,acid,coid,fgram,tgram,rate) values (" & TrnasID & "," & AccountID & "," & _COMPANY_ID & "," & fGram.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & tGram.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & Rate.ToString(System.Globalization.CultureInfo.InvariantCulture) & "); commit;"
                             If Not _Services.ExecuteQuery(qrystr, True, _CONN) Then
                                 GoTo xExit
                             End If
@@ -436,6 +434,14 @@ xExit:
         Catch ex As Exception
        XtraMessageBox.Show("[SetSerial]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+    End Sub
+
+    Private Sub TXT_ACCOUNT_KeyDown(sender As Object, e As KeyEventArgs) Handles TXT_ACCOUNT.KeyDown
+        If e.KeyCode = Keys.Delete Then
+            TXT_ACCOUNT.Text = ""
+            TXT_ACCOUNT.Tag = 0
+            FLX.Rows.Count = 1
+        End If
     End Sub
 
     Private Sub TXT_ACCOUNT_EditValueChanged(sender As Object, e As EventArgs) Handles TXT_ACCOUNT.EditValueChanged
