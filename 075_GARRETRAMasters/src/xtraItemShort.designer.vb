@@ -141,7 +141,7 @@ Partial Class xtraItemShort
         Me.RBOPTNS.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.RBOPTNS.Properties.Appearance.Options.UseFont = True
         Me.RBOPTNS.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
-        Me.RBOPTNS.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "&Product"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "&Design"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "&Group")})
+        Me.RBOPTNS.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "&Product"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "&Design"), New DevExpress.XtraEditors.Controls.RadioGroupItem(Nothing, "&Group")})
         Me.RBOPTNS.Size = New System.Drawing.Size(230, 25)
         Me.RBOPTNS.StyleController = Me.LayoutControl1
         Me.RBOPTNS.TabIndex = 11
