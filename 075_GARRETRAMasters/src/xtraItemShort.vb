@@ -713,7 +713,7 @@ Public Class xtraItemShort
                     .SetData(newrow, _fols.RL_03, 0)
                     .SetData(newrow, _fols.GSTSLB, " ")
                     .SetData(newrow, _fols.DUPLICATE, 0)
-                    If Not newrow = .Rows.Count - 1 Then
+                    If newrow > 1 Then
                         .SetData(newrow, _fols.CUT, .GetData(newrow - 1, _fols.CUT))
                         .SetData(newrow, _fols.PER, .GetData(newrow - 1, _fols.PER))
                     Else
@@ -798,6 +798,7 @@ Public Class xtraItemShort
         Dim itmname As String = FLX(FLX.Row, _fols.ITEMNAME)
         Dim itmtemp As String = FLX(FLX.Row, _fols.ITEM_TEMP)
         Dim gpname As String = FLX(FLX.Row, _fols.GPNAME)
+        Dim desg As String = FLX(FLX.Row, _fols.DESG)
         Dim isGroup As Boolean = IIf(_APPOPTION.CO_ITMGRP_LISTER = "1", True, False)
         Try
             If isGroup Then
@@ -805,7 +806,7 @@ Public Class xtraItemShort
                 ' match itself. A new row has trnasid 0 and is checked against every product.
                 Query = "select * from itemmaster where (itemmaster.itemname='" & MySqlHelper.EscapeString(If(itmname, "")) & "') and (itemmaster.gpname='" & MySqlHelper.EscapeString(If(gpname, "")) & "') and (itemmaster.trnasid<>" & trnasid & ");"
             Else
-                Query = "select * from itemmaster where ((case when length(trim(itemmaster.qname))=0 then itemmaster.itemname else itemmaster.qname end)='" & MySqlHelper.EscapeString(If(itmname, "")) & "') and (desg='" & MySqlHelper.EscapeString(If(gpname, "")) & "') and (trnasid<>" & trnasid & ");"
+                Query = "select * from itemmaster where ((case when length(trim(itemmaster.qname))=0 then itemmaster.itemname else itemmaster.qname end)='" & MySqlHelper.EscapeString(If(itmname, "")) & "') and (desg='" & MySqlHelper.EscapeString(If(desg, "")) & "') and (trnasid<>" & trnasid & ");"
             End If
             IsProductExist = _COMN.GetData(Query, _CONN, False).Rows.Count > 0
             If IsProductExist Then
@@ -911,7 +912,9 @@ Public Class xtraItemShort
                 ' FileMode.Open throws if the file is missing. That is reported, and the result is
                 ' False.
                 fs = New System.IO.FileStream(sImagePath, System.IO.FileMode.Open)
-                PIC.Image = System.Drawing.Image.FromStream(fs)
+                Using srcImg As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+                    PIC.Image = New System.Drawing.Bitmap(srcImg)
+                End Using
                 LoadImage = True
             End If
         Catch ex As Exception
@@ -1258,7 +1261,7 @@ Public Class xtraItemShort
                 XtraMessageBox.Show("Could not delete this Product. It is transacting with Bills.", My.Application.Info.Title + " - Could not delete", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             End If
         Catch ex As Exception
-            SearchItemtransactions = True
+            SearchItemtransactions = False
             XtraMessageBox.Show("[SearchItemtransactions]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
