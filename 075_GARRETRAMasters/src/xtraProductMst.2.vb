@@ -350,7 +350,7 @@ Partial Public Class xtraProductMst
 
     ''' <summary>
     ''' Returns 0 when the combo is blank, when no row matches, or when the query fails. The match
-    ''' uses the description alone, not albehavior, and only the first returned row is read.
+    ''' uses the description and the GCESS albehavior, and only the first returned row is read.
     ''' </summary>
     Private Function GetGSTCessID() As Integer
         Dim ret_val As Integer = 0
@@ -361,7 +361,7 @@ Partial Public Class xtraProductMst
         Try
             If search_itm.Trim.Length > 0 Then
 
-                sql_Stmt = "select trnasid from addless_master where (aldescptn=@aldescptn);"
+                sql_Stmt = "select trnasid from addless_master where (aldescptn=@aldescptn) and (albehavior='GCESS');"
 
                 Using cmd As New MySqlCommand(sql_Stmt, mysql_conn)
                     cmd.Parameters.AddWithValue("@aldescptn", search_itm)
@@ -397,7 +397,7 @@ Partial Public Class xtraProductMst
         Try
             If search_itm.Trim.Length > 0 Then
 
-                sql_Stmt = "select trnasid from addless_master where (aldescptn=@aldescptn);"
+                sql_Stmt = "select trnasid from addless_master where (aldescptn=@aldescptn) and (albehavior='KFCES');"
 
                 Using cmd As New MySqlCommand(sql_Stmt, mysql_conn)
                     cmd.Parameters.AddWithValue("@aldescptn", search_itm)
