@@ -215,7 +215,10 @@ Partial Public Class xtraProductMst
                         Return
                     End If
                     fs = New FileStream(fdlg.FileName, FileMode.Open)
-                    PIC_ITEM.Image = Image.FromStream(fs)
+                    Dim ms As New MemoryStream()
+                    fs.CopyTo(ms)
+                    ms.Position = 0
+                    PIC_ITEM.Image = Image.FromStream(ms)
                     ' Tag keeps the chosen source path alongside the preview.
                     PIC_ITEM.Tag = fdlg.FileName
 
