@@ -83,7 +83,7 @@ Partial Public Class xtraProductMst
         Catch ex As Exception
             XtraMessageBox.Show("[OpenForEdit]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Finally
-            block_text_change_loading = True
+            block_text_change_loading = False
         End Try
     End Sub
 #End Region
