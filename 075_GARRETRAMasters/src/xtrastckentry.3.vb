@@ -23,8 +23,9 @@ Partial Public Class xtrastckentry
             If cmbMode.SelectedIndex = 2 Then
                 SetColYearConn()
                 ' In mode 2 the grid takes one column per schema row of the previous year's btrans
-                ' table, named after its colname.
-                TB = _Services.GetSchema("btrans", _OLDCONN.Database, _OLDCONN).Tables(0)
+                ' table, named after its colname. Without a previous year _OLDCONN is Nothing, the
+                ' columns come from this year's btrans and no old-year lookup reads this year.
+                TB = _Services.GetSchema("btrans", If(_OLDCONN, _CONN).Database, If(_OLDCONN, _CONN)).Tables(0)
                 pBar.Properties.Maximum = TB.Rows.Count
 
                 With flxEntry
@@ -255,6 +256,8 @@ Partial Public Class xtrastckentry
             strdatabasename = "garretra" & fromy.ToString & toy.ToString
             _OLDCONN.ChangeDatabase(strdatabasename)
         Catch ex As Exception
+            If Not IsNothing(_OLDCONN) Then _OLDCONN.Close()
+            _OLDCONN = Nothing
             XtraMessageBox.Show("[SetColYearConn]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
