@@ -198,6 +198,9 @@ Partial Public Class xtrastckentry
                         End If
                     End If
                 End If
+                If SaveBarCode = True AndAlso CHK_MTRWISE.Checked = True Then
+                    flxEntry.Rows(pRow).UserData = New Object() {stid, Val(flxEntry.GetDataDisplay(pRow, "qty"))}
+                End If
             End If
         Catch ex As Exception
             SaveBarCode = False
@@ -211,9 +214,13 @@ Partial Public Class xtrastckentry
         Dim strInsert As String = ""
         Dim pAMT As Double = 0
         Try
-            ' The existing current-year quantity and the grid quantity are added, then priced at
-            ' the stored rate. For example, 3 existing plus 1 at rate 250 gives qty and pqty 4 and
-            ' amount 1000.
+            ' The existing current-year quantity, less what this row saved before, and the grid
+            ' quantity are added, then priced at the stored rate. For example, 3 existing plus 1
+            ' at rate 250 gives qty and pqty 4 and amount 1000.
+            Dim savedRow As Object() = TryCast(flxEntry.Rows(iRow).UserData, Object())
+            If savedRow IsNot Nothing AndAlso CStr(savedRow(0)) = pTRNASID Then
+                dPcs = dPcs - CDbl(savedRow(1))
+            End If
             dbPcs = dPcs + dbPcs
             pAMT = dbPcs * pRate
             ' Each statement carries its own commit. A btrans write therefore stays in place even
@@ -313,6 +320,7 @@ Partial Public Class xtrastckentry
             ' only the first one copies it.
             If GetBillExisted(billid) = False Then
                 dtbill = GetBillData(billid)
+                If dtbill Is Nothing Then Exit Try
                 If dtbill.Rows.Count > 0 Then
                     For Each icol As DataColumn In dtbill.Columns
                         strCol = strCol & icol.ColumnName & ","
@@ -360,7 +368,9 @@ Partial Public Class xtrastckentry
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("[SaveBillMaster]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
-            dtbill.Dispose()
+            If dtbill IsNot Nothing Then
+                dtbill.Dispose()
+            End If
         End Try
     End Function
 
@@ -374,6 +384,7 @@ Partial Public Class xtrastckentry
             GetBillData = _Services.ExecuteQuery(strBILL, _OLDCONN).Tables(0)
 
         Catch ex As Exception
+            GetBillData = Nothing
             DevExpress.XtraEditors.XtraMessageBox.Show("[GetBillData]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Function
