@@ -319,7 +319,8 @@ Partial Public Class xtrastckentry
         End If
     End Sub
     ''' <summary>
-    ''' Returns the ID of the item with exactly this name, creating the item if none exists. Returns
+    ''' Returns the ID of the item with this name as stored (trimmed, first 40 characters, upper
+    ''' case), creating the item if none exists. Returns
     ''' 0 on any failure.
     ''' </summary>
     Private Function GetItemID(itemName As String, itemCode As String, pRate As Double, sRate As Double, pMRP As Double, pGrpName As String, pSubGrpid As Integer) As Integer
@@ -329,7 +330,7 @@ Partial Public Class xtrastckentry
         Try
             qry = "select TRNASID from itemmaster where (ITEMNAME=@itemname);"
             Using cmd As New MySqlCommand(qry, _CONN)
-                cmd.Parameters.AddWithValue("@itemname", itemName)
+                cmd.Parameters.AddWithValue("@itemname", Mid(itemName.Trim, 1, 40).ToUpper)
                 Reader = cmd.ExecuteReader()
                 If Reader.HasRows Then
                     Do While Reader.Read()
