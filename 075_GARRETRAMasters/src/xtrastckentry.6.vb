@@ -37,6 +37,7 @@ Partial Public Class xtrastckentry
 
     Private Function SaveData() As Boolean
         Dim blnFlg As Boolean = False
+        Dim blnFailed As Boolean = False
         Dim xQuery As String = ""
         Dim strSrNo As String = ""
         Dim iOpeningID As Integer = 0
@@ -64,6 +65,7 @@ Partial Public Class xtrastckentry
 
                     layProgress.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
                     layProgress.Text = "Saving Data..."
+                    btnSave.Enabled = False
 
 
                     ' Lets the progress bar repaint before the long loop. Other form events can
@@ -122,7 +124,7 @@ Partial Public Class xtrastckentry
                                              "," & lItemID & _
                                              "," & _companyid & _
                                              ",'" & Date.Parse("31/03/" & Mid(_AcYear, 1, 4)).ToString("yyyy/MM/dd") & _
-                                             "','" & MySqlHelper.EscapeString((.GetDataDisplay(I, flxCol.ITEMCODE)).Trim) & _
+                                             "','" & MySqlHelper.EscapeString((.GetDataDisplay(I, flxCol.ITCODE)).Trim) & _
                                              "'," & Val(.GetDataDisplay(I, flxCol.PRATE)) & _
                                              "," & Val(.GetDataDisplay(I, flxCol.SRATE)) & _
                                              "," & Val(.GetDataDisplay(I, flxCol.DBFID)) & _
@@ -136,8 +138,8 @@ Partial Public Class xtrastckentry
                                              ",'" & strUID1 & "-" & strUID2 & _
                                              "');"
 
-                                    ' blnFlg is overwritten on every inserted row, so SaveData's
-                                    ' result reflects only the last row attempted. A row skipped
+                                    ' blnFlg is overwritten on every inserted row; a failed row is
+                                    ' remembered in blnFailed so SaveData reports it. A row skipped
                                     ' by the checks leaves it unchanged.
                                     blnFlg = _Services.ExecuteQuery(xQuery, True, _CONN)
 
@@ -145,6 +147,9 @@ Partial Public Class xtrastckentry
                                         ' The source record is flagged only after its btrans row
                                         ' was inserted.
                                         UpdateFlag(Val(.GetDataDisplay(I, flxCol.DBFID)))
+                                        .Item(I, flxCol.FLG) = 1
+                                    Else
+                                        blnFailed = True
                                     End If
 
                                     .GetCellRange(I, flxCol.DESC1, I, flxCol.AMOUNT).StyleNew.ForeColor = Color.Black
@@ -170,9 +175,10 @@ Partial Public Class xtrastckentry
             XtraMessageBox.Show("[SaveData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             layProgress.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
+            btnSave.Enabled = True
         End Try
 
-        Return blnFlg
+        Return blnFlg AndAlso Not blnFailed
     End Function
 
     Private Function GetNextOpeningID() As Integer
