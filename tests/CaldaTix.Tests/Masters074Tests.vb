@@ -162,4 +162,38 @@ Public Class Masters074Tests
             Exec("DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Opening Balance (XtraOpbal_Single): after account A's balance is loaded, typing account B,
+    ''' which has none, and deleting (answered Yes) must not delete A's balance.
+    ''' </summary>
+    <Fact>
+    Public Sub OpeningBalanceDeleteAfterAnotherAccountKeepsTheFirstBalance()
+        NewYearDatabase()
+        Exec("INSERT INTO " & Db & ".accountmaster (trnasid,acname,accode,actypegrpid) VALUES (1,'RAM','R0001',1),(2,'SHYAM','S0001',1);" &
+             "INSERT INTO " & Db & ".garretra (trnasid,menutype,billid,rectype,actrnasid,refactrnasid,dramount,cramount,companyid,rpbills) VALUES (5,-1,-100,1,1,-1,500,0,1,'');")
+        Dim answer As New Timer With {.Interval = 200}
+        AddHandler answer.Tick, Sub()
+                                    For Each m As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If m.Modal AndAlso m.IsHandleCreated Then m.DialogResult = DialogResult.Yes
+                                    Next
+                                End Sub
+        Try
+            answer.Start()
+            Using f As New GARRETRA.Masters.XtraOpbal_Single(Db)
+                f.Show_GUI(Nothing, 1, "2024-2025")
+                Dim account As DevExpress.XtraEditors.ComboBoxEdit = CType(Member(f, "CMB_ACCOUNT"), DevExpress.XtraEditors.ComboBoxEdit)
+                account.Text = "RAM [R0001]"
+                Run(f, "CMB_ACCOUNT_Validating", account, New ComponentModel.CancelEventArgs)
+                Assert.Equal(5, CInt(account.Tag))
+                account.Text = "SHYAM [S0001]"
+                Run(f, "CMB_ACCOUNT_Validating", account, New ComponentModel.CancelEventArgs)
+                Run(f, "BTN_DELE_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(1, Table("select trnasid from garretra where trnasid=5").Rows.Count)
+            End Using
+        Finally
+            answer.Dispose()
+            Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
 End Class
