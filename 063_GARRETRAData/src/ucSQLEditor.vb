@@ -1,6 +1,7 @@
 Imports GARRETRA.Common
 Imports DevExpress.XtraSplashScreen
 Imports MySql.Data.MySqlClient
+Imports System.Text.RegularExpressions
 
 Public Class ucSQLEditor
 
@@ -43,9 +44,9 @@ Public Class ucSQLEditor
             _Splash = Comn.ShowProgressPanel(Me)
             ' Lets the progress panel paint before the query blocks the UI thread.
             Application.DoEvents()
-            ' Only text starting with lowercase "select " with a trailing space is run; any other
+            ' Only text starting with "select" in any case followed by whitespace is run; any other
             ' statement leaves the grid and message unchanged.
-            If _sql.TrimStart.StartsWith("select ") Then
+            If Regex.IsMatch(_sql, "^\s*select\s", RegexOptions.IgnoreCase) Then
                 _dbtable = Comn.GetData(_sql, _MysqlConn, False)
                 LblMsg.Text = _dbtable.Rows.Count & " record(s) found"
                 ' Clearing the columns lets the grid rebuild them from the new table's schema.
