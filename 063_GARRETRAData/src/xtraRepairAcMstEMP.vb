@@ -61,6 +61,10 @@ Public Class xtraRepairAcMstEMP
     End Sub
 
     Private Sub xtraImpEMPBalance_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+        If e.CloseReason = CloseReason.UserClosing AndAlso Not BTN_CLOSE.Enabled Then
+            e.Cancel = True
+            Exit Sub
+        End If
         Call CloseMe()
     End Sub
 
@@ -144,10 +148,9 @@ Public Class xtraRepairAcMstEMP
                 ' it, or recorded in amt as having held it, is first moved to a fresh number.
                 If IsOldYearIDExistedInCurrentYear(OLD_ID) = True Then
 
-                    ' If the ID was found only through amt, no row has it and this call returns
-                    ' False. The row then gets neither a copy nor a renumber, yet progress still
-                    ' advances.
-                    If UpdateAccountID(OLD_ID, 0) = True Then
+                    ' If the ID was found only through amt, no row has it, so nothing needs to be
+                    ' moved before the copy or renumber.
+                    If _Services.EntryExist("accountmaster", "TrnasID=" & OLD_ID, _CONN, False) <= 0 OrElse UpdateAccountID(OLD_ID, 0) = True Then
 
                         If NEW_ID = -100 Then
                             If CreateAccount(OLD_ID, PyDB, "garretra" & NewDBName) = True Then
@@ -167,6 +170,8 @@ Public Class xtraRepairAcMstEMP
 
                         End If
 
+                    Else
+                        Exit Function
                     End If
 
                 Else
