@@ -140,10 +140,9 @@ Public Class SQLExeform
 
         Try
 
-            ' Any text whose trimmed, upper-cased form starts with "SELECT " goes to the grid without a
-            ' prompt. "SELECT" followed by a tab or line break does not match, so that text takes
-            ' the confirmed ExecuteNonQuery path.
-            If txt_sql.Text.TrimStart.ToUpper.StartsWith("SELECT ") Then
+            ' Any text starting with "SELECT" in any case followed by a space, tab or line break
+            ' goes to the grid without a prompt; other text takes the confirmed ExecuteNonQuery path.
+            If System.Text.RegularExpressions.Regex.IsMatch(txt_sql.Text, "^\s*SELECT\s", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 'run sql
 
                 Try
