@@ -42,9 +42,9 @@ Public Class DataWindowsTests
         Return dt
     End Function
 
-    Private Shared Sub NewYearDatabase()
-        Exec("DROP DATABASE IF EXISTS " & ScratchDb & "; CREATE DATABASE " & ScratchDb & ";", "")
-        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & ScratchDb)
+    Private Shared Sub NewYearDatabase(Optional ByVal db As String = ScratchDb)
+        Exec("DROP DATABASE IF EXISTS " & db & "; CREATE DATABASE " & db & ";", "")
+        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3310 -uroot " & db)
         psi.UseShellExecute = False
         psi.RedirectStandardInput = True
         psi.RedirectStandardError = True
@@ -218,6 +218,51 @@ Public Class DataWindowsTests
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = oldCulture
             Exec("DROP DATABASE IF EXISTS " & ScratchDb, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Data > Repair Account Master: ASHA (5 last year) is 7 this year and goes back to 5, which
+    ''' frees 7 for RAMESH, an account of last year only; RAMESH is copied in under 7.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairAccountMaster_CopiesAnAccountIntoTheIdThatAnEarlierRenumberFreed()
+        NewYearDatabase("garretra19981999")
+        Try
+            Exec("CREATE DATABASE garretra19971998; CREATE TABLE garretra19971998.accountmaster LIKE garretra19981999.accountmaster;" &
+                 "INSERT INTO garretra19971998.accountmaster (trnasid, acname) VALUES (5,'ASHA'),(7,'RAMESH');" &
+                 "INSERT INTO garretra19981999.accountmaster (trnasid, acname) VALUES (7,'ASHA');", "")
+            Using f As New GARRETRA.Data.xtraRepairAcMstEMP("garretra19981999")
+                Assert.True(CBool(Invoke(f, "RepairMaster")))
+            End Using
+            Dim dt As New DataTable
+            Using adapter As New MySqlDataAdapter("select concat(trnasid,' ',acname) from garretra19981999.accountmaster order by trnasid", ServerText)
+                adapter.Fill(dt)
+            End Using
+            Assert.Equal({"5 ASHA", "7 RAMESH"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
+        Finally
+            Exec("DROP DATABASE IF EXISTS garretra19981999; DROP DATABASE IF EXISTS garretra19971998", "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Developer Options > SQL editor: a query typed in capitals, its keyword on a line of its own,
+    ''' is run and its rows counted.
+    ''' </summary>
+    <Fact>
+    Public Sub SqlEditor_RunsASelectTypedInCapitals()
+        Dim ed As GARRETRA.Data.ucSQLEditor = GARRETRA.Data.ucSQLEditor.instance
+        Try
+            Using c As New MySqlConnection(ServerText)
+                c.Open()
+                ed.MySqlConnection = c
+                CType(Field(ed, "_TXT_SQL"), DevExpress.XtraEditors.MemoEdit).Text = "SELECT" & vbCrLf & "1 AS A UNION SELECT 2"
+                Invoke(ed, "ExecuteQry")
+                Assert.Equal("2 record(s) found", CType(Field(ed, "_LblMsg"), DevExpress.XtraEditors.LabelControl).Text)
+            End Using
+        Finally
+            ed.Dispose()
+            GARRETRA.Data.ucSQLEditor.instance = Nothing
         End Try
     End Sub
 End Class
