@@ -6,6 +6,8 @@ Partial Public Class frmTakaInward
     Inherits System.Windows.Forms.Form
 
 #Region "U_D_Variables"
+    Private ReadOnly _font8Regular As New System.Drawing.Font("Tahoma", 8, FontStyle.Regular)
+    Private ReadOnly _font8Bold As New System.Drawing.Font("Tahoma", 8, FontStyle.Bold)
 
 #End Region
 
@@ -90,7 +92,7 @@ Partial Public Class frmTakaInward
         ' LeaveEdit restores black regular text after StartEdit has marked the edited cell red and
         ' bold.
         Dim mStyle As C1.Win.C1FlexGrid.CellStyle = flx_Entry.Styles.Add("Black")
-        Dim font8bRegular As New System.Drawing.Font("Tahoma", 8, FontStyle.Regular)
+        Dim font8bRegular As System.Drawing.Font = _font8Regular
         mStyle.ForeColor = Color.Black
         mStyle.Font = font8bRegular
         flx_Entry.SetCellStyle(e.Row, e.Col, mStyle)
@@ -98,7 +100,7 @@ Partial Public Class frmTakaInward
 
     Private Sub flx_Entry_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_Entry.StartEdit
         Dim mStyle As C1.Win.C1FlexGrid.CellStyle
-        Dim font8bRegular As New System.Drawing.Font("Tahoma", 8, FontStyle.Bold)
+        Dim font8bRegular As System.Drawing.Font = _font8Bold
         mStyle = flx_Entry.Styles.Add("Red")
         mStyle.ForeColor = Color.Red
         mStyle.Font = font8bRegular
