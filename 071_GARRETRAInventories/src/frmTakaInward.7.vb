@@ -160,7 +160,7 @@ Partial Public Class frmTakaInward
             ShowProcess(True, "Searching AL Descrptn....")
 
 
-            mDRow = AddLessDSet.Tables(0).Select("ALDescptn='" + (ALDescription) + "'")
+            mDRow = AddLessDSet.Tables(0).Select("ALDescptn='" + Replace(ALDescription, "'", "''") + "'")
             If mDRow.Length > 0 Then
 
                 With flx_AddLess
@@ -272,8 +272,8 @@ Partial Public Class frmTakaInward
         Try
             With flx_ItemList
                 For i As Integer = 1 To .Rows.Count - 1 Step 1
-                    ' The comparison ignores case. An empty ItemName cell throws on ToString,
-                    ' which is caught, and the function then returns False.
+                    ' The comparison ignores case. An empty ItemName cell is read as an empty
+                    ' string, and the search goes on to the next row.
                     If Convert.ToString(.Item(i, "ItemName")).ToUpper = ItemName.ToUpper Then
                         Return True
                     End If
