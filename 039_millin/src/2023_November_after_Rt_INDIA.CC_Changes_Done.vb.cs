@@ -33,9 +33,9 @@ namespace millin
                             // For each received row, subtracts its PCS, qty and Short from the
                             // Rpcs/rqty/RShort counters of every btrans row with the same lot
                             // number whose bill belongs to the same account in menu types
-                            // 3201-3299 of this company. Null or empty PCS, qty or Short values
+                            // 3200-3299 of this company. Null or empty PCS, qty or Short values
                             // are taken as 0.
-                            Services.ExecuteQuery("update btrans set Rpcs = Rpcs - " + SqlNumber(dtbl.Rows[i]["PCS"]) + ", rqty = rqty - " + SqlNumber(dtbl.Rows[i]["qty"]) + ", RShort = RShort - " + SqlNumber(dtbl.Rows[i]["Short"]) + " where lotno =  '" + global::MySql.Data.MySqlClient.MySqlHelper.EscapeString(dtbl.Rows[i]["lotno"].ToString()) + "'" + " and billtransid in ( select trnasid from billmaster where actrnasid = " + dtbl.Rows[i]["AcTrnasid"] + " and coid  = " + _CompanyID + " and menutype between 3201 and 3299) ;", true, MyConn);
+                            Services.ExecuteQuery("update btrans set Rpcs = Rpcs - " + SqlNumber(dtbl.Rows[i]["PCS"]) + ", rqty = rqty - " + SqlNumber(dtbl.Rows[i]["qty"]) + ", RShort = RShort - " + SqlNumber(dtbl.Rows[i]["Short"]) + " where lotno =  '" + global::MySql.Data.MySqlClient.MySqlHelper.EscapeString(dtbl.Rows[i]["lotno"].ToString()) + "'" + " and billtransid in ( select trnasid from billmaster where actrnasid = " + dtbl.Rows[i]["AcTrnasid"] + " and coid  = " + _CompanyID + " and menutype between 3200 and 3299) ;", true, MyConn);
                             // Marks the outward bill referenced by out_bill_id with upd = '0'.
                             // This runs once per inward row, so several rows pointing at the same
                             // outward bill repeat the same update.
