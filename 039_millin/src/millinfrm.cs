@@ -32,13 +32,12 @@ namespace millin
                 {
                     // The TR_MIN_SHRTG_CALC option picks the base of the percentage. "0" divides
                     // by conqty, anything else divides by qty. Example: 2.5 over 100 is 2.500, 2.5
-                    // over 97.5 is 2.564. A zero base is a double division, so it gives infinity
-                    // or NaN, not an exception.
+                    // over 97.5 is 2.564. A zero base gives 0.000.
                     if (Operators.CompareString(optclass.TR_MIN_SHRTG_CALC, "0", false) == 0)
-                        f[e.Row, "SHRT_PER"] = Strings.Format(Conversion.Val(f.GetDataDisplay(e.Row, "SHORT")) / Conversion.Val(f.GetDataDisplay(e.Row, "conqty")) * 100.0, "0.000");
+                        f[e.Row, "SHRT_PER"] = Strings.Format(Conversion.Val(f.GetDataDisplay(e.Row, "conqty")) == 0.0 ? 0.0 : Conversion.Val(f.GetDataDisplay(e.Row, "SHORT")) / Conversion.Val(f.GetDataDisplay(e.Row, "conqty")) * 100.0, "0.000");
                     else
                     {
-                        f[e.Row, "SHRT_PER"] = Strings.Format(Conversion.Val(f.GetDataDisplay(e.Row, "SHORT")) / Conversion.Val(f.GetDataDisplay(e.Row, "qty")) * 100.0, "0.000");
+                        f[e.Row, "SHRT_PER"] = Strings.Format(Conversion.Val(f.GetDataDisplay(e.Row, "qty")) == 0.0 ? 0.0 : Conversion.Val(f.GetDataDisplay(e.Row, "SHORT")) / Conversion.Val(f.GetDataDisplay(e.Row, "qty")) * 100.0, "0.000");
                     }
                 }
                 
