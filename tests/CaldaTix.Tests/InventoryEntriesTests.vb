@@ -417,4 +417,40 @@ Public Class InventoryEntriesTests
                          End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Taka inward whose first grid row is left without an item: the line below it is still saved
+    ''' (the btrans columns the grid supplies leave the schema list on the first saved row).
+    ''' </summary>
+    <Fact>
+    Public Sub TakaInward_FirstRowWithoutItem_SavesTheLineBelowIt()
+        InYear(Db, True, Sub(shown)
+                             MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname, accode, companyid, ac_tr_type) VALUES (12,'SHREE DYEING MILL','SD1',1,'purc');" &
+                                         "INSERT INTO itemmaster (trnasid, itemname) VALUES (1,'SILK');" &
+                                         "INSERT INTO inputdesign_master (trnasid, singlepost, rndoff_net, rep_party_ac) VALUES (9,'0','0','0');" &
+                                         "INSERT INTO inputdesign_child (trnasid, mastertransid, colorder, coltext, coldbfield, coldatatype, decimals, editable, showsum, colformula, showinbill, colwidth_800, colwidth_other, colcombo) VALUES" &
+                                         " (91,9,'1','lot','LOTNO','varchar','0','1','0','','1','60',60,'0'), (92,9,'2','quality','DESC1','varchar','0','1','0','','1','150',150,'0')," &
+                                         " (93,9,'3','pcs','PCS','int','0','1','1','','1','60',60,'0'), (94,9,'4','qty','QTY','double','2','1','1','','1','80',80,'0')," &
+                                         " (95,9,'5','con.pcs','CONPCS','int','0','1','1','','1','60',60,'0'), (96,9,'6','con.qty','CONQTY','double','2','1','1','','1','80',80,'0')," &
+                                         " (97,9,'7','rate','RATE','double','2','1','0','','1','80',80,'0'), (98,9,'8','amount','AMOUNT','double','2','0','1','QTY;*;RATE','1','90',90,'0')," &
+                                         " (99,9,'9','short','SHORT','double','2','1','1','','1','60',60,'0'), (100,9,'10','short %','SHRT_PER','double','2','1','0','','1','60',60,'0');")
+                             Dim f As New GARRETRA.Inventories.frmTakaInward(Nothing, Db, 1, Year, 1, 9)
+                             Try
+                                 f.ShowMeNow("TAKA INWARD", 2, 7102, "PURCHASE", 0, 0)
+                                 CType(MiscDb.Member(f, "txt_Account"), TextBox).Text = "SHREE DYEING MILL"
+                                 CType(MiscDb.Member(f, "txt_Account"), TextBox).Tag = 12
+                                 CType(MiscDb.Member(f, "txt_Bill"), TextBox).Text = "TI-2"
+                                 Dim g As C1FlexGrid = Grid(f, "flx_Entry")
+                                 g.Rows.Add() : g(2, "TAKA") = 2
+                                 g(2, "ItemCode") = 1 : g(2, "DESC1") = "SILK" : g(2, "PCS") = 2 : g(2, "QTY") = 50 : g(2, "CONPCS") = 2 : g(2, "CONQTY") = 50 : g(2, "RATE") = 10
+                                 MiscDb.Run(f, "EvaluatateFormulaAndTotals", 2, g)
+                                 MiscDb.Run(f, "CalculateNETAmount", False)
+                                 CType(MiscDb.Member(f, "btn_Save"), Button).PerformClick()
+                                 Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                                 Assert.Equal({"SILK|50"}, Values(Db, "SELECT CONCAT(desc1,'|',ROUND(qty)) FROM btrans ORDER BY trnasid"))
+                             Finally
+                                 f.Close() : f.Dispose()
+                             End Try
+                         End Sub)
+    End Sub
+
 End Class
