@@ -284,10 +284,10 @@ Partial Public Class itemproduct
         Dim dttbl As DataTable = New DataTable
         Try
             ' Blank text, or a description with no match, returns 0. The lookup uses the
-            ' description alone, without the GCESS filter that fills the list; if several rows
-            ' share it, the first row returned is used.
+            ' description and the GCESS filter that fills the list; if several rows share them,
+            ' the first row returned is used.
             If cesstext.Trim.Length > 0 Then
-                strSQL = "select trnasid from addless_master where (ALDescptn='" & MySqlHelper.EscapeString(cesstext) & "');"
+                strSQL = "select trnasid from addless_master where (ALDescptn='" & MySqlHelper.EscapeString(cesstext) & "') and (albehavior='GCESS');"
                 dttbl = Services.ExecuteQuery(strSQL, conn).Tables(0)
                 If dttbl.Rows.Count > 0 Then GetGSTCessID = dttbl.Rows(0)!trnasid
             End If
