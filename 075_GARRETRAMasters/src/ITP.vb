@@ -381,7 +381,10 @@ Partial Public Class itemproduct
                 'Read the contents of the file into a stream
                 iStream = openFileDialog1.OpenFile()
                 If (iStream IsNot Nothing) Then
-                    IMG_ITEM.Image = Image.FromStream(iStream)
+                    Dim ms As New MemoryStream()
+                    iStream.CopyTo(ms)
+                    ms.Position = 0
+                    IMG_ITEM.Image = Image.FromStream(ms)
                     ' The path is stored only after the image has decoded, so an unreadable file
                     ' leaves the earlier path and picture in place.
                     _SOURCE_IMG_PATH = openFileDialog1.FileName
@@ -448,7 +451,10 @@ Partial Public Class itemproduct
             If File.Exists(imagename) = False Then imagename = _IMG_PATH & "default.png"
             sfilename = imagename
             fs = New FileStream(sfilename, FileMode.Open)
-            IMG_ITEM.Image = Image.FromStream(fs)
+            Dim ms As New MemoryStream()
+            fs.CopyTo(ms)
+            ms.Position = 0
+            IMG_ITEM.Image = Image.FromStream(ms)
             ' Storing the loaded path lets SaveImage recognise an unchanged picture. After a
             ' fallback to default.png the path differs from the item's own file name, so a later
             ' save copies default.png under the item id.
