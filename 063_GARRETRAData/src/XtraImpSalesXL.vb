@@ -414,6 +414,7 @@ Public Class XtraImpSalesXL
             Me.TXT_START_VHNO.Tag = Integer.Parse(n(2))
         Catch ex As Exception
             XtraMessageBox.Show("[GenerateNewInvoiceNo]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Throw
         Finally
             n = Nothing
         End Try
@@ -1009,6 +1010,7 @@ Public Class XtraImpSalesXL
                     End If
 
                     ' SaveBillMaster fills invoice_netamount ByRef for the following steps.
+                    success = False
                     new_billid = Me.SaveBillMaster(row, invoice_netamount, partyid)
 
                     If new_billid > 0 Then
@@ -1533,6 +1535,7 @@ Public Class XtraImpSalesXL
                                                 "", _
                                                 0, _
                                                 False)
+                If Not success Then Return False
 
             Next
             success = True
