@@ -158,6 +158,7 @@ Public Class detachform
             Me.Cursor = Cursors.WaitCursor
             ShowProcess(True, "Preparing...")
             FLAG_FAILED = False
+            PACKET_QRY = "" : PACKET_COUNT = 0
             ' The bar counts one step per paid bill.
             probar.Maximum = DTBLE_PAID.Rows.Count
             For Each ROW As DataRow In DTBLE_PAID.Rows
