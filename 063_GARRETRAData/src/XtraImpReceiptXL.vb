@@ -27,6 +27,7 @@ Public Class XtraImpReceiptXL
         Dim billid As Integer
     End Structure
     Private Reccol As Reccols
+    Private is_loading As Boolean = False
     ''' <summary>
     ''' One MySQL connection is opened here and used by every query until CloseMe disposes it. If it
     ''' fails to open, the form closes itself at once.
@@ -253,6 +254,11 @@ Public Class XtraImpReceiptXL
         End Try
     End Sub
     Private Sub XtraImpSalesXL_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' The form stays open until a running load has finished.
+        If is_loading Then
+            e.Cancel = True
+            Exit Sub
+        End If
         CloseMe()
     End Sub
     Private Sub CMB_MENU_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CMB_MENU.SelectedIndexChanged
@@ -450,7 +456,13 @@ Public Class XtraImpReceiptXL
         End Try
     End Sub
     Private Sub BTN_LOAD_Click(sender As Object, e As EventArgs) Handles BTN_LOAD.Click
-        BTN_SAVE.Enabled = LoadXLReceipts()
+        If is_loading Then Exit Sub
+        is_loading = True
+        Try
+            BTN_SAVE.Enabled = LoadXLReceipts()
+        Finally
+            is_loading = False
+        End Try
     End Sub
     ''' <summary>
     ''' These shortcuts work because the designer sets KeyPreview, so the form sees keys before the
