@@ -18,6 +18,7 @@ Public Class XtraImpSalesXL
     Private drive_serial As String
     Private verification As GARRETRA.Validators.verify
     Private brokerCode As Integer
+    Private is_loading As Boolean = False
 
     Private invcol As Invcols
 
@@ -447,6 +448,11 @@ Public Class XtraImpSalesXL
     End Sub
 
     Private Sub XtraImpSalesXL_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' The form stays open until a running load has finished.
+        If is_loading Then
+            e.Cancel = True
+            Exit Sub
+        End If
         CloseMe()
     End Sub
 
@@ -826,7 +832,12 @@ Public Class XtraImpSalesXL
     End Sub
 
     Private Sub BTN_LOAD_Click(sender As System.Object, e As System.EventArgs) Handles BTN_LOAD.Click
-        LoadXLInvoices()
+        is_loading = True
+        Try
+            LoadXLInvoices()
+        Finally
+            is_loading = False
+        End Try
     End Sub
 
     ''' <summary>
