@@ -19,6 +19,7 @@ Public Class XtraImpSalesReturnXL
     Private drive_serial As String
     Private verification As GARRETRA.Validators.verify
     Private brokerCode As Integer
+    Private is_loading As Boolean = False
     Private invcol As Invcols
 
     ''' <summary>
@@ -427,6 +428,11 @@ Public Class XtraImpSalesReturnXL
     End Sub
 
     Private Sub XtraImpSalesXL_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' The form stays open until a running load has finished.
+        If is_loading Then
+            e.Cancel = True
+            Exit Sub
+        End If
         CloseMe()
     End Sub
 
@@ -826,7 +832,12 @@ Public Class XtraImpSalesReturnXL
     End Sub
 
     Private Sub BTN_LOAD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_LOAD.Click
-        Call LoadXLInvoices()
+        is_loading = True
+        Try
+            Call LoadXLInvoices()
+        Finally
+            is_loading = False
+        End Try
     End Sub
 
     ''' <summary>
