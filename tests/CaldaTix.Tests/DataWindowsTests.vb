@@ -265,4 +265,84 @@ Public Class DataWindowsTests
             GARRETRA.Data.ucSQLEditor.instance = Nothing
         End Try
     End Sub
+
+    <Fact>
+    Public Sub BarcodeStock_FirstScanOfALastYearBarcodeCountsThatOneScan()
+        ' Barcode 777 is only in last year's books, counted 3 there. Its first scan this year copies
+        ' the bill with one line of quantity 1, and the grid and the copied bill say 1 as well.
+        Const cur As String = "garretra_dwbarcd20262027", prev As String = "garretra_dwbarcd20252026"
+        MiscDb.NewYearDatabase(prev)
+        MiscDb.NewYearDatabase(cur)
+        Dim boxes As New List(Of String)
+        Dim closer As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each b As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                        boxes.Add(b.Text)
+                                        b.Close()
+                                    Next
+                                End Sub
+        Try
+            MiscDb.Exec(prev, "INSERT INTO accountmaster (trnasid, acname) VALUES (1,'ASHA');" &
+                              "INSERT INTO billmaster (trnasid, voucherno, coid, menutype, actrnasid, bill, billdate, py_menu) VALUES (5,5,1,-100,1,'5','2025-06-10',-100);" &
+                              "INSERT INTO btrans (trnasid, billtransid, srno, desc1, companyid, billdt, menu_type, ubar, cqty, rate) VALUES ('000000000005.001',5,1,'SHIRT',1,'2025-06-10',-100,'777',3,10);")
+            closer.Start()
+            Using f As New GARRETRA.Data.XtraImpBarcdStkManual(cur)
+                MiscDb.SetField(f, "_companyid", 1)
+                MiscDb.SetField(f, "_menuType", -100)
+                Assert.True(CBool(MiscDb.Run(f, "SetCtrls")))
+                CType(MiscDb.Member(f, "txtBarcode"), Control).Text = "777"
+                MiscDb.Run(f, "LoadBarcodeData")
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(MiscDb.Member(f, "flxData"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Assert.Equal(2, grid.Rows.Count)
+                ' Column 10 is STOCK.
+                Assert.Equal(1.0, CDbl(grid(1, 10)))
+            End Using
+            Assert.Empty(boxes)
+            Assert.Equal({"1.000 1"}, MiscDb.Rows(cur, "select tot_qty, (select sum(cqty) from btrans) from billmaster").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToString(v, Globalization.CultureInfo.InvariantCulture)))).ToArray)
+        Finally
+            closer.Dispose()
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & cur & "; DROP DATABASE IF EXISTS " & prev & ";")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ManageDocuments_LocksABillByTheLockOptionOfItsOwnCompany()
+        ' Bill 7 of company 9032 has its e-invoice; only the form's own company 9031 releases that
+        ' lock, so the bill stays locked (flag 1) and cannot be checked for removal.
+        NewYearDatabase()
+        Dim boxes As New List(Of String)
+        Dim closer As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each b As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                        boxes.Add(b.Text)
+                                        b.Close()
+                                    Next
+                                End Sub
+        Try
+            Exec("INSERT INTO billmaster (trnasid, coid, menutype, irn) VALUES (7,9032,201,'IRN7');")
+            MiscDb.Exec("defaultsas", "DELETE FROM sasopt WHERE co_id IN (9031,9032); INSERT INTO sasopt (id, co_id, ac_year, CO_RELSE_EINV_LOCK) VALUES (90931, 9031, '2091-2092', '1');")
+            closer.Start()
+            Using f As New GARRETRA.Data.XtraManageDocs(ScratchDb)
+                MiscDb.SetField(f, "_companyid", 9031)
+                MiscDb.SetField(f, "_acyear", "2091-2092")
+                Assert.True(CBool(Invoke(f, "SetControls")))
+                Dim dt As New DataTable
+                For Each c As String In {"menu", "bdate", "bvhno", "bbno", "party", "tds", "gr", "note", "payment", "amount", "pcs", "qty", "balance"}
+                    dt.Columns.Add(c)
+                Next
+                For Each c As String In {"coid", "menutype", "partyid", "billid"}
+                    dt.Columns.Add(c, GetType(Integer))
+                Next
+                dt.Rows.Add("SALES", "01/05/2091", "1", "1", "ASHA", "0", "0", "0", "0", "100", "1", "1", "100", 9032, 201, 1, 7)
+                Assert.True(CBool(Invoke(f, "LoadData", dt)))
+                ' Column 19 is the flag.
+                Assert.Equal(1, CInt(CType(Field(f, "_flxData"), C1.Win.C1FlexGrid.C1FlexGrid)(1, 19)))
+            End Using
+            Assert.Empty(boxes)
+        Finally
+            closer.Dispose()
+            MiscDb.Exec("defaultsas", "DELETE FROM sasopt WHERE co_id IN (9031,9032);")
+            Exec("DROP DATABASE IF EXISTS " & ScratchDb, "")
+        End Try
+    End Sub
 End Class
