@@ -197,4 +197,16 @@ Public Class GSTOnlineTests
             Exec("", "DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub EInvoiceBodyCarriesNamesWithQuotesAndLineBreaks()
+        WithServices(Sub()
+                         Dim inv As DataTable = Invoice("GT/105")
+                         inv.Rows(0)("buyer_legal_name") = "SHREE ""OM"" TEXTILE CO"
+                         inv.Rows(0)("seller_address2") = "NEAR GATE 2" & vbCrLf & "UDHNA"
+                         Dim body As Newtonsoft.Json.Linq.JObject = Newtonsoft.Json.Linq.JObject.Parse(New GARRETRA.GST.JSon().GenerateEInvoiceJSonString(inv, Items(), True))
+                         Assert.Equal("SHREE ""OM"" TEXTILE CO", CStr(body("buyer_details")("legal_name")))
+                         Assert.Equal("NEAR GATE 2" & vbCrLf & "UDHNA", CStr(body("seller_details")("address2")))
+                     End Sub)
+    End Sub
 End Class

@@ -474,4 +474,31 @@ Public Class GSTTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub OfflineEWayJsonCarriesAPartyNameWithQuotes()
+        SeedSalesBill()
+        Masters074Tests.Exec("UPDATE " & Db & ".accountmaster SET acname='RAJ ""SILK"" FABRICS' WHERE trnasid=7;")
+        Dim dir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        Dim json As String = IO.Path.Combine(dir, "c:/ewayjson", "EWB" & Now.ToString("ddMM") & ".json")
+        Dim cwd As String = Environment.CurrentDirectory
+        Try
+            Environment.CurrentDirectory = dir
+            Using Masters074Tests.CloseDialogsSoon()
+                Dim f As New GARRETRA.GST.xtraE_Way_Offline(Db)
+                f.xShow(Nothing, 1, "2024-2025", 1)
+                CType(Masters074Tests.Member(f, "CMB_MENUS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "201"
+                CType(Masters074Tests.Member(f, "TXT_DT_FROM"), C1.Win.C1Input.C1DateEdit).Value = New Date(2024, 4, 1)
+                CType(Masters074Tests.Member(f, "TXT_DT_TO"), C1.Win.C1Input.C1DateEdit).Value = New Date(2024, 4, 30)
+                Assert.True(CBool(Masters074Tests.Run(f, "LoadBills")))
+                Assert.True(CBool(Masters074Tests.Run(f, "GenerateBulkJsonData")))
+                f.Close()
+            End Using
+            Dim bill As JObject = CType(JObject.Parse(IO.File.ReadAllText(json))("billLists")(0), JObject)
+            Assert.Equal("RAJ ""SILK"" FABRICS", CStr(bill("toTrdName")))
+            IO.Directory.Delete(dir, True)
+        Finally
+            Environment.CurrentDirectory = cwd
+            DropScratch()
+        End Try
+    End Sub
 End Class
