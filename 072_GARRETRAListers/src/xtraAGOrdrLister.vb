@@ -97,6 +97,7 @@ Public Class xtraAGOrdrLister
         If SetControls() = True Then
             ' When this changes the text, EditValueChanged loads the master list before the dialog
             ' appears.
+            If TXT_SRCH_CHLAN.Text = Order Then SetMasterData(False)
             TXT_SRCH_CHLAN.Text = Order
             Me.ShowDialog(ParantForm)
         Else
