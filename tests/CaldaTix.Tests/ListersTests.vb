@@ -186,4 +186,28 @@ Public Class ListersTests
         Assert.Equal(21, CDbl(picked.Rows(0)("rate")))
     End Sub
 
+    <Fact>
+    Public Sub StockLister_BillConsumedByTwoLinesShowsItsOwnTotalLessBoth()
+        ' Whole-bill matching: challan C1 (10 pcs, 100 qty) is consumed by lines of two other
+        ' bills (2 pcs / 20 and 3 pcs / 30), so 5 pcs and 50 qty stay pending.
+        Exec(_conn, "INSERT INTO billmaster (trnasid, voucherno, coid, menutype, actrnasid, mnuactransid, bill, billdate) VALUES (10, 1, 1, 100, 1, 9, 'C1', '2026-05-05');" &
+            "INSERT INTO btrans (trnasid, billtransid, pur_bill_id, pcs, qty) VALUES ('1', 10, 0, 10, 100), ('2', 20, 10, 2, 20), ('3', 21, 10, 3, 30);")
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim t As Type = GetType(xtraStockLister)
+        Using f As New xtraStockLister()
+            f.REFACCOUNTID = 9
+            f.CHECKCOLUMN = Enumerations.LSTCHECKINGCOLUMN.COUNT
+            t.GetField("_CONN", flags).SetValue(f, _conn)
+            t.GetField("_COMPANYID", flags).SetValue(f, 1)
+            t.GetField("_CHALLAN", flags).SetValue(f, "")
+            Assert.True(CBool(t.GetMethod("SetControls", flags).Invoke(f, Nothing)))
+            Assert.True(CBool(t.GetMethod("SetMasterData", flags).Invoke(f, New Object() {False})))
+            Dim cols As Object = t.GetField("_FCOLMST", flags).GetValue(f)
+            Dim grid As C1FlexGrid = CType(f.Controls.Find("FLX_MASTER", True)(0), C1FlexGrid)
+            Assert.Equal(2, grid.Rows.Count)
+            Assert.Equal(5.0, CDbl(grid(1, CInt(cols.GetType.GetField("BPCS").GetValue(cols)))))
+            Assert.Equal(50.0, CDbl(grid(1, CInt(cols.GetType.GetField("BQTY").GetValue(cols)))))
+        End Using
+    End Sub
+
 End Class
