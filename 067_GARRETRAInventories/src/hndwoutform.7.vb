@@ -139,7 +139,7 @@ Partial Public Class hndwoutform
     End Sub
 
     Private Sub txt_MainAc_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_MainAc.KeyPress, txt_Account.KeyPress, txt_VucherNo.KeyPress, txtmsk_Date.KeyPress, txt_bill.KeyPress, TXT_DUE_DATE.KeyPress
-        If Asc(e.KeyChar) = 13 Then SendKeys.Send("{TAB}")
+        If Asc(e.KeyChar) = 13 AndAlso sender IsNot txt_Account Then SendKeys.Send("{TAB}")
     End Sub
 
     Private Sub txt_MainAc_TextChanged(sender As Object, e As System.EventArgs) Handles txt_MainAc.TextChanged
