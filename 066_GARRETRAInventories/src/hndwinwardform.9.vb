@@ -201,6 +201,7 @@ Partial Public Class hndwinwardform
         Dim SCHEMA_INFOS() As String
         Dim columName As String
         Dim PARAM_COLUMN_NAME As String
+        Dim schemaPruned As Boolean = False
         ' The btrans schema is fetched once, before the loop, and colInfo is changed in place
         ' further down. It must not be read again per row.
         Dim colInfo As DataRowCollection = GetSchema("btrans", GetConnectedDatabaseName, CONN).Tables(0).Rows
@@ -304,11 +305,12 @@ Partial Public Class hndwinwardform
                             Next
 
 
-                            ' The schema list is pruned only once, while grid row 1 is being
-                            ' written. Every schema column already added as a parameter from the
+                            ' The schema list is pruned only once, while the first saved grid row
+                            ' is being written. Every schema column already added as a parameter from the
                             ' grid is removed, and later rows reuse the pruned colInfo, so the
                             ' loop below adds only the columns the grid does not hold.
-                            If r = 1 Then
+                            If Not schemaPruned Then
+                                schemaPruned = True
                                 For paramIndex As Integer = 0 To .Parameters.Count - 1
                                     'Columns already supplied from the grid are removed from the schema
                                     'information, so that only the remaining columns are appended from
