@@ -183,7 +183,7 @@ Partial Public Class hndwinwardform
         Dim cmbList As String = "|"
         Try
             For Each dRow As DataRow In Services.GetColComboList(_WRITE_TABLE, pfldName, CONN, MENU_TYPE).Rows
-                cmbList = cmbList + dRow(pfldName) + "|"
+                cmbList = cmbList & dRow(pfldName).ToString() & "|"
             Next
         Catch ex As Exception
             Exceptions(ex.Message, "GetColCmbList")
