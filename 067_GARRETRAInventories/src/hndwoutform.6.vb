@@ -90,6 +90,7 @@ Partial Public Class hndwoutform
         Try
             With flx_ItemList
                 If .Rows.Count < 1 Then Exit Sub
+                Dim prevItemCode As Double = Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode"))
                 For i As Integer = 0 To flx_Entry.Cols.Count - 1
                     Select Case flx_Entry.Cols(i).Name.ToUpper
                         Case "desc1".ToUpper
@@ -146,13 +147,12 @@ Partial Public Class hndwoutform
                 Select Case per
                     Case "P"
                         If Not FindColumn("PCS") < 0 Then
-                            ' The loop above has already written ItemCode, so PCS is filled only
-                            ' when the selected item's TrnasID reads as 0. The same applies to QTY
-                            ' below.
-                            If Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode")) = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("PCS")) = .Item(.Row, "pack")
+                            ' PCS is filled only when the row had no ItemCode before this
+                            ' selection. The same applies to QTY below.
+                            If prevItemCode = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("PCS")) = .Item(.Row, "pack")
                         End If
                     Case Else
-                        If Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode")) = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("QTY")) = .Item(.Row, "pack")
+                        If prevItemCode = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("QTY")) = .Item(.Row, "pack")
                 End Select
 
                 ' DESG and LOTNO both receive the same combo text.
