@@ -184,6 +184,7 @@ Partial Public Class hndwinwardform
         Try
             With flx_ItemList
                 If .Rows.Count < 1 Then Exit Sub
+                Dim prevItemCode As Double = Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode"))
                 For i As Integer = 0 To flx_Entry.Cols.Count - 1
                     Select Case flx_Entry.Cols(i).Name.ToUpper
                         Case "desc1".ToUpper
@@ -228,10 +229,10 @@ Partial Public Class hndwinwardform
                 Select Case Mid(.Item(.Row, "per"), 1, 1).ToUpper
                     Case "P"
                         If Not FindColumn("PCS") < 0 Then
-                            If Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode")) = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("PCS")) = .Item(.Row, "pack")
+                            If prevItemCode = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("PCS")) = .Item(.Row, "pack")
                         End If
                     Case Else
-                        If Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode")) = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("QTY")) = .Item(.Row, "pack")
+                        If prevItemCode = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("QTY")) = .Item(.Row, "pack")
                 End Select
                 If SearchColumns("DESG") Then flx_Entry.Item(flx_Entry.Row, "DESG") = TXT_LOT_DESG.Text
                 If SearchColumns("LOTNO") Then flx_Entry.Item(flx_Entry.Row, "LOTNO") = TXT_LOT_DESG.Text
