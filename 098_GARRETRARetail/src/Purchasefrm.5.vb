@@ -14,6 +14,7 @@ Partial Public Class Purchasefrm
             With flx_ItemList
                 ' With an empty list nothing is copied and the lister stays open.
                 If .Rows.Count < 1 Then Return
+                Dim prevItemCode As Double = Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode"))
                 Dim sCol As String
                 Dim I As Integer
                 For I = 0 To flx_Entry.Cols.Count - 1
@@ -74,18 +75,18 @@ Partial Public Class Purchasefrm
                     End Select
 
                 Next
-                ' This runs after the loop, so the ItemCode check below sees the value just copied
-                ' from TrnasID.
+                ' The ItemCode check below uses the value the row had before this selection, so
+                ' the pack count is put only into a row that had no item.
                 Select Case Mid(CStr(.Item(.Row, "per")), 1, 1).ToUpper
                     ' A "P" unit puts the pack count into PCS, and only if that column exists. Any
                     ' other unit puts it into QTY.
                     Case "P"
 
                         If FindColumn("PCS") >= 0 Then
-                            If Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode")) = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("PCS")) = .Item(.Row, "pack")
+                            If prevItemCode = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("PCS")) = .Item(.Row, "pack")
                         End If
                     Case Else
-                        If Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode")) = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("QTY")) = .Item(.Row, "pack")
+                        If prevItemCode = 0 Then flx_Entry.Item(flx_Entry.Row, FindColumn("QTY")) = .Item(.Row, "pack")
                 End Select
             End With
             ' A row with no positive ItemCode is painted red. BeforeEdit then refuses edits on its
