@@ -7,6 +7,7 @@ Partial Public Class SalesOrderEntryForm
     Try
             With flx_ItemList
                 If .Rows.Count < 1 Then Exit Sub
+                Dim prevItemCode As Double = Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode"))
 
         Dim i As Integer
         Dim colName As String
@@ -65,15 +66,15 @@ Partial Public Class SalesOrderEntryForm
                             .Item(.Row, "AL_DESC") = Me.flx_ItemList.Item(Me.flx_ItemList.Row, "ADDLESS_DESC")
                     End Select
                 Next
-                ' This runs after the loop, so ItemCode already holds the picked TrnasID when
-                ' lines below test it.
+                ' The ItemCode check below uses the value the row had before this selection, so
+                ' the pack count is put only into a row that had no item.
                 Select Case Mid(flx_ItemList.Item(flx_ItemList.Row, "per"), 1, 1).ToUpper()
                     Case "P" 'Packs 
                         If FindColumn("PCS") >= 0 Then
-                            If Val(.GetDataDisplay(.Row, "ItemCode")) = 0 Then .Item(.Row, FindColumn("PCS")) = flx_ItemList.Item(flx_ItemList.Row, "pack")
+                            If prevItemCode = 0 Then .Item(.Row, FindColumn("PCS")) = flx_ItemList.Item(flx_ItemList.Row, "pack")
                         End If
                     Case Else
-                        If Val(.GetDataDisplay(.Row, "ItemCode")) = 0 Then .Item(.Row, FindColumn("QTY")) = flx_ItemList.Item(flx_ItemList.Row, "pack")
+                        If prevItemCode = 0 Then .Item(.Row, FindColumn("QTY")) = flx_ItemList.Item(flx_ItemList.Row, "pack")
                 End Select
                 If SearchColumns(flx_Entry, "GODOWN") Then .Item(.Row, "GODOWN") = GetLastGodown(flx_ItemList(flx_ItemList.Row, "TrnasID"))
             End With
