@@ -247,6 +247,7 @@ Partial Public Class hndwoutform
             SetEntryPad = False
             Exceptions(ex.Message, "SetEntryPad")
         Finally
+            flx_Entry.Redraw = True
             ' Disposes whichever table DTTemp holds when the Try ends.
             DTTemp.Dispose()
         End Try
