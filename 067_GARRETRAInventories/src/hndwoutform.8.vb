@@ -115,6 +115,7 @@ Partial Public Class hndwoutform
         Catch ex As Exception
             Exceptions(ex.Message, "LoadBillTransactions")
         Finally
+            flx_Entry.Redraw = True
             oTable.Dispose()
         End Try
 
