@@ -32,6 +32,7 @@ Public Class xtraOutSend
     Private _BROKERID As Integer = 0
     Private _OUTMENUTYPE As Integer
     Private _EPTTABLE As DataTable
+    Private _SAVING As Boolean = False
 
 
     Public Sub New(ByVal databasename As String)
@@ -82,6 +83,7 @@ Public Class xtraOutSend
         ' The dialog opens only when at least one line still has a balance.
         If GetBalanceItems() Then
             Me.ShowDialog(parant)
+            CloseMe()
         Else
             DevExpress.XtraEditors.XtraMessageBox.Show("There are no pending items found to further processes.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             CloseMe()
@@ -148,7 +150,7 @@ Public Class xtraOutSend
             flx.SetCellCheck(0, newColIDX, C1.Win.C1FlexGrid.CheckEnum.Checked)
             flx.Cols.Item(newColIDX).DataType = GetType(Boolean)
 
-            ' Hidden integer columns, filled by GetBalanceItems with the balance at load.
+            ' Hidden columns, filled by GetBalanceItems with the balance at load.
             newColIDX = flx.Cols.Add.Index
             flx.Cols.Item(newColIDX).Caption = "XCPCS"
             flx.Cols.Item(newColIDX).Width = 30
@@ -160,13 +162,13 @@ Public Class xtraOutSend
             flx.Cols.Item(newColIDX).Caption = "XCQTY"
             flx.Cols.Item(newColIDX).Width = 30
             flx.Cols.Item(newColIDX).Name = "XCQTY"
-            flx.Cols.Item(newColIDX).DataType = GetType(Integer)
+            flx.Cols.Item(newColIDX).DataType = GetType(Double)
             flx.Cols.Item(newColIDX).Visible = False
 
             ' DESC1 takes whatever width the other visible columns leave, less 20. Example: a grid
             ' 559 wide with others totalling 235 gives DESC1 304.
             lngDesc1Left = 0
-            For cID As Integer = 0 To itmFlx.Cols.Count - 1
+            For cID As Integer = 0 To flx.Cols.Count - 1
                 If flx.Cols.Item(cID).Visible Then
                     If Not flx.Cols.Item(cID).Name.ToUpper = "DESC1" Then
                         lngDesc1Left = lngDesc1Left + flx.Cols.Item(cID).Width
@@ -495,7 +497,9 @@ Public Class xtraOutSend
         Return blnToreturn
     End Function
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
+        If _SAVING Then Exit Sub
         If CheckItemsSelected() Then
+            _SAVING = True
             Dim tblOP As New DataTable
             Dim strMsg As String = ""
             ' Shows the loading picture; DoEvents lets it paint before the blocking database
@@ -514,10 +518,14 @@ Public Class xtraOutSend
                     XtraMessageBox.Show(strMsg, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     tblOP.Dispose()
                     Me.Close()
+                Else
+                    RemoveData(_BILLID)
+                    _BILLID = 0
                 End If
             End If
             LayoutControlItem11.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
             Application.DoEvents()
+            _SAVING = False
         Else
             DevExpress.XtraEditors.XtraMessageBox.Show("There is no item selected.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
