@@ -64,7 +64,7 @@ Partial Public Class SaleChallanForm
         Dim mList As String = "|"
         Try
             For Each dr As DataRow In Services.GetColComboList("ctrans", pfldName, conn, _mnuType).Rows
-                mList = mList + dr(pfldName) + "|"
+                mList = mList & dr(pfldName).ToString() & "|"
             Next
         Catch ex As Exception
             Exceptions(ex.Message, "GetColCmbList")
