@@ -1170,7 +1170,7 @@ Partial Public Class salesfrm
         Dim listStr As String = "|"
         Try
             For Each row As DataRow In Services.GetColComboList("btrans", pfldName, conn, _mnuType).Rows
-                listStr = listStr + row(pfldName) + "|"
+                listStr = listStr & row(pfldName).ToString() & "|"
             Next
         Catch ex As Exception
             Exceptions(ex.Message, "GetColCmbList")
