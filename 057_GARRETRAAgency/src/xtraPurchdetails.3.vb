@@ -169,7 +169,7 @@ Partial Public Class xtraPurchdetails
         Dim RtnVal As String = "|"
         Try
             For Each drw As DataRow In _Services.GetColComboList("btrans", pfldName, _CONN, _MENUTYPE).Rows
-                RtnVal = RtnVal + drw(pfldName) + "|"
+                RtnVal = RtnVal & drw(pfldName).ToString() & "|"
             Next
         Catch ex As Exception
             XtraMessageBox.Show("[GetColCmbList]" & ControlChars.NewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
