@@ -259,7 +259,7 @@ Partial Public Class msretrnform
         Try
 
             For Each drr As DataRow In Services.GetColComboList("btrans", pfldName, CONN, MENU_TYPE).Rows
-                GetColCmbList = GetColCmbList + drr.Item(pfldName) + "|"
+                GetColCmbList = GetColCmbList & drr.Item(pfldName).ToString() & "|"
             Next
 
 
