@@ -67,7 +67,7 @@ Partial Public Class msform
         Try
 
             For Each drr As DataRow In Services.GetColComboList("btrans", pfldName, CONN, MENU_TYPE).Rows
-                GetColCmbList = GetColCmbList + drr.Item(pfldName) + "|"
+                GetColCmbList = GetColCmbList & drr.Item(pfldName).ToString() & "|"
             Next
 
 
