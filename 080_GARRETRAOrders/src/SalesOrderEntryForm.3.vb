@@ -10,7 +10,7 @@ Partial Public Class SalesOrderEntryForm
         Dim lstItms As String = "|"
         Try
             For Each drowx As DataRow In Services.GetColComboList("ctrans", pfldName, CONN, MENU_TYPE).Rows
-                lstItms = lstItms + drowx.Item(pfldName) + "|"
+                lstItms = lstItms & drowx.Item(pfldName).ToString() & "|"
             Next
         Catch ex As Exception
             Exceptions(ex.Message, "GetColCmbList")
