@@ -280,7 +280,7 @@ Partial Public Class porderform
             ' The items are the distinct earlier values of this field in 'btrans' for the current
             ' MENU_TYPE. A stored value that contains '|' shows up as two list items.
             For Each r As DataRow In Services.GetColComboList("btrans", pfldName, CONN, MENU_TYPE).Rows
-                GetColCmbList = GetColCmbList + r(pfldName) + "|"
+                GetColCmbList = GetColCmbList & r(pfldName).ToString() & "|"
             Next
         Catch ex As Exception
             ' On failure the items collected so far are still returned, and the result is at least
