@@ -67,7 +67,7 @@ Partial Public Class saleordercatlog
         Dim cmbCList As String = "|"
         Try
             For Each dr As DataRow In Services.GetColComboList("ctrans", pfldName, conn, _mnuType).Rows
-                cmbCList = cmbCList + dr(pfldName) + "|"
+                cmbCList = cmbCList & dr(pfldName).ToString() & "|"
             Next
         Catch ex As Exception
             Exceptions(ex.Message, "GetColCmbList")
