@@ -22,7 +22,7 @@ Partial Public Class sorderform
         Try
             Dim tbl As DataTable = Services.GetColComboList("ctrans", pfldName, CONN, MENU_TYPE)
             For Each row As DataRow In tbl.Rows
-                tmpStr = tmpStr + row(pfldName) + "|"
+                tmpStr = tmpStr & row(pfldName).ToString() & "|"
             Next
         Catch ex As Exception
             Exceptions(ex.Message, "GetColCmbList")
