@@ -38,7 +38,7 @@ Partial Public Class greypfrm
         Dim TotalList As String = "|"
         Try
             For Each mRow As DataRow In Services.GetColComboList("btrans", pfldName, conn, _mnuType).Rows
-                TotalList = TotalList + mRow.Item(pfldName) + "|"
+                TotalList = TotalList & mRow.Item(pfldName).ToString() & "|"
             Next
         Catch ex As Exception
             Exceptions(ex.Message, "GetColCmbList")
