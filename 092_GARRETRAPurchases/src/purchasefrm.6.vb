@@ -38,7 +38,7 @@ Partial Public Class purchasefrm
             ' On an error the list built so far is returned, so the result is never Nothing and
             ' always starts with "|".
             For Each dRow As DataRow In Services.GetColComboList("btrans", pfldName, conn, _mnuType).Rows
-                Cmblist = Cmblist + dRow(pfldName) + "|"
+                Cmblist = Cmblist & dRow(pfldName).ToString() & "|"
             Next
         Catch ex As Exception
             Exceptions(ex.Message, "GetColCmbList")
