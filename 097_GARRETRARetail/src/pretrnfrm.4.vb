@@ -289,7 +289,7 @@ Partial Public Class pretrnfrm
         Dim mte As String = "|"
         Try
             For Each dRow As DataRow In _Services.GetColComboList("btrans", pfldName, _CONN, _MENU_TYPE).Rows
-                mte = mte + dRow(pfldName) + "|"
+                mte = mte & dRow(pfldName).ToString() & "|"
             Next
         Catch ex As Exception
             XtraMessageBox.Show("[GetColCmbList]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
