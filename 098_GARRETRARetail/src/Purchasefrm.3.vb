@@ -357,7 +357,7 @@ Partial Public Class Purchasefrm
         Try
 
             For Each dr As DataRow In _Services.GetColComboList("btrans", pfldName, _CONN, _MENU_TYPE).Rows
-                GetColCmbList = GetColCmbList + dr(pfldName) + "|"
+                GetColCmbList = GetColCmbList & dr(pfldName).ToString() & "|"
             Next
 
         Catch ex As Exception
