@@ -132,7 +132,7 @@ Partial Public Class pReturnTaka
                     ' Columns shown in _bckColor are left as they are.
                     If flx_Entry.Cols(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If flx_Entry.Cols(mCol).DataType Is GetType(String) Then
                             ' Clearing the description also blanks ItemCode, so the code never
                             ' points at a removed description.
@@ -153,7 +153,7 @@ Partial Public Class pReturnTaka
                     If flx_AddLess.Rows.Count <= 1 Then Exit Sub
                     If flx_AddLess.Cols(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If flx_AddLess.Cols(mCol).DataType Is GetType(String) Then
                             ' Clearing the description also zeroes TransID and ACTransID, so the
                             ' row keeps no link to the old charge.
