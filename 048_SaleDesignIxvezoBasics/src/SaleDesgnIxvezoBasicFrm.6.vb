@@ -133,7 +133,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                     If flx_Entry.Cols.Item(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
 
                     Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         ' String columns are cleared to "", all other column types to 0.
                         If CType(flx_Entry.Cols.Item(mCol), C1.Win.C1FlexGrid.RowCol).DataType Is GetType(System.String) Then
                             ' Clearing Desc1 also clears ItemCode, so a code is not left without
@@ -156,7 +156,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                     If flx_AddLess.Cols.Item(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
 
                     Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If CType(flx_AddLess.Cols.Item(mCol), C1.Win.C1FlexGrid.RowCol).DataType Is GetType(System.String) Then
                             ' Clearing the description also sets TransID and ACTransID to 0.
                             If mCol = flxALCols.Description Then
