@@ -232,7 +232,7 @@ Partial Public Class salesfrm
                     ' have a data row beyond the fixed row.
                     If flx_Entry.Cols(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         ' String columns are cleared to "", and every other data type is set
                         ' to 0.
                         If flx_Entry.Cols(mCol).DataType Is GetType(String) Then
@@ -255,7 +255,7 @@ Partial Public Class salesfrm
                     If flx_AddLess.Rows.Count <= 1 Then Exit Sub
                     If flx_AddLess.Cols(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If flx_AddLess.Cols(mCol).DataType Is GetType(String) Then
                             ' Clearing an add/less description also resets TransID and
                             ' ACTransID to 0, so the row no longer points at the old charge.
