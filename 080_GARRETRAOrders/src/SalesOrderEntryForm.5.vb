@@ -111,9 +111,9 @@ Partial Public Class SalesOrderEntryForm
                     If flx_Entry.Cols(mCol).StyleDisplay.BackColor = _BCKCOLOR Then Exit Sub
                     Cursor = Cursors.WaitCursor
 
-                    ' A message is shown only when both the row and the column are 0. String
+                    ' A message is shown when the row or the column is 0. String
                     ' columns are cleared to "" and other columns to 0.
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If flx_Entry.Cols(mCol).DataType Is GetType(System.String) Then
                             ' Clearing the description also clears ItemCode, so the row is not
                             ' left with a code that has no description.
@@ -134,7 +134,7 @@ Partial Public Class SalesOrderEntryForm
                     If flx_AddLess.Cols(mCol).StyleDisplay.BackColor = _BCKCOLOR Then Exit Sub
                     Cursor = Cursors.WaitCursor
 
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If flx_AddLess.Cols(mCol).DataType Is GetType(System.String) Then
                             ' Clearing the description also zeroes TransID and ACTransID, which
                             ' unlinks the row from its setup entry.
