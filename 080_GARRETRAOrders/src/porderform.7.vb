@@ -131,7 +131,7 @@ Partial Public Class porderform
 
                     Me.Cursor = Cursors.WaitCursor
 
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
 
                         ' String columns are cleared to empty text, all others to zero.
                         If flx_Entry.Cols(mCol).DataType Is GetType(System.String) Then
@@ -164,7 +164,7 @@ Partial Public Class porderform
 
                     Me.Cursor = Cursors.WaitCursor
 
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
 
                         If flx_AddLess.Cols(mCol).DataType Is GetType(System.String) Then
                             ' Clearing the description zeroes both transaction ids, so the row no
