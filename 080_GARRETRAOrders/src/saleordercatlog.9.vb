@@ -13,7 +13,7 @@ Partial Public Class saleordercatlog
                     ' Columns displayed in _bckColor are left untouched.
                     If flx_Entry.Cols(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If flx_Entry.Cols(mCol).DataType Is GetType(String) Then
                             ' Clearing the description also clears ItemCode, so the row keeps no
                             ' item code for a blank description.
@@ -33,7 +33,7 @@ Partial Public Class saleordercatlog
                     If Not flx_AddLess.Rows.Count > 1 Then Exit Sub
                     If flx_AddLess.Cols(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If flx_AddLess.Cols(mCol).DataType Is GetType(String) Then
                             If mCol <> flxALCols.Description Then
                                 flx_AddLess.Item(mRow, mCol) = ""
