@@ -180,8 +180,8 @@ Partial Public Class greypfrm
                     ' not black is left as it is.
                     If flx_Entry.GetCellRange(mRow, flx.Cols("desc1").Index).StyleDisplay.ForeColor <> Color.Black Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
-                    ' The message is shown only when both the row and the column are 0 or less.
-                    If mRow >= 1 Or mCol > 0 Then
+                    ' The message is shown when the row or the column is 0 or less.
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         ' String columns are cleared to "", and every other type to 0.
                         If flx_Entry.Cols(mCol).DataType Is GetType(String) Then
                             ' Clearing the description also blanks ItemCode, so no code stays
@@ -203,7 +203,7 @@ Partial Public Class greypfrm
                     If flx_AddLess.Rows.Count <= 1 Then Exit Sub
                     If flx_AddLess.Cols(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If flx_AddLess.Cols(mCol).DataType Is GetType(String) Then
                             ' Clearing an add/less description also zeroes TransID and ACTransID.
                             If mCol = flxALCols.Description Then
