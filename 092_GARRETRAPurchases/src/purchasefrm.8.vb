@@ -129,7 +129,7 @@ Partial Public Class purchasefrm
                     ' Columns whose display back colour equals _bckColor are left unchanged.
                     If flx_Entry.Cols(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
                     Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         ' String columns are cleared to "" and all other types to 0.
                         If flx_Entry.Cols(mCol).DataType Is GetType(String) Then
                             ' Clearing the description also zeroes ItemCode, so the row keeps no
@@ -150,7 +150,7 @@ Partial Public Class purchasefrm
                     If flx_AddLess.Rows.Count <= 1 Then Exit Sub
                     If flx_AddLess.Cols(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
                     Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If flx_AddLess.Cols(mCol).DataType Is GetType(String) Then
                             ' Clearing an add/less description also zeroes TransID and ACTransID.
                             If mCol = flxALCols.Description Then
