@@ -167,7 +167,7 @@ Partial Public Class pretrnfrm
                     ' A column displayed in the locked back colour is never cleared.
                     If flx_Entry.Cols(mCol).StyleDisplay.BackColor = _BCKCOLOR Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         Select Case flx_Entry.Cols(mCol).DataType
                             Case GetType(String)
                                 ' Clearing the description also resets ItemCode to 0, so the row
@@ -188,7 +188,7 @@ Partial Public Class pretrnfrm
                     If flx_AddLess.Rows.Count <= 1 Then Exit Sub
                     If flx_AddLess.Cols(mCol).StyleDisplay.BackColor = _BCKCOLOR Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         Select Case flx_AddLess.Cols(mCol).DataType
                             Case GetType(String)
                                 ' Clearing the description also zeroes both IDs, so
