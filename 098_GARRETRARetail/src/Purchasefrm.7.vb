@@ -13,7 +13,7 @@ Partial Public Class Purchasefrm
                     ' Columns shown in _BCKCOLOR are left unchanged.
                     If Me.flx_Entry.Cols(mCol).StyleDisplay.BackColor = _BCKCOLOR Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If Me.flx_Entry.Cols(mCol).DataType Is GetType(System.String) Then
                             ' Clearing the description also zeroes ItemCode so the row no longer
                             ' points to an item.
@@ -34,7 +34,7 @@ Partial Public Class Purchasefrm
                     If Me.flx_AddLess.Cols(mCol).StyleDisplay.BackColor = _BCKCOLOR Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
 
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 AndAlso mCol > 0 Then
                         If Me.flx_AddLess.Cols(mCol).DataType Is GetType(System.String) Then
                             ' Zeroing TransID makes the net calculation skip this row.
                             If mCol = flxALCols.Description Then
