@@ -263,4 +263,40 @@ Public Class HandworkInwardTests
             End Try
         End Using
     End Sub
+
+    ''' <summary>
+    ''' A saved handwork inward HI-1 of two lines reopened by Previous, its first line's quantity
+    ''' cleared and saved again keeps its second line, DUPATTA, in btrans.
+    ''' </summary>
+    <Fact>
+    Public Sub InwardSavedWithItsFirstLineClearedKeepsTheSecond()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = Masters074Tests.CloseDialogsSoon()
+            Try
+                Using cmd As New MySqlCommand("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1, 'ASHA CO', '2026-04-01', '2027-03-31');" &
+                                              "INSERT INTO accountmaster (trnasid, acname) VALUES (20, 'RAJU HANDWORK');" &
+                                              "INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID, mnuAcTransID, Bill, BillDate, NetAmount) VALUES (12, '1', 1, 6101, 20, 2, 'HI-1', '2026-05-10', 7250);" &
+                                              "INSERT INTO btrans (TRNASID, BILLTRANSID, COMPANYID, SRNO, MENU_TYPE, ITEMCODE, DESC1, QTY, CONQTY, RATE, AMOUNT) VALUES " &
+                                              "('12.1', 12, 1, 1, 6101, 5, 'SAREE', 20, 20, 300, 6000), ('12.2', 12, 1, 2, 6101, 6, 'DUPATTA', 5, 5, 250, 1250);", conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+                Dim f As New GARRETRA.Inventories.hndwinwardform(Nothing, ScratchDb, 1, "20262027", 1, 4, 20)
+                f.ShowMeNow("HANDWORK INWARD", 2, 6101, "PURCHASE A/C")
+                CType(GetMember(f, "btn_Previous"), Button).PerformClick()
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(GetMember(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                grid(1, "CONPCS") = 0 : grid(1, "CONQTY") = 0
+                CType(GetMember(f, "btn_Save"), Button).PerformClick()
+                f.Close()
+                Using cmd As New MySqlCommand("SELECT GROUP_CONCAT(desc1) FROM btrans WHERE billtransid=12", conn)
+                    Assert.Equal("DUPATTA", Convert.ToString(cmd.ExecuteScalar()))
+                End Using
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+                Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS " & ScratchDb, conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Try
+        End Using
+    End Sub
 End Class

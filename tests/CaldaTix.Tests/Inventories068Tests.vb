@@ -163,4 +163,20 @@ Public Class Inventories068Tests
         Assert.Equal(3D, CDec(left))
     End Sub
 
+    <Fact>
+    Public Sub FractionalPendingQuantityCanBeTakenWhole()
+        ' The challan line now holds 50.5 metres, so 40.5 are pending and all of it may be taken.
+        Exec(_conn, "UPDATE btrans SET qty=50.5 WHERE trnasid='000000000100.001';")
+        Dim qty, consumed As Object
+        ShowDialogFor(Sub(f, flx)
+                          Edit(flx, "QTY", 40.5)
+                          qty = flx.Item(1, "QTY")
+                          consumed = flx.Item(1, "CONQTY")
+                          Dim close As Object = f.Controls.Find("btnClose", True)(0)
+                          close.PerformClick()
+                      End Sub)
+        Assert.Equal(40.5D, CDec(qty))
+        Assert.Equal(40.5D, CDec(consumed))
+    End Sub
+
 End Class
