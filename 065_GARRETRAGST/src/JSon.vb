@@ -800,7 +800,7 @@ Salida:
         Return xRetValue
     End Function
 
-    Private Function JsonText(ByVal value As Object) As String
+    Friend Shared Function JsonText(ByVal value As Object) As String
         Dim quoted As String = JsonConvert.ToString(Convert.ToString(value))
         Return quoted.Substring(1, quoted.Length - 2)
     End Function

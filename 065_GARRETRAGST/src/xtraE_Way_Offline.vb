@@ -820,13 +820,13 @@ xE:
                 data = Space(15) & """fromGstin"":""" & item("fromGstin").ToString.Trim & ""","
                 _StreamWrite.WriteLine(data)
 
-                data = Space(15) & """fromTrdName"":""" & JsonText(item("fromTrdName")) & ""","
+                data = Space(15) & """fromTrdName"":""" & JSon.JsonText(item("fromTrdName")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """fromAddr1"":""" & JsonText(item("fromAddr1")) & ""","
+                data = Space(15) & """fromAddr1"":""" & JSon.JsonText(item("fromAddr1")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """fromAddr2"":""" & JsonText(item("fromAddr2")) & ""","
+                data = Space(15) & """fromAddr2"":""" & JSon.JsonText(item("fromAddr2")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """fromPlace"":""" & JsonText(item("fromPlace")) & ""","
+                data = Space(15) & """fromPlace"":""" & JSon.JsonText(item("fromPlace")) & ""","
                 _StreamWrite.WriteLine(data)
                 data = Space(15) & """fromPincode"":" & item("fromPincode") & ","
                 _StreamWrite.WriteLine(data)
@@ -837,13 +837,13 @@ xE:
 
                 data = Space(15) & """toGstin"":""" & item("toGstin") & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """toTrdName"":""" & JsonText(item("toTrdName").ToString.Trim) & ""","
+                data = Space(15) & """toTrdName"":""" & JSon.JsonText(item("toTrdName").ToString.Trim) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """toAddr1"":""" & JsonText(item("toAddr1")) & ""","
+                data = Space(15) & """toAddr1"":""" & JSon.JsonText(item("toAddr1")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """toAddr2"":""" & JsonText(item("toAddr2")) & ""","
+                data = Space(15) & """toAddr2"":""" & JSon.JsonText(item("toAddr2")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(15) & """toPlace"":""" & JsonText(item("toPlace")) & ""","
+                data = Space(15) & """toPlace"":""" & JSon.JsonText(item("toPlace")) & ""","
                 _StreamWrite.WriteLine(data)
                 data = Space(15) & """toPincode"":" & item("toPincode") & ","
                 _StreamWrite.WriteLine(data)
@@ -925,9 +925,9 @@ xE:
 
                 data = Space(32) & """itemNo"":" & item("itemNo") & ","
                 _StreamWrite.WriteLine(data)
-                data = Space(32) & """productName"":""" & JsonText(item("productName")) & ""","
+                data = Space(32) & """productName"":""" & JSon.JsonText(item("productName")) & ""","
                 _StreamWrite.WriteLine(data)
-                data = Space(32) & """productDesc"":""" & JsonText(item("productDesc")) & ""","
+                data = Space(32) & """productDesc"":""" & JSon.JsonText(item("productDesc")) & ""","
                 _StreamWrite.WriteLine(data)
                 data = Space(32) & """hsnCode"":" & item("hsnCode") & ","
                 _StreamWrite.WriteLine(data)
@@ -970,9 +970,6 @@ xE:
         Return retval
     End Function
 
-    Private Function JsonText(ByVal value As Object) As String
-        Return value.ToString.Replace("\", "\\").Replace("""", "\""")
-    End Function
 
     Private Sub FLX_DoubleClick(sender As Object, e As EventArgs) Handles FLX.DoubleClick
         OpenInvoice()

@@ -771,20 +771,20 @@ Public Class xtraE_Way_Online
                         str &= """transaction_type"":" & r("transaction_type") & "," & vbCr
 
                         str &= """gstin_of_consignor"":" & Chr(34) & r("gstin_of_consignor") & Chr(34) & "," & vbCr
-                        str &= """legal_name_of_consignor"":" & Chr(34) & JsonText(r("legal_name_of_consignor")) & Chr(34) & "," & vbCr
-                        str &= """address1_of_consignor"":" & Chr(34) & JsonText(r("address1_of_consignor")) & Chr(34) & "," & vbCr
-                        str &= """address2_of_consignor"":" & Chr(34) & JsonText(r("address2_of_consignor")) & Chr(34) & "," & vbCr
-                        str &= """place_of_consignor"":" & Chr(34) & JsonText(r("place_of_consignor")) & Chr(34) & "," & vbCr
+                        str &= """legal_name_of_consignor"":" & Chr(34) & JSon.JsonText(r("legal_name_of_consignor")) & Chr(34) & "," & vbCr
+                        str &= """address1_of_consignor"":" & Chr(34) & JSon.JsonText(r("address1_of_consignor")) & Chr(34) & "," & vbCr
+                        str &= """address2_of_consignor"":" & Chr(34) & JSon.JsonText(r("address2_of_consignor")) & Chr(34) & "," & vbCr
+                        str &= """place_of_consignor"":" & Chr(34) & JSon.JsonText(r("place_of_consignor")) & Chr(34) & "," & vbCr
                         str &= """pincode_of_consignor"":" & r("pincode_of_consignor") & "," & vbCr
 
                         str &= """state_of_consignor"":" & Chr(34) & r("state_of_consignor") & Chr(34) & "," & vbCr
                         str &= """actual_from_state_name"":" & Chr(34) & r("actual_from_state_name") & Chr(34) & "," & vbCr
 
                         str &= """gstin_of_consignee"":" & Chr(34) & gstin & Chr(34) & "," & vbCr
-                        str &= """legal_name_of_consignee"":" & Chr(34) & JsonText(r("legal_name_of_consignee")) & Chr(34) & "," & vbCr
-                        str &= """address1_of_consignee"":" & Chr(34) & JsonText(r("address1_of_consignee")) & Chr(34) & "," & vbCr
-                        str &= """address2_of_consignee"":" & Chr(34) & JsonText(r("address2_of_consignee")) & Chr(34) & "," & vbCr
-                        str &= """place_of_consignee"":" & Chr(34) & JsonText(r("place_of_consignee")) & Chr(34) & "," & vbCr
+                        str &= """legal_name_of_consignee"":" & Chr(34) & JSon.JsonText(r("legal_name_of_consignee")) & Chr(34) & "," & vbCr
+                        str &= """address1_of_consignee"":" & Chr(34) & JSon.JsonText(r("address1_of_consignee")) & Chr(34) & "," & vbCr
+                        str &= """address2_of_consignee"":" & Chr(34) & JSon.JsonText(r("address2_of_consignee")) & Chr(34) & "," & vbCr
+                        str &= """place_of_consignee"":" & Chr(34) & JSon.JsonText(r("place_of_consignee")) & Chr(34) & "," & vbCr
                         ' Type 1 takes the pincode and state from the party's own address fields.
                         ' Type 2 takes them from the consignee fields. Any other value writes no
                         ' pincode or state fields at all.
@@ -842,8 +842,8 @@ Public Class xtraE_Way_Online
                         str &= Space(10) & "[" & vbCr
                     End If
                     str &= Space(11) & "{" & vbCr
-                    str &= Space(13) & """product_name"":""" & JsonText(r("product_name")) & Chr(34) & "," & vbCr
-                    str &= Space(13) & """product_description"":""" & JsonText(r("product_description")) & Chr(34) & "," & vbCr
+                    str &= Space(13) & """product_name"":""" & JSon.JsonText(r("product_name")) & Chr(34) & "," & vbCr
+                    str &= Space(13) & """product_description"":""" & JSon.JsonText(r("product_description")) & Chr(34) & "," & vbCr
                     str &= Space(13) & """hsn_code"":""" & r("hsn_code") & Chr(34) & "," & vbCr
                     str &= Space(13) & """quantity"":" & Val(r("quantity")).ToString("0.00") & "," & vbCr
                     str &= Space(13) & """unit_of_product"":""" & r("unit_of_product") & Chr(34) & "," & vbCr
@@ -882,9 +882,6 @@ Public Class xtraE_Way_Online
         End Try
 
 
-    End Function
-    Private Function JsonText(ByVal value As Object) As String
-        Return value.ToString.Replace("\", "\\").Replace("""", "\""")
     End Function
     Private Sub GetInvoiceData(ByRef d As DataTable, ByVal bill_id As Integer)
         Try
