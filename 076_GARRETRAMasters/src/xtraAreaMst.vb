@@ -45,15 +45,22 @@ Public Class xtraAreaMst
     End Sub
 
     ''' <summary>
-    ''' Grids are set up and loaded before the form is shown. The blank entry row is added after
-    ''' showing so that focus can go to FLX.
+    ''' Grids are set up and loaded before the form is shown; the load ends with the blank entry
+    ''' row. Focus goes to that row after showing, when FLX can take it.
     ''' </summary>
     Public Sub XShow(ByVal parant As Form)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Area"
         InitializeCtrls()
         Me.Show(parant)
 
-        AddNew()
+        If FLX.Rows.Count = 1 Then
+            AddNew()
+        Else
+            FLX.Row = FLX.Rows.Count - 1
+            FLX.Col = _FlxCol.area
+            FLX.Focus()
+        End If
     End Sub
 
     Private Sub InitializeCtrls()
@@ -271,6 +278,18 @@ Public Class xtraAreaMst
                             End If
                         End If
                     Next
+                    If wRtnVal Then
+                        ' The grid holds only the rows the search shows, so the table is asked too.
+                        Using wCmd As New MySqlCommand("select count(*) from areamaster where (AreaName=@name) and (TrnasID<>@id);", _CONN)
+                            wCmd.Parameters.AddWithValue("@name", wValue.ToString)
+                            wCmd.Parameters.AddWithValue("@id", Val(.GetDataDisplay(iRow, _FlxCol.id)))
+                            If CInt(wCmd.ExecuteScalar()) > 0 Then
+                                wRtnVal = False
+                                .Item(iRow, _FlxCol.saveflg) = 0
+                                XtraMessageBox.Show("Data [" & wValue.ToString & "] already exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            End If
+                        End Using
+                    End If
                 End If
 
             End With
@@ -386,9 +405,9 @@ Public Class xtraAreaMst
                 .BeginUpdate()
                 FLX_MER_GRD.BeginUpdate()
 
-                ' Sizing to the result count plus the header drops any unsaved blank row and
-                ' clears every merge check.
-                .Rows.Count = wTbl.Rows.Count + 1
+                ' Sizing to the result count plus the header and a blank entry row drops any
+                ' unsaved row and clears every merge check.
+                .Rows.Count = wTbl.Rows.Count + 2
                 FLX_MER_GRD.Rows.Count = wTbl.Rows.Count + 1
 
                 For Each wDataRow As DataRow In wTbl.Rows
@@ -406,6 +425,11 @@ Public Class xtraAreaMst
                     FLX_MER_GRD.Item(wRCtr, _flxmCol.id) = Val(wDataRow("TrnasID"))
 
                 Next
+                ' The blank row may be one that held a longer list before this load.
+                .Clear(C1.Win.C1FlexGrid.ClearFlags.Content, .Rows.Count - 1, 0, .Rows.Count - 1, .Cols.Count - 1)
+                .Item(.Rows.Count - 1, _FlxCol.srno) = (.Rows.Count - 1).ToString("000")
+                .Item(.Rows.Count - 1, _FlxCol.id) = 0
+                .Item(.Rows.Count - 1, _FlxCol.saveflg) = 0
 
                 .EndUpdate()
                 FLX_MER_GRD.EndUpdate()
@@ -559,6 +583,15 @@ Public Class xtraAreaMst
         Dim wIdList As String = GetSelectedAreas()
 
         Try
+            ' The new name may not be that of an area outside the merge.
+            Using wCmd As New MySqlCommand("select count(*) from areamaster where (AreaName=@name) and (TrnasID not in (" & wIdList & "));", _CONN)
+                wCmd.Parameters.AddWithValue("@name", TXT_AREA_NAME.Text.Trim.ToUpper)
+                If CInt(wCmd.ExecuteScalar()) > 0 Then
+                    XtraMessageBox.Show("Data [" & TXT_AREA_NAME.Text.Trim.ToUpper & "] already exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Exit Try
+                End If
+            End Using
+
             'Assign first selected area with new name.
             wStr = "update areamaster set AreaName='" & MySqlHelper.EscapeString(TXT_AREA_NAME.Text.Trim.ToUpper) & "' where (TrnasID=" & wFirstId & "); commit; "
 
