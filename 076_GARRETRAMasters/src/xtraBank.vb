@@ -21,6 +21,7 @@ Public Class xtraBank
 
     Dim _Services As RaldaDor.Services.Fetch
     Dim _CONN As MySqlConnection
+    Dim _Generating As Boolean = False
 
     ''' <summary>
     ''' If the connection cannot be opened, the error is shown and CloseMe disposes the form.
@@ -41,10 +42,17 @@ Public Class xtraBank
     ''' after the loaded rows.
     ''' </summary>
     Public Sub XShow(ByVal parant As Form)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Bank"
         InitializeCtrls()
         Me.Show(parant)
-        AddNew()
+        If FLX.Rows.Count = 1 Then
+            AddNew()
+        Else
+            FLX.Row = FLX.Rows.Count - 1
+            FLX.Col = _FlxCol.bank
+            FLX.Focus()
+        End If
     End Sub
     Private Sub InitializeCtrls()
         Dim totwidth As Integer = 0
@@ -156,6 +164,10 @@ Public Class xtraBank
         End Try
     End Sub
     Private Sub frmsSalesMan_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If _Generating Then
+            e.Cancel = True
+            Exit Sub
+        End If
         CloseMe()
     End Sub
     Private Sub BTN_CLOSE_Click_1(sender As Object, e As EventArgs) Handles BTN_CLOSE.Click
@@ -220,7 +232,7 @@ Public Class xtraBank
     End Sub
     ''' <summary>
     ''' The name is compared trimmed and upper-cased, so " hdfc " and "HDFC" count as duplicates.
-    ''' Only rows currently in the grid are checked, which means only those matching the search. The
+    ''' The rows in the grid are checked, then the table, as the search may hide a bank. The
     ''' result is stored in saveflg, and Save uses that flag.
     ''' </summary>
     Private Function ValidateData(ByVal iRow As Integer, ByVal iCol As Integer, ByVal bCheckDuplicate As Boolean) As Boolean
@@ -247,6 +259,17 @@ Public Class xtraBank
                                 End If
                             End If
                         Next
+                        If ValidateData Then
+                            Using cmd As New MySqlCommand("select count(*) from bankmst where (bank=@name) and (TrnasID<>@id);", _CONN)
+                                cmd.Parameters.AddWithValue("@name", ssearchvalue.ToString)
+                                cmd.Parameters.AddWithValue("@id", Val(.GetDataDisplay(iRow, _FlxCol.id)))
+                                If CInt(cmd.ExecuteScalar()) > 0 Then
+                                    ValidateData = False
+                                    .Item(iRow, _FlxCol.saveflg) = 0
+                                    DevExpress.XtraEditors.XtraMessageBox.Show("Data [" & ssearchvalue.ToString & "] already exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                                End If
+                            End Using
+                        End If
                     End If
                 End If
             End With
@@ -340,7 +363,7 @@ EndFct:
             With FLX
                 .BeginUpdate()
                 FLX_MER_GRD.BeginUpdate()
-                .Rows.Count = ldt.Rows.Count + 1
+                .Rows.Count = ldt.Rows.Count + 2
                 FLX_MER_GRD.Rows.Count = ldt.Rows.Count + 1
                 For Each lrow As DataRow In ldt.Rows
                     lnCtr = lnCtr + 1
@@ -357,6 +380,11 @@ EndFct:
                     FLX_MER_GRD.Item(lnCtr, _flxmCol.bank) = lrow("bank")
                     FLX_MER_GRD.Item(lnCtr, _flxmCol.id) = Val(lrow("TrnasID"))
                 Next
+                ' The blank row may be one that held a longer list before this load.
+                .Clear(C1.Win.C1FlexGrid.ClearFlags.Content, .Rows.Count - 1, 0, .Rows.Count - 1, .Cols.Count - 1)
+                .Item(.Rows.Count - 1, _FlxCol.srno) = (.Rows.Count - 1).ToString("000")
+                .Item(.Rows.Count - 1, _FlxCol.id) = 0
+                .Item(.Rows.Count - 1, _FlxCol.saveflg) = 0
                 .EndUpdate()
                 FLX_MER_GRD.EndUpdate()
             End With
@@ -400,6 +428,7 @@ EndFct:
         LoadBankMaster(TXT_SEARCH.Text)
     End Sub
     Private Sub BTN_GENERATE_Click(sender As Object, e As EventArgs) Handles BTN_GENERATE.Click
+        If _Generating Then Exit Sub
         If GenerateMaster() Then
             DevExpress.XtraEditors.XtraMessageBox.Show("Master has been generated from Payment entries.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             ' The button is hidden again once rows exist, so the list is built only once.
@@ -419,6 +448,7 @@ EndFct:
         Dim ldt As New DataTable
         Dim nBankID As Long = 0
         Try
+            _Generating = True
             PBAR.EditValue = 0
             Cursor = Cursors.WaitCursor
             sqls = "select DISTINCT recdtrn_trans_ag.`ALExpression` as bankname" _
@@ -451,6 +481,7 @@ EndFct:
             ldt.Dispose()
             Cursor = Cursors.Default
             PBAR.EditValue = 0
+            _Generating = False
         End Try
     End Function
     Private Function IsBankMasterGenerated() As Boolean
@@ -533,6 +564,14 @@ EndFct:
         Dim nFirstSelID As Integer = GetFirstSelectedBank()
         Dim sIDS As String = GetSelectedBanks()
         Try
+            ' The new name may not be that of a bank outside the merge.
+            Using cmd As New MySqlCommand("select count(*) from bankmst where (bank=@name) and (TrnasID not in (" & sIDS & "));", _CONN)
+                cmd.Parameters.AddWithValue("@name", TXT_BANK_NAME.Text.Trim.ToUpper)
+                If CInt(cmd.ExecuteScalar()) > 0 Then
+                    XtraMessageBox.Show("Data [" & TXT_BANK_NAME.Text.Trim.ToUpper & "] already exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Exit Try
+                End If
+            End Using
             ' All three statements go to the server as one batch in a single call. Each one
             ' commits on its own.
             sqls = "update bankmst set bank='" & MySqlHelper.EscapeString(TXT_BANK_NAME.Text.Trim.ToUpper) & "' where (TrnasID=" & nFirstSelID & "); commit; "
