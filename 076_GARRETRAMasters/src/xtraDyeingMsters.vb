@@ -39,6 +39,7 @@ Public Class xtraDyeingMsters
     ''' comes after the loaded data.
     ''' </summary>
     Public Sub XShow(ByVal parant As Form)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Dyeing Master"
         Call InitializeCtrls()
         Me.Show(parant)
@@ -202,8 +203,8 @@ Public Class xtraDyeingMsters
 
     ''' <summary>
     ''' Sets saveflg as a side effect. It is 0 for a blank value or a duplicate, and 1 otherwise.
-    ''' Values are compared trimmed and upper-cased, so "abc " matches "ABC". Only rows currently in
-    ''' the grid are checked.
+    ''' Values are compared trimmed and upper-cased, so "abc " matches "ABC". The rows in the grid
+    ''' are checked, then the table, as the search may hide a master.
     ''' </summary>
     Private Function ValidateData(ByVal iRow As Integer, ByVal iCol As Integer, ByVal bCheckDuplicate As Boolean) As Boolean
         ValidateData = False
@@ -232,6 +233,17 @@ Public Class xtraDyeingMsters
                             End If
                         End If
                     Next
+                    If ValidateData Then
+                        Using cmd As New MySql.Data.MySqlClient.MySqlCommand("select count(*) from dyeingmstr where (mname=@name) and (TrnasID<>@id);", _CONN)
+                            cmd.Parameters.AddWithValue("@name", sVal.ToString)
+                            cmd.Parameters.AddWithValue("@id", Val(.GetDataDisplay(iRow, _FlxCol.id)))
+                            If CInt(cmd.ExecuteScalar()) > 0 Then
+                                ValidateData = False
+                                .Item(iRow, _FlxCol.saveflg) = 0
+                                XtraMessageBox.Show("Data [" & sVal.ToString & "] already exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            End If
+                        End Using
+                    End If
                 End If
             End With
         Catch ex As Exception
@@ -483,8 +495,15 @@ Public Class xtraDyeingMsters
         Dim iMstID As Integer = GetFirstSelectedMaster()
         Dim sMutIDs As String = GetSelectedMasters()
         Try
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("select count(*) from dyeingmstr where (mname=@name) and (TrnasID not in (" & sMutIDs & "));", _CONN)
+                cmd.Parameters.AddWithValue("@name", TXT_BANK_NAME.Text.Trim.ToUpper)
+                If CInt(cmd.ExecuteScalar()) > 0 Then
+                    XtraMessageBox.Show("Data [" & TXT_BANK_NAME.Text.Trim.ToUpper & "] already exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Exit Try
+                End If
+            End Using
             sSQL = "update dyeingmstr set mname='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(TXT_BANK_NAME.Text.Trim.ToUpper) & "' where (TrnasID=" & iMstID & "); commit; "
-            sSQL &= "update billmaster set BRKCHLNID=" & iMstID & " where (BRKCHLNID in (" & sMutIDs & ")); commit; "
+            sSQL &= "update billmaster set BRKCHLNID=" & iMstID & " where (BRKCHLNID in (" & sMutIDs & ")) AND (MenuType between 3200 and 3299); commit; "
             sSQL &= "delete from dyeingmstr where (TrnasID<>" & iMstID & ") and (TrnasID in (" & sMutIDs & ")); commit; "
             MergeMasters = _Services.ExecuteQuery(sSQL, True, _CONN)
         Catch ex As Exception
