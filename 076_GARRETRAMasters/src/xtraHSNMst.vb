@@ -27,7 +27,7 @@ Public Class xtraHSNMst
         Try
             _CONN.Open()
         Catch ex As Exception
-            XtraMessageBox.Show("[Connection Open]", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            XtraMessageBox.Show("[Connection Open]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Sub xShow(ByVal parent As Form)
@@ -105,6 +105,9 @@ Public Class xtraHSNMst
     Private Sub BTN_CLOSE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_CLOSE.Click
         Me.Close()
     End Sub
+    Private Sub xtraHSNMst_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If Not IsNothing(_CONN) Then _CONN.Dispose()
+    End Sub
     Private Sub FLX_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FLX.AfterEdit
         Select Case e.Col
             Case _fcol.hsn
@@ -120,7 +123,7 @@ Public Class xtraHSNMst
             Case _fcol.hsndesc
                 If Not e.Row = FLX.Rows.Count - 1 Then
                     FLX.Row = e.Row + 1
-                    If FLX.GetDataDisplay(e.Row, _fcol.hsn).Trim.Length > 0 Then
+                    If FLX.GetDataDisplay(e.Row + 1, _fcol.hsn).Trim.Length > 0 Then
                         FLX.Col = _fcol.uqc
                     Else
                         FLX.Col = _fcol.hsn
@@ -216,6 +219,7 @@ Public Class xtraHSNMst
     End Sub
     Private Function SaveHSNMst() As Boolean
         SaveHSNMst = False
+        Dim ok As Boolean = True
         Dim id As Integer = 0
         Dim str As String = ""
         Try
@@ -227,20 +231,20 @@ Public Class xtraHSNMst
                 ' the grid. An error partway through leaves just the rows inserted up to that
                 ' point.
                 str = "delete from hsnmst; commit;"
-                _Services.ExecuteQuery(str, True, _CONN)
+                If Not _Services.ExecuteQuery(str, True, _CONN) Then Exit Function
                 For i = 1 To .Rows.Count - 1
                     ' Rows with a blank HSN/SAC are not inserted, so clearing a code removes it
                     ' from the table on save.
                     If .GetDataDisplay(i, _fcol.hsn).Trim.Length > 0 Then
                         id = _Services.GetMaxNo("hsnmst", "trnasid", "", _CONN)
                         str = "insert into hsnmst (trnasid,hsn,uqc,hsndesc,desc1) values (" & id & ",'" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.hsn)) & "','" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.uqc)) & "','" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.hsndesc)) & "','" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.desc1)) & "'); commit;"
-                        ' The grid ID is updated only when the insert reports success. Even if an
-                        ' insert fails, the save still returns True.
-                        If _Services.ExecuteQuery(str, True, _CONN) Then .Item(i, _fcol.id) = id
+                        ' The grid ID is updated only when the insert reports success. If an
+                        ' insert fails, the save returns False.
+                        If _Services.ExecuteQuery(str, True, _CONN) Then .Item(i, _fcol.id) = id Else ok = False
                     End If
                 Next
             End With
-            SaveHSNMst = True
+            SaveHSNMst = ok
         Catch ex As Exception
             XtraMessageBox.Show("[SaveHSNMst]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -257,8 +261,8 @@ Public Class xtraHSNMst
                 For i = 1 To .Rows.Count - 1
                     If Not i = irow Then
                         ' The comparison is trimmed and case-insensitive, so "abc " matches "ABC".
-                        ' A blank cell also matches any other blank row.
-                        If .GetDataDisplay(i, _fcol.hsn).Trim.ToUpper = val.Trim.ToUpper Then
+                        ' A blank cell is never treated as a duplicate.
+                        If val.Trim.Length > 0 AndAlso .GetDataDisplay(i, _fcol.hsn).Trim.ToUpper = val.Trim.ToUpper Then
                             XtraMessageBox.Show("Duplicate HSN/SAC.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
                             IsDuplicate = True
                             Exit For
