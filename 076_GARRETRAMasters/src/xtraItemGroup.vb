@@ -72,6 +72,7 @@ Public Class xtraItemGroup
   End Sub
 
   Public Sub XShow(ByVal parant As System.Windows.Forms.Form)
+    If Me.IsDisposed Then Exit Sub
     Me.Text = "Item/Quality Group"
 
     ' The columns must be set up before AddNew writes into them.
@@ -79,7 +80,7 @@ Public Class xtraItemGroup
 
     Me.Show(parant)
     ' Adds a blank row only if the grid is empty or its last row is valid.
-    AddNew()
+    If (FLX.Rows.Count = 1) OrElse Val(FLX.GetDataDisplay(FLX.Rows.Count - 1, _FlxCol.saveflg)) = 1 Then AddNew() Else FLX.Select() : FLX.Focus()
   End Sub
 
   Private Sub InitializeCtrls()
@@ -208,7 +209,7 @@ Public Class xtraItemGroup
       End If
 
     ElseIf (e.Col = _FlxCol.grpCode) Then
-      If ValidateData(e.Row, e.Col, True) Then
+      If ValidateData(e.Row, _FlxCol.groupname, False) AndAlso ValidateData(e.Row, e.Col, True) Then
 
         If Save(e.Row) Then
 
@@ -266,6 +267,18 @@ Public Class xtraItemGroup
               End If
             End If
           Next
+          ' The search hides groups by name, so the stored codes are checked too.
+          If bRet Then
+            Using cmd As New MySqlClient.MySqlCommand("select count(*) from subitemgrp where (GCODE=@code) and (TrnasID<>@id);", _CONN)
+              cmd.Parameters.AddWithValue("@code", Mid(oText.ToString, 1, 5))
+              cmd.Parameters.AddWithValue("@id", Val(.GetDataDisplay(iRow, _FlxCol.id)))
+              If CInt(cmd.ExecuteScalar()) > 0 Then
+                bRet = False
+                .Item(iRow, _FlxCol.saveflg) = 0
+                XtraMessageBox.Show("Data [" & oText.ToString & "] already exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+              End If
+            End Using
+          End If
         End If
       End With
 
@@ -374,9 +387,15 @@ Public Class xtraItemGroup
           For Each dr As DataRow In dt.Rows
             lngCnt += 1 : .Item(lngCnt, _FlxCol.srno) = lngCnt.ToString("000") : .Item(lngCnt, _FlxCol.groupname) = dr("GPNAME") : .Item(lngCnt, _FlxCol.grpCode) = dr("GCODE") : .Item(lngCnt, _FlxCol.id) = Val(dr("TrnasID")) : .Item(lngCnt, _FlxCol.saveflg) = 1
           Next
+          ' A blank entry row follows the loaded groups, without taking focus from the search box.
+          lngCnt += 1 : .Rows.Count = lngCnt + 1 : .Item(lngCnt, _FlxCol.srno) = lngCnt.ToString("000") : .Item(lngCnt, _FlxCol.id) = 0 : .Item(lngCnt, _FlxCol.saveflg) = 0
         Else
           ' An empty result still leaves one blank row to type into.
-          If (.Rows.Count <= 1) Then AddNew()
+          If (.Rows.Count <= 1) Then
+            Dim bSearchFocused As Boolean = TXT_SEARCH.ContainsFocus
+            AddNew()
+            If bSearchFocused Then TXT_SEARCH.Focus() : TXT_SEARCH.SelectionStart = TXT_SEARCH.Text.Length : TXT_SEARCH.SelectionLength = 0
+          End If
         End If
         .EndUpdate()
       End With
