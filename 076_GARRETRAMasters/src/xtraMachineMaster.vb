@@ -72,6 +72,7 @@ Public Class xtraMachineMaster
     ''' instead if the reset fails.
     ''' </summary>
     Public Sub xShow(ByVal parant As Form, companyid As Integer)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Machine Master"
         Me._CompanyID = companyid
 
@@ -372,7 +373,7 @@ Public Class xtraMachineMaster
                 XtraMessageBox.Show("Design No. cannot be empty.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 TXT_DESIGNNO.SelectAll()
                 TXT_DESIGNNO.Focus()
-            ElseIf TXT_BEAM_IN_PROD.Text.Trim = "0" Then
+            ElseIf TXT_BEAM_IN_PROD.Text.Trim = "0" OrElse TXT_BEAM_IN_PROD.Text.Trim = "" Then
                 XtraMessageBox.Show("Beam In Production cannot be empty.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 TXT_BEAM_IN_PROD.SelectAll()
                 TXT_BEAM_IN_PROD.Focus()
@@ -496,7 +497,7 @@ ExitHere:
 
     ''' <summary>
     ''' Looks up the beam number on leaving the field and fills the form from the matching row. When
-    ''' no row matches, the fields and the Tag keep their current values, so a new beam keeps Tag 0.
+    ''' no row matches, the fields keep their current values and the Tag goes back to 0.
     ''' </summary>
     Private Sub TXT_BEAM_NO_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TXT_BEAM_NO.Validating
         Dim str As String = ""
@@ -584,6 +585,8 @@ ExitHere:
                     Me.btnDelete.Enabled = True
 
 
+                Else
+                    Me.TXT_BEAM_NO.Tag = 0
                 End If
             Else
                 MessageBox.Show("Beam No cannot be empty.", "TXT_BEAM_NO_Validating")
@@ -611,7 +614,9 @@ ExitHere:
                         del = "Delete from machine_master where trnasid = '" & Me.TXT_BEAM_NO.Tag & "'"
                         If _Services.ExecuteQuery(del, True, _CONN) Then
                             Me.btnDelete.Enabled = False
+                            ClearCtrls()
                             SetCtrls()
+                            Me.TXT_QUALITY.Text = ""
                         End If
                     End If
                 Else
