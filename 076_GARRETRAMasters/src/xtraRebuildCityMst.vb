@@ -26,10 +26,12 @@ Public Class xtraRebuildCityMst
         LBL_MSG.Text = ""
         LBL_COUNTER.Text = ""
         If SetData() Then
-            ShowDialog(parant)
             If DirectRun Then
+                Show(parant)
                 Rebuild()
                 CloseMe()
+            Else
+                ShowDialog(parant)
             End If
         Else
             CloseMe()
@@ -120,12 +122,12 @@ Public Class xtraRebuildCityMst
 
                 For Each row As DataRow In Dt.Rows
                     cnt += 1
+                    actcity = row("city").ToString
+                    city = actcity.Replace("\", "").Replace("/", "").Replace("'", "")
+
                     LBL_MSG.Text = "Rebuilding " & city
                     LBL_COUNTER.Text = cnt.ToString & " of " & Dt.Rows.Count.ToString
                     Application.DoEvents()
-
-                    actcity = row("city").ToString
-                    city = actcity.Replace("\", "").Replace("/", "").Replace("'", "")
 
                     id = _Services.GetMaxNo("citymaster", "TrnasID", "", _CONN)
                     Querry = "insert into citymaster (TrnasID,CityName) values (" & id & ",'" & city & "'); commit;"
