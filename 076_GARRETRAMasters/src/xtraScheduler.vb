@@ -42,6 +42,7 @@ Public Class xtraScheduler
     End Sub
 
     Public Sub xShow(ByVal parant As Form, Optional ByVal StartupCheck As Boolean = False)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = My.Application.Info.Title & " - Scheduler"
         Me.MdiParent = parant
         ' The startup view is read-only. New, Save, the days box and grid editing are all
@@ -261,6 +262,7 @@ Public Class xtraScheduler
                         .Item(ctr, fcol.stext) = DR("stext")
                     Next
                 Else
+                    .Rows.Count = 1
                     XtraMessageBox.Show("There is no data.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
                 .EndUpdate()
@@ -315,6 +317,7 @@ Public Class xtraScheduler
                     End If
                 Next
             End With
+            bReturn = True
         Catch ex As Exception
             bReturn = False
             XtraMessageBox.Show("[SaveData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -329,8 +332,11 @@ Public Class xtraScheduler
         ' values.
         If Val(TXT_DAYS.Text) > 0 Then
             If FLX.Rows.Count > 1 Then
-                SaveData()
-                XtraMessageBox.Show("Data have been added successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                If SaveData() Then
+                    XtraMessageBox.Show("Data have been added successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Else
+                    XtraMessageBox.Show("Data could not be saved.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
                 ' Reloading replaces the grid with the database contents, including the IDs of
                 ' rows just saved.
                 LoadSchedules()
@@ -372,16 +378,12 @@ Public Class xtraScheduler
                     Exit Function
                 End If
                 iDays = Val(DT.Rows(0).Item("sday"))
-                ' Maps today onto the same 2000/2001 year as SetEDate, then looks sday days ahead.
-                ' For example, 10/06/2023 with sday 5 gives 10/06/2001 to 15/06/2001, and BETWEEN
-                ' includes both ends.
-                If Now.Date.Year Mod 2 = 0 Then
-                    sDate = Date.Parse(Now.Date.Day.ToString & "/" & Now.Date.Month.ToString & "/2000")
-                Else
-                    sDate = Date.Parse(Now.Date.Day.ToString & "/" & Now.Date.Month.ToString & "/2001")
-                End If
+                ' Maps today onto year 2000, then looks sday days ahead. The same window is also
+                ' checked one year before and after, so entries stored under 2000 or 2001 match by
+                ' day and month. BETWEEN includes both ends.
+                sDate = DateSerial(2000, Now.Date.Month, Now.Date.Day)
                 eDate = DateAdd(DateInterval.Day, iDays, sDate)
-                sql = "select * from schedule where (edate between '" & sDate.ToString("yyyy/MM/dd") & "' and '" & eDate.ToString("yyyy/MM/dd") & "') order by edate;"
+                sql = "select * from schedule where (edate between '" & sDate.AddYears(-1).ToString("yyyy/MM/dd") & "' and '" & sDate.AddYears(-1).AddDays(iDays).ToString("yyyy/MM/dd") & "') or (edate between '" & sDate.ToString("yyyy/MM/dd") & "' and '" & eDate.ToString("yyyy/MM/dd") & "') or (edate between '" & sDate.AddYears(1).ToString("yyyy/MM/dd") & "' and '" & sDate.AddYears(1).AddDays(iDays).ToString("yyyy/MM/dd") & "') order by edate;"
                 DT.Reset()
                 DT = _COMN.GetData(sql, _CONN, False)
                 If DT.Rows.Count > 0 Then
