@@ -387,6 +387,7 @@ Exit_Function:
     ''' </summary>
     Private Sub CMB_GROUP_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles CMB_GROUP.Validating
         Dim newGroup As String = CMB_GROUP.Text.Trim.ToUpper
+        If newGroup = "" OrElse newGroup = "NO GROUP" Then Exit Sub
         If AddNewSubGroup(newGroup) > 0 Then
             LoadGroups()
             ' LoadGroups resets SelectedIndex to 0, so the typed name has to be put back after the
