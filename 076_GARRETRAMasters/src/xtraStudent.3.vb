@@ -176,20 +176,22 @@ Partial Public Class xtraStudent
                 TXT_AGE.Text = DateDiff(DateInterval.Year, DateTime.Parse(TXT_DATE_O_BRT.Text), Now).ToString("00") & " yrs."
                 TXT_AGE.Tag = DateDiff(DateInterval.Year, DateTime.Parse(TXT_DATE_O_BRT.Text), Now)
                 ' These dates are shown only when the stored value differs from 26/05/1979.
-                ' Otherwise the field keeps whatever it already held.
-                If DateTime.Parse(mRow("FEES_DATE")) <> DateTime.Parse("26/05/1979") Then TXT_FEE_DT.Text = DateTime.Parse(mRow("FEES_DATE")).ToString("dd/MM/yyyy")
-                If DateTime.Parse(mRow("COM_DATE")) <> DateTime.Parse("26/05/1979") Then TXT_COM_DT.Text = DateTime.Parse(mRow("COM_DATE")).ToString("dd/MM/yyyy")
-                If DateTime.Parse(mRow("VAN_DATE")) <> DateTime.Parse("26/05/1979") Then TXT_VEH_DT.Text = DateTime.Parse(mRow("VAN_DATE")).ToString("dd/MM/yyyy")
-                If DateTime.Parse(mRow("LST_SLP_DT")) <> DateTime.Parse("26/05/1979") Then TXT_TUI_FEE.Text = DateTime.Parse(mRow("LST_SLP_DT")).ToString("dd/MM/yyyy")
+                ' Otherwise the field is cleared.
+                If DateTime.Parse(mRow("FEES_DATE")) <> DateTime.Parse("26/05/1979") Then TXT_FEE_DT.Text = DateTime.Parse(mRow("FEES_DATE")).ToString("dd/MM/yyyy") Else TXT_FEE_DT.Text = ""
+                If DateTime.Parse(mRow("COM_DATE")) <> DateTime.Parse("26/05/1979") Then TXT_COM_DT.Text = DateTime.Parse(mRow("COM_DATE")).ToString("dd/MM/yyyy") Else TXT_COM_DT.Text = ""
+                If DateTime.Parse(mRow("VAN_DATE")) <> DateTime.Parse("26/05/1979") Then TXT_VEH_DT.Text = DateTime.Parse(mRow("VAN_DATE")).ToString("dd/MM/yyyy") Else TXT_VEH_DT.Text = ""
+                If DateTime.Parse(mRow("LST_SLP_DT")) <> DateTime.Parse("26/05/1979") Then TXT_TUI_FEE.Text = DateTime.Parse(mRow("LST_SLP_DT")).ToString("dd/MM/yyyy") Else TXT_TUI_FEE.Text = ""
                 mvar_imgfile = mRow("IMG_NAME")
                 ' The stored file name is kept here so Remove can delete that file later.
                 BTN_IMG_REM.Tag = mvar_imgfile
                 ' An empty name or a missing file falls back to the default picture for the
                 ' gender.
                 If mvar_imgfile.Trim.Length = 0 Then
+                    PIC_IMG.Tag = ""
                     Call SetImage()
                 Else
                     If File.Exists(_IMG_PATH & mvar_imgfile) = False Then
+                        PIC_IMG.Tag = ""
                         Call SetImage()
                     Else
                         Call SetImage(mvar_imgfile)
@@ -252,7 +254,9 @@ Partial Public Class xtraStudent
         Dim fss As FileStream = Nothing
         Try
             fss = New FileStream(sFilePath, FileMode.Open)
-            PIC_IMG.Image = Image.FromStream(fss)
+            Using tmpImg As Image = Image.FromStream(fss)
+                PIC_IMG.Image = New Bitmap(tmpImg)
+            End Using
             ' Only a non-default file is marked "#" and made removable. For BOY.jpg or GIRL.jpg
             ' the Tag is not changed.
             If imgFileName.ToUpper <> "BOY.JPG" And imgFileName.ToUpper <> "GIRL.JPG" Then
@@ -273,7 +277,7 @@ Partial Public Class xtraStudent
     Private Sub BTN_IMG_REM_Click(sender As Object, e As EventArgs) Handles BTN_IMG_REM.Click
         If XtraMessageBox.Show("Are you sure you want to remove image?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
             ' This deletes the file from the loaded record, not the picture currently shown.
-            If BTN_IMG_REM.Tag.ToString.Trim.Length > 0 Then System.IO.File.Delete(_IMG_PATH & BTN_IMG_REM.Tag)
+            If BTN_IMG_REM.Tag.ToString.Trim.Length > 0 AndAlso BTN_IMG_REM.Tag.ToString.ToUpper <> "BOY.JPG" AndAlso BTN_IMG_REM.Tag.ToString.ToUpper <> "GIRL.JPG" Then System.IO.File.Delete(_IMG_PATH & BTN_IMG_REM.Tag)
             ' Clearing the Tag from "#" lets SetImage apply the gender default.
             PIC_IMG.Tag = ""
             Call SetImage()
@@ -301,6 +305,7 @@ Partial Public Class xtraStudent
         Catch ex As Exception
             XtraMessageBox.Show("[ImageName]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If IsNothing(bm) = False Then bm.Dispose()
             bm = Nothing
         End Try
     End Sub
