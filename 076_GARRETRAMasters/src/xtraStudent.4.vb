@@ -67,7 +67,7 @@ Partial Public Class xtraStudent
                 End If
             End If
             If _CTLKEY = False And _SHFTKEY = False And _ALTKEY = False And _KEYCODE = Keys.Up Then
-                If LST_STUDENTS.SelectedIndex = 0 Then
+                If LST_STUDENTS.SelectedIndex <= 0 Then
                 Else
                     LST_STUDENTS.SelectedIndex -= 1
                     e.Handled = False
@@ -119,6 +119,7 @@ Partial Public Class xtraStudent
                 TAB_CTRL.SelectedTabPageIndex = 1
                 BTN_PREVIEW.Text = "Back [Ctrl+P]"
                 SASPREVIEW.Focus()
+                IsSuccess = True
             End If
         Catch ex As Exception
             IsSuccess = False
