@@ -72,14 +72,21 @@ Public Class xtraTransport
     End Sub
 
     ''' <summary>
-    ''' InitializeCtrls sets the column indices and loads the rows before the form is shown. AddNew
-    ''' runs after Show so that it can move focus into the now-visible grid.
+    ''' InitializeCtrls sets the column indices and loads the rows, ending with the blank entry row,
+    ''' before the form is shown. Focus moves to that row after Show, in the now-visible grid.
     ''' </summary>
     Public Sub XShow(ByVal parant As System.Windows.Forms.Form)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Transporter"
         InitializeCtrls()
         Me.Show(parant)
-        AddNew()
+        If FLX.Rows.Count = 1 Then
+            AddNew()
+        Else
+            FLX.Row = FLX.Rows.Count - 1
+            FLX.Col = _FlxCol.transport
+            FLX.Focus()
+        End If
     End Sub
 
     Private Sub InitializeCtrls()
@@ -262,7 +269,7 @@ Public Class xtraTransport
         ElseIf e.Col = _FlxCol.gstin Then
             FLX.Row = e.Row : FLX.Col = _FlxCol.phone
         ElseIf e.Col = _FlxCol.phone Then
-            If ValidateData(e.Row, e.Col, False) = True Then
+            If ValidateData(e.Row, e.Col, False) = True AndAlso ValidateData(e.Row, _FlxCol.transport, True) = True Then
                 If Save(e.Row) = True Then
                     If e.Row <> (FLX.Rows.Count - 1) Then
                         FLX.Row = e.Row + 1 : FLX.Col = _FlxCol.transport
@@ -283,8 +290,8 @@ Public Class xtraTransport
     End Sub
 
     ''' <summary>
-    ''' Trims and upper-cases the cell and compares it with the same column in every other grid row.
-    ''' That means only the rows currently loaded, which the search may have filtered. Returns True
+    ''' Trims and upper-cases the cell and compares it with the same column in every other grid row,
+    ''' and a name also with the stored ones, which the search may have filtered. Returns True
     ''' only when the value is non-blank and unique. Each call overwrites the row's saveflg: 0 on
     ''' failure, 1 on success.
     ''' </summary>
@@ -319,6 +326,17 @@ Public Class xtraTransport
                             End If
                         End If
                     Next
+                    If bValue = True AndAlso iCol = _FlxCol.transport Then
+                        Using cmd As New MySql.Data.MySqlClient.MySqlCommand("select count(*) from transportermaster where (trnsname=@name) and (trnasid<>@id);", _CONN)
+                            cmd.Parameters.AddWithValue("@name", vData.ToString)
+                            cmd.Parameters.AddWithValue("@id", Val(.GetDataDisplay(iRow, _FlxCol.id)))
+                            If CInt(cmd.ExecuteScalar()) > 0 Then
+                                bValue = False
+                                .Item(iRow, _FlxCol.saveflg) = 0
+                                DevExpress.XtraEditors.XtraMessageBox.Show("Data [" & vData.ToString & "] already exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            End If
+                        End Using
+                    End If
                 End If
             End With
 
@@ -423,8 +441,8 @@ Public Class xtraTransport
     ''' <summary>
     ''' Rebuilds both grids from one prefix search on the name, e.g. "AB" matches names starting
     ''' with AB. Row i in FLX and row i in FLX_MER_GRD always refer to the same transporter. Row
-    ''' counts are the result count plus one for the header row. Any unsaved grid row and all merge
-    ''' checks are discarded.
+    ''' counts are the result count plus one for the header row, and FLX gets a blank entry row
+    ''' at the end. Any unsaved grid row and all merge checks are discarded.
     ''' </summary>
     Private Sub LoadTransporter(Optional ByVal sSearchText As String = "")
         Dim SQLStr As String = ""
@@ -441,7 +459,7 @@ Public Class xtraTransport
                 .BeginUpdate()
                 .Rows.Count = dtTemp.Rows.Count + 1
                 FLX_MER_GRD.BeginUpdate()
-                .Rows.Count = dtTemp.Rows.Count + 1
+                .Rows.Count = dtTemp.Rows.Count + 2
                 FLX_MER_GRD.Rows.Count = dtTemp.Rows.Count + 1
 
                 For Each dRows As DataRow In dtTemp.Rows
@@ -459,6 +477,11 @@ Public Class xtraTransport
                     FLX_MER_GRD.Item(iRow, _flxmCol.transport) = dRows("TrnsName")
                     FLX_MER_GRD.Item(iRow, _flxmCol.id) = Val(dRows("TrnasID"))
                 Next
+                ' The blank row may be one that held a longer list before this load.
+                .Clear(C1.Win.C1FlexGrid.ClearFlags.Content, .Rows.Count - 1, 0, .Rows.Count - 1, .Cols.Count - 1)
+                .Item(.Rows.Count - 1, _FlxCol.srno) = (.Rows.Count - 1).ToString("000")
+                .Item(.Rows.Count - 1, _FlxCol.id) = 0
+                .Item(.Rows.Count - 1, _FlxCol.saveflg) = 0
 
                 .EndUpdate()
                 FLX_MER_GRD.EndUpdate()
@@ -583,6 +606,14 @@ Public Class xtraTransport
         Dim sTransporterID As String = GetSelectedTransporters()
 
         Try
+            ' The new name may not be that of a transporter outside the merge.
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("select count(*) from transportermaster where (trnsname=@name) and (trnasid not in (" & sTransporterID & "));", _CONN)
+                cmd.Parameters.AddWithValue("@name", TXT_TRANSP_NAME.Text.Trim.ToUpper)
+                If CInt(cmd.ExecuteScalar()) > 0 Then
+                    DevExpress.XtraEditors.XtraMessageBox.Show("Data [" & TXT_TRANSP_NAME.Text.Trim.ToUpper & "] already exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Exit Try
+                End If
+            End Using
             sSQL = "update transportermaster set TrnsName='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(TXT_TRANSP_NAME.Text.Trim.ToUpper) & "' where (TrnasID=" & iTransporterID & "); commit; "
             ' The transporter code is written into billmaster as a quoted string.
             sSQL = sSQL & "update billmaster set TranportrCode='" & iTransporterID & "' where (TranportrCode in (" & sTransporterID & ")); commit; "
