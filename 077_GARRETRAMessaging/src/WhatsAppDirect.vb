@@ -103,11 +103,10 @@ Public Class WhatsAppDirect
                 DevExpress.XtraEditors.XtraMessageBox.Show("[Messaging:SendWhatsAppDirect]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 cmb = Nothing
-                garretraService = Nothing
-                garretraCommon = Nothing
                 reportdocument = Nothing
                 reportType = Nothing
             End Try
+            Return isSent
         End If
     End Function
 
