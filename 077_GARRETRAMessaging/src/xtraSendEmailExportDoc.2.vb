@@ -28,6 +28,7 @@ Partial Public Class xtraSendEmailExportDoc
     End Sub
 
     Public Sub xShow(parent As Form, coid As Integer, ByVal companynature As String)
+        If Me.IsDisposed Then Exit Sub
         parentform = parent
         Me.Text = "E-mail/Export Invoice or Voucher"
         _COID = coid
