@@ -183,13 +183,13 @@ Partial Public Class xtraSendEmailExportDoc
     End Sub
     ''' <summary>
     ''' Builds the WHERE clause shared by every query. On an exception the message is shown and
-    ''' whatever was built so far is returned. That is an empty string when a date fails to parse.
+    ''' the exception is passed on to the caller, so nothing is loaded.
     ''' </summary>
     Private Function GetWhere() As String
         Dim strWhereClause As String = ""
 
         Try
-            Select Case menu_type
+            Select Case If((menu_type = 3002 AndAlso RBGRP_MAILTO.SelectedIndex = 1) OrElse (menu_type >= 301 AndAlso menu_type <= 399 AndAlso RBGRP_MAILTO.SelectedIndex = 0), menu_type, 0)
                 Case 3002
                     ' Dates are sent as yyyy/MM/dd, and BETWEEN includes both the from and to
                     ' dates.
@@ -259,6 +259,7 @@ Partial Public Class xtraSendEmailExportDoc
             End Select
         Catch ex As Exception
             XtraMessageBox.Show("[GetWhere]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
         Return strWhereClause
     End Function
