@@ -137,9 +137,11 @@ Partial Public Class xtraSendEmailExportDoc
 
                             If _COMN.SendEmail(emedt, expfl, compemail, GetSubject(CStr(.Item(i, _fcol.bno)), CStr(.Item(i, _fcol.dt))), GetBody(coname, cophone, CStr(.Item(i, _fcol.bno)), CStr(.Item(i, _fcol.dt))), "") = False Then
                                 .Item(i, _fcol.status) = "Error"
+                                If System.IO.File.Exists(expfl) = True Then
+                                    System.IO.File.Delete(expfl)
+                                End If
                                 ' The first failed send stops the whole run. Later rows keep their
-                                ' previous status, and the jump skips the file delete below for
-                                ' this row.
+                                ' previous status, and this row's file is deleted before the jump.
                                 GoTo reterror
                             Else
                                 .Item(i, _fcol.status) = "OK"
@@ -200,6 +202,7 @@ retend:
         Dim menutype As Integer = 0
 
         Dim itemcnt As Integer = 0
+        Dim queued As Boolean = False
         Try
 
             Me.Cursor = Cursors.WaitCursor
@@ -268,6 +271,7 @@ retend:
                                 ' The first argument is True only for the first checked row of
                                 ' this run.
                                 _DATASAVER.SavePDFFilesToMerge(itemcnt = 1, expfl, _CONN)
+                                queued = True
                             End If
                             .Item(i, _fcol.status) = "OK"
                         Else
@@ -280,10 +284,10 @@ retend:
                     Application.DoEvents()
                 Next
             End With
-            ' Merging runs only when the EMail target was chosen and the last checked row produced
-            ' a file. An earlier row's success alone does not start it.
+            ' Merging runs only when the EMail target was chosen and at least one checked row
+            ' queued a file.
             If expto = GARRETRA.Common.Enumerations.ExportDocTo.EMail Then
-                If expfl.Trim.Length() > 0 Then
+                If queued Then
                     _COMN.MergePDFFiles(_CONN)
                 End If
             End If
