@@ -17,7 +17,7 @@ Partial Public Class xtraSendEmailExportDoc
         Dim temp() As String = CmbMenu.Text.Split("[")
         menu = temp(0).Trim
         ' The menu text must look like "name [branch]". The branch goes to the menu-type lookup.
-        branch = temp(1).Replace("]", "").Trim
+        If temp.Length > 1 Then branch = temp(1).Replace("]", "").Trim
 
         ' Every recipient option is re-enabled and reset first, so a restriction from the previous
         ' menu does not carry over.
@@ -26,7 +26,7 @@ Partial Public Class xtraSendEmailExportDoc
         RBGRP_MAILTO.Properties.Items(2).Enabled = True
         RBGRP_MAILTO.SelectedIndex = 0
 
-        If temp.Length > 0 Then
+        If temp.Length > 1 Then
             If (menu).ToUpper = "AGENCY PAYMENT" Then
                 menu_type = 3002
                 RBGRP_MAILTO.Properties.Items(0).Enabled = False
@@ -210,7 +210,7 @@ Partial Public Class xtraSendEmailExportDoc
         Finally
             If iskeepalive = 1 Then
             Else
-                Directory.Delete(WhatsAppDocDir)
+                If exported_file <> "" AndAlso Directory.Exists(WhatsAppDocDir) Then Directory.Delete(WhatsAppDocDir, True)
             End If
             indx = Nothing
             notiapp = Nothing
