@@ -110,14 +110,14 @@ Public Class Mailer
             If internet_connection = True Then
                 Dim issent As Boolean = False
                 Try
-                    Dim smtp As New SmtpClient()
+                    Using smtp As New SmtpClient()
                     With smtp
                         ' Only switched on when the setting is true. Otherwise the SmtpClient
                         ' default stays.
                         If USE_DEFAULT_CREDENTIALS Then .UseDefaultCredentials = USE_DEFAULT_CREDENTIALS
                         .Host = SMTP_HOST.ToLower
                         .Port = OUTGOING_PORT
-                        .Credentials = New System.Net.NetworkCredential(YOUR_USER_NAME.ToLower, YOUR_USER_PASSWORD)
+                        If Not USE_DEFAULT_CREDENTIALS Then .Credentials = New System.Net.NetworkCredential(YOUR_USER_NAME.ToLower, YOUR_USER_PASSWORD)
                         .EnableSsl = SSL_REQUIRED
                     End With
 
@@ -145,6 +145,7 @@ Public Class Mailer
                     End If
 
                     smtp.Send(mailmessage)
+                    End Using
 
                     Return True
                 Catch ex As Exception
@@ -253,7 +254,7 @@ Public Class Mailer
             If internet_connection = True Then
                 Dim m_success As Boolean = False
                 Try
-                    Dim smtp As New SmtpClient()
+                    Using smtp As New SmtpClient()
                     With smtp
                         .Host = SMTPServer.ToLower
                         .Port = SMPTPort
@@ -264,6 +265,7 @@ Public Class Mailer
                     mailmessage.Subject = mailsub
                     mailmessage.Body = mailmsg
                     smtp.Send(mailmessage)
+                    End Using
                     Return True
                 Catch ex As Exception
                     Return False
