@@ -143,9 +143,9 @@ Public Class SMS : Inherits SMSDispose
 
             ' All three gateway settings must be non-blank before any request is made.
             If smsuid.Trim.Length > 0 And SMSKey.Trim.Length > 0 And SMSSenderId.Trim.Length > 0 Then
-                ' Only the message is escaped here. The user id, key, sender id and mobile number
-                ' are inserted as stored or passed.
-                SMSPrividerUrlName = "http://www.alots.in/sms-panel/api/http/index.php?username=" & smsuid & "&apikey=" & SMSKey & "&apirequest=Text&sender=" & SMSSenderId & "&mobile=" & mobile & "&message=" & Uri.EscapeDataString(pMsg) & "&route=TRANS&format=JSON"
+                ' The message and mobile number are escaped here. The user id, key and sender id
+                ' are inserted as stored.
+                SMSPrividerUrlName = "http://www.alots.in/sms-panel/api/http/index.php?username=" & smsuid & "&apikey=" & SMSKey & "&apirequest=Text&sender=" & SMSSenderId & "&mobile=" & Uri.EscapeDataString(mobile) & "&message=" & Uri.EscapeDataString(pMsg) & "&route=TRANS&format=JSON"
                 ' True stops SendingWebMessage from doing placeholder substitution on a URL that
                 ' is already complete.
                 tmpsmsstatus = Me.SendingWebMessage(mobile, pMsg, SMSPrividerUrlName, True)
@@ -581,7 +581,7 @@ Public Class SMS : Inherits SMSDispose
     Private Function GetModemPort(Optional pModemName As String = "") As Integer
         Dim tmpcom As Integer = 0
         Dim PortNames As Array
-        Dim tmpregi As RegistryKey
+        Dim tmpregi As RegistryKey = Nothing
         Try
             'Get the Available Ports 
             PortNames = COMMPorts
@@ -607,10 +607,10 @@ Public Class SMS : Inherits SMSDispose
                     Dim skname As String = "SYSTEM\CurrentControlSet\Control\Class\{4D36E96D-E325-11CE-BFC1-08002BE10318}" & "\" & sk
                     tmpregi = tmpregi.OpenSubKey(skname)
 
-                    ' A subkey lacking AttachedTo or Model makes ToString fail on Nothing. That
-                    ' aborts the whole scan, which then returns 0.
-                    AttachedTo = tmpregi.GetValue("AttachedTo").ToString
-                    Model = tmpregi.GetValue("Model").ToString
+                    ' A missing AttachedTo or Model value reads as an empty string. A blank
+                    ' AttachedTo matches no present port, so that subkey is skipped.
+                    AttachedTo = tmpregi.GetValue("AttachedTo", "").ToString
+                    Model = tmpregi.GetValue("Model", "").ToString
 
                     If Array.IndexOf(PortNames, AttachedTo) < 0 Then Continue For
 
@@ -631,6 +631,7 @@ Public Class SMS : Inherits SMSDispose
             MessageBox.Show(ex.Message, My.Application.Info.Title & " [GARRETRA SMS - GetModemPort]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             PortNames = Nothing
+            If Not IsNothing(tmpregi) Then tmpregi.Close()
 
         End Try
         Return tmpcom
@@ -645,7 +646,7 @@ Public Class SMS : Inherits SMSDispose
         Dim tmpmodemname As String = ""
         Dim PortNames As Array
         Dim MN As String = ""
-        Dim tmpregi As RegistryKey
+        Dim tmpregi As RegistryKey = Nothing
         Try
             'Get the Available Ports 
             PortNames = COMMPorts
@@ -667,8 +668,8 @@ Public Class SMS : Inherits SMSDispose
                     Dim skname As String = "SYSTEM\CurrentControlSet\Control\Class\{4D36E96D-E325-11CE-BFC1-08002BE10318}" & "\" & sk
                     tmpregi = tmpregi.OpenSubKey(skname)
 
-                    AttachedTo = tmpregi.GetValue("AttachedTo").ToString
-                    Model = tmpregi.GetValue("Model").ToString
+                    AttachedTo = tmpregi.GetValue("AttachedTo", "").ToString
+                    Model = tmpregi.GetValue("Model", "").ToString
 
                     If Array.IndexOf(PortNames, AttachedTo) < 0 Then Continue For
 
@@ -680,6 +681,7 @@ Public Class SMS : Inherits SMSDispose
             MessageBox.Show(ex.Message, My.Application.Info.Title & " [GARRETRA SMS - GetModemName]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             PortNames = Nothing
+            If Not IsNothing(tmpregi) Then tmpregi.Close()
 
         End Try
         Return tmpmodemname
