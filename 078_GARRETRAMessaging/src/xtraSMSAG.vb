@@ -74,7 +74,7 @@ Public Class xtraSMSAG
 
     Private Function GetModemPort(Optional ByVal pModemName As String = "") As Integer
         GetModemPort = 0
-        Dim hReskey As Microsoft.Win32.RegistryKey
+        Dim hReskey As Microsoft.Win32.RegistryKey = Nothing
         Dim ports As Array = Nothing
         Try
             ports = COMMPorts
@@ -93,8 +93,8 @@ Public Class xtraSMSAG
                     End If
                     hReskey = Microsoft.Win32.Registry.LocalMachine
                     hReskey = hReskey.OpenSubKey("SYSTEM\CurrentControlSet\Control\Class\{4D36E96D-E325-11CE-BFC1-08002BE10318}\" & cKey)
-                    strPort = hReskey.GetValue("AttachedTo").ToString
-                    strModel = hReskey.GetValue("Model").ToString
+                    strPort = Convert.ToString(hReskey.GetValue("AttachedTo"))
+                    strModel = Convert.ToString(hReskey.GetValue("Model"))
                     If System.Array.IndexOf(ports, strPort) >= 0 Then
                         If pModemName.Trim.Length > 0 Then
                             If strModel.ToUpper = pModemName.ToUpper Then
@@ -110,13 +110,16 @@ Public Class xtraSMSAG
             GetModemPort = 0
             XtraMessageBox.Show(ex.Message, My.Application.Info.Title & " [GARRETRA SMS - GetModemPort]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            If Not IsNothing(hReskey) Then
+                hReskey.Close()
+            End If
             ports = Nothing
         End Try
     End Function
 
     Private Function GetModemName() As String
         GetModemName = ""
-        Dim hReskey As Microsoft.Win32.RegistryKey
+        Dim hReskey As Microsoft.Win32.RegistryKey = Nothing
         Dim ports As Array = Nothing
         Dim strModem As String = ""
         Try
@@ -136,8 +139,8 @@ Public Class xtraSMSAG
                     End If
                     hReskey = Microsoft.Win32.Registry.LocalMachine
                     hReskey = hReskey.OpenSubKey("SYSTEM\CurrentControlSet\Control\Class\{4D36E96D-E325-11CE-BFC1-08002BE10318}\" & cKey)
-                    strPort = hReskey.GetValue("AttachedTo").ToString
-                    strModel = hReskey.GetValue("Model").ToString
+                    strPort = Convert.ToString(hReskey.GetValue("AttachedTo"))
+                    strModel = Convert.ToString(hReskey.GetValue("Model"))
                     If System.Array.IndexOf(ports, strPort) >= 0 Then
                         GetModemName = strModel
                     End If
@@ -147,6 +150,9 @@ Public Class xtraSMSAG
             GetModemName = ""
             XtraMessageBox.Show(ex.Message, My.Application.Info.Title & " [GARRETRA SMS - GetModemName]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            If Not IsNothing(hReskey) Then
+                hReskey.Close()
+            End If
             ports = Nothing
         End Try
     End Function
@@ -188,7 +194,7 @@ Public Class xtraSMSAG
         Try
             _CONN.Open()
         Catch ex As Exception
-            XtraMessageBox.Show("[Connection Open]", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            XtraMessageBox.Show("[Connection Open]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
@@ -406,7 +412,7 @@ Public Class xtraSMSAG
         BTN_OK.Enabled = False
         BTN_UPDATEMSG.Enabled = False
         BTN_CANCEL.Enabled = False
-        If SetGrdCols() Then
+        If _CONN.State = ConnectionState.Open AndAlso SetGrdCols() Then
             Me.ShowDialog(parant)
         Else
             CloseMe()
