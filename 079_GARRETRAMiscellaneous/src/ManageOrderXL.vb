@@ -34,7 +34,7 @@ Public Class ManageOrderXL
 
     Public Sub XShow(ByVal parant As Form)
         Text = "Manage Orders from XL"
-        If SetCtrls() Then
+        If Not IsDisposed AndAlso SetCtrls() Then
             Me.Show(parant)
         Else
             CloseMe()
@@ -70,6 +70,11 @@ Public Class ManageOrderXL
 
     ' Clean up memory.
     Private Sub ManageOrderXL_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Close is disabled only while a save runs; the window's own close box waits for it too.
+        If Not Me.Btn_Close.Enabled Then
+            e.Cancel = True
+            Exit Sub
+        End If
         CloseMe()
     End Sub
 
@@ -257,6 +262,7 @@ Public Class ManageOrderXL
             Me.BtnEdit_Pay.Enabled = False
             Me.Btn_LoadData.Enabled = False
             Me.Btn_SaveData.Enabled = False
+            Me.Btn_Close.Enabled = False
             ' Repaints the disabled controls and the wait cursor before the first workbook loads.
             Application.DoEvents()
             ' Files are saved in a fixed order (sales, then sales return, then payment), each only
@@ -268,14 +274,16 @@ Public Class ManageOrderXL
                 b_res = SaveData(CType(Me.BtnEdit_Sales.Tag, Integer), workbook)
             End If
             If Me.BtnEdit_SR.Text.Trim.Length > 0 Then
+                If Not IsNothing(workbook) Then workbook.Dispose()
                 workbook = New C1XLBook()
                 workbook.Load(Me.BtnEdit_SR.Text)
-                b_res = SaveData(CType(Me.BtnEdit_SR.Tag, Integer), workbook)
+                b_res = SaveData(CType(Me.BtnEdit_SR.Tag, Integer), workbook) AndAlso (b_res OrElse Me.BtnEdit_Sales.Text.Trim.Length = 0)
             End If
             If Me.BtnEdit_Pay.Text.Trim.Length > 0 Then
+                If Not IsNothing(workbook) Then workbook.Dispose()
                 workbook = New C1XLBook()
                 workbook.Load(Me.BtnEdit_Pay.Text)
-                b_res = SaveData(CType(Me.BtnEdit_Pay.Tag, Integer), workbook)
+                b_res = SaveData(CType(Me.BtnEdit_Pay.Tag, Integer), workbook) AndAlso (b_res OrElse (Me.BtnEdit_Sales.Text.Trim.Length = 0 AndAlso Me.BtnEdit_SR.Text.Trim.Length = 0))
             End If
         Catch ex As Exception
             b_res = False
@@ -294,6 +302,7 @@ Public Class ManageOrderXL
             Me.BtnEdit_Pay.Enabled = True
             Me.Btn_LoadData.Enabled = True
             Me.Btn_SaveData.Enabled = True
+            Me.Btn_Close.Enabled = True
             Application.DoEvents()
             Me.Cursor = Cursors.Default
         End Try
@@ -325,7 +334,7 @@ Public Class ManageOrderXL
                         End If
                         Me.PBar_Sales.PerformStep()
                         ' The loop runs on the UI thread. DoEvents lets the progress bar repaint,
-                        ' and the disabled buttons keep Save and Load from being re-entered
+                        ' and the disabled buttons keep Save, Load and Close from being used
                         ' meanwhile.
                         Application.DoEvents()
                     Next
