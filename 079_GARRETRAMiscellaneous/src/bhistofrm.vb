@@ -145,7 +145,7 @@ Public Class bhistofrm
         End Try
     End Sub
     Private Sub txt_bill_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_bill.Enter, txt_party.Enter
-        txt_bill.SelectAll()
+        CType(sender, TextBox).SelectAll()
     End Sub
 
     Private Sub txt_bill_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_bill.TextChanged
@@ -241,7 +241,12 @@ Public Class bhistofrm
                 txt_party.Text = dr.Item("PARTY")
                 txt_party.Tag = dr.Item("PARTY_ID")
                 txt_code.Text = dr.Item("PARTY_CODE")
-                txt_bill.Text = dr.Item("BILL")
+                RemoveHandler txt_bill.TextChanged, AddressOf txt_bill_TextChanged
+                Try
+                    txt_bill.Text = dr.Item("BILL")
+                Finally
+                    AddHandler txt_bill.TextChanged, AddressOf txt_bill_TextChanged
+                End Try
                 txt_bill.Tag = dr.Item("BILL_ID")
 
                 ll_voucher.Text = dr.Item("VH_NO")
