@@ -345,6 +345,7 @@ Partial Public Class cbsfrm
         Catch ex As Exception
             Exceptions(ex.Message, "LoadAddLessAdjustmnets")
         Finally
+            flxal.Redraw = True
             srv_dt.Dispose()
         End Try
     End Sub
