@@ -46,10 +46,10 @@ err:    Return dt
             ",billmaster.BillDate, ABS(IFNULL(billmaster.RecPayAmount, 0)) AS T_RECD_AMT" &
             ",billmaster.RECD_DT,IFNULL(billmaster.RG_AMT, 0) AS T_RG_AMT" &
             ", (IFNULL(billmaster.TOT_AL, 0)) AS T_TOT_AL" &
-            ",IFNULL(billmaster.RG_PAID, 0) AS T_RG_PAID, IFNULL(SUM(btrans.PCS),0) AS PCS" &
-            ",IFNULL(SUM(btrans.QTY),0) AS QTY" &
+            ",IFNULL(billmaster.RG_PAID, 0) AS T_RG_PAID, IFNULL(MAX(btrans.PCS),0) AS PCS" &
+            ",IFNULL(MAX(btrans.QTY),0) AS QTY" &
             ",billmaster.UPD,IFNULL(billmaster.bremark,SPACE(1)) AS bremark, billmaster.woff_jv_entry as JV" &
-            ",billmaster.PY_RECD_AMT,billmaster.BillDate,billmaster.takacleared,billmaster.dcnote,billmaster.others as tds_amt, ifnull(brokerage.brok_dt,now()) as brokdate,ifnull(brokerage.brok_amt,0) as brokamt,billmaster.g2b_flg FROM billmaster left JOIN brokerage ON (billmaster.TrnasID = brokerage.BILLID) LEFT JOIN bill_add_less_trans ON (billmaster.TrnasID = bill_add_less_trans.BillTransID And bill_add_less_trans.`Behavior`='TDS') LEFT JOIN bill_add_less_trans bless ON (billmaster.TrnasID = bless.BillTransID AND bless.`Behavior`<>'TDS' and bless.ttype='BILL') LEFT JOIN btrans ON (billmaster.TrnasID = btrans.BILLTRANSID) WHERE billmaster.TrnasID = " & pbillid & " GROUP BY billmaster.TrnasID;"
+            ",billmaster.PY_RECD_AMT,billmaster.BillDate,billmaster.takacleared,billmaster.dcnote,billmaster.others as tds_amt, ifnull(brokerage.brok_dt,now()) as brokdate,ifnull(brokerage.brok_amt,0) as brokamt,billmaster.g2b_flg FROM billmaster left JOIN brokerage ON (billmaster.TrnasID = brokerage.BILLID) LEFT JOIN bill_add_less_trans ON (billmaster.TrnasID = bill_add_less_trans.BillTransID And bill_add_less_trans.`Behavior`='TDS') LEFT JOIN bill_add_less_trans bless ON (billmaster.TrnasID = bless.BillTransID AND bless.`Behavior`<>'TDS' and bless.ttype='BILL') LEFT JOIN (SELECT BILLTRANSID, SUM(PCS) AS PCS, SUM(QTY) AS QTY FROM btrans GROUP BY BILLTRANSID) btrans ON (billmaster.TrnasID = btrans.BILLTRANSID) WHERE billmaster.TrnasID = " & pbillid & " GROUP BY billmaster.TrnasID;"
         Try
             Using adp As New MySqlDataAdapter(str, conn)
                 adp.Fill(dt)
