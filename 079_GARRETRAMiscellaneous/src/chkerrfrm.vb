@@ -37,6 +37,7 @@ Public Class chkerrfrm
     Private iCoid As Integer
     Private ac_year As String
     Private user_id As Integer
+    Private isChecking As Boolean = False
     ''' <summary>
     ''' The connection opens here and stays open for the form's lifetime until CloseFrm.
     ''' </summary>
@@ -128,6 +129,7 @@ Public Class chkerrfrm
         Return IsInitializeGrd
     End Function
     Private Sub btn_check_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_check.Click
+        If isChecking Then Exit Sub
         ' This runs before either check method, so each press of Check first deletes the rows with
         ' billid 0 and commits.
         Services.ExecuteQuery("delete from garretra where billid=0; commit;", True, Conn)
@@ -169,6 +171,7 @@ Public Class chkerrfrm
             dt = Services.ExecuteQuery("SELECT DISTINCT garretra.MenuType,IFNULL(menumaster.ParantMenu,SPACE(1)) AS PARANTMNU,IFNULL(menumaster.MenuDesc,SPACE(1)) AS MENUDESC FROM garretra LEFT OUTER JOIN menumaster ON (garretra.MenuType = menumaster.`MenuType`) WHERE garretra.MenuType > 0 AND garretra.CompanyID =" & iCoid & " order by garretra.MenuType;", Conn).Tables(0)
             If dt.Rows.Count > 0 Then
                 pbar1.Maximum = dt.Rows.Count
+                isChecking = True
                 For Each dr As DataRow In dt.Rows
                     pbar1.Value += 1
                     ' IFNULL with SPACE(1) in the query keeps these values from being DBNull,
@@ -183,6 +186,7 @@ Public Class chkerrfrm
                     Application.DoEvents()
                     GetEntries(CInt(dr.Item("MenuType")))
                 Next
+                isChecking = False
                 If flxec.Rows.Count = 1 Then
                     MessageBox.Show("There are no errors found.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ' With no unbalanced vouchers the form closes itself. The same happens when
@@ -196,6 +200,7 @@ Public Class chkerrfrm
         Catch ex As Exception
             Exceptions(ex.Message, "GetMenuTypes")
         Finally
+            isChecking = False
             dt.Dispose()
             ShowProcess(False)
             Cursor = Cursors.Default
@@ -245,6 +250,10 @@ Public Class chkerrfrm
     End Sub
 
     Private Sub chkerrfrm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If isChecking Then
+            e.Cancel = True
+            Exit Sub
+        End If
         CloseFrm()
     End Sub
     ''' <summary>
@@ -285,8 +294,8 @@ Public Class chkerrfrm
         If MessageBox.Show("Are you sure you want to repair?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
             If rb2.Checked = True Then
                 ' Drops the first character of CrAmount, so a stored -12.500 becomes 12.500. The
-                ' WHERE clause matches every BillID -100 row of the company, with no sign test.
-                Services.ExecuteQuery("UPDATE GARRETRA SET CrAmount=SUBSTRING(CrAmount,2) WHERE BillID=-100 AND CompanyID=" & iCoid & ";", True, Conn)
+                ' WHERE clause matches only the company's BillID -100 rows whose CrAmount is negative.
+                Services.ExecuteQuery("UPDATE GARRETRA SET CrAmount=SUBSTRING(CrAmount,2) WHERE BillID=-100 AND CompanyID=" & iCoid & " AND CrAmount<0;", True, Conn)
                 MessageBox.Show("Repair finished.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End If
