@@ -228,6 +228,7 @@ Public Class expbilform
             ' The grid is cleared before querying, so a failed or empty query leaves no old rows
             ' for Export to act on.
             flx_vochers.Rows.Count = 1
+            btn_export.Enabled = False
             dTable = Services.ExecuteQuery(sSQL, CONN).Tables(0)
             If dTable.Rows.Count > 0 Then
                 LoadEntries(dTable)
@@ -276,6 +277,8 @@ Public Class expbilform
             End With
         Catch ex As Exception
             Call Exceptions(ex.Message, "LoadEntries")
+        Finally
+            flx_vochers.Redraw = True
         End Try
     End Sub
 
@@ -397,6 +400,8 @@ Public Class expbilform
         ElseIf cmb_exp_to_co.FindStringExact(cmb_exp_to_co.Text) < 0 Then
             cmb_exp_to_co.Tag = 0
             MessageBox.Show("Referred Destination Company does not exist. Select only from the listed companies.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Else
+            cmb_exp_to_co.Tag = CType(cmb_exp_to_co.Items.Item(cmb_exp_to_co.FindStringExact(cmb_exp_to_co.Text)), ItemData1).ItemDataID
         End If
     End Sub
 
@@ -445,8 +450,9 @@ Public Class expbilform
         If MessageBox.Show("Are you sure you want to export selected voucher(s)?", My.Application.Info.Title & " - Confirm Exporting", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
             If Export() Then
                 MessageBox.Show("Referred Vouchers have been exported successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                GetEntries()
             End If
+            ' Reloaded after a failed export too, so bills already moved leave the list.
+            GetEntries()
         End If
     End Sub
     ''' <summary>
@@ -495,10 +501,16 @@ Public Class expbilform
                                     If Services.ExecuteQuery(sSQL, True, CONN) Then
                                         Export = True
                                     Else
-                                        Exit For
+                                        Return False
                                     End If
+                                Else
+                                    Return False
                                 End If
+                            Else
+                                Return False
                             End If
+                        Else
+                            Return False
                         End If
                     End If
                 Next
