@@ -131,4 +131,11 @@ Public Class frmCityMerging
             btnMerge.Visible = True
         End Try
     End Sub
+
+    Private Sub frmCityMerging_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If oconn IsNot Nothing Then
+            oconn.Dispose()
+            oconn = Nothing
+        End If
+    End Sub
 End Class
