@@ -319,6 +319,7 @@ Public Class xtraBrokPayment
         Dim DT As New DataTable
         Try
             Me.Cursor = Cursors.WaitCursor
+            Me.Enabled = False
             PBAR.EditValue = 0
             ' Cleared first so that an empty or failed load leaves nothing from the previous load
             ' on screen.
@@ -329,7 +330,9 @@ Public Class xtraBrokPayment
                     .BeginUpdate()
                     ' Row 0 is the header, so grid row i holds table row i - 1.
                     .Rows.Count = DT.Rows.Count + 1
-                    PBAR.EditValue = DT.Rows.Count
+                    PBAR.Properties.Maximum = DT.Rows.Count
+                    PBAR.Properties.Step = 1
+                    PBAR.EditValue = 0
                     For Each r As DataRow In DT.Rows
                         RowIndex += 1
                         ' The percentage and basis come from the first row only. Under PAID they
@@ -377,8 +380,8 @@ Public Class xtraBrokPayment
                             .SetCellCheck(RowIndex, _flxCol.sel, CheckEnum.Unchecked)
                         End If
                         PBAR.PerformStep()
-                        ' Lets the progress bar repaint inside the loop; the form also handles
-                        ' other input while loading.
+                        ' Lets the progress bar repaint inside the loop; the form is disabled
+                        ' while loading, so no other input is handled.
                         Application.DoEvents()
                     Next
                     .EndUpdate()
@@ -399,6 +402,7 @@ Public Class xtraBrokPayment
             End If
             PBAR.EditValue = 0
             Me.Cursor = Cursors.Default
+            Me.Enabled = True
         End Try
 
         Return ret
@@ -469,7 +473,7 @@ Public Class xtraBrokPayment
                     & whereclause _
                     & "group by billmaster.trnasid " _
                     & "order by " _
-                    & IIf(Not CHK_BROK_DATE.Checked, "billmaster.billdate,lpad(billmaster.billno,15,'0')", "brk_recd_dt,lpad(billmaster.billno,15,'0')") _
+                    & IIf(Not CHK_BROK_DATE.Checked, "billmaster.billdate,lpad(billmaster.billno,15,'0')", "str_to_date(brokerage.brok_dt,'%d/%m/%Y'),lpad(billmaster.billno,15,'0')") _
                     & ";"
             ' If the query throws, the empty table created at the start is returned, so the caller
             ' then reports that there is no data.
@@ -496,7 +500,11 @@ Public Class xtraBrokPayment
         Select Case e.Col
             Case _flxCol.sel
                 ' Totals count checked rows only.
-                SetBrokerageAmount(e.Row)
+                If FLX_ENTRY.GetCellCheck(e.Row, _flxCol.sel) = CheckEnum.Checked Then
+                    SetBrokerageAmount(e.Row)
+                Else
+                    GetSelectedRowsCount()
+                End If
                 CalculteTotal()
             Case _flxCol.brk_recd_amt
                 ' Zero or a negative amount unchecks the row. A positive amount checks it, stamps
@@ -510,6 +518,7 @@ Public Class xtraBrokPayment
                     FLX_ENTRY.Item(e.Row, _flxCol.brk_recd_dt) = DateTime.Parse(TXT_BROK_RECDT.Text).ToString("dd/MM/yyyy")
                     FLX_ENTRY.Col = _flxCol.page
                 End If
+                CalculteTotal()
             Case _flxCol.page
                 'MOVE TO NEXT ROW
                 If Not e.Row = FLX_ENTRY.Rows.Count - 1 Then
@@ -726,7 +735,10 @@ Public Class xtraBrokPayment
                         ' Every unchecked bill gets this delete, including bills that never had a
                         ' brokerage row.
                         _clear_sql = "delete from brokerage where (billid=" & billid & "); commit;"
-                        ret = _COMNFNC.ExecuteQry(_clear_sql, _CONN)
+                        If Not _COMNFNC.ExecuteQry(_clear_sql, _CONN) Then
+                            Return False
+                        End If
+                        ret = True
                     End If
                 Next
             End With
