@@ -53,6 +53,7 @@ Public Class xtraChangeBroker
     ''' The company is set before loading because LoadParties filters bills by it.
     ''' </summary>
     Public Sub xShow(ByVal parant As Form, ByVal companyid As Integer)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = ("Change Broker from Bills")
         _COMPANYID = companyid
         BTN_CHANGE.Enabled = False
@@ -238,7 +239,7 @@ Public Class xtraChangeBroker
 
                 Dim oAclister As New GARRETRA.Listers.acLister(_CONN)
                 With oAclister
-                    Dim dtTemp As DataTable = .xShow(MdiParent, e.KeyChar, ACCOUNTTYPES.PARTY, 0, _COMPANYID)
+                    Dim dtTemp As DataTable = .xShow(MdiParent, e.KeyChar, ACCOUNTTYPES.BROKER, 0, _COMPANYID)
                     If Not IsNothing(dtTemp) Then
                         ' When the lister returns a table, its first row supplies the name and
                         ' the id kept in Tag.
@@ -257,7 +258,7 @@ Public Class xtraChangeBroker
 
                 Dim oAclister As New GARRETRA.Listers.acLister(_CONN)
                 With oAclister
-                    Dim dtTemp As DataTable = .xShow(MdiParent, TXT_EXISTED_BROK.Text, ACCOUNTTYPES.PARTY, 0, _COMPANYID)
+                    Dim dtTemp As DataTable = .xShow(MdiParent, TXT_EXISTED_BROK.Text, ACCOUNTTYPES.BROKER, 0, _COMPANYID)
                     If Not IsNothing(dtTemp) Then
                         TXT_EXISTED_BROK.Text = dtTemp.Rows(0).Item("PARTY")
                         TXT_EXISTED_BROK.Tag = dtTemp.Rows(0).Item("P_ID")
@@ -275,7 +276,7 @@ Public Class xtraChangeBroker
 
                     Dim oAclister As New GARRETRA.Listers.acLister(_CONN)
                     With oAclister
-                        Dim dtTemp As DataTable = .xShow(MdiParent, TXT_EXISTED_BROK.Text, ACCOUNTTYPES.PARTY, 0, _COMPANYID)
+                        Dim dtTemp As DataTable = .xShow(MdiParent, TXT_EXISTED_BROK.Text, ACCOUNTTYPES.BROKER, 0, _COMPANYID)
                         If Not IsNothing(dtTemp) Then
                             TXT_EXISTED_BROK.Text = dtTemp.Rows(0).Item("PARTY")
                             TXT_EXISTED_BROK.Tag = dtTemp.Rows(0).Item("P_ID")
@@ -397,6 +398,7 @@ Public Class xtraChangeBroker
 
                 For i As Integer = 1 To .Rows.Count - 1
                     If .GetCellCheck(i, _fcol.sel) = 1 Then
+                        bRVal = False
                         ' billID holds the party's account id from the hidden ID column, not a
                         ' bill id. It is matched against billmaster.AcTrnasID and
                         ' accountmaster.TrnasID.
@@ -460,10 +462,10 @@ Public Class xtraChangeBroker
                         bRVal = True
                         If CHK_ACMST_UPDATE.Checked = True Then
                             ' The party's own record takes the new broker even when the
-                            ' existing-broker filter matched none of its bills. The result of
-                            ' this update is not checked.
+                            ' existing-broker filter matched none of its bills. A failed
+                            ' update ends the run.
                             msqlQuery = "update accountmaster set AcBrokerCode=" & brkID & " where (TrnasID=" & billID & "); commit;"
-                            _Services.ExecuteQuery(msqlQuery, True, _CONN)
+                            If _Services.ExecuteQuery(msqlQuery, True, _CONN) = False Then bRVal = False : Exit Try
                         End If
                     End If
                     PBAR.EditValue += 1
@@ -609,6 +611,7 @@ Public Class xtraChangeBroker
         ElseIf e.Control = False And e.Shift = False And e.Alt = False And e.KeyCode = Keys.Enter Then
             ' Enter toggles the current row's tick. Clearing the text afterwards raises
             ' TextChanged again.
+            If FLX.Row < 1 Then Exit Sub
             If FLX.GetCellCheck(FLX.Row, _fcol.sel) = 1 Then
                 FLX.SetCellCheck(FLX.Row, _fcol.sel, 2)
             Else
