@@ -672,7 +672,11 @@ Public Class xtraTDSChallan
                     BTN_SAVE.Enabled = Me.GetSelectedItemCount > 0
                 End If
             End If
+            Me.CalculteTotal()
         End With
+    End Sub
+    Private Sub FLX_ENTRY_AfterFilter(sender As Object, e As EventArgs) Handles FLX_ENTRY.AfterFilter
+        Me.CalculteTotal()
     End Sub
     ''' <summary>
     ''' Ticks or unticks every data row, including rows hidden by the filter, then sets Save to

@@ -124,6 +124,8 @@ Namespace C1.Win.C1FlexGrid
         Public Event ShowScrollTip As ToolTipEventHandler
         Public Event AfterScroll As RangeEventHandler
         Public Event AfterSort As EventHandler
+        ' Raised after the user filters a column; this stand-in offers no filtering, so never.
+        Public Event AfterFilter As EventHandler
 
         Protected Overridable Sub OnBeforeEdit(e As RowColEventArgs)
             RaiseEvent BeforeEdit(Me, e)
