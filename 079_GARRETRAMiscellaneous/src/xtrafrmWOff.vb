@@ -430,14 +430,14 @@ Public Class xtrafrmWOff
                                 ' Each ticked row is its own statement and commit. If one fails,
                                 ' the rows before it stay updated, the loop stops and the grid
                                 ' keeps its ticks.
-                                _Services.ExecuteQuery(strQuery, True, _CONN)
+                                If Not _Services.ExecuteQuery(strQuery, True, _CONN) Then Exit Try
                             Case Else
                                 trnasid = Val(.GetDataDisplay(i, flxCols.id))
                                 ' _COLUMN is the flag column LoadData filtered on for the current
                                 ' type ("upd" or "takacleared"), so the row leaves the current
                                 ' list after the update.
                                 strQuery = "update billmaster set " & _COLUMN & "='" & upd & "' where (trnasid=" & trnasid & "); commit;"
-                                _Services.ExecuteQuery(strQuery, True, _CONN)
+                                If Not _Services.ExecuteQuery(strQuery, True, _CONN) Then Exit Try
                         End Select
                     End If
                 Next
@@ -449,6 +449,7 @@ Public Class xtrafrmWOff
             FUNCRETURN = False
             DevExpress.XtraEditors.XtraMessageBox.Show("[SaveChanges]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If Not FUNCRETURN Then BTN_APPLY.Enabled = IsAnyItemSelected()
 
             BTN_LOAD.Enabled = True
             Application.DoEvents()
