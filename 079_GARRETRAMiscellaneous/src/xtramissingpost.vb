@@ -229,7 +229,7 @@ Public Class xtramissingpost
             ' GARRETRA voucher number -1 marks a mill inward bill with no GARRETRA row. Because of the INNER
             ' JOINs, bills whose account, menu or company row is absent never appear. There is no
             ' company filter, so all companies are checked.
-            strSql = "SELECT companymaster.CoName AS COM,menumaster.MenuDesc AS MENU,accountmaster.AcName AS PARTY, billmaster.VoucherNo AS VHNO,billmaster.Bill AS BILL,billmaster.BillDate AS BIL_DATE, CAST(IFNULL(garretra.VoucherNo, -1) AS SIGNED) AS GARRETRA_VHNO FROM billmaster LEFT OUTER JOIN garretra ON (billmaster.MenuType = garretra.MenuType) AND (billmaster.TrnasID = garretra.BillID) INNER JOIN accountmaster ON (billmaster.AcTrnasID = accountmaster.TrnasID) INNER JOIN menumaster ON (billmaster.MenuType = menumaster.TrnasID) INNER JOIN companymaster ON (billmaster.CoID = companymaster.TrnasID) WHERE (billmaster.MenuType BETWEEN 4101 AND 4199) HAVING (GARRETRA_VHNO=-1) ORDER BY companymaster.CoName,billmaster.BillDate,billmaster.VoucherNo; "
+            strSql = "SELECT companymaster.CoName AS COM,menumaster.MenuDesc AS MENU,accountmaster.AcName AS PARTY, billmaster.VoucherNo AS VHNO,billmaster.Bill AS BILL,billmaster.BillDate AS BIL_DATE, CAST(IFNULL(garretra.VoucherNo, -1) AS SIGNED) AS GARRETRA_VHNO FROM billmaster LEFT OUTER JOIN garretra ON (billmaster.MenuType = garretra.MenuType) AND (billmaster.TrnasID = garretra.BillID) INNER JOIN accountmaster ON (billmaster.AcTrnasID = accountmaster.TrnasID) INNER JOIN menumaster ON (billmaster.MenuType = menumaster.MenuType) INNER JOIN companymaster ON (billmaster.CoID = companymaster.TrnasID) WHERE (billmaster.MenuType BETWEEN 4101 AND 4199) HAVING (GARRETRA_VHNO=-1) ORDER BY companymaster.CoName,billmaster.BillDate,billmaster.VoucherNo; "
             Using DA As New MySqlDataAdapter(strSql, _CONN)
                 DA.SelectCommand.CommandTimeout = _CONN.ConnectionTimeout
                 DA.Fill(dt)
@@ -247,7 +247,7 @@ Public Class xtramissingpost
             GridControl1.ExportToXls("C:\dcheck.xls")
             XtraMessageBox.Show("Data exported to C:\dcheck.xls.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
-
+            XtraMessageBox.Show("[btnExport_Click]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
