@@ -83,8 +83,10 @@ Partial Public Class SalesOrderEntryForm
                             End If
                         End If
                     Next
-                    _SubItemStr = Mid(_SubItemStr, 1, _SubItemStr.Length - 1)
-                    _SubItemStr += "#"
+                    If _SubItemStr.EndsWith(";") Then
+                        _SubItemStr = Mid(_SubItemStr, 1, _SubItemStr.Length - 1)
+                        _SubItemStr += "#"
+                    End If
                 Next
             End With
             ' Removes the "#" added after the last row, so the string ends on a value.
@@ -197,6 +199,7 @@ Partial Public Class SalesOrderEntryForm
         Catch ex As Exception
             Exceptions(ex.Message, "LoadSubListData")
         Finally
+            flxsubItem.Redraw = True
             Erase aSizedesc
             Erase aSubSizeDesc
         End Try
