@@ -301,6 +301,7 @@ Partial Public Class SalesOrderEntryForm
                 End If
             End If
         Catch ex As Exception
+            flx_Entry.Redraw = True
             SetEntryPad = False
             Exceptions(ex.Message, "SetEntryPad")
         Finally
