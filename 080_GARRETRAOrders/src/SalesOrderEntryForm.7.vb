@@ -26,7 +26,7 @@ Partial Public Class SalesOrderEntryForm
                     oComm.Parameters.AddWithValue("pAcTrnasID", Val(txt_Account.Tag))
                     oComm.Parameters.AddWithValue("pmnuAcTransID", Val(txt_MainAc.Tag))
                     oComm.Parameters.AddWithValue("pBill", txt_bill.Text.ToUpper)
-                    oComm.Parameters.AddWithValue("pChalln", txt_bill.Text.ToUpper)
+                    oComm.Parameters.AddWithValue("pChalln", txt_challan.Text.ToUpper)
 
                     oComm.Parameters.AddWithValue("pBillDate", VALIDATOR.GetValidFormattedDate(txtmsk_Date.Text, verify.GARRETRA_RETRUN_DATES.FillingDate))
                     oComm.Parameters.AddWithValue("pBrokerCode", Val(txt_broker.Tag))
@@ -105,6 +105,7 @@ Partial Public Class SalesOrderEntryForm
         Dim ColName As String
         Dim oParamName As String
         Dim DataTypeName As String
+        Dim ColDescPruned As Boolean = False
         ' Schema rows of ctrans, trimmed below to the columns the grid does not supply.
         Dim ColDesc As DataRowCollection = Services.GetSchema("ctrans", Services.GetConnectedDatabaseName, CONN).Tables(0).Rows
         Dim BTRANSID As String = ""
@@ -164,10 +165,10 @@ Partial Public Class SalesOrderEntryForm
                                 End If
                             Next
 
-                            ' Pruning happens only once, on row 1. Every column added for that row
+                            ' Pruning happens only once, on the first row that is saved. Every column added for that row
                             ' removes its schema row, so afterwards ColDesc holds only ctrans
                             ' columns without a grid column. Later rows reuse that list.
-                            If RowIndex = 1 Then
+                            If Not ColDescPruned Then
 
 
                                 For ParamIndex As Integer = 0 To .Parameters.Count - 1
@@ -186,6 +187,7 @@ Partial Public Class SalesOrderEntryForm
                                         End If
                                     End While
                                 Next
+                                ColDescPruned = True
                             End If
 
                             ' Known leftover columns take values from the form. Any other column
