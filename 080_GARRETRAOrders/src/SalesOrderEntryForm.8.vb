@@ -36,7 +36,7 @@ Partial Public Class SalesOrderEntryForm
                 txtmsk_Date.Text = IIf(IsDBNull(Dtr("BillDate")), "", Dtr("BillDate"))
                 txtmsk_chDate.Text = IIf(IsDBNull(Dtr("chdt")), "", Dtr("chdt"))
                 txt_lrno.Text = IIf(IsDBNull(Dtr("LRNumber")), 0, Dtr("LRNumber"))
-                txt_msk_lrdate.Text = Dtr("LRDate")
+                txt_msk_lrdate.Text = IIf(IsDBNull(Dtr("LRDate")), "", Dtr("LRDate"))
                 txt_case_no.Text = IIf(IsDBNull(Dtr("CaseNo")), "", Dtr("CaseNo"))
                 txt_cases.Text = IIf(IsDBNull(Dtr("NoOfCases")), 0, Dtr("NoOfCases"))
                 txt_weight.Text = IIf(IsDBNull(Dtr("Weight")), "", Dtr("Weight"))
