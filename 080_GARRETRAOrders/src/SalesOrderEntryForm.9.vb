@@ -29,17 +29,17 @@ Partial Public Class SalesOrderEntryForm
                             Select Case .Item(row, flxALCols.Behavior).ToString().ToUpper()
                                 Case "ADD", "VAT", "EXCISE", "CST", "EXCESS", "HEDUC", "EDUC", "STAX", "INTEREST", "IGST", "SGST", "CGST"
                                     If .GetDataDisplay(row, flxALCols.CalWithBill) = "0" Then
-                                        ' Each posted row overwrites bolRecordSaved, so the value
-                                        ' returned is the result of the last row posted. Rows
+                                        ' A failed row leaves bolRecordSaved False, so the value
+                                        ' returned is False if any row posted fails. Rows
                                         ' posted before an exception stay posted.
-                                        bolRecordSaved = Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_bill.Text, _
+                                        bolRecordSaved = bolRecordSaved And Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_bill.Text, _
                                                                                      txt_Account.Tag, .Item(row, flxALCols.ACTransID), COMPANY_ID, MENU_TYPE, _
                                                                                      Date.Parse(txtmsk_Date.Text), .Item(row, flxALCols.ALAmount), Val(Me.txt_pdays.Text), "", _
                                                                                      Date.Parse("26/05/1979"), 0, 0, 0, .GetDataDisplay(row, flxALCols.Remarks), arr(2), USER_ID, _
                                                                                     arr(1), Date.Parse(arr(0)), "0", .Item(row, flxALCols.TransID), .Item(row, flxALCols.RateAmount), _
                                                                                     .Item(row, flxALCols.OnAmount), lngbrokerID, _eptId, AC_YEAR, False, CONN)
                                     Else
-                                        bolRecordSaved = Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_bill.Text, _
+                                        bolRecordSaved = bolRecordSaved And Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_bill.Text, _
                                                                                      txt_Account.Tag, .Item(row, flxALCols.ACTransID), COMPANY_ID, MENU_TYPE, _
                                                                                      Date.Parse(txtmsk_Date.Text), .Item(row, flxALCols.ALAmount), Val(Me.txt_pdays.Text), "", _
                                                                                      Date.Parse("26/05/1979"), 0, 0, 0, .GetDataDisplay(row, flxALCols.Remarks), arr(2), USER_ID, _
@@ -54,14 +54,14 @@ Partial Public Class SalesOrderEntryForm
                                 Case Else
 
                                     If .GetDataDisplay(row, flxALCols.CalWithBill) = "0" Then
-                                        bolRecordSaved = Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_bill.Text, _
+                                        bolRecordSaved = bolRecordSaved And Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_bill.Text, _
                                                                                      txt_Account.Tag, .Item(row, flxALCols.ACTransID), COMPANY_ID, MENU_TYPE, _
                                                                                      Date.Parse(txtmsk_Date.Text), .Item(row, flxALCols.ALAmount), Val(Me.txt_pdays.Text), "", _
                                                                                      Date.Parse("26/05/1979"), 0, 0, 0, .GetDataDisplay(row, flxALCols.Remarks), arr(2), USER_ID, _
                                                                                    arr(1), Date.Parse(arr(0)), "0", .Item(row, flxALCols.TransID), .Item(row, flxALCols.RateAmount), _
                                                                                    .Item(row, flxALCols.OnAmount), lngbrokerID, _eptId, AC_YEAR, True, CONN)
                                     Else
-                                        bolRecordSaved = Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_bill.Text, _
+                                        bolRecordSaved = bolRecordSaved And Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_bill.Text, _
                                                                                      txt_Account.Tag, .Item(row, flxALCols.ACTransID), COMPANY_ID, MENU_TYPE, _
                                                                                      Date.Parse(txtmsk_Date.Text), .Item(row, flxALCols.ALAmount), Val(Me.txt_pdays.Text), "", _
                                                                                      Date.Parse("26/05/1979"), 0, 0, 0, .GetDataDisplay(row, flxALCols.Remarks), arr(2), USER_ID, _
