@@ -38,7 +38,7 @@ Partial Public Class porderform
                 _PACKING_PERC = IIf(IsDBNull(drwBM.Item("PACKRATE")), 0, drwBM.Item("PACKRATE"))
 
                 txt_lrno.Text = IIf(IsDBNull(drwBM.Item("LRNumber")), 0, drwBM.Item("LRNumber"))
-                txt_msk_lrdate.Text = drwBM.Item("LRDate")
+                txt_msk_lrdate.Text = IIf(IsDBNull(drwBM.Item("LRDate")), "", drwBM.Item("LRDate"))
 
                 txt_case_no.Text = IIf(IsDBNull(drwBM.Item("CaseNo")), "", drwBM.Item("CaseNo"))
                 txt_cases.Text = IIf(IsDBNull(drwBM.Item("NoOfCases")), 0, drwBM.Item("NoOfCases"))
