@@ -265,6 +265,7 @@ Partial Public Class porderform
             End If
         Catch ex As Exception
             retval = False
+            flx_Entry.Redraw = True
             Exceptions(ex.Message, "SetEntryPad")
         Finally
             DT.Dispose()
