@@ -63,13 +63,13 @@ Partial Public Class saleordercatlog
                                     Me.flx_Entry.Item(Me.flx_Entry.Row, "AcItemRate") = newitemrate.ToString("0.00")
                                     Me.flx_Entry.Item(Me.flx_Entry.Row, "Rate") = newitemrate.ToString("0.00")
                                     If SearchColumns("item_screen_name") = True Then
-                                        .Item(Me.flx_Entry.Row, "item_screen_name") = otvar
+                                        Me.flx_Entry.Item(Me.flx_Entry.Row, "item_screen_name") = otvar
                                     End If
                                 Else
                                     Me.flx_Entry.Item(Me.flx_Entry.Row, "AcItemRate") = lastRate.ToString("0.00")
                                     Me.flx_Entry.Item(Me.flx_Entry.Row, "Rate") = lastRate.ToString("0.00")
                                     If SearchColumns("item_screen_name") = True Then
-                                        .Item(Me.flx_Entry.Row, "item_screen_name") = otvar
+                                        Me.flx_Entry.Item(Me.flx_Entry.Row, "item_screen_name") = otvar
                                     End If
                                 End If
                             Else
