@@ -113,7 +113,7 @@ Partial Public Class saleordercatlog
                 ShowCurrentBalances(_mnuMasterAcID, False)
                 ShowCurrentBalances(txt_Account.Tag, True)
                 GetBillBroker(txt_Bill.Tag)
-                If Val(row("REFACID")) = 0 Then
+                If IsDBNull(row("REFACID")) OrElse Val(row("REFACID")) = 0 Then
                     TXT_REFAC.Tag = 0
                 Else
                     TXT_REFAC.Text = Services.GetAccountName(CInt(Val(row("REFACID"))), Nothing, True)
@@ -217,6 +217,7 @@ Partial Public Class saleordercatlog
         Catch ex As Exception
             Exceptions(ex.Message, "LoadBillTransactions")
         Finally
+            flx_Entry.Redraw = True
             ds.Dispose()
             dt.Dispose()
             row = Nothing
