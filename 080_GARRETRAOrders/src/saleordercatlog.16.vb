@@ -37,7 +37,7 @@ Partial Public Class saleordercatlog
                                     ' SrNo is shown zero-padded to two digits with a trailing dot,
                                     ' e.g. 5 becomes "05." and 12 becomes "12."; a null SrNo shows
                                     ' 0.
-                                    .Item(I, _ColIndex) = IIf(IsDBNull(BillAddLess_Transactions(ColumnNames.ColumnName)), 0, IIf(BillAddLess_Transactions(ColumnNames.ColumnName) < 10, "0" & BillAddLess_Transactions(ColumnNames.ColumnName) & ".", BillAddLess_Transactions(ColumnNames.ColumnName) & "."))
+                                    .Item(I, _ColIndex) = If(IsDBNull(BillAddLess_Transactions(ColumnNames.ColumnName)), 0, IIf(BillAddLess_Transactions(ColumnNames.ColumnName) < 10, "0" & BillAddLess_Transactions(ColumnNames.ColumnName) & ".", BillAddLess_Transactions(ColumnNames.ColumnName) & "."))
 
                                 ElseIf ColumnNames.ColumnName.ToUpper = "PostInAccount".ToUpper Then
                                     ' PostInAccount has three states: "1" is ticked, "-1" has no
@@ -93,6 +93,7 @@ Partial Public Class saleordercatlog
             Exceptions(ex.Message, "LoadBillAddLessTrasactions")
         Finally
             TempCell = Nothing
+            flx_AddLess.Redraw = True
                 dsX_.Dispose()
                 dtTrans.Dispose()
                 BillAddLess_Transactions = Nothing
