@@ -304,7 +304,7 @@ Partial Public Class saleordercatlog
         ' is used unless it is zero, in which case _CompanyID is used.
         yest = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.Bill, _DSerial, _mnuType, IIf(Val(cmb_co.Tag) = 0, _CompanyID, Val(cmb_co.Tag)), conn, _parantMenu).Split(";"c)
 
-        If yest.Length > 0 Then
+        If yest.Length > 2 Then
             GeneratedBill = yest(1)
             txt_VucherNo.Text = yest(0)
             txt_Bill.Text = GeneratedBill
