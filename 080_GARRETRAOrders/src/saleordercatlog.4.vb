@@ -173,10 +173,9 @@ Partial Public Class saleordercatlog
                 .Cols(flxALCols.SrNo).Width = 50
 
                 ' Widths below 800, from 1000 to 1023, and 1100 and above all take the last branch
-                ' and give Description 591. The first branch leaves Description at its default
-                ' width.
+                ' and give Description 591. The first branch gives Description 128.
                 If _ScreenWidth >= 800 And _ScreenWidth < 1000 Then
-                    .Cols(flxALCols.Remarks).Width = 128
+                    .Cols(flxALCols.Description).Width = 128
                 ElseIf _ScreenWidth >= 1024 And _ScreenWidth < 1100 Then
                     .Cols(flxALCols.Description).Width = 262
                 Else
