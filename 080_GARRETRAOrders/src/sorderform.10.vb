@@ -95,14 +95,14 @@ Partial Class sorderform
                                                 If iFirstRow = 0 Then iFirstRow = iRow
                                                 ' Pcs is carried over only when the grid has a Pcs
                                                 ' column and the current row has a positive count.
-                                                If iPcs > 0 Then .Item(iFirstRow, "Pcs") = .Item(iRow, "Pcs") + iPcs
-                                                .Item(iFirstRow, "Qty") = .Item(iRow, "Qty") + dblQty
+                                                If iPcs > 0 AndAlso iFirstRow = iRow Then .Item(iFirstRow, "Pcs") = .Item(iRow, "Pcs") + iPcs
+                                                If iFirstRow = iRow Then .Item(iFirstRow, "Qty") = .Item(iRow, "Qty") + dblQty
                                                 blnMerged = True
                                             End If
                                         Else
                                             If iFirstRow = 0 Then iFirstRow = iRow
-                                            If iPcs > 0 Then .Item(iFirstRow, "Pcs") = .Item(iRow, "Pcs") + iPcs
-                                            .Item(iFirstRow, "Qty") = .Item(iRow, "Qty") + dblQty
+                                            If iPcs > 0 AndAlso iFirstRow = iRow Then .Item(iFirstRow, "Pcs") = .Item(iRow, "Pcs") + iPcs
+                                            If iFirstRow = iRow Then .Item(iFirstRow, "Qty") = .Item(iRow, "Qty") + dblQty
                                             blnMerged = True
                                         End If
                                     End If
@@ -113,7 +113,7 @@ Partial Class sorderform
                 Next
                 ' MergedRow keeps its incoming value when no row matched. The caller must not read
                 ' it unless the function returned True.
-                If iFirstRow <> 0 Then MergedRow = iFirstRow
+                If iFirstRow <> 0 Then MergedRow = If(iFirstRow > pCurrentRow, iFirstRow - 1, iFirstRow)
                 ' The current row is removed only after its quantities have been added to the
                 ' first matching row.
                 If blnMerged Then RemoveSelectedRows(pCurrentRow)
