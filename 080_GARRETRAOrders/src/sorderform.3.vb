@@ -286,6 +286,7 @@ Partial Public Class sorderform
             ' Any exception is reported under this method's name and the pad is treated as not
             ' set.
             SetEntryPad = False
+            flx_Entry.Redraw = True
             Exceptions(ex.Message, "SetEntryPad")
         Finally
             fdt.Dispose()
