@@ -59,7 +59,7 @@ Partial Public Class sorderform
                 ' In barcode entry mode the cursor always goes to column 1.
                 .Col = 1
             Else
-                If (FindColumn("itcode") <> Nothing) Then
+                If (FindColumn("itcode") >= 0) Then
                     If (.Cols("itcode").Visible = True) Then
                         .Col = .Cols("itcode").Index
                     Else
@@ -83,7 +83,7 @@ Partial Public Class sorderform
                 flx_Entry.Col = flx_Entry.Cols("itcode").Index
             Else
 
-                If (FindColumn("itcode") <> Nothing) Then
+                If (FindColumn("itcode") >= 0) Then
                     If (flx_Entry.Cols("itcode").Visible = True) Then
                         flx_Entry.Col = flx_Entry.Cols("itcode").Index
                     Else
@@ -129,7 +129,7 @@ Partial Public Class sorderform
         ' "12;B12;340" gives voucher 12, bill B12 and Me.Tag 340, and that Tag is what the
         ' reservation release calls use later.
         Dim VHNo() As String = rtrnStr.Split(";")
-        If VHNo.Length > 0 Then
+        If VHNo.Length > 2 Then
             GENERATEDBILL = VHNo(1)
             txt_VucherNo.Text = VHNo(0)
             txt_bill.Text = GENERATEDBILL
