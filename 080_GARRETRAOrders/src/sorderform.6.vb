@@ -29,18 +29,16 @@ Partial Public Class sorderform
                         Select Case flx_Entry.Cols(ColumnNumber).Name.ToUpper
                             Case "desc1".ToUpper
                                 If BARCODE_ENTRY = False Then
-                                    If FindColumn("itcode") Then
-                                        If flx_Entry.Cols("itcode").Visible = True Then
+                                    If FindColumn("itcode") >= 0 AndAlso flx_Entry.Cols("itcode").Visible = True Then
                                             ' The editor text follows the visible column: the code
                                             ' when itcode is shown, otherwise the item name. This
                                             ' way the editor matches what the user sees.
                                             txt_GrdEditor.Text = .Item(RowNumber, "code")
                                             flx_Entry.Item(flx_Entry.Row, "itcode") = .Item(RowNumber, "code")
                                             flx_Entry.Item(flx_Entry.Row, "desc1") = .Item(RowNumber, "ItemName")
-                                        Else
+                                    Else
                                             txt_GrdEditor.Text = .Item(RowNumber, "ItemName")
                                             flx_Entry.Item(flx_Entry.Row, "desc1") = .Item(RowNumber, "ItemName")
-                                        End If
                                     End If
                                 Else
                                     flx_Entry.Item(flx_Entry.Row, "desc1") = .Item(RowNumber, "ItemName")
