@@ -101,7 +101,7 @@ Partial Public Class sorderform
                 ' The key column is itcode when it is visible, otherwise Desc1. Other columns stay
                 ' locked until the row has a nonzero ItemCode.
                 If BARCODE_ENTRY = False Then
-                    If FindColumn("itcode") <> 0 Then
+                    If FindColumn("itcode") > 0 Then
                         If .Cols("itcode").Visible = True Then
                             If .Cols(e.Col).Name.Trim.ToUpper <> "itcode".ToUpper Then
                                 ' Cells painted with _BCKCOLOR are read-only and are never opened
@@ -138,7 +138,7 @@ Partial Public Class sorderform
                             ElseIf .Cols(e.Col).StyleDisplay.BackColor = _BCKCOLOR Then
                                 e.Cancel = True
                             ElseIf (.Cols("Desc1").Item(e.Row) = "" Or Val(.Cols("ItemCode").Item(e.Row)) = 0) Then
-                                e.Cancel = False
+                                e.Cancel = True
                             Else
                                 e.Cancel = False
                             End If
@@ -205,7 +205,7 @@ Partial Public Class sorderform
                                 ' ITEM_DSGNNO_ID.
                                 If dtDsgn.Rows.Count > 0 Then
                                     For Each dRow As DataRow In dtDsgn.Rows
-                                        If FindColumn("PACK") <> 0 Then .Item(e.Row, "pack") = dRow.Item("PACK")
+                                        If FindColumn("PACK") > 0 Then .Item(e.Row, "pack") = dRow.Item("PACK")
                                         .Item(e.Row, "ITEM_DSGNNO_ID") = dRow.Item("TRNASID")
                                     Next
                                 Else
@@ -369,14 +369,14 @@ Partial Public Class sorderform
                     Else
                         ' Hidden columns and locked cells painted with _BCKCOLOR are passed over.
                         If Not .Cols(S).Visible Then
-                            MoveToNextCol = MoveToNextCol(S, mcrow)
+                            MoveToNextCol = MoveToNextCol(mcrow, S)
                         Else
                             Dim cr As CellRange = .GetCellRange(mcrow, S)
                             If Not cr.StyleDisplay.BackColor = _BCKCOLOR Then
                                 MoveToNextCol = S
                                 Exit Function
                             Else
-                                MoveToNextCol = MoveToNextCol(S, mcrow)
+                                MoveToNextCol = MoveToNextCol(mcrow, S)
                             End If
                         End If
                     End If
