@@ -4,6 +4,7 @@ Partial Public Class sorderform
     Inherits System.Windows.Forms.Form
 
 #Region "PrivateDeclares"
+    Private mSaveInProgress As Boolean = False
 #End Region
 #Region "PrivateMethods"
     Private Sub EvaluatateFormulaAndTotals(ByVal mRow As Integer)
@@ -302,6 +303,8 @@ Partial Public Class sorderform
     Private Sub btn_Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Save.Click
         ' A Tag of 0 means a new order, which is inserted; any other value updates that order.
         Dim mBillID As Integer = Val(txt_bill.Tag), mChainBag As String = "", mCatID As String = "0"
+        If mSaveInProgress = True Then Exit Sub
+        mSaveInProgress = True
         Try
             If ValidateChallan() = False Then Exit Sub
             Me.Cursor = Cursors.WaitCursor
@@ -368,6 +371,7 @@ Partial Public Class sorderform
             ' Clears the progress display on every exit, including the early Exit Sub paths.
             lbl_process.Text = "" : pic_proc.Visible = False
             Me.Cursor = Cursors.Default
+            mSaveInProgress = False
         End Try
     End Sub
 #End Region
