@@ -143,7 +143,7 @@ Partial Public Class GARRETRAPreviewCtrl
                 Next
                 ' Items are stored upper-cased and without the extension, so the selection must be
                 ' normalised the same way to match.
-                _CMBOXEDIT.SelectedItem = LastSavedRepx.Replace(".repx", "").ToUpper()
+                _CMBOXEDIT.SelectedItem = LastSavedRepx.ToUpper().Replace(".REPX", "")
             End If
         Catch ex As Exception
             XtraMessageBox.Show("[SetLayoutCombo]" & vbNewLine & ex.Message,
@@ -264,6 +264,7 @@ Partial Public Class GARRETRAPreviewCtrl
         Dim _MAILER As Mailer = Nothing
         Dim _DT As DataTable
         Dim _CancelEMailSend As Boolean = False
+        Dim origFilter As String = _XtraReport.FilterString
         Try
             Me.Cursor = Cursors.WaitCursor
             ' The confirmation defaults to No, so pressing Enter does not start a mass send.
@@ -325,6 +326,10 @@ S0:
             HLNL_SNDMAIL.Enabled = True
             ' The WhatsApp link returns to the state kept in its Tag rather than always enabled.
             HLNL_WAPP.Enabled = CBool(HLNL_WAPP.Tag)
+            If _XtraReport.FilterString <> origFilter Then
+                _XtraReport.FilterString = origFilter
+                _XtraReport.CreateDocument(True)
+            End If
             Me.Cursor = Cursors.Default
         End Try
     End Sub
