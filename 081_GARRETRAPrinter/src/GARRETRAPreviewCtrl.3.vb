@@ -115,6 +115,7 @@ Partial Public Class GARRETRAPreviewCtrl
         Dim colnm As String = ""
         Dim phone As String = ""
         Dim pnm As String = ""
+        Dim origFilter As String = _XtraReport.FilterString
 
         ' The default button is No, so pressing Enter does not start a send.
         If XtraMessageBox.Show("Are you sure you want to start sending WhatsApp?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
@@ -233,6 +234,11 @@ Partial Public Class GARRETRAPreviewCtrl
                     dtuniq.Dispose()
                 End If
 
+                If _XtraReport.FilterString <> origFilter Then
+                    _XtraReport.FilterString = origFilter
+                    _XtraReport.CreateDocument(True)
+                End If
+
                 repOf = MessageReportOf.Member
                 sendTo = MessageReportSendTo.Registered
 
@@ -302,6 +308,7 @@ Partial Public Class GARRETRAPreviewCtrl
         Dim colnm As String = ""
         Dim rcp As Integer = 0
         Dim flenm As String = ""
+        Dim origFilter As String = _XtraReport.FilterString
 
         Try
 
@@ -368,6 +375,11 @@ Partial Public Class GARRETRAPreviewCtrl
             ' Runs on every path, including after an exception, to release the table.
             If IsNothing(dt) = False Then
                 dt.Dispose()
+            End If
+
+            If _XtraReport.FilterString <> origFilter Then
+                _XtraReport.FilterString = origFilter
+                _XtraReport.CreateDocument(True)
             End If
         End Try
 
