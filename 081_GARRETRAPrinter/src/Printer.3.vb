@@ -41,6 +41,8 @@ Partial Public Class Printer
             Dim End_Date As String = ""
             Dim tmpYear As Integer = 0
             Dim tmpYear1 As Integer = 0
+            Dim tmpPeriodStart As Date
+            Dim tmpPeriodEnd As Date
 
             ' An empty name skips that year: its table stays empty and adds no rows, and its
             ' header is left empty.
@@ -51,24 +53,23 @@ Partial Public Class Printer
                 ' previous year's database.
                 _CONN.ChangeDatabase(tmpY1Database)
 
-                ' The from date takes the year the period starts in and the to date takes the year
-                ' it ends in. For example, a range of 1 April to 31 March over a period from 2022
-                ' to 2023 becomes 1/4/2022 to 31/3/2023.
-                tmpYear = _Validator.GetCompanyPediodStart(_ReportParamCompanyID, _CONN, 0, "").Year
-                tmpYear1 = _Validator.GetCompanyPediodEnd(_ReportParamCompanyID, _CONN, 0, "").Year
+                ' Each date takes the year in which its day and month fall within the period. For
+                ' example, a range of 1 April to 31 March over a period from 2022 to 2023 becomes
+                ' 1/4/2022 to 31/3/2023, and 1 January to 31 March becomes 1/1/2023 to 31/3/2023.
+                tmpPeriodStart = _Validator.GetCompanyPediodStart(_ReportParamCompanyID, _CONN, 0, "")
+                tmpPeriodEnd = _Validator.GetCompanyPediodEnd(_ReportParamCompanyID, _CONN, 0, "")
 
                 Start_Date = tmpFromDate.Day
                 End_Date = tmpFromDate.Month
 
-                ' Date.Parse reads this day/month/year text by the current culture, so the result
-                ' is the intended date only under a day-first culture. A day that doesn't exist in
-                ' the target year, such as 29/2 in a non-leap year, throws. The Catch below then
-                ' ends the whole build.
-                _ReportParamFromDate = Date.Parse((Start_Date.ToString() & "/" & End_Date.ToString() & "/" & tmpYear))
+                ' The date is built from numbers, so the current culture doesn't affect it. A day
+                ' that doesn't exist in the target year, such as 29/2 in a non-leap year, becomes
+                ' the last day of that month.
+                _ReportParamFromDate = DateInPeriod(tmpFromDate, tmpPeriodStart, tmpPeriodEnd)
 
                 Start_Date = tmpToDate.Day
                 End_Date = tmpToDate.Month
-                _ReportParamToDate = Date.Parse((Start_Date.ToString() & "/" & End_Date.ToString() & "/" & tmpYear1))
+                _ReportParamToDate = DateInPeriod(tmpToDate, tmpPeriodStart, tmpPeriodEnd)
 
                 GetY1Data = GetAccountAnalysisYearWise()
             End If
@@ -77,17 +78,17 @@ Partial Public Class Printer
 
                 _CONN.ChangeDatabase(tmpY2Database)
 
-                tmpYear = _Validator.GetCompanyPediodStart(_ReportParamCompanyID, _CONN, 0, "").Year
-                tmpYear1 = _Validator.GetCompanyPediodEnd(_ReportParamCompanyID, _CONN, 0, "").Year
+                tmpPeriodStart = _Validator.GetCompanyPediodStart(_ReportParamCompanyID, _CONN, 0, "")
+                tmpPeriodEnd = _Validator.GetCompanyPediodEnd(_ReportParamCompanyID, _CONN, 0, "")
 
                 Start_Date = tmpFromDate.Day
                 End_Date = tmpFromDate.Month
 
-                _ReportParamFromDate = Date.Parse((Start_Date.ToString() & "/" & End_Date.ToString() & "/" & tmpYear))
+                _ReportParamFromDate = DateInPeriod(tmpFromDate, tmpPeriodStart, tmpPeriodEnd)
 
                 Start_Date = tmpToDate.Day
                 End_Date = tmpToDate.Month
-                _ReportParamToDate = Date.Parse((Start_Date.ToString() & "/" & End_Date.ToString() & "/" & tmpYear1))
+                _ReportParamToDate = DateInPeriod(tmpToDate, tmpPeriodStart, tmpPeriodEnd)
 
                 GetY2Data = GetAccountAnalysisYearWise()
 
@@ -97,27 +98,30 @@ Partial Public Class Printer
 
                 _CONN.ChangeDatabase(tmpY3Database)
 
-                tmpYear = _Validator.GetCompanyPediodStart(_ReportParamCompanyID, _CONN, 0, "").Year
-                tmpYear1 = _Validator.GetCompanyPediodEnd(_ReportParamCompanyID, _CONN, 0, "").Year
+                tmpPeriodStart = _Validator.GetCompanyPediodStart(_ReportParamCompanyID, _CONN, 0, "")
+                tmpPeriodEnd = _Validator.GetCompanyPediodEnd(_ReportParamCompanyID, _CONN, 0, "")
 
                 Start_Date = tmpFromDate.Day
                 End_Date = tmpFromDate.Month
 
-                _ReportParamFromDate = Date.Parse((Start_Date.ToString() & "/" & End_Date.ToString() & "/" & tmpYear))
+                _ReportParamFromDate = DateInPeriod(tmpFromDate, tmpPeriodStart, tmpPeriodEnd)
 
                 Start_Date = tmpToDate.Day
                 End_Date = tmpToDate.Month
-                _ReportParamToDate = Date.Parse((Start_Date.ToString() & "/" & End_Date.ToString() & "/" & tmpYear1))
+                _ReportParamToDate = DateInPeriod(tmpToDate, tmpPeriodStart, tmpPeriodEnd)
 
                 GetY3Data = GetAccountAnalysisYearWise()
             End If
 
-            ' The shared columns come only from the third year's result. Rows from the first and
-            ' second years are written by column name, so every column they return must also exist
-            ' here, or the assignment throws and the Catch ends the build. When the third database
-            ' name is empty, this table has no columns to copy.
-            For Each col As DataColumn In GetY3Data.Columns
-                GetReportData.Columns.Add(col.ColumnName, col.DataType)
+            ' The shared columns come from the third year's result first, then any further columns
+            ' of the first and second years. Rows are written by column name, so every column a
+            ' year returns exists here even when another year's database name is empty.
+            For Each srcTable As DataTable In New DataTable() {GetY3Data, GetY1Data, GetY2Data}
+                For Each col As DataColumn In srcTable.Columns
+                    If Not GetReportData.Columns.Contains(col.ColumnName) Then
+                        GetReportData.Columns.Add(col.ColumnName, col.DataType)
+                    End If
+                Next
             Next
 
             GetReportData.Columns.Add("Y1_OPENING", GetType(Double)).DefaultValue = 0
@@ -447,8 +451,18 @@ Partial Public Class Printer
             GetY2Data.Dispose()
             GetY3Data.Dispose()
             newRow = Nothing
+            _ReportParamFromDate = tmpFromDate
+            _ReportParamToDate = tmpToDate
+            If con_DatabaseName.Length > 0 AndAlso _CONN.Database <> con_DatabaseName Then
+                _CONN.ChangeDatabase(con_DatabaseName)
+            End If
         End Try
 
         Return GetReportData
+    End Function
+
+    Private Function DateInPeriod(ByVal d As Date, ByVal periodStart As Date, ByVal periodEnd As Date) As Date
+        Dim y As Integer = If(d.Month * 100 + d.Day >= periodStart.Month * 100 + periodStart.Day, periodStart.Year, periodEnd.Year)
+        Return New Date(y, d.Month, Math.Min(d.Day, Date.DaysInMonth(y, d.Month)))
     End Function
 End Class
