@@ -428,7 +428,7 @@ Partial Public Class Printer
                 End If
             Case PRINTMODEL.PARTYITMSTOC
                 Dim _xtrRetPartyItmStock As New repRETPARTYITMSTOCK
-                _ReportDataSet = New DataSet("VAT201")
+                _ReportDataSet = New DataSet("PARTYITMSTOCK")
                 _ReportDataTable = GetPartyItemStock()
                 If _ReportDataTable.Rows.Count > 0 Then
                     _ReportDataSet.Tables.Add(GetFinalReportData(_ReportDataTable, "PARTYITMSTOCK"))
