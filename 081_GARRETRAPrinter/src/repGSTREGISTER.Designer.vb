@@ -673,7 +673,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell71.StylePriority.UseTextAlignment = False
         XrSummary2.FormatString = "{0:#0.00}"
         XrSummary2.IgnoreNullValues = True
-        XrSummary2.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary2.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell71.Summary = XrSummary2
         Me.XrTableCell71.Text = "XrTableCell71"
         Me.XrTableCell71.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -687,7 +687,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell72.StylePriority.UseTextAlignment = False
         XrSummary3.FormatString = "{0:#0.00}"
         XrSummary3.IgnoreNullValues = True
-        XrSummary3.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary3.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell72.Summary = XrSummary3
         Me.XrTableCell72.Text = "XrTableCell72"
         Me.XrTableCell72.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -701,7 +701,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell73.StylePriority.UseTextAlignment = False
         XrSummary4.FormatString = "{0:#0.00}"
         XrSummary4.IgnoreNullValues = True
-        XrSummary4.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary4.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell73.Summary = XrSummary4
         Me.XrTableCell73.Text = "XrTableCell73"
         Me.XrTableCell73.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -715,7 +715,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell74.StylePriority.UseTextAlignment = False
         XrSummary5.FormatString = "{0:#0.00}"
         XrSummary5.IgnoreNullValues = True
-        XrSummary5.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary5.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell74.Summary = XrSummary5
         Me.XrTableCell74.Text = "XrTableCell74"
         Me.XrTableCell74.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -729,7 +729,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell75.StylePriority.UseTextAlignment = False
         XrSummary6.FormatString = "{0:#0.00}"
         XrSummary6.IgnoreNullValues = True
-        XrSummary6.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary6.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell75.Summary = XrSummary6
         Me.XrTableCell75.Text = "XrTableCell75"
         Me.XrTableCell75.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -743,7 +743,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell76.StylePriority.UseTextAlignment = False
         XrSummary7.FormatString = "{0:#0.00}"
         XrSummary7.IgnoreNullValues = True
-        XrSummary7.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary7.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell76.Summary = XrSummary7
         Me.XrTableCell76.Text = "XrTableCell76"
         Me.XrTableCell76.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -757,7 +757,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell77.StylePriority.UseTextAlignment = False
         XrSummary8.FormatString = "{0:#0.00}"
         XrSummary8.IgnoreNullValues = True
-        XrSummary8.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary8.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell77.Summary = XrSummary8
         Me.XrTableCell77.Text = "XrTableCell77"
         Me.XrTableCell77.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -771,7 +771,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell78.StylePriority.UseTextAlignment = False
         XrSummary9.FormatString = "{0:#0.00}"
         XrSummary9.IgnoreNullValues = True
-        XrSummary9.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary9.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell78.Summary = XrSummary9
         Me.XrTableCell78.Text = "XrTableCell78"
         Me.XrTableCell78.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -785,7 +785,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell80.StylePriority.UseTextAlignment = False
         XrSummary10.FormatString = "{0:#0.00}"
         XrSummary10.IgnoreNullValues = True
-        XrSummary10.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary10.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell80.Summary = XrSummary10
         Me.XrTableCell80.Text = "XrTableCell80"
         Me.XrTableCell80.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -799,7 +799,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell81.StylePriority.UseTextAlignment = False
         XrSummary11.FormatString = "{0:#0.00}"
         XrSummary11.IgnoreNullValues = True
-        XrSummary11.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary11.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell81.Summary = XrSummary11
         Me.XrTableCell81.Text = "XrTableCell81"
         Me.XrTableCell81.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -813,7 +813,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell82.StylePriority.UseTextAlignment = False
         XrSummary12.FormatString = "{0:#0.00}"
         XrSummary12.IgnoreNullValues = True
-        XrSummary12.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary12.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell82.Summary = XrSummary12
         Me.XrTableCell82.Text = "XrTableCell82"
         Me.XrTableCell82.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -827,7 +827,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell83.StylePriority.UseTextAlignment = False
         XrSummary13.FormatString = "{0:#0.00}"
         XrSummary13.IgnoreNullValues = True
-        XrSummary13.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary13.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell83.Summary = XrSummary13
         Me.XrTableCell83.Text = "XrTableCell83"
         Me.XrTableCell83.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -841,7 +841,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell84.StylePriority.UseTextAlignment = False
         XrSummary14.FormatString = "{0:#0.00}"
         XrSummary14.IgnoreNullValues = True
-        XrSummary14.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary14.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell84.Summary = XrSummary14
         Me.XrTableCell84.Text = "XrTableCell84"
         Me.XrTableCell84.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -856,7 +856,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell85.StylePriority.UseTextAlignment = False
         XrSummary15.FormatString = "{0:#0.00}"
         XrSummary15.IgnoreNullValues = True
-        XrSummary15.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary15.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell85.Summary = XrSummary15
         Me.XrTableCell85.Text = "XrTableCell85"
         Me.XrTableCell85.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
@@ -1512,7 +1512,7 @@ Partial Class repGSTREGISTER
         Me.XrTableCell90.StylePriority.UseTextAlignment = False
         XrSummary47.FormatString = "{0:#0.00}"
         XrSummary47.IgnoreNullValues = True
-        XrSummary47.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary47.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell90.Summary = XrSummary47
         Me.XrTableCell90.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
         Me.XrTableCell90.TextFormatString = "{0:#0.00}"
