@@ -288,6 +288,9 @@ Public Class GetData
                     If retStr.Contains("+") Then
                         retStr = Mid(retStr, 1, retStr.Length - 1)
                     End If
+                Else
+                    dtRows = itemsbString.Split(";")
+                    retStr = dtRows(3)
                 End If
             End If
         Catch ex As Exception
