@@ -225,6 +225,7 @@ Partial Public Class frmPreview
                 ' The slip is chosen by slip number, company and menu type, not by _ID.
                 ObjData.GetPaymentBankSlipData(dSet, SlipNo, _COMPANYID, pMenuType, pCONN)
                 If Me._LAYOUT.Trim.Length > 0 Then _RBIAdapter.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\Payment\" & Me._LAYOUT) Else GARRETRA.Printer.ReportBands.AddVoucherBands(_RBIAdapter, dSet.Tables(0), {"CO_NAME", "SLIPNO|SLIP NO. {0}", "PAY_DATE|DATE {0:dd/MM/yyyy}", "DEBIT_BANK", "DEBIT_ACNO"}, {"VH_NO", "BENE_NAME", "BENE_ACNO", "BENE_IFSC", "BENE_BANK", "PAY_MODE", "PAY_AMOUNT|0.00"}, {"PAY_AMOUNT"})
+                If Me._PrinterName.Trim.Length > 0 Then _RBIAdapter.PrinterName = Me._PrinterName
                 _RBIAdapter.DataSource = dSet
                 pCtrl.PrintingSystem = _RBIAdapter.PrintingSystem
                 _RBIAdapter.CreateDocument()
@@ -240,7 +241,7 @@ Partial Public Class frmPreview
             MessageBox.Show("[PrintPayment]" & vbCrLf & ex.Message, My.Application.Info.Title & " [Print Interfaces]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             dSet.Dispose()
-            ObjData = Nothing
+            ObjData.Dispose()
             Cursor.Current = Cursors.Default
         End Try
     End Function
