@@ -163,9 +163,10 @@ Partial Public Class frmPreview
         returntable.AcceptChanges()
 
       Catch ex As Exception
-        ' The error is only shown here, so the caller still receives the table as far as it was
-        ' built.
+        ' The error is shown here and then passed on, so the caller never receives a partly built
+        ' table.
         MessageBox.Show("[ArrangeAgPayVherData]" & vbCrLf & ex.Message, My.Application.Info.Title & " [Print Interfaces]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        Throw
       End Try
     Finally
       rows = Nothing
@@ -338,6 +339,7 @@ Partial Public Class frmPreview
       pCtrl.PrintingSystem = _JobInvoice.PrintingSystem
 
       If _LAYOUT.Trim.Length > 0 Then _JobInvoice.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\JOBINVOICE\" & _LAYOUT)
+      If _PrinterName.Trim.Length > 0 Then _JobInvoice.PrinterName = _PrinterName
       ' _CHALLAN_NOS is not a list here. A value of exactly "1" is passed on as a true flag.
       dataFct.GetJobInvoiceData(dSet, _ID, amountInWords, pCONN, _CHALLAN_NOS = "1")
 
@@ -382,8 +384,10 @@ Partial Public Class frmPreview
       returnValue = False
       MessageBox.Show("[PrintJobInvoice]" & vbCrLf & ex.Message, My.Application.Info.Title & " [Print Interfaces]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
     Finally
+      dataFct.Dispose()
       dataFct = Nothing
       If Not IsNothing(TakaSubReport) Then TakaSubReport.Dispose()
+      If Not IsNothing(AddSubReport) Then AddSubReport.Dispose()
       If Not IsNothing(dSet) Then dSet.Dispose()
       System.Windows.Forms.Cursor.Current = Cursors.Default
     End Try
@@ -405,8 +409,11 @@ Partial Public Class frmPreview
       ' set the receipt layout binds to.
       rvSet = _comon.SetHorizVoucher(dataSet.Tables(0), pCONN)
       ' With an empty folder prefix, the file path is relative to the current working directory. A
-      ' missing Receipts folder there throws and stops the print.
-      rvSet.WriteXml(xmlFolder & "Receipts\Voucher.xml", True)
+      ' failed write there is skipped and the print goes on.
+      Try
+        rvSet.WriteXml(xmlFolder & "Receipts\Voucher.xml", True)
+      Catch
+      End Try
       _RECVHWITHPART.DataSource = rvSet
       pCtrl.PrintingSystem = _RECVHWITHPART.PrintingSystem
       _RECVHWITHPART.CreateDocument(True)
