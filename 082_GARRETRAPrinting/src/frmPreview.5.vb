@@ -254,7 +254,7 @@ Partial Public Class frmPreview
             ' Nothing.
             MessageBox.Show("[GetExportableInvoiceDoc]" & vbNewLine & ex.Message, My.Application.Info.Title & " [Print Interfaces]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
-            mygData = Nothing
+            mygData.Dispose()
         End Try
         Return report
     End Function
@@ -403,6 +403,7 @@ Partial Public Class frmPreview
         Try
             'Get whatapp settings
             GetWhatsAppSettings(WhatsAppType, WhatsAppToken, WhatsAppKeyDir, WhatsAppDocDir)
+            If WhatsAppDocDir = "" Then Return False
 
             ' Only these three models give a document to send. For any other model, or an unbuilt
             ' report field, rep stays Nothing and the function returns False without a message.
