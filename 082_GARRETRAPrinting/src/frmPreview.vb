@@ -281,6 +281,7 @@ Partial Public Class frmPreview
             objGetData.GetMillOutwardData(DS, _ID, pCONN)
 
             If _LAYOUT.Trim.Length > 0 Then _millchalan.LoadLayout(My.Application.Info.DirectoryPath & "\Reports\MilChlan\" & _LAYOUT)
+            If _PrinterName.Trim.Length > 0 Then _millchalan.PrinterName = _PrinterName
             ' The pivot runs after the layout is loaded, and its column setting has to match the
             ' TAKANO_nn fields in the chosen layout.
             _millchalan.DataSource = SetMillChallanTaka(DS)
