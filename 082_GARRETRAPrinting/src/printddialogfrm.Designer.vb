@@ -162,7 +162,7 @@ Partial Class printddialogfrm
         Me.rbPrntOptns.Properties.AppearanceReadOnly.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
         Me.rbPrntOptns.Properties.AppearanceReadOnly.Options.UseFont = True
         Me.rbPrntOptns.Properties.GlyphAlignment = DevExpress.Utils.HorzAlignment.[Default]
-        Me.rbPrntOptns.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Bank Slip/RBI Adapter [Ctrl+1]"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Voucher [Ctrl+2]"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Cheque Print [Ctrl+3]")})
+        Me.rbPrntOptns.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Bank Slip/RBI Adapter [Ctrl+1]"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Voucher [Ctrl+2]"), New DevExpress.XtraEditors.Controls.RadioGroupItem("Cheque", "Cheque Print [Ctrl+3]")})
         Me.rbPrntOptns.Size = New System.Drawing.Size(420, 92)
         Me.rbPrntOptns.StyleController = Me.LayoutControl1
         Me.rbPrntOptns.TabIndex = 0
