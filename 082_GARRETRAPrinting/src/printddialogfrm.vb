@@ -19,6 +19,7 @@ Public Class printddialogfrm
     Dim _COMNFUNC As GARRETRA.Common.comfunc
     Dim CONN As MySqlConnection
     Dim _SHOWOPTIONS As Boolean
+    Dim _OwnsConn As Boolean
 
     Private _appOption As Options.GetOption
     Dim _PartyInvoiceLayout As String
@@ -39,7 +40,7 @@ Public Class printddialogfrm
         _OPTIONINDEX = -1
         _LayOut = ""
         _Preview = False
-        _Cancelled = False
+        _Cancelled = True
         _MenuType = 0
         _CompanyID = 0
         _PartyInvoiceLayout = PartyInvoiceLayout
@@ -91,6 +92,7 @@ Public Class printddialogfrm
         Text = "Print"
         If IsNothing(mysqlconn) Then
             CONN.Open()
+            _OwnsConn = True
         Else
             CONN = mysqlconn
         End If
@@ -142,7 +144,7 @@ Public Class printddialogfrm
         Catch ex As Exception
 
         Finally
-            If Not IsNothing(CONN) Then
+            If Not IsNothing(CONN) AndAlso _OwnsConn Then
                 If CONN.State <> ConnectionState.Closed Then
                     CONN.Close()
                 End If
