@@ -210,6 +210,10 @@ Partial Public Class xtraAgFinal
 
             ' A new report instance on each Show keeps a layout loaded in an earlier run from
             ' carrying over.
+            If _xtraAgFinalrepo IsNot Nothing Then
+                pCtrls.PrintingSystem = Nothing
+                _xtraAgFinalrepo.Dispose()
+            End If
             _xtraAgFinalrepo = New xtraAgFinalrepo
 
             DsPENDLST.Tables.Clear()
@@ -328,9 +332,10 @@ Partial Public Class xtraAgFinal
 
         Catch ex As Exception
 
-            ' After an error the partly filled table is still returned, and PrintCall goes on with
-            ' it.
+            ' After an error the partly filled table is emptied, so PrintCall neither previews it
+            ' nor saves the layout default.
             XtraMessageBox.Show("[PropulatePendingReport]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            PropulatePendingReport.Rows.Clear()
 
         Finally
             _ReportRow = Nothing
