@@ -141,6 +141,7 @@ Partial Public Class xtraAgFinal
                 If cmbSupplrCity.EditValue.ToString.Trim.Length > 0 Then WHRCondtn = WHRCondtn & " AND (SUPP.CityCode IN (" & BuildInList(cmbSupplrCity.EditValue, "SuppCity", inParams) & ")) "
                 If cmbCompany.EditValue.ToString.Trim.Length > 0 Then WHRCondtn = WHRCondtn & " AND (garretra_agency.`CompanyID` IN (" & BuildInList(cmbCompany.EditValue, "Company", inParams) & ")) "
                 If cmbArea.EditValue.ToString.Trim.Length > 0 Then WHRCondtn = WHRCondtn & " AND (areamaster.`TrnasID` IN (" & BuildInList(cmbArea.EditValue, "Area", inParams) & ")) "
+                Dim havLen As Integer = HAVRCondtn.Length
                 ' Identifiers cannot be parameters, so the column name goes through QuoteName.
                 ' Text values use @CondText1, while dates and numbers are formatted into the text.
                 If (Not cmbCondCols1.Text.ToUpper.Trim = "NONE") Then
@@ -156,10 +157,9 @@ Partial Public Class xtraAgFinal
                         Case Else : HAVRCondtn = HAVRCondtn & " AND (" & QuoteName(cmbCondCols1.Text) & ComparisonOperator(cmbCondType1.Text) & Val(txtCondText1.Text) & ") "
                     End Select
                 End If
-                ' The second condition is joined after the amount test and condition 1. SQL binds
-                ' AND tighter than OR and XOR, so with OR a row that meets condition 2 passes even
-                ' when its amount is zero or condition 1 fails. The same holds when condition 1 is
-                ' NONE.
+                ' The second condition is joined to condition 1, and both are then grouped in
+                ' parentheses after the amount test, so the amount test always applies. A TRUE or
+                ' FALSE seed leaves condition 2 on its own when condition 1 is NONE.
                 If (Not cmbCondCols2.Text.ToUpper.Trim = "NONE") Then
                     Select Case cmbCondType2.Text.ToUpper
                         Case "CONTAINS" : HAVRCondtn = HAVRCondtn & " " & LogicalOperator(cmbOperator.Text) & " (" & QuoteName(cmbCondCols2.Text) & " like CONCAT('%',@CondText2,'%')) "
@@ -169,6 +169,7 @@ Partial Public Class xtraAgFinal
                         Case "END WITH" : HAVRCondtn = HAVRCondtn & " " & LogicalOperator(cmbOperator.Text) & " (" & QuoteName(cmbCondCols2.Text) & " like CONCAT('%',@CondText2)) "
                         Case Else : HAVRCondtn = HAVRCondtn & " " & LogicalOperator(cmbOperator.Text) & " (" & QuoteName(cmbCondCols2.Text) & ComparisonOperator(cmbCondType2.Text) & Val(txtCondText2.Text) & ") "
                     End Select
+                    HAVRCondtn = HAVRCondtn.Substring(0, havLen) & " AND (" & If(cmbCondCols1.Text.ToUpper.Trim = "NONE" AndAlso LogicalOperator(cmbOperator.Text) <> "AND", "FALSE", "TRUE") & HAVRCondtn.Substring(havLen) & ") "
                 End If
             End If
             ' SQL requires WHERE, then HAVING, then ORDER BY.
@@ -280,8 +281,9 @@ Partial Public Class xtraAgFinal
             For Each dtrow As DataRow In dts6.Rows
                 ALLUPITEMList1 &= (dtrow.Item("ID")).ToString & ","
             Next
-            ' Drops the trailing comma, so "3,7," becomes "3,7".
-            ALLUPITEMList1 = Mid(ALLUPITEMList1, 1, ALLUPITEMList1.Length - 1)
+            ' Drops the trailing comma, so "3,7," becomes "3,7". No rows give NULL, which matches
+            ' no ID.
+            If ALLUPITEMList1.Length > 0 Then ALLUPITEMList1 = Mid(ALLUPITEMList1, 1, ALLUPITEMList1.Length - 1) Else ALLUPITEMList1 = "NULL"
         Catch ex As Exception
             XtraMessageBox.Show("[GetCutomerGroups]" & ControlChars.NewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
@@ -312,7 +314,7 @@ Partial Public Class xtraAgFinal
             For Each dtrow As DataRow In dts6.Rows
                 ALLUPITEMList1 &= (dtrow.Item("ID")).ToString & ","
             Next
-            ALLUPITEMList1 = Mid(ALLUPITEMList1, 1, ALLUPITEMList1.Length - 1)
+            If ALLUPITEMList1.Length > 0 Then ALLUPITEMList1 = Mid(ALLUPITEMList1, 1, ALLUPITEMList1.Length - 1) Else ALLUPITEMList1 = "NULL"
         Catch ex As Exception
             XtraMessageBox.Show("[GetSupllierGroups]" & ControlChars.NewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
