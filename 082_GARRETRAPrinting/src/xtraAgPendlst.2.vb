@@ -255,6 +255,7 @@ Partial Public Class xtraAgPendlst
     Private Sub PrintCall()
 
         Dim repDs As New DataSet("PENDLIST")
+        Dim prevRepo As xtraAgPendlstrepo = _xtraAgPendlstrepo
 
         Try
 
@@ -303,6 +304,16 @@ Partial Public Class xtraAgPendlst
         Finally
 
             Cursor = System.Windows.Forms.Cursors.Default
+
+            ' Keep whichever report the preview shows and release the other one.
+            If Not IsNothing(_xtraAgPendlstrepo) AndAlso Not _xtraAgPendlstrepo Is prevRepo Then
+                If pCtrls.PrintingSystem Is _xtraAgPendlstrepo.PrintingSystem Then
+                    If Not IsNothing(prevRepo) Then prevRepo.Dispose()
+                ElseIf Not IsNothing(prevRepo) Then
+                    _xtraAgPendlstrepo.Dispose()
+                    _xtraAgPendlstrepo = prevRepo
+                End If
+            End If
 
             scrnMnger.CloseWaitForm()
 
