@@ -18,7 +18,7 @@ Partial Public Class xtraAgPendlst
         Try
             If CHK_RECDDT.Checked = True Then
                 ST_SELQRY = ST_SELQRY & " and (RECDVH.VHDT BETWEEN '" & Date.Parse(TXT_FRM_DT.Text).ToString("yyyy/MM/dd") & "' AND '" & Date.Parse(TXT_TO_DT.Text).ToString("yyyy/MM/dd") & "') "
-                ST_ORDERQRY = " order by payvhdt,lpad(billmaster.bill,10,'0');"
+                ST_ORDERQRY = " order by recdvh.vhdt,lpad(billmaster.bill,10,'0');"
             Else
                 ST_SELQRY = ST_SELQRY & " and (billmaster.`BillDate` BETWEEN '" & Date.Parse(TXT_FRM_DT.Text).ToString("yyyy/MM/dd") & "' AND '" & Date.Parse(TXT_TO_DT.Text).ToString("yyyy/MM/dd") & "') "
             End If
@@ -70,7 +70,7 @@ Partial Public Class xtraAgPendlst
                     " left join citymaster cust_city on (cust.citycode = cust_city.trnasid)" & _
                     " left join transportermaster on (billmaster.tranportrcode = transportermaster.trnasid)" & _
                     " left join companymaster on (billmaster.coid = companymaster.trnasid)" & _
-                    " left join (select recdtrn_ag.transdate as vhdt,recdtrn_trans_ag.Broker as id,recdtrn_ag.VoucherNo from recdtrn_ag left join recdtrn_trans_ag on (recdtrn_ag.trnasid=recdtrn_trans_ag.slipid) group by recdtrn_trans_ag.Broker order by recdtrn_ag.transdate desc) recdvh on (recdvh.id=billmaster.trnasid)" & _
+                    " left join (select max(recdtrn_ag.transdate) as vhdt,recdtrn_trans_ag.Broker as id,substring_index(group_concat(recdtrn_ag.VoucherNo order by recdtrn_ag.transdate desc,recdtrn_ag.trnasid desc separator '\n'),'\n',1) as VoucherNo from recdtrn_ag left join recdtrn_trans_ag on (recdtrn_ag.trnasid=recdtrn_trans_ag.slipid) group by recdtrn_trans_ag.Broker) recdvh on (recdvh.id=billmaster.trnasid)" & _
                     " left join (select bill_add_less_trans.billtransid as bid,bill_add_less_trans.RateAmount as rate,bill_add_less_trans.Amount as amt from addless_master left join bill_add_less_trans on (addless_master.trnasid=bill_add_less_trans.altransid) where (addless_master.aldescptn like 'DISC%') group by bill_add_less_trans.billtransid) disc on (disc.bid=billmaster.trnasid) "
 
             If ColPopulate = True Then
