@@ -34,6 +34,7 @@ Partial Public Class xtraGenBarcd
             Show()
         Else
             Close()
+            CloseMe()
         End If
     End Sub
     Private Sub CloseMe()
