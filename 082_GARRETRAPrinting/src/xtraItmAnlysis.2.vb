@@ -106,16 +106,16 @@ Partial Public Class xtraItmAnlysis
         Dim strWhere As String = " AND (BILLMASTER.BillDate BETWEEN '" & Date.Parse(mtbFrom.Text).ToString("yyyy/MM/dd") & "' AND '" & Date.Parse(mtbTo.Text).ToString("yyyy/MM/dd") & "') "
         Try
             ' An empty selection adds no condition for that list.
-            If cmbchkAccount.EditValue.ToString.Trim.Length > 0 Then
+            If Convert.ToString(cmbchkAccount.EditValue).Trim.Length > 0 Then
                 strWhere = strWhere & " AND (BILLMASTER.mnuAcTransID IN (" & ToSqlList(cmbchkAccount) & ")) "
             End If
-            If cmbchkParty.EditValue.ToString.Trim.Length > 0 Then
+            If Convert.ToString(cmbchkParty.EditValue).Trim.Length > 0 Then
                 strWhere = strWhere & " AND (BILLMASTER.AcTrnasID IN (" & ToSqlList(cmbchkParty) & ")) "
             End If
-            If cmbchkAgent.EditValue.ToString.Trim.Length > 0 Then
+            If Convert.ToString(cmbchkAgent.EditValue).Trim.Length > 0 Then
                 strWhere = strWhere & " AND (BILLMASTER.BrokerCode IN (" & ToSqlList(cmbchkAgent) & ")) "
             End If
-            If cmbCompany.EditValue.ToString.Trim.Length > 0 Then
+            If Convert.ToString(cmbCompany.EditValue).Trim.Length > 0 Then
                 strWhere = strWhere & " AND (BILLMASTER.CoID IN (" & ToSqlList(cmbCompany) & ")) "
             End If
 
