@@ -12,6 +12,7 @@ Partial Public Class xtraMasterList
     Inherits DevExpress.XtraEditors.XtraForm
 
     Private WithEvents scrnMnger As DevExpress.XtraSplashScreen.SplashScreenManager
+    Private _inFormClosing As Boolean
 
     ''' <summary>
     ''' THE CONNECTION IS OPENED HERE AND STAYS OPEN FOR THE LIFE OF THE FORM. IF OPEN FAILS, THE
@@ -65,8 +66,10 @@ Partial Public Class xtraMasterList
             _COMMN = Nothing
             _COMNFUNC = Nothing
             _Services = Nothing
-            Me.Dispose(True)
-            GC.SuppressFinalize(Me)
+            If Not _inFormClosing Then
+                Me.Dispose(True)
+                GC.SuppressFinalize(Me)
+            End If
         Catch ex As Exception
 
         Finally
@@ -85,6 +88,7 @@ Partial Public Class xtraMasterList
     ''' USER CLOSES IT.
     ''' </summary>
     Private Sub xtraVATFrm201_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        _inFormClosing = True
         CloseMe()
     End Sub
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
