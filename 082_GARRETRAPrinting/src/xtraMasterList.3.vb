@@ -153,6 +153,10 @@ Partial Public Class xtraMasterList
             Me.Cursor = Cursors.Default
             ' A new report instance is made for each print, so a layout loaded earlier does not
             ' carry over.
+            If _xtraMasterListrepo IsNot Nothing Then
+                pCtrl.PrintingSystem = Nothing
+                _xtraMasterListrepo.Dispose()
+            End If
             _xtraMasterListrepo = New xtraMasterListrepo
             RepDs.Tables.Clear()
             RepDs.Tables.Add(PopulateData)
