@@ -55,13 +55,13 @@ Partial Public Class xtraMasterList
                      & "left join companymaster on (companymaster.trnasid = party.coid_agncy) " _
                      & "left join accountmaster party_grp on (party.acgrpid = party_grp.trnasid) " _
                      & "left join acgroupmaster on (party.actypegrpid = acgroupmaster.trnasid) " _
-                     & "left join garretra on (party.trnasid = garretra.actrnasid) And (garretra.companyid=" & _CompanyID & ") " _
+                     & "left join (select actrnasid,sum(DrAmount) as DrAmount,sum(CrAmount) as CrAmount from garretra where companyid=" & _CompanyID & " group by actrnasid) garretra on (party.trnasid = garretra.actrnasid) " _
                      & "left join accountmaster broker on (party.acbrokercode = broker.trnasid) " _
                      & "left join transportermaster on (party.trnsprtrcode = transportermaster.trnasid) " _
                      & "left join areamaster on (party.areacode = areamaster.trnasid) " _
                      & "left join hastemaster on (party.hastecode = hastemaster.trnasid) " _
                      & "left join statemaster on (party.acstate = statemaster.trnasid) " _
-                     & "left join garretra_agency on (party.trnasid = garretra_agency.actrnasid) " _
+                     & "left join (select actrnasid,sum(DrAmount) as DrAmount,sum(CrAmount) as CrAmount from garretra_agency group by actrnasid) garretra_agency on (party.trnasid = garretra_agency.actrnasid) " _
                      & "left join student on (student.trnasid = party.studnt_id) "
 
             ' When ColPopulate is True, (1=-1) matches no row, so the filled table has every
@@ -221,13 +221,14 @@ Partial Public Class xtraMasterList
             ' This check runs even when ColPopulate is True, but that result has no rows anyway.
             ' dramt adds debits and credits, so an account passes if either side is non-zero.
             If CHK_TRNITM.Checked = True Then
-                HavingCond &= " and (dramt<>0) "
+                HavingCond = " having (" & HavingCond.Substring(" having ".Length) & ") and (dramt<>0) "
             End If
 
 
             ' The free conditions go in HAVING because they name result aliases such as BALANCE or
-            ' PGRP_NAME, and WHERE cannot see aliases. GROUP BY PARTY.TrnasID collapses the joined
-            ' ledger rows to one row per account, so each SUM is a per-account total.
+            ' PGRP_NAME, and WHERE cannot see aliases. The ledger tables are summed per account
+            ' before the join and GROUP BY PARTY.TrnasID gives one row per account, so each SUM is
+            ' a per-account total.
             SqlString &= WhereCond & " GROUP BY PARTY.TrnasID " & HavingCond & OrderBy
 
             Using MyCommand As New MySqlDataAdapter(SqlString, _CONN)
