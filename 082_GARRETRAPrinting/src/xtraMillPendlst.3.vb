@@ -151,6 +151,10 @@ Partial Public Class xtraMillPendlst
             Me.Cursor = Cursors.Default
             ' A fresh report object is made each time, so a layout loaded for an earlier Show does
             ' not carry over.
+            If _xtraMillPendlstrepo IsNot Nothing Then
+                Me.pCtrls.PrintingSystem = Nothing
+                _xtraMillPendlstrepo.Dispose()
+            End If
             _xtraMillPendlstrepo = New xtraMillPendlstrepo
             dsPrint.Tables.Clear()
             dsPrint.Tables.Add(Me.PropulatePendingReport())
