@@ -201,7 +201,7 @@ Partial Public Class xtraMillPendlst
                    "btrans.QTY AS OUT_QTY," &
                    "IFNULL(INW.INW_VHNO,SPACE(1)) AS INW_VHNO," &
                    "IFNULL(INW.INW_GPNO,SPACE(1)) AS INW_GPNO," &
-                   " CAST(IFNULL(INW.INW_DT,'1979/26/05') AS DATE) AS IXXXDT," &
+                   " CAST(IFNULL(INW.INW_DT,'1979/05/26') AS DATE) AS IXXXDT," &
                    "CAST(IFNULL(DATE_FORMAT(INW.INW_DT,'%d/%m/%Y'),SPACE(1)) AS CHAR) AS INW_DT," &
                    "IFNULL(INW.INW_PCS,0) AS INW_PCS," &
                    "IFNULL(INW.INW_QTY,0) AS INW_QTY," &
@@ -212,7 +212,7 @@ Partial Public Class xtraMillPendlst
                    "(btrans.QTY-IFNULL(INW.INW_CONQTY,0)) as BAL_QTY," &
                    " (btrans.PCS-IFNULL(INW.INW_CONPCS,0)) as BAL_PCS," &
                    "btrans.rate as RATE," &
-                   "ROUND(btrans.QTY-(IFNULL(INW.INW_QTY,0)+IFNULL(INW.INW_SHRT,0))*btrans.rate,2) AS AMOUNT," &
+                   "ROUND((btrans.QTY-(IFNULL(INW.INW_QTY,0)+IFNULL(INW.INW_SHRT,0)))*btrans.rate,2) AS AMOUNT," &
                    "ROUND((IFNULL(INW.INW_SHRT,0)/btrans.QTY*100),3) AS SHRT_PERC," &
                    "ROUND((IFNULL(INW.INW_SHRT,0)/INW.INW_QTY*100),3) AS SHRT_PERCT_NSM," &
                    "CAST(IFNULL(GPURCH.`VoucherNo`,SPACE(1)) AS CHAR) AS GPUR_VHNO," &
@@ -220,14 +220,14 @@ Partial Public Class xtraMillPendlst
                    " ifnull(btrans.PARTY,'') AS WEAVER," &
                    "'' AS WEAVER_ADD_JOINED," &
                    " '' AS WEAVER_PHONE," &
-                   "CAST(CASE WHEN (btrans.QTY-(IFNULL(INW.INW_QTY,0)+IFNULL(INW.INW_SHRT,0)))<=0 THEN 'PENDING' ELSE (CASE WHEN (btrans.QTY-(IFNULL(INW.INW_QTY,0)+IFNULL(INW.INW_SHRT,0)))=btrans.QTY THEN 'FULL PENDING' ELSE 'PART' END) END AS CHAR) AS OUT_STATUS," &
+                   "CAST(CASE WHEN (btrans.QTY-(IFNULL(INW.INW_QTY,0)+IFNULL(INW.INW_SHRT,0)))<=0 THEN 'COMPLETED' ELSE (CASE WHEN (btrans.QTY-(IFNULL(INW.INW_QTY,0)+IFNULL(INW.INW_SHRT,0)))=btrans.QTY THEN 'FULL PENDING' ELSE 'PART' END) END AS CHAR) AS OUT_STATUS," &
                    " ifnull(dyeingmstr.mname,SPACE(1)) as DYENG_MASTER," &
                    "IFNULL(btrans.PUR_VOUCHER,0) AS GREY_VHNO," &
                    " CAST(IFNULL(CONCAT(dyeingmstr.mname,'_',LPAD(dyeingmstr.TrnasID,5,'0')),SPACE(1)) AS CHAR) AS DYENG_MASTER_HEADER," &
                    "CAST(CONCAT(itemmaster.ITEMNAME,'_',LPAD(itemmaster.TRNASID,10,'0')) AS CHAR) AS MST_ITEM_HEADER," &
                    "itemmaster.ITEMNAME AS MST_ITEM_NAME," &
                    "btrans.amount as OUT_AMOUNT," &
-                   " cast(concat(year(billmaster.BillDate),month(billmaster.BillDate)) as signed) as MONTH_HEADER," &
+                   " cast(concat(year(billmaster.BillDate),lpad(month(billmaster.BillDate),2,'0')) as signed) as MONTH_HEADER," &
                    "UPPER(CAST(MONTHNAME(billmaster.BillDate) AS CHAR)) AS MONTHS," &
                    "billmaster.checker AS CHECKER_NAME,billmaster.UPD," &
                    " case when billmaster.upd='0' then datediff(now(),billmaster.BillDate) else datediff(billmaster.recd_dt,billmaster.BillDate) end as DAYS," &
