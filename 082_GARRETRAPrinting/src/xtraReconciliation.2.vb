@@ -58,13 +58,13 @@ Partial Public Class xtraReconciliation
             GetBankStmtBal.Columns.Add("OP_CLG_BAL", GetType(System.Double)).DefaultValue = 0
 
             Dim TotClgAmt As Double = 0
-            ' OPBAL comes from the BillID -100 row. RECN_BAL nets the reconciliation rows for the
+            ' OPBAL nets the BillID -100 rows. RECN_BAL nets the reconciliation rows for the
             ' same account and companies, and IFNULL turns "no reconciliation rows" into 0.
-            Sqlstr = "SELECT (GARRETRA.DrAmount-GARRETRA.CrAmount) AS OPBAL," & _
+            Sqlstr = "SELECT (SUM(GARRETRA.DrAmount)-SUM(GARRETRA.CrAmount)) AS OPBAL," & _
                 "GARRETRA.ALOnAmount AS STMT_BAL," & _
-                "IFNULL(SUM(reconciliation.DRAMT)-SUM(reconciliation.CRAMT),0) AS RECN_BAL " & _
-            "FROM GARRETRA LEFT JOIN `reconciliation` ON (" & _
-                "reconciliation.`ACID`=" & AcID & ") AND (reconciliation.`COID` in (" & CoIDs & "))" & _
+                "IFNULL((SELECT SUM(reconciliation.DRAMT)-SUM(reconciliation.CRAMT) FROM `reconciliation` WHERE (" & _
+                "reconciliation.`ACID`=" & AcID & ") AND (reconciliation.`COID` in (" & CoIDs & "))),0) AS RECN_BAL " & _
+            "FROM GARRETRA" & _
             " WHERE (AcTrnasID=" & AcID & ") AND (CompanyID in (" & CoIDs & ")) AND (GARRETRA.`BillID`=-100) GROUP BY GARRETRA.`AcTrnasID`;"
             DtOpBal = _Services.ExecuteQuery(Sqlstr, _CONN).Tables(0)
 
