@@ -157,7 +157,7 @@ Partial Public Class xtraReconciliation
         Try
             _COMMN = Nothing
             _COMNFUNC = Nothing
-            _xtraReconciliationrepo.Dispose()
+            If _xtraReconciliationrepo IsNot Nothing Then _xtraReconciliationrepo.Dispose()
             _Validator = Nothing
             _Services = Nothing
             Me.Dispose(True)
@@ -283,6 +283,10 @@ Partial Public Class xtraReconciliation
             Cursor = Cursors.Default
             ' Each preview builds a new report, so a layout loaded for an earlier preview doesn't
             ' carry over.
+            If _xtraReconciliationrepo IsNot Nothing Then
+                pCtrl.PrintingSystem = Nothing
+                _xtraReconciliationrepo.Dispose()
+            End If
             _xtraReconciliationrepo = New xtraReconciliationrepo
             dsPrint.Tables.Clear()
             dsPrint.Tables.Add(PopulateData())
