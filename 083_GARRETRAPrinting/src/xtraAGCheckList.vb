@@ -132,7 +132,9 @@ Public Class xtraAGCheckList
             _Printer.ReportProgressBar = PBAR_CTRL
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
             _Printer.ReportParamPeriod = GetPeriod()
-            _Printer.ReportParamWhere = GetWhere()
+            Dim sWhere As String = GetWhere()
+            If sWhere.Length = 0 Then Exit Sub
+            _Printer.ReportParamWhere = sWhere
             If _Printer.ReportPrint(Me.MdiParent, Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
                 ' Selections are saved only when printing succeeds, so a failed run keeps the
                 ' previous ones.
@@ -178,7 +180,7 @@ Public Class xtraAGCheckList
 
 
         Catch ex As Exception
-            ' Any error returns an empty string, which drops every filter.
+            ' Any error returns an empty string, and the preview is then not run.
             GetWhere = ""
             XtraMessageBox.Show("[GetWhere]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
