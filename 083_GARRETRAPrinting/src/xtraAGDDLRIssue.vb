@@ -153,7 +153,9 @@ Public Class xtraAGDDLRIssue
 
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
             _Printer.ReportParamPeriod = GetPeriod()
-            _Printer.ReportParamWhere = GetWhere()
+            Dim strWhere As String = GetWhere()
+            If strWhere.Length = 0 Then Exit Sub
+            _Printer.ReportParamWhere = strWhere
 
             ' Filters are saved only after the preview succeeds, so a failed or cancelled run
             ' leaves the remembered choices from the last good run in place.
