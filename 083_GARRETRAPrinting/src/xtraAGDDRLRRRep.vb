@@ -151,7 +151,9 @@ Public Class xtraAGDDRLRRRep
             _Printer.ReportParamSelectedCompanies = CStr(CMB_COMPANY.EditValue)
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
             _Printer.ReportParamPeriod = GetPeriod()
-            _Printer.ReportParamWhere = GetWhere()
+            Dim pWhere As String = GetWhere()
+            If pWhere.Length = 0 Then Exit Sub
+            _Printer.ReportParamWhere = pWhere
             _Printer.ReportParamHaving = " "
             ' Settings are saved and the preview tab is shown only when ReportPrint returns True.
             If _Printer.ReportPrint(MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
