@@ -165,7 +165,9 @@ Public Class xtraAGDealing
       '
       _Printer.ReportParamTitle = TXT_REP_TITLE.Text
       _Printer.ReportParamPeriod = GetPeriod()
-      _Printer.ReportParamWhere = GetWhere()
+      Dim vWHERE As String = GetWhere()
+      If vWHERE.Length = 0 Then Exit Sub
+      _Printer.ReportParamWhere = vWHERE
       '
       If _Printer.ReportPrint(Me.MdiParent, GARRETRA.Common.Enumerations.PrintMethod.PrintPreview, SASPREVIEW, True, 1) Then
         ' The layout choice is saved, and the view switches to the preview tab, only when printing
@@ -234,7 +236,7 @@ Public Class xtraAGDealing
       '
     Catch ex As Exception
       ' Any failure, such as date text that Date.Parse cannot read, returns an empty string. The
-      ' report then gets no date or type condition at all.
+      ' preview is then not run.
       vWHERE = ""
       DevExpress.XtraEditors.XtraMessageBox.Show("[GetWhere]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Try
