@@ -237,7 +237,11 @@ Public Class xtraAGDispatchRep
             Me._Printer.ReportParamPeriod = Me.TXT_COMM_DT_FROM.Text & " to " & Me.TXT_COMM_DT_TO.Text
 
             '' setting up some Addiotnal parameters
-            Me._Printer.ReportParamWhere = GetWhere()
+            Dim _where As String = GetWhere()
+            If (_where.Length = 0) Then
+                Exit Sub
+            End If
+            Me._Printer.ReportParamWhere = _where
             ' This replaces the period set above, so the report receives the upper-case " TO "
             ' form.
             Me._Printer.ReportParamPeriod = GetReportPeriod()
