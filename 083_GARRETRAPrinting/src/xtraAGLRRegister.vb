@@ -166,7 +166,9 @@ Public Class xtraAGLRRegister
 
             _Printer.ReportParamPeriod = GetPeriod()
 
-            _Printer.ReportParamWhere = GetWhere()
+            Dim sWhere As String = GetWhere()
+            If sWhere.Length = 0 Then Exit Sub
+            _Printer.ReportParamWhere = sWhere
             ' Payment Only is checked by default. Unchecking it also keeps rows where only RGPAID
             ' is above zero.
             _Printer.ReportParamHaving = CStr(IIf(Me.CHK_ONLYPAY.Checked, " HAVING (PAYMENT>0) ", " HAVING (PAYMENT>0 OR RGPAID>0) "))
@@ -193,7 +195,7 @@ Public Class xtraAGLRRegister
             ' For example, from 5 to 12 gives "between 5 and 12". If either end is 0, the date
             ' range is used, so keep this test the same as in GetPeriod.
             If Val(Me.TXT_VHR_FRM.Text) > 0 And Val(Me.TXT_VHR_TO.Text) > 0 Then
-                GetWhere = GetWhere & " (recdtrn_ag.`VoucherNo` between " & Me.TXT_VHR_FRM.Text & " and " & Me.TXT_VHR_TO.Text & ") "
+                GetWhere = GetWhere & " (recdtrn_ag.`VoucherNo` between " & Val(Me.TXT_VHR_FRM.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " and " & Val(Me.TXT_VHR_TO.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ") "
             Else
                 ' Dates are written as yyyy/MM/dd literals, read back from the date editors'
                 ' display text.
