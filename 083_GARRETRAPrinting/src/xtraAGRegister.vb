@@ -123,7 +123,7 @@ Public Class xtraAGRegister
 
         End Try
     End Sub
-    Private Sub agBrokerPnding_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub agBrokerPnding_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         CloseMe()
     End Sub
 
@@ -151,7 +151,9 @@ Public Class xtraAGRegister
             _Printer.ReportProgressBar = PBAR_CTRL
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
             _Printer.ReportParamPeriod = GetPeriod()
-            _Printer.ReportParamWhere = GetWhere()
+            Dim sWhere As String = GetWhere()
+            If sWhere.Length = 0 Then Exit Sub
+            _Printer.ReportParamWhere = sWhere
             _Printer.ReportParamJoins = GetJoin()
             _Printer.ReportParamReportType = CMB_TYPE.SelectedIndex
             _Printer.ReportParamHaving = _COMNFUNC.GenerateHavingCondition(CMB_COND_1, CMB_COND_2, CMB_OPERATOR, CMB_FILTER_1, CMB_FILTER_2, TXT_FILTER_STR_1, TXT_FILTER_STR_2, _REPORT_SCHEMA)
