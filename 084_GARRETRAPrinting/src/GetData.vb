@@ -527,8 +527,8 @@ Public Class GetData
                         "IFNULL(itemopeningmst." & pOPSTK & ",0) AS OP_PCS, " & _
                         "SUM(btrans." & pPURQty & ") AS INWARD,IFNULL(SALES.OUTWARD,0) AS OUTWARD," & _
                         "((IFNULL(itemopeningmst." & pOPSTK & ",0)+SUM(btrans." & pPURQty & "))-IFNULL(SALES.OUTWARD,0)) AS BALNCE, " & _
-                        "CAST(ROUND((SUM(btrans.`RATE`)/COUNT(itemmaster.`TRNASID`)),3) AS DECIMAL) AS AVGRATE, " & _
-                        "(((IFNULL(itemopeningmst." & pOPSTK & ",0)+SUM(btrans." & pPURQty & "))-IFNULL(SALES.OUTWARD,0))*CAST(ROUND((SUM(btrans.`RATE`)/COUNT(itemmaster.`TRNASID`)),3) AS DECIMAL)) AS STOK_VAL " & _
+                        "CAST(ROUND((SUM(btrans.`RATE`)/COUNT(itemmaster.`TRNASID`)),3) AS DECIMAL(13,3)) AS AVGRATE, " & _
+                        "(((IFNULL(itemopeningmst." & pOPSTK & ",0)+SUM(btrans." & pPURQty & "))-IFNULL(SALES.OUTWARD,0))*CAST(ROUND((SUM(btrans.`RATE`)/COUNT(itemmaster.`TRNASID`)),3) AS DECIMAL(13,3))) AS STOK_VAL " & _
                         "from btrans INNER JOIN itemmaster on (btrans.`ITEMCODE`=itemmaster.`TRNASID`) " & _
                         "LEFT  JOIN itemopeningmst ON (itemmaster.TrnasID = itemopeningmst.`ItemId`) AND (btrans.`COMPANYID`=itemopeningmst.`CompanyId`) " & _
                         "LEFT  JOIN ( select btrans.`ITEMCODE` AS ITEMID, SUM(btrans." & pSALQty & ") AS OUTWARD " & _
@@ -553,9 +553,8 @@ Public Class GetData
             pdCmd.CommandText = SQlString
             pdCmd.Connection = myCONN
             ' AVGRATE is the plain mean of the rate column over the grouped rows, rounded to 3
-            ' places. It is then cast to DECIMAL with no precision, which MySQL treats as
-            ' DECIMAL(10,0). So rates 10.4 and 11.2 give 10.8, held as 11, and STOK_VAL is BALNCE
-            ' times that whole number.
+            ' places. It is then cast to DECIMAL(13,3), which keeps those 3 places. So rates 10.4
+            ' and 11.2 give 10.8, and STOK_VAL is BALNCE times that rate.
             Using da As New MySql.Data.MySqlClient.MySqlDataAdapter(pdCmd)
                 da.Fill(pdTable)
             End Using
