@@ -155,7 +155,9 @@ Public Class xtraChalnPending
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
 
             _Printer.ReportParamPeriod = GetPeriod()
-            _Printer.ReportParamWhere = GetWhere()
+            Dim strWhere As String = GetWhere()
+            If strWhere.Length = 0 Then Exit Sub
+            _Printer.ReportParamWhere = strWhere
             _Printer.ReportParamHaving = GetHaving()
             If _Printer.ReportPrint(MdiParent, PrintMethod.PrintPreview, SASPREVIEW, True, 1) = True Then
                 ' Filter choices are saved only after a successful preview.
@@ -189,7 +191,7 @@ Public Class xtraChalnPending
         Try
             ' The date text is parsed with the current culture and rewritten as yyyy/MM/dd for
             ' MySQL. If the display format cannot be parsed, the catch below returns an empty
-            ' string, and the report then gets no WHERE clause at all.
+            ' string, and the preview is then not run.
             GetWhere = GetWhere & "(billmaster.`BillDate` between '" & Date.Parse(TXT_DT_FROM.Text).ToString("yyyy/MM/dd") & "' and '" & Date.Parse(TXT_DT_TO.Text).ToString("yyyy/MM/dd") & "') "
             ' Uses the same MenuType range as SetChallanClearance, so keep the two ranges in step.
             GetWhere = GetWhere & " and (billmaster.`MenuType` between 2200 and 2299) "
