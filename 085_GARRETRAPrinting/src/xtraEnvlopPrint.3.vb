@@ -97,6 +97,10 @@ Partial Public Class xtraEnvlopPrint
             Cursor = Cursors.Default
             ' A new report object is made on every call, so a layout loaded earlier does not carry
             ' over.
+            If Not IsNothing(_xtraEnveloprepo) Then
+                pntCtrl.PrintingSystem = Nothing
+                _xtraEnveloprepo.Dispose()
+            End If
             _xtraEnveloprepo = New xtraEnveloprepo
             dst_REPX.Tables.Clear()
             dst_REPX.Tables.Add(PopulateData(colPulate))
@@ -410,6 +414,7 @@ Partial Public Class xtraEnvlopPrint
     ''' Needs a preview to have run first, since _xtraEnveloprepo is only created in PrintCall.
     ''' </summary>
     Private Sub bItemCngLayout_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bItemCngLayout.ItemClick
+        If IsNothing(_xtraEnveloprepo) Then Exit Sub
         _xtraEnveloprepo.ShowDesignerDialog()
         _xtraEnveloprepo.CreateDocument(True)
         ' The layout list is reloaded so a layout saved from the designer shows in the combo.
