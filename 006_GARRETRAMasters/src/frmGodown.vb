@@ -181,6 +181,18 @@ Public Class frmGodown
                                 End If
                             End If
                         Next
+                        ' The search may hide a godown, so the table is asked too.
+                        If ValidateData Then
+                            Using cmd As New MySqlCommand("select count(*) from godown where (`godown`=@name) and (TrnasID<>@id);", _CONN)
+                                cmd.Parameters.AddWithValue("@name", dataval.ToString)
+                                cmd.Parameters.AddWithValue("@id", Val(.GetDataDisplay(iRow, _FlxCol.id)))
+                                If CInt(cmd.ExecuteScalar()) > 0 Then
+                                    ValidateData = False
+                                    .Item(iRow, _FlxCol.saveflg) = 0
+                                    DevExpress.XtraEditors.XtraMessageBox.Show("Data [" & dataval.ToString & "] already exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                                End If
+                            End Using
+                        End If
                     End If
                 End If
             End With
