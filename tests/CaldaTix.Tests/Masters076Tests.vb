@@ -6,8 +6,9 @@ Imports H = CaldaTix.Tests.Masters074Tests
 ''' <summary>
 ''' The area master (076 GARRETRA.Masters.xtraAreaMst, Masters > Others > Area): areas typed into
 ''' the grid are saved on AfterEdit and renamed in place, a name already in the grid is refused,
-''' and merging areas moves their accounts to the first one and drops the others. Scratch year
-''' database from table.sql as in Masters074Tests.
+''' and merging areas moves their accounts to the first one and drops the others; a name that a
+''' search hides is still a duplicate; merging dyeing masters moves only the dyeing bills. Scratch
+''' year database from table.sql as in Masters074Tests.
 ''' </summary>
 <Collection("ProcedureScratchDb")>
 Public Class Masters076Tests
@@ -56,6 +57,53 @@ Public Class Masters076Tests
                     Assert.Equal("CITY", areas.Rows(0)("areaname").ToString)
                     Dim kept As Integer = CInt(areas.Rows(0)("trnasid"))
                     Assert.Equal(2, H.Table("select * from accountmaster where areacode=" & kept, Db).Rows.Count)
+                End Using
+            End Using
+        Finally
+            H.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AreaHiddenBySearchIsStillADuplicate()
+        H.NewYearDatabase(Db)
+        Try
+            Using H.CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.xtraAreaMst(Db)
+                    f.XShow(Nothing)
+                    Dim grid As C1FlexGrid = CType(H.Member(f, "FLX"), C1FlexGrid)
+                    Dim area As Integer = Col(f, "_FlxCol", "area")
+                    Enter(f, grid, 1, area, "ring road")
+                    ' A search that hides RING ROAD, then the same name in the entry row.
+                    H.Run(f, "LoadAreaMaster", "V")
+                    Enter(f, grid, grid.Rows.Count - 1, area, "Ring Road")
+                    Assert.Equal(1, H.Table("select * from areamaster", Db).Rows.Count)
+                End Using
+            End Using
+        Finally
+            H.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DyeingMergeMovesOnlyDyeingBills()
+        H.NewYearDatabase(Db)
+        Try
+            H.Exec("INSERT INTO " & Db & ".dyeingmstr (trnasid,mname) VALUES (1,'ALPHA'),(2,'BETA');")
+            ' A dyeing bill of master 2, and a sale bill whose BRKCHLNID is its challan 2.
+            H.Exec("INSERT INTO " & Db & ".billmaster (trnasid,menutype,brkchlnid) VALUES (1,3201,2),(2,2201,2);")
+            Using H.CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.xtraDyeingMsters(Db)
+                    f.XShow(Nothing)
+                    Dim mer As C1FlexGrid = CType(H.Member(f, "FLX_MER_GRD"), C1FlexGrid)
+                    Dim sel As Integer = Col(f, "_flxmCol", "sel")
+                    mer.SetCellCheck(1, sel, CheckEnum.Checked)
+                    mer.SetCellCheck(2, sel, CheckEnum.Checked)
+                    CType(H.Member(f, "TXT_BANK_NAME"), DevExpress.XtraEditors.TextEdit).Text = "gamma"
+                    Assert.True(CBool(H.Run(f, "MergeMasters")))
+                    Assert.Equal("GAMMA", H.Table("select mname from dyeingmstr", Db).Rows.Cast(Of DataRow).Single()(0).ToString)
+                    Assert.Equal(1, CInt(H.Table("select brkchlnid from billmaster where trnasid=1", Db).Rows(0)(0)))
+                    Assert.Equal(2, CInt(H.Table("select brkchlnid from billmaster where trnasid=2", Db).Rows(0)(0)))
                 End Using
             End Using
         Finally
