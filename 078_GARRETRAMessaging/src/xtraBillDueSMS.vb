@@ -104,8 +104,8 @@ Public Class xtraBillDueSMS
                     If strResult.ToUpper = "PROPERTIES" Then Exit For
                     rRegKey = Microsoft.Win32.Registry.LocalMachine
                     rRegKey = rRegKey.OpenSubKey("SYSTEM\CurrentControlSet\Control\Class\{4D36E96D-E325-11CE-BFC1-08002BE10318}\" + strResult)
-                    stAttachTo = rRegKey.GetValue("AttachedTo").ToString
-                    stModel = rRegKey.GetValue("Model").ToString
+                    stAttachTo = Convert.ToString(rRegKey.GetValue("AttachedTo"))
+                    stModel = Convert.ToString(rRegKey.GetValue("Model"))
                     If Array.IndexOf(pPorts, stAttachTo) >= 0 Then
                         If pModemName.Trim.Length > 0 Then
                             If stModel.ToUpper = pModemName.ToUpper Then
@@ -116,6 +116,7 @@ Public Class xtraBillDueSMS
                         End If
                     End If
                 Next
+                rRegKey.Close()
             End If
         Catch ex As Exception
             GetModemPort = 0
@@ -150,12 +151,13 @@ Public Class xtraBillDueSMS
                     If strResult.ToUpper = "PROPERTIES" Then Exit For
                     rRegKey = Microsoft.Win32.Registry.LocalMachine
                     rRegKey = rRegKey.OpenSubKey("SYSTEM\CurrentControlSet\Control\Class\{4D36E96D-E325-11CE-BFC1-08002BE10318}\" + strResult)
-                    stAttachTo = rRegKey.GetValue("AttachedTo").ToString
-                    stModel = rRegKey.GetValue("Model").ToString
+                    stAttachTo = Convert.ToString(rRegKey.GetValue("AttachedTo"))
+                    stModel = Convert.ToString(rRegKey.GetValue("Model"))
                     If Array.IndexOf(pPorts, stAttachTo) >= 0 Then
                         GetModemName = stModel
                     End If
                 Next
+                rRegKey.Close()
             End If
         Catch ex As Exception
             GetModemName = ""
@@ -182,7 +184,7 @@ Public Class xtraBillDueSMS
         Try
             _CONN.Open()
         Catch ex As Exception
-            XtraMessageBox.Show("[Connection Open]", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            XtraMessageBox.Show("[Connection Open]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
