@@ -412,8 +412,8 @@ Public Class xtraGroupSMS
                     keyCOMM = Registry.LocalMachine
                     Dim RegPath As String = "SYSTEM\CurrentControlSet\Control\Class\{4D36E96D-E325-11CE-BFC1-08002BE10318}\" & subname
                     keyCOMM = keyCOMM.OpenSubKey(RegPath)
-                    _attachto = keyCOMM.GetValue("AttachedTo").ToString
-                    _modelname = keyCOMM.GetValue("Model").ToString
+                    _attachto = Convert.ToString(keyCOMM.GetValue("AttachedTo"))
+                    _modelname = Convert.ToString(keyCOMM.GetValue("Model"))
                     ' Only entries whose port is present now are counted. If several match, the
                     ' last one read wins.
                     If Array.IndexOf(portlist, _attachto) >= 0 Then
@@ -427,6 +427,7 @@ Public Class xtraGroupSMS
                         End If
                     End If
                 Next
+                keyCOMM.Close()
             End If
         Catch ex As Exception
             portnumber = 0
@@ -462,12 +463,13 @@ Public Class xtraGroupSMS
                     keyCOMM = Registry.LocalMachine
                     Dim RegPath As String = "SYSTEM\CurrentControlSet\Control\Class\{4D36E96D-E325-11CE-BFC1-08002BE10318}\" & subname
                     keyCOMM = keyCOMM.OpenSubKey(RegPath)
-                    _attachto = keyCOMM.GetValue("AttachedTo").ToString
-                    _modelname = keyCOMM.GetValue("Model").ToString
+                    _attachto = Convert.ToString(keyCOMM.GetValue("AttachedTo"))
+                    _modelname = Convert.ToString(keyCOMM.GetValue("Model"))
                     If Array.IndexOf(portlist, _attachto) >= 0 Then
                         modemname = _modelname
                     End If
                 Next
+                keyCOMM.Close()
             End If
         Catch ex As Exception
             modemname = ""
@@ -496,7 +498,7 @@ Public Class xtraGroupSMS
         Try
             _CONN.Open()
         Catch ex As Exception
-            DevExpress.XtraEditors.XtraMessageBox.Show("[Connection Open]", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DevExpress.XtraEditors.XtraMessageBox.Show("[Connection Open]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
