@@ -30,6 +30,7 @@ Public Class FDMessaging
     ''' Makes this an MDI child of the given form and records the company before showing it.
     ''' </summary>
     Public Sub xShow(parant As Form, company_id As Integer)
+        If IsDisposed Then Exit Sub
         MdiParent = parant
         Text = "Messaging"
         CompanyId = company_id
