@@ -299,6 +299,8 @@ Public Class sndbillform
                         Else
                             If validation.IsValidEmail(ROW("EMAIL").ToString) Then
                                 .SetCellCheck(irow, grdcol.sel, C1.Win.C1FlexGrid.CheckEnum.Checked)
+                            Else
+                                .SetCellCheck(irow, grdcol.sel, C1.Win.C1FlexGrid.CheckEnum.Unchecked)
                             End If
                         End If
                     Next
@@ -403,7 +405,7 @@ Public Class sndbillform
                             SetEmailBody(flx.GetDataDisplay(rw, grdcol.billno), flx.GetDataDisplay(rw, grdcol.bdate),
                                          flx.GetDataDisplay(rw, grdcol.lrno), flx.GetDataDisplay(rw, grdcol.caseno))
                             Using MLR As New Mailer(Services.GetConnectedDatabaseName, COMPANY_ID, CONN)
-                                SEND_STATUS = MLR.Send(SENDER, flx.GetDataDisplay(rw, grdcol.email), MAIL_SUBJECT, MAIL_BODY, Nothing, Nothing, FILE_NAME)
+                                SEND_STATUS = FILE_NAME.Count > 0 AndAlso MLR.Send(SENDER, flx.GetDataDisplay(rw, grdcol.email), MAIL_SUBJECT, MAIL_BODY, Nothing, Nothing, FILE_NAME)
                                 If SEND_STATUS = True Then
                                     ' Only a successful send marks the queue entry 'SD'. Failed
                                     ' rows keep 'US', show "Failed" and come back on the next
@@ -617,12 +619,10 @@ Public Class sndbillform
                                "Are you sure you want to reject.", My.Application.Info.Title + " - Confirm rejection", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.Yes Then Exit Sub
             With flx
                 For rn As Integer = 1 To .Rows.Count - 1
-                    If .GetCellCheck(rn, grdcol.reject) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
-                        .Rows(rn).Selected = True
-                    End If
+                    .Rows(rn).Selected = (.GetCellCheck(rn, grdcol.reject) = C1.Win.C1FlexGrid.CheckEnum.Checked)
                 Next
-                ' Every selected row is processed here, so rows the user had already selected in
-                ' ListBox mode are rejected along with those marked Reject.
+                ' Every selected row is processed here. The loop above makes the selection match
+                ' the rows marked Reject.
                 For Each rw As C1.Win.C1FlexGrid.Row In .Rows.Selected
                     ' A rejected entry is given the same 'SD' status as a sent one, which takes it
                     ' out of the 'US' queue that GetUnsentItems reads.
