@@ -494,11 +494,9 @@ Public Class SendSmsForm
             If MessageBox.Show("All selected Messages will permanently remove from the SMS Queue. If you want to recall these entries to SMS Queue, update their entries." & vbCrLf & "Are you sure you want to reject.", My.Application.Info.Title & " - Confirm rejection", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                 With ItemGrid
                     For r As Integer = 1 To .Rows.Count - 1
-                        If .GetCellCheck(r, grdcol.reject) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
-                            ' Ticked rows are marked selected first, then each selected row is
-                            ' marked 'SD' and removed from the grid.
-                            .Rows(r).Selected = True
-                        End If
+                        ' The selection is made to match the ticked rows first, then each
+                        ' selected row is marked 'SD' and removed from the grid.
+                        .Rows(r).Selected = (.GetCellCheck(r, grdcol.reject) = C1.Win.C1FlexGrid.CheckEnum.Checked)
                     Next
                     For Each r As C1.Win.C1FlexGrid.Row In .Rows.Selected
                         ' Rejection writes the same 'SD' status as a successful send, so a
