@@ -977,7 +977,7 @@ Public Class ControlBindings
                 Case Is = ACCOUNTTYPES.BANK
                     Where = " WHERE (AC_TR_TYPE='BANK') " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Is = ACCOUNTTYPES.CASHBANK
-                    Where = " WHERE (AC_TR_TYPE='CASH') or (AC_TR_TYPE='BANK') " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
+                    Where = " WHERE ((AC_TR_TYPE='CASH') or (AC_TR_TYPE='BANK')) " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Is = ACCOUNTTYPES.LOANSADVANCES
                     Where = " WHERE (AC_TR_TYPE='LADV') " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Is = ACCOUNTTYPES.TDS
@@ -991,7 +991,7 @@ Public Class ControlBindings
                 Case Is = ACCOUNTTYPES.TRADINGGROUPS
                     Where = " WHERE (AcType=1) " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Is = ACCOUNTTYPES.TRADING_PLGROUPS
-                    Where = " WHERE (AcType=1 or AcType=2)"
+                    Where = " WHERE (AcType=1 or AcType=2) " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Is = ACCOUNTTYPES.PLGROUPS
                     Where = " WHERE (AcType=2) " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Is = ACCOUNTTYPES.BALANCESHEETGROUPS
@@ -1140,8 +1140,6 @@ Public Class ControlBindings
                 pCheckedCmb.Properties.Items.Add(drow("ID"), CStr(drow("ITEM")), CheckState.Unchecked, True)
             Next
 
-            pCheckedCmb.Properties.EndUpdate()
-
             pCheckedCmb.Properties.HighlightedItemStyle = HighlightStyle.Skinned
             pCheckedCmb.Properties.TextEditStyle = Controls.TextEditStyles.DisableTextEditor
             pCheckedCmb.Properties.ShowDropDown = ShowDropDown.SingleClick
@@ -1153,6 +1151,8 @@ Public Class ControlBindings
 
         Catch ex As Exception
             MessageBox.Show("[SetItemCheckedCmbList]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            pCheckedCmb.Properties.EndUpdate()
         End Try
     End Sub
 
@@ -1458,8 +1458,6 @@ Public Class ControlBindings
                 For Each drow As DataRow In DTBLE.Rows
                     .Properties.Items.Add(drow("hastedesc"))
                 Next
-
-                .Properties.EndUpdate()
             End With
 
 
@@ -1474,6 +1472,7 @@ Public Class ControlBindings
         Catch ex As Exception
             MessageBox.Show("[SetHateComboList]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            pCmbEdit.Properties.EndUpdate()
             DTBLE.Dispose()
         End Try
     End Sub
@@ -1713,8 +1712,6 @@ Public Class ControlBindings
                 For Each drow As DataRow In DTBLE.Rows
                     .Properties.Items.Add(drow("cityname"))
                 Next
-
-                .Properties.EndUpdate()
             End With
 
             pCmbEdit.SelectedIndex = 0
@@ -1727,6 +1724,7 @@ Public Class ControlBindings
         Catch ex As Exception
             MessageBox.Show("[SetCityComboList]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            pCmbEdit.Properties.EndUpdate()
             DTBLE.Dispose()
         End Try
     End Sub
@@ -1780,8 +1778,6 @@ Public Class ControlBindings
                 For Each drow As DataRow In DTBLE.Rows
                     .Properties.Items.Add(drow("areaname"))
                 Next
-
-                .Properties.EndUpdate()
             End With
 
             pCmbEdit.SelectedIndex = 0
@@ -1794,6 +1790,7 @@ Public Class ControlBindings
         Catch ex As Exception
             MessageBox.Show("[SetAreaComboList]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            pCmbEdit.Properties.EndUpdate()
             DTBLE.Dispose()
         End Try
     End Sub
@@ -2160,6 +2157,7 @@ Public Class ControlBindings
         Try
 
             DTbl = pDSet.Tables(0)
+            compItems.Clear()
             compItems.Add("NONE")
 
             For Each dCol As DataColumn In DTbl.Columns
@@ -2249,8 +2247,6 @@ Public Class ControlBindings
                 For Each drow As DataRow In DTBLE.Rows
                     .Properties.Items.Add(drow("stktypes"))
                 Next
-
-                .Properties.EndUpdate()
             End With
 
 
@@ -2265,6 +2261,7 @@ Public Class ControlBindings
         Catch ex As Exception
             MessageBox.Show("[SetStockTypeComboList]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            pCmbEdit.Properties.EndUpdate()
             DTBLE.Dispose()
         End Try
     End Sub
