@@ -254,7 +254,6 @@ Partial Public Class ControlBindings
             For Each dr As DataRow In dt.Rows
                 pCheckedCmb.Properties.Items.Add(dr.Item("ID"), dr.Item("ITEM"), CheckState.Unchecked, True)
             Next
-            pCheckedCmb.Properties.EndUpdate()
 
             pCheckedCmb.Properties.HighlightedItemStyle = HighlightStyle.Skinned
             pCheckedCmb.Properties.TextEditStyle = TextEditStyles.DisableTextEditor
@@ -266,6 +265,8 @@ Partial Public Class ControlBindings
 
         Catch ex As Exception
             MessageBox.Show("[SetItemCheckedCmbList]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        Finally
+            pCheckedCmb.Properties.EndUpdate()
         End Try
     End Sub
 
