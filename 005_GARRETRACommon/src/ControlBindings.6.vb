@@ -38,7 +38,6 @@ Partial Public Class ControlBindings
                 For Each lcRow As DataRow In vTable.Rows
                     .Properties.Items.Add(lcRow.Item("hastedesc"))
                 Next
-                .Properties.EndUpdate()
             End With
             pCmbEdit.SelectedIndex = 0
             pCmbEdit.Properties.HighlightedItemStyle = DevExpress.XtraEditors.HighlightStyle.Skinned
@@ -49,6 +48,7 @@ Partial Public Class ControlBindings
         Catch ex As Exception
             MessageBox.Show("[SetHateComboList]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            pCmbEdit.Properties.EndUpdate()
             ' Disposed here and not kept, because the items are plain values and no binding refers
             ' to the table.
             vTable.Dispose()
@@ -332,7 +332,6 @@ Partial Public Class ControlBindings
                 For Each lcRow As DataRow In vTable.Rows
                     .Properties.Items.Add(lcRow.Item("cityname"))
                 Next
-                .Properties.EndUpdate()
             End With
             pCmbEdit.SelectedIndex = 0
             pCmbEdit.Properties.HighlightedItemStyle = DevExpress.XtraEditors.HighlightStyle.Skinned
@@ -343,6 +342,7 @@ Partial Public Class ControlBindings
         Catch ex As Exception
             MessageBox.Show("[SetCityComboList]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            pCmbEdit.Properties.EndUpdate()
             vTable.Dispose()
         End Try
     End Sub
@@ -440,7 +440,6 @@ Partial Public Class ControlBindings
                 For Each lcRow As DataRow In vTable.Rows
                     .Properties.Items.Add(lcRow.Item("areaname"))
                 Next
-                .Properties.EndUpdate()
             End With
             pCmbEdit.SelectedIndex = 0
             pCmbEdit.Properties.HighlightedItemStyle = DevExpress.XtraEditors.HighlightStyle.Skinned
@@ -451,6 +450,7 @@ Partial Public Class ControlBindings
         Catch ex As Exception
             MessageBox.Show("[SetAreaComboList]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            pCmbEdit.Properties.EndUpdate()
             vTable.Dispose()
         End Try
     End Sub
