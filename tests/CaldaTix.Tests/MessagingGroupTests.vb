@@ -126,4 +126,30 @@ Public Class MessagingGroupTests
                   End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Reject_RemovesOnlyTheRowsTickedForRejection_NotTheHighlightedOne()
+        WithQueue("(1,8,'BINA',1,'9800000008','due 1','US','SMS'),(2,8,'BINA',1,'9800000008','due 2','US','SMS')",
+                  Sub(f, grid)
+                      ' The user moves the cursor to row 1 and ticks Reject on row 2 only.
+                      grid.Row = 2
+                      grid.Row = 1
+                      grid.SetCellCheck(2, 2, CheckEnum.Checked)
+                      Dim yes As New Timer With {.Interval = 200}
+                      AddHandler yes.Tick, Sub()
+                                               For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                   If d.Modal Then d.DialogResult = DialogResult.Yes
+                                               Next
+                                           End Sub
+                      yes.Start()
+                      Try
+                          f.GetType.GetMethod("btn_reject_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, EventArgs.Empty})
+                      Finally
+                          yes.Dispose()
+                      End Try
+                      Assert.Equal("US,SD", Scalar("SELECT GROUP_CONCAT(mstat ORDER BY trnasid) FROM " & Db & ".smssend"))
+                      Assert.Equal(2, grid.Rows.Count)
+                      Assert.Equal("1", grid.GetDataDisplay(1, 6))
+                  End Sub)
+    End Sub
+
 End Class
