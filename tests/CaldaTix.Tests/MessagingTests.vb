@@ -122,4 +122,20 @@ Public Class MessagingTests
         Assert.Contains(captions, Function(c) c.EndsWith("[GARRETRA SMS - GetModemPort]"))
     End Sub
 
+    <Fact>
+    Public Sub Messaging_AccountBalancePanel_OpensAgainInANewMessagingWindow()
+        For i As Integer = 1 To 2
+            Using parent As New Form With {.IsMdiContainer = True}
+                parent.Show()
+                Dim f As New GARRETRA.Messaging.FDMessaging("defaultsas")
+                f.xShow(parent, 1)
+                Run(f, "aceAcBal_Click", Nothing, EventArgs.Empty)
+                Dim panels As List(Of GARRETRA.Messaging.ucAcBalance) = CType(Member(f, "containerCtrl"), Control).Controls.OfType(Of GARRETRA.Messaging.ucAcBalance)().ToList()
+                Assert.Single(panels)
+                Assert.False(panels(0).IsDisposed)
+                f.Close()
+            End Using
+        Next
+    End Sub
+
 End Class
