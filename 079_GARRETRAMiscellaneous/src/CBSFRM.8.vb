@@ -193,6 +193,7 @@ Partial Public Class cbsfrm
             retval = False
             Exceptions(ex.Message, "GetUnpaidJobs")
         Finally
+            flxJob.Redraw = True
             dt.Dispose()
         End Try
         Return retval
