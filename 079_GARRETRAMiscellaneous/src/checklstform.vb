@@ -414,6 +414,8 @@ Public Class checklstform
         Catch ex As Exception
             PopulateVhList = False
             MessageBox.Show(ex.Message, My.Application.Info.Title & " [GetVouchers]")
+        Finally
+            flx_vm.Redraw = True
         End Try
     End Function
     ''' <summary>
