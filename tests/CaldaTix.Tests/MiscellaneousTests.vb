@@ -276,4 +276,45 @@ Public Class MiscellaneousTests
                      Assert.Equal(New String() {"2|4"}, Values("select companyid,voucherno from garretra"))
                  End Sub)
     End Sub
+
+    <Fact>
+    Public Sub MillInwardCheckListsTheMillBillWithoutItsPosting()
+        WithYear(Sub()
+                     H.Exec("INSERT INTO " & Db & ".companymaster (trnasid,coname) VALUES (1,'A');" &
+                            "INSERT INTO " & Db & ".menumaster (trnasid,menudesc,menutype) VALUES (1,'MILL INWARD',4101);" &
+                            "INSERT INTO " & Db & ".accountmaster (trnasid,acname) VALUES (1,'P');" &
+                            "INSERT INTO " & Db & ".billmaster (trnasid,coid,actrnasid,menutype,voucherno,bill,billdate) VALUES " &
+                            "(1,1,1,4101,'7','M7','2025-04-01'),(2,1,1,4101,'8','M8','2025-04-02');" &
+                            "INSERT INTO " & Db & ".garretra (trnasid,companyid,billid,menutype,voucherno) VALUES (1,1,2,4101,'8');")
+                     Using f As New GARRETRA.Miscellaneous.xtramissingpost(Db)
+                         Dim dt As DataTable = CType(H.Run(f, "MillInward"), DataTable)
+                         Assert.Equal(New String() {"MILL INWARD|7"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r("MENU").ToString & "|" & r("VHNO").ToString).ToArray)
+                     End Using
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RepairOfMinusCreditsLeavesThePositiveCreditsAlone()
+        H.NewYearDatabase(Db)
+        ' The confirmation is answered Yes, the closing note OK.
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each m As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                        m.DialogResult = DialogResult.Yes
+                                    Next
+                                End Sub
+        answer.Start()
+        Try
+            H.Exec("INSERT INTO " & Db & ".garretra (trnasid,companyid,billid,cramount) VALUES (1,1,-100,-12.5),(2,1,-100,40);")
+            Using f As New GARRETRA.Miscellaneous.chkerrfrm(Db)
+                f.GetType.GetField("iCoid", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(f, 1)
+                CType(H.Member(f, "rb2"), RadioButton).Checked = True
+                H.Run(f, "btn_repair_Click", Nothing, EventArgs.Empty)
+            End Using
+            Assert.Equal(New String() {"1|12.500", "2|40.000"}, Values("select trnasid,cramount from garretra order by trnasid"))
+        Finally
+            answer.Dispose()
+            H.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
 End Class
