@@ -317,4 +317,28 @@ Public Class MiscellaneousTests
             H.Exec("DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub BrokeragePaymentsByBrokerageDateComeInDateOrder()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            WithYear(Sub()
+                         H.Exec("INSERT INTO " & Db & ".accountmaster (trnasid,acname) VALUES (1,'P');" &
+                                "INSERT INTO " & Db & ".billmaster (trnasid,coid,actrnasid,menutype,bill,billdate) VALUES " &
+                                "(1,1,1,201,'B1','2024-11-01'),(2,1,1,201,'B2','2024-11-02');" &
+                                "INSERT INTO " & Db & ".brokerage (billid,brok_dt,brok_amt) VALUES (1,'05/01/2025',10),(2,'10/12/2024',10);")
+                         Using f As New GARRETRA.Miscellaneous.xtraBrokPayment(Db)
+                             f.GetType.GetField("_COMPNAYID", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(f, 1)
+                             CType(H.Member(f, "TXT_FRM_DT"), C1.Win.C1Input.C1DateEdit).Value = New Date(2024, 4, 1)
+                             CType(H.Member(f, "TXT_TO_DT"), C1.Win.C1Input.C1DateEdit).Value = New Date(2025, 3, 31)
+                             CType(H.Member(f, "CHK_BROK_DATE"), DevExpress.XtraEditors.CheckEdit).Checked = True
+                             Dim dt As DataTable = CType(H.Run(f, "GenerateData"), DataTable)
+                             Assert.Equal(New String() {"B2|10/12/2024", "B1|05/01/2025"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r("bno").ToString & "|" & r("brk_recd_dt").ToString).ToArray)
+                         End Using
+                     End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
 End Class
