@@ -22,7 +22,7 @@ Partial Public Class sorderform
         defaltFont = DevExpress.Utils.AppearanceObject.DefaultFont
         ' DefaultFont is a shared DevExpress setting, so the previous font is kept in defaltFont
         ' before this one replaces it for the whole application.
-        DevExpress.Utils.AppearanceObject.DefaultFont = New Font(Me.Font.FontFamily, 50, FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DevExpress.Utils.AppearanceObject.DefaultFont = New Font(Me.Font.FontFamily, Me.Font.SizeInPoints, FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         PARENT_FRM = parentform
         REF_ACCOUNT = REFERENCE_ACCOUNT
         COMPANY_ID = CompanyID
@@ -81,6 +81,11 @@ Partial Public Class sorderform
         txt_MainAc.Text = MENU_AC_NAME
         txt_MainAc.Tag = MenuAcID
         _DesignWise = DesignWise
+        If _DesignWise = True Then
+            IMAGE_PATH = My.Application.Info.DirectoryPath & "\images\designs\"
+        Else
+            IMAGE_PATH = My.Application.Info.DirectoryPath & "\images\items\"
+        End If
 
         ' CommonSettings must succeed before InitializeObj runs; if either returns False, the form
         ' is closed and never shown, and none of the lists are loaded.
