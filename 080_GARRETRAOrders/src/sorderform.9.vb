@@ -202,6 +202,7 @@ Partial Public Class sorderform
         Dim ISUB_ENTRY_EXISTED As Boolean = False
         Dim lItem_Code As Integer = 0
         Dim DeletionQRY As String = ""
+        Dim SchemaPruned As Boolean = False
         Try
             Cursor = Cursors.WaitCursor
             TableName = "Insert_ctrans"
@@ -268,10 +269,10 @@ Partial Public Class sorderform
 
                         Next
 
-                        ' The pruning runs only when grid row 1 holds an item code. After it,
+                        ' The pruning runs once, on the first grid row that holds an item code. After it,
                         ' SchemaRows keeps only the ctrans columns no grid column supplies, and
                         ' every later row reuses that pruned list.
-                        If ROWNUM = 1 Then
+                        If Not SchemaPruned Then
                             For pVal As Integer = 0 To .Parameters.Count - 1
                                 ' This strips the leading "p" from the parameter name so it can be
                                 ' compared with the schema column names.
@@ -296,6 +297,7 @@ GotoNextColoumn:
                                 Loop
 
                             Next
+                            SchemaPruned = True
                         End If
                         For ADDITIONNOW As Integer = 0 To SchemaRows.Count - 1
                             ColumnName = SchemaRows(ADDITIONNOW).Item("ColName").ToString.Trim.ToUpper
@@ -327,7 +329,7 @@ GotoNextColoumn:
                                         .Parameters.AddWithValue("p" & "pPcs", _
                                         Val(flx_Entry.GetDataDisplay(ROWNUM, "pcs")))
                                     Else
-                                        .Parameters.AddWithValue("p" & "SPcs",  _
+                                        .Parameters.AddWithValue("p" & "pPcs",  _
                                         0)
                                     End If
 
