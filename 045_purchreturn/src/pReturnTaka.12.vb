@@ -342,11 +342,11 @@ Partial Public Class pReturnTaka
             For rctr = 1 To .Cols.Count - 1
                 ' Copies the manual-entry totals into the current row of flx_Entry, only for the
                 ' columns that exist.
-                If Me.FindColumn("PCS") <> 0 Then .Item(.Row, "PCS") = Val(flx_dout_tot.GetDataDisplay(0, 1))
-                If Me.FindColumn("QTY") <> 0 Then .Item(.Row, "qty") = Val(flx_dout_tot.GetDataDisplay(0, 2))
+                If Me.FindColumn("PCS") >= 0 Then .Item(.Row, "PCS") = Val(flx_dout_tot.GetDataDisplay(0, 1))
+                If Me.FindColumn("QTY") >= 0 Then .Item(.Row, "qty") = Val(flx_dout_tot.GetDataDisplay(0, 2))
             Next
             ' Focus goes to PARTY when that column exists, otherwise to rate.
-            If FindColumn("PARTY") <> 0 Then
+            If FindColumn("PARTY") >= 0 Then
                 .Col = .Cols("PARTY").Index
             Else
                 .Col = .Cols("rate").Index
