@@ -213,4 +213,60 @@ Public Class OrdersTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SalesOrderLinesAreSavedFromAPadWithoutPieces()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                Exec(conn, "INSERT INTO accountmaster (trnasid,acname) VALUES (7,'PARTY'),(3,'SALES ORDERS');")
+                Dim frm As New GARRETRA.Orders.sorderform(Nothing, ScratchDb, 1, "2024-2025", 1, 0, 0)
+                SetField(frm, "MENU_TYPE", 200001)
+                CType(Member(frm, "txtmsk_Date"), MaskedTextBox).Text = "06/05/2024"
+                CType(Member(frm, "txt_VucherNo"), TextBox).Text = "5"
+                CType(Member(frm, "txt_bill"), TextBox).Text = "SO-5"
+                CType(Member(frm, "txt_Account"), TextBox).Tag = 7
+                CType(Member(frm, "txt_MainAc"), TextBox).Tag = 3
+                ' A pad of item, quantity and amount: no pieces column.
+                Dim entry = NamedGrid(CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid), "SrNo", "ITEMCODE", "qty", "amount")
+                entry.Rows.Count = 3
+                entry(1, "SrNo") = "001" : entry(1, "ITEMCODE") = 5 : entry(1, "qty") = 12.5 : entry(1, "amount") = 250
+                entry(2, "SrNo") = "002" : entry(2, "ITEMCODE") = 6 : entry(2, "qty") = 4 : entry(2, "amount") = 80
+                Dim billID As Integer = CInt(CallPrivate(frm, "SaveInBillMaster"))
+                Assert.True(billID > 0)
+                Assert.True(CBool(CallPrivate(frm, "SaveBillTransactions", billID)))
+                Assert.Equal(2L, CLng(Scalar(conn, "SELECT COUNT(*) FROM ctrans WHERE billtransid=" & billID)))
+                Assert.Equal(16.5, CDbl(Scalar(conn, "SELECT SUM(qty) FROM ctrans WHERE billtransid=" & billID)))
+                frm.Dispose()
+            Finally
+                DropScratch()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MergedSalesOrderLineKeepsTheQuantityOfTheLineItJoins()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                Dim frm As New GARRETRA.Orders.sorderform(Nothing, ScratchDb, 1, "2024-2025", 1, 0, 0)
+                SetField(frm, "MERGE_SIMILAR_ENTRIES", True)
+                ' Two lines of item 5 at 10 (red and blue), then a third of the same item and rate
+                ' with no colour, which matches both and joins the first.
+                Dim entry = NamedGrid(CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid), "SrNo", "ItemCode", "Pack", "Qty", "Rate", "Desc2")
+                entry.Rows.Count = 4
+                For Each r In {New Object() {1, 3.0, "RED"}, New Object() {2, 4.0, "BLUE"}, New Object() {3, 2.0, ""}}
+                    entry(CInt(r(0)), "ItemCode") = 5 : entry(CInt(r(0)), "Pack") = 1 : entry(CInt(r(0)), "Rate") = 10.0
+                    entry(CInt(r(0)), "Qty") = r(1) : entry(CInt(r(0)), "Desc2") = r(2)
+                Next
+                Dim args As Object() = {3, 0}
+                Assert.True(CBool(frm.GetType().GetMethod("MergeRows", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)))
+                Assert.Equal(1, CInt(args(1)))
+                Assert.Equal(3, entry.Rows.Count)
+                Assert.Equal(5.0, Val(entry(1, "Qty")))
+                Assert.Equal(4.0, Val(entry(2, "Qty")))
+                frm.Dispose()
+            Finally
+                DropScratch()
+            End Try
+        End Using
+    End Sub
+
 End Class
