@@ -138,6 +138,10 @@ Partial Public Class xtraItmAnlysis
             scrnMnger.ShowWaitForm()
             Me.Cursor = Cursors.Default
             ' A fresh report each run keeps a layout loaded on an earlier run from carrying over.
+            If _xtraItmAnlysisrepo IsNot Nothing Then
+                pCtrls.PrintingSystem = Nothing
+                _xtraItmAnlysisrepo.Dispose()
+            End If
             _xtraItmAnlysisrepo = New xtraItmAnlysisrepo
             dsEmp.Tables.Clear()
             dsEmp.Tables.Add(PropulatePendingReport())
