@@ -151,6 +151,10 @@ Partial Public Class xtraBrokerage
 
             ' A new report object on each run keeps the previous run's layout and data out of this
             ' one.
+            If _xtra_Brokeragerepo IsNot Nothing Then
+                pCtrls.PrintingSystem = Nothing
+                _xtra_Brokeragerepo.Dispose()
+            End If
             _xtra_Brokeragerepo = New xtraBrokeragerepo
             ds.Tables.Clear()
 
