@@ -186,7 +186,11 @@ Partial Public Class xtraPaymntReg
         Try
             scrnMnger.ShowWaitForm()
             Me.Cursor = Cursors.Default
-            ' A new report object is made for every preview. CloseMe disposes only the last one.
+            ' A new report object is made for every preview, and the one before it is released.
+            If _xtraPaymntRegrepo IsNot Nothing Then
+                pCtrls.PrintingSystem = Nothing
+                _xtraPaymntRegrepo.Dispose()
+            End If
             _xtraPaymntRegrepo = New xtraPaymntRegrepo
             dstStatements.Tables.Clear()
             dstStatements.Tables.Add(PropulateReport(colPopulate))
