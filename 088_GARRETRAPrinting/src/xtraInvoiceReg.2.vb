@@ -219,6 +219,10 @@ Partial Public Class xtraInvoiceReg
             Cursor = Cursors.Default
 
             ' A new report is made on each click, and only the latest one is held in this field.
+            If _xtraPaymntRegrepo IsNot Nothing Then
+                pCtrls.PrintingSystem = Nothing
+                _xtraPaymntRegrepo.Dispose()
+            End If
             _xtraPaymntRegrepo = New xtraPaymntRegrepo
 
             dsetRep.Tables.Clear()
