@@ -67,6 +67,10 @@ Partial Public Class xtraTakaReg
 
             scrnMnger.ShowWaitForm()
             Me.Cursor = Cursors.Default
+            If _xtraTakaRegrepo IsNot Nothing Then
+                pCtrls.PrintingSystem = Nothing
+                _xtraTakaRegrepo.Dispose()
+            End If
             _xtraTakaRegrepo = New xtraTakaRegrepo
             rptData.Tables.Clear()
 
