@@ -188,6 +188,10 @@ Partial Public Class xtraProLedger
         Dim _bilTble As New DataTable
         Try
             Cursor = Cursors.Default
+            If _xtraStockingrepo IsNot Nothing Then
+                pntCtrl.PrintingSystem = Nothing
+                _xtraStockingrepo.Dispose()
+            End If
             _xtraStockingrepo = New xtraProLedgerrepo
             dsReport.Tables.Clear()
             dsReport.Tables.Add(PopulateData(False))
