@@ -91,6 +91,10 @@ Partial Public Class xtraProRegchaln
             Me.Cursor = Cursors.Default
             ' A new report instance is made on every preview. The designer handler uses this
             ' instance, so it stays Nothing until a preview has run.
+            If _xtraFindItemrepo IsNot Nothing Then
+                pCtrl.PrintingSystem = Nothing
+                _xtraFindItemrepo.Dispose()
+            End If
             _xtraFindItemrepo = New xtraProRegbilsrepo
             RepDtSet.Tables.Clear()
             RepDtSet.Tables.Add(PopulateData())
