@@ -255,4 +255,34 @@ Public Class PrintProceduresTests
         End Try
     End Sub
 
+    ''' <summary>A sales bill whose items carry their metre lines (btransub) as the bill pads save them:
+    ''' the invoice data shows each item's metres, one line alone or several joined by "+".</summary>
+    <Fact>
+    Public Sub SalesBill_ItemsWithOneOrMoreMetreLines_PrintTheirMetres()
+        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        Masters074Tests.NewYearDatabase(Db)
+        Try
+            Masters074Tests.Exec("USE " & Db & ";" &
+                "INSERT INTO companymaster (trnasid,coname) VALUES (1,'ACME TEXTILES');" &
+                "INSERT INTO accountmaster (trnasid,acname) VALUES (3,'RAVI TRADERS');" &
+                "INSERT INTO billmaster (trnasid,coid,companyid,menutype,actrnasid,bill,billdate,netamount) VALUES (1,1,1,201,3,'7','2079-04-10',1600);" &
+                "INSERT INTO btrans (trnasid,billtransid,srno,desc1,itemcode,pcs,qty,rate,amount) VALUES (1,1,1,'COTTON SHIRT',11,1,10,60,600),(2,1,2,'SILK SAREE',12,2,10,100,1000);" &
+                "INSERT INTO btransub (billid,itmsrno,srno,pcs,qty) VALUES (1,'1',1,1,10),(1,'2',1,1,4),(1,'2',2,1,6);")
+            Using conn As New MySqlConnection(ServerText & "database=" & Db)
+                conn.Open()
+                IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "Invoices"))
+                Dim ds As New DataSet
+                Using Masters074Tests.CloseDialogsSoon()
+                    Using g As New GetData("")
+                        g.GetInvoiceData(ds, 1, "SIXTEEN HUNDRED ONLY", "", conn)
+                    End Using
+                End Using
+                Dim bil As DataTable = ds.Tables("BILDATA")
+                Assert.Equal({"10.000", "4.000+6.000"}, bil.Rows.Cast(Of DataRow).Select(Function(r) r("ISUB_MTRS_DETAILS").ToString).ToArray())
+            End Using
+        Finally
+            Masters074Tests.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
 End Class
