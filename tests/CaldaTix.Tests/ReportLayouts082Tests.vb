@@ -231,4 +231,21 @@ Public Class ReportLayouts082Tests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub MillOutstandingList_TheOutwardsAmount_IsWhatIsLeftAtItsRate_UnderItsMonth()
+        ReportLayoutsTests.InYear(
+            Sub(parent)
+                Dim w As New GARRETRA.Printing.xtraMillPendlst(_Name)
+                w.XShow(parent, 1, 1)
+                CType(ReportYearDb.Member(w, "mskTodt"), MaskedTextBox).Text = "31/03/2027"
+                ReportLayoutsTests.Btn(w, "btnShow").PerformClick()
+                Dim rows As DataTable = CType(CType(ReportYearDb.Member(w, "_xtraMillPendlstrepo"), XtraReport).DataSource, DataSet).Tables(0)
+                w.Close()
+                Dim mo As DataRow = rows.Select("LOTNO='L-9'").Single()
+                ' MO-1: 40 mtrs out at 10, 18 back and 1 short, so 21 mtrs at 10 are left; sent in June 2026.
+                Assert.Equal(210.0, CDbl(mo("AMOUNT")))
+                Assert.Equal(202606L, CLng(mo("MONTH_HEADER")))
+            End Sub)
+    End Sub
+
 End Class
