@@ -248,4 +248,25 @@ Public Class ReportLayouts082Tests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AccountMasterList_AnAccountWithAgencyEntries_ShowsItsLedgerTotalsOnce()
+        ' SALES A/C has two ledger entries (credits 2000 and 2500) and now two agency entries as well.
+        _Db.Exec("INSERT INTO garretra_agency (trnasid,acdate,actrnasid,refactrnasid,companyid,menutype,billid,dramount,cramount,voucherno,bill,tallied) VALUES " &
+                 "(3,'2026-05-02',3,8,1,100201,1,100,0,'3','A-3','0'),(4,'2026-06-10',3,8,1,100201,2,200,0,'4','A-4','0');")
+        Try
+            ReportLayoutsTests.InYear(
+                Sub(parent)
+                    IO.Directory.CreateDirectory(IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "acmstlst"))
+                    Dim list As New GARRETRA.Printing.xtraMasterList(_Name)
+                    list.xShow(parent, 1, "TRADERS")
+                    ReportLayoutsTests.Btn(list, "btnPreview").PerformClick()
+                    Dim p As List(Of String) = ReportLayoutsTests.PageText(CType(ReportYearDb.Member(list, "_xtraMasterListrepo"), XtraReport))
+                    list.Close()
+                    ReportLayoutsTests.AssertRow(p, "SALES A/C", "SALES ACCOUNTS", "", "", "", "0.00", "4500.00")
+                End Sub)
+        Finally
+            _Db.Exec("DELETE FROM garretra_agency WHERE trnasid IN (3,4);")
+        End Try
+    End Sub
+
 End Class
