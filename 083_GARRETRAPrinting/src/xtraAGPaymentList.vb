@@ -137,7 +137,7 @@ Public Class xtraAGPaymentList
             ' date condition entirely, and the issue-date checkbox is ignored. GetPeriod uses the
             ' same test, so keep the two in step.
             If Val(TXT_VHR_FRM.Text) > 0 And Val(TXT_VHR_TO.Text) > 0 Then
-                GetWhere &= " (recdtrn_ag.`VoucherNo` between " & TXT_VHR_FRM.Text & " and " & TXT_VHR_TO.Text & ") "
+                GetWhere &= " (recdtrn_ag.`VoucherNo` between " & Val(TXT_VHR_FRM.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " and " & Val(TXT_VHR_TO.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ") "
             ElseIf CHK_DDIS_DT.Checked Then
                 GetWhere &= " (recdtrn_trans_ag.ISU_DT BETWEEN '" & Date.Parse(TXT_DT_FROM.Text).ToString("yyyy/MM/dd") & "' AND '" & Date.Parse(TXT_DT_TO.Text).ToString("yyyy/MM/dd") & "') "
             Else
