@@ -168,7 +168,9 @@ Public Class xtraAGCommList
 
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
             _Printer.ReportParamPeriod = GetPeriod()
-            _Printer.ReportParamWhere = GetWhere()
+            Dim sWhere As String = GetWhere()
+            If sWhere.Length = 0 Then Exit Sub
+            _Printer.ReportParamWhere = sWhere
             _Printer.ReportParamHaving = " "
 
             ' Saving the control values and switching to the preview tab happen only when
