@@ -95,7 +95,10 @@ Public Class xtraAGPaymentList
             _Printer = New GARRETRA.Printer.Printer(_CONN, GARRETRA.Common.Enumerations.PRINTMODEL.AGPAYMENTLIST, 0, 0, _CompanyID)
             _Printer.ReportEmailBody = "We are sending Payment List for your kind verification." : _Printer.ReportEmailSubject = "Payment List"
             _Printer.ReportLayoutComboboxEdit = CMB_LAYOUT : _Printer.ReportLayoutRepxFileName = CMB_LAYOUT.Text
-            _Printer.ReportParamSelectedCompanies = CMB_COMPANY.EditValue : _Printer.ReportParamTitle = TXT_REP_TITLE.Text : _Printer.ReportParamPeriod = GetPeriod() : _Printer.ReportParamWhere = GetWhere()
+            _Printer.ReportParamSelectedCompanies = CMB_COMPANY.EditValue : _Printer.ReportParamTitle = TXT_REP_TITLE.Text : _Printer.ReportParamPeriod = GetPeriod()
+            Dim sWhere As String = GetWhere()
+            If sWhere.Length = 0 Then Exit Sub
+            _Printer.ReportParamWhere = sWhere
             ' The cases follow the item order of CMB_FILTER. ALL (12) matches no case, so no
             ' HAVING is set. RG type only matters for RG PAID ONLY.
             Select Case CMB_FILTER.SelectedIndex
