@@ -162,7 +162,9 @@ Public Class xtraAGRGPaidReport
             _Printer.ReportProgressBar = PBAR_CTRL
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
             _Printer.ReportParamPeriod = GetPeriod()
-            _Printer.ReportParamWhere = GetWhere()
+            Dim sWhere As String = GetWhere()
+            If sWhere.Length = 0 Then Exit Sub
+            _Printer.ReportParamWhere = sWhere
 
             If _CNFREADER.GetTagValue(Enumerations.ConfigTags.AG_CONECT_RG_RGP_PAY, _CONN, 0) = 1 Then
                 _Printer.ReportParamAGRGDirectPaid = True
