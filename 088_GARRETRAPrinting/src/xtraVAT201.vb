@@ -180,7 +180,9 @@ Public Class xtraVAT201
             _Printer.ReportParamSelectedCompanies = CMB_COMPANY.EditValue
             _Printer.ReportParamTitle = TXT_REP_TITLE.Text
             _Printer.ReportParamPeriod = GetPeriod()
-            _Printer.ReportParamWhere = GetWhere()
+            Dim sWhere As String = GetWhere()
+            If sWhere.Length = 0 Then Exit Sub
+            _Printer.ReportParamWhere = sWhere
             _Printer.ReportParamHaving = _COMNFUNC.GenerateHavingCondition(CMB_COND_1, CMB_COND_2, CMB_OPERATOR, CMB_FILTER_1, CMB_FILTER_2, TXT_FILTER_STR_1, TXT_FILTER_STR_2, _REPORT_SCHEMA)
             _Printer.ReportProgressBar = PBAR_CTRL
             _Printer.ReportParamSelectedCompanies = CMB_COMPANY.EditValue.ToString
