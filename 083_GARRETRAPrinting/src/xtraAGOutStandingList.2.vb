@@ -174,7 +174,9 @@ Partial Public Class xtraAGOutStandingList
             _Printer.ReportParamSelectedCompanies = CStr(CMB_COMPANY.EditValue)
             _Printer.ReportParamTitle = " "
             _Printer.ReportParamPeriod = GetPeriod()
-            _Printer.ReportParamWhere = GetWhere(_wherepart)
+            Dim sWhere As String = GetWhere(_wherepart)
+            If sWhere.Length = 0 Then Exit Sub
+            _Printer.ReportParamWhere = sWhere
             _Printer.ReportParamHaving = GetHaving()
             _Printer.ReportParamOrderby = GetOrderBy()
             _Printer.ReportProgressBar = PBAR
