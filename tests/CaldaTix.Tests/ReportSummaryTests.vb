@@ -32,4 +32,34 @@ Public Class ReportSummaryTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub GstRegisterReportTotal_SumsTheRowsOfEveryPage()
+        ' Two books of 150 bills of 1.00 each: their group totals are 150.00, and the report
+        ' footer's REPORT TOTAL row is 300.00 whatever page the last bill falls on.
+        Dim ds As New DataSet("GST_REG")
+        Dim t As DataTable = ds.Tables.Add("GST_REG")
+        For Each c In {"BDT", "BNO", "BOOK_HEADER", "BOOK_NAME", "CO_ADD_JOINED", "CO_NAME", "PARTY_GSTIN", "PARTY_GST_TYPE", "PARTY_HEADER", "PARTY_NAME", "REP_PERIOD", "_TOTAL"}
+            t.Columns.Add(c, If(c = "BDT", GetType(Date), GetType(String)))
+        Next
+        For Each c In {"TAMT", "I_01_AMT", "I_5_AMT", "I_12_AMT", "I_18_AMT", "I_28_AMT", "C_2_5_AMT", "C_6_AMT", "C_9_AMT", "C_14_AMT", "S_2_5_AMT", "S_6_AMT", "S_9_AMT", "S_14_AMT"}
+            t.Columns.Add(c, GetType(Double))
+        Next
+        For i As Integer = 1 To 300
+            Dim r = t.NewRow()
+            r("BDT") = #4/2/2024# : r("BNO") = "S-" & i : r("BOOK_HEADER") = If(i <= 150, "SALES A", "SALES B") : r("TAMT") = 1.0
+            t.Rows.Add(r)
+        Next
+
+        Dim repType As Type = GetType(GARRETRA.Printer.Printer).Assembly.GetType("GARRETRA.Printer.repGSTREGISTER")
+        Using rep As DevExpress.XtraReports.UI.XtraReport = CType(Activator.CreateInstance(repType, True), DevExpress.XtraReports.UI.XtraReport)
+            rep.DataSource = ds
+            rep.CreateDocument()
+            Dim pages As List(Of DevExpress.XtraPrinting.Page) = rep.PrintingSystem.Pages.Cast(Of DevExpress.XtraPrinting.Page)().ToList()
+            Assert.True(pages.Count > 1, "the 300 bills fit on one page")
+            Dim texts As List(Of String) = pages.SelectMany(Function(p) p.Bricks).Select(Function(b) b.Text).ToList()
+            Assert.Contains("REPORT TOTAL", texts)
+            Assert.Contains("300.00", texts)
+        End Using
+    End Sub
+
 End Class
