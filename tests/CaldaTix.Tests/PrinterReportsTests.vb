@@ -264,4 +264,23 @@ Public Class PrinterReportsTests
                      End Using
                  End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ChallanPending_WithItsFromDateCleared_PrintsNoReport()
+        ' Commission challan 401 (2201) is pending. A cleared From date cannot make a filter: the
+        ' window says so and prints nothing, rather than every challan of every company and date.
+        WithYear("INSERT INTO billmaster (trnasid, menutype, voucherno, bill, billdate, coid, actrnasid, netamount, takacleared) VALUES " &
+                 "(401, 2201, '1', 'C1', '2081-06-01', 1, 10, 200, '0');" &
+                 "INSERT INTO ctrans (trnasid, billtransid, amount) VALUES ('CL1', '401', 200);",
+                 Sub(mdi)
+                     Using f As New GARRETRA.Printing.xtraChalnPending(Db)
+                         f.xShow(mdi, 1, 1, 0, IO.Path.GetTempPath(), "")
+                         CType(Member(f, "TXT_DT_FROM"), C1.Win.C1Input.C1DateEdit).Value = DBNull.Value
+                         Dim xml As String = My.Application.Info.DirectoryPath & "\Reports\CHALNREP\CHALNREP.xml"
+                         If IO.File.Exists(xml) Then IO.File.Delete(xml)
+                         CType(Member(f, "BTN_PREVIEW"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                         Assert.False(IO.File.Exists(xml), "the challan list was printed without its filter")
+                     End Using
+                 End Sub)
+    End Sub
 End Class
