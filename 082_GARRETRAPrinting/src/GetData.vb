@@ -1135,8 +1135,8 @@ Public Class GetData
             End If
 
             g_SQLSTR = "Select DISTINCT itemmaster.`ITEMNAME` as PRODUCT, itemmaster.GPNAME AS ITEM_GROUP, IFNULL(itemopeningmst." & StockName & ",0) AS OP_PCS, SUM(btrans." & nsum & ") AS INWARD,IFNULL(SALES.OUTWARD,0) AS OUTWARD," & _
-            "((IFNULL(itemopeningmst." & StockName & ",0)+SUM(btrans." & nsum & "))-IFNULL(SALES.OUTWARD,0)) AS BALNCE, CAST(ROUND((SUM(btrans.`RATE`)/COUNT(itemmaster.`TRNASID`)),3) AS DECIMAL) AS AVGRATE, " & _
-            "(((IFNULL(itemopeningmst." & StockName & ",0)+SUM(btrans." & nsum & "))-IFNULL(SALES.OUTWARD,0))*CAST(ROUND((SUM(btrans.`RATE`)/COUNT(itemmaster.`TRNASID`)),3) AS DECIMAL)) AS STOK_VAL from btrans " & _
+            "((IFNULL(itemopeningmst." & StockName & ",0)+SUM(btrans." & nsum & "))-IFNULL(SALES.OUTWARD,0)) AS BALNCE, CAST(ROUND((SUM(btrans.`RATE`)/COUNT(itemmaster.`TRNASID`)),3) AS DECIMAL(13,3)) AS AVGRATE, " & _
+            "(((IFNULL(itemopeningmst." & StockName & ",0)+SUM(btrans." & nsum & "))-IFNULL(SALES.OUTWARD,0))*CAST(ROUND((SUM(btrans.`RATE`)/COUNT(itemmaster.`TRNASID`)),3) AS DECIMAL(13,3))) AS STOK_VAL from btrans " & _
            "INNER JOIN itemmaster on (btrans.`ITEMCODE`=itemmaster.`TRNASID`) " & _
            "LEFT  JOIN itemopeningmst ON (itemmaster.TrnasID = itemopeningmst.`ItemId`) AND (btrans.`COMPANYID`=itemopeningmst.`CompanyId`) " & _
            "LEFT  JOIN ( select btrans.`ITEMCODE` AS ITEMID, SUM(btrans." & btm & ") AS OUTWARD from btrans left join itemmaster on (btrans.ITEMCODE=itemmaster.TRNASID) where  (btrans.`MENU_TYPE` BETWEEN 201 AND 299) " & _
