@@ -74,7 +74,9 @@ Partial Public Class SalesOrderEntryForm
                             If prevItemCode = 0 Then .Item(.Row, FindColumn("PCS")) = flx_ItemList.Item(flx_ItemList.Row, "pack")
                         End If
                     Case Else
-                        If prevItemCode = 0 Then .Item(.Row, FindColumn("QTY")) = flx_ItemList.Item(flx_ItemList.Row, "pack")
+                        If FindColumn("QTY") >= 0 Then
+                            If prevItemCode = 0 Then .Item(.Row, FindColumn("QTY")) = flx_ItemList.Item(flx_ItemList.Row, "pack")
+                        End If
                 End Select
                 If SearchColumns(flx_Entry, "GODOWN") Then .Item(.Row, "GODOWN") = GetLastGodown(flx_ItemList(flx_ItemList.Row, "TrnasID"))
             End With
