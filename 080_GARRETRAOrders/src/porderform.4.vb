@@ -285,6 +285,7 @@ Partial Public Class porderform
         If Not (e.Control) And (e.Shift) And e.KeyCode = Keys.Pause Then
             Dim arrVals() As String = Nothing
             Dim mactionDone As Boolean = False
+            Dim mAllDone As Boolean = True
             'Code for Making Adjustment of Columns widths
             Dim mCol As Integer = 0
             For mCol = 1 To flx_Entry.Cols.Count - 1
@@ -292,11 +293,12 @@ Partial Public Class porderform
                     If Not IsNothing(flx_Entry.Cols(mCol).UserData) Then
                         arrVals = flx_Entry.Cols(mCol).UserData.ToString.Split("|"c)
                         mactionDone = UpdateEPTColumns(Integer.Parse(arrVals(0)), EPT_ID, flx_Entry.Cols(mCol).Width)
+                        If Not mactionDone Then mAllDone = False
                         arrVals = Nothing
                     End If
                 End If
             Next
-            If mactionDone Then MessageBox.Show("Column width  resetted successfully.", My.Application.Info.Title & " [EPT Updation]", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If mactionDone AndAlso mAllDone Then MessageBox.Show("Column width  resetted successfully.", My.Application.Info.Title & " [EPT Updation]", MessageBoxButtons.OK, MessageBoxIcon.Information)
             arrVals = Nothing
             'Code for Making Adjustment of Columns Ends Here
         End If
