@@ -299,19 +299,20 @@ Partial Public Class SalesOrderEntryForm
         If e.Control And Not e.Shift And Not e.Alt And e.KeyCode = Keys.Insert Then btn_copybill.PerformClick() 'CTRL + Insert
         ' Shift+Pause saves the width of each visible flx_Entry column whose UserData is set. The
         ' part of UserData before the first "|" is the id passed as pTrnasID. The success message
-        ' depends only on the result for the last column saved.
+        ' shows only when every column was saved.
         If Not e.Control And e.Shift And Not e.Alt And e.KeyCode = Keys.Pause Then
-            Dim chIDS() As String = Nothing : Dim isResized As Boolean = False
+            Dim chIDS() As String = Nothing : Dim isResized As Boolean = False : Dim allResized As Boolean = True
             For X As Integer = 1 To flx_Entry.Cols.Count - 1
                 If flx_Entry.Cols(X).Visible Then
                     If Not IsNothing(flx_Entry.Cols(X).UserData) Then
                         chIDS = flx_Entry.Cols(X).UserData.ToString.Split("|") ''-----[EPT_Patch01]
                         isResized = UpdateEPTColumns(Integer.Parse(chIDS(0)), _eptId, flx_Entry.Cols(X).Width)
+                        If Not isResized Then allResized = False
                         chIDS = Nothing
                     End If
                 End If
             Next
-            If isResized Then MessageBox.Show("Column width  resetted successfully.", My.Application.Info.Title & " [EPT Updation]", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If isResized AndAlso allResized Then MessageBox.Show("Column width  resetted successfully.", My.Application.Info.Title & " [EPT Updation]", MessageBoxButtons.OK, MessageBoxIcon.Information)
             chIDS = Nothing
         End If
         ' Alt+Shift+Delete removes the order shown. The Ctrl state is not checked. Nothing happens
