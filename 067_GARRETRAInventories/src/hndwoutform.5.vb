@@ -240,18 +240,19 @@ Partial Public Class hndwoutform
         If e.Control = False And e.Shift = True And e.KeyCode = Keys.Pause Then
             Dim HideCols() As String = Nothing
             Dim mUpdated As Boolean = False
+            Dim mAllUpdated As Boolean = True
             For mCols As Integer = 1 To flx_Entry.Cols.Count - 1
                 If flx_Entry.Cols(mCols).Visible = True Then
                     If IsNothing(flx_Entry.Cols(mCols).UserData) = False Then
                         HideCols = flx_Entry.Cols(mCols).UserData.ToString.Split("|")
                         mUpdated = UpdateEPTColumns(HideCols(0), EPT_ID, flx_Entry.Cols(mCols).Width)
+                        If Not mUpdated Then mAllUpdated = False
                         HideCols = Nothing
                     End If
                 End If
             Next
-            ' mUpdated holds only the result of the last column written, so the message reflects
-            ' that column.
-            If mUpdated = True Then MessageBox.Show("Column width  resetted successfully.", My.Application.Info.Title & " [EPT Updation]", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ' The message shows only when every column was written.
+            If mUpdated = True And mAllUpdated Then MessageBox.Show("Column width  resetted successfully.", My.Application.Info.Title & " [EPT Updation]", MessageBoxButtons.OK, MessageBoxIcon.Information)
             HideCols = Nothing
         End If
         If e.Control = False And e.Shift = True And e.KeyCode = Keys.Delete Then 'Delete the Bill transaction.
