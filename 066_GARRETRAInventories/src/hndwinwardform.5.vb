@@ -71,6 +71,7 @@ Partial Public Class hndwinwardform
             ' design.
             Dim ColSplits() As String = Nothing
             Dim isReset As Boolean = False
+            Dim allReset As Boolean = True
             ' Column 0 is not included in the width update.
             For ColIndex As Integer = 1 To flx_Entry.Cols.Count - 1
                 If flx_Entry.Cols(ColIndex).Visible Then
@@ -79,11 +80,12 @@ Partial Public Class hndwinwardform
                         ' id passed to the stored procedure.
                         ColSplits = flx_Entry.Cols(ColIndex).UserData.ToString.Split("|")
                         isReset = UpdateEPTColumns(Integer.Parse(ColSplits(0)), EPT_ID, flx_Entry.Cols(ColIndex).Width)
+                        If Not isReset Then allReset = False
                         ColSplits = Nothing
                     End If
                 End If
             Next
-            If isReset Then
+            If isReset And allReset Then
                 MessageBox.Show("Column width  resetted successfully.", _
                                 My.Application.Info.Title & " [EPT Updation]", _
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
