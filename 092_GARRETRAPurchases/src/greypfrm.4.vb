@@ -269,19 +269,20 @@ Partial Public Class greypfrm
         ElseIf e.Shift = True And e.KeyCode = Keys.Pause Then
 
             ' Shift+Pause writes the current widths of visible columns back to the entry template.
-            ' Field 0 of UserData is the column's template ID. The success message depends only on
-            ' the result of the last column updated.
-            Dim EptColSts() As String = Nothing, RecordUpdated As Boolean = False
+            ' Field 0 of UserData is the column's template ID. The success message shows only when
+            ' every column was updated.
+            Dim EptColSts() As String = Nothing, RecordUpdated As Boolean = False, AllUpdated As Boolean = True
             For i As Integer = 1 To flx_Entry.Cols.Count - 1
                 If flx_Entry.Cols(i).Visible Then
                     If Not IsNothing(flx_Entry.Cols(i).UserData) Then
                         EptColSts = flx_Entry.Cols(i).UserData.ToString.Split("|")
                         RecordUpdated = UpdateEPTColumns(Integer.Parse(EptColSts(0)), _EPTemplateID, flx_Entry.Cols(i).Width)
+                        If Not RecordUpdated Then AllUpdated = False
                         EptColSts = Nothing
                     End If
                 End If
             Next
-            If RecordUpdated Then MessageBox.Show("Columns are re-captured successfully.", My.Application.Info.Title & " [EPT Updation]", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If RecordUpdated And AllUpdated Then MessageBox.Show("Columns are re-captured successfully.", My.Application.Info.Title & " [EPT Updation]", MessageBoxButtons.OK, MessageBoxIcon.Information)
             EptColSts = Nothing
         ElseIf e.Shift = True And e.Alt = True And e.KeyCode = Keys.Delete Then
             If EditMode Then
