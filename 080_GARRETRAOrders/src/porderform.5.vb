@@ -26,7 +26,7 @@ Partial Public Class porderform
             ' to the previous line's item name.
             If flx_Entry.Row > 1 Then
                 If txt_GrdEditor.Text.Trim.Length = 0 Then
-                    If flx_Entry.GetDataDisplay(flx_Entry.Row - 1, "desc1").Trim.Length > 1 Then
+                    If flx_Entry.GetDataDisplay(flx_Entry.Row - 1, "desc1").Trim.Length > 2 Then
                         ' The filter is that name with its last three characters cut off. For
                         ' example, "PARACETAMOL" gives "PARACETA", so items like the previous
                         ' line's are listed.
@@ -207,6 +207,8 @@ Partial Public Class porderform
     ''' </summary>
     Private Sub SelectItem()
         Try
+            Dim dblOldCode As Double = 0
+            If FindColumn("ItemCode") >= 0 Then dblOldCode = Val(Me.flx_Entry.GetDataDisplay(Me.flx_Entry.Row, "ItemCode"))
             With flx_ItemList
                 If .Rows.Count < 1 Then Exit Sub
                 Dim int_I As Integer
@@ -268,17 +270,17 @@ Partial Public Class porderform
                 Next
             End With
             ' Unit "P" puts the pack into the PCS column if the grid has one, and any other unit
-            ' puts it into QTY. This runs after the loop, so when the grid has an ItemCode column
-            ' the check sees the code just copied.
+            ' puts it into QTY. The check uses the code the line held before the loop, so only a
+            ' blank line gets the pack.
             Select Case Mid(CStr(flx_ItemList.Item(Me.flx_ItemList.Row, "per")), 1, 1).ToUpper
                 Case "P"
                     If FindColumn("PCS") >= 0 Then
-                        If Val(Me.flx_Entry.GetDataDisplay(Me.flx_Entry.Row, "ItemCode")) = 0 Then
+                        If dblOldCode = 0 Then
                             Me.flx_Entry.Item(Me.flx_Entry.Row, FindColumn("PCS")) = Me.flx_ItemList.Item(Me.flx_ItemList.Row, "pack")
                         End If
                     End If
                 Case Else
-                    If Val(Me.flx_Entry.GetDataDisplay(Me.flx_Entry.Row, "ItemCode")) = 0 Then
+                    If dblOldCode = 0 Then
                         Me.flx_Entry.Item(Me.flx_Entry.Row, FindColumn("QTY")) = Me.flx_ItemList.Item(Me.flx_ItemList.Row, "pack")
                     End If
             End Select
