@@ -427,7 +427,7 @@ Partial Public Class porderform
 
                     Else
                         If .Cols(X).Visible = False Then
-                            Result = MoveToNextCol(flx, X, mcrow)
+                            Result = MoveToNextCol(flx, mcrow, X)
                         Else
                             Dim cr As C1.Win.C1FlexGrid.CellRange = flx.GetCellRange(mcrow, X)
                             If cr.StyleDisplay.BackColor <> _BCKCOLOR Then
@@ -435,7 +435,7 @@ Partial Public Class porderform
                                 Exit For
                             Else
 
-                                Result = MoveToNextCol(flx, X, mcrow)
+                                Result = MoveToNextCol(flx, mcrow, X)
                             End If
                             cr = Nothing
                         End If
