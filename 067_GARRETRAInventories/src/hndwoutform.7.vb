@@ -55,14 +55,14 @@ Partial Public Class hndwoutform
                             MoveToNextCol = -2
                         End If
                     ElseIf Not .Cols(mcntr).Visible Then
-                        MoveToNextCol = MoveToNextCol(mcntr, mcrow)
+                        MoveToNextCol = MoveToNextCol(mcrow, mcntr)
                     Else
                         Dim cr As C1.Win.C1FlexGrid.CellRange = .GetCellRange(mcrow, mcntr)
                         If cr.StyleDisplay.BackColor <> _BCKCOLOR Then
                             MoveToNextCol = mcntr
                             Exit For
                         Else
-                            MoveToNextCol = MoveToNextCol(mcntr, mcrow)
+                            MoveToNextCol = MoveToNextCol(mcrow, mcntr)
                         End If
                         cr = Nothing
                     End If
