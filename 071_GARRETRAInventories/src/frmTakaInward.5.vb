@@ -147,7 +147,7 @@ Partial Public Class frmTakaInward
                     If Me.flx_AddLess.Cols(mCol).StyleDisplay.BackColor = _bckColor Then Exit Sub
 
                     Me.Cursor = Cursors.WaitCursor
-                    If mRow >= 1 Or mCol > 0 Then
+                    If mRow >= 1 And mCol > 0 Then
                         If Me.flx_AddLess.Cols(mCol).DataType Is GetType(String) Then
                             ' Clearing the description also sets TransID and ACTransID to 0, so
                             ' the blank line keeps no ids from the old description.
