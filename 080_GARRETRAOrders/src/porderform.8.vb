@@ -4,9 +4,9 @@ Partial Public Class porderform
 
 #Region " Form Events "
     Private Sub flx_Entry_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles flx_Entry.KeyDown, flx_AddLess.KeyDown
-        ' KeyCode ignores modifiers, so Shift+Insert also appends a row here before the
-        ' Shift+Insert branch below runs.
-        If e.KeyCode = Keys.Insert Then InsertNewRowAtLast(sender)
+        ' KeyCode ignores modifiers, so Shift+Insert in the add/less grid is excluded here and
+        ' left to the Shift+Insert branch below; the item grid still appends on it.
+        If e.KeyCode = Keys.Insert And Not (e.Shift And sender Is flx_AddLess) Then InsertNewRowAtLast(sender)
         If e.Shift And e.KeyCode = Keys.Delete Then RemoveSelectedRows(sender, 0)
         If e.KeyCode = Keys.Escape Then
             ' Escape moves focus forward: from the item grid to the add/less grid, then out to the
