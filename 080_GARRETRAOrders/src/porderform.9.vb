@@ -21,6 +21,7 @@ Partial Public Class porderform
         Dim f_designing As Boolean = False
         Dim q As String = ""
         Dim rowIndx As Integer
+        Dim schemaPruned As Boolean = False
 
         Try
 
@@ -91,7 +92,8 @@ Partial Public Class porderform
                         Next
 
                         'And after that set the unambiguous value      
-                        If I = 1 Then
+                        If Not schemaPruned Then
+                            schemaPruned = True
                             For J = 0 To .Parameters.Count - 1
                                 ' Strips the leading "p" to get the column name back. Mid
                                 ' tolerates the length running past the end of the string.
