@@ -148,6 +148,7 @@ Partial Public Class salesfrm
         Dim drColl As DataRowCollection = SchemaDataTable.Rows
         Dim strtransid As String = ""
         Dim bSaved As Boolean = False
+        Dim bPruned As Boolean = False
 
         Try
 
@@ -238,9 +239,9 @@ Partial Public Class salesfrm
                                 ' Runs once, on the first saved row only. It removes from drColl
                                 ' every schema column the grid already supplied, so drColl keeps
                                 ' just the btrans columns the grid lacks. Later rows reuse that
-                                ' shorter list. The pruning runs only if grid row 1 is itself
-                                ' saved.
-                                If iMainLoop = 1 Then
+                                ' shorter list.
+                                If Not bPruned Then
+                                    bPruned = True
                                     For i As Integer = 0 To .Parameters.Count - 1
                                         strValue = Mid(.Parameters(i).ParameterName, 2, .Parameters(i).ParameterName.Length).Trim.ToUpper
 
