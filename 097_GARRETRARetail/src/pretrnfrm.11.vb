@@ -104,6 +104,7 @@ Partial Public Class pretrnfrm
     Private Function SaveBillTransactions(ByVal NewBillMasterTransID As Integer, Optional ByVal copycocd As Integer = 0, Optional ByVal copymenutype As Integer = 0, Optional ByVal copypadtyid As Integer = 0) As Boolean
         Dim mRet As Boolean = True
         Dim i As Integer = 0
+        Dim bPruned As Boolean = False
         Dim oDR As DataRowCollection
         Dim sCols() As String
         Dim sTrnasNo As String = ""
@@ -166,11 +167,12 @@ Partial Public Class pretrnfrm
                                 End If
                             Next
 
-                            ' Runs only when grid row 1 is itself saved. Every schema column that
+                            ' Runs on the first saved row. Every schema column that
                             ' the grid already supplied is removed from oDR, so the loop below
                             ' adds only the columns the grid lacks and no parameter name is added
                             ' twice.
-                            If mBRow = 1 Then
+                            If Not bPruned Then
+                                bPruned = True
                                 For prRow As Integer = 0 To Cmd.Parameters.Count - 1
                                     stmpColumn = Mid(Cmd.Parameters(prRow).ParameterName, 2, Cmd.Parameters(prRow).ParameterName.Length).Trim.ToUpper
 
