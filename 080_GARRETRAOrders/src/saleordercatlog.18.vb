@@ -201,7 +201,7 @@ Partial Public Class saleordercatlog
                         End If
                     Else
                         ' Without an OK column, every item row follows the same steps as above.
-                        ' Here pruning is tied to grid row 1 instead of the first saved row.
+                        SaveChk = SaveChk + 1
                         For k As Integer = 0 To flx_Entry.Cols.Count - 1
                             ColName = CStr(flx_Entry.Cols(k).Name).Trim.ToUpper
                             If IsDBNull(flx_Entry.Item(j, ColName)) Or (IsNothing(flx_Entry.Item(j, ColName))) Then
@@ -227,7 +227,7 @@ Partial Public Class saleordercatlog
                                 End If
                             End If
                         Next
-                        If j = 1 Then
+                        If SaveChk = 1 Then
                             For k As Integer = 0 To CMD.Parameters.Count - 1
                                 ColNAME1 = Mid(CMD.Parameters(k).ParameterName, 2, CMD.Parameters(k).ParameterName.Length).Trim.ToUpper
                                 i = 0
