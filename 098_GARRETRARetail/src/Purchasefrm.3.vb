@@ -323,6 +323,7 @@ Partial Public Class Purchasefrm
             End If
 
         Catch ex As Exception
+            flx_Entry.Redraw = True
             SetEntryPad = False
             XtraMessageBox.Show("[SetEntryPad]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
