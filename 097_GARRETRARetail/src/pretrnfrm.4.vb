@@ -246,8 +246,8 @@ Partial Public Class pretrnfrm
                         '=========================================================
                     End If
 
-                    ' The template must contain a column named desc1. Otherwise this throws, the
-                    ' Catch returns False, and Redraw is not switched back on.
+                    ' The template must contain a column named desc1. Otherwise this throws and
+                    ' the Catch switches Redraw back on and returns False.
                     .Cols("desc1").Editor = txt_GrdEditor
                     .Redraw = True
                 End With
@@ -260,6 +260,7 @@ Partial Public Class pretrnfrm
                 SetEntryPad = False
             End If
         Catch ex As Exception
+            flx_Entry.Redraw = True
             SetEntryPad = False
             XtraMessageBox.Show("[SetEntryPad]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
