@@ -35,7 +35,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                 ' calls are the same.
                                 If flx.GetDataDisplay(i, flxALCols.CalWithBill) = "0" Then
 
-                                    SaveGARRETRAAddLessTransactions = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
+                                    SaveGARRETRAAddLessTransactions = SaveGARRETRAAddLessTransactions And Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
                                                                                              mBillMasterID,
                                                                                              txt_Bill.Text,
                                                                                              CInt(txt_Account.Tag),
@@ -63,7 +63,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                 Else
                                     ' Same as the call above except for the single-account posting
                                     ' arguments.
-                                    SaveGARRETRAAddLessTransactions = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
+                                    SaveGARRETRAAddLessTransactions = SaveGARRETRAAddLessTransactions And Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
                                                                                              mBillMasterID,
                                                                                              txt_Bill.Text,
                                                                                              CInt(txt_Account.Tag),
@@ -94,7 +94,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                             ' add branch is the False passed after _AcYear, where add passes True.
                             Case "less".ToUpper, "tds".ToUpper
                                 If flx.GetDataDisplay(i, flxALCols.CalWithBill) = "0" Then
-                                    SaveGARRETRAAddLessTransactions = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
+                                    SaveGARRETRAAddLessTransactions = SaveGARRETRAAddLessTransactions And Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
                                                                                              mBillMasterID,
                                                                                              txt_Bill.Text,
                                                                                              CInt(txt_Account.Tag),
@@ -122,7 +122,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
                                 Else
                                     ' Same as the call above except for the single-account posting
                                     ' arguments.
-                                    SaveGARRETRAAddLessTransactions = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
+                                    SaveGARRETRAAddLessTransactions = SaveGARRETRAAddLessTransactions And Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
                                                                                              mBillMasterID,
                                                                                              txt_Bill.Text,
                                                                                              CInt(txt_Account.Tag),
