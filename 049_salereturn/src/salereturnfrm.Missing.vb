@@ -416,8 +416,8 @@ Partial Public Class salereturnfrm
     ''' <returns>False if exceptions and true when everything is OK.</returns>
     ''' <remarks></remarks>
     Private Function SaveGARRETRAItemwise_AL(ByVal mBillMasterID As Integer) As Boolean
-        ' Starts True so a bill with no rows to post succeeds. Each posting call overwrites it, so
-        ' the result is that of the last posted row.
+        ' Starts True so a bill with no rows to post succeeds. A failed posting leaves it False
+        ' while later rows are still posted.
         SaveGARRETRAItemwise_AL = True
         Try
             Me.Cursor = Cursors.WaitCursor
@@ -434,24 +434,24 @@ Partial Public Class salereturnfrm
                                 ' SINGLE_ACCOUNT_POSTING is 0. Otherwise it is 1 under
                                 ' single-account posting and 0 without it.
                                 If R("CAL_BILL_AMT") = "0" Then
-                                    SaveGARRETRAItemwise_AL = Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), R("AL_AC_ID"), _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), _
+                                    SaveGARRETRAItemwise_AL = SaveGARRETRAItemwise_AL And Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), R("AL_AC_ID"), _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), _
                                                             R("VATAMT"), flx_Misc_Defalt(3, 1), "", Date.Parse("26/05/1979"), 0, 0, 0, "Add/Less Entry [Item-wise] of Bill " & txt_Bill.Text, "0", _UserID, "", Date.Parse("26/05/1979"), "0", R("AL_ID"), R("VATPERCENTAGE"), R("GROSSAMT"), _BrokerCode, _EPTemplateID, _AcYear, True, conn, 0, SINGLE_ACCOUNT_POSTING, 0, _
                                                             False, 0, "", "ITEM", "", "", "0", Date.MinValue, False, 0)
 
                                 Else
-                                    SaveGARRETRAItemwise_AL = Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), R("AL_AC_ID"), _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), _
+                                    SaveGARRETRAItemwise_AL = SaveGARRETRAItemwise_AL And Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), R("AL_AC_ID"), _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), _
                                                             R("VATAMT"), flx_Misc_Defalt(3, 1), "", Date.Parse("26/05/1979"), 0, 0, 0, "Add/Less Entry [Item-wise] of Bill " & txt_Bill.Text, "0", _UserID, "", Date.Parse("26/05/1979"), "0", R("AL_ID"), R("VATPERCENTAGE"), R("GROSSAMT"), _BrokerCode, _EPTemplateID, _AcYear, True, conn, 0, SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING = True, 1, 0), _
                                                             False, 0, "", "ITEM", "", "", "0", Date.MinValue, False, 0)
                                 End If
 
                             Case Else
                                 If R("CAL_BILL_AMT") = "0" Then
-                                    SaveGARRETRAItemwise_AL = Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), R("AL_AC_ID"), _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), _
+                                    SaveGARRETRAItemwise_AL = SaveGARRETRAItemwise_AL And Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), R("AL_AC_ID"), _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), _
                                                            R("VATAMT"), flx_Misc_Defalt(3, 1), "", Date.Parse("26/05/1979"), 0, 0, 0, "Add/Less Entry [Item-wise] of Bill " & txt_Bill.Text, "0", _UserID, "", Date.Parse("26/05/1979"), "0", R("AL_ID"), R("VATPERCENTAGE"), R("GROSSAMT"), _BrokerCode, _EPTemplateID, _AcYear, False, conn, 0, SINGLE_ACCOUNT_POSTING, 0, _
                                                            False, 0, "", "ITEM", "", "", "0", Date.MinValue, False, 0)
 
                                 Else
-                                    SaveGARRETRAItemwise_AL = Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), R("AL_AC_ID"), _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), _
+                                    SaveGARRETRAItemwise_AL = SaveGARRETRAItemwise_AL And Services.SaveGARRETRATransaction(txt_VucherNo.Text, mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), R("AL_AC_ID"), _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), _
                                                            R("VATAMT"), flx_Misc_Defalt(3, 1), "", Date.Parse("26/05/1979"), 0, 0, 0, "Add/Less Entry [Item-wise] of Bill " & txt_Bill.Text, "0", _UserID, "", Date.Parse("26/05/1979"), "0", R("AL_ID"), R("VATPERCENTAGE"), R("GROSSAMT"), _BrokerCode, _EPTemplateID, _AcYear, False, conn, 0, SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING = True, 1, 0), _
                                                            False, 0, "", "ITEM", "", "", "0", Date.MinValue, False, 0)
                                 End If
