@@ -57,7 +57,7 @@ Partial Public Class frmTakaInward
     End Function
     ''' <summary>
     ''' Starts as True, so a grid with no postable rows, or posting turned off, counts as success.
-    ''' Each posting call overwrites the result.
+    ''' A failed posting leaves the result False while later rows are still posted.
     ''' </summary>
     Private Function SaveGARRETRAAddLessTransactions(ByVal mBillMasterID As Integer) As Boolean
         Dim rtnBoolean As Boolean = True
@@ -85,7 +85,7 @@ Partial Public Class frmTakaInward
                                     ' is passed together with a matching 1/0 flag.
                                     If .GetDataDisplay(I, flxALCols.CalWithBill) = "0" Then
 
-                                        rtnBoolean = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
+                                        rtnBoolean = rtnBoolean And Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
                                                                             mBillMasterID, txt_Bill.Text,
                                                                             CInt(txt_Account.Tag),
                                                                             .Item(I, flxALCols.ACTransID),
@@ -97,7 +97,7 @@ Partial Public Class frmTakaInward
                                                                               .Item(I, flxALCols.TransID), .Item(I, flxALCols.RateAmount), .Item(I, flxALCols.OnAmount), _BrokerCode, _EPTemplateID, _AcYear, False, conn)
 
                                     Else
-                                        rtnBoolean = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
+                                        rtnBoolean = rtnBoolean And Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
                                                                             mBillMasterID, txt_Bill.Text,
                                                                             CInt(txt_Account.Tag),
                                                                             .Item(I, flxALCols.ACTransID),
@@ -112,7 +112,7 @@ Partial Public Class frmTakaInward
                                 ' True passed after _AcYear.
                                 Case "less".ToUpper, "tds".ToUpper
                                     If .GetDataDisplay(I, flxALCols.CalWithBill) = "0" Then
-                                        rtnBoolean = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
+                                        rtnBoolean = rtnBoolean And Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
                                                                         mBillMasterID, txt_Bill.Text,
                                                                         CInt(txt_Account.Tag),
                                                                         .Item(I, flxALCols.ACTransID),
@@ -123,7 +123,7 @@ Partial Public Class frmTakaInward
                                                                         "0", _UserID, "", Date.Parse("26/05/1979"), "0",
                                                                           .Item(I, flxALCols.TransID), .Item(I, flxALCols.RateAmount), .Item(I, flxALCols.OnAmount), _BrokerCode, _EPTemplateID, _AcYear, True, conn)
                                     Else
-                                        rtnBoolean = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
+                                        rtnBoolean = rtnBoolean And Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text),
                                                                         mBillMasterID, txt_Bill.Text,
                                                                         CInt(txt_Account.Tag),
                                                                         .Item(I, flxALCols.ACTransID),
