@@ -37,11 +37,11 @@ Partial Public Class purchasefrm
                                 ' SINGLE_ACCOUNT_POSTING setting is passed, together with 1 or 0
                                 ' to match it.
                                 If itemRow("CAL_BILL_AMT") = "0" Then
-                                    ' RetVar is overwritten by every call, so the value returned
-                                    ' reflects the last row posted. Cell (3, 1) of flx_Misc_Defalt
+                                    ' A failed call leaves RetVar False, so the value returned
+                                    ' is False if any row posted fails. Cell (3, 1) of flx_Misc_Defalt
                                     ' is the days percentage that the supplier lookup puts there
                                     ' for new bills.
-                                    RetVar = Services.SaveGARRETRATransaction( _
+                                    RetVar = RetVar And Services.SaveGARRETRATransaction( _
                                                                                    CInt(txt_VucherNo.Text), mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), CInt(itemRow("AL_AC_ID")), _CompanyID, _
                                                                                    _mnuType, Date.Parse(txtmsk_Date.Text), CDbl(itemRow("VATAMT")), CInt(Me.flx_Misc_Defalt(3, 1)), "", Date.Parse("26/05/1979"), 0, 0.0, _
                                                                                    0.0, "Add/Less Entry [Item-wise] of Bill " & txt_Bill.Text, mVals(2), _UserID, mVals(1), Date.Parse(mVals(0)), "0", _
@@ -49,7 +49,7 @@ Partial Public Class purchasefrm
                                                                             False, conn, 0, False, 0, False, 0.0, "", "ITEM", "", "", "0", Date.MinValue, False, 0.0)
 
                                 Else
-                                    RetVar = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text), mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), _
+                                    RetVar = RetVar And Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text), mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), _
                                                                                                   CInt(itemRow("AL_AC_ID")), _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), CDbl(itemRow("VATAMT")), CInt(Me.flx_Misc_Defalt(3, 1)), _
                                                                                                   "", Date.Parse("26/05/1979"), 0, 0.0, 0.0, "Add/Less Entry [Item-wise] of Bill " & txt_Bill.Text, mVals(2), _UserID, mVals(1), Date.Parse(mVals(0)), _
                                                                                                   "0", CInt(itemRow("AL_ID")), CDbl(itemRow("VATPERCENTAGE")), CDbl(itemRow("GROSSAMT")), _BrokerCode, _EPTemplateID, _AcYear, False, conn, 0, SINGLE_ACCOUNT_POSTING, _
@@ -57,13 +57,13 @@ Partial Public Class purchasefrm
                                 End If
                             Case Else
                                 If itemRow("CAL_BILL_AMT") = "0" Then
-                                    RetVar = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text), mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), _
+                                    RetVar = RetVar And Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text), mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), _
                                                                                            CInt(itemRow("AL_AC_ID")), _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), CDbl(itemRow("VATAMT")), CInt(Me.flx_Misc_Defalt(3, 1)), _
                                                                                            "", Date.Parse("26/05/1979"), 0, 0.0, 0.0, "Add/Less Entry [Item-wise] of Bill " & txt_Bill.Text, mVals(2), _UserID, mVals(1), Date.Parse(mVals(0)), _
                                                                                            "0", CInt(itemRow("AL_ID")), CDbl(itemRow("VATPERCENTAGE")), CDbl(itemRow("GROSSAMT")), _BrokerCode, _EPTemplateID, _AcYear, True, conn, 0, False, 0, False, 0.0, "", "ITEM", "", "", "0", Date.MinValue, False, 0.0)
 
                                 Else
-                                    RetVar = Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text), mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), _
+                                    RetVar = RetVar And Services.SaveGARRETRATransaction(CInt(txt_VucherNo.Text), mBillMasterID, txt_Bill.Text, CInt(txt_Account.Tag), _
                                                                                                   CInt(itemRow("AL_AC_ID")), _CompanyID, _mnuType, Date.Parse(txtmsk_Date.Text), CDbl(itemRow("VATAMT")), CInt(Me.flx_Misc_Defalt(3, 1)), _
                                                                                                   "", Date.Parse("26/05/1979"), 0, 0.0, 0.0, "Add/Less Entry [Item-wise] of Bill " & txt_Bill.Text, mVals(2), _UserID, mVals(1), Date.Parse(mVals(0)), _
                                                                                                   "0", CInt(itemRow("AL_ID")), CDbl(itemRow("VATPERCENTAGE")), CDbl(itemRow("GROSSAMT")), _BrokerCode, _EPTemplateID, _AcYear, True, conn, 0, SINGLE_ACCOUNT_POSTING, _
