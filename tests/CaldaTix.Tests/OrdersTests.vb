@@ -269,4 +269,24 @@ Public Class OrdersTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PurchaseOrderLinesBelowABlankFirstLineAreSaved()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                ' An order whose first line was left blank and whose second line holds item 5.
+                Dim frm As New GARRETRA.Orders.porderform(Nothing, ScratchDb, 1, "2024-2025", 1, 0, 0)
+                SetField(frm, "MENU_TYPE", 100001)
+                CType(Member(frm, "txtmsk_Date"), MaskedTextBox).Text = "06/05/2024"
+                Dim entry = NamedGrid(CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid), "SrNo", "ITEMCODE", "pcs", "qty")
+                entry.Rows.Count = 3
+                entry(2, "SrNo") = "002" : entry(2, "ITEMCODE") = 5 : entry(2, "pcs") = 2 : entry(2, "qty") = 8
+                Assert.True(CBool(CallPrivate(frm, "SaveBillTransactions", 40)))
+                Assert.Equal(1L, CLng(Scalar(conn, "SELECT COUNT(*) FROM ctrans WHERE billtransid=40 AND itemcode=5 AND qty=8")))
+                frm.Dispose()
+            Finally
+                DropScratch()
+            End Try
+        End Using
+    End Sub
+
 End Class
