@@ -289,4 +289,28 @@ Public Class OrdersTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EditedGarmentSaleOrderKeepsItsChallanNumber()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                ' Order SO-1 was saved with challan CH-9; it is saved again from the screen unchanged.
+                Exec(conn, "INSERT INTO accountmaster (trnasid,acname) VALUES (7,'PARTY'),(3,'SALES ORDERS');")
+                Exec(conn, "INSERT INTO billmaster (trnasid,menutype,actrnasid,mnuactransid,voucherno,bill,challn) VALUES (50,200002,7,3,'1','SO-1','CH-9');")
+                Dim frm As New GARRETRA.Orders.SalesOrderEntryForm(Nothing, ScratchDb, 1, "2024-2025", 1, 0, 0)
+                SetField(frm, "MENU_TYPE", 200002)
+                CType(Member(frm, "txtmsk_Date"), MaskedTextBox).Text = "06/05/2024"
+                CType(Member(frm, "txt_VucherNo"), TextBox).Text = "1"
+                CType(Member(frm, "txt_bill"), TextBox).Text = "SO-1"
+                CType(Member(frm, "txt_challan"), TextBox).Text = "CH-9"
+                CType(Member(frm, "txt_Account"), TextBox).Tag = 7
+                CType(Member(frm, "txt_MainAc"), TextBox).Tag = 3
+                Assert.True(CBool(CallPrivate(frm, "UpdateBillMaster", 50)))
+                Assert.Equal("CH-9", CStr(Scalar(conn, "SELECT challn FROM billmaster WHERE trnasid=50")))
+                frm.Dispose()
+            Finally
+                DropScratch()
+            End Try
+        End Using
+    End Sub
+
 End Class
