@@ -37,6 +37,7 @@ Public Class xtraProduction
     End Sub
 
     Public Sub xShow(ByVal parant As Form, ByVal CompanyID As Integer, ByVal UserID As Integer)
+        If Me.IsDisposed Then Exit Sub
         Me.MdiParent = parant
         Me.Text = "Production Entry (Yarn)"
         _COMPANYID = CompanyID
