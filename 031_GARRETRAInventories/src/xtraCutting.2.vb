@@ -37,6 +37,7 @@ Partial Public Class xtraCutting
     End Sub
 
     Public Sub xShow(ByVal parant As Form, ByVal MenuName As String, ByVal MenuAcID As Integer, ByVal MenuType As Integer, ByVal MenuAcName As String)
+        If Me.IsDisposed Then Exit Sub
 
         MdiParent = parant
         Me.Text = "Cutting Card Takawise"
