@@ -50,8 +50,8 @@ Public Class xtraXLDataCompfrm
 
         Catch ex As Exception
             XtraMessageBox.Show("[Open Connection]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            ' If the connection cannot be opened, the form is closed straight away. xShow should
-            ' not be relied on afterwards.
+            ' If the connection cannot be opened, the form is closed straight away, and xShow
+            ' then returns at once.
             CloseMe()
         End Try
 
@@ -59,6 +59,7 @@ Public Class xtraXLDataCompfrm
 
 
     Public Sub xShow(ByVal parant As Form, CompanyID As Integer, UserID As Integer, AcYear As String)
+        If Me.IsDisposed Then Exit Sub
         Me.MdiParent = parant
         Me.Text = "Auto Reconciliation"
         _COMPANYID = CompanyID
