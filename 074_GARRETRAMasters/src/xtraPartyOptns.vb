@@ -32,6 +32,7 @@ Public Class xtraPartyOptns
         End Try
     End Sub
     Public Sub xShow(ByVal parant As Form,ByVal companyid As Integer)
+        If Me.IsDisposed Then Exit Sub
         Me.Text = "Master Other Options"
 
 
