@@ -37,6 +37,7 @@ Public Class xtraLblPrint
     End Sub
 
     Public Sub xShow(ByVal parant As Form)
+        If Me.IsDisposed Then Exit Sub
         MdiParent = parant
         Me.Text = "Print Label"
         _REPXPATH = My.Application.Info.DirectoryPath & "\Reports\LABELS"
