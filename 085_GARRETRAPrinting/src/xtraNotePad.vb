@@ -48,6 +48,7 @@ Public Class xtraNotePad
     ''' closed and disposed.
     ''' </summary>
     Public Sub xShow(ByVal parant As Form, ByVal CompanyID As Integer, ByVal UserID As Integer)
+        If Me.IsDisposed Then Exit Sub
         MdiParent = parant
         Me.Text = My.Application.Info.Title & " - Notepad [New]"
         _COMPNAYID = CompanyID
