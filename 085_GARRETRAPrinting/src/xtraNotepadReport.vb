@@ -56,6 +56,7 @@ Public Class xtraNotepadReport
         End Try
     End Sub
     Public Sub xShow(ByVal parant As Form, ByVal UserID As Integer)
+        If Me.IsDisposed Then Exit Sub
         MdiParent = parant
         _USERID = UserID
         Text = "Notepad Report"
