@@ -251,6 +251,7 @@ Partial Public Class xtraReceiptDetail
     ''' shown. If either check fails, the form closes without showing.
     ''' </summary>
     Public Sub xShow(ByVal frmParant As Form, ByVal CompanyID As Integer, ByVal menuType As Integer, Optional ByVal VoucherNo As Integer = 0)
+        If Me.IsDisposed Then Exit Sub
         Me.MdiParent = frmParant
         Me.Text = "Receipt"
         _COMPANYID = CompanyID
