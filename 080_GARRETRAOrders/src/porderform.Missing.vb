@@ -508,6 +508,8 @@ exitsub:
         End Try
     End Sub
 
+    Private mSaveInProgress As Boolean = False
+
     ''' <summary>
     ''' Saves the order: a new one (no id in txt_bill.Tag) or the one loaded; then its lines and
     ''' add/less rows, the clearance of the vouchers it took lines from, and prints it. Afterwards
@@ -515,6 +517,8 @@ exitsub:
     ''' </summary>
     Private Sub btn_Save_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Save.Click
         Dim mBillID As Integer = CInt(Val(txt_bill.Tag))
+        If mSaveInProgress = True Then Exit Sub
+        mSaveInProgress = True
         Try
             If ValidateChallan() = False Then Exit Sub
             Me.Cursor = Cursors.WaitCursor
@@ -543,6 +547,7 @@ exitsub:
         Finally
             ShowProcess(False, "")
             Me.Cursor = Cursors.Default
+            mSaveInProgress = False
         End Try
     End Sub
 #End Region
