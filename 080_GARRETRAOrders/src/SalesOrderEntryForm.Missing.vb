@@ -518,12 +518,16 @@ exitsub:
         ShowItemLister(False)
     End Sub
 
+    Private mSaveInProgress As Boolean = False
+
     ''' <summary>
     ''' Saves the order as the other order windows do: a new one (no id in txt_bill.Tag) or the one
     ''' loaded, then its lines; prints it and moves on as the last move chose, or starts a new order.
     ''' </summary>
     Private Sub btn_Save_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Save.Click
         Dim mBillID As Integer = CInt(Val(txt_bill.Tag))
+        If mSaveInProgress = True Then Exit Sub
+        mSaveInProgress = True
         Try
             If ValidateChallan() = False Then Exit Sub
             Me.Cursor = Cursors.WaitCursor
@@ -549,6 +553,7 @@ exitsub:
         Finally
             lbl_process.Text = "" : pic_proc.Visible = False
             Me.Cursor = Cursors.Default
+            mSaveInProgress = False
         End Try
     End Sub
 
