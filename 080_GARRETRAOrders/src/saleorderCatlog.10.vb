@@ -35,9 +35,9 @@ Partial Public Class saleordercatlog
                     ' With barcode entry the list lines up with the itcode column; otherwise it
                     ' lines up with desc1.
                     If Not BARCODE_ENTRY = True Then
-                        pnl_ItemList.Left = .Cols("desc1").Left + flx_Entry.Left + gpBx_Entry.Left + flx_Entry.Left
+                        pnl_ItemList.Left = .Cols("desc1").Left + flx_Entry.Left + gpBx_Entry.Left
                     Else
-                        pnl_ItemList.Left = .Cols("itcode").Left + flx_Entry.Left + gpBx_Entry.Left + flx_Entry.Left
+                        pnl_ItemList.Left = .Cols("itcode").Left + flx_Entry.Left + gpBx_Entry.Left
                     End If
                 End With
                 pnl_ItemList.Visible = mShow
