@@ -349,6 +349,8 @@ Partial Public Class saleordercatlog
                     Next
                 Else
                     MessageBox.Show("There is no Carton stock in this LOT.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    .Rows.Count = .Rows.Fixed + 1
+                    _indx = .Rows.Fixed
                     .Item(_indx, "desc1") = ""
                     .Item(_indx, "ITEMCODE") = 0
                 End If
