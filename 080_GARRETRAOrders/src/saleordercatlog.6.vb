@@ -185,15 +185,15 @@ Partial Public Class saleordercatlog
         Dim ccnt As Integer = 0
         Try
             With flxGrd
-                ' ccnt counts visible columns, and it is then used as a column index bound.
+                ' ccnt counts visible columns.
                 For I As Integer = 0 To .Cols.Count - 1
                     If .Cols(I).Visible = True Then ccnt += 1
                 Next
-                ' When the next column is index ccnt-1, it returns -1 without testing that column.
-                If mCol = ccnt - 1 Then
+                ' When the next column lies past the end of the grid, it returns -1.
+                If mCol > .Cols.Count Then
                     Exit Function
                 End If
-                For I As Integer = mCol To ccnt - 1
+                For I As Integer = mCol To .Cols.Count - 1
                     If .Cols(I).Visible = True Then
                         If flxGrd.GetCellRange(currentRow, I, currentRow, I).StyleDisplay.BackColor = _bckColor Then
 
