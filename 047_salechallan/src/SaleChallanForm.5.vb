@@ -168,10 +168,9 @@ Partial Public Class SaleChallanForm
                 .Cols(flxALCols.SrNo).Width = 50
 
                 ' Widths from 1000 to 1023, from 1100 up, and below 800 all take the Else branch
-                ' with Description at 591. In the 800 to 999 range Description keeps its default
-                ' width.
+                ' with Description at 591. In the 800 to 999 range Description is 128.
                 If _ScreenWidth >= 800 And _ScreenWidth < 1000 Then
-                    .Cols(flxALCols.Remarks).Width = 128
+                    .Cols(flxALCols.Description).Width = 128
                 ElseIf (_ScreenWidth >= 1024 And _ScreenWidth < 1100) Then
                     .Cols(flxALCols.Description).Width = 262
                 Else
