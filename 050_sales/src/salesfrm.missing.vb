@@ -599,7 +599,7 @@ Partial Public Class salesfrm
                 ' Widths from 1000 to 1023, and from 1100 up, fall to the Else branch and get a
                 ' 400-pixel Description column.
                 If _ScreenWidth >= 800 And _ScreenWidth < 1000 Then
-                    .Cols(flxALCols.Remarks).Width = 128
+                    .Cols(flxALCols.Description).Width = 128
                 ElseIf _ScreenWidth >= 1024 And _ScreenWidth < 1100 Then
                     .Cols(flxALCols.Description).Width = 262
                 Else
