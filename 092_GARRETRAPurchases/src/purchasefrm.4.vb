@@ -183,10 +183,10 @@ Partial Public Class purchasefrm
                 End If
                 .Cols(flxALCols.SrNo).Width = 50
                 ' Description width follows screen width. Widths 1024 to 1099 give 262. Widths
-                ' from 800 to 999 leave it unchanged. Every other width, including 1000 to 1023
+                ' from 800 to 999 give 128. Every other width, including 1000 to 1023
                 ' and below 800, gives 400.
                 If _ScreenWidth >= 800 And _ScreenWidth < 1000 Then
-                    .Cols(flxALCols.Remarks).Width = 128
+                    .Cols(flxALCols.Description).Width = 128
                 ElseIf _ScreenWidth >= 1024 And _ScreenWidth < 1100 Then
                     .Cols(flxALCols.Description).Width = 262
                 Else
