@@ -42,7 +42,7 @@ Partial Public Class greypfrm
                     ' and panel offsets. The cell height is added so the lister opens just below
                     ' the current cell.
                     pnl_ItemList.Top = .GetCellRect(flx_Entry.Row, flx_Entry.Col).Top + flx_Entry.Top + gpBx_Entry.Top + .GetCellRect(flx_Entry.Row, flx_Entry.Col).Height
-                    pnl_ItemList.Left = .Cols("desc1").Left + flx_Entry.Left + gpBx_Entry.Left + flx_Entry.Left
+                    pnl_ItemList.Left = .Cols("desc1").Left + flx_Entry.Left + gpBx_Entry.Left
                     pnl_ItemList.Visible = mShow
                     pnl_ItemList.BringToFront()
                 End With
