@@ -1132,19 +1132,17 @@ Partial Public Class salesfrm
         Dim TOtalCols As Integer = 0
         Try
             With flxGrd
-                ' Counts visible columns only. The count then bounds the scan below as a column
-                ' index.
+                ' Counts visible columns only.
                 For C As Integer = 0 To .Cols.Count - 1
                     If .Cols(C).Visible = True Then
                         TOtalCols = TOtalCols + 1
                     End If
                 Next
-                ' The last index in range is never returned. For example, with 6 visible columns
-                ' and currentCol 4, NextCounter is 5 and the result is -1.
-                If NextCounter = TOtalCols - 1 Then
+                ' Returns -1 at once when currentCol lies past the last column.
+                If NextCounter > .Cols.Count Then
                     Return ColCounter
                 End If
-                For Col As Integer = NextCounter To TOtalCols - 1
+                For Col As Integer = NextCounter To .Cols.Count - 1
                     If .Cols(Col).Visible = True Then
                         ' A cell counts as editable when its displayed back colour differs from
                         ' _bckColor.
