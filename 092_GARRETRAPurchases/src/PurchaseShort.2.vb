@@ -372,14 +372,11 @@ Partial Public Class PurchaseShort
                 Next
                 ' This early exit returns -1 even on the last row, so callers get -2 only after
                 ' the search loop has run and found nothing.
-                If nextColInd = vis_index Then
+                If nextColInd = .Cols.Count Then
                     GoTo lbl
                 End If
 
-                ' The visible-column count is used as the last column index, which holds only
-                ' while the visible columns occupy the leading indices; a hidden column before a
-                ' visible one pushes that visible one out of the search.
-                For ctr As Integer = nextColInd To vis_index - 1
+                For ctr As Integer = nextColInd To .Cols.Count - 1
                     If .Cols(ctr).Visible = True Then
                         ' A cell whose back colour equals _bckColor is treated as locked and
                         ' skipped, so the colour is the only thing that marks a cell as not
