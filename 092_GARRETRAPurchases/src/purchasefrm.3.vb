@@ -126,17 +126,12 @@ Partial Public Class purchasefrm
                         TotVisibleCols += 1
                     End If
                 Next
-                ' When the next column is the last visible index, -1 is returned before any check,
-                ' even on the last row. With 6 visible columns and currentCol = 4, NewCol = 5 = 6
-                ' - 1.
-                If NewCol = TotVisibleCols - 1 Then
+                ' When the next column lies past the end of the grid, -1 is returned.
+                If NewCol > .Cols.Count Then
 
                     Return NextCol
                 End If
-                ' The scan stops at index TotVisibleCols - 1, a count of visible columns used as
-                ' an index bound. With 8 columns of which 6 are visible and currentCol = 3, only
-                ' indexes 4 and 5 are checked.
-                For i As Integer = NewCol To TotVisibleCols - 1
+                For i As Integer = NewCol To .Cols.Count - 1
                     If .Cols(i).Visible Then
                         If (.GetCellRange(currentRow, i, currentRow, i)).StyleDisplay.BackColor <> _bckColor Then
                             NextCol = i
