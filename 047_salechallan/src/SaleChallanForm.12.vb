@@ -208,6 +208,7 @@ Partial Public Class SaleChallanForm
       Catch ex As Exception
          Exceptions(ex.Message, "LoadBillTransactions")
       Finally
+         flx_Entry.Redraw = True
          ds.Dispose()
          dt.Dispose()
          dr = Nothing
