@@ -568,6 +568,7 @@ Partial Public Class SaleChallanForm
             Exceptions(ex.Message, "LoadBillAddLessTrasactions")
             Return False
         Finally
+            flx_AddLess.Redraw = True
             If dt IsNot Nothing Then dt.Dispose()
         End Try
     End Function
