@@ -233,6 +233,7 @@ Partial Public Class salereturnfrm
         Catch ex As Exception
             Exceptions(ex.Message, "LoadBillTransactions")
         Finally
+            flx_Entry.Redraw = True
             ds.Dispose()
             tblItems.Dispose()
             RowItem = Nothing
