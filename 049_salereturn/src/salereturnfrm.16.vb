@@ -109,6 +109,7 @@ Partial Public Class salereturnfrm
             LoadBillAddLessTrasactions = False
             Exceptions(EX.Message, "LoadBillAddLessTrasactions")
         Finally
+            flx_AddLess.Redraw = True
             rnge = Nothing
             ' dt is a table inside ds, and both are disposed here after the grid has been filled.
             ds.Dispose()
