@@ -241,6 +241,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
             LoadBillAddLessTrasactions = False
             Exceptions(ex.Message, "LoadBillAddLessTrasactions")
         Finally
+            flx_AddLess.Redraw = True
             cellRange = Nothing
             ds.Dispose()
             dt.Dispose()
