@@ -352,6 +352,7 @@ Partial Public Class frmTakaInward
         Catch Exp As Exception
             Exceptions(Exp.Message, "LoadBillTransactions")
         Finally
+            flx_Entry.Redraw = True
             ' This runs in Finally, so the amount label is right-aligned in the header box even
             ' when loading fails.
             lbl_NetAmount.Left = Me.gpBx_Head_1.Width - lbl_NetAmount.Width
