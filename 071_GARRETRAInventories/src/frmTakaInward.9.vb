@@ -98,6 +98,7 @@ Partial Public Class frmTakaInward
             LoadBillAddLessTrasactions = False
             Exceptions("" + ex.Message + "", "LoadBillAddLessTrasactions")
         Finally
+            flx_AddLess.Redraw = True
             crg = Nothing
             ds.Dispose()
             tbl.Dispose()
