@@ -139,6 +139,7 @@ Partial Public Class Purchasefrm
         Catch ex As Exception
             XtraMessageBox.Show("[LoadBillTransactions]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
+            flx_Entry.Redraw = True
             ds.Dispose()
             dt.Dispose()
             dr = Nothing
@@ -272,6 +273,7 @@ Partial Public Class Purchasefrm
             LoadBillAddLessTrasactions = False
             XtraMessageBox.Show("[LoadBillAddLessTrasactions]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
+            flx_AddLess.Redraw = True
 
             ds.Dispose()
             dt.Dispose()
