@@ -845,4 +845,20 @@ Public Class TransactionsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A catalogue order on a pad with a SCREEN NAME column (ITEM_SCREEN_NAME): COTTON SHIRTING picked
+    ''' into the line takes its item code, and the order is saved with the line (issue 110).
+    ''' </summary>
+    <Fact>
+    Public Sub CatalogueOrderOnAPadWithScreenNameSavesThePickedItem()
+        InCatalogueOrders(Sub(main, shown)
+                              Exec(YearDb, "INSERT INTO inputdesign_child (trnasid,mastertransid,colorder,coltext,coldbfield,coldatatype,decimals,editable,skip,showsum,colformula,showingformula,showinbill,colwidth_800,colwidth_other,colcombo,coltype) VALUES " &
+                                           "(29,3,'6','SCREEN NAME','ITEM_SCREEN_NAME','varchar','0','1','0','0','','','1','100',110,'0','');")
+                              Dim f As Form = OpenEntry(Of GARRETRA.Orders.saleordercatlog)(main, main.SaleOrderTS, "CATALOG ORDER", shown)
+                              SaveCatalogueOrder(f, 1, "COTTON SHIRTING;12;120")
+                              Assert.False(shown.Any(Function(b) b.Contains("SelectItem")), String.Join(" | ", shown))
+                              Assert.Equal({"30"}, Rows("SELECT c.itemcode FROM ctrans c JOIN billmaster b ON b.trnasid=c.billtransid WHERE b.menutype=200002").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+                          End Sub)
+    End Sub
+
 End Class
