@@ -133,6 +133,7 @@ Partial Public Class porderform
         Catch ex As Exception
             Exceptions(ex.Message, "LoadBillTransactions")
         Finally
+            flx_Entry.Redraw = True
             dtData.Dispose()
         End Try
     End Function
@@ -229,6 +230,7 @@ Partial Public Class porderform
             LoadBillAddLessTrasactions = False
             Exceptions(ex.Message, "LoadBillAddLessTrasactions")
         Finally
+            flx_AddLess.Redraw = True
             CellRng = Nothing
             dtsAddLess.Dispose()
             dtALMain.Dispose()
