@@ -128,6 +128,7 @@ Partial Public Class SalesOrderEntryForm
         Catch ex As Exception
             Exceptions(ex.Message, "LoadBillTransactions")
         Finally
+            flx_Entry.Redraw = True
             dtbl_LoadBillTransactions.Dispose()
         End Try
         Return bln_LoadBillTransactions
@@ -219,6 +220,7 @@ Partial Public Class SalesOrderEntryForm
             bln_LoadBillAddLessTrasactions = False
             Exceptions(ex.Message, "LoadBillAddLessTrasactions")
         Finally
+            flx_AddLess.Redraw = True
             cRangeALChgs = Nothing
             _dataset.Dispose()
             dtbl_LoadBillAddLessTrasactions.Dispose()
