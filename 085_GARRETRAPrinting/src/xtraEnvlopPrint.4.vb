@@ -64,7 +64,7 @@ Partial Public Class xtraEnvlopPrint
                 "FROM billmaster " &
                 " LEFT JOIN accountmaster ON (accountmaster.TrnasID=billmaster.AcTrnasID) " &
                 "LEFT JOIN statemaster ON (accountmaster.AcState=statemaster.TrnasID) " &
-                "" & IIf(CHK_ENTRYDT.Checked = True, " where (billmaster.CreatedOn between '" & Date.Parse(mskfrmDt.Text).ToString("yyyy/MM/dd") & "' AND '" & Date.Parse(mskToDt.Text).ToString("yyyy/MM/dd") & "') ", " where (billmaster.BillDate between '" & Date.Parse(mskfrmDt.Text).ToString("yyyy/MM/dd") & "' AND '" & Date.Parse(mskToDt.Text).ToString("yyyy/MM/dd") & "') ") & " AND (billmaster.MenuType in (" & ToSqlInList(CKD_CMB_MENU.EditValue) & ")) " &
+                "" & IIf(CHK_ENTRYDT.Checked = True, " where (billmaster.CreatedOn between '" & Date.Parse(mskfrmDt.Text).ToString("yyyy/MM/dd") & "' AND '" & Date.Parse(mskToDt.Text).ToString("yyyy/MM/dd") & "') ", " where (billmaster.BillDate between '" & Date.Parse(mskfrmDt.Text).ToString("yyyy/MM/dd") & "' AND '" & Date.Parse(mskToDt.Text).ToString("yyyy/MM/dd") & "') ") & IIf(ToSqlInList(CKD_CMB_MENU.EditValue).Length = 0, "", " AND (billmaster.MenuType in (" & ToSqlInList(CKD_CMB_MENU.EditValue) & ")) ") &
                 "group by accountmaster.TrnasID order by accountmaster.AcName;"
             ' The list is shown by PARTY and keyed by ID, which LoadAcData reads back through
             ' CLng.
