@@ -489,6 +489,7 @@ Public Class xtraNotePad
                 End If
                 If Val(TXT_PARTY.Tag) > 0 Then SendKeys.Send("{TAB}")
         End Select
+        If Not LISTX.IsDisposed Then LISTX.Dispose()
     End Sub
 #End Region
     ''' <summary>
