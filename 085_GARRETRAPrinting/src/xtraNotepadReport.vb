@@ -184,16 +184,24 @@ Public Class xtraNotepadReport
                 End If
             End If
             If CMB_SUPPLIER.Text.Trim().Length > 0 Then
+                ' When customers are also checked, a party in either list matches, so both lists
+                ' share one bracket joined with "or".
+                Dim partyJoin As String = " and ("
+                If CMB_CUSTOMER.Text.Trim().Length > 0 Then
+                    GetWhere = GetWhere.Substring(0, GetWhere.Length - 2)
+                    partyJoin = " or "
+                End If
                 If CHK_GRP_SUPP.Checked Then
-                    GetWhere &= " and (PARTY.TrnasID in (" & _COMNFUNC.GetGroupAccounts(CMB_SUPPLIER.EditValue, _CONN) & ")) "
+                    GetWhere &= partyJoin & "PARTY.TrnasID in (" & _COMNFUNC.GetGroupAccounts(CMB_SUPPLIER.EditValue, _CONN) & ")) "
                 Else
-                    GetWhere &= " and (PARTY.TrnasID in (" & CMB_SUPPLIER.EditValue & ")) "
+                    GetWhere &= partyJoin & "PARTY.TrnasID in (" & CMB_SUPPLIER.EditValue & ")) "
                 End If
             End If
 
 
         Catch ex As Exception
             XtraMessageBox.Show("GetWhere", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Function
 #End Region
