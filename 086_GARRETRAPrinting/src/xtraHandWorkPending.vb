@@ -370,7 +370,7 @@ Public Class xtraHandWorkPending
                         If strReturnVal.Trim.ToLower = "having" Then
                             strReturnVal = ""
                         Else
-                            strReturnVal = strReturnVal.Replace("and", "")
+                            strReturnVal = strReturnVal.Substring(0, strReturnVal.LastIndexOf(" and "))
                         End If
                 End Select
             Else
@@ -385,7 +385,7 @@ Public Class xtraHandWorkPending
                         If strReturnVal.Trim.ToLower = "having" Then
                             strReturnVal = ""
                         Else
-                            strReturnVal = strReturnVal.Replace("and", "")
+                            strReturnVal = strReturnVal.Substring(0, strReturnVal.LastIndexOf(" and "))
                         End If
                 End Select
             End If
