@@ -169,8 +169,9 @@ Public Class xtraInwOutPending
         ' DateTime.Parse reads the displayed date text in the current culture and throws if it
         ' cannot parse it. The Catch then returns an empty filter and shows the error. The
         ' yyyy/MM/dd form keeps the SQL date literal independent of that culture.
-        Dim pWhr As String = " where (billmaster.billdate between '" & DateTime.Parse(TXT_DT_FROM.Text).ToString("yyyy/MM/dd") & "' and '" & DateTime.Parse(TXT_DT_TO.Text).ToString("yyyy/MM/dd") & "') "
+        Dim pWhr As String = ""
         Try
+            pWhr = " where (billmaster.billdate between '" & DateTime.Parse(TXT_DT_FROM.Text).ToString("yyyy/MM/dd") & "' and '" & DateTime.Parse(TXT_DT_TO.Text).ToString("yyyy/MM/dd") & "') "
             ' Indexes follow the CMB_FITER item order PENDING, PAID, ALL. Index 2 adds no
             ' condition. GetHaving uses the same indexes, so reordering the items changes both
             ' filters.
