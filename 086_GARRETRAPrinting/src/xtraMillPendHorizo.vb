@@ -2,6 +2,7 @@ Public Class xtraMillPendHorizo
     Inherits DevExpress.XtraEditors.XtraForm
     Private _Services As RaldaDor.Services.Fetch
     Private _CONN As MySql.Data.MySqlClient.MySqlConnection
+    Private _CompanyID As Integer = 1
 #Region "Constructor"
     Public Sub New(ByVal database As String)
 
@@ -27,6 +28,7 @@ Public Class xtraMillPendHorizo
         Me.Text = "Mill Report"
         CMB_DTA_FLD.SelectedIndex = 0
         CMB_HO_FIELD.SelectedIndex = 0
+        _CompanyID = CompanyID
         Me.MdiParent = parant
         Me.Show()
     End Sub
@@ -43,7 +45,7 @@ Public Class xtraMillPendHorizo
                 " (SUM(`btrans`.PCS)- SUM(`btrans`.RPCS)) AS PCS_BAL FROM `billmaster` " & _
                 "INNER JOIN `btrans` ON (`billmaster`.TrnasID = `btrans`.BILLTRANSID) LEFT JOIN `accountmaster` " & _
                 "ON (`billmaster`.`AcTrnasID` = accountmaster.`TrnasID`) " & _
-                "WHERE (`billmaster`.CoID = 1) AND (`billmaster`.MenuType BETWEEN 3200 AND 3201) " & _
+                "WHERE (`billmaster`.CoID = " & _CompanyID.ToString() & ") AND (`billmaster`.MenuType BETWEEN 3200 AND 3201) " & _
                 "GROUP BY accountmaster.`TrnasID`, btrans.`ITEMCODE`  " & _
                 "HAVING QTY_BAL>0 " & _
                 "ORDER BY accountmaster.`AcName`,btrans.`DESC1`;"
