@@ -97,7 +97,7 @@ Partial Public Class xtraPartyPendlst
     Private Sub SetBookAccounts()
         Dim strsql As String = ""
         Dim tb As New DataTable
-        Dim strmenu As String = "0"
+        Dim strmenu As String = ""
         Try
             ' BETWEEN includes both ends, so types 200 and 299 are included.
             strsql = "select AcTrnasID from menumaster where (MenuType between 200 and 299)"
