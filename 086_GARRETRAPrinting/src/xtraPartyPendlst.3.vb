@@ -222,6 +222,7 @@ Partial Public Class xtraPartyPendlst
         Dim DS As New DataSet
         Try
             Cursor = Cursors.WaitCursor
+            If Not IsNothing(_xrep_pendlst) Then _xrep_pendlst.Dispose()
             _xrep_pendlst = New xtraPendlstrepo
             DS.Reset()
             DS.Tables.Add(PropulatePendingReport(False))
@@ -498,11 +499,11 @@ Partial Public Class xtraPartyPendlst
             strDates = " and (`recdtrn_trans`.`BillOrChqDate` BETWEEN '" & DateTime.Parse(Me.txtFromDate.Text).ToString("yyyy/MM/dd") & "' and '" & DateTime.Parse(Me.txtToDate.Text).ToString("yyyy/MM/dd") & "') "
             If billid <> 0 Then
                 ' For example, NetAmount 10000, TOT_AL 500, receipts totalling 4000 and RG_PAID
-                ' 200 give 10500 - (4000 - 200) = 6700. A bill with no receipts in the date range
-                ' returns no row, and the balance comes back as 0.
-                qry = "SELECT ((billmaster.NetAmount+billmaster.TOT_AL)-(ifnull(ABS(sum(recdtrn_trans.DrAmount)-sum(recdtrn_trans.CrAmount)),0)-billmaster.RG_PAID)) as BALANCE" & _
-                            " FROM billmaster LEFT JOIN recdtrn_trans ON (billmaster.TrnasID = recdtrn_trans.BillID) and (recdtrn_trans.`TypeID`<0)" & _
-                            " WHERE (billmaster.TrnasID = " & billid & ") " & strDates & " group by billmaster.TrnasID ;"
+                ' 200 give 10500 - (4000 + 200) = 6300. A bill with no receipts in the date range
+                ' still returns its row, with its full amount less RG_PAID.
+                qry = "SELECT ((billmaster.NetAmount+billmaster.TOT_AL)-(ifnull(ABS(sum(recdtrn_trans.DrAmount)-sum(recdtrn_trans.CrAmount)),0)+billmaster.RG_PAID)) as BALANCE" & _
+                            " FROM billmaster LEFT JOIN recdtrn_trans ON (billmaster.TrnasID = recdtrn_trans.BillID) and (recdtrn_trans.`TypeID`<0)" & strDates & _
+                            " WHERE (billmaster.TrnasID = " & billid & ") group by billmaster.TrnasID ;"
                 dtBAL = _Services.ExecuteQuery(qry, _CONN).Tables(0)
                 If dtBAL.Rows.Count > 0 Then
                     balance = CDbl(dtBAL.Rows(0)("BALANCE"))
