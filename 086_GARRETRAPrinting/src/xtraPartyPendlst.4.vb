@@ -98,7 +98,7 @@ Partial Public Class xtraPartyPendlst
                     End Select
                 End If
                 If togleUnadjusted.Checked Then
-                    _ST_HAVING_STRING = _ST_HAVING_STRING & " and (sbil_ref=0) "
+                    _ST_HAVING_STRING = " having (" & _ST_HAVING_STRING.Substring(" having ".Length) & ") and (sbil_ref=0) "
                 End If
 
                 If Me.CKD_CMB_COMP.Text.Trim.Length > 0 Then
