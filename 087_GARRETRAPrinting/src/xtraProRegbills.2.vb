@@ -128,7 +128,15 @@ Partial Public Class xtraProRegbills
     Private Sub xtraVATFrm201_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Closing by any route, including the Close button, disposes the helpers and closes the
         ' connection.
-        Me.CloseMe()
+        Try
+            _COMN_FUNC.Dispose()
+            _reportTble.Dispose()
+            _COMN_CTRLS.Dispose()
+            _Services.Dispose()
+        Catch ex As Exception
+        Finally
+            If IsNothing(_CONN) = False AndAlso _CONN.State <> ConnectionState.Closed Then _CONN.Close()
+        End Try
     End Sub
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
         Me.Close()
