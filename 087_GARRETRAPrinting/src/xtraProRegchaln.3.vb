@@ -170,7 +170,7 @@ Partial Public Class xtraProRegchaln
         Catch ex As Exception
             XtraMessageBox.Show("[PopulateData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
-            BillTable.Dispose()
+            If BillTable IsNot Nothing Then BillTable.Dispose()
             row = Nothing
             CoRepTable.Dispose()
         End Try
@@ -253,7 +253,7 @@ Partial Public Class xtraProRegchaln
                         "Left JOIN transportermaster ON (billmaster.TranportrCode=transportermaster.TrnasID) " & _
                         "Left JOIN hastemaster ON (billmaster.HasteCode=hastemaster.TrnasID) "
             SQLParams.Add(New MySqlParameter("@REPO_PERIOD", PeriodStat))
-            SQLParams.Add(New MySqlParameter("@REPO_TITLE", "'" & TXT_REP_TITLE.Text & "'"))
+            SQLParams.Add(New MySqlParameter("@REPO_TITLE", TXT_REP_TITLE.Text))
 
             If ColPopulate Then
                 ' The condition is always false, so the query returns the column schema with no
@@ -425,6 +425,7 @@ Partial Public Class xtraProRegchaln
         ' Needs a preview first, because the report instance is created in PrintCall. After the
         ' designer closes, the document is rebuilt and the layout list is reloaded so a newly
         ' saved layout appears.
+        If _xtraFindItemrepo Is Nothing Then Exit Sub
         _xtraFindItemrepo.ShowDesignerDialog()
         _xtraFindItemrepo.CreateDocument(True)
         _COMN_FUNC.LoadLayouts(CMB_LAY_OUT, _REPX_PATH, _REPX_FILE, True, False, 0, Nothing, False)
