@@ -172,7 +172,7 @@ Partial Public Class xtraProStock
                                             " IFNULL(SUM(PPCS),0)-IFNULL(SUM(SPCS),0) as OP_PCS,IFNULL(SUM(PQTY),0)-IFNULL(SUM(SQTY),0) as OP_QTY, 0 as PCS_INWARD,0 as QTY_INWARD,0 as PCS_OUTWARD,0 as QTY_OUTWARD,SPACE(1) AS DESG,SPACE(1) AS CARTONNO,SPACE(1) AS COLORCODE," & _
                                             "SPACE(1) AS COLORNO, SPACE(1) AS LOTNO, CAST(DATE_ADD('" & Date.Parse(mskFromDt.Text).ToString("yyyy/MM/dd") & "',INTERVAL -1 DAY) AS DATE) AS BILLDT, UPPER(CAST(MONTHNAME('" & Date.Parse(mskFromDt.Text).ToString("yyyy/MM/dd") & "') AS CHAR)) MONTH_NAME, " & _
                                             "CAST(DATE_FORMAT('" & Date.Parse(mskFromDt.Text).ToString("yyyy/MM/dd") & "','%Y%m') AS CHAR) MONTHHEADER, IFNULL(subitemgrp.GPNAME,SPACE(1)) AS SUB_GRP_NAME, " & _
-                                            "CAST(IFNULL(CONCAT(subitemgrp.GPNAME,'_',LPAD(subitemgrp.TrnasID,10,'0')),SPACE(1)) AS CHAR) AS SUB_GRP_HEADER, ITEMMASTER.ITCODE, ifnull(sum(BTRANS.WEIGHT),0) as OP_WEIGHT,0 as INW_WEIGHT, " & _
+                                            "CAST(IFNULL(CONCAT(subitemgrp.GPNAME,'_',LPAD(subitemgrp.TrnasID,10,'0')),SPACE(1)) AS CHAR) AS SUB_GRP_HEADER, ITEMMASTER.ITCODE, ifnull(sum(case when upper(menumaster.trans_type)='INWARD' or BTRANS.MENU_TYPE=-100 then BTRANS.WEIGHT else -BTRANS.WEIGHT end),0) as OP_WEIGHT,0 as INW_WEIGHT, " & _
                                             "0 as OUT_WEIGHT, companymaster.CoName as COM_NAME,TRIM(CONCAT(`companymaster`.CoShopNo,SPACE(1),`companymaster`.CoStreetRd,SPACE(1),companymaster.CoOthers,SPACE(1)," & _
                                             "(CASE WHEN LENGTH(TRIM(`companymaster`.CITYNAME))=0 THEN IFNULL(`citymaster`.CityName,'SURAT') ELSE `companymaster`.CITYNAME END),SPACE(1),UPPER(IFNULL(`statemaster`.StName,'GUJARAT')))) AS COM_ADD_JOINED,CONCAT(`companymaster`.CoPhone,SPACE(1),`companymaster`.CoMobile) AS COM_PHONE," & _
                                             "ITEMMASTER.ITEMDESC,BTRANS.TAKA,BTRANS.BATCHNO,BTRANS.TRNASID AS TRANS_ID,BTRANS.BRAND, 0 as QTY_COMMON " & _
@@ -181,6 +181,7 @@ Partial Public Class xtraProStock
                                             "left join billmaster on (btrans.`billtransid`=billmaster.`trnasid`) " & _
                                             "left join accountmaster on (billmaster.`actrnasid`=accountmaster.`trnasid`) " & _
                                             "left join subitemgrp on (itemmaster.`subgrpid`=subitemgrp.`trnasid`) " & _
+                                            "left join menumaster on (menumaster.menutype=btrans.menu_type) " & _
                                             "left join companymaster on (btrans.companyid=companymaster.trnasid) " & _
                                             "left join citymaster on (companymaster.CoCityCode=citymaster.trnasid) " & _
                                             "left join statemaster on (companymaster.CoState=statemaster.trnasid) " & _
@@ -206,8 +207,8 @@ Partial Public Class xtraProStock
                                             "IFNULL(subitemgrp.GPNAME,SPACE(1)) AS SUB_GRP_NAME, " & _
                                             "CAST(IFNULL(CONCAT(subitemgrp.GPNAME,'_',LPAD(subitemgrp.TrnasID,10,'0')),SPACE(1)) AS CHAR) AS SUB_GRP_HEADER, " & _
                                             "ITEMMASTER.ITCODE, " & _
-                                            "0 as OP_WEIGHT,(case when upper(menumaster.trans_type)='INWARD' then sum(BTRANS.WEIGHT) else 0 end) as INW_WEIGHT, " & _
-                                            "(case when upper(menumaster.trans_type)='INWARD' then 0 else sum(BTRANS.WEIGHT) end) as OUT_WEIGHT, " & _
+                                            "0 as OP_WEIGHT,sum(case when upper(menumaster.trans_type)='INWARD' then BTRANS.WEIGHT else 0 end) as INW_WEIGHT, " & _
+                                            "sum(case when upper(menumaster.trans_type)='INWARD' then 0 else BTRANS.WEIGHT end) as OUT_WEIGHT, " & _
                                             "companymaster.CoName as COM_NAME," & _
                                             "TRIM(CONCAT(`companymaster`.CoShopNo,SPACE(1),`companymaster`.CoStreetRd,SPACE(1),companymaster.CoOthers,SPACE(1)," & _
                                             "(CASE WHEN LENGTH(TRIM(`companymaster`.CITYNAME))=0 THEN IFNULL(`citymaster`.CityName,'SURAT') ELSE `companymaster`.CITYNAME END),SPACE(1),UPPER(IFNULL(`statemaster`.StName,'GUJARAT')))) AS COM_ADD_JOINED," & _
@@ -268,7 +269,7 @@ Partial Public Class xtraProStock
                                             IIf(CMB_DESG_TYPE.Text.Trim.Length > 0, " (CTRANS.desg_type in (" & _COMN_FUNC.GetComaSeperatedString(CMB_DESG_TYPE.EditValue) & ")) and ", "") & _
                                             IIf(cmbProduct.Text.Trim.Length > 0, " (CTRANS.ITEMCODE IN (" & cmbProduct.EditValue & ")) AND ", "") & _
                                             IIf(CHK_DESC2.Text.Trim.Length > 0, " (CTRANS.DESC2 IN (" & _COMN_FUNC.GetComaSeperatedString(CHK_DESC2.EditValue) & ")) AND ", "") & _
-                                            "(CTRANS.`COMPANYID` IN (" & cmbComapny.EditValue & ")) AND (CTRANS.`BILLDT`<'" & Date.Parse(mskFromDt.Text).ToString("yyyy/MM/dd") & "' AND YEAR(CTRANS.`BILLDT`)<>1979) " & _
+                                            "(CTRANS.`COMPANYID` IN (" & cmbComapny.EditValue & ")) AND (CTRANS.`MENU_TYPE`<>-100) AND (CTRANS.`BILLDT`<'" & Date.Parse(mskFromDt.Text).ToString("yyyy/MM/dd") & "' AND YEAR(CTRANS.`BILLDT`)<>1979) " & _
                                             " " & GrpCond & _
                                             "union all " & _
                                             "SELECT ACCOUNTMASTER.AcName AS PARTY,CAST(CONCAT(ACCOUNTMASTER.AcName,'_',ACCOUNTMASTER.TRNASID) AS CHAR) AS PARTY_HEADER," & _
