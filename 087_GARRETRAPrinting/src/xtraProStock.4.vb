@@ -97,7 +97,7 @@ Partial Public Class xtraProStock
         Dim _ChsQry As String = ""
         Dim _dtTble As New DataTable
         Try
-            _ChsQry = "select ifnull(btrans.party_ch,space(1)) as party_chno from billmaster left join btrans on (billmaster.trnasid=btrans.billtransid) where (billmaster.menutype between 100 and 199) and (billmaster.coid=" & _COMPANYID & ") and (btrans.itemcode=" & itemid & ") group by btrans.itemcode order by billmaster.billdate desc;"
+            _ChsQry = "select ifnull(btrans.party_ch,space(1)) as party_chno from billmaster left join btrans on (billmaster.trnasid=btrans.billtransid) where (billmaster.menutype between 100 and 199) and (billmaster.coid=" & _COMPANYID & ") and (btrans.itemcode=" & itemid & ") order by billmaster.billdate desc limit 1;"
             _dtTble = _COMN_FUNC.GetData(_ChsQry, _CONN, False)
             If _dtTble.Rows.Count > 0 Then
                 GetExpiryDate = CStr(_dtTble.Rows(0)("party_chno"))
