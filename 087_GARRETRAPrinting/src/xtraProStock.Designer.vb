@@ -1484,7 +1484,7 @@ Partial Class xtraProStock
         Me.rbStkOn.Properties.AppearanceReadOnly.Options.UseFont = True
         Me.rbStkOn.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         Me.rbStkOn.Properties.GlyphAlignment = DevExpress.Utils.HorzAlignment.[Default]
-        Me.rbStkOn.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Piece"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Quantity"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Weight")})
+        Me.rbStkOn.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Piece"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Quantity"), New DevExpress.XtraEditors.Controls.RadioGroupItem(Nothing, "Weight")})
         Me.rbStkOn.Size = New System.Drawing.Size(432, 25)
         Me.rbStkOn.StyleController = Me.layoutMainCtrl
         Me.rbStkOn.TabIndex = 11
