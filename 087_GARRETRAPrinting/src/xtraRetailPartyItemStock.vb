@@ -116,8 +116,10 @@ Public Class xtraRetailPartyItemStock
             _CTRLBNDING = Nothing
 
 
-            Me.Dispose(True)
-            GC.SuppressFinalize(Me)
+            If Not Me.Visible Then
+                Me.Dispose(True)
+                GC.SuppressFinalize(Me)
+            End If
         Catch ex As Exception
         Finally
             If IsNothing(_CONN) = False Then
