@@ -258,6 +258,10 @@ Partial Public Class xtraProStock
             Cursor.Current = Cursors.WaitCursor
             ' A new report object is created on every preview, so a layout loaded earlier does not
             ' carry over.
+            If Not IsNothing(_xtraStokrep) Then
+                pntCtrl.PrintingSystem = Nothing
+                _xtraStokrep.Dispose()
+            End If
             _xtraStokrep = New xtraProStockRepo
             ds.Tables.Add(PropulateReport(False))
             ' Writes the data together with its schema to Reports\PROSTOK\ProStok.xml on every
