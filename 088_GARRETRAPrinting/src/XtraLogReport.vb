@@ -157,11 +157,11 @@ Public Class XtraLogReport
     ''' </summary>
     Private Function GetWhere() As String
         Dim strRet As String = ""
-        ' Date.Parse reads the displayed text with the current culture, and the result is
-        ' rewritten as year/month/day for MySQL.
-        Dim FromDt As String = Date.Parse(TxtFromDate.Text).ToString("yyyy/MM/dd")
-        Dim ToDt As String = Date.Parse(TxtToDate.Text).ToString("yyyy/MM/dd")
         Try
+            ' Date.Parse reads the displayed text with the current culture, and the result is
+            ' rewritten as year/month/day for MySQL.
+            Dim FromDt As String = Date.Parse(TxtFromDate.Text).ToString("yyyy/MM/dd")
+            Dim ToDt As String = Date.Parse(TxtToDate.Text).ToString("yyyy/MM/dd")
             strRet = " where (logs.actiondt between '" + FromDt + "' and '" + ToDt + "') "
             If cmbCompany.Text.Trim.Length > 0 Then strRet = strRet & "and (logs.coid in (" & cmbCompany.EditValue & ")) "
             If cmbUsers.Text.Trim.Length > 0 Then strRet = strRet & "and (logs.userid in (" & cmbUsers.EditValue & ")) "
