@@ -67,6 +67,9 @@ Partial Public Class xtraInvoiceReg
 
     Private Sub SetCtrls()
 
+        Dim began1 As Boolean = False
+        Dim began2 As Boolean = False
+
         Try
 
             CMB_ENTRY_TYPES.SelectedIndex = 0
@@ -89,9 +92,11 @@ Partial Public Class xtraInvoiceReg
             ' Each BeginUpdate is paired with an EndUpdate further down, after both lists are
             ' rebuilt.
             CMB_COND_FLDS1.Properties.BeginUpdate()
+            began1 = True
             CMB_COND_FLDS1.Properties.Items.Clear()
 
             CMB_COND_FLDS2.Properties.BeginUpdate()
+            began2 = True
             CMB_COND_FLDS2.Properties.Items.Clear()
 
             ' NONE is always item 0, so selecting index 0 below picks NONE even when the table has
@@ -114,7 +119,9 @@ Partial Public Class xtraInvoiceReg
                 End If
             Next
 
+            began1 = False
             CMB_COND_FLDS1.Properties.EndUpdate()
+            began2 = False
             CMB_COND_FLDS2.Properties.EndUpdate()
             CMB_COND_FLDS1.SelectedIndex = 0
             CMB_COND_FLDS2.SelectedIndex = 0
@@ -123,6 +130,9 @@ Partial Public Class xtraInvoiceReg
             ' A failure part way through leaves the filters that were already filled, and the form
             ' still opens.
             DevExpress.XtraEditors.XtraMessageBox.Show("[SetCtrls]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        Finally
+            If began1 Then CMB_COND_FLDS1.Properties.EndUpdate()
+            If began2 Then CMB_COND_FLDS2.Properties.EndUpdate()
         End Try
 
     End Sub
@@ -216,7 +226,7 @@ Partial Public Class xtraInvoiceReg
 
         Try
 
-            Cursor = Cursors.Default
+            Cursor = Cursors.WaitCursor
 
             ' A new report is made on each click, and only the latest one is held in this field.
             If _xtraPaymntRegrepo IsNot Nothing Then
