@@ -80,7 +80,7 @@ Partial Public Class xtraInvoiceReg
                             ' keeps that column's default of 0. The ENTRY_TYPE column itself is
                             ' never copied.
                             If dtbreport.Columns.Contains(CStr(dr(cc.ColumnName))) Then
-                                If IsNothing(dr("AMOUNT")) Then
+                                If IsDBNull(dr("AMOUNT")) Then
                                     rowMain.Item(dr(cc.ColumnName)) = 0
                                 Else
                                     rowMain.Item(dr(cc.ColumnName)) = Val(dr("AMOUNT"))
@@ -154,7 +154,7 @@ Partial Public Class xtraInvoiceReg
                 dblTotalAdd = 0
                 TotalLess = 0
 
-                rowbilData = dtbreport.Select("BIL_HEADER='" & dr("BIL_HEADER") & "'")
+                rowbilData = dtbreport.Select("BIL_HEADER='" & dr("BIL_HEADER").ToString.Replace("'", "''") & "'")
                 If rowbilData.Length > 0 Then
                     ' Only the first row of each bill (c = 0) supplies the non-summed columns, so
                     ' each bill yields one register row before items are added.
@@ -173,10 +173,10 @@ Partial Public Class xtraInvoiceReg
                                 ' first for that reason, and any "_" column placed before it would
                                 ' be dropped from the balance.
                                 If cc.ColumnName.ToUpper = "_BILLAMT" Then
-                                    total = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER") & "'"))
+                                    total = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER").ToString.Replace("'", "''") & "'"))
                                     lessCommi = total
                                 ElseIf (cc.ColumnName.ToUpper = "_BROKERAGE") Or (cc.ColumnName.ToUpper = "_DALALI") Then
-                                    lessCommi = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER") & "'"))
+                                    lessCommi = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER").ToString.Replace("'", "''") & "'"))
                                     ' Subtracting the value times -1 adds it, so the stored sign
                                     ' decides the effect. For example, _BILLAMT 1000, a less
                                     ' column of -50 and _PAYMENT -600 give total 350, TOT_ADD 0
@@ -192,18 +192,18 @@ Partial Public Class xtraInvoiceReg
                                 ElseIf cc.ColumnName.ToUpper = "_PAYMENT" Then
                                     ' Payments change total but are kept out of TOT_ADD and
                                     ' TOT_LESS.
-                                    payment = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER") & "'"))
+                                    payment = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER").ToString.Replace("'", "''") & "'"))
                                     lessCommi = payment
                                     total = total - (lessCommi * -1)
                                 ElseIf cc.ColumnName.ToUpper.EndsWith("_ONAMT") Then
                                     ' The amount an add/less line was worked on is shown, not
                                     ' added to the balance.
-                                    lessCommi = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER") & "'"))
+                                    lessCommi = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER").ToString.Replace("'", "''") & "'"))
                                 Else
                                     If cc.ColumnName.Contains("_T.D") Then
-                                        lessCommi = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER") & "'"))
+                                        lessCommi = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER").ToString.Replace("'", "''") & "'"))
                                     Else
-                                        lessCommi = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER") & "'"))
+                                        lessCommi = Val(dtbreport.Compute("SUM([" & cc.ColumnName & "])", "BIL_HEADER='" & dr("BIL_HEADER").ToString.Replace("'", "''") & "'"))
                                     End If
                                     total = total - (lessCommi * -1)
                                     'added 26/06/2020
@@ -266,7 +266,7 @@ Partial Public Class xtraInvoiceReg
                         ' In item mode AddItemData adds rowMain itself with the first item line.
                         ' Later item rows carry only item fields and default totals of 0, so
                         ' summing totals across rows counts each bill once. A bill with no btrans
-                        ' lines is never added.
+                        ' lines is added without item fields.
                         If CHK_INC_ITEM.Checked = True Then
                             AddItemData(rowMain, dtbPaymentReg, CInt(Val(rowbilData(c).Item("BILID"))), CStr(dr("BIL_HEADER")), CInt(rowbilData(c).Item("MONTH_HEADER")), CStr(rowbilData(c).Item("MONTHS")))
                         Else
@@ -369,6 +369,7 @@ Partial Public Class xtraInvoiceReg
                 pTble.Rows.Add(dRow)
                 cnt = 1
             Next
+            If cnt = 0 Then pTble.Rows.Add(dRow)
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("[AddItemData]" & ControlChars.NewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
