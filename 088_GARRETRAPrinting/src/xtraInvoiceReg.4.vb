@@ -54,6 +54,7 @@ Partial Public Class xtraInvoiceReg
                     _ST_BILL_WHERE = " where (BILL.BillDate between " + ST_FRM_DT + " and " + ST_TO_DT + ") "
                     _ST_REC_WHERE = " where (BILL.BillDate between " + ST_FRM_DT + " and " + ST_TO_DT + ") "
                     _ST_JRNL_WHERE = " where (BILL.BillDate between " + ST_FRM_DT + " and " + ST_TO_DT + ") "
+                    _ST_BAL_WHERE = " where (1=1) "
                     _ST_JOIN = "LEFT"
                 End If
 
