@@ -58,6 +58,7 @@ Partial Public Class xtraPaymntReg
                     _cond_st_bill_where = " where (BILL.BillDate between " & stDateFr & " and " & stDateTo & ") "
                     _cond_st_rec_where = " where (BILL.BillDate between " & stDateFr & " and " & stDateTo & ") "
                     _cond_st_jrl_where = " where (BILL.BillDate between " & stDateFr & " and " & stDateTo & ") "
+                    _cond_st_cb_where = " where (1=1) "
                     sJoin = "LEFT"
                 End If
 
