@@ -242,6 +242,7 @@ Partial Public Class xtraRegister
 
 
         Catch ex As Exception
+            finalDT.Rows.Clear()
             XtraMessageBox.Show("[PopulateData]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             ' Only the source tables are disposed. finalDT holds its own copies of their values.
