@@ -215,7 +215,7 @@ Partial Public Class xtraTakaReg
                     Case 1
                 End Select
                 If rbFilters.SelectedIndex = 0 Then
-                    rowFilter = " having (BAL_QTY<>0) "
+                    rowFilter = " having (BAL_QTY<>0) AND (" & rowFilter.Substring(" having ".Length) & ") "
                 End If
             Else
                 whereClause = " WHERE (1=-1) "
