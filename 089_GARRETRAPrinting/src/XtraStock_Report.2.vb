@@ -263,13 +263,17 @@ Partial Public Class XtraStock_Report
                 If TAB_CTRL.SelectedTabPageIndex = 0 Then
                     ' The delete followed by the insert keeps one opening row per company and
                     ' stock type.
-                    myqry = "delete from stktype_trans where (stkt_id=" & stktypeid & ") and (companyid=" & companyid & "); commit;"
-                    comn_func.ExecuteQry(myqry, mysql_conn)
-                    myqry = "insert into stktype_trans (trnasid,stkt_id,companyid,op_pcs,op_qty,op_amt) values (@trnasid,@stkt_id,@companyid,@op_pcs,@op_qty,@op_amt); commit;"
                     ' The new row's trnasid comes from GetMaxNo on stktype_trans before the insert
                     ' runs.
                     trans_id = comn_func.GetMaxNo("stktype_trans", "trnasid", mysql_conn, "")
-                    Using mycmd As New MySqlCommand(myqry, mysql_conn)
+                    Using mytrans As MySqlTransaction = mysql_conn.BeginTransaction()
+                    myqry = "delete from stktype_trans where (stkt_id=" & stktypeid & ") and (companyid=" & companyid & ");"
+                    Using delcmd As New MySqlCommand(myqry, mysql_conn, mytrans)
+                        delcmd.CommandTimeout = mysql_conn.ConnectionTimeout
+                        delcmd.ExecuteNonQuery()
+                    End Using
+                    myqry = "insert into stktype_trans (trnasid,stkt_id,companyid,op_pcs,op_qty,op_amt) values (@trnasid,@stkt_id,@companyid,@op_pcs,@op_qty,@op_amt);"
+                    Using mycmd As New MySqlCommand(myqry, mysql_conn, mytrans)
                         ' The command timeout reuses the connection timeout value.
                         mycmd.CommandTimeout = mysql_conn.ConnectionTimeout
                         mycmd.Parameters.AddWithValue("@trnasid", trans_id)
@@ -279,6 +283,8 @@ Partial Public Class XtraStock_Report
                         mycmd.Parameters.AddWithValue("@op_qty", TXT_OP_QTY.EditValue)
                         mycmd.Parameters.AddWithValue("@op_amt", TXT_OP_AMT.EditValue)
                         mycmd.ExecuteNonQuery()
+                    End Using
+                    mytrans.Commit()
                     End Using
                     XtraMessageBox.Show("Opening stock values have been saved for stock type " & StrConv(CMB_STOCK_TYPE.Text, VbStrConv.ProperCase) & ".", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
