@@ -244,21 +244,21 @@ Partial Public Class XtraStock_Report
             If Not IsNothing(dt) Then
                 For Each R As DataRow In dt.Rows
                     ' Module matching is exact and case-sensitive, and rows of any other module
-                    ' are skipped. If dt holds several rows for one module, the last one
-                    ' overwrites the earlier values instead of adding to them.
-                    Select Case R.Item("module")
+                    ' are skipped. If dt holds several rows for one module, their values are
+                    ' added together.
+                    Select Case R.Item("module").ToString()
                         Case "GREY"
                             ' Index 0 is pieces and 1 is metres. Any other index, such as -1 with
                             ' nothing chosen, writes nothing for this module.
                             Select Case CMB_STOCK_ON.SelectedIndex
                                 Case 0
                                     'PCS
-                                    row_stock.Item("GREY_INWARD") = R.Item("op_pcs")
+                                    row_stock.Item("GREY_INWARD") = AddOpening(row_stock.Item("GREY_INWARD"), R.Item("op_pcs"))
                                     row_stock.Item("GREY_OUTWARD") = 0
                                     row_stock.Item("GREY_RETURN") = 0
                                 Case 1
                                     'MTR
-                                    row_stock.Item("GREY_INWARD") = R.Item("op_qty")
+                                    row_stock.Item("GREY_INWARD") = AddOpening(row_stock.Item("GREY_INWARD"), R.Item("op_qty"))
                                     row_stock.Item("GREY_OUTWARD") = 0
                                     row_stock.Item("GREY_RETURN") = 0
                             End Select
@@ -266,12 +266,12 @@ Partial Public Class XtraStock_Report
                             Select Case CMB_STOCK_ON.SelectedIndex
                                 Case 0
                                     'PCS
-                                    row_stock.Item("MILL_OUTWARD") = R.Item("op_pcs")
+                                    row_stock.Item("MILL_OUTWARD") = AddOpening(row_stock.Item("MILL_OUTWARD"), R.Item("op_pcs"))
                                     row_stock.Item("MILL_INWARD") = 0
                                     row_stock.Item("MILL_SHORTAGE") = 0
                                 Case 1
                                     'MTR
-                                    row_stock.Item("MILL_OUTWARD") = R.Item("op_qty")
+                                    row_stock.Item("MILL_OUTWARD") = AddOpening(row_stock.Item("MILL_OUTWARD"), R.Item("op_qty"))
                                     row_stock.Item("MILL_INWARD") = 0
                                     row_stock.Item("MILL_SHORTAGE") = 0
                             End Select
@@ -279,12 +279,12 @@ Partial Public Class XtraStock_Report
                             Select Case CMB_STOCK_ON.SelectedIndex
                                 Case 0
                                     'PCS
-                                    row_stock.Item("FINISH_INWARD") = R.Item("op_pcs")
+                                    row_stock.Item("FINISH_INWARD") = AddOpening(row_stock.Item("FINISH_INWARD"), R.Item("op_pcs"))
                                     row_stock.Item("FINISH_OUTWARD") = 0
                                     row_stock.Item("FINISH_RETURN") = 0
                                 Case 1
                                     'MTR
-                                    row_stock.Item("FINISH_INWARD") = R.Item("op_qty")
+                                    row_stock.Item("FINISH_INWARD") = AddOpening(row_stock.Item("FINISH_INWARD"), R.Item("op_qty"))
                                     row_stock.Item("FINISH_OUTWARD") = 0
                                     row_stock.Item("FINISH_RETURN") = 0
                             End Select
@@ -310,6 +310,12 @@ Partial Public Class XtraStock_Report
             row_stock = Nothing
         End Try
     End Sub
+
+    Private Function AddOpening(ByVal current As Object, ByVal value As Object) As Object
+        If IsDBNull(current) OrElse current Is Nothing Then Return value
+        If IsDBNull(value) OrElse value Is Nothing Then Return current
+        Return CDec(current) + CDec(value)
+    End Function
 
     ''' <summary>
     ''' Returns Nothing after showing the error when the query fails, and WriteOpeningData treats
