@@ -21,6 +21,10 @@ Public Class XtraStock_SetAccounts
     End Sub
 
     Public Sub XShow(ByVal parent As Form, ByVal companyid As Integer)
+        ' The constructor has already closed the form if the connection could not be opened.
+        If Me.IsDisposed OrElse IsNothing(comn_func) Then
+            Exit Sub
+        End If
         Me.Text = "Set Accounts for Stock Report"
         company_id = companyid
         LBL_AC_COUNTER.Text = ""
