@@ -183,6 +183,7 @@ Public Class xtraProdLedger
                 If SetData(DtaTble) Then
                     WriteToGrid(DtaTble)
                     SetReportTotal()
+                    GenerateReport = True
                 End If
             Else
                 XtraMessageBox.Show("There is no data.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
