@@ -232,7 +232,7 @@ Public Class xtraStkRepKLKTA
                 If SetData(DA_TBLE) = True Then
 
                     GenerateReport = WriteToGrid(DA_TBLE)
-                    SetReportTotal()
+                    If GenerateReport = True Then SetReportTotal()
 
                 End If
 
@@ -269,7 +269,7 @@ Public Class xtraStkRepKLKTA
 
         Dim iColIndex As Integer = 0
         Dim iColWidth As Integer = 0
-        Dim COL_FORMAT As String = CStr(IIf(CMB_STKON.SelectedIndex = 2, "0.000", "0"))
+        Dim COL_FORMAT As String = CStr(IIf(CMB_STKON.SelectedIndex = 0, "0", "0.000"))
 
         Try
 
@@ -598,6 +598,7 @@ Public Class xtraStkRepKLKTA
         Catch ex As Exception
 
             WriteToGrid = False
+            _PRINTDATA.Clear()
             XtraMessageBox.Show("[WriteToGrid]" & Microsoft.VisualBasic.vbNewLine &
                                 ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -800,6 +801,7 @@ Public Class xtraStkRepKLKTA
 
             XtraMessageBox.Show("[SetDetail]" & vbNewLine &
                     ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
 
         Finally
 
