@@ -55,6 +55,8 @@ Public Class xtraPaymentDetail
             TXT_DT_FROM.Focus()
         Else
             CloseMe()
+            Me.Dispose(True)
+            GC.SuppressFinalize(Me)
         End If
     End Sub
     Private Function InitializeCtrls() As Boolean
@@ -99,8 +101,6 @@ Public Class xtraPaymentDetail
             _COMNFUNC = Nothing
             _CTRLBNDING = Nothing
             _REPORT_SCHEMA.Dispose()
-            Me.Dispose(True)
-            GC.SuppressFinalize(Me)
         Catch ex As Exception
         Finally
             If Not IsNothing(_CONN) Then
