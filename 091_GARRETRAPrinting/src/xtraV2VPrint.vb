@@ -188,19 +188,19 @@ Public Class xtrav2vPrint
                 RB_PRINT_OPTN.Properties.Items(1).Enabled = False
                 RB_PRINT_OPTN.Properties.Items(2).Enabled = True
                 RB_PRINT_OPTN.Properties.Items(3).Enabled = True
-                RB_PRINT_OPTN.Properties.Items(2).Value = True
+                RB_PRINT_OPTN.SelectedIndex = 2
             Case 401 To 499
                 RB_PRINT_OPTN.Properties.Items(0).Enabled = False
                 RB_PRINT_OPTN.Properties.Items(1).Enabled = True
                 RB_PRINT_OPTN.Properties.Items(2).Enabled = True
                 RB_PRINT_OPTN.Properties.Items(3).Enabled = False
-                RB_PRINT_OPTN.Properties.Items(1).Value = True
+                RB_PRINT_OPTN.SelectedIndex = 1
             Case Else
                 RB_PRINT_OPTN.Properties.Items(0).Enabled = True
                 RB_PRINT_OPTN.Properties.Items(1).Enabled = False
                 RB_PRINT_OPTN.Properties.Items(2).Enabled = False
                 RB_PRINT_OPTN.Properties.Items(3).Enabled = False
-                RB_PRINT_OPTN.Properties.Items(0).Value = True
+                RB_PRINT_OPTN.SelectedIndex = 0
         End Select
         LoadLayouts()
     End Sub
