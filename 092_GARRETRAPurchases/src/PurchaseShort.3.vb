@@ -105,7 +105,7 @@ Partial Public Class PurchaseShort
                             ElseIf .Item(ii, grd.Party_AC) = "" Then
                                 If noMsg Then MessageBox.Show("Invalid Supplier.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             ElseIf Not validdate(.Item(ii, grd.sDate)) Then
-                                .Item(flx.Row, grd.sDate) = Format(Now.Date, "dd/MM/yyyy")
+                                .Item(ii, grd.sDate) = Format(Now.Date, "dd/MM/yyyy")
                             ElseIf Val(.Item(ii, grd.H_CoID)) = 0 Then
                                 If noMsg Then MessageBox.Show("Company ID is empty.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             ElseIf Val(.Item(ii, grd.Amount)) = 0 Then
@@ -135,7 +135,7 @@ Partial Public Class PurchaseShort
                     ElseIf .Item(mRow, grd.Party_AC) = "" Then
                         If noMsg Then MessageBox.Show("Invalid Supplier.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     ElseIf Not validdate(.Item(mRow, grd.sDate)) Then
-                        .Item(flx.Row, grd.sDate) = Format(Now.Date, "dd/MM/yyyy")
+                        .Item(mRow, grd.sDate) = Format(Now.Date, "dd/MM/yyyy")
                     ElseIf Val(.Item(mRow, grd.H_CoID)) = 0 Then
                         If noMsg Then MessageBox.Show("Company ID is empty.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     ElseIf Val(.Item(mRow, grd.Amount)) = 0 Then
