@@ -199,6 +199,7 @@ Partial Public Class PurchaseShort
                 cmd.ExecuteNonQuery()
             End Using
         Catch ex As Exception
+            masterid = 0
             Exceptions(ex.Message, "SaveInBillMaster")
         Finally
             ShowProcess(False, "")
