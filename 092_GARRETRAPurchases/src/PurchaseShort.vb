@@ -110,8 +110,12 @@ Partial Public Class PurchaseShort
                 Me.Close()
             End If
         Catch ex As Exception
-            ' After an error here the form may stay hidden.
+            ' After an error here a form that is still hidden is cleaned up and closed.
             Exceptions(ex.Message, "ShowMeNow")
+            If Not Me.Visible Then
+                frmPurchFix_FormClosed(Nothing, Nothing)
+                Me.Close()
+            End If
         End Try
 
     End Sub
