@@ -41,7 +41,7 @@ Partial Public Class PurchaseShort
                     ' reservation ID, so "V12;B7;345" gives VNo V12, a bill number built from B7,
                     ' and reservation 345.
                     Dim generatedArr() As String = Services.GenerateVoucherNumber(VoucherFor.Purchase, _DSerial, _mnyType, CoID, conn, 0).Split(";")
-                    If generatedArr.Length > 0 Then
+                    If generatedArr.Length > 2 Then
                         GeneratedBill = generatedArr(1)
                         .Item(.Row, grd.VNo) = generatedArr(0)
                         ' On the first reservation, H_preserve_vhno is filled only while it is
@@ -62,7 +62,7 @@ Partial Public Class PurchaseShort
                         Services.ReleaseVoucherReservation(Val(.Item(.Row, grd.H_VhReserveID)), _DSerial, conn)
                     End If
                     Dim generatedArr() As String = Services.GenerateVoucherNumber(VoucherFor.Purchase, _DSerial, _mnyType, CoID, conn, 0).Split(";")
-                    If generatedArr.Length > 0 Then
+                    If generatedArr.Length > 2 Then
                         GeneratedBill = generatedArr(1)
                         .Item(.Row, grd.VNo) = generatedArr(0)
                         .Item(.Row, grd.H_preserve_vhno) = generatedArr(0)
@@ -282,6 +282,7 @@ Partial Public Class PurchaseShort
     End Sub
 
     Private Sub cmb_Company_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmb_Company.SelectedIndexChanged
+        If cmb_Company.SelectedIndex < 0 Then Exit Sub
         Dim cmbitem As ItemData2 = cmb_Company.Items(cmb_Company.SelectedIndex)
         ' This only writes the company ID into the current row; a voucher is reserved for it only
         ' when AutoGenerations runs on that row.
