@@ -82,12 +82,14 @@ Partial Public Class purchasefrm
                                                 If Pcs > 0 Then .Item(rowFirstMatchingIndex, "Pcs") = .Item(rowIndex, "Pcs") + Pcs
                                                 .Item(rowFirstMatchingIndex, "Qty") = .Item(rowIndex, "Qty") + Qty
                                                 bVal = True
+                                                Exit For
                                             End If
                                         Else
                                             If rowFirstMatchingIndex = 0 Then rowFirstMatchingIndex = rowIndex
                                             If Pcs > 0 Then .Item(rowFirstMatchingIndex, "Pcs") = .Item(rowIndex, "Pcs") + Pcs
                                             .Item(rowFirstMatchingIndex, "Qty") = .Item(rowIndex, "Qty") + Qty
                                             bVal = True
+                                            Exit For
                                         End If
                                     End If
                                 End If
