@@ -143,10 +143,13 @@ Partial Public Class greypfrm
                                     .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, .Item(mRow, flxALCols.OnAmount), .Item(mRow, flxALCols.ALAmount), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), aParam.Length), COMPANY_DESIMALS_FORMAT)
                                     functionReturnValue = True
                                 Else
-                                    If Val(.GetDataDisplay(mRow, flxALCols.OnAmount)) <= 0 Then .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, .Item(mRow - 1, flxALCols.OutPut), .Item(mRow, flxALCols.ALAmount), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), aParam.Length), COMPANY_DESIMALS_FORMAT)
-                                    ' For later rows the gross Amount is passed as the OutPut
-                                    ' base.
-                                    .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, flx_ETotals.Item(0, "Amount"), .Item(mRow, flxALCols.ALAmount), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), aParam.Length), COMPANY_DESIMALS_FORMAT)
+                                    If Val(.GetDataDisplay(mRow, flxALCols.OnAmount)) <= 0 Then
+                                        .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, .Item(mRow - 1, flxALCols.OutPut), .Item(mRow, flxALCols.ALAmount), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), aParam.Length), COMPANY_DESIMALS_FORMAT)
+                                    Else
+                                        ' Otherwise, for later rows the gross Amount is passed as
+                                        ' the OutPut base.
+                                        .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, flx_ETotals.Item(0, "Amount"), .Item(mRow, flxALCols.ALAmount), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), aParam.Length), COMPANY_DESIMALS_FORMAT)
+                                    End If
                                     functionReturnValue = True
                                 End If
                             End If
