@@ -95,11 +95,10 @@ Partial Public Class greypfrm
                 Me.Cursor = Cursors.WaitCursor
 
                 CopiedString = ""
-                ' Column 0 is skipped, and every value is followed by ";". Three data columns "A",
-                ' "5", "2" give "A;5;2;". PasteRow writes element J - 1 back into column J, so it
-                ' relies on the same column order and on no value holding ";".
+                ' Column 0 is skipped, and every value is followed by a null character. PasteRow
+                ' writes element J - 1 back into column J, so it relies on the same column order.
                 For J As Integer = 1 To flx_Entry.Cols.Count - 1
-                    CopiedString = CopiedString & flx_Entry(flx_Entry.Row, J) & ";"
+                    CopiedString = CopiedString & flx_Entry(flx_Entry.Row, J) & ControlChars.NullChar
                 Next
             Else
                 MessageBox.Show("This option not available in Takawise Purchases.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -127,7 +126,7 @@ Partial Public Class greypfrm
                     If flx_Entry.Rows.Count > 1 Then
                         Me.Cursor = Cursors.WaitCursor
                         Dim mRow As Row
-                        Dim StrArr() As String = CopiedString.Split(";")
+                        Dim StrArr() As String = CopiedString.Split(ControlChars.NullChar)
 
                         ' Inserting at the current index pushes the current row down, and the
                         ' pasted row takes its place.
@@ -144,7 +143,7 @@ Partial Public Class greypfrm
                     Else
                         Me.Cursor = Cursors.WaitCursor
                         Dim mRow As Row
-                        Dim StrArr() As String = CopiedString.Split(";")
+                        Dim StrArr() As String = CopiedString.Split(ControlChars.NullChar)
 
                         mRow = flx_Entry.Rows.Add()
                         For J As Integer = 1 To flx_Entry.Cols.Count - 1
@@ -396,7 +395,7 @@ Partial Public Class greypfrm
                                 If flx.GetCellRange(MRow.Index, .Cols("desc1").Index).StyleDisplay.ForeColor = Color.Black Then
                                     ' The taka number is read before the row is removed, while
                                     ' MRow.Index still points at this row.
-                                    Call RemoveTakaEntries(CInt(.GetDataDisplay(MRow.Index, "TAKA")))
+                                    If IsNumeric(.GetDataDisplay(MRow.Index, "TAKA")) Then Call RemoveTakaEntries(CInt(.GetDataDisplay(MRow.Index, "TAKA")))
                                     flx.Rows.Remove(MRow.Index)
                                 Else
                                     MessageBox.Show("Row No. " & MRow.Index.ToString & " could not be removed." & vbNewLine & _
@@ -430,6 +429,7 @@ Partial Public Class greypfrm
         Catch ex As Exception
             Call Exceptions(ex.Message, "RemoveSelectedRows")
         Finally
+            flx.Redraw = True
             Call SetGrdSrNos(flx)
             MRow = Nothing
             Me.Cursor = Cursors.Default
