@@ -127,7 +127,7 @@ Partial Public Class greypfrm
         ' the bill, and a value kept in Me.Tag. Me.Tag is later passed to
         ' ReleaseVoucherReservation when the form closes or a bill is deleted.
         Dim Vhvals() As String = Services.GenerateVoucherNumber(RaldaDor.Services.VoucherFor.Purchase, _DSerial, _mnuType, _CompanyID, conn, 0).Split(";")
-        If Vhvals.Length > 0 Then
+        If Vhvals.Length > 2 Then
             GeneratedBill = Vhvals(1)
             txt_VucherNo.Text = Vhvals(0)
             Me.Tag = Val(Vhvals(2))
@@ -253,11 +253,15 @@ Partial Public Class greypfrm
     End Sub
 
     Private Sub txtmsk_Date_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtmsk_Date.Validating, txtmsk_ChkrDate.Validating, txtmsk_ChlnDate.Validating
-        ' Whichever of the three boxes raised the event, the check runs on txtmsk_Date's text. On
-        ' success that date is copied into cell (0,3) of flx_Misc.
+        ' Whichever of the three boxes raised the event, txtmsk_Date's text is checked against the
+        ' accounting period; a challan or checker date only has to be a date. On success
+        ' txtmsk_Date's date is copied into cell (0,3) of flx_Misc.
         If validator.ValidateTrasactionDate(txtmsk_Date.Text, _CompanyID, conn, _mnuType, True, False, True) = False Then
             ErrProvdr.SetError(txtmsk_Date, "Invalid date.")
+        ElseIf Not IsDate(CType(sender, Control).Text) Then
+            ErrProvdr.SetError(CType(sender, Control), "Invalid date.")
         Else
+            ErrProvdr.SetError(txtmsk_Date, "")
             ErrProvdr.SetError(sender, "")
             flx_Misc.Item(0, 3) = txtmsk_Date.Text
         End If
@@ -397,6 +401,7 @@ Partial Public Class greypfrm
         Catch ex As Exception
             Exceptions(ex.Message, "SelectVhItems")
         Finally
+            flx_Entry.Redraw = True
             LOADING_ORDER = False
         End Try
     End Sub
