@@ -41,7 +41,7 @@ Partial Public Class purchasefrm
                                 ' SrNo is shown with two digits and a trailing dot. For example, 5
                                 ' becomes "05." and 12 becomes "12.". A NULL becomes 0 with no
                                 ' dot.
-                                .Item(rw, ColID) = IIf(IsDBNull(fRow.Item(fclm.ColumnName)) = True, 0, IIf(fRow.Item(fclm.ColumnName) < 10, "0" & fRow.Item(fclm.ColumnName) & ".", fRow.Item(fclm.ColumnName) & "."))
+                                .Item(rw, ColID) = If(IsDBNull(fRow.Item(fclm.ColumnName)) = True, 0, IIf(fRow.Item(fclm.ColumnName) < 10, "0" & fRow.Item(fclm.ColumnName) & ".", fRow.Item(fclm.ColumnName) & "."))
                             ElseIf IsDate(fRow.Item(fclm.ColumnName)) = True Then
                                 ' This date test runs before the QTY, PCS and RATE checks. Any
                                 ' value that passes IsDate is cut to its first 10 characters and
@@ -138,7 +138,7 @@ Partial Public Class purchasefrm
                             ColID = CompareEPTColumns(flx_AddLess, fclm.ColumnName)
                             If ColID >= 0 Then
                                 If fclm.ColumnName.ToUpper = "SrNo".ToUpper Then
-                                    .Item(rw, ColID) = IIf(IsDBNull(fRow.Item(fclm.ColumnName)) = True, 0, IIf(fRow.Item(fclm.ColumnName) < 10, "0" & fRow.Item(fclm.ColumnName) & ".", fRow.Item(fclm.ColumnName) & "."))
+                                    .Item(rw, ColID) = If(IsDBNull(fRow.Item(fclm.ColumnName)) = True, 0, IIf(fRow.Item(fclm.ColumnName) < 10, "0" & fRow.Item(fclm.ColumnName) & ".", fRow.Item(fclm.ColumnName) & "."))
                                 ElseIf fclm.ColumnName.ToUpper = "PostInAccount".ToUpper Then
                                     ' "1" means checked. "-1" means no checkbox at all, and the
                                     ' cell is shaded. Any other value means unchecked.
