@@ -128,8 +128,10 @@ Partial Public Class purchasefrm
                                         SaveGARRETRAItemwise_AL(lBillID)
                                     End If
 
-                                    If dt.Rows.Count > 0 Then
-                                        SaveGSTItemwiseAccounts(dt, lBillID)
+                                    If dt.Rows.Count > 0 AndAlso Not SaveGSTItemwiseAccounts(dt, lBillID) Then
+                                        Exceptions("Could not Save GST Transactions into GARRETRA.", "SaveGSTItemwiseAccounts")
+                                        Me.Close()
+                                        Exit Sub
                                     End If
                                     _ComnFunc.UpdateTaxValuesInBillMaster(lBillID, conn, CHK_RCM.Checked)
                                     _ComnFunc.SplitGSTAmountForHSN(lBillID, flx_Entry, conn)
@@ -207,8 +209,10 @@ Partial Public Class purchasefrm
                                         SaveItemwise_AL(Val(txt_Bill.Tag))
                                         SaveGARRETRAItemwise_AL(Val(txt_Bill.Tag))
                                     End If
-                                    If dt.Rows.Count > 0 Then
-                                        SaveGSTItemwiseAccounts(dt, Val(txt_Bill.Tag))
+                                    If dt.Rows.Count > 0 AndAlso Not SaveGSTItemwiseAccounts(dt, Val(txt_Bill.Tag)) Then
+                                        Exceptions("Could not Save GST Transactions into GARRETRA.", "SaveGSTItemwiseAccounts")
+                                        Me.Close()
+                                        Exit Sub
                                     End If
                                     _ComnFunc.UpdateTaxValuesInBillMaster(Val(txt_Bill.Tag), conn, CHK_RCM.Checked)
                                     _ComnFunc.SplitGSTAmountForHSN(Val(txt_Bill.Tag), flx_Entry, conn)

@@ -187,11 +187,12 @@ Partial Public Class purchasefrm
         Return netrateamt
     End Function
 
-    Private Sub SaveGSTItemwiseAccounts(ByVal d As DataTable, ByVal billid As Integer)
+    Private Function SaveGSTItemwiseAccounts(ByVal d As DataTable, ByVal billid As Integer) As Boolean
         Dim ACTRANSID As Integer
+        SaveGSTItemwiseAccounts = True
         Try
-            ' Only rows with a positive rateamount are posted. An error ends the loop, and rows
-            ' already posted stay posted.
+            ' Only rows with a positive rateamount are posted. A posting that fails, or an error,
+            ' which ends the loop, makes the result False; rows already posted stay posted.
             For Each xrow As DataRow In d.Rows
                 If Val(xrow("rateamount")) > 0 Then
                     If Me.CHK_RCM.Checked Then
@@ -199,16 +200,17 @@ Partial Public Class purchasefrm
                         ' account instead of the party in txt_Account.Tag. The account is looked
                         ' up again for every row.
                         ACTRANSID = _ComnFunc.GetReverseChargeAccountID(conn)
-                        Me.Services.SaveGARRETRATransaction(CInt(Me.txt_VucherNo.Text), billid, Me.txt_Bill.Text, ACTRANSID, xrow("actransid"), _CompanyID, _mnuType, Date.Parse(Me.txtmsk_Date.Text), xrow("amount"), Me.flx_Misc_Defalt.Item(3, 1), "", Date.Parse("26/05/1979"), 0, 0, 0, "", "0", _UserID, "", Date.Parse("26/05/1979"), "0", xrow("altransid"), xrow("rateamount"), xrow("onamount"), _BrokerCode, _EPTemplateID, _AcYear, True, conn, 0, Me.SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0), False, 0, "", "ITEM")
+                        If Not Me.Services.SaveGARRETRATransaction(CInt(Me.txt_VucherNo.Text), billid, Me.txt_Bill.Text, ACTRANSID, xrow("actransid"), _CompanyID, _mnuType, Date.Parse(Me.txtmsk_Date.Text), xrow("amount"), Me.flx_Misc_Defalt.Item(3, 1), "", Date.Parse("26/05/1979"), 0, 0, 0, "", "0", _UserID, "", Date.Parse("26/05/1979"), "0", xrow("altransid"), xrow("rateamount"), xrow("onamount"), _BrokerCode, _EPTemplateID, _AcYear, True, conn, 0, Me.SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0), False, 0, "", "ITEM") Then SaveGSTItemwiseAccounts = False
                     Else
-                        Me.Services.SaveGARRETRATransaction(CInt(Me.txt_VucherNo.Text), billid, Me.txt_Bill.Text, Me.txt_Account.Tag, xrow("actransid"), _CompanyID, _mnuType, Date.Parse(Me.txtmsk_Date.Text), xrow("amount"), Me.flx_Misc_Defalt.Item(3, 1), "", Date.Parse("26/05/1979"), 0, 0, 0, "", "0", _UserID, "", Date.Parse("26/05/1979"), "0", xrow("altransid"), xrow("rateamount"), xrow("onamount"), _BrokerCode, _EPTemplateID, _AcYear, False, conn, 0, Me.SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0), False, 0, "", "ITEM")
+                        If Not Me.Services.SaveGARRETRATransaction(CInt(Me.txt_VucherNo.Text), billid, Me.txt_Bill.Text, Me.txt_Account.Tag, xrow("actransid"), _CompanyID, _mnuType, Date.Parse(Me.txtmsk_Date.Text), xrow("amount"), Me.flx_Misc_Defalt.Item(3, 1), "", Date.Parse("26/05/1979"), 0, 0, 0, "", "0", _UserID, "", Date.Parse("26/05/1979"), "0", xrow("altransid"), xrow("rateamount"), xrow("onamount"), _BrokerCode, _EPTemplateID, _AcYear, False, conn, 0, Me.SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0), False, 0, "", "ITEM") Then SaveGSTItemwiseAccounts = False
                     End If
                 End If
             Next
         Catch ex As Exception
+            SaveGSTItemwiseAccounts = False
             Exceptions(ex.Message, "SaveGSTItemwiseAccounts")
         End Try
-    End Sub
+    End Function
 
     Private Function CheckHSN() As Boolean
         Dim flag As Boolean
