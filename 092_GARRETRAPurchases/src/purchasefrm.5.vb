@@ -367,7 +367,7 @@ Partial Public Class purchasefrm
                     flx_Entry(0, ColIndex) = "AL_DESC"
                     flx_Entry.Cols(ColIndex).Name = "AL_DESC"
                     flx_Entry.Cols(ColIndex).Visible = False
-                    flx_Entry.Cols(ColIndex).DataType = GetType(Integer)
+                    flx_Entry.Cols(ColIndex).DataType = GetType(String)
                     flx_ETotals(0, ColIndex) = ""
                     flx_ETotals.Cols(ColIndex).Name = flx_Entry.Cols(ColIndex).Name
                     flx_ETotals.Cols(ColIndex).Visible = flx_Entry.Cols(ColIndex).Visible
