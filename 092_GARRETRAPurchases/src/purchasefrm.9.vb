@@ -83,7 +83,7 @@ Partial Public Class purchasefrm
                 Else
                     lbl_NetAmount.Text = "Amount : " & Format(Val(IIf(IsDBNull(rw_Master.Item("NetAmount")), (0), rw_Master.Item("NetAmount"))), COMPANY_DESIMALS_FORMAT)
                 End If
-                If Val(rw_Master.Item("RCM")) = 1 Then CHK_RCM.Checked = True Else CHK_RCM.Checked = False
+                If Val(IIf(IsDBNull(rw_Master.Item("RCM")), (0), rw_Master.Item("RCM"))) = 1 Then CHK_RCM.Checked = True Else CHK_RCM.Checked = False
                 ' Formatting and then reading back rounds to the company's decimals. For example,
                 ' 1234.567 with "0.00" gives 1234.57.
                 NET_AMOUNT = Val(Format(Val(IIf(IsDBNull(rw_Master.Item("NetAmount")), (0), rw_Master.Item("NetAmount"))), COMPANY_DESIMALS_FORMAT))
