@@ -373,10 +373,10 @@ Partial Public Class chcklistform
                     If _SETTINGS.SettingsTable.Rows.Count > 0 Then
                     Else
                         If _SETTINGS.SaveSettings(DTBLE_LEDGER, _REP_ID, _REP_FRM_ID, _REP_NAME) Then
-                            For Each col As DataColumn In _SETTINGS.SettingsTable.Columns
+                            For Each col As DataColumn In DTBLE_LEDGER.Columns
                                 .Cols(k).Name = col.ColumnName
                                 Select Case Mid(col.DataType.Name.ToUpper, 1, 3)
-                                    Case "DOU", "DES"
+                                    Case "DOU", "DEC"
                                         .Cols(k).UserData = col.ColumnName & ";" & col.ColumnName.Replace("_", " ") & ";1;" & "1;" & col.DataType.Name & ";" & k.ToString & ";" & .Cols(k).Width.ToString
                                     Case Else
                                         .Cols(k).UserData = col.ColumnName & ";" & col.ColumnName.Replace("_", " ") & ";1;" & "0;" & col.DataType.Name & ";" & k.ToString & ";" & .Cols(k).Width.ToString
