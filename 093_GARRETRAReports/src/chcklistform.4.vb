@@ -245,12 +245,12 @@ Partial Public Class chcklistform
                 If Me.GROUP_1_COL.Trim.Length = 0 Then
                     Me.cmb_gp1.SelectedIndex = 0
                 Else
-                    Me.cmb_gp1.SelectedText = Me.GROUP_1_COL
+                    Me.cmb_gp1.Text = Me.GROUP_1_COL
                 End If
                 If Me.GROUP_2_COL.Trim.Length = 0 Then
                     Me.cmb_gp2.SelectedIndex = 0
                 Else
-                    Me.cmb_gp2.SelectedText = Me.GROUP_2_COL
+                    Me.cmb_gp2.Text = Me.GROUP_2_COL
                 End If
             End With
         Catch ex As Exception
