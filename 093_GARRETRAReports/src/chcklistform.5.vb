@@ -273,8 +273,8 @@ Partial Public Class chcklistform
         Dim pExpTN As String = ""
         Dim pExpTF As String = ""
 
-        ' A rejected expression comes back with empty outputs, so saving clears the row's stored
-        ' formula; the editor closes either way.
+        ' A rejected expression returns False, so the row's stored formula is kept; an empty
+        ' editor clears it. The editor closes either way.
         If VerifyFormula(pExpTN, pExpTF) Then
             ' The tag holds the grid row that was current when the editor opened, and that row
             ' gets the formula.
@@ -324,11 +324,12 @@ Partial Public Class chcklistform
 
             If Not VerifyExpression(mAryFld, mAryOpr, pExpNormal, pExpformatted) Then
                 pExpNormal = "" : pExpformatted = ""
+                If mExp.Trim.Length > 0 Then Return False
             Else
 
             End If
-            ' True here only means no exception occurred; a rejected expression returns True with
-            ' both outputs emptied.
+            ' True here means the expression was accepted, or the editor was empty (both outputs
+            ' emptied), and no exception occurred; a rejected expression returns False.
             mRes = True
         Catch ex As Exception
             mRes = False
@@ -411,8 +412,8 @@ Partial Public Class chcklistform
         Return mRes
     End Function
     Private Sub txt_name_EditValueChanged(sender As Object, e As EventArgs) Handles txt_name.EditValueChanged
-        ' The tag keeps the last typed name so that unchecking save-as can restore it.
-        txt_name.Tag = txt_name.Text.Trim
+        ' The tag keeps the last name typed outside save-as so that unchecking save-as can restore it.
+        If Not chk_saveas.Checked Then txt_name.Tag = txt_name.Text.Trim
         btn_save.Enabled = txt_name.Text.Trim.Length > 0
     End Sub
     Private Sub chk_saveas_CheckedChanged(sender As Object, e As EventArgs) Handles chk_saveas.CheckedChanged
