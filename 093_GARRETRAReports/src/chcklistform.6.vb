@@ -65,7 +65,7 @@ Partial Public Class chcklistform
                     Next
                     Dim idx As Integer = _SETTINGS.GetColumnIndex(.Cols(.Col).Name, flx)
                     If idx < 0 Then
-                        cmb_sech_cols.Text = _SETTINGS.GetColumnIndex(.Cols(0).Name, flx)
+                        cmb_sech_cols.Text = .Cols(0).Name
                     Else
                         cmb_sech_cols.Text = .Cols(.Col).Name
                     End If
@@ -149,7 +149,7 @@ Partial Public Class chcklistform
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, My.Application.Info.Title & " - SearchText", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             Cursor = Cursors.Default
 
