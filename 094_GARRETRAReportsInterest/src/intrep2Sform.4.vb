@@ -230,6 +230,7 @@ Partial Public Class intrep2Sform
                             ' exactly from_menutype take the cheque-number path.
                             If Val(SplitRow.Item("MenuType")) > from_menutype And Val(SplitRow.Item("MenuType")) < To_menutype Then
                                 If CHK_LESS_SDAYS.Checked Then
+                                    intDays = If(chk_sday_fm_bill.Checked, Val(SplitRow.Item("PAY_DAYS")), Val(txt_sdays.Text))
                                     intDaysBtWeen = DateDiff(DateInterval.Day, DateTime.Parse(SplitRow.Item("AC_DATE").ToString()), EndDt) - intDays
 
                                 Else
@@ -293,6 +294,7 @@ Partial Public Class intrep2Sform
             ' Runs on success and on error, so the table is released and the progress bar hidden
             ' either way.
             dt.Dispose()
+            flx.Redraw = True
             ShowProbar(False)
         End Try
 
