@@ -194,6 +194,7 @@ Partial Public Class intrep2Sform
                 If CHK_LESS_SDAYS.Checked = False And Val(txt_extradays.Text) > 0 Then
                     r = .Rows.Add.Index
                     _dExINT = (_dExINT_SDAYS * Val(txt_Rate.Text)) / 100
+                    _INT_AMT = _dExINT
                     .Item(r, grdcol.dr_dt) = "Interest Amount:"
                     .Item(r, grdcol.dr_bno) = "Interest Amount:"
                     .Item(r, grdcol.dr_sdays) = _dExINT.ToString("0.00")
