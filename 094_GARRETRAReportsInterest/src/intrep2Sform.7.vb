@@ -26,7 +26,7 @@ Partial Public Class intrep2Sform
                         If arrDist.Contains(strSideBox) = False Then
                             arrDist.Add(strSideBox)
                             For j As Integer = .Rows.Fixed To lastRow - 1
-                                If Val(.GetDataDisplay(j, grdcol.dr_sdays)) = Val(strSideBox) Then
+                                If .GetDataDisplay(j, grdcol.dr_sdays).Trim.Length > 0 AndAlso Val(.GetDataDisplay(j, grdcol.dr_sdays)) = Val(strSideBox) Then
                                     dblBal += Val(.GetDataDisplay(j, grdcol.dr_amt))
                                 End If
                             Next
