@@ -73,9 +73,10 @@ Partial Public Class intrep2Sform
                 End If
             End If
         Catch ex As Exception
-            ' Errors are only shown, not rethrown. SaveJournals goes on to post even if the old
+            ' Errors are shown and rethrown, so SaveJournals does not post when the old
             ' voucher could not be removed.
             MessageBox.Show("[DeleteVoucher]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Throw
         Finally
             If IsNothing(MySqlRdr1) = False Then MySqlRdr1.Close()
         End Try
@@ -102,7 +103,7 @@ Partial Public Class intrep2Sform
                                 ' The TDS voucher gets its own master row and a freshly read
                                 ' voucher number. LastVoucherNo is overwritten here through ByRef.
                                 lastid = SaveMaster(LastVoucherNo)
-                                If SaveTransactionData(lastid, False) = True Then
+                                If lastid > 0 AndAlso SaveTransactionData(lastid, False) = True Then
                                     If SaveGARRETRATransaction(lastid, LastVoucherNo, False) = True Then
                                         RetVal = True
                                     End If
@@ -239,7 +240,7 @@ Partial Public Class intrep2Sform
 
                 If InterestPost Then
                     ' The side flag is True for positive interest. The TDS call below passes the
-                    ' inverse, so the TDS clearing record sits opposite the interest record.
+                    ' inverse for positive TDS, so the TDS clearing record sits opposite the interest record.
                     Retval = Services.SaveGARRETRATransaction(vhno, pTrid, "", Val(txt_account.Tag), Val(txtIntAcc.Tag), COMPANY_ID, _MENU_TYPE, txt_to_dt.Text, _
                                                        Math.Abs(_INT_AMT), 0, "", Date.Parse("26/05/1979"), 0, 0, 0, strRemark, "1", USER_ID, vhno, Date.Parse("26/05/1979"), "0", 0, _
                                                        Val(txt_Rate.Text), Math.Abs(_INT_ON_AMT), 0, 0, AC_YEAR, IIf(_INT_AMT > 0, True, False), _
@@ -247,7 +248,7 @@ Partial Public Class intrep2Sform
                 Else
                     Retval = Services.SaveGARRETRATransaction(vhno, pTrid, "", Val(txt_account.Tag), Val(txtTDSAC.Tag), COMPANY_ID, _MENU_TYPE, txt_to_dt.Text, _
                                                    Math.Abs(_TDS_AMT), 0, "", Date.Parse("26/05/1979"), 0, 0, 0, strRemark, "1", USER_ID, vhno, Date.Parse("26/05/1979"), "0", 0, _
-                                                   Val(txtTDS_perc.Text), Math.Abs(_INT_AMT), 0, 0, AC_YEAR, IIf(_INT_AMT > 0, False, True), _
+                                                   Val(txtTDS_perc.Text), Math.Abs(_TDS_ON_AMT), 0, 0, AC_YEAR, IIf(_TDS_AMT > 0, False, True), _
                                                       CONN, 0, False, 0, False, 0, "", "BILL", strRemark, "", "0", Nothing, False, 0)
                 End If
 
