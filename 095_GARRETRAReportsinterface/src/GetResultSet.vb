@@ -48,7 +48,7 @@ Public Class GetResultSet
     ''' through the clause fragments, and pDBPREFIX is passed to the procedure separately from
     ''' DB_PREFIX.
     ''' </summary>
-    Public Function GetAcCheckList(ByVal pCONN As MySql.Data.MySqlClient.MySqlConnection, Optional ByVal pWHERE As String = " ", Optional ByVal pGROUPBY As String = " group by garretra.`TrnasID` ", Optional ByVal pHAVING As String = " ", Optional ByVal pORDERBY As String = " group by GARRETRA.`VoucherNo`,GARRETRA.`AcDate`", Optional ByVal pDBPREFIX As String = "") As DataTable
+    Public Function GetAcCheckList(ByVal pCONN As MySql.Data.MySqlClient.MySqlConnection, Optional ByVal pWHERE As String = " ", Optional ByVal pGROUPBY As String = " group by garretra.`TrnasID` ", Optional ByVal pHAVING As String = " ", Optional ByVal pORDERBY As String = " order by GARRETRA.`VoucherNo`,GARRETRA.`AcDate`", Optional ByVal pDBPREFIX As String = "") As DataTable
         Dim DTab As New DataTable
         Try
             Using da As New MySql.Data.MySqlClient.MySqlDataAdapter("REPO_201_AC_CHEKLST", pCONN)
