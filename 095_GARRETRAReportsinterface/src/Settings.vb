@@ -247,7 +247,7 @@ Public Class Settings
                 dr = cmd.ExecuteReader()
                 ' If several rows match, the last one read wins.
                 While dr.Read
-                    If Not IsDBNull(dr.IsDBNull(0)) Then
+                    If Not dr.IsDBNull(0) Then
                         strExpression = dr.GetString("col_formula")
                     End If
                 End While
@@ -281,7 +281,7 @@ Public Class Settings
                 cmd.Parameters.AddWithValue("@col_name", ExpressionColumn)
                 dr = cmd.ExecuteReader()
                 While dr.Read
-                    If Not IsDBNull(dr.IsDBNull(0)) Then
+                    If Not dr.IsDBNull(0) Then
                         strExpression = dr.GetString("col_formula_f")
                     End If
                 End While
@@ -1049,7 +1049,7 @@ Public Class Settings
                 cmd.Parameters.AddWithValue("@col_name", pColumnName)
                 dr = cmd.ExecuteReader()
                 While dr.Read
-                    If Not IsDBNull(dr.IsDBNull(0)) Then
+                    If Not dr.IsDBNull(0) Then
                         ' This database overload returns True when no row matches or the query
                         ' fails, while the in-memory overload returns False for a missing row.
                         blnRepeatMode = Val(dr.GetString("col_repeat")) = 1
@@ -1208,7 +1208,7 @@ Public Class Settings
                     intVisibleCont = 0
                     For v As Integer = 0 To .Cols.Count - 1
                         If .Cols(v).Visible Then
-                            If Not v = .Cols("COL_FORMULA").Index Then intVisibleCont += .Cols(v).Index
+                            If Not v = .Cols("COL_FORMULA").Index Then intVisibleCont += .Cols(v).Width
                         End If
                     Next
                     .Cols("COL_FORMULA").Width = FLX_PRO.Width - intVisibleCont - 20
@@ -1718,13 +1718,13 @@ Public Class Settings
                 ' The lowest active group level stays visible, so each summary line shows its
                 ' group value.
                 If Not _Grp3 = "NONE" Then
-                    _flx.Cols(_Grp3).Visible = True
-                    _flx.Cols(_Grp2).Visible = False
+                    _flx.Cols(colGrp3).Visible = True
+                    _flx.Cols(colGrp2).Visible = False
                     If grpSrtByColNme.Trim.Length > 0 Then
                         _flx.Cols(grpSrtByColNme).Visible = False
                     End If
                 ElseIf Not _Grp2 = "NONE" Then
-                    _flx.Cols(_Grp2).Visible = True
+                    _flx.Cols(colGrp2).Visible = True
                     If grpSrtByColNme.Trim.Length > 0 Then
                         _flx.Cols(grpSrtByColNme).Visible = False
                     End If
@@ -1738,13 +1738,14 @@ Public Class Settings
                 If Not _Grp2 = "NONE" Then
                     ' In detail mode the group columns are hidden because their values already
                     ' appear in the header rows.
-                    _flx.Cols(_Grp2).Visible = False
+                    _flx.Cols(colGrp2).Visible = False
                 End If
 
                 If Not _Grp3 = "NONE" Then
-                    _flx.Cols(_Grp3).Visible = False
+                    _flx.Cols(colGrp3).Visible = False
                 End If
             End If
+            retVAL = True
         Catch ex As Exception
             retVAL = False
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - LoadEntries", MessageBoxButtons.OK, MessageBoxIcon.Warning)
