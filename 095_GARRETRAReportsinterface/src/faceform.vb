@@ -145,7 +145,7 @@ Public Class faceform
                 For iCol As Integer = 0 To .Cols.Count - 1
                     If .Cols(iCol).Visible Then
                         If iCol <> .Cols("COL_FORMULA").Index Then
-                            mCol = mCol + .Cols(iCol).Index
+                            mCol = mCol + .Cols(iCol).Width
                         End If
                     End If
                 Next
@@ -461,7 +461,7 @@ Public Class faceform
             flx.Enabled = Not mShow
             btn_remexps.Enabled = Not mShow
             btn_expre.Enabled = Not mShow
-            btn_save.Enabled = Not mShow
+            btn_save.Enabled = Not mShow AndAlso txt_name.Text.Trim.Length > 0
 
             'show/hide formula editor control
             If mShow Then
@@ -543,9 +543,9 @@ Public Class faceform
         Dim mExpressionNormal As String = ""
         Dim mExpressionFormalized As String = ""
         ' VerifyFormula returns True whenever no exception occurs, even for a rejected expression.
-        ' The outputs are then empty, so the row's formula cells are cleared. The editor closes
+        ' The outputs are then empty, so the row's formula cells are kept. The editor closes
         ' either way.
-        If VerifyFormula(mExpressionNormal, mExpressionFormalized) Then
+        If VerifyFormula(mExpressionNormal, mExpressionFormalized) AndAlso mExpressionNormal.Length > 0 Then
             flx.Item(lst_fmla_flds.Tag, "col_formula") = mExpressionNormal
             flx.Item(lst_fmla_flds.Tag, "col_formula_f") = mExpressionFormalized
         End If
@@ -679,7 +679,7 @@ Public Class faceform
     End Function
 
     Private Sub txt_name_EditValueChanged(sender As Object, e As EventArgs) Handles txt_name.EditValueChanged
-        txt_name.Tag = txt_name.Text.Trim
+        If Not chk_saveas.Checked Then txt_name.Tag = txt_name.Text.Trim
         btn_save.Enabled = txt_name.Text.Trim.Length > 0
 
     End Sub
