@@ -99,11 +99,11 @@ Partial Public Class itemledgrform
                         '
                         If _SETTINGS.SaveSettings(DTBLE_LEDGER, _REP_ID, _REP_FRM_ID, _REP_NAME) Then
 
-                            For Each column As DataColumn In _SETTINGS.SettingsTable.Columns
+                            For Each column As DataColumn In DTBLE_LEDGER.Columns
 
                                 .Cols(myColCounter).Name = column.ColumnName
                                 Select Case Mid(column.DataType.Name.ToUpper, 1, 3)
-                                    Case "DOU", "DES"
+                                    Case "DOU", "DEC"
                                         .Cols(myColCounter).UserData = column.ColumnName & ";" & column.ColumnName.Replace("_", " ") & ";1;1;" & column.DataType.Name & ";" & myColCounter.ToString & ";" & .Cols(myColCounter).Width.ToString
                                     Case Else
                                         .Cols(myColCounter).UserData = column.ColumnName & ";" & column.ColumnName.Replace("_", " ") & ";1;0;" & column.DataType.Name & ";" & myColCounter.ToString & ";" & .Cols(myColCounter).Width.ToString
