@@ -284,13 +284,13 @@ Partial Public Class itemledgrform
                 If (Me.GROUP_1_COL.Trim.Length = 0) Then
                     Me.cmb_gp1.SelectedIndex = 0
                 Else
-                    Me.cmb_gp1.SelectedText = Me.GROUP_1_COL
+                    Me.cmb_gp1.SelectedItem = Me.GROUP_1_COL
                 End If
 
                 If (Me.GROUP_2_COL.Trim.Length = 0) Then
                     Me.cmb_gp2.SelectedIndex = 0
                 Else
-                    Me.cmb_gp2.SelectedText = Me.GROUP_2_COL
+                    Me.cmb_gp2.SelectedItem = Me.GROUP_2_COL
 
                 End If
             End With
