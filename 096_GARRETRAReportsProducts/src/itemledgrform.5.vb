@@ -123,6 +123,10 @@ Partial Public Class itemledgrform
 
                                 For Each GROUP1ROW As DataRow In DTBL.Rows
 
+                                    ' Sub-group 1 values absent from this group get no heading or subtotal.
+                                    Dim GROUP1_ROWS As DataRow() = DTBLE_LEDGER.Select(GROUPON_COLM_NAME & "='" & ROW(GROUPON_COLM_NAME).ToString.Replace("'", "''") & "' AND " & GRP1ColName & "='" & GROUP1ROW(GRP1ColName).ToString.Replace("'", "''") & "'")
+                                    If GROUP1_ROWS.Length = 0 Then Continue For
+
                                     ' A blank sub-group 1 value gets no heading row.
                                     If GROUP1ROW(GRP1ColName).ToString.Trim.Length > 0 Then SetGrpHeader_1(GROUP1ROW(GRP1ColName), pLastRow, GRP1ColName)
 
@@ -132,7 +136,7 @@ Partial Public Class itemledgrform
 
                                     For Each GROUP2ROW As DataRow In DTBL2.Rows
 
-                                        CHILD_DT_SORT_NODE = DTBLE_LEDGER.Select(GRP2ColName & "='" & GROUP2ROW(GRP2ColName) & "' AND " & GRP1ColName & "='" & GROUP1ROW(GRP1ColName) & "' AND " & GROUPON_COLM_NAME & "='" & ROW(GROUPON_COLM_NAME) & "'")
+                                        CHILD_DT_SORT_NODE = DTBLE_LEDGER.Select(GRP2ColName & "='" & GROUP2ROW(GRP2ColName).ToString.Replace("'", "''") & "' AND " & GRP1ColName & "='" & GROUP1ROW(GRP1ColName).ToString.Replace("'", "''") & "' AND " & GROUPON_COLM_NAME & "='" & ROW(GROUPON_COLM_NAME).ToString.Replace("'", "''") & "'")
 
                                         If CHILD_DT_SORT_NODE.Length > 0 Then
 
@@ -150,7 +154,7 @@ Partial Public Class itemledgrform
 
                                     ' This subtotal covers all rows of this sub-group 1 value
                                     ' inside the current group, across every sub-group 2 value.
-                                    SetGrpTotal_1(DTBLE_LEDGER.Select(GROUPON_COLM_NAME & "='" & ROW(GROUPON_COLM_NAME) & "' AND " & GRP1ColName & "='" & GROUP1ROW(GRP1ColName) & "'"), pLastRow)
+                                    SetGrpTotal_1(GROUP1_ROWS, pLastRow)
 
                                     DTBL2.Dispose()
 
@@ -309,6 +313,8 @@ Partial Public Class itemledgrform
                 SetGrandTotal(pLastRow)
 
             End If
+
+            retVal = True
 
         Catch ex As Exception
             retVal = False
