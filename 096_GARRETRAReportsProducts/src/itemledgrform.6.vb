@@ -38,6 +38,7 @@ Partial Public Class itemledgrform
                             Case "CON"
                                 'CONCAT
                                 .Item(pLastRow, col) = ""
+                                Continue For
                             Case "AVG"
                                 'AVG
                                 dAmount = 0
@@ -105,6 +106,7 @@ Partial Public Class itemledgrform
                             Case "CON"
                                 'CONCAT
                                 .Item(pLastRow, col) = ""
+                                Continue For
                             Case "AVG"
                                 'AVG
                                 dAmount = 0
