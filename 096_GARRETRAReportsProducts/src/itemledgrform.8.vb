@@ -88,7 +88,7 @@ Partial Public Class itemledgrform
     End Function
 
     Private Sub txt_name_EditValueChanged(sender As Object, e As EventArgs) Handles txt_name.EditValueChanged
-        txt_name.Tag = txt_name.Text.Trim()
+        If Not chk_saveas.Checked Then txt_name.Tag = txt_name.Text.Trim()
         ' Saving needs a name that is not blank after trimming.
         btn_save.Enabled = (txt_name.Text.Trim().Length > 0)
     End Sub
@@ -202,7 +202,7 @@ Partial Public Class itemledgrform
                     ' The current column is preselected when _SETTINGS finds it in the grid.
                     COLH_index = _SETTINGS.GetColumnIndex(.Cols(.Col).Name, flx)
                     If COLH_index < 0 Then
-                        cmb_sech_cols.Text = _SETTINGS.GetColumnIndex(.Cols(0).Name, flx)
+                        cmb_sech_cols.Text = .Cols(0).Name
                     Else
                         cmb_sech_cols.Text = .Cols(.Col).Name
                     End If
@@ -275,7 +275,8 @@ Partial Public Class itemledgrform
                 End If
             End If
         Catch ex As Exception
-
+            btn_prev.Enabled = False : btn_next.Enabled = False
+            MessageBox.Show(ex.Message, My.Application.Info.Title & " - SearchText", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             Me.Cursor = Cursors.Default
         End Try
