@@ -68,6 +68,10 @@ Partial Public Class itemregierfrm
                 StrSQL &= " AND " & StrAccountSQL
             End If
 
+            If StrGroupAccountSQL.Trim.Length > 0 Then
+                StrSQL &= " AND " & StrGroupAccountSQL
+            End If
+
 
             If StrCompanySQL.Trim.Length > 0 Then
                 StrSQL &= " AND " & StrCompanySQL
@@ -321,6 +325,7 @@ Partial Public Class itemregierfrm
             End Using
         Catch ex As Exception
             MessageBox.Show("Routines: [GetTemplates]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            TABLE = Nothing
         Finally
             CONN.ChangeDatabase(Services.GetDBPrefix & _DATABASENAME)
         End Try
@@ -332,6 +337,8 @@ Partial Public Class itemregierfrm
         Dim RELEVNNVGROUP As DevExpress.XtraNavBar.NavBarGroup
         Dim BAROD As Integer = 0
         Try
+            Dim TEMPLATES As DataTable = GetTemplates()
+            If TEMPLATES Is Nothing Then Return False
 
             navbar.BeginUpdate()
 
@@ -344,7 +351,7 @@ Partial Public Class itemregierfrm
             ' Saved templates carry their TrnasID as the tag.
             AddNavGroupItem("New", RELEVNNVGROUP, 0)
 
-            For Each ROWE1 As DataRow In GetTemplates.Rows
+            For Each ROWE1 As DataRow In TEMPLATES.Rows
                 AddNavGroupItem(ROWE1("rep_name"), RELEVNNVGROUP, ROWE1("TrnasID"))
             Next
 
