@@ -117,7 +117,10 @@ Partial Public Class itemregierfrm
             Me.btn_show.Enabled = True
             flx.Focus()
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            Me.navbar.Enabled = True
+            Me.btn_show.Enabled = True
+            MessageBox.Show(ex.Message, My.Application.Info.Title & " [CallReport]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -142,15 +145,15 @@ Partial Public Class itemregierfrm
                     ' Default settings are created only when none are stored for this form id.
                     If _SETTINGS.SettingsTable.Rows.Count = 0 Then
                         If _SETTINGS.SaveSettings(DTBLE_LEDGER, _REP_ID, _REP_FRM_ID, _REP_NAME) = True Then
-                            For Each colCmn As DataColumn In _SETTINGS.SettingsTable.Columns
+                            For Each colCmn As DataColumn In DTBLE_LEDGER.Columns
                                 .Cols(RowPos).Name = colCmn.ColumnName
 
                                 SETT_COL_NAME = Mid(colCmn.DataType.Name.ToUpper, 1, 3)
 
 
-                                If SETT_COL_NAME = "DOU" OrElse SETT_COL_NAME = "DES" Then
+                                If SETT_COL_NAME = "DOU" OrElse SETT_COL_NAME = "DEC" Then
                                     ' UserData is "name;caption;1;flag;type;index;width", and the
-                                    ' flag is 1 for types starting with DOU or DES. For example,
+                                    ' flag is 1 for types starting with DOU or DEC. For example,
                                     ' String column ITEM_CODE at index 2, width 100, gives
                                     ' "ITEM_CODE;ITEM CODE;1;0;String;2;100".
                                     .Cols(RowPos).UserData = colCmn.ColumnName & ";" & colCmn.ColumnName.Replace("_", " ") & ";1;1;" & colCmn.DataType.Name & ";" & RowPos.ToString & ";" & .Cols(RowPos).Width.ToString
