@@ -117,7 +117,7 @@ Partial Public Class itemregierfrm
                                     For Each srow As DataRow In tbl.Rows
                                         ' Matches all three levels at once: second sub-group,
                                         ' first sub-group and the current top-level key.
-                                        dRows2 = DTBLE_LEDGER.Select(groupingColumnNAME2 & "='" & srow(groupingColumnNAME2) & "' AND " & groupingColumnNAME1 & "='" & srow1(groupingColumnNAME1) & "' AND " & groupingColumn1 & "=" & "'" & row(groupingColumn1) & "'")
+                                        dRows2 = DTBLE_LEDGER.Select(groupingColumnNAME2 & "='" & srow(groupingColumnNAME2).ToString.Replace("'", "''") & "' AND " & groupingColumnNAME1 & "='" & srow1(groupingColumnNAME1).ToString.Replace("'", "''") & "' AND " & groupingColumn1 & "=" & "'" & row(groupingColumn1) & "'")
                                         If dRows2.Length > 0 Then
                                             SetGrpHeader_2(dRows2(0)(groupingColumnNAME2), lastRow, groupingColumnNAME2)
                                             ' With column summary checked, detail rows are left
@@ -130,7 +130,7 @@ Partial Public Class itemregierfrm
                                     Next
                                     ' The level-1 total is computed again from all matching ledger
                                     ' rows, not added up from the level-2 totals above.
-                                    SetGrpTotal_1(DTBLE_LEDGER.Select(groupingColumn1 & "=" & "'" & row(groupingColumn1) & "'" & " AND " & groupingColumnNAME1 & "=" & "'" & srow1(groupingColumnNAME1) & "'"), lastRow)
+                                    SetGrpTotal_1(DTBLE_LEDGER.Select(groupingColumn1 & "=" & "'" & row(groupingColumn1) & "'" & " AND " & groupingColumnNAME1 & "=" & "'" & srow1(groupingColumnNAME1).ToString.Replace("'", "''") & "'"), lastRow)
                                     tbl.Dispose()
 
                                 Next
@@ -263,10 +263,12 @@ Partial Public Class itemregierfrm
                 SetGrandTotal(lastRow)
             End If
 
+            loadEntriesRet = True
         Catch ex As Exception
             ' Errors are shown, not rethrown. Rows already added stay in the grid.
             loadEntriesRet = False
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - LoadEntries", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return loadEntriesRet
         Finally
             dRows = Nothing
             dRows1 = Nothing
