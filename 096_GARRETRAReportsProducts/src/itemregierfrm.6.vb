@@ -154,7 +154,8 @@ Partial Public Class itemregierfrm
                                 ' The calculation type is used as the DataTable aggregate name.
                                 ' For example, SUM on column Qty becomes "SUM([Qty])". The empty
                                 ' filter takes every row, and COUNT here skips null values.
-                                pTotalVal = DTBLE_LEDGER.Compute(pType & "([" & .Cols(i).Name & "])", "")
+                                Dim pComputed As Object = DTBLE_LEDGER.Compute(pType & "([" & .Cols(i).Name & "])", "")
+                                pTotalVal = If(IsDBNull(pComputed), 0, Convert.ToDouble(pComputed))
                                 Select Case Mid$(_SETTINGS.GetColumnDataType(.Cols(i).Name), 1, 3).ToUpper
                                     Case "DOU", "DEC"
                                         .Item(pLastRow, i) = pTotalVal.ToString(COMPANY_DESIMALS_FORMAT)
