@@ -400,7 +400,7 @@ Partial Public Class itemregierfrm
     End Sub
 
     Private Sub btn_print_Click(sender As Object, e As EventArgs) Handles btn_print.Click
-        flx.SaveExcel("C:\REPORT.XLS", 8, 8)
+        flx.SaveExcel(IO.Path.Combine(IO.Path.GetTempPath(), "REPORT.XLS"), 8, 8)
         flx.PrintGrid("PAYREG", 21)
     End Sub
 
