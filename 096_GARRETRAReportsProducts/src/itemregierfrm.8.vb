@@ -109,8 +109,8 @@ verifyexit:
     End Function
 
     Private Sub txt_name_EditValueChanged(sender As Object, e As EventArgs) Handles txt_name.EditValueChanged
-        ' Tag holds the last trimmed name, so turning save-as off can put it back.
-        txt_name.Tag = txt_name.Text.Trim
+        ' Tag holds the last trimmed name entered outside save-as, so turning save-as off can put it back.
+        If Not chk_saveas.Checked Then txt_name.Tag = txt_name.Text.Trim
         ' Saving needs a name that is not blank.
         btn_save.Enabled = txt_name.Text.Trim.Length > 0
     End Sub
@@ -158,7 +158,7 @@ verifyexit:
                 End Select
             End If
         Else
-            If txt_account.EditValue.ToString.Trim.Length > 0 Then
+            If txt_account.EditValue IsNot Nothing AndAlso txt_account.EditValue.ToString.Trim.Length > 0 Then
                 Select Case cmb_account.Text.ToUpper
                     Case "ACCOUNT", "PARTY GROUP", "BROKER", "A/C WITH ADD"
                         Dim drv As DataRowView = Me.txt_account.GetSelectedDataRow
@@ -224,7 +224,7 @@ verifyexit:
                     ' again whenever the column changes.
                     Dim mColindex As Integer = _SETTINGS.GetColumnIndex(.Cols(.Col).Name, flx)
                     If mColindex < 0 Then
-                        cmb_sech_cols.Text = _SETTINGS.GetColumnIndex(.Cols(0).Name, flx)
+                        cmb_sech_cols.Text = .Cols(0).Name
                     Else
                         cmb_sech_cols.Text = .Cols(.Col).Name
                     End If
@@ -301,7 +301,7 @@ verifyexit:
                     End If
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, My.Application.Info.Title & " - SearchText", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
