@@ -40,15 +40,14 @@ Partial Public Class pretrnfrm
                 'update only the add/less amount
                 mRtn = _Services.SaveGARRETRATransaction(CInt(VoucherNoEdit.Text), mBillMasterID, BillNoEdit.Text, lueAccount.EditValue, lueParty.EditValue, _COMPANYID, _MENU_TYPE,
                                                 Date.Parse(BillDateBox.Text), (NET_AMOUNT - ACTUAL_NET_AMOUNT), 0, "", Date.Parse("26/05/1979"),
-                                                GetTotalPcs(), GetTotalQty(), 0, mNarration, mPDCValues(2), _USERID, mPDCValues(1), Date.Parse(mPDCValues(0)), "0", 0, 0, 0, 0, _EPTID,
+                                                GetTotalPcs(), GetTotalQty(), 0, mNarration, billclear, _USERID, mPDCValues(1), Date.Parse(mPDCValues(0)), "0", 0, 0, 0, 0, _EPTID,
                                                 _ACYEAR, IIf((NET_AMOUNT - ACTUAL_NET_AMOUNT) > 0, False, True), _CONN, 0, SINGLE_ACCOUNT_POSTING, 0, False, IIf(SINGLE_ACCOUNT_POSTING, NET_AMOUNT - ACTUAL_NET_AMOUNT, 0), "", "BILL",
                                                 "", "", "0", Date.MinValue, False, 0)
-                mRtn = True
             Else
                 'Update actual bill price
                 mRtn = _Services.SaveGARRETRATransaction(CInt(VoucherNoEdit.Text), mBillMasterID, BillNoEdit.Text, lueParty.EditValue, lueAccount.EditValue, _COMPANYID, _MENU_TYPE,
                                                 Date.Parse(BillDateBox.Text), ACTUAL_NET_AMOUNT, 0, "", Date.Parse("26/05/1979"),
-                                                GetTotalPcs(), GetTotalQty(), 0, mNarration, mPDCValues(2), _USERID, mPDCValues(1), Date.Parse(mPDCValues(0)), "0", 0, 0, 0, 0, _EPTID,
+                                                GetTotalPcs(), GetTotalQty(), 0, mNarration, billclear, _USERID, mPDCValues(1), Date.Parse(mPDCValues(0)), "0", 0, 0, 0, 0, _EPTID,
                                                 _ACYEAR, True, _CONN, 0, False, 0, False, IIf(SINGLE_ACCOUNT_POSTING, NET_AMOUNT, 0), "", "BILL",
                                                 "", "", "0", Date.MinValue, False, 0)
             End If
@@ -90,15 +89,15 @@ Partial Public Class pretrnfrm
                                 Select Case .Item(i, flxALCols.Behavior).ToString.ToUpper
                                     Case "ADD", "VAT", "EXCISE", "CST", "EXCESS", "HEDUC", "EDUC", "STAX", "INTEREST", "IGST", "SGST", "CGST"
                                         If .GetDataDisplay(i, flxALCols.CalWithBill) = "0" Then
-                                            ' mRtn is overwritten for each posted row, so the
-                                            ' returned value reflects only the last row posted.
-                                            mRtn = _Services.SaveGARRETRATransaction(CInt(VoucherNoEdit.Text), mBillMasterID, BillNoEdit.Text, lueParty.EditValue, .Item(i, flxALCols.ACTransID), _COMPANYID, _MENU_TYPE,
+                                            ' mRtn stays False once any posted row fails, so the
+                                            ' returned value reflects every row posted.
+                                            mRtn = mRtn And _Services.SaveGARRETRATransaction(CInt(VoucherNoEdit.Text), mBillMasterID, BillNoEdit.Text, lueParty.EditValue, .Item(i, flxALCols.ACTransID), _COMPANYID, _MENU_TYPE,
                                                                             Date.Parse(BillDateBox.Text), .Item(i, flxALCols.ALAmount), 0, "", Date.Parse("26/05/1979"),
                                                                             0, 0, 0, "", mPDCValues(2), _USERID, mPDCValues(1), Date.Parse(mPDCValues(0)), "0", .Item(i, flxALCols.TransID),
                                                                             .Item(i, flxALCols.RateAmount), .Item(i, flxALCols.OnAmount), 0, _EPTID, _ACYEAR, True, _CONN, 0, False, 0, False, 0, "", "BILL",
                                                                             "", "", "0", Date.MinValue, False, 0)
                                         Else
-                                            mRtn = _Services.SaveGARRETRATransaction(CInt(VoucherNoEdit.Text), mBillMasterID, BillNoEdit.Text, lueParty.EditValue, .Item(i, flxALCols.ACTransID), _COMPANYID, _MENU_TYPE,
+                                            mRtn = mRtn And _Services.SaveGARRETRATransaction(CInt(VoucherNoEdit.Text), mBillMasterID, BillNoEdit.Text, lueParty.EditValue, .Item(i, flxALCols.ACTransID), _COMPANYID, _MENU_TYPE,
                                                                             Date.Parse(BillDateBox.Text), .Item(i, flxALCols.ALAmount), 0, "", Date.Parse("26/05/1979"),
                                                                             0, 0, 0, "", mPDCValues(2), _USERID, mPDCValues(1), Date.Parse(mPDCValues(0)), "0", .Item(i, flxALCols.TransID),
                                                                             .Item(i, flxALCols.RateAmount), .Item(i, flxALCols.OnAmount), 0, _EPTID, _ACYEAR, True, _CONN, 0, SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0), False, 0, "", "BILL",
@@ -106,13 +105,13 @@ Partial Public Class pretrnfrm
                                         End If
                                     Case Else
                                         If .GetDataDisplay(i, flxALCols.CalWithBill) = "0" Then
-                                            mRtn = _Services.SaveGARRETRATransaction(CInt(VoucherNoEdit.Text), mBillMasterID, BillNoEdit.Text, lueParty.EditValue, .Item(i, flxALCols.ACTransID), _COMPANYID, _MENU_TYPE,
+                                            mRtn = mRtn And _Services.SaveGARRETRATransaction(CInt(VoucherNoEdit.Text), mBillMasterID, BillNoEdit.Text, lueParty.EditValue, .Item(i, flxALCols.ACTransID), _COMPANYID, _MENU_TYPE,
                                                                             Date.Parse(BillDateBox.Text), .Item(i, flxALCols.ALAmount), 0, "", Date.Parse("26/05/1979"),
                                                                             0, 0, 0, "", mPDCValues(2), _USERID, mPDCValues(1), Date.Parse(mPDCValues(0)), "0", .Item(i, flxALCols.TransID),
                                                                             .Item(i, flxALCols.RateAmount), .Item(i, flxALCols.OnAmount), 0, _EPTID, _ACYEAR, False, _CONN, 0, False, 0, False, 0, "", "BILL",
                                                                             "", "", "0", Date.MinValue, False, 0)
                                         Else
-                                            mRtn = _Services.SaveGARRETRATransaction(CInt(VoucherNoEdit.Text), mBillMasterID, BillNoEdit.Text, lueParty.EditValue, .Item(i, flxALCols.ACTransID), _COMPANYID, _MENU_TYPE,
+                                            mRtn = mRtn And _Services.SaveGARRETRATransaction(CInt(VoucherNoEdit.Text), mBillMasterID, BillNoEdit.Text, lueParty.EditValue, .Item(i, flxALCols.ACTransID), _COMPANYID, _MENU_TYPE,
                                                                             Date.Parse(BillDateBox.Text), .Item(i, flxALCols.ALAmount), 0, "", Date.Parse("26/05/1979"),
                                                                             0, 0, 0, "", mPDCValues(2), _USERID, mPDCValues(1), Date.Parse(mPDCValues(0)), "0", .Item(i, flxALCols.TransID),
                                                                             .Item(i, flxALCols.RateAmount), .Item(i, flxALCols.OnAmount), 0, _EPTID, _ACYEAR, False, _CONN, 0, SINGLE_ACCOUNT_POSTING, IIf(SINGLE_ACCOUNT_POSTING, 1, 0), False, 0, "", "BILL",
