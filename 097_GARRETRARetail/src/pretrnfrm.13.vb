@@ -73,7 +73,7 @@ Partial Public Class pretrnfrm
             Next
             LoadBillMaster = True
         Catch ex As Exception
-            LoadBillMaster = True
+            LoadBillMaster = False
             XtraMessageBox.Show("[LoadBillMaster]" & ControlChars.NewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             ds.Dispose()
@@ -302,6 +302,7 @@ Partial Public Class pretrnfrm
 
                                     ' Initialize the controls to save a new record - 13/10/2011
                                     PrepareToNewBill(REPEAT_PARTY_ACCOUNT)
+                                    result = True
                                 End If
                             End If
                         End If
@@ -313,9 +314,10 @@ Partial Public Class pretrnfrm
 
             End If
         Catch ex As Exception
-
+            XtraMessageBox.Show("[RemoveBill]" & ControlChars.NewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
+        Return result
     End Function
 
     Private Sub txtVHNO_Validating(sender As Object, e As CancelEventArgs) Handles VoucherNoEdit.Validating
