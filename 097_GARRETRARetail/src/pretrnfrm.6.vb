@@ -23,7 +23,7 @@ Partial Public Class pretrnfrm
 
                 ' With an empty lookup list nothing is copied, and the lister stays open because
                 ' this exits before ShowItemLister.
-                If flx_ItemList.Rows.Count < 1 Then
+                If flx_ItemList.Rows.Count <= flx_ItemList.Rows.Fixed Then
                     Exit Sub
                 End If
 
