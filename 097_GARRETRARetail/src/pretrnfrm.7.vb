@@ -155,6 +155,8 @@ Partial Public Class pretrnfrm
             End If
 
         Catch ex As Exception
+            flx.Redraw = True
+            XtraMessageBox.Show("[RemoveSelectedRows]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             'Additional Code Lines.
             SetGrdSrNos(flx)
