@@ -222,10 +222,10 @@ Partial Public Class pretrnfrm
                                                             .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), objExpr.Length), COMPANY_DESIMALS_FORMAT)
                                 End If
                                 ' For rows after the first, the stored OutPut is the one computed
-                                ' here against the gross amount, since this assignment always runs
-                                ' last.
+                                ' here against the running OutPut of the row above, since this
+                                ' assignment always runs last.
                                 .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, _
-                                                        flx_ETotals.Item(0, "Amount"), .Item(mRow, flxALCols.ALAmount), _
+                                                        .Item(mRow - 1, flxALCols.OutPut), .Item(mRow, flxALCols.ALAmount), _
                                                         .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), objExpr.Length), COMPANY_DESIMALS_FORMAT)
                                 Return True
                             End If
