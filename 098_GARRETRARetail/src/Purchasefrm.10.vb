@@ -90,6 +90,7 @@ Partial Public Class Purchasefrm
         Try
             With flx_MRP
                 mVariation = Val(.GetDataDisplay(mRow, mrpcol.VARIATION))
+                mMRP = Val(.GetDataDisplay(mRow, mrpcol.MRP))
                 ' Both loops start at mRow, so the running MRP is taken from the edited row before
                 ' any other row changes.
                 For i As Integer = mRow To 1 Step -1
@@ -105,7 +106,7 @@ Partial Public Class Purchasefrm
                     End If
                 Next
                 ' Reset so that the downward pass takes its MRP from the edited row again.
-                mMRP = 0
+                mMRP = Val(.GetDataDisplay(mRow, mrpcol.MRP))
                 For i As Integer = mRow To .Rows.Count - 1
                     If .GetCellCheck(i, mrpcol.sel) = C1.Win.C1FlexGrid.CheckEnum.Checked Then
                         If i <> mRow Then
