@@ -97,6 +97,7 @@ Partial Public Class Purchasefrm
         Dim _Voucher As String = ""
         Dim _UniqueNo As String = ""
         Dim RcUniq As Integer = 0
+        Dim schemaTrimmed As Boolean = False
         Dim copydt As New DataTable
         Try
             Cursor = Cursors.WaitCursor
@@ -193,7 +194,8 @@ Partial Public Class Purchasefrm
                             ' The leading "p" is stripped before comparing. dcs then holds only
                             ' the btrans columns the grid lacks, and every later row reuses that
                             ' trimmed list.
-                            If (BilTransID = 1) Then
+                            If Not schemaTrimmed Then
+                                schemaTrimmed = True
                                 For v As Integer = 0 To .Parameters.Count - 1
                                     colname = Mid(.Parameters(v).ParameterName, 2, (.Parameters(v).ParameterName.Length)).Trim.ToUpper
                                     ctr = 0
