@@ -62,7 +62,7 @@ Partial Public Class Purchasefrm
             LoadBillMaster = True
 
         Catch ex As Exception
-            LoadBillMaster = True
+            LoadBillMaster = False
             XtraMessageBox.Show("[LoadBillMaster]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
         Finally
@@ -101,7 +101,7 @@ Partial Public Class Purchasefrm
                             If dc.ColumnName.ToUpper = "SrNo".ToUpper Then
                                 'To dispaly 0 instead of . in sr no
 
-                                .Item(RowIndex, ColIndex) = IIf(IsDBNull(dr(dc.ColumnName)), 0, IIf(dr(dc.ColumnName) < 10, "0" & dr(dc.ColumnName) & ".", dr(dc.ColumnName) & "."))
+                                .Item(RowIndex, ColIndex) = If(IsDBNull(dr(dc.ColumnName)), CObj(0), If(dr(dc.ColumnName) < 10, "0" & dr(dc.ColumnName) & ".", dr(dc.ColumnName) & "."))
                             Else
 
                                 flx_Entry.Item(RowIndex, ColIndex) = IIf(IsDBNull(dr(dc.ColumnName)), 0, dr(dc.ColumnName))
@@ -200,7 +200,7 @@ Partial Public Class Purchasefrm
 
                                 If dc.ColumnName.ToUpper = "SrNo".ToUpper Then
 
-                                    .Item(RowIndex, ColIndex) = IIf(IsDBNull(dr(dc.ColumnName)), 0, IIf(dr(dc.ColumnName) < 10, "0" & dr(dc.ColumnName) & ".", dr(dc.ColumnName) & "."))
+                                    .Item(RowIndex, ColIndex) = If(IsDBNull(dr(dc.ColumnName)), CObj(0), If(dr(dc.ColumnName) < 10, "0" & dr(dc.ColumnName) & ".", dr(dc.ColumnName) & "."))
                                 ElseIf dc.ColumnName.ToUpper = "PostInAccount".ToUpper Then
 
                                     ' "1" is checked and "0" or any other value is unchecked. "-1"
@@ -305,6 +305,7 @@ Partial Public Class Purchasefrm
                                     ' Barcodes are matched by bill key alone, without company or
                                     ' menu type.
                                     If _Services.ExecuteQuery("DELETE FROM barcodes WHERE BILLTRANSID=" & unq, True, _CONN) = True Then
+                                        Success = True
                                         XtraMessageBox.Show("Purchase Bill [" & Me.txtBNO.Text & "] has been removed successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         ' The form is reset only after every removal has
                                         ' succeeded.
@@ -319,14 +320,16 @@ Partial Public Class Purchasefrm
                 XtraMessageBox.Show("The Bill reference key is empty or invalid.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         Catch ex As Exception
-
+            XtraMessageBox.Show("[RemoveBill]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
+        RemoveBill = Success
 
     End Function
 
 
     Private Sub cmbTransport_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbTransport.SelectedIndexChanged
         Dim itm As ItemData2
+        If cmbTransport.SelectedIndex < 0 Then Exit Sub
         itm = cmbTransport.Properties.Items(cmbTransport.SelectedIndex)
         cmbTransport.Tag = itm.b
     End Sub
