@@ -35,7 +35,7 @@ Partial Public Class Purchasefrm
                             flx.Col = FindColumn("Desc1")
                         End If
                     End If
-                    If FindColumn("SIZES") Then flx.Item(flx.Row, "SIZES") = "N/A"
+                    If FindColumn("SIZES") >= 0 Then flx.Item(flx.Row, "SIZES") = "N/A"
 
                 Case Else
                     If flx.Rows.Count > 1 Then
@@ -55,7 +55,7 @@ Partial Public Class Purchasefrm
             End Select
             flx.Focus()
         Catch ex As Exception
-
+            XtraMessageBox.Show("[InsertNewRowAtLast]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             ' Runs in Finally, so rows are renumbered even when validation refused the new row or
             ' an error occurred.
