@@ -13,7 +13,7 @@ Partial Public Class Purchasefrm
         Try
             With flx_ItemList
                 ' With an empty list nothing is copied and the lister stays open.
-                If .Rows.Count < 1 Then Return
+                If .Rows.Count <= .Rows.Fixed Then Return
                 Dim prevItemCode As Double = Val(flx_Entry.GetDataDisplay(flx_Entry.Row, "ItemCode"))
                 Dim sCol As String
                 Dim I As Integer
