@@ -169,7 +169,7 @@ Partial Public Class Purchasefrm
                                 Return True
                             Else
                                 If Val(.GetDataDisplay(mRow, flxALCols.OnAmount)) <= 0 Then .Item(mRow, flxALCols.OutPut) = Format(GetAddLessOutPut(flx_AddLess, mRow, CDbl(.Item(mRow - 1, flxALCols.OutPut)), CDbl(.Item(mRow, flxALCols.ALAmount)), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), Amt.Length), COMPANY_DESIMALS_FORMAT)
-                                .Item(mRow, flxALCols.OutPut) = Format(GetAddLessOutPut(flx_AddLess, mRow, CDbl(flx_ETotals.Item(0, "Amount")), CDbl(.Item(mRow, flxALCols.ALAmount)), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), Amt.Length), COMPANY_DESIMALS_FORMAT)
+                                .Item(mRow, flxALCols.OutPut) = Format(GetAddLessOutPut(flx_AddLess, mRow, CDbl(.Item(mRow - 1, flxALCols.OutPut)), CDbl(.Item(mRow, flxALCols.ALAmount)), .Item(mRow, flxALCols.Behavior), .Item(mRow, flxALCols.CalWithBill), Amt.Length), COMPANY_DESIMALS_FORMAT)
                                 Return True
                             End If
                         Case Else
