@@ -144,7 +144,7 @@ Partial Public Class Purchasefrm
     Private Sub AutoGenerations()
         Dim _value As String() = _Services.GetVoucherInfo(_MENU_TYPE, _COMPANYID, _CONN).Split(";"c)
 
-        If _value.Length > 0 Then
+        If _value.Length > 0 AndAlso _value(0).Trim <> "" Then
             ' The first ';'-separated field is taken as the proposed voucher number. The bill
             ' number box is cleared for the new entry.
             txtVHNO.Text = _value(0)
@@ -222,6 +222,11 @@ Partial Public Class Purchasefrm
         Me.Close()
     End Sub
 
+    Private Function PartyFilterValue() As String
+        If IsNothing(lueParty.EditValue) OrElse lueParty.EditValue.ToString.Trim = "" Then Return "0"
+        Return lueParty.EditValue.ToString
+    End Function
+
     'MOVE NEXT AND PREVIOUS WITHIN A PARTY
     Private Sub ManagePreNextButns()
 
@@ -234,7 +239,7 @@ Partial Public Class Purchasefrm
 
             ' When chkbxSelMve is checked, stepping is limited to bills of the selected party.
             If chkbxSelMve.Checked = True Then
-                strQuery = "AcTrnasID=" & lueParty.EditValue & " AND VoucherNo>" & MAXVHID.ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString
+                strQuery = "AcTrnasID=" & PartyFilterValue() & " AND VoucherNo>" & MAXVHID.ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString
             Else
                 strQuery = "VoucherNo>" & MAXVHID.ToString & " And CoID = " & _COMPANYID.ToString & " And MenuType = " & _MENU_TYPE.ToString
             End If
@@ -253,7 +258,7 @@ Partial Public Class Purchasefrm
             End If
 
             If chkbxSelMve.Checked = True Then
-                strQuery = "AcTrnasID=" & lueParty.EditValue & " AND VoucherNo<" & MINVHID.ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString
+                strQuery = "AcTrnasID=" & PartyFilterValue() & " AND VoucherNo<" & MINVHID.ToString & " AND CoID=" & _COMPANYID.ToString & " AND MenuType=" & _MENU_TYPE.ToString
             Else
                 strQuery = "VoucherNo<" & MINVHID.ToString & " And CoID = " & _COMPANYID.ToString & " And MenuType = " & _MENU_TYPE.ToString
             End If
