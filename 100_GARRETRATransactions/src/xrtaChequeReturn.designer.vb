@@ -141,7 +141,7 @@ Partial Class xrtaChequeReturn
         Me.RBOPTION.Properties.Appearance.Options.UseFont = True
         Me.RBOPTION.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         Me.RBOPTION.Properties.Columns = 2
-        Me.RBOPTION.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Deposited"), New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Issued")})
+        Me.RBOPTION.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Deposited"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Issued")})
         Me.RBOPTION.Properties.ReadOnly = True
         Me.RBOPTION.Size = New System.Drawing.Size(191, 27)
         Me.RBOPTION.TabIndex = 2
