@@ -48,6 +48,7 @@ Public Class xrtaChequeReturn
     ''' and the dialog is skipped if the search returns False.
     ''' </summary>
     Public Function xShow(parant As Form, CompanyID As Integer, UserID As Integer, ACYEAR As String, Optional MenuType As Integer = 0, Optional VoucherNo As Integer = 0, Optional CHQNO As String = "") As Boolean
+        If Me.IsDisposed Then Return _RETURN
         Me.Text = "Cheque Return"
         BTN_SAVE.Enabled = False
         _COMPANYID = CompanyID
@@ -127,7 +128,7 @@ Public Class xrtaChequeReturn
     ''' of their boxes.
     ''' </summary>
     Private Function SearchCheque() As Boolean
-        Dim RtnBln As Boolean = True
+        Dim RtnBln As Boolean = False
         Dim CHQN As String = TXT_CHQNO.Text
         Dim SqlStr As String = ""
         Dim _dt As New DataTable
@@ -162,6 +163,7 @@ Public Class xrtaChequeReturn
                     TXT_RET_CHRGE.Focus()
                     ' Save stays disabled until a cheque has been loaded.
                     BTN_SAVE.Enabled = True
+                    RtnBln = True
                 Else
                     XtraMessageBox.Show("Cheque doesn't exist.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
@@ -184,9 +186,6 @@ Public Class xrtaChequeReturn
     ''' </summary>
     Private Sub TXT_BOOK_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TXT_BNK_CHRG_AC.KeyPress
         Select Case Asc(e.KeyChar.ToString.ToUpper)
-            Case Keys.Delete
-                TXT_BNK_CHRG_AC.Text = ""
-                TXT_BNK_CHRG_AC.Tag = 0I
             Case Keys.A To Keys.Z
                 e.Handled = True
                 Dim bnkLister As New GARRETRA.Listers.acLister(_CONN)
@@ -220,6 +219,12 @@ Public Class xrtaChequeReturn
                 End If
                 SendKeys.Send("{TAB}")
         End Select
+    End Sub
+    Private Sub TXT_BNK_CHRG_AC_KeyDown(sender As Object, e As KeyEventArgs) Handles TXT_BNK_CHRG_AC.KeyDown
+        If e.KeyCode = Keys.Delete Then
+            TXT_BNK_CHRG_AC.Text = ""
+            TXT_BNK_CHRG_AC.Tag = 0I
+        End If
     End Sub
     Private Sub BTN_SAVE_Click(sender As System.Object, e As System.EventArgs) Handles BTN_SAVE.Click
         ' A cheque must be loaded; its voucher id is 0 until a search succeeds.
@@ -290,6 +295,8 @@ Public Class xrtaChequeReturn
                             End If
                         End If
                     End If
+                Else
+                    Exit Function
                 End If
                 ' The statement carries its own commit.
                 SqlStr = "update recdtrn set CHQ_RET='1' where (TrnasID=" & Val(TXT_CHQNO.Tag) & "); commit;"
@@ -373,8 +380,7 @@ Public Class xrtaChequeReturn
                     ITYPE & ") ORDER BY recdtrn_trans.BillOrChqDate DESC LIMIT 1;"
             _dt = _Services.ExecuteQuery(SqlStr, _CONN).Tables(0)
             ' With no other slip, the date stays 1979/05/26, the voucher stays 0 and the cheque
-            ' and remark stay empty. _SITYPE also stays 0, so the Tallied reset below then matches
-            ' MenuType 0.
+            ' and remark stay empty. _SITYPE is then read from the bill itself.
             If _dt.Rows.Count > 0 Then
                 ' yyyy/MM/dd is the date form written into the SQL literal.
                 RECD_DT = Date.Parse(_dt.Rows(0)("RECD_DT")).ToString("yyyy/MM/dd")
@@ -382,6 +388,9 @@ Public Class xrtaChequeReturn
                 RECD_CHQ = _dt.Rows(0)("RECD_CHQ")
                 BREMARK = _dt.Rows(0)("BREMARK")
                 _SITYPE = _dt.Rows(0)("MenuType")
+            Else
+                _dt = _Services.ExecuteQuery("select MenuType from billmaster where (TrnasID=" & BILLID & ");", _CONN).Tables(0)
+                If _dt.Rows.Count > 0 Then _SITYPE = _dt.Rows(0)("MenuType")
             End If
             SqlStr = "UPDATE BILLMASTER SET RECPAYAMOUNT=" & _
                 _RECD_AMT & ",RECD_DT='" & _
