@@ -276,9 +276,10 @@ Partial Public Class xtraAutoEntries
                         strTrans = strTrans & ")," & vbCr
                         strTrans = Mid(strTrans, 1, strTrans.Length - 2) & ";"
                         strQuery = strSql + vbCr + strTrans
-                        ' Result is overwritten on each pass, so the ledger step below depends on
-                        ' the last detail insert.
+                        ' The loop stops at the first failed detail insert, so the ledger step below
+                        ' runs only when every detail insert succeeded.
                         Result = Services.ExecuteQuery(strQuery, True, CONN)
+                        If Not Result Then Exit For
                     Next
 
                     ' Pending UI messages are processed here so _CANCEL can change before the
