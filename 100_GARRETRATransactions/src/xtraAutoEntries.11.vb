@@ -271,11 +271,13 @@ RETURNBACK:
         Dim AMT As Double = 0
         Dim SQL As String = ""
         Dim dt As New DataTable
-        ' These dates are parsed outside the Try, so an unparsable From or To text reaches the
-        ' caller instead of giving 0. Both ends are moved back one year.
-        Dim pre_year_dt1 As Date = DateAdd(DateInterval.Year, -1, Date.Parse(txtFrom.Text))
-        Dim pre_year_dt2 As Date = DateAdd(DateInterval.Year, -1, Date.Parse(txtTo.Text))
+        ' These dates are parsed inside the Try, so an unparsable From or To text gives 0.
+        ' Both ends are moved back one year.
+        Dim pre_year_dt1 As Date
+        Dim pre_year_dt2 As Date
         Try
+            pre_year_dt1 = DateAdd(DateInterval.Year, -1, Date.Parse(txtFrom.Text))
+            pre_year_dt2 = DateAdd(DateInterval.Year, -1, Date.Parse(txtTo.Text))
 
             ' Tag is used as the schema qualifier for garretra. When it is blank the total stays
             ' 0.
@@ -305,9 +307,11 @@ RETURNBACK:
         Dim AMT As Double = 0
         Dim SQL As String = ""
         Dim dt As New DataTable
-        Dim pre_year_dt1 As Date = Date.Parse(txtFrom.Text)
-        Dim pre_year_dt2 As Date = Date.Parse(txtTo.Text)
+        Dim pre_year_dt1 As Date
+        Dim pre_year_dt2 As Date
         Try
+            pre_year_dt1 = Date.Parse(txtFrom.Text)
+            pre_year_dt2 = Date.Parse(txtTo.Text)
 
             ' Unlike the previous-year total, this query has no MenuType filter.
             SQL = "select sum(DrAmount)-sum(CrAmount) as AMT from garretra where (CompanyID=" & Me.COMPANY_ID & ") AND " _
