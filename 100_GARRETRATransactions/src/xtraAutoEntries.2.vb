@@ -81,6 +81,7 @@ Partial Public Class xtraAutoEntries
     ''' it uses.
     ''' </summary>
     Public Sub ShowMeNow(parant As Form, companyid As Integer, userid As Integer, pYear As String)
+        Try
         Me.MdiParent = parant
         Me.Text = "Multiple Journal"
         Me.COMPANY_ID = companyid
@@ -103,6 +104,10 @@ Partial Public Class xtraAutoEntries
         '' LOAD ADD LESS AMOUNT LIST
         Me.LoadAddLess()
         imgListMenus.SelectedIndex = 0
+        Catch ex As Exception
+            Me.CloseMe()
+            Throw
+        End Try
         Me.Show()
         Me.SetYears()
         Me.SetInitialValues()
