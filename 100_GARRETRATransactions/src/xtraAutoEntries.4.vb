@@ -247,7 +247,7 @@ Partial Public Class xtraAutoEntries
                             ' the same name.
                             .Item(cnt, dc.ColumnName) = dr.Item(dc.ColumnName)
                         Else
-                            .SetCellCheck(cnt, CInt("SEL"), CheckEnum.Unchecked)
+                            .SetCellCheck(cnt, .Cols("SEL").Index, CheckEnum.Unchecked)
                         End If
                         ' Two-digit serial number, e.g. row 7 gives "07".
                         .Item(cnt, flxALCols.SrNo) = cnt.ToString("00")
@@ -277,14 +277,14 @@ Partial Public Class xtraAutoEntries
                         sqlStr = "select menumaster.`MenuDesc`,menumaster.`MenuType`, menumaster.`AcTrnasID`,concat(accountmaster.`AcName`,' [',accountmaster.`accode`,']') as accode,accountmaster.`AcName` as account, " & _
                         "ifnull(sum(garretra.`DrAmount`)-sum(garretra.`CrAmount`),0) as bal from menumaster left join `accountmaster` on (menumaster.`AcTrnasID`=accountmaster.`TrnasID`) " & _
                         "left join garretra on (garretra.`AcTrnasID`=menumaster.`AcTrnasID` and garretra.`CompanyID`=" & COMPANY_ID & ") where " & _
-                        "menumaster.`ParantMenu`='Payments' group by garretra.`AcTrnasID` order by menumaster.`MenuType` "
+                        "menumaster.`ParantMenu`='Payments' group by menumaster.`MenuType` order by menumaster.`MenuType` "
 
                     Case 2
 
                         sqlStr = "select menumaster.`MenuDesc`,menumaster.`MenuType`, menumaster.`AcTrnasID`,concat(accountmaster.`AcName`,' [',accountmaster.`accode`,']') as accode,accountmaster.`AcName` as account, " & _
                                       "ifnull(sum(garretra.`DrAmount`)-sum(garretra.`CrAmount`),0) as bal from menumaster left join `accountmaster` on (menumaster.`AcTrnasID`=accountmaster.`TrnasID`) " & _
                                       "left join garretra on (garretra.`AcTrnasID`=menumaster.`AcTrnasID` and garretra.`CompanyID`=" & COMPANY_ID & ") where " & _
-                                      "menumaster.`ParantMenu`='Receipts' group by garretra.`AcTrnasID` order by menumaster.`MenuType` "
+                                      "menumaster.`ParantMenu`='Receipts' group by menumaster.`MenuType` order by menumaster.`MenuType` "
 
                 End Select
                 Using da As New MySqlDataAdapter(sqlStr, CONN)
