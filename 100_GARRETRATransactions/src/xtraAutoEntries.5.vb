@@ -136,8 +136,7 @@ Partial Public Class xtraAutoEntries
                 Exit Sub
             End If
             '********************************Let's Generate*************************
-            GenerateEntries(pSaveMode)
-            btnSave.Enabled = True
+            btnSave.Enabled = GenerateEntries(pSaveMode)
         Catch ex As Exception
             XtraMessageBox.Show("[PrepareGenerate]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
@@ -192,7 +191,7 @@ Partial Public Class xtraAutoEntries
                             CurDate = Validator.GetLastDayOfMonth(CurDate)
                         Else
                             'Select custom day of month()
-                            CurDate = Date.Parse(spinCustDay.Text & "/" & CurDate.Month & "/" & CurDate.Year)
+                            CurDate = CustomDayOf(CurDate)
                         End If
                     Case Else
                         ' A custom day of 1 keeps the From date as it is rather than moving to the
@@ -200,7 +199,7 @@ Partial Public Class xtraAutoEntries
                         If Val(spinCustDay.Text) = 1 Then
                             CurDate = Date.Parse(txtFrom.Text)
                         Else
-                            CurDate = Date.Parse(spinCustDay.Text & "/" & Date.Parse(txtFrom.Text).Month & "/" & Date.Parse(txtFrom.Text).Year)
+                            CurDate = CustomDayOf(Date.Parse(txtFrom.Text))
                         End If
                 End Select
 
@@ -252,13 +251,13 @@ Partial Public Class xtraAutoEntries
                                     CurDate = Validator.GetNextWorkingDate(Validator.GetLastDayOfMonth(CurDate), cmbOmtDay.Text)
                                 Else
                                     'Select custom day of month()
-                                    CurDate = Date.Parse(spinCustDay.Text & "/" & CurDate.Month & "/" & CurDate.Year)
+                                    CurDate = CustomDayOf(CurDate)
                                 End If
                             Case verify.GARRETRA_DATEINTERVAL.QUARTERLY
                                 CurDate = CurDate.AddMonths(3)
                                 ' The quarterly step always reapplies the custom day, whatever the
                                 ' day filter.
-                                CurDate = Date.Parse(spinCustDay.Text & "/" & CurDate.Month & "/" & CurDate.Year)
+                                CurDate = CustomDayOf(CurDate)
                             Case Else 'GARRETRA_DAILY
                                 CurDate = CurDate.AddDays(Validator.GetDateIncrementValue(Validator.GetInterval(cmbPerid.Text)))
                         End Select
@@ -335,6 +334,10 @@ Partial Public Class xtraAutoEntries
         End Try
     End Function
 
+    Private Function CustomDayOf(ByVal pDate As Date) As Date
+        Return New Date(pDate.Year, pDate.Month, Math.Min(CInt(Val(spinCustDay.Text)), Date.DaysInMonth(pDate.Year, pDate.Month)))
+    End Function
+
     ''' <summary>
     ''' Totals are recomputed from the grid text, so edited or removed rows are reflected. Empty
     ''' cells count as 0 through Val.
@@ -399,7 +402,7 @@ Partial Public Class xtraAutoEntries
                                         ' Entries are rebuilt for this account before saving. Save
                                         ' mode keeps the "Saving in" status text from being
                                         ' overwritten.
-                                        GenerateEntries(True)
+                                        If GenerateEntries(True) = False Then Exit Function
                                         If SaveCoreTransactions(Execute, acid, acCity, acName, False, 0) = False Then Exit Function
                                         pBarCtrl.PerformStep() : Application.DoEvents()
                                     End If
