@@ -48,6 +48,8 @@ Partial Public Class xtraAutoEntries
                     If chilInd > 0 Then
                         ' This removal by name only works when TransID is numeric, because chilInd
                         ' is the parsed TransID.
+                        Dim chilRow As Integer = GetDataRowIndex(Me.flxEntry.Cols(chilInd.ToString).Caption)
+                        If chilRow > 0 Then Me.flx_AddLess.SetCellCheck(chilRow, Me.flxALCols.sel, CheckEnum.Unchecked)
                         Me.flxEntry.Cols.Remove(chilInd.ToString)
                         Me.flxEntry.Cols.Remove(Me.flx_AddLess.GetDataDisplay(e.Row, flxALCols.TransID))
                     Else
