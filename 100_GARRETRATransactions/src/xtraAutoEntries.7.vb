@@ -145,7 +145,7 @@ endOfLogic:
                     GetCalValue = onamt
                 Case "RATEAMOUNT"
                     GetCalValue = rate
-                Case IsNumeric(fldName)
+                Case If(IsNumeric(fldName), fldName, "AMOUNT")
                     GetCalValue = Val(fldName)
                 Case Else
                     Dim colindex As Integer = 0
@@ -266,6 +266,7 @@ endOfLogic:
                     Me.flxEntry.Rows.Count = 1
                 End If
             Catch ex As Exception
+                XtraMessageBox.Show("[btnSave_Click]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
                 ' Controls are re-enabled and the button caption is restored even when saving
                 ' fails.
