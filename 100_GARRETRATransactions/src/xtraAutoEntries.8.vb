@@ -184,6 +184,7 @@ Partial Public Class xtraAutoEntries
                     ' Cancelling mid-row abandons the half-built statement. If this happens on the
                     ' first row, nothing has been written and the result is False.
                     If _CANCEL Then
+                        _result = False
                         Exit Try
                     End If
                 Next
@@ -199,13 +200,18 @@ Partial Public Class xtraAutoEntries
                 pCID = iCol & vbCr & ivals
                 If execute Then
                     _result = Services.ExecuteQuery(pCID, True, CONN)
+                    If Not _result Then
+                        Exit Try
+                    End If
                 Else
                     _result = True
                 End If
                 ' Lets pending UI messages run so a cancel request can set _CANCEL before the next
-                ' row is built.
+                ' row is built. A cancel after the first row leaves the pair half written, so it
+                ' fails.
                 Application.DoEvents()
                 If _CANCEL Then
+                    If ExCnt = 1 Then _result = False
                     Exit Try
                 End If
             Next
