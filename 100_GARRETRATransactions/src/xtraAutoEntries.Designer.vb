@@ -369,7 +369,7 @@ Partial Class xtraAutoEntries
         Me.rbSetAmount.Properties.Appearance.Options.UseFont = True
         Me.rbSetAmount.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.[Default]
         Me.rbSetAmount.Properties.Columns = 4
-        Me.rbSetAmount.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Default"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "From &Master"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Man&ual")})
+        Me.rbSetAmount.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Default"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "From &Master"), New DevExpress.XtraEditors.Controls.RadioGroupItem(2, "Man&ual")})
         Me.rbSetAmount.Size = New System.Drawing.Size(322, 25)
         Me.rbSetAmount.StyleController = Me.LayoutControl3
         Me.rbSetAmount.TabIndex = 5
@@ -776,7 +776,7 @@ Partial Class xtraAutoEntries
         Me.rbReverse.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.[Default]
         Me.rbReverse.Properties.Columns = 3
         Me.rbReverse.Properties.GlyphAlignment = DevExpress.Utils.HorzAlignment.[Default]
-        Me.rbReverse.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "None"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "With &Payment"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "With &Receipt")})
+        Me.rbReverse.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "None"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "With &Payment"), New DevExpress.XtraEditors.Controls.RadioGroupItem(2, "With &Receipt")})
         Me.rbReverse.Size = New System.Drawing.Size(322, 25)
         Me.rbReverse.StyleController = Me.LayoutControl3
         Me.rbReverse.TabIndex = 3
@@ -793,7 +793,7 @@ Partial Class xtraAutoEntries
         Me.rbDayFilters.Properties.Appearance.Options.UseFont = True
         Me.rbDayFilters.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.[Default]
         Me.rbDayFilters.Properties.Columns = 3
-        Me.rbDayFilters.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Firs&t Day"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Last D&ay"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Cu&stom")})
+        Me.rbDayFilters.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Firs&t Day"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Last D&ay"), New DevExpress.XtraEditors.Controls.RadioGroupItem(2, "Cu&stom")})
         Me.rbDayFilters.Size = New System.Drawing.Size(322, 25)
         Me.rbDayFilters.StyleController = Me.LayoutControl3
         Me.rbDayFilters.TabIndex = 3
