@@ -448,6 +448,7 @@ Public Class xtraMultiJournal
     Private Sub ClearCtrls()
         Try
             _EDITMODE = False
+            TXT_VHNO.Tag = 0
             SetMaxVoucherNo()
             RBGRP.SelectedIndex = 0
             CMBACGRP.SelectedIndex = 0
@@ -631,6 +632,7 @@ Public Class xtraMultiJournal
                                     _CRESULT = True
                                 Else
                                     _CRESULT = False
+                                    Exit For
                                 End If
                             Else
                                 _CRESULT = False
@@ -703,7 +705,8 @@ Public Class xtraMultiJournal
                                 _COMN.SetComboSelectedIndex(CMBACGRP, rw.Item("ACGRP"), False)
                             End If
                             TXT_RMKS.Text = rw.Item("RMK")
-                            _Userid = Val(rw.Item("USERID"))
+                            .Rows.Count = 1
+                            .Rows.Count = _TABLE.Rows.Count + 1
                         End If
                         .Item(indx, fcols.srno) = Val(rw.Item("SrNo")).ToString("000")
                         .Item(indx, fcols.party) = rw.Item("ACNAME")
