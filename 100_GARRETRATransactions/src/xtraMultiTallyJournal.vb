@@ -417,8 +417,8 @@ Public Class xtraMultiTallyJournal
                     Next
 
                     ' A row is added only while the entry is unbalanced. It inherits the rowid and
-                    ' remark of the row above, gets mac 0, and takes the same side as the row
-                    ' above.
+                    ' remark of the row above, gets mac 0, and takes the side that offsets the
+                    ' balance.
                     If IsEntryTallied(.Row) = False Then
                         .Row = .Rows.Add.Index
 
@@ -431,7 +431,7 @@ Public Class xtraMultiTallyJournal
                         .Item(.Row, fcols.vhno) = 0
                         .Item(.Row, fcols.rmk) = .Item(.Row - 1, fcols.rmk)
 
-                        If .GetDataDisplay(.Row - 1, fcols.drcr) = "CR" Then
+                        If GetRowBalance(.Row) > 0 Then
                             .Item(.Row, fcols.drcr) = "CR"
                             ' GetRowBalance sums the whole grid, including the new zero row. With
                             ' rows DR 500 and CR 200, the new CR row gets 300.
@@ -633,6 +633,7 @@ Public Class xtraMultiTallyJournal
                 If .Row < 1 Then Exit Sub
                 If XtraMessageBox.Show("Are you sure you want to delete this row?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                     .Rows.Remove(.Row)
+                    CalculateTotal()
                 End If
             End With
         Catch ex As Exception
@@ -800,10 +801,16 @@ Public Class xtraMultiTallyJournal
                                     'all good so far...
 
                                     SaveJournal = True
+                                Else
+                                    SaveJournal = False
+                                    Exit For
                                 End If
                             Else
                                 SaveJournal = True
                             End If
+                        Else
+                            SaveJournal = False
+                            Exit For
                         End If
                     Next
                 End If
@@ -1183,6 +1190,7 @@ Public Class xtraMultiTallyJournal
         Catch ex As Exception
             XtraMessageBox.Show("[PrintCall]" & ControlChars.NewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            Me.Cursor = Cursors.Default
             dt.Dispose()
         End Try
     End Sub
