@@ -86,21 +86,25 @@ Partial Public Class PaymentAdvfrm
         If Not AlignControls() Then
             MessageBox.Show("Failed to Align Controls. Loading failed.", My.Application.Info.Title, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AbortLoading()
             Exit Sub
         End If
         If Not AutoGenerations() Then
             MessageBox.Show("Failed to Generate Voucher Number and Slip Number. Loading failed.", My.Application.Info.Title, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AbortLoading()
             Exit Sub
         End If
         If Not InitializeGrds() Then
             MessageBox.Show("Failed to Initialize Controls. Loading failed.", My.Application.Info.Title, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AbortLoading()
             Exit Sub
         End If
         If Not RefreshData(EumRefresh.All) Then
             MessageBox.Show("Failed to Load Account List. Loading failed.", My.Application.Info.Title, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AbortLoading()
             Exit Sub
         End If
 
@@ -135,21 +139,25 @@ Partial Public Class PaymentAdvfrm
                 MessageBox.Show("Failed to get Main Account Details. Loading failed.", _
                                 My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
+            AbortLoading()
             Exit Sub
         End If
         If Not AlignControls() Then
             MessageBox.Show("Failed to Align Controls. Loading failed.", My.Application.Info.Title, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AbortLoading()
             Exit Sub
         End If
         If Not InitializeGrds() Then
             MessageBox.Show("Failed to Initialize Controls. Loading failed.", My.Application.Info.Title, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AbortLoading()
             Exit Sub
         End If
         If Not RefreshData(EumRefresh.All) Then
             MessageBox.Show("Failed to Load Account List. Loading failed.", My.Application.Info.Title, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AbortLoading()
             Exit Sub
         End If
 
@@ -158,6 +166,7 @@ Partial Public Class PaymentAdvfrm
         If Not LoadExistedSlip(DSt_FromLedger) Then
             MessageBox.Show("Failed to Load Payment Master Entries. Loading failed.", My.Application.Info.Title, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AbortLoading()
             Exit Sub
         End If
         ' txt_Slip.Tag is set to TrnasID inside LoadExistedSlip, so this must follow it. An empty
@@ -165,6 +174,7 @@ Partial Public Class PaymentAdvfrm
         If Not LoadSlipTransactions(CInt(Val(txt_Slip.Tag)), False, 0) Then
             MessageBox.Show("Failed to Load Payment Transaction Entries. Loading failed.", My.Application.Info.Title, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AbortLoading()
             Exit Sub
         End If
 
@@ -409,6 +419,11 @@ Partial Public Class PaymentAdvfrm
 #End Region
 
 #Region "Private Methods"
+
+    Private Sub AbortLoading()
+        conn.Close()
+        Close()
+    End Sub
 
     ''' <summary>
     ''' The parameter hides the EditMode field, so only the passed value decides the branches.
