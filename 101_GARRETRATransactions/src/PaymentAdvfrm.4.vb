@@ -39,7 +39,7 @@ Partial Public Class PaymentAdvfrm
             If Show Then
                 ' The panel is shown only when the list grid has rows. Otherwise the user gets a
                 ' message and focus stays put.
-                If flx_BillList.Rows.Count > 0 Then
+                If flx_BillList.Rows.Count > 1 Then
                     pnl_BillList.Left = flx_Entry.Cols(flxEcols.Type).Left + 7
                     pnl_BillList.Top = flx_Entry.Cols(flxEcols.Type).Editor.Top + 126
                     pnl_BillList.BringToFront()
@@ -96,7 +96,7 @@ Partial Public Class PaymentAdvfrm
                                 If Mid(rowFrom("Bill").ToString, 1, PBillString.Length).ToUpper = Mid(PBillString, 1, PBillString.Length).ToUpper Then
                                     .Rows.Add()
                                     BillSrNo += 1
-                                    .Item(BillSrNo, BillListCol.SrNo) = IIf(BillSrNo < 10, "0" + BillSrNo.ToString, BillSrNo)
+                                    .Item(BillSrNo, BillListCol.SrNo) = IIf(BillSrNo < 10, "0" + BillSrNo.ToString, BillSrNo) & "."
                                     .Item(BillSrNo, BillListCol.Bill) = rowFrom("Bill")
                                     .Item(BillSrNo, BillListCol.BillDate) = rowFrom("BillDate")
                                     .Item(BillSrNo, BillListCol.NetAmount) = rowFrom("NetAmount")
