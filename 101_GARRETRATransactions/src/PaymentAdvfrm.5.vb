@@ -30,7 +30,9 @@ Partial Public Class PaymentAdvfrm
                         If mRow > 1 Then
                             ' A cheque on a later row defaults to the running balance of the row
                             ' above it.
-                            flx_Entry(mRow, flxEcols.DrAmount) = flx_Entry(mRow - 1, flxEcols.Balance)
+                            If Val(flx_Entry(mRow, flxEcols.DrAmount)) <= 0 Then
+                                flx_Entry(mRow, flxEcols.DrAmount) = flx_Entry(mRow - 1, flxEcols.Balance)
+                            End If
                         ElseIf mRow = 1 Then
                             If Val(Me.lbl_txt_Prty_Bal.Text) < 0 Then
                                 If Val(flx_Entry(mRow, flxEcols.DrAmount)) = 0 Then
