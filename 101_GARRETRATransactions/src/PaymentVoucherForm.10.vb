@@ -89,12 +89,11 @@ Partial Public Class PaymentVoucherForm
             ' Both ids are compared as text in the filter. When no row matches, nothing changes.
             drRows = DTABLE_BILLS.Select("billid='" & pbillid & "' AND rowid='" & prowid & "'")
             For a As Integer = 0 To drRows.Length - 1
-                ' Each call flips the flag between "1" and "0" and does not read pFullpaid, so
-                ' calling twice for the same bill restores the first value.
-                If drRows(a).Item("fullpaid") = "1" Then
-                    drRows(a).Item("fullpaid") = "0"
-                Else
+                ' The flag is set to "1" or "0" from pFullpaid.
+                If pFullpaid Then
                     drRows(a).Item("fullpaid") = "1"
+                Else
+                    drRows(a).Item("fullpaid") = "0"
                 End If
                 ' AcceptChanges on the whole table leaves no row of DTABLE_BILLS in a pending
                 ' modified state after the flag changes.
@@ -170,6 +169,7 @@ Partial Public Class PaymentVoucherForm
 
                 Exceptions(ex.Message, "GetPreviousPayments")
             Finally
+                .Redraw = True
 
             End Try
         End With
@@ -366,6 +366,7 @@ Partial Public Class PaymentVoucherForm
         ' Setting Text below raises this event again, but the lister only reopens when the text is
         ' exactly one character long.
         If txt_newparty.Text.Length = 1 Then
+            txt_newparty.Tag = 0
             For Each row As DataRow In ShowPartyLister(txt_newparty.Text).Rows
                 txt_newparty.Tag = row.Item("TrnasID")
                 txt_newparty.Text = row.Item("Account")
