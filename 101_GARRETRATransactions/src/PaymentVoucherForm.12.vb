@@ -127,9 +127,9 @@ Partial Public Class PaymentVoucherForm
                         .SetCellCheck(billTranID, fcolbills.fullpaid, C1.Win.C1FlexGrid.CheckEnum.Unchecked)
                     End If
                 End If
-                ' Cancel leaves without saving. Both Yes and No save first. Yes also clears the
-                ' old receipt and payment grids down to their header rows, then moves to the last
-                ' bill row or adds a new one.
+                ' Cancel leaves without saving. Both Yes and No save first. Yes, once the save
+                ' succeeds, also clears the old receipt and payment grids down to their header
+                ' rows, then moves to the last bill row or adds a new one.
                 If totchqbal > 0 Then
 
                     Select Case MessageBox.Show("Do you want to add more Bills to pay?", My.Application.Info.Title, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
@@ -137,7 +137,9 @@ Partial Public Class PaymentVoucherForm
                             SaveInDataTables()
                             btn_Save.Focus()
                         Case Windows.Forms.DialogResult.Yes
-                            SaveInDataTables()
+                            If Not SaveInDataTables() Then
+                                Exit Sub
+                            End If
                             flx_old_recipts.Rows.Count = 1
                             flx_pay_entry.Rows.Count = 1
                             If flx_bills_entries.Row = flx_bills_entries.Rows.Count - 1 Then
