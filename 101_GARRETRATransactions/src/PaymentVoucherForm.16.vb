@@ -211,6 +211,7 @@ Partial Public Class PaymentVoucherForm
             strQuery &= "update recdtrn set partentry='1' where (trnasid=" & newvhid & "); commit;"
             Services.ExecuteQuery(strQuery, True, conn)
             For I As Integer = 0 To mbilllist.Count - 1
+                RecVhno = 0
                 recdamt = GetTotalReceipt(mbilllist.Item(I), recDt, RecVhno)
                 strQuery = "update billmaster set upd='1',RecPayAmount=" & recdamt & ",RECD_DT='" & recDt & "',RECD_VH=" & RecVhno & ",RECD_CHQ='" & MySqlHelper.EscapeString(Pchqno) & "' where (trnasid=" & mbilllist.Item(I) & "); commit;"
                 ' Add/less entries are moved to the new voucher only for bills whose billmaster
@@ -222,6 +223,7 @@ Partial Public Class PaymentVoucherForm
             Next
             'shifting adjustment of previous year to main year
             _ComnFnc.ShiftPreviousYearAdjustedPaymentVoucher(_AcYear, retchqvhid, newvhid, conn)
+            mholdResult = True
         Catch ex As Exception
             mholdResult = False
             Exceptions(ex.Message, "ShiftAdjustmentsfrmRetChque")
@@ -337,6 +339,7 @@ Partial Public Class PaymentVoucherForm
                 SetFirstBillSelected(flx_main.Row)
                 SetFirstRecSelected(flx_bills_entries.Row)
                 EditMode = True
+                mResult = True
             End If
         Catch ex As Exception
             mResult = False
