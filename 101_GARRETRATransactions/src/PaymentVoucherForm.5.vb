@@ -14,6 +14,14 @@ Imports C1.Win.C1FlexGrid.FlexDataSource
 Partial Public Class PaymentVoucherForm
     Inherits System.Windows.Forms.Form
 
+    Private _partyBeforeEdit As String = ""
+
+    Private Sub flx_main_StartEditParty(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_main.StartEdit
+        If e.Col = fcolMain.Party Then
+            _partyBeforeEdit = flx_main.GetDataDisplay(e.Row, fcolMain.Party)
+        End If
+    End Sub
+
     Private Function IsPartyCanChange(ByVal partyid As Integer) As Boolean
         Dim res As Boolean = False
         Dim sql As String = ""
@@ -206,7 +214,7 @@ Partial Public Class PaymentVoucherForm
         ElseIf e.Col = fcolMain.Party Then
             ' The previous party is kept so a rejected change can restore it.
             Dim pid As Integer = Val(flx_main.GetDataDisplay(e.Row, fcolMain.partyid)) 'partyid
-            Dim paty As String = flx_main.Item(e.Row, fcolMain.Party)
+            Dim paty As String = _partyBeforeEdit
             Dim dtLister As New DataTable
             Try
                 dtLister = ShowPartyLister(flx_main.GetDataDisplay(e.Row, e.Col))
@@ -287,7 +295,9 @@ Partial Public Class PaymentVoucherForm
             moveNext = False
             ' Sunday needs confirmation, with No as the default. Declining leaves the cursor on
             ' the date and skips the header date sync below.
-            If Date.Parse(flx_main.GetDataDisplay(e.Row, e.Col)).DayOfWeek = DayOfWeek.Sunday Then
+            If Not ValidateDate(flx_main.GetDataDisplay(e.Row, e.Col)) Then
+                flx_main.Col = e.Col
+            ElseIf Date.Parse(flx_main.GetDataDisplay(e.Row, e.Col)).DayOfWeek = DayOfWeek.Sunday Then
                 If MessageBox.Show("Your selected day of date is Sunday. Are you sure you want to continue?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                     flx_main.Col = e.Col + 1
                     moveNext = True
