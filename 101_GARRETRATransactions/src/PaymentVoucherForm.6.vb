@@ -67,7 +67,7 @@ Partial Public Class PaymentVoucherForm
             If acalias.Length = 0 Then acalias = party
             ' The same account and alias pair is stored only once.
             If Services.EntryExist("recd_alias", "ACID=" & flx_main.GetDataDisplay(mRow, fcolMain.partyid) _
-                                    & " AND ACALIAS='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(acalias) & "'", conn, False) > 0 Then Exit Sub
+                                    & " AND ACALIAS='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(Mid(acalias, 1, 70)) & "'", conn, False) > 0 Then Exit Sub
 
 
             qrystr = "insert into recd_alias (TrnasID,ACID,ACALIAS) values (" & Services.GetMaxNo("recd_alias", "TrnasID", "", conn) _
