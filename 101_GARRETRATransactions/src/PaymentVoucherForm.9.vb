@@ -22,6 +22,12 @@ Partial Public Class PaymentVoucherForm
 
 #Region "Control Events"
 
+    Private _bnoBeforeEdit As String = ""
+
+    Private Sub flx_bills_entries_StartEditBno(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_bills_entries.StartEdit
+        If e.Col = fcolbills.bno Then _bnoBeforeEdit = flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno)
+    End Sub
+
     Private Sub flx_child_AfterEdit(sender As System.Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_bills_entries.AfterEdit
         Dim dt As New DataTable
         Dim ShowRG As Boolean = False
@@ -69,25 +75,25 @@ Partial Public Class PaymentVoucherForm
                                 ' Every returned row writes into the same grid row e.Row, so
                                 ' when several rows come back, the last one wins.
                                 For Each ROW As DataRow In TB_BILL_List.Rows
-                                    flx_bills_entries(e.Row, fcolbills.bno) = ROW("Bill")
-                                    flx_bills_entries(e.Row, fcolbills.Billid) = ROW("billid")
-                                    flx_bills_entries(e.Row, fcolbills.voucher) = ROW("Voucher")
-                                    flx_bills_entries(e.Row, fcolbills.menutype) = ROW("MenuType")
-                                    flx_bills_entries(e.Row, fcolbills.eptid) = ROW("eptid")
-                                    flx_bills_entries(e.Row, fcolbills.party) = ROW("account")
-                                    flx_bills_entries(e.Row, fcolbills.partyid) = ROW("trnasid")
-                                    ' Age in days runs from the bill date to the voucher date
-                                    ' on the current main row. For example, bill 1 March and
-                                    ' voucher 31 March gives 30. Both dates go through
-                                    ' Date.Parse, so they must be text the current culture can
-                                    ' read.
-                                    flx_bills_entries(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, Date.Parse(ROW("dates")), Date.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
-
-                                    ' A trid above zero leaves the bill info as it is. The
-                                    ' fields above have already been overwritten.
+                                    ' A trid above zero keeps the saved bill on the row.
                                     If Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.trid)) > 0 Then
                                         MessageBox.Show("You can't not reload data in edit mode.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        flx_bills_entries(e.Row, fcolbills.bno) = _bnoBeforeEdit
                                     Else
+                                        flx_bills_entries(e.Row, fcolbills.bno) = ROW("Bill")
+                                        flx_bills_entries(e.Row, fcolbills.Billid) = ROW("billid")
+                                        flx_bills_entries(e.Row, fcolbills.voucher) = ROW("Voucher")
+                                        flx_bills_entries(e.Row, fcolbills.menutype) = ROW("MenuType")
+                                        flx_bills_entries(e.Row, fcolbills.eptid) = ROW("eptid")
+                                        flx_bills_entries(e.Row, fcolbills.party) = ROW("account")
+                                        flx_bills_entries(e.Row, fcolbills.partyid) = ROW("trnasid")
+                                        ' Age in days runs from the bill date to the voucher date
+                                        ' on the current main row. For example, bill 1 March and
+                                        ' voucher 31 March gives 30. Both dates go through
+                                        ' Date.Parse, so they must be text the current culture can
+                                        ' read.
+                                        flx_bills_entries(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, Date.Parse(ROW("dates")), Date.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
+
                                         GetBillInfo(flx_bills_entries(e.Row, fcolbills.Billid), e.Row)
                                     End If
 
@@ -117,18 +123,19 @@ Partial Public Class PaymentVoucherForm
                                 Lister_Bill_sales.Dispose()
                             End Try
                         Else
-                            flx_bills_entries(e.Row, fcolbills.bno) = dt.Rows(0)("Bill")
-                            flx_bills_entries(e.Row, fcolbills.Billid) = dt.Rows(0)("BillTransID")
-                            flx_bills_entries(e.Row, fcolbills.voucher) = dt.Rows(0)("VoucherNo")
-                            flx_bills_entries(e.Row, fcolbills.menutype) = dt.Rows(0)("MenuType")
-                            flx_bills_entries(e.Row, fcolbills.eptid) = dt.Rows(0)("eptid")
-                            flx_bills_entries(e.Row, fcolbills.party) = dt.Rows(0)("AcName")
-                            flx_bills_entries(e.Row, fcolbills.partyid) = dt.Rows(0)("AccTransID")
-                            flx_bills_entries(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, Date.Parse(dt.Rows(0)("BillDate")), Date.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
-
                             If Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.trid)) > 0 Then
                                 MessageBox.Show("You can't not reload data in edit mode.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                flx_bills_entries(e.Row, fcolbills.bno) = _bnoBeforeEdit
                             Else
+                                flx_bills_entries(e.Row, fcolbills.bno) = dt.Rows(0)("Bill")
+                                flx_bills_entries(e.Row, fcolbills.Billid) = dt.Rows(0)("BillTransID")
+                                flx_bills_entries(e.Row, fcolbills.voucher) = dt.Rows(0)("VoucherNo")
+                                flx_bills_entries(e.Row, fcolbills.menutype) = dt.Rows(0)("MenuType")
+                                flx_bills_entries(e.Row, fcolbills.eptid) = dt.Rows(0)("eptid")
+                                flx_bills_entries(e.Row, fcolbills.party) = dt.Rows(0)("AcName")
+                                flx_bills_entries(e.Row, fcolbills.partyid) = dt.Rows(0)("AccTransID")
+                                flx_bills_entries(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, Date.Parse(dt.Rows(0)("BillDate")), Date.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
+
                                 GetBillInfo(flx_bills_entries(e.Row, fcolbills.Billid), e.Row)
                             End If
 
