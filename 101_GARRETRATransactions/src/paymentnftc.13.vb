@@ -307,6 +307,7 @@ Partial Public Class paymentnftc
 
             ShowChequeInfo(False)
         Catch ex As Exception
+            Cursor = Cursors.Default
             Exceptions(ex.Message, "OpenCheqInfo")
         End Try
     End Sub
