@@ -187,7 +187,7 @@ Partial Public Class xtraProLedger
         Dim _newBILL As String = "-1"
         Dim _bilTble As New DataTable
         Try
-            Cursor = Cursors.Default
+            Cursor = Cursors.WaitCursor
             If _xtraStockingrepo IsNot Nothing Then
                 pntCtrl.PrintingSystem = Nothing
                 _xtraStockingrepo.Dispose()
