@@ -114,4 +114,24 @@ Public Class Printing086Tests
             Assert.Equal(15D, Cell(view, "Grand Total", "BETA") - Cell(view, "SILK", "BETA"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub MillPending_OpenedForCompanyTwo_ShowsCompanyTwosMillIssues()
+        ' The menu opens the report for the signed-in company (issue 112): company 2's issue shows,
+        ' company 1's does not.
+        Exec(_conn, "INSERT INTO accountmaster (trnasid, acname) VALUES (1, 'ALPHA'), (2, 'BETA');" &
+             "INSERT INTO billmaster (trnasid, coid, menutype, actrnasid) VALUES (10, 1, 3200, 1), (13, 2, 3200, 2);" &
+             "INSERT INTO btrans (trnasid, billtransid, itemcode, desc1, qty, rqty, rshort, pcs, rpcs) VALUES ('1', 10, 5, 'SILK', 100, 60, 5, 10, 6), ('5', 13, 5, 'SILK', 999, 0, 0, 99, 0);")
+        Using parent As New Form With {.IsMdiContainer = True}
+            parent.Show()
+            Dim f As New GARRETRA.Printing.xtraMillPendHorizo(ScratchDb)
+            f.xShow(parent, 2)
+            CType(Member(f, "CMB_DTA_FLD"), DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex = 2
+            f.GetType.GetMethod("BTN_LOAD_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, New Object() {Nothing, EventArgs.Empty})
+            Dim view As DataView = CType(CType(Member(f, "PivotGridControl1"), IListSource).GetList(), DataView)
+            f.Close()
+            Assert.Equal(New String() {"BETA", "Grand Total"}, view.Cast(Of DataRowView).Select(Function(r) r(0).ToString).ToArray())
+            Assert.Equal(999D, Cell(view, "BETA", "SILK | Bal. Qty"))
+        End Using
+    End Sub
 End Class
