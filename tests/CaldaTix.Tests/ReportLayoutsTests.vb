@@ -421,4 +421,25 @@ Public Class ReportLayoutsTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ProductStock_OnWeight_OpensWithOpeningStockLessEarlierOutward_AndSplitsThePeriod()
+        ' Issue 112: 5 kg opening stock and a 2 kg sale before May, then a 4 kg purchase and a 1 kg
+        ' sale, grouped by item.
+        Using db As New P88YearDb("rl_prostock_weight")
+            db.Exec("INSERT INTO menumaster (trnasid,menudesc,menutype,trans_type) VALUES (1,'PURCHASE',101,'INWARD'),(2,'SALES',201,'OUTWARD');" &
+                    "INSERT INTO itemmaster (trnasid,itemname,stock) VALUES (1,'WOOL',1);" &
+                    "INSERT INTO btrans (trnasid,billtransid,itemcode,companyid,menu_type,billdt,weight) VALUES " &
+                    "('1',-1,1,1,-100,'2024/03/31',5),('2',1,1,1,201,'2024/04/10',2),('3',2,1,1,101,'2024/05/10',4),('4',3,1,1,201,'2024/05/20',1);")
+            InYear(Sub(parent)
+                       Dim stock As New GARRETRA.Printing.xtraProStock(db.Name)
+                       stock.xShow(parent, 1, -17, IO.Path.GetTempPath(), "", 1)
+                       CType(ReportYearDb.Member(stock, "mskFromDt"), BaseEdit).EditValue = New Date(2024, 5, 1)
+                       CType(ReportYearDb.Member(stock, "rbStkOn"), RadioGroup).SelectedIndex = 2
+                       Dim t As DataTable = CType(ReportYearDb.Run(stock, "WriteStockTable", False), DataTable)
+                       stock.Close()
+                       Assert.Equal({3.0, 4.0, 1.0, 6.0}, {"OPENING", "INWARD", "OUTWARD", "BALANCE"}.Select(Function(c) CDbl(t.Rows(0)(c))).ToArray())
+                   End Sub)
+        End Using
+    End Sub
+
 End Class
