@@ -161,6 +161,7 @@ Partial Public Class xtraProStock
     ''' refreshed list.
     ''' </summary>
     Private Sub BarButtonItem3_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem3.ItemClick
+        If _xtraStokrep Is Nothing Then Exit Sub
         _xtraStokrep.ShowDesignerDialog()
         _xtraStokrep.CreateDocument(True)
         _COMN_FUNC.LoadLayouts(CMB_LAY_OUT, _REPX_PATH, _REPX_FILE, True, False, 0, Nothing, False)
