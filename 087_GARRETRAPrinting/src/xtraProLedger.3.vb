@@ -132,6 +132,7 @@ Partial Public Class xtraProLedger
         _COMN_FUNC.SetFilterOperators(CMB_COND_FLDS2.SelectedItem, CMB_COND_TYPE2, CMB_COND_OPERATR, TXT_COND_TEXT2, _reportTble, _LOADSAVEDCTRLDATA)
     End Sub
     Private Sub bItemCngLayout_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bItemCngLayout.ItemClick
+        If _xtraStockingrepo Is Nothing Then Exit Sub
         _xtraStockingrepo.ShowDesignerDialog()
         _xtraStockingrepo.CreateDocument(True)
         _COMN_FUNC.LoadLayouts(CMB_LAY_OUT, _REPX_PATH, _REPX_FILE, True, False, 0, Nothing, False)
