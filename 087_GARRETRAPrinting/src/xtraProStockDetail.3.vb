@@ -308,6 +308,7 @@ Partial Public Class xtraProStockDetail
     End Sub
     Private Sub bItemCngLayout_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bItemCngLayout.ItemClick
         ' Opens the designer on the report from the last preview.
+        If _xtraProReports Is Nothing Then Exit Sub
         DevExpress.XtraReports.UI.XtraReportDesignerExtensions.ShowDesignerDialog(_xtraProReports)
         _xtraProReports.CreateDocument(True)
         ' Reloads the layout list because the designer may have saved a new layout file.
