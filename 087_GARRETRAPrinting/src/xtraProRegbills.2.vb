@@ -278,6 +278,10 @@ Partial Public Class xtraProRegbills
         Try
             Me.scrnMnger.ShowWaitForm()
             Me.Cursor = Cursors.Default
+            If _xtraFindItemrepo IsNot Nothing Then
+                pCtrl.PrintingSystem = Nothing
+                _xtraFindItemrepo.Dispose()
+            End If
             _xtraFindItemrepo = New xtraProRegbilsrepo()
             _finalData.Tables.Clear()
             _finalData.Tables.Add(Me.PopulateData())
