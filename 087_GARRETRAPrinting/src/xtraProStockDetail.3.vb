@@ -108,6 +108,10 @@ Partial Public Class xtraProStockDetail
         Try
             scrnMnger.ShowWaitForm()
             Cursor = Cursors.Default
+            If _xtraProReports IsNot Nothing Then
+                pntCtrl.PrintingSystem = Nothing
+                _xtraProReports.Dispose()
+            End If
             _xtraProReports = New xtraProStockDetailRepo
             xDsRep.Tables.Clear()
             xDsRep.Tables.Add(PopulateData(False))
