@@ -179,4 +179,37 @@ Public Class Printing089Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MonthWiseStock_InQuantity_KeepsTheFractionsInTheClosing()
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Using db As New P88YearDb("p88_stkqty_test")
+            Try
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+                ' COTTON: 10.5 metres bought and 2.25 sold in May.
+                db.Exec("INSERT INTO itemmaster (trnasid,itemname) VALUES (1,'COTTON');" &
+                        "INSERT INTO billmaster (trnasid,coid,menutype,billdate) VALUES (1,1,101,'2024-05-01'),(2,1,201,'2024-05-02');" &
+                        "INSERT INTO btrans (trnasid,billtransid,itemcode,companyid,pqty,sqty) VALUES (1,1,1,1,10.5,0),(2,2,1,1,0,2.25);")
+                Using ReportYearDb.CloseDialogsSoon()
+                    Using f As New GARRETRA.Printing.xtraStkRepKLKTA(db.Name)
+                        ReportYearDb.SetField(f, "_COMPANYID", 1)
+                        Assert.True(CBool(ReportYearDb.Run(f, "InitializeCtrls")))
+                        CType(ReportYearDb.Member(f, "CMB_STKON"), DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex = 1
+                        CType(ReportYearDb.Member(f, "TXT_DT_FROM"), Control).Text = "01/04/2024"
+                        CType(ReportYearDb.Member(f, "TXT_DT_TO"), Control).Text = "31/03/2025"
+                        Assert.True(CBool(ReportYearDb.Run(f, "GenerateReport")))
+                        Dim g As C1FlexGrid = CType(ReportYearDb.Member(f, "FLX_MONTH"), C1FlexGrid)
+                        Dim closing As New List(Of Double)
+                        For r As Integer = g.Rows.Fixed To g.Rows.Count - 1
+                            If g.GetDataDisplay(r, "ETYPE") <> "H" AndAlso g.GetDataDisplay(r, "MONTHS").Trim.Length > 0 Then closing.Add(Val(g.GetDataDisplay(r, "CL_VALUE")))
+                        Next
+                        ' 10.5 - 2.25, not 11 - 2 from figures shown without decimals.
+                        Assert.Equal(New Double() {8.25, 8.25}, closing.ToArray())
+                    End Using
+                End Using
+            Finally
+                Thread.CurrentThread.CurrentCulture = oldCulture
+            End Try
+        End Using
+    End Sub
+
 End Class
