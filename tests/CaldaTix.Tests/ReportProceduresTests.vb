@@ -399,4 +399,38 @@ Public Class ReportProceduresTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TakaRegister_PendingOnly_KeepsTheConditionFilter()
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Using db As P88YearDb = NewDb("takacond")
+            Try
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+                ' Grey purchases of two parties, each taka still in stock.
+                db.Exec("INSERT INTO accountmaster (trnasid,acname) VALUES (10,'WEAVER'),(11,'DYER');INSERT INTO itemmaster (trnasid,itemname) VALUES (1,'GREY');" &
+                        "INSERT INTO billmaster (trnasid,coid,menutype,billdate,voucherno,bill,actrnasid,takacleared) VALUES (1,1,101,'2024-05-01','1','P1',10,'0'),(2,1,101,'2024-05-02','2','P2',11,'0');" &
+                        "INSERT INTO takas (trnasid,trtype,takarow,contakarow,billid,itemcode,takano,pcs,qty) VALUES " &
+                        "(1,'GPUR','000000000001.001','',1,1,11,1,100),(2,'GPUR','000000000002.001','',2,1,12,1,90);")
+                Using ReportYearDb.CloseDialogsSoon()
+                    Using f As New GARRETRA.Printing.xtraTakaReg(db.Name)
+                        ReportYearDb.SetField(f, "_COMPANYID", 1)
+                        ReportYearDb.SetField(f, "_REPX_PATH", IO.Path.GetTempPath())
+                        ReportYearDb.SetField(f, "_REPX_FILE", "")
+                        ReportYearDb.Run(f, "SetCtrls")
+                        CType(ReportYearDb.Member(f, "CKD_CMB_COMP"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "1"
+                        CType(ReportYearDb.Member(f, "rbFilters"), DevExpress.XtraEditors.RadioGroup).SelectedIndex = 0
+                        CType(ReportYearDb.Member(f, "CMB_COND_FLDS2"), Control).Text = "NONE"
+                        CType(ReportYearDb.Member(f, "CMB_COND_FLDS1"), Control).Text = "PARTY"
+                        CType(ReportYearDb.Member(f, "CMB_COND_TYPE1"), Control).Text = "CONTAINS"
+                        CType(ReportYearDb.Member(f, "TXT_COND_TEXT1"), Control).Text = "DYER"
+                        Dim t As DataTable = f.GetTakaRegister(False)
+                        Assert.Equal({"DYER"}, t.Rows.Cast(Of DataRow).Select(Function(r) r("PARTY").ToString).ToArray())
+                        CloseConnection(f)
+                    End Using
+                End Using
+            Finally
+                Thread.CurrentThread.CurrentCulture = oldCulture
+            End Try
+        End Using
+    End Sub
+
 End Class
