@@ -315,6 +315,7 @@ Partial Public Class PurchaseShort
             GC.SuppressFinalize(Me)
 
         Catch ex As Exception
+            Exceptions(ex.Message, "frmPurchFix_FormClosed")
         Finally
             ' Runs even when disposal fails, so an open connection is still closed.
             If conn.State = ConnectionState.Open Then conn.Close()
