@@ -219,6 +219,7 @@ Partial Public Class greypfrm
                 End Select
             End With
         Catch ex As Exception
+            Call Exceptions(ex.Message, "fAddLess # KD")
         Finally
 
         End Try
