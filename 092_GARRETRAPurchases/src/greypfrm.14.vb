@@ -387,8 +387,7 @@ Partial Public Class greypfrm
     Try
       With flx_ItemList
         For rw As Integer = 1 To .Rows.Count - 1
-          ' Matching ignores case. An empty ItemName cell raises an error that the catch reports,
-          ' and the result stays False.
+          ' Matching ignores case. An empty ItemName cell reads as "" and the search goes on.
           If Convert.ToString(.Item(rw, "ItemName")).ToUpper = ItemName.ToUpper Then
             CheckItemQualityExistance = True
             Exit For
