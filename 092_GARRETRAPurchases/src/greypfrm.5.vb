@@ -146,13 +146,14 @@ Partial Public Class greypfrm
                 strIDs = Mid(strIDs, 1, strIDs.Length - 1)
 
 
-                ' BAL adds the remaining PCS and the remaining QTY for each order bill. An order
-                ' counts as cleared only when that sum is zero or less. For example, 10 pcs and
-                ' 100 qty ordered, with 10 pcs and 100 qty billed, gives 0.
-                strQuery = "SELECT ((ctrans.PCS - IFNULL(SUM(btrans.PCS), 0))+(ctrans.QTY - IFNULL(SUM(btrans.QTY), 0))) as BAL, ctrans.`BILLTRANSID` AS BILL_ID FROM ctrans" _
+                ' BAL adds the remaining PCS and the remaining QTY of each order item and totals
+                ' them per order bill. An order counts as cleared only when that sum is zero or
+                ' less. For example, 10 pcs and 100 qty ordered, with 10 pcs and 100 qty billed,
+                ' gives 0.
+                strQuery = "SELECT SUM(t.BAL) AS BAL, t.BILL_ID FROM (SELECT ((ctrans.PCS - IFNULL(SUM(btrans.PCS), 0))+(ctrans.QTY - IFNULL(SUM(btrans.QTY), 0))) as BAL, ctrans.`BILLTRANSID` AS BILL_ID FROM ctrans" _
                 & " LEFT OUTER JOIN btrans ON (ctrans.TRNASID = btrans.uid)" _
                 & " WHERE (ctrans.`BILLTRANSID` in (" & strIDs _
-                & ")) GROUP BY ctrans.BILLTRANSID;"
+                & ")) GROUP BY ctrans.TRNASID) t GROUP BY t.BILL_ID;"
 
                 Using da As New MySqlDataAdapter(strQuery, conn)
                     da.Fill(Tbl_V_Info)
@@ -343,17 +344,17 @@ Partial Public Class greypfrm
 
                         .Item(Row_I, grdcol.billid) = DRow.Item("BILL_ID")
                         .Item(Row_I, grdcol.menu) = DRow.Item("MENU_NAME")
-                        .Item(Row_I, grdcol.menutype) = DRow.Item("MENU_NAME")
+                        .Item(Row_I, grdcol.menutype) = DRow.Item("MENU_TYPE")
                         .Item(Row_I, grdcol.vendorid) = DRow.Item("PARTY_ID")
 
                     Next
                     .Redraw = True
 
                     If vhno > 0 Then
-                        ' Exact, case-insensitive text match of vhno in the ordervh column, which
-                        ' holds CHALLAN. Returns -1 when nothing matches, and then no items are
+                        ' Exact, case-insensitive text match in the billid column of the bill id
+                        ' returned for vhno. Returns -1 when nothing matches, and then no items are
                         ' loaded.
-                        Dim rwix As Integer = .FindRow(vhno.ToString, 1, grdcol.ordervh, False, True, False)
+                        Dim rwix As Integer = .FindRow(TblGetVhs.Rows(0).Item("BILL_ID").ToString, 1, grdcol.billid, False, True, False)
 
                         If rwix > 0 Then
                             .Row = rwix
