@@ -353,4 +353,55 @@ Public Class PurchasesTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' An order of two lines, only the first taken in by an inward: the order stays pending.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderWithALineNotTakenInStaysPending()
+        Masters074Tests.NewYearDatabase(Db)
+        Masters074Tests.Exec("USE " & Db & ";INSERT INTO billmaster (trnasid,menutype,voucherno,bill) VALUES (3,100001,'1','1');" &
+                             "INSERT INTO ctrans (trnasid,billtransid,srno,itemcode,qty) VALUES ('3.001','3',1,3,10),('3.002','3',2,4,10);" &
+                             "INSERT INTO btrans (trnasid,billtransid,srno,itemcode,qty,uid) VALUES ('8.001',8,1,3,10,'3.001');")
+        Try
+            Using Masters074Tests.CloseDialogsSoon()
+                Using f As New GARRETRA.Purchases.greypfrm(Nothing, Db, 1, "2024-2025", 1, 0)
+                    Masters074Tests.Run(f, "InitilizeGrd")
+                    EntryColumns(f, "taka", "takatransid")
+                    Grid(f, "flx_Entry").Rows.Count = 2
+                    Grid(f, "flx_Entry")(1, "takatransid") = 3
+                    Masters074Tests.Run(f, "SetOrderVoucherClearance")
+                End Using
+            End Using
+            Assert.Equal("0", Masters074Tests.Table("select takacleared from billmaster where trnasid=3", Db).Rows(0)(0).ToString)
+        Finally
+            Masters074Tests.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A grey bill of 1000 whose first add/less line brings it to 1180: a 5% freight line on the
+    ''' amount runs on from 1180, not from the gross 1000.
+    ''' </summary>
+    <Fact>
+    Public Sub GreyFreightOnTheAmountRunsOnFromTheLineAbove()
+        Masters074Tests.NewYearDatabase(Db)
+        Try
+            Using Masters074Tests.CloseDialogsSoon()
+                Using f As New GARRETRA.Purchases.greypfrm(Nothing, Db, 1, "2024-2025", 1, 0)
+                    Masters074Tests.Run(f, "InitilizeGrd")
+                    EntryColumns(f, "taka", "takatransid")
+                    Grid(f, "flx_ETotals")(0, "amount") = 1000
+                    Dim al As C1FlexGrid = Grid(f, "flx_AddLess")
+                    al.Rows.Count = 3
+                    al(1, "Description") = "GST" : al(1, "OutPutAmount") = 1180
+                    al(2, "Description") = "FREIGHT" : al(2, "Expression") = "Amount;*;5;/;100" : al(2, "Behavior") = "ADD" : al(2, "CalWithBill") = "1" : al(2, "ALOutput") = "Expression"
+                    Masters074Tests.Run(f, "CalculateAddLessValue", 2)
+                    Assert.Equal("50|1230", Val(al(2, "Amount")) & "|" & Val(al(2, "OutPutAmount")))
+                End Using
+            End Using
+        Finally
+            Masters074Tests.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
 End Class
