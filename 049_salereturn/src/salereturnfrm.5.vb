@@ -359,7 +359,7 @@ Partial Public Class salereturnfrm
                     flx_Entry(0, ColIdx) = "AL_DESC"
                     flx_Entry.Cols(ColIdx).Name = "AL_DESC"
                     flx_Entry.Cols(ColIdx).Visible = False
-                    flx_Entry.Cols(ColIdx).DataType = GetType(System.Int32)
+                    flx_Entry.Cols(ColIdx).DataType = GetType(System.String)
                     flx_ETotals(0, ColIdx) = ""
                     flx_ETotals.Cols(ColIdx).Name = flx_Entry.Cols(ColIdx).Name
                     flx_ETotals.Cols(ColIdx).Visible = flx_Entry.Cols(ColIdx).Visible
