@@ -31,6 +31,7 @@ Partial Public Class itemledgrform
             End Using
         Catch ex As Exception
             MessageBox.Show("Routines: [GetTemplates]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            DTBLE_TEMP = Nothing
         Finally
             CONN.ChangeDatabase(Services.GetDBPrefix & _DATABASENAME)
         End Try
@@ -44,6 +45,8 @@ Partial Public Class itemledgrform
         Try
 
             Dim IconBase As DevExpress.XtraNavBar.NavBarGroup
+            Dim TEMPLATES As DataTable = GetTemplates()
+            If TEMPLATES Is Nothing Then Return False
 
             navbar.BeginUpdate()
 
@@ -54,7 +57,7 @@ Partial Public Class itemledgrform
 
             AddNavGroupItem("New", IconBase, 0)
 
-            For Each DTrow2 As DataRow In GetTemplates.Rows
+            For Each DTrow2 As DataRow In TEMPLATES.Rows
                 AddNavGroupItem(DTrow2("rep_name"), IconBase, DTrow2("TrnasID"))
             Next
             navbar.EndUpdate()
