@@ -419,13 +419,13 @@ Partial Public Class itemregierfrm
                 If GROUP_1_COL.Trim.Length = 0 Then
                     cmb_gp1.SelectedIndex = 0
                 Else
-                    cmb_gp1.SelectedText = GROUP_1_COL
+                    cmb_gp1.SelectedItem = GROUP_1_COL
                 End If
 
                 If GROUP_2_COL.Trim.Length = 0 Then
                     cmb_gp2.SelectedIndex = 0
                 Else
-                    cmb_gp2.SelectedText = GROUP_2_COL
+                    cmb_gp2.SelectedItem = GROUP_2_COL
                 End If
             End With
 
