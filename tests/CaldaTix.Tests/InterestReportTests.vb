@@ -61,4 +61,43 @@ Public Class InterestReportTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CreditBill_LessesItsOwnPayDays_NotThoseOfTheLastDebit()
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Using db As New ReportYearDb("rep_interest_crdays")
+            Try
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+                ' A return of 200 on 01/08 against its bill of 20 pay days; the debits' bills have none.
+                ReportYearDb.Exec("USE " & db.Name & ";" &
+                    "INSERT INTO billmaster (trnasid,coid,menutype,billdate,voucherno,bill,actrnasid,paydays) VALUES (6,1,250,'2024-08-01','6','R1',6,20);" &
+                    "INSERT INTO garretra (trnasid,acdate,actrnasid,refactrnasid,companyid,menutype,dramount,cramount,voucherno,bill,billid) VALUES (6,'2024-08-01',6,7,1,250,0,200,'6','R1',6);")
+                Using ReportYearDb.CloseDialogsSoon()
+                    Using f As New GARRETRA.Reports.Interest.intrep2Sform(db.Name)
+                        ReportYearDb.SetField(f, "COMPANY_ID", 1)
+                        ReportYearDb.SetField(f, "AC_YEAR", "2024-2025")
+                        ReportYearDb.SetField(f, "from_menutype", 100)
+                        ReportYearDb.SetField(f, "To_menutype", 300)
+                        ReportYearDb.Run(f, "InitializeGrd")
+                        CType(ReportYearDb.Member(f, "txt_frm_dt"), Control).Text = "01/04/2024"
+                        CType(ReportYearDb.Member(f, "txt_to_dt"), Control).Text = "31/03/2025"
+                        CType(ReportYearDb.Member(f, "txt_account"), Control).Tag = 6
+                        CType(ReportYearDb.Member(f, "txt_days"), Control).Text = "365"
+                        CType(ReportYearDb.Member(f, "txt_Rate"), Control).Text = "12"
+                        CType(ReportYearDb.Member(f, "chk_sday_fm_bill"), CheckBox).Checked = True
+                        CType(ReportYearDb.Member(f, "CHK_LESS_SDAYS"), CheckBox).Checked = True
+                        CType(ReportYearDb.Member(f, "cmb_type"), ComboBox).SelectedIndex = 0
+                        CType(ReportYearDb.Member(f, "flx"), C1FlexGrid).Rows.Count = 1
+                        Assert.True(CBool(ReportYearDb.Run(f, "GetEstimate", 0)))
+
+                        Dim cr As Double = Interest(100, New Date(2024, 6, 10)) + Interest(200, New Date(2024, 8, 1), 20)
+                        Dim gnd As C1FlexGrid = CType(ReportYearDb.Member(f, "flx_gnd_tot"), C1FlexGrid)
+                        Assert.Equal(cr, Val(gnd.GetDataDisplay(0, 16)), 2)
+                    End Using
+                End Using
+            Finally
+                Thread.CurrentThread.CurrentCulture = oldCulture
+            End Try
+        End Using
+    End Sub
+
 End Class
