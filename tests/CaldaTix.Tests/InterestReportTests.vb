@@ -100,4 +100,45 @@ Public Class InterestReportTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SideDays_TdsIsTakenOnTheInterestOfThisRun()
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Using db As New ReportYearDb("rep_interest_tds")
+            Try
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+                Using ReportYearDb.CloseDialogsSoon()
+                    Using f As New GARRETRA.Reports.Interest.intrep2Sform(db.Name)
+                        ReportYearDb.SetField(f, "COMPANY_ID", 1)
+                        ReportYearDb.SetField(f, "AC_YEAR", "2024-2025")
+                        ReportYearDb.SetField(f, "from_menutype", 100)
+                        ReportYearDb.SetField(f, "To_menutype", 300)
+                        ReportYearDb.Run(f, "InitializeGrd")
+                        CType(ReportYearDb.Member(f, "txt_frm_dt"), Control).Text = "01/04/2024"
+                        CType(ReportYearDb.Member(f, "txt_to_dt"), Control).Text = "31/03/2025"
+                        CType(ReportYearDb.Member(f, "txt_account"), Control).Tag = 6
+                        CType(ReportYearDb.Member(f, "txt_days"), Control).Text = "365"
+                        CType(ReportYearDb.Member(f, "txt_Rate"), Control).Text = "12"
+                        CType(ReportYearDb.Member(f, "txt_extradays"), Control).Text = "10"
+                        CType(ReportYearDb.Member(f, "CHK_LESS_SDAYS"), CheckBox).Checked = False
+                        CType(ReportYearDb.Member(f, "txtTDSLimit"), Control).Text = "1"
+                        CType(ReportYearDb.Member(f, "txtTDS_perc"), Control).Text = "10"
+                        CType(ReportYearDb.Member(f, "cmb_type"), ComboBox).SelectedIndex = 0
+                        Dim flx As C1FlexGrid = CType(ReportYearDb.Member(f, "flx"), C1FlexGrid)
+                        flx.Rows.Count = 1
+                        Assert.True(CBool(ReportYearDb.Run(f, "GetEstimate", 0)))
+
+                        ' The interest shown after the side days, and 10 % of it as TDS.
+                        Dim intRow As Integer = flx.FindRow("Interest Amount:", 1, 0, False, True, False)
+                        Dim tdsRow As Integer = flx.FindRow("TDS Amount:", 1, 0, False, True, False)
+                        Assert.True(Val(flx.GetDataDisplay(intRow, 3)) > 10)
+                        Assert.True(tdsRow > 0)
+                        Assert.Equal(Math.Round(Val(flx.GetDataDisplay(intRow, 3)) / 10), Val(flx.GetDataDisplay(tdsRow, 3)))
+                    End Using
+                End Using
+            Finally
+                Thread.CurrentThread.CurrentCulture = oldCulture
+            End Try
+        End Using
+    End Sub
+
 End Class
