@@ -127,6 +127,7 @@ Partial Public Class pretrnfrm
         Catch ex As Exception
             XtraMessageBox.Show("[PrintCall]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            Me.Cursor = System.Windows.Forms.Cursors.Default
             dt.Dispose()
         End Try
     End Sub
@@ -225,7 +226,7 @@ Partial Public Class pretrnfrm
     ''' </summary>
     Private Function MergeRows(ByVal mRow As Integer) As Integer
         Dim itemUID As String = ""
-        Dim pQty As Integer = 0
+        Dim pQty As Double = 0
         Dim AddedRow As Integer = 0
         Dim isMerged As Boolean = False
         Try
