@@ -158,6 +158,7 @@ Partial Public Class Purchasefrm
             Catch ex As Exception
                 DevExpress.XtraEditors.XtraMessageBox.Show("[PrintCall]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Finally
+                Me.Cursor = Cursors.Default
             End Try
         End Using
     End Sub
