@@ -33,6 +33,8 @@ Partial Public Class Purchasefrm
             End If
 
         Catch ex As Exception
+            flx.Redraw = True
+            DevExpress.XtraEditors.XtraMessageBox.Show("[RemoveSelectedRows]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             SetGrdSrNos(flx)
             Me.Cursor = Cursors.Default
