@@ -107,7 +107,7 @@ Partial Public Class pretrnfrm
         ' bill box. There is no handler here, so any error surfaces through the InitializeCtrl
         ' message box.
         Dim VH_NO As String() = Me._Services.GetVoucherInfo(Me._MENU_TYPE, Me._COMPANYID, Me._CONN).Split(";"c)
-        If VH_NO.Length > 0 Then
+        If VH_NO.Length > 0 AndAlso VH_NO(0).Trim <> "" Then
             Me.VoucherNoEdit.Text = VH_NO(0)
             Me.BillNoEdit.Text = VH_NO(1)
             Me.Text = "New Purchase Return " & Me._MENU_NAME & " [ Voucher " & VH_NO(0) & " ]"
@@ -188,7 +188,7 @@ Partial Public Class pretrnfrm
         Try
 
             If Me.SelectMoveCheck.Checked = True Then
-                _str_condition = "AcTrnasID=" & Me.lueParty.EditValue & " AND VoucherNo>" & vhno.ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString
+                _str_condition = "AcTrnasID=" & Val(Me.lueParty.EditValue) & " AND VoucherNo>" & vhno.ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString
             Else
                 _str_condition = "VoucherNo>" & vhno.ToString & " And CoID = " & Me._COMPANYID.ToString & " And MenuType = " & Me._MENU_TYPE.ToString
             End If
@@ -210,7 +210,7 @@ Partial Public Class pretrnfrm
             End If
 
             If Me.SelectMoveCheck.Checked = True Then
-                _str_condition = "AcTrnasID=" & Me.lueParty.EditValue & " AND VoucherNo<" & _VH.ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString
+                _str_condition = "AcTrnasID=" & Val(Me.lueParty.EditValue) & " AND VoucherNo<" & _VH.ToString & " AND CoID=" & Me._COMPANYID.ToString & " AND MenuType=" & Me._MENU_TYPE.ToString
             Else
                 _str_condition = "VoucherNo<" & _VH.ToString & " And CoID = " & Me._COMPANYID.ToString & " And MenuType = " & Me._MENU_TYPE.ToString
             End If
