@@ -124,4 +124,26 @@ Public Class RetailTests
         End Using
     End Sub
 
+    ''' <summary>Merged lines of one item keep their fractional metres: 2.5 and 1.25 make 3.75 (issue 112).</summary>
+    <Fact>
+    Public Sub PurchaseReturnMergesFractionalQuantities()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                Using frm As New GARRETRA.Retail.pretrnfrm(ScratchDb, 1, "2024-2025", 1, 0)
+                    Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+                    GetType(GARRETRA.Retail.pretrnfrm).GetField("MERGEROW", Flags).SetValue(frm, True)
+                    Dim g = CType(frm.GetType().GetProperty("flx_Entry", Flags Or BindingFlags.Public).GetValue(frm), C1.Win.C1FlexGrid.C1FlexGrid)
+                    g.Cols.Count = 3 : g.Rows.Count = 3
+                    g.Cols(0).Name = "uid" : g.Cols(1).Name = "QTY" : g.Cols(2).Name = "PUR_BAL_MTRS"
+                    g(1, 0) = "A1" : g(1, 1) = 2.5 : g(1, 2) = 10
+                    g(2, 0) = "A1" : g(2, 1) = 1.25
+                    Assert.Equal(1, CInt(GetType(GARRETRA.Retail.pretrnfrm).GetMethod("MergeRows", Flags).Invoke(frm, New Object() {2})))
+                    Assert.Equal(3.75, Val(g.GetDataDisplay(1, "QTY")))
+                End Using
+            Finally
+                DropDatabase()
+            End Try
+        End Using
+    End Sub
+
 End Class
