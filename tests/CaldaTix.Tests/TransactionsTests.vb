@@ -861,4 +861,25 @@ Public Class TransactionsTests
                           End Sub)
     End Sub
 
+    ''' <summary>A retail purchase whose first line is left blank still saves the line below it (issue 112).</summary>
+    <Fact>
+    Public Sub RetailPurchaseSavesTheLinesBelowABlankFirstLine()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO menumaster (trnasid,menudesc,menutype,menu_for,parantmenu,trans_type,actrnasid,ref_account,templateid,shortentry,designwise,taka_wise,mtype,ewaygen,catlgorder,out_after_purch,chkacp,showasmenu,companyid,tultip,stktypes) VALUES " &
+                                   "(40,'RETAIL PURCHASE',102,'T','Purchases','',2,0,1,'3','0','0','0','0','0','0','0','1',0,'','0');")
+                      main.AddMenuMaster_Transaction_MenuDropDown()
+                      Dim f As GARRETRA.Retail.Purchasefrm = OpenEntry(Of GARRETRA.Retail.Purchasefrm)(main, main.Purchase_Trns, "RETAIL PURCHASE")
+                      CType(Member(f, "lueParty"), DevExpress.XtraEditors.LookUpEdit).EditValue = 21
+                      CType(Member(f, "txtBNO"), Control).Text = "RP-2"
+                      Dim grid As C1FlexGrid = CType(Member(f, "flx_Entry"), C1FlexGrid)
+                      While grid.Rows.Count < 3
+                          grid.Rows.Add()
+                      End While
+                      TypeItem(f, grid, 2, "SILK SAREE")
+                      Type(grid, 2, "PCS", "5") : Type(grid, 2, "QTY", "5") : Type(grid, 2, "RATE", "500")
+                      CType(Member(f, "btnSave"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                      Assert.Equal({"31"}, Rows("SELECT b.itemcode FROM btrans b JOIN billmaster m ON m.trnasid=b.billtransid WHERE m.menutype=102").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+                  End Sub)
+    End Sub
+
 End Class
