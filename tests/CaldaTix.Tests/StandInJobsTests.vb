@@ -395,6 +395,27 @@ Public Class StandInJobsTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub MultipleAccountJournal_NewLineAfterADebitTakesTheCreditSide()
+        Const db As String = "garretra_stubmjrnl_20612062"
+        InYear(db, CompanyOfToday(),
+               Sub(shown)
+                   Using parent As New Form With {.IsMdiContainer = True}
+                       parent.Show()
+                       Dim f As New GARRETRA.Transactions.xtraMultiTallyJournal(db)
+                       f.xShow(parent, 1, 2, "", 500)
+                       Dim grid As C1FlexGrid = Ctl(Of C1FlexGrid)(f, "FLXENTRY")
+                       Dim cols As Object = MiscDb.Member(f, "fcols")
+                       Dim col As Func(Of String, Integer) = Function(n) CInt(cols.GetType.GetField(n).GetValue(cols))
+                       grid(1, col("account")) = "RAM TEXTILES" : grid(1, col("acid")) = 7 : grid(1, col("dramt")) = 300
+                       MiscDb.Run(f, "InsertNewRow")
+                       ' The new line offsets the debit (issue 112).
+                       Assert.Equal("CR 0 300", grid.GetDataDisplay(2, col("drcr")) & " " & Val(grid(2, col("dramt"))) & " " & Val(grid(2, col("cramt"))))
+                       f.Close()
+                   End Using
+               End Sub)
+    End Sub
+
 End Class
 
 ''' <summary>
