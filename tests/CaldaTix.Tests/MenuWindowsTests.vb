@@ -99,4 +99,32 @@ Public Class MenuWindowsTests
             H.Exec("DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
+    <Fact>
+    Public Sub MultipleJournal_MonthlyCustomDay31FallsOnTheLastDayOfAShortMonth()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        H.NewYearDatabase(Db)
+        Try
+            H.Exec("INSERT INTO " & Db & ".companymaster (trnasid,coname,fromdt,todate,decimals) VALUES (1,'STUB TEXTILES','2065-04-01','2066-03-31','2');")
+            Using parent As New Form With {.IsMdiContainer = True}, closer = H.CloseDialogsSoon()
+                parent.Show()
+                Dim f As New GARRETRA.Transactions.xtraAutoEntries(Db)
+                f.ShowMeNow(parent, 1, 1, "2065-2066")
+                CType(H.Member(f, "cmbPerid"), DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex = 3
+                CType(H.Member(f, "rbDayFilters"), DevExpress.XtraEditors.RadioGroup).SelectedIndex = 2
+                CType(H.Member(f, "spinCustDay"), Control).Text = "31"
+                CType(H.Member(f, "txtFrom"), Control).Text = "01/04/2065"
+                CType(H.Member(f, "txtTo"), Control).Text = "31/07/2065"
+                CType(H.Member(f, "txtAmount"), Control).Text = "900"
+                ' Day 31 of April is its last day (issue 112).
+                Assert.True(CBool(H.Run(f, "GenerateEntries", False)))
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(H.Member(f, "flxEntry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Assert.Equal("30/04/2065 31/05/2065", grid.GetDataDisplay(1, "dat") & " " & grid.GetDataDisplay(2, "dat"))
+                f.Close()
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            H.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
 End Class
