@@ -882,4 +882,17 @@ Public Class TransactionsTests
                   End Sub)
     End Sub
 
+    ''' <summary>Cheque Return reopens a bill that the returned cheque alone settled: its ledger rows are untallied (issue 112).</summary>
+    <Fact>
+    Public Sub ChequeReturnUntalliesABillSettledOnlyByTheCheque()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO billmaster (trnasid, menutype, companyid) VALUES (5,201,1);" &
+                                   "INSERT INTO garretra (trnasid, billid, menutype, companyid, tallied) VALUES (9,5,201,1,'1');")
+                      Dim f As New GARRETRA.Transactions.xrtaChequeReturn(YearDb)
+                      GetType(GARRETRA.Transactions.xrtaChequeReturn).GetField("_COMPANYID", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, 1)
+                      Assert.True(CBool(Run(f, "UpdateBillData", 1, 5, False)))
+                      Assert.Equal("0", CStr(Rows("SELECT tallied FROM garretra WHERE trnasid=9").Rows(0)(0)))
+                      f.Dispose()
+                  End Sub)
+    End Sub
 End Class
