@@ -360,6 +360,7 @@ Partial Public Class PaymentVoucherForm
                         CheckqueAmount = GetCheckqueAmount(pbillid, fRow)
                         If CheckqueAmount = -1 Then
                             MessageBox.Show("Could not print the data. Invalid voucher row selection.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            Cursor = Cursors.Default
                             Exit Sub
                         End If
 
