@@ -86,16 +86,16 @@ Partial Public Class paymentnftc
                         .SetCellCheck(intTmpRow, fcolbills.fullpaid, CheckEnum.Unchecked)
                     End If
                 End If
-                ' Yes and No both stage the rows first. Cancel leaves this row out of the memory
-                ' tables until it is staged later. When nothing is left on the cheque, staging
-                ' happens without asking.
+                ' Yes and No both stage the rows first; Yes goes on only when staging succeeds.
+                ' Cancel leaves this row out of the memory tables until it is staged later. When
+                ' nothing is left on the cheque, staging happens without asking.
                 If chqbal > 0 Then
                     Select Case MessageBox.Show("Do you want to add more Bills to pay?", My.Application.Info.Title, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                         Case Windows.Forms.DialogResult.No
                             SaveInDataTables()
                             btn_Save.Focus()
                         Case Windows.Forms.DialogResult.Yes
-                            SaveInDataTables()
+                            If Not SaveInDataTables() Then Exit Sub
                             ' A count of 1 keeps only the header row, clearing the per-bill grids
                             ' for the next bill.
                             flx_old_recipts.Rows.Count = 1 : flx_pay_entry.Rows.Count = 1
