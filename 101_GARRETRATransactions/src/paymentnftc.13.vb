@@ -96,7 +96,7 @@ Partial Public Class paymentnftc
                     ur_amt = Val((ur_amt + IRTDIF_AMT).ToString(COMPANY_DESIMALS_FORMAT))
 
                     MAMT = Math.Round(IRTAMT)
-                    ACTUAL_NET_AMOUNT = Math.Round(ur_amt)
+                    ACTUAL_NET_AMOUNT = Math.Round(ur_amt, MidpointRounding.AwayFromZero)
                 Else
                     ur_amt = Val(ur_amt.ToString(COMPANY_DESIMALS_FORMAT))
                     MAMT = Val(MAMT.ToString(COMPANY_DESIMALS_FORMAT))
