@@ -967,7 +967,7 @@ Partial Public Class ReceiptShortForm
 
                 ' Round-off example: running 1234.56 formats to 1235, so ROFF_AMT is 0.44. An
                 ' actual amount of 1200.10 becomes 1200.54, and the final Math.Round gives 1201.
-                ' Math.Round rounds halves to even, but ToString("0") rounds them away from zero.
+                ' The final Math.Round rounds halves away from zero, as ToString("0") does.
                 If RoundOff Then
 
                     Dim RFRNT_AMT As Double = Val(RunningNetAmt.ToString("0"))
@@ -977,7 +977,7 @@ Partial Public Class ReceiptShortForm
                     ActualRunningNetAmt = Val((ActualRunningNetAmt + ROFF_AMT).ToString(COMPANY_DESIMALS_FORMAT))
 
                     RunningNetAmt = Math.Round(RFRNT_AMT)
-                    ACTUAL_NET_AMOUNT = Math.Round(ActualRunningNetAmt)
+                    ACTUAL_NET_AMOUNT = Math.Round(ActualRunningNetAmt, MidpointRounding.AwayFromZero)
                 Else
 
                     ActualRunningNetAmt = Val(ActualRunningNetAmt.ToString(COMPANY_DESIMALS_FORMAT))
