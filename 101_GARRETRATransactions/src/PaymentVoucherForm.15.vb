@@ -397,6 +397,7 @@ Partial Public Class PaymentVoucherForm
             ShowChequeInfo(False)
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             Exceptions(ex.Message, "OpenCheqInfo")
         End Try
     End Sub
