@@ -388,6 +388,7 @@ Partial Public Class ReceiptShortForm
             Cursor = Cursors.Default
             ShowChequeInfo(False, "", 0)
         Catch ex As Exception
+            Cursor = Cursors.Default
             Exceptions(ex.Message, "OpenCheqInfo")
         End Try
     End Sub
