@@ -589,13 +589,14 @@ Partial Public Class paymentnftc
 
     Private Sub txt_mainac_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_mainac.TextChanged
         Dim dta As New DataTable
+        Dim lst As accountLister.listerfrm = Nothing
         Try
             ' The lister opens only on the first character typed. Writing the chosen name back
             ' raises TextChanged again, which does not reopen the lister unless the name is one
             ' character long.
             If txt_mainac.Text.Length = 1 Then
                 Me.Cursor = Cursors.WaitCursor
-                Dim lst As New accountLister.listerfrm
+                lst = New accountLister.listerfrm
                 dta = lst.LoadLister(Me.MdiParent, accountLister.listerfrm.ListerEnum.Account_lister, txt_mainac.Text, _
                         COMPANY_DESIMALS_FORMAT, _coid, conn, Nothing, "", False, "", Nothing, False, False, _AcYear, False, False, False)
                 If dta.Rows.Count > 0 Then
@@ -617,6 +618,9 @@ Partial Public Class paymentnftc
                 Me.Cursor = Cursors.Default
             End If
         Catch ex As Exception
+            Exceptions(ex.Message, "txt_mainac_TextChanged")
+            If lst IsNot Nothing Then lst.Dispose()
+            Me.Cursor = Cursors.Default
         Finally
             dta.Dispose()
         End Try
