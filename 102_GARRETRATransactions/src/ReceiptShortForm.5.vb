@@ -279,6 +279,7 @@ Partial Public Class ReceiptShortForm
 
     Private Sub txt_mainac_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_mainac.TextChanged
         Dim dtble As New DataTable
+        Dim lstr As accountLister.listerfrm = Nothing
         Try
 
             ' The lister opens only on the first typed character, which becomes its search text.
@@ -286,7 +287,7 @@ Partial Public Class ReceiptShortForm
             ' than one character unless it has a single letter.
             If txt_mainac.Text.Length = 1 Then
                 Me.Cursor = Cursors.WaitCursor
-                Dim lstr As New accountLister.listerfrm
+                lstr = New accountLister.listerfrm
                 dtble = lstr.LoadLister(Me.MdiParent, accountLister.listerfrm.ListerEnum.Searchby_Name, txt_mainac.Text, COMPANY_DESIMALS_FORMAT, _coid, conn, 0, "", , "", , False, False, _AcYear, False, False, False)
                 If dtble.Rows.Count > 0 Then
                     _mnuAcName = dtble.Rows(0).Item("Account")
@@ -324,10 +325,11 @@ Partial Public Class ReceiptShortForm
 
             End If
         Catch ex As Exception
-
+            Exceptions(ex.Message, "txt_mainac_TextChanged")
+            If lstr IsNot Nothing Then lstr.Dispose()
+            Me.Cursor = Cursors.Default
         Finally
-            ' Errors in this handler are not reported. The lister's result table is disposed
-            ' either way.
+            ' The lister's result table is disposed either way.
             dtble.Dispose()
         End Try
     End Sub
