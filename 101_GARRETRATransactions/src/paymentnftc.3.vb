@@ -16,6 +16,14 @@ Partial Public Class paymentnftc
 
 #End Region
 
+    Private _partyBeforeEdit As String = ""
+
+    Private Sub flx_main_StartEditParty(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_main.StartEdit
+        If e.Col = fcolMain.Party Then
+            _partyBeforeEdit = flx_main.GetDataDisplay(e.Row, fcolMain.Party)
+        End If
+    End Sub
+
     ''' <summary>
     ''' Validates each cell after editing and moves focus to the next column. An amount edit, or
     ''' accepting a returned-cheque re-presentation, can trigger saving through btn_Save.
@@ -134,7 +142,7 @@ Partial Public Class paymentnftc
 
         ElseIf e.Col = fcolMain.Party Then
             ' Keeps the current party so it can be restored if the new choice is rejected.
-            Dim party As Integer = Val(flx_main.GetDataDisplay(e.Row, fcolMain.partyid)), account As String = flx_main(e.Row, fcolMain.Party)
+            Dim party As Integer = Val(flx_main.GetDataDisplay(e.Row, fcolMain.partyid)), account As String = _partyBeforeEdit
             Dim dtParty As DataTable = New DataTable
             Try
 
@@ -212,7 +220,9 @@ Partial Public Class paymentnftc
             flgDateSno = False
             ' A Sunday date needs confirmation. Declining leaves focus on the date and skips
             ' copying it to DateMaskedTextBox2.
-            If Date.Parse(flx_main.GetDataDisplay(e.Row, e.Col)).DayOfWeek = DayOfWeek.Sunday Then
+            If Not ValidateDate(flx_main.GetDataDisplay(e.Row, e.Col)) Then
+                flx_main.Col = e.Col
+            ElseIf Date.Parse(flx_main.GetDataDisplay(e.Row, e.Col)).DayOfWeek = DayOfWeek.Sunday Then
                 If MessageBox.Show("Your selected day of date is Sunday. Are you sure you want to continue?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                     flx_main.Col = e.Col + 1 : flgDateSno = True
                 End If
