@@ -10,6 +10,14 @@ Partial Public Class ReceiptShortForm
 
 #Region "  Main Entry Flex Events"
 
+    Private _partyBeforeEdit As String = ""
+
+    Private Sub flx_main_StartEditParty(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_main.StartEdit
+        If e.Col = fcolMain.Party Then
+            _partyBeforeEdit = flx_main.GetDataDisplay(e.Row, fcolMain.Party)
+        End If
+    End Sub
+
     Private Sub flx_main_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_main.AfterEdit
         Dim isDateselected As Boolean = False
 
@@ -110,7 +118,9 @@ Partial Public Class ReceiptShortForm
         ElseIf e.Col = fcolMain.dates Then
             isDateselected = False
 
-            If DateTime.Parse(flx_main.GetDataDisplay(e.Row, e.Col)).DayOfWeek = DayOfWeek.Sunday Then
+            If Not ValidateDate(flx_main.GetDataDisplay(e.Row, e.Col)) Then
+                flx_main.Col = e.Col
+            ElseIf DateTime.Parse(flx_main.GetDataDisplay(e.Row, e.Col)).DayOfWeek = DayOfWeek.Sunday Then
                 ' The default button is No, so pressing Enter does not accept a Sunday. On No, the
                 ' cursor stays on the date.
                 If MessageBox.Show("Your selected day of date is Sunday. Are you sure you want to continue?", My.Application.Info.Title, _
@@ -135,7 +145,7 @@ Partial Public Class ReceiptShortForm
         ElseIf e.Col = fcolMain.Party Then
             ' The old party is kept so it can be put back if the lister choice is rejected.
             Dim oldPartyid As Integer = Val(flx_main.GetDataDisplay(e.Row, fcolMain.partyid))
-            Dim oldParty As String = flx_main(e.Row, fcolMain.Party)
+            Dim oldParty As String = _partyBeforeEdit
 
             Dim dttbl As New DataTable
             Try
