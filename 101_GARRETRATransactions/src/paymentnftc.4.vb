@@ -74,7 +74,7 @@ Partial Public Class paymentnftc
             If acalias.Length = 0 Then acalias = party
             ' Inserts only when this ACID and alias pair is not yet stored, so saving the same row
             ' twice adds no duplicate.
-            If Services.EntryExist("recd_alias", "ACID=" & flx_main.GetDataDisplay(mRow, fcolMain.partyid) & " AND ACALIAS='" & MySqlHelper.EscapeString(acalias) & "'", conn, False) <= 0 Then
+            If Services.EntryExist("recd_alias", "ACID=" & flx_main.GetDataDisplay(mRow, fcolMain.partyid) & " AND ACALIAS='" & MySqlHelper.EscapeString(Mid(acalias, 1, 70)) & "'", conn, False) <= 0 Then
                 csql = "insert into recd_alias (TrnasID,ACID,ACALIAS) " & "values (" & Services.GetMaxNo("recd_alias", "TrnasID", "", conn) & "," & flx_main.GetDataDisplay(mRow, fcolMain.partyid) & ",'" & MySqlHelper.EscapeString(Mid(acalias, 1, 70).ToUpper) & "');"
                 Services.ExecuteQuery(csql, True, conn)
             End If
