@@ -207,7 +207,7 @@ Partial Public Class paymentnftc
          ElseIf e.Col = fcolbills.bill_AL_Post_JV Then
             AdJustDirectBill(e.Row)
          ElseIf e.Col = fcolbills.fullpaid Then
-            Update_bill_Tble_FullPaid(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.Billid), flx_bills_entries.GetDataDisplay(e.Row, fcolbills.rowid), flx_bills_entries.GetCellCheck(e.Row, fcolbills.fullpaid))
+            Update_bill_Tble_FullPaid(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.Billid), flx_bills_entries.GetDataDisplay(e.Row, fcolbills.rowid), flx_bills_entries.GetCellCheck(e.Row, fcolbills.fullpaid) = CheckEnum.Checked)
          Else
             ' Any other edited column only recomputes the balance.
             flx_bills_entries.Item(e.Row, fcolbills.bal) = GetBillBalanceAmt()

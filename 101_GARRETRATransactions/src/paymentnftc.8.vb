@@ -105,15 +105,15 @@ Partial Public Class paymentnftc
     Private Sub Update_bill_Tble_FullPaid(ByVal pbillid As Integer, ByVal prowid As Integer, ByVal pFullpaid As Boolean)
         Dim dr As DataRow()
         Try
-            ' The filter can match more than one row, and each match has its fullpaid flag flipped
-            ' between "1" and "0" from its current value. AcceptChanges commits every pending edit
-            ' in the table, not only this row.
+            ' The filter can match more than one row, and each match has its fullpaid flag set to
+            ' "1" or "0" from pFullpaid. AcceptChanges commits every pending edit in the table, not
+            ' only this row.
             dr = DTABLE_BILLS.Select("billid='" & pbillid & "' AND rowid='" & prowid & "'")
             For index As Integer = 0 To dr.Length - 1
-                If dr(index)("fullpaid") = "1" Then
-                    dr(index)("fullpaid") = "0"
-                Else
+                If pFullpaid Then
                     dr(index)("fullpaid") = "1"
+                Else
+                    dr(index)("fullpaid") = "0"
                 End If
                 dr(index).Table.AcceptChanges()
             Next
@@ -186,6 +186,7 @@ Partial Public Class paymentnftc
         Catch ex As Exception
             Exceptions(ex.Message, "GetPreviousPayments")
         Finally
+            flx_old_recipts.Redraw = True
 
         End Try
 
@@ -389,6 +390,7 @@ Partial Public Class paymentnftc
         ' The lister opens only on the first typed character. Setting Text below raises this event
         ' again, which does nothing unless the new text is also one character long.
         If txt_newparty.Text.Length = 1 Then
+            txt_newparty.Tag = 0
             For Each drow In ShowPartyLister(txt_newparty.Text).Rows
                 txt_newparty.Tag = drow("TrnasID")
                 txt_newparty.Text = drow("Account")
