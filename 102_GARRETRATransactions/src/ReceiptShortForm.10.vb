@@ -52,11 +52,11 @@ Partial Public Class ReceiptShortForm
             ' DataTable expression converts them.
             r = DTABLE_BILLS.Select("billid='" & pbillid & "' AND rowid='" & prowid & "'")
             For i As Integer = 0 To r.Length - 1 Step 1
-                ' Toggles the flag. Any value other than "1" becomes "1".
-                If r(i)("fullpaid") = "1" Then
-                    r(i)("fullpaid") = "0"
-                Else
+                ' The flag is set to "1" or "0" from pFullpaid.
+                If pFullpaid Then
                     r(i)("fullpaid") = "1"
+                Else
+                    r(i)("fullpaid") = "0"
                 End If
                 ' AcceptChanges is called on the whole table, so it commits every pending change
                 ' in DTABLE_BILLS, not only this row, and the edited rows end up marked Unchanged
@@ -130,6 +130,8 @@ Partial Public Class ReceiptShortForm
             lbl_previous.Text = "Previous Receipts of Bill " & pbill & " [ Total " & rttlAmt.ToString(COMPANY_DESIMALS_FORMAT) & " ]"
         Catch ex As Exception
             Exceptions(ex.Message, "GetPreviousReceips")
+        Finally
+            flx_old_recipts.Redraw = True
         End Try
     End Sub
     Private Sub recshrtfrm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
@@ -329,6 +331,7 @@ Partial Public Class ReceiptShortForm
         ' keystroke. Assigning the chosen account name below fires TextChanged again, but the
         ' longer text skips this block.
         If txt_newparty.Text.Length = 1 Then
+            txt_newparty.Tag = 0
             For Each row As DataRow In ShowPartyLister(txt_newparty.Text).Rows
                 txt_newparty.Tag = row.Item("TrnasID")
                 txt_newparty.Text = row.Item("Account")

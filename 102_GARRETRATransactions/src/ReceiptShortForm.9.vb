@@ -209,7 +209,7 @@ Partial Public Class ReceiptShortForm
                 End If
             ElseIf e.Col = fcolbills.fullpaid Then
                 ' Saves the current check state of the full-paid cell for this bill row.
-                Update_bill_Tble_FullPaid(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.Billid), flx_bills_entries.GetDataDisplay(e.Row, fcolbills.rowid), flx_bills_entries.GetCellCheck(e.Row, fcolbills.fullpaid))
+                Update_bill_Tble_FullPaid(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.Billid), flx_bills_entries.GetDataDisplay(e.Row, fcolbills.rowid), flx_bills_entries.GetCellCheck(e.Row, fcolbills.fullpaid) = CheckEnum.Checked)
             Else
                 ' An edit to any other column only recomputes the balance.
                 flx_bills_entries(e.Row, fcolbills.bal) = GetBillBalanceAmt()
