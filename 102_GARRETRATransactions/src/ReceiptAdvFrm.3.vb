@@ -97,15 +97,19 @@ Partial Public Class ReceiptAdvFrm
                         End With
                     Else
                         MessageBox.Show("Failed to Load Account List. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        AbortLoading()
                     End If
                 Else
                     MessageBox.Show("Failed to Initialize Controls. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    AbortLoading()
                 End If
             Else
                 MessageBox.Show("Failed to Generate Voucher Number and Slip Number. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                AbortLoading()
             End If
         Else
             MessageBox.Show("Failed to Align Controls. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AbortLoading()
         End If
     End Sub
 
@@ -128,18 +132,23 @@ Partial Public Class ReceiptAdvFrm
                                     Me.Show()
                                 Else
                                     MessageBox.Show("Failed to Load Receipt Transaction Entries. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                    AbortLoading()
                                 End If
                             Else
                                 MessageBox.Show("Failed to Load Receipt Master Entries. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                AbortLoading()
                             End If
                         Else
                             MessageBox.Show("Failed to Load Account List. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            AbortLoading()
                         End If
                     Else
                         MessageBox.Show("Failed to Initialize Controls. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        AbortLoading()
                     End If
                 Else
                     MessageBox.Show("Failed to Align Controls. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    AbortLoading()
                 End If
             Else
                 ' GetRecPayMainAccount has already told the user when the voucher does not exist.
@@ -147,10 +156,16 @@ Partial Public Class ReceiptAdvFrm
                 If Not VoucherNotFound Then
                     MessageBox.Show("Failed to get Main Account Details. Loading failed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
+                AbortLoading()
             End If
         Else
             Me.Close()
         End If
+    End Sub
+
+    Private Sub AbortLoading()
+        conn.Close()
+        Close()
     End Sub
 
 
