@@ -44,7 +44,7 @@ Partial Public Class ReceiptAdvFrm
 
         Try
             If Show = True Then
-                If flx_BillList.Rows.Count > 0 Then
+                If flx_BillList.Rows.Count > 1 Then
                     ' The panel is placed from the Type column's position, so it opens next to the
                     ' cell being edited.
                     pnl_BillList.Left = flx_Entry.Cols(flxEcols.Type).Left + 7
@@ -90,8 +90,7 @@ Partial Public Class ReceiptAdvFrm
                             If PBillString = "" Then
                                 .Rows.Add()
                                 CurrentRow += 1
-                                ' Serial numbers below 10 get a leading zero, e.g. "01.". The
-                                ' filtered branch below leaves out the dot.
+                                ' Serial numbers below 10 get a leading zero, e.g. "01.".
                                 .Item(CurrentRow, BillListCol.SrNo) = IIf(CurrentRow < 10, "0" + CurrentRow.ToString, CurrentRow) & "."
                                 .Item(CurrentRow, BillListCol.Bill) = row("Bill")
                                 .Item(CurrentRow, BillListCol.BillDate) = row("BillDate")
@@ -100,7 +99,7 @@ Partial Public Class ReceiptAdvFrm
                             ElseIf Mid(row("Bill").ToString, 1, PBillString.Length).ToUpper = Mid(PBillString, 1, PBillString.Length).ToUpper Then
                                 .Rows.Add()
                                 CurrentRow += 1
-                                .Item(CurrentRow, BillListCol.SrNo) = IIf(CurrentRow < 10, "0" + CurrentRow.ToString, CurrentRow)
+                                .Item(CurrentRow, BillListCol.SrNo) = IIf(CurrentRow < 10, "0" + CurrentRow.ToString, CurrentRow) & "."
                                 .Item(CurrentRow, BillListCol.Bill) = row("Bill")
                                 .Item(CurrentRow, BillListCol.BillDate) = row("BillDate")
                                 .Item(CurrentRow, BillListCol.NetAmount) = row("NetAmount")
