@@ -18,6 +18,12 @@ Partial Public Class paymentnftc
 
 #End Region
 
+   Private _bnoBeforeEdit As String = ""
+
+   Private Sub flx_bills_entries_StartEditBno(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flx_bills_entries.StartEdit
+      If e.Col = fcolbills.bno Then _bnoBeforeEdit = flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno)
+   End Sub
+
    Private Sub flx_child_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flx_bills_entries.AfterEdit
       Dim dt As New DataTable
       Dim AskRg As Boolean = False
@@ -73,24 +79,23 @@ Partial Public Class paymentnftc
                            ' Every row returned by the lister is written into the same grid row,
                            ' so when several are returned the last one wins.
                            For Each R As DataRow In Rst.Rows
-                              flx_bills_entries.Item(e.Row, fcolbills.bno) = R.Item("Bill")
-                              flx_bills_entries.Item(e.Row, fcolbills.Billid) = R.Item("billid")
-                              flx_bills_entries.Item(e.Row, fcolbills.voucher) = R.Item("Voucher")
-                              flx_bills_entries.Item(e.Row, fcolbills.menutype) = R.Item("MenuType")
-                              flx_bills_entries.Item(e.Row, fcolbills.eptid) = R.Item("eptid")
-                              flx_bills_entries.Item(e.Row, fcolbills.party) = R.Item("account")
-                              flx_bills_entries.Item(e.Row, fcolbills.partyid) = R.Item("trnasid")
-                              ' Days runs from the bill date to this voucher's date. For example,
-                              ' a bill dated 1 Mar on a voucher dated 15 Mar gives 14. A bill
-                              ' dated after the voucher gives a negative number. Both dates are
-                              ' parsed with the current culture.
-                              flx_bills_entries.Item(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, DateTime.Parse(R.Item("dates")), DateTime.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
-                              ' A trid above zero marks a row already saved. The fields above are
-                              ' written before this check, so they change even in that case; only
-                              ' GetBillInfo is skipped.
+                              ' A trid above zero keeps the saved bill on the row.
                               If Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.trid)) > 0 Then
                                  MessageBox.Show("You can't not reload data in edit mode.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                 flx_bills_entries.Item(e.Row, fcolbills.bno) = _bnoBeforeEdit
                               Else
+                                 flx_bills_entries.Item(e.Row, fcolbills.bno) = R.Item("Bill")
+                                 flx_bills_entries.Item(e.Row, fcolbills.Billid) = R.Item("billid")
+                                 flx_bills_entries.Item(e.Row, fcolbills.voucher) = R.Item("Voucher")
+                                 flx_bills_entries.Item(e.Row, fcolbills.menutype) = R.Item("MenuType")
+                                 flx_bills_entries.Item(e.Row, fcolbills.eptid) = R.Item("eptid")
+                                 flx_bills_entries.Item(e.Row, fcolbills.party) = R.Item("account")
+                                 flx_bills_entries.Item(e.Row, fcolbills.partyid) = R.Item("trnasid")
+                                 ' Days runs from the bill date to this voucher's date. For example,
+                                 ' a bill dated 1 Mar on a voucher dated 15 Mar gives 14. A bill
+                                 ' dated after the voucher gives a negative number. Both dates are
+                                 ' parsed with the current culture.
+                                 flx_bills_entries.Item(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, DateTime.Parse(R.Item("dates")), DateTime.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
                                  GetBillInfo(flx_bills_entries.Item(e.Row, fcolbills.Billid), e.Row)
                               End If
 
@@ -123,17 +128,18 @@ Partial Public Class paymentnftc
                      ' The search result uses different column names from the lister (BillTransID,
                      ' VoucherNo, AcName, AccTransID), so the two branches cannot share one
                      ' mapping.
-                     flx_bills_entries.Item(e.Row, fcolbills.bno) = dt.Rows(0).Item("Bill")
-                     flx_bills_entries.Item(e.Row, fcolbills.Billid) = dt.Rows(0).Item("BillTransID")
-                     flx_bills_entries.Item(e.Row, fcolbills.voucher) = dt.Rows(0).Item("VoucherNo")
-                     flx_bills_entries.Item(e.Row, fcolbills.menutype) = dt.Rows(0).Item("MenuType")
-                     flx_bills_entries.Item(e.Row, fcolbills.eptid) = dt.Rows(0).Item("eptid")
-                     flx_bills_entries.Item(e.Row, fcolbills.party) = dt.Rows(0).Item("AcName")
-                     flx_bills_entries.Item(e.Row, fcolbills.partyid) = dt.Rows(0).Item("AccTransID")
-                     flx_bills_entries.Item(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, DateTime.Parse(dt.Rows(0).Item("BillDate")), DateTime.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
                      If Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.trid)) > 0 Then
                         MessageBox.Show("You can't not reload data in edit mode.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        flx_bills_entries.Item(e.Row, fcolbills.bno) = _bnoBeforeEdit
                      Else
+                        flx_bills_entries.Item(e.Row, fcolbills.bno) = dt.Rows(0).Item("Bill")
+                        flx_bills_entries.Item(e.Row, fcolbills.Billid) = dt.Rows(0).Item("BillTransID")
+                        flx_bills_entries.Item(e.Row, fcolbills.voucher) = dt.Rows(0).Item("VoucherNo")
+                        flx_bills_entries.Item(e.Row, fcolbills.menutype) = dt.Rows(0).Item("MenuType")
+                        flx_bills_entries.Item(e.Row, fcolbills.eptid) = dt.Rows(0).Item("eptid")
+                        flx_bills_entries.Item(e.Row, fcolbills.party) = dt.Rows(0).Item("AcName")
+                        flx_bills_entries.Item(e.Row, fcolbills.partyid) = dt.Rows(0).Item("AccTransID")
+                        flx_bills_entries.Item(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, DateTime.Parse(dt.Rows(0).Item("BillDate")), DateTime.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
                         GetBillInfo(flx_bills_entries.Item(e.Row, fcolbills.Billid), e.Row)
                      End If
                      If AskRg Then
