@@ -8,6 +8,12 @@ Partial Public Class ReceiptShortForm
     Inherits System.Windows.Forms.Form
 
 #Region "Events"
+    Private _bnoBeforeEdit As String = ""
+
+    Private Sub flx_bills_entries_StartEditBno(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flx_bills_entries.StartEdit
+        If e.Col = fcolbills.bno Then _bnoBeforeEdit = flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno)
+    End Sub
+
     ''' <summary>
     ''' Runs after any cell edit in the bills grid and branches on the edited column. Every branch,
     ''' including the early Exit Sub and Return paths, still reaches Finally, so DT_Bill is always
@@ -73,25 +79,24 @@ Partial Public Class ReceiptShortForm
                                 DT_final = lst.LoadLister(MdiParent, accountLister.listerfrm.ListerEnum.BillNo, flx_bills_entries.GetDataDisplay(e.Row, fcolbills.bno).Trim, COMPANY_DESIMALS_FORMAT, _coid, conn, 0, "", accountLister.listerfrm.BillEnum.Rec, "", accountLister.listerfrm.BillStatEnum.Active, False, False, _AcYear, False, False, False)
 
                                 For Each dr As DataRow In DT_final.Rows
-                                    flx_bills_entries(e.Row, fcolbills.bno) = dr.Item("Bill")
-                                    flx_bills_entries(e.Row, fcolbills.Billid) = dr.Item("billid")
-                                    flx_bills_entries(e.Row, fcolbills.voucher) = dr.Item("Voucher")
-                                    flx_bills_entries(e.Row, fcolbills.menutype) = dr.Item("MenuType")
-                                    flx_bills_entries(e.Row, fcolbills.eptid) = dr.Item("eptid")
-                                    flx_bills_entries(e.Row, fcolbills.party) = dr.Item("account")
-                                    flx_bills_entries(e.Row, fcolbills.partyid) = dr.Item("trnasid")
-                                    ' Days outstanding runs from the bill date to the receipt date
-                                    ' in the main grid's current row. For example, bill 01-Mar and
-                                    ' receipt 15-Mar give 14. It is negative if the bill is dated
-                                    ' after the receipt. Both dates are parsed with the current
-                                    ' culture.
-                                    flx_bills_entries(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, Date.Parse(dr.Item("dates")), Date.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
-                                    ' A trid above 0 marks a row that is already saved.
-                                    ' GetBillInfo is skipped so that the stored details are not
-                                    ' reloaded over it.
+                                    ' A trid above zero keeps the saved bill on the row.
                                     If Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.trid)) > 0 Then
                                         MessageBox.Show("You can't not reload data in edit mode.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        flx_bills_entries(e.Row, fcolbills.bno) = _bnoBeforeEdit
                                     Else
+                                        flx_bills_entries(e.Row, fcolbills.bno) = dr.Item("Bill")
+                                        flx_bills_entries(e.Row, fcolbills.Billid) = dr.Item("billid")
+                                        flx_bills_entries(e.Row, fcolbills.voucher) = dr.Item("Voucher")
+                                        flx_bills_entries(e.Row, fcolbills.menutype) = dr.Item("MenuType")
+                                        flx_bills_entries(e.Row, fcolbills.eptid) = dr.Item("eptid")
+                                        flx_bills_entries(e.Row, fcolbills.party) = dr.Item("account")
+                                        flx_bills_entries(e.Row, fcolbills.partyid) = dr.Item("trnasid")
+                                        ' Days outstanding runs from the bill date to the receipt date
+                                        ' in the main grid's current row. For example, bill 01-Mar and
+                                        ' receipt 15-Mar give 14. It is negative if the bill is dated
+                                        ' after the receipt. Both dates are parsed with the current
+                                        ' culture.
+                                        flx_bills_entries(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, Date.Parse(dr.Item("dates")), Date.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
                                         GetBillInfo(flx_bills_entries(e.Row, fcolbills.Billid), e.Row)
                                     End If
                                     ' Single-post bills are flagged YES and the cursor skips the
@@ -111,17 +116,18 @@ Partial Public Class ReceiptShortForm
                                 lst.Dispose()
                             End Try
                         Else
-                            flx_bills_entries(e.Row, fcolbills.bno) = DT_Bill.Rows(0).Item("Bill")
-                            flx_bills_entries(e.Row, fcolbills.Billid) = DT_Bill.Rows(0).Item("BillTransID")
-                            flx_bills_entries(e.Row, fcolbills.voucher) = DT_Bill.Rows(0).Item("VoucherNo")
-                            flx_bills_entries(e.Row, fcolbills.menutype) = DT_Bill.Rows(0).Item("MenuType")
-                            flx_bills_entries(e.Row, fcolbills.eptid) = DT_Bill.Rows(0).Item("eptid")
-                            flx_bills_entries(e.Row, fcolbills.party) = DT_Bill.Rows(0).Item("AcName")
-                            flx_bills_entries(e.Row, fcolbills.partyid) = DT_Bill.Rows(0).Item("AccTransID")
-                            flx_bills_entries(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, Date.Parse(DT_Bill.Rows(0).Item("BillDate")), Date.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
                             If Val(flx_bills_entries.GetDataDisplay(e.Row, fcolbills.trid)) > 0 Then
                                 MessageBox.Show("You can't not reload data in edit mode.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                flx_bills_entries(e.Row, fcolbills.bno) = _bnoBeforeEdit
                             Else
+                                flx_bills_entries(e.Row, fcolbills.bno) = DT_Bill.Rows(0).Item("Bill")
+                                flx_bills_entries(e.Row, fcolbills.Billid) = DT_Bill.Rows(0).Item("BillTransID")
+                                flx_bills_entries(e.Row, fcolbills.voucher) = DT_Bill.Rows(0).Item("VoucherNo")
+                                flx_bills_entries(e.Row, fcolbills.menutype) = DT_Bill.Rows(0).Item("MenuType")
+                                flx_bills_entries(e.Row, fcolbills.eptid) = DT_Bill.Rows(0).Item("eptid")
+                                flx_bills_entries(e.Row, fcolbills.party) = DT_Bill.Rows(0).Item("AcName")
+                                flx_bills_entries(e.Row, fcolbills.partyid) = DT_Bill.Rows(0).Item("AccTransID")
+                                flx_bills_entries(e.Row, fcolbills.days) = DateDiff(DateInterval.Day, Date.Parse(DT_Bill.Rows(0).Item("BillDate")), Date.Parse(flx_main.GetDataDisplay(flx_main.Row, fcolMain.dates)))
                                 GetBillInfo(flx_bills_entries(e.Row, fcolbills.Billid), e.Row)
                             End If
                             If CheckEptSinglePost(flx_bills_entries(e.Row, fcolbills.eptid)) Then
