@@ -304,4 +304,34 @@ Public Class PaymentReceiptTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Payment_AliasLongerThan70_SavedTwice_StoredOnce()
+        InYear(Sub(parent)
+                   Dim f As New GARRETRA.Transactions.PaymentVoucherForm(parent, ScratchDb, CoID, "2026-2027", 1)
+                   f.ShowForNew(301, 5, "CITY BANK", "PAYMENT")
+                   Dim g As C1FlexGrid = KeyChequeRow(f, 2500)
+                   g(1, g.Cols("acalias").Index) = New String("A"c, 80)
+                   CType(Field(f, "btn_Save"), Button).PerformClick()
+                   g.Row = 1
+                   CType(Field(f, "btn_Save"), Button).PerformClick()
+                   Assert.Equal(1, Rows("SELECT * FROM recd_alias WHERE ACID=3").Rows.Count)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Payment_BillMarkedFullPaidAgain_StaysFullPaid()
+        InYear(Sub(parent)
+                   Dim f As New GARRETRA.Transactions.PaymentVoucherForm(parent, ScratchDb, CoID, "2026-2027", 1)
+                   f.ShowForNew(301, 5, "CITY BANK", "PAYMENT")
+                   Dim bills As DataTable = CType(ReportYearDb.Member(f, "DTABLE_BILLS"), DataTable)
+                   Dim r As DataRow = bills.NewRow
+                   r("Billid") = "7" : r("rowid") = "1" : r("fullpaid") = "1"
+                   bills.Rows.Add(r)
+                   ReportYearDb.Run(f, "Update_bill_Tble_FullPaid", 7, 1, True)
+                   Assert.Equal("1", r("fullpaid").ToString)
+                   f.Close()
+               End Sub)
+    End Sub
+
 End Class
