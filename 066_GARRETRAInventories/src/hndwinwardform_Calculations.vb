@@ -249,9 +249,11 @@ Partial Public Class hndwinwardform
                                     .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, CDbl(.Item(mRow, flxALCols.OnAmount)), CDbl(.Item(mRow, flxALCols.ALAmount)), CStr(.Item(mRow, flxALCols.Behavior)), CStr(.Item(mRow, flxALCols.CalWithBill)), sBehavVals.Length), COMPANY_DESIMALS_FORMAT) 'EDITED
                                     Return True
                                 Else
-                                    If Val(.GetDataDisplay(mRow, flxALCols.OnAmount)) <= 0 Then .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, CDbl(.Item(mRow - 1, flxALCols.OutPut)), CDbl(.Item(mRow, flxALCols.ALAmount)), CStr(.Item(mRow, flxALCols.Behavior)), CStr(.Item(mRow, flxALCols.CalWithBill)), sBehavVals.Length), COMPANY_DESIMALS_FORMAT) 'EDITED
-
-                                    .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, CDbl(flx_ETotals.Item(0, "Amount")), CDbl(.Item(mRow, flxALCols.ALAmount)), CStr(.Item(mRow, flxALCols.Behavior)), CStr(.Item(mRow, flxALCols.CalWithBill)), sBehavVals.Length), COMPANY_DESIMALS_FORMAT) 'EDITED
+                                    If Val(.GetDataDisplay(mRow, flxALCols.OnAmount)) <= 0 Then
+                                        .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, CDbl(.Item(mRow - 1, flxALCols.OutPut)), CDbl(.Item(mRow, flxALCols.ALAmount)), CStr(.Item(mRow, flxALCols.Behavior)), CStr(.Item(mRow, flxALCols.CalWithBill)), sBehavVals.Length), COMPANY_DESIMALS_FORMAT) 'EDITED
+                                    Else
+                                        .Item(mRow, flxALCols.OutPut) = Format(EvaluatEv.GetAddLessOutPut(flx_AddLess, mRow, CDbl(flx_ETotals.Item(0, "Amount")), CDbl(.Item(mRow, flxALCols.ALAmount)), CStr(.Item(mRow, flxALCols.Behavior)), CStr(.Item(mRow, flxALCols.CalWithBill)), sBehavVals.Length), COMPANY_DESIMALS_FORMAT) 'EDITED
+                                    End If
                                     Return True
                                 End If
                             End If
