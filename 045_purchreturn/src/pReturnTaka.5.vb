@@ -57,10 +57,9 @@ Partial Public Class pReturnTaka
             For mCol As Integer = 1 To flx_Entry.Cols.Count - 1
 
                 ' Column 0 is skipped because SetGrdSrNos fills it. Each value gets a trailing
-                ' ';'. For values "A", "5" and "2.5" the buffer is "A;5;2.5;", which splits into
-                ' four parts with the last one empty. Paste reads part mCol - 1 into column mCol,
-                ' so no cell value may contain ';' or the later columns shift.
-                CopiedString = CopiedString & flx_Entry.Item(flx_Entry.Row, mCol) & ";"
+                ' null character. Values "A", "5" and "2.5" split into four parts with the last
+                ' one empty. Paste reads part mCol - 1 into column mCol.
+                CopiedString = CopiedString & flx_Entry.Item(flx_Entry.Row, mCol) & ControlChars.NullChar
 
 
             Next
@@ -80,7 +79,7 @@ Partial Public Class pReturnTaka
                 Me.Cursor = Cursors.WaitCursor
                 Dim mStrArray() As String
                 Dim mR As C1.Win.C1FlexGrid.Row
-                mStrArray = CopiedString.Split(";"c)
+                mStrArray = CopiedString.Split(ControlChars.NullChar)
                 ' The copy is inserted above the current row. The Else branch appends instead,
                 ' because a grid with only the header row has no data row to insert before.
                 mR = flx_Entry.Rows.Insert(flx_Entry.Row)
@@ -101,7 +100,7 @@ Partial Public Class pReturnTaka
                 Me.Cursor = Cursors.WaitCursor
                 Dim mStrArray() As String
                 Dim mR As C1.Win.C1FlexGrid.Row
-                mStrArray = CopiedString.Split(";"c)
+                mStrArray = CopiedString.Split(ControlChars.NullChar)
                 mR = flx_Entry.Rows.Add
                 For mCol As Integer = 1 To flx_Entry.Cols.Count - 1
 
