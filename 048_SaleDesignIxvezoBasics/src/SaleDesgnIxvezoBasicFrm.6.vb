@@ -56,11 +56,11 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
         Try
             Cursor = Cursors.WaitCursor
             ' Column 0 holds the serial number and is not copied. A grid with columns 0 to 3 gives
-            ' "v1;v2;v3;".
+            ' v1, v2 and v3, each followed by a null character.
             CopiedString = ""
             With flx_Entry
                 For i As Integer = 1 To .Cols.Count - 1
-                    CopiedString = CopiedString & .Item(.Row, i) & ";"
+                    CopiedString = CopiedString & .Item(.Row, i) & ControlChars.NullChar
                 Next
             End With
         Catch ex As Exception
@@ -82,10 +82,9 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
             If flx_Entry.Rows.Count > 1 Then
                 Cursor = Cursors.WaitCursor
                 Dim objRow As Row
-                ' CopyRow ends every value with ';', so the split gives one more element than
-                ' there are copied columns. Element i-1 goes to column i. For example, "A;B;C;"
-                ' fills columns 1 to 3 with A, B and C.
-                Dim ArrayofString() As String = CopiedString.Split(";")
+                ' CopyRow ends every value with a null character, so the split gives one more
+                ' element than there are copied columns. Element i-1 goes to column i.
+                Dim ArrayofString() As String = CopiedString.Split(ControlChars.NullChar)
                 With flx_Entry
                     objRow = .Rows.Insert(flx_Entry.Row)
                     For i As Integer = 1 To .Cols.Count - 1 'Skip first col cause it is NO
@@ -101,7 +100,7 @@ Partial Public Class SaleDesgnIxvezoBasicFrm
             Else
                 Cursor = Cursors.WaitCursor
                 Dim objRow As Row
-                Dim ArrayofString() As String = CopiedString.Split(";")
+                Dim ArrayofString() As String = CopiedString.Split(ControlChars.NullChar)
                 With flx_Entry
                     objRow = .Rows.Add()
                     For i As Integer = 1 To .Cols.Count - 1 'Skip first col cause it is NO
