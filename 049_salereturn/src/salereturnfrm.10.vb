@@ -52,7 +52,8 @@ Partial Public Class salereturnfrm
     End Sub
 
     ''' <summary>
-    ''' Each cell from column 1 on is followed by a semicolon, so cells "A", 5, 2 become "A;5;2;".
+    ''' Each cell from column 1 on is followed by a null character, so cells "A", 5, 2 split into
+    ''' four parts, the last one empty.
     ''' PasteRow relies on this layout.
     ''' </summary>
     Private Sub CopyRow()
@@ -63,7 +64,7 @@ Partial Public Class salereturnfrm
             CopiedString = ""
             ' Column 0 is skipped, so column c lands at Split index c - 1 when pasted.
             For c = 1 To flx_Entry.Cols.Count - 1
-                CopiedString = CopiedString & flx_Entry.Item(r, c) & ";"
+                CopiedString = CopiedString & flx_Entry.Item(r, c) & ControlChars.NullChar
             Next
         Catch ex As Exception : Exceptions(ex.Message, "CopyRow")
         Finally
@@ -87,7 +88,7 @@ Partial Public Class salereturnfrm
                 ' row; otherwise it becomes the first data row.
                 If flx_Entry.Rows.Count > 1 Then
                     Me.Cursor = Cursors.WaitCursor
-                    arr = CopiedString.Split(";")
+                    arr = CopiedString.Split(ControlChars.NullChar)
                     rowdes = flx_Entry.Rows.Insert(flx_Entry.Row)
                     For c = 1 To flx_Entry.Cols.Count - 1
                         flx_Entry(rowdes.Index, c) = arr(c - 1)
@@ -100,7 +101,7 @@ Partial Public Class salereturnfrm
                     CalculateNETAmount(True)
                 Else
                     Me.Cursor = Cursors.WaitCursor
-                    arr = CopiedString.Split(";")
+                    arr = CopiedString.Split(ControlChars.NullChar)
                     rowdes = flx_Entry.Rows.Add
                     For c = 1 To flx_Entry.Cols.Count - 1
                         flx_Entry(rowdes.Index, c) = arr(c - 1)
