@@ -156,9 +156,9 @@ Partial Public Class salesfrm
                 CopiedString = ""
 
                 For i As Integer = 1 To flx_Entry.Cols.Count - 1
-                    ' Column 0 is skipped, and each value is followed by ";". A cell holding
+                    ' Column 0 is skipped, and each value is followed by a null character. A cell holding
                     ' Nothing adds an empty field, so every column keeps its position.
-                    CopiedString = CopiedString & flx_Entry.Item(flx_Entry.Row, i) & ";"
+                    CopiedString = CopiedString & flx_Entry.Item(flx_Entry.Row, i) & ControlChars.NullChar
                 Next
             End If
         Catch ex As Exception
@@ -180,10 +180,10 @@ Partial Public Class salesfrm
                 If flx_Entry.Rows.Count > 1 Then
                     Me.Cursor = Cursors.WaitCursor
                     Dim MYROW As Row
-                    ' The copied string ends with ";", so Split gives Cols.Count items. For
-                    ' example, with 4 columns "a;b;c;" splits into 4 items, and only str(0) to
-                    ' str(2) are read for columns 1 to 3.
-                    Dim str() As String = CopiedString.Split(";"c)
+                    ' The copied string ends with a null character, so Split gives Cols.Count
+                    ' items. For example, with 4 columns "a", "b", "c" split into 4 items, and
+                    ' only str(0) to str(2) are read for columns 1 to 3.
+                    Dim str() As String = CopiedString.Split(ControlChars.NullChar)
 
                     ' Rows.Insert places the pasted row above the current row, which moves
                     ' down by one.
@@ -201,7 +201,7 @@ Partial Public Class salesfrm
                 Else
                     Me.Cursor = Cursors.WaitCursor
                     Dim MYROW As Row
-                    Dim str() As String = CopiedString.Split(";"c)
+                    Dim str() As String = CopiedString.Split(ControlChars.NullChar)
                     MYROW = flx_Entry.Rows.Add
 
                     For i As Integer = 1 To flx_Entry.Cols.Count - 1
