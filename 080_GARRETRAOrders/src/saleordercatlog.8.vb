@@ -232,16 +232,14 @@ Partial Public Class saleordercatlog
     End Sub
  
     ''' <summary>
-    ''' Copies columns 1 to the last, each followed by ';', skipping column 0. For example, cells
-    ''' "A" and "B" give "A;B;". A cell that itself holds ';' splits into two fields and shifts the
-    ''' later columns on paste.
+    ''' Copies columns 1 to the last, each followed by a null character, skipping column 0.
     ''' </summary>
     Private Sub CopyRow()
         Try
             Me.Cursor = Cursors.WaitCursor
             CopiedString = ""
             For mCount As Integer = 1 To flx_Entry.Cols.Count - 1
-                CopiedString = CopiedString & flx_Entry.Item(flx_Entry.Row, mCount) & ";"
+                CopiedString = CopiedString & flx_Entry.Item(flx_Entry.Row, mCount) & ControlChars.NullChar
             Next
         Catch ex As Exception
             Exceptions(ex.Message, "CopyRow")
@@ -259,12 +257,12 @@ Partial Public Class saleordercatlog
                 Me.Cursor = Cursors.WaitCursor
                 Dim mNewRow As Row
 
-                Dim mStr() As String = CopiedString.Split(";"c)
+                Dim mStr() As String = CopiedString.Split(ControlChars.NullChar)
                 mNewRow = flx_Entry.Rows.Insert(flx_Entry.Row)
 
 
                 For mCount As Integer = 1 To flx_Entry.Cols.Count - 1
-                    ' Column 1 maps to field 0. The trailing ';' leaves one extra empty field, so
+                    ' Column 1 maps to field 0. The trailing separator leaves one extra empty field, so
                     ' the indexing stays in range while the column count matches the count at copy
                     ' time.
                     flx_Entry.Item(mNewRow.Index, mCount) = mStr(mCount - 1)
@@ -281,7 +279,7 @@ Partial Public Class saleordercatlog
                 Me.Cursor = Cursors.WaitCursor
                 Dim mNewRow As Row
 
-                Dim mStr() As String = CopiedString.Split(";"c)
+                Dim mStr() As String = CopiedString.Split(ControlChars.NullChar)
 
                 mNewRow = flx_Entry.Rows.Add()
                 For mCount As Integer = 1 To flx_Entry.Cols.Count - 1
