@@ -64,12 +64,12 @@ Partial Public Class purchasefrm
     Private Sub CopyRow()
         Try
             Cursor = Cursors.WaitCursor
-            ' Each cell from column 1 onward is written followed by ";". For example, cells
-            ' "Rice", 5, 40 give "Rice;5;40;". Column i therefore sits at position i - 1 after the
-            ' split, and the trailing ";" yields one extra empty element.
+            ' Each cell from column 1 onward is written followed by a null character. Column i
+            ' therefore sits at position i - 1 after the split, and the trailing separator yields
+            ' one extra empty element.
             CopiedString = ""
             For i = 1 To flx_Entry.Cols.Count - 1
-                CopiedString = CopiedString & flx_Entry(flx_Entry.Row, i) & ";"
+                CopiedString = CopiedString & flx_Entry(flx_Entry.Row, i) & ControlChars.NullChar
             Next
         Catch ex As Exception
             Exceptions(ex.Message, "CopyRow")
@@ -85,7 +85,7 @@ Partial Public Class purchasefrm
             ElseIf flx_Entry.Rows.Count > 1 Then
                 Cursor = Cursors.WaitCursor
                 ' Column 0 is never copied, so position i - 1 of the split holds column i.
-                Dim copiThis As String() = CopiedString.Split(";")
+                Dim copiThis As String() = CopiedString.Split(ControlChars.NullChar)
                 ' With data rows present, the copy is inserted at the current row and pushes that
                 ' row down. With only the header row, it is appended.
                 Dim rw As Row = flx_Entry.Rows.Insert(flx_Entry.Row)
@@ -101,7 +101,7 @@ Partial Public Class purchasefrm
                 CalculateNETAmount(True)
             Else
                 Cursor = Cursors.WaitCursor
-                Dim copiThis As String() = CopiedString.Split(";")
+                Dim copiThis As String() = CopiedString.Split(ControlChars.NullChar)
                 Dim rw As Row = flx_Entry.Rows.Add()
                 For i = 1 To flx_Entry.Cols.Count - 1
                     flx_Entry.Item(rw.Index, i) = copiThis(i - 1)
