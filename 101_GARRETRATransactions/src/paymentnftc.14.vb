@@ -253,6 +253,7 @@ Partial Public Class paymentnftc
             ExecuteQuery(mstr, True, conn)
 
             For i As Integer = 0 To adjbillid.Count - 1
+                recdVhno = 0
                 recdAmount = GetTotalReceipt(adjbillid(i), recdDt, recdVhno)
                 mstr = "update billmaster set upd='1',RecPayAmount=" & recdAmount _
                     & ",RECD_DT='" & recdDt & "',RECD_VH=" & recdVhno _
@@ -268,6 +269,7 @@ Partial Public Class paymentnftc
             Next
             ' Previous-year adjustments are shifted last, after all current-year rows have moved.
             _ComnFnc.ShiftPreviousYearAdjustedPaymentVoucher(_AcYear, retchqvhid, newvhid, conn)
+            ShiftAdjustmentsfrmRetChque = True
         Catch ex As Exception
             ShiftAdjustmentsfrmRetChque = False
             Exceptions(ex.Message, "ShiftAdjustmentsfrmRetChque")
@@ -418,9 +420,11 @@ Partial Public Class paymentnftc
                 SetFirstBillSelected(flx_main.Row)
                 SetFirstRecSelected(flx_bills_entries.Row)
                 EditMode = True
+                LoadSlipData = True
             End If
         Catch ex As Exception
             LoadSlipData = False
+            flx_main.Redraw = True
             Exceptions(ex.Message, "LoadSlipData")
         Finally
             mdt.Dispose()
