@@ -56,7 +56,8 @@ Partial Public Class paymentnftc
             End If
             Services.ExecuteQuery(csql, True, pmysqlconn)
         Catch ex As Exception
-            ' Any failure here shows no message and leaves the flag as it was.
+            ' Any failure here is reported and leaves the flag as it was.
+            Exceptions(ex.Message, "SetRemoveFlg")
             Exit Sub
         Finally
             dt.Dispose()
@@ -179,7 +180,10 @@ Partial Public Class paymentnftc
             End If
             ' txntype and instdate are not in the procedure call, so they are set here by a
             ' separate update on the same TrnasID.
-            strset = "update recdtrn set txntype='" & MySqlHelper.EscapeString(flx_main.GetDataDisplay(mRow, fcolMain.txntype)) & "',instdate='" & DateTime.Parse(flx_main.GetDataDisplay(mRow, fcolMain.instdate)).ToString("yyyy/MM/dd") & "' where (trnasid=" & ret & "); commit;"
+            ' An empty instrument date takes the row's date, as a new row starts with it.
+            Dim instdt As String = flx_main.GetDataDisplay(mRow, fcolMain.instdate)
+            If instdt.Trim().Length = 0 Then instdt = flx_main.GetDataDisplay(mRow, fcolMain.dates)
+            strset = "update recdtrn set txntype='" & MySqlHelper.EscapeString(flx_main.GetDataDisplay(mRow, fcolMain.txntype)) & "',instdate='" & DateTime.Parse(instdt).ToString("yyyy/MM/dd") & "' where (trnasid=" & ret & "); commit;"
             Services.ExecuteQuery(strset, True, conn)
 
         Catch ex As Exception
