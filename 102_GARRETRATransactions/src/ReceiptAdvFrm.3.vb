@@ -224,10 +224,11 @@ Partial Public Class ReceiptAdvFrm
 
             DTable = mpDataSet.Tables(0)
             Dim lCount As Integer = 0
-            ' In load mode the grid is cut back to its header row. In copy mode rows are numbered
-            ' on from CurrentRow.
+            ' In load mode the entry and bill grids are cut back to their header rows. In copy mode
+            ' rows are numbered on from CurrentRow.
             If lFlag = False Then
                 Me.flx_Entry.Rows.Count = 1
+                Me.flx_BillDetails.Rows.Count = 1
             Else
                 lCount = CurrentRow
             End If
@@ -325,11 +326,10 @@ Partial Public Class ReceiptAdvFrm
         Try
             With Me.flx_BillDetails
                 .Redraw = False
-                ' The bill grid is reset to its header on every call, so it only ever holds one
-                ' bill row: the last TypeID 0 row loaded. tempcount is therefore always 1.
-                .Rows.Count = 1
+                ' Each call appends one bill row after those already loaded, so tempcount is the
+                ' index of the new row.
                 .Rows.Add()
-                tempcount = tempcount + 1
+                tempcount = .Rows.Count - 1
 
                 .Item(tempcount, OtherInfoCol.BillID) = DRow("BillID")
                 .Item(tempcount, OtherInfoCol.BillNo) = DRow("BillOrCheqNo")
