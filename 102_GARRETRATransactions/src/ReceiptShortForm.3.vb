@@ -274,6 +274,7 @@ Partial Public Class ReceiptShortForm
                     ' above.
                     SetFirstRecSelected(flx_bills_entries.Row)
                     EditMode = True
+                    status = True
                 End With
             End If
         Catch ex As Exception
