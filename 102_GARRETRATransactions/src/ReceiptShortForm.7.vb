@@ -13,6 +13,7 @@ Partial Public Class ReceiptShortForm
         SaveMasterData = 0
 
         Dim cmd As New MySqlCommand
+        Dim tran As MySqlTransaction = Nothing
 
         Try
             Dim oldVCNo As Boolean = False
@@ -30,7 +31,6 @@ Partial Public Class ReceiptShortForm
                 SaveMasterData = trid
                 ' An update is a delete followed by a fresh insert under the same TrnasID, so
                 ' Insert_recdtrn serves both paths.
-                Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & trid & ";", True, conn)
                 pVoucher = flx_main(mRow, fcolMain.voucher)
             Else
                 EditMode = False
@@ -62,8 +62,8 @@ Partial Public Class ReceiptShortForm
             cmd.CommandText = "Insert_recdtrn"
 
             With cmd
-                ' The grid row is stamped before the insert runs. The Catch block clears trid so a
-                ' failed row is not taken as saved.
+                ' The grid row is stamped before the insert runs. The Catch block clears trid of a
+                ' new row so a failed row is not taken as saved.
                 flx_main(mRow, fcolMain.trid) = SaveMasterData
                 flx_main(mRow, fcolMain.voucher) = pVoucher
                 If oldVCNo Then
@@ -111,7 +111,16 @@ Partial Public Class ReceiptShortForm
                 ' CHRet_VCNo is never changed from 0 in this method.
                 .Parameters.AddWithValue("pCHQRET_VHID", CHRet_VCNo)
 
+                If EditMode Then
+                    tran = conn.BeginTransaction()
+                    Using delCmd As New MySqlCommand("DELETE FROM recdtrn WHERE TrnasID=" & trid & ";", conn, tran)
+                        delCmd.ExecuteNonQuery()
+                    End Using
+                    .Transaction = tran
+                End If
+
                 .ExecuteNonQuery()
+                If tran IsNot Nothing Then tran.Commit()
             End With
             ' This is reached only after ExecuteNonQuery succeeds, so the notice never reports a
             ' number that was not saved.
@@ -120,9 +129,17 @@ Partial Public Class ReceiptShortForm
             End If
         Catch ex As Exception
             SaveMasterData = 0
-            flx_main(mRow, fcolMain.trid) = 0
+            ' An edited row is rolled back and still saved under its old TrnasID.
+            flx_main(mRow, fcolMain.trid) = If(EditMode, trid, 0)
+            If tran IsNot Nothing Then
+                Try
+                    tran.Rollback()
+                Catch
+                End Try
+            End If
             Exceptions(ex.Message, "SaveMasterData")
         Finally
+            If tran IsNot Nothing Then tran.Dispose()
             cmd.Dispose()
         End Try
     End Function
