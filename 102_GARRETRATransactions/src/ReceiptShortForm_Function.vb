@@ -21,7 +21,7 @@ Partial Public Class ReceiptShortForm
         Dim varacid As Integer = 0
         Dim stSql As String = ""
         Dim sdr As MySql.Data.MySqlClient.MySqlDataReader = Nothing
-        Dim prtyid As Integer = Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.partyid))
+        Dim prtyid As Integer = 0
         Dim voucher As Integer = 0
 
         Try
@@ -39,8 +39,10 @@ Partial Public Class ReceiptShortForm
             Else
                 If flx_main.Row <= 0 Then
                     MessageBox.Show("Select a Voucher Data Row.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Return 0
                 Else
                     voucher = Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher))
+                    prtyid = Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.partyid))
                     If MoveForward Then
                         ' When the party box is checked, the search stays within the party in the
                         ' selected row's partyid column.
@@ -253,6 +255,7 @@ Partial Public Class ReceiptShortForm
             ' the rows under their new slip. A bill listed twice is simply recomputed twice with
             ' the same result.
             For i As Integer = 0 To billids.Count - 1
+                sRecVhNo = 0
                 cramount = GetTotalReceipt(CInt(billids(i)), sRecDt, sRecVhNo)
                 stQry = "update billmaster set upd='1',RecPayAmount=" & cramount & ",RECD_DT='" & sRecDt & "',RECD_VH=" & sRecVhNo & ",RECD_CHQ='" & varChqNo & "' where (trnasid=" & billids(i) & "); commit;"
                 If Services.ExecuteQuery(stQry, True, conn) Then
@@ -263,6 +266,7 @@ Partial Public Class ReceiptShortForm
                 End If
             Next
             _ComnFnc.ShiftPreviousYearAdjustedPaymentVoucher(_AcYear, retchqvhid, newvhid, conn)
+            ShiftAdjustmentsfrmRetChque = True
         Catch ex As Exception
             ShiftAdjustmentsfrmRetChque = False
             Exceptions(ex.Message, "ShiftAdjustmentsfrmRetChque")
