@@ -221,6 +221,7 @@ Partial Public Class xtraReceiptDetail
                     ' mBillId keeps the first nonzero bill id, and mLastRow keeps the edited row;
                     ' both are passed to GetVoucherData.
                     If mBillId = 0 Then mBillId = Val(dr("BID"))
+                    Dim mOldBillId As Double = Val(.GetDataDisplay(pRow, _fcBills.billid))
 
                     .Item(pRow, _fcBills.billid) = Val(dr("BID"))
                     .Item(pRow, _fcBills.types) = mType.ToUpper
@@ -228,9 +229,9 @@ Partial Public Class xtraReceiptDetail
                     .Item(pRow, _fcBills.bill) = dr("BNO")
                     .Item(pRow, _fcBills.Remark) = ""
 
-                    ' A row that already shows an amount keeps its figures. Only its id, type,
-                    ' bill number and remark are replaced.
-                    If Val(.GetDataDisplay(pRow, _fcBills.amt)) = 0 Then
+                    ' A row that already shows an amount for the same bill keeps its figures. Only
+                    ' its id, type, bill number and remark are replaced.
+                    If Val(.GetDataDisplay(pRow, _fcBills.amt)) = 0 OrElse mOldBillId <> Val(dr("BID")) Then
                         ' BDT is parsed with the current culture and then written as dd/MM/yyyy.
                         .Item(pRow, _fcBills.billdt) = Date.Parse(dr("BDT")).ToString("dd/MM/yyyy")
                         .Item(pRow, _fcBills.Pieces) = Val(dr("PCS")).ToString("0")
