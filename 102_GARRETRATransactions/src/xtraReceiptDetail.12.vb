@@ -9,7 +9,7 @@ Partial Public Class xtraReceiptDetail
 #Region "Book and party events"
 
     Private Sub TXT_BOOK_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TXT_BOOK.KeyPress
-        Dim _TR_TYPE As String = ""
+        Dim _TR_TYPE As String = Nothing
         ' The character is uppercased first, so 65 to 90 match letters in either case.
         Select Case Asc(e.KeyChar.ToString.ToUpper)
             Case 46 ' del
@@ -27,7 +27,7 @@ Partial Public Class xtraReceiptDetail
                     TXT_BOOK.Text = r1.Rows(0)!PARTY
                     TXT_BOOK.Tag = r1.Rows(0)!P_ID
                     ' _TR_TYPE is set only when the lister returns a row. A keypress that doesn't
-                    ' open it leaves the type blank, so the book is treated as non-cash.
+                    ' open it leaves the type Nothing, so the optional controls keep their state.
                     _TR_TYPE = r1.Rows(0)!P_TR_TYPE
                 End If
                 D1.Dispose()
@@ -67,7 +67,7 @@ Partial Public Class xtraReceiptDetail
             TXT_BOOK_BAL.Text = GetAccountBalance(Val(TXT_BOOK.Tag))
             If _TR_TYPE = "CASH" Then
                 EnableOptionalCtrls(False, "CASH")
-            Else
+            ElseIf _TR_TYPE IsNot Nothing Then
                 EnableOptionalCtrls(True, "")
             End If
         End If
@@ -140,11 +140,12 @@ Partial Public Class xtraReceiptDetail
             Me.Cursor = Cursors.WaitCursor
             Select Case pType.ToUpper
                 Case "BILL"
-                    ' Only BILL rows are queried. Any other type returns True without touching the
-                    ' detail fields, so they keep whatever was shown before.
+                    ' Only BILL rows are queried. Any other type clears the detail fields and
+                    ' returns True.
                     _sql_commd = "SELECT billmaster.`Bill` as BNO,billmaster.`netamount` as AMOUNT,(billmaster.`RecPayAmount`+billmaster.PY_RECD_AMT) AS PAID,IFNULL(bill_add_less_trans.`Amount`,0) AS TDS,billmaster.`TOT_AL` AS TOTAL,billmaster.`tot_pcs` AS PCS,billmaster.`tot_qty` AS QTY,DATEDIFF(NOW(),billmaster.`BillDate`) AS DAYS,CAST(billmaster.`Upd` AS SIGNED) AS UPD,ifnull(DEV.acname,space(1)) as DEVLTO,ifnull(BROK.acname,space(1)) as BROKER,billmaster.Remarks as REMK,billmaster.Dhara as DHRA,billmaster.BillDate AS BDT, billmaster.PayDays as SDAYS,ifnull(accountmaster.int_perc,0) as INTPER, billmaster.packrate AS PCKRATE,((billmaster.NetAmount+billmaster.TOT_AL)-billmaster.RecPayAmount-billmaster.RG_PAID) AS BAL FROM billmaster LEFT JOIN bill_add_less_trans ON (`billmaster`.TrnasID=bill_add_less_trans.BillTransID and bill_add_less_trans.Behavior='TDS') LEFT JOIN accountmaster DEV ON (DEV.TrnasID=billmaster.Delivery) LEFT JOIN accountmaster BROK ON (BROK.TrnasID=billmaster.BrokerCode) LEFT JOIN accountmaster ON (accountmaster.TrnasID=billmaster.AcTrnasID) WHERE (`billmaster`.TrnasID =" & pbillid & ");"
                     Dt = _Services.ExecuteQuery(_sql_commd, _CONN).Tables(0)
                 Case Else
+                    ClearVoucherData()
                     GetVoucherData = True
                     Exit Function
             End Select
@@ -264,9 +265,9 @@ Partial Public Class xtraReceiptDetail
                 TMPAMT = Val(FLX_BILLS.GetDataDisplay(FLX_BILLS.Row, _fcBills.amt))
                 If TMPAMT > 0 Then
                     ' Chargeable days are the days from the bill date to the clearing date, less
-                    ' the bill's SDAYS. The result can be negative when clearing falls within
+                    ' the bill's SDAYS. The result is zero when clearing falls within
                     ' SDAYS.
-                    TXT_BL_INDAYS.Text = (DateDiff(DateInterval.Day, Date.Parse(TXT_BL_DATE.Text), Date.Parse(TXT_CLG_DATE.Text)) - Val(TXT_BL_SDAYS.Text)).ToString("0")
+                    TXT_BL_INDAYS.Text = Math.Max(0, DateDiff(DateInterval.Day, Date.Parse(TXT_BL_DATE.Text), Date.Parse(TXT_CLG_DATE.Text)) - Val(TXT_BL_SDAYS.Text)).ToString("0")
                     If Val(TXT_BL_INTRATE.Text) > 0 Then
                         TXT_BL_INPDAY.Text = (TMPAMT * Val(TXT_BL_INTRATE.Text) / 100 / 30).ToString("0.00")
 
