@@ -161,9 +161,9 @@ Partial Public Class xtraReceiptDetail
                         If Not IsDescriptionSelected(e.Row) Then
                             Select Case FLX_PAY.GetDataDisplay(e.Row, e.Col).ToUpper
                                 Case "RECEIPT"
-                                    If Val(FLX_PAY.GetDataDisplay(e.Row, e.Col)) > Val(TXT_CHQ_BALANCE.Text) Then
+                                    If Val(FLX_PAY.GetDataDisplay(e.Row, _fcPay.Amount)) > Val(TXT_CHQ_BALANCE.Text) Then
                                         DevExpress.XtraEditors.XtraMessageBox.Show("Received amount exceeded.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                                        .Item(e.Row, e.Col) = Val(TXT_CHQ_BALANCE.Text).ToString("0.00")
+                                        .Item(e.Row, _fcPay.Amount) = Val(TXT_CHQ_BALANCE.Text).ToString("0.00")
                                     Else
                                         If SetALData(.GetDataDisplay(e.Row, e.Col), e.Row, _ParentBill) Then .Col = _fcPay.Amount
                                     End If
@@ -260,7 +260,7 @@ Partial Public Class xtraReceiptDetail
             Try
                 ' The bill id is written even when the lookup later fails.
                 .Item(pRow, _fcPay.billid) = pbillid
-                If pALDesc = "RECEIPT" Then
+                If String.Equals(pALDesc, "RECEIPT", StringComparison.OrdinalIgnoreCase) Then
                     .Item(pRow, _fcPay.types) = "RECEIPT"
                     ' The -1 type and id tell the Amount handler this row is a receipt.
                     .Item(pRow, _fcPay.typeid) = -1
