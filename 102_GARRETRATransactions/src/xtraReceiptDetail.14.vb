@@ -319,6 +319,7 @@ Partial Public Class xtraReceiptDetail
                             ' The pay grid is cleared down to its header only after a Yes or No
                             ' answer, so Cancel leaves it intact.
                             FLX_PAY.Rows.Count = 1
+                            bResult = True
                         End If
                     End If
                     If IsOK Then
