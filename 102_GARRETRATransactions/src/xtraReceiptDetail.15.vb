@@ -22,7 +22,7 @@ Partial Public Class xtraReceiptDetail
         ElseIf e.Control = False And e.Shift = False And e.Alt = False And e.KeyCode = Keys.Escape Then
             ' An entry row with a blank type sends the user back through MoveBackToBillGrd. Any
             ' other row just returns focus to the bill grid.
-            If FLX_PAY.GetDataDisplay(FLX_PAY.Row, _fcPay.types).Trim.Length = 0 Then
+            If FLX_PAY.Row >= 0 AndAlso FLX_PAY.GetDataDisplay(FLX_PAY.Row, _fcPay.types).Trim.Length = 0 Then
                 MoveBackToBillGrd()
             Else
                 FLX_BILLS.Select()
@@ -97,6 +97,7 @@ Partial Public Class xtraReceiptDetail
         ' that does not start with a number.
         If Not Val(TXT_CHQ_AMT.Text) > 0 Then
             DevExpress.XtraEditors.XtraMessageBox.Show("Invalid amount.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            e.Cancel = True
             TXT_CHQ_AMT.SelectAll()
             TXT_CHQ_AMT.Focus()
         End If
