@@ -47,7 +47,7 @@ Partial Public Class xtraReceiptDetail
                     ' appended only when it is already filled, so repeated calls do not leave
                     ' blank rows.
                     pindex = FlxGrid.Rows.Count - 1
-                    If Val(FlxGrid.GetDataDisplay(pindex, _fcPay.typeid)) <> 0 Then
+                    If pindex < FlxGrid.Rows.Fixed OrElse Val(FlxGrid.GetDataDisplay(pindex, _fcPay.typeid)) <> 0 Then
                         pindex = FlxGrid.Rows.Add().Index
                     End If
                     SetALData("RECEIPT", pindex, pbillid)
