@@ -88,9 +88,9 @@ Partial Public Class xtraReceiptDetail
                     Next
                 End With
                 ' Example: cheque 1000, an RG row with 50, and payments of 300 and 200 on other
-                ' bills gives |1050 - 500| = 550. Because of Math.Abs this branch never shows a
-                ' negative balance.
-                AMTPAID = Math.Abs(BILLAMT - AMTPAID)
+                ' bills gives 1050 - 500 = 550. When the other payments exceed the cheque this
+                ' branch shows a negative balance.
+                AMTPAID = BILLAMT - AMTPAID
             Else
                 With FLX_BILLS
                     For i As Integer = 0 To .Rows.Count - 1
@@ -109,7 +109,7 @@ Partial Public Class xtraReceiptDetail
                         End If
                     Next
                 End With
-                ' Unlike the pRow branch, this can go negative when the payments exceed the cheque
+                ' As in the pRow branch, this can go negative when the payments exceed the cheque
                 ' plus the PART and RG amounts.
                 AMTPAID = BILLAMT - AMTPAID
             End If
@@ -257,6 +257,7 @@ Partial Public Class xtraReceiptDetail
         TXT_CHQNO.Text = ""
         ClearVoucherData()
         FLX_BIL_TOTAL.Item(0, _fcBills.chqbal) = "0.00"
+        FLX_BIL_TOTAL.Item(0, _fcBills.bilbal) = "0.00"
         FLX_BIL_TOTAL.Item(0, _fcBills.currentpay) = "0.00"
         LBL_DETIL_BILL.Text = "Details of bill "
         LBL_ADJ_BIL.Text = "Adjustments and payment of bill | Esc locates to bill selections or sets bill adjustments "
