@@ -179,6 +179,7 @@ Partial Public Class xtraReceiptDetail
                             IsOff = True
                     End Select
                     SaveAccountAddLessSummaryJV = DTS.SaveGARRETRA(lID, IsOff, _MENUTYPE, Val(TXT_VOUCHER.Text), "", TXT_CHQNO.Text.Trim, bid, Val(TXT_PARTY.Tag), Val(AddlessAccountList(I)), 0, SDorRate, OnAmount, _COMPANYID, Date.Parse(TXT_CLG_DATE.Text), 0, 0, TXT_REMARKS.Text.Trim.ToUpper, TXT_REMARKS.Text.Trim.ToUpper, _USERID, _ACYEAR, TXT_SLIPNO.Text.Trim.ToUpper, "1", _CONN, False, True, "", NARRATION_FROM.Receipt_Cheque_Detail, "", 0, False)
+                    If SaveAccountAddLessSummaryJV = False Then Exit Function
                 Next
             End If
 
