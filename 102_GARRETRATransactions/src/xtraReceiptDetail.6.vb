@@ -42,9 +42,9 @@ Partial Public Class xtraReceiptDetail
                         billid = Val(.GetDataDisplay(iRow, _fcBills.billid))
 
                         If billid <> 0 And Val(.GetDataDisplay(iRow, _fcBills.currentpay)) > 0 Then
+                            updateTallied = Tallied
                             If Deleting Then
-                                ' Once set to "0" here, updateTallied keeps that value for all
-                                ' later rows in this call.
+                                ' A deleted receipt leaves the bill not tallied.
                                 updateTallied = "0"
 
                                 ' On delete, this receipt's add/less rows for the bill are removed
