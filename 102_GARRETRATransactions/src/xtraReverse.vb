@@ -108,7 +108,13 @@ Public Class xtraReverse
         Try
             ' This reloads the stored journal, so the existing master id and voucher number are
             ' reused. Both stay 0 when no journal rows are found.
+            Dim SelAcText As String = TXT_ACCOUNT.Text
+            Dim SelAcTag As Object = TXT_ACCOUNT.Tag
+            Dim SelRmk As String = TXT_RMK.Text
             dt = GetJournalData()
+            TXT_ACCOUNT.Text = SelAcText
+            TXT_ACCOUNT.Tag = SelAcTag
+            TXT_RMK.Text = SelRmk
 
             If dt.Rows.Count > 0 Then
                 JMasterID = dt.Rows(0).Item("id")
