@@ -132,9 +132,10 @@ Partial Public Class xtraSchoolReceipt
 
         ' The date is formatted as yyyy/MM/dd so it can be compared in SQL with lst_slp_dt. Only
         ' students whose last slip date is earlier are listed.
-        Dim feefromdt As String = Date.Parse(TXT_FEE_FRM_DT.Text).ToString("yyyy/MM/dd")
+        Dim feefromdt As String = ""
 
         Try
+            feefromdt = Date.Parse(TXT_FEE_FRM_DT.Text).ToString("yyyy/MM/dd")
 
             Me.Cursor = Cursors.WaitCursor
             ' The search box is disabled while loading, so typing cannot start another LoadStdData
@@ -201,6 +202,7 @@ Partial Public Class xtraSchoolReceipt
             dT.Dispose()
             PBAR.EditValue = 0
             FLX_STUDNT.EndUpdate()
+            BTN_GEN_REC.Enabled = IsAnyStudentSelected()
             TXT_SEARCH.Select()
             TXT_SEARCH.Focus()
             Application.DoEvents()
