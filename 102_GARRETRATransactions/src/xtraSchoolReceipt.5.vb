@@ -385,9 +385,9 @@ Partial Public Class xtraSchoolReceipt
 
     Private Function GetFeeMonth(ByVal iRow As Integer) As Integer
         GetFeeMonth = 0
-        Dim dtStrt As Date = Date.Parse(TXT_FEES_FRM.Text)
-        Dim dtEnd As Date = Date.Parse(FLX_ENTRY.GetDataDisplay(iRow, _fcolEntry.BillOrChqDate))
         Try
+            Dim dtStrt As Date = Date.Parse(TXT_FEES_FRM.Text)
+            Dim dtEnd As Date = Date.Parse(FLX_ENTRY.GetDataDisplay(iRow, _fcolEntry.BillOrChqDate))
             ' DateDiff by month counts calendar-month boundaries and ignores the day, so the +1
             ' makes the count inclusive. For example, fees from the 1st of April to the 30th of
             ' June give 2 + 1 = 3 months. A line dated in the same month as the start gives 1.
