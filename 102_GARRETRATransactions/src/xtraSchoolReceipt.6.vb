@@ -116,11 +116,12 @@ Partial Public Class xtraSchoolReceipt
         Dim addlessamt As Double = 0
         Dim totaldays As Integer = 0
         Dim _VCH_ID As Integer = 0
-        Dim VCHDT As Date = Date.Parse(TXT_VHDATE.Text)
+        Dim VCHDT As Date
         Dim Narration As String = TXT_REMARK.Text.Trim
         Try
             Me.Cursor = Cursors.WaitCursor
             If ValidateData() Then
+                VCHDT = Date.Parse(TXT_VHDATE.Text)
                 If _voucherid = 0 Then
                     GenerateVoucher()
                 End If
@@ -186,8 +187,8 @@ Partial Public Class xtraSchoolReceipt
                             End If
                         Next iRow
                     End With
+                    result = True
                 End If
-                result = True
             End If
         Catch ex As Exception
             XtraMessageBox.Show("[SaveData]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
