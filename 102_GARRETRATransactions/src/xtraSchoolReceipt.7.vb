@@ -76,11 +76,13 @@ Partial Public Class xtraSchoolReceipt
         ' The typed voucher number is only the lookup key. The record id (vhid) is kept in
         ' VoucherNumberEdit.Tag further down, and preview, delete and clearing all read it from
         ' there.
-        Dim _vhno As Integer = CInt(Me.VoucherNumberEdit.EditValue)
+        Dim _vhno As Integer = 0
         Dim _cnt As Integer = 0
         Dim studnt As Integer = 0
 
         Try
+
+            _vhno = CInt(Me.VoucherNumberEdit.EditValue)
 
             ' The number box is disabled while loading so a second load cannot start. Finally
             ' always re-enables it, even when the load fails.
@@ -394,7 +396,7 @@ Partial Public Class xtraSchoolReceipt
 
     Private Sub FLX_PRE_FEES_DoubleClick(ByVal sender As System.Object, ByVal e As EventArgs) Handles FLX_PRE_FEES.DoubleClick
         ' While _ISDYNAMIC is set, double-clicking a previous fee does nothing.
-        If Not (Me._ISDYNAMIC) Then
+        If Not (Me._ISDYNAMIC) AndAlso Me.FLX_PRE_FEES.Row >= Me.FLX_PRE_FEES.Rows.Fixed Then
             Me.VoucherNumberEdit.EditValue = Me.FLX_PRE_FEES.GetDataDisplay(Me.FLX_PRE_FEES.Row, _fcolprefees.vhno)
             Call LoadVoucher()
         End If
