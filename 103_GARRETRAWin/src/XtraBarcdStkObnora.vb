@@ -183,14 +183,16 @@ Public Class XtraBarcdStkObnora
                     billid = row.Item("billid")
                     billmasterid = SaveBillMasterData(billid, dttblOBSTK, endingyear)
 
-                    ' A return of 0 means the master insert failed. That bill's lines are skipped
-                    ' and the loop goes on. result stays False if no bill got that far, so no
-                    ' success message is shown.
+                    ' A return of 0 means the master insert failed. The loop then stops with
+                    ' result False, so no success message is shown.
                     If billmasterid > 0 Then
                         result = SaveBillTransactions(billmasterid, billid, dttblOBSTK)
                         ' Stops at the first bill whose lines fail. Bills already written are not
                         ' removed, since each statement runs on its own.
                         If result = False Then Exit For
+                    Else
+                        result = False
+                        Exit For
                     End If
                     proBarCtrl.PerformStep()
                     Application.DoEvents()
