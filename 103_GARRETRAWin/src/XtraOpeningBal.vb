@@ -307,7 +307,7 @@ Public Class XtraOpeningBal
 #End Region
 #Region " FLX_BeforeEdit "
     Private Sub FLX_BeforeEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FLX.BeforeEdit
-        If FLX.GetCellRange(e.Row, e.Col, e.Row, e.Col).StyleDisplay.BackColor = back_colour Then e.Cancel = True
+        If FLX.GetCellRange(e.Row, e.Col, e.Row, e.Col).StyleDisplay.BackColor = back_colour Then e.Cancel = True : Exit Sub
         ' Only rows flagged as mismatches can be edited.
         If Val(FLX.GetDataDisplay(e.Row, fcols.missmatch)) = 1 Then
             e.Cancel = False
@@ -348,27 +348,30 @@ Public Class XtraOpeningBal
 #End Region
 #Region " Add New Account "
     ''' <summary>
-    ''' Copies the previous-year account into the current year under the same trnasid, and also uses
-    ''' it as acgrpid. Keeping the id lets the default obal_acid rule match the account on the next
-    ''' load. acexiseno is filled from the column returned as gstin.
+    ''' Copies the previous-year account into the current year under the same trnasid when that id is
+    ''' free, else under the next free id, and also uses it as acgrpid. obal_acid is set to the
+    ''' previous-year id so the account matches on the next load. acexiseno is filled from the
+    ''' column returned as gstin.
     ''' </summary>
     Private Function AddNewAccount(ByVal rowindex As Integer) As Boolean
         AddNewAccount = False
         Dim insQry As String = ""
         Dim pyTable As New DataTable
         Dim py_id As Integer = FLX.Item(rowindex, fcols.pyacid)
+        Dim cy_id As Integer = py_id
         Try
             pyTable = GetPreviousYearAccountData(py_id)
+            If services.EntryExist("accountmaster", "TrnasID=" & py_id, mysqlConn, False) <> 0 Then cy_id = services.GetMaxNo("accountmaster", "TrnasID", "", mysqlConn)
             insQry = "insert into accountmaster (trnasid,acgrpid,actypegrpid,actype,acname,acflatno,acstreetrd,acothers," & vbNewLine &
             "citycode,acstate,acphone,acbrokercode,actds,acpan,acexiseno,trnsprtrcode,percentage,mobile,accode," & vbNewLine &
-            "cityname,ac_tr_type,acd_num,int_perc,pdisc,dlmit,aadhaar,gcode)" & vbNewLine &
+            "cityname,ac_tr_type,acd_num,int_perc,pdisc,dlmit,aadhaar,gcode,obal_acid)" & vbNewLine &
             "values (@trnasid,@acgrpid,@actypegrpid,@actype,@acname,@acflatno,@acstreetrd,@acothers,@citycode," & vbNewLine &
             "@acstate,@acphone,@acbrokercode,@actds,@acpan,@acexiseno,@trnsprtrcode,@percentage,@mobile,@accode," & vbNewLine &
-            "@cityname,@ac_tr_type,@acd_num,@int_perc,@pdisc,@dlmit,@aadhaar,@gcode); commit;"
+            "@cityname,@ac_tr_type,@acd_num,@int_perc,@pdisc,@dlmit,@aadhaar,@gcode,@obal_acid); commit;"
             Using cmd As New MySqlCommand(insQry, mysqlConn)
                 cmd.CommandTimeout = mysqlConn.ConnectionTimeout
-                cmd.Parameters.AddWithValue("@trnasid", py_id)
-                cmd.Parameters.AddWithValue("@acgrpid", py_id)
+                cmd.Parameters.AddWithValue("@trnasid", cy_id)
+                cmd.Parameters.AddWithValue("@acgrpid", cy_id)
                 cmd.Parameters.AddWithValue("@actypegrpid", pyTable.Rows(0).Item("actypegrpid"))
                 cmd.Parameters.AddWithValue("@actype", pyTable.Rows(0).Item("actype"))
                 cmd.Parameters.AddWithValue("@acname", pyTable.Rows(0).Item("acname"))
@@ -394,6 +397,7 @@ Public Class XtraOpeningBal
                 cmd.Parameters.AddWithValue("@dlmit", pyTable.Rows(0).Item("dlmit"))
                 cmd.Parameters.AddWithValue("@aadhaar", pyTable.Rows(0).Item("aadhaar"))
                 cmd.Parameters.AddWithValue("@gcode", 0)
+                cmd.Parameters.AddWithValue("@obal_acid", py_id)
                 cmd.ExecuteNonQuery()
             End Using
             AddNewAccount = True
@@ -439,7 +443,8 @@ Public Class XtraOpeningBal
     ''' Earlier opening entries are removed first, so importing again replaces them rather than
     ''' adding a second set. The delete matches billid -100 and menutype -1, the marks that
     ''' SaveOpeningBalance and AddDifference write. With no group chosen, every such row for
-    ''' curComapnyId goes; otherwise only rows whose accounts are in the chosen groups.
+    ''' curComapnyId goes; otherwise only rows whose accounts are in the chosen groups, and the
+    ''' difference entry.
     ''' </summary>
     Private Sub btnImport_Click(sender As System.Object, e As System.EventArgs) Handles btnImport.Click
         Dim delQry As String = ""
@@ -448,6 +453,8 @@ Public Class XtraOpeningBal
             comnFunc.ExecuteQry(delQry, mysqlConn)
         Else
             DeleteAccountGroupOpening()
+            delQry = "delete from garretra where (billid=-100) and (menutype=-1) and (bill='OP.BAL') and (companyid=" & curComapnyId & "); commit;"
+            comnFunc.ExecuteQry(delQry, mysqlConn)
         End If
         ' Replaces the whole current acgroupmaster. "Select *" needs the same column layout in
         ' both years' tables.
@@ -540,7 +547,7 @@ Public Class XtraOpeningBal
                     py_acid = .Item(cntr, fcols.pyacid) : cy_acid = .Item(cntr, fcols.cyacid)
                     obal_acid = .Item(cntr, fcols.obal_acid) : balamt = .Item(cntr, fcols.bal)
                     bank_acno = .Item(cntr, fcols.bankacno)
-                    SaveOpeningBalance = SaveOpeningBalance(py_acid, cy_acid, obal_acid, balamt, bank_acno)
+                    If cy_acid <> 0 Then SaveOpeningBalance = SaveOpeningBalance(py_acid, cy_acid, obal_acid, balamt, bank_acno)
                     pBarCtrl.PerformStep() : Application.DoEvents()
                 Next
             End With
