@@ -102,6 +102,11 @@ Public Class frminoutTransfer
                     CMB_MENU.SelectedIndex = 0
                     cr = True
                 Else
+                    CMB_MENU.Tag = 0
+                    _DTPENDING.Clear()
+                    LBL_MSG.Text = ""
+                    LBL_MSG.Tag = 0
+                    BTN_TRANSFER.Enabled = False
                     XtraMessageBox.Show("Coundn't find any Menus.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
                 .EndUpdate()
