@@ -187,8 +187,8 @@ Partial Public Class winimpform
 
     ''' <summary>
     ''' Returns 0 when the old bill may be imported, after removing any earlier import of it, and -1
-    ''' when it must be left alone. Exceptions are swallowed and whatever value _flg held at that
-    ''' moment is returned.
+    ''' when it must be left alone. An exception is reported and -1 is returned, so the bill is
+    ''' left alone.
     ''' </summary>
     Private Function CheckRemovable(ByVal oldbillid As Integer, ByVal oldcoid As Integer, ByVal menutype As Integer) As Integer
         Dim _flg As Integer = 0
@@ -211,6 +211,8 @@ Partial Public Class winimpform
                         ' later entries carried it on, so the earlier import is kept and -1
                         ' returned.
                         If Services.EntryExist("btrans", "(out_bill_id=" & billid & ") and (menu_type not between 3200 and 3299) ", CONN, False) <= 0 Then
+                            ' -1 stays unless all three deletes succeed.
+                            _flg = -1
                             strq = "delete from billmaster where (trnasid=" & billid & "); commit;"
                             If Services.ExecuteQuery(strq, True, CONN) Then
                                 strq = "delete from btrans where (billtransid=" & billid & "); commit;"
@@ -243,8 +245,7 @@ Partial Public Class winimpform
 
                     ' _flg now holds the current-year bill TrnasID found by old bill id, company
                     ' and mapped menu type, and the deletes below use it. It becomes 0 only when
-                    ' all four deletes succeed, so a failed delete returns that positive id
-                    ' instead of 0 or -1.
+                    ' all four deletes succeed; a failed delete gives -1.
                     If _flg > 0 Then
                         If IsvoucherImportable(_flg, 0, 0) Then
 
@@ -260,6 +261,7 @@ Partial Public Class winimpform
                                     End If
                                 End If
                             End If
+                            If _flg > 0 Then _flg = -1
                         Else
                             _flg = -1
                         End If
@@ -270,6 +272,8 @@ Partial Public Class winimpform
             'Rem==========================================================================
 
         Catch ex As Exception
+            _flg = -1
+            MessageBox.Show(ex.Message, My.Application.Info.Title & " - Import Data [CheckRemovable]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
         Return _flg
     End Function
