@@ -85,16 +85,16 @@ Partial Public Class winimpform
                         End If
                     Else
                         If iCounter = 0 Then
-                            strSql = "delete from billmaster WHERE " & _
-                                        IIf(Val(cmb_com.Tag) = 0, "", "billmaster.CoID=" & Val(cmb_com.Tag).ToString & " AND ") & _
-                                        " (billmaster.MenuType=" & ImpMenuType & ")" & _
-                                        " AND (billmaster.Upd='0' and billmaster.remv_flg='0'); commit;"
+                            strSql = "delete from bill_add_less_trans where BillTransID in (select " & _
+                                     "TrnasID from billmaster WHERE " & _
+                                            IIf(Val(cmb_com.Tag) = 0, "", "billmaster.CoID=" & Val(cmb_com.Tag).ToString & " AND ") & _
+                                            " (billmaster.MenuType=" & ImpMenuType & ") AND " & _
+                                            "(billmaster.Upd='0' and billmaster.remv_flg='0')); commit;"
                             If ExecuteQuery(strSql, True, CONN) Then
-                                strSql = "delete from bill_add_less_trans where BillTransID in (select " & _
-                                         "TrnasID from billmaster WHERE " & _
-                                                IIf(Val(cmb_com.Tag) = 0, "", "billmaster.CoID=" & Val(cmb_com.Tag).ToString & " AND ") & _
-                                                " (billmaster.MenuType=" & ImpMenuType & ") AND " & _
-                                                "(billmaster.Upd='0' and billmaster.remv_flg='0')); commit;"
+                                strSql = "delete from billmaster WHERE " & _
+                                            IIf(Val(cmb_com.Tag) = 0, "", "billmaster.CoID=" & Val(cmb_com.Tag).ToString & " AND ") & _
+                                            " (billmaster.MenuType=" & ImpMenuType & ")" & _
+                                            " AND (billmaster.Upd='0' and billmaster.remv_flg='0'); commit;"
                                 ExecuteQuery(strSql, True, CONN)
                             End If
                         End If
@@ -394,6 +394,7 @@ Partial Public Class winimpform
                                                         Next
                                                     End If
                                                 Catch ex As Exception
+                                                    Throw
 
                                                 Finally
                                                     dtCon.Dispose()
@@ -458,6 +459,7 @@ Partial Public Class winimpform
                                                         Next
                                                     End If
                                                 Catch ex As Exception
+                                                    Throw
 
                                                 Finally
                                                     dtCon.Dispose()
