@@ -45,6 +45,8 @@ Partial Public Class winimpform
 
     Private Sub WriteBillMaster(ByVal pdRow As DataRow, ByVal pdCol As DataColumn, ByVal pImpmenuType As Integer, ByVal existedid As Integer, Optional ByVal UPD As String = "0")
         Dim TmpVal As String = ""
+        Dim startNameLen As Integer = Len(colName)
+        Dim startValueLen As Integer = Len(colValue)
         Try
 
 
@@ -147,6 +149,8 @@ Partial Public Class winimpform
                     End If
             End Select
         Catch ex As Exception
+            colName = Strings.Left(colName, startNameLen)
+            colValue = Strings.Left(colValue, startValueLen)
             MessageBox.Show(ex.Message, My.Application.Info.Title + " - Import Data [WriteBillMaster]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
@@ -154,6 +158,8 @@ Partial Public Class winimpform
     Private Sub WriteBtrans(ByVal pbillid As Integer, ByVal rowno As Integer, ByVal pcoid As Integer, ByVal pdRow As DataRow, ByVal pdCol As DataColumn, ByVal pImpmenuType As Integer, ByVal pcs As Integer, ByVal Mtrs As Double, ByVal Amt As Double, Optional ByVal IsthisPurchase As Boolean = False)
         Dim TmpVal As String = ""
         Dim datatype As String = ""
+        Dim startNameLen As Integer = Len(colName)
+        Dim startValueLen As Integer = Len(colValue)
         Try
             Select Case pdCol.ColumnName.ToUpper
                 Case "TRNASID"
@@ -272,6 +278,8 @@ Partial Public Class winimpform
                     End If
             End Select
         Catch ex As Exception
+            colName = Strings.Left(colName, startNameLen)
+            colValue = Strings.Left(colValue, startValueLen)
             MessageBox.Show(ex.Message, My.Application.Info.Title + " - Import Data [WriteBtrans]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
