@@ -19,7 +19,7 @@ Partial Public Class winimpform
 
     ''' <summary>
     ''' Appends one column of a pending taka to colName and colValue. Any exception is shown in a
-    ''' message box and is not rethrown.
+    ''' message box and is rethrown.
     ''' </summary>
     Private Sub WriteTaka(ByVal pbillid As Integer, ByVal rowno As Integer, ByVal pdRow As DataRow, ByVal pdCol As DataColumn, ByVal hndoutward As Boolean)
         Dim lstr As String = ""
@@ -52,7 +52,7 @@ Partial Public Class winimpform
                 Case "LOTNO"
                     colName &= pdCol.ColumnName & ","
                     If pdRow(pdCol).ToString.Trim.Length > 0 Then
-                        colValue &= "'O" & pdRow(pdCol).ToString & "',"
+                        colValue &= "'O" & pdRow(pdCol).ToString.Replace("'", "''").Replace("\", "\\") & "',"
                     Else
                         colValue &= "'" & pdRow(pdCol) & "',"
                     End If
@@ -68,7 +68,7 @@ Partial Public Class winimpform
                     colName &= pdCol.ColumnName & ","
                     colValue &= 0 & ","
 
-                ' These are the SUM aliases from the GetPendingTakas query, not stored values, so
+                ' These are the aggregate aliases from the GetPendingTakas query, not stored values, so
                 ' they are left out of the INSERT.
                 Case "OUTDQTY", "INWQTY"
 
@@ -123,6 +123,7 @@ Partial Public Class winimpform
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, My.Application.Info.Title & " - Import Data [WriteTaka]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Throw
         End Try
 
     End Sub
@@ -160,7 +161,7 @@ Partial Public Class winimpform
                     colName &= pdCol.ColumnName & ","
                     ' 'O' is prefixed even when the slip is blank, unlike LOTNO, which is prefixed
                     ' only when it is non-blank.
-                    colValue &= "'O" & pdRow(pdCol).ToString & "',"
+                    colValue &= "'O" & pdRow(pdCol).ToString.Replace("'", "''").Replace("\", "\\") & "',"
                 Case "MNUTYPE"
                     colName &= pdCol.ColumnName & ","
                     colValue &= pImpmenuType & ","
@@ -345,7 +346,7 @@ Partial Public Class winimpform
             ' dqty 100 with one inward cqty 30 gives 100-30=70, so the lot is copied. With cqty
             ' 100 it is dropped. A lot with no inward rows counts inward as 0.
             lSQL = "Select T_OUT.*," _
-                    & "SUM(T_OUT.dqty) AS outDQTY," _
+                    & "MAX(T_OUT.dqty) AS outDQTY," _
                     & "SUM(IFNULL(T_IN.cqty,0)) as inwqty " _
                     & "FROM takas T_OUT LEFT OUTER JOIN takas T_IN ON (T_OUT.takarow = T_IN.contakarow) " _
                     & "WHERE (T_OUT.billid = " & oldbillid & ") AND (T_OUT.trtype = 'GOUT') " _
