@@ -61,7 +61,8 @@ Public Class xtraProdStock
         If flag Then
             Me.ShowDialog(parent)
         Else
-            CloseMe()
+            RB_GRP.SelectedIndex = 1
+            Me.ShowDialog(parent)
         End If
     End Sub
 
@@ -210,13 +211,14 @@ Public Class xtraProdStock
         ' yyyy/MM/dd form for the billdate comparison.
         Dim transferdate As String = DateAdd(DateInterval.Day, -1, nextfiscaldate).ToString("dd/MM/yyyy")
         Dim fromdate As String = nextfiscaldate.ToString("yyyy/MM/dd")
-        ' This and the period lookup run before the Try, so the handler below does not cover them.
-        Dim todate As String = Date.Parse(TXT_DATE.Text).ToString("yyyy/MM/dd")
+        ' The period lookup runs before the Try, so the handler below does not cover it.
+        Dim todate As String = ""
         Dim baseqry As String = ""
         Dim subquery As String = ""
 
         Try
             PBAR.EditValue = 0
+            todate = Date.Parse(TXT_DATE.Text).ToString("yyyy/MM/dd")
 
             If DevExpress.XtraEditors.XtraMessageBox.Show("Are you sure you want to import the product stock?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                 Me.Cursor = Cursors.WaitCursor
@@ -230,9 +232,15 @@ Public Class xtraProdStock
                 Windows.Forms.Application.DoEvents()
 
                 If CMB_MENUS.Text.Trim.Length > 0 Then
-                    ' subquery feeds only the current-year query. That query applies neither the
-                    ' product group nor the product filter.
+                    ' subquery feeds only the current-year query. That query applies the stock
+                    ' and product group filters but not the product filter.
                     subquery &= "and (btrans.menu_type in (" & CMB_MENUS.EditValue & ")) "
+                End If
+
+                subquery &= "and (itemmaster.stock='1') "
+
+                If CMB_PRODUCTGRP.Text.Trim.Length > 0 Then
+                    subquery &= "and (itemmaster.subgrpid in (" & CMB_PRODUCTGRP.EditValue & ")) "
                 End If
 
                 baseqry = " (btrans.companyid = " & _COMPAYID & ") and (itemmaster.stock='1') "
@@ -265,9 +273,9 @@ Public Class xtraProdStock
                 Else
                     ' Both CASE branches yield the negated net (purchases minus sales). Bought 10
                     ' and sold 4 gives -6, and sold 5 and bought 2 gives 3, so the opening cancels
-                    ' the movement up to the date. The HAVING test drops a row whose pcs and qty
-                    ' sum to zero, such as -2 and 2.
-                    qry = "select ifnull(itemmaster.itemname,btrans.desc1) as desc1,case when sum(btrans.ppcs)-sum(btrans.spcs)>0 then (sum(btrans.ppcs)-sum(btrans.spcs))*-1 else abs(sum(btrans.ppcs)-sum(btrans.spcs)) end as pcs,case when sum(btrans.pqty)-sum(btrans.sqty)>0 then (sum(btrans.pqty)-sum(btrans.sqty))*-1 else abs(sum(btrans.pqty)-sum(btrans.sqty)) end as qty,btrans.itemcode,btrans.itcode,ifnull(itemmaster.per,'P') as per, round(avg(btrans.rate)) as rate,itemmaster.subgrpid from btrans left join billmaster on (billmaster.trnasid=btrans.billtransid) left join itemmaster on (btrans.itemcode=itemmaster.trnasid) where (billmaster.billdate between '" & fromdate & "' and '" & todate & "') and (btrans.companyid=" & _COMPAYID & ") " & subquery & "group by btrans.itemcode having (pcs+qty<>0) order by desc1;"
+                    ' the movement up to the date. The HAVING test drops a row only when both pcs
+                    ' and qty are zero.
+                    qry = "select ifnull(itemmaster.itemname,btrans.desc1) as desc1,case when sum(btrans.ppcs)-sum(btrans.spcs)>0 then (sum(btrans.ppcs)-sum(btrans.spcs))*-1 else abs(sum(btrans.ppcs)-sum(btrans.spcs)) end as pcs,case when sum(btrans.pqty)-sum(btrans.sqty)>0 then (sum(btrans.pqty)-sum(btrans.sqty))*-1 else abs(sum(btrans.pqty)-sum(btrans.sqty)) end as qty,btrans.itemcode,btrans.itcode,ifnull(itemmaster.per,'P') as per, round(avg(btrans.rate)) as rate,itemmaster.subgrpid from btrans left join billmaster on (billmaster.trnasid=btrans.billtransid) left join itemmaster on (btrans.itemcode=itemmaster.trnasid) where (billmaster.billdate between '" & fromdate & "' and '" & todate & "') and (btrans.companyid=" & _COMPAYID & ") " & subquery & "group by btrans.itemcode having (pcs<>0 or qty<>0) order by desc1;"
                 End If
 
                 dt = _COMN.GetData(qry, _PRECONN, False)
@@ -276,9 +284,9 @@ Public Class xtraProdStock
                     PBAR.Properties.Maximum = dt.Rows.Count
 
                     For Each dr As DataRow In dt.Rows
-                        ' A row with no itemmaster match has DBNull subgrpid, so CInt raises and
-                        ' the import ends through the Catch.
-                        UpdateProductSubGroup(CInt(dr("subgrpid")), CInt(dr("itemcode")))
+                        ' A row with no itemmaster match has DBNull subgrpid, so its group update
+                        ' is skipped.
+                        If Not IsDBNull(dr("subgrpid")) Then UpdateProductSubGroup(CInt(dr("subgrpid")), CInt(dr("itemcode")))
                         ' A failed save leaves earlier rows saved and returns False. The Finally
                         ' block still re-enables the buttons.
                         If Not _DATASAVE.SaveProductOpening(CStr(dr("desc1")), CStr(dr("per")), CInt(dr("pcs")), CDbl(dr("qty")), CDbl(dr("rate")), _COMPAYID, CStr(dr("itcode")), CInt(dr("itemcode")), transferdate, _MENUTYPE, _CONN, False) Then Exit Function
