@@ -347,6 +347,7 @@ Public Class xtraimport_pending
                     ' Clears the earlier data rows and keeps the header row.
                     .Rows.Count = 1
                     .BeginUpdate()
+                    Try
                     For Each r As DataRow In dt.Rows
                         nr = .Rows.Add.Index
                         ' The serial is the grid row index. Row 0 is the header, so numbering
@@ -380,7 +381,7 @@ Public Class xtraimport_pending
                         ' checked. The header check ends up reflecting only the last row
                         ' processed.
                         If isadjusted = 0 Then
-                            .SetCellCheck(0, _fcol.sel, C1.Win.C1FlexGrid.CheckEnum.TSChecked)
+                            .SetCellCheck(0, _fcol.sel, C1.Win.C1FlexGrid.CheckEnum.Unchecked)
                             .SetCellCheck(nr, _fcol.sel, C1.Win.C1FlexGrid.CheckEnum.Unchecked)
                             .GetCellRange(nr, _fcol.sel, nr, _fcol.bqty).StyleNew.BackColor = Color.Purple
                             .GetCellRange(nr, _fcol.sel, nr, _fcol.bqty).StyleNew.ForeColor = Color.Yellow
@@ -394,7 +395,9 @@ Public Class xtraimport_pending
                         Application.DoEvents()
                     Next
                     LoadPendingVouchers = True
-                    .EndUpdate()
+                    Finally
+                        .EndUpdate()
+                    End Try
                     SetTotal()
                 End With
             Else
@@ -830,6 +833,7 @@ Public Class xtraimport_pending
                                     columnvalues = Mid(columnvalues, 1, columnvalues.Length - 1)
                                     stmt = "insert into ctrans (" & columnheads & ") values (" & columnvalues & "); commit;"
                                     SaveTransactionData = garretraService.ExecuteQuery(stmt, True, mysqlConn)
+                                    If Not SaveTransactionData Then Exit For
                                 Next
                             Else
                                 ' A document with no line left to copy still counts as saved.
@@ -893,6 +897,7 @@ Public Class xtraimport_pending
                                     columnvalues = Mid(columnvalues, 1, columnvalues.Length - 1)
                                     stmt = "insert into ctrans (" & columnheads & ") values (" & columnvalues & "); commit;"
                                     SaveTransactionData = garretraService.ExecuteQuery(stmt, True, mysqlConn)
+                                    If Not SaveTransactionData Then Exit For
                                 Next
                             Else
                                 SaveTransactionData = True
@@ -961,6 +966,7 @@ Public Class xtraimport_pending
                             columnvalues = Mid(columnvalues, 1, columnvalues.Length - 1)
                             stmt = "insert into btrans (" & columnheads & ") values (" & columnvalues & "); commit;"
                             SaveTransactionData = garretraService.ExecuteQuery(stmt, True, mysqlConn)
+                            If Not SaveTransactionData Then Exit For
                         Next
                     Else
                         SaveTransactionData = True
@@ -1021,6 +1027,7 @@ Public Class xtraimport_pending
                             columnvalues = Mid(columnvalues, 1, columnvalues.Length - 1)
                             stmt = "insert into btrans (" & columnheads & ") values (" & columnvalues & "); commit;"
                             SaveTransactionData = garretraService.ExecuteQuery(stmt, True, mysqlConn)
+                            If Not SaveTransactionData Then Exit For
                         Next
                     Else
                         SaveTransactionData = True
