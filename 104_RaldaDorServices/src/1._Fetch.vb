@@ -384,11 +384,11 @@ Partial Public Class Fetch
                         mySQLReader = mySqlCmd.ExecuteReader
                         If mySQLReader.HasRows = True Then
                             While mySQLReader.Read
-                                ' Without a passed connection only two fields are built,
-                                ' "id;name", so callers that split on ";" get a different count
-                                ' depending on which branch ran.
+                                ' Without a passed connection the same seven fields are built,
+                                ' "id;name;flat;street;others;city;state", with a NULL column
+                                ' becoming an empty field.
                                 If mySQLReader.IsDBNull(0) = False Then
-                                    retBrokerString = mySQLReader.GetInt32("BrokerID").ToString & ";" & mySQLReader.GetString("BrokerName")
+                                    retBrokerString = mySQLReader.GetInt32("BrokerID").ToString & ";" & If(mySQLReader.IsDBNull(1), "", mySQLReader.GetString("BrokerName")) & ";" & If(mySQLReader.IsDBNull(2), "", mySQLReader.GetString("AcFlatNo")) & ";" & If(mySQLReader.IsDBNull(3), "", mySQLReader.GetString("AcStreetRd")) & ";" & If(mySQLReader.IsDBNull(4), "", mySQLReader.GetString("AcOthers")) & ";" & If(mySQLReader.IsDBNull(5), "", mySQLReader.GetString("CityName")) & ";" & If(mySQLReader.IsDBNull(6), "", mySQLReader.GetString("StName"))
                                 End If
                             End While
                         End If
