@@ -131,7 +131,7 @@ Partial Public Class Fetch
 
     Public Function GetVhPayTransEntries(ByVal rowid As Integer, ByVal slipid As Integer, mysqlconn As MySqlConnection) As DataTable
         Dim dt As New DataTable
-        Dim SQLQuery As String = "SELECT billmaster.Bill AS BNO,accountmaster.AcName AS PARTY,IFNULL(bill_add_less_trans.Amount, 0) AS TDS, billmaster.NetAmount AS BAMT,billmaster.RG_AMT,(billmaster.RecPayAmount - recdtrn_trans.CrAmount) AS TOT_PAY_AMT, recdtrn_trans.CrAmount AS PAY_AMT,(billmaster.NetAmount - RG_AMT - (billmaster.RecPayAmount - recdtrn_trans.CrAmount)) AS BALANCE, recdtrn_trans.*,menumaster.MenuType AS MENUTYPE,menumaster.TemplateID AS EPTID FROM recdtrn_trans " &
+        Dim SQLQuery As String = "SELECT billmaster.Bill AS BNO,accountmaster.AcName AS PARTY,IFNULL(bill_add_less_trans.Amount, 0) AS TDS, billmaster.NetAmount AS BAMT,billmaster.RG_AMT,(billmaster.RecPayAmount - recdtrn_trans.DrAmount) AS TOT_PAY_AMT, recdtrn_trans.DrAmount AS PAY_AMT,(billmaster.NetAmount - IFNULL(bill_add_less_trans.Amount, 0) - RG_AMT - (billmaster.RecPayAmount - recdtrn_trans.DrAmount)) AS BALANCE, recdtrn_trans.*,menumaster.MenuType AS MENUTYPE,menumaster.TemplateID AS EPTID FROM recdtrn_trans " &
             "INNER JOIN billmaster ON (recdtrn_trans.BillID = billmaster.TrnasID) " &
             "INNER JOIN accountmaster ON (billmaster.AcTrnasID = accountmaster.TrnasID) " &
             "INNER JOIN menumaster ON (billmaster.MenuType = menumaster.MenuType) " &
