@@ -17,7 +17,7 @@ Partial Public Class Fetch
                 Using ocmd As New MySqlCommand("Insert_getvourcherno", mysqlConn)
                     ocmd.CommandType = CommandType.StoredProcedure
                     ' The ID is stored in the field before the insert runs. If ExecuteNonQuery
-                    ' then fails, the field still holds the new ID, but no row was written for it.
+                    ' then fails, the field is set back to 0, since no row was written for it.
                     _VoucherNumberReservationID = GetMaxNo("getvourcherno", "TrnasID", "", mysqlConn)
                     ocmd.Parameters.AddWithValue("pTrnasID", _VoucherNumberReservationID)
                     ocmd.Parameters.AddWithValue("pdrvSerial", DrvSerial)
@@ -48,8 +48,9 @@ Partial Public Class Fetch
             End If
 
         Catch ex As Exception
-            ' Errors are reported through Me.Exceptions and not rethrown, so the caller gets no
-            ' sign that the reservation failed.
+            ' Errors are reported through Me.Exceptions and not rethrown; the reservation ID
+            ' is 0 then, as no reservation row exists.
+            _VoucherNumberReservationID = 0
             Me.Exceptions(ex.Message, "KeepAllotedVourcher")
 
         End Try
@@ -90,8 +91,8 @@ Partial Public Class Fetch
 
 
     ''' <summary>
-    ''' Returns the TrnasID taken before the insert. It returns 0 only if GetMaxNo failed. A failed
-    ''' insert still returns the ID, and Me.Exceptions reports the error.
+    ''' Returns the TrnasID taken before the insert. It returns 0 if GetMaxNo failed or the insert
+    ''' failed, and Me.Exceptions reports the error.
     ''' </summary>
     Public Function AddEditModeResevation(ByVal mBillID As Integer, ByVal mPCName As String, ByVal mDrvSerial As String, ByVal mUserID As Integer, ByVal MenuType As Integer, ByVal CompanyID As Integer, Optional mysqlConn As MySqlConnection = Nothing) As Integer
         Dim rtn As Integer = 0
@@ -134,6 +135,7 @@ Partial Public Class Fetch
                 End Using
             End If
         Catch ex As Exception
+            rtn = 0
             Me.Exceptions(ex.Message, "AddEditModeResevation")
         End Try
         Return rtn
