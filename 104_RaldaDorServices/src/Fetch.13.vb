@@ -616,7 +616,7 @@ Partial Public Class Fetch
             & "LEFT OUTER JOIN accountmaster ON (billmaster.BrokerCode = accountmaster.TrnasID) " _
             & "LEFT OUTER JOIN transportermaster ON (billmaster.TranportrCode = transportermaster.TrnasID) " _
             & "LEFT OUTER JOIN hastemaster ON (billmaster.HasteCode = hastemaster.TrnasID) " _
-            & "LEFT OUTER JOIN accountmaster MainAccount ON (billmaster.AcTrnasID = MainAccount.AcGrpID) " _
+            & "LEFT OUTER JOIN accountmaster MainAccount ON (billmaster.AcTrnasID = MainAccount.TrnasID) " _
             & "LEFT OUTER JOIN `companymaster` ON (billmaster.CoID = `companymaster`.TrnasID) " _
             & "LEFT OUTER JOIN `comapnytypemaster` ON (`companymaster`.CoType = `comapnytypemaster`.TrnasID) " _
             & "WHERE billmaster.VoucherNo =" & VoucherNo & " " _
