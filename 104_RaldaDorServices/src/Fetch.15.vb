@@ -520,6 +520,7 @@ Partial Public Class Fetch
             End Using
 
         Catch ex As Exception
+            IsTransactionSuccess = False
             Exceptions(ex.Message, "SaveGARRETRATransaction")
         Finally
 
