@@ -293,7 +293,7 @@ Partial Public Class Fetch
     ''' Return Type 	:	Boolean
     '''	Purpose			:	Save the values provided into the database
     Public Function SaveOptionValues(sOptName As String, sOptVal As String, sOptDesc As String, sIsComp As String, iCompanyID As Integer) As Boolean
-        Dim retflag As Boolean = True
+        Dim retflag As Boolean = False
         Try
             Using MysqlConn As New MySql.Data.MySqlClient.MySqlConnection(dbConnBuildr.ConnectionString)
                 MysqlConn.Open()
