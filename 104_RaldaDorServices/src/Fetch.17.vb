@@ -351,7 +351,7 @@ Partial Public Class Fetch
         ' counter-party, while AcTrnasID fixes the bank. Only MenuType 400-499 rows with BillID
         ' -10 are read.
         Dim query As String = "SELECT citymaster.CityName,accountmaster.AcName,garretra.AcDate,garretra.DrAmount, garretra.CrAmount,garretra.ChequeNo,garretra.rpbills,garretra.Remarks" & _
-            " FROM accountmaster LEFT OUTER JOIN citymaster ON (accountmaster.CityCode = citymaster.TrnasID) INNER JOIN garretra ON (accountmaster.TrnasID = garretra.RefAcTrnasID) WHERE garretra.AcTrnasID =" & iBankID & " AND garretra.MenuType BETWEEN 400 AND 499 AND garretra.BillID = -10 " & IIf(sSplip.Length = 0, "", " AND garretra.Slips = '" & MySqlHelper.EscapeString(sSplip) & "' ") & "ORDER BY accountmaster.AcName, citymaster.CityName;"
+            " FROM accountmaster LEFT OUTER JOIN citymaster ON (accountmaster.CityCode = citymaster.TrnasID) INNER JOIN garretra ON (accountmaster.TrnasID = garretra.RefAcTrnasID) WHERE garretra.AcTrnasID =" & iBankID & " AND garretra.CompanyID =" & pCompanyID & " AND garretra.MenuType BETWEEN 400 AND 499 AND garretra.BillID = -10 " & IIf(sSplip.Length = 0, "", " AND garretra.Slips = '" & MySqlHelper.EscapeString(sSplip) & "' ") & "ORDER BY accountmaster.AcName, citymaster.CityName;"
         Try
             If Not IsNothing(mysqlConn) Then
                 Using sqlAdapter As New MySql.Data.MySqlClient.MySqlDataAdapter(query, mysqlConn)
