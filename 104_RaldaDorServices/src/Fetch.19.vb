@@ -92,8 +92,8 @@ Partial Public Class Fetch
                 .Parameters.AddWithValue("pweavercode", pWeaverCode)
                 ' The balance starts as the full purchased pieces and metres, because a
                 ' directly purchased roll has had nothing outwarded yet.
-                .Parameters.AddWithValue("ppur_balpcs", flx(oflxItemRow, "pcs"))
-                .Parameters.AddWithValue("ppur_balmtrs", Val(flx(oflxItemRow, "Qty")))
+                .Parameters.AddWithValue("ppur_balpcs", If(FindColumn(flx, "pcs") >= 0, flx(oflxItemRow, "pcs"), 0))
+                .Parameters.AddWithValue("ppur_balmtrs", If(FindColumn(flx, "Qty") >= 0, Val(flx(oflxItemRow, "Qty")), 0))
 
                 .ExecuteNonQuery()
             End With
