@@ -431,10 +431,10 @@ Partial Public Class Fetch
         Dim dtSchema As New DataTable
         Dim dtRow As DataRow
 
-        dsSchema = GetSchema(TableName, Me.GetConnectedDatabaseName, mysqlconn)
-        dtSchema = dsSchema.Tables(0)
-
         Try
+            dsSchema = GetSchema(TableName, Me.GetConnectedDatabaseName, mysqlconn)
+            dtSchema = dsSchema.Tables(0)
+
             For Each dtRow In dtSchema.Rows
                 If dtRow("ColName").ToString.Trim.ToUpper = ColumnName.Trim.ToUpper Then
                     schemaInfo = dtRow("ColName") & ";" & dtRow("DataType") & ";" & dtRow("FieldDesc")
