@@ -138,13 +138,13 @@ Partial Public Class Fetch
                 Else
                     Qur = Qur & "1 = -1"
                 End If
-                Qur = Qur & " group by accountmaster.AcName, accountmaster.`TrnasID`, companymaster.CoName, companymaster.CoShtName,companymaster.TrnasID ,companymaster.CoAYear ,GroupAcMatr.AcName, GroupAcMatr.`TrnasID`,BrokerAcMastr.AcName,BrokerAcMastr.`TrnasID`," & DBPrefix & "defaultsas.usermster.uname as UserName " & _
+                Qur = Qur & " group by accountmaster.AcName, accountmaster.`TrnasID`, companymaster.CoName, companymaster.CoShtName,companymaster.TrnasID ,companymaster.CoAYear ,GroupAcMatr.AcName, GroupAcMatr.`TrnasID`,BrokerAcMastr.AcName,BrokerAcMastr.`TrnasID`," & DBPrefix & "defaultsas.usermster.uname " & _
                             " union all  SELECT concat( accountmaster.AcName, ' ( ', `accountmaster`.`AcFlatNo`,`accountmaster`.`AcStreetRd`,`citymaster`.`CityName`,')') AS `@AC_RefAcName`, " & _
                               "accountmaster.`TrnasID` as AC_Code, companymaster.CoName `@CO_CompanyName`, companymaster.CoShtName,companymaster.TrnasID AS CO_Code, companymaster.CoAYear AS CoAcYear, " & _
                               "GroupAcMatr.AcName AS `@GR_GrpAcName`,  GroupAcMatr.`TrnasID` as GR_Code, " & _
                               "BrokerAcMastr.AcName AS `@BR_BrokerName`,BrokerAcMastr.`TrnasID` as BR_Code, " & DBPrefix & "defaultsas.usermster.uname AS UnserName,garretra.TrnasID,garretra.VoucherNo, " & _
                                "garretra.Bill,garretra.Tallied,garretra.PartyStatus,garretra.RefAcTrnasID,garretra.DrAmount CrAmount,garretra.CrAmount DrAmount, " & _
-                               "CAST( sum(garretra.CrAmount) - sum(garretra.DrAmount) AS DECIMAL)  balance, garretra.MenuType,garretra.AcDate,garretra.PayDays,garretra.ChequeNo, garretra.ChequeDate,garretra.RecType,garretra.TotalPcs,garretra.TotalQty,garretra.LessQty,garretra.Remarks,garretra.Slips,garretra.PostingDate," & _
+                               "CAST( sum(a.CrAmount) - sum(a.DrAmount) AS DECIMAL)  balance, garretra.MenuType,garretra.AcDate,garretra.PayDays,garretra.ChequeNo, garretra.ChequeDate,garretra.RecType,garretra.TotalPcs,garretra.TotalQty,garretra.LessQty,garretra.Remarks,garretra.Slips,garretra.PostingDate," & _
                                "garretra.ClearingDate,  garretra.EPTID, garretra.AcYear  FROM garretra  LEFT JOIN accountmaster ON (garretra.RefAcTrnasID = accountmaster.TrnasID)" & _
                                " LEFT JOIN companymaster ON (garretra.CompanyID = companymaster.TrnasID) LEFT OUTER JOIN accountmaster GroupAcMatr ON (garretra.`AcTrnasID` = GroupAcMatr.TrnasID)" & _
                                " LEFT OUTER JOIN accountmaster BrokerAcMastr ON (garretra.bcd = BrokerAcMastr.TrnasID) LEFT OUTER JOIN " & DBPrefix & "defaultsas.usermster ON (garretra.UserID = " & DBPrefix & "defaultsas.usermster.uid)" & _
@@ -161,7 +161,7 @@ Partial Public Class Fetch
                                         "accountmaster.`TrnasID`, companymaster.CoName , companymaster.CoShtName,companymaster.TrnasID , companymaster.CoAYear," & _
                                         "GroupAcMatr.AcName , " & _
                                         " GroupAcMatr.`TrnasID` ,  " & _
-                                        "BrokerAcMastr.AcName,BrokerAcMastr.`TrnasID`, " & DBPrefix & "defaultsas.usermster.uname as UserName,garretra.TrnasID,garretra.VoucherNo, garretra.Bill,garretra.Tallied,garretra.PartyStatus, " & _
+                                        "BrokerAcMastr.AcName,BrokerAcMastr.`TrnasID`, " & DBPrefix & "defaultsas.usermster.uname,garretra.TrnasID,garretra.VoucherNo, garretra.Bill,garretra.Tallied,garretra.PartyStatus, " & _
                      "garretra.RefAcTrnasID,garretra.DrAmount,garretra.CrAmount, garretra.ChequeDate,garretra.RecType,garretra.TotalPcs,garretra.TotalQty,garretra.LessQty,garretra.Remarks,garretra.Slips,garretra.PostingDate, garretra.ClearingDate, garretra.EPTID, garretra.AcYear "
                 Qur = Qur & " ORDER BY 1,22,13;"
 
