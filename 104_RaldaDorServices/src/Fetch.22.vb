@@ -399,7 +399,7 @@ Partial Public Class Fetch
     Public Function Rep_BrokerMasterLister(pCompanyid As Integer, mysqlconn As MySqlConnection, Optional _DatabaseName As String = "") As DataTable
         Rep_BrokerMasterLister = New DataTable
         Dim lst1 As New DataTable
-        Dim lst2 As DataTable = Nothing
+        Dim lst2 As New DataTable
         Try
             Dim isqltable As String = "SHOW TABLE status LIKE 'custgrpaccmst'"
             If _DatabaseName <> "" Then
@@ -420,13 +420,13 @@ Partial Public Class Fetch
             If lst1.Rows.Count > 0 Then
                 lst2 = New DataTable("custgrpaccmst")
                 Dim isql As String = "select * from custgrpaccmst Order by AC_Name;"
-                Using CN As New MySqlDataAdapter(isql, mysqlconn)
+                Using CN As New MySqlDataAdapter(isql, If(mysqlconn, New MySqlConnection(dbConnBuildr.ConnectionString)))
                     CN.Fill(lst2)
                 End Using
             Else
                 lst2 = New DataTable("AccMst")
                 Dim isql As String = "select * from AccMst Order by AC_Name;"
-                Using CN As New MySqlDataAdapter(isql, mysqlconn)
+                Using CN As New MySqlDataAdapter(isql, If(mysqlconn, New MySqlConnection(dbConnBuildr.ConnectionString)))
                     CN.Fill(lst2)
                 End Using
 
