@@ -355,7 +355,7 @@ Partial Public Class Fetch
     ' TakaNo is the last three characters of takarow read as a number. For example, takarow
     ' "1234005" has length 7, so substr starts at position 5, takes "005" and casts it to 5.
     Dim Qry As String = " select  `a`.`contakarow` AS `takarow`,`a`.`trnasid` AS `TRNASID`, `a`.`itemcode` AS `ITEMCODE`,          `a`.`billid` AS `BILLID`,`d`.`billno` AS `billno`,           ifnull(`e`.`ITEM_SCREEN_NAME`,_latin1'') AS `ITEM_SCREEN_NAME`,          ifnull(`e`.`DESC1`,_latin1'') AS `ITEM_NAME`,          cast(substr(`a`.`takarow`,(length(`a`.`takarow`) - 2),3) as unsigned) AS `TakaNo`,           `a`.`pcs` AS `TAKA PCS`,`a`.`lotno` AS `lotno`,`a`.`WEIGHT` AS `WEIGHT`,          `a`.`lotno` AS `LotNo`, `a`.`WTSHRT` AS `WTSHRT`,`a`.`qty` AS `TAKA MTRS`  " & _
-                       "from  ((((`takas` `a` left join `takas` `c` on((`c`.`takarow` = `a`.`contakarow`))) left join `billmaster` `d` on((`d`.`TrnasID` = `c`.`billid`)))  left join `btrans` `e` on((`e`.`BILLTRANSID` = `a`.`billid`)))" & _
+                       "from  ((((`takas` `a` left join `takas` `c` on((`c`.`takarow` = `a`.`contakarow`))) left join `billmaster` `d` on((`d`.`TrnasID` = `c`.`billid`)))  left join `btrans` `e` on((`e`.`BILLTRANSID` = `a`.`billid`) and (`e`.`ITEMCODE` = `a`.`itemcode`)))" & _
                       " left join `itemmaster` `f` on((`f`.`TRNASID` = `a`.`itemcode`)))  where  ((`a`.`qty` <> 0) and (`a`.`pcs` <> 0)) " & _
                       " and a.billId   = " + "'" + (nTransid.ToString()) + "' " + _
                       " and a.LotNo = @cLotNo" + _
@@ -430,9 +430,18 @@ Partial Public Class Fetch
   " Where a.TrnasId   = " & "'" + (nTransid.ToString()) + "' " & _
   " ORDER BY a.trnasid;"
 
-        Using da As New MySqlDataAdapter(Qry, mysqlconn)
-          da.Fill(dt)
-        End Using
+        If Not IsNothing(mysqlconn) Then
+          Using da As New MySqlDataAdapter(Qry, mysqlconn)
+            da.Fill(dt)
+          End Using
+        Else
+          Using mysqlconn1 As New MySqlConnection(dbConnBuildr.ConnectionString)
+            mysqlconn1.Open()
+            Using da As New MySqlDataAdapter(Qry, mysqlconn1)
+              da.Fill(dt)
+            End Using
+          End Using
+        End If
       End If
 
     Catch ex As Exception
