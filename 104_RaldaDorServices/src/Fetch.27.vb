@@ -410,9 +410,18 @@ Partial Public Class Fetch
                       " a.`NetWt`, a.`Colour`, a.lotno from `productionmst` a " &
                       " left join itemmaster b on b.trnasid = a.itemid " &
                       " where  a.`BoxNo` = '" & pCartoon & "' and a.`BillChlId` = 0 "
-                Using da As New MySqlDataAdapter(stb, mysqlconn)
-                    da.Fill(dtbl)
-                End Using
+                If Not IsNothing(mysqlconn) Then
+                    Using da As New MySqlDataAdapter(stb, mysqlconn)
+                        da.Fill(dtbl)
+                    End Using
+                Else
+                    Using dcnb As New MySqlConnection(dbConnBuildr.ConnectionString)
+                        dcnb.Open()
+                        Using da As New MySqlDataAdapter(stb, dcnb)
+                            da.Fill(dtbl)
+                        End Using
+                    End Using
+                End If
             End If
 
         Catch ex As Exception
