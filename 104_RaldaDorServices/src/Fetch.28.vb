@@ -297,6 +297,7 @@ Partial Public Class Fetch
                 lIds = pCoid.ToString
             End If
         Catch ex As Exception
+            lIds = pCoid.ToString
             Call Exceptions(ex.Message, "GetChildCompanyIds")
         Finally
             lDt.Dispose()
