@@ -651,10 +651,10 @@ Partial Public Class Fetch : Inherits ObjectDisposeClass
     Public Function GetCompanyNatureCode(ByVal pCompanyid As Integer, ByVal mysqlconn As MySqlConnection) As DataTable
         Dim sNatureCode As New DataTable
         Dim dbString As String = GetDBPrefix
-        ' The inner join drops a company whose conaturebuss has no match in conature, giving
-        ' an empty table. The IFNULL defaults of 3 and 'traders' apply only to NULL columns in
-        ' a matched row.
-        Dim sqlQuery As String = "select ifnull(" & dbString & "defaultsas.conature.trnasid,3) as trnasid,ifnull(" & dbString & "defaultsas.conature.nature,'traders') as nature from companymaster inner join " & dbString & "defaultsas.conature on (companymaster.conaturebuss = " & dbString & "defaultsas.conature.trnasid) where (companymaster.trnasid =" & pCompanyid & ");"
+        ' The left join keeps a company whose conaturebuss is unset or has no match in
+        ' conature. The IFNULL defaults of 3 and 'traders' then apply to that row, as they do
+        ' to NULL columns in a matched row.
+        Dim sqlQuery As String = "select ifnull(" & dbString & "defaultsas.conature.trnasid,3) as trnasid,ifnull(" & dbString & "defaultsas.conature.nature,'traders') as nature from companymaster left join " & dbString & "defaultsas.conature on (companymaster.conaturebuss = " & dbString & "defaultsas.conature.trnasid) where (companymaster.trnasid =" & pCompanyid & ");"
         Try
 
             Using mysqlcmd As New MySqlDataAdapter(sqlQuery, mysqlconn)
