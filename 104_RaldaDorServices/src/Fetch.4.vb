@@ -102,7 +102,7 @@ Partial Public Class Fetch
         Dim myds As New DataSet
         ' The name is bound as a parameter, and Nothing is sent as "". An empty name therefore
         ' matches only rows whose HasteDesc is empty.
-        Dim mySQLQuery As String = "SELECT TrnasID,HasteDesc FROM brokermaster where HasteDesc=@HasteName;"
+        Dim mySQLQuery As String = "SELECT TrnasID,HasteDesc FROM hastemaster where HasteDesc=@HasteName;"
         Try
             If Not IsNothing(mysqlConn) Then
                 Using mcd As New MySqlDataAdapter(mySQLQuery, mysqlConn)
