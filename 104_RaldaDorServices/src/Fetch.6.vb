@@ -134,7 +134,7 @@ Partial Public Class Fetch
                             "itemmaster.desg,itemmaster.qname,itemmaster.gpname as grpname,itemmaster.image as design_img,itemmaster.GST_SGR," &
                             "itemmaster.COMPANYID AS CCD,itemmaster.ENABLE_VAT " &
                             "FROM itemmaster " &
-                            "left join btrans on (btrans.ITEMCODE=itemmaster.TrnasID) " &
+                            "left join btrans on (btrans.ITEMCODE=itemmaster.TrnasID And btrans.COMPANYID =" & CompanyID & ") " &
                             "where (itemmaster.ItemName Like CONCAT(@SearchText,'%')) GROUP BY itemmaster.TrnasID ORDER BY itemmaster.ItemName;"
 
                 End If
@@ -195,7 +195,7 @@ Partial Public Class Fetch
                 ' Stock has no IFNULL here, so an item with no btrans rows for the company gets
                 ' NULL rather than 0.
                 SqlCmdTxt = "Select " & IIf(ShowGpWithItmName, "(Case When trim(itemmaster.GpName)='' then itemmaster.ItemName else CONCAT(itemmaster.ItemName,'  # ',itemmaster.GpName) end)", "itemmaster.ItemName") & " AS ItemName," &
-                    "itemmaster.itcode AS Code,ifnull(itemmaster.ITEMSALERATE,0) AS PurcRate,itemmaster.ITEMDESC AS DESC2, " &
+                    "itemmaster.itcode AS Code,ifnull(itemmaster.ItemRate,0) AS PurcRate,itemmaster.ITEMDESC AS DESC2, " &
                     "ifnull(itemmaster.ItemSaleRate,0) AS SaleRate,ifnull(itemmaster.Cut,0) as Cut,0 AS MRP,itemmaster.PER,itemmaster.pack, " &
                     "itemmaster.ItemDesc AS Description,itemmaster.GpName AS GroupID,itemmaster.RateIncOfVAT, " &
                     IIf(VatPer = 0, "itemmaster.ItemVatPer", VatPer.ToString()) & " AS VATPerc, " &
