@@ -51,9 +51,8 @@ Partial Public Class Fetch
             ' on CompanyID alone.
             Case BillTypes.PurchaseBill
                 ' The digit tests read MenuType as text. 105 passes on its first digit, while
-                ' 6150 and 210 pass on their second digit. Here the whole digit test is OR'ed
-                ' with "not between 6100 and 6199", so any MenuType outside that range
-                ' qualifies, 210 included.
+                ' 6150 and 210 pass on their second digit. Here the whole digit test is AND'ed
+                ' with "not between 200 and 299", so 6150 qualifies and 210 does not.
                 If ShowHndInwBills = True Then
                     qrystr = "SELECT billmaster.MenuType,billmaster.Bill,billmaster.TrnasID AS BillTransID,billmaster.BillDate, " +
                        "billmaster.SlipVoucher,ifnull(accountmaster.AcName,space(1)) as AcName,ifnull(accountmaster.TrnasID,0) AS AccTransID, " +
@@ -69,7 +68,7 @@ Partial Public Class Fetch
                        "LEFT OUTER JOIN `accountmaster` BOOK ON (billmaster.mnuAcTransID = BOOK.TrnasID) " +
                        "LEFT OUTER JOIN `hastemaster` ON (billmaster.HasteCode = hastemaster.TrnasID) " +
                        "WHERE (billmaster.Bill = @Bill) AND ((SUBSTRING(`billmaster`.MenuType,1,1)='1' OR SUBSTRING(`billmaster`.MenuType,2,1)='1') " +
-                       "or (billmaster.MenuType not between 6100 and 6199)) and " +
+                       "and (billmaster.MenuType not between 200 and 299)) and " +
                        "(billmaster.CoID IN (" & GetChildCompanyIds(CompanyID, mysqlconn, pShowGpBils) & ")) " &
                        IIf(party = 0, "", IIf(recheck = True, " AND (billmaster.AcTrnasID<>" & party & ")", "AND (billmaster.AcTrnasID=" & party & ")")) &
                        IIf(recheck = False, IIf(nonclearedonly = False, "", " AND (billmaster.Upd='0')"), "") &
