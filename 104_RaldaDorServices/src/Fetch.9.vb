@@ -163,10 +163,10 @@ Partial Public Class Fetch
             " '" & Format(RecPayDate, "yyyy-MM-dd") & "' AND billmaster.Upd = '0' AND (billmaster.MenuType BETWEEN 200 AND 299) GROUP BY accountmaster.AcName,billmaster.TrnasID,billmaster.VoucherNo,billmaster.Bill,billmaster.BillDate,billmaster.PayDays," &
             "billmaster.Remarks,billmaster.NetAmount ORDER BY billmaster.Bill;"
         Else
-            ' Unlike the receipt branch, this one sums the slip's Dr and Cr amounts inside the
-            ' grouped row.
+            ' Unlike the receipt branch, this one sums the slip's Dr and Cr amounts in a
+            ' subquery.
             Query = " SELECT accountmaster.AcName AS BrokerName,billmaster.TrnasID,billmaster.VoucherNo,billmaster.Bill,billmaster.BillDate,billmaster.PayDays,billmaster.Remarks, " &
-            "billmaster.NetAmount, billmaster.NetAmount  - `billmaster`.`RecPayAmount` + (ifnull(sum(`recdtrn_trans`.`DrAmount`),0) + ifnull(sum(`recdtrn_trans`.`CrAmount`),0))Balance,billmaster.SlipVoucher," &
+            "billmaster.NetAmount, billmaster.NetAmount  - `billmaster`.`RecPayAmount` + (SELECT ifnull(sum(`rt`.`DrAmount`),0) + ifnull(sum(`rt`.`CrAmount`),0) FROM `recdtrn` `r` INNER JOIN `recdtrn_trans` `rt` ON `rt`.`SlipID` = `r`.`TrnasID` AND (`rt`.`BillID` <> -1) AND (`rt`.`TypeItem` <> 'SELECT BILL') WHERE `r`.`VoucherNo` = billmaster.`SlipVoucher`)Balance,billmaster.SlipVoucher," &
             "(SELECT bill_add_less_trans.Amount FROM bill_add_less_trans WHERE bill_add_less_trans.Behavior = 'TDS' AND bill_add_less_trans.BillTransID = billmaster.TrnasID) AS TDSAmount," &
             "(SELECT sum(btrans.Pcs) AS FIELD_1 FROM btrans WHERE btrans.BillTransID = billmaster.TrnasID) AS TotalPcs," &
             "(SELECT sum(btrans.Qty) AS FIELD_1 FROM btrans WHERE btrans.BillTransID = billmaster.TrnasID) AS TotalQty FROM billmaster LEFT OUTER JOIN accountmaster ON (billmaster.BrokerCode = accountmaster.TrnasID) LEFT JOIN btrans ON (billmaster.TrnasID = btrans.BillTransID)" &
@@ -176,7 +176,7 @@ Partial Public Class Fetch
             " left join `recdtrn_trans` on `recdtrn_trans`.`SlipID` = `recdtrn`.`TrnasID` " &
             " and (`recdtrn_trans`.`BillID` <> -1)and (`recdtrn_trans`.`TypeItem` <> 'SELECT BILL') " &
             "WHERE billmaster.AcTrnasID = " & mAccountID & " AND billmaster.CoID = " & CompanyID & " AND billmaster.BillDate <=" &
-            " '" & Format(RecPayDate, "yyyy-MM-dd") & "' AND billmaster.Upd = '0' AND (SUBSTRING(`billmaster`.MenuType,1,1)='1' OR SUBSTRING(`billmaster`.MenuType,2,1)='1') GROUP BY accountmaster.AcName,billmaster.TrnasID,billmaster.VoucherNo," &
+            " '" & Format(RecPayDate, "yyyy-MM-dd") & "' AND billmaster.Upd = '0' AND (billmaster.MenuType BETWEEN 100 AND 199) GROUP BY accountmaster.AcName,billmaster.TrnasID,billmaster.VoucherNo," &
             "billmaster.Bill,billmaster.BillDate,billmaster.PayDays,billmaster.Remarks,billmaster.NetAmount ORDER BY billmaster.Bill;"
         End If
 
@@ -395,7 +395,7 @@ Partial Public Class Fetch
         Dim dataread As MySqlDataReader = Nothing
         Dim Query As String
         Query = "Select recdtrn.SlipNo FROM recdtrn WHERE recdtrn.mnuType =" & MnuType & " AND recdtrn.CompanyID = " & CompanyID & " " &
-                "AND recdtrn.TransDate =" & Format(Now.Date, "yyyy/MM/dd") & ";"
+                "AND recdtrn.TransDate ='" & Format(Now.Date, "yyyy-MM-dd") & "';"
         Try
             If Not IsNothing(mysqlConn) Then
                 Using mysqlCmd As New MySqlCommand(Query, mysqlConn)
