@@ -14,9 +14,15 @@ Partial Public Class Fetch
         Dim mRetValue As Double = 0
         Dim mEntryExist As Boolean = False
         Dim objDR As MySqlDataReader = Nothing
+        Dim mOwnConn As MySqlConnection = Nothing
         Dim mSQLQuery As String = "SELECT OPE_STOCK FROM item_stran WHERE ITEMCODE=" & ItemTransID & " AND CO_ID=" & CompanyID & ";"
 
         Try
+            If IsNothing(mysqlConn) Then
+                mOwnConn = New MySqlConnection(dbConnBuildr.ConnectionString)
+                mOwnConn.Open()
+                mysqlConn = mOwnConn
+            End If
 
             Using Sqlcmd As New MySqlCommand(mSQLQuery, mysqlConn)
                 objDR = Sqlcmd.ExecuteReader
@@ -49,6 +55,7 @@ Partial Public Class Fetch
             Exceptions(ex.Message, "GetItemOpBalance")
         Finally
             If Not IsNothing(objDR) Then objDR.Close()
+            If Not IsNothing(mOwnConn) Then mOwnConn.Dispose()
         End Try
 
         Return mRetValue
