@@ -76,33 +76,33 @@ Partial Public Class Fetch
                     " itemmaster.ADDLESS_ID,itemmaster.ADDLESS_AC_ID,itemmaster.ADDLESS_DESC,itemmaster.KIND,itemmaster.CAL_BILL_AMT," & _
                     " itemmaster.POST,itemmaster.SUBGRPID,ifnull(item_stran.OPE_STOCK,0) AS OpeningStock,ifnull(item_stran.CLO_STOCK,0) AS Stock,ifnull(item_stran.Balance,0),CONCAT('', '') AS IMAGE, " & _
                     " itemmaster.COLOUR,itemmaster.BRAND,itemmaster.MTRDTAIL,itemmaster.desg,itemmaster.qname,itemmaster.gpname as grpname,itemmaster.image as design_img,itemmaster.GST_SGR FROM itemmaster" & _
-                    " LEFT OUTER JOIN item_stran ON (itemmaster.TrnasID = item_stran.ITEMCODE)" & _
+                    " LEFT OUTER JOIN item_stran ON (itemmaster.TrnasID = item_stran.ITEMCODE) And (item_stran.CO_ID =" & CompanyID & ")" & _
                     " UNION ALL " & _
                     "SELECT designmaster.DESIGN AS Code,designmaster.QUALITY as ItemName,designmaster.LRATE,ifnull(itemmaster.itemsalerate,0) as SaleRate,designmaster.CUT,designmaster.PER," & _
                     " designmaster.PACK AS PCS,CONCAT('', '') AS DESCRIPTION,CONCAT('', '') AS GroupID,0 as RETAIL_RATE,0 AS RateIncOfVAT,0 AS VATPerc,designmaster.TRNASID," & _
                     " CONCAT('', '') AS BATCHNO,itemmaster.HSNCODE,0 AS ADDLESS_ID,0 AS ADDLESS_AC_ID,CONCAT('', '') AS ADDLESS_DESC," & _
                     " CONCAT('', '') AS KIND,CONCAT('', '') AS CAL_BILL_AMT,0 AS POST,0 as SUBGRPID,ifnull(design_stran.OPE_STOCK,0) AS OpeningStock,ifnull(design_stran.CLO_STOCK,0) AS Stock, " & _
                     " ifnull(design_stran.Balance,0),designmaster.IMAGE,' ' as COLOUR,' ' as BRAND,' '  as MTRDTAIL,' ' as desg,' ' as qname,' ' as gpname,' ' as design_img,' ' as GST_SGR" & _
-                    " FROM designmaster LEFT OUTER JOIN design_stran ON (designmaster.DESIGN = design_stran.DESIGN) left join itemmaster on (itemmaster.trnasid=designmaster.qualityid) " & _
+                    " FROM designmaster LEFT OUTER JOIN design_stran ON (designmaster.DESIGN = design_stran.DESIGN) And (design_stran.CO_ID =" & CompanyID & ") left join itemmaster on (itemmaster.trnasid=designmaster.qualityid) " & _
                     " ORDER BY LPAD(Code,10,'0');"
         Else
-            ' Stock here is total purchased minus total sold from btrans, or 0 for an item with no
-            ' transactions. Grouping by ItemName merges items that share a name into one row. In
-            ' this branch design rows take SaleRate from designmaster.RATE, unlike the barcode
-            ' branch.
+            ' Stock here is the company's total purchased minus total sold from btrans, or 0 for
+            ' an item with no transactions. Grouping by ItemName merges items that share a name into
+            ' one row. In this branch design rows take SaleRate from designmaster.RATE, unlike the
+            ' barcode branch.
             strSql = "SELECT itemmaster.ItemName as ItemName,itemmaster.itcode AS Code,itemmaster.ItemRate AS PurcRate,itemmaster.ItemSaleRate AS SaleRate, itemmaster.Cut,itemmaster.PER," & _
                     "itemmaster.pack,itemmaster.ItemDesc AS Description,itemmaster.GpName AS GroupID,itemmaster.RETAIL_RATE, itemmaster.RateIncOfVAT,itemmaster.ItemVatPer AS VATPerc," & _
                     "itemmaster.TrnasID,itemmaster.BATCHNO,itemmaster.HSNCODE, itemmaster.ADDLESS_ID,itemmaster.ADDLESS_AC_ID,itemmaster.ADDLESS_DESC,itemmaster.KIND,itemmaster.CAL_BILL_AMT," & _
                     "itemmaster.POST,itemmaster.SUBGRPID,0 AS OpeningStock,ifnull((sum(btrans.pqty)-sum(btrans.sqty)),0) AS Stock,0 as Balance,CONCAT('', '') AS IMAGE, " & _
                     "itemmaster.COLOUR,itemmaster.BRAND,itemmaster.MTRDTAIL,itemmaster.desg,itemmaster.qname,itemmaster.gpname as grpname,itemmaster.image as design_img,itemmaster.GST_SGR" & _
-                    " FROM itemmaster left join btrans on (itemmaster.trnasid = btrans.itemcode) group by ItemName UNION ALL " & _
+                    " FROM itemmaster left join btrans on (itemmaster.trnasid = btrans.itemcode) And (btrans.COMPANYID =" & CompanyID & ") group by ItemName UNION ALL " & _
                     "SELECT designmaster.QUALITY as ItemName,designmaster.DESIGN,designmaster.LRATE,designmaster.RATE,designmaster.CUT,designmaster.PER," & _
                     " designmaster.PACK,CONCAT('', '') AS DESCRIPTION,CONCAT('', '') AS GroupID,0 as RETAIL_RATE,0 AS RateIncOfVAT,0 AS VATPerc,designmaster.TRNASID," & _
                     " CONCAT('', '') AS BATCHNO,itemmaster.HSNCODE,0 AS ADDLESS_ID,0 AS ADDLESS_AC_ID,CONCAT('', '') AS ADDLESS_DESC," & _
                     " CONCAT('', '') AS KIND,CONCAT('', '') AS CAL_BILL_AMT,0 AS POST,0 AS SUBGRPID,design_stran.OPE_STOCK AS OpeningStock,design_stran.CLO_STOCK AS Stock," & _
                     " design_stran.Balance,designmaster.IMAGE, ' ' as COLOUR,' ' as BRAND,' '  as MTRDTAIL,' ' as desg,' ' as qname,' ' as gpname,' ' as design_img,' ' as GST_SGR" & _
-                    " FROM designmaster LEFT OUTER JOIN design_stran ON (designmaster.DESIGN = design_stran.DESIGN) left join itemmaster on (itemmaster.trnasid=designmaster.qualityid) " & _
-                    "And (design_stran.CO_ID =" & CompanyID & ") group by ItemName ORDER BY ItemName;"
+                    " FROM designmaster LEFT OUTER JOIN design_stran ON (designmaster.DESIGN = design_stran.DESIGN) And (design_stran.CO_ID =" & CompanyID & ") left join itemmaster on (itemmaster.trnasid=designmaster.qualityid) " & _
+                    " group by ItemName ORDER BY ItemName;"
         End If
 
         Try
