@@ -64,6 +64,7 @@ Partial Public Class Fetch
                      "ORDER BY Party,BillDate,VoucherNo;"
 
                 Else
+                    refrence_acid_menutype = GetMenuTypeFromMenuRefAccount(prefacid, mysqlconn)
                     Select Case refrence_acid_menutype
                         Case 200001 To 200099 'For Direct Retail ref Ac And Also 1=20000)
                             pQuery = "SELECT billmaster.VoucherNo,billmaster.Bill,billmaster.BillDate,billmaster.godown,billmaster.CaseNo," &
@@ -73,7 +74,7 @@ Partial Public Class Fetch
                             "IFNULL(transportermaster.TrnsName, SPACE(1)) AS TrnsName,IFNULL(BROKER.AcName, SPACE(1)) AS BROKER, " &
                             "IFNULL(billmaster.BrokerCode, 0) AS BRID,billmaster.LRNumber as LRNO, " &
                             "IFNULL(accountmaster.AcName,accountmaster.AcName) AS DELV_AC," &
-                            "IFNULL(accountmaster.TrnasID,accountmaster.TrnasID) AS DELV_AC_ID,space(1) as desg_type,billmaster.TranportrCode " &
+                            "IFNULL(accountmaster.TrnasID,accountmaster.TrnasID) AS DELV_AC_ID,space(1) as desg_type,space(1) as party_ch,billmaster.TranportrCode " &
                             "FROM billmaster " &
                             "INNER JOIN accountmaster ON (billmaster.AcTrnasID = accountmaster.TrnasID) " &
                             "INNER JOIN menumaster ON (billmaster.MenuType = menumaster.MenuType) " &
@@ -90,7 +91,7 @@ Partial Public Class Fetch
                             "IFNULL(transportermaster.TrnsName, SPACE(1)) AS TrnsName,IFNULL(BROKER.AcName, SPACE(1)) AS BROKER, " &
                             "IFNULL(billmaster.BrokerCode, 0) AS BRID,billmaster.LRNumber as LRNO," &
                             "IFNULL(DELVAC.AcName,accountmaster.AcName) AS DELV_AC," &
-                            "IFNULL(DELVAC.TrnasID,accountmaster.TrnasID) as DELV_AC_ID,space(1) as desg_type,billmaster.TranportrCode " &
+                            "IFNULL(DELVAC.TrnasID,accountmaster.TrnasID) as DELV_AC_ID,space(1) as desg_type,space(1) as party_ch,billmaster.TranportrCode " &
                             "FROM billmaster " &
                             "LEFT OUTER JOIN accountmaster ON (billmaster.AcTrnasID = accountmaster.TrnasID) " &
                             "INNER JOIN menumaster ON (billmaster.MenuType = menumaster.MenuType) " &
