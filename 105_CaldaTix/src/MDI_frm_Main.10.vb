@@ -351,6 +351,7 @@ Partial Public Class MDI_frm_Main
             End If
             Me.Cursor = Cursors.Default
         Else
+            Me.Cursor = Cursors.Default
             MessageBox.Show("This option is not enabled for limited access.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
 
@@ -510,6 +511,7 @@ Partial Public Class MDI_frm_Main
         Dim flfrm As New frmScanner(service_fetch.GetConnectedDatabaseName)
         ' Shown modally with no owner, so the main window is blocked until the scanner closes.
         flfrm.ShowDialog()
+        flfrm.Dispose()
         Me.Cursor = Cursors.Default
     End Sub
 
