@@ -130,7 +130,7 @@ Partial Public Class MDI_frm_Main
             Exceptions(ex.Message, "AddSubMenus")
         Finally
             apiImpl = Nothing
-            If IsNothing(tsMI_SubMenu) = False Then tsMI_SubMenu.Dispose() : tsMI_SubMenu = Nothing
+            If IsNothing(tsMI_SubMenu) = False AndAlso tsMI_SubMenu.Owner Is Nothing Then tsMI_SubMenu.Dispose() : tsMI_SubMenu = Nothing
             dirInfo_Reports = Nothing
         End Try
     End Sub
