@@ -71,7 +71,7 @@ Partial Public Class MDI_frm_Main
                                         ' The "/" in a custom date format is replaced by the
                                         ' current culture's date separator, so the tooltip text
                                         ' varies with regional settings.
-                                        d.ToolTipText = "Created on " & fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        d.ToolTipText = "Created on " & fl.CreationTime.ToString("dd/MM/yyyy")
                                         d.Visible = True
                                         ' Saved layouts get DeleteReportItems on MouseDown in
                                         ' addition to the click handler, so a mouse press on a
@@ -136,7 +136,7 @@ Partial Public Class MDI_frm_Main
                                         picType = rptDir.GetShortPathName(fl.DirectoryName, DirectoryPathLength.Max)
                                         d = TSMI_WXTRA_AG_PAYLIST.DropDownItems.Add(dispTxt, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         d.Tag = tsi.Tag.ToString & ";" & picType & ";" & fl.Name.Replace(".repx", "")
-                                        d.ToolTipText = "Created on " & fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        d.ToolTipText = "Created on " & fl.CreationTime.ToString("dd/MM/yyyy")
                                         d.Visible = True
                                         AddHandler d.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -166,7 +166,7 @@ Partial Public Class MDI_frm_Main
                                         picType = rptDir.GetShortPathName(fl.DirectoryName, DirectoryPathLength.Max)
                                         d = TSMI_WXTRA_AG_COMMLIST.DropDownItems.Add(dispTxt, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         d.Tag = tsi.Tag.ToString & ";" & picType & ";" & fl.Name.Replace(".repx", "")
-                                        d.ToolTipText = "Created on " & fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        d.ToolTipText = "Created on " & fl.CreationTime.ToString("dd/MM/yyyy")
                                         d.Visible = True
                                         AddHandler d.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -197,7 +197,7 @@ Partial Public Class MDI_frm_Main
                                         picType = rptDir.GetShortPathName(fl.DirectoryName, DirectoryPathLength.Max)
                                         d = TSMI_WXTRA_AG_DISPREPO.DropDownItems.Add(dispTxt, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         d.Tag = tsi.Tag.ToString & ";" & picType & ";" & fl.Name.Replace(".repx", "")
-                                        d.ToolTipText = "Created on " & fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        d.ToolTipText = "Created on " & fl.CreationTime.ToString("dd/MM/yyyy")
                                         d.Visible = True
                                         AddHandler d.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -225,7 +225,7 @@ Partial Public Class MDI_frm_Main
                                         picType = rptDir.GetShortPathName(fl.DirectoryName, DirectoryPathLength.Max)
                                         d = TSMI_WXTRA_AG_DDR.DropDownItems.Add(dispTxt, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         d.Tag = tsi.Tag.ToString & ";" & picType & ";" & fl.Name.Replace(".repx", "")
-                                        d.ToolTipText = "Created on " & fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        d.ToolTipText = "Created on " & fl.CreationTime.ToString("dd/MM/yyyy")
                                         d.Visible = True
                                         AddHandler d.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -253,7 +253,7 @@ Partial Public Class MDI_frm_Main
                                         picType = rptDir.GetShortPathName(fl.DirectoryName, DirectoryPathLength.Max)
                                         d = TSMI_WXTRA_AG_FINAL.DropDownItems.Add(dispTxt, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         d.Tag = tsi.Tag.ToString & ";" & picType & ";" & fl.Name.Replace(".repx", "")
-                                        d.ToolTipText = "Created on " & fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        d.ToolTipText = "Created on " & fl.CreationTime.ToString("dd/MM/yyyy")
                                         d.Visible = True
                                         AddHandler d.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -284,7 +284,7 @@ Partial Public Class MDI_frm_Main
                                         picType = rptDir.GetShortPathName(fl.DirectoryName, DirectoryPathLength.Max)
                                         d = TSMI_WXTRA_AG_PSTREG.DropDownItems.Add(dispTxt, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         d.Tag = tsi.Tag.ToString & ";" & picType & ";" & fl.Name.Replace(".repx", "")
-                                        d.ToolTipText = "Created on " & fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        d.ToolTipText = "Created on " & fl.CreationTime.ToString("dd/MM/yyyy")
                                         d.Visible = True
                                         AddHandler d.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -315,7 +315,7 @@ Partial Public Class MDI_frm_Main
                                         picType = rptDir.GetShortPathName(fl.DirectoryName, DirectoryPathLength.Max)
                                         d = TSMI_WXTRA_AG_REGISTER.DropDownItems.Add(dispTxt, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         d.Tag = tsi.Tag.ToString & ";" & picType & ";" & fl.Name.Replace(".repx", "")
-                                        d.ToolTipText = "Created on " & fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        d.ToolTipText = "Created on " & fl.CreationTime.ToString("dd/MM/yyyy")
                                         d.Visible = True
                                         AddHandler d.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -343,7 +343,7 @@ Partial Public Class MDI_frm_Main
                                         picType = rptDir.GetShortPathName(fl.DirectoryName, DirectoryPathLength.Max)
                                         d = TSMI_WXTRA_AG_DEALING.DropDownItems.Add(dispTxt, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         d.Tag = tsi.Tag.ToString & ";" & picType & ";" & fl.Name.Replace(".repx", "")
-                                        d.ToolTipText = "Created on " & fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        d.ToolTipText = "Created on " & fl.CreationTime.ToString("dd/MM/yyyy")
                                         d.Visible = True
                                         AddHandler d.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -371,7 +371,7 @@ Partial Public Class MDI_frm_Main
                                         picType = rptDir.GetShortPathName(fl.DirectoryName, DirectoryPathLength.Max)
                                         d = TSMI_WXTRA_AG_CHKLIST.DropDownItems.Add(dispTxt, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         d.Tag = tsi.Tag.ToString & ";" & picType & ";" & fl.Name.Replace(".repx", "")
-                                        d.ToolTipText = "Created on " & fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        d.ToolTipText = "Created on " & fl.CreationTime.ToString("dd/MM/yyyy")
                                         d.Visible = True
                                         AddHandler d.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -402,7 +402,7 @@ Partial Public Class MDI_frm_Main
                                         picType = rptDir.GetShortPathName(fl.DirectoryName, DirectoryPathLength.Max)
                                         d = TSMI_WXTRA_AG_PENDING.DropDownItems.Add(dispTxt, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         d.Tag = tsi.Tag.ToString & ";" & picType & ";" & fl.Name.Replace(".repx", "")
-                                        d.ToolTipText = "Created on " & fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        d.ToolTipText = "Created on " & fl.CreationTime.ToString("dd/MM/yyyy")
                                         d.Visible = True
                                         AddHandler d.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -430,7 +430,7 @@ Partial Public Class MDI_frm_Main
             ' normally. Callers get no signal that some groups were left unfilled.
             Exceptions(ex.Message, "AddWinXtraAgencySubMenus")
         Finally
-            rptDir = Nothing : If (Not IsNothing(d)) Then d.Dispose()
+            rptDir = Nothing : If (Not IsNothing(d)) AndAlso IsNothing(d.Owner) Then d.Dispose()
             d = Nothing : dinfo = Nothing : If (Not IsNothing(tsm)) Then tsm.Dispose()
         End Try
     End Sub
