@@ -82,7 +82,7 @@ Partial Public Class MDI_frm_Main
                                         tsmi.Tag = toolItems.Tag.ToString & ";" & strReportDirFilePth & ";" & Fl.Name.Replace(".repx", "")
                                         ' The "/" in this format is replaced by the current
                                         ' culture's date separator.
-                                        tsmi.ToolTipText = "Created on " & Fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        tsmi.ToolTipText = "Created on " & Fl.CreationTime.ToString("dd/MM/yyyy")
                                         tsmi.Visible = True
                                     Next
                                     ' The separator is added only when at least one layout exists,
@@ -189,7 +189,7 @@ Partial Public Class MDI_frm_Main
                                         tsmi = TSMI_WXTRA_AG_RGDPENDING.DropDownItems.Add(strReportname, Nothing, AddressOf WXTRA_AG_RG_REPORTS_CLICK)
 
                                         tsmi.Tag = toolItems.Tag.ToString & ";" & strReportDirFilePth & ";" & Fl.Name.Replace(".repx", "")
-                                        tsmi.ToolTipText = "Created on " & Fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        tsmi.ToolTipText = "Created on " & Fl.CreationTime.ToString("dd/MM/yyyy")
                                         tsmi.Visible = True
                                     Next
                                     If di.GetFiles("*.repx").Length > 0 Then
@@ -227,7 +227,7 @@ Partial Public Class MDI_frm_Main
                                         tsmi = TSMI_WXTRA_AG_RGPAIDPENDING.DropDownItems.Add(strReportname, Nothing, AddressOf WXTRA_AG_RG_REPORTS_CLICK)
 
                                         tsmi.Tag = toolItems.Tag.ToString & ";" & strReportDirFilePth & ";" & Fl.Name.Replace(".repx", "")
-                                        tsmi.ToolTipText = "Created on " & Fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        tsmi.ToolTipText = "Created on " & Fl.CreationTime.ToString("dd/MM/yyyy")
                                         tsmi.Visible = True
                                     Next
                                     If di.GetFiles("*.repx").Length > 0 Then
