@@ -327,7 +327,7 @@ Partial Public Class MDI_frm_Main
             Exceptions(ex.Message, "AddWinXtraMasterReports")
         Finally
             oAPI = Nothing
-            If (Not IsNothing(oTSI_NewRpt)) Then oTSI_NewRpt.Dispose()
+            If (Not IsNothing(oTSI_NewRpt)) AndAlso IsNothing(oTSI_NewRpt.Owner) Then oTSI_NewRpt.Dispose()
             oTSI_NewRpt = Nothing
             F_Info = Nothing
             If (Not IsNothing(oTSMI)) Then oTSMI.Dispose()
