@@ -110,7 +110,7 @@ Partial Public Class MDI_frm_Main
                                         ' without extension>", and the click handler receives all
                                         ' three through sender.Tag.
                                         tsmOwnerReport.Tag = itmTp.Tag.ToString & ";" & sShortPath & ";" & RepxFiles1.Name.Replace(".repx", "")
-                                        tsmOwnerReport.ToolTipText = "Created on " & RepxFiles1.LastAccessTime.ToString("dd/MM/yyyy")
+                                        tsmOwnerReport.ToolTipText = "Created on " & RepxFiles1.CreationTime.ToString("dd/MM/yyyy")
                                         tsmOwnerReport.Visible = True
                                     Next
 
