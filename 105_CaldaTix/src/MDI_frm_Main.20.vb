@@ -50,7 +50,7 @@ Partial Public Class MDI_frm_Main
                                         ' A ";" inside the directory or file name would shift
                                         ' these fields.
                                         tsmi.Tag = tsitem.Tag.ToString & ";" & strFileShortFormatPathName & ";" & diSub.Name.Replace(".repx", "")
-                                        tsmi.ToolTipText = "Created on " & diSub.LastAccessTime.ToString("dd/MM/yyyy")
+                                        tsmi.ToolTipText = "Created on " & diSub.CreationTime.ToString("dd/MM/yyyy")
                                         tsmi.Visible = True
                                     Next
                                     ' The separator is added only when at least one .repx entry
