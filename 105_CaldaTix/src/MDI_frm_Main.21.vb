@@ -221,6 +221,7 @@ Partial Public Class MDI_frm_Main
             ' and no open-window search is needed. Any exception from construction or the dialog
             ' is shown as a message instead of ending the application.
             d_objExcH.ShowDialog()
+            d_objExcH.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "GARRETRA Messsage")
         End Try
