@@ -170,8 +170,8 @@ Partial Public Class MDI_frm_Main
                 For Each frm1 In Application.OpenForms()
                     If frm1.Name.ToUpper = "PPFAB_PRODUCTION" Then
                         frm1.Activate()
-                        ' Return leaves the method here, so the cursor lines below do not run
-                        ' on this path.
+                        ' Return leaves the method here, so the cursor is reset first.
+                        Me.Cursor = Cursors.Default
                         Return
                     End If
                 Next
