@@ -106,7 +106,7 @@ Namespace My
                         line = New StreamWriter(My.Application.Info.DirectoryPath & "\START.bat")
                         ' START.bat and STOP.bat must use the same service name, SASERVER, or the
                         ' stop script cannot remove what this one installed.
-                        line.WriteLine(My.Application.Info.DirectoryPath & "\mysql\bin\mysqld.exe --install SASERVER")
+                        line.WriteLine("""" & My.Application.Info.DirectoryPath & "\mysql\bin\mysqld.exe"" --install SASERVER")
                         line.WriteLine("NET START SASERVER")
                         line.Dispose()
 
@@ -114,7 +114,7 @@ Namespace My
                         line.WriteLine("NET STOP SASERVER")
                         ' The service is stopped before it is removed, in the reverse order of
                         ' START.bat.
-                        line.WriteLine(My.Application.Info.DirectoryPath & "\mysql\bin\mysqld.exe --remove SASERVER")
+                        line.WriteLine("""" & My.Application.Info.DirectoryPath & "\mysql\bin\mysqld.exe"" --remove SASERVER")
                         line.Dispose()
 
                         ' With UseShellExecute left at its .NET Framework default of True,
