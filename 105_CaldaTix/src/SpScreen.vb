@@ -119,7 +119,9 @@ Public NotInheritable Class SpScreen
                         InitializeApp.gbl_DatabaseState = False
                         InitializeApp.service_fetch = Nothing
                         InitializeApp.mysql_conn = Nothing
+                        CloseForm()
                         Application.ExitThread()
+                        Exit Sub
                     Else
                         ' The opened connection stays in InitializeApp.mysql_conn for later use,
                         ' and ShowForm depends on it.
@@ -147,7 +149,9 @@ Public NotInheritable Class SpScreen
                 If InitializeApp.service_fetch.GetConnectionStatus(False) = False Then
                     InitializeApp.gbl_DatabaseState = False
                     InitializeApp.service_fetch = Nothing
+                    CloseForm()
                     Application.ExitThread()
+                    Exit Sub
                 Else
                     InitializeApp.mysql_conn = New MySql.Data.MySqlClient.MySqlConnection(InitializeApp.service_fetch.GetConnectionString)
                     InitializeApp.mysql_conn.Open()
@@ -195,8 +199,8 @@ Public NotInheritable Class SpScreen
     End Sub
 
     ''' <summary>
-    ''' Returns True only when a recovery step reports 1, or when the status check after the
-    ''' recovery steps succeeds. If it still fails, the server settings dialog is shown and the
+    ''' Returns True only when a recovery step reports 1, or when a status check after the
+    ''' recovery steps or the settings dialog succeeds. If it still fails, the server settings dialog is shown and the
     ''' entered values are copied into service_fetch.
     ''' </summary>
     Private Function CheckDatabaseConnection() As Boolean
@@ -244,6 +248,8 @@ Public NotInheritable Class SpScreen
 
                 If cancelstatus = True Then
                     If CheckDatabaseConnection = False Then Exit Function
+                Else
+                    CheckDatabaseConnection = InitializeApp.service_fetch.GetConnectionStatus(True)
                 End If
             End If
         Catch ex As Exception
@@ -324,6 +330,8 @@ Public NotInheritable Class SpScreen
                                     MessageBox.Show(info, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Exit Function
                                 End If
+                            Else
+                                comnfunc.ChangeMySQLRecoveryValue(0, my_ini)
                             End If
                         Else
                             ' The recovery value is reset to 0 before returning 0, so my.ini is
