@@ -13,7 +13,7 @@ Public Class DriveList
     Private Declare Ansi Function mciSendString Lib "winmm.dll" Alias "mciSendStringA" (ByVal lpstrCommand As String, ByVal lpstrReturnString As String, ByVal uReturnLength As Integer, ByVal hwndCallback As Integer) As Integer
 
     ''' <summary>
-    ''' Sends two MCI commands: open the drive under an alias, then open its door. Return codes are
+    ''' Sends three MCI commands: open the drive under an alias, open its door, then close the alias. Return codes are
     ''' ignored and no reply buffer is read.
     ''' </summary>
     Public Shared Sub ejectDrive(ByVal driveName As String)
@@ -26,6 +26,10 @@ Public Class DriveList
         mciSendString(lpstrCommand, lpstrReturn, 0, 0)
 
         lpstrCommand = "set currentDrive door open"
+        lpstrReturn = Nothing
+        mciSendString(lpstrCommand, lpstrReturn, 0, 0)
+
+        lpstrCommand = "close currentDrive"
         lpstrReturn = Nothing
         mciSendString(lpstrCommand, lpstrReturn, 0, 0)
     End Sub
