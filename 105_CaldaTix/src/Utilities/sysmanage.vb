@@ -130,7 +130,7 @@ Namespace Utilities
                 .TSMI_GST.Visible = False
 
                 If comnfunc.GetAppWorkZone = GARRETRA.Common.Enumerations.AppWorkZone.Main Then
-                    .TSMI_GST.Visible = True
+                    .TSMI_GST.Visible = False
                     If gblUserLimitedAccess Then
                     Else
                         .TSMI_GST.Visible = True
