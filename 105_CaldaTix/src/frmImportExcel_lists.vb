@@ -123,6 +123,7 @@ Public Class frmImportExcel_lists
             objfrm._MenuTypeId = strMenuTypeId
             objfrm._CompId = _CompId
             objfrm.ShowDialog()
+            objfrm.Dispose()
             ' The list is reloaded after the modal dialog closes so that additions and edits show.
             FillGridList()
         Catch ex As Exception
@@ -251,7 +252,7 @@ Public Class ImportExcelWorksheet
                     flgAddRow = False
                 End If
                 For c As Integer = 0 To workSheet.Columns.Count - 1
-                    If Not IsNothing(workSheet(r, c).Value) Then
+                    If Not IsNothing(workSheet(r, c).Value) AndAlso Not IsNothing(workSheet(0, c).Value) Then
                         If workSheet(0, c).Value = "Item" Then
                         End If
                         ' The raw header text is used here, while the column was added lowercased.
