@@ -76,8 +76,8 @@ Public Class frmPrefSettings
     End Sub
     Private Sub tvForms_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles tvForms.AfterSelect
 
-        ' Each child selection adds a new grid and label to Controls, and older ones are only
-        ' hidden here.
+        ' Each child selection adds a new grid and label to Controls; ControlFlow disposes the
+        ' previous pair, and other controls are only hidden here.
         clearData()
         If e.Node.Parent Is Nothing Then
         Else
@@ -98,22 +98,25 @@ Public Class frmPrefSettings
                     If dtSettings.Select("menu_descr = '" + lblPrint.Tag + "'").Length > 0 Then
                         ' Print (column 3) and Type (column 5) hold comma lists in matching order,
                         ' e.g. "A,B" with "DOS,WINDOWS" gives two grid rows, (A, DOS) and (B,
-                        ' WINDOWS).
-                        dv = New DataView(dtSettings, "menu_descr = '" + lblPrint.Tag + "'", "TrnasId", DataViewRowState.CurrentRows)
+                        ' WINDOWS). This company's own row, once it has one, holds the whole list,
+                        ' so the CompanyId 0 default is shown only until then.
+                        Dim cFilter As String = "menu_descr = '" + lblPrint.Tag + "'"
+                        If dtSettings.Select(cFilter + " and CompanyId = " + _CompanyId.ToString).Length > 0 Then cFilter += " and CompanyId = " + _CompanyId.ToString
+                        dv = New DataView(dtSettings, cFilter, "TrnasId", DataViewRowState.CurrentRows)
                         dt = dv.ToTable
                         dgvPrintData.Rows.Clear()
                         If dt.Rows.Count > 0 Then
 
                             For ctr As Integer = 0 To dt.Rows.Count - 1
                                 If dt.Rows(ctr)(3).ToString.Split(",").Length = 1 Then
-                                    dgvPrintData.Rows.Add()
-                                    dgvPrintData.Item(0, ctr).Value = IIf(dt.Rows(ctr)(3) Is System.DBNull.Value, "", dt.Rows(ctr)(3))
-                                    dgvPrintData.Item(1, ctr).Value = dt.Rows(ctr)(5)
+                                    Dim nSingle As Integer = dgvPrintData.Rows.Add()
+                                    dgvPrintData.Item(0, nSingle).Value = IIf(dt.Rows(ctr)(3) Is System.DBNull.Value, "", dt.Rows(ctr)(3))
+                                    dgvPrintData.Item(1, nSingle).Value = dt.Rows(ctr)(5)
                                 Else
                                     For as1 As Integer = 0 To dt.Rows(ctr)(3).ToString.Split(",").Length - 1
-                                        dgvPrintData.Rows.Add()
-                                        dgvPrintData.Item(0, as1).Value = dt.Rows(ctr)(3).ToString.Split(",")(as1)
-                                        dgvPrintData.Item(1, as1).Value = dt.Rows(ctr)(5).ToString.Split(",")(as1)
+                                        Dim nMulti As Integer = dgvPrintData.Rows.Add()
+                                        dgvPrintData.Item(0, nMulti).Value = dt.Rows(ctr)(3).ToString.Split(",")(as1)
+                                        dgvPrintData.Item(1, nMulti).Value = dt.Rows(ctr)(5).ToString.Split(",")(as1)
                                     Next
                                 End If
                             Next
@@ -127,6 +130,12 @@ Public Class frmPrefSettings
     Private Sub ControlFlow(ByVal Code As String, ByVal name As String)
 
         Dim dts As New DataTable
+        If dgvPrintData IsNot Nothing Then
+            dgvPrintData.Dispose()
+        End If
+        If lblPrint IsNot Nothing Then
+            lblPrint.Dispose()
+        End If
         dgvPrintData = New DataGridView
         colPrintType = New DataGridViewComboBoxColumn
         colType = New DataGridViewComboBoxColumn
@@ -219,7 +228,7 @@ Public Class frmPrefSettings
 
         If dtSettings.Rows.Count > 0 Then
             ' The label text minus " PRINT" is the menu name, e.g. "SALES PRINT" becomes "SALES".
-            dv = New DataView(dtSettings, "menu_descr = '" + lblPrint.Text.Replace(" PRINT", "") + "'", "Trnasid", DataViewRowState.CurrentRows)
+            dv = New DataView(dtSettings, "menu_descr = '" + lblPrint.Text.Replace(" PRINT", "") + "' and CompanyId = " + _CompanyId.ToString, "Trnasid", DataViewRowState.CurrentRows)
             dt = dv.ToTable
             If dt.Rows.Count > 0 Then
                 nRow = dtSettings.Rows.IndexOf(dtSettings.Rows.Find(dt.Rows(0).Item(0)))
@@ -263,8 +272,8 @@ Public Class frmPrefSettings
 
         End If
 
-        ' The row is stamped with this company, so a row loaded under CompanyId 0 is saved under
-        ' this company once it is edited.
+        ' The row is stamped with this company; rows loaded under CompanyId 0 are not picked
+        ' above, so they keep CompanyId 0.
         dtSettings.Rows(nRow).Item(2) = lblPrint.Tag
         dtSettings.Rows(nRow).Item(4) = _CompanyId
 
@@ -291,15 +300,12 @@ Public Class frmPrefSettings
                 Services.ExecuteQuery(sq, conn)
             Next
 
-
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "GARRETRA Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            ' The Finally block runs after the Catch as well, so this message shows and the form
-            ' closes whether or not the save went through.
             MessageBox.Show("Data is save.", "GARRETRA Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
             dtSettings.Dispose()
             Me.Close()
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "GARRETRA Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -338,5 +344,11 @@ Public Class frmPrefSettings
 
     Private Sub dgvPrintData_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
 
+    End Sub
+
+    Private Sub frmPrefSettings_Disposed(sender As Object, e As System.EventArgs) Handles Me.FormClosed, Me.Disposed
+        If conn IsNot Nothing Then
+            conn.Dispose()
+        End If
     End Sub
 End Class
