@@ -163,10 +163,12 @@ Public Class xfrmcochange
     End Sub
 
     Private Sub GridView1_CellValueChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridView1.CellValueChanged
+        If e.RowHandle = DevExpress.XtraGrid.GridControl.AutoFilterRowHandle Then Exit Sub
         If e.Column.FieldName.ToUpper = "VISIBLE" Then
-            If GetVisibleState(e.RowHandle) Then
+            If (Not IsDBNull(e.Value) AndAlso CBool(e.Value)) OrElse GetVisibleState(e.RowHandle) Then
                 UpdateData(e.Column.FieldName, e.Value, e.RowHandle, e.Column.ColumnType.Name, e.Column)
             Else
+                GridView1.GetDataRow(e.RowHandle).Item(e.Column.FieldName) = True
                 DevExpress.XtraEditors.XtraMessageBox.Show("At least 1 (one) company must be visible.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Else
@@ -205,7 +207,7 @@ Public Class xfrmcochange
                 _coid = CInt(.GetRowCellValue(pRowIndex, "TrnasID"))
                 Select Case Mid(pColDataType.ToUpper.Trim, 1, 3)
                     Case "DOU", "INT", "DEC"
-                        _str = "update companymaster set " & fldName & "=" & pValue.ToString & " WHERE TrnasID=" & _coid & ";"
+                        _str = "update companymaster set " & fldName & "=" & If(pValue Is Nothing OrElse IsDBNull(pValue) OrElse pValue.ToString.Trim = "", "NULL", pValue.ToString) & " WHERE TrnasID=" & _coid & ";"
                     Case "DAT"
                         _str = "update companymaster set " & fldName & "='" & CDate(pValue.ToString).ToString("yyyy/MM/dd") & "' WHERE TrnasID=" & _coid & ";"
                     Case "BOO"
