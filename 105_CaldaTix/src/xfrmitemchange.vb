@@ -125,6 +125,7 @@ Public Class xfrmitemchange
 
     Private Sub GridView1_CellValueChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridView1.CellValueChanged
         ' Each committed cell edit is saved at once as its own UPDATE.
+        If e.RowHandle = DevExpress.XtraGrid.GridControl.AutoFilterRowHandle Then Exit Sub
         UpdateData(e.Column.FieldName, e.Value, e.RowHandle, e.Column.ColumnType.Name, e.Column)
     End Sub
     Private Sub UpdateData(ByVal fldName As String, ByVal pValue As Object, ByVal pRowIndex As Integer, ByVal pColDataType As String, ByVal pColumn As DevExpress.XtraGrid.Columns.GridColumn)
@@ -142,7 +143,7 @@ Public Class xfrmitemchange
                 Dim sDataType As String = Mid(pColDataType.ToUpper.Trim, 1, 3)
                 Select Case sDataType
                     Case "DOU", "INT", "DEC"
-                        cmdText = "update itemmaster set " & fldName & "=" & pValue.ToString & " WHERE TrnasID=" & updateid & ";"
+                        cmdText = "update itemmaster set " & fldName & "=" & If(pValue Is Nothing OrElse IsDBNull(pValue), "NULL", pValue.ToString) & " WHERE TrnasID=" & updateid & ";"
                     Case "DAT"
                         ' Only day, month and year are written; any time of day is dropped.
                         cmdText = "update itemmaster set " & fldName & "='" & Date.Parse(pValue.ToString).ToString("yyyy/MM/dd") & "' WHERE TrnasID=" & updateid & ";"
