@@ -305,18 +305,20 @@ Partial Public Class Class1
                         pObject.Cargo = oCursor("EntryId")
                         BigMasterValidation = True
                     End If
+                    BigMasterValidation = True
                 Else
                     MsgBox("Value does not exist in master module..")
                     BigMasterValidation = False
                 End If
             ElseIf "ACCGRPMST" = UCase(Alltrim(cTable)) Then
                 If MsgBox("Account Group does not exist in master module" & vbCrLf & " Are you sure to add in master ? ", MessageBoxButtons.YesNo) = MsgBoxResult.Yes Then
-                    Account.AccountBase.ShowAccGrpmst(pObject.Value)
+                    Account.AccountBase.ShowAccGrpmst(cValue)
                     oCursor.Refresh()
                     If UCase(TypeName(pObject)) = "TEXTGET" Then
                         pObject.Cargo = oCursor("EntryId")
                         BigMasterValidation = True
                     End If
+                    BigMasterValidation = True
                 Else
                     MsgBox("Value does not exist in master module..")
                     BigMasterValidation = False
@@ -398,7 +400,9 @@ Partial Public Class Class1
         If oToolStripItem.HasDropDownItems Then
             Dim nItem As Integer
             For nItem = 0 To oToolStripItem.DropDownItems.Count - 1
-                GetTransSubMenuList(oToolStripItem.DropDownItems(nItem))
+                If TypeOf oToolStripItem.DropDownItems(nItem) Is ToolStripMenuItem Then
+                    GetTransSubMenuList(oToolStripItem.DropDownItems(nItem))
+                End If
             Next
         Else
             aTransactionMenu.Add(oToolStripItem.ToolTipText)
@@ -406,7 +410,7 @@ Partial Public Class Class1
     End Sub
 
     Public Shared Function MsgBox(ByVal cMsg As String, Optional ByVal ButtonType As MessageBoxButtons = MessageBoxButtons.OK, Optional ByVal cCaption As String = "GARRETRA", Optional ByVal Icon As MessageBoxIcon = MessageBoxIcon.Asterisk) As MsgBoxResult
-        Return CType(MessageBox.Show(cMsg, "GARRETRA MESSAGE", ButtonType, Icon), MsgBoxResult)
+        Return CType(MessageBox.Show(cMsg, cCaption, ButtonType, Icon), MsgBoxResult)
     End Function
 
     Public Shared Function StrCompare(ByVal cStr1 As String, ByVal cStr2 As String) As Integer
@@ -414,17 +418,17 @@ Partial Public Class Class1
     End Function
 
     Public Shared Function IsBigOffice() As Boolean
-        If StrCompare(My.Computer.Name, "BIG1") Or StrCompare(My.Computer.Name, "BIG2") Or StrCompare(My.Computer.Name, "BIG3") Then
+        If StrCompare(My.Computer.Name, "BIG1") = 0 Or StrCompare(My.Computer.Name, "BIG2") = 0 Or StrCompare(My.Computer.Name, "BIG3") = 0 Then
             Return True
         Else
-            Return True
+            Return False
         End If
     End Function
 
     Public Shared Function ImportExcel2SQL(ByVal cFile As String, ByVal cSheet As String, ByVal cTmpTable As String) As Boolean
         Try
             Dim cSql As String = " SELECT * INTO " & cTmpTable & " FROM OPENDATASOURCE('Microsoft.Jet.OLEDB.4.0',  'Data Source=" & Replace(cFile, "'", "''") & ";Extended Properties=Excel 8.0')...[" & Replace(cSheet, "]", "]]") & "$] "
-            DatabaseExecute(odDatabase, cSql)
+            ImportExcel2SQL = DatabaseExecute(odDatabase, cSql)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
