@@ -51,15 +51,18 @@ Partial Public Class Class1
             oCursor.Close()
         Next
 
-        ' This strips the trailing ", ". If no column matched, cColumns is empty, the length
-        ' becomes -2, and Left throws.
-        cColumns = Left(cColumns, Len(cColumns) - 2)
-        cSql = " Insert into " & cTableName & " ( " & cColumns & " ) Select " & cColumns & " From Tmp_" & cTableName
-        DatabaseExecute(IIf(lCommon, odSystem, odDatabase), cSql)
+        ' This strips the trailing ", ". If no column matched, cColumns is empty and no rows
+        ' are copied back.
+        If cColumns <> "" Then
+            cColumns = Left(cColumns, Len(cColumns) - 2)
+            cSql = " Insert into " & cTableName & " ( " & cColumns & " ) Select " & cColumns & " From Tmp_" & cTableName
+            DatabaseExecute(IIf(lCommon, odSystem, odDatabase), cSql)
+        End If
 
         cSql = " Drop Table Tmp_" & cTableName
         DatabaseExecute(IIf(lCommon, odSystem, odDatabase), cSql)
 
+        lResult = True
         Return lResult
     End Function
 
