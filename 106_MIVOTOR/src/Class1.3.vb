@@ -236,7 +236,7 @@ Partial Public Class Class1
             TblStr(116) = New String() {"FaxNo", "C", 40, 0}
             '-------------------------------------------------------------------------------------
         ElseIf cTableName = "PROGGROUP" Then
-            ReDim TblStr(1)
+            ReDim TblStr(0)
             TblStr(0) = New String() {"Program_Grp", "C", IDLEN, 0, True}
             '-------------------------------------------------------------------------------------
         ElseIf cTableName = "SCHEDULES" Then
