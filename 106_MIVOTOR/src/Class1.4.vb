@@ -148,7 +148,7 @@ Partial Public Class Class1
         Dim nForm As CompanyMaster
         nForm = New CompanyMaster
 
-        nForm.MdiParent = Frm
+        If Not lOnLine Then nForm.MdiParent = Frm
         ' In online mode the call blocks and disposes the form; otherwise the form stays open
         ' modeless and disposes itself on close.
         If lOnLine Then
@@ -173,14 +173,18 @@ Partial Public Class Class1
             oSearchGrid.cDefValue = cDefValue
             oSearchGrid.lReadOnly = lReadOnly
             oSearchGrid.aChkList = aChkList
-            oSearchGrid.ShowDialog()
-            ' The result is the selection list in multi-select mode and a single value otherwise,
-            ' so callers must check which they got.
-            If oSearchGrid.lMultiSelection Then
-                Return oSearchGrid.aRetList
-            Else
-                Return oSearchGrid.nRetValue
-            End If
+            Try
+                oSearchGrid.ShowDialog()
+                ' The result is the selection list in multi-select mode and a single value otherwise,
+                ' so callers must check which they got.
+                If oSearchGrid.lMultiSelection Then
+                    Return oSearchGrid.aRetList
+                Else
+                    Return oSearchGrid.nRetValue
+                End If
+            Finally
+                oSearchGrid.Dispose()
+            End Try
         Else
             Return 0
         End If
@@ -458,7 +462,11 @@ Partial Public Class Class1
         cSQL = "Select Isnull(Max( " & field & " ),0) as No From " & Table & " " & strWhere
         Dim nCursor As sqlCursor
         nCursor = odDatabase.SqlCursor(cSQL)
-        Return nCursor("No") + 1
+        Try
+            Return nCursor("No") + 1
+        Finally
+            nCursor.Close()
+        End Try
     End Function
     Public Shared Function IsNull(ByVal Value, ByVal returnValue) As Object
         ' DBNull and Nothing both return the fallback value.
