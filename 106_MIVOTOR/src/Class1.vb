@@ -169,7 +169,7 @@ DimensionsFound:
             MsgBox(exp.ToString & vbCrLf & "Error Occurred In Follwing String " & vbCrLf & Alltrim(strSelect), MessageBoxButtons.OK, "GARRETRA", MessageBoxIcon.Asterisk)
 
             If MsgBox("ReExecute Statement ?", MessageBoxButtons.YesNo, "Execute?", MessageBoxIcon.Asterisk) = MsgBoxResult.Yes Then
-                DatabaseExecute(oConnection, strSelect)
+                DatabaseExecute = DatabaseExecute(oConnection, strSelect)
             Else
                 DatabaseExecute = False
             End If
@@ -286,6 +286,7 @@ DimensionsFound:
 
         Dim odSave As New SaveFileDialog
         Dim oCursor As MIVOTOR.sqlCursor
+        Dim lOk As Boolean = True
         Dim cString As String
 
         ' The parts are not zero-padded, so day 1 of month 12 and day 11 of month 2 both start
@@ -337,22 +338,23 @@ DimensionsFound:
                         ' valid and writable there.
                         cString = " BackUp Database " & oCursor("CompanyID").ToString & _
                                   " to Disk = '" & AppPath() & "\BackUp\" & oCursor("CompanyId") & "Data.Bak'"
-                        DatabaseExecute(odDatabase, cString)
+                        If Not DatabaseExecute(odDatabase, cString) Then lOk = False
                         oCursor.MoveNext()
 
                     Loop
+                    oCursor.Close()
                     ' The years database is backed up after every active company.
                     .SetCaption("BackUp Database ... " & cSystemDatabase)
                     cString = " BackUp Database " & cSystemDatabase & " to Disk = '" & AppPath() & "\BackUp\" & cSystemDatabase & "Data.Bak'"
-                    DatabaseExecute(odDatabase, cString)
+                    If Not DatabaseExecute(odDatabase, cString) Then lOk = False
 
                     .SetCaption("Creating Zip File")
                     ' The zip is built only after all backups finish, so it picks up every .Bak
                     ' written above.
-                    objZip.CreateZip()
+                    If lOk Then objZip.CreateZip()
                     Donil(myOpBar)
 
-                    MsgBox("Database backzed up successfully.", MessageBoxButtons.OK, "GARRETRA", MessageBoxIcon.Asterisk)
+                    If lOk Then MsgBox("Database backzed up successfully.", MessageBoxButtons.OK, "GARRETRA", MessageBoxIcon.Asterisk)
                 End With
 
             End If
@@ -438,6 +440,9 @@ DimensionsFound:
                 odSystem.Execute(cString, CommandType.Text)
 
             Else
+                cDatabase = cDatabase.Substring(0, nStatus)
+                cYearsDbo = cDatabase & ".Dbo."
+                cSystemDatabase = cDatabase
                 cString = " use " & cDatabase
                 odSystem.Execute(cString, CommandType.Text)
             End If
@@ -466,6 +471,7 @@ DimensionsFound:
                     If Not IsDatabaseExists(oCursor("Companyid")) Then
                         MsgBox(oCursor("Companyid") & " Company Database does not exist, Application Will Terminate Now", MessageBoxButtons.OK, "GARRETRA", MessageBoxIcon.Asterisk)
                         Application.Exit()
+                        Return False
                     End If
 
                     cString = " use " & oCursor("Companyid")
@@ -489,6 +495,7 @@ DimensionsFound:
             MakeSqlConnection = True
         Catch ex As Exception
 
+            If oConnect IsNot Nothing Then oConnect.Close()
             MsgBox(ex.Message, MessageBoxButtons.OK, "GARRETRA", MessageBoxIcon.Asterisk)
             MakeSqlConnection = False
 
