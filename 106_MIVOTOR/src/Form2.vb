@@ -46,10 +46,11 @@ Public Class Form2
 
                     sf.Alignment = StringAlignment.Center
 
+                    e.Graphics.DrawString(aPrint.Item(iCtr), nFontSize, System.Drawing.Brushes.Black, e.PageBounds.Width / 2.0F, aPrint(iCtr + 1) * 1.0F * 20, sf)
                 End Using
-
-                e.Graphics.DrawString(aPrint.Item(iCtr), nFontSize, System.Drawing.Brushes.Black, 0, aPrint(iCtr + 1) * 1.0F * 20, New System.Drawing.StringFormat)
             End If
+
+            nFontSize.Dispose()
 
             iCtr = iCtr + 6
         Loop
@@ -88,7 +89,10 @@ Public Class Form2
 
         ' When lOnLine is True the printer dialog is skipped and the preview opens directly.
         If lOnLine = False Then
-            PrintDialog1.ShowDialog()
+            If PrintDialog1.ShowDialog() <> DialogResult.OK Then
+                Me.Hide()
+                Exit Sub
+            End If
         End If
 
         PrintPreviewDialog1.PrintPreviewControl.Zoom = 100
