@@ -66,7 +66,7 @@ Public Class FrmFormula
         Dim cFormula As String = ""
         If e.ColumnIndex = DataGridView1.Columns.IndexOf(DataGridView1.Columns("Formula")) And e.RowIndex <> 0 Then
             ' Uppercased with spaces removed so the text matches the uppercase aliases.
-            cFormula = UCase(Alltrim(DataGridView1.Item(e.ColumnIndex, e.RowIndex).Value)).Replace(" ", "")
+            cFormula = UCase(Alltrim(e.FormattedValue)).Replace(" ", "")
             DataGridView1.Item("Amount", e.RowIndex).Value = IIf(cFormula <> "", GetAmountByFormula(cFormula), 0)
         End If
     End Sub
@@ -83,6 +83,7 @@ Public Class FrmFormula
 
         For n = 0 To Formula.Length - 1
             If Formula(n) = "+" Or Formula(n) = "-" Or Formula(n) = "*" Or Formula(n) = "/" Then
+                If n + 1 >= Formula.Length Then Exit For
                 nOprand = GetOprandValue(Formula(n + 1))
                 nAmount = GetResult(nAmount, nOprand, Formula(n))
                 ' Skips the operand that was just consumed.
@@ -122,8 +123,8 @@ Public Class FrmFormula
     End Function
 
     Private Sub oSave_Click(sender As Object, e As EventArgs)
-        SaveData()
         bSave = True
+        SaveData()
     End Sub
 
     Private Sub oCancel_Click(sender As Object, e As EventArgs)
@@ -150,6 +151,7 @@ Public Class FrmFormula
             MsgBox("Formula Saved Sucessfully", MessageBoxButtons.OK, "GARRETRA", MessageBoxIcon.Asterisk)
             Close()
         Catch ex As Exception
+            bSave = False
             MsgBox(ex.ToString, MessageBoxButtons.OK, "GARRETRA", MessageBoxIcon.Asterisk)
         End Try
     End Sub
