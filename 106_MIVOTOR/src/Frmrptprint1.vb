@@ -154,8 +154,8 @@ Public Class FrmRptPrint1 : Inherits ParamDlg
                                         aTotal(nColCtr)(1) = 1
                                         aTotal(nColCtr)(2) = nDecDigts
                                     ElseIf Val(DGVReport.Item("colSummary", nColCtr).Value) = 2 Then '/// Count
-                                        aTotal(nColCtr)(0) = 1
-                                        aTotal(nColCtr)(1) += 1
+                                        aTotal(nColCtr)(0) += 1
+                                        aTotal(nColCtr)(1) = 1
                                         aTotal(nColCtr)(2) = 0
                                     ElseIf Val(DGVReport.Item("colSummary", nColCtr).Value) = 3 Then '/// Average
                                         aTotal(nColCtr)(0) += Val(IIf(oDosPrint.Rows(nRowCtr).Item(nPrnCol) Is DBNull.Value, 0, oDosPrint.Rows(nRowCtr).Item(nPrnCol)))
@@ -169,8 +169,8 @@ Public Class FrmRptPrint1 : Inherits ParamDlg
                                 ' row index, not on how many columns were printed.
                                 cTmpAutoWord = cTmpAutoWord + IIf(nColCtr > 0, " ", "") + Padr(IIf(oDosPrint.Rows(nRowCtr).Item(nPrnCol) Is DBNull.Value, "", oDosPrint.Rows(nRowCtr).Item(nPrnCol)), DGVReport.Item(3, nColCtr).Value)
                                 If Val(DGVReport.Item("colSummary", nColCtr).Value) = 2 Then '/// Count
-                                    aTotal(nColCtr)(0) = 1
-                                    aTotal(nColCtr)(1) += 1
+                                    aTotal(nColCtr)(0) += 1
+                                    aTotal(nColCtr)(1) = 1
                                     aTotal(nColCtr)(2) = 0
                                 End If
                             End If
@@ -227,6 +227,7 @@ Public Class FrmRptPrint1 : Inherits ParamDlg
         Dim cPrnRow As String = ""
         Me.RptPrintLine("-")
         For nCtr = 0 To Me.DGVReport.Rows.Count - 1
+            If Not DGVReport.Item(0, nCtr).Value Then Continue For
             Dim cAVG As String
             If Me.DGVReport.Item(4, nCtr).Value = "N" Then
                 If (DGVReport.Item(8, nCtr).Value <> 0) Then
