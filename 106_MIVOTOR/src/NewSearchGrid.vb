@@ -133,7 +133,7 @@ Public Class NewSearchGrid
             ' Added last but shown first.
             DataGrid1.Columns("CheckBox").DisplayIndex = 0
 
-            ' FindValue reads ColType(nColIndex). Here 0 is taken as unset and moved to 1.
+            ' Here 0 is taken as unset and moved to 1.
             If nColIndex = 0 Then
                 nColIndex = 1
             End If
@@ -209,9 +209,14 @@ Public Class NewSearchGrid
     Private Sub DataGrid1_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGrid1.ColumnHeaderMouseClick
         ' Sorting goes through x, so the grid order changes, and the 1-based column is pushed back
         ' to the cursor. The typed prefix belonged to the old column, so it is cleared.
-        x.Sort = oCursor.ColName(e.ColumnIndex)
-        cFields = oCursor.ColName(e.ColumnIndex)
-        nOrder = e.ColumnIndex + 1
+        Dim nCol As Integer = e.ColumnIndex
+        If lMultiSelection Then
+            If DataGrid1.Columns(e.ColumnIndex).Name = "CheckBox" Then Return
+            nCol += 1
+        End If
+        x.Sort = oCursor.ColName(nCol)
+        cFields = oCursor.ColName(nCol)
+        nOrder = nCol + 1
         oCursor.OrderBy = nOrder
         Label1.Text = ""
     End Sub
@@ -236,7 +241,7 @@ Public Class NewSearchGrid
     End Sub
 
     Private Sub DataGrid1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGrid1.KeyDown
-        Dim i As Short, nRow As Integer, j As Integer
+        Dim i As Integer, nRow As Integer, j As Integer
 
         If lMultiSelection Then
             ' Ctrl+A ticks every row and Ctrl+U clears them all. Only the checkbox values are set
@@ -327,7 +332,7 @@ Public Class NewSearchGrid
             v = oCursor(nOrder - 1)
         End If
 
-        If oCursor.ColType(nColIndex) = "System.String" Then
+        If oCursor.ColType(nOrder - 1) = "System.String" Then
             If Alltrim(Label1.Text) <> "" Then
                 ' Prefix match with single quotes doubled for the filter syntax. Example: typing
                 ' O'B gives "<column> like 'O''B%'".
@@ -513,7 +518,7 @@ Public Class NewSearchGrid
 
     Private Sub DataGrid1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGrid1.MouseClick
         If lMultiSelection Then
-            If e.Button = Windows.Forms.MouseButtons.Left Then
+            If e.Button = Windows.Forms.MouseButtons.Left AndAlso DataGrid1.SelectedCells.Count > 1 Then
                 Dim nCount As Integer, xLoc As Integer
                 xLoc = 0
                 For nCount = 0 To DataGrid1.SelectedCells.Count - 1
