@@ -9,7 +9,7 @@ Public Class SLPrint
     Private Ev1
     ''' <summary>
     ''' iCtr carries over between PrintPage calls so each page resumes after the last page break;
-    ''' Show and DoPrint reset it before a run.
+    ''' it is reset at the start of each print run.
     ''' </summary>
     Dim iCtr As Integer = 0
 
@@ -36,7 +36,12 @@ Public Class SLPrint
         ' document's default settings.
         PageSetupDialog.Document = PrintDocument1
         PrintPreviewDialog1.PrintPreviewControl.Zoom = 1
+        AddHandler PrintDocument1.BeginPrint, AddressOf PrintDocument1_BeginPrint
 
+    End Sub
+
+    Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As PrintEventArgs)
+        iCtr = 0
     End Sub
 
 
@@ -58,6 +63,7 @@ Public Class SLPrint
         PrintPreviewDialog1.Width = My.Computer.Screen.Bounds.Width - 70
         PrintPreviewDialog1.Height = My.Computer.Screen.Bounds.Height - 220
         PrintPreviewDialog1.Document = PrintDocument1
+        RemoveHandler PrintDocument1.PrintPage, AddressOf PrintDocument1_PrintPage
         AddHandler PrintDocument1.PrintPage, AddressOf PrintDocument1_PrintPage
 
         ' 1 is portrait and 2 is landscape; any other value keeps the current orientation.
@@ -82,11 +88,10 @@ Public Class SLPrint
 
         ' The header image is drawn on every page, before the queued entries.
         If ImageFile.Trim <> "" Then
-            Dim img As Image
+            Using img As Image = Image.FromFile(ImageFile)
 
-            img = Image.FromFile(ImageFile)
-
-            e.Graphics.DrawImage(img, nX, nY, nWdth, nHght)
+                e.Graphics.DrawImage(img, nX, nY, nWdth, nHght)
+            End Using
 
         End If
 
@@ -156,6 +161,7 @@ Public Class SLPrint
                 End Using
             End If
 
+            nFontSize.Dispose()
             iCtr = iCtr + 7
 
         Loop
@@ -225,6 +231,7 @@ Public Class SLPrint
         Try
 
             iCtr = 0
+            RemoveHandler PrintDocument1.PrintPage, AddressOf PrintDocument1_PrintPage
             AddHandler PrintDocument1.PrintPage, AddressOf PrintDocument1_PrintPage
             PrintPreviewDialog1.Document = PrintDocument1
             If nSize = 1 Then
