@@ -90,13 +90,13 @@ Public Class SLSqlConnection
 
                 ' Only execution failures are logged, with the message and the SQL text; setup
                 ' failures in the outer handler are only shown.
-                Dim oLog As EventLog
-                oLog = New EventLog("BIG_ERROR.LOG")
+                Using oLog As New EventLog("BIG_ERROR.LOG")
                 oLog.BeginInit()
                 oLog.Source = "BIG_ERROR.LOG"
                 oLog.WriteEntry(ex.Message)
                 oLog.WriteEntry(cString)
                 oLog.EndInit()
+                End Using
                 Execute = False
                 ClsMsg.MsgBox(ex.Message, MessageBoxButtons.OK, "GARRETRA", MessageBoxIcon.Information)
 
