@@ -24,6 +24,8 @@ Public Class ShowUserGrp
 
         sSql = " Delete From USerGrpMst Where GroupID = " & V2C(oGroup.Cargo)
         DatabaseExecute(odDatabase, sSql)
+        oMainCursor.Refresh()
+        RecordSet()
     End Sub
 
     Private Sub FrmUserGrp_Click_Edit() Handles Me.Click_Edit
@@ -87,7 +89,11 @@ Public Class ShowUserGrp
 
         irow = Searchgrid(odCursor, 1, 1, " Select User Group From List", 50, 55, aCriteria, "", False, "")
         If irow > 0 Then    ' User did make a selection
-            oMainCursor.MoveTo(irow)
+            ' The list is in id order and oMainCursor in name order, so the picked group is found by its id.
+            For irow = 1 To oMainCursor.RecordCount
+                oMainCursor.MoveTo(irow)
+                If V2C(oMainCursor("GroupId")) = V2C(odCursor("GroupId")) Then Exit For
+            Next
             RecordSet()
         End If
         odCursor.Close()
