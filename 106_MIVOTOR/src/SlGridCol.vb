@@ -86,7 +86,7 @@ Public Class SlGridCol
     Public cField As String = ""
     Public cFormat As String = ""
     ''' <summary>
-    ''' The stored width that Clone copies. The base Width is not copied.
+    ''' The stored width that Clone copies. The base Width is copied by the base Clone.
     ''' </summary>
     Public nWidth As Integer = 100
     ''' <summary>
@@ -135,11 +135,11 @@ Public Class SlGridCol
     End Sub
 
     ''' <summary>
-    ''' Builds the copy through New() rather than MyBase.Clone, so only the base properties set
-    ''' below (HeaderText, ToolTipText, ReadOnly) carry over from the grid column itself.
+    ''' Builds the copy through MyBase.Clone, so the base column state carries over, and the
+    ''' base properties set below (HeaderText, ToolTipText, ReadOnly) are then set again.
     ''' </summary>
     Public Overrides Function Clone() As Object
-        Dim newCol As SlGridCol = New SlGridCol()
+        Dim newCol As SlGridCol = CType(MyBase.Clone(), SlGridCol)
         ' Goes through the Whn property, which writes cWhen on the copy.
         newCol.Whn = Whn
         newCol.cCellType = cCellType
@@ -160,10 +160,11 @@ Public Class SlGridCol
         newCol.cRequired = cRequired
         newCol.cEnable = cEnable
         newCol.cQryLnk = cQryLnk
-        ' Arrays are reference types, so the copy shares this same aQryLink array, and changes
-        ' to its rows show in both columns. cQry is not assigned, so the copy keeps the single
-        ' empty row from New().
+        newCol.cDummy = cDummy
+        ' Arrays are reference types, so the copy shares these same aQryLink and cQry arrays,
+        ' and changes to their rows show in both columns.
         newCol.aQryLink = aQryLink
+        newCol.cQry = cQry
         newCol.cLnkDefFld1 = cLnkDefFld1
         newCol.cLnkIdFld1 = cLnkIdFld1
         newCol.cLnkTbl1 = cLnkTbl1
@@ -343,8 +344,8 @@ Public Class SlGridCol
             Return nWidth
         End Get
         Set(ByVal value As Integer)
-            Me.Width = nWidth
             nWidth = value
+            Me.Width = nWidth
         End Set
     End Property
 
