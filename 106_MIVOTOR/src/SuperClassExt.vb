@@ -146,14 +146,18 @@ Partial Public Class SuperClassExt
             ' BaseFldName. Example: "0".Name As [Name], becomes , "0".Name As [Name].
             cFields = ", " & Strings.Left(cFields, Len(cFields) - 2)
         End If
-        cFields = " Select " & BaseFldName & cFields & " From " & cSaveToTbl & " " & cZeroAlias & " "
-        cFields &= AddModCondition(cFields) & cJoin & " Order By 1 "
+        cFields = " Select " & BaseFldName & cFields & " From " & cSaveToTbl & " " & cZeroAlias & " " & cJoin
+        cFields &= AddModCondition(cFields) & " Order By 1 "
         oTmpCursor = odDatabase.SqlCursor(cFields)
         nRetVal = Searchgrid(oTmpCursor, 1, 1, "Select Data From List", 25, 75, aFieldList, "", False, "")
         If nRetVal > 0 Then
             cFields = BaseFldName & " = " & V2C(oTmpCursor(BaseFldName))
-            ' The row number picked in the list is used as the position in oMainCursor.
-            oMainCursor.MoveTo(nRetVal)
+            ' The picked row is found in oMainCursor by its base field value.
+            Dim nRec As Integer
+            For nRec = 1 To oMainCursor.RecordCount
+                oMainCursor.MoveTo(nRec)
+                If V2C(oMainCursor(BaseFldName)) = V2C(oTmpCursor(BaseFldName)) Then Exit For
+            Next
             RecordSet()
         End If
         Donil(oTmpCursor)
@@ -324,7 +328,9 @@ Partial Public Class SuperClassExt
                 SuperClassExt_Click_Add()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MessageBoxButtons.OK, "GARRETRA", MessageBoxIcon.Error)
+            ' Without a main cursor the form can do nothing; a failed display leaves the rest usable.
+            If oMainCursor Is Nothing Then Me.BeginInvoke(New MethodInvoker(AddressOf Close))
         End Try
     End Sub
 
@@ -930,7 +936,7 @@ Partial Public Class SuperClassExt
                     GetMasterMenuList()
                     Dim nCtr As Integer
                     For nCtr = 0 To UBound(aMasterMenu.ToArray)
-                        If aMasterMenu.Contains(Alltrim(oTmp.SourceTbl)) Then
+                        If Alltrim(aMasterMenu.Item(nCtr)) <> "" Then
                             If UCase(Alltrim(GetFormBaseTbl(aMasterMenu.Item(nCtr)))) = UCase(Alltrim(oTmp.SourceTbl)) Then
                                 ' Cargo receives the id of the record chosen or added in the
                                 ' master form, and SaveData stores that id.
@@ -1079,9 +1085,11 @@ Partial Public Class SuperClassExt
             cDefField = CType(Ctrl, TextGet).cSrcDefFld
             cFilterCond = CType(Ctrl, TextGet).FilterCondition
             cSrcAlias = GetAlias(cSrcTbl, aTableAlias, nChr)
-            ' In display mode the #FIELD# placeholders of a TextGet filter are left unreplaced.
+            ' In display mode the filter is dropped, since the row is picked by its id.
             If Not lDisplay Then
                 cFilterCond = GetFilterConditon(cFilterCond, aTableAlias, False)
+            Else
+                cFilterCond = ""
             End If
         End If
         cFields = " Select " & cSrcAlias & "." & cDefField & " As " & cSrcDefFld & ", " & _
@@ -1301,6 +1309,7 @@ Partial Public Class SuperClassExt
         CType(oFrm, SuperClass).cDefValue = cDefValue
         CType(oFrm, SuperClass).ShowDialog()
         OpenOnLineMaster = CType(oFrm, SuperClass).mEntryId
+        oFrm.Dispose()
         oFrm = Nothing
     End Function
 
@@ -1512,7 +1521,7 @@ Partial Public Class SuperClassExt
         Dim oGrid As DataGridView = CType(sender, DataGridView)
         Dim nGrossAmt As Double = 0, nPerc As Double = 0
         If e.ColumnIndex = oGrid.Columns.IndexOf(oGrid.Columns.Item("ALPerc")) Then
-            nPerc = CType(oGrid.Item(e.ColumnIndex, e.RowIndex).Value, Double)
+            nPerc = Val(e.FormattedValue)
             nGrossAmt = GetGridTotalAmount(Me)
             ' The amount is the gross amount times the percentage and goes into the next column.
             ' Example: 2000 at 5 gives 100.
@@ -1521,8 +1530,8 @@ Partial Public Class SuperClassExt
     End Sub
 
     ''' <summary>
-    ''' Only the first SLGrid is summed, over its last column. Example: rows of 100 and 250 give
-    ''' 350.
+    ''' Only the first SLGrid is summed, over its last column before the hidden LINKEDID column.
+    ''' Example: rows of 100 and 250 give 350.
     ''' </summary>
     Private Function GetGridTotalAmount(ByVal mForm As Control) As Double
         Dim oObject As Control, nRow As Integer = 0, oGrid As SLGrid, nAmt As Double = 0
@@ -1531,7 +1540,7 @@ Partial Public Class SuperClassExt
                 oGrid = CType(oObject, SLGrid)
                 If oGrid.Rows.Count > 0 Then
                     For nRow = 0 To oGrid.Rows.Count - 1
-                        nAmt += oGrid.Item(oGrid.Columns.Count - 1, nRow).Value
+                        nAmt += oGrid.Item(oGrid.Columns.Count - 2, nRow).Value
                     Next
                     Exit For
                 End If
