@@ -129,8 +129,8 @@ Public Class TextGet
                 ctrl.Cursor = Cursors.SizeAll
 
                 Dim x, y As Integer
-                Dim maxX As Integer = Me.ClientSize.Width - ctrl.Width
-                Dim maxY As Integer = Me.ClientSize.Height - ctrl.Height
+                Dim maxX As Integer = ctrl.Parent.ClientSize.Width - ctrl.Width
+                Dim maxY As Integer = ctrl.Parent.ClientSize.Height - ctrl.Height
 
                 x = ctrl.Left + (e.X - mPos.X)
                 If x < 0 Then x = 0
@@ -202,7 +202,7 @@ Public Class TextGet
     ''' <summary> Gets or sets the font to change the text content.  </summary>
     Public Property SetTextFont() As Font
         Get
-            mFont = Me.Font
+            mFont = MaskBox.Font
             Return mFont
         End Get
         Set(ByVal Value As Font)
@@ -243,7 +243,7 @@ Public Class TextGet
     ''' <summary> Gets or sets the text color for the associated label.  </summary>
     Public Property SetLblColor() As Color
         Get
-            Return Me.ForeColor
+            Return Label1.ForeColor
         End Get
         Set(ByVal Value As Color)
             Label1.ForeColor = Value
@@ -375,6 +375,7 @@ Public Class TextGet
     ''' Enable property is its only setter.
     ''' </summary>
     Protected Overrides Sub OnEnter(e As EventArgs)
+        MyBase.OnEnter(e)
         If mEnable Then
             lLostFocus = False
             TextGet_GotFocus(Me, e)
@@ -500,7 +501,7 @@ Public Class TextGet
     ''' <summary> Gets or sets the maximum number of characters allowed in the control.  </summary>
     Public Property SetMaxLength() As Integer
         Get
-            Return MaskBox.TextLength
+            Return MaskBox.MaxLength
         End Get
         Set(ByVal Value As Integer)
             MaskBox.MaxLength = Value
