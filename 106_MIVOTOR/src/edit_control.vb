@@ -106,8 +106,7 @@ Friend Class CalendarEditingControl
     End Property
 
     ''' <summary>
-    ''' In this class only this setter changes the flag. Nothing here sets it when the text is
-    ''' edited.
+    ''' This setter changes the flag, and OnTextChanged sets it when the text is edited.
     ''' </summary>
     Public Property EditingControlValueChanged() As Boolean _
         Implements IDataGridViewEditingControl.EditingControlValueChanged
@@ -125,6 +124,15 @@ Friend Class CalendarEditingControl
             Return MyBase.Cursor
         End Get
     End Property
+
+    Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+        ' Notify the DataGridView that the contents of the cell have changed.
+        valueIsChanged = True
+        If Me.dataGridViewControl IsNot Nothing Then
+            Me.dataGridViewControl.NotifyCurrentCellDirty(True)
+        End If
+        MyBase.OnTextChanged(e)
+    End Sub
 
 End Class
 
