@@ -29,6 +29,9 @@ Public Class frmUserMst
         Dim strSql As String
         strSql = " Delete From USerMst Where UserID = " & V2C(oUser.Cargo)
         DatabaseExecute(odDatabase, strSql)
+        oMainCursor.Refresh()
+        oMainCursor.MoveLast()
+        RecordSet()
     End Sub
 
     Private Sub frmUserMst_Click_Edit() Handles MyBase.Click_Edit
@@ -48,11 +51,12 @@ Public Class frmUserMst
     Private Sub frmUserMst_Click_Save() Handles MyBase.Click_Save
         If Madd = 1 Then
             oUser.Cargo = GetnewId()
-        Else
-            DelData()
         End If
         Try
             odDatabase.BeginTransaction()
+            If Madd <> 1 Then
+                DelData()
+            End If
 
             Dim ostmt As New SqlStatement
             ostmt.AddField("USerId", oUser.Cargo, 0, UpdtType.NONE, "")
@@ -257,9 +261,9 @@ Public Class frmUserMst
                   " And Alias = " & V2C(oTreeNode.Name)
         oCursor = odDatabase.SqlCursor(strSql)
         If oCursor.RecordCount > 0 Then
-            oTreeNode.Checked = True
+            oTreeNode.Nodes(oTreeNode.Nodes.Count - 1).Checked = True
         Else
-            oTreeNode.Checked = False
+            oTreeNode.Nodes(oTreeNode.Nodes.Count - 1).Checked = False
         End If
         DoNil(oCursor)
 
