@@ -177,7 +177,6 @@ Public Class xGrid
                 Dim cCBColumn As New DataGridViewComboBoxColumn
                 cCBColumn = oGrid.Columns(nColIndex)
                 cColumnName = UCase(cCBColumn.HeaderText)
-                cCBColumn.Dispose()
                 cCBColumn = Nothing
             Else
                 cColumnName = UCase(oGrid.Columns(nColIndex).Name)
@@ -192,8 +191,15 @@ Public Class xGrid
                 Dim cCBColumn As New DataGridViewComboBoxColumn
                 cCBColumn = oGrid.Columns(cColName)
                 nIndex = cCBColumn.Index
-                cCBColumn.Dispose()
                 cCBColumn = Nothing
+            ElseIf oGrid.Columns(cColName) Is Nothing Then
+                nIndex = -1
+                For Each oCol As DataGridViewColumn In oGrid.Columns
+                    If UCase(oCol.HeaderText) = UCase(cColName) Then
+                        nIndex = oCol.Index
+                        Exit For
+                    End If
+                Next
             Else
                 nIndex = oGrid.Columns(cColName).Index
             End If
@@ -225,7 +231,7 @@ Public Class xGrid
                     ' Each pass tests the column after nColIndex, so lIsEnd ends up reflecting
                     ' only whether that one column is visible.
                     For nNext = nColIndex To oGrid.Columns.Count - 1
-                        If oGrid.Columns.GetNextColumn(oGrid.Columns(nColIndex), DataGridViewElementStates.None, DataGridViewElementStates.None).Visible Then 'check if next column in the grid is visible
+                        If oGrid.Columns.GetNextColumn(oGrid.Columns(nColIndex), DataGridViewElementStates.None, DataGridViewElementStates.None) Is Nothing OrElse oGrid.Columns.GetNextColumn(oGrid.Columns(nColIndex), DataGridViewElementStates.None, DataGridViewElementStates.None).Visible Then 'check if next column in the grid is visible
                             lIsEnd = True
                         Else
                             lIsEnd = False
@@ -248,6 +254,7 @@ Public Class xGrid
         e.Control.BackColor = Color.Aqua
         ' Key presses in the cell's editing control are routed to oGrid_KeyPress, so the type
         ' filter applies while typing inside a cell.
+        RemoveHandler e.Control.KeyPress, AddressOf oGrid_KeyPress
         AddHandler e.Control.KeyPress, AddressOf oGrid_KeyPress
     End Sub
 
@@ -327,7 +334,6 @@ Public Class xGrid
                     Dim cCBColumn As New DataGridViewComboBoxColumn
                     cCBColumn = oGrid.Columns([cType])
                     cCBColumn.DataGridView([cType], nRowIndx).Value = value
-                    cCBColumn.Dispose()
                     cCBColumn = Nothing
                 Else
                     If aColumn(oGrid.Columns(cColumnName).Index)(1) = "N" Then
@@ -402,7 +408,9 @@ Public Class xGrid
         oFooter.Columns(oGrid.Columns(cColumnName).Index).HeaderText = cText
     End Sub
     Private Sub oGrid_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles oGrid.Scroll
-        oFooter.HorizontalScrollingOffset = e.NewValue * 20
+        If e.ScrollOrientation = ScrollOrientation.HorizontalScroll Then
+            oFooter.HorizontalScrollingOffset = oGrid.HorizontalScrollingOffset
+        End If
     End Sub
     Public Sub GridCursorMove(Optional ByVal nCol As Integer = 1)
         ' "{RIGHT n}" makes SendKeys press Right n times, so 3 moves three cells.
@@ -472,11 +480,14 @@ Public Class xGrid
     End Sub
 
     Private Sub TextBox1_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TextBox1.Validating
-        ' When a format is set, only numeric columns are written back from TextBox1, so other
-        ' typed columns keep their old value. When no format is set, the raw text is stored.
+        ' When a format is set, numeric columns are formatted from TextBox1 and other columns
+        ' store the text and are then formatted by SetFormat. When no format is set, the raw text is stored.
         If Alltrim(aColumn(nColIndex)(0)) <> "" Then
             If Alltrim(aColumn(nColIndex)(1)) = "N" Then
                 oGrid.Item(nColIndex, nRowIndex).Value = Format(Val(TextBox1.Text), aColumn(nColIndex)(0))
+            Else
+                oGrid.Item(nColIndex, nRowIndex).Value = TextBox1.Text
+                SetFormat()
             End If
         Else
             oGrid.Item(nColIndex, nRowIndex).Value = TextBox1.Text
