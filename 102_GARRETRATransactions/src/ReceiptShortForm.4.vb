@@ -33,7 +33,7 @@ Partial Public Class ReceiptShortForm
             dt_all = GetVhEntries(txt_vno.Text.Trim, _coid, _mnuType, conn)
             flx_billdata.Clear(C1.Win.C1FlexGrid.ClearFlags.Content, 1, 0, 1, flx_billdata.Cols.Count - 1)
             flx_pre_addless.Clear(C1.Win.C1FlexGrid.ClearFlags.Content, 1, 0, 1, flx_pre_addless.Cols.Count - 1)
-            ' Redraw is turned off while rows are added and turned back on after the last one.
+            ' Redraw is turned off while rows are added and turned back on in Finally.
             With flx_main
                 .Redraw = False
                 For Each dr As DataRow In dt_all.Rows
@@ -99,6 +99,7 @@ Partial Public Class ReceiptShortForm
         Finally
             dt_lnbills.Dispose()
             dt_all.Dispose()
+            flx_main.Redraw = True
             Cursor = Cursors.Default
         End Try
     End Sub
@@ -228,7 +229,7 @@ Partial Public Class ReceiptShortForm
                     ' These checks are combined with Or rather than OrElse, so all three run on
                     ' every row.
                     If Val(.GetDataDisplay(mrow, fcolentry.Billid)) = 0 Or Val(.GetDataDisplay(mrow, fcolentry.amt)) = 0 Or .GetDataDisplay(mrow, fcolentry.types).Trim.Length = 0 Then
-                        MessageBox.Show("Current Receipt entry not valid.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning) : ValidateRecpEntry = False
+                        MessageBox.Show("Current Receipt entry not valid.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning) : ValidateRecpEntry = False : Exit For
                     ' The type match trims the text and ignores case. A receipt row already in the
                     ' grid rejects any further entries.
                     ElseIf .GetDataDisplay(mrow, fcolentry.types).Trim.ToUpper = "RECEIPT" Then
