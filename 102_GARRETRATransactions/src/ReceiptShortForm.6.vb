@@ -195,9 +195,9 @@ Partial Public Class ReceiptShortForm
                 If Val(flx_main(e.Row, fcolMain.chqret_vhid)) = 0 Then
                     'get adjust bills option
                     If Val(flx_main.GetDataDisplay(e.Row, e.Col)) > 0 Then
-                        ' The default answer is Yes when a bill number is entered, otherwise No.
+                        ' The default answer is Yes when a bill number is entered, otherwise No ("0" is no bill).
                         If MessageBox.Show("Do you want to adjust this payment with any Bill?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, _
-                                           IIf(flx_main.GetDataDisplay(e.Row, fcolMain.BillNo).Trim.Length > 0, MessageBoxDefaultButton.Button1, MessageBoxDefaultButton.Button2)) = Windows.Forms.DialogResult.Yes Then
+                                           IIf(flx_main.GetDataDisplay(e.Row, fcolMain.BillNo).Trim.Length > 0 AndAlso flx_main.GetDataDisplay(e.Row, fcolMain.BillNo).Trim <> "0", MessageBoxDefaultButton.Button1, MessageBoxDefaultButton.Button2)) = Windows.Forms.DialogResult.Yes Then
                             flx_main(e.Row, fcolMain.adjbill) = "1"
                             LoadEntries(flx_main.GetDataDisplay(e.Row, fcolMain.rowid))
                         Else
