@@ -90,6 +90,7 @@ Partial Public Class paymentnftc
         Dim ret As Integer = 0
 
         Dim cmd As New MySqlCommand
+        Dim tran As MySqlTransaction = Nothing
         Dim VoucherExist As Boolean = False
 
         Dim Voucher As Integer = 0
@@ -98,12 +99,12 @@ Partial Public Class paymentnftc
         Try
             EditMode = False
             ' A trid above 0 means the row was saved before: its recdtrn row is deleted and
-            ' written again under the same TrnasID and the voucher already in the grid.
+            ' written again under the same TrnasID and the voucher already in the grid, in one
+            ' transaction with the insert.
             If trid > 0 Then
                 '-UPDATE
                 EditMode = True
                 ret = trid
-                Services.ExecuteQuery("delete from recdtrn where trnasid=" & trid & "; commit;", True, conn)
                 pVoucher = CInt(flx_main.Item(mRow, fcolMain.voucher))
             Else
                 '-NEW-GENERATE TRANID
@@ -165,7 +166,15 @@ Partial Public Class paymentnftc
                 .Parameters.AddWithValue("pAUTO_POST", Val(flx_main.GetDataDisplay(mRow, fcolMain.autopost)))
                 .Parameters.AddWithValue("pCHQ_RET", Val(flx_main.GetDataDisplay(mRow, fcolMain.chqRetrn)))
                 .Parameters.AddWithValue("pCHQRET_VHID", chqretno)
+                If EditMode Then
+                    tran = conn.BeginTransaction()
+                    Using delCmd As New MySqlCommand("delete from recdtrn where trnasid=" & trid & ";", conn, tran)
+                        delCmd.ExecuteNonQuery()
+                    End Using
+                    .Transaction = tran
+                End If
                 .ExecuteNonQuery()
+                If tran IsNot Nothing Then tran.Commit()
             End With
 
             Dim strset As String = ""
@@ -187,11 +196,19 @@ Partial Public Class paymentnftc
             Services.ExecuteQuery(strset, True, conn)
 
         Catch ex As Exception
-            ' A return of 0 and a trid of 0 in the grid mark the row as not saved.
+            ' A return of 0 and a trid of 0 in the grid mark the row as not saved. An edited row
+            ' is rolled back and keeps its TrnasID.
             ret = 0
-            flx_main.Item(mRow, fcolMain.trid) = 0
+            flx_main.Item(mRow, fcolMain.trid) = If(EditMode, trid, 0)
+            If tran IsNot Nothing Then
+                Try
+                    tran.Rollback()
+                Catch
+                End Try
+            End If
             Exceptions(ex.Message, "SaveMasterData")
         Finally
+            If tran IsNot Nothing Then tran.Dispose()
             cmd.Dispose()
         End Try
         Return ret
