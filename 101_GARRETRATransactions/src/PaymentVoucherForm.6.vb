@@ -85,19 +85,19 @@ Partial Public Class PaymentVoucherForm
     Private Function SaveMasterData(ByVal mRow As Integer, ByRef pVoucher As Integer, ByVal trid As Integer) As Integer
         Dim tridx As Integer = 0
         Dim cmindx As MySql.Data.MySqlClient.MySqlCommand = New MySql.Data.MySqlClient.MySqlCommand
+        Dim tran As MySql.Data.MySqlClient.MySqlTransaction = Nothing
         Dim VoucherEdited As Boolean = False
         Dim nVoucher As Integer = 0
         Dim chqretr As Integer = 0
 
         Try
             Me.EditMode = False
-            ' When editing, the old row is deleted first and then re-inserted with the same
-            ' TrnasID and the grid's voucher number.
+            ' When editing, the old row is deleted and re-inserted with the same TrnasID and the
+            ' grid's voucher number, in one transaction.
             If trid > 0 Then
                 Me.EditMode = True
                 tridx = trid
 
-                Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & trid & ";", True, conn)
                 pVoucher = flx_main.Item(mRow, fcolMain.voucher)
             Else
                 Me.EditMode = False
@@ -157,7 +157,15 @@ Partial Public Class PaymentVoucherForm
                 .Parameters.AddWithValue("pAUTO_POST", Val(flx_main.GetDataDisplay(mRow, fcolMain.autopost)))
                 .Parameters.AddWithValue("pCHQ_RET", Val(flx_main.GetDataDisplay(mRow, fcolMain.chqRetrn)))
                 .Parameters.AddWithValue("pCHQRET_VHID", chqretr)
+                If Me.EditMode Then
+                    tran = conn.BeginTransaction()
+                    Using delCmd As New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM recdtrn WHERE TrnasID=" & trid & ";", conn, tran)
+                        delCmd.ExecuteNonQuery()
+                    End Using
+                    .Transaction = tran
+                End If
                 .ExecuteNonQuery()
+                If tran IsNot Nothing Then tran.Commit()
             End With
             If chqretr > 0 Then
                 Dim qrystr As String = "update recdtrn set CHQ_RET='0' where (TrnasID=" & chqretr & "); commit;"
@@ -169,10 +177,18 @@ Partial Public Class PaymentVoucherForm
             End If
         Catch Ex As Exception
             tridx = 0
-            flx_main.Item(mRow, fcolMain.trid) = 0
+            ' An edited row is rolled back and keeps its TrnasID.
+            flx_main.Item(mRow, fcolMain.trid) = If(Me.EditMode, trid, 0)
+            If tran IsNot Nothing Then
+                Try
+                    tran.Rollback()
+                Catch
+                End Try
+            End If
             Exceptions(Ex.Message, "SaveMasterData")
             Exit Function
         Finally
+            If tran IsNot Nothing Then tran.Dispose()
             cmindx.Dispose()
         End Try
         Return tridx
