@@ -279,6 +279,7 @@ Partial Public Class ReceiptShortForm
             End If
         Catch ex As Exception
             status = False
+            flx_main.Redraw = True
             Exceptions(ex.Message, "LoadSlipData")
         Finally
             dt.Dispose()
