@@ -343,6 +343,7 @@ Partial Public Class PaymentVoucherForm
             End If
         Catch ex As Exception
             mResult = False
+            flx_main.Redraw = True
             Exceptions(ex.Message, "LoadSlipData")
         Finally
             dtbl.Dispose()
