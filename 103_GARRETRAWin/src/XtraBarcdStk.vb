@@ -179,12 +179,14 @@ Public Class XtraBarcdStk
                 For Each dr As DataRow In dtbills.Rows
                     bid = dr("billid")
                     newbillid = SaveBillMasterData(bid, dt, endyear)
-                    ' When the header insert returns 0, that bill's lines are skipped and the loop
-                    ' goes on. A failed line insert stops the whole loop. The result is True only
-                    ' when the last attempted line save succeeded.
+                    ' When the header insert returns 0, or a line insert fails, the loop stops and
+                    ' the result is False.
                     If newbillid > 0 Then
                         ImportStock = SaveBillTransactions(newbillid, bid, dt)
                         If ImportStock = False Then Exit For
+                    Else
+                        ImportStock = False
+                        Exit For
                     End If
                     proBarCtrl.PerformStep()
                     Application.DoEvents()
