@@ -55,6 +55,8 @@ Public Class XtraSplash
                 Me.TAB_CTRL.SelectedTabPageIndex = 2
             Else
                 Me.LoadMainMDI()
+                ' CloseMe acts only past page 0, so the splash page is hidden here.
+                Me.Hide()
             End If
         Else
             ' The settings fields are filled from the configuration only when the first connection
