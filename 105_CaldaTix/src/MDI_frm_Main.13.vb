@@ -81,7 +81,7 @@ Partial Public Class MDI_frm_Main
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
                                         ' The '/' in this format is replaced by the current
                                         ' culture's date separator.
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         ' Existing report entries also get DeleteReportItems
                                         ' on MouseDown. In this case New Report and the hidden
@@ -137,7 +137,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_PAY_REG.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -170,7 +170,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_TDSREG.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -201,7 +201,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_INV_REG.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -233,7 +233,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_LEDGR_WITH_TRANS.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -266,7 +266,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_TKAREG.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -297,7 +297,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_OUTSTNDG.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         ' In this case report entries get no MouseDown
                                         ' handler.
                                         returnValue.Visible = True
@@ -330,7 +330,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_PAY_DETAILS.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -361,7 +361,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_STK_DETL_PROD.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -392,7 +392,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_STK_DESG_STK.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -423,7 +423,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_PRO_LEDGR.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         ' In this case report entries get no MouseDown
                                         ' handler.
                                         returnValue.Visible = True
@@ -458,7 +458,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_PRO_REG_BILS.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         ' In this case report entries get no MouseDown
                                         ' handler.
                                         returnValue.Visible = True
@@ -501,7 +501,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_STK_PROD.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -533,7 +533,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_STK_DESG_MENU.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -564,7 +564,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_AC_ANL_MNU_HEAD.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -595,7 +595,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_DAYBOOK.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -626,7 +626,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_INW_OUT_PENDING.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -657,7 +657,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_HANDWRK_PENDING.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -688,7 +688,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_CHALN_REPO.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -721,7 +721,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_TODYSBAL.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -754,7 +754,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_CARTON.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -790,7 +790,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_STK_PARTYITM.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -824,7 +824,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_PURCH_ORDER_STK.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -854,7 +854,7 @@ Partial Public Class MDI_frm_Main
                                         shortfilename = i.GetShortPathName(fl.DirectoryName, APIImplements.DirectoryPathLength._max_path)
                                         returnValue = TSMI_WXTRA_SALES_ORDER_STK.DropDownItems.Add(repname, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         returnValue.Tag = rptmenuitem.Tag.ToString + ";" + shortfilename + ";" + fl.Name.Replace(".repx", "")
-                                        returnValue.ToolTipText = "Created on " + fl.LastAccessTime.ToString("dd/MM/yyyy")
+                                        returnValue.ToolTipText = "Created on " + fl.CreationTime.ToString("dd/MM/yyyy")
                                         returnValue.Visible = True
                                         AddHandler returnValue.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -890,7 +890,7 @@ Partial Public Class MDI_frm_Main
             Exceptions(ex.Message, "AddSubMenus")
         Finally
             i = Nothing
-            If Not IsNothing(returnValue) Then
+            If Not IsNothing(returnValue) AndAlso IsNothing(returnValue.Owner) Then
                 returnValue.Dispose()
             End If
 
