@@ -40,7 +40,7 @@ Partial Public Class MDI_frm_Main
                                         tsMI_SubMenu = TSMI_GSTREG.DropDownItems.Add(strReportfName, Nothing, AddressOf WXTRA_GST_REPORTS_CLICK)
                                         ' The third field is the file name without its extension.
                                         tsMI_SubMenu.Tag = Ctrol.Tag.ToString & ";" & strShortfPath & ";" & partInfo.Name.Replace(".repx", "")
-                                        tsMI_SubMenu.ToolTipText = "Created on " & partInfo.LastAccessTime.ToString("dd/MM/yyyy")
+                                        tsMI_SubMenu.ToolTipText = "Created on " & partInfo.CreationTime.ToString("dd/MM/yyyy")
                                         tsMI_SubMenu.Visible = True
                                         AddHandler tsMI_SubMenu.MouseDown, AddressOf DeleteReportItems
                                     Next
@@ -99,7 +99,7 @@ Partial Public Class MDI_frm_Main
                                         strShortfPath = apiImpl.GetShortPathName(partInfo.DirectoryName, APIImplements.DirectoryPathLength.MAX_PATH)
                                         tsMI_SubMenu = TSMI_WXTRA_PRODREPORT.DropDownItems.Add(strReportfName, Nothing, AddressOf WXTRA_REPORTS_CLICK)
                                         tsMI_SubMenu.Tag = Ctrol.Tag.ToString & ";" & strShortfPath & ";" & partInfo.Name.Replace(".repx", "")
-                                        tsMI_SubMenu.ToolTipText = "Created on " & partInfo.LastAccessTime.ToString("dd/MM/yyyy")
+                                        tsMI_SubMenu.ToolTipText = "Created on " & partInfo.CreationTime.ToString("dd/MM/yyyy")
                                         tsMI_SubMenu.Visible = True
                                         AddHandler tsMI_SubMenu.MouseDown, AddressOf DeleteReportItems
                                     Next
