@@ -236,7 +236,7 @@ Partial Public Class MDI_frm_Main
                                         subMenuTag = oAPI.GetShortPathName(foundFile.DirectoryName, sysmanage.APIImplements.DirectoryPathLength.MAX_PATH)
                                         oTSI_NewRpt = PRINT_MST.DropDownItems.Add(subMenuTitle, Nothing, AddressOf WXTRA_MASTER_REPORT_CLICK)
                                         oTSI_NewRpt.Tag = oTSI.Tag.ToString() & ";" & subMenuTag & ";" & foundFile.Name.Replace(".repx", "")
-                                        oTSI_NewRpt.ToolTipText = "Created on " & foundFile.LastAccessTime.ToString("dd/MM/yyyy")
+                                        oTSI_NewRpt.ToolTipText = "Created on " & foundFile.CreationTime.ToString("dd/MM/yyyy")
                                         oTSI_NewRpt.Visible = True
                                     Next foundFile
 
@@ -295,7 +295,7 @@ Partial Public Class MDI_frm_Main
                                         subMenuTag = oAPI.GetShortPathName(foundFile.DirectoryName, sysmanage.APIImplements.DirectoryPathLength.MAX_PATH)
                                         oTSI_NewRpt = PRINT_ITM_MST.DropDownItems.Add(subMenuTitle, Nothing, AddressOf WXTRA_MASTER_REPORT_CLICK)
                                         oTSI_NewRpt.Tag = oTSI.Tag.ToString() & ";" & subMenuTag & ";" & foundFile.Name.Replace(".repx", "")
-                                        oTSI_NewRpt.ToolTipText = "Created on " & foundFile.LastAccessTime.ToString("dd/MM/yyyy")
+                                        oTSI_NewRpt.ToolTipText = "Created on " & foundFile.CreationTime.ToString("dd/MM/yyyy")
                                         oTSI_NewRpt.Visible = True
                                     Next foundFile
 
