@@ -121,7 +121,7 @@ Partial Public Class MDI_frm_Main
             Exceptions(ex.Message, "AddWinXtraAgencySubMenus")
         Finally
             apiWinImpClass = Nothing
-            If Not IsNothing(tsmi) Then tsmi.Dispose()
+            If Not IsNothing(tsmi) AndAlso IsNothing(tsmi.Owner) Then tsmi.Dispose()
             tsmi = Nothing
             di = Nothing
             If Not IsNothing(menuItem) Then menuItem.Dispose()
@@ -261,7 +261,7 @@ Partial Public Class MDI_frm_Main
             Exceptions(ex.Message, "AddWinXtraAgencyRGMenus")
         Finally
             apiWinImpClass = Nothing
-            If Not IsNothing(tsmi) Then tsmi.Dispose()
+            If Not IsNothing(tsmi) AndAlso IsNothing(tsmi.Owner) Then tsmi.Dispose()
             tsmi = Nothing
             di = Nothing
             If Not IsNothing(menuItem) Then menuItem.Dispose()
