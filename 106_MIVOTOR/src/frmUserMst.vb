@@ -154,7 +154,11 @@ Public Class frmUserMst
         aReturnField.Clear()
         nCancel = Searchgrid(oCursor, 1, 1, " Select User From List", 50, 55, aReturnField, "", False, "")
         If nCancel > 0 Then
-            oMainCursor.MoveTo(nCancel)
+            ' The list is in id order and oMainCursor in name order, so the picked user is found by its id.
+            For nCancel = 1 To oMainCursor.RecordCount
+                oMainCursor.MoveTo(nCancel)
+                If V2C(oMainCursor("UserId")) = V2C(oCursor("UserId")) Then Exit For
+            Next
             RecordSet()
         End If
         oCursor.Close()
