@@ -51,4 +51,43 @@ Public Class NftcPaymentTests
                          End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The Inst. Date cleared before the save: the row is saved once with the row's date as its
+    ''' instrument date, a second save of the row rewrites it, and the slip opens again.
+    ''' </summary>
+    <Fact>
+    Public Sub CashPayment_InstrumentDateCleared_SavedOnceAndReopens()
+        InYear(Db, True, Sub(shown)
+                             MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname, accode, companyid, ac_tr_type) VALUES (21,'BETA MILLS','BM1',1,'PURC');")
+                             Dim cash As String = Value(Db, "SELECT actrnasid FROM menumaster WHERE menutype=301")
+                             Using parent As New Form With {.IsMdiContainer = True}
+                                 parent.Show()
+                                 Dim f As New GARRETRA.Transactions.paymentnftc(parent, Db, 1, Year, 2)
+                                 f.ShowForNew(301, CInt(cash), "CASH", "CASH PAYMENT")
+                                 Dim slip As String = CType(MiscDb.Member(f, "txt_Slip"), Control).Text
+                                 Dim g As C1FlexGrid = Grid(f, "flx_main")
+                                 g(1, g.Cols("Party").Index) = "BETA MILLS"
+                                 g(1, g.Cols("partyid").Index) = 21
+                                 g(1, g.Cols("amt").Index) = 500
+                                 g(1, g.Cols("adjbill").Index) = "0"
+                                 g(1, g.Cols("instdate").Index) = ""
+                                 g.Row = 1
+                                 CType(MiscDb.Member(f, "btn_Save"), Button).PerformClick()
+                                 g.Row = 1
+                                 CType(MiscDb.Member(f, "btn_Save"), Button).PerformClick()
+                                 Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                                 Assert.Equal({"500|" & Date.Today.ToString("yyyy/MM/dd")}, Values(Db, "SELECT CONCAT(ROUND(amount),'|',instdate) FROM recdtrn WHERE mnutype=301"))
+                                 f.Close()
+
+                                 Dim again As New GARRETRA.Transactions.paymentnftc(parent, Db, 1, Year, 2)
+                                 again.ShowForNew(301, CInt(cash), "CASH", "CASH PAYMENT")
+                                 CType(MiscDb.Member(again, "txt_Slip"), Control).Text = slip
+                                 MiscDb.Run(again, "LoadSlipData", False)
+                                 Dim g2 As C1FlexGrid = Grid(again, "flx_main")
+                                 Assert.Equal("BETA MILLS|" & Today(), g2.GetDataDisplay(1, g2.Cols("Party").Index) & "|" & g2.GetDataDisplay(1, g2.Cols("instdate").Index))
+                                 again.Close()
+                             End Using
+                         End Sub)
+    End Sub
+
 End Class

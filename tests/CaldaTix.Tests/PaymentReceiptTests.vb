@@ -334,4 +334,30 @@ Public Class PaymentReceiptTests
                End Sub)
     End Sub
 
+    ''' <summary>A saved receipt edited with an incomplete voucher date is not saved and stays
+    ''' stored; saved again with the date put back it is rewritten, not stored twice.</summary>
+    <Fact>
+    Public Sub ReceiptShortEntry_EditWithIncompleteDate_KeepsTheSavedReceipt()
+        InYear(Sub(parent, shown)
+                   Exec("UPDATE accountmaster SET ac_tr_type='SALE' WHERE trnasid=3;" &
+                        "UPDATE companymaster SET fromdt=DATE_SUB(CURDATE(), INTERVAL 6 MONTH), todate=DATE_ADD(CURDATE(), INTERVAL 6 MONTH) WHERE trnasid=" & CoID, ScratchDb)
+                   Dim f As New GARRETRA.Transactions.ReceiptShortForm(parent, ScratchDb, CoID, "2026-2027", 1)
+                   f.ShowForNew(401, 5, "CITY BANK", "RECEIPT")
+                   Dim box As MaskedTextBox = CType(Field(f, "DateMaskedBox"), MaskedTextBox)
+                   Dim today As String = box.Text
+                   Dim g As C1FlexGrid = KeyChequeRow(f, 900, Nothing)
+                   CType(Field(f, "btn_Save"), Button).PerformClick()
+                   Assert.Equal(1, Rows("SELECT * FROM recdtrn").Rows.Count)
+                   box.Text = ""
+                   g.Row = 1
+                   CType(Field(f, "btn_Save"), Button).PerformClick()
+                   Assert.Equal(1, Rows("SELECT * FROM recdtrn").Rows.Count)
+                   box.Text = today
+                   g.Row = 1
+                   CType(Field(f, "btn_Save"), Button).PerformClick()
+                   Assert.Equal(1, Rows("SELECT * FROM recdtrn").Rows.Count)
+                   f.Close()
+               End Sub)
+    End Sub
+
 End Class
