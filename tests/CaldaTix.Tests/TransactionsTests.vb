@@ -895,4 +895,35 @@ Public Class TransactionsTests
                       f.Dispose()
                   End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Receipts > CASH RECEIPT: RAM's bill B-1 picked into the first line, then B-2 picked into the
+    ''' same line instead: the line takes B-2's amount and balance.
+    ''' </summary>
+    <Fact>
+    Public Sub ReceiptLineRepickedTakesTheNewBillsFigures()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO billmaster (trnasid, voucherno, coid, menutype, actrnasid, mnuactransid, bill, billdate, netamount, actualnetamount, upd) VALUES " &
+                                   "(1,1,1,201,20,3,'B-1',CURDATE(),4400,4400,'0'),(2,2,1,201,20,3,'B-2',CURDATE(),3000,3000,'0');")
+                      Using BillPicker()
+                          Dim f As Form = OpenEntry(Of GARRETRA.Transactions.xtraReceiptDetail)(main, main.Receipt_Trans, "CASH RECEIPT", shown)
+                          Dim partyBox As Control = CType(Member(f, "TXT_PARTY"), Control)
+                          partyBox.Text = "RAM TEXTILES" : partyBox.Tag = 20
+                          CType(Member(f, "TXT_CHQ_AMT"), Control).Text = "5000.00"
+                          Dim bills As C1FlexGrid = CType(Member(f, "FLX_BILLS"), C1FlexGrid)
+                          Dim fc As Object = Member(f, "_fcBills")
+                          If bills.Rows.Count < 2 Then Run(f, "InsertNewRow", bills, -1)
+                          Dim col As Integer = CInt(Member(fc, "bill"))
+                          For Each bill In {"B-1", "B-2"}
+                              bills.Select(1, col)
+                              bills(1, col) = bill
+                              Run(bills, "OnAfterEdit", New RowColEventArgs(1, col))
+                              Application.DoEvents()
+                          Next
+                          Assert.Equal(2.0, Val(bills.GetDataDisplay(1, CInt(Member(fc, "billid")))))
+                          Assert.Equal(3000.0, Val(bills.GetDataDisplay(1, CInt(Member(fc, "bilbal")))))
+                          f.Dispose()
+                      End Using
+                  End Sub)
+    End Sub
 End Class
