@@ -926,4 +926,27 @@ Public Class TransactionsTests
                       End Using
                   End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Receipts > CASH RECEIPT saved with an RG line above an unpaid BILL line: the bill and its
+    ''' ledger entry stay untallied.
+    ''' </summary>
+    <Fact>
+    Public Sub ReceiptBillBelowAnRGLineStaysUntallied()
+        InCompany(Sub(main, shown)
+                      Exec(YearDb, "INSERT INTO billmaster (trnasid, voucherno, coid, menutype, actrnasid, mnuactransid, bill, billdate, netamount, actualnetamount, upd) VALUES (1,1,1,201,20,3,'B-1',CURDATE(),4400,4400,'0');" &
+                                   "INSERT INTO garretra (trnasid, billid, menutype, companyid, rectype, alcode, tallied) VALUES (9,1,201,1,1,0,'0');")
+                      Dim f As Form = OpenEntry(Of GARRETRA.Transactions.xtraReceiptDetail)(main, main.Receipt_Trans, "CASH RECEIPT", shown)
+                      Dim bills As C1FlexGrid = CType(Member(f, "FLX_BILLS"), C1FlexGrid)
+                      Dim fc As Object = Member(f, "_fcBills")
+                      bills.Rows.Count = 3
+                      For Each cell In {({1, "types", "RG"}), ({1, "billid", "2"}), ({1, "currentpay", "100"}), ({2, "types", "BILL"}), ({2, "billid", "1"}), ({2, "currentpay", "1000"})}
+                          bills(CInt(cell(0)), CInt(Member(fc, CStr(cell(1))))) = cell(2)
+                      Next
+                      Assert.True(CBool(Run(f, "SetNetAmountUpdateBill", False, "0", 0)), String.Join(" | ", shown))
+                      Assert.Equal("0", CStr(Rows("SELECT tallied FROM garretra WHERE trnasid=9").Rows(0)(0)))
+                      Assert.Equal("0", CStr(Rows("SELECT upd FROM billmaster WHERE trnasid=1").Rows(0)(0)))
+                      f.Dispose()
+                  End Sub)
+    End Sub
 End Class
