@@ -115,4 +115,43 @@ Public Class NewYearTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Imported again with an account group chosen, the trial balance difference (CAPITAL, credit
+    ''' 500, of account type 2) is replaced, not added a second time.
+    ''' </summary>
+    <Fact>
+    Public Sub OpeningBalanceImportedAgainForAGroupKeepsOneDifferenceEntry()
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim seen As New List(Of String)
+        DropYears()
+        CompanyYear(OldDb, 2091)
+        CompanyYear(NewDb, 2092)
+        Exec(OldDb, "INSERT INTO accountmaster (trnasid, acgrpid, actypegrpid, actype, acname) VALUES (3,3,2,2,'CAPITAL');" &
+                    "INSERT INTO garretra (trnasid, menutype, actrnasid, companyid, billid, dramount, cramount, acdate) VALUES " &
+                    "(1,200,1,1,1,1500,0,'2091-06-01'),(2,400,3,1,2,0,500,'2091-06-01');")
+        Exec(NewDb, "INSERT INTO acgroupmaster (trnasid, acgpname, acgptype) VALUES (1,'SUNDRY DEBTORS',3);")
+        Dim t As Timer = Boxes("-", seen)
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+            Dim f As New GARRETRA.Win.XtraOpeningBal(NewDb)
+            f.XShow(Nothing, 1)
+            For i As Integer = 1 To 2
+                Member(f, "CmbAcGroup").EditValue = "1"
+                Member(f, "btnLoad").PerformClick()
+                Member(f, "btnImport").PerformClick()
+            Next
+            Assert.Equal(2, seen.Where(Function(s) s = "Imported successfully.").Count)
+            Dim diff As DataTable = Rows(NewDb, "SELECT cramount FROM garretra WHERE billid=-100 AND menutype=-1 AND bill='OP.BAL' AND companyid=1")
+            Assert.Equal(1, diff.Rows.Count)
+            Assert.Equal(500D, CDec(diff.Rows(0)("cramount")))
+        Finally
+            t.Dispose()
+            For Each w As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If TypeOf w Is GARRETRA.Win.XtraOpeningBal Then w.Close()
+            Next
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            DropYears()
+        End Try
+    End Sub
+
 End Class
