@@ -375,4 +375,29 @@ Public Class MillTests
                    End Try
                End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Pending takas of a previous-year mill outward: lot A1 (100) came back in two inwards of 60 and
+    ''' 40, so only lot A2 (100, 30 back) is carried into the new bill.
+    ''' </summary>
+    <Fact>
+    Public Sub PreviousYearImport_PendingTakas_LeavesOutALotReceivedInTwoInwards()
+        InYear(Sub()
+                   Dim f As New GARRETRA.Win.winimpform(ScratchDb)
+                   Dim pre As New MySqlConnection(ServerText & "database=" & ScratchDb)
+                   Try
+                       Exec("INSERT INTO takas (trnasid, billid, trtype, takarow, contakarow, lotno, dqty, cqty) VALUES " &
+                            "(1,'7','GOUT','A1','','L1',100,0),(2,'7','GOUT','A2','','L2',100,0)," &
+                            "(3,'8','GIN','B1','A1','L1',0,60),(4,'8','GIN','B2','A1','L1',0,40),(5,'8','GIN','B3','A2','L2',0,30);", ScratchDb)
+                       Run(f, "InitialUpdate")
+                       pre.Open()
+                       SetMember(f, "CONN_PREYR", pre)
+                       Run(f, "GetPendingTakas", 7, 50, 1)
+                       Assert.Equal("OL2", CStr(Scalar("SELECT GROUP_CONCAT(lotno) FROM takas WHERE billid='50'")))
+                   Finally
+                       pre.Dispose()
+                       Run(f, "CloseMeNow")
+                   End Try
+               End Sub)
+    End Sub
 End Class
