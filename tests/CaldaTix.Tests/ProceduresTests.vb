@@ -138,6 +138,40 @@ Public Class ProceduresTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub BrokerOfABillWithoutConnectionGivesTheSevenFieldsEvenWithNoBroker()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                Exec(conn, "INSERT INTO accountmaster (TrnasID, AcName, AcFlatNo) VALUES (9, 'BROKER NINE', 'A-1');" &
+                           "INSERT INTO billmaster (TrnasID, BrokerCode) VALUES (40, 0), (41, 9);")
+                Dim f As New Fetch(ScratchDb)
+                Assert.Equal("40;;;;;;", f.GetBrokerOfABill(40))
+                Assert.Equal("41;BROKER NINE;A-1;;;;", f.GetBrokerOfABill(41))
+            Finally
+                Exec(conn, "DROP DATABASE " & ScratchDb & ";")
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StatementOfAccountsRunsAndCarriesARunningBalance()
+        Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()
+            Try
+                ' Two credits of 100 and 50 to party 7, and one of 30 to party 8.
+                Exec(conn, "INSERT INTO accountmaster (TrnasID, AcName) VALUES (3, 'SALES'), (7, 'PARTY SEVEN'), (8, 'PARTY EIGHT');" &
+                           "INSERT INTO garretra (TrnasID, AcTrnasID, RefAcTrnasID, CrAmount, DrAmount, BillID, AcDate, CompanyID) VALUES " &
+                           "(1, 3, 7, 100, 0, 1, '2024-05-01', 1), (2, 3, 8, 30, 0, 2, '2024-05-02', 1), (3, 3, 7, 50, 0, 3, '2024-05-03', 1);")
+                Dim dt As DataTable = New Fetch(ScratchDb).GetReportTypeSchema(4025, conn, "", "2024-04-01", "2025-03-31")
+                Dim seven = dt.Rows.Cast(Of DataRow).Where(Function(r) CInt(r("AC_Code")) = 7).OrderBy(Function(r) CInt(r("TrnasID"))).ToList()
+                Assert.Equal(2, seven.Count)
+                Assert.Equal(100D, CDec(seven(0)("balance")))
+                Assert.Equal(150D, CDec(seven(1)("balance")))
+            Finally
+                Exec(conn, "DROP DATABASE " & ScratchDb & ";")
+            End Try
+        End Using
+    End Sub
+
 End Class
 
 <CollectionDefinition("ProcedureScratchDb", DisableParallelization:=True)>
