@@ -60,6 +60,57 @@ Public Class RaldaDorTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SearchBill_PurchaseBillsWithHandInward_LeaveOutSaleBills()
+        Const db As String = "garretra20962097"
+        NewYearDatabase(db)
+        Try
+            Exec(db, "INSERT INTO billmaster (trnasid, bill, menutype, coid, netamount) VALUES " &
+                     "(1,'B7',101,1,100),(2,'B7',201,1,100),(3,'B7',6101,1,100),(4,'B7',701,1,100);")
+            Dim f As New Fetch(db)
+            Using conn As New MySqlConnection(f.GetConnectionString)
+                Dim dt As DataTable = f.SearchBill("B7", Fetch.BillTypes.PurchaseBill, 1, conn, False, True).Tables(0)
+                Assert.Equal("1,3", String.Join(",", dt.Rows.Cast(Of DataRow).Select(Function(r) r("BillTransID").ToString).OrderBy(Function(x) x)))
+            End Using
+        Finally
+            Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GetLastSlip_GivesTodaysSlipOfTheMenu()
+        Const db As String = "garretra20962097"
+        NewYearDatabase(db)
+        Try
+            Exec(db, "INSERT INTO recdtrn (trnasid, voucherno, mnutype, companyid, slipno, transdate) VALUES " &
+                     "(1,'1',401,1,'S7',CURDATE()),(2,'2',401,1,'S3',CURDATE() - INTERVAL 1 DAY);")
+            Dim f As New Fetch(db)
+            Using conn As New MySqlConnection(f.GetConnectionString)
+                conn.Open()
+                Assert.Equal("S7", f.GetLastSlip(401, 1, 2, conn))
+            End Using
+        Finally
+            Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GetItemDesignLister_BarcodeShowsEachItemOnceWithItsCompanysStock()
+        Const db As String = "garretra20962097"
+        NewYearDatabase(db)
+        Try
+            Exec(db, "INSERT INTO itemmaster (trnasid, itcode, itemname) VALUES (1,'I1','SILK');" &
+                     "INSERT INTO item_stran (trnasid, itemcode, co_id, ope_stock, clo_stock) VALUES (1,'1',1,'0','40'),(2,'1',2,'0','90');")
+            Dim f As New Fetch(db)
+            Using conn As New MySqlConnection(f.GetConnectionString)
+                Dim dt As DataTable = f.GetItemDesignLister(1, True, conn).Tables(0)
+                Assert.Equal("40", String.Join(",", dt.Rows.Cast(Of DataRow).Select(Function(r) r("Stock").ToString)))
+            End Using
+        Finally
+            Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
 End Class
 
 <CollectionDefinition("ServerSettingsFile", DisableParallelization:=True)>
