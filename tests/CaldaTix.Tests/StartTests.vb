@@ -165,4 +165,40 @@ Public Class StartTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' With the no-login switch the splash connects and opens the main window straight from its
+    ''' first page; the splash then hides.
+    ''' </summary>
+    <Fact>
+    Public Sub NoLoginStartOpensTheMainWindowAndHidesTheSplash()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim oldFetch As RaldaDor.Services.Fetch = InitializeApp.service_fetch
+        Global.CaldaTix.My.MyProject.Forms.MDI_frm_Main = Nothing
+        Dim main As MDI_frm_Main = Global.CaldaTix.My.MyProject.Forms.MDI_frm_Main
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        InitializeApp.gbl_NO_LOGIN = True
+        Using conn As New MySqlConnection(ConnText)
+            conn.Open()
+            InitializeApp.mysql_conn = conn
+            Try
+                Call New SpScreen().ShowForm()
+                Dim splash As XtraSplash = Global.CaldaTix.My.MyProject.Forms.XtraSplash
+                Dim until As Date = Now.AddSeconds(15)
+                While Not main.Visible AndAlso Now < until
+                    Application.DoEvents()
+                End While
+                Assert.True(main.Visible)
+                Assert.False(splash.Visible)
+            Finally
+                InitializeApp.gbl_NO_LOGIN = False
+                main.Hide()
+                Global.CaldaTix.My.MyProject.Forms.XtraSplash = Nothing
+                If InitializeApp.mysql_conn IsNot Nothing Then InitializeApp.mysql_conn.Close()
+                InitializeApp.mysql_conn = Nothing
+                InitializeApp.service_fetch = oldFetch
+                Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            End Try
+        End Using
+    End Sub
+
 End Class
