@@ -144,4 +144,28 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    ''' <summary>The SHOW cell of the only company, stored hidden, is ticked: the company is saved visible.</summary>
+    <Fact>
+    Public Sub CompanyDataDialog_TheOnlyCompanyStoredHiddenCanBeShown()
+        Dim conn As MySqlConnection = NewYearDatabaseThroughTableBat()
+        Dim parent As New Form With {.IsMdiContainer = True}
+        Try
+            Exec(conn, "insert into companymaster (trnasid, coname, visible) values (1, 'NORTH STAR', 0)")
+            parent.Show()
+            Dim dlg As New xfrmcochange(ScratchDb)
+            Using CloseDialogsSoon()
+                dlg.XShow(parent)
+                Dim view = CType(CType(dlg.Controls.Find("grcCtrl", True)(0), DevExpress.XtraGrid.GridControl).MainView, DevExpress.XtraGrid.Views.Grid.GridView)
+                view.SetRowCellValue(0, "visible", True)
+            End Using
+            Using cmd As New MySqlCommand("select concat(visible) from companymaster where trnasid = 1", conn)
+                Assert.Equal("1", CStr(cmd.ExecuteScalar()))
+            End Using
+            dlg.Close()
+        Finally
+            parent.Close()
+            DropScratch(conn)
+        End Try
+    End Sub
+
 End Class

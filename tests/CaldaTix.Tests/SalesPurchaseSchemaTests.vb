@@ -120,4 +120,25 @@ Public Class SalesPurchaseSchemaTests
                  End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Preferences > print settings edited twice for company 1 on a menu that has only the shared
+    ''' company-0 default: the default stays under company 0 for the other companies, and company 1
+    ''' gets its own row holding the list once.
+    ''' </summary>
+    <Fact>
+    Public Sub PrintSettingsEditedForOneCompanyKeepTheSharedDefault()
+        WithYear(Sub()
+                     H.Exec("INSERT INTO " & Db & ".settings (Trnasid,menu_descr,Print,Type,CompanyId) VALUES (1,'SALES','SALES SLIP','DOS',0);")
+                     For n As Integer = 1 To 2
+                         Using f As New frmPrefSettings(Db, 1)
+                             H.Run(f, "ControlFlow", "", "SALES")
+                             H.Run(f, "InsertData")
+                             H.Run(f, "dgvPrintData_Validating", Nothing, New System.ComponentModel.CancelEventArgs)
+                             H.Run(f, "btnSave_Click", Nothing, EventArgs.Empty)
+                         End Using
+                     Next
+                     Assert.Equal({"0 SALES SLIP", "1 SALES SLIP"}, H.Table("select concat(CompanyId,' ',Print) from settings where menu_descr='SALES' order by CompanyId", Db).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
+                 End Sub)
+    End Sub
+
 End Class
