@@ -169,4 +169,33 @@ Public Class MivotorTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DosReportGroupTotalCountsTheRowsAndLeavesOutHiddenColumns()
+        Using oForm As New FrmRptPrint1
+            Dim oFlags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            Dim oGridProp As Reflection.PropertyInfo = oForm.GetType.GetProperty("DGVReport", oFlags)
+            Dim oSettings As DataGridView = CType(oGridProp.GetValue(oForm), DataGridView)
+            ' The grid is kept without its CellValueChanged handler, which renumbers the print order
+            ' on each change and under Mono calls itself without end.
+            oGridProp.SetValue(oForm, Nothing)
+            oForm.GetType.GetField("_DGVReport", oFlags).SetValue(oForm, oSettings)
+            oSettings.AllowUserToAddRows = False
+            ' Shown, name, caption, size, type, number, print order, width, summary (1 sum, 2 count).
+            oSettings.Rows.Add(True, "Item", "Item", 6, "S", 1, "A", 6, 2)
+            oSettings.Rows.Add(False, "Code", "Code", 4, "S", 2, "B", 4, 0)
+            oSettings.Rows.Add(True, "Qty", "Qty", 5, "N", 3, "C", 5, 1)
+            ' Data columns are named Name_Width*10_Type_Summary; the last row is not printed.
+            For Each cCol In {"Item_60_S_2", "Code_40_S_0", "Qty_50_N_1"}
+                oForm.oDosPrint.Columns.Add(cCol)
+            Next
+            For Each aRow In {New Object() {"SHIRT", "C1", "4"}, New Object() {"SHIRT", "C2", "2"}, New Object() {"TIE", "C3", "1"}, New Object() {"", "", "7"}}
+                oForm.oDosPrint.Rows.Add(aRow)
+            Next
+            oForm.oPrint = New DosPrint
+            oForm.PrintReportData()
+            ' Three rows counted under Item and 7 summed under Qty; the hidden Code column takes no room.
+            Assert.Equal("      3     7", oForm.oPrint.aLines(oForm.oPrint.aLines.Count - 1))
+        End Using
+    End Sub
+
 End Class
