@@ -501,7 +501,7 @@ Public Class AgencyJobsTests
     End Sub
 
     ''' <summary>
-    ''' The other account boxes of issue 29, each through its window's own key press of "M": Masters >
+    ''' The other account boxes, each through its window's own key press of "M": Masters >
     ''' Others > Party Rate Slabs' party lists the customers, Tools > Note Pad's party every account and
     ''' Data > Tally Account Data With's (bank statement) account the banks; the first listed is picked.
     ''' </summary>

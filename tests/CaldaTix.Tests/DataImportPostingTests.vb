@@ -4,7 +4,7 @@ Imports accountLister
 Imports Xunit
 
 ''' <summary>
-''' The data tools of issue 36 against scratch year databases (table.sql and its default rows,
+''' The data tools against scratch year databases (table.sql and its default rows,
 ''' tabledata.sql): Update Schema keeps the years' rows, the Excel imports of masters and purchases,
 ''' the shipped bank statement structure, Import Excel's sheet import and Update Ledger's add/less
 ''' postings, each through its window's own code.

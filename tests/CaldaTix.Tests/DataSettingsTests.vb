@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' Tools of issue 37 through their windows' own code: the option settings exported into a folder
+''' Tools through their windows' own code: the option settings exported into a folder
 ''' and imported back, the entry pads exported from one year and imported into another with their
 ''' columns, Statement 1A laid out from its resource set, and Help and Support opening the keys
 ''' file beside the program.

@@ -3,7 +3,7 @@ Imports System.Threading
 Imports Xunit
 
 ''' <summary>
-''' A fresh install (issue 27): the year database that db.sh makes for the company dialog, a report
+''' A fresh install: the year database that db.sh makes for the company dialog, a report
 ''' path spelled as the folder the main window makes, and a modal data window that closes with its
 ''' owner usable again under Mono.
 ''' </summary>

@@ -64,7 +64,7 @@ Public Class Masters075Tests
 
     ''' <summary>
     ''' After the form is cleared (as after a save, a delete or Close in edit mode), typing a name still
-    ''' filters the product list (issue 108).
+    ''' filters the product list.
     ''' </summary>
     <Fact>
     Public Sub AfterTheFormIsCleared_TypingANameStillFiltersTheList()
@@ -88,7 +88,7 @@ Public Class Masters075Tests
 
     ''' <summary>
     ''' A GST cess and a flood cess with the same description: the GST cess chosen is saved with the
-    ''' GST cess entry's id, not the flood cess's (issue 108).
+    ''' GST cess entry's id, not the flood cess's.
     ''' </summary>
     <Fact>
     Public Sub GstCessSharingItsDescriptionWithAFloodCess_TheGstCessIdIsTaken()
@@ -110,7 +110,7 @@ Public Class Masters075Tests
     ''' <summary>
     ''' Masters > Stock Entry opens in its barcode transfer mode; a company in its first year has no
     ''' previous year database: a warning is shown, the form stays open with its grid, and nothing is
-    ''' read from this year as if it were the previous one (issue 108).
+    ''' read from this year as if it were the previous one.
     ''' </summary>
     <Fact>
     Public Sub StockEntry_WithoutAPreviousYear_OpensWithItsGrid()

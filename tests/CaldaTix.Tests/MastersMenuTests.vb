@@ -169,7 +169,7 @@ Public Class MastersMenuTests
     End Sub
 
     ''' <summary>
-    ''' Issue 10: each menu entry of parts 001, 006, 007, 008, 014, 042, 043 and 059 opens its window
+    ''' Each menu entry of parts 001, 006, 007, 008, 014, 042, 043 and 059 opens its window
     ''' (shown or as a dialog) and no message box appears, for a company with a bank and a party
     ''' account and the administrator signed in.
     ''' </summary>

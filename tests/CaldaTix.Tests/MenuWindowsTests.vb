@@ -116,7 +116,7 @@ Public Class MenuWindowsTests
                 CType(H.Member(f, "txtFrom"), Control).Text = "01/04/2065"
                 CType(H.Member(f, "txtTo"), Control).Text = "31/07/2065"
                 CType(H.Member(f, "txtAmount"), Control).Text = "900"
-                ' Day 31 of April is its last day (issue 112).
+                ' Day 31 of April is its last day.
                 Assert.True(CBool(H.Run(f, "GenerateEntries", False)))
                 Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(H.Member(f, "flxEntry"), C1.Win.C1FlexGrid.C1FlexGrid)
                 Assert.Equal("30/04/2065 31/05/2065", grid.GetDataDisplay(1, "dat") & " " & grid.GetDataDisplay(2, "dat"))

@@ -117,7 +117,7 @@ Public Class Printing086Tests
 
     <Fact>
     Public Sub MillPending_OpenedForCompanyTwo_ShowsCompanyTwosMillIssues()
-        ' The menu opens the report for the signed-in company (issue 112): company 2's issue shows,
+        ' The menu opens the report for the signed-in company: company 2's issue shows,
         ' company 1's does not.
         Exec(_conn, "INSERT INTO accountmaster (trnasid, acname) VALUES (1, 'ALPHA'), (2, 'BETA');" &
              "INSERT INTO billmaster (trnasid, coid, menutype, actrnasid) VALUES (10, 1, 3200, 1), (13, 2, 3200, 2);" &

@@ -4,7 +4,7 @@ Imports RaldaDor.Services
 Imports Xunit
 
 ''' <summary>
-''' The stored procedures of table.sql (issue 21) under the program's own callers in
+''' The stored procedures of table.sql under the program's own callers in
 ''' RaldaDor.Services.Fetch, against a scratch year database loaded from table.sql the way
 ''' table.bat loads it. Needs MariaDB on 127.0.0.1:3310 and the mysql client.
 ''' </summary>

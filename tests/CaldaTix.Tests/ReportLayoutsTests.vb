@@ -423,7 +423,7 @@ Public Class ReportLayoutsTests
 
     <Fact>
     Public Sub ProductStock_OnWeight_OpensWithOpeningStockLessEarlierOutward_AndSplitsThePeriod()
-        ' Issue 112: 5 kg opening stock and a 2 kg sale before May, then a 4 kg purchase and a 1 kg
+        ' 5 kg opening stock and a 2 kg sale before May, then a 4 kg purchase and a 1 kg
         ' sale, grouped by item.
         Using db As New P88YearDb("rl_prostock_weight")
             db.Exec("INSERT INTO menumaster (trnasid,menudesc,menutype,trans_type) VALUES (1,'PURCHASE',101,'INWARD'),(2,'SALES',201,'OUTWARD');" &

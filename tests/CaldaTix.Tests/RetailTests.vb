@@ -124,7 +124,7 @@ Public Class RetailTests
         End Using
     End Sub
 
-    ''' <summary>Merged lines of one item keep their fractional metres: 2.5 and 1.25 make 3.75 (issue 112).</summary>
+    ''' <summary>Merged lines of one item keep their fractional metres: 2.5 and 1.25 make 3.75.</summary>
     <Fact>
     Public Sub PurchaseReturnMergesFractionalQuantities()
         Using conn As MySqlConnection = NewYearDatabase(), closer As Timer = CloseDialogsSoon()

@@ -409,7 +409,7 @@ Public Class StandInJobsTests
                        Dim col As Func(Of String, Integer) = Function(n) CInt(cols.GetType.GetField(n).GetValue(cols))
                        grid(1, col("account")) = "RAM TEXTILES" : grid(1, col("acid")) = 7 : grid(1, col("dramt")) = 300
                        MiscDb.Run(f, "InsertNewRow")
-                       ' The new line offsets the debit (issue 112).
+                       ' The new line offsets the debit.
                        Assert.Equal("CR 0 300", grid.GetDataDisplay(2, col("drcr")) & " " & Val(grid(2, col("dramt"))) & " " & Val(grid(2, col("cramt"))))
                        f.Close()
                    End Using

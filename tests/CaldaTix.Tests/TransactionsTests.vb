@@ -847,7 +847,7 @@ Public Class TransactionsTests
 
     ''' <summary>
     ''' A catalogue order on a pad with a SCREEN NAME column (ITEM_SCREEN_NAME): COTTON SHIRTING picked
-    ''' into the line takes its item code, and the order is saved with the line (issue 110).
+    ''' into the line takes its item code, and the order is saved with the line.
     ''' </summary>
     <Fact>
     Public Sub CatalogueOrderOnAPadWithScreenNameSavesThePickedItem()
@@ -861,7 +861,7 @@ Public Class TransactionsTests
                           End Sub)
     End Sub
 
-    ''' <summary>A retail purchase whose first line is left blank still saves the line below it (issue 112).</summary>
+    ''' <summary>A retail purchase whose first line is left blank still saves the line below it.</summary>
     <Fact>
     Public Sub RetailPurchaseSavesTheLinesBelowABlankFirstLine()
         InCompany(Sub(main, shown)
@@ -882,7 +882,7 @@ Public Class TransactionsTests
                   End Sub)
     End Sub
 
-    ''' <summary>Cheque Return reopens a bill that the returned cheque alone settled: its ledger rows are untallied (issue 112).</summary>
+    ''' <summary>Cheque Return reopens a bill that the returned cheque alone settled: its ledger rows are untallied.</summary>
     <Fact>
     Public Sub ChequeReturnUntalliesABillSettledOnlyByTheCheque()
         InCompany(Sub(main, shown)

@@ -698,7 +698,7 @@ INSERT IGNORE INTO `statemaster` (`TrnasID`,`StName`,`ST_CODE`,`STCODE`) VALUES
   (37,'OTHER TERRITORY','97','97');
 
 
--- Stored procedures that the entry screens call by name (CommandType.StoredProcedure), issue 21.
+-- Stored procedures that the entry screens call by name (CommandType.StoredProcedure).
 -- Parameters are named as the callers add them; an Insert_/Update_ procedure writes the column
 -- that its parameter names. Routines keep the program's sql-mode less STRICT_TRANS_TABLES: the
 -- screens send '' for empty numeric cells and fixed placeholder dates, which go in as 0/the date.

@@ -1,4 +1,4 @@
--- Year database garretra<YYYY><YYYY+1> (schema of issue 20): every table the code's SQL uses there,
+-- Year database garretra<YYYY><YYYY+1>: every table the code's SQL uses there,
 -- with the keys the code relies on, the views it reads and the rows a new company's year needs.
 -- Loaded into the new year database by table.bat (mysql <db> < table.sql); no CREATE DATABASE/USE.
 
@@ -3098,7 +3098,7 @@ INSERT IGNORE INTO `menu_run` (`TrnasID`,`menu_parent`,`menu_descr`,`q_desc`,`Re
   (4040,4000,'AGENCY PENDING LIST (NEW)','AGENCY PENDING LIST (NEW)',4040);
 
 
--- Stored procedures that the entry screens call by name (CommandType.StoredProcedure), issue 21.
+-- Stored procedures that the entry screens call by name (CommandType.StoredProcedure).
 -- Parameters are named as the callers add them; an Insert_/Update_ procedure writes the column
 -- that its parameter names. Routines keep the program's sql-mode less STRICT_TRANS_TABLES: the
 -- screens send '' for empty numeric cells and fixed placeholder dates, which go in as 0/the date.
