@@ -145,7 +145,7 @@ Partial Public Class DataSaver
         Return returnres
     End Function
 
-    ' EscapeSqlText is declared once for the whole partial class, in DataSaver.29.vb.
+    ' EscapeSqlText is declared once for the whole partial class, in DataSaver.DoctorsAndDiagnosis.vb.
 
     Public Enum ModuleTypes As Integer
         GRAYPURCHASE = 0
