@@ -2,7 +2,7 @@ Imports MySql.Data.MySqlClient
 
 Partial Public Class compmstform
 
-    ' compmstform.5.vb calls the data services of the form's Services (RaldaDor.Services.Fetch)
+    ' compmstform.LoadAndDelete.vb calls the data services of the form's Services (RaldaDor.Services.Fetch)
     ' by their bare names, as the other pieces call them through Services.
     Private Function ExecuteQuery(ByVal Query As String, Optional ByVal mysqlConn As MySqlConnection = Nothing) As DataSet
         Return Services.ExecuteQuery(Query, mysqlConn)
