@@ -7,7 +7,7 @@ Imports C1.Win.C1FlexGrid
 ' from there and fitted to this form's grids and fields.
 Partial Public Class salesfrm
 
-    ' (from 049_salereturn/src/salereturnfrm.18.vb)
+    ' (from 049_salereturn/src/salereturnfrm.SaveInBillMaster.vb)
     ''' <summary>
     ''' Writes a new bill master row and returns its id (0 on failure). Without the optional values it is
     ''' this screen's bill; the copy to another company (btn_cop_copy) passes the target voucher and bill
@@ -130,7 +130,7 @@ Partial Public Class salesfrm
         End Try
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.19.vb)
+    ' (from 049_salereturn/src/salereturnfrm.SaveBillTransactions.vb)
     ''' <summary>
     ''' Function responsible to save bills item details
     ''' </summary>
@@ -343,7 +343,7 @@ Partial Public Class salesfrm
         Return isSuccess
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.19.vb)
+    ' (from 049_salereturn/src/salereturnfrm.SaveBillTransactions.vb)
     ''' <summary>
     ''' Function responsible to save bill add less transactions
     ''' </summary>
@@ -430,7 +430,7 @@ Partial Public Class salesfrm
         Return isSuccess
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.4.vb)
+    ' (from 049_salereturn/src/salereturnfrm.InitilizeGrd.vb)
     ''' <summary>
     ''' This sets up every grid on the form and returns True only if all steps finish. On an
     ''' exception it reports through Exceptions and returns False, and the grids may then be only
@@ -745,7 +745,7 @@ Partial Public Class salesfrm
         Return lRetval
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.6.vb)
+    ' (from 049_salereturn/src/salereturnfrm.EntryGridEdit.vb)
     Private Function SearchColumns(ByVal fldName As String) As Boolean
         Dim funcret As Boolean = False
         For Cols As Integer = 0 To flx_Entry.Cols.Count - 1
@@ -757,7 +757,7 @@ Partial Public Class salesfrm
         Return funcret
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.9.vb)
+    ' (from 049_salereturn/src/salereturnfrm.CalculateAddLessValue.vb)
     ''' <summary>
     ''' Works out the add/less amount and running output for row mRow of flx_AddLess. It returns
     ''' True when the row was computed and False when the base it needs is missing or the expression
@@ -982,7 +982,7 @@ Partial Public Class salesfrm
         Return tmpVal
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.18.vb)
+    ' (from 049_salereturn/src/salereturnfrm.SaveInBillMaster.vb)
     Private Function GetGrossAmt() As Double
         GetGrossAmt = 0
         For pCol As Integer = 0 To flx_ETotals.Cols.Count - 1
@@ -996,7 +996,7 @@ Partial Public Class salesfrm
         Next
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.18.vb)
+    ' (from 049_salereturn/src/salereturnfrm.SaveInBillMaster.vb)
     Private Function GetHateCode(ByVal pHate As String) As Integer
         GetHateCode = 0
         Try
@@ -1019,7 +1019,7 @@ Partial Public Class salesfrm
         End Try
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.18.vb)
+    ' (from 049_salereturn/src/salereturnfrm.SaveInBillMaster.vb)
     Private Function GetNumeralBillNo(Optional ByVal pBillText As String = "") As Integer
         Dim TempNumber As String = "0"
         Dim TempChar As Object
@@ -1043,7 +1043,7 @@ Partial Public Class salesfrm
         Return Int32.Parse(TempNumber)
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.19.vb)
+    ' (from 049_salereturn/src/salereturnfrm.SaveBillTransactions.vb)
     ''' <summary>
     ''' Function responsible to get total pcs. from entry grid
     ''' </summary>
@@ -1071,7 +1071,7 @@ Partial Public Class salesfrm
         End Try
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.19.vb)
+    ' (from 049_salereturn/src/salereturnfrm.SaveBillTransactions.vb)
     ''' <summary>
     ''' Function responsible to get total qty from entry grid
     ''' </summary>
@@ -1097,7 +1097,7 @@ Partial Public Class salesfrm
         End Try
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.18.vb)
+    ' (from 049_salereturn/src/salereturnfrm.SaveInBillMaster.vb)
     Private Function GetTransporterCode(ByVal pTransporter As String) As Integer
         GetTransporterCode = 0
         Try
@@ -1123,7 +1123,7 @@ Partial Public Class salesfrm
         End Try
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.3.vb)
+    ' (from 049_salereturn/src/salereturnfrm.InitializeObjects.vb)
     ''' <summary>
     ''' Returns the index of the next visible column to the right whose cell on currentRow does not
     ''' use the read-only back colour _bckColor. Returns -1 when none is found, and -2 when none is
@@ -1167,7 +1167,7 @@ Partial Public Class salesfrm
         Return ColCounter
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.6.vb)
+    ' (from 049_salereturn/src/salereturnfrm.EntryGridEdit.vb)
     Private Function GetColCmbList(ByVal pfldName As String) As String
         Dim listStr As String = "|"
         Try
@@ -1222,7 +1222,7 @@ Partial Public Class salesfrm
         Services.ReleaseEditModeReserveations(CInt(Val("" & Me.Tag)), _DSerial, _mnuType, conn)
     End Sub
 
-    ' (from 049_salereturn/src/salereturnfrm.2.vb)
+    ' (from 049_salereturn/src/salereturnfrm.New.vb)
     ''' <summary>
     ''' ErrGeneratedIN names where the error arose and is shown in brackets above the message text.
     ''' </summary>
@@ -1230,7 +1230,7 @@ Partial Public Class salesfrm
         MessageBox.Show("An exception was encountered." & vbCrLf & "Please contact the Software Vendor to inform about this exception." & vbCrLf & "Sorry for the inconvenience." & vbCrLf & vbCrLf & "Exception Description: [ " & ErrGeneratedIN & " ]" & vbCrLf & ErrMsg, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
     End Sub
 
-    ' (from 047_salechallan/src/SaleChallanForm.3.vb)
+    ' (from 047_salechallan/src/SaleChallanForm.SaleOrders.vb)
     Sub SetTakaGrd()
         Dim itemscount As Integer
         Dim _Width As Integer = 0
@@ -1374,7 +1374,7 @@ Partial Public Class salesfrm
         End Try
     End Sub
 
-    ' (from 047_salechallan/src/SaleChallanForm.8.vb)
+    ' (from 047_salechallan/src/SaleChallanForm.EntryGridColumns.vb)
     Private Sub SetUnitList(ByVal mCol As Integer)
 
         Dim mSQL As String = ""
@@ -1422,7 +1422,7 @@ Partial Public Class salesfrm
         End Try
 
     End Sub
-    ' (from 049_salereturn/src/salereturnfrm.18.vb)
+    ' (from 049_salereturn/src/salereturnfrm.SaveInBillMaster.vb)
     Private Function AddItem(ByVal mrow As Integer) As Integer
         AddItem = 0
         Dim SqlText As String = ""
@@ -2021,7 +2021,7 @@ Partial Public Class salesfrm
         Next
     End Sub
 
-    ' (from 049_salereturn/src/salereturnfrm.19.vb)
+    ' (from 049_salereturn/src/salereturnfrm.SaveBillTransactions.vb)
     ''' <summary>
     ''' Function responsible to save data in GARRETRA 
     ''' </summary>

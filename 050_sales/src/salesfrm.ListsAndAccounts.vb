@@ -11,7 +11,7 @@ Partial Public Class salesfrm
     Inherits System.Windows.Forms.Form
 
 
-    ' AddLessCols stands twice in salesfrm; the build takes salesfrm.27.vb's copy, which holds the
+    ' AddLessCols stands twice in salesfrm; the build takes salesfrm.TypesAndEWay.vb's copy, which holds the
     ' ALAmount and recpay_id columns the form uses and this one lacks.
 #If False Then
     ''' <summary>
