@@ -3,7 +3,7 @@ Imports GARRETRA.Options
 
 ' The members msretrnform calls that none of its own files hold. DFILEDS, GetStringBillNo,
 ' Check_Bill_Can_Clear, EvaluatateFormulaAndTotals, ShowACTips and GetAcTipdata are those of its
-' sale sibling msform (061_GARRETRAAO, msform.5.vb and msform.7.vb), which works on the same
+' sale sibling msform (061_GARRETRAAO, msform.FormulasAndSaveData.vb and msform.RowsAndAcTips.vb), which works on the same
 ' designer controls and the same EPT columns; the rest is written from the callers.
 Partial Public Class msretrnform
     Inherits System.Windows.Forms.Form
@@ -344,7 +344,7 @@ Partial Public Class msretrnform
     End Sub
 
     ' The window's controls joined to its own routines as the sale sibling msform joins them
-    ' (msform.4.vb grid AfterEdit, MoveToNextCol, AfterRowColChange, BeforeEdit; msform.7.vb
+    ' (msform.EntryGridEvents.vb grid AfterEdit, MoveToNextCol, AfterRowColChange, BeforeEdit; msform.RowsAndAcTips.vb
     ' btn_save.Click, grid KeyDown, RemoveRow; msform.ao.vb form KeyDown, close, account box Enter/Leave).
 
     ''' <summary>
