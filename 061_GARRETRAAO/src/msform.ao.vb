@@ -4,7 +4,7 @@ Imports GARRETRA.Options
 
 ' The members msform calls that none of its own files hold. The grid helpers, the row
 ' validation, InsertNewRow and GenerateVoucher are those of its sale-return sibling
-' msretrnform (060_GARRETRAAO, msretrnform.3.vb and msretrnform.4.vb), which works on the same
+' msretrnform (060_GARRETRAAO, msretrnform.EntryPad.vb and msretrnform.ValidateRowAndVoucher.vb), which works on the same
 ' designer controls and the same EPT columns; the rest is written from the callers.
 Partial Public Class msform
     Inherits System.Windows.Forms.Form
