@@ -1,7 +1,7 @@
 Imports GARRETRA.Common.Enumerations
 
 ''' <summary>
-''' The GST report tabs whose Cases PrintData (Printer.6.vb) compares with _PRINTMODEL. Each value
+''' The GST report tabs whose Cases PrintData (Printer.PrintData.vb) compares with _PRINTMODEL. Each value
 ''' is the value of the print model of the same report (the same Reports folder in
 ''' SetReportPath), so the Case runs for that model.
 ''' </summary>
