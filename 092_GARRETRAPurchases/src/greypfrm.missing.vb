@@ -3,10 +3,10 @@ Imports MySql.Data.MySqlClient
 Imports GARRETRA.Common
 
 ' Types of the grey purchase form that its other pieces use and that are not in the checkout; the
-' purchase form (purchasefrm.16.vb) declares the same ones for itself.
+' purchase form (purchasefrm.OrdersAndGST.vb) declares the same ones for itself.
 Partial Public Class greypfrm
 
-    ''' <summary>Column indexes of the pending voucher grid (flx_inw_vhers), set in greypfrm.4.vb.</summary>
+    ''' <summary>Column indexes of the pending voucher grid (flx_inw_vhers), set in greypfrm.EditMeNow.vb.</summary>
     Private Structure grdcols
         Dim srno As Integer
         Dim sel As Integer
