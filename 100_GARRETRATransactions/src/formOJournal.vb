@@ -17,7 +17,7 @@ Partial Public Class formOJournal
     Private _COMN_FNC As comfunc
     Private validator As verify
     ' The other form fields (USER_ID, AC_YEAR, EDIT_MODE, EditMode, _MNU_TYPE, _billid, ...) are
-    ' declared with their starting values in formOJournal.2.vb.
+    ' declared with their starting values in formOJournal.SetupAndSave.vb.
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
