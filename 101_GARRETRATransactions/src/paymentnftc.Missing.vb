@@ -454,7 +454,7 @@ Partial Public Class paymentnftc
 #End Region
 
 
-    ' The handlers below are the ones PaymentVoucherForm carries in PaymentVoucherForm.4.vb
+    ' The handlers below are the ones PaymentVoucherForm carries in PaymentVoucherForm.FormEvents.vb
     ' (closing, keys, layout, main account, balance, slip number), then the grids' own keys.
 
     Private Sub paymentnftc_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
