@@ -268,7 +268,7 @@ Partial Public Class ReceiptAdvFrm
     End Sub
 
     ' Receipt side: a bill row carries its amount in DrAmount and a receipt row pays it off in
-    ' CrAmount (ReceiptAdvFrm.4/.5), so the balance here is debit minus credit, the mirror of
+    ' CrAmount (ReceiptAdvFrm.BillSelection/.EntryTypesAndAddLess), so the balance here is debit minus credit, the mirror of
     ' the payment slip.
     Private Sub SetGrdSrNosAndTotals()
         Dim sumCr, sumDr, Bal As Double
