@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Menu types that the main window passes to screens it opens from fixed menu items rather than
-''' from menumaster rows (MDI_frm_Main.19.vb). Each is the first menu type of the range that the
-''' Transactions menu builder gives the same kind of voucher (MDI_frm_Main.4.vb), or the type that
+''' from menumaster rows (MDI_frm_Main.InventoryAgencyAndMiscMenus.vb). Each is the first menu type of the range that the
+''' Transactions menu builder gives the same kind of voucher (MDI_frm_Main.TransactionMenuDropDown.vb), or the type that
 ''' the screen itself reads back.
 ''' </summary>
 Public Enum VOUCHER_TYPE As Integer
