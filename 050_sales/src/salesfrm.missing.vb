@@ -1396,7 +1396,7 @@ Partial Public Class salesfrm
 
     End Sub
 
-    ' (from 092_GARRETRAPurchases/src/purchasefrm.3.vb)
+    ' (from 092_GARRETRAPurchases/src/purchasefrm.InitializeObjects.vb)
     ''' <summary>
     ''' An acid of 0 always hides the panel, whatever mshow is.
     ''' </summary>
@@ -1461,7 +1461,7 @@ Partial Public Class salesfrm
         End Try
     End Function
 
-    ' (from 092_GARRETRAPurchases/src/purchasefrm.3.vb)
+    ' (from 092_GARRETRAPurchases/src/purchasefrm.InitializeObjects.vb)
     Private Sub GetAcInfo(ByVal acid As Integer, ByVal conn As MySql.Data.MySqlClient.MySqlConnection)
         Try
             ' If several rows come back, the last one's values stay on screen. With no rows, the

@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' The GST register report (081 repGSTREGISTER), as the printer fills it (Printer.6: a DataSet
+''' The GST register report (081 repGSTREGISTER), as the printer fills it (Printer.PrintData: a DataSet
 ''' "GST_REG" as its DataSource): its detail rows show the bills and its total row sums the
 ''' taxable amounts of the rows it was given.
 ''' </summary>
