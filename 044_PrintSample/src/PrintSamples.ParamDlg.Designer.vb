@@ -1,4 +1,0 @@
-Partial Class PrintSamples
-    Inherits MIVOTOR.ParamDlg
-
-End Class

@@ -1,4 +1,0 @@
-Partial Class xtraProRegbills
-    Inherits DevExpress.XtraEditors.XtraForm
-
-End Class

@@ -1,2 +1,0 @@
-Partial Class itemledgrform
-End Class

@@ -1,4 +1,0 @@
-Partial Class Purchasefrm
-    Inherits DevExpress.XtraEditors.XtraForm
-
-End Class

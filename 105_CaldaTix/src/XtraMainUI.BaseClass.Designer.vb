@@ -1,4 +1,0 @@
-Partial Class XtraMainUI
-    Inherits DevExpress.XtraEditors.XtraForm
-
-End Class
