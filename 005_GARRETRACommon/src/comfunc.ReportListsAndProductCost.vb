@@ -4,7 +4,7 @@ Imports DevExpress.XtraEditors
 
 ''' <summary>
 ''' Members of comfunc that the report windows of the printing parts (083, 086, 087) call besides
-''' those of comfunc.p88.vb: the layout a report was last left with, and party-group and menu
+''' those of comfunc.ReportLayoutsAndFilters.vb: the layout a report was last left with, and party-group and menu
 ''' lists for IN (...) conditions, the cost of an item by a valuation method, and Dispose for the
 ''' windows that release their helpers on closing.
 ''' </summary>
