@@ -1180,7 +1180,7 @@ Partial Public Class salesfrm
         Return listStr
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.Missing.vb)
+    ' (from 049_salereturn/src/salereturnfrm.MiscInfoAndBillMaster.vb)
     ''' <summary>Index of the entry grid column named sColName (any case), -1 when there is none.</summary>
     Private Function FindColumn(ByVal sColName As String) As Integer
         FindColumn = -1
@@ -1193,7 +1193,7 @@ Partial Public Class salesfrm
         End With
     End Function
 
-    ' (from 049_salereturn/src/salereturnfrm.Missing.vb)
+    ' (from 049_salereturn/src/salereturnfrm.MiscInfoAndBillMaster.vb)
     ''' <summary>
     ''' Expects the generated string as "voucher;bill;id" split on ";". Gen(0) must parse as an
     ''' integer for CInt, and Gen(2) must parse for Integer.Parse.
