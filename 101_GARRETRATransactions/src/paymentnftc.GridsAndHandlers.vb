@@ -1,7 +1,7 @@
 ' Routines of the NFTC payment slip that the part did not ship. The slip is PaymentVoucherForm
 ' with two more cheque columns (transaction type, instrument date); these routines are the ones
-' PaymentVoucherForm.Missing.vb holds, plus the handlers and helpers PaymentVoucherForm has in
-' its own files (.4: AlignCtrls, SetAcBalance, closing, keys, main account, slip number).
+' PaymentVoucherForm.GridsAndBillBalances.vb holds, plus the handlers and helpers PaymentVoucherForm has in
+' its own files (.FormEvents: AlignCtrls, SetAcBalance, closing, keys, main account, slip number).
 Imports C1.Win.C1FlexGrid
 Imports MySql.Data.MySqlClient
 

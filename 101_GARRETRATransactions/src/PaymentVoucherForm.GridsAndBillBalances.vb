@@ -1,5 +1,5 @@
 ' Routines of the payment voucher slip that the part did not ship, written from what their
-' callers pass and read. paymentnftc (paymentnftc.Missing.vb) is the same slip with two more
+' callers pass and read. paymentnftc (paymentnftc.GridsAndHandlers.vb) is the same slip with two more
 ' cheque columns and carries the same routines.
 Imports C1.Win.C1FlexGrid
 Imports MySql.Data.MySqlClient
