@@ -1,6 +1,6 @@
 ' Routines of the receipt slip that the part did not ship. ReceiptShortForm is the twin of
 ' PaymentVoucherForm (101): the routines below are the payment slip's (PaymentVoucherForm's own
-' files and PaymentVoucherForm.Missing.vb), on the receipt grid (flx_rec_entry) and the receipt
+' files and PaymentVoucherForm.GridsAndBillBalances.vb), on the receipt grid (flx_rec_entry) and the receipt
 ' table (DTBLE_RECEIPTS); a receipt line keeps its amount on the credit side.
 Imports C1.Win.C1FlexGrid
 Imports MySql.Data.MySqlClient

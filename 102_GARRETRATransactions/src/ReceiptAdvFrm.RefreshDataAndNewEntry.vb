@@ -1,5 +1,5 @@
 ' Routines of the receipt slip that the part did not ship. ReceiptAdvFrm is the twin of
-' PaymentAdvfrm (101); these are the routines PaymentAdvfrm.Missing.vb writes for it, with the
+' PaymentAdvfrm (101); these are the routines PaymentAdvfrm.GridsAndRefreshData.vb writes for it, with the
 ' receipt's sale bills, plus the balances shown and the form's reset for a new slip.
 Imports C1.Win.C1FlexGrid
 Imports MySql.Data.MySqlClient
