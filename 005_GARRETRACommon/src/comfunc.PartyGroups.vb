@@ -2,7 +2,7 @@ Imports MySql.Data.MySqlClient
 
 ''' <summary>
 ''' Members of comfunc that the agency parts (054 lister, 055, 084, 086) and the final ledger (020)
-''' call: party groups and comma lists for IN (...) conditions, and the default print layout.
+''' call: party groups and comma lists for IN (...) conditions.
 ''' </summary>
 Partial Public Class comfunc
 
