@@ -6,7 +6,7 @@ namespace GARRETRA.Reports
 	{
 		private System.ComponentModel.IContainer components = null;
 
-		// The form's state, as the constructor, ShowMeNow and CloseMe in payregform.2.designer.cs set it.
+		// The form's state, as the constructor, ShowMeNow and CloseMe in payregform.Selection.cs set it.
 		private int _USERID;
 		private string _DATABASENAME;
 		private string PARTY_ADDRESS;
