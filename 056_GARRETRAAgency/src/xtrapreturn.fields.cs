@@ -1,6 +1,6 @@
 // The declarations of the agency purchase return (xtraPReturn) that its designer and pieces use and
 // that are not in the checkout: the backing fields of the controls whose properties are declared in
-// GARRETRA.Agency.xtraPReturn.cs, the other controls of the designer, and the form's state.
+// xtraPReturn.Form.cs, the other controls of the designer, and the form's state.
 using System;
 using System.Data;
 using System.Drawing;
