@@ -119,9 +119,8 @@ namespace GARRETRA.Reports
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
 				result = " ";
-				MessageBox.Show(ex2.Message, MyProject.Application.Info.Title + " - GetWHERE", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+				MessageBox.Show(ex.Message, MyProject.Application.Info.Title + " - GetWHERE", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 				ProjectData.ClearProjectError();
 			}
 			return result;
@@ -143,9 +142,8 @@ namespace GARRETRA.Reports
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
 				result = "";
-				MessageBox.Show("[GetColName]\r\n" + ex2.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+				MessageBox.Show("[GetColName]\r\n" + ex.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 				ProjectData.ClearProjectError();
 			}
 			return result;
@@ -177,9 +175,8 @@ namespace GARRETRA.Reports
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
 				result = "";
-				MessageBox.Show(ex2.Message, MyProject.Application.Info.Title + " - GetORDERBY", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+				MessageBox.Show(ex.Message, MyProject.Application.Info.Title + " - GetORDERBY", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 				ProjectData.ClearProjectError();
 			}
 			return result;
@@ -245,9 +242,8 @@ namespace GARRETRA.Reports
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
 				result = "";
-				MessageBox.Show(ex2.Message, MyProject.Application.Info.Title + " - GetHAVING", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+				MessageBox.Show(ex.Message, MyProject.Application.Info.Title + " - GetHAVING", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 				ProjectData.ClearProjectError();
 			}
 			return result;
@@ -320,7 +316,6 @@ namespace GARRETRA.Reports
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
 				ProjectData.ClearProjectError();
 			}
 			finally
@@ -354,8 +349,7 @@ namespace GARRETRA.Reports
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
-				MessageBox.Show("Routines: [GetTemplates]\r\n" + ex2.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+				MessageBox.Show("Routines: [GetTemplates]\r\n" + ex.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 				ProjectData.ClearProjectError();
 			}
 			finally
@@ -385,9 +379,8 @@ namespace GARRETRA.Reports
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
 				result = false;
-				MessageBox.Show("Routines: [AddTemplates]\r\n" + ex2.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+				MessageBox.Show("Routines: [AddTemplates]\r\n" + ex.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 				ProjectData.ClearProjectError();
 			}
 			return result;
@@ -405,8 +398,7 @@ namespace GARRETRA.Reports
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
-				MessageBox.Show("Routines: [AddNavGroups]\r\n" + ex2.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+				MessageBox.Show("Routines: [AddNavGroups]\r\n" + ex.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 				ProjectData.ClearProjectError();
 			}
 			return navBarGroup;
@@ -424,8 +416,7 @@ namespace GARRETRA.Reports
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
-				MessageBox.Show("Routines: [AddNavGroupItem]\r\n" + ex2.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+				MessageBox.Show("Routines: [AddNavGroupItem]\r\n" + ex.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 				ProjectData.ClearProjectError();
 			}
 			return navBarItem;
