@@ -58,9 +58,8 @@ namespace millin
             catch (System.Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex1 = ex;
                 functionReturnValue = false;
-                Exceptions(ex1.Message, "ValidateEntries");
+                Exceptions(ex.Message, "ValidateEntries");
                 ProjectData.ClearProjectError();
             }
 
@@ -253,8 +252,7 @@ namespace millin
             catch (System.Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex1 = ex;
-                Exceptions(ex1.Message, "Save/UpdateCLK");
+                Exceptions(ex.Message, "Save/UpdateCLK");
                 ProjectData.ClearProjectError();
             }
             finally
@@ -445,8 +443,7 @@ namespace millin
             catch (System.Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex1 = ex;
-                Exceptions(ex1.Message, "PrintCall");
+                Exceptions(ex.Message, "PrintCall");
                 ProjectData.ClearProjectError();
             }
             finally
@@ -522,9 +519,8 @@ namespace millin
             catch (System.Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex1 = ex;
                 functionReturnValue = false;
-                Exceptions(ex1.Message, "SaveBillAddLessTransactions");
+                Exceptions(ex.Message, "SaveBillAddLessTransactions");
                 ProjectData.ClearProjectError();
             }
             finally
@@ -571,9 +567,8 @@ namespace millin
             catch (System.Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex1 = ex;
                 functionReturnValue = false;
-                Exceptions(ex1.Message, "SaveGARRETRABillTransactions");
+                Exceptions(ex.Message, "SaveGARRETRABillTransactions");
                 ProjectData.ClearProjectError();
             }
             finally

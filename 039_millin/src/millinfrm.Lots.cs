@@ -50,8 +50,7 @@ namespace millin
                 {
                     // Any failure is only shown to the user, and updates that already ran stay
                     // applied, because no transaction wraps the loop.
-                    var withBlock = ex;
-                    _ = global::System.Windows.Forms.MessageBox.Show((string)withBlock.Message, "DelData", global::System.Windows.Forms.MessageBoxButtons.OK);
+                    _ = global::System.Windows.Forms.MessageBox.Show(ex.Message, "DelData", global::System.Windows.Forms.MessageBoxButtons.OK);
                 }
             }
         }
@@ -512,10 +511,7 @@ namespace millin
                                     SearchAddLessDescription(sTxt, rw, true);
                                     functionReturnValue = CalculateNETAmount(false);
                                     _ = flx_AddLess.Focus();
-                                    {
-                                        var withBlock1 = flx_AddLess;
-                                        withBlock1.Col = flxALCols.RateAmount;
-                                    }
+                                    flx_AddLess.Col = flxALCols.RateAmount;
                                 }
                             }
                             else
@@ -528,10 +524,7 @@ namespace millin
                                 SearchAddLessDescription(sTxt, rw, true);
                                 functionReturnValue = CalculateNETAmount(false);
                                 _ = flx_AddLess.Focus();
-                                {
-                                    var withBlock3 = flx_AddLess;
-                                    withBlock3.Col = flxALCols.RateAmount;
-                                }
+                                flx_AddLess.Col = flxALCols.RateAmount;
                             }
                         }
                     }
