@@ -374,8 +374,7 @@ namespace GARRETRA.Agency
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
-                XtraMessageBox.Show("[New]" + ex2.Message, My.MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Hand);
+                XtraMessageBox.Show("[New]" + ex.Message, My.MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Hand);
                 CloseMe();
                 ProjectData.ClearProjectError();
             }
@@ -546,10 +545,9 @@ namespace GARRETRA.Agency
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 // Any setup error is reported with the "[SetCtrls]" prefix, and the form then
                 // carries on with whatever was set before the failure.
-                XtraMessageBox.Show("[SetCtrls]\r\n" + ex2.Message, My.MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Hand);
+                XtraMessageBox.Show("[SetCtrls]\r\n" + ex.Message, My.MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Hand);
                 ProjectData.ClearProjectError();
             }
         }

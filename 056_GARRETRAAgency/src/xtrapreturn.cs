@@ -63,8 +63,7 @@ namespace GARRETRA.Agency
 						{
 							mySqlDataAdapter.Fill(ds);
 						}
-						bool flag2 = ds.Rows.Count > 0;
-						if (flag2)
+						if (ds.Rows.Count > 0)
 						{
 							using (dialogfrm dialogfrm = new dialogfrm())
 							{
@@ -74,13 +73,11 @@ namespace GARRETRA.Agency
 								// When copies is 0, nothing prints and no message is shown.
 								if (copies > 0)
 								{
-									bool flag = Operators.CompareString(strFormat, "", false) != 0;
-									if (flag)
+									if (Operators.CompareString(strFormat, "", false) != 0)
 									{
-										int num = copies;
 										// A new PrintSamples is built and disposed for each copy,
 										// so three copies run three separate print jobs.
-										for (int i = 1; i <= num; i++)
+										for (int i = 1; i <= copies; i++)
 										{
 											using (PrintSamples printSamples = new PrintSamples(this._Services.GetConnectedDatabaseName))
 											{
@@ -91,8 +88,7 @@ namespace GARRETRA.Agency
 												// second. For "ABC(XYZ)" that is "XYZ" and "ABC". A
 												// format with no '(' prints nothing and shows no
 												// message.
-												bool flag4 = strFormat.ToString().Split(new char[] { '(' }).Length > 1;
-												if (flag4)
+												if (strFormat.ToString().Split(new char[] { '(' }).Length > 1)
 												{
 													printSamples.ShowMe(strFormat.ToString().Split(new char[] { '(' })[1].Substring(0, strFormat.ToString().Split(new char[] { '(' })[1].Length - 1), strFormat.ToString().Split(new char[] { '(' })[0], "", 0, 1, true);
 												}
@@ -122,8 +118,7 @@ namespace GARRETRA.Agency
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
-				XtraMessageBox.Show("[PrintCall]\r\n" + ex2.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Hand);
+				XtraMessageBox.Show("[PrintCall]\r\n" + ex.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Hand);
 				ProjectData.ClearProjectError();
 			}
 			finally
@@ -145,16 +140,14 @@ namespace GARRETRA.Agency
 			// purchase bill, letters and digits open the bill lookup, space (32) always opens it,
 			// and Enter (13) opens it only when no bill is chosen yet.
 			int num = Strings.Asc(Conversions.ToString(e.KeyChar).ToUpper());
-			bool flag = num == 46;
-			if (flag)
+			if (num == 46)
 			{
 				this.TXT_PURC_BILL.Text = "";
 				this.TXT_PURC_BILL.Tag = 0;
 			}
 			else
 			{
-				flag = ((num >= 65 && num <= 90) || (num >= 96 && num <= 105) || (num >= 48 && num <= 57));
-				if (flag)
+				if ((num >= 65 && num <= 90) || (num >= 96 && num <= 105) || (num >= 48 && num <= 57))
 				{
 					// Handled stops the typed key from reaching the text box, because the lookup
 					// fills the text itself.
@@ -164,11 +157,9 @@ namespace GARRETRA.Agency
 					// DateTime.Parse throws here, outside any try. The boolean argument is true
 					// once this return has a saved bill id in TXT_BILNO.Tag.
 					DataTable dataTable = checked(xtraagbillister.xShow(this.MdiParent, this.TXT_PURC_BILL.Text, this._COMPANYID, (int)Math.Round(Conversion.Val((this.TXT_CUSTOMER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_CUSTOMER.Tag))), (int)Math.Round(Conversion.Val((this.TXT_SUPPLIER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_SUPPLIER.Tag))), DateTime.Parse(this.TXT_BIL_DT.Text), this._CONN, "", "", Conversions.ToBoolean(Interaction.IIf(Conversion.Val((this.TXT_BILNO.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag)) == 0.0, false, true)), false, false, false));
-					bool flag2 = !Information.IsNothing(dataTable);
-					if (flag2)
+					if (!Information.IsNothing(dataTable))
 					{
-						bool flag3 = dataTable.Rows.Count > 0;
-						if (flag3)
+						if (dataTable.Rows.Count > 0)
 						{
 							this.TXT_PURC_BILL.Text = Conversions.ToString(dataTable.Rows[0]["BILL"]);
 							// Tag keeps the bill id as the double that Val returns, and readers
@@ -186,17 +177,14 @@ namespace GARRETRA.Agency
 				}
 				else
 				{
-					flag = (num == 32);
-					if (flag)
+					if (num == 32)
 					{
 						e.Handled = true;
 						xtraagbillister xtraagbillister3 = new xtraagbillister();
 						DataTable dataTable3 = checked(xtraagbillister3.xShow(this.MdiParent, this.TXT_PURC_BILL.Text, this._COMPANYID, (int)Math.Round(Conversion.Val((this.TXT_CUSTOMER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_CUSTOMER.Tag))), (int)Math.Round(Conversion.Val((this.TXT_SUPPLIER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_SUPPLIER.Tag))), DateTime.Parse(this.TXT_BIL_DT.Text), this._CONN, "", "", Conversions.ToBoolean(Interaction.IIf(Conversion.Val((this.TXT_BILNO.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag)) == 0.0, false, true)), false, false, false));
-						bool flag5 = !Information.IsNothing(dataTable3);
-						if (flag5)
+						if (!Information.IsNothing(dataTable3))
 						{
-							bool flag6 = dataTable3.Rows.Count > 0;
-							if (flag6)
+							if (dataTable3.Rows.Count > 0)
 							{
 								this.TXT_PURC_BILL.Text = Conversions.ToString(dataTable3.Rows[0]["BILL"]);
 								this.TXT_PURC_BILL.Tag = Conversion.Val((dataTable3.Rows[0]["BILLID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(dataTable3.Rows[0]["BILLID"]));
@@ -209,18 +197,15 @@ namespace GARRETRA.Agency
 					}
 					else
 					{
-						flag = (num == 13);
-						if (flag)
+						if (num == 13)
 						{
 							// Once a bill id is set, Enter only moves focus to the grid.
-							bool flag7 = Conversion.Val((this.TXT_PURC_BILL.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_PURC_BILL.Tag)) == 0.0;
-							if (flag7)
+							if (Conversion.Val((this.TXT_PURC_BILL.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_PURC_BILL.Tag)) == 0.0)
 							{
 								e.Handled = true;
 								xtraagbillister xtraagbillister4 = new xtraagbillister();
 								DataTable dataTable4 = checked(xtraagbillister4.xShow(this.MdiParent, this.TXT_PURC_BILL.Text, this._COMPANYID, (int)Math.Round(Conversion.Val((this.TXT_CUSTOMER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_CUSTOMER.Tag))), (int)Math.Round(Conversion.Val((this.TXT_SUPPLIER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_SUPPLIER.Tag))), DateTime.Parse(this.TXT_BIL_DT.Text), this._CONN, "", "", Conversions.ToBoolean(Interaction.IIf(Conversion.Val((this.TXT_BILNO.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag)) == 0.0, false, true)), false, false, false));
-								bool flag8 = !Information.IsNothing(dataTable4) && dataTable4.Rows.Count > 0;
-								if (flag8)
+								if (!Information.IsNothing(dataTable4) && dataTable4.Rows.Count > 0)
 								{
 									this.TXT_PURC_BILL.Text = Conversions.ToString(dataTable4.Rows[0]["BILL"]);
 									this.TXT_PURC_BILL.Tag = Conversion.Val((dataTable4.Rows[0]["BILLID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(dataTable4.Rows[0]["BILLID"]));
@@ -258,8 +243,7 @@ namespace GARRETRA.Agency
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
-				XtraMessageBox.Show("[LoadTransport]\r\n" + ex2.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Hand);
+				XtraMessageBox.Show("[LoadTransport]\r\n" + ex.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Hand);
 				ProjectData.ClearProjectError();
 			}
 			finally
@@ -272,12 +256,9 @@ namespace GARRETRA.Agency
 
 		private void cmbTransp_KeyPress(object sender, KeyPressEventArgs e)
 		{
-			int num = Strings.Asc(e.KeyChar);
-			bool flag = num == 13;
-			if (flag)
+			if (Strings.Asc(e.KeyChar) == 13)
 			{
-				flag = this.SelectTransporter();
-				if (flag)
+				if (this.SelectTransporter())
 				{
 					this.txtCases.Focus();
 				}
@@ -305,8 +286,7 @@ namespace GARRETRA.Agency
 				num = this._Services.EntryExist("transportermaster", "TrnsName='" + MySqlHelper.EscapeString(text) + "'", this._CONN, false);
 				if (num == 0L)
 				{
-					bool flag2 = XtraMessageBox.Show("Transporter doesn't exist. Do you want to add as new?", MyProject.Application.Info.Title + " - New Master Item", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) == DialogResult.Yes;
-					if (flag2)
+					if (XtraMessageBox.Show("Transporter doesn't exist. Do you want to add as new?", MyProject.Application.Info.Title + " - New Master Item", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) == DialogResult.Yes)
 					{
 						flag = true;
 					}
@@ -323,8 +303,7 @@ namespace GARRETRA.Agency
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
-				XtraMessageBox.Show("[SelectTransporter]\r\n" + ex2.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+				XtraMessageBox.Show("[SelectTransporter]\r\n" + ex.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 				ProjectData.ClearProjectError();
 			}
 			return flag;
@@ -334,8 +313,7 @@ namespace GARRETRA.Agency
 		{
 			// Numbering runs per company only when the BILL_NO_COMPANYWISE tag equals 1, and a
 			// missing tag counts as 0.
-			bool flag = Conversion.Val((this._CONFIG.get_GetTagValue(Enumerations.ConfigTags.BILL_NO_COMPANYWISE, this._CONN, 0) == null) ? "0" : RuntimeHelpers.GetObjectValue(this._CONFIG.get_GetTagValue(Enumerations.ConfigTags.BILL_NO_COMPANYWISE, this._CONN, 0))) == 1.0;
-			if (flag)
+			if (Conversion.Val((this._CONFIG.get_GetTagValue(Enumerations.ConfigTags.BILL_NO_COMPANYWISE, this._CONN, 0) == null) ? "0" : RuntimeHelpers.GetObjectValue(this._CONFIG.get_GetTagValue(Enumerations.ConfigTags.BILL_NO_COMPANYWISE, this._CONN, 0))) == 1.0)
 			{
 				ItemData2 itemData = (ItemData2)this.CMB_CUST_COMPANY.Properties.Items[this.CMB_CUST_COMPANY.SelectedIndex];
 				this._COMPANYID = itemData.b;
@@ -375,8 +353,7 @@ namespace GARRETRA.Agency
 					int num = properties.Properties.Items.Count - 1;
 					for (int i = 0; i <= num; i++)
 					{
-						bool flag = Operators.CompareString(properties.Properties.Items[i].ToString().ToUpper(), text.ToUpper(), false) == 0;
-						if (flag)
+						if (Operators.CompareString(properties.Properties.Items[i].ToString().ToUpper(), text.ToUpper(), false) == 0)
 						{
 							// Setting SelectedIndex fires the SelectedIndexChanged handler, so
 							// company-wise numbering is applied here as well.
@@ -389,16 +366,14 @@ namespace GARRETRA.Agency
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception ex2 = ex;
-				XtraMessageBox.Show("[LoadCustomerCompanyList]\r\n" + ex2.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+				XtraMessageBox.Show("[LoadCustomerCompanyList]\r\n" + ex.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 				ProjectData.ClearProjectError();
 			}
 		}
 
 		private void TXT_PURC_BILL_TextChanged(object sender, EventArgs e)
 		{
-			bool flag = this.TXT_PURC_BILL.Text.Trim().Length == 0;
-			if (flag)
+			if (this.TXT_PURC_BILL.Text.Trim().Length == 0)
 			{
 				// Resetting the id when the text is emptied makes the next Enter open the lookup
 				// again.
