@@ -386,8 +386,7 @@ namespace GARRETRA.Inventories
 			finally
 			{
 				{
-					var withBlock5 = dt;
-					withBlock5.Dispose();
+					dt.Dispose();
 				}
 				Cursor = Cursors.Default;
 			}

@@ -40,32 +40,31 @@ namespace GARRETRA.Inventories
 
         private void SetGrdColDataType(C1FlexGrid flxGrd, int mCol, string mDType, int pDecimals)
         {
-            var _with4 = flxGrd;
             // Only the first three letters decide the type, case-insensitively: "int…", "dou…" and
             // "tin…" map to int, double and bool; anything else becomes string.
             var _string = Strings.Mid(mDType, 1, 3).ToUpper();
             if (Operators.CompareString(_string, "int".ToUpper(), false) == 0)
             {
-                _with4.Cols[mCol].DataType = typeof(int);
-                _with4.Cols[mCol].StyleNew.TextAlign = TextAlignEnum.RightCenter;
+                flxGrd.Cols[mCol].DataType = typeof(int);
+                flxGrd.Cols[mCol].StyleNew.TextAlign = TextAlignEnum.RightCenter;
             }
             else if (Operators.CompareString(_string, "dou".ToUpper(), false) == 0)
             {
-                _with4.Cols[mCol].DataType = typeof(double);
+                flxGrd.Cols[mCol].DataType = typeof(double);
                 // Builds a format with pDecimals zeros after the point; for example 2 gives
                 // "0.00". With 0 it gives "0.", with no decimal places shown.
-                _with4.Cols[mCol].Format = "0." + Strings.Replace(Strings.Space(pDecimals), " ", "0", 1, -1, Constants.vbBinaryCompare);
-                _with4.Cols[mCol].StyleNew.TextAlign = TextAlignEnum.RightCenter;
+                flxGrd.Cols[mCol].Format = "0." + Strings.Replace(Strings.Space(pDecimals), " ", "0", 1, -1, Constants.vbBinaryCompare);
+                flxGrd.Cols[mCol].StyleNew.TextAlign = TextAlignEnum.RightCenter;
             }
             else if (Operators.CompareString(_string, "tin".ToUpper(), false) == 0)
             {
-                _with4.Cols[mCol].DataType = typeof(bool);
-                _with4.Cols[mCol].StyleNew.TextAlign = TextAlignEnum.CenterCenter;
+                flxGrd.Cols[mCol].DataType = typeof(bool);
+                flxGrd.Cols[mCol].StyleNew.TextAlign = TextAlignEnum.CenterCenter;
             }
             else
             {
-                _with4.Cols[mCol].DataType = typeof(string);
-                _with4.Cols[mCol].StyleNew.TextAlign = TextAlignEnum.LeftCenter;
+                flxGrd.Cols[mCol].DataType = typeof(string);
+                flxGrd.Cols[mCol].StyleNew.TextAlign = TextAlignEnum.LeftCenter;
             }
         }
 
@@ -118,12 +117,11 @@ namespace GARRETRA.Inventories
         {
             try
             {
-                var _with7 = flx;
-                int u = _with7.Rows.Count - 1;
+                int u = flx.Rows.Count - 1;
                 // Row 0 is the header; data rows get three-digit serials, for example row 7
                 // becomes "007".
                 for (int r = 1, loopTo = u; r <= loopTo; r++)
-                    _with7[r, "srno"] = r.ToString("000");
+                    flx[r, "srno"] = r.ToString("000");
             }
             catch (Exception ex)
             {
