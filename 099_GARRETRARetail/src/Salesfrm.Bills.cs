@@ -262,8 +262,7 @@ namespace GARRETRA.Retail
             dtEdit.Enabled = rbgrp_purchases.SelectedIndex != 0;
             if (rbgrp_purchases.SelectedIndex == 0)
             {
-                var _with1 = DateAndTime.Now;
-                GetSalesBill(_with1.Date.ToString());
+                GetSalesBill(DateAndTime.Now.Date.ToString());
             }
             else
             {
