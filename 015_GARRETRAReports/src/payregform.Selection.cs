@@ -335,13 +335,13 @@ namespace GARRETRA.Reports
 		private DataTable GetTemplates()
 		{
 			DataTable result = new DataTable();
-			string text = "";
+			string sql = "";
 			string database = Services.GetDBPrefix + "defaultsas";
 			try
 			{
-				text = "SELECT * FROM rep_master WHERE (rep_id=" + Conversions.ToString(_REP_ID) + ");";
+				sql = "SELECT * FROM rep_master WHERE (rep_id=" + Conversions.ToString(_REP_ID) + ");";
 				CONN.ChangeDatabase(database);
-				using (MySql.Data.MySqlClient.MySqlDataAdapter mySqlDataAdapter = new MySql.Data.MySqlClient.MySqlDataAdapter(text, CONN))
+				using (MySql.Data.MySqlClient.MySqlDataAdapter mySqlDataAdapter = new MySql.Data.MySqlClient.MySqlDataAdapter(sql, CONN))
 				{
 					mySqlDataAdapter.Fill(result);
 				}
