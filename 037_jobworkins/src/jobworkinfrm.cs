@@ -28,113 +28,113 @@ namespace jobworkins
                 {
                     if (TAKAWISE_ENTRY)
                     {
-                        var _with1 = flx_taka_Entry;
+                        var takaGrid = flx_taka_Entry;
                         // Keeps only the header row so pieces from a previously picked lot do not
                         // stay mixed in with the new ones.
-                        _with1.Rows.Count = 1;
+                        takaGrid.Rows.Count = 1;
                         // Redraw is off during the bulk fill and turned back on after the loop. If
                         // the loop throws, the catch does not restore it.
-                        _with1.Redraw = false;
+                        takaGrid.Redraw = false;
 
                         int TakaRow;
                         foreach (DataRow dr in dt.Rows)
                         {
-                            TakaRow = _with1.Rows.Add().Index;
-                            _with1[TakaRow, "Srno"] = Strings.Format(TakaRow, "000");
-                            _with1[TakaRow, "desc1"] = dr["DESC1"];
-                            _with1[TakaRow, "lotno"] = pLotNo;
-                            _with1[TakaRow, "WASTE"] = dr["WASTE"];
-                            _with1[TakaRow, "dpcs"] = dr["dpcs"];
+                            TakaRow = takaGrid.Rows.Add().Index;
+                            takaGrid[TakaRow, "Srno"] = Strings.Format(TakaRow, "000");
+                            takaGrid[TakaRow, "desc1"] = dr["DESC1"];
+                            takaGrid[TakaRow, "lotno"] = pLotNo;
+                            takaGrid[TakaRow, "WASTE"] = dr["WASTE"];
+                            takaGrid[TakaRow, "dpcs"] = dr["dpcs"];
                             // CONPCS and pcs both start out equal to the delivered pieces (dpcs),
                             // so an untouched row returns the full quantity.
-                            _with1[TakaRow, "CONPCS"] = dr["dpcs"];
-                            _with1[TakaRow, "pcs"] = dr["dpcs"];
-                            _with1[TakaRow, "ITEMCODE"] = dr["itemcode"];
-                            _with1[TakaRow, "RATE"] = dr["rate"];
-                            _with1[TakaRow, "ACITEMRATE"] = dr["rate"];
-                            _with1[TakaRow, "uid"] = dr["uid"];
-                            _with1[TakaRow, "PUR_BILL_ID"] = dr["ubillid"];
+                            takaGrid[TakaRow, "CONPCS"] = dr["dpcs"];
+                            takaGrid[TakaRow, "pcs"] = dr["dpcs"];
+                            takaGrid[TakaRow, "ITEMCODE"] = dr["itemcode"];
+                            takaGrid[TakaRow, "RATE"] = dr["rate"];
+                            takaGrid[TakaRow, "ACITEMRATE"] = dr["rate"];
+                            takaGrid[TakaRow, "uid"] = dr["uid"];
+                            takaGrid[TakaRow, "PUR_BILL_ID"] = dr["ubillid"];
                             // TAKA holds the lot's TAKAROW key. SaveTakaRows skips rows whose TAKA
                             // is zero, and RemoveTakaEntries deletes working-table rows by this
                             // value.
-                            _with1[TakaRow, "TAKA"] = pTAKAROW;
-                            _with1[TakaRow, "JCL"] = dr["JCL"];
-                            _with1[TakaRow, "JFRESH"] = dr["JFRESH"];
-                            _with1[TakaRow, "JPLAIN"] = dr["JPLAIN"];
-                            _with1[TakaRow, "JRANGE"] = dr["JRANGE"];
-                            _with1[TakaRow, "JRREMARK"] = dr["JRREMARK"];
-                            _with1[TakaRow, "JRF"] = dr["JRF"];
-                            _with1[TakaRow, "JSECOND"] = dr["JSECOND"];
-                            _with1[TakaRow, "JTYPE"] = dr["JTYPE"];
-                            _with1[TakaRow, "OUT_BILL_ID"] = dr["billid"];
+                            takaGrid[TakaRow, "TAKA"] = pTAKAROW;
+                            takaGrid[TakaRow, "JCL"] = dr["JCL"];
+                            takaGrid[TakaRow, "JFRESH"] = dr["JFRESH"];
+                            takaGrid[TakaRow, "JPLAIN"] = dr["JPLAIN"];
+                            takaGrid[TakaRow, "JRANGE"] = dr["JRANGE"];
+                            takaGrid[TakaRow, "JRREMARK"] = dr["JRREMARK"];
+                            takaGrid[TakaRow, "JRF"] = dr["JRF"];
+                            takaGrid[TakaRow, "JSECOND"] = dr["JSECOND"];
+                            takaGrid[TakaRow, "JTYPE"] = dr["JTYPE"];
+                            takaGrid[TakaRow, "OUT_BILL_ID"] = dr["billid"];
                             // Pieces already held in the working table for this lot are shown in
                             // red and kept ticked, so reopening a lot keeps what was chosen
                             // before. New pieces are ticked only outside edit mode.
                             if (GetExistedLOTTAKA(pLotNo, pTAKAROW, Conversions.ToString(dr["uid"])))
                             {
-                                _with1.GetCellRange(TakaRow, 1, TakaRow, _with1.Cols.Count - 1).StyleNew.ForeColor = Color.Red;
-                                _with1[TakaRow, fLOT.SEL] = true;
+                                takaGrid.GetCellRange(TakaRow, 1, TakaRow, takaGrid.Cols.Count - 1).StyleNew.ForeColor = Color.Red;
+                                takaGrid[TakaRow, fLOT.SEL] = true;
                             }
                             else
                             {
-                                _with1.GetCellRange(TakaRow, 1, TakaRow, _with1.Cols.Count - 1).StyleNew.ForeColor = Color.Black;
+                                takaGrid.GetCellRange(TakaRow, 1, TakaRow, takaGrid.Cols.Count - 1).StyleNew.ForeColor = Color.Black;
                                 if (EditMode)
-                                    _with1[TakaRow, fLOT.SEL] = false;
+                                    takaGrid[TakaRow, fLOT.SEL] = false;
                                 else
-                                    _with1[TakaRow, fLOT.SEL] = true;
+                                    takaGrid[TakaRow, fLOT.SEL] = true;
                             }
                         }
-                        _with1.Redraw = true;
+                        takaGrid.Redraw = true;
                         // OK stays disabled until at least one piece is ticked.
                         btn_o_ok.Enabled = ValidateTakaSel();
                     }
                     else
                     {
-                        var _with2 = flx_Entry;
+                        var entryGrid = flx_Entry;
                         // The first data row goes into the current grid row, each later one into
                         // a new row, as SaveTakaRows does with the chosen pieces.
-                        int Trow = _with2.Row;
+                        int Trow = entryGrid.Row;
                         foreach (DataRow dr in dt.Rows)
                         {
                             if (dr != dt.Rows[0])
-                                Trow = _with2.Rows.Add().Index;
+                                Trow = entryGrid.Rows.Add().Index;
                             foreach (DataColumn dc in dt.Columns)
                             {
                                 // Columns with the same name in the grid are copied straight
                                 // across. CPCS and CQTY have no matching column and are taken from
                                 // DPCS and DQTY instead.
                                 if (FindColumn(dc.ColumnName) >= 0)
-                                    _with2[Trow, dc.ColumnName] = dr[dc];
+                                    entryGrid[Trow, dc.ColumnName] = dr[dc];
                                 else
                                 {
                                     switch (dc.ColumnName.ToUpper())
                                     {
                                         case "CPCS":
                                             {
-                                                _with2[Trow, "CONPCS"] = dr["DPCS"];
+                                                entryGrid[Trow, "CONPCS"] = dr["DPCS"];
                                                 break;
                                             }
 
                                         case "CQTY":
                                             {
-                                                _with2[Trow, "CONQTY"] = dr["DQTY"];
+                                                entryGrid[Trow, "CONQTY"] = dr["DQTY"];
                                                 break;
                                             }
                                     }
                                 }
                             }
-                            _with2[Trow, "SRNO"] = Strings.Format(Trow, "000");
-                            _with2[Trow, "TAKA"] = pTAKAROW;
-                            _with2[Trow, "desc1"] = dr["DESC1"];
-                            _with2[Trow, "PUR_BILL_ID"] = dr["ubillid"];
-                            _with2[Trow, "OUT_BILL_ID"] = dr["billid"];
+                            entryGrid[Trow, "SRNO"] = Strings.Format(Trow, "000");
+                            entryGrid[Trow, "TAKA"] = pTAKAROW;
+                            entryGrid[Trow, "desc1"] = dr["DESC1"];
+                            entryGrid[Trow, "PUR_BILL_ID"] = dr["ubillid"];
+                            entryGrid[Trow, "OUT_BILL_ID"] = dr["billid"];
                             // In this branch uid carries the takarow value, not the row's uid as
                             // in the per-piece grid.
-                            _with2[Trow, "uid"] = dr["takarow"];
+                            entryGrid[Trow, "uid"] = dr["takarow"];
                             // PCS and QTY start at zero, so the user has to enter the received
                             // quantities.
-                            _with2[Trow, "PCS"] = 0;
-                            _with2[Trow, "QTY"] = 0;
+                            entryGrid[Trow, "PCS"] = 0;
+                            entryGrid[Trow, "QTY"] = 0;
                         }
 
                     }
@@ -164,13 +164,13 @@ namespace jobworkins
         {
             try
             {
-                var _with3 = flx_lots;
+                var lotGrid = flx_lots;
                 int r;
-                var loopTo = _with3.Rows.Count - 1;
+                var loopTo = lotGrid.Rows.Count - 1;
                 for (r = 1; r <= loopTo; r++)
                 {
                     if (r != mRow)
-                        _with3.SetCellCheck(r, fLOT.SEL, CheckEnum.Unchecked);
+                        lotGrid.SetCellCheck(r, fLOT.SEL, CheckEnum.Unchecked);
                 }
             }
             catch (Exception ex)
@@ -202,15 +202,15 @@ namespace jobworkins
             try
             {
                 int K;
-                var _with4 = flx_lots;
+                var lotGrid = flx_lots;
                 // Looks for the first lot whose number matches the typed text, starting at row 1
                 // so the header is skipped. A result of -1 or 0 means no match, which also
                 // disables OK.
-                K = _with4.FindRow(txt_search.Text.Trim(), 1, fLOT.LOT, false, false, false);
+                K = lotGrid.FindRow(txt_search.Text.Trim(), 1, fLOT.LOT, false, false, false);
                 if (K > 0)
                 {
                     if (txt_search.Text.Trim().Length == 0)
-                        lbl_msg.Text = (_with4.Rows.Count - 1).ToString() + " Item(s) found.";
+                        lbl_msg.Text = (lotGrid.Rows.Count - 1).ToString() + " Item(s) found.";
                     else
                     {
                         // The count uses FindItems, a case-insensitive prefix match, so it can
@@ -219,7 +219,7 @@ namespace jobworkins
                     }
 
                     btn_o_ok.Enabled = true;
-                    _with4.Row = K;
+                    lotGrid.Row = K;
                 }
                 else
                 {
@@ -245,7 +245,7 @@ namespace jobworkins
             int Trow = flx_lots.Row;
             try
             {
-                var _with5 = flx_lots;
+                var lotGrid = flx_lots;
                 if (MessageBox.Show("Do you want to select the referred LOT Number and its items?", 
                                     My.MyProject.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, 
                                     MessageBoxDefaultButton.Button1)== DialogResult.Yes)
@@ -253,9 +253,9 @@ namespace jobworkins
                     // Only one lot can be ticked at a time: all are cleared first and then the
                     // chosen row is ticked.
                     DeselectLOT(0);
-                    _with5.SetCellCheck(Trow, fLOT.SEL, CheckEnum.Checked);
-                    GetTAKAs(Conversions.ToInteger(_with5.GetDataDisplay(Trow, fLOT.TAKAROW)),
-                                _with5.GetDataDisplay(Trow, fLOT.LOT), true);
+                    lotGrid.SetCellCheck(Trow, fLOT.SEL, CheckEnum.Checked);
+                    GetTAKAs(Conversions.ToInteger(lotGrid.GetDataDisplay(Trow, fLOT.TAKAROW)),
+                                lotGrid.GetDataDisplay(Trow, fLOT.LOT), true);
                     btn_o_ok.Focus();
                 }
                 else
@@ -279,12 +279,12 @@ namespace jobworkins
             int Length = fString.Trim().Length;
             try
             {
-                var _with6 = flx_lots;
+                var lotGrid = flx_lots;
                 int R;
-                var loopTo = _with6.Rows.Count - 1;
+                var loopTo = lotGrid.Rows.Count - 1;
                 for (R = 1; R <= loopTo; R++)
                 {
-                    if (Operators.CompareString(Strings.Mid(_with6.GetDataDisplay(R, pCol).Trim().ToUpper(), 1, Length), fString.Trim().ToUpper(), false) == 0)
+                    if (Operators.CompareString(Strings.Mid(lotGrid.GetDataDisplay(R, pCol).Trim().ToUpper(), 1, Length), fString.Trim().ToUpper(), false) == 0)
                         J = J + 1;
                 }
             }
@@ -302,31 +302,31 @@ namespace jobworkins
             // Recalculates the edited row before any copying down.
             EvaluatateFormulaAndTotals(e.Row, flx_taka_Entry);
 
-            var _with7 = flx_taka_Entry;
-            if (e.Col == _with7.Cols["conpcs"].Index)
+            var takaGrid = flx_taka_Entry;
+            if (e.Col == takaGrid.Cols["conpcs"].Index)
             {
                 // Editing conpcs or pcs on the first piece copies the value to every later piece
                 // and recalculates each one. Edits on other rows affect only that row.
                 if (e.Row == 1)
                 {
                     int r;
-                    var loopTo = _with7.Rows.Count - 1;
+                    var loopTo = takaGrid.Rows.Count - 1;
                     for (r = 2; r <= loopTo; r++)
                     {
-                        _with7[r, "conpcs"] =  _with7.GetDataDisplay(e.Row, "conpcs");
+                        takaGrid[r, "conpcs"] =  takaGrid.GetDataDisplay(e.Row, "conpcs");
                         EvaluatateFormulaAndTotals(r, flx_taka_Entry);
                     }
                 }
             }
-            if (e.Col == _with7.Cols["pcs"].Index)
+            if (e.Col == takaGrid.Cols["pcs"].Index)
             {
                 if (e.Row == 1)
                 {
                     int r;
-                    var loopTo1 = _with7.Rows.Count - 1;
+                    var loopTo1 = takaGrid.Rows.Count - 1;
                     for (r = 2; r <= loopTo1; r++)
                     {
-                        _with7[r, "pcs"] = _with7.GetDataDisplay(e.Row, "pcs");
+                        takaGrid[r, "pcs"] = takaGrid.GetDataDisplay(e.Row, "pcs");
                         EvaluatateFormulaAndTotals(r, flx_taka_Entry);
                     }
                 }
@@ -347,7 +347,7 @@ namespace jobworkins
             try
             {
                 R = TAKA_TABLE.Select("TAKA=" + Conversions.ToString(pTakaRow));
-                var _with8 = flx_taka_Entry;
+                var takaGrid = flx_taka_Entry;
                 int J;
                 DataRow NEWTAKA;
                 int mRow = 0;
@@ -355,12 +355,12 @@ namespace jobworkins
                 // replaces its pieces instead of duplicating them.
                 if (R.Length > 0)
                     RemoveTakaEntries(pTakaRow);
-                var loopTo = _with8.Rows.Count - 1;
+                var loopTo = takaGrid.Rows.Count - 1;
                 for (J = 1; J <= loopTo; J++)
                 {
-                    if (_with8.GetCellCheck(J, _with8.Cols["SEL"].Index) == CheckEnum.Checked)
+                    if (takaGrid.GetCellCheck(J, takaGrid.Cols["SEL"].Index) == CheckEnum.Checked)
                     {
-                        if (Val(_with8.GetDataDisplay(J, _with8.Cols["TAKA"].Index)) != 0d)
+                        if (Val(takaGrid.GetDataDisplay(J, takaGrid.Cols["TAKA"].Index)) != 0d)
                         {
                             NEWTAKA = TAKA_TABLE.NewRow();
                             // The first grid row reuses the current entry row, and each later
@@ -371,15 +371,15 @@ namespace jobworkins
                             else
                                 mRow = flx_Entry.Rows.Add().Index;
                             int C;
-                            var loopTo1 = _with8.Cols.Count - 1;
+                            var loopTo1 = takaGrid.Cols.Count - 1;
                             for (C = 1; C <= loopTo1; C++)
                             {
                                 // Every column of the piece grid must also exist in TAKA_TABLE,
                                 // otherwise the assignment throws and the rest are skipped. DBNull
                                 // is stored as "0".
-                                NEWTAKA[_with8.Cols[C].Name] = Interaction.IIf(Information.IsDBNull(_with8.GetDataDisplay(J, _with8.Cols[C].Name)), "0", _with8.GetDataDisplay(J, _with8.Cols[C].Name));
-                                if (FindColumn(_with8.Cols[C].Name) >= 0)
-                                    flx_Entry[mRow, _with8.Cols[C].Name] = _with8.GetDataDisplay(J, _with8.Cols[C].Name);
+                                NEWTAKA[takaGrid.Cols[C].Name] = Interaction.IIf(Information.IsDBNull(takaGrid.GetDataDisplay(J, takaGrid.Cols[C].Name)), "0", takaGrid.GetDataDisplay(J, takaGrid.Cols[C].Name));
+                                if (FindColumn(takaGrid.Cols[C].Name) >= 0)
+                                    flx_Entry[mRow, takaGrid.Cols[C].Name] = takaGrid.GetDataDisplay(J, takaGrid.Cols[C].Name);
                                 else
                                 {
                                     // Columns missing from flx_Entry only refresh the serial
@@ -430,14 +430,14 @@ namespace jobworkins
             bool ValidateTakaSel = false;
             try
             {
-                var _with9 = flx_taka_Entry;
-                if ((_with9.Rows.Count >= 1))
+                var takaGrid = flx_taka_Entry;
+                if ((takaGrid.Rows.Count >= 1))
                 {
                     int J;
-                    var loopTo = _with9.Rows.Count - 1;
+                    var loopTo = takaGrid.Rows.Count - 1;
                     for (J = 1; J <= loopTo; J++)
                     {
-                        if (Operators.ConditionalCompareObjectEqual(_with9[J, _with9.Cols["sel"].Index], true, false))
+                        if (Operators.ConditionalCompareObjectEqual(takaGrid[J, takaGrid.Cols["sel"].Index], true, false))
                         {
                             ValidateTakaSel = true;
                             break;
