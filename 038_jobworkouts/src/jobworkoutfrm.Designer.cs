@@ -216,29 +216,29 @@ namespace jobworkouts
 					case Keys.Return:
 					{
 						{
-							var withBlock = flx_AddLess;
-							if (withBlock.Col == flxALCols.PostInAC)
-								withBlock.Col = withBlock.Col + 1;
-							else if (withBlock.Col == flxALCols.OutPut)
-								withBlock.Col = withBlock.Col + 1;
-							else if (withBlock.Col == flxALCols.OnAmount)
-								withBlock.Col = withBlock.Col + 1;
-							else if (withBlock.Cols[withBlock.Col].StyleDisplay.BackColor == _bckColor)
+							var addLessGrid = flx_AddLess;
+							if (addLessGrid.Col == flxALCols.PostInAC)
+								addLessGrid.Col = addLessGrid.Col + 1;
+							else if (addLessGrid.Col == flxALCols.OutPut)
+								addLessGrid.Col = addLessGrid.Col + 1;
+							else if (addLessGrid.Col == flxALCols.OnAmount)
+								addLessGrid.Col = addLessGrid.Col + 1;
+							else if (addLessGrid.Cols[addLessGrid.Col].StyleDisplay.BackColor == _bckColor)
 								// Not Editable Cell
-								if (!(withBlock.Col + 1 > withBlock.Cols.Count - 1))
+								if (!(addLessGrid.Col + 1 > addLessGrid.Cols.Count - 1))
 								{
-									withBlock.Col = withBlock.Col + 1;
+									addLessGrid.Col = addLessGrid.Col + 1;
 								}
-								else if (withBlock.Row < withBlock.Rows.Count - 1)
+								else if (addLessGrid.Row < addLessGrid.Rows.Count - 1)
 								{
-									withBlock.Row = withBlock.Row + 1;
-									withBlock.Col = 1;
+									addLessGrid.Row = addLessGrid.Row + 1;
+									addLessGrid.Col = 1;
 								}
 								else
 								{
-									withBlock.Rows.Add();
-									withBlock.Row = withBlock.Rows.Count - 1;
-									withBlock.Col = 1;
+									addLessGrid.Rows.Add();
+									addLessGrid.Row = addLessGrid.Rows.Count - 1;
+									addLessGrid.Col = 1;
 								}
 						}
 
@@ -407,12 +407,12 @@ namespace jobworkouts
 		{
 			try
 			{
-				var withBlock = flx_Misc;
+				var miscGrid = flx_Misc;
 				switch (e.Col)
 				{
 					case 1:
 					{
-						withBlock.Col = 3;
+						miscGrid.Col = 3;
 						break;
 					}
 
@@ -421,20 +421,20 @@ namespace jobworkouts
 						// LR Date
 						if (e.Row == 0)
 						{
-							if (DateTime.Compare(DateTime.Parse(withBlock[e.Row, e.Col].ToString()), DateTime.Parse(txtmsk_Date.Text)) < 0 | DateTime.Compare(DateTime.Parse(withBlock[e.Row, e.Col].ToString()), MCalendar.MaxDate) > 0)
+							if (DateTime.Compare(DateTime.Parse(miscGrid[e.Row, e.Col].ToString()), DateTime.Parse(txtmsk_Date.Text)) < 0 | DateTime.Compare(DateTime.Parse(miscGrid[e.Row, e.Col].ToString()), MCalendar.MaxDate) > 0)
 							{
 								Interaction.MsgBox("Invalid LR Date." + "\r\n" + "Check the Bill date or Ending date of this Accounting Period.", MsgBoxStyle.Critical, MyProject.Application.Info.Title);
-								withBlock[e.Row, e.Col] = txtmsk_Date.Text;
-								withBlock.Col = 5;
+								miscGrid[e.Row, e.Col] = txtmsk_Date.Text;
+								miscGrid.Col = 5;
 							}
 							else
 							{
-								withBlock.Col = 5;
+								miscGrid.Col = 5;
 							}
 						}
 						else
 						{
-							withBlock.Col = 5;
+							miscGrid.Col = 5;
 						}
 
 						break;
@@ -442,16 +442,16 @@ namespace jobworkouts
 
 					case 5:
                         {
-                            withBlock.Col = 7;
+                            miscGrid.Col = 7;
                             break;
                         }
 
 					case 7:
 					{
-						if (e.Row < withBlock.Rows.Count - 1)
+						if (e.Row < miscGrid.Rows.Count - 1)
 						{
-							withBlock.Row = e.Row + 1;
-							withBlock.Col = 1;
+							miscGrid.Row = e.Row + 1;
+							miscGrid.Col = 1;
 						}
 						else
 						{
@@ -472,8 +472,8 @@ namespace jobworkouts
 		{
 			try
 			{
-				var withBlock = flx_Misc;
-				if (withBlock.Cols[e.Col].StyleDisplay.BackColor == _bckColor)
+				var miscGrid = flx_Misc;
+				if (miscGrid.Cols[e.Col].StyleDisplay.BackColor == _bckColor)
 				{
 					e.Cancel = true;
 				}
@@ -496,15 +496,15 @@ namespace jobworkouts
 				if (e.KeyCode == Keys.Delete)
 				{
 					{
-						var withBlock = flx_Misc;
-						if (withBlock.Row == 0 & withBlock.Col == 3)
+						var miscGrid = flx_Misc;
+						if (miscGrid.Row == 0 & miscGrid.Col == 3)
 						{
 							// LR Date (Don't allow to delete)
 							MessageBox.Show("LR Date can not be removed.", MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information);
 						}
 						else
 						{
-							withBlock[withBlock.Row, withBlock.Col] = "";
+							miscGrid[miscGrid.Row, miscGrid.Col] = "";
 						}
 					}
 				}

@@ -108,16 +108,16 @@ namespace jobworkouts
 				// Keeping only the header row drops every existing entry row before the copy, so
 				// rows are never duplicated.
 				flx_Entry.Rows.Count = 1;
-				var _with9 = COPY_GRD;
+				var copyGrid = COPY_GRD;
 				
-				int loopTo = _with9.Rows.Count - 1;
+				int loopTo = copyGrid.Rows.Count - 1;
 				// Row 0 of the source grid is its header and is not copied.
 				for (int intRow = 1; intRow <= loopTo; intRow++) {
 					rowAdd = flx_Entry.Rows.Add().Index;
 					
-					int loopTo1 = _with9.Cols.Count - 1;
+					int loopTo1 = copyGrid.Cols.Count - 1;
 					for (int intCol = 0; intCol <= loopTo1; intCol++)
-						flx_Entry[rowAdd, _with9.Cols[intCol].Name] = _with9.GetDataDisplay(intRow, _with9.Cols[intCol].Name);
+						flx_Entry[rowAdd, copyGrid.Cols[intCol].Name] = copyGrid.GetDataDisplay(intRow, copyGrid.Cols[intCol].Name);
 					// Totals are recalculated after each copied row, because the copied amounts
 					// are only text.
 					EvaluatateFormulaAndTotals(rowAdd, flx_Entry);
