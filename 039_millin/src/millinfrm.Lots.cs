@@ -248,36 +248,36 @@ namespace millin
                 using (var Adap = new global::MySql.Data.MySqlClient.MySqlDataAdapter(SQL, conn))
                     Adap.Fill(dt);
                 {
-                    var withBlock = flx_lotd;
-                    withBlock.Redraw = false;
+                    var lotGrid = flx_lotd;
+                    lotGrid.Redraw = false;
                     // Row 0 is the fixed header. Resetting the grid to one row clears the previous
                     // challan's receipts even when no rows come back.
-                    withBlock.Rows.Count = 1;
+                    lotGrid.Rows.Count = 1;
                     if (dt.Rows.Count > 0)
                     {
-                        withBlock.Rows.Count = dt.Rows.Count + 1;
+                        lotGrid.Rows.Count = dt.Rows.Count + 1;
                         foreach (global::System.Data.DataRow rw in dt.Rows)
                         {
                             checked
                             {
                                 mxrw += 1;
-                                withBlock[mxrw, inwCol.srno] = mxrw.ToString("000");
-                                withBlock[mxrw, inwCol.vhno] = rw["VHNO"];
-                                withBlock[mxrw, inwCol.bno] = rw["BNO"];
+                                lotGrid[mxrw, inwCol.srno] = mxrw.ToString("000");
+                                lotGrid[mxrw, inwCol.vhno] = rw["VHNO"];
+                                lotGrid[mxrw, inwCol.bno] = rw["BNO"];
                                 // Keeps only the first 10 characters of the date text.
-                                withBlock[mxrw, inwCol.bdt] = Strings.Mid(Conversions.ToString(rw["BDT"]), 1, 10);
-                                withBlock[mxrw, inwCol.pcs] = rw["PCS"];
-                                withBlock[mxrw, inwCol.qty] = Conversion.Val(RuntimeHelpers.GetObjectValue(rw["QTY"])).ToString("0.00");
-                                withBlock[mxrw, inwCol.shrt] = Conversion.Val(RuntimeHelpers.GetObjectValue(rw["SHRT"])).ToString("0.00");
-                                withBlock[mxrw, inwCol.shrt_perc] = Conversion.Val(RuntimeHelpers.GetObjectValue(rw["SHRT_PRC"])).ToString("0.00");
-                                withBlock[mxrw, inwCol.rate] = Conversion.Val(RuntimeHelpers.GetObjectValue(rw["RATE"])).ToString("0.00");
-                                withBlock[mxrw, inwCol.amt] = Conversion.Val(RuntimeHelpers.GetObjectValue(rw["AMT"])).ToString("0.00");
-                                withBlock[mxrw, inwCol.eptid] = rw["EPT"];
-                                withBlock[mxrw, inwCol.menutype] = rw["MNUTYPE"];
+                                lotGrid[mxrw, inwCol.bdt] = Strings.Mid(Conversions.ToString(rw["BDT"]), 1, 10);
+                                lotGrid[mxrw, inwCol.pcs] = rw["PCS"];
+                                lotGrid[mxrw, inwCol.qty] = Conversion.Val(RuntimeHelpers.GetObjectValue(rw["QTY"])).ToString("0.00");
+                                lotGrid[mxrw, inwCol.shrt] = Conversion.Val(RuntimeHelpers.GetObjectValue(rw["SHRT"])).ToString("0.00");
+                                lotGrid[mxrw, inwCol.shrt_perc] = Conversion.Val(RuntimeHelpers.GetObjectValue(rw["SHRT_PRC"])).ToString("0.00");
+                                lotGrid[mxrw, inwCol.rate] = Conversion.Val(RuntimeHelpers.GetObjectValue(rw["RATE"])).ToString("0.00");
+                                lotGrid[mxrw, inwCol.amt] = Conversion.Val(RuntimeHelpers.GetObjectValue(rw["AMT"])).ToString("0.00");
+                                lotGrid[mxrw, inwCol.eptid] = rw["EPT"];
+                                lotGrid[mxrw, inwCol.menutype] = rw["MNUTYPE"];
                             }
                         }
                     }
-                    withBlock.Redraw = true;
+                    lotGrid.Redraw = true;
                 }
             }
             catch (global::System.Exception ex)
@@ -437,14 +437,14 @@ namespace millin
             int functionReturnValue = 0;
             try
             {
-                var withBlock = flx_Entry;
-                int loopTo = withBlock.Rows.Count - 1;
+                var entryGrid = flx_Entry;
+                int loopTo = entryGrid.Rows.Count - 1;
                 // Row 0 is the header. Rows without a positive item code, such as blank trailing
                 // rows, are left out of the total.
                 for (int i = 1; i <= loopTo; i++)
                 {
-                    if (Conversion.Val(withBlock.GetDataDisplay(i, "itemcode")) > 0d)
-                        functionReturnValue = (int)global::System.Math.Round(functionReturnValue + Conversion.Val(withBlock.GetDataDisplay(i, "conpcs")));
+                    if (Conversion.Val(entryGrid.GetDataDisplay(i, "itemcode")) > 0d)
+                        functionReturnValue = (int)global::System.Math.Round(functionReturnValue + Conversion.Val(entryGrid.GetDataDisplay(i, "conpcs")));
                 }
             }
             catch (global::System.Exception ex)
@@ -461,12 +461,12 @@ namespace millin
             double functionReturnValue = 0d;
             try
             {
-                var withBlock = flx_Entry;
-                int loopTo = withBlock.Rows.Count - 1;
+                var entryGrid = flx_Entry;
+                int loopTo = entryGrid.Rows.Count - 1;
                 for (int i = 1; i <= loopTo; i++)
                 {
-                    if (Conversion.Val(withBlock.GetDataDisplay(i, "itemcode")) > 0d)
-                        functionReturnValue += Conversion.Val(withBlock.GetDataDisplay(i, "conqty"));
+                    if (Conversion.Val(entryGrid.GetDataDisplay(i, "itemcode")) > 0d)
+                        functionReturnValue += Conversion.Val(entryGrid.GetDataDisplay(i, "conqty"));
                 }
             }
             catch (global::System.Exception ex)
@@ -504,9 +504,9 @@ namespace millin
                                 if (global::System.Windows.Forms.MessageBox.Show("Do you want to add static Add/Less Description [" + sTxt + "]?", global::millin.My.MyProject.Application.Info.Title + " - Confirm addition of Static AL", global::System.Windows.Forms.MessageBoxButtons.YesNo, global::System.Windows.Forms.MessageBoxIcon.Question, global::System.Windows.Forms.MessageBoxDefaultButton.Button1) == global::System.Windows.Forms.DialogResult.Yes)
                                 {
                                     {
-                                        var withBlock = flx_AddLess;
-                                        rw = withBlock.Row;
-                                        withBlock[rw, flxALCols.recpay_id] = 0;
+                                        var addLessGrid = flx_AddLess;
+                                        rw = addLessGrid.Row;
+                                        addLessGrid[rw, flxALCols.recpay_id] = 0;
                                     }
                                     SearchAddLessDescription(sTxt, rw, true);
                                     functionReturnValue = CalculateNETAmount(false);
@@ -516,11 +516,11 @@ namespace millin
                             }
                             else
                             {
-                                var withBlock2 = flx_AddLess;
+                                var addLessGrid = flx_AddLess;
                                 // When the grid holds only its header, a new row is added without
                                 // asking.
-                                rw = withBlock2.Rows.Add().Index;
-                                withBlock2[rw, flxALCols.recpay_id] = 0;
+                                rw = addLessGrid.Rows.Add().Index;
+                                addLessGrid[rw, flxALCols.recpay_id] = 0;
                                 SearchAddLessDescription(sTxt, rw, true);
                                 functionReturnValue = CalculateNETAmount(false);
                                 _ = flx_AddLess.Focus();
