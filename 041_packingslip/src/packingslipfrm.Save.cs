@@ -12,13 +12,13 @@ namespace packingslip
 			try
 			{
 				this.Cursor = global::System.Windows.Forms.Cursors.WaitCursor;
-				var withBlock = flx_AddLess;
-				var loopTo = withBlock.Rows.Count - 1;
+				var addLessGrid = flx_AddLess;
+				var loopTo = addLessGrid.Rows.Count - 1;
 				for (var i = 1; i <= loopTo; i++)
 				{
-					if (global::Microsoft.VisualBasic.Conversion.Val(withBlock[i, flxALCols.TransID]) > 0d)
+					if (global::Microsoft.VisualBasic.Conversion.Val(addLessGrid[i, flxALCols.TransID]) > 0d)
 					{
-						if (global::Microsoft.VisualBasic.Conversion.Val(withBlock[i, flxALCols.RateAmount]) <= 0d)
+						if (global::Microsoft.VisualBasic.Conversion.Val(addLessGrid[i, flxALCols.RateAmount]) <= 0d)
 						{
 							global::System.Windows.Forms.MessageBox.Show("Add/Less Description's Rate/Amount missing or invalid.", packingslip.My.MyProject.Application.Info.Title, global::System.Windows.Forms.MessageBoxButtons.OK, global::System.Windows.Forms.MessageBoxIcon.Exclamation);
 							InvalidRow = i;
@@ -224,16 +224,16 @@ namespace packingslip
 			{
 				if (REFERENCE_ACCOUNT > 0)
 				{
-					var withBlock = flx_Entry;
-					var loopTo = withBlock.Rows.Count - 1;
+					var entryGrid = flx_Entry;
+					var loopTo = entryGrid.Rows.Count - 1;
 					for (int i = 1; i <= loopTo; i++)
 					{
-						if (withBlock.GetDataDisplay(i, "DESC1").Trim().Length > 0)
+						if (entryGrid.GetDataDisplay(i, "DESC1").Trim().Length > 0)
 						{
-							if ((Searchbillid((int)global::System.Math.Round(global::Microsoft.VisualBasic.Conversion.Val(withBlock.GetDataDisplay(i, "PUR_BILL_ID"))), aryLstchid) == false))
+							if ((Searchbillid((int)global::System.Math.Round(global::Microsoft.VisualBasic.Conversion.Val(entryGrid.GetDataDisplay(i, "PUR_BILL_ID"))), aryLstchid) == false))
 							{
-								aryLstchid.Add(global::Microsoft.VisualBasic.Conversion.Val(withBlock.GetDataDisplay(i, "PUR_BILL_ID")));
-								strbillid = strbillid + ((long)global::System.Math.Round(global::Microsoft.VisualBasic.Conversion.Val(withBlock.GetDataDisplay(i, "PUR_BILL_ID")))).ToString() + ",";
+								aryLstchid.Add(global::Microsoft.VisualBasic.Conversion.Val(entryGrid.GetDataDisplay(i, "PUR_BILL_ID")));
+								strbillid = strbillid + ((long)global::System.Math.Round(global::Microsoft.VisualBasic.Conversion.Val(entryGrid.GetDataDisplay(i, "PUR_BILL_ID")))).ToString() + ",";
 							}
 						}
 					}

@@ -36,9 +36,9 @@ namespace packingslip
                 Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.QualityItems_challan, NewBillMasterTransID, _CompanyID, conn, 0);
 
                 this.Cursor = Cursors.WaitCursor;
-                using (var withBlock = new MySqlCommand("Insert_ctrans", conn))
+                using (var cmd = new MySqlCommand("Insert_ctrans", conn))
                 {
-                    withBlock.CommandType = CommandType.StoredProcedure;
+                    cmd.CommandType = CommandType.StoredProcedure;
 
                     int k = flx_Entry.Rows.Count - 1;
                     for (int i = 1; i <= k; i++)
@@ -60,11 +60,11 @@ namespace packingslip
                                     SchemaInfo = Services.GetSchemaInfo(DATA_SAVING_TABLE, tmpstrCol, conn).Split(';');
                                     string dataType = Strings.Mid(SchemaInfo[1], 1, 3).ToUpper();
                                     if (string.Compare(dataType, "int".ToUpper()) == 0 | string.Compare(dataType, "dou".ToUpper()) == 0 | string.Compare(dataType, "tin".ToUpper()) == 0)
-                                        withBlock.Parameters.AddWithValue("p" + tmpstrCol, 0);
+                                        cmd.Parameters.AddWithValue("p" + tmpstrCol, 0);
                                     else if (string.Compare(dataType, "var".ToUpper()) == 0 | string.Compare(dataType, "cha".ToUpper()) == 0)
-                                        withBlock.Parameters.AddWithValue("p" + tmpstrCol, "");
+                                        cmd.Parameters.AddWithValue("p" + tmpstrCol, "");
                                     else if (string.Compare(dataType, "dat".ToUpper()) == 0)
-                                        withBlock.Parameters.AddWithValue("p" + tmpstrCol, Strings.Format(new DateTime(1979, 5, 26), "yyyy/MM/dd"));
+                                        cmd.Parameters.AddWithValue("p" + tmpstrCol, Strings.Format(new DateTime(1979, 5, 26), "yyyy/MM/dd"));
                                 }
                                 else
                                 {
@@ -72,12 +72,12 @@ namespace packingslip
                                     // stay within the column widths used by Insert_ctrans.
                                     // Strings.Mid counts from position 1.
                                     if (string.Compare(tmpstrCol.ToUpper(), "Desc1".ToUpper()) == 0)
-                                        withBlock.Parameters.AddWithValue("p" + tmpstrCol, Strings.Mid(Conversions.ToString(flx_Entry[i, tmpstrCol]), 1, 30));
+                                        cmd.Parameters.AddWithValue("p" + tmpstrCol, Strings.Mid(Conversions.ToString(flx_Entry[i, tmpstrCol]), 1, 30));
                                     else if (string.Compare(tmpstrCol.ToUpper(), "Desc2".ToUpper()) == 0)
-                                        withBlock.Parameters.AddWithValue("p" + tmpstrCol, Strings.Mid(Conversions.ToString(flx_Entry[i, tmpstrCol]), 1, 90));
+                                        cmd.Parameters.AddWithValue("p" + tmpstrCol, Strings.Mid(Conversions.ToString(flx_Entry[i, tmpstrCol]), 1, 90));
                                     else
                                     {
-                                        withBlock.Parameters.AddWithValue("p" + tmpstrCol, flx_Entry[i, tmpstrCol]);
+                                        cmd.Parameters.AddWithValue("p" + tmpstrCol, flx_Entry[i, tmpstrCol]);
                                     }
                                 }
                             }
@@ -88,13 +88,13 @@ namespace packingslip
                             if (!schemaTrimmed)
                             {
                                 schemaTrimmed = true;
-                                int count1 = withBlock.Parameters.Count - 1;
+                                int count1 = cmd.Parameters.Count - 1;
                                 for (int u = 0; u <= count1; u++)
                                 {
                                     // Parameter names are "p" plus an upper-cased grid column
                                     // name, so dropping the first character recovers the column
                                     // name for matching against the schema rows.
-                                    tmpColName = Strings.Mid(withBlock.Parameters[u].ParameterName, 2, withBlock.Parameters[u].ParameterName.Length).Trim().ToUpper();
+                                    tmpColName = Strings.Mid(cmd.Parameters[u].ParameterName, 2, cmd.Parameters[u].ParameterName.Length).Trim().ToUpper();
                                     j = 0;
                                     // j advances only when no row is removed, because Remove
                                     // shifts the next row down into index j. This loop ends once j
@@ -129,49 +129,49 @@ namespace packingslip
                                     // and row 4 give "000000000057.004". Rows above 999 widen the
                                     // suffix beyond three digits.
                                     tmpID = Strings.Format(NewBillMasterTransID, Strings.Replace(Strings.Space(12), " ", "0", 1, -1, CompareMethod.Binary)) + "." + Strings.Format(i, Strings.Replace(Strings.Space(3), " ", "0", 1, -1, CompareMethod.Binary));
-                                    withBlock.Parameters.AddWithValue("p" + "TrnasID", tmpID);
+                                    cmd.Parameters.AddWithValue("p" + "TrnasID", tmpID);
                                 }
                                 else if (string.Compare(tmpstrCol, "BillTransID".ToUpper()) == 0)
-                                    withBlock.Parameters.AddWithValue("p" + "BillTransID", NewBillMasterTransID);
+                                    cmd.Parameters.AddWithValue("p" + "BillTransID", NewBillMasterTransID);
                                 else if (string.Compare(tmpstrCol, "MENU_TYPE".ToUpper()) == 0)
-                                    withBlock.Parameters.AddWithValue("p" + "MENU_TYPE", _mnuType);
+                                    cmd.Parameters.AddWithValue("p" + "MENU_TYPE", _mnuType);
                                 else if (string.Compare(tmpstrCol, "CompanyID".ToUpper()) == 0)
-                                    withBlock.Parameters.AddWithValue("p" + "CompanyID", Conversion.Val(cmb_co.Tag));
+                                    cmd.Parameters.AddWithValue("p" + "CompanyID", Conversion.Val(cmb_co.Tag));
                                 else if (string.Compare(tmpstrCol, "SQty".ToUpper()) == 0)
                                 {
                                     if (SearchColumns("qty"))
-                                        withBlock.Parameters.AddWithValue("p" + "SQty", Conversion.Val(flx_Entry.GetDataDisplay(i, "Qty")));
+                                        cmd.Parameters.AddWithValue("p" + "SQty", Conversion.Val(flx_Entry.GetDataDisplay(i, "Qty")));
                                     else
                                     {
-                                        withBlock.Parameters.AddWithValue("p" + "SQty", 0);
+                                        cmd.Parameters.AddWithValue("p" + "SQty", 0);
                                     }
                                 }
                                 else if (string.Compare(tmpstrCol, "SPcs".ToUpper()) == 0)
                                 {
                                     if (SearchColumns("pcs"))
-                                        withBlock.Parameters.AddWithValue("p" + "SPcs", Conversion.Val(flx_Entry.GetDataDisplay(i, "pcs")));
+                                        cmd.Parameters.AddWithValue("p" + "SPcs", Conversion.Val(flx_Entry.GetDataDisplay(i, "pcs")));
                                     else
                                     {
-                                        withBlock.Parameters.AddWithValue("p" + "SPcs", 0);
+                                        cmd.Parameters.AddWithValue("p" + "SPcs", 0);
                                     }
                                 }
                                 else if (string.Compare(tmpstrCol, "billDt".ToUpper()) == 0)
-                                    withBlock.Parameters.AddWithValue("p" + "billDt", Strings.Format(DateTime.Parse(txtmsk_Date.Text), "yyyy/MM/dd"));
+                                    cmd.Parameters.AddWithValue("p" + "billDt", Strings.Format(DateTime.Parse(txtmsk_Date.Text), "yyyy/MM/dd"));
                                 else
                                 {
                                     string dataType = Strings.Mid(Conversions.ToString(tmpdatarow[u]["DataType"]), 1, 3).ToString().ToUpper();
                                     if (string.Compare(dataType, "int".ToUpper()) == 0 | string.Compare(dataType, "dou".ToUpper()) == 0 | string.Compare(dataType, "tin".ToUpper()) == 0)
-                                        withBlock.Parameters.AddWithValue("p" + tmpdatarow[u]["ColName"], 0);
+                                        cmd.Parameters.AddWithValue("p" + tmpdatarow[u]["ColName"], 0);
                                     else if (string.Compare(dataType, "var".ToUpper()) == 0 | string.Compare(dataType, "cha".ToUpper()) == 0)
-                                        withBlock.Parameters.AddWithValue("p" + tmpdatarow[u]["ColName"], "");
+                                        cmd.Parameters.AddWithValue("p" + tmpdatarow[u]["ColName"], "");
                                     else if (string.Compare(dataType, "dat".ToUpper()) == 0)
-                                        withBlock.Parameters.AddWithValue("p" + tmpdatarow[u]["ColName"], Strings.Format(new DateTime(1979, 5, 26), "yyyy/MM/dd"));
+                                        cmd.Parameters.AddWithValue("p" + tmpdatarow[u]["ColName"], Strings.Format(new DateTime(1979, 5, 26), "yyyy/MM/dd"));
                                 }
                             }
                             // Parameters are cleared after each row so the same command can be
                             // reused for the next grid row.
-                            withBlock.ExecuteNonQuery(); tmpSaveBillTransactions = true;
-                            withBlock.Parameters.Clear();
+                            cmd.ExecuteNonQuery(); tmpSaveBillTransactions = true;
+                            cmd.Parameters.Clear();
                         }
                     }
                 }
@@ -203,15 +203,15 @@ namespace packingslip
             {
                 if (FindColumn("pcs") >= 0)
                 {
-                    var withBlock = flx_Entry;
-                    int count = withBlock.Rows.Count - 1;
+                    var entryGrid = flx_Entry;
+                    int count = entryGrid.Rows.Count - 1;
                     for (int i = 1; i <= count; i++)
                     {
                         // The description, not the item code, decides whether a row counts, so a
                         // row with a description but no code is still totalled.
-                        if (withBlock.GetDataDisplay(i, "DESC1").Trim().Length > 0)
+                        if (entryGrid.GetDataDisplay(i, "DESC1").Trim().Length > 0)
                         {
-                            tGTQty = tGTQty + Conversion.Val(withBlock.GetDataDisplay(i, "pcs"));
+                            tGTQty = tGTQty + Conversion.Val(entryGrid.GetDataDisplay(i, "pcs"));
                         }
                     }
                 }
@@ -234,13 +234,13 @@ namespace packingslip
             {
                 if (FindColumn("qty") >= 0)
                 {
-                    var withBlock = flx_Entry;
-                    int count = withBlock.Rows.Count - 1;
+                    var entryGrid = flx_Entry;
+                    int count = entryGrid.Rows.Count - 1;
                     for (int i = 1; i <= count; i++)
                     {
-                        if (withBlock.GetDataDisplay(i, "DESC1").Trim().Length > 0)
+                        if (entryGrid.GetDataDisplay(i, "DESC1").Trim().Length > 0)
                         {
-                            tGTQty = tGTQty + Conversion.Val(withBlock.GetDataDisplay(i, "qty"));
+                            tGTQty = tGTQty + Conversion.Val(entryGrid.GetDataDisplay(i, "qty"));
                         }
                     }
                 }
@@ -262,11 +262,11 @@ namespace packingslip
             int renum = -1;
             try
             {
-                var withBlock = flx_Entry;
-                int count = withBlock.Cols.Count - 1;
+                var entryGrid = flx_Entry;
+                int count = entryGrid.Cols.Count - 1;
                 for (int i = 0; i <= count; i++)
                 {
-                    if (string.Compare(withBlock.Cols[i].Name.ToUpper(), sColName.ToUpper()) == 0)
+                    if (string.Compare(entryGrid.Cols[i].Name.ToUpper(), sColName.ToUpper()) == 0)
                     {
 
                         renum = i;
@@ -307,31 +307,31 @@ namespace packingslip
                 flx_AddLess.Rows.Count = 1;
 
                 {
-                    var withBlock = flx_ETotals;
-                    int count = withBlock.Cols.Count - 1;
+                    var totalsGrid = flx_ETotals;
+                    int count = totalsGrid.Cols.Count - 1;
                     for (int i = 0; i <= count; i++)
                     {
-                        withBlock[0, i] = "";
+                        totalsGrid[0, i] = "";
                     }
                 }
                 {
-                    var withBlock = flx_AlTotal;
-                    int count = withBlock.Cols.Count - 1;
+                    var addLessTotalGrid = flx_AlTotal;
+                    int count = addLessTotalGrid.Cols.Count - 1;
                     for (int i = 0; i <= count; i++)
                     {
-                        withBlock[0, i] = "";
+                        addLessTotalGrid[0, i] = "";
                     }
                 }
                 {
-                    var withBlock = flx_Misc_Defalt;
+                    var miscDefaultGrid = flx_Misc_Defalt;
 
 
-                    withBlock[0, 1] = "";
-                    withBlock[1, 1] = "";
-                    withBlock[2, 1] = 0;
-                    withBlock[3, 1] = 0;
-                    withBlock[4, 1] = "";
-                    withBlock[5, 1] = "";
+                    miscDefaultGrid[0, 1] = "";
+                    miscDefaultGrid[1, 1] = "";
+                    miscDefaultGrid[2, 1] = 0;
+                    miscDefaultGrid[3, 1] = 0;
+                    miscDefaultGrid[4, 1] = "";
+                    miscDefaultGrid[5, 1] = "";
                     txt_delivery.Tag = 0;
                 }
 
@@ -369,70 +369,70 @@ namespace packingslip
             try
             {
                 this.Cursor = Cursors.WaitCursor;
-                using (MySqlCommand withBlock = new MySqlCommand("Update_Bill_Master", conn))
+                using (MySqlCommand cmd = new MySqlCommand("Update_Bill_Master", conn))
                 {
-                    withBlock.CommandType = CommandType.StoredProcedure;
+                    cmd.CommandType = CommandType.StoredProcedure;
 
                     // The broker, transporter and haste names shown in the grids are turned into
                     // IDs before they are sent.
                     _BrokerCode = GetBrokerID(Conversions.ToString(flx_Misc_Defalt[0, 1]));
-                    withBlock.Parameters.AddWithValue("pTrnasID", BillMasterTransID);
-                    withBlock.Parameters.AddWithValue("pVoucherNo", txt_VucherNo.Text);
-                    withBlock.Parameters.AddWithValue("pCoID", Conversion.Val(cmb_co.Tag));
-                    withBlock.Parameters.AddWithValue("pAcTrnasID", txt_Account.Tag);
-                    withBlock.Parameters.AddWithValue("pBill", txt_Bill.Text.ToUpper());
+                    cmd.Parameters.AddWithValue("pTrnasID", BillMasterTransID);
+                    cmd.Parameters.AddWithValue("pVoucherNo", txt_VucherNo.Text);
+                    cmd.Parameters.AddWithValue("pCoID", Conversion.Val(cmb_co.Tag));
+                    cmd.Parameters.AddWithValue("pAcTrnasID", txt_Account.Tag);
+                    cmd.Parameters.AddWithValue("pBill", txt_Bill.Text.ToUpper());
                     // The bill text is sent both as the bill and as the challan number.
-                    withBlock.Parameters.AddWithValue("pChalln", txt_Bill.Text.ToUpper());
-                    withBlock.Parameters.AddWithValue("pBillDate", Strings.Format(DateTime.Parse(txtmsk_Date.Text), "yyyy/MM/dd"));
-                    withBlock.Parameters.AddWithValue("pBrokerCode", _BrokerCode);
-                    withBlock.Parameters.AddWithValue("pTranportrCode", Services.GetTransporterID(Conversions.ToString(flx_Misc[0, 7]), conn));
-                    withBlock.Parameters.AddWithValue("pHasteCode", Services.GetHasteID(Conversions.ToString(flx_Misc_Defalt[1, 1]), conn));
+                    cmd.Parameters.AddWithValue("pChalln", txt_Bill.Text.ToUpper());
+                    cmd.Parameters.AddWithValue("pBillDate", Strings.Format(DateTime.Parse(txtmsk_Date.Text), "yyyy/MM/dd"));
+                    cmd.Parameters.AddWithValue("pBrokerCode", _BrokerCode);
+                    cmd.Parameters.AddWithValue("pTranportrCode", Services.GetTransporterID(Conversions.ToString(flx_Misc[0, 7]), conn));
+                    cmd.Parameters.AddWithValue("pHasteCode", Services.GetHasteID(Conversions.ToString(flx_Misc_Defalt[1, 1]), conn));
                     // Free-text misc fields are cut to fixed lengths: 20 for LR number and case
                     // number, 10 for cases, weight, freight and dhara, and 50 for remarks and
                     // destination.
-                    withBlock.Parameters.AddWithValue("pLRNumber", Strings.Mid(Conversions.ToString(flx_Misc[0, 1]), 1, 20));
-                    withBlock.Parameters.AddWithValue("pLRDate", Strings.Format(flx_Misc[0, 3], "yyyy/MM/dd"));
-                    withBlock.Parameters.AddWithValue("pCaseNo", Strings.Mid(Conversions.ToString(flx_Misc[0, 5]), 1, 20));
-                    withBlock.Parameters.AddWithValue("pNoOfCases", Strings.Mid(Conversions.ToString(flx_Misc[1, 5]), 1, 10));
-                    withBlock.Parameters.AddWithValue("pWeight", Strings.Mid(Conversions.ToString(flx_Misc[1, 1]), 1, 10));
-                    withBlock.Parameters.AddWithValue("pFreight", Strings.Mid(Conversions.ToString(flx_Misc[1, 3]), 1, 10));
-                    withBlock.Parameters.AddWithValue("pDhara", Strings.Mid(Conversions.ToString(flx_Misc_Defalt[2, 1]), 1, 10));
-                    withBlock.Parameters.AddWithValue("pPayDays", flx_Misc_Defalt[3, 1]);
-                    withBlock.Parameters.AddWithValue("pRemarks", Strings.Mid(Conversions.ToString(flx_Misc_Defalt[5, 1]), 1, 50).Trim());
-                    withBlock.Parameters.AddWithValue("pNetAmount", NET_AMOUNT);
-                    withBlock.Parameters.AddWithValue("pActualNetAmount", ACTUAL_NET_AMOUNT);
-                    withBlock.Parameters.AddWithValue("pOrderNo", 0);
-                    withBlock.Parameters.AddWithValue("pOrderDate", Strings.Format(DateAndTime.Now.Date, "yyyy/MM/dd"));
-                    withBlock.Parameters.AddWithValue("pUpdatedUser", _UserID);
-                    withBlock.Parameters.AddWithValue("pUpdatedOn", Strings.Format(DateAndTime.Now.Date, "yyyy/MM/dd"));
-                    withBlock.Parameters.AddWithValue("pmnuAcTransID", _mnuMasterAcID);
-                    withBlock.Parameters.AddWithValue("pGCODE", Services.GetAccountPartyGroupID(Conversions.ToInteger(txt_Account.Tag), conn));
-                    withBlock.Parameters.AddWithValue("pEPTID", _EPTemplateID);
-                    withBlock.Parameters.AddWithValue("pGAmt", GetGrossAmt());
-                    withBlock.Parameters.AddWithValue("pDelivery", Conversion.Val(txt_delivery.Tag));
-                    withBlock.Parameters.AddWithValue("pDestination", Strings.Mid(Conversions.ToString(Interaction.IIf(Information.IsNothing(flx_Misc[1, 7]), "", flx_Misc[1, 7])), 1, 50).Trim().ToUpper());
+                    cmd.Parameters.AddWithValue("pLRNumber", Strings.Mid(Conversions.ToString(flx_Misc[0, 1]), 1, 20));
+                    cmd.Parameters.AddWithValue("pLRDate", Strings.Format(flx_Misc[0, 3], "yyyy/MM/dd"));
+                    cmd.Parameters.AddWithValue("pCaseNo", Strings.Mid(Conversions.ToString(flx_Misc[0, 5]), 1, 20));
+                    cmd.Parameters.AddWithValue("pNoOfCases", Strings.Mid(Conversions.ToString(flx_Misc[1, 5]), 1, 10));
+                    cmd.Parameters.AddWithValue("pWeight", Strings.Mid(Conversions.ToString(flx_Misc[1, 1]), 1, 10));
+                    cmd.Parameters.AddWithValue("pFreight", Strings.Mid(Conversions.ToString(flx_Misc[1, 3]), 1, 10));
+                    cmd.Parameters.AddWithValue("pDhara", Strings.Mid(Conversions.ToString(flx_Misc_Defalt[2, 1]), 1, 10));
+                    cmd.Parameters.AddWithValue("pPayDays", flx_Misc_Defalt[3, 1]);
+                    cmd.Parameters.AddWithValue("pRemarks", Strings.Mid(Conversions.ToString(flx_Misc_Defalt[5, 1]), 1, 50).Trim());
+                    cmd.Parameters.AddWithValue("pNetAmount", NET_AMOUNT);
+                    cmd.Parameters.AddWithValue("pActualNetAmount", ACTUAL_NET_AMOUNT);
+                    cmd.Parameters.AddWithValue("pOrderNo", 0);
+                    cmd.Parameters.AddWithValue("pOrderDate", Strings.Format(DateAndTime.Now.Date, "yyyy/MM/dd"));
+                    cmd.Parameters.AddWithValue("pUpdatedUser", _UserID);
+                    cmd.Parameters.AddWithValue("pUpdatedOn", Strings.Format(DateAndTime.Now.Date, "yyyy/MM/dd"));
+                    cmd.Parameters.AddWithValue("pmnuAcTransID", _mnuMasterAcID);
+                    cmd.Parameters.AddWithValue("pGCODE", Services.GetAccountPartyGroupID(Conversions.ToInteger(txt_Account.Tag), conn));
+                    cmd.Parameters.AddWithValue("pEPTID", _EPTemplateID);
+                    cmd.Parameters.AddWithValue("pGAmt", GetGrossAmt());
+                    cmd.Parameters.AddWithValue("pDelivery", Conversion.Val(txt_delivery.Tag));
+                    cmd.Parameters.AddWithValue("pDestination", Strings.Mid(Conversions.ToString(Interaction.IIf(Information.IsNothing(flx_Misc[1, 7]), "", flx_Misc[1, 7])), 1, 50).Trim().ToUpper());
                     // The due date is the slip date plus the pay-days cell. For example, a slip
                     // date of 1 March with 30 pay days gives 31 March. A non-numeric pay-days
                     // value counts as 0.
-                    withBlock.Parameters.AddWithValue("pduedate", Strings.Format(DateAndTime.DateAdd(DateInterval.Day, Conversion.Val(flx_Misc_Defalt[3, 1]), DateTime.Parse(txtmsk_Date.Text).Date), "yyyy/MM/dd"));
-                    withBlock.Parameters.AddWithValue("pbillno", GetNumeralBillNo());
-                    withBlock.Parameters.AddWithValue("pchecker", "");
-                    withBlock.Parameters.AddWithValue("pchdt", Strings.Format(DateTime.Parse(txtmsk_Date.Text), "yyyy/MM/dd"));
-                    withBlock.Parameters.AddWithValue("pcheckdt", Strings.Format(DateTime.Parse(txtmsk_Date.Text), "yyyy/MM/dd"));
-                    withBlock.Parameters.AddWithValue("pgodown", "");
-                    withBlock.Parameters.AddWithValue("plotno", cmb_team.Text.ToUpper());
-                    withBlock.Parameters.AddWithValue("pterms", "");
+                    cmd.Parameters.AddWithValue("pduedate", Strings.Format(DateAndTime.DateAdd(DateInterval.Day, Conversion.Val(flx_Misc_Defalt[3, 1]), DateTime.Parse(txtmsk_Date.Text).Date), "yyyy/MM/dd"));
+                    cmd.Parameters.AddWithValue("pbillno", GetNumeralBillNo());
+                    cmd.Parameters.AddWithValue("pchecker", "");
+                    cmd.Parameters.AddWithValue("pchdt", Strings.Format(DateTime.Parse(txtmsk_Date.Text), "yyyy/MM/dd"));
+                    cmd.Parameters.AddWithValue("pcheckdt", Strings.Format(DateTime.Parse(txtmsk_Date.Text), "yyyy/MM/dd"));
+                    cmd.Parameters.AddWithValue("pgodown", "");
+                    cmd.Parameters.AddWithValue("plotno", cmb_team.Text.ToUpper());
+                    cmd.Parameters.AddWithValue("pterms", "");
                     // Piece and quantity totals are worked out again from the grid at save time,
                     // not taken from the totals grid.
-                    withBlock.Parameters.AddWithValue("ptot_pcs", GetTotalPcs());
-                    withBlock.Parameters.AddWithValue("ptot_qty", GetTotalQty());
-                    withBlock.Parameters.AddWithValue("pEXCNG_AMT", 0);
-                    withBlock.Parameters.AddWithValue("pEXCNG_RATE", 0);
-                    withBlock.Parameters.AddWithValue("pTAX_TYPE", "");
-                    withBlock.Parameters.AddWithValue("pINV_TYPE", "");
-                    withBlock.Parameters.AddWithValue("pact_recamt", 0);
+                    cmd.Parameters.AddWithValue("ptot_pcs", GetTotalPcs());
+                    cmd.Parameters.AddWithValue("ptot_qty", GetTotalQty());
+                    cmd.Parameters.AddWithValue("pEXCNG_AMT", 0);
+                    cmd.Parameters.AddWithValue("pEXCNG_RATE", 0);
+                    cmd.Parameters.AddWithValue("pTAX_TYPE", "");
+                    cmd.Parameters.AddWithValue("pINV_TYPE", "");
+                    cmd.Parameters.AddWithValue("pact_recamt", 0);
 
-                    withBlock.ExecuteNonQuery(); tmpUpdateBillMaster = true;
+                    cmd.ExecuteNonQuery(); tmpUpdateBillMaster = true;
 
                 }
             }
@@ -458,8 +458,8 @@ namespace packingslip
         /// </summary>
         private void flx_Entry_KeyPress(System.Object sender, System.Windows.Forms.KeyPressEventArgs e)
         {
-            var withBlock = flx_Entry;
-            if (withBlock.Col == withBlock.Cols["desc1"].Index)
+            var entryGrid = flx_Entry;
+            if (entryGrid.Col == entryGrid.Cols["desc1"].Index)
             {
                 if (Strings.Asc(e.KeyChar) == 13 | Strings.Asc(e.KeyChar) == 32)
                     SendKeys.Send("{ENTER}");
@@ -500,26 +500,26 @@ namespace packingslip
                     obj.ShowMeNow(MdiParent, _mnuType, _CompanyID, _AcYear, null);
                     if (!obj.Cancelled)
                     {
-                        var withBlock1 = new frmPreview(Services.GetDBPrefix);
+                        var preview = new frmPreview(Services.GetDBPrefix);
                         // The barcode joins the bill ID, voucher number, bill text, menu type and
                         // company with hyphens.
-                        withBlock1.BarCodeValue = pbillid + "-" + txt_VucherNo.Text + "-" + txt_Bill.Text + "-" + _mnuType + "-" + _CompanyID;
-                        withBlock1.CompanyID = _CompanyID;
+                        preview.BarCodeValue = pbillid + "-" + txt_VucherNo.Text + "-" + txt_Bill.Text + "-" + _mnuType + "-" + _CompanyID;
+                        preview.CompanyID = _CompanyID;
                         if (obj.PrintPreview == true)
                         {
-                            withBlock1.PrintPreview = true;
+                            preview.PrintPreview = true;
                         }
                         else
                         {
-                            withBlock1.PrintPreview = false;
+                            preview.PrintPreview = false;
                         }
-                        withBlock1.TransactionID = pbillid;
-                        withBlock1.NetAmount = NET_AMOUNT;
-                        withBlock1.ReportLayout = obj.ReportLayOut;
-                        withBlock1.Copies = obj.Copies;
-                        withBlock1.InvoiceCaption = "";
-                        withBlock1.PrinterName = obj.PrinterName;
-                        if (withBlock1.get_Print(MdiParent, Enumerations.PRINTMODEL.SALECHALLAN, Enumerations.PRINTOPTION.NONE, conn, null, "", 0, 0, 0, false, "btrans", false) == true)
+                        preview.TransactionID = pbillid;
+                        preview.NetAmount = NET_AMOUNT;
+                        preview.ReportLayout = obj.ReportLayOut;
+                        preview.Copies = obj.Copies;
+                        preview.InvoiceCaption = "";
+                        preview.PrinterName = obj.PrinterName;
+                        if (preview.get_Print(MdiParent, Enumerations.PRINTMODEL.SALECHALLAN, Enumerations.PRINTOPTION.NONE, conn, null, "", 0, 0, 0, false, "btrans", false) == true)
                         {
 
                         }
