@@ -129,9 +129,9 @@ namespace GARRETRA.Agency
 
 		private void BTN_PRINT_Click(object sender, EventArgs e)
 		{
-			object objectValue = RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag);
+			object billNoTag = RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag);
 			// A null Tag becomes 0 here, and PrintCall then does nothing.
-			this.PrintCall(checked((int)Math.Round(Conversion.Val((objectValue == null) ? "0" : RuntimeHelpers.GetObjectValue(objectValue)))), false);
+			this.PrintCall(checked((int)Math.Round(Conversion.Val((billNoTag == null) ? "0" : RuntimeHelpers.GetObjectValue(billNoTag)))), false);
 		}
 
 		private void TXT_PURC_BILL_KeyPress(object sender, KeyPressEventArgs e)
@@ -139,79 +139,79 @@ namespace GARRETRA.Agency
 			// The key is upper-cased before its code is taken. A '.' (46) clears the chosen
 			// purchase bill, letters and digits open the bill lookup, space (32) always opens it,
 			// and Enter (13) opens it only when no bill is chosen yet.
-			int num = Strings.Asc(Conversions.ToString(e.KeyChar).ToUpper());
-			if (num == 46)
+			int keyCode = Strings.Asc(Conversions.ToString(e.KeyChar).ToUpper());
+			if (keyCode == 46)
 			{
 				this.TXT_PURC_BILL.Text = "";
 				this.TXT_PURC_BILL.Tag = 0;
 			}
 			else
 			{
-				if ((num >= 65 && num <= 90) || (num >= 96 && num <= 105) || (num >= 48 && num <= 57))
+				if ((keyCode >= 65 && keyCode <= 90) || (keyCode >= 96 && keyCode <= 105) || (keyCode >= 48 && keyCode <= 57))
 				{
 					// Handled stops the typed key from reaching the text box, because the lookup
 					// fills the text itself.
 					e.Handled = true;
-					xtraagbillister xtraagbillister = new xtraagbillister();
+					xtraagbillister billLister = new xtraagbillister();
 					// The lookup needs the bill date text to parse as a date. If it does not,
 					// DateTime.Parse throws here, outside any try. The boolean argument is true
 					// once this return has a saved bill id in TXT_BILNO.Tag.
-					DataTable dataTable = checked(xtraagbillister.xShow(this.MdiParent, this.TXT_PURC_BILL.Text, this._COMPANYID, (int)Math.Round(Conversion.Val((this.TXT_CUSTOMER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_CUSTOMER.Tag))), (int)Math.Round(Conversion.Val((this.TXT_SUPPLIER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_SUPPLIER.Tag))), DateTime.Parse(this.TXT_BIL_DT.Text), this._CONN, "", "", Conversions.ToBoolean(Interaction.IIf(Conversion.Val((this.TXT_BILNO.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag)) == 0.0, false, true)), false, false, false));
-					if (!Information.IsNothing(dataTable))
+					DataTable chosenBill = checked(billLister.xShow(this.MdiParent, this.TXT_PURC_BILL.Text, this._COMPANYID, (int)Math.Round(Conversion.Val((this.TXT_CUSTOMER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_CUSTOMER.Tag))), (int)Math.Round(Conversion.Val((this.TXT_SUPPLIER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_SUPPLIER.Tag))), DateTime.Parse(this.TXT_BIL_DT.Text), this._CONN, "", "", Conversions.ToBoolean(Interaction.IIf(Conversion.Val((this.TXT_BILNO.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag)) == 0.0, false, true)), false, false, false));
+					if (!Information.IsNothing(chosenBill))
 					{
-						if (dataTable.Rows.Count > 0)
+						if (chosenBill.Rows.Count > 0)
 						{
-							this.TXT_PURC_BILL.Text = Conversions.ToString(dataTable.Rows[0]["BILL"]);
+							this.TXT_PURC_BILL.Text = Conversions.ToString(chosenBill.Rows[0]["BILL"]);
 							// Tag keeps the bill id as the double that Val returns, and readers
 							// convert it back with Val.
-							this.TXT_PURC_BILL.Tag = Conversion.Val((dataTable.Rows[0]["BILLID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(dataTable.Rows[0]["BILLID"]));
+							this.TXT_PURC_BILL.Tag = Conversion.Val((chosenBill.Rows[0]["BILLID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(chosenBill.Rows[0]["BILLID"]));
 							// Selecting the bill's company in the combo fires
 							// CMB_CUST_COMPANY_SelectedIndexChanged, which can renumber this
 							// voucher.
-							this.LoadCustomerCompanyList(checked((int)Math.Round(Conversion.Val((dataTable.Rows[0]["CO_ID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(dataTable.Rows[0]["CO_ID"])))));
+							this.LoadCustomerCompanyList(checked((int)Math.Round(Conversion.Val((chosenBill.Rows[0]["CO_ID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(chosenBill.Rows[0]["CO_ID"])))));
 						}
 					}
-					xtraagbillister.Dispose();
+					billLister.Dispose();
 					this.flxEntry.Select();
 					this.flxEntry.Focus();
 				}
 				else
 				{
-					if (num == 32)
+					if (keyCode == 32)
 					{
 						e.Handled = true;
-						xtraagbillister xtraagbillister3 = new xtraagbillister();
-						DataTable dataTable3 = checked(xtraagbillister3.xShow(this.MdiParent, this.TXT_PURC_BILL.Text, this._COMPANYID, (int)Math.Round(Conversion.Val((this.TXT_CUSTOMER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_CUSTOMER.Tag))), (int)Math.Round(Conversion.Val((this.TXT_SUPPLIER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_SUPPLIER.Tag))), DateTime.Parse(this.TXT_BIL_DT.Text), this._CONN, "", "", Conversions.ToBoolean(Interaction.IIf(Conversion.Val((this.TXT_BILNO.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag)) == 0.0, false, true)), false, false, false));
-						if (!Information.IsNothing(dataTable3))
+						xtraagbillister billLister = new xtraagbillister();
+						DataTable chosenBill = checked(billLister.xShow(this.MdiParent, this.TXT_PURC_BILL.Text, this._COMPANYID, (int)Math.Round(Conversion.Val((this.TXT_CUSTOMER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_CUSTOMER.Tag))), (int)Math.Round(Conversion.Val((this.TXT_SUPPLIER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_SUPPLIER.Tag))), DateTime.Parse(this.TXT_BIL_DT.Text), this._CONN, "", "", Conversions.ToBoolean(Interaction.IIf(Conversion.Val((this.TXT_BILNO.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag)) == 0.0, false, true)), false, false, false));
+						if (!Information.IsNothing(chosenBill))
 						{
-							if (dataTable3.Rows.Count > 0)
+							if (chosenBill.Rows.Count > 0)
 							{
-								this.TXT_PURC_BILL.Text = Conversions.ToString(dataTable3.Rows[0]["BILL"]);
-								this.TXT_PURC_BILL.Tag = Conversion.Val((dataTable3.Rows[0]["BILLID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(dataTable3.Rows[0]["BILLID"]));
-								this.LoadCustomerCompanyList(checked((int)Math.Round(Conversion.Val((dataTable3.Rows[0]["CO_ID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(dataTable3.Rows[0]["CO_ID"])))));
+								this.TXT_PURC_BILL.Text = Conversions.ToString(chosenBill.Rows[0]["BILL"]);
+								this.TXT_PURC_BILL.Tag = Conversion.Val((chosenBill.Rows[0]["BILLID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(chosenBill.Rows[0]["BILLID"]));
+								this.LoadCustomerCompanyList(checked((int)Math.Round(Conversion.Val((chosenBill.Rows[0]["CO_ID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(chosenBill.Rows[0]["CO_ID"])))));
 							}
 						}
-						xtraagbillister3.Dispose();
+						billLister.Dispose();
 						this.flxEntry.Select();
 						this.flxEntry.Focus();
 					}
 					else
 					{
-						if (num == 13)
+						if (keyCode == 13)
 						{
 							// Once a bill id is set, Enter only moves focus to the grid.
 							if (Conversion.Val((this.TXT_PURC_BILL.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_PURC_BILL.Tag)) == 0.0)
 							{
 								e.Handled = true;
-								xtraagbillister xtraagbillister4 = new xtraagbillister();
-								DataTable dataTable4 = checked(xtraagbillister4.xShow(this.MdiParent, this.TXT_PURC_BILL.Text, this._COMPANYID, (int)Math.Round(Conversion.Val((this.TXT_CUSTOMER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_CUSTOMER.Tag))), (int)Math.Round(Conversion.Val((this.TXT_SUPPLIER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_SUPPLIER.Tag))), DateTime.Parse(this.TXT_BIL_DT.Text), this._CONN, "", "", Conversions.ToBoolean(Interaction.IIf(Conversion.Val((this.TXT_BILNO.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag)) == 0.0, false, true)), false, false, false));
-								if (!Information.IsNothing(dataTable4) && dataTable4.Rows.Count > 0)
+								xtraagbillister billLister = new xtraagbillister();
+								DataTable chosenBill = checked(billLister.xShow(this.MdiParent, this.TXT_PURC_BILL.Text, this._COMPANYID, (int)Math.Round(Conversion.Val((this.TXT_CUSTOMER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_CUSTOMER.Tag))), (int)Math.Round(Conversion.Val((this.TXT_SUPPLIER.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_SUPPLIER.Tag))), DateTime.Parse(this.TXT_BIL_DT.Text), this._CONN, "", "", Conversions.ToBoolean(Interaction.IIf(Conversion.Val((this.TXT_BILNO.Tag == null) ? "0" : RuntimeHelpers.GetObjectValue(this.TXT_BILNO.Tag)) == 0.0, false, true)), false, false, false));
+								if (!Information.IsNothing(chosenBill) && chosenBill.Rows.Count > 0)
 								{
-									this.TXT_PURC_BILL.Text = Conversions.ToString(dataTable4.Rows[0]["BILL"]);
-									this.TXT_PURC_BILL.Tag = Conversion.Val((dataTable4.Rows[0]["BILLID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(dataTable4.Rows[0]["BILLID"]));
-									this.LoadCustomerCompanyList(checked((int)Math.Round(Conversion.Val((dataTable4.Rows[0]["CO_ID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(dataTable4.Rows[0]["CO_ID"])))));
+									this.TXT_PURC_BILL.Text = Conversions.ToString(chosenBill.Rows[0]["BILL"]);
+									this.TXT_PURC_BILL.Tag = Conversion.Val((chosenBill.Rows[0]["BILLID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(chosenBill.Rows[0]["BILLID"]));
+									this.LoadCustomerCompanyList(checked((int)Math.Round(Conversion.Val((chosenBill.Rows[0]["CO_ID"] == null) ? "0" : RuntimeHelpers.GetObjectValue(chosenBill.Rows[0]["CO_ID"])))));
 								}
-								xtraagbillister4.Dispose();
+								billLister.Dispose();
 							}
 							this.flxEntry.Select();
 							this.flxEntry.Focus();
@@ -223,18 +223,18 @@ namespace GARRETRA.Agency
 
 		private void LoadTransport()
 		{
-			DataTable dataTable = new DataTable();
+			DataTable transporters = new DataTable();
 			string strSQL = "select * from transportermaster order by TrnsName;";
 			try
 			{
 				// Only the first table of the result is used.
-				dataTable = this._Services.ExecuteQuery(strSQL, this._CONN).Tables[0];
+				transporters = this._Services.ExecuteQuery(strSQL, this._CONN).Tables[0];
 				// Items are cleared before BeginUpdate, so the list is rebuilt from scratch on
 				// every call and is not appended to.
 				RepositoryItemComboBox properties = this.cmbTransp.Properties;
 				properties.Items.Clear();
 				properties.BeginUpdate();
-				foreach (DataRow dataRow in dataTable.Rows)
+				foreach (DataRow dataRow in transporters.Rows)
 				{
 					properties.Items.Add(dataRow["TrnsName"]);
 				}
@@ -250,7 +250,7 @@ namespace GARRETRA.Agency
 			{
 				// The table is disposed even when the query fails, and the combo then keeps
 				// whatever items it had.
-				dataTable.Dispose();
+				transporters.Dispose();
 			}
 		}
 
@@ -276,28 +276,28 @@ namespace GARRETRA.Agency
 		/// </summary>
 		private bool SelectTransporter()
 		{
-			bool flag = false;
-			string text = this.cmbTransp.Text.Trim();
-			long num = 0L;
+			bool accepted = false;
+			string name = this.cmbTransp.Text.Trim();
+			long count = 0L;
 			try
 			{
 				// The typed name is escaped before it goes into the filter, because transporter
 				// names are free text.
-				num = this._Services.EntryExist("transportermaster", "TrnsName='" + MySqlHelper.EscapeString(text) + "'", this._CONN, false);
-				if (num == 0L)
+				count = this._Services.EntryExist("transportermaster", "TrnsName='" + MySqlHelper.EscapeString(name) + "'", this._CONN, false);
+				if (count == 0L)
 				{
 					if (XtraMessageBox.Show("Transporter doesn't exist. Do you want to add as new?", MyProject.Application.Info.Title + " - New Master Item", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) == DialogResult.Yes)
 					{
-						flag = true;
+						accepted = true;
 					}
 					else
 					{
-						flag = false;
+						accepted = false;
 					}
 				}
 				else
 				{
-					flag = true;
+					accepted = true;
 				}
 			}
 			catch (Exception ex)
@@ -306,7 +306,7 @@ namespace GARRETRA.Agency
 				XtraMessageBox.Show("[SelectTransporter]\r\n" + ex.Message, MyProject.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 				ProjectData.ClearProjectError();
 			}
-			return flag;
+			return accepted;
 		}
 
 		private void CMB_CUST_COMPANY_SelectedIndexChanged(object sender, System.EventArgs e)
@@ -347,13 +347,13 @@ namespace GARRETRA.Agency
 				properties2.EndUpdate();
 				// The company is matched by name, ignoring case, and the first match wins. If no
 				// name matches, the selection is left unchanged.
-				string text = this._Services.GetCompanyName(COID, this._CONN, "");
+				string companyName = this._Services.GetCompanyName(COID, this._CONN, "");
 				checked
 				{
-					int num = properties.Properties.Items.Count - 1;
-					for (int i = 0; i <= num; i++)
+					int lastIndex = properties.Properties.Items.Count - 1;
+					for (int i = 0; i <= lastIndex; i++)
 					{
-						if (Operators.CompareString(properties.Properties.Items[i].ToString().ToUpper(), text.ToUpper(), false) == 0)
+						if (Operators.CompareString(properties.Properties.Items[i].ToString().ToUpper(), companyName.ToUpper(), false) == 0)
 						{
 							// Setting SelectedIndex fires the SelectedIndexChanged handler, so
 							// company-wise numbering is applied here as well.
