@@ -92,89 +92,89 @@ namespace GARRETRA.Inventories
 					grdcol.BILL_ID = 7;
 				}
 				{
-					var withBlock1 = flx_inw_vhers;
-					withBlock1.SelectionMode = SelectionModeEnum.Row;
-					withBlock1.Rows.Count = 1;
-					withBlock1.Rows.Fixed = 1;
-					withBlock1.Cols.Count = 8;
-					withBlock1.Cols.Fixed = 1;
-					withBlock1[0, grdcol.SRNO] = "Sr No";
-					withBlock1[0, grdcol.SEL] = "Select";
-					withBlock1[0, grdcol.CHDATE] = "Date";
-					withBlock1[0, grdcol.VOUHCER] = "Voucher";
-					withBlock1[0, grdcol.CHALLNNO] = "Bill/Challan";
-					withBlock1[0, grdcol.PATYNAME] = "Party Name";
-					withBlock1[0, grdcol.MENU] = "Menu";
-					withBlock1[0, grdcol.BILL_ID] = "BILLID";
-					withBlock1.Cols[grdcol.SRNO].Width = 45;
-					withBlock1.Cols[grdcol.SEL].Width = 40;
-					withBlock1.Cols[grdcol.CHDATE].Width = 80;
-					withBlock1.Cols[grdcol.CHALLNNO].Width = 80;
-					withBlock1.Cols[grdcol.VOUHCER].Width = 70;
-					withBlock1.Cols[grdcol.PATYNAME].Width = 200;
-					withBlock1.Cols[grdcol.MENU].Width = 120;
+					var voucherGrid = flx_inw_vhers;
+					voucherGrid.SelectionMode = SelectionModeEnum.Row;
+					voucherGrid.Rows.Count = 1;
+					voucherGrid.Rows.Fixed = 1;
+					voucherGrid.Cols.Count = 8;
+					voucherGrid.Cols.Fixed = 1;
+					voucherGrid[0, grdcol.SRNO] = "Sr No";
+					voucherGrid[0, grdcol.SEL] = "Select";
+					voucherGrid[0, grdcol.CHDATE] = "Date";
+					voucherGrid[0, grdcol.VOUHCER] = "Voucher";
+					voucherGrid[0, grdcol.CHALLNNO] = "Bill/Challan";
+					voucherGrid[0, grdcol.PATYNAME] = "Party Name";
+					voucherGrid[0, grdcol.MENU] = "Menu";
+					voucherGrid[0, grdcol.BILL_ID] = "BILLID";
+					voucherGrid.Cols[grdcol.SRNO].Width = 45;
+					voucherGrid.Cols[grdcol.SEL].Width = 40;
+					voucherGrid.Cols[grdcol.CHDATE].Width = 80;
+					voucherGrid.Cols[grdcol.CHALLNNO].Width = 80;
+					voucherGrid.Cols[grdcol.VOUHCER].Width = 70;
+					voucherGrid.Cols[grdcol.PATYNAME].Width = 200;
+					voucherGrid.Cols[grdcol.MENU].Width = 120;
 					// BILL_ID is hidden but still read back through GetDataDisplay to load the
 					// chosen voucher's items.
-					withBlock1.Cols[grdcol.BILL_ID].Width = 10;
+					voucherGrid.Cols[grdcol.BILL_ID].Width = 10;
 					// A bool column shows as a checkbox in C1FlexGrid.
-					withBlock1.Cols[grdcol.SEL].DataType = typeof(bool);
-					withBlock1.Cols[grdcol.BILL_ID].Visible = false;
+					voucherGrid.Cols[grdcol.SEL].DataType = typeof(bool);
+					voucherGrid.Cols[grdcol.BILL_ID].Visible = false;
 				}
 				{
 					// The item grid copies name, type, format and UserData from flx_Entry, so it
 					// can be read with the same column names as the entry grid.
-					var withBlock = flx_inw_items;
-					withBlock.SelectionMode = SelectionModeEnum.ListBox;
-					withBlock.Rows.Count = 1;
-					withBlock.Rows.Fixed = 1;
-					withBlock.Cols.Count = 0;
+					var itemGrid = flx_inw_items;
+					itemGrid.SelectionMode = SelectionModeEnum.ListBox;
+					itemGrid.Rows.Count = 1;
+					itemGrid.Rows.Fixed = 1;
+					itemGrid.Cols.Count = 0;
 					cnt = 0;
 					while (cnt <= flx_Entry.Cols.Count - 1)
 					{
-						newci = withBlock.Cols.Add().Index;
-						withBlock.Cols[newci].Name = flx_Entry.Cols[cnt].Name;
-						withBlock.Cols[newci].DataType = flx_Entry.Cols[cnt].DataType;
-						withBlock.Cols[newci].Format = flx_Entry.Cols[cnt].Format;
-						withBlock.Cols[newci].UserData = flx_Entry.Cols[cnt].UserData;
-						withBlock[0, newci] = flx_Entry[0, cnt];
+						newci = itemGrid.Cols.Add().Index;
+						itemGrid.Cols[newci].Name = flx_Entry.Cols[cnt].Name;
+						itemGrid.Cols[newci].DataType = flx_Entry.Cols[cnt].DataType;
+						itemGrid.Cols[newci].Format = flx_Entry.Cols[cnt].Format;
+						itemGrid.Cols[newci].UserData = flx_Entry.Cols[cnt].UserData;
+						itemGrid[0, newci] = flx_Entry[0, cnt];
 						if (!flx_Entry.Cols[cnt].Visible)
 						{
-							withBlock.Cols[newci].Visible = false;
+							itemGrid.Cols[newci].Visible = false;
 						}
-						else if (!Information.IsNothing(withBlock.Cols[newci].UserData))
+						else if (!Information.IsNothing(itemGrid.Cols[newci].UserData))
 						{
 							// UserData is a '|'-separated string. A fifth field of "0" hides the
 							// column here even when it is visible in flx_Entry.
-							if (Operators.CompareString(withBlock.Cols[newci].UserData.ToString().Split('|')[4], "0", false) == 0)
+							if (Operators.CompareString(itemGrid.Cols[newci].UserData.ToString().Split('|')[4], "0", false) == 0)
 							{
-								withBlock.Cols[newci].Visible = false;
+								itemGrid.Cols[newci].Visible = false;
 							}
 							else
 							{
-								withBlock.Cols[newci].Visible = true;
+								itemGrid.Cols[newci].Visible = true;
 							}
 						}
 						else
 						{
-							withBlock.Cols[newci].Visible = true;
+							itemGrid.Cols[newci].Visible = true;
 						}
 						switch (flx_Entry.Cols[cnt].Index)
 						{
 							case 0:
 								{
-									withBlock.Cols[newci].Width = 45;
+									itemGrid.Cols[newci].Width = 45;
 									break;
 								}
 
 							default:
 								{
-									if (Operators.CompareString(withBlock.Cols[newci].Name.ToUpper(), "desc1".ToUpper(), false) == 0)
+									if (Operators.CompareString(itemGrid.Cols[newci].Name.ToUpper(), "desc1".ToUpper(), false) == 0)
 									{
-										withBlock.Cols[newci].Width = 110;
+										itemGrid.Cols[newci].Width = 110;
 									}
 									else
 									{
-										withBlock.Cols[newci].Width = 80;
+										itemGrid.Cols[newci].Width = 80;
 									}
 									break;
 								}
@@ -183,25 +183,25 @@ namespace GARRETRA.Inventories
 					}
 					// SEL is inserted at index 1 after copying, so every copied column except the
 					// first moves one place to the right.
-					newci = withBlock.Cols.Insert(1).Index;
-					withBlock.Cols[newci].Name = "SEL";
-					withBlock.Cols[newci].DataType = typeof(bool);
-					withBlock.Cols[newci].StyleFixedNew.ImageAlign = ImageAlignEnum.CenterCenter;
-					withBlock.SetCellCheck(0, newci, CheckEnum.Unchecked);
-					withBlock.Cols[newci].Visible = true;
-					withBlock.Cols[newci].Width = 40;
-					withBlock[0, newci] = "";
+					newci = itemGrid.Cols.Insert(1).Index;
+					itemGrid.Cols[newci].Name = "SEL";
+					itemGrid.Cols[newci].DataType = typeof(bool);
+					itemGrid.Cols[newci].StyleFixedNew.ImageAlign = ImageAlignEnum.CenterCenter;
+					itemGrid.SetCellCheck(0, newci, CheckEnum.Unchecked);
+					itemGrid.Cols[newci].Visible = true;
+					itemGrid.Cols[newci].Width = 40;
+					itemGrid[0, newci] = "";
 					// Only the serial column stays fixed; the SEL checkbox column remains
 					// editable.
-					withBlock.Cols.Fixed = 1;
+					itemGrid.Cols.Fixed = 1;
 				}
 				{
-					var withBlock = flxItems;
-					withBlock.Rows.Count = 1;
-					withBlock.Rows.Fixed = 1;
-					withBlock.Cols.Count = 1;
-					withBlock.Cols.Fixed = 0;
-					withBlock.Cols[0].Caption = "Item/Quality";
+					var itemGrid = flxItems;
+					itemGrid.Rows.Count = 1;
+					itemGrid.Rows.Fixed = 1;
+					itemGrid.Cols.Count = 1;
+					itemGrid.Cols.Fixed = 0;
+					itemGrid.Cols[0].Caption = "Item/Quality";
 				}
 
 				// The visible widths of the voucher grid set the popup width. With the defaults
@@ -305,16 +305,16 @@ namespace GARRETRA.Inventories
 						// A menu tag of 0 means any menu type from 7101 to 7199.
 						Query = "SELECT BILLMASTER.VOUCHERNO AS VH_NO, BILLMASTER.BILLDATE AS CH_DATE,BILLMASTER.BILL AS CHALLAN, ACCOUNTMASTER.ACNAME AS PARTY,BILLMASTER.CHALLN AS PARTY_CH,BILLMASTER.TRNASID AS BILL_ID, IFNULL(MENUMASTER.MENUDESC,'MENU NOT FOUND') AS MENU_NAME,BILLMASTER.MENUTYPE AS MENU_TYPE FROM BILLMASTER INNER JOIN BTRANS ON (BILLMASTER.`TrnasID`=BTRANS.`BILLTRANSID`) INNER JOIN ACCOUNTMASTER ON (BILLMASTER.ACTRNASID=ACCOUNTMASTER.TRNASID) LEFT JOIN MENUMASTER ON (BILLMASTER.MENUTYPE=MENUMASTER.MENUTYPE) WHERE " + Interaction.IIf(m_acTrnasId == 0, "", "BILLMASTER.AcTrnasID=" + Conversions.ToString(m_acTrnasId) + " AND ") + Interaction.IIf(vhno == 0, "", "BILLMASTER.VOUCHERNO=" + Conversions.ToString(vhno) + " AND ") + " (BILLMASTER.CoID=" + COMPANY_ID + ") AND " + Interaction.IIf(Conversion.Val(cmbOutMenus.Tag) == 0d, "(BILLMASTER.MenuType BETWEEN 7101 AND 7199)", "(BILLMASTER.MenuType=" + Conversions.ToString(Conversion.Val(cmbOutMenus.Tag)) + " AND BILLMASTER.EXCNG_RATE<>" + Conversions.ToString(Conversion.Val(cmbOutMenus.Tag)) + ") ") + Interaction.IIf(itemcode == 0, "", " AND (BTRANS.`ITEMCODE`=" + Conversions.ToString(itemcode) + ") ") + Interaction.IIf(Conversion.Val(txt_bill.Tag) == 0d, " AND (BILLMASTER.TAKACLEARED = '0') ", " AND ((BILLMASTER.TAKACLEARED = '0') OR BILLMASTER.TRNASID IN (SELECT A.TRNASID FROM BILLMASTER A LEFT JOIN BTRANS B ON A.TRNASID = B.PUR_BILL_ID WHERE B.BILLTRANSID= " + Conversions.ToString(Conversion.Val(txt_bill.Tag)) + " )) ") + "GROUP BY BILLMASTER.TrnasID ORDER BY BILLMASTER.BILLDATE,BILLMASTER.VOUCHERNO;";
 					}
-					using (var withBlock3 = new MySqlDataAdapter(Query, CONN))
+					using (var adapter = new MySqlDataAdapter(Query, CONN))
 					{
-						withBlock3.Fill(dt);
+						adapter.Fill(dt);
 					}
 					(flx_inw_vhers).Rows.Count = 1;
 					if (dt.Rows.Count > 0)
 					{
 						{
-							var withBlock4 = flx_inw_vhers;
-							withBlock4.BeginUpdate();
+							var voucherGrid = flx_inw_vhers;
+							voucherGrid.BeginUpdate();
 							try
 							{
 								row = dt.Rows.GetEnumerator();
@@ -325,17 +325,17 @@ namespace GARRETRA.Inventories
 									// listed, at the cost of one query per voucher.
 									if (GetBalance(Conversions.ToInteger(dr["BILL_ID"])))
 									{
-										rw = withBlock4.Rows.Add().Index;
+										rw = voucherGrid.Rows.Add().Index;
 										// The serial is the grid row, zero-padded: row 7 shows
 										// "007".
-										withBlock4[rw, grdcol.SRNO] = Strings.Format(rw, "000");
-										withBlock4[rw, grdcol.CHALLNNO] = dr["CHALLAN"];
+										voucherGrid[rw, grdcol.SRNO] = Strings.Format(rw, "000");
+										voucherGrid[rw, grdcol.CHALLNNO] = dr["CHALLAN"];
 										// Only the first 10 characters of the date text are kept.
-										withBlock4[rw, grdcol.CHDATE] = Strings.Mid(Conversions.ToString(dr["CH_DATE"]), 1, 10);
-										withBlock4[rw, grdcol.BILL_ID] = dr["BILL_ID"];
-										withBlock4[rw, grdcol.VOUHCER] = dr["VH_NO"];
-										withBlock4[rw, grdcol.MENU] = dr["MENU_NAME"];
-										withBlock4[rw, grdcol.PATYNAME] = dr["PARTY"];
+										voucherGrid[rw, grdcol.CHDATE] = Strings.Mid(Conversions.ToString(dr["CH_DATE"]), 1, 10);
+										voucherGrid[rw, grdcol.BILL_ID] = dr["BILL_ID"];
+										voucherGrid[rw, grdcol.VOUHCER] = dr["VH_NO"];
+										voucherGrid[rw, grdcol.MENU] = dr["MENU_NAME"];
+										voucherGrid[rw, grdcol.PATYNAME] = dr["PARTY"];
 									}
 								}
 							}
@@ -344,22 +344,22 @@ namespace GARRETRA.Inventories
 								if (row is IDisposable)
 									(row as IDisposable).Dispose();
 							}
-							withBlock4.EndUpdate();
+							voucherGrid.EndUpdate();
 							// A requested voucher number is checked and its items are loaded.
 							// Otherwise the first listed voucher's items are shown unchecked.
 							if (vhno > 0)
 							{
-								int ii = withBlock4.FindRow(vhno.ToString(), 1, grdcol.VOUHCER, false, true, false);
+								int ii = voucherGrid.FindRow(vhno.ToString(), 1, grdcol.VOUHCER, false, true, false);
 								if (ii > 0)
 								{
-									withBlock4.Row = ii;
-									withBlock4.TopRow = ii;
-									withBlock4.SetCellCheck(ii, grdcol.SEL, CheckEnum.Checked);
-									GetVoucherItems(Conversions.ToInteger(Math.Round(Conversion.Val(withBlock4.GetDataDisplay(ii, grdcol.BILL_ID)))), vhno, false);
+									voucherGrid.Row = ii;
+									voucherGrid.TopRow = ii;
+									voucherGrid.SetCellCheck(ii, grdcol.SEL, CheckEnum.Checked);
+									GetVoucherItems(Conversions.ToInteger(Math.Round(Conversion.Val(voucherGrid.GetDataDisplay(ii, grdcol.BILL_ID)))), vhno, false);
 								}
 							}
-							else if (withBlock4.Rows.Count > 1)
-								GetVoucherItems(Conversions.ToInteger(Math.Round(Conversion.Val(withBlock4.GetDataDisplay(1, grdcol.BILL_ID)))), 0, true);
+							else if (voucherGrid.Rows.Count > 1)
+								GetVoucherItems(Conversions.ToInteger(Math.Round(Conversion.Val(voucherGrid.GetDataDisplay(1, grdcol.BILL_ID)))), 0, true);
 						}
 						Retval = true;
 					}

@@ -562,11 +562,11 @@ namespace GARRETRA.Inventories
                 else
                     SetLastBillParty();
                 flx_Entry.Rows.Count = 2; flx_AddLess.Rows.Count = 2;
-                using (GetOption _with13 = new GetOption(COMPANY_ID, AC_YEAR, CONN, "defaultsas"))
+                using (GetOption options = new GetOption(COMPANY_ID, AC_YEAR, CONN, "defaultsas"))
                 {
                     // Option value "1" moves the focus to the main-account field first instead of
                     // the party field.
-                    if (Operators.CompareString(_with13.TR_PROD_MNU_EDIT, "1", false) == 0)
+                    if (Operators.CompareString(options.TR_PROD_MNU_EDIT, "1", false) == 0)
                         txt_MainAc.Focus();
                     else
                         txt_Account.Focus();
