@@ -287,11 +287,11 @@ namespace GARRETRA.Retail
         {
             try
             {
-                var _with20 = GridView1;
+                var view = GridView1;
                 // When no data row is focused, nothing is loaded and the current bill stays.
-                if (_with20.GetFocusedDataRow() == null)
+                if (view.GetFocusedDataRow() == null)
                     return;
-                txtBNO.Tag = RuntimeHelpers.GetObjectValue(_with20.GetFocusedDataRow()["ID"]);
+                txtBNO.Tag = RuntimeHelpers.GetObjectValue(view.GetFocusedDataRow()["ID"]);
                 PrepareToLoadBill();
             }
             catch (Exception ex)
