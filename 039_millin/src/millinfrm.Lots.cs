@@ -66,7 +66,7 @@ namespace millin
         {
             checked
             {
-                e.Graphics.DrawLine(global::System.Drawing.Pens.DodgerBlue, (int)(lbl_inw.Left + lbl_inw.Width + 2), (int)(lbl_inw.Top + 8), (int)(gp_lotd.Width - 5), (int)(lbl_inw.Top + 8));
+                e.Graphics.DrawLine(global::System.Drawing.Pens.DodgerBlue, lbl_inw.Left + lbl_inw.Width + 2, lbl_inw.Top + 8, gp_lotd.Width - 5, lbl_inw.Top + 8);
             }
         }
 
