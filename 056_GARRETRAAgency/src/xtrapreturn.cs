@@ -88,9 +88,9 @@ namespace GARRETRA.Agency
 												// second. For "ABC(XYZ)" that is "XYZ" and "ABC". A
 												// format with no '(' prints nothing and shows no
 												// message.
-												if (strFormat.ToString().Split(new char[] { '(' }).Length > 1)
+												if (strFormat.Split(new char[] { '(' }).Length > 1)
 												{
-													printSamples.ShowMe(strFormat.ToString().Split(new char[] { '(' })[1].Substring(0, strFormat.ToString().Split(new char[] { '(' })[1].Length - 1), strFormat.ToString().Split(new char[] { '(' })[0], "", 0, 1, true);
+													printSamples.ShowMe(strFormat.Split(new char[] { '(' })[1].Substring(0, strFormat.Split(new char[] { '(' })[1].Length - 1), strFormat.Split(new char[] { '(' })[0], "", 0, 1, true);
 												}
 											}
 										}
