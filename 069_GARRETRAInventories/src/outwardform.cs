@@ -97,7 +97,7 @@ namespace GARRETRA.Inventories
                         flx_Entry.Col = flx_Entry.Cols["Desc1"].Index;
                 }
                 else
-                    flx_AddLess.Col = (int)flxALCols.Description;
+                    flx_AddLess.Col = flxALCols.Description;
                 flx.Focus();
             }
             catch (Exception ex)
