@@ -128,8 +128,7 @@ namespace GARRETRA.Reports
 
 		private string GetGROUPBY()
 		{
-			string result = " ";
-			return result;
+			return " ";
 		}
 
 		private string GetColName(string pCaption)
