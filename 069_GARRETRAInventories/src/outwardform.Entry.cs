@@ -94,22 +94,21 @@ namespace GARRETRA.Inventories
                         {
                             using (var _dlgPrint = new GARRETRA.Printing.printddialogfrm(GARRETRA.Common.Enumerations.PRINTMODEL.FIXEDREPORT, ""))
                             {
-                                var _withBlock1 = _dlgPrint;
-                                _withBlock1.ShowMeNow(MdiParent, MENU_TYPE, COMPANY_ID, AC_YEAR, null);
-                                if (!_withBlock1.Cancelled)
+                                _dlgPrint.ShowMeNow(MdiParent, MENU_TYPE, COMPANY_ID, AC_YEAR, null);
+                                if (!_dlgPrint.Cancelled)
                                 {
                                     var f1 = new GARRETRA.Printing.frmPreview(Services.GetDBPrefix)
                                     {
                                         BarCodeValue = APP_OPTIONS.CO_PRNT_SHW_BAR_COD == "1" ? pbillid + "-" + txt_VucherNo.Text + "-" + txt_bill.Text + "-" + MENU_TYPE + "-" + COMPANY_ID : "",
                                         CompanyID = COMPANY_ID,
-                                        PrintPreview = _withBlock1.PrintPreview,
+                                        PrintPreview = _dlgPrint.PrintPreview,
                                         TransactionID = pbillid,
                                         NetAmount = NET_AMOUNT,
-                                        ReportLayout = _withBlock1.ReportLayOut,
+                                        ReportLayout = _dlgPrint.ReportLayOut,
                                         ChallanNumbers = "",
-                                        Copies = _withBlock1.Copies,
+                                        Copies = _dlgPrint.Copies,
                                         InvoiceCaption = "JOB OUTWARD CHALLAN",
-                                        PrinterName = _withBlock1.PrinterName
+                                        PrinterName = _dlgPrint.PrinterName
                                     };
 
                                     if (f1.get_Print(MdiParent, GARRETRA.Common.Enumerations.PRINTMODEL.FIXEDREPORT, GARRETRA.Common.Enumerations.PRINTOPTION.PRINT, CONN, null, "", 0, 0, 0, false, "btrans", false))
