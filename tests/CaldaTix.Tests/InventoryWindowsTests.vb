@@ -9,7 +9,7 @@ Imports Xunit
 ''' Against a scratch year database loaded from table.sql (MariaDB on 127.0.0.1:3310 and the
 ''' mysql client); a timer closes any modal box so none can block.
 ''' </summary>
-Public Class InventoryWindows2Tests
+Public Class InventoryWindowsTests
     Implements IDisposable
 
     Private Const ScratchDb As String = "invforms2_test"
