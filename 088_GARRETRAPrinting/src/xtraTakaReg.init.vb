@@ -197,12 +197,15 @@ Partial Public Class xtraTakaReg
         Me.LayoutControlItem18.Size = New System.Drawing.Size(400, 24)
         Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_FLDS1)
         Me.CMB_COND_FLDS1.Name = "CMB_COND_FLDS1"
+        ' The condition boxes take only their listed items, as their text goes into the report's SQL.
+        Me.CMB_COND_FLDS1.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.LayoutControlItem20.Control = Me.CMB_COND_TYPE1
         Me.LayoutControlItem20.Text = "Cond Type1"
         Me.LayoutControlItem20.Location = New System.Drawing.Point(0, 120)
         Me.LayoutControlItem20.Size = New System.Drawing.Size(400, 24)
         Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_TYPE1)
         Me.CMB_COND_TYPE1.Name = "CMB_COND_TYPE1"
+        Me.CMB_COND_TYPE1.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.LayoutControlItem21.Control = Me.TXT_COND_TEXT1
         Me.LayoutControlItem21.Text = "Cond Text1"
         Me.LayoutControlItem21.Location = New System.Drawing.Point(400, 120)
@@ -215,18 +218,21 @@ Partial Public Class xtraTakaReg
         Me.LayoutControlItem22.Size = New System.Drawing.Size(400, 24)
         Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_OPERATR)
         Me.CMB_COND_OPERATR.Name = "CMB_COND_OPERATR"
+        Me.CMB_COND_OPERATR.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.LayoutControlItem23.Control = Me.CMB_COND_FLDS2
         Me.LayoutControlItem23.Text = "Cond Flds2"
         Me.LayoutControlItem23.Location = New System.Drawing.Point(400, 144)
         Me.LayoutControlItem23.Size = New System.Drawing.Size(400, 24)
         Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_FLDS2)
         Me.CMB_COND_FLDS2.Name = "CMB_COND_FLDS2"
+        Me.CMB_COND_FLDS2.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.LayoutControlItem24.Control = Me.CMB_COND_TYPE2
         Me.LayoutControlItem24.Text = "Cond Type2"
         Me.LayoutControlItem24.Location = New System.Drawing.Point(0, 168)
         Me.LayoutControlItem24.Size = New System.Drawing.Size(400, 24)
         Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_TYPE2)
         Me.CMB_COND_TYPE2.Name = "CMB_COND_TYPE2"
+        Me.CMB_COND_TYPE2.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.LayoutControlItem25.Control = Me.TXT_COND_TEXT2
         Me.LayoutControlItem25.Text = "Cond Text2"
         Me.LayoutControlItem25.Location = New System.Drawing.Point(400, 168)
