@@ -210,6 +210,8 @@ Partial Public Class xtraRegister
         Me.LayoutControlItem10.Size = New System.Drawing.Size(400, 24)
         Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_FLDS1)
         Me.CMB_COND_FLDS1.Name = "CMB_COND_FLDS1"
+        ' The condition boxes take only their listed items, as their text goes into the report's SQL.
+        Me.CMB_COND_FLDS1.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.LayoutControlItem11.Control = Me.TXT_COND_TEXT1
         Me.LayoutControlItem11.Text = "Cond Text1"
         Me.LayoutControlItem11.Location = New System.Drawing.Point(0, 120)
@@ -222,6 +224,7 @@ Partial Public Class xtraRegister
         Me.LayoutControlItem12.Size = New System.Drawing.Size(400, 24)
         Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_TYPE1)
         Me.CMB_COND_TYPE1.Name = "CMB_COND_TYPE1"
+        Me.CMB_COND_TYPE1.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.LayoutControlItem13.Control = Me.cmbSortType
         Me.LayoutControlItem13.Text = "Sorttype"
         Me.LayoutControlItem13.Location = New System.Drawing.Point(0, 144)
@@ -252,6 +255,7 @@ Partial Public Class xtraRegister
         Me.LayoutControlItem17.Size = New System.Drawing.Size(400, 24)
         Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_FLDS2)
         Me.CMB_COND_FLDS2.Name = "CMB_COND_FLDS2"
+        Me.CMB_COND_FLDS2.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.LayoutControlItem18.Control = Me.TXT_COND_TEXT2
         Me.LayoutControlItem18.Text = "Cond Text2"
         Me.LayoutControlItem18.Location = New System.Drawing.Point(400, 192)
@@ -264,6 +268,7 @@ Partial Public Class xtraRegister
         Me.LayoutControlItem19.Size = New System.Drawing.Size(400, 24)
         Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_TYPE2)
         Me.CMB_COND_TYPE2.Name = "CMB_COND_TYPE2"
+        Me.CMB_COND_TYPE2.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.LayoutControlItem20.Control = Me.TXT_REP_TITLE
         Me.LayoutControlItem20.Text = "Rep Title"
         Me.LayoutControlItem20.Location = New System.Drawing.Point(400, 216)
@@ -283,6 +288,7 @@ Partial Public Class xtraRegister
         Me.LayoutControlItem22.Size = New System.Drawing.Size(400, 24)
         Me.layoutMainCtrl.Controls.Add(Me.CMB_COND_OPERATR)
         Me.CMB_COND_OPERATR.Name = "CMB_COND_OPERATR"
+        Me.CMB_COND_OPERATR.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.LayoutControlItem23.Control = Me.CMB_ACGROUP
         Me.LayoutControlItem23.Text = "Acgroup"
         Me.LayoutControlItem23.Location = New System.Drawing.Point(0, 264)
