@@ -204,10 +204,11 @@ Public Class SyncSchema
         Try
             CNG_COUNT = 0
             ' If reading either table list fails, GetTables returns an empty table after its
-            ' message. An empty source list then makes the drop loop below remove every
-            ' destination base table.
+            ' message. An empty source list stops the sync here, before the drop loop below
+            ' would remove every destination base table.
             table_source = GetTables(SOURCE_DB)
             table_dest = GetTables(DEST_DB)
+            If table_source.Rows.Count = 0 Then Exit Function
             progress_bar.Value = 0
             ' The bar's Maximum is source base tables plus views plus routines. It steps once per
             ' source table here, once per view in SyncViews and once per routine in SyncRutines.

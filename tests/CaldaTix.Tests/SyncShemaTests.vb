@@ -69,16 +69,39 @@ Public Class SyncShemaTests
                 Assert.Equal(3L, Scalar(conn, "SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema='" & Dest & "' AND table_name='garretra' AND index_name='fledger'"))
                 Assert.Equal(5L, Scalar(conn, "SELECT COUNT(DISTINCT index_name) FROM information_schema.statistics WHERE table_schema='" & Dest & "' AND table_name='logs'"))
             Finally
-                Exec(conn, "DROP DATABASE IF EXISTS schemasas; DROP DATABASE IF EXISTS " & Dest & ";")
-                ' schemasas is the staging year that db.sh makes for a new year: made again as db.sh makes it.
-                Dim root As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-                While Not IO.File.Exists(IO.Path.Combine(root.FullName, "db.sh"))
-                    root = root.Parent
-                End While
-                Using p As Process = Process.Start(New ProcessStartInfo("bash", IO.Path.Combine(root.FullName, "db.sh")) With {.UseShellExecute = False})
-                    p.WaitForExit()
-                End Using
+                RemakeStaging(conn)
             End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StagingDatabaseWithoutTablesLeavesTheYearTablesInPlace()
+        Using conn As New MySqlConnection(ConnText)
+            conn.Open()
+            Try
+                Exec(conn, "DROP DATABASE IF EXISTS schemasas; CREATE DATABASE schemasas; DROP DATABASE IF EXISTS " & Dest & "; CREATE DATABASE " & Dest & ";")
+                Exec(conn, "CREATE TABLE " & Dest & ".ledger (x INT); INSERT INTO " & Dest & ".ledger VALUES (1);")
+                Using CloseDialogsSoon()
+                    Dim ss As New SyncShema.SyncSchema(ConnText, Dest, IO.Path.GetTempPath(), New ProgressBar, New Label)
+                    Assert.False(ss.Synchronize)
+                    ss.CloseConnections()
+                End Using
+                Assert.Equal(1L, Scalar(conn, "SELECT COUNT(*) FROM information_schema.tables WHERE table_schema='" & Dest & "' AND table_name='ledger'"))
+            Finally
+                RemakeStaging(conn)
+            End Try
+        End Using
+    End Sub
+
+    Private Shared Sub RemakeStaging(ByVal conn As MySqlConnection)
+        Exec(conn, "DROP DATABASE IF EXISTS schemasas; DROP DATABASE IF EXISTS " & Dest & ";")
+        ' schemasas is the staging year that db.sh makes for a new year: made again as db.sh makes it.
+        Dim root As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not IO.File.Exists(IO.Path.Combine(root.FullName, "db.sh"))
+            root = root.Parent
+        End While
+        Using p As Process = Process.Start(New ProcessStartInfo("bash", IO.Path.Combine(root.FullName, "db.sh")) With {.UseShellExecute = False})
+            p.WaitForExit()
         End Using
     End Sub
 End Class
