@@ -34,7 +34,7 @@ Partial Public Class ControlBindings
                 Case Enumerations.ACCOUNTTYPES.BANK
                     sqlstatement = " WHERE (AC_TR_TYPE='BANK') " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Enumerations.ACCOUNTTYPES.CASHBANK
-                    sqlstatement = " WHERE (AC_TR_TYPE='CASH') or (AC_TR_TYPE='BANK') " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
+                    sqlstatement = " WHERE ((AC_TR_TYPE='CASH') or (AC_TR_TYPE='BANK')) " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Enumerations.ACCOUNTTYPES.LOANSADVANCES
                     sqlstatement = " WHERE (AC_TR_TYPE='LADV') " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Enumerations.ACCOUNTTYPES.TDS

@@ -108,4 +108,14 @@ Public Class CommonTests
         Assert.False(cf.ValidatePinCode("39500A"))
     End Sub
 
+    <Fact>
+    Public Sub SetAccountCheckedCmbList_CashBankKeepsTheExtraCondition()
+        Using conn = OpenConnection(), cmb As New DevExpress.XtraEditors.CheckedComboBoxEdit
+            Exec(conn, "create temporary table accountmaster (trnasid int, acname varchar(20), acflatno varchar(5), cityname varchar(20), ac_tr_type varchar(4));")
+            Exec(conn, "insert into accountmaster values (1,'CASH','','','CASH'),(2,'BANK','','','BANK'),(3,'SALES','','','SALE');")
+            Call New ControlBindings().SetAccountCheckedCmbList(cmb, conn, Enumerations.ACCOUNTTYPES.CASHBANK, "trnasid>1")
+            Assert.Equal({2}, cmb.Properties.Items.Select(Function(i) CInt(i.Value)).ToArray())
+        End Using
+    End Sub
+
 End Class
