@@ -7,7 +7,7 @@ Public Class Formats
     End Sub
     Public Function Numerics(ByVal Numbers As Double, ByVal Decimals As Integer, Optional ByVal RoundOff As Boolean = False) As Double
         Dim Num As Double = 0.0
-        Dim varInt As Integer = Int(Numbers)
+        Dim varInt As Integer = Fix(Numbers)
         Dim strFraction As String = ""
         Try
             If RoundOff = True Then
@@ -21,7 +21,7 @@ Public Class Formats
                 ' Truncation path: 3.14159 with 2 decimals becomes "3" & "." & 14, parsed to 3.14.
                 ' GetFraction returns the digits as a number, so leading zeros are put back: 3.057 with 2
                 ' decimals keeps "05", not "5".
-                strFraction = varInt.ToString & "." & GetFraction(Numbers, Decimals).ToString.PadLeft(Math.Min(Decimals, Len(Numbers.ToString) - InStr(Numbers.ToString, ".")), "0"c)
+                strFraction = IIf(Numbers < 0, "-", "") & Math.Abs(varInt).ToString & "." & GetFraction(Numbers, Decimals).ToString.PadLeft(Math.Min(Decimals, Len(Numbers.ToString) - InStr(Numbers.ToString, ".")), "0"c)
                 Num = Double.Parse(strFraction)
             End If
         Catch ex As Exception

@@ -171,6 +171,8 @@ Public Class ExpressionEvTests
         Assert.Equal(3.99, f.Numerics(3.999, 2))
         Assert.Equal(4.0, f.Numerics(3.999, 2, True))
         Assert.Equal(3.05, f.Numerics(3.057, 2))
+        Assert.Equal(-3.99, f.Numerics(-3.999, 2))
+        Assert.Equal(-0.05, f.Numerics(-0.057, 2))
     End Sub
 
 End Class
