@@ -459,11 +459,12 @@ Public Class ingredientform
 
     ''' <summary>
     ''' Saves by replacing: every ITEM_SUB row of the parent is deleted first, then each qualifying
-    ''' grid row is inserted again through Insert_item_sub. It returns True even when no row
-    ''' qualifies, which leaves the parent with no ingredients.
+    ''' grid row is inserted again through Insert_item_sub, all in one transaction, so a failed
+    ''' insert keeps the old rows. It returns True even when no row qualifies, which leaves the
+    ''' parent with no ingredients.
     ''' </summary>
     Private Function SaveData() As Boolean
-        SaveData = False : Dim trid As Integer = 0
+        SaveData = False : Dim trid As Integer = 0 : Dim trn As MySqlTransaction = Nothing
         Try
             ' The handler never reads its arguments, so calling it with Nothing just refreshes the
             ' error text that GetError reads next.
@@ -475,6 +476,7 @@ Public Class ingredientform
             Else
                 ' This delete must run before the inserts, or rows already loaded would be written
                 ' a second time.
+                trn = CONN.BeginTransaction
                 Services.ExecuteQuery("DELETE FROM ITEM_SUB WHERE PARENT_ITM_ID=" & Val(cmb_items.Tag) & ";", True, CONN)
                 Using cmd As New MySqlCommand("Insert_item_sub", CONN)
                     With cmd
@@ -507,12 +509,14 @@ Public Class ingredientform
                                 End If
                             Next
                         End With
+                        trn.Commit()
                         Return True
                     End With
                 End Using
             End If
         Catch ex As Exception
             SaveData = False
+            If trn IsNot Nothing Then trn.Rollback()
             Exceptions(ex.Message, "SaveData")
         End Try
     End Function

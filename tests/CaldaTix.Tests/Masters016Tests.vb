@@ -56,6 +56,16 @@ Public Class Masters016Tests
                     items.SelectedIndex = -1
                     Assert.False(CBool(M.Run(f, "SaveData")))
                     Assert.Equal(1, M.Table("select * from item_sub", Db).Rows.Count)
+
+                    ' A new row sorted above the stored one takes its key, so the save fails;
+                    ' the stored ingredient is kept, not lost.
+                    items.SelectedIndex = items.FindStringExact("CAKE")
+                    grid.Item(2, 1) = "SUGAR" : grid.Item(2, 7) = 3 : grid.Item(2, 3) = 1 : grid.Item(2, 5) = 10
+                    grid.Sort(C1.Win.C1FlexGrid.SortFlags.Descending, 1)
+                    Assert.False(CBool(M.Run(f, "SaveData")))
+                    rows = M.Table("select item_id from item_sub", Db)
+                    Assert.Equal(1, rows.Rows.Count)
+                    Assert.Equal(2, CInt(rows.Rows(0)("item_id")))
                 End Using
             End Using
         Finally
