@@ -109,7 +109,7 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
                     Case Else : ValueStr += "" & GetDefaultColumnValue(dr("colname").ToString, Data) & ","
                 End Select
             Next
-            ValueStr = Mid(ValueStr, 1, ValueStr.Length - 1) + "); commit;"
+            ValueStr = Mid(ValueStr, 1, ValueStr.Length - 1) + ");"
 
             Query = FieldStr + vbCr + ValueStr
 

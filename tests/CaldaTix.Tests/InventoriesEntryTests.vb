@@ -5,10 +5,10 @@ Imports Xunit
 
 ''' <summary>
 ''' The inventory entry forms of 067 (handwork outward challan), 031 (cutting card), 069 (general
-''' outward) and 024 (carton entry) against a scratch year database loaded from table.sql: an
-''' outward takes the pending items of an inward voucher and clears it, a general outward is
-''' processed into a sale bill, the cutting card loads a processed lot, a carton uses up a yarn
-''' production. Needs MariaDB on 127.0.0.1:3310 and the mysql client.
+''' outward) and 024 (carton entry, yarn production) against a scratch year database loaded from
+''' table.sql: an outward takes the pending items of an inward voucher and clears it, a general
+''' outward is processed into a sale bill, the cutting card loads a processed lot, a carton uses up
+''' a yarn production. Needs MariaDB on 127.0.0.1:3310 and the mysql client.
 ''' </summary>
 <Collection("ProcedureScratchDb")>
 Public Class InventoriesEntryTests
@@ -337,6 +337,20 @@ Public Class InventoriesEntryTests
                        Assert.Equal(1, New GARRETRA.Listers.xtraYarnProdLister(conn).xShow(parent, 1, 5).Rows.Count)
                    End Using
                    Assert.Empty(captions)
+               End Sub)
+    End Sub
+    ''' <summary>Voucher 1 opened and saved as voucher 2 fails on its row key; voucher 2 keeps its row.</summary>
+    <Fact>
+    Public Sub YarnProductionSaveThatFailsKeepsTheStoredVoucher()
+        InYear(Sub(parent, captions)
+                   Exec("INSERT INTO yarnproduction (trnasid, voucher, companyid, partyid, danierid, netwt, machine, chease, edate) VALUES (1, '1', 1, 3, 5, 20, 'M1', '4', '2026-05-05'), (2, '2', 1, 3, 5, 30, 'M1', '4', '2026-05-05');", ScratchDb)
+                   Dim f As New GARRETRA.Inventories.xtraProduction(ScratchDb)
+                   f.xShow(parent, 1, 1)
+                   Dim voucher As Control = CType(Member(f, "TXT_VOUCHER"), Control)
+                   voucher.Text = "1" : Invoke(f, "LoadVoucher")
+                   voucher.Text = "2" : Invoke(f, "BTN_SAVE_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal(1, Rows("SELECT trnasid FROM yarnproduction WHERE voucher='2'").Rows.Count)
+                   f.Dispose()
                End Sub)
     End Sub
     <Fact>
