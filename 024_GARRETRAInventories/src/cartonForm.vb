@@ -412,6 +412,7 @@ Public Class CartonForm
     End Sub
 
     Private Sub cmb_Denier_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmb_Denier.SelectedIndexChanged
+        If cmb_Denier.SelectedIndex < 0 Then Exit Sub
         Dim _splitNumStr As ItemData2 = CType(cmb_Denier.Items(cmb_Denier.SelectedIndex), ItemData2)
         cmb_Denier.Tag = _splitNumStr.ID
     End Sub
