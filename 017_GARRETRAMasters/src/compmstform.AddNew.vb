@@ -396,11 +396,13 @@ Partial Public Class compmstform
         If s_Dbname.Length = 0 Then
             If Services.CreateDatabase(Dbname) = True Then
                 Application.DoEvents()
-                Dim str As String = ProgramPath & "\mysql\bin\mysql " & Services.GetServer & " " & Services.GetPort & " " & Services.GetUser & " " & Services.Password & " " & Dbname & " " & ProgramPath & "\table.sql"
+                Dim str As String = ProgramPath & "\mysql\bin\mysql " & Services.GetServer & " " & Services.GetPort & " " & Services.GetUser & " " & Dbname & " " & ProgramPath & "\table.sql"
                 Dim _Process As New Process()
                 Dim _StartInfo As New ProcessStartInfo(ProgramPath & "\table.bat", str)
                 Try
                     _StartInfo.UseShellExecute = False
+                    ' The password reaches mysql through MYSQL_PWD, not the argument line.
+                    _StartInfo.EnvironmentVariables("MYSQL_PWD") = Services.Password
                     _StartInfo.CreateNoWindow = True
                     _StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                     _Process.StartInfo = _StartInfo

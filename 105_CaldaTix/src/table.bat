@@ -1,8 +1,9 @@
 #!/bin/sh
 # table.bat for this machine (a shell script under the Windows name, so the call stays as it is).
 # compmstform (017) runs it from beside the program to load the year schema into a new database:
-#   table.bat <ProgramPath>\mysql\bin\mysql <server> <port> <user> <password> <database> <ProgramPath>\table.sql
-# The password word is missing when the password is empty (the arguments are split at spaces).
+#   table.bat <ProgramPath>\mysql\bin\mysql <server> <port> <user> <database> <ProgramPath>\table.sql
+# with the password in MYSQL_PWD, which the mysql client reads; a password word before <database>
+# is still taken when a caller gives one.
 # Mono splits the argument line as a shell would and drops the backslashes, so the first and last
 # words may come without them ("...mysqlbinmysql", "<ProgramPath>table.sql"): the table.sql meant
 # is then the one beside this script, as <ProgramPath>\table.sql is on Windows.

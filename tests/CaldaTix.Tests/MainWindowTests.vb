@@ -30,9 +30,10 @@ Public Class MainWindowTests
         End Using
         Dim Services As New Fetch("defaultsas")
         Dim ProgramPath As String = IO.Path.GetDirectoryName(GetType(MDI_frm_Main).Assembly.Location)
-        Dim str As String = ProgramPath & "\mysql\bin\mysql " & Services.GetServer & " " & Services.GetPort & " " & Services.GetUser & " " & Services.Password & " " & ScratchDb & " " & ProgramPath & "\table.sql"
+        Dim str As String = ProgramPath & "\mysql\bin\mysql " & Services.GetServer & " " & Services.GetPort & " " & Services.GetUser & " " & ScratchDb & " " & ProgramPath & "\table.sql"
         Dim _StartInfo As New ProcessStartInfo(ProgramPath & "\table.bat", str)
         _StartInfo.UseShellExecute = False
+        _StartInfo.EnvironmentVariables("MYSQL_PWD") = Services.Password
         _StartInfo.CreateNoWindow = True
         _StartInfo.WindowStyle = ProcessWindowStyle.Hidden
         Using _Process As Process = Process.Start(_StartInfo)
