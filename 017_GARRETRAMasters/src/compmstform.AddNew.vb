@@ -148,6 +148,7 @@ Partial Public Class compmstform
             MessageBox.Show("Provide correct information before Save/Update.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         ElseIf ErrProvdr.GetError(txtShtName).ToString <> "" Then
             MessageBox.Show("Provide correct information before Save/Update.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        ElseIf ErrProvdr.GetError(txtTAN).ToString <> "" OrElse ErrProvdr.GetError(txtPAN).ToString <> "" Then
             MessageBox.Show("Provide correct information before Save/Update.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         ElseIf ErrProvdr.GetError(txtAutPern).ToString <> "" Then
             MessageBox.Show("Provide correct information before Save/Update.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
