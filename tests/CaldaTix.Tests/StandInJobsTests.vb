@@ -175,6 +175,18 @@ Public Class StandInJobsTests
     End Sub
 
     <Fact>
+    Public Sub CompanyWindow_SaveWithoutAShortNameWarnsOnce()
+        Dim shown As New List(Of String)
+        Using co As New GARRETRA.Masters.compmstform(), t As Timer = BoxCloser(shown)
+            For Each n As String In {"txtCoName", "txtShop", "txtRoadStret", "txtOthers", "cmb_City"}
+                Ctl(Of Control)(co, n).Text = "STUB"
+            Next
+            MiscDb.Run(co, "btn_Addnew_Click", co, EventArgs.Empty)
+        End Using
+        Assert.True(shown.Count = 1, String.Join(" | ", shown))
+    End Sub
+
+    <Fact>
     Public Sub PurchaseShort_PartyTypedIntoTheRowIsFoundInTheListAndPicked()
         Const db As String = "garretra_stubpshort_20612062"
         InYear(db, CompanyOfToday() & "INSERT INTO acgroupmaster (trnasid, acgpname, accd) VALUES (20,'SUNDRY DEBTORS','SD'),(21,'SUNDRY CREDITORS','SC');" &
