@@ -28,12 +28,15 @@ Partial Public Class compmstform
         '' this function saves the company information through a stored procedure
         ''
         Dim nReturn As Integer = 0
+        Dim tran As MySqlTransaction = Nothing
         Try
             If CoIDTrans = 0 Then
                 nReturn = Services.GetMaxNo("companymaster", "TrnasID", "", conn)
             Else
                 ' An edit deletes the row and inserts it again under the same TrnasID, so every
-                ' column is rewritten from the form.
+                ' column is rewritten from the form. Both run in one transaction, so an insert that
+                ' fails leaves the old row in place.
+                tran = conn.BeginTransaction()
                 Services.ExecuteQuery("DELETE FROM companymaster WHERE TrnasID=" & CoIDTrans, True, conn)
                 nReturn = CoIDTrans
             End If
@@ -107,10 +110,13 @@ Partial Public Class compmstform
 
                 cmd.ExecuteNonQuery()
             End Using
+            If tran IsNot Nothing Then tran.Commit()
 
         Catch ex As Exception
             Exceptions(ex.Message, "SaveCompanyInfo")
         Finally
+            ' Disposing a transaction that was not committed rolls it back.
+            If tran IsNot Nothing Then tran.Dispose()
         End Try
         Return nReturn
     End Function

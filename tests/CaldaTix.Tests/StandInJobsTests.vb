@@ -187,6 +187,24 @@ Public Class StandInJobsTests
     End Sub
 
     <Fact>
+    Public Sub CompanyWindow_AnEditTheProcedureRefusesKeepsTheFirmRow()
+        Const db As String = "garretra_stubcoedit_20612062"
+        InYear(db, Company,
+               Sub(shown)
+                   Using co As New GARRETRA.Masters.compmstform()
+                       Ctl(Of MySql.Data.MySqlClient.MySqlConnection)(co, "conn").ChangeDatabase(db)
+                       Ctl(Of Control)(co, "txt_frm_dt").Text = "01/04/2061"
+                       Ctl(Of Control)(co, "txt_to_dt").Text = "31/03/2062"
+                       ' A factory address that its box takes (254) and the procedure's 150 characters don't.
+                       Ctl(Of Control)(co, "txt_FactAddr").Text = New String("A"c, 200)
+                       MiscDb.Run(co, "SaveCompanyInfo", 0, 1, 3, 0, 1)
+                       Ctl(Of MySql.Data.MySqlClient.MySqlConnection)(co, "conn").Close()
+                   End Using
+                   Assert.Equal("STUB TEXTILES", CStr(MiscDb.Rows(db, "SELECT IFNULL(group_concat(coname), '') FROM companymaster").Rows(0)(0)))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PurchaseShort_PartyTypedIntoTheRowIsFoundInTheListAndPicked()
         Const db As String = "garretra_stubpshort_20612062"
         InYear(db, CompanyOfToday() & "INSERT INTO acgroupmaster (trnasid, acgpname, accd) VALUES (20,'SUNDRY DEBTORS','SD'),(21,'SUNDRY CREDITORS','SC');" &
