@@ -684,7 +684,7 @@ Partial Public Class umanager
                         Me.rb_garretra.Visible = False
                         Me.rb_admaccnt.Visible = False
 
-                    Case "ACCOUNTANT"
+                    Case "AUDITOR"
                         Me.lbl_usertype.Text = "Accountant"
                         Me.rb_admaccnt.Checked = True
                         Me.rb_garretra.Enabled = False

@@ -14,7 +14,7 @@ Imports Xunit
 ''' the drop-down button of a checked list whose designer lists no buttons; a cash receipt reopened by
 ''' its voucher number and Enter; the payment transfer grid's column editors hidden while no cell is edited;
 ''' the user manager's unmatched-password box and the purchase and sale return saves' boxes shown once; a sale
-''' order closed by F9 from its voucher box.
+''' order closed by F9 from its voucher box; the user manager's accountant loaded again.
 ''' </summary>
 <Collection("ProcedureScratchDb")>
 Public Class GuiRunTests
@@ -373,6 +373,30 @@ Public Class GuiRunTests
                 Helper("CloseCompany", oldFetch, oldConn, oldCulture)
             End Try
         End Using
+    End Sub
+
+    ''' <summary>Tools > User Management, a new user saved as Accountant and loaded again: the type shows as Accountant.</summary>
+    <Fact>
+    Public Sub UserManager_AccountantSaved_ReloadsAsAccountant()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Helper("LoadByTableBat")
+        Try
+            Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+            main.stmi_userm.PerformClick()
+            Dim u As GARRETRA.Users.umanager = main.MdiChildren.OfType(Of GARRETRA.Users.umanager).Single()
+            Run(u, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.N))
+            For Each box As String() In {({"txt_name", "ASHA"}), ({"txt_uname", "asha_gui99"}), ({"txt_pass", "asha1"}), ({"txt_re_pass", "asha1"})}
+                CType(Member(u, box(0)), Control).Text = box(1)
+            Next
+            CType(Member(u, "rb_admaccnt"), RadioButton).Checked = True
+            Run(u, "GetUserData", Run(u, "SaveUserData"))
+            Assert.Equal("Accountant", CType(Member(u, "lbl_usertype"), Label).Text)
+        Finally
+            Exec("defaultsas", "DELETE FROM usermster WHERE ulogname='asha_gui99';")
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
     End Sub
 
     ''' <summary>
