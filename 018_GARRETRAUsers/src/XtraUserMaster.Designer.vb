@@ -436,7 +436,7 @@ Partial Class XtraUserMaster
         '
         'RbUserType
         '
-        Me.RbUserType.EditValue = True
+        Me.RbUserType.EditValue = "GARRETRA"
         Me.RbUserType.EnterMoveNextControl = True
         Me.RbUserType.Location = New System.Drawing.Point(362, 180)
         Me.RbUserType.Name = "RbUserType"
@@ -446,7 +446,7 @@ Partial Class XtraUserMaster
         Me.RbUserType.Properties.Appearance.Options.UseFont = True
         Me.RbUserType.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         Me.RbUserType.Properties.Columns = 1
-        Me.RbUserType.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "GARRETRA"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Administrator"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Operator")})
+        Me.RbUserType.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem("GARRETRA", "GARRETRA"), New DevExpress.XtraEditors.Controls.RadioGroupItem("ADMINISTRATORS", "Administrator"), New DevExpress.XtraEditors.Controls.RadioGroupItem("OPERATORS", "Operator")})
         Me.RbUserType.Size = New System.Drawing.Size(166, 80)
         Me.RbUserType.StyleController = Me.LayoutControl2
         Me.RbUserType.TabIndex = 34

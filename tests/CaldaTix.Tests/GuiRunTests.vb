@@ -14,7 +14,8 @@ Imports Xunit
 ''' the drop-down button of a checked list whose designer lists no buttons; a cash receipt reopened by
 ''' its voucher number and Enter; the payment transfer grid's column editors hidden while no cell is edited;
 ''' the user manager's unmatched-password box and the purchase and sale return saves' boxes shown once; a sale
-''' order closed by F9 from its voucher box; the user manager's accountant loaded again.
+''' order closed by F9 from its voucher box; the user manager's accountant loaded again; the User Account window's
+''' operator and administrator told apart.
 ''' </summary>
 <Collection("ProcedureScratchDb")>
 Public Class GuiRunTests
@@ -395,6 +396,32 @@ Public Class GuiRunTests
             Assert.Equal("Accountant", CType(Member(u, "lbl_usertype"), Label).Text)
         Finally
             Exec("defaultsas", "DELETE FROM usermster WHERE ulogname='asha_gui99';")
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>Admin's User Account window: an operator and an administrator loaded give their own type values.</summary>
+    <Fact>
+    Public Sub UserAccount_OperatorAndAdministratorLoaded_GiveTheirOwnTypes()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Helper("LoadByTableBat")
+        Exec("defaultsas", "INSERT INTO usermster (uid, uname, ulogname, utype) VALUES (9961,'OPR','opr_gui99','OPERATORS');")
+        Try
+            Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+            Dim x As New GARRETRA.Users.XtraUserMaster(InitializeApp.service_fetch.GetConnectedDatabaseName)
+            Using CType(Helper("BoxCloser", New List(Of String)), Timer)
+                x.XShow(main, 2, main.Controls.OfType(Of MenuStrip).First())
+                Dim types As DevExpress.XtraEditors.RadioGroup = CType(Member(x, "RbUserType"), DevExpress.XtraEditors.RadioGroup)
+                Run(x, "LoadUserData", 9961)
+                Dim operatorType As Object = types.EditValue
+                Run(x, "LoadUserData", 2)
+                Assert.Equal({"OPERATORS", "ADMINISTRATORS"}, {operatorType, types.EditValue})
+                x.Close()
+            End Using
+        Finally
+            Exec("defaultsas", "DELETE FROM usermster WHERE uid=9961;")
             Helper("CloseCompany", oldFetch, oldConn, oldCulture)
         End Try
     End Sub
