@@ -464,7 +464,8 @@ Public Class ingredientform
     ''' parent with no ingredients.
     ''' </summary>
     Private Function SaveData() As Boolean
-        SaveData = False : Dim trid As Integer = 0 : Dim trn As MySqlTransaction = Nothing
+        SaveData = False : Dim trid As Integer = 0
+        Dim trn As MySqlTransaction = Nothing
         Try
             ' The handler never reads its arguments, so calling it with Nothing just refreshes the
             ' error text that GetError reads next.

@@ -479,42 +479,43 @@ Public Class xtraProduction
 
     Private Sub BTN_SAVE_Click(sender As Object, e As EventArgs) Handles BTN_SAVE.Click
         Dim _IsDataSave As Boolean = True
+        ' The delete and the row saves run in one transaction, committed only when every row
+        ' saved; leaving the Using without the commit rolls it back, also on an exception.
+        Using trn As MySqlTransaction = _CONN.BeginTransaction
         With FLX
             ' Save rewrites the voucher. All stored rows for this voucher and company are deleted
-            ' first, then each qualifying grid row is saved again, in one transaction that is
-            ' rolled back when a row fails. If the delete call returns False, no row is written and
-            ' no message is shown here.
-            Using trn As MySqlTransaction = _CONN.BeginTransaction
-                If _Services.ExecuteQuery("delete from yarnproduction where (VOUCHER=" & Val(TXT_VOUCHER.Text) & ") and (COMPANYID=" & _COMPANYID & ");", True, _CONN) Then
-                    For i As Integer = 1 To .Rows.Count - 1
-                        ' These are the same three checks as ValidateEntry, but without a message. A
-                        ' row with no party id, no danier id or a net weight of zero or less is left
-                        ' out of the save. Val of empty text is 0.
-                        If Val(.GetDataDisplay(i, _FCOL.partyid)) > 0 And Val(.GetDataDisplay(i, _FCOL.danierid)) > 0 And Val(.GetDataDisplay(i, _FCOL.netwt)) > 0 Then
-                            ' SR NO is read back from its "000" display text, so "007" is saved as 7.
-                            ' The loop stops at the first row that SaveProductionMaster rejects; what is
-                            ' not yet committed is rolled back and the success prompt is skipped.
-                            If Not _DATASAVE.SaveProductionMaster(Val(.GetDataDisplay(i, _FCOL.transid)), DateTime.Parse(TXT_DT.Text), Val(TXT_VOUCHER.Text), Val(.GetDataDisplay(i, _FCOL.srno)), .GetDataDisplay(i, _FCOL.shadeno), Val(.GetDataDisplay(i, _FCOL.netwt)), .GetDataDisplay(i, _FCOL.machine), Val(.GetDataDisplay(i, _FCOL.partyid)), Val(.GetDataDisplay(i, _FCOL.danierid)), Val(.GetDataDisplay(i, _FCOL.colorid)), _COMPANYID, Val(.GetDataDisplay(i, _FCOL.chease)), _CONN) Then
-                                _IsDataSave = False
-                                Exit For
-                            End If
-                        End If
-                    Next
-                    If _IsDataSave Then
-                        trn.Commit()
-                        If DevExpress.XtraEditors.XtraMessageBox.Show("Data have been saved successfully. Do you have more entries?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
-                            BTN_DELETE.Enabled = False
-                            ' Setting Rows.Count to 1 keeps only the header row, so InsertNewRow takes
-                            ' its first-row branch and adds a blank row without validation.
-                            Call GenerateVoucher() : .Rows.Count = 1 : Call InsertNewRow()
-                            TXT_DT.Focus()
-                        Else
-                            Me.Close()
+            ' first, then each qualifying grid row is saved again. If the delete call returns
+            ' False, no row is written and no message is shown here.
+            If _Services.ExecuteQuery("delete from yarnproduction where (VOUCHER=" & Val(TXT_VOUCHER.Text) & ") and (COMPANYID=" & _COMPANYID & ");", True, _CONN) Then
+                For i As Integer = 1 To .Rows.Count - 1
+                    ' These are the same three checks as ValidateEntry, but without a message. A
+                    ' row with no party id, no danier id or a net weight of zero or less is left
+                    ' out of the save. Val of empty text is 0.
+                    If Val(.GetDataDisplay(i, _FCOL.partyid)) > 0 And Val(.GetDataDisplay(i, _FCOL.danierid)) > 0 And Val(.GetDataDisplay(i, _FCOL.netwt)) > 0 Then
+                        ' SR NO is read back from its "000" display text, so "007" is saved as 7.
+                        ' The loop stops at the first row that SaveProductionMaster rejects. Rows
+                        ' already written are rolled back, and the success prompt is skipped.
+                        If Not _DATASAVE.SaveProductionMaster(Val(.GetDataDisplay(i, _FCOL.transid)), DateTime.Parse(TXT_DT.Text), Val(TXT_VOUCHER.Text), Val(.GetDataDisplay(i, _FCOL.srno)), .GetDataDisplay(i, _FCOL.shadeno), Val(.GetDataDisplay(i, _FCOL.netwt)), .GetDataDisplay(i, _FCOL.machine), Val(.GetDataDisplay(i, _FCOL.partyid)), Val(.GetDataDisplay(i, _FCOL.danierid)), Val(.GetDataDisplay(i, _FCOL.colorid)), _COMPANYID, Val(.GetDataDisplay(i, _FCOL.chease)), _CONN) Then
+                            _IsDataSave = False
+                            Exit For
                         End If
                     End If
+                Next
+                If _IsDataSave Then
+                    trn.Commit()
+                    If DevExpress.XtraEditors.XtraMessageBox.Show("Data have been saved successfully. Do you have more entries?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                        BTN_DELETE.Enabled = False
+                        ' Setting Rows.Count to 1 keeps only the header row, so InsertNewRow takes
+                        ' its first-row branch and adds a blank row without validation.
+                        Call GenerateVoucher() : .Rows.Count = 1 : Call InsertNewRow()
+                        TXT_DT.Focus()
+                    Else
+                        Me.Close()
+                    End If
                 End If
-            End Using
+            End If
         End With
+        End Using
     End Sub
 
     Private Sub LoadVoucher()
