@@ -190,6 +190,7 @@ Partial Public Class PrintSamples
                         dtnew = dtInvDetails
                     ElseIf strArr.Contains(",JD,") Then
                         nTotalItemloop = dtJourDet.Rows.Count - 1
+                        dtnew = dtJourDet
                     ElseIf strArr.Contains(",RD,") Then
                         nTotalItemloop = dtRecPayDet.Rows.Count - 1
                         nDetail = 3
