@@ -40,7 +40,7 @@ Partial Public Class xtraGSTR1
             'sales
             sql = "select btrans.hsncode,round(sum(btrans.ACC_VALUE)+ifnull(sum(btrans.IGST_AMT),0)+ifnull(sum(btrans.CGST_AMT),0)+ifnull(sum(btrans.SGST_AMT),0)+ifnull(sum(btrans.GST_CESS),0),0) AS TOTVAL," &
                     "ifnull(sum(btrans.ACC_VALUE),0) AS TAXBLEVAL,ifnull(sum(btrans.IGST_AMT),0) as IGST,ifnull(sum(btrans.CGST_AMT),0) as CGST,ifnull(sum(btrans.SGST_AMT),0) as SGST,ifnull(sum(btrans.GST_CESS),0) AS CESS " &
-                    "from billmaster left join btrans on (billmaster.TrnasID=btrans.BILLTRANSID) left join menumaster on (billmaster.menutype=menumaster.menutype) where (1=1) " & rqst &
+                    "from billmaster left join btrans on (billmaster.TrnasID=btrans.BILLTRANSID) left join menumaster on (billmaster.menutype=menumaster.menutype) left join accountmaster party on (party.TrnasID=billmaster.AcTrnasID) where (1=1) " & rqst &
                     " and ((billmaster.MenuType between 201 and 299) or ((billmaster.MenuType between 801 and 899) and (menumaster.sw_gstr1='1'))) and (btrans.hsncode='" & safeHSNCode & "') group by btrans.HSNCODE;"
             ' Grouping on a single HSN code gives at most one row. When there is no row, the
             ' section's totals stay at zero.
@@ -57,7 +57,7 @@ Partial Public Class xtraGSTR1
 
             sql = "select btrans.hsncode,round(sum(btrans.ACC_VALUE)+ifnull(sum(btrans.IGST_AMT),0)+ifnull(sum(btrans.CGST_AMT),0)+ifnull(sum(btrans.SGST_AMT),0)+ifnull(sum(btrans.GST_CESS),0),0) AS TOTVAL," &
                     "ifnull(sum(btrans.ACC_VALUE),0) AS TAXBLEVAL,ifnull(sum(btrans.IGST_AMT),0) as IGST,ifnull(sum(btrans.CGST_AMT),0) as CGST,ifnull(sum(btrans.SGST_AMT),0) as SGST,ifnull(sum(btrans.GST_CESS),0) AS CESS " &
-                    "from billmaster left join btrans on (billmaster.TrnasID=btrans.BILLTRANSID) left join menumaster on (billmaster.menutype=menumaster.menutype) where (1=1) " & rqst &
+                    "from billmaster left join btrans on (billmaster.TrnasID=btrans.BILLTRANSID) left join menumaster on (billmaster.menutype=menumaster.menutype) left join accountmaster party on (party.TrnasID=billmaster.AcTrnasID) where (1=1) " & rqst &
                     " and (billmaster.MenuType between 701 and 799) and (btrans.hsncode='" & safeHSNCode & "') group by btrans.HSNCODE;"
             ' Menu types 701-799 are subtracted with no sw_gstr1 check. Only the 801-899 sales and
             ' the 901-999 notes below need the flag.
@@ -76,7 +76,7 @@ Partial Public Class xtraGSTR1
             'dnote
             sql = "select btrans.hsncode,round(sum(btrans.ACC_VALUE)+ifnull(sum(btrans.IGST_AMT),0)+ifnull(sum(btrans.CGST_AMT),0)+ifnull(sum(btrans.SGST_AMT),0)+ifnull(sum(btrans.GST_CESS),0),0) AS TOTVAL," &
                     "ifnull(sum(btrans.ACC_VALUE),0) AS TAXBLEVAL,ifnull(sum(btrans.IGST_AMT),0) as IGST,ifnull(sum(btrans.CGST_AMT),0) as CGST,ifnull(sum(btrans.SGST_AMT),0) as SGST,ifnull(sum(btrans.GST_CESS),0) AS CESS " &
-                    "from billmaster left join btrans on (billmaster.TrnasID=btrans.BILLTRANSID) left join menumaster on (billmaster.menutype=menumaster.menutype) where (1=1) " & rqst &
+                    "from billmaster left join btrans on (billmaster.TrnasID=btrans.BILLTRANSID) left join menumaster on (billmaster.menutype=menumaster.menutype) left join accountmaster party on (party.TrnasID=billmaster.AcTrnasID) where (1=1) " & rqst &
                     " and ((billmaster.MenuType between 901 and 999) and (menumaster.sw_gstr1='1')) and (btrans.hsncode='" & safeHSNCode & "') group by btrans.HSNCODE;"
             dt_taxrecord = _COMON.GetData(sql, _CONN, False)
             If dt_taxrecord.Rows.Count > 0 Then

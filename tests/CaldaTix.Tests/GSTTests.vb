@@ -114,6 +114,25 @@ Public Class GSTTests
         End Try
     End Sub
 
+    ''' <summary>The per-HSN net figures of the HSN(B2B) sheet: HSN 5407's sale to the registered party less its sales return.</summary>
+    <Fact>
+    Public Sub Gstr1HsnNetFiguresTakeTheRegisteredPartysSalesLessItsReturn()
+        SeedGstBooks()
+        Try
+            Dim sheet As C1.C1Excel.XLSheet = New C1.C1Excel.C1XLBook().Sheets.Add("hsn(b2b)")
+            Using Masters074Tests.CloseDialogsSoon()
+                Dim f As New GARRETRA.GST.xtraGSTR1(Db)
+                f.xShow(Nothing, 1, "2025-2026")
+                CType(Masters074Tests.Member(f, "CMB_MONTHS"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "4"
+                Masters074Tests.Run(f, "ArrangeHSNTaxData", sheet, 4, "hsn(b2b)", "5407")
+                f.Close()
+            End Using
+            Assert.Equal({"840", "800", "20", "20"}, {CStr(sheet(4, 4).Value), CStr(sheet(4, 6).Value), CStr(sheet(4, 8).Value), CStr(sheet(4, 9).Value)})
+        Finally
+            DropScratch()
+        End Try
+    End Sub
+
     ''' <summary>GSTR-1 Summary [F5] for April previews each sheet's taxable value and taxes in the window's preview tab.</summary>
     <Fact>
     Public Sub Gstr1SummaryPreviewsEachSheetsFiguresOfTheMonth()
