@@ -168,9 +168,8 @@ Partial Public Class xtraGSTR2B
     Private Sub DeleteSavedData()
         Dim sq As String = ""
         Try
-            ' Deletes every gstr2b_xl row for the selected tax period. No company condition is
-            ' applied.
-            sq = "delete from gstr2b_xl where (taxperiod='" & MySqlHelper.EscapeString(CMB_MONTHS.Text & "") & "'); commit;"
+            ' Deletes the open company's gstr2b_xl rows for the selected tax period.
+            sq = "delete from gstr2b_xl where (taxperiod='" & MySqlHelper.EscapeString(CMB_MONTHS.Text & "") & "') and (coid=" & company_id & "); commit;"
             If comnFunc.ExecuteQry(sq, mysqlConn) = True Then
                 XtraMessageBox.Show("Data removed successfully.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ' Disabled only after a successful delete. On failure the button stays usable for

@@ -314,6 +314,26 @@ Public Class GSTTests
         End Try
     End Sub
 
+    ''' <summary>Removing the saved 2B statement of a month removes only the open company's rows of that month.</summary>
+    <Fact>
+    Public Sub Gstr2BRemovingAMonthsSavedStatementKeepsTheOtherCompanysRows()
+        SeedGstBooks()
+        Try
+            Masters074Tests.Exec("USE " & Db & "; INSERT INTO gstr2b_xl (trnasid,coid,taxperiod,mnthno,gstin,doc_no) VALUES (1,1,'APRIL, 2025','202504','27AAACD1111K1Z2','P55'),(2,2,'APRIL, 2025','202504','27AAACD1111K1Z2','X9');")
+            Using Masters074Tests.CloseDialogsSoon()
+                Dim f As New GARRETRA.GST.xtraGSTR2B(Db)
+                f.Xshow(Nothing, 1)
+                CType(Masters074Tests.Member(f, "CMB_MONTHS"), DevExpress.XtraEditors.ComboBoxEdit).Text = "APRIL, 2025"
+                Masters074Tests.Run(f, "DeleteSavedData")
+                f.Close()
+            End Using
+            Dim left = Masters074Tests.Table("SELECT coid FROM gstr2b_xl ORDER BY trnasid", Db)
+            Assert.Equal({"2"}, left.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray)
+        Finally
+            DropScratch()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub OfflineEInvoiceSheetsCarryTheBillAndItsLines()
         SeedGstBooks()
