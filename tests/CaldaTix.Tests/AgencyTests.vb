@@ -72,11 +72,11 @@ Public Class AgencyTests
     End Sub
 
     <Fact>
-    Public Sub ListerPartySearchListsSaleAccountsByNamePrefix_BillPendingNinetyDaysShowsRed()
+    Public Sub ListerPartySearchListsSaleAccountsByNamePrefix_BillPendingNinetyDaysShowsRed_SixtyDaysGreen()
         NewYearDatabase(Db)
         Exec("INSERT INTO companymaster (TrnasID, CoName) VALUES (1, 'AGENCY ONE');" &
              "INSERT INTO accountmaster (TrnasID, AcName, accode, AC_TR_TYPE) VALUES (7, 'RAM TRADERS', 'R01', 'SALE'), (8, 'RAMESH SILK', 'R02', 'SALE'), (9, 'RAMA MILLS', 'R03', 'PURC'), (10, 'SHREE RAM', 'S01', 'SALE');" &
-             "INSERT INTO billmaster (TrnasID, AcTrnasID, MenuType, Upd, BillDate, CoID) VALUES (1, 8, 10001, '0', DATE_SUB(CURDATE(), INTERVAL 100 DAY), 1), (2, 7, 10001, '1', DATE_SUB(CURDATE(), INTERVAL 100 DAY), 1);", Db)
+             "INSERT INTO billmaster (TrnasID, AcTrnasID, MenuType, Upd, BillDate, CoID) VALUES (1, 8, 10001, '0', DATE_SUB(CURDATE(), INTERVAL 100 DAY), 1), (2, 7, 10001, '1', DATE_SUB(CURDATE(), INTERVAL 100 DAY), 1), (3, 7, 10001, '0', DATE_SUB(CURDATE(), INTERVAL 60 DAY), 1);", Db)
         Try
             Using closer As System.Windows.Forms.Timer = CloseDialogsSoon(), conn As New MySqlConnection(ServerText & "database=" & Db)
                 conn.Open()
@@ -91,6 +91,8 @@ Public Class AgencyTests
                     Assert.Equal(New String() {"RAM TRADERS [R01]", "RAMESH SILK [R02]"}, found)
                     Assert.Equal(Color.Red, grid.GetCellStyle(2, 0).ForeColor)
                     Assert.NotEqual(Color.Red, If(grid.GetCellStyle(1, 0)?.ForeColor, Color.Empty))
+                    ' RAM TRADERS' unsettled bill is 60 days old: past 45 days, so green.
+                    Assert.Equal(Color.Green, If(grid.GetCellStyle(1, 0)?.ForeColor, Color.Empty))
                 End Using
             End Using
         Finally
