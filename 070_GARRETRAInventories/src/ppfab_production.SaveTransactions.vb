@@ -16,12 +16,13 @@ Partial Public Class ppfab_production
         Dim all_rows_saved As Boolean = True
         Try
             Dim del_qry As String = ""
-            ' Each delete commits on its own, so all production, consumption and roll lines of
-            ' this voucher are gone before any new line is inserted; saving always rewrites the
-            ' whole voucher from the grid and the three tables.
-            del_qry = "delete from ppfab_pro_trans where (pro_mst_id=" & production_master_id & "); commit;" & _
-                      "delete from ppfab_pro_rolls where (pro_mst_id=" & production_master_id & "); commit;" & _
-                      "delete from ppfab_con_rolls where (pro_mst_id=" & production_master_id & "); commit;"
+            ' The deletes and the inserts below run in one transaction, so all production,
+            ' consumption and roll lines of this voucher are gone before any new line is inserted,
+            ' and come back when a line fails to save; saving always rewrites the whole voucher from
+            ' the grid and the three tables.
+            del_qry = "start transaction; delete from ppfab_pro_trans where (pro_mst_id=" & production_master_id & ");" & _
+                      "delete from ppfab_pro_rolls where (pro_mst_id=" & production_master_id & ");" & _
+                      "delete from ppfab_con_rolls where (pro_mst_id=" & production_master_id & ");"
             comn_func.ExecuteQry(del_qry, mysql_conn)
 
             With FlxProduction
@@ -67,6 +68,7 @@ Partial Public Class ppfab_production
             re = False
             XtraMessageBox.Show("[SaveTransactions]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
+        comn_func.ExecuteQry(If(re AndAlso all_rows_saved, "commit;", "rollback;"), mysql_conn)
         Return re AndAlso all_rows_saved
     End Function
     Private Function SaveProductionTransactions(ByVal production_master_id As Integer, ByVal rowindex As Integer) As String
@@ -77,7 +79,7 @@ Partial Public Class ppfab_production
             qry = "insert into ppfab_pro_trans (trnasid,pro_mst_id,etype,srno,batch,pkg,skg," & _
                 "pqty,sqty,per,rate,amt,rmks,item_id,parent_item_id,pro_row_id,parent_trnasid) " & _
                 "values (@trnasid,@pro_mst_id,@etype,@srno,@batch,@pkg,@skg," & _
-                "@pqty,@sqty,@per,@rate,@amt,@rmks,@item_id,@parent_item_id,@pro_row_id,@parent_trnasid); commit;"
+                "@pqty,@sqty,@per,@rate,@amt,@rmks,@item_id,@parent_item_id,@pro_row_id,@parent_trnasid);"
             With FlxProduction
                 Using cmmd As New MySqlCommand(qry, mysql_conn)
                     ' The id is the master id padded to five digits, a 1 for production, and the
@@ -125,7 +127,7 @@ Partial Public Class ppfab_production
             qry = "insert into ppfab_pro_trans (trnasid,pro_mst_id,etype,srno,batch,pkg,skg," & _
                  "pqty,sqty,per,rate,amt,rmks,item_id,parent_item_id,parent_row_id,parent_trnasid,con_row_id) " & _
                  "values (@trnasid,@pro_mst_id,@etype,@srno,@batch,@pkg,@skg," & _
-                 "@pqty,@sqty,@per,@rate,@amt,@rmks,@item_id,@parent_item_id,@parent_row_id,@parent_trnasid,@con_row_id); commit;"
+                 "@pqty,@sqty,@per,@rate,@amt,@rmks,@item_id,@parent_item_id,@parent_row_id,@parent_trnasid,@con_row_id);"
             ' No matching consumption lines leave p False. The caller treats that the same as a
             ' failure.
             If dRows.Length > 0 Then
@@ -182,7 +184,7 @@ Partial Public Class ppfab_production
             qry = "insert into ppfab_pro_rolls (trnasid,pro_mst_id,coid,srno,roll,rollno,sizes," & _
                   "qty,gr_weight,tr_weight,net_weight,avg_kg,avg_gram,loom_no,rmks,item_id,pro_row_id,unit) " & _
                   "values (@trnasid,@pro_mst_id,@coid,@srno,@roll,@rollno,@sizes," & _
-                  "@qty,@gr_weight,@tr_weight,@net_weight,@avg_kg,@avg_gram,@loom_no,@rmks,@item_id,@pro_row_id,@unit); commit;"
+                  "@qty,@gr_weight,@tr_weight,@net_weight,@avg_kg,@avg_gram,@loom_no,@rmks,@item_id,@pro_row_id,@unit);"
             If dRows.Length > 0 Then
                 Using cmm As New MySqlCommand(qry, mysql_conn)
                     For r As Integer = 0 To dRows.Length - 1
@@ -238,7 +240,7 @@ Partial Public Class ppfab_production
             qry = "insert into ppfab_con_rolls (trnasid,pro_mst_id,coid,srno,roll,rollno,sizes," & _
                   "qty,gr_weight,tr_weight,net_weight,avg_kg,avg_gram,loom_no,rmks,item_id,pro_row_id,con_row_id,parent_item_id,parent_trnasid,unit) " & _
                   "values (@trnasid,@pro_mst_id,@coid,@srno,@roll,@rollno,@sizes," & _
-                  "@qty,@gr_weight,@tr_weight,@net_weight,@avg_kg,@avg_gram,@loom_no,@rmks,@item_id,@pro_row_id,@con_row_id,@parent_item_id,@parent_trnasid,@unit); commit;"
+                  "@qty,@gr_weight,@tr_weight,@net_weight,@avg_kg,@avg_gram,@loom_no,@rmks,@item_id,@pro_row_id,@con_row_id,@parent_item_id,@parent_trnasid,@unit);"
             If dRows.Length > 0 Then
                 Using cmm As New MySqlCommand(qry, mysql_conn)
                     For r As Integer = 0 To dRows.Length - 1

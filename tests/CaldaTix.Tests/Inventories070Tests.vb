@@ -97,4 +97,32 @@ Public Class Inventories070Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Stored voucher 3 (one production and one consumption line) saved again with a remark too
+    ''' long for its column: the save fails and the stored lines stay.
+    ''' </summary>
+    <Fact>
+    Public Sub Production_FailedSaveKeepsTheStoredLines()
+        Exec(_conn, "UPDATE ppfab_pro_mst SET vhdt='2026-05-10', rmks='' WHERE trnasid=1;" &
+            "INSERT INTO itemmaster (trnasid, itemname) VALUES (5, 'PP FABRIC'), (6, 'PP GRANULES');" &
+            "INSERT INTO ppfab_pro_trans (trnasid, pro_mst_id, etype, srno, pkg, per, item_id, pro_row_id) VALUES ('00001.1.001', 1, 1, 1, 10, 'KGS', 5, 1);" &
+            "INSERT INTO ppfab_pro_trans (trnasid, pro_mst_id, etype, srno, skg, per, item_id, parent_item_id, parent_row_id, con_row_id) VALUES ('00001.2.001', 1, 2, 1, 10, 'KGS', 6, 5, 1, 1);")
+        Dim f As New ppfab_production(ScratchDb)
+        Try
+            f.xShow(Nothing, 1, 900)
+            Find(f, "TxtVoucher").EditValue = 3
+            Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(Find(f, "FlxProduction"), C1.Win.C1FlexGrid.C1FlexGrid)
+            Assert.Equal("PP FABRIC", CStr(grid(1, 1)))
+            ' Column 8 is the remarks column (SetControls).
+            grid(1, 8) = New String("X"c, 300)
+            Assert.False(CBool(GetType(ppfab_production).GetMethod("SaveTransactions", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {1})))
+            Using cmd As New MySqlCommand("SELECT COUNT(*) FROM ppfab_pro_trans WHERE pro_mst_id=1", _conn)
+                Assert.Equal(2, CInt(cmd.ExecuteScalar()))
+            End Using
+        Finally
+            f.Close()
+            f.Dispose()
+        End Try
+    End Sub
+
 End Class
