@@ -246,7 +246,7 @@ Partial Class xtraInwProcess
         Me.rbOptions.Properties.Appearance.Options.UseBackColor = True
         Me.rbOptions.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         Me.rbOptions.Properties.Columns = 1
-        Me.rbOptions.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Finished - Make Bill [Ctrl+1]"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Send for another process [Ctrl+2]"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Keep Hold [Ctrl+3]")})
+        Me.rbOptions.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Finished - Make Bill [Ctrl+1]"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Send for another process [Ctrl+2]"), New DevExpress.XtraEditors.Controls.RadioGroupItem(2, "Keep Hold [Ctrl+3]")})
         Me.rbOptions.Size = New System.Drawing.Size(275, 56)
         Me.rbOptions.StyleController = Me.LayoutControl1
         Me.rbOptions.TabIndex = 6
