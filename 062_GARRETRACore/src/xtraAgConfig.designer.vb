@@ -470,7 +470,7 @@ Partial Class xtraAgConfig
         Me.RB_PAY_SMS.Properties.Appearance.Options.UseBackColor = True
         Me.RB_PAY_SMS.Properties.Appearance.Options.UseFont = True
         Me.RB_PAY_SMS.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
-        Me.RB_PAY_SMS.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "To Supplier"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "To Customer"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Both")})
+        Me.RB_PAY_SMS.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "To Supplier"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "To Customer"), New DevExpress.XtraEditors.Controls.RadioGroupItem(2, "Both")})
         Me.RB_PAY_SMS.Size = New System.Drawing.Size(335, 32)
         Me.RB_PAY_SMS.StyleController = Me.LayoutControl1
         Me.RB_PAY_SMS.TabIndex = 23
