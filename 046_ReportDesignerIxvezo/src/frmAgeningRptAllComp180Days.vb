@@ -287,8 +287,9 @@ Public Class frmAgeningRptAllComp180Days
 
     End Sub
     ''' <summary>
-    ''' Reports over the combined table temp when the To date is past the company's period end and
-    ''' next year's database exists. Otherwise it reports over this year's ledger table. The next
+    ''' Builds the combined table temp when the To date is past the company's period end and
+    ''' next year's database exists. The report itself always reads each year's ledger table, as
+    ''' LoadReport already goes through every yearly database listed in sasopt. The next
     ''' name comes from the current database: "garretra20152016" loses "garretra", its first four digits give
     ''' y1 = 2016 and y2 = 2017, giving "garretra20162017".
     ''' </summary>
@@ -320,7 +321,7 @@ Public Class frmAgeningRptAllComp180Days
 
 
                     If GenerateTempTable(strNewDBID) Then
-                        LoadReport("temp", strTempYear)
+                        LoadReport("garretra", "accountmaster")
                     Else
                         LoadReport("garretra", "accountmaster")
                     End If
@@ -396,7 +397,7 @@ Public Class frmAgeningRptAllComp180Days
 
     'RUN based on LEDGER DETAILS
     Private Sub LoadReport(TableName As String, Optional ByVal MasterTable As String = "accountmaster")
-        ' TableName is the ledger table inside each yearly database ("garretra" or "temp"), and
+        ' TableName is the ledger table inside each yearly database ("garretra"), and
         ' MasterTable is the party table joined to it. Each party costs seven window queries plus
         ' one SHOW DATABASES per year and window, so run time grows with parties times years.
         Dim strSQL As String = ""

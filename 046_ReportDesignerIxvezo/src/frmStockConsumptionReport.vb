@@ -194,8 +194,12 @@ Public Class frmStockConsumptionReport
             dTable.Clear()
             ' The WHERE tests billmaster and itemmaster columns, so btrans rows with no matching
             ' bill or item drop out despite the LEFT JOINs. WHERE (1 = 1) lets each optional
-            ' filter start with "and".
-            Sql = "  SELECT 'Grey'             Type,
+            ' filter start with "and". Each inner group is one bill of an account, so its
+            ' unsummed netamount is that bill's one value; the outer query adds the bills up per
+            ' Type and account.
+            Sql = "SELECT Type, acname, Sum(ppcs) AS ppcs, Sum(spcs) AS spcs, Sum(pqty) AS pqty, Sum(sqty) AS sqty, Sum(short) AS short,
+                       Sum(conpcs) AS conpcs, Sum(conqty) AS conqty, Sum(dpcs) AS dpcs, Sum(dqty) AS dqty, Sum(inwamt) AS inwamt, Sum(outamt) AS outamt
+                FROM ( SELECT 'Grey'             Type,
                        `accountmaster`.`acname`,
                        Sum(IFNULL(btrans.ppcs,0))   AS ppcs,
                        Sum(IFNULL(btrans.spcs,0))   AS spcs,
@@ -241,7 +245,7 @@ Public Class frmStockConsumptionReport
                               OR billmaster.menutype BETWEEN 5201 AND 5299 )
                        AND ( billmaster.billdate BETWEEN '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' AND '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "' )
                             AND `itemmaster`.`STOCK` = 1
-                GROUP BY `accountmaster`.`acname` 
+                GROUP BY `accountmaster`.`acname`, billmaster.`trnasid` 
                 UNION ALL
                 SELECT 'Mill'             Type,
                        `accountmaster`.`acname`,
@@ -279,7 +283,7 @@ Public Class frmStockConsumptionReport
                               OR billmaster.menutype BETWEEN 4101 AND 4199 )
                        AND ( billmaster.billdate BETWEEN '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' AND '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "' )
                             AND `itemmaster`.`STOCK` = 1
-                   GROUP BY    `accountmaster`.`acname` 
+                   GROUP BY    `accountmaster`.`acname`, billmaster.`trnasid` 
             UNION ALL
                 Select 'Job'             Type,
                        `accountmaster`.`acname`,
@@ -317,7 +321,7 @@ Public Class frmStockConsumptionReport
                           billmaster.menutype between 8201 And 8299 Or billmaster.menutype between 7101 And 7199) 
                        And ( billmaster.billdate BETWEEN '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' AND '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "' )
                             AND `itemmaster`.`STOCK` = 1
-                GROUP BY `accountmaster`.`acname`
+                GROUP BY `accountmaster`.`acname`, billmaster.`trnasid`
                 UNION ALL
                 Select 'Finish'             Type,
                        `accountmaster`.`acname`,
@@ -363,7 +367,8 @@ Public Class frmStockConsumptionReport
                                 billmaster.menutype between 10101 And 10199) 
                        And ( billmaster.billdate BETWEEN '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' AND '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "' )
                             AND `itemmaster`.`STOCK` = 1
-                        GROUP BY `accountmaster`.`acname`"
+                        GROUP BY `accountmaster`.`acname`, billmaster.`trnasid` ) StockReport
+                GROUP BY Type, acname"
 
             Using da As MySqlDataAdapter = New MySqlDataAdapter(Sql, conn)
                 ' The connection's timeout in seconds is reused as the command timeout for this

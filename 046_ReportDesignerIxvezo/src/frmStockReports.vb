@@ -272,7 +272,8 @@ Public Class frmStockReports
                                 "CONCAT( ' ' , cast(monthname(b.`billdate`) as  char )) as Months, " & _
                                 "c.`AcName`, "
             End If
-            ' Subquery a gives one row per bill. Its btrans lines are summed, and the bill's
+            ' Subquery a gives one row per bill. Its btrans lines (of the chosen qualities, when
+            ' some are chosen; a bill without such lines then drops out) are summed, and the bill's
             ' NetAmount goes into inwamt when the menu's trans_type is INWARD, otherwise into
             ' outamt. A bill's amount therefore enters once however many lines it has. Each CASE
             ' returns 0 when its divisor sum is 0 and otherwise the amount sum itself: inwamt 5000
@@ -287,7 +288,7 @@ Public Class frmStockReports
                            "sum(btrans.sqty) as sqty,sum(btrans.short) as short, (case WHEN menumaster.`trans_type`='INWARD' THEN billmaster.`NetAmount` else 0 " & _
                            "end) as inwamt, (case WHEN menumaster.`trans_type`='INWARD' THEN 0 else billmaster.`NetAmount` end) as outamt " & _
                            "from btrans left join billmaster on (billmaster.`TrnasID`=btrans.`BILLTRANSID`) " & _
-                           "left join menumaster on (menumaster.`menutype`=billmaster.`MenuType`) group by btrans.billtransid) a " & _
+                           "left join menumaster on (menumaster.`menutype`=billmaster.`MenuType`)" & IIf(StrQty.Trim.Length <> 0, " where btrans.ITEMCODE in " & StrQty, "") & " group by btrans.billtransid) a " & _
                            "on (a.id=b.TrnasID) left join accountmaster c on (c.`TrnasID` = b.`mnuAcTransID`) " & _
                            "left join menumaster on (menumaster.`menutype`=b.`menutype`)  where (1=1) "
 
@@ -299,7 +300,7 @@ Public Class frmStockReports
 
             ' The dates are read from dd-MM-yyyy text and sent as yyyy-MM-dd. BETWEEN includes
             ' both the From and To days.
-            lsql = lsql & " and " & cstrs & IIf(StrQty.Trim.Length <> 0, " and (e.trnasid in " & StrQty & ") ", "") & _
+            lsql = lsql & " and " & cstrs & IIf(StrQty.Trim.Length <> 0, " and (a.id is not null) ", "") & _
                         IIf(StrAcc.Trim.Length <> 0, " and (b.mnuAcTransID in " & StrAcc & ") ", "") & " and (b.billdate between '" & _
                     CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "') "
             If rbGreyStock.Checked Then
@@ -346,7 +347,7 @@ Public Class frmStockReports
                     "sum(btrans.sqty) as sqty,sum(btrans.short) as short, (case WHEN menumaster.`trans_type`='INWARD' THEN billmaster.`NetAmount` else 0 " & _
                     "end) as inwamt, (case WHEN menumaster.`trans_type`='INWARD' THEN 0 else billmaster.`NetAmount` end) as outamt " & _
                     "from btrans left join billmaster on (billmaster.`TrnasID`=btrans.`BILLTRANSID`) " & _
-                    "left join menumaster on (menumaster.`menutype`=billmaster.`MenuType`) group by btrans.billtransid) a " & _
+                    "left join menumaster on (menumaster.`menutype`=billmaster.`MenuType`)" & IIf(StrQty.Trim.Length <> 0, " where btrans.ITEMCODE in " & StrQty, "") & " group by btrans.billtransid) a " & _
                     "on (a.id=b.TrnasID) left join accountmaster c on (c.`TrnasID` = b.`mnuAcTransID`) " & _
                      "left join menumaster on (menumaster.`menutype`=b.`menutype`)  where (1=1) "
 
@@ -354,7 +355,7 @@ Public Class frmStockReports
                 lsql = lsql & " and b.`CoID` = " & iCompanyid
             End If
 
-            lsql = lsql & " and " & cstrs & IIf(StrQty.Trim.Length <> 0, " and (e.trnasid in " & StrQty & ") ", "") & _
+            lsql = lsql & " and " & cstrs & IIf(StrQty.Trim.Length <> 0, " and (a.id is not null) ", "") & _
                             IIf(StrAcc.Trim.Length <> 0, " and (b.`mnuAcTransID` in " & StrAcc & ") ", "") & " and (b.billdate between '" & _
                     CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "') "
             If rbGreyStock.Checked Then

@@ -304,6 +304,34 @@ Public Class FinalReportsTests
     End Sub
 
     ''' <summary>
+    ''' The all-company ageing report to a day past DELTA TRADERS' year end, with next year's
+    ''' database there: it reads each year's ledger and shows ALPHA FABRICS' 1000 Dr.
+    ''' </summary>
+    <Fact>
+    Public Sub AgeingReportAllCompanies_PastTheYearEndWithNextYearThere_ShowsTheBalance()
+        Using db As New DeltaYearDb("garretra20302031"), nextDb As New DeltaYearDb("garretra20312032")
+            DeltaYearDb.Exec("INSERT INTO defaultsas.sasopt (ac_year, co_id, id) VALUES ('2030-2031', 1, 203031);")
+            Try
+                InGB(Sub()
+                         Using parent As New Form With {.IsMdiContainer = True}
+                             parent.Show()
+                             Dim f As New ReportDesignerIxvezo.frmAgeningRptAllComp180Days(db.Name)
+                             f.LoadMe(parent, 1, 0, "2026-2027", 2)
+                             CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-04-2026"
+                             CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "10-04-2027"
+                             ReportYearDb.SetField(f, "strAccount", "( 7 )")
+                             ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                             Dim rpt = DeltaYearDb.Reports(parent).Single
+                             Assert.Equal(1000D, DeltaYearDb.ValueBeside(rpt, "Party", "ALPHA FABRICS", "Balance"))
+                         End Using
+                     End Sub)
+            Finally
+                DeltaYearDb.Exec("DELETE FROM defaultsas.sasopt WHERE id = 203031 AND ac_year = '2030-2031';")
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Opens a ledger window of 046 for ALPHA FABRICS over the year as the menu does, presses OK
     ''' and returns the report it shows.
     ''' </summary>
