@@ -258,7 +258,9 @@ Public Class restorefrm
                 ' This blocks the UI thread until cmd.exe and mysql have exited.
                 .WaitForExit()
             End With
-            DOSShell = True
+            ' True only when the command line ended with exit code 0, so a failed mysql is not
+            ' reported as a restore.
+            DOSShell = (myProcess.ExitCode = 0)
         Catch ex As System.ComponentModel.Win32Exception
             DOSShell = False
             MessageBox.Show(ex.Message, My.Application.Info.Title + " - Win32Exception [DOSShell]", MessageBoxButtons.OK, MessageBoxIcon.Warning)

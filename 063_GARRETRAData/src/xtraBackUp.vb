@@ -343,7 +343,9 @@ ExitMe:
             ' This blocks the UI thread until the dump ends. Dumps run one at a time, so each temp
             ' file is complete before it is encrypted.
             proc.WaitForExit()
-            bderror = True
+            ' True only when the command line ended with exit code 0, so a failed mysqldump is not
+            ' encrypted and reported as a backup.
+            bderror = (proc.ExitCode = 0)
         Catch win32Ex As System.ComponentModel.Win32Exception
             bderror = False
             MessageBox.Show(win32Ex.Message, My.Application.Info.Title & " - Win32Exception [DOSShell]", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -85,6 +85,8 @@ Public Class DataToolsTests
                     MiscDb.Run(f, "SetCrl")
                     CType(MiscDb.Member(f, "TXT_MLOC"), Control).Text = folder
                     Assert.True(CBool(MiscDb.Run(f, "CreateBackup", db, "2071-2072")))
+                    ' A dump that fails (no such database) is no backup.
+                    Assert.False(CBool(MiscDb.Run(f, "CreateBackup", "garretra_datatools_none", "2071-2072")))
                 End Using
                 Dim file As String = IO.Directory.GetFiles(folder, db & "_*_3310.sbkup").Single()
                 Assert.DoesNotContain("ASHA TEXTILES", IO.File.ReadAllText(file))
@@ -99,6 +101,9 @@ Public Class DataToolsTests
                 End Using
                 Assert.True(CBool(MiscDb.Run(r, "DoDump", appPath & "sbaks.sql")))
                 Assert.Equal("ASHA TEXTILES", MiscDb.Rows(db, "SELECT acname FROM accountmaster").Rows(0)(0))
+                ' Nor is a restore whose mysql fails (a dump that names no table of the database).
+                IO.File.WriteAllText(appPath & "sbaks.sql", "INSERT INTO no_such_table VALUES (1);")
+                Assert.False(CBool(MiscDb.Run(r, "DoDump", appPath & "sbaks.sql")))
             End Using
         Finally
             MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
