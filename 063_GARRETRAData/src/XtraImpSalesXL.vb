@@ -1668,9 +1668,9 @@ Public Class XtraImpSalesXL
     End Sub
 
     ''' <summary>
-    ''' After a state is typed or picked, its id is looked up. A known state turns black and is
-    ''' copied to every row that still shows this row's original sheet state. An unknown state stays
-    ''' red with id 0.
+    ''' After a state is typed or picked, its id is looked up and the row's tax heads are set again
+    ''' for it. A known state turns black and is copied to every row that still shows this row's
+    ''' original sheet state. An unknown state stays red with id 0.
     ''' </summary>
     Private Sub FLX_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FLX.AfterEdit
         Dim state_id As Integer = 0
@@ -1678,6 +1678,7 @@ Public Class XtraImpSalesXL
         With Me.FLX
             If e.Col = Me.invcol.state Then
                 state_id = comn_func.GetMasterID("statemaster", "stname", .Item(e.Row, e.Col), Me.mysql_conn, False, "")
+                Me.SetGSTAddLess(e.Row, Val(.Item(e.Row, Me.invcol.gst_rate)), state_id)
 
                 If state_id > 0 Then
                     .Item(e.Row, Me.invcol.state_id) = state_id
@@ -1726,8 +1727,8 @@ Public Class XtraImpSalesXL
 
     ''' <summary>
     ''' Copies the corrected state name and id from flexrow to every row whose shown state matches
-    ''' oldstatename, ignoring case and spaces at the ends. The rows are then re-sorted so any still
-    ''' unmatched stay on top.
+    ''' oldstatename, ignoring case and spaces at the ends, and sets their tax heads again for that
+    ''' state. The rows are then re-sorted so any still unmatched stay on top.
     ''' </summary>
     Private Sub SetStateCells(ByVal flexrow As Integer, ByVal oldstatename As String)
         Dim matched As Boolean = False
@@ -1740,6 +1741,7 @@ Public Class XtraImpSalesXL
                     If .GetDataDisplay(r, Me.invcol.state).Trim.ToUpper = oldstatename.Trim.ToUpper Then
                         .Item(r, Me.invcol.state) = .Item(flexrow, Me.invcol.state)
                         .Item(r, Me.invcol.state_id) = .Item(flexrow, Me.invcol.state_id)
+                        Me.SetGSTAddLess(r, Val(.Item(r, Me.invcol.gst_rate)), Val(.Item(r, Me.invcol.state_id)))
                         .GetCellRange(r, Me.invcol.state, r, invcol.state).StyleNew.ForeColor = Color.Black
                         matched = True
                     End If

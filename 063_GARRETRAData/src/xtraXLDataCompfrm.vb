@@ -900,7 +900,7 @@ Public Class xtraXLDataCompfrm
                     PBAR.Properties.Maximum = .Rows.Count
                     For xrow As Integer = 1 To .Rows.Count - 1
                         ' getting the tallied checked.
-                        If .GetCellCheck(xrow, .Cols("id").Index) = CheckEnum.Checked Then
+                        If .GetCellCheck(xrow, .Cols("TALLIED").Index) = CheckEnum.Checked Then
                             ' only assign the tallied value just after get togaleter all values and 
                             ' update records.
                             TransID = Val(.GetDataDisplay(xrow, "id"))

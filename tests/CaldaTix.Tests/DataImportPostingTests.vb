@@ -196,6 +196,82 @@ Public Class DataImportPostingTests
     End Sub
 
     <Fact>
+    Public Sub CompareBankStatementSaveWritesTheStatementDateAsClearingDateOfTheMatchedRow()
+        Const db As String = "data_bank_clearing"
+        Dim boxes As New List(Of String)
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        YearWithDefaults(db)
+        ' Bank 7's ledger: 500 on 4 May is on the statement, 900 on 6 May is not.
+        MiscDb.Exec(db, "INSERT INTO garretra (trnasid, actrnasid, companyid, acdate, cramount, clearingdate) VALUES (11,7,1,'2026-05-04',500,'1979-05-26'),(12,7,1,'2026-05-06',900,'1979-05-26');")
+        Dim xls As String = NewXls({"ACDATE", "CHEQUENO", "DRAMOUNT", "CRAMOUNT"}, {"04/05/2026", "", "500", "0"})
+        Try
+            Using closer As System.Windows.Forms.Timer = Answer(boxes, "Are you sure you want to update clearing data?"), f As New GARRETRA.Data.xtraXLDataCompfrm(db)
+                Assert.True(CBool(MiscDb.Run(f, "LoadStructure")))
+                CType(MiscDb.Member(f, "CMB_STRUCTRE"), Control).Text = "BANK STATEMENT"
+                CType(MiscDb.Member(f, "TXT_ACCOUNT"), Control).Tag = 7
+                CType(MiscDb.Member(f, "TXT_FRM_DATE"), C1.Win.C1Input.C1DateEdit).Value = New Date(2026, 4, 1)
+                CType(MiscDb.Member(f, "TXT_TO_DATE"), C1.Win.C1Input.C1DateEdit).Value = New Date(2027, 3, 31)
+                CType(MiscDb.Member(f, "CMB_COMPANY"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "1"
+                CType(MiscDb.Member(f, "TXT_XL_PATH"), Control).Text = xls
+                ' As BTN_LOAD does, then BTN_SAVE's update.
+                Assert.True(CBool(MiscDb.Run(f, "SetColumns")) AndAlso CBool(MiscDb.Run(f, "LoadMySQLData")) AndAlso CBool(MiscDb.Run(f, "LoadXLData")))
+                MiscDb.Run(f, "CompareData")
+                Assert.True(CBool(MiscDb.Run(f, "UpdateClearing")))
+            End Using
+            Assert.Equal({"11 2026-05-04", "12 1979-05-26"}, Lines(db, "SELECT trnasid, DATE_FORMAT(clearingdate,'%Y-%m-%d') FROM garretra ORDER BY trnasid"))
+            Assert.DoesNotContain(boxes, Function(b) b.StartsWith("["))
+        Finally
+            Thread.CurrentThread.CurrentCulture = oldCulture
+            IO.File.Delete(xls)
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SaleInvoiceSheetStateCorrectedInTheGridTakesTheTaxHeadsOfThatState()
+        Const db As String = "data_xlsale_state"
+        Dim boxes As New List(Of String)
+        YearWithDefaults(db)
+        ' The company is in Gujarat. The sheet's misspelt state counts as the company's own (CGST and
+        ' SGST of 2.5 %); corrected to Maharashtra the row takes IGST of 5 %.
+        MiscDb.Exec(db, "UPDATE companymaster SET costate='GUJARAT' WHERE trnasid=1;" &
+                        "INSERT INTO addless_master (trnasid, aldescptn, rateamount, albehavior) VALUES (1,'CGST 2.5%',2.5,'CGST'),(2,'SGST 2.5%',2.5,'SGST'),(3,'IGST 5%',5,'IGST');")
+        Dim xls As String = IO.Path.Combine(IO.Path.GetTempPath(), "dataimport_" & Guid.NewGuid.ToString("N") & ".xls")
+        Using book As New C1.C1Excel.C1XLBook
+            Dim sheet As C1.C1Excel.XLSheet = book.Sheets(0)
+            sheet.Name = "SALESINV"
+            Dim cells As Object() = {New Date(2026, 5, 4), "3", "DELTA", "SHIRT", "MAHARASTRA", "6205", 5, 10, 0, 10, 120, 1200, ""}
+            For c As Integer = 0 To cells.Length - 1
+                sheet(0, c).Value = "H" & c
+                sheet(1, c).Value = cells(c)
+            Next
+            book.Save(xls)
+        End Using
+        Dim parent As New Form With {.IsMdiContainer = True}
+        Try
+            parent.Show()
+            Using closer As System.Windows.Forms.Timer = Answer(boxes)
+                Dim f As New GARRETRA.Data.XtraImpSalesXL(db)
+                f.XShow(parent, 1, 1)
+                CType(MiscDb.Member(f, "TXT_XL_PATH"), Control).Text = xls
+                Assert.True(CBool(MiscDb.Run(f, "LoadXLInvoices")))
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(MiscDb.Member(f, "FLX"), C1.Win.C1FlexGrid.C1FlexGrid)
+                ' Column 6 is the state, 19 the IGST head's id, 20 the CGST head's id, 22 the rate applied.
+                Assert.Equal({"0", "1", "2.5"}, {grid.GetDataDisplay(1, 19), grid.GetDataDisplay(1, 20), grid.GetDataDisplay(1, 22)})
+                grid(1, 6) = "MAHARASHTRA"
+                MiscDb.Run(f, "FLX_AfterEdit", grid, New C1.Win.C1FlexGrid.RowColEventArgs(1, 6))
+                Assert.Equal({"3", "0", "5"}, {grid.GetDataDisplay(1, 19), grid.GetDataDisplay(1, 20), grid.GetDataDisplay(1, 22)})
+            End Using
+            Assert.DoesNotContain(boxes, Function(b) b.StartsWith("["))
+        Finally
+            parent.Close()
+            IO.File.Delete(xls)
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ImportExcelDefinitionImportsASheetIntoBillsOfItsMenu()
         Const db As String = "data_xldef_import"
         Dim boxes As New List(Of String)
