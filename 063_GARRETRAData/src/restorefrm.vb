@@ -202,6 +202,11 @@ Public Class restorefrm
                     Application.DoEvents()
                     MessageBox.Show("Data have been restored successfully.", My.Application.Info.Title + " - Security Hub", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.Close()
+                Else
+                    ' mysql ended with an error: no success is shown and the window is usable again.
+                    lbl_msg.Text = ""
+                    gp_main.Enabled = True
+                    btn_restore.Enabled = True
                 End If
 
                 Cursor = Cursors.Default
