@@ -138,14 +138,15 @@ Partial Public Class comfunc
     End Function
 
     ''' <summary>
-    ''' Whether IGST applies to a party of the state with code pStateID (an imported row's state):
-    ''' the company's state code is known and differs from it. An unknown state (0) counts as the
-    ''' company's own.
+    ''' Whether IGST applies to a party of the state with id pStateID (an imported row's state):
+    ''' the company's state code is known and differs from that state's code. An unknown state (0)
+    ''' counts as the company's own.
     ''' </summary>
     Public Function IsIGSTApplicable(ByVal pStateID As Integer, ByVal pCompanyID As Integer, ByVal mySqlConn As MySqlConnection) As Boolean
         Try
             Dim co As Integer = CInt(Val(GetStateCode(pCompanyID, STATECODEENUM.COMPANY, mySqlConn)))
-            Return pStateID > 0 AndAlso co > 0 AndAlso co <> pStateID
+            Dim st As Integer = CInt(Val("" & GetScalar("select st_code from statemaster where (trnasid=@p0) limit 1;", mySqlConn, pStateID)))
+            Return st > 0 AndAlso co > 0 AndAlso co <> st
         Catch ex As Exception
             ShowError("IsIGSTApplicable", ex)
         End Try

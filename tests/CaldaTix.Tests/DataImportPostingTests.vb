@@ -233,9 +233,10 @@ Public Class DataImportPostingTests
         Const db As String = "data_xlsale_state"
         Dim boxes As New List(Of String)
         YearWithDefaults(db)
-        ' The company is in Gujarat. The sheet's misspelt state counts as the company's own (CGST and
-        ' SGST of 2.5 %); corrected to Maharashtra the row takes IGST of 5 %.
-        MiscDb.Exec(db, "UPDATE companymaster SET costate='GUJARAT' WHERE trnasid=1;" &
+        ' The company is in Maharashtra (state id 26, code 27). The sheet's misspelt state counts as
+        ' the company's own (CGST and SGST of 2.5 %); corrected to Gujarat the row takes IGST of 5 %,
+        ' and corrected again to Maharashtra CGST and SGST.
+        MiscDb.Exec(db, "UPDATE companymaster SET costate='MAHARASHTRA' WHERE trnasid=1;" &
                         "INSERT INTO addless_master (trnasid, aldescptn, rateamount, albehavior) VALUES (1,'CGST 2.5%',2.5,'CGST'),(2,'SGST 2.5%',2.5,'SGST'),(3,'IGST 5%',5,'IGST');")
         Dim xls As String = IO.Path.Combine(IO.Path.GetTempPath(), "dataimport_" & Guid.NewGuid.ToString("N") & ".xls")
         Using book As New C1.C1Excel.C1XLBook
@@ -259,9 +260,12 @@ Public Class DataImportPostingTests
                 Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(MiscDb.Member(f, "FLX"), C1.Win.C1FlexGrid.C1FlexGrid)
                 ' Column 6 is the state, 19 the IGST head's id, 20 the CGST head's id, 22 the rate applied.
                 Assert.Equal({"0", "1", "2.5"}, {grid.GetDataDisplay(1, 19), grid.GetDataDisplay(1, 20), grid.GetDataDisplay(1, 22)})
-                grid(1, 6) = "MAHARASHTRA"
+                grid(1, 6) = "GUJARAT"
                 MiscDb.Run(f, "FLX_AfterEdit", grid, New C1.Win.C1FlexGrid.RowColEventArgs(1, 6))
                 Assert.Equal({"3", "0", "5"}, {grid.GetDataDisplay(1, 19), grid.GetDataDisplay(1, 20), grid.GetDataDisplay(1, 22)})
+                grid(1, 6) = "MAHARASHTRA"
+                MiscDb.Run(f, "FLX_AfterEdit", grid, New C1.Win.C1FlexGrid.RowColEventArgs(1, 6))
+                Assert.Equal({"0", "1", "2.5"}, {grid.GetDataDisplay(1, 19), grid.GetDataDisplay(1, 20), grid.GetDataDisplay(1, 22)})
             End Using
             Assert.DoesNotContain(boxes, Function(b) b.StartsWith("["))
         Finally
