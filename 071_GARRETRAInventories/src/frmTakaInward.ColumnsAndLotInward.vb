@@ -244,12 +244,12 @@ Partial Public Class frmTakaInward
                 If STATICAL.Length > 0 Then
                     Dim FRW As Integer = 0
                     If Not FindAL(STATICAL) Then
-                        ' When data rows exist, the confirmed description is written into the
-                        ' current row, replacing what it held. An empty grid gets a new row
+                        ' When data rows exist, the confirmed description goes into the current
+                        ' row when it is blank, else into a new row. An empty grid gets a new row
                         ' without asking.
                         If flx_AddLess.Rows.Count > 1 Then
                             If MessageBox.Show("Do you want to add static Add/Less Description [" & STATICAL & "]?", My.Application.Info.Title & " - Confirm addition of Static AL", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
-                                FRW = flx_AddLess.Row
+                                FRW = If(flx_AddLess.GetDataDisplay(flx_AddLess.Row, flxALCols.Description).Trim = "", flx_AddLess.Row, flx_AddLess.Rows.Add.Index)
                                 ' recpay_id is cleared before the description lookup fills the
                                 ' row.
                                 flx_AddLess.Item(FRW, flxALCols.recpay_id) = 0

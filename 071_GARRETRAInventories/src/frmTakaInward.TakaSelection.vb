@@ -71,11 +71,11 @@ Partial Public Class frmTakaInward
                                 Else
                                     Select Case tCol.ColumnName.ToUpper
                                         Case "CPCS"
-                                            ' CONPCS and CONQTY take the DPCS and DQTY values
-                                            ' here, not CPCS and CQTY.
-                                            .Item(mRow, "CONPCS") = trow("DPCS")
+                                            ' CONPCS and CONQTY take the converted CPCS and
+                                            ' CQTY, as in the roll grid.
+                                            .Item(mRow, "CONPCS") = trow("CPCS")
                                         Case "CQTY"
-                                            .Item(mRow, "CONQTY") = trow("DQTY")
+                                            .Item(mRow, "CONQTY") = trow("CQTY")
                                     End Select
                                 End If
                             Next

@@ -251,7 +251,7 @@ Public Class xtraChequeLister
             _DATATABLE = Nothing
             Me.Close()
         ElseIf (Not e.Control) And (Not e.Shift) And (Not e.Alt) And (e.KeyCode = Keys.Enter) Then
-            Me.BTN_OK.PerformClick()
+            Me.BTN_SELECT.PerformClick()
         End If
     End Sub
 #End Region
@@ -259,9 +259,9 @@ Public Class xtraChequeLister
 #Region "Functionality"
 
     Private Sub BTN_CANCEL_Click(sender As Object, e As EventArgs) Handles BTN_OK.Click
-        If GenerateData() = True Then
-            Me.Close()
-        End If
+        ' BTN_OK is captioned "Cancel [Esc]": like Escape, it returns Nothing.
+        _DATATABLE = Nothing
+        Me.Close()
     End Sub
 
     Private Function GenerateData() As Boolean

@@ -257,16 +257,15 @@ Public Class xtraYarnProdLister
             _DATATABLE = Nothing
             Me.Close()
         ElseIf Not e.Control And Not e.Shift And Not e.Alt And e.KeyCode = Keys.Enter Then
-            ' BTN_OK is captioned "Cancel [Esc]", but its click handler returns the current row
-            ' and closes.
-            BTN_OK.PerformClick()
+            ' Enter picks the current row, as the "OK [Enter]" button does.
+            BTN_SELECT.PerformClick()
         End If
     End Sub
 
     Private Sub BTN_CANCEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_OK.Click
-        If GenerateData() Then
-            Me.Close()
-        End If
+        ' BTN_OK is captioned "Cancel [Esc]": like Escape, it returns Nothing.
+        _DATATABLE = Nothing
+        Me.Close()
     End Sub
 
     ''' <summary>

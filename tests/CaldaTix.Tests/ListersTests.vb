@@ -187,6 +187,25 @@ Public Class ListersTests
     End Sub
 
     <Fact>
+    Public Sub YarnProductionAndChequeListers_CancelButtonGivesNoSelection()
+        ' Two productions of denier 5 and two cheques of bank book 9 open their lists; the
+        ' "Cancel [Esc]" button closes them without handing a row back.
+        Exec(_conn, "INSERT INTO yarnproduction (trnasid, voucher, companyid, danierid, chease, edate, upd) VALUES (1, '1', 1, 5, '4', '2026-05-05', '0'), (2, '2', 1, 5, '4', '2026-05-06', '0');" &
+            "INSERT INTO accountmaster (trnasid, acname, accode, companyid, ac_tr_type) VALUES (9, 'BANK ONE', 'K1', 1, 'BANK');" &
+            "INSERT INTO recdtrn (trnasid, voucherno, transdate, companyid, mnuactransid, actransid, chq_no, chq_dt, amount) VALUES (1, '1', '2026-05-05', 1, 9, 1, 'Q1', '2026-05-05', 10), (2, '2', '2026-05-06', 1, 9, 1, 'Q2', '2026-05-06', 20);")
+        Dim cancel As EventHandler = Sub()
+                                         For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso (TypeOf x Is xtraYarnProdLister OrElse TypeOf x Is xtraChequeLister)).ToList()
+                                             CType(f.Controls.Find("BTN_OK", True)(0), IButtonControl).PerformClick()
+                                         Next
+                                     End Sub
+        RemoveHandler _timer.Tick, AddressOf OnTick
+        AddHandler _timer.Tick, cancel
+        AddHandler _timer.Tick, AddressOf OnTick
+        Assert.Null(New xtraYarnProdLister(_conn).xShow(Nothing, 1, 5))
+        Assert.Null(New xtraChequeLister(_conn).xShow(Nothing, 1))
+    End Sub
+
+    <Fact>
     Public Sub StockLister_BillConsumedByTwoLinesShowsItsOwnTotalLessBoth()
         ' Whole-bill matching: challan C1 (10 pcs, 100 qty) is consumed by lines of two other
         ' bills (2 pcs / 20 and 3 pcs / 30), so 5 pcs and 50 qty stay pending.

@@ -273,6 +273,34 @@ Public Class MillTests
     End Sub
 
     <Fact>
+    Public Sub TakaInward_LotOnALineOfAnEditedBill_TakesTheConvertedPiecesAndQty()
+        InYear(Sub()
+                   SeedTemplate()
+                   ' The pad also shows the converted pieces and qty; roll R1 (2 pcs, 100 m) of lot L1
+                   ' went to mill 5, and inward bill 20 took it in as 1 pc, 60 m.
+                   Exec("INSERT INTO inputdesign_child (trnasid, mastertransid, colorder, coltext, coldbfield, coldatatype, decimals, editable, showsum, colformula, showinbill, colwidth_800, colwidth_other, colcombo) VALUES" &
+                        " (9,1,'9','con pcs','CONPCS','int','0','1','0','','1','60',60,'0'), (10,1,'10','con qty','CONQTY','double','2','1','0','','1','80',80,'0');" &
+                        "INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID, Bill) VALUES (10, '1', 1, 3201, 5, 'C1');" &
+                        "INSERT INTO btrans (TRNASID, BILLTRANSID, SRNO) VALUES ('000000000010.001', 10, 1);" &
+                        "INSERT INTO takas (trnasid, trtype, takarow, contakarow, billid, lotno, dpcs, dqty, cpcs, cqty, taka) VALUES " &
+                        "(1, 'GPUR', 'R1', '', '10', 'L1', 2, 100, 0, 0, 1), (2, 'GINW', 'I1', 'R1', '20', 'L1', 0, 0, 1, 60, 1);", ScratchDb)
+                   Dim f As New GARRETRA.Inventories.frmTakaInward(Nothing, ScratchDb, 1, "2026-2027", 1, 1)
+                   Try
+                       f.ShowMeNow("MILL INWARD", 9, 4101, "MILL INWARD A/C", 0, 0)
+                       CType(Member(f, "txt_Account"), TextBox).Tag = 5
+                       CType(Member(f, "txt_Bill"), TextBox).Tag = 20
+                       Dim g As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                       g.Row = 1
+                       Run(f, "GetTAKAs", 1, "L1", "GREY", False)
+                       Assert.Equal("1|60", Val(g.GetDataDisplay(1, "CONPCS")) & "|" & Val(g.GetDataDisplay(1, "CONQTY")))
+                   Finally
+                       f.Close()
+                       f.Dispose()
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TakaInward_ShowMeNow_BuildsTheEntryPadFromTheMenuTemplate()
         InYear(Sub()
                    SeedTemplate()
