@@ -301,6 +301,46 @@ Public Class MillTests
     End Sub
 
     <Fact>
+    Public Sub TakaInward_StaticAddLessConfirmed_KeepsTheFilledLineAndAddsItsOwn()
+        ' The options of company 1 (year 2093-2094 here) name FREIGHT as the static add/less line;
+        ' the bill already has a PACKING line and the user answers Yes.
+        Exec("DELETE FROM sasopt WHERE co_id=1 AND ac_year='2093-2094'; INSERT INTO sasopt (id, co_id, ac_year, tr_min_def_al_desc) VALUES (90931, 1, '2093-2094', 'FREIGHT');", "defaultsas")
+        Try
+            InYear(Sub()
+                       SeedTemplate()
+                       Exec("INSERT INTO addless_master (trnasid, aldescptn, albehavior, alformula, alsourceval, showorder) VALUES (1, 'PACKING', 'ADD', 'onamount;*;rateamount;/;100', 'ON AMOUNT', '1'), (2, 'FREIGHT', 'ADD', 'onamount;*;rateamount;/;100', 'ON AMOUNT', '2');", ScratchDb)
+                       Dim f As New GARRETRA.Inventories.frmTakaInward(Nothing, ScratchDb, 1, "2093-2094", 1, 1)
+                       Try
+                           f.ShowMeNow("MILL INWARD", 9, 4101, "MILL INWARD A/C", 0, 0)
+                           Run(f, "LoadAddLessDescriptionsToGrd")
+                           Dim al As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "flx_AddLess"), C1.Win.C1FlexGrid.C1FlexGrid)
+                           Dim cols As Object = Member(f, "flxALCols")
+                           Dim desc As Integer = CInt(cols.GetType.GetField("Description").GetValue(cols))
+                           ' A line of 1000 gives the bill its gross amount.
+                           Dim g As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                           g(1, "QTY") = 100 : g(1, "RATE") = 10 : g(1, "AMOUNT") = 1000
+                           CType(Member(f, "flx_ETotals"), C1.Win.C1FlexGrid.C1FlexGrid)(0, "AMOUNT") = 1000
+                           Run(f, "SearchAddLessDescription", "PACKING", 1, False)
+                           al.Row = 1
+                           Dim yes As Action = Nothing
+                           yes = Sub()
+                                     Dim b As Button = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).SelectMany(Function(x) x.Controls.OfType(Of Button)).FirstOrDefault(Function(x) x.Text.Replace("&", "") = "Yes")
+                                     If b Is Nothing Then f.BeginInvoke(yes) Else b.PerformClick()
+                                 End Sub
+                           f.BeginInvoke(yes)
+                           Run(f, "LoadStaticAL")
+                           Assert.Equal({"PACKING", "FREIGHT"}, Enumerable.Range(1, al.Rows.Count - 1).Select(Function(r) al.GetDataDisplay(r, desc)).ToArray)
+                       Finally
+                           f.Close()
+                           f.Dispose()
+                       End Try
+                   End Sub)
+        Finally
+            Exec("DELETE FROM sasopt WHERE co_id=1 AND ac_year='2093-2094';", "defaultsas")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TakaInward_ShowMeNow_BuildsTheEntryPadFromTheMenuTemplate()
         InYear(Sub()
                    SeedTemplate()
