@@ -658,7 +658,7 @@ Partial Class sorderform
         Me.rb_type.Properties.Appearance.Options.UseBackColor = True
         Me.rb_type.Properties.Appearance.Options.UseFont = True
         Me.rb_type.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
-        Me.rb_type.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "&None"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "WithBox"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "WithoutBox"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "ChainBag")})
+        Me.rb_type.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "&None"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "WithBox"), New DevExpress.XtraEditors.Controls.RadioGroupItem(2, "WithoutBox"), New DevExpress.XtraEditors.Controls.RadioGroupItem(3, "ChainBag")})
         Me.rb_type.Size = New System.Drawing.Size(371, 29)
         Me.rb_type.TabIndex = 4
         '

@@ -286,7 +286,7 @@ Partial Class xtrav2vPrint
         Me.RB_PRINT_OPTN.Properties.ColumnIndent = 0
         Me.RB_PRINT_OPTN.Properties.Columns = 2
         Me.RB_PRINT_OPTN.Properties.GlyphAlignment = DevExpress.Utils.HorzAlignment.[Default]
-        Me.RB_PRINT_OPTN.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Default"), New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Bank Slip"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Voucher"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Cheque Print")})
+        Me.RB_PRINT_OPTN.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(True, "Default"), New DevExpress.XtraEditors.Controls.RadioGroupItem(1, "Bank Slip"), New DevExpress.XtraEditors.Controls.RadioGroupItem(False, "Voucher"), New DevExpress.XtraEditors.Controls.RadioGroupItem(3, "Cheque Print")})
         Me.RB_PRINT_OPTN.Size = New System.Drawing.Size(478, 74)
         Me.RB_PRINT_OPTN.StyleController = Me.LayoutControl1
         Me.RB_PRINT_OPTN.TabIndex = 10

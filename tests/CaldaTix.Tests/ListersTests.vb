@@ -187,6 +187,21 @@ Public Class ListersTests
     End Sub
 
     <Fact>
+    Public Sub GroupLister_PackRateOutsideTheSaleMenusAddsTenPercentOfTheItemRate()
+        ' Menu 100 is no sale menu, so COTTON lists its item rate 10; a pack rate adds 10% of it.
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim t As Type = GetType(xtraGrpLister)
+        Using f As New xtraGrpLister()
+            t.GetField("_CONN", flags).SetValue(f, _conn)
+            t.GetField("_MenuType", flags).SetValue(f, 100)
+            t.GetField("_PACKRATE", flags).SetValue(f, 5.0)
+            t.GetMethod("GetMasterData", flags).Invoke(f, New Object() {"+COTTON"})
+            Dim dt As DataTable = CType(CType(f.Controls.Find("grcCtrl", True)(0), DevExpress.XtraGrid.GridControl).DataSource, DataTable)
+            Assert.Equal(11.0, CDbl(dt.Select("DESC1 = 'COTTON'")(0)("RATE")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub YarnProductionAndChequeListers_CancelButtonGivesNoSelection()
         ' Two productions of denier 5 and two cheques of bank book 9 open their lists; the
         ' "Cancel [Esc]" button closes them without handing a row back.
