@@ -609,8 +609,8 @@ Public Class xtraOpeningBal
 
     ''' <summary>
     ''' Walks every data row. Rows with no ACID are skipped, rows with a TRNASID are updated, and
-    ''' the rest are inserted. Every saved row also rewrites its account's group. The function's
-    ''' result is the result of the last statement run.
+    ''' the rest are inserted when their amount is not zero. A row whose group changed also rewrites
+    ''' its account's group. The function's result is the result of the last statement run.
     ''' </summary>
     Private Function SaveData(ByRef Update As Boolean) As Boolean
         SaveData = False
@@ -662,7 +662,7 @@ Public Class xtraOpeningBal
                                 strSQL = "update garretra set CrAmount=" & Amt & ",DrAmount=0 where (TrnasID=" & _sasid & ") and (billid=-100); commit;"
                             End If
                             SaveData = _Services.ExecuteQuery(strSQL, True, _CONN)
-                        Else 'insert GARRETRA
+                        ElseIf Amt <> 0 Then 'insert GARRETRA
                             Update = False
                             SaveData = _DATASAVE.SaveGARRETRA(-100, _
                                       IIf(drcr = "DR", True, False), _
@@ -682,9 +682,9 @@ Public Class xtraOpeningBal
                                           _USERID, _
                                      _ACYEAR, "", "0", _CONN, False, True, "", 2, "", 0, False)
                         End If
-                        ' Runs for every row with an account, even when the group did not change,
-                        ' and sets acgptype to 'BALANCE SHEET'.
-                        strSQL = "update accountmaster set actypegrpid=" & sgrpid & ",acgpname='" & MySqlHelper.EscapeString(grpname) & "',acgptype='BALANCE SHEET' where (TrnasID=" & _acid & "); commit;"
+                        ' Runs for every row with an account, but rewrites it only when the group
+                        ' changed, and then sets acgptype to 'BALANCE SHEET'.
+                        strSQL = "update accountmaster set actypegrpid=" & sgrpid & ",acgpname='" & MySqlHelper.EscapeString(grpname) & "',acgptype='BALANCE SHEET' where (TrnasID=" & _acid & ") and (actypegrpid<>" & sgrpid & "); commit;"
                         SaveData = _Services.ExecuteQuery(strSQL, True, _CONN)
                     End If
                     PBAR.EditValue += 1

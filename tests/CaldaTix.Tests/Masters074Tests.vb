@@ -196,4 +196,32 @@ Public Class Masters074Tests
             Exec("DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Opening Balance Detail Entry (xtraOpeningBal): saving the loaded list with one balance typed
+    ''' adds that one entry and leaves the other account's group type as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub OpeningBalanceDetailSaveAddsOnlyTheTypedBalance()
+        NewYearDatabase()
+        Exec("INSERT INTO " & Db & ".acgroupmaster (trnasid,acgpname,acgptype) VALUES (2,'SALES ACCOUNTS',1);" &
+             "INSERT INTO " & Db & ".accountmaster (trnasid,acname,accode,actypegrpid,acgpname,acgptype) VALUES (1,'RAM','R0001',1,'SUNDRY DEBTORS','BALANCE SHEET'),(2,'SALES A/C','SA1',2,'SALES ACCOUNTS','TRADING ACCOUNT');")
+        Try
+            Using CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.xtraOpeningBal(Db)
+                    f.xShow(Nothing, 1, 1, "2024-2025")
+                    Run(f, "LoadOpeningAccounts", "")
+                    Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "FLX"), C1.Win.C1FlexGrid.C1FlexGrid)
+                    Dim ram As Integer = grid.FindRow("RAM [R0001]", 1, 3, False)
+                    grid(ram, 5) = "DR"
+                    grid(ram, 6) = 500.0
+                    Run(f, "SaveData", False)
+                    Assert.Equal({"1 500"}, Table("select concat(actrnasid,' ',round(dramount)) from garretra where billid=-100 and actrnasid>0").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
+                    Assert.Equal("TRADING ACCOUNT", Table("select acgptype from accountmaster where trnasid=2").Rows(0)(0).ToString)
+                End Using
+            End Using
+        Finally
+            Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
 End Class
