@@ -228,18 +228,18 @@ Public Class xtraHSNMst
             Me.Cursor = Cursors.WaitCursor
             With FLX
                 ' Every saved code is deleted before any insert, so the table is rebuilt only from
-                ' the grid. An error partway through leaves just the rows inserted up to that
-                ' point.
-                str = "delete from hsnmst; commit;"
+                ' the grid. The delete and the inserts run in one transaction, so an error partway
+                ' through brings the saved codes back.
+                str = "start transaction; delete from hsnmst;"
                 If Not _Services.ExecuteQuery(str, True, _CONN) Then Exit Function
                 For i = 1 To .Rows.Count - 1
                     ' Rows with a blank HSN/SAC are not inserted, so clearing a code removes it
                     ' from the table on save.
                     If .GetDataDisplay(i, _fcol.hsn).Trim.Length > 0 Then
                         id = _Services.GetMaxNo("hsnmst", "trnasid", "", _CONN)
-                        str = "insert into hsnmst (trnasid,hsn,uqc,hsndesc,desc1) values (" & id & ",'" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.hsn)) & "','" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.uqc)) & "','" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.hsndesc)) & "','" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.desc1)) & "'); commit;"
+                        str = "insert into hsnmst (trnasid,hsn,uqc,hsndesc,desc1) values (" & id & ",'" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.hsn)) & "','" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.uqc)) & "','" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.hsndesc)) & "','" & MySqlHelper.EscapeString(.GetDataDisplay(i, _fcol.desc1)) & "');"
                         ' The grid ID is updated only when the insert reports success. If an
-                        ' insert fails, the save returns False.
+                        ' insert fails, the save returns False and is rolled back.
                         If _Services.ExecuteQuery(str, True, _CONN) Then .Item(i, _fcol.id) = id Else ok = False
                     End If
                 Next
@@ -248,6 +248,7 @@ Public Class xtraHSNMst
         Catch ex As Exception
             XtraMessageBox.Show("[SaveHSNMst]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            _Services.ExecuteQuery(If(SaveHSNMst, "commit;", "rollback;"), True, _CONN)
             BTN_SAVE.Enabled = True
             Me.Refresh()
             Me.Cursor = Cursors.Default

@@ -110,4 +110,25 @@ Public Class Masters076Tests
             H.Exec("DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
+
+    ''' <summary>HSN/SAC master: a save whose insert fails (a description past the column's 150
+    ''' characters) keeps the codes saved before.</summary>
+    <Fact>
+    Public Sub HSNSaveThatFailsKeepsTheSavedCodes()
+        H.NewYearDatabase(Db)
+        Try
+            H.Exec("INSERT INTO " & Db & ".hsnmst (trnasid,hsn,uqc,hsndesc,desc1) VALUES (1,'5208','MTR-METERS','COTTON',''),(2,'5407','MTR-METERS','SYNTHETIC','');")
+            Using H.CloseDialogsSoon()
+                Using f As New GARRETRA.Masters.xtraHSNMst(Db)
+                    f.xShow(Nothing)
+                    Dim grid As C1FlexGrid = CType(H.Member(f, "FLX"), C1FlexGrid)
+                    grid(1, Col(f, "_fcol", "hsndesc")) = New String("C"c, 151)
+                    Assert.False(CBool(H.Run(f, "SaveHSNMst")))
+                    Assert.Equal({"5208 COTTON", "5407 SYNTHETIC"}, H.Table("select concat(hsn,' ',hsndesc) from hsnmst order by hsn", Db).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
+                End Using
+            End Using
+        Finally
+            H.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
 End Class
