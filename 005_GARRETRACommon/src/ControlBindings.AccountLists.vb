@@ -50,7 +50,7 @@ Partial Public Class ControlBindings
                 Case Enumerations.ACCOUNTTYPES.TRADINGGROUPS
                     sqlstatement = " WHERE (AcType=1) " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Enumerations.ACCOUNTTYPES.TRADING_PLGROUPS
-                    sqlstatement = " WHERE (AcType=1 or AcType=2)"
+                    sqlstatement = " WHERE (AcType=1 or AcType=2) " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Enumerations.ACCOUNTTYPES.PLGROUPS
                     sqlstatement = " WHERE (AcType=2) " & IIf(Condition.Trim.Length > 0, " and (" & Condition & ") ", "")
                 Case Enumerations.ACCOUNTTYPES.BALANCESHEETGROUPS

@@ -118,4 +118,14 @@ Public Class CommonTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SetAccountCheckedCmbList_TradingAndPLGroupsKeepTheExtraCondition()
+        Using conn = OpenConnection(), cmb As New DevExpress.XtraEditors.CheckedComboBoxEdit
+            Exec(conn, "create temporary table accountmaster (trnasid int, acname varchar(20), acflatno varchar(5), cityname varchar(20), actype int);")
+            Exec(conn, "insert into accountmaster values (1,'SALES','','',1),(2,'RENT','','',2),(3,'CASH','','',3);")
+            Call New ControlBindings().SetAccountCheckedCmbList(cmb, conn, Enumerations.ACCOUNTTYPES.TRADING_PLGROUPS, "trnasid>1")
+            Assert.Equal({2}, cmb.Properties.Items.Select(Function(i) CInt(i.Value)).ToArray())
+        End Using
+    End Sub
+
 End Class
