@@ -272,7 +272,7 @@ Public Class xtrafrmWOff
                         "billmaster.NetAmount as AMT,0 AS BPCS,0 AS BQTY,billmaster.trnasid as ID,billmaster.Remarks,ifnull(menumaster.menudesc,'') as menu from billmaster" & _
                         " left join accountmaster on (accountmaster.trnasid=billmaster.actrnasid)" & _
                         " left join menumaster on (menumaster.menutype=billmaster.menutype)" & _
-                        " where (billmaster.MenuType between 200 and 299) and (billmaster.CoID=" & _COMPANYID & ") and (billmaster.upd='" & upd & "')" & _
+                        " where (billmaster.MenuType between 4101 and 4199) and (billmaster.CoID=" & _COMPANYID & ") and (billmaster.upd='" & upd & "')" & _
                          " order by billmaster.BillDate,billmaster.VoucherNo;"
 
                 Case 7 'Handwork Outward

@@ -18,6 +18,8 @@ Partial Public Class chcklistform
             Select Case cmb_account.Text.ToUpper
                 Case "ACCOUNT", "A/C WITH ADD"
                     If Val(txt_account.EditValue) > 0 Then _DateSearchCondition = " (garretra.AcTrnasID=" & txt_account.EditValue & ") "
+                Case "PARTY GROUP"
+                    If Val(txt_account.EditValue) > 0 Then _DateSearchCondition = " (PARTY_GRP.TrnasID=" & Val(txt_account.EditValue) & ") "
                 Case "BROKER", "BROKER WITH ADD"
                     If Val(txt_account.EditValue) > 0 Then _DateSearchCondition = " (garretra.bcd=" & txt_account.EditValue & ") "
                 Case "POSTING DATE"

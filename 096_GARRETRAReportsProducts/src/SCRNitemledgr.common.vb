@@ -22,6 +22,10 @@ Partial Public Class itemledgrform
                     If Val(txt_account.EditValue) > 0 Then
                         myWHEREACCOUNT = " (TR_TBLE.ACID=" & txt_account.EditValue & ") "
                     End If
+                Case "PARTY GROUP"
+                    If Val(txt_account.EditValue) > 0 Then
+                        myWHEREACCOUNT = " (PARTY_GRP.TrnasID=" & Val(txt_account.EditValue) & ") "
+                    End If
                 Case "ITEM"
                     If Val(txt_account.EditValue) > 0 Then
                         myWHEREACCOUNT = " (TR_TBLE.ITEM_ID=" & txt_account.EditValue & ") "

@@ -456,12 +456,13 @@ Partial Public Class itemledgrform
                     End If
                 End If
             Next
-            ' When VerifyExpression rejects the formula, both outputs are emptied but
-            ' VerifyFormula still returns True, so the caller writes blank formula strings to the
-            ' row.
+            ' When VerifyExpression rejects the formula, both outputs are emptied and
+            ' VerifyFormula returns False, so the row keeps its formula; an empty editor returns
+            ' True and clears it.
             If VerifyExpression(sCode, sOper, pExpNormal, pExpformatted) = False Then
                 pExpNormal = ""
                 pExpformatted = ""
+                If pFormula.Trim.Length > 0 Then Return False
             End If
             VerifyFormula = True
         Catch ex As Exception

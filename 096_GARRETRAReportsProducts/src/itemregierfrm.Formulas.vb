@@ -461,9 +461,10 @@ Partial Public Class itemregierfrm
             If VerifyExpression(terms, operators, pExpNormal, pExpformatted) = False Then
                 pExpNormal = ""
                 pExpformatted = ""
+                If exp.Trim.Length > 0 Then Return False
             End If
-            ' Returns True unless an exception occurs. A failed expression check clears both
-            ' outputs, so empty formulas are stored.
+            ' Returns True unless an exception occurs or a non-empty expression fails the check. An
+            ' empty editor clears both outputs, so empty formulas are stored.
             bVerify = True
         Catch ex As Exception
             bVerify = False

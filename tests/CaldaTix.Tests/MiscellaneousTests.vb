@@ -241,6 +241,22 @@ Public Class MiscellaneousTests
     End Sub
 
     <Fact>
+    Public Sub WriteOffFinishFromMillListsTheMillInwardBillsNotTheSales()
+        WithYear(Sub()
+                     H.Exec("INSERT INTO " & Db & ".accountmaster (trnasid,acname) VALUES (1,'P');" &
+                            "INSERT INTO " & Db & ".billmaster (trnasid,coid,actrnasid,menutype,voucherno,billdate,upd) VALUES " &
+                            "(1,1,1,201,'1','2025-04-01','0'),(2,1,1,4101,'7','2025-04-02','0');")
+                     Using f As New GARRETRA.Miscellaneous.xtrafrmWOff(Db)
+                         f.xShow(Nothing, 1, "T")
+                         CType(H.Member(f, "CMB_TYPE"), Object).SelectedIndex = 6
+                         Assert.True(CBool(H.Run(f, "LoadData")))
+                         Dim g As C1.Win.C1FlexGrid.C1FlexGrid = CType(H.Member(f, "FLX"), C1.Win.C1FlexGrid.C1FlexGrid)
+                         Assert.Equal(New String() {"7"}, Enumerable.Range(1, g.Rows.Count - 1).Select(Function(r) g.GetDataDisplay(r, CInt(H.Member(H.Member(f, "flxCols"), "vhno")))).ToArray)
+                     End Using
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MissingPostsFindsTheBillWithoutItsLedgerPosting()
         WithYear(Sub()
                      H.Exec("INSERT INTO " & Db & ".billmaster (trnasid,coid,menutype,voucherno,billdate) VALUES " &

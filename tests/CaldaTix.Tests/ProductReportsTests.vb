@@ -207,4 +207,58 @@ Public Class ProductReportsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ItemLedgerOfAPartyGroup_ListsOnlyTheBillsOfThatGroupsParties()
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Using db As New ReportYearDb("rep_itmledgr_grp_test")
+            Try
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+                ' CUSTOMER (6) is in the group TRADE DEBTORS (8); SUPPLIER (5) is not.
+                ReportYearDb.Exec("USE " & db.Name & "; INSERT INTO accountmaster (trnasid,acname) VALUES (8,'TRADE DEBTORS'); UPDATE accountmaster SET acgrpid=8 WHERE trnasid=6;")
+                Using ReportYearDb.CloseDialogsSoon()
+                    Using f As New GARRETRA.Reports.Products.itemledgrform(db.Name)
+                        ReportYearDb.SetField(f, "COMPANY_ID", 1)
+                        CType(ReportYearDb.Member(f, "txt_frm_dt"), Control).Text = "01/04/2024"
+                        CType(ReportYearDb.Member(f, "txt_to_dt"), Control).Text = "31/03/2025"
+                        CType(ReportYearDb.Member(f, "cmb_gp1"), Control).Text = "NONE"
+                        CType(ReportYearDb.Member(f, "cmb_gp2"), Control).Text = "NONE"
+                        CType(ReportYearDb.Member(f, "txt_account"), DevExpress.XtraEditors.BaseEdit).EditValue = 8
+                        CType(ReportYearDb.Member(f, "cmb_account"), Control).Text = "Party Group"
+                        Assert.True(CBool(ReportYearDb.Run(f, "GetData")))
+
+                        Dim dt As DataTable = CType(ReportYearDb.Member(f, "DTBLE_DATA"), DataTable)
+                        Assert.Equal({"6"}, dt.Rows.Cast(Of DataRow).Select(Function(x) x("AC_ID").ToString).Distinct().ToArray())
+                    End Using
+                End Using
+            Finally
+                Thread.CurrentThread.CurrentCulture = oldCulture
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Saving a formula that names no listed field keeps the row's formula (item ledger and item
+    ''' register).
+    ''' </summary>
+    <Theory>
+    <InlineData(GetType(GARRETRA.Reports.Products.itemledgrform))>
+    <InlineData(GetType(GARRETRA.Reports.Products.itemregierfrm))>
+    Public Sub FormulaThatFailsTheCheck_KeepsTheRowsFormula(ByVal window As Type)
+        Using db As New ReportYearDb("rep_fmla_test")
+            Using ReportYearDb.CloseDialogsSoon()
+                Using f As Form = CType(Activator.CreateInstance(window, db.Name), Form)
+                    Dim pro As C1FlexGrid = CType(ReportYearDb.Member(f, "FLX_PRO"), C1FlexGrid)
+                    pro.Cols.Count = 2 : pro.Rows.Count = 2
+                    pro.Cols(0).Name = "col_formula" : pro.Cols(1).Name = "col_formula_f"
+                    pro(1, "col_formula") = "[INWARD]*2" : pro(1, "col_formula_f") = "[INWARD];*;2;"
+                    CType(ReportYearDb.Member(f, "lst_fmla_flds"), Control).Tag = 1
+                    CType(ReportYearDb.Member(f, "txt_fmla_edit"), Control).Text = "[NOFIELD]*2"
+                    ReportYearDb.Run(f, "btn_fmla_save_Click", Nothing, EventArgs.Empty)
+                    Assert.Equal("[INWARD]*2", CStr(pro(1, "col_formula")))
+                    Assert.Equal("[INWARD];*;2;", CStr(pro(1, "col_formula_f")))
+                End Using
+            End Using
+        End Using
+    End Sub
+
 End Class
