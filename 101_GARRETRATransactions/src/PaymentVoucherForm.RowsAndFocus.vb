@@ -69,23 +69,23 @@ Partial Public Class PaymentVoucherForm
                             For Each row As C1.Win.C1FlexGrid.Row In .Rows.Selected
                                 ' The log entry is written before any delete runs, so it is
                                 ' recorded whether or not the deletes below succeed.
-                                _ComnFnc.WriteActionLog(Me.MdiParent, _coid, _UserID, CInt(Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid))), _mnuType, Common.Enumerations.LogActions.delete, conn)
+                                _ComnFnc.WriteActionLog(Me.MdiParent, _coid, _UserID, CInt(Val(flx_main.GetDataDisplay(row.Index, fcolMain.trid))), _mnuType, Common.Enumerations.LogActions.delete, conn)
                                 ' Each delete runs only when the one before it returns True. The
                                 ' grid row below is removed either way.
-                                If Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn) = True Then
-                                    If Services.ExecuteQuery("DELETE FROM recdtrn_trans WHERE SlipID=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn) = True Then
-                                        If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PaymentEntry, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
-                                            If Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) > 0 Then
-                                                Services.ExecuteQuery("DELETE FROM bill_add_less_trans WHERE recpay_id=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) _
+                                If Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & Val(flx_main.GetDataDisplay(row.Index, fcolMain.trid)) & ";", True, conn) = True Then
+                                    If Services.ExecuteQuery("DELETE FROM recdtrn_trans WHERE SlipID=" & Val(flx_main.GetDataDisplay(row.Index, fcolMain.trid)) & ";", True, conn) = True Then
+                                        If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PaymentEntry, Val(flx_main.GetDataDisplay(row.Index, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
+                                            If Val(flx_main.GetDataDisplay(row.Index, fcolMain.trid)) > 0 Then
+                                                Services.ExecuteQuery("DELETE FROM bill_add_less_trans WHERE recpay_id=" & Val(flx_main.GetDataDisplay(row.Index, fcolMain.trid)) _
                                                                       & "; commit;", True, conn)
                                             End If
                                             ' This runs while the main row is still in the grid,
-                                            ' because it is given flx_main.Row.
-                                            UpdateNETAMOUNT(flx_main.Row)
-                                            UpdateBill_ExtraData()
-                                            RemoveBillTableRows(0, CInt(flx_main.GetDataDisplay(flx_main.Row, fcolMain.rowid)), True)
-                                            RemoveRecTableRows(0, CInt(flx_main.GetDataDisplay(flx_main.Row, fcolMain.rowid)))
-                                            MessageBox.Show("Payment Voucher " & flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher) & " has bee removed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            ' because it is given row.Index.
+                                            UpdateNETAMOUNT(row.Index)
+                                            UpdateBill_ExtraData(row.Index)
+                                            RemoveBillTableRows(0, CInt(flx_main.GetDataDisplay(row.Index, fcolMain.rowid)), True)
+                                            RemoveRecTableRows(0, CInt(flx_main.GetDataDisplay(row.Index, fcolMain.rowid)))
+                                            MessageBox.Show("Payment Voucher " & flx_main.GetDataDisplay(row.Index, fcolMain.voucher) & " has bee removed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End If
                                     End If
                                 End If

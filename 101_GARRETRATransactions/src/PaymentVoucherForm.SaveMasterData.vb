@@ -80,7 +80,7 @@ Partial Public Class PaymentVoucherForm
     End Sub
     ''' <summary>
     ''' Returns the saved TrnasID, or 0 on any failure. On failure the row's trid cell is also reset
-    ''' to 0. pVoucher hands the number actually saved back to the caller.
+    ''' to 0, or kept for an edited row. pVoucher hands the number actually saved back to the caller.
     ''' </summary>
     Private Function SaveMasterData(ByVal mRow As Integer, ByRef pVoucher As Integer, ByVal trid As Integer) As Integer
         Dim tridx As Integer = 0

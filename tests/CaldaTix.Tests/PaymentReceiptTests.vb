@@ -334,6 +334,31 @@ Public Class PaymentReceiptTests
                End Sub)
     End Sub
 
+    ''' <summary>Three saved cheque rows; the first two selected upwards from the second (the
+    ''' cursor) and removed: their vouchers are deleted and the third stays saved.</summary>
+    <Fact>
+    Public Sub Payment_TwoSavedRowsSelectedAndRemoved_OnlyThoseVouchersDeleted()
+        InYear(Sub(parent)
+                   Dim f As New GARRETRA.Transactions.PaymentVoucherForm(parent, ScratchDb, CoID, "2026-2027", 1)
+                   f.ShowForNew(301, 5, "CITY BANK", "PAYMENT")
+                   Dim g As C1FlexGrid = KeyChequeRow(f, 100)
+                   CType(Field(f, "btn_Save"), Button).PerformClick()
+                   For r As Integer = 2 To 3
+                       For c As Integer = 0 To g.Cols.Count - 1 : g(r, c) = g(1, c) : Next
+                       g(r, g.Cols("rowid").Index) = r : g(r, g.Cols("trid").Index) = 0 : g(r, g.Cols("amt").Index) = 100 * r
+                       g(r, g.Cols("voucher").Index) = r : g(r, g.Cols("oldVoucher").Index) = r
+                       g.Row = r
+                       CType(Field(f, "btn_Save"), Button).PerformClick()
+                   Next
+                   Assert.Equal("100,200,300", Rows("SELECT GROUP_CONCAT(ROUND(Amount) ORDER BY Amount) FROM recdtrn").Rows(0)(0).ToString)
+                   YesTo = "Are you sure you want to remove?"
+                   g.Select(2, 1, 1, 1)
+                   ReportYearDb.Run(f, "RemoveSelectedRows", g)
+                   Assert.Equal("300", Rows("SELECT GROUP_CONCAT(ROUND(Amount) ORDER BY Amount) FROM recdtrn").Rows(0)(0).ToString)
+                   f.Close()
+               End Sub)
+    End Sub
+
     ''' <summary>A saved receipt edited with an incomplete voucher date is not saved and stays
     ''' stored; saved again with the date put back it is rewritten, not stored twice.</summary>
     <Fact>
