@@ -368,9 +368,9 @@ Partial Public Class paymentnftc
     ''' After the cheque row's voucher is removed, the bills it paid show their latest remaining
     ''' payment again (billmaster RECD_DT, RECD_VH).
     ''' </summary>
-    Private Sub UpdateBill_ExtraData()
+    Private Sub UpdateBill_ExtraData(ByVal mRow As Integer)
         Try
-            Dim rowid As Integer = CInt(Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.rowid)))
+            Dim rowid As Integer = CInt(Val(flx_main.GetDataDisplay(mRow, fcolMain.rowid)))
             For Each dr As DataRow In DTABLE_BILLS.Select("rowid='" & rowid & "'")
                 Dim recDt As String = ""
                 Dim vhno As Integer = 0

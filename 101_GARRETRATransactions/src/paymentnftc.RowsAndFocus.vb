@@ -77,22 +77,22 @@ Partial Public Class paymentnftc
                                     ''***  Payment Voucher Removal Area
                                     ''*************************************
                                     ''Removing Root Node
-                                    If (Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn)) Then
+                                    If (Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & Val(flx_main.GetDataDisplay(rowSelected.Index, fcolMain.trid)) & ";", True, conn)) Then
                                         ''Remove Transaction Node
-                                        If Services.ExecuteQuery("DELETE FROM recdtrn_trans WHERE SlipID=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn) Then
+                                        If Services.ExecuteQuery("DELETE FROM recdtrn_trans WHERE SlipID=" & Val(flx_main.GetDataDisplay(rowSelected.Index, fcolMain.trid)) & ";", True, conn) Then
                                             ''Remove Ledger Node
-                                            If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PaymentEntry, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
-                                                If Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) > 0 Then
-                                                    Services.ExecuteQuery("DELETE FROM bill_add_less_trans WHERE recpay_id=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & "; commit;", True, conn)
+                                            If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.PaymentEntry, Val(flx_main.GetDataDisplay(rowSelected.Index, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
+                                                If Val(flx_main.GetDataDisplay(rowSelected.Index, fcolMain.trid)) > 0 Then
+                                                    Services.ExecuteQuery("DELETE FROM bill_add_less_trans WHERE recpay_id=" & Val(flx_main.GetDataDisplay(rowSelected.Index, fcolMain.trid)) & "; commit;", True, conn)
                                                 End If
 
                                                 ' Runs before the grid row is removed, while the
                                                 ' row's data can still be read.
-                                                UpdateNETAMOUNT(flx_main.Row)
-                                                UpdateBill_ExtraData()
-                                                RemoveBillTableRows(0, flx_main.GetDataDisplay(flx_main.Row, fcolMain.rowid), True, False)
-                                                RemoveRecTableRows(0, flx_main.GetDataDisplay(flx_main.Row, fcolMain.rowid), False)
-                                                MessageBox.Show("Payment Voucher " & flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher) & " has bee removed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                UpdateNETAMOUNT(rowSelected.Index)
+                                                UpdateBill_ExtraData(rowSelected.Index)
+                                                RemoveBillTableRows(0, flx_main.GetDataDisplay(rowSelected.Index, fcolMain.rowid), True, False)
+                                                RemoveRecTableRows(0, flx_main.GetDataDisplay(rowSelected.Index, fcolMain.rowid), False)
+                                                MessageBox.Show("Payment Voucher " & flx_main.GetDataDisplay(rowSelected.Index, fcolMain.voucher) & " has bee removed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                             End If
                                         End If
                                     End If

@@ -18,27 +18,35 @@ Partial Public Class paymentnftc
         Dim strAllowedMenus As String = " ((MenuType BETWEEN 101 AND 199) OR " & _
                                         "(MenuType BETWEEN 4101 AND 4199) OR " & _
                                         "(MenuType BETWEEN 6101 AND 6199)) "
+        ' The three updates run in one transaction on their own connection; Close rolls back what
+        ' was not committed, so a failed update leaves the bill and its ledger rows with the old party.
+        Dim mconn As New MySqlConnection(Services.GetConnectionString)
         Try
+            mconn.Open()
+            Dim tran As MySqlTransaction = mconn.BeginTransaction()
             strQry = "UPDATE billmaster SET AcTrnasID=" & Val(txt_newparty.Tag) & _
                      ", GCODE=" & glcode & " WHERE TrnasID=" & Val(txt_billno.Tag) & ";"
-            If Services.ExecuteQuery(strQry, True, Nothing) Then
+            If Services.ExecuteQuery(strQry, True, mconn) Then
                 ' RecType 1 rows keep the party in RefAcTrnasID and RefGCODE, while RecType 2 rows
                 ' keep it in AcTrnasID and GCODE. Both must receive the same group code as
                 ' billmaster.
                 strQry = "UPDATE GARRETRA SET RefAcTrnasID=" & Val(txt_newparty.Tag) & _
                                 ",RefGCODE=" & glcode & " " & _
                          "WHERE (BillID=" & Val(txt_billno.Tag) & ") AND (RecType=1) AND " & strAllowedMenus & ";"
-                If Services.ExecuteQuery(strQry, True, Nothing) Then
+                If Services.ExecuteQuery(strQry, True, mconn) Then
                     strQry = "UPDATE GARRETRA SET AcTrnasID=" & Val(txt_newparty.Tag) & _
                                 ",GCODE=" & glcode & " " & _
                              "WHERE (BillID=" & Val(txt_billno.Tag) & ") AND (RecType=2) AND " & strAllowedMenus & ";"
-                    If Services.ExecuteQuery(strQry, True, Nothing) Then
+                    If Services.ExecuteQuery(strQry, True, mconn) Then
+                        tran.Commit()
                         blnStatus = True
                     End If
                 End If
             End If
         Catch ex As Exception
             Exceptions(ex.Message, "UpdateBill")
+        Finally
+            mconn.Close()
         End Try
 
         Return blnStatus
@@ -55,26 +63,33 @@ Partial Public Class paymentnftc
         Dim paccountid As Integer = CInt(flx_main.GetDataDisplay(flx_main.Row, fcolMain.partyid))
         Dim glcode As Integer = Services.GetAccountPartyGroupID(paccountid, Nothing)
         Dim strAllowedMenus As String = " (MenuType BETWEEN 601 AND 699) "
+        ' One transaction, as in UpdateBill above.
+        Dim mconn As New MySqlConnection(Services.GetConnectionString)
         Try
+            mconn.Open()
+            Dim tran As MySqlTransaction = mconn.BeginTransaction()
             strQry = "UPDATE billmaster SET AcTrnasID=" & paccountid & _
                      ", GCODE=" & glcode & _
                                 " WHERE TrnasID=" & preturnbillid & ";"
-            If Services.ExecuteQuery(strQry, True, Nothing) Then
+            If Services.ExecuteQuery(strQry, True, mconn) Then
                 ' The slip text is escaped because it sits inside a quoted SQL literal.
                 strQry = "UPDATE GARRETRA SET Slips='" & MySqlHelper.EscapeString(txt_Slip.Text) & "',RefAcTrnasID=" & paccountid & _
                                 ",RefGCODE=" & glcode & " " & _
                          "WHERE (BillID=" & preturnbillid & ") AND (RecType=1) AND " & strAllowedMenus & ";"
-                If Services.ExecuteQuery(strQry, True, Nothing) Then
+                If Services.ExecuteQuery(strQry, True, mconn) Then
                     strQry = "UPDATE GARRETRA SET Slips='" & MySqlHelper.EscapeString(txt_Slip.Text) & "',AcTrnasID=" & paccountid & _
                                 ",GCODE=" & glcode & " " & _
                              "WHERE (BillID=" & preturnbillid & ") AND (RecType=2) AND " & strAllowedMenus & ";"
-                    If Services.ExecuteQuery(strQry, True, Nothing) Then
+                    If Services.ExecuteQuery(strQry, True, mconn) Then
+                        tran.Commit()
                         blnStatus = True
                     End If
                 End If
             End If
         Catch ex As Exception
             Exceptions(ex.Message, "UpdateBill")
+        Finally
+            mconn.Close()
         End Try
 
         Return blnStatus

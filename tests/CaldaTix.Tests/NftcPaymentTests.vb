@@ -90,4 +90,75 @@ Public Class NftcPaymentTests
                          End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Three cash payments saved on one slip, rows 1 and 2 selected with the cursor on row 2 and
+    ''' removed: the two selected vouchers leave the database and the third, unselected, stays.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedPayments_TwoSelectedRemoved_DeletesThoseTwoOnly()
+        InYear(Db, True, Sub(shown)
+                             MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname, accode, companyid, ac_tr_type) VALUES (21,'ALPHA MILLS','AM1',1,'PURC'),(22,'BETA MILLS','BM1',1,'PURC'),(23,'GAMMA MILLS','GM1',1,'PURC');")
+                             Dim cash As String = Value(Db, "SELECT actrnasid FROM menumaster WHERE menutype=301")
+                             Using parent As New Form With {.IsMdiContainer = True}
+                                 parent.Show()
+                                 Dim f As New GARRETRA.Transactions.paymentnftc(parent, Db, 1, Year, 2)
+                                 f.ShowForNew(301, CInt(cash), "CASH", "CASH PAYMENT")
+                                 Dim g As C1FlexGrid = Grid(f, "flx_main")
+                                 For r As Integer = 1 To 3
+                                     g(r, g.Cols("Party").Index) = {"ALPHA MILLS", "BETA MILLS", "GAMMA MILLS"}(r - 1)
+                                     g(r, g.Cols("partyid").Index) = 20 + r
+                                     g(r, g.Cols("amt").Index) = 100 * r
+                                     g(r, g.Cols("adjbill").Index) = "0"
+                                     g.Row = r
+                                     CType(MiscDb.Member(f, "btn_Save"), Button).PerformClick()
+                                 Next
+                                 Assert.Equal({"100", "200", "300"}, Values(Db, "SELECT ROUND(amount) FROM recdtrn ORDER BY amount"))
+                                 g.Row = 2
+                                 g.Rows(1).Selected = True
+                                 Answers(Type.GetType("System.Windows.Forms.MessageBox+MessageBoxForm, System.Windows.Forms")) = DialogResult.Yes
+                                 MiscDb.Run(f, "RemoveSelectedRows", g)
+                                 Assert.Equal({"300"}, Values(Db, "SELECT ROUND(amount) FROM recdtrn ORDER BY amount"))
+                                 Assert.Equal({"GAMMA MILLS|300|0", "CASH|0|300"},
+                                              Values(Db, "SELECT CONCAT(a.acname,'|',ROUND(g.dramount),'|',ROUND(g.cramount)) FROM garretra g JOIN accountmaster a ON (a.trnasid=g.actrnasid) WHERE g.menutype=301 ORDER BY g.dramount DESC"))
+                                 f.Close()
+                             End Using
+                         End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Change of a bill's party (Ctrl+F1) while another user holds the bill's ledger rows: the
+    ''' ledger update times out and the bill keeps its party, as its ledger rows do.
+    ''' </summary>
+    <Fact>
+    Public Sub BillPartyChange_LedgerUpdateFails_BillKeepsItsParty()
+        InYear(Db, True, Sub(shown)
+                             MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname, accode, companyid, ac_tr_type) VALUES (21,'ALPHA MILLS','AM1',1,'PURC'),(22,'BETA MILLS','BM1',1,'PURC');" &
+                                         "INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID, Bill) VALUES (5, 1, 1, 101, 21, 'P-1');" &
+                                         "INSERT INTO garretra (trnasid, actrnasid, refactrnasid, companyid, billid, menutype, rectype) VALUES (1, 21, 0, 1, 5, 101, 2);")
+                             Dim cash As String = Value(Db, "SELECT actrnasid FROM menumaster WHERE menutype=301")
+                             Dim oldWait As String = Value(Db, "SELECT @@GLOBAL.innodb_lock_wait_timeout")
+                             Using parent As New Form With {.IsMdiContainer = True}, other As New MySql.Data.MySqlClient.MySqlConnection(MiscDb.ServerText & "database=" & Db)
+                                 parent.Show()
+                                 Dim f As New GARRETRA.Transactions.paymentnftc(parent, Db, 1, Year, 2)
+                                 f.ShowForNew(301, CInt(cash), "CASH", "CASH PAYMENT")
+                                 CType(MiscDb.Member(f, "txt_newparty"), Control).Tag = 22
+                                 CType(MiscDb.Member(f, "txt_billno"), Control).Tag = 5
+                                 other.Open()
+                                 Try
+                                     MiscDb.Exec("", "SET GLOBAL innodb_lock_wait_timeout=1")
+                                     Using lock As New MySql.Data.MySqlClient.MySqlCommand("START TRANSACTION; SELECT * FROM garretra WHERE billid=5 FOR UPDATE;", other)
+                                         lock.ExecuteNonQuery()
+                                     End Using
+                                     Dim update As Reflection.MethodInfo = f.GetType.GetMethod("UpdateBill", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing)
+                                     Assert.False(CBool(update.Invoke(f, Nothing)))
+                                 Finally
+                                     MiscDb.Exec("", "SET GLOBAL innodb_lock_wait_timeout=" & oldWait)
+                                 End Try
+                                 other.Close()
+                                 Assert.Equal("21|21", Value(Db, "SELECT CONCAT(b.actrnasid,'|',g.actrnasid) FROM billmaster b JOIN garretra g ON (g.billid=b.trnasid)"))
+                                 f.Close()
+                             End Using
+                         End Sub)
+    End Sub
+
 End Class
