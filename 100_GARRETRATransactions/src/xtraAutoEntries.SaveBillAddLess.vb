@@ -14,8 +14,8 @@ Partial Public Class xtraAutoEntries
 
     ''' <summary>
     ''' Saves each charge column of one entry row as a BILL_ADD_LESS_TRANS line and posts its
-    ''' account entry. The result is whatever the last column processed left in flg, and a cancel
-    ''' returns it as it stands.
+    ''' account entry. A charge whose insert or posting fails ends the row with False; otherwise the
+    ''' result is whatever the last column processed left in flg, and a cancel returns it as it stands.
     ''' </summary>
     Private Function SaveBillAddLess(ByVal menutype As Integer, ByVal billid As Integer, ByVal billdate As String, ByVal vhno As Integer, ByVal billno As Integer, ByVal partyid As Integer, ByVal entryRowIndex As Integer, ByVal IsthisSale As Boolean, ByVal execute As Boolean) As Boolean
         Dim flg As Boolean = False
@@ -167,7 +167,7 @@ Partial Public Class xtraAutoEntries
                                 ' inserted or posted.
                                 If execute = True Then
                                     ' If the insert fails, no account entry is posted and the
-                                    ' result keeps the value left by the previous column.
+                                    ' row ends with False.
                                     If Services.ExecuteQuery(sql, True, CONN) = True Then
                                         ' The posting direction flips with both the charge
                                         ' behavior and the bill side. A deduction on a sale, or an
@@ -188,6 +188,9 @@ Partial Public Class xtraAutoEntries
                                                     flg = SaveGARRETRATransactions(menutype, vhno, billno, billid, ACTranssID, partyid, True, Amount, Amount, billdate, "", AlTRansID, RateAmount, OnAmount, execute)
                                                 End If
                                         End Select
+                                        If flg = False Then Return False
+                                    Else
+                                        Return False
                                     End If
                                     ' Lets a click on the cancel button be handled before the flag
                                     ' is read.

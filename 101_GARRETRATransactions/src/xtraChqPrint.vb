@@ -448,16 +448,16 @@ Public Class xtraChqPrint
             chqno = MySqlHelper.EscapeString(If(chqno, ""))
             ' Four updates run in order: ledger rows where the old bank is the account, then where
             ' it is the reference account, then the voucher header, then its cheque detail row.
-            ' Each runs only if the one before returned True, and each carries its own commit, so
-            ' a failure part way leaves the earlier steps applied.
-            sSQL = "update garretra set garretra.`AcTrnasID`=" & bankacid & ",garretra.`AcDate`='" & chqDt & "',garretra.`ChequeNo`='" & chqno & "',garretra.`ChequeDate`='" & chqDt & "' where (garretra.`AcTrnasID`=" & oldbankid & ") and (garretra.`VoucherNo`=" & vhno & ") and (garretra.`CompanyID`=" & coid & ") and (garretra.`MenuType`=" & mnuType & "); commit;"
+            ' Each runs only if the one before returned True, and all four run in one transaction,
+            ' committed when the last succeeds and rolled back otherwise.
+            sSQL = "start transaction; update garretra set garretra.`AcTrnasID`=" & bankacid & ",garretra.`AcDate`='" & chqDt & "',garretra.`ChequeNo`='" & chqno & "',garretra.`ChequeDate`='" & chqDt & "' where (garretra.`AcTrnasID`=" & oldbankid & ") and (garretra.`VoucherNo`=" & vhno & ") and (garretra.`CompanyID`=" & coid & ") and (garretra.`MenuType`=" & mnuType & ");"
             If _Services.ExecuteQuery(sSQL, True, _CONN) Then
-                sSQL = "update garretra set garretra.`RefAcTrnasID`=" & bankacid & ",garretra.`AcDate`='" & chqDt & "',garretra.`ChequeNo`='" & chqno & "',garretra.`ChequeDate`='" & chqDt & "' where (garretra.`RefAcTrnasID`=" & oldbankid & ") and (garretra.`VoucherNo`=" & vhno & ") and (garretra.`CompanyID`=" & coid & ") and (garretra.`MenuType`=" & mnuType & "); commit;"
+                sSQL = "update garretra set garretra.`RefAcTrnasID`=" & bankacid & ",garretra.`AcDate`='" & chqDt & "',garretra.`ChequeNo`='" & chqno & "',garretra.`ChequeDate`='" & chqDt & "' where (garretra.`RefAcTrnasID`=" & oldbankid & ") and (garretra.`VoucherNo`=" & vhno & ") and (garretra.`CompanyID`=" & coid & ") and (garretra.`MenuType`=" & mnuType & ");"
                 If _Services.ExecuteQuery(sSQL, True, _CONN) Then
                     ' The bank name is trimmed and stripped of "/" before it is stored.
-                    sSQL = "update recdtrn set recdtrn.`mnuAcTransID`=" & bankacid & ",recdtrn.BANK='" & MySqlHelper.EscapeString(bankname.Trim.Replace("/", "")) & "',recdtrn.`CHQ_NO`='" & chqno & "',recdtrn.`CHQ_DT`='" & chqDt & "' where (recdtrn.`mnuAcTransID`=" & oldbankid & ") and (recdtrn.`TrnasID`=" & vhid & ") and (recdtrn.`CompanyID`=" & coid & ") and (recdtrn.`mnuType`=" & mnuType & "); commit;"
+                    sSQL = "update recdtrn set recdtrn.`mnuAcTransID`=" & bankacid & ",recdtrn.BANK='" & MySqlHelper.EscapeString(bankname.Trim.Replace("/", "")) & "',recdtrn.`CHQ_NO`='" & chqno & "',recdtrn.`CHQ_DT`='" & chqDt & "' where (recdtrn.`mnuAcTransID`=" & oldbankid & ") and (recdtrn.`TrnasID`=" & vhid & ") and (recdtrn.`CompanyID`=" & coid & ") and (recdtrn.`mnuType`=" & mnuType & ");"
                     If _Services.ExecuteQuery(sSQL, True, _CONN) Then
-                        sSQL = "update recdtrn_trans set recdtrn_trans.`BillOrCheqNo`='" & chqno & "',recdtrn_trans.`BillOrChqDate`='" & chqDt & "' where (recdtrn_trans.`SlipID`=" & vhid & ") and (recdtrn_trans.`TypeID`=-2); commit;"
+                        sSQL = "update recdtrn_trans set recdtrn_trans.`BillOrCheqNo`='" & chqno & "',recdtrn_trans.`BillOrChqDate`='" & chqDt & "' where (recdtrn_trans.`SlipID`=" & vhid & ") and (recdtrn_trans.`TypeID`=-2);"
                         UpdatePayments = _Services.ExecuteQuery(sSQL, True, _CONN)
                     End If
                 End If
@@ -466,6 +466,7 @@ Public Class xtraChqPrint
             UpdatePayments = False
             DevExpress.XtraEditors.XtraMessageBox.Show("[UpdatePayments]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+        _Services.ExecuteQuery(If(UpdatePayments, "commit;", "rollback;"), True, _CONN)
     End Function
     Private Sub PrintCheque(ByVal amount As Double, ByVal vhid As Integer, ByVal comid As Integer, ByVal layout As String)
         Dim netAmount As Double = 0

@@ -190,9 +190,9 @@ Partial Public Class ReceiptShortForm
     ''' After the cheque row's voucher is removed, the bills it settled show their latest
     ''' remaining receipt again (billmaster RECD_DT, RECD_VH).
     ''' </summary>
-    Private Sub UpdateBill_ExtraData()
+    Private Sub UpdateBill_ExtraData(ByVal mrow As Integer)
         Try
-            Dim rowid As Integer = CInt(Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.rowid)))
+            Dim rowid As Integer = CInt(Val(flx_main.GetDataDisplay(mrow, fcolMain.rowid)))
             For Each dr As DataRow In DTABLE_BILLS.Select("rowid='" & rowid & "'")
                 Dim recDt As String = ""
                 Dim vhno As Integer = 0

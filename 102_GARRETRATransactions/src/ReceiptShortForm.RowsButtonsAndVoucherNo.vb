@@ -71,22 +71,22 @@ Partial Public Class ReceiptShortForm
                                 For Each row In .Rows.Selected
                                     ' The log entry is written before any delete statement runs,
                                     ' so it is recorded whatever the deletes return.
-                                    _ComnFnc.WriteActionLog(Me.MdiParent, _coid, _UserID, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)), _mnuType, GARRETRA.Common.Enumerations.LogActions.Delete, conn, "")
+                                    _ComnFnc.WriteActionLog(Me.MdiParent, _coid, _UserID, Val(flx_main.GetDataDisplay(row.Index, fcolMain.trid)), _mnuType, GARRETRA.Common.Enumerations.LogActions.Delete, conn, "")
                                     ' The three deletes are chained: recdtrn by TrnasID, then
                                     ' recdtrn_trans by SlipID, then the voucher removal. Each step
                                     ' runs only if the previous one returned True. The grid row is
                                     ' still removed below when a step fails.
-                                    If Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn) Then
-                                        If Services.ExecuteQuery("DELETE FROM recdtrn_trans WHERE SlipID=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn) Then
-                                            If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.ReceiptEntry, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
-                                                If Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) > 0 Then
-                                                    Services.ExecuteQuery("delete from bill_add_less_trans WHERE recpay_id=" & Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.trid)) & ";", True, conn)
+                                    If Services.ExecuteQuery("DELETE FROM recdtrn WHERE TrnasID=" & Val(flx_main.GetDataDisplay(row.Index, fcolMain.trid)) & ";", True, conn) Then
+                                        If Services.ExecuteQuery("DELETE FROM recdtrn_trans WHERE SlipID=" & Val(flx_main.GetDataDisplay(row.Index, fcolMain.trid)) & ";", True, conn) Then
+                                            If Services.RemoveFromGARRETRA(RaldaDor.Services.Fetch.RemoveWhat.ReceiptEntry, Val(flx_main.GetDataDisplay(row.Index, fcolMain.voucher)), _mnuType, _coid, 0, 0, conn) Then
+                                                If Val(flx_main.GetDataDisplay(row.Index, fcolMain.trid)) > 0 Then
+                                                    Services.ExecuteQuery("delete from bill_add_less_trans WHERE recpay_id=" & Val(flx_main.GetDataDisplay(row.Index, fcolMain.trid)) & ";", True, conn)
                                                 End If
-                                                UpdateNETAMOUNT(flx_main.Row)
-                                                UpdateBill_ExtraData()
-                                                RemoveBillTableRows(0, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.rowid)), True, False)
-                                                RemoveRecTableRows(0, Val(flx_main.GetDataDisplay(flx_main.Row, fcolMain.rowid)), False)
-                                                MessageBox.Show("Receipt Voucher " & flx_main.GetDataDisplay(flx_main.Row, fcolMain.voucher) & " has bee removed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                UpdateNETAMOUNT(row.Index)
+                                                UpdateBill_ExtraData(row.Index)
+                                                RemoveBillTableRows(0, Val(flx_main.GetDataDisplay(row.Index, fcolMain.rowid)), True, False)
+                                                RemoveRecTableRows(0, Val(flx_main.GetDataDisplay(row.Index, fcolMain.rowid)), False)
+                                                MessageBox.Show("Receipt Voucher " & flx_main.GetDataDisplay(row.Index, fcolMain.voucher) & " has bee removed.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                             End If
                                         End If
                                     End If

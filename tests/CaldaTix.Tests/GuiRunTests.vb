@@ -227,6 +227,33 @@ Public Class GuiRunTests
     End Sub
 
     ''' <summary>
+    ''' Payment Transfer: a payment moved to another bank whose cheque line cannot be written keeps
+    ''' its ledger on the old bank, as its voucher does.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentTransfer_ChequeLineNotWritten_LedgerStaysOnTheOldBank()
+        Dim oldFetch As Fetch = InitializeApp.service_fetch
+        Dim oldConn As MySqlConnection = InitializeApp.mysql_conn
+        Dim oldCulture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Helper("LoadByTableBat")
+        Try
+            Using CType(Helper("BoxCloser", New List(Of String)), Timer)
+                Dim main As MDI_frm_Main = CType(Helper("OpenCompany"), MDI_frm_Main)
+                main.PAY_TRANSFER.PerformClick()
+                Dim f As Form = main.MdiChildren.OfType(Of GARRETRA.Transactions.xtraChqPrint).Single()
+                Exec(YearDb, "INSERT INTO garretra (trnasid, menutype, voucherno, companyid, actrnasid, refactrnasid) VALUES (1,301,'7',1,3,5),(2,301,'7',1,5,3);" &
+                     "INSERT INTO recdtrn (trnasid, voucherno, mnutype, companyid, actransid, mnuactransid) VALUES (70,'7','301',1,3,5);" &
+                     "ALTER TABLE recdtrn_trans DROP COLUMN billorchqdate;")
+                Assert.False(CBool(Run(f, "UpdatePayments", 1, 7, 301, 6, 5, 70, "000124", "2061/12/15", "STATE BANK")))
+                Assert.Equal("3 5 5 3", String.Join(" ", Rows(YearDb, "SELECT actrnasid, refactrnasid FROM garretra ORDER BY trnasid").Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray)))
+                f.Close()
+            End Using
+        Finally
+            Helper("CloseCompany", oldFetch, oldConn, oldCulture)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Final Reports > Trial Balance: the company list (a checked list whose designer lists no buttons)
     ''' has its drop-down button, and clicking it opens the list.
     ''' </summary>

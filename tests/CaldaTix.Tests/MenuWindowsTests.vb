@@ -127,4 +127,32 @@ Public Class MenuWindowsTests
             H.Exec("DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
+    <Fact>
+    Public Sub MultipleJournal_ChargeLineNotSaved_RowSaveFails()
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        H.NewYearDatabase(Db)
+        Try
+            H.Exec("INSERT INTO " & Db & ".companymaster (trnasid,coname,fromdt,todate,decimals) VALUES (1,'STUB TEXTILES','2065-04-01','2066-03-31','2');" &
+                   "INSERT INTO " & Db & ".addless_master (trnasid,aldescptn,albehavior,actrnasid,alsourceval) VALUES (1,'FREIGHT','ADD',7,'Gross Amount');")
+            Using parent As New Form With {.IsMdiContainer = True}, closer = H.CloseDialogsSoon()
+                parent.Show()
+                Dim f As New GARRETRA.Transactions.xtraAutoEntries(Db)
+                f.ShowMeNow(parent, 1, 1, "2065-2066")
+                Dim al As C1.Win.C1FlexGrid.C1FlexGrid = CType(H.Member(f, "flx_AddLess"), C1.Win.C1FlexGrid.C1FlexGrid)
+                al.SetCellCheck(1, al.Cols("SEL").Index, C1.Win.C1FlexGrid.CheckEnum.Checked)
+                H.Run(f, "flx_AddLess_AfterEdit", al, New C1.Win.C1FlexGrid.RowColEventArgs(1, al.Cols("SEL").Index))
+                Dim grid As C1.Win.C1FlexGrid.C1FlexGrid = CType(H.Member(f, "flxEntry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                grid.Rows.Count = 2
+                grid(1, "dat") = "01/05/2065" : grid(1, "rem") = "RENT" : grid(1, "gamt") = 1000 : grid(1, "amt") = 1050 : grid(1, "1") = 50
+                ' The freight line cannot be stored: its table has lost a column the form writes.
+                H.Exec("ALTER TABLE " & Db & ".bill_add_less_trans DROP COLUMN remark")
+                Assert.False(CBool(H.Run(f, "SaveBillAddLess", 301, 1, "01/05/2065", 1, 1, 3, 1, True, True)))
+                f.Close()
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            H.Exec("DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
 End Class

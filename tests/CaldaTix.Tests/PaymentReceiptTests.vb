@@ -385,4 +385,28 @@ Public Class PaymentReceiptTests
                End Sub)
     End Sub
 
+    ''' <summary>Three saved receipts; the first and the last selected and removed: their vouchers
+    ''' are deleted and the second, not selected, stays.</summary>
+    <Fact>
+    Public Sub ReceiptShortEntry_SelectedSavedRowsRemoved_DeletesTheirVouchersOnly()
+        InYear(Sub(parent)
+                   Exec("UPDATE accountmaster SET ac_tr_type='SALE' WHERE trnasid=3", ScratchDb)
+                   Dim f As New GARRETRA.Transactions.ReceiptShortForm(parent, ScratchDb, CoID, "2026-2027", 1)
+                   f.ShowForNew(401, 5, "CITY BANK", "RECEIPT")
+                   Dim g As C1FlexGrid = KeyChequeRow(f, 100)
+                   For r As Integer = 1 To 3
+                       g(r, g.Cols("amt").Index) = 100 * r : g(r, g.Cols("adjbill").Index) = "0"
+                       g.Row = r
+                       CType(Field(f, "btn_Save"), Button).PerformClick()
+                   Next
+                   Assert.Equal(3, Rows("SELECT * FROM recdtrn").Rows.Count)
+                   g.Row = 3
+                   g.Rows(1).Selected = True
+                   YesTo = "Your saved voucher data will be lost."
+                   ReportYearDb.Run(f, "RemoveSelectedRows", g)
+                   Assert.Equal({"200"}, Rows("SELECT Amount FROM recdtrn").Rows.Cast(Of DataRow).Select(Function(d) CDec(d(0)).ToString("0")).ToArray)
+                   f.Close()
+               End Sub)
+    End Sub
+
 End Class
