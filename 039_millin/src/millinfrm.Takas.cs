@@ -19,7 +19,9 @@ namespace millin
             {
                 Cursor = Cursors.WaitCursor;
                 Application.DoEvents();
-                if (EditMode) Services.RemoveItemsFromBill(RaldaDor.Services.Fetch.RemoveWhatFromBill.TakaEntries, pbillid, 0, conn, 0);
+                // The old takas are deleted inside the transaction, so a failed insert keeps them.
+                Services.ExecuteQuery("start transaction;", true, conn);
+                if (EditMode) using (MySqlCommand del = new MySqlCommand("delete from takas where billid=@billid;", conn)) { del.Parameters.AddWithValue("@billid", pbillid); del.ExecuteNonQuery(); }
 
                 using (MySqlCommand cmd = new MySqlCommand("insert_takas", conn))
                 {
@@ -138,6 +140,7 @@ namespace millin
             catch (Exception exc)
             {
                 ProjectData.SetProjectError(exc);
+                Services.ExecuteQuery("rollback;", true, conn);
                 Exception ex = exc;
                 Exceptions(ex.Message, "SaveTakas");
                 ProjectData.ClearProjectError();

@@ -151,6 +151,38 @@ Public Class InventoryJourneyTests
     End Sub
 
     ''' <summary>
+    ''' Mill inward: editing bill 3 whose second line's piece fails to save (a line without its taka
+    ''' number) shows the error and keeps the piece the bill had, not the first new line.
+    ''' </summary>
+    <Fact>
+    Public Sub MillInward_PieceThatFailsToSave_KeepsTheBillsPieces()
+        InYear(Sub(shown)
+                   Exec(YearDb, "INSERT INTO inputdesign_master (trnasid, singlepost, rndoff_net, rep_party_ac) VALUES (1,'0','1','0');" &
+                        "INSERT INTO inputdesign_child (trnasid, mastertransid, colorder, coltext, coldbfield, coldatatype, decimals, editable, showsum, colformula, showinbill, colwidth_800, colwidth_other, colcombo) VALUES" &
+                        " (1,1,'1','lot no','LOTNO','varchar','0','1','0','','1','60',60,'0'), (2,1,'2','item','DESC1','varchar','0','1','0','','1','150',150,'0')," &
+                        " (3,1,'3','pcs','PCS','int','0','1','1','','1','60',60,'0'), (4,1,'4','qty','QTY','double','2','1','1','','1','80',80,'0')," &
+                        " (5,1,'5','rate','RATE','double','2','1','0','','1','80',80,'0'), (6,1,'6','amount','AMOUNT','double','2','0','1','QTY;*;RATE','1','90',90,'0');" &
+                        "INSERT INTO takas (trnasid, trtype, billid, lotno, qty) VALUES (1,'GINW','3','OLD',500);")
+                   Dim f As New millin.millinfrm(Nothing, YearDb, 1, "2095-2096", 1, 1)
+                   Try
+                       f.ShowMeNow("MILL INWARD", 0, 4101, "", 0, 0, 0)
+                       Dim g As C1.Win.C1FlexGrid.C1FlexGrid = CType(Member(f, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                       If g.Rows.Count < 3 Then g.Rows.Count = 3
+                       g(1, "TAKA") = 1 : g(1, "LOTNO") = "L1" : g(1, "DESC1") = "DYED RAYON" : g(1, "ItemCode") = 2 : g(1, "PCS") = 1 : g(1, "QTY") = 950
+                       g(2, "LOTNO") = "L2" : g(2, "DESC1") = "DYED RAYON" : g(2, "ItemCode") = 2 : g(2, "PCS") = 1 : g(2, "QTY") = 40
+                       Run(f, "EditUpdate")
+                       SetField(f, "EditMode", True)
+                       Run(f, "SaveTakas", False, 3)
+                       Assert.Equal(1, shown.Count)
+                       Assert.Equal("OLD|500", Rows(YearDb, "SELECT GROUP_CONCAT(CONCAT(lotno,'|',ROUND(qty))) FROM takas WHERE billid='3'").Rows(0)(0).ToString)
+                   Finally
+                       f.Close()
+                       f.Dispose()
+                   End Try
+               End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Sale challan: typing the first letter of the customer in the party box picks the customer
     ''' (the only account starting so), with its TDS rate and days for the new challan.
     ''' </summary>
