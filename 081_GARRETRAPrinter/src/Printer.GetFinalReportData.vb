@@ -243,15 +243,15 @@ Partial Public Class Printer
                     finalDataTable.Columns.Add("BNO_INT", GetType(Long)).DefaultValue = 0
                     finalDataTable.Columns.Add("ACTUAL_BAL", GetType(Double)).DefaultValue = 0
 
-                    finalDataTable.Columns.Add("TOT_DR", GetType(Integer)).DefaultValue = 0
+                    finalDataTable.Columns.Add("TOT_DR", GetType(Double)).DefaultValue = 0
                     finalDataTable.Columns.Add("TOT_CR", GetType(Double)).DefaultValue = 0
                     ' company total
-                    finalDataTable.Columns.Add("COM_OPBAL", GetType(Integer)).DefaultValue = 0
+                    finalDataTable.Columns.Add("COM_OPBAL", GetType(Double)).DefaultValue = 0
                     finalDataTable.Columns.Add("COM_DR", GetType(Double)).DefaultValue = 0
-                    finalDataTable.Columns.Add("COM_CR", GetType(Integer)).DefaultValue = 0
+                    finalDataTable.Columns.Add("COM_CR", GetType(Double)).DefaultValue = 0
                     finalDataTable.Columns.Add("COM_BAL", GetType(Double)).DefaultValue = 0
-                    finalDataTable.Columns.Add("ACTUAL_DR", GetType(Integer)).DefaultValue = 0
-                    finalDataTable.Columns.Add("ACTUAL_CR", GetType(Integer)).DefaultValue = 0
+                    finalDataTable.Columns.Add("ACTUAL_DR", GetType(Double)).DefaultValue = 0
+                    finalDataTable.Columns.Add("ACTUAL_CR", GetType(Double)).DefaultValue = 0
 
                     For Each winrow As DataRow In fetchedData.Rows
                         row = finalDataTable.NewRow()

@@ -84,6 +84,36 @@ Public Class PrinterTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Ledger with totals and balance: the running debit total and the book's debit and credit
+    ''' totals keep the paise, as the running credit total does.
+    ''' </summary>
+    <Fact>
+    Public Sub LedgerWithTotals_DebitTotalsKeepThePaise()
+        Using conn As MySqlConnection = NewYearDatabase()
+            Try
+                Exec(conn, "INSERT INTO companymaster (trnasid, coname) VALUES (3, 'ACME TEXTILES');")
+                Dim rows As New DataTable("LEDGER")
+                rows.Columns.Add("BOOKID", GetType(Integer))
+                rows.Columns.Add("COM_ID", GetType(Integer))
+                rows.Columns.Add("BNO", GetType(String))
+                rows.Columns.Add("DR", GetType(Double))
+                rows.Columns.Add("CR", GetType(Double))
+                rows.Rows.Add(7, 3, "1", 100.25, 0)
+                rows.Rows.Add(7, 3, "2", 0, 40.5)
+                Dim prn As New Printer(conn, PRINTMODEL.LEDGER_WITH_TOTAL_AND_BALANCE, 0, 0, 3)
+                Dim t As DataTable = CType(GetType(Printer).GetMethod("GetFinalReportData", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(prn, {rows, "LEDGER"}), DataTable)
+                Assert.Equal(2, t.Rows.Count)
+                Assert.Equal(100.25, CDbl(t.Rows(1)("TOT_DR")))
+                Assert.Equal(40.5, CDbl(t.Rows(1)("TOT_CR")))
+                Assert.Equal(100.25, CDbl(t.Rows(1)("ACTUAL_DR")))
+                Assert.Equal(40.5, CDbl(t.Rows(1)("ACTUAL_CR")))
+            Finally
+                Exec(conn, "DROP DATABASE " & ScratchDb & ";")
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Preview_ShowsTheBoundReportsPagesInThePreviewControl()
         Using conn As MySqlConnection = NewYearDatabase()
