@@ -161,7 +161,7 @@ Partial Public Class Fetch
                     mySql = "SELECT IFNULL(BT_PUR.PPCS, 0) AS PUR_PCS, IFNULL(BT_PUR.PQTY, 0) AS PUR_QTY, SUM(IFNULL(BT_SALES.SPCS, 0)) AS SAL_PCS, SUM(IFNULL(BT_SALES.SQTY, 0)) AS SAL_QTY, ((IFNULL(BT_PUR.PPCS, 0) + IFNULL(BT_PUR.PQTY, 0)) - (SUM(IFNULL(BT_SALES.SPCS, 0)) + SUM(IFNULL(BT_SALES.SQTY, 0)))) AS BAL FROM btrans BT_PUR LEFT JOIN btrans BT_SALES ON (TRIM(BT_SALES.UID) = BT_PUR.TRNASID) WHERE (BT_PUR.BILLTRANSID = " & challanid & ") GROUP BY BT_PUR.TRNASID HAVING (BAL>0);"
                 Else
                     If pDATA_GET_TABLE.Trim.Length = 0 Then
-                        mySql = "SELECT ((btrans.PCS+btrans.QTY) - (SUM(IFNULL(ctrans.PCS,0))+SUM(IFNULL(ctrans.QTY,0)))) AS BAL FROM `btrans` LEFT JOIN `ctrans` ON (TRIM(`ctrans`.`UID`) = `btrans`.`TRNASID`) WHERE (`btrans`.BILLTRANSID = " & challanid & ") GROUP BY btrans.BILLTRANSID HAVING (BAL>0);"
+                        mySql = "SELECT ((btrans.PCS+btrans.QTY) - (SUM(IFNULL(ctrans.PCS,0))+SUM(IFNULL(ctrans.QTY,0)))) AS BAL FROM `btrans` LEFT JOIN `ctrans` ON (TRIM(`ctrans`.`UID`) = `btrans`.`TRNASID`) WHERE (`btrans`.BILLTRANSID = " & challanid & ") GROUP BY btrans.TRNASID HAVING (BAL>0);"
                     Else
                         ' The child rows are totalled per UID before the join so each parent line
                         ' is counted once. Shortages count as delivered.

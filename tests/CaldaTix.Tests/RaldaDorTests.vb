@@ -95,6 +95,26 @@ Public Class RaldaDorTests
     End Sub
 
     <Fact>
+    Public Sub ChallanClearance_SaleChallanWithALineLeft_StaysPending()
+        Const db As String = "garretra20962097"
+        NewYearDatabase(db)
+        Try
+            ' Challan 10 has two lines; the first is taken in full, the second (1 pc, 50 m) not at all.
+            Exec(db, "INSERT INTO billmaster (trnasid, bill, menutype, coid, takacleared) VALUES (10,'C1',6101,1,'0');" &
+                     "INSERT INTO btrans (trnasid, billtransid, srno, pcs, qty) VALUES ('10.001',10,1,2,100),('10.002',10,2,1,50);" &
+                     "INSERT INTO ctrans (trnasid, billtransid, uid, pcs, qty) VALUES ('20.001','20','10.001',2,100);")
+            Dim f As New Fetch(db)
+            Using conn As New MySqlConnection(f.GetConnectionString)
+                conn.Open()
+                f.ChallanClearance(10, conn, "BPBILL", True)
+                Assert.Equal("0", Rows(db, "SELECT takacleared FROM billmaster WHERE trnasid=10").Rows(0)(0).ToString)
+            End Using
+        Finally
+            Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub GetItemDesignLister_BarcodeShowsEachItemOnceWithItsCompanysStock()
         Const db As String = "garretra20962097"
         NewYearDatabase(db)
