@@ -501,8 +501,9 @@ Public NotInheritable Class GARRETRA_Splash
     End Function
     ''' <summary>
     ''' The steps run in order: write the value to my.ini, start the service, connect to prove the
-    ''' server answers, stop it, then write 0 back. If any step fails, the result is
-    ''' DIAGNOSIS_FAILED and my.ini keeps the value written in the first step.
+    ''' server answers, stop it, write 0 back, then start it again in normal mode. If any step
+    ''' fails, the result is DIAGNOSIS_FAILED and my.ini keeps the value written in the first step
+    ''' (0 when only the last start fails).
     ''' </summary>
     Private Function TryForceRecovery(ByVal recovery_value As String) As ServerDiagnosisResult
         Dim result As ServerDiagnosisResult = ServerDiagnosisResult.DIAGNOSIS_FAILED
@@ -521,7 +522,7 @@ Public NotInheritable Class GARRETRA_Splash
                         stop_success = StopService(service_name)
                         If stop_success Then
                             change_success = ChangeRecoveryValue("0")
-                            If change_success Then
+                            If change_success AndAlso StartService(service_name) Then
                                 ShowProgress("")
                                 result = ServerDiagnosisResult.OK
                             End If
