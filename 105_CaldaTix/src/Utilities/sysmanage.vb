@@ -7,7 +7,8 @@ Imports Microsoft.Win32
 Namespace Utilities
 
     ''' <summary>
-    ''' Only the OS fields are filled by the constructor.
+    ''' The constructor fills the OS fields, the processor and its clock speed (MHz) and the
+    ''' physical memory (MB).
     ''' </summary>
     Public Class SystemInfo
 
@@ -45,10 +46,17 @@ Namespace Utilities
                 OSName = My.Computer.Info.OSFullName
                 ' The version gets a " v" prefix, so "10.0.19045.0" becomes " v10.0.19045.0".
                 OSVersion = " v" + My.Computer.Info.OSVersion
+                TotalPhysicalMemory = CInt(My.Computer.Info.TotalPhysicalMemory \ 1048576UL)
+                processorQuery = New ObjectQuery("SELECT Name, MaxClockSpeed FROM Win32_Processor")
+                searchProcessorInfo = New ManagementObjectSearcher(processorQuery)
+                For Each mo As ManagementObject In searchProcessorInfo.Get()
+                    Processor = CStr(mo("Name"))
+                    MaxClockSpeed = CInt(mo("MaxClockSpeed"))
+                Next
 
             Catch ex As Exception
-                ' Only the My.Computer.Info reads can fail here. OSName and OSVersion keep
-                ' whatever was assigned before the failure.
+                ' The My.Computer.Info reads and the WMI query can fail here. OSName and
+                ' OSVersion keep whatever was assigned before the failure.
                 Processor = ""
                 MaxClockSpeed = 0
                 TotalPhysicalMemory = 0
