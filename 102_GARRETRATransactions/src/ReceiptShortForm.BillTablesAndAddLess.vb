@@ -1205,25 +1205,33 @@ Partial Public Class ReceiptShortForm
         ' the new party; other rows with the same BillID keep the old party.
         Dim menutype As String = " ((MenuType BETWEEN 101 AND 199) OR (MenuType BETWEEN 4101 AND 4199) OR (MenuType BETWEEN 6101 AND 6199)) "
 
+        ' The three updates run in one transaction on their own connection; Close rolls back what
+        ' was not committed, so a failed update leaves the bill and its ledger rows with the old party.
+        Dim mconn As New MySqlConnection(Services.GetConnectionString)
         Try
+            mconn.Open()
+            Dim tran As MySqlTransaction = mconn.BeginTransaction()
 
             'Update party code in master table
             sqlQryStr = "UPDATE billmaster SET AcTrnasID=" & Val(txt_newparty.Tag) & ", GCODE=" & gcode & " WHERE TrnasID=" & Val(txt_billno.Tag) & ";"
             ' Each statement runs only after the previous one reports success, and True is
             ' returned only when all three succeed.
-            If Services.ExecuteQuery(sqlQryStr, True, Nothing) Then
+            If Services.ExecuteQuery(sqlQryStr, True, mconn) Then
                 'Update Payment/Receipt Master linking/reference party
                 sqlQryStr = "UPDATE GARRETRA SET RefAcTrnasID=" & Val(txt_newparty.Tag) & ",RefGCODE=" & gcode & " WHERE (BillID=" & Val(txt_billno.Tag) & ") AND (RecType=1) AND " & menutype & ";"
-                If Services.ExecuteQuery(sqlQryStr, True, Nothing) Then
+                If Services.ExecuteQuery(sqlQryStr, True, mconn) Then
                     'Update Payment/Receipt Entries
                     sqlQryStr = "UPDATE GARRETRA SET AcTrnasID=" & Val(txt_newparty.Tag) & ",GCODE=" & gcode & " WHERE (BillID=" & Val(txt_billno.Tag) & ") AND (RecType=2) AND " & menutype & ";"
-                    If Services.ExecuteQuery(sqlQryStr, True, Nothing) Then
+                    If Services.ExecuteQuery(sqlQryStr, True, mconn) Then
+                        tran.Commit()
                         sREtVAL = True
                     End If
                 End If
             End If
         Catch ex As Exception
             Exceptions(ex.Message, "UpdateBill")
+        Finally
+            mconn.Close()
         End Try
         Return sREtVAL
     End Function
@@ -1242,22 +1250,29 @@ Partial Public Class ReceiptShortForm
         Dim newpartygroup As Integer = Services.GetAccountPartyGroupID(newparty, Nothing)
         Dim menutype As String = " (MenuType BETWEEN 601 AND 699) "
 
+        ' One transaction, as in UpdateBill above.
+        Dim mconn As New MySqlConnection(Services.GetConnectionString)
         Try
+            mconn.Open()
+            Dim tran As MySqlTransaction = mconn.BeginTransaction()
             'Update master Table
             sqlQryStr = "UPDATE billmaster SET AcTrnasID=" & newparty & ", GCODE=" & newpartygroup & " WHERE TrnasID=" & preturnbillid & ";"
-            If Services.ExecuteQuery(sqlQryStr, True, Nothing) Then
+            If Services.ExecuteQuery(sqlQryStr, True, mconn) Then
                 'Update Payment/Receipt Master linking/reference party
                 sqlQryStr = "UPDATE GARRETRA SET Slips='" & MySqlHelper.EscapeString(txt_Slip.Text) & "',RefAcTrnasID=" & newparty & ",RefGCODE=" & newpartygroup & " WHERE (BillID=" & preturnbillid & ") AND (RecType=1) AND " & menutype & ";"
-                If Services.ExecuteQuery(sqlQryStr, True, Nothing) Then
+                If Services.ExecuteQuery(sqlQryStr, True, mconn) Then
                     'Update Payment/Receipt Entries
                     sqlQryStr = "UPDATE GARRETRA SET Slips='" & MySqlHelper.EscapeString(txt_Slip.Text) & "',AcTrnasID=" & newparty & ",GCODE=" & newpartygroup & " WHERE (BillID=" & preturnbillid & ") AND (RecType=2) AND " & menutype & ";"
-                    If Services.ExecuteQuery(sqlQryStr, True, Nothing) Then
+                    If Services.ExecuteQuery(sqlQryStr, True, mconn) Then
+                        tran.Commit()
                         sREtVAL = True
                     End If
                 End If
             End If
         Catch ex As Exception
             Exceptions(ex.Message, "UpdateBill")
+        Finally
+            mconn.Close()
         End Try
         Return sREtVAL
     End Function

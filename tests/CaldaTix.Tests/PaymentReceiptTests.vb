@@ -409,4 +409,37 @@ Public Class PaymentReceiptTests
                End Sub)
     End Sub
 
+    ''' <summary>Change of a bill's party (Ctrl+F1) on the payment and the receipt slip while another user
+    ''' holds the bill's ledger row: the ledger update times out and the bill keeps its party, as its
+    ''' ledger row does.</summary>
+    <Fact>
+    Public Sub PaymentAndReceipt_BillPartyChangeWhoseLedgerUpdateFails_BillKeepsItsParty()
+        InYear(Sub(parent)
+                   Exec("INSERT INTO accountmaster (trnasid, acname, accode, ac_tr_type) VALUES (4,'BINA SILKS','BS-01','PURC');" &
+                        "INSERT INTO billmaster (TrnasID, VoucherNo, CoID, MenuType, AcTrnasID, Bill) VALUES (7, 1, " & CoID & ", 101, 3, 'P-1');" &
+                        "INSERT INTO garretra (trnasid, actrnasid, refactrnasid, companyid, billid, menutype, rectype) VALUES (1, 3, 0, " & CoID & ", 7, 101, 2);", ScratchDb)
+                   Dim oldWait As String = Rows("SELECT @@GLOBAL.innodb_lock_wait_timeout").Rows(0)(0).ToString
+                   For Each f As Form In {New GARRETRA.Transactions.PaymentVoucherForm(parent, ScratchDb, CoID, "2026-2027", 1), New GARRETRA.Transactions.ReceiptShortForm(parent, ScratchDb, CoID, "2026-2027", 1)}
+                       CallByName(f, "ShowForNew", CallType.Method, If(TypeOf f Is GARRETRA.Transactions.PaymentVoucherForm, 301, 401), 5, "CITY BANK", "SLIP")
+                       CType(Field(f, "txt_newparty"), Control).Tag = 4
+                       CType(Field(f, "txt_billno"), Control).Tag = 7
+                       Using other As New MySqlConnection(ServerText & "database=" & ScratchDb)
+                           other.Open()
+                           Try
+                               Exec("SET GLOBAL innodb_lock_wait_timeout=1")
+                               Using lock As New MySqlCommand("START TRANSACTION; SELECT * FROM garretra WHERE billid=7 FOR UPDATE;", other)
+                                   lock.ExecuteNonQuery()
+                               End Using
+                               Dim update As MethodInfo = f.GetType.GetMethod("UpdateBill", BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing)
+                               Assert.False(CBool(update.Invoke(f, Nothing)))
+                           Finally
+                               Exec("SET GLOBAL innodb_lock_wait_timeout=" & oldWait)
+                           End Try
+                       End Using
+                       Assert.Equal("3|3", Rows("SELECT CONCAT(b.actrnasid,'|',g.actrnasid) FROM billmaster b JOIN garretra g ON (g.billid=b.trnasid)").Rows(0)(0).ToString)
+                       f.Close()
+                   Next
+               End Sub)
+    End Sub
+
 End Class
