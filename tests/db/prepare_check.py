@@ -94,6 +94,8 @@ def reason(s, msg):
             return 'expected: scratch table the code creates at run time'
         if db not in (YEAR, DEF):
             return 'expected: other database named in the code (%s)' % db
+        if name.lower().startswith('win32_'):
+            return 'expected: WMI query (WQL) of System.Management, not SQL'
     if 'SQL syntax' in msg:
         if re.search(r'\[[\w.]+\]', s):
             return 'expected: DBF/OleDb SQL ([bracket] names)'
