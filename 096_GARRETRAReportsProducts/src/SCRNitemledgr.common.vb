@@ -26,6 +26,10 @@ Partial Public Class itemledgrform
                     If Val(txt_account.EditValue) > 0 Then
                         myWHEREACCOUNT = " (PARTY_GRP.TrnasID=" & Val(txt_account.EditValue) & ") "
                     End If
+                Case "BROKER", "BROKER WITH ADD"
+                    If Val(txt_account.EditValue) > 0 Then
+                        myWHEREACCOUNT = " (TR_TBLE.BRID=" & Val(txt_account.EditValue) & ") "
+                    End If
                 Case "ITEM"
                     If Val(txt_account.EditValue) > 0 Then
                         myWHEREACCOUNT = " (TR_TBLE.ITEM_ID=" & txt_account.EditValue & ") "

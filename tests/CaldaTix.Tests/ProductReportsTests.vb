@@ -207,14 +207,18 @@ Public Class ProductReportsTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ItemLedgerOfAPartyGroup_ListsOnlyTheBillsOfThatGroupsParties()
+    ''' <summary>Item ledger filtered on account 8, the group of CUSTOMER (6) and the broker of its
+    ''' bills: only CUSTOMER's bills are listed.</summary>
+    <Theory>
+    <InlineData("Party Group")>
+    <InlineData("Broker")>
+    Public Sub ItemLedgerOfAPartyGroupOrBroker_ListsOnlyTheBillsOfThatGroupsParties(ByVal mode As String)
         Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
         Using db As New ReportYearDb("rep_itmledgr_grp_test")
             Try
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
-                ' CUSTOMER (6) is in the group TRADE DEBTORS (8); SUPPLIER (5) is not.
-                ReportYearDb.Exec("USE " & db.Name & "; INSERT INTO accountmaster (trnasid,acname) VALUES (8,'TRADE DEBTORS'); UPDATE accountmaster SET acgrpid=8 WHERE trnasid=6;")
+                ' CUSTOMER (6) is in the group TRADE DEBTORS (8), and 8 is the broker of its bills; SUPPLIER (5) is not.
+                ReportYearDb.Exec("USE " & db.Name & "; INSERT INTO accountmaster (trnasid,acname) VALUES (8,'TRADE DEBTORS'); UPDATE accountmaster SET acgrpid=8 WHERE trnasid=6; UPDATE billmaster SET brokercode=8 WHERE actrnasid=6;")
                 Using ReportYearDb.CloseDialogsSoon()
                     Using f As New GARRETRA.Reports.Products.itemledgrform(db.Name)
                         ReportYearDb.SetField(f, "COMPANY_ID", 1)
@@ -223,7 +227,7 @@ Public Class ProductReportsTests
                         CType(ReportYearDb.Member(f, "cmb_gp1"), Control).Text = "NONE"
                         CType(ReportYearDb.Member(f, "cmb_gp2"), Control).Text = "NONE"
                         CType(ReportYearDb.Member(f, "txt_account"), DevExpress.XtraEditors.BaseEdit).EditValue = 8
-                        CType(ReportYearDb.Member(f, "cmb_account"), Control).Text = "Party Group"
+                        CType(ReportYearDb.Member(f, "cmb_account"), Control).Text = mode
                         Assert.True(CBool(ReportYearDb.Run(f, "GetData")))
 
                         Dim dt As DataTable = CType(ReportYearDb.Member(f, "DTBLE_DATA"), DataTable)
