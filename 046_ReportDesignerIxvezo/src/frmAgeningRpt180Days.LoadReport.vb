@@ -618,11 +618,12 @@ Partial Public Class frmAgeningRpt180Days
                             ' This runs after every range that returns a row, including z = 5 and
                             ' z = 6. It rewrites the combined columns
                             ' from the running amounts. A party row therefore ends with colH2 =
-                            ' colH0 + colH1 and colH3 = colH4 + colH5, the same sums the totals
-                            ' row uses. Example: colH0 4,000 and colH1 3,000 give 7,000 below
-                            ' Day2; colH4 2,000 and colH5 1,000 give 3,000 above it.
+                            ' colH0 + colH1 and colH3 = the third range's amount (TrdDayAmt), the
+                            ' same amounts the totals row adds up. Example: colH0 4,000 and colH1
+                            ' 3,000 give 7,000 below Day2; 3,000 left of older debits is 3,000
+                            ' above it.
                             aglist.Fields(colH2, (FstDayAmt + ScdDayAmt), False, 0, "Sub.Tot.")
-                            aglist.Fields(colH3, (FrthDayAmt + FftDayAmt), False, 0, "Sub.Tot.")
+                            aglist.Fields(colH3, TrdDayAmt, False, 0, "Sub.Tot.")
 
                         End If
 
@@ -636,8 +637,8 @@ Partial Public Class frmAgeningRpt180Days
                 Next
 
                 aglist.InsertRow()
-                ' In the totals row, colH2 and colH3 are rebuilt as gr1 + gr2 and gr4 + gr5, the
-                ' same pairing each party row gets.
+                ' In the totals row, colH2 and colH3 are rebuilt as gr1 + gr2 and gr3, the
+                ' same amounts each party row gets.
                 aglist.Fields("Party", "Total.", True, 0, "Sub.Tot.")
                 aglist.Fields(colH0, gr1, True, 0, "Sub.Tot.")
                 aglist.Fields(colH1, gr2, True, 0, "Sub.Tot.")
@@ -647,7 +648,7 @@ Partial Public Class frmAgeningRpt180Days
                 aglist.Fields(colH7, gr7, True, 0, "Sub.Tot.")
 
                 aglist.Fields(colH2, (gr1 + gr2), True, 0, "Sub.Tot.")
-                aglist.Fields(colH3, (gr4 + gr5), True, 0, "Sub.Tot.")
+                aglist.Fields(colH3, gr3, True, 0, "Sub.Tot.")
 
                 ' grBalance adds magnitudes, so under the nonzero filter a party at +5,000 and one
                 ' at -2,000 total 7,000, not 3,000.

@@ -492,7 +492,8 @@ Public Class frmAgeningRptAllComp180Days
                 Dim sl As New SlReport(dtname, iCompanyid, Conn)
                 ' The grand totals follow the columns, not their names. gndBalanceBelowNDAY is the
                 ' Below D1 column, gndBalanceAboveNDAY the D1-to-D2 column, gndBalanceNDAYTONDAY2
-                ' the D2-to-D3 column and gndBalanceNDAYTO180 the D3-to-D4 column.
+                ' the D2-to-D3 column, gndBalanceNDAYTO180 the D3-to-D4 column and
+                ' gndBalanceNDAYTONDAY the Above D2 column.
                 Dim gndBalance As Double = 0
                 Dim gndBalanceBelowNDAY As Double = 0
                 Dim gndBalanceAboveNDAY As Double = 0
@@ -851,10 +852,10 @@ Public Class frmAgeningRptAllComp180Days
 
                             ' These two lines run after every window that returned a row, windows
                             ' 5 and 6 included. The last values given are therefore Below D2 =
-                            ' window 0 + window 1 and Above D2 = window 3 + window 4. Example: 400
-                            ' + 250 = 650 and 200 + 100 = 300.
+                            ' window 0 + window 1 and Above D2 = window 2's amount. Example: 400
+                            ' + 250 = 650, and 350 left of older debits is 350.
                             sl.Fields(strBELOWNDAY2, balanceBelowNDAY + balanceNDAYTONDAY2, False, 0, "Sub.Tot.")
-                            sl.Fields(strABOVENDAY2, balanceNDAYTONDAY + balanceNDAYTONDAY3, False, 0, "Sub.Tot.")
+                            sl.Fields(strABOVENDAY2, balanceAboveNDAY, False, 0, "Sub.Tot.")
                         End If
 
                         inum = inum + 1
@@ -874,9 +875,9 @@ Public Class frmAgeningRptAllComp180Days
                 sl.Fields(strNDAYTONDAY3, gndBalanceNDAYTO180, True, 0, "Sub.Tot.")
                 sl.Fields(strBELOWNDAY2, gndBalanceBelowNDAY + gndBalanceAboveNDAY, True, 0, "Sub.Tot.")
                 ' The two combined totals are built like the per-row values at the end of the
-                ' window loop: Below D2 is the first two columns, and Above D2 is D2-to-D3 plus
-                ' D3-to-D4.
-                sl.Fields(strABOVENDAY2, gndBalanceNDAYTONDAY2 + gndBalanceNDAYTO180, True, 0, "Sub.Tot.")
+                ' window loop: Below D2 is the first two columns, and Above D2 is window 2's
+                ' total.
+                sl.Fields(strABOVENDAY2, gndBalanceNDAYTONDAY, True, 0, "Sub.Tot.")
                 sl.Fields("Balance", gndBalance, True, 0, "Sub.Tot.")
 
                 pBar.ResetText()

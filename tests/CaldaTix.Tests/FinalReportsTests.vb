@@ -332,6 +332,41 @@ Public Class FinalReportsTests
     End Sub
 
     ''' <summary>
+    ''' The 180-day ageing reports of ALPHA FABRICS (1000 Dr) to 30 June, days 15, 30, 40, 50 and
+    ''' 90: the journal 500 between 15 and 30 days is below 30, and of the 2000 sale of 2 May the
+    ''' 500 left of the balance is above 30, on the party row and on the totals row.
+    ''' </summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub AgeingReport180Days_PutsTheRestOfTheOlderDebitsAboveDay2(ByVal bAllCompanies As Boolean)
+        Using db As New DeltaYearDb("garretra20302031")
+            DeltaYearDb.Exec("INSERT INTO defaultsas.sasopt (ac_year, co_id, id) VALUES ('2030-2031', 1, 203031);")
+            Try
+                InGB(Sub()
+                         Using parent As New Form With {.IsMdiContainer = True}
+                             parent.Show()
+                             Dim f As Form = If(bAllCompanies, CType(New ReportDesignerIxvezo.frmAgeningRptAllComp180Days(db.Name), Form), New ReportDesignerIxvezo.frmAgeningRpt180Days(db.Name))
+                             f.GetType.GetMethod("LoadMe").Invoke(f, New Object() {parent, 1, 0, "2026-2027", 2})
+                             CType(ReportYearDb.Member(f, "txtFromDate"), Control).Text = "01-04-2026"
+                             CType(ReportYearDb.Member(f, "txtToDate"), Control).Text = "30-06-2026"
+                             CType(ReportYearDb.Member(f, "TXT_DAY1"), Control).Text = "15"
+                             CType(ReportYearDb.Member(f, "TXT_DAY3"), Control).Text = "40"
+                             CType(ReportYearDb.Member(f, "TXT_DAY4"), Control).Text = "50"
+                             CType(ReportYearDb.Member(f, "TXT_DAY5"), Control).Text = "90"
+                             ReportYearDb.SetField(f, "strAccount", "( 7 )")
+                             ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                             Dim rpt = DeltaYearDb.Reports(parent).Single
+                             Assert.Equal({500D, 500D, 500D}, {"Below 30", "Above 30"}.Select(Function(c) DeltaYearDb.ValueBeside(rpt, "Party", "ALPHA FABRICS", c)).Concat({DeltaYearDb.ValueBeside(rpt, "Party", "Total.", "Above 30")}).ToArray())
+                         End Using
+                     End Sub)
+            Finally
+                DeltaYearDb.Exec("DELETE FROM defaultsas.sasopt WHERE id = 203031 AND ac_year = '2030-2031';")
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Opens a ledger window of 046 for ALPHA FABRICS over the year as the menu does, presses OK
     ''' and returns the report it shows.
     ''' </summary>
