@@ -128,7 +128,7 @@ Public Class frmBalanceSheet
                 SL.InsertRow()
                 Dim str As String = ""
                 Dim nDrPresent As Boolean = False
-                Dim nSubTotalDr, nSubTotalCr As Integer
+                Dim nSubTotalDr, nSubTotalCr As Decimal
                 nSubTotalDr = 0 : nSubTotalCr = 0
                 For Rn As Integer = 0 To mDtTrading.Rows.Count - 1
                     ' A group header is written whenever the group name differs from the previous
@@ -259,7 +259,7 @@ Public Class frmBalanceSheet
                 End If
                 Dim str As String = ""
                 Dim nDrPresent As Boolean = False
-                Dim nSubTotalDr, nSubTotalCr As Integer
+                Dim nSubTotalDr, nSubTotalCr As Decimal
                 nSubTotalDr = 0 : nSubTotalCr = 0
                 For Rn As Integer = 0 To mDtTrading.Rows.Count - 1
                     If str <> mDtTrading.Rows(Rn).Item("ExpAcGpName") Then

@@ -133,6 +133,31 @@ Public Class FinalReportsTests
     End Sub
 
     <Fact>
+    Public Sub BalanceSheet_GroupSubtotalKeepsThePaise()
+        Using db As New DeltaYearDb("garretra_finals_bsp")
+            ' A journal of 0.40 Dr ALPHA / Cr BETA: ALPHA 1000.40 Dr alone in SUNDRY DEBTORS.
+            DeltaYearDb.Exec("INSERT INTO " & db.Name & ".garretra (trnasid,rectype,voucherno,billid,bill,companyid,acdate,postingdate,menutype,actrnasid,refactrnasid,dramount,cramount,clearingdate) VALUES " &
+                             "(13,1,'2',1,'',1,'2026-06-12','2026-06-12',501,7,8,0.40,0,'1979-05-26'),(14,1,'2',1,'',1,'2026-06-12','2026-06-12',501,8,7,0,0.40,'1979-05-26');")
+            InGB(Sub()
+                     Using parent As New Form With {.IsMdiContainer = True}
+                         parent.Show()
+                         Dim f As New ReportDesignerIxvezo.frmBalanceSheet(db.Name, 1, 1)
+                         f.MdiParent = parent
+                         CType(ReportYearDb.Member(f, "txtDate"), Control).Text = "31-03-2027"
+                         CType(ReportYearDb.Member(f, "txtStock"), Control).Text = "2400"
+                         ReportYearDb.Run(f, "btnOk_Click", Nothing, EventArgs.Empty)
+                         Dim r = DeltaYearDb.Reports(parent)
+                         ' The group's subtotal, the row under ALPHA's, reads its 1000.40.
+                         Dim i As Integer = DeltaYearDb.Column(r(2), "Name of Account").FindIndex(Function(x) x.Trim = "ALPHA FABRICS")
+                         Assert.Equal(1000.4D, DeltaYearDb.ValueBeside(r(2), "Name of Account", "ALPHA FABRICS", "Balance Credit"))
+                         Assert.Equal(1000.4D, CDec(Val(DeltaYearDb.Column(r(2), "Balance Credit")(i + 1))))
+                         f.Close()
+                     End Using
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BalanceSheet_WithAGrossLoss_CarriesTheLossThroughThePLAccountWithEqualTotals()
         Using db As New DeltaYearDb("garretra_finals_bsl")
             InGB(Sub()
