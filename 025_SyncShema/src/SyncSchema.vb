@@ -305,7 +305,8 @@ Public Class SyncSchema
                 Else
                     ' Any difference in type, default, nullability or comment, ignoring case,
                     ' rewrites the column with MODIFY. Extra and Key are not compared, so a change
-                    ' only in auto-increment or indexing is not carried over.
+                    ' only in auto-increment or indexing is not carried over. The MODIFY keeps an
+                    ' auto-increment source column AUTO_INCREMENT, with no DEFAULT clause.
                     If drow.Item("TYPE").ToString.ToUpper = selTable(0).Item("TYPE").ToString.ToUpper Then
                         If drow.Item("DEFAULT").ToString.ToUpper = selTable(0).Item("DEFAULT").ToString.ToUpper Then
                             If drow.Item("NULL").ToString.ToUpper = selTable(0).Item("NULL").ToString.ToUpper Then
@@ -328,7 +329,8 @@ Public Class SyncSchema
                                                 "MODIFY `" & drow.Item("FIELD").ToString & "` " & _
                                                 drow.Item("TYPE").ToString & " " & _
                                                 IIf(drow.Item("NULL").ToString.ToUpper = "NO", "NOT NULL", "") & _
-                                                " DEFAULT '" & drow.Item("DEFAULT").ToString.Replace("'", "''") & "' " & _
+                                                IIf(drow.Item("EXTRA").ToString.ToUpper.Contains("AUTO_INCREMENT"), " AUTO_INCREMENT ", _
+                                                " DEFAULT '" & drow.Item("DEFAULT").ToString.Replace("'", "''") & "' ") & _
                                                 "COMMENT '" & drow.Item("COMMENT").ToString.Replace("'", "''") & "'; commit; "
                     End If
                     is_changed = False

@@ -93,6 +93,26 @@ Public Class SyncShemaTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ChangedCommentOnAutoIncrementColumnKeepsItAutoIncrement()
+        Using conn As New MySqlConnection(ConnText)
+            conn.Open()
+            Try
+                Exec(conn, "DROP DATABASE IF EXISTS schemasas; CREATE DATABASE schemasas; DROP DATABASE IF EXISTS " & Dest & "; CREATE DATABASE " & Dest & ";")
+                Exec(conn, "CREATE TABLE schemasas.barcodes (id INT NOT NULL AUTO_INCREMENT PRIMARY KEY COMMENT 'row id', code VARCHAR(20));")
+                Exec(conn, "CREATE TABLE " & Dest & ".barcodes (id INT NOT NULL AUTO_INCREMENT PRIMARY KEY, code VARCHAR(20));")
+                Using CloseDialogsSoon()
+                    Dim ss As New SyncShema.SyncSchema(ConnText, Dest, IO.Path.GetTempPath(), New ProgressBar, New Label)
+                    Dim synced As Boolean = ss.Synchronize
+                    ss.CloseConnections()
+                End Using
+                Assert.Equal(1L, Scalar(conn, "SELECT COUNT(*) FROM information_schema.columns WHERE table_schema='" & Dest & "' AND table_name='barcodes' AND column_name='id' AND column_comment='row id' AND extra LIKE '%auto_increment%'"))
+            Finally
+                RemakeStaging(conn)
+            End Try
+        End Using
+    End Sub
+
     Private Shared Sub RemakeStaging(ByVal conn As MySqlConnection)
         Exec(conn, "DROP DATABASE IF EXISTS schemasas; DROP DATABASE IF EXISTS " & Dest & ";")
         ' schemasas is the staging year that db.sh makes for a new year: made again as db.sh makes it.
