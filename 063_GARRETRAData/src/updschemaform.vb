@@ -111,7 +111,7 @@ Public Class updschemaform
             If opfl.ShowDialog(PARANT_FRM) = DialogResult.OK Then
                 If opfl.FileName.Trim.Length > 0 Then
                     txt_sql_file.Text = opfl.FileName
-                    ' The radio choice at the time of browsing decides which header is accepted.
+                    ' The radio choice decides which header is accepted; changing it validates the file again.
                     If Not ValidateFile() Then
                         MessageBox.Show("This is not a valid " & IIf(rb_def_garretra.Checked, "Default GARRETRA schema file.", "GARRETRA schema file."), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         btn_browse.Focus()
@@ -124,6 +124,12 @@ Public Class updschemaform
         End Using
 
 
+    End Sub
+
+    Private Sub rb_def_garretra_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rb_def_garretra.CheckedChanged
+        ' The chosen file was validated for the other database kind: as on browse, Update stays
+        ' disabled until the file passes ValidateFile for the kind now chosen.
+        btn_update.Enabled = txt_sql_file.Text.Trim.Length > 0 AndAlso ValidateFile()
     End Sub
 
     Private Function ValidateFile() As Boolean

@@ -106,4 +106,24 @@ Public Class DataStartTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UpdateSchemaRadioChangeValidatesTheChosenFileAgain()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "data_radio_" & Guid.NewGuid.ToString("N") & ".ssf")
+        IO.File.WriteAllLines(file, {"-- MySQL dump", "--", "-- Host: localhost    Database: defaultsas"})
+        Try
+            Using f As New GARRETRA.Data.updschemaform("defaultsas")
+                ' As browse leaves it with Default GARRETRA chosen: the file passed and Update is on.
+                CType(MiscDb.Member(f, "txt_sql_file"), TextBox).Text = file
+                Dim update As Button = CType(MiscDb.Member(f, "btn_update"), Button)
+                update.Enabled = True
+                CType(MiscDb.Member(f, "rb_schema_garretra"), RadioButton).Checked = True
+                Dim onOther As Boolean = update.Enabled
+                CType(MiscDb.Member(f, "rb_def_garretra"), RadioButton).Checked = True
+                Assert.Equal({False, True}, {onOther, update.Enabled})
+            End Using
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
 End Class
