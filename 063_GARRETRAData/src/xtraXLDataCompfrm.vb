@@ -754,16 +754,16 @@ Public Class xtraXLDataCompfrm
 
                         Select Case .Cols(j).Name.ToUpper
                             Case "DRAMOUNT"
-                                ' A ledger amount counts as cleared only when its cell displays a
-                                ' PaleGreen back colour. Every other amount goes to the uncleared
+                                ' A ledger amount counts as cleared when matching linked its row,
+                                ' giving UNIQ the row's id. Every other amount goes to the uncleared
                                 ' totals.
-                                If .GetCellRange(i, j).StyleDisplay.BackColor() = Color.PaleGreen Then
+                                If Val(.GetDataDisplay(i, "UNIQ")) <> 0 Then
                                     myClearedDebit += Val(.GetDataDisplay(i, j))
                                 Else
                                     myDebit += Val(.GetDataDisplay(i, j))
                                 End If
                             Case "CRAMOUNT"
-                                If .GetCellRange(i, j).StyleDisplay.BackColor() = Color.PaleGreen Then
+                                If Val(.GetDataDisplay(i, "UNIQ")) <> 0 Then
                                     myClearedCredit += Val(.GetDataDisplay(i, j))
                                 Else
                                     myCredit += Val(.GetDataDisplay(i, j))

@@ -229,6 +229,41 @@ Public Class DataImportPostingTests
     End Sub
 
     <Fact>
+    Public Sub CompareBankStatementCountsTheMatchedLedgerRowInTheClearedTotal()
+        Const db As String = "data_bank_totals"
+        Dim boxes As New List(Of String)
+        Dim oldCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        YearWithDefaults(db)
+        ' Bank 7's ledger: 500 on 4 May is on the statement, 900 on 6 May is not.
+        MiscDb.Exec(db, "INSERT INTO garretra (trnasid, actrnasid, companyid, acdate, cramount, clearingdate) VALUES (11,7,1,'2026-05-04',500,'1979-05-26'),(12,7,1,'2026-05-06',900,'1979-05-26');")
+        Dim xls As String = NewXls({"ACDATE", "CHEQUENO", "DRAMOUNT", "CRAMOUNT"}, {"04/05/2026", "", "500", "0"})
+        Try
+            Using closer As System.Windows.Forms.Timer = Answer(boxes), f As New GARRETRA.Data.xtraXLDataCompfrm(db)
+                Assert.True(CBool(MiscDb.Run(f, "LoadStructure")))
+                CType(MiscDb.Member(f, "CMB_STRUCTRE"), Control).Text = "BANK STATEMENT"
+                CType(MiscDb.Member(f, "TXT_ACCOUNT"), Control).Tag = 7
+                CType(MiscDb.Member(f, "TXT_FRM_DATE"), C1.Win.C1Input.C1DateEdit).Value = New Date(2026, 4, 1)
+                CType(MiscDb.Member(f, "TXT_TO_DATE"), C1.Win.C1Input.C1DateEdit).Value = New Date(2027, 3, 31)
+                CType(MiscDb.Member(f, "CMB_COMPANY"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "1"
+                CType(MiscDb.Member(f, "TXT_XL_PATH"), Control).Text = xls
+                ' As BTN_LOAD does.
+                Assert.True(CBool(MiscDb.Run(f, "SetColumns")) AndAlso CBool(MiscDb.Run(f, "LoadMySQLData")) AndAlso CBool(MiscDb.Run(f, "LoadXLData")))
+                MiscDb.Run(f, "CompareData")
+                MiscDb.Run(f, "CalculateTotals")
+                Dim totals As C1.Win.C1FlexGrid.C1FlexGrid = CType(MiscDb.Member(f, "FLX_MY_TOTAL"), C1.Win.C1FlexGrid.C1FlexGrid)
+                ' Un-cleared credit, cleared credit.
+                Assert.Equal({900.0, 500.0}, {Val(totals.GetDataDisplay(0, "CRAMOUNT")), Val(totals.GetDataDisplay(1, "CRAMOUNT"))})
+            End Using
+            Assert.DoesNotContain(boxes, Function(b) b.StartsWith("["))
+        Finally
+            Thread.CurrentThread.CurrentCulture = oldCulture
+            IO.File.Delete(xls)
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SaleInvoiceSheetStateCorrectedInTheGridTakesTheTaxHeadsOfThatState()
         Const db As String = "data_xlsale_state"
         Dim boxes As New List(Of String)
