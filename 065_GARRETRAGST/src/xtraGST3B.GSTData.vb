@@ -24,7 +24,7 @@ Partial Public Class xtraGST3B
         Dim sFromDate As String = DateTime.Parse(TXT_DT_FROM.Text).ToString("yyyy/MM/dd")
         Dim sToDate As String = DateTime.Parse(TXT_DT_TO.Text).ToString("yyyy/MM/dd")
         Dim iRow As Integer = 0
-        Dim iPayAcID As Integer = 0
+        Dim sPayAcIDs As String = "0"
         Try
             Me.Cursor = Cursors.WaitCursor
             ' _Companyid is refreshed from CMB_COMP on every load. All later queries use this
@@ -35,12 +35,12 @@ Partial Public Class xtraGST3B
             BTN_FORM3B.Enabled = False
             BTN_LOAD.Enabled = False
             Me.Refresh()
-            If CMB_GSTPAYAC.Text.Trim().Length > 0 Then iPayAcID = CInt(CMB_GSTPAYAC.EditValue)
-            ' Only accounts of type VATA are listed, and billid -100 entries are left out. The
-            ' payable account is excluded so its balance is not counted as tax. With no payable
+            If CMB_GSTPAYAC.Text.Trim().Length > 0 Then sPayAcIDs = String.Join(",", CStr(CMB_GSTPAYAC.EditValue).Split(","c).Select(Function(sID) CStr(CInt(sID))))
+            ' Only accounts of type VATA are listed, and billid -100 entries are left out. Every
+            ' checked payable account is excluded so its balance is not counted as tax. With no payable
             ' account chosen the filter is "not in (0)". HAVING (dr+cr)<>0 drops accounts with no
             ' movement in the range. bal is debit minus credit.
-            sSql = "select accountmaster.trnasid as id,accountmaster.acname as account,sum(garretra.dramount) as dr,sum(garretra.cramount) as cr,sum(garretra.dramount)-sum(garretra.cramount) as bal from garretra left join accountmaster on (accountmaster.trnasid=garretra.actrnasid) where (accountmaster.ac_tr_type='VATA') and (garretra.acdate between '" & sFromDate & "' and '" & sToDate & "') and (garretra.billid<>-100) and (garretra.companyid in (" & CStr(_Companyid) & ")) and (garretra.actrnasid not in (" & CStr(iPayAcID) & ")) group by garretra.actrnasid having (dr+cr)<>0 order by accountmaster.acname;"
+            sSql = "select accountmaster.trnasid as id,accountmaster.acname as account,sum(garretra.dramount) as dr,sum(garretra.cramount) as cr,sum(garretra.dramount)-sum(garretra.cramount) as bal from garretra left join accountmaster on (accountmaster.trnasid=garretra.actrnasid) where (accountmaster.ac_tr_type='VATA') and (garretra.acdate between '" & sFromDate & "' and '" & sToDate & "') and (garretra.billid<>-100) and (garretra.companyid in (" & CStr(_Companyid) & ")) and (garretra.actrnasid not in (" & sPayAcIDs & ")) group by garretra.actrnasid having (dr+cr)<>0 order by accountmaster.acname;"
             dtBal = _ComFunc.GetData(sSql, _CONN, False)
             If dtBal.Rows.Count > 0 Then
                 PBAR.Properties.Maximum = dtBal.Rows.Count

@@ -296,6 +296,28 @@ Public Class ReportProcedures2Tests
         End Using
     End Sub
 
+    ''' <summary>With two GST payable accounts checked, Load lists the other GST accounts and leaves both payable accounts out.</summary>
+    <Fact>
+    Public Sub Gst3B_TwoCheckedPayableAccountsAreBothLeftOutOfTheBalances()
+        Using db As P88YearDb = NewDb("gst3bpay")
+            db.Exec("INSERT INTO accountmaster (trnasid,acname,ac_tr_type) VALUES (31,'CGST OUTPUT','VATA'),(33,'GST PAYABLE A','VATA'),(34,'GST PAYABLE B','VATA');" &
+                    "INSERT INTO garretra (trnasid,actrnasid,companyid,acdate,menutype,billid,cramount) VALUES " &
+                    "(1,31,1,'2024-05-10',201,1,25),(2,33,1,'2024-05-10',0,0,40),(3,34,1,'2024-05-10',0,0,60);")
+            InEnGb(Sub()
+                       Using f As New GARRETRA.GST.xtraGST3B(db.Name)
+                           ReportYearDb.SetField(f, "_Companyid", 1)
+                           ReportYearDb.SetField(f, "_AcYear", "2024-2025")
+                           Assert.True(CBool(ReportYearDb.Run(f, "SetCtrls")))
+                           CType(ReportYearDb.Member(f, "CMB_COMP"), Control).Text = "TEST TRADERS"
+                           CType(ReportYearDb.Member(f, "CMB_GSTPAYAC"), DevExpress.XtraEditors.CheckedComboBoxEdit).EditValue = "33, 34"
+                           ReportYearDb.Run(f, "LoadGSTLedgerBalance")
+                           Dim bal As C1.Win.C1FlexGrid.C1FlexGrid = CType(ReportYearDb.Member(f, "FLX_GSTBAL"), C1.Win.C1FlexGrid.C1FlexGrid)
+                           Assert.Equal({"CGST OUTPUT"}, Enumerable.Range(1, bal.Rows.Count - 1).Select(Function(r) bal.GetDataDisplay(r, 0)).ToArray())
+                       End Using
+                   End Sub)
+        End Using
+    End Sub
+
     ''' <summary>The 3B preview's rows name the company's GSTIN as the company window saves it (coexciseno).</summary>
     <Fact>
     Public Sub Gst3B_PreviewNamesTheCompanyGstinOfTheCompanyWindow()
