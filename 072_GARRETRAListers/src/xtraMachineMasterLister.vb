@@ -650,7 +650,9 @@ Public Class xtraMachineMasterLister
         Dim itemID As Integer = 0
         Try
             With Me.flxProducts
-                foundRow = .FindRow(txtProduct.Text.Trim, 1, .Cols("ITEMNAME").Index, False, True, False)
+                ' The beams that LoadProductMaster binds have no ITEMNAME column, so no product is
+                ' found among them.
+                If .Cols.Contains("ITEMNAME") Then foundRow = .FindRow(txtProduct.Text.Trim, 1, .Cols("ITEMNAME").Index, False, True, False)
                 If (foundRow > 0) Then
                     itemID = Val(.GetDataDisplay(foundRow, "TRNASID"))
                 End If

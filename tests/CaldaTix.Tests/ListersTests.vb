@@ -221,6 +221,16 @@ Public Class ListersTests
     End Sub
 
     <Fact>
+    Public Sub MachineMasterLister_ProductNameCheckedAgainstTheListedBeamsIsNoExistingProduct()
+        Exec(_conn, "INSERT INTO machine_master (trnasid, machine_no, beam_no, beam_qty, prod_qty) VALUES ('1', 'L-01', 'B1', 100, 0);")
+        Using f As New xtraMachineMasterLister(_conn)
+            ' Typing the name loads the beams into the product grid, as the product page does.
+            CType(f.Controls.Find("txtProduct", True)(0), Control).Text = "B1"
+            Assert.False(CBool(GetType(xtraMachineMasterLister).GetMethod("CheckExisted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StockLister_BillConsumedByTwoLinesShowsItsOwnTotalLessBoth()
         ' Whole-bill matching: challan C1 (10 pcs, 100 qty) is consumed by lines of two other
         ' bills (2 pcs / 20 and 3 pcs / 30), so 5 pcs and 50 qty stay pending.
