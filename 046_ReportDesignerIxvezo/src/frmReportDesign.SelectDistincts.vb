@@ -97,8 +97,8 @@ Partial Public Class frmReportDesign
                                         Dim rowflag As Integer
                                         For rowflag = 0 To dTable.Rows.Count - 1
                                             If dTable.Rows(rowflag).Item("SUPPRESS2") OrElse dTable.Rows(rowflag).Item("SUPPRESS1") Then
-                                                ColHeadAL.Add(dTable.Rows(rowflag).Item("col_head") + SourceTable.Rows(i - 1).Item(dTable.Rows(rowflag).Item("fld_name")).ToString)
-                                                ItemNameAL.Add(dTable.Rows(rowflag).Item("col_head") + SourceTable.Rows(i).Item(dTable.Rows(rowflag).Item("fld_name")).ToString)
+                                                ColHeadAL.Add(dTable.Rows(rowflag).Item("col_head") + oDt.Rows(i - 1).Item(dTable.Rows(rowflag).Item("fld_name")).ToString)
+                                                ItemNameAL.Add(dTable.Rows(rowflag).Item("col_head") + oDt.Rows(i).Item(dTable.Rows(rowflag).Item("fld_name")).ToString)
                                             End If
                                         Next
                                         If ArrayToStrList(ColHeadAL).Substring(2, ArrayToStrList(ColHeadAL).Length - 4).Trim() = ArrayToStrList(ItemNameAL).Substring(2, ArrayToStrList(ItemNameAL).Length - 4).Trim() Then

@@ -162,4 +162,33 @@ Public Class DesignedReportsTests
             timer.Dispose()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' A summary report (046 frmReportDesign.SelectDistincts) grouped on ACCOUNT and BILL, BILL with
+    ''' Show sum, AMOUNT summed: two detail lines to each bill of two accounts give each distinct bill
+    ''' its own BILL and the sum of its lines.
+    ''' </summary>
+    <Fact>
+    Public Sub SummaryGroupedOnAColumnWithShowSum_KeepsEachGroupsKeyAndSum()
+        Dim heads As New DataTable
+        For Each c As String In {"col_head", "fld_name", "show_sum", "summary", "suppress1", "suppress2", "DataType", "db_expr"}
+            heads.Columns.Add(c)
+        Next
+        heads.Rows.Add("ACCOUNT", "ACCOUNT", "", "0", "1", "0", "String", "")
+        heads.Rows.Add("BILL", "BILL", "SUM", "0", "0", "1", "String", "")
+        heads.Rows.Add("AMOUNT", "AMOUNT", "SUM", "1", "0", "0", "Decimal", "")
+        Dim lines As New DataTable
+        lines.Columns.Add("ACCOUNT")
+        lines.Columns.Add("BILL")
+        lines.Columns.Add("AMOUNT", GetType(Double))
+        lines.Rows.Add("ALPHA", "PB-1", 100)
+        lines.Rows.Add("ALPHA", "PB-1", 50)
+        lines.Rows.Add("BETA", "PB-2", 30)
+        lines.Rows.Add("BETA", "PB-2", 20)
+        Using f As New ReportDesignerIxvezo.frmReportDesign("defaultsas")
+            f.GetType.GetField("dTable", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, heads)
+            Dim sums As DataTable = f.SelectDistincts("", lines, "ACCOUNT,BILL,AMOUNT")
+            Assert.Equal({"ALPHA PB-1 150", "BETA PB-2 50"}, sums.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)))).ToArray)
+        End Using
+    End Sub
 End Class
