@@ -189,6 +189,9 @@ Public Class frmStockConsumptionReport
         Dim SlType As Integer = 0
 
         Dim dTable2 As New DataTable
+        ' The chosen qualities and accounts narrow every part of both queries to their bill lines
+        ' and bills, as in the stock reports; an empty list leaves its filter out.
+        Dim cQtyAcc As String = IIf(StrQty.Trim.Length <> 0, " and (btrans.`ITEMCODE` in " & StrQty & ") ", "") & IIf(StrAcc.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & StrAcc & ") ", "")
 
         Try
             dTable.Clear()
@@ -235,7 +238,7 @@ Public Class frmStockConsumptionReport
             ' Grey's menutype ranges include Mill's (3201-3299 and 4101-4199) and share 5201-5299
             ' with Job. A bill whose menutype falls in several lists is counted under every
             ' matching Type.
-            Sql = Sql & IIf(strsGrey.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & strsGrey & ") ", "") & _
+            Sql = Sql & IIf(strsGrey.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & strsGrey & ") ", "") & cQtyAcc & _
                          " AND ( billmaster.menutype BETWEEN 101 AND 199
                               OR billmaster.menutype BETWEEN 201 AND 299
                               OR billmaster.menutype BETWEEN 601 AND 699
@@ -278,7 +281,7 @@ Public Class frmStockConsumptionReport
             If chkAllCompany.Checked = False Then
                 Sql = Sql & " and billmaster.`CoID` = " & iCompanyid
             End If
-            Sql = Sql & IIf(StrMill.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & StrMill & ") ", "") & _
+            Sql = Sql & IIf(StrMill.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & StrMill & ") ", "") & cQtyAcc & _
                          "       AND ( billmaster.menutype BETWEEN 3201 AND 3299
                               OR billmaster.menutype BETWEEN 4101 AND 4199 )
                        AND ( billmaster.billdate BETWEEN '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' AND '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "' )
@@ -316,7 +319,7 @@ Public Class frmStockConsumptionReport
             If chkAllCompany.Checked = False Then
                 Sql = Sql & " And billmaster.`CoID` = " & iCompanyid
             End If
-            Sql = Sql & IIf(StrJob.Trim.Length <> 0, " And (billmaster.`mnuAcTransID` In " & StrJob & ") ", "") & _
+            Sql = Sql & IIf(StrJob.Trim.Length <> 0, " And (billmaster.`mnuAcTransID` In " & StrJob & ") ", "") & cQtyAcc & _
                          "       And ( billmaster.menutype between 4201 And 4299 or billmaster.menutype between 5201 and 5299 Or billmaster.menutype between 6101 And 6199 Or
                           billmaster.menutype between 8201 And 8299 Or billmaster.menutype between 7101 And 7199) 
                        And ( billmaster.billdate BETWEEN '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' AND '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "' )
@@ -354,7 +357,7 @@ Public Class frmStockConsumptionReport
             If chkAllCompany.Checked = False Then
                 Sql = Sql & " And billmaster.`CoID` = " & iCompanyid
             End If
-            Sql = Sql & IIf(strsFinish.Trim.Length <> 0, " And (billmaster.`mnuAcTransID` In " & strsFinish & ") ", "") & _
+            Sql = Sql & IIf(strsFinish.Trim.Length <> 0, " And (billmaster.`mnuAcTransID` In " & strsFinish & ") ", "") & cQtyAcc & _
                          "       And ( billmaster.menutype between 101 And 199 Or 
                                 billmaster.menutype between 201 And 299 Or 
                                 billmaster.menutype between 601 And 699 Or 
@@ -562,7 +565,7 @@ from ( "
                 ' Grouping by the bill's TrnasID makes each inner group a single bill, so the
                 ' unsummed netamount in inwamt and outamt is that bill's one value. The outer
                 ' query then sums those per-bill amounts by Type.
-                Sql = Sql + IIf(strsGrey.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & strsGrey & ") ", "") & _
+                Sql = Sql + IIf(strsGrey.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & strsGrey & ") ", "") & cQtyAcc & _
                             " AND ( billmaster.menutype BETWEEN 101 AND 199
                               OR billmaster.menutype BETWEEN 201 AND 299
                               OR billmaster.menutype BETWEEN 601 AND 699
@@ -609,7 +612,7 @@ from ( "
                 If chkAllCompany.Checked = False Then
                     Sql = Sql & " and billmaster.`CoID` = " & iCompanyid
                 End If
-                Sql = Sql + IIf(StrMill.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & StrMill & ") ", "") &
+                Sql = Sql + IIf(StrMill.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & StrMill & ") ", "") & cQtyAcc &
                          " AND ( billmaster.menutype BETWEEN 3201 AND 3299
                               OR billmaster.menutype BETWEEN 4101 AND 4199 )
                     and (billmaster.billdate between '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "') 
@@ -650,7 +653,7 @@ from ( "
                 If chkAllCompany.Checked = False Then
                     Sql = Sql & " and billmaster.`CoID` = " & iCompanyid
                 End If
-                Sql = Sql + IIf(strsFinish.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & strsFinish & ") ", "") & _
+                Sql = Sql + IIf(strsFinish.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & strsFinish & ") ", "") & cQtyAcc & _
                             " And (`billmaster`.menutype between 101 and 199 or
                 `billmaster`.menutype between 201 and 299 or
                 `billmaster`.menutype between 601 and 699 or
@@ -698,7 +701,7 @@ from ( "
                 If chkAllCompany.Checked = False Then
                     Sql = Sql & " and billmaster.`CoID` = " & iCompanyid
                 End If
-                Sql = Sql + IIf(StrJob.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & StrJob & ") ", "") & _
+                Sql = Sql + IIf(StrJob.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & StrJob & ") ", "") & cQtyAcc & _
                             " And ( billmaster.menutype between 4201 and 4299 or billmaster.menutype between 5201 and 5299 or billmaster.menutype between 6101 and 6199 or
                           billmaster.menutype between 8201 and 8299 or billmaster.menutype between 7101 and 7199)
                             and (billmaster.billdate between '" & CDate(txtFrom.Text).ToString("yyyy-MM-dd") & "' and '" & CDate(txtTo.Text).ToString("yyyy-MM-dd") & "') 

@@ -100,7 +100,7 @@ from ( "
                 ' strs is placed straight after "in", so it must already be a parenthesised,
                 ' comma-separated id list such as "(12,15)". An empty or blank string drops the
                 ' account filter. StrMill, StrJob and strings follow the same rule below.
-                strSql = strSql + IIf(strs.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & strs & ") ", "")
+                strSql = strSql + IIf(strs.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & strs & ") ", "") & IIf(StrQty.Trim.Length <> 0, " and (btrans.`ITEMCODE` in " & StrQty & ") ", "")
 
                 ' Bills with menutype 3201–3299 or 4101–4199 match this list and the second half's
                 ' list as well. UNION ALL keeps both rows, so such a bill is summed once for each
@@ -150,7 +150,7 @@ from ( "
 
                 If chkAllCompany.Checked = False Then strSql = strSql & " and billmaster.`CoID` = " & iCompanyid
 
-                strSql = strSql + IIf(StrMill.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & StrMill & ") ", "")
+                strSql = strSql + IIf(StrMill.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & StrMill & ") ", "") & IIf(StrQty.Trim.Length <> 0, " and (btrans.`ITEMCODE` in " & StrQty & ") ", "")
 
                 strSql = strSql & " AND ( billmaster.menutype BETWEEN 3201 AND 3299
                               OR billmaster.menutype BETWEEN 4101 AND 4199 )
@@ -189,7 +189,7 @@ from ( "
                 WHERE(1 = 1)  "
                 If chkAllCompany.Checked = False Then strSql = strSql & " and billmaster.`CoID` = " & iCompanyid
 
-                strSql = strSql + IIf(StrJob.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & StrJob & ") ", "")
+                strSql = strSql + IIf(StrJob.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & StrJob & ") ", "") & IIf(StrQty.Trim.Length <> 0, " and (btrans.`ITEMCODE` in " & StrQty & ") ", "")
 
                 strSql = strSql & " And ( billmaster.menutype between 4201 And 4299 Or billmaster.menutype between 6101 And 6199 Or
                           billmaster.menutype between 8201 And 8299 Or billmaster.menutype between 7101 And 7199)
@@ -229,7 +229,7 @@ from ( "
                 WHERE(1 = 1)"
                 If chkAllCompany.Checked = False Then strSql = strSql & " and billmaster.`CoID` = " & iCompanyid
 
-                strSql = strSql + IIf(strings.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & strings & ") ", "")
+                strSql = strSql + IIf(strings.Trim.Length <> 0, " and (billmaster.`mnuAcTransID` in " & strings & ") ", "") & IIf(StrQty.Trim.Length <> 0, " and (btrans.`ITEMCODE` in " & StrQty & ") ", "")
 
                 ' menutype 6101–6199 also appears in the first half, so under UNION ALL those
                 ' bills can be summed twice, as in the grey and mill query.

@@ -92,6 +92,30 @@ Public Class StockRegisterTests
                           End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The stock consumption report of one quality: a grey purchase bill of 100 m of GREY and 40 m
+    ''' of RAYON shows 100 m inward for its account when GREY alone is chosen.
+    ''' </summary>
+    <Fact>
+    Public Sub StockConsumption_OfOneQuality_ShowsThatQualitysInward()
+        InYear(Db, False, Sub(shown)
+                              MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname) VALUES (2,'GREY PURCHASE'),(5,'SHYAM');" &
+                                          "INSERT INTO itemmaster (trnasid, itemname, stock) VALUES (1,'GREY',1),(2,'RAYON',1);" &
+                                          "INSERT INTO menumaster (trnasid, menudesc, menutype, trans_type) VALUES (1,'GREY PURCHASE',1101,'INWARD');" &
+                                          "INSERT INTO billmaster (trnasid, coid, menutype, mnuactransid, actrnasid, billdate, netamount) VALUES (1,1,1101,2,5,CURDATE(),5000);" &
+                                          "INSERT INTO btrans (trnasid, billtransid, itemcode, ppcs, pqty, companyid, menu_type) VALUES ('000000000001.001',1,1,4,100,1,1101),('000000000001.002',1,2,2,40,1,1101);")
+                              Using parent As New Form With {.IsMdiContainer = True}
+                                  parent.Show()
+                                  Dim f As New ReportDesignerIxvezo.frmStockConsumptionReport(Db)
+                                  f.LoadMe(parent, 1, 0, Year, 2)
+                                  MiscDb.SetField(f, "StrQty", "( 1 )")
+                                  MiscDb.Run(f, "Button1_Click", f, EventArgs.Empty)
+                                  Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                                  Assert.Equal(100D, CDec(ReportValue("GREY PURCHASE", "Qty")))
+                              End Using
+                          End Sub)
+    End Sub
+
     ''' <summary>With Menu "All" (its default) RG23D lists the bills of every menu of the company.</summary>
     <Fact>
     Public Sub RG23D_WithEveryMenu_ListsTheBillsOfThePeriod()
