@@ -894,6 +894,74 @@ Partial Public Class frmStockReport
                             End If
 
                             oPl.Fields("BalanceAmt", CDec(mOpgAmtBlc), False, 0, "Sub.Tot.")
+                        ElseIf rbKG.Checked = True Then
+                            oPl.Fields("Op.Bal", CDec(mOpgBlc), False, 0, "Sub.Tot.")
+                            oPl.Fields("Op.BalAmt", CDec(mOpgAmtBlc), False, 0, "Sub.Tot.")
+
+                            If rbJobStock.Checked Then
+                                ' ----------- For INWARD ------------
+                                oPl.Fields("Inward", CDec(.Rows(j).Item("conQty")), False, 0, "Sub.Tot.")
+                                mDayPcs += .Rows(j).Item("conQty")
+                                oPl.Fields("InwardAmt", CDec(.Rows(j).Item("conQAmt")), False, 0, "Sub.Tot.")
+                                mDayPAmt += .Rows(j).Item("conQAmt")
+
+                                ' ----------- For OutWard ------------
+                                mOpgMtr += .Rows(j).Item("conQty")
+                                mOpgBlc = mOpgBlc + (.Rows(j).Item("dQty") - .Rows(j).Item("conQty"))
+
+                                If .Rows(j).Item("conQty") = 0 Then
+                                    oPl.Fields("AvgRate", 1.0, False, 0, "Sub.Tot.")
+                                Else
+                                    oPl.Fields("AvgRate", Math.Abs(.Rows(j).Item("conQAmt") / IIf(.Rows(j).Item("conQty") = 0, 1, .Rows(j).Item("conQty"))), False, 0, "Sub.Tot.")
+                                End If
+                                If rbFinishStock.Checked = True OrElse rbMillStock.Checked = True Then
+                                    If Math.Abs(.Rows(j).Item("conQAmt") / IIf(.Rows(j).Item("conQty") = 0, 1, .Rows(j).Item("conQty"))) = 0 Then
+                                        oPl.Fields("AvgRate", Math.Abs(.Rows(j).Item("dQAmt") / IIf(.Rows(j).Item("dQty") = 0, 1, .Rows(j).Item("dQty"))), False, 0, "Sub.Tot.")
+                                    End If
+                                End If
+                                oPl.Fields("Outward", CDec(.Rows(j).Item("sQty")), False, 0, "Sub.Tot.")
+                                oPl.Fields("OutwardAmt", CDec(.Rows(j).Item("sQAmt")), False, 0, "Sub.Tot.")
+                                mOpgOWPAmt += .Rows(j).Item("dPAmt")
+                                mOpgOWPcs += .Rows(j).Item("sQty")
+
+                                oPl.Fields("Balance", CDec(mOpgBlc), False, 0, "Sub.Tot.")
+                                mOpgAmtBlc = mOpgAmtBlc + (.Rows(j).Item("sQAmt") - .Rows(j).Item("conQAmt"))
+                            Else
+                                ' ----------- For INWARD ------------
+                                oPl.Fields("Inward", CDec(.Rows(j).Item("PQty")), False, 0, "Sub.Tot.")
+                                mDayPcs += .Rows(j).Item("PQty")
+                                oPl.Fields("InwardAmt", CDec(.Rows(j).Item("PQAmt")), False, 0, "Sub.Tot.")
+                                mDayPAmt += .Rows(j).Item("PQAmt")
+
+                                ' ----------- For OutWard ------------
+                                If rbMillStock.Checked = True Then
+                                    oPl.Fields("Shortage", Math.Round(CDec(.Rows(j).Item("SShort")), 2), False, 0, "Sub.Tot.")
+                                    mOpgBlc = mOpgBlc + (.Rows(j).Item("SQty") - .Rows(j).Item("SShort") - .Rows(j).Item("PQty"))
+                                Else
+                                    mOpgBlc = mOpgBlc + (.Rows(j).Item("PQty") - .Rows(j).Item("SQty"))
+                                End If
+                                mOpgMtr += .Rows(j).Item("PQty")
+                                oPl.Fields("AvgRate", Math.Abs(.Rows(j).Item("PQAmt") / IIf(.Rows(j).Item("PQty") = 0, 1, .Rows(j).Item("PQty"))), False, 0, "Sub.Tot.")
+                                If rbFinishStock.Checked = True OrElse rbMillStock.Checked = True Then
+                                    If Math.Abs(.Rows(j).Item("PQAmt") / IIf(.Rows(j).Item("PQty") = 0, 1, .Rows(j).Item("PQty"))) = 0 Then
+                                        oPl.Fields("AvgRate", Math.Abs(.Rows(j).Item("SQAmt") / IIf(.Rows(j).Item("SQty") = 0, 1, .Rows(j).Item("SQty"))), False, 0, "Sub.Tot.")
+                                    End If
+                                End If
+                                oPl.Fields("Outward", CDec(.Rows(j).Item("SQty")), False, 0, "Sub.Tot.")
+                                oPl.Fields("OutwardAmt", CDec(.Rows(j).Item("SQAmt")), False, 0, "Sub.Tot.")
+                                mOpgOWPAmt += .Rows(j).Item("SPAmt")
+                                mOpgOWPcs += .Rows(j).Item("SQty")
+
+                                oPl.Fields("Balance", CDec(mOpgBlc), False, 0, "Sub.Tot.")
+                                If rbMillStock.Checked = True Then
+                                    mOpgAmtBlc = mOpgAmtBlc + (.Rows(j).Item("SQAmt") - .Rows(j).Item("PQAmt"))
+                                Else
+                                    mOpgAmtBlc = mOpgAmtBlc + (.Rows(j).Item("PQAmt") - .Rows(j).Item("SQAmt"))
+                                End If
+
+                            End If
+
+                            oPl.Fields("BalanceAmt", CDec(mOpgAmtBlc), False, 0, "Sub.Tot.")
                         Else
                             oPl.Fields("Op.Bal", CDec(mOpgBlc), False, 0, "Sub.Tot.")
                             If rbJobStock.Checked = True Then

@@ -116,6 +116,38 @@ Public Class StockRegisterTests
                           End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The grey stock report from accounts in kg, month-wise: a purchase of 100 kg worth 5000 shows
+    ''' 100 kg inward on the account's summary row as on its month's row.
+    ''' </summary>
+    <Fact>
+    Public Sub StockReport_InKg_SummaryRowShowsTheKgInward()
+        InYear(Db, False, Sub(shown)
+                              MiscDb.Exec(Db, "INSERT INTO accountmaster (trnasid, acname) VALUES (2,'GREY PURCHASE'),(5,'SHYAM');" &
+                                          "INSERT INTO itemmaster (trnasid, itemname, stock) VALUES (1,'GREY',1);" &
+                                          "INSERT INTO menumaster (trnasid, menudesc, menutype, trans_type) VALUES (1,'GREY PURCHASE',1101,'INWARD');" &
+                                          "INSERT INTO billmaster (trnasid, coid, menutype, mnuactransid, actrnasid, billdate, netamount) VALUES (1,1,1101,2,5,CURDATE(),5000);" &
+                                          "INSERT INTO btrans (trnasid, billtransid, itemcode, ppcs, pqty, acc_value, companyid, menu_type) VALUES ('000000000001.001',1,1,4,100,5000,1,1101);")
+                              Using parent As New Form With {.IsMdiContainer = True}
+                                  parent.Show()
+                                  Dim f As New ReportDesignerIxvezo.frmStockReport(Db)
+                                  f.LoadMe(parent, 1, 0, Year, 2)
+                                  ' No openings are saved yet, which the window says once.
+                                  shown.Clear()
+                                  MiscDb.SetField(f, "strs", "( 2 )")
+                                  CType(MiscDb.Member(f, "rbKG"), RadioButton).Checked = True
+                                  MiscDb.Run(f, "Button1_Click", f, EventArgs.Empty)
+                                  Assert.True(shown.Count = 0, String.Join(" | ", shown))
+                                  Dim rpt As ReportDesignerIxvezo.SlReport = Application.OpenForms.OfType(Of ReportDesignerIxvezo.SlReport).Last()
+                                  Dim inward As New List(Of Decimal)
+                                  For Each oRow In rpt.oGrid.DataRows
+                                      If Convert.ToString(oRow.Cells("Account").Value) = "GREY PURCHASE" Then inward.Add(CDec(oRow.Cells("Inward").Value))
+                                  Next
+                                  Assert.Equal({100D, 100D}, inward.ToArray)
+                              End Using
+                          End Sub)
+    End Sub
+
     ''' <summary>With Menu "All" (its default) RG23D lists the bills of every menu of the company.</summary>
     <Fact>
     Public Sub RG23D_WithEveryMenu_ListsTheBillsOfThePeriod()
