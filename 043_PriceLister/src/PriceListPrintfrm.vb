@@ -329,6 +329,9 @@ btn_Close.Enter, btn_Load.Enter, _
     End Sub
 
     Private Sub txt_Selection_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Selection.TextChanged
+        ' Any change of the text drops the picked account's key; SelectAccount sets it again
+        ' after setting the text.
+        txt_Selection.Tag = 0
         If txt_Selection.Text.Trim.Length > 0 Then
             If Not flx_AccList.Visible Then ShowAccountLister(True)
             ' Searches the list's first column from row 1, skipping the header, for a partial
@@ -353,8 +356,8 @@ btn_Close.Enter, btn_Load.Enter, _
                 Exit Function
             End If
 
-            ' Tag is filled only by SelectAccount. Typed text alone leaves it empty, and Val of an
-            ' empty Tag gives 0.
+            ' Tag is filled only by SelectAccount and is set to 0 by each change of the text, so
+            ' typed text alone, or text changed after a pick, gives 0.
             If Val(txt_Selection.Tag) = 0 Then
                 MessageBox.Show("Selection mismatch. Account key is empty.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 txt_Selection.Focus()

@@ -156,6 +156,29 @@ Public Class MastersTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' On the price list a picked account's key goes with its name: typing another account's
+    ''' name over it, without picking it, leaves no key, so Load refuses instead of loading the
+    ''' first account's prices under the new name.
+    ''' </summary>
+    <Fact>
+    Public Sub PriceList_AnotherNameTypedAfterAPick_LeavesNoKeyToLoad()
+        Dim accounts As New DataTable
+        accounts.Columns.Add("Account") : accounts.Columns.Add("TrnasID", GetType(Integer))
+        accounts.Rows.Add("ALPHA MILLS", 7) : accounts.Rows.Add("BETA TRADERS", 9)
+        Using CloseDialogsSoon()
+            Using f As New PriceLister.PriceListPrintfrm("defaultsas")
+                CType(Member(f, "flx_AccList"), C1FlexGrid).DataSource = accounts
+                Dim box As TextBox = CType(Member(f, "txt_Selection"), TextBox)
+                ' The pick, as SelectAccount makes it: the name, then its key.
+                box.Text = "ALPHA MILLS" : box.Tag = 7
+                box.Text = "BETA TRADERS"
+                Assert.Equal(0, CInt(Val(box.Tag)))
+                Assert.False(CBool(Run(f, "ValidateSel", True)))
+            End Using
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Catalogue_SavesOnlyTickedRows_LoadRestoresThem_ResaveKeepsItsId()
         Const db As String = "mst_catlog_test"
