@@ -265,10 +265,12 @@ Partial Public Class PrintSamples
                                 WindowsBasedSubItemDetails(oPrint)
                                 WindowsBasedSubItemFooter(oPrint)
                             End If
-                            ' The page break fires only when the printed-line count equals the row
-                            ' limit exactly, and never after the last item, so the final page
-                            ' always ends with the totals instead of a continuation notice.
-                            If nItemInfo = txtItemPrint.Text AndAlso i <> nTotalItemloop Then
+                            ' The page break fires once the printed-line count reaches the row
+                            ' limit (a distinct line and an item line can pass it together), with
+                            ' a limit of 0 meaning no break, and never after the last item, so the
+                            ' final page always ends with the totals instead of a continuation
+                            ' notice.
+                            If txtItemPrint.Text > 0 AndAlso nItemInfo >= txtItemPrint.Text AndAlso i <> nTotalItemloop Then
                                 If chkLeaveItemSpace.Checked = True Then
                                     ' Add/less lines go on every page only when chkLeaveItemSpace
                                     ' is checked, and only for TD and ID templates.
