@@ -24,9 +24,9 @@ Partial Public Class SaleChallanForm
                     If EPT_NATURE = "PROSTOCK" Then
                         Dim ds As New DataTable
                         Dim ProductDesc1 As String = .GetDataDisplay(e.Row, "desc1")
-                        ' A blank itemcode cannot convert to Integer. The Catch below handles
-                        ' that, so the lister is never shown.
-                        Dim pdtid As Integer = .GetDataDisplay(e.Row, "itemcode")
+                        ' A blank itemcode gives 0, as elsewhere in the grid, and the lister
+                        ' then reports that the product has no stock.
+                        Dim pdtid As Integer = Val(.GetDataDisplay(e.Row, "itemcode"))
                         Dim SELECT_AGAINST_ID As Integer
                         SELECT_AGAINST_ID = REFERENCE_ACCOUNT
                         Dim manageProductLister As New GARRETRA.Listers.XtraProStockLister(conn, flx_Entry, _CompanyID, SELECT_AGAINST_ID, pdtid, _EPTemplateID)

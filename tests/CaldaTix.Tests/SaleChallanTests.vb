@@ -189,6 +189,38 @@ Public Class SaleChallanTests
     End Sub
 
     ''' <summary>
+    ''' In stock mode a description typed on a row whose item code is still blank goes to the
+    ''' product stock lister, which says that there is no stock of it, instead of ending in the
+    ''' screen's exception report.
+    ''' </summary>
+    <Fact>
+    Public Sub StockModeDescriptionOnARowWithoutItemGoesToTheStockLister()
+        Using conn As MySqlConnection = NewYearDatabase()
+            Dim shown As New List(Of String)
+            Dim closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                            If f.Modal Then shown.Add(String.Join(" ", f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f))))) : f.Close()
+                                        Next
+                                    End Sub
+            closer.Start()
+            Try
+                Dim frm = NewChallan("itemcode", "desc1", "pcs", "qty")
+                SetField(frm, "EPT_NATURE", "PROSTOCK") : SetField(frm, "REFERENCE_ACCOUNT", 5)
+                SetField(frm, "DATA_GETTING_TABLE", "BTRANS") : SetField(frm, "DATA_SAVING_TABLE", "CTRANS")
+                Dim entry = CType(Member(frm, "flx_Entry"), C1.Win.C1FlexGrid.C1FlexGrid)
+                entry(1, 2) = "SILK" : entry.Row = 1 : entry.Col = 2
+                CallPrivate(frm, "flx_Entry_AfterEdit", entry, New C1.Win.C1FlexGrid.RowColEventArgs(1, 2))
+                Assert.True(shown.Any(Function(m) m.Contains("There is no stock of product SILK.")), String.Join(" | ", shown))
+                frm.Dispose()
+            Finally
+                closer.Dispose()
+                DropDatabase()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A challan of the Sale Challan menu (2201, book account 3, CHALLAN pad 3 of tabledata.sql)
     ''' typed on the screen is saved with Ctrl+S into billmaster and its lines into ctrans; opened
     ''' again through the Previous button, a changed quantity saved with the Save button replaces
