@@ -180,9 +180,9 @@ Partial Public Class msform
                 flx_entry.SetData(mRow, "PARTY_ID", mACTrnasID)
                 flx_entry.SetData(mRow, "AL_ID", mTrnasID)
                 ' A non-zero percentage already on the row is kept, and the table rate fills the
-                ' cell only when it is zero. The charge below is computed from the table rate, not
-                ' from this cell.
+                ' cell only when it is zero. The charge below is computed from this cell's rate.
                 If Val(flx_entry.GetData(mRow, "VATPERCENTAGE")) = 0 Then flx_entry.SetData(mRow, "VATPERCENTAGE", mRateAmount)
+                mRateAmount = Val(flx_entry.GetData(mRow, "VATPERCENTAGE"))
 
                 flx_entry.SetData(mRow, "POST", mACPosting)
                 flx_entry.SetData(mRow, "KIND", mALBehavior)

@@ -171,6 +171,28 @@ Public Class AOTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' An add/less rate typed on the row (5%) in place of the table's (2%) is kept, and the
+    ''' charge and the row amount are worked out on it.
+    ''' </summary>
+    <Fact>
+    Public Sub Sale_AddLessRateTypedOnTheRow_IsTheRateOfTheCharge()
+        InYear(Sub(parent, captions)
+                   Exec("INSERT INTO inputdesign_child (trnasid, mastertransid, colorder, coltext, coldbfield, coldatatype, decimals, editable, showsum, colformula, showinbill, colwidth_800, colwidth_other, colcombo) VALUES" &
+                        " (6,1,'6','add/less','AL_DESC','varchar','0','1','0','','1','90',90,'0'), (7,1,'7','gross','GROSSAMT','double','2','1','0','','1','90',90,'0')," &
+                        " (8,1,'8','on','DISAMT','double','2','1','0','','1','90',90,'0'), (9,1,'9','rate','VATPERCENTAGE','double','2','1','0','','1','60',60,'0')," &
+                        " (10,1,'10','charge','VATAMT','double','2','1','0','','1','90',90,'0');" &
+                        "INSERT INTO addless_master (trnasid, aldescptn, aloutput, albehavior, rateamount) VALUES (4,'DISCOUNT','PERCENTAGE','LESS',2);", ScratchDb)
+                   Dim f As New GARRETRA.AO.msform(ScratchDb, CoID, "20262027", 1, 1)
+                   f.ShowMeNow(parent, 2, "SALES", "SALES A/C", 9, 0)
+                   Dim g As C1FlexGrid = Grid(f)
+                   g(1, "AL_DESC") = "DISCOUNT" : g(1, "GROSSAMT") = 1000 : g(1, "VATPERCENTAGE") = 5
+                   Assert.True(CBool(Run(f, "CalculateAddLess", 1)))
+                   Assert.Equal({5.0, 50.0, 950.0}, {Val(g(1, "VATPERCENTAGE")), Val(g(1, "VATAMT")), Val(g(1, "AMOUNT"))})
+                   f.Close()
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub SaleReturn_WithARemarkColumn_KeepsTheRemarkOnTheBill()
         InYear(Sub(parent, captions)
