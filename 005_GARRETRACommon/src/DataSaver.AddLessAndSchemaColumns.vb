@@ -18,7 +18,7 @@ Partial Public Class DataSaver
         Try
             Cursor.Current = Cursors.WaitCursor
 
-            strSQL = "delete from bill_add_less_trans where (BILLTRANSID=" & pBILLID & ");COMMIT;"
+            strSQL = "START TRANSACTION;delete from bill_add_less_trans where (BILLTRANSID=" & pBILLID & ");"
             If _Services.ExecuteQuery(strSQL, True, mysqlconn) Then
                 strSQL = ""
 
@@ -73,7 +73,7 @@ Partial Public Class DataSaver
                                 strValues = Mid(strValues, 1, strValues.Length - 1)
 
                                 strSQL = "INSERT INTO BILL_ADD_LESS_TRANS (" & strFields & ") VALUES (" & strValues & ");" & vbNewLine
-                                strSQL = Mid(strSQL, 1, strSQL.Length - 1) & "COMMIT;"
+                                strSQL = Mid(strSQL, 1, strSQL.Length - 1)
 
                                 If Not _Services.ExecuteQuery(strSQL, True, mysqlconn) Then Success = False
                             Else
@@ -84,6 +84,8 @@ Partial Public Class DataSaver
                         Success = True
                     End If
                 End With
+                ' The delete and the inserts are committed together; a failed insert rolls the delete back in Finally.
+                If Success Then Success = _Services.ExecuteQuery("COMMIT;", True, mysqlconn)
             End If
 
             Application.DoEvents()
@@ -92,6 +94,7 @@ Partial Public Class DataSaver
             Success = False
             XtraMessageBox.Show("[DataSaver - SaveBillAddLessTransactions]" & vbNewLine & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
+            If Not Success Then _Services.ExecuteQuery("ROLLBACK;", True, mysqlconn)
             SchemaTbl.Dispose()
             Cursor.Current = Cursors.Default
         End Try

@@ -148,7 +148,7 @@ Partial Public Class DataSaver
 
         Try
             If DELETE_INSERT Then
-                sql = "delete from item_sub_entry where (billtransid=" & BILLTRANSID & "); commit;"
+                sql = "start transaction; delete from item_sub_entry where (billtransid=" & BILLTRANSID & ");"
                 _commonfnc.ExecuteQry(sql, mySqlConn)
             End If
 
@@ -221,18 +221,21 @@ Partial Public Class DataSaver
                     Next
 
                     insertval = Strings.Mid(insertval, 1, insertval.Length - 1)
-                    insertval &= "); commit;"
+                    insertval &= ");"
                     sql = insertcol & vbCr & insertval
                     flag = _Services.ExecuteQuery(sql, True, mySqlConn) AndAlso flag
                 Next
             Else
                 flag = True
             End If
+            ' The old entries are deleted in the transaction of the new ones: both are committed together, or rolled back in Finally.
+            If flag Then flag = _Services.ExecuteQuery("commit;", True, mySqlConn)
 
         Catch ex As Exception
             flag = False
             XtraMessageBox.Show("[DataSaver : SaveItemSubEntries]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
+            If DELETE_INSERT AndAlso Not flag Then _Services.ExecuteQuery("rollback;", True, mySqlConn)
             Erase arr
             Erase arr1
             dt.Dispose()

@@ -146,7 +146,7 @@ Partial Public Class DataSaver
         Try
             Cursor.Current = Cursors.WaitCursor
             If DeleteInsert = True Then
-                sSql = "delete from takas where (billid=" & BILLID & "); commit;"
+                sSql = "start transaction; delete from takas where (billid=" & BILLID & ");"
                 If _Services.ExecuteQuery(sSql, True, mysqlconn) = False Then
                     Exit Function
                 End If
@@ -253,6 +253,8 @@ Partial Public Class DataSaver
             retval = False
             XtraMessageBox.Show("[DataSaver - SaveTaka]" + vbCrLf + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
+            ' The old takas are deleted in the transaction that the insert commits, so a failed insert keeps them.
+            If DeleteInsert AndAlso Not retval Then _Services.ExecuteQuery("rollback;", True, mysqlconn)
             hftable.Dispose()
             Cursor.Current = Cursors.Default
         End Try

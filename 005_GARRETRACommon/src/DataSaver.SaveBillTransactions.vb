@@ -40,7 +40,7 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
         Try
             Cursor.Current = Cursors.WaitCursor
             _Services.ExecuteQuery("flush query cache", mysqlconn)
-            _SQLQuery = "delete from `" & DataWriteTable & "` where (billtransid=" & pBILLID & "); commit;"
+            _SQLQuery = "start transaction; delete from `" & DataWriteTable & "` where (billtransid=" & pBILLID & ");"
             If _Services.ExecuteQuery(_SQLQuery, True, mysqlconn) = True Then
                 _SQLQuery = ""
                 _tab = _Services.GetSchema(DataWriteTable, mysqlconn.Database, mysqlconn).Tables(0)
@@ -152,6 +152,8 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
                         End Select
 
                     End If
+                Else
+                    _Services.ExecuteQuery("commit;", True, mysqlconn)
                 End If
             End If
             Application.DoEvents()
@@ -160,6 +162,8 @@ Partial Public Class DataSaver : Inherits DtaSaverDispose
             _RetSngl = False
             XtraMessageBox.Show("[DataSaver - SaveBillTransactions]" & vbCrLf & ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
+            ' The old lines are deleted in the transaction that writes the new ones, so a failed insert keeps them.
+            If Not _RetSngl Then _Services.ExecuteQuery("rollback;", True, mysqlconn)
             _ExpScount = Nothing
             _tab.Dispose()
             _tab1.Dispose()

@@ -67,8 +67,8 @@ Partial Public Class DataSaver
         Try
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
             If FireDeleteInsert = True Then
-                querystring = "delete from btrans where (billtransid=" & BILLTRANSID & "); commit;" &
-                              "delete from ctrans where (billtransid=" & BILLTRANSID & "); commit;"
+                querystring = "start transaction; delete from btrans where (billtransid=" & BILLTRANSID & ");" &
+                              "delete from ctrans where (billtransid=" & BILLTRANSID & ");"
                 If Not _Services.ExecuteQuery(querystring, True, mysqlconn) Then GoTo EndSection
             End If
 
@@ -201,6 +201,8 @@ Partial Public Class DataSaver
             DevExpress.XtraEditors.XtraMessageBox.Show("[DataSaver - SaveShortBillTransactions]" & ControlChars.NewLine &
                                         ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
+            ' The old rows are deleted in the transaction that the insert commits, so a failed insert keeps them.
+            If FireDeleteInsert AndAlso Not RETURN_VALUE Then _Services.ExecuteQuery("rollback;", True, mysqlconn)
             TblSchema.Dispose()
             System.Windows.Forms.Cursor.Current = Cursors.Default
         End Try

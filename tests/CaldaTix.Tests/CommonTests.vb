@@ -128,4 +128,55 @@ Public Class CommonTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Re-saving a bill's lines (grid and short entry), add/less rows or item sub-entries where the
+    ''' second new row fails to insert (a text longer than its column): the rows the bill had stay.
+    ''' </summary>
+    <Theory>
+    <InlineData("btrans")>
+    <InlineData("short")>
+    <InlineData("bill_add_less_trans")>
+    <InlineData("item_sub_entry")>
+    Public Sub DataSaverResave_AFailedInsertKeepsTheSavedRows(ByVal job As String)
+        Const Db As String = "garretra_c05resave"
+        Dim longText As New String("X"c, 300)
+        Dim g As New C1.Win.C1FlexGrid.C1FlexGrid
+        g.Rows.Count = 3
+        Using conn = OpenConnection(), closer = Masters074Tests.CloseDialogsSoon()
+            Exec(conn, "DROP DATABASE IF EXISTS " & Db & "; CREATE DATABASE " & Db & ";")
+            Try
+                conn.ChangeDatabase(Db)
+                Exec(conn, "CREATE TABLE btrans LIKE schemasas.btrans; CREATE TABLE ctrans LIKE schemasas.ctrans;" &
+                     "CREATE TABLE bill_add_less_trans LIKE schemasas.bill_add_less_trans; CREATE TABLE item_sub_entry LIKE schemasas.item_sub_entry;" &
+                     "INSERT INTO btrans (trnasid,billtransid,srno,desc1,itemcode) VALUES ('000000000005.001',5,1,'OLD',1);" &
+                     "INSERT INTO bill_add_less_trans (trnasid,billtransid,description,altransid) VALUES (1,5,'OLD',1);" &
+                     "INSERT INTO item_sub_entry (trnasid,billtransid,srno,color) VALUES (1,5,1,'OLD');")
+                Dim saver As New GARRETRA.Common.DataSaver
+                Dim query As String = "SELECT IFNULL(GROUP_CONCAT(desc1),'') FROM btrans WHERE billtransid=5"
+                Select Case job
+                    Case "btrans"
+                        g.Cols.Count = 2 : g.Cols(0).Name = "itemcode" : g.Cols(1).Name = "desc1"
+                        g(1, "itemcode") = 2 : g(1, "desc1") = "NEW" : g(2, "itemcode") = 3 : g(2, "desc1") = longText
+                        Assert.False(saver.SaveBillTransactions(5, g, 1, 101, New Date(2024, 5, 6), 3, 0, True, GARRETRA.Common.Enumerations.ProductManageMode.NORMAL, 0, conn, "btrans"))
+                    Case "short"
+                        Assert.False(saver.SaveShortBillTransactions(False, True, 5, 1, longText, "", 1, 10, 0, 5, 50, 2, 1, 101, 1, "2024/05/06", "", "", "",
+                                                                     0, "", "M", "", 0, "", "", 50, "", "", conn))
+                    Case "bill_add_less_trans"
+                        g.Cols.Count = 3 : g.Cols(0).Name = "description" : g.Cols(1).Name = "altransid" : g.Cols(2).Name = "remark"
+                        g(1, "description") = "FREIGHT" : g(1, "altransid") = 2 : g(2, "description") = "DISCOUNT" : g(2, "altransid") = 3 : g(2, "remark") = longText
+                        Assert.False(saver.SaveBillAddLessTransactions(5, g, 1, conn))
+                        query = "SELECT IFNULL(GROUP_CONCAT(description),'') FROM bill_add_less_trans WHERE billtransid=5"
+                    Case "item_sub_entry"
+                        Assert.False(saver.SaveItemSubEntries(5, 2, "RED;1;5|" & longText & ";2;3", True, True, conn))
+                        query = "SELECT IFNULL(GROUP_CONCAT(color),'') FROM item_sub_entry WHERE billtransid=5"
+                End Select
+                Using cmd As New MySqlCommand(query, conn)
+                    Assert.Equal("OLD", cmd.ExecuteScalar().ToString())
+                End Using
+            Finally
+                Exec(conn, "DROP DATABASE IF EXISTS " & Db & ";")
+            End Try
+        End Using
+    End Sub
+
 End Class
