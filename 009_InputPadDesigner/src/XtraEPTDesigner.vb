@@ -1097,7 +1097,8 @@ Public Class XtraEPTDesigner
         Try
             Cursor = Cursors.WaitCursor
             ' All child rows of the master are deleted first and then rebuilt from the checked
-            ' rows. A failed insert does not bring back what was deleted.
+            ' rows, in one transaction: a failed insert rolls the delete back.
+            Service.ExecuteQuery("start transaction;", True, Mysqlconn)
             Service.ExecuteQuery("delete from inputdesign_child where mastertransid=" & mTransID, True, Mysqlconn)
             Using sqlComd As New MySqlCommand("Insert_inputdesign_child", Mysqlconn)
                 sqlComd.CommandType = CommandType.StoredProcedure
@@ -1130,14 +1131,17 @@ Public Class XtraEPTDesigner
                         ' Parameters are cleared so that the same command can be reused for the
                         ' next row.
                         sqlComd.Parameters.Clear()
-                        ' True only once at least one shown row has been inserted.
+                        ' True only once at least one shown row has been inserted, and False again
+                        ' when a later row fails.
                         SaveChildData = True
                     End If
                 Next
             End Using
         Catch ex As Exception
+            SaveChildData = False
             XtraMessageBox.Show("[SaveChildData]" + vbCrLf + ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            Service.ExecuteQuery(If(SaveChildData, "commit;", "rollback;"), True, Mysqlconn)
             Cursor = Cursors.Default
         End Try
     End Function

@@ -134,4 +134,23 @@ Public Class PadDesignerTests
         End Try
     End Sub
 
+    ''' <summary>An update whose column insert fails (a width of 60.5) keeps the pad's saved columns.</summary>
+    <Fact>
+    Public Sub AFailedUpdateKeepsThePadsSavedColumns()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+        NewYearDatabaseWithPads()
+        Try
+            Using Masters074Tests.CloseDialogsSoon()
+                Dim f As New XtraEPTDesigner(Db)
+                f.XShow(Nothing, 0, "SALES")
+                Dim g As C1FlexGrid = Grid(f)
+                g(GridRow(g, "rate"), ColWidth) = 60.5
+                CType(MiscDb.Member(f, "BtnSave"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+                Assert.Equal(5, New RaldaDor.Services.Fetch(Db).GetEPTemplateData(2).Tables(0).Rows.Count)
+            End Using
+        Finally
+            MiscDb.Exec("", "DROP DATABASE IF EXISTS " & Db)
+        End Try
+    End Sub
+
 End Class
