@@ -231,6 +231,9 @@ Public Class OpbalBasic
                 ' ';'-separated parts go into the replacement row, so sDetails needs at least
                 ' three parts.
                 sDetails = Services.GetGARRETRAClearingData(iEntryExist, conn).Split(";")
+                ' The delete and the replacement row run in one transaction, committed below only
+                ' when the row saved.
+                Services.ExecuteQuery("start transaction;", True, conn)
                 Services.ExecuteQuery("DELETE FROM garretra WHERE TrnasID=" & iEntryExist, True, conn)
 
                 ' The posting date is the company period start, with the time dropped by the
@@ -246,6 +249,7 @@ Public Class OpbalBasic
         Catch ex As Exception
             Exceptions(ex.Message, "SaveOpBalEntry()")
         End Try
+        Services.ExecuteQuery(If(iReturn, "commit;", "rollback;"), True, conn)
         Return iReturn
     End Function
     Private Sub LoadAccounts(ByVal CompanyID As Integer)

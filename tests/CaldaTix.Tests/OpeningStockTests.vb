@@ -149,4 +149,31 @@ Public Class OpeningStockTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Account opening balance (027 OpbalBasic): an update that fails (the saved entry has no clearing
+    ''' date, as the Excel import writes it) keeps the saved entry.
+    ''' </summary>
+    <Fact>
+    Public Sub AFailedUpdateKeepsTheSavedOpeningEntry()
+        Const db As String = "misc_opbal_update_test"
+        NewYearDatabase(db)
+        Exec(db, "INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1,'ASHA CO','2026-04-01','2027-03-31');" &
+             "INSERT INTO garretra (trnasid,billid,menutype,actrnasid,refactrnasid,companyid,dramount) VALUES (1,-100,-1,5,-1,1,100);")
+        Dim oldCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Using Masters074Tests.CloseDialogsSoon()
+                Using f As New OpbalBasic.OpbalBasic(db)
+                    SetField(f, "_CoId", 1)
+                    CType(Member(f, "numAmount"), Control).Text = "250"
+                    Assert.False(CBool(Run(f, "SaveOpBalEntry", 5)))
+                End Using
+            End Using
+            Assert.Equal({"100.000"}, Rows(db, "SELECT dramount FROM garretra WHERE billid=-100").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray())
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oldCulture
+            Exec("", "DROP DATABASE IF EXISTS " & db)
+        End Try
+    End Sub
+
 End Class
