@@ -209,9 +209,13 @@ Partial Public Class xtraCutting
         If ValidateEntry() Then
             Dim masterid As Integer = 0
 
+            ' The old card's delete and the new master and rows run in one transaction, committed
+            ' only when both saves succeed.
+            _COMNFNC.ExecuteQry("start transaction;", _CONN)
             masterid = SaveCuttingCardMaster()
             If masterid > 0 Then
                 If SaveCuttingCardTrans(masterid) Then
+                    _COMNFNC.ExecuteQry("commit;", _CONN)
                     SetLotClearFlag(unitType.Pieces)
                     PrintCall(masterid)
                     ' ClearControl releases this form's voucher and edit reservations and resets
@@ -219,6 +223,9 @@ Partial Public Class xtraCutting
                     ClearControl()
                 End If
             End If
+            ' A failed save is rolled back, so the card keeps what was saved before. After the
+            ' commit there is nothing to roll back.
+            _COMNFNC.ExecuteQry("rollback;", _CONN)
         End If
     End Sub
 

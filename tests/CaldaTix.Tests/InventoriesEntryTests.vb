@@ -225,6 +225,26 @@ Public Class InventoriesEntryTests
                    f.Close()
                End Sub)
     End Sub
+    ''' <summary>A saved card whose save fails (its grey discount box cleared) keeps its master and lines.</summary>
+    <Fact>
+    Public Sub CuttingCardWhoseSaveFailsKeepsItsSavedMasterAndLines()
+        InYear(Sub(parent, captions)
+                   Exec("INSERT INTO companymaster (trnasid, coname, fromdt, todate) VALUES (1,'ASHA CO','2026-04-01','2027-03-31');" &
+                        "INSERT INTO accountmaster (trnasid, acname) VALUES (3,'SHREE PROCESS'), (9,'CUTTING BOOK');" &
+                        "INSERT INTO cutting (trnasid, coid, menutype, vhno, cardno, bookid, partyid, dates, design, screen, lotno, greyqual, greyitmid, cut, cutshrt, cut_chrge, cst_basic, mrgin, dhara, box, packing, net_income) " &
+                        "VALUES (1,1,801,'1','1',9,3,'2026-05-04','D1','SHIRT','L7','GREY 60',11,'2.5','0','0','0','0','0','0','0',5);" &
+                        "INSERT INTO cutting_trans (trnasid, bilid, srno, qty, pcs, cut, fold, seconds, outcut) VALUES ('000000000001.001',1,1,95,38,'2.5','95','0','0');", ScratchDb)
+                   Dim f As New GARRETRA.Inventories.xtraCutting(ScratchDb, 1, "20262027", 1, 0)
+                   f.xShow(parent, "CUTTING", 9, 801, "CUTTING BOOK")
+                   CType(Member(f, "TXT_VHNO"), Control).Text = "1"
+                   Assert.True(CBool(Invoke(f, "LoadCuttingReport")), String.Join(" | ", captions))
+                   CType(Member(f, "TXT_GRY_DIS"), Control).Text = ""
+                   CType(Member(f, "TXT_CST_INCOM_PCS"), Control).Text = "5.00"
+                   Invoke(f, "BTN_SAVE_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal("1 1", Rows("SELECT CONCAT((SELECT COUNT(*) FROM cutting),' ',(SELECT COUNT(*) FROM cutting_trans))").Rows(0)(0).ToString)
+                   f.Close()
+               End Sub)
+    End Sub
     <Fact>
     Public Sub GeneralOutwardSavesItsLinesClearsTheSourceAndIsProcessedIntoASaleBill()
         InYear(Sub(parent, captions)
